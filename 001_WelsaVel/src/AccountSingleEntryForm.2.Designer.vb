@@ -1,0 +1,50 @@
+Partial Class AccountSingleEntryForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtSalMan As System.Windows.Forms.TextBox
+    Friend WithEvents txtDate As System.Windows.Forms.MaskedTextBox
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lblFooter As System.Windows.Forms.Label
+    Public WithEvents lblAcName As System.Windows.Forms.Label
+    Friend WithEvents panelCompany As System.Windows.Forms.Panel
+    Friend WithEvents lblCompFine As System.Windows.Forms.Label
+    Friend WithEvents lblCompAdd As System.Windows.Forms.Label
+    Friend WithEvents lblCompName As System.Windows.Forms.Label
+    Public WithEvents lblFor As System.Windows.Forms.Label
+    Public WithEvents lblTotalCr As System.Windows.Forms.Label
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Public WithEvents lblTitle As System.Windows.Forms.Label
+    Public WithEvents lblSalMan As System.Windows.Forms.Label
+    Public WithEvents btnExitYes As System.Windows.Forms.Button
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents panelSave As System.Windows.Forms.Panel
+    Public WithEvents btnSaveNo As System.Windows.Forms.Button
+    Public WithEvents btnSaveYes As System.Windows.Forms.Button
+    Friend WithEvents panelShadow As System.Windows.Forms.Panel
+    Public WithEvents txtCD As System.Windows.Forms.TextBox
+    Public WithEvents lblTotalDr As System.Windows.Forms.Label
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtRemark1 As System.Windows.Forms.TextBox
+    Public WithEvents lblCredit As System.Windows.Forms.Label
+    Public WithEvents lblDebit As System.Windows.Forms.Label
+    Public WithEvents lblParty As System.Windows.Forms.Label
+    Public WithEvents txtCredit As System.Windows.Forms.TextBox
+    Public WithEvents panelCredit As System.Windows.Forms.Panel
+    Public WithEvents txtParty As System.Windows.Forms.TextBox
+    Public WithEvents txtDebit As System.Windows.Forms.TextBox
+    Public WithEvents panelDebit As System.Windows.Forms.Panel
+    Public WithEvents panelTop As System.Windows.Forms.Panel
+    Public WithEvents lblVchType As System.Windows.Forms.Label
+    Public WithEvents panelHeader As System.Windows.Forms.Panel
+    Friend WithEvents txtRemark2 As System.Windows.Forms.TextBox
+    Public WithEvents panelRemark As System.Windows.Forms.Panel
+    Public WithEvents lblCurrent As System.Windows.Forms.Label
+    Public WithEvents lblOpening As System.Windows.Forms.Label
+    Public WithEvents lblName As System.Windows.Forms.Label
+    Public WithEvents lblDate As System.Windows.Forms.Label
+    Friend WithEvents txtShortPay As System.Windows.Forms.TextBox
+    Friend WithEvents txtShortRec As System.Windows.Forms.TextBox
+    Public WithEvents txtDebitShort As System.Windows.Forms.TextBox
+    Public WithEvents txtCreditShort As System.Windows.Forms.TextBox
+End Class

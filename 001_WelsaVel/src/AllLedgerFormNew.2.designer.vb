@@ -1,0 +1,56 @@
+Partial Class AllLedgerFormNew
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblAcGroup As System.Windows.Forms.Label
+    Friend WithEvents lblArea As System.Windows.Forms.Label
+    Friend WithEvents lblTin As System.Windows.Forms.Label
+    Friend WithEvents lblPhone As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents lblWhatsApp As System.Windows.Forms.Label
+    Friend WithEvents lblAddress As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents PanelFooter As System.Windows.Forms.Panel
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Friend WithEvents pbExcel As System.Windows.Forms.PictureBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Image1 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblBALANCE As System.Windows.Forms.Label
+    Friend WithEvents lblCREDIT As System.Windows.Forms.Label
+    Friend WithEvents lblDEBIT As System.Windows.Forms.Label
+    Friend WithEvents lblOPEING As System.Windows.Forms.Label
+    Friend WithEvents pbSms As System.Windows.Forms.PictureBox
+    Friend WithEvents panelShadow As System.Windows.Forms.Panel
+    Public WithEvents panelDebit As System.Windows.Forms.Panel
+    Public WithEvents lblNameHed As System.Windows.Forms.Label
+    Public WithEvents panelCredit As System.Windows.Forms.Panel
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents lblSearch As System.Windows.Forms.Label
+    Friend WithEvents panelSearch As System.Windows.Forms.Panel
+    Friend WithEvents lblCreditHed As System.Windows.Forms.Label
+    Friend WithEvents lblDebitHed As System.Windows.Forms.Label
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Friend WithEvents lblCityHed As System.Windows.Forms.Label
+    Public WithEvents panelPrintControl As System.Windows.Forms.Panel
+    Public WithEvents txtBalance As System.Windows.Forms.TextBox
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents txtLeftMrg As System.Windows.Forms.TextBox
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents txtPageSize As System.Windows.Forms.TextBox
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents txtAddCont As System.Windows.Forms.TextBox
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnCancelPrint As System.Windows.Forms.Button
+    Friend WithEvents btnView As System.Windows.Forms.Button
+    Public WithEvents txtOpening As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,49 @@
+Partial Class Batchform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Friend WithEvents panelDetail3 As System.Windows.Forms.Panel
+    Friend WithEvents panelDetail1 As System.Windows.Forms.Panel
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Public WithEvents lblSearch As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents panelSearch As System.Windows.Forms.Panel
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents panelDetail2 As System.Windows.Forms.Panel
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Public WithEvents lblBatch As System.Windows.Forms.Label
+    Friend WithEvents panelBorder As System.Windows.Forms.Panel
+    Public WithEvents lblRate As System.Windows.Forms.Label
+    Public WithEvents lblUnit As System.Windows.Forms.Label
+    Public WithEvents lblStock As System.Windows.Forms.Label
+    Public WithEvents lblPacking As System.Windows.Forms.Label
+    Public WithEvents lblMrp As System.Windows.Forms.Label
+    Public WithEvents lblExp As System.Windows.Forms.Label
+    Friend WithEvents lblStore As System.Windows.Forms.Label
+    Public WithEvents panelSelectPeriod As System.Windows.Forms.Panel
+    Friend WithEvents txtDateTo As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtDateFrom As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Public WithEvents btnCancel As System.Windows.Forms.Button
+    Public WithEvents btnAccept As System.Windows.Forms.Button
+    Public WithEvents lbldatefrom As System.Windows.Forms.Label
+    Public WithEvents lblDateto As System.Windows.Forms.Label
+    Public WithEvents lblSelectPeriodHead As System.Windows.Forms.Label
+    Public WithEvents panelShadow As System.Windows.Forms.Panel
+    Friend WithEvents panelRates As System.Windows.Forms.Panel
+    Public WithEvents txtCost As System.Windows.Forms.TextBox
+    Public WithEvents txtPurRate As System.Windows.Forms.TextBox
+    Public WithEvents txtMRP As System.Windows.Forms.TextBox
+    Public WithEvents txtIrate As System.Windows.Forms.TextBox
+    Public WithEvents txtHrate As System.Windows.Forms.TextBox
+    Public WithEvents txtGrate As System.Windows.Forms.TextBox
+    Public WithEvents txtFrate As System.Windows.Forms.TextBox
+    Public WithEvents txtErate As System.Windows.Forms.TextBox
+    Public WithEvents txtDrate As System.Windows.Forms.TextBox
+    Public WithEvents txtCrate As System.Windows.Forms.TextBox
+    Public WithEvents txtBrate As System.Windows.Forms.TextBox
+    Public WithEvents txtArate As System.Windows.Forms.TextBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+End Class

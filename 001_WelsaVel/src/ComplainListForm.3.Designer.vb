@@ -1,0 +1,53 @@
+Partial Class ComplainListForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pbExcel As System.Windows.Forms.PictureBox
+    Friend WithEvents pbEmail As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSMS As System.Windows.Forms.PictureBox
+    Public WithEvents lblSearch As System.Windows.Forms.Label
+    Friend WithEvents panelDelete As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents btnDeleteNo As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteYes As System.Windows.Forms.Button
+    Friend WithEvents lblComplain As System.Windows.Forms.Label
+    Friend WithEvents lblMoile As System.Windows.Forms.Label
+    Friend WithEvents lblCode As System.Windows.Forms.Label
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Friend WithEvents lblCity As System.Windows.Forms.Label
+    Friend WithEvents lblName As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents panelDGV As System.Windows.Forms.Panel
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents btnRptPrint As System.Windows.Forms.Button
+    Friend WithEvents btnRptExcel As System.Windows.Forms.Button
+    Friend WithEvents btnRptEmail As System.Windows.Forms.Button
+    Friend WithEvents btnRptView As System.Windows.Forms.Button
+    Friend WithEvents btnRptCancel As System.Windows.Forms.Button
+    Friend WithEvents panelRptPrint As System.Windows.Forms.Panel
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents txtLabelNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents btnLabelPrint As System.Windows.Forms.Button
+    Friend WithEvents btnLabelView As System.Windows.Forms.Button
+    Friend WithEvents btnLabelCancel As System.Windows.Forms.Button
+    Friend WithEvents txtLabelRemark As System.Windows.Forms.TextBox
+    Friend WithEvents cmbLabelFormat As System.Windows.Forms.ComboBox
+    Friend WithEvents txtPrint As System.Windows.Forms.TextBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents panelLabel As System.Windows.Forms.Panel
+    Friend WithEvents btnRptAddressBook As System.Windows.Forms.Button
+    Friend WithEvents btnRptTelephoneBook As System.Windows.Forms.Button
+    Friend WithEvents btnRptAnniversary As System.Windows.Forms.Button
+    Friend WithEvents btnRptBirthday As System.Windows.Forms.Button
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents btnRptLabel As System.Windows.Forms.Button
+    Friend WithEvents panelMenu As System.Windows.Forms.Panel
+    Friend WithEvents lblRemark As System.Windows.Forms.Label
+    Friend WithEvents lblAssignTo As System.Windows.Forms.Label
+End Class

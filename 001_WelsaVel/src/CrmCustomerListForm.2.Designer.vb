@@ -1,0 +1,50 @@
+Partial Class CrmCustomerListForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Friend WithEvents panelDGV As System.Windows.Forms.Panel
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Friend WithEvents lblCode As System.Windows.Forms.Label
+    Friend WithEvents lblCity As System.Windows.Forms.Label
+    Friend WithEvents lblFName As System.Windows.Forms.Label
+    Friend WithEvents lblName As System.Windows.Forms.Label
+    Friend WithEvents lblMobile As System.Windows.Forms.Label
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Public WithEvents lblSearch As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents panelDelete As System.Windows.Forms.Panel
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents btnDeleteNo As System.Windows.Forms.Button
+    Friend WithEvents btnDeleteYes As System.Windows.Forms.Button
+    Friend WithEvents panelShadow As System.Windows.Forms.Panel
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Friend WithEvents pbExcel As System.Windows.Forms.PictureBox
+    Friend WithEvents pbEmail As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSMS As System.Windows.Forms.PictureBox
+    Friend WithEvents panelFilters As System.Windows.Forms.Panel
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents txtStatus As System.Windows.Forms.TextBox
+    Friend WithEvents txtCity As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents btnFilterCancel As System.Windows.Forms.Button
+    Friend WithEvents btnFilterOk As System.Windows.Forms.Button
+    Friend WithEvents txtCountry As System.Windows.Forms.TextBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtState As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtBirthTo As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtBirthFrom As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents txtBirthDay As System.Windows.Forms.TextBox
+    Friend WithEvents txtMarried As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtAnniv As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class DataImportExportForm
+    Inherits System.Windows.Forms.Form
+End Class

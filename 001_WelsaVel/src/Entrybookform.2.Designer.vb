@@ -1,0 +1,55 @@
+Partial Class Entrybookform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents lblHedDate As System.Windows.Forms.Label
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Public WithEvents lblHedType As System.Windows.Forms.Label
+    Public WithEvents lblHedName As System.Windows.Forms.Label
+    Public WithEvents lblHedRemark As System.Windows.Forms.Label
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Public WithEvents frmCredit As System.Windows.Forms.Panel
+    Public WithEvents frmName As System.Windows.Forms.Panel
+    Public WithEvents frmType As System.Windows.Forms.Panel
+    Public WithEvents frmDebit As System.Windows.Forms.Panel
+    Public WithEvents frmRemark As System.Windows.Forms.Panel
+    Public WithEvents lblTitle As System.Windows.Forms.Label
+    Public WithEvents lblHedDebit As System.Windows.Forms.Label
+    Public WithEvents lblHedCredit As System.Windows.Forms.Label
+    Public WithEvents lblTotalCredit As System.Windows.Forms.Label
+    Public WithEvents lblTotalDebit As System.Windows.Forms.Label
+    Friend WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents cmbGraphStyle As System.Windows.Forms.ComboBox
+    Public WithEvents panelPrintControl As System.Windows.Forms.Panel
+    Public WithEvents Label25 As System.Windows.Forms.Label
+    Public WithEvents Label24 As System.Windows.Forms.Label
+    Public WithEvents txtNewLine As System.Windows.Forms.TextBox
+    Public WithEvents Label23 As System.Windows.Forms.Label
+    Public WithEvents txtPEno As System.Windows.Forms.TextBox
+    Public WithEvents Label22 As System.Windows.Forms.Label
+    Public WithEvents txtPBno As System.Windows.Forms.TextBox
+    Public WithEvents Label18 As System.Windows.Forms.Label
+    Public WithEvents txtPSno As System.Windows.Forms.TextBox
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents txtPVch As System.Windows.Forms.TextBox
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnView As System.Windows.Forms.Button
+    Public WithEvents txtPage As System.Windows.Forms.TextBox
+    Public WithEvents txtStyle As System.Windows.Forms.TextBox
+    Public WithEvents Label31 As System.Windows.Forms.Label
+    Public WithEvents Label30 As System.Windows.Forms.Label
+    Public WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents panelPrintShadow As System.Windows.Forms.Panel
+    Public WithEvents txtPaper As System.Windows.Forms.TextBox
+    Friend WithEvents btnExportFinal As System.Windows.Forms.Button
+    Friend WithEvents btnPrintFinal As System.Windows.Forms.Button
+    Public WithEvents txtMerge As System.Windows.Forms.TextBox
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents lblComp As System.Windows.Forms.Label
+    Public WithEvents lblHedVoucher As System.Windows.Forms.Label
+    Public WithEvents frmVoucher As System.Windows.Forms.Panel
+    Friend WithEvents PanelCommand As System.Windows.Forms.Panel
+    Friend WithEvents LblPrintCmd As System.Windows.Forms.Label
+End Class

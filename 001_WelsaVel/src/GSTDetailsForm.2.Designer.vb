@@ -1,0 +1,57 @@
+Partial Class GSTdetailsForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblAmountHead As System.Windows.Forms.Label
+    Friend WithEvents lblUnitHead As System.Windows.Forms.Label
+    Friend WithEvents lblHedMarStat As System.Windows.Forms.Label
+    Friend WithEvents txtTaxable As System.Windows.Forms.TextBox
+    Friend WithEvents lblHedDOB As System.Windows.Forms.Label
+    Friend WithEvents lblTaxableHead As System.Windows.Forms.Label
+    Friend WithEvents panelDGV As System.Windows.Forms.Panel
+    Friend WithEvents txtUnit As System.Windows.Forms.TextBox
+    Friend WithEvents txtTax As System.Windows.Forms.TextBox
+    Friend WithEvents txtHsnSac As System.Windows.Forms.TextBox
+    Friend WithEvents txtAmount As System.Windows.Forms.TextBox
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents lblQtyHead As System.Windows.Forms.Label
+    Friend WithEvents lblNetAmount As System.Windows.Forms.Label
+    Friend WithEvents lblHsnSacHead As System.Windows.Forms.Label
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Friend WithEvents lblPhone As System.Windows.Forms.Label
+    Friend WithEvents lblContact As System.Windows.Forms.Label
+    Friend WithEvents lblHedCountry As System.Windows.Forms.Label
+    Friend WithEvents lblAdd As System.Windows.Forms.Label
+    Friend WithEvents lblHedState As System.Windows.Forms.Label
+    Friend WithEvents lblTotalQty As System.Windows.Forms.Label
+    Friend WithEvents lblPartyName As System.Windows.Forms.Label
+    Friend WithEvents lblHedStatus As System.Windows.Forms.Label
+    Friend WithEvents lblHedAdd2 As System.Windows.Forms.Label
+    Friend WithEvents lblHedAdd1 As System.Windows.Forms.Label
+    Friend WithEvents lblHsnTypeHead As System.Windows.Forms.Label
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Friend WithEvents lblGstPerHead As System.Windows.Forms.Label
+    Public WithEvents panelTaxable As System.Windows.Forms.Panel
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Public WithEvents panelUnit As System.Windows.Forms.Panel
+    Public WithEvents panelTaxType As System.Windows.Forms.Panel
+    Public WithEvents panelQty As System.Windows.Forms.Panel
+    Public WithEvents panelGstPer As System.Windows.Forms.Panel
+    Public WithEvents panelAmount As System.Windows.Forms.Panel
+    Friend WithEvents panelTop As System.Windows.Forms.Panel
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtEntryNo As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtType As System.Windows.Forms.TextBox
+    Friend WithEvents lblCgstHead As System.Windows.Forms.Label
+    Friend WithEvents lblSgstHead As System.Windows.Forms.Label
+    Public WithEvents panelSgst As System.Windows.Forms.Panel
+    Public WithEvents panelCgst As System.Windows.Forms.Panel
+    Friend WithEvents txtQty As System.Windows.Forms.TextBox
+    Friend WithEvents txtTotalCgst As System.Windows.Forms.Label
+    Friend WithEvents lblTotalSgst As System.Windows.Forms.Label
+    Friend WithEvents lblTotalTaxable As System.Windows.Forms.Label
+    Friend WithEvents lblTotalAmount As System.Windows.Forms.Label
+    Friend WithEvents txtTaxType As System.Windows.Forms.TextBox
+    Friend WithEvents txtAccount As System.Windows.Forms.TextBox
+    Friend WithEvents lblAccountHead As System.Windows.Forms.Label
+End Class

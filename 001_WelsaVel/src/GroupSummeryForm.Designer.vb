@@ -1,0 +1,57 @@
+Partial Class GroupSummeryForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents lblSearch As System.Windows.Forms.Label
+    Friend WithEvents pbExcel As System.Windows.Forms.PictureBox
+    Public WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents panelShadow As System.Windows.Forms.Panel
+    Friend WithEvents panelFooterLeft As System.Windows.Forms.Panel
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents lblUnderGroup As System.Windows.Forms.Label
+    Public WithEvents lblDiffGroup As System.Windows.Forms.Label
+    Public WithEvents lblNetProfitLossHed As System.Windows.Forms.Label
+    Friend WithEvents panelDebit As System.Windows.Forms.Panel
+    Friend WithEvents panelCredit As System.Windows.Forms.Panel
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents panelPrintControl As System.Windows.Forms.Panel
+    Friend WithEvents btnExcel As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Public WithEvents txtBalance As System.Windows.Forms.TextBox
+    Public WithEvents txtPrintClosing As System.Windows.Forms.TextBox
+    Public WithEvents txtPrintTrans As System.Windows.Forms.TextBox
+    Public WithEvents txtPrintOpening As System.Windows.Forms.TextBox
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btnCancelPrint As System.Windows.Forms.Button
+    Friend WithEvents btnView As System.Windows.Forms.Button
+    Public WithEvents txtPrintFormat As System.Windows.Forms.TextBox
+    Public WithEvents Label31 As System.Windows.Forms.Label
+    Public WithEvents Label30 As System.Windows.Forms.Label
+    Public WithEvents lblCompPhone As System.Windows.Forms.Label
+    Public WithEvents lblCompanyAdd As System.Windows.Forms.Label
+    Public WithEvents lblCompanyName As System.Windows.Forms.Label
+    Public WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents DGV_Trial As System.Windows.Forms.DataGridView
+    Friend WithEvents panelMain As System.Windows.Forms.Panel
+    Friend WithEvents panelHeaderLine As System.Windows.Forms.Panel
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Public WithEvents lblCredit As System.Windows.Forms.Label
+    Public WithEvents lblDebit As System.Windows.Forms.Label
+    Public WithEvents lblNetProfitLossAmt As System.Windows.Forms.Label
+    Friend WithEvents panelBack As System.Windows.Forms.Panel
+    Friend WithEvents panelSearch As System.Windows.Forms.Panel
+    Friend WithEvents pbPDF As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Friend WithEvents panelFooterRight As System.Windows.Forms.Panel
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents Label16 As System.Windows.Forms.Label
+    Public WithEvents Label17 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class LoanListForm
+    Inherits System.Windows.Forms.Form
+
+End Class

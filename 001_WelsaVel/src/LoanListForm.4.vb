@@ -1,0 +1,38 @@
+Partial Class LoanListForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents panelSelectperiod As System.Windows.Forms.Panel
+    Public WithEvents btnCancel As System.Windows.Forms.Button
+    Public WithEvents btnAccept As System.Windows.Forms.Button
+    Public WithEvents Label24 As System.Windows.Forms.Label
+    Public WithEvents Label23 As System.Windows.Forms.Label
+    Public WithEvents Label18 As System.Windows.Forms.Label
+    Public WithEvents panelPrn As System.Windows.Forms.Panel
+    Public WithEvents panelWait As System.Windows.Forms.Panel
+    Public WithEvents Label50 As System.Windows.Forms.Label
+    Public WithEvents Label51 As System.Windows.Forms.Label
+    Public WithEvents panelShadow As System.Windows.Forms.Panel
+    Public WithEvents panelDate As System.Windows.Forms.Panel
+    Public WithEvents panelName As System.Windows.Forms.Panel
+    Public WithEvents panelStatus As System.Windows.Forms.Panel
+    Public WithEvents panelAmount As System.Windows.Forms.Panel
+    Public WithEvents panelCity As System.Windows.Forms.Panel
+    Public WithEvents lblHeading As System.Windows.Forms.Label
+    Public WithEvents lblSearch As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents panelMR As System.Windows.Forms.Panel
+
+    ''' <summary>
+    ''' Highlights the From date field while it is being edited, so the active date entry stands
+    ''' out.
+    ''' </summary>
+    Private Sub txtDateFrom_Enter(sender As Object, e As EventArgs) Handles txtDateFrom.Enter
+        ' sender is typed Object, so BackColor and ForeColor are resolved by late binding at run
+        ' time. This compiles only with Option Strict Off. It throws at run time if the handler is
+        ' attached to an object without these properties.
+        sender.BackColor = Color.Blue
+        ' White text keeps the date readable against the blue background.
+        sender.ForeColor = Color.White
+    End Sub
+End Class

@@ -1,0 +1,49 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuImportItemMaster As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator45 As ToolStripSeparator
+    Friend WithEvents menuExpiryStockReport As ToolStripMenuItem
+    Friend WithEvents menuSeconderySales As ToolStripMenuItem
+    Friend WithEvents menuMultiEditing_SaltWiseSchedule As ToolStripMenuItem
+    Friend WithEvents menuNarcoSchhReport As ToolStripMenuItem
+    Friend WithEvents menuImportPartyMaster As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As ToolStripSeparator
+    Friend WithEvents menuRepostItemMasterRate As ToolStripMenuItem
+    Friend WithEvents menuCostRepostforGP As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator47 As ToolStripSeparator
+    Friend WithEvents menuGpAnalysis As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator48 As ToolStripSeparator
+    Friend WithEvents menuEditOutStanding As ToolStripMenuItem
+    Friend WithEvents menuEOSingleParty As ToolStripMenuItem
+    Friend WithEvents menuEOSundryDebtors As ToolStripMenuItem
+    Friend WithEvents menuEOSundryCreditors As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator49 As ToolStripSeparator
+    Friend WithEvents menuEOdeferecelistDebtors As ToolStripMenuItem
+    Friend WithEvents menuEOdeferecelistCreditors As ToolStripMenuItem
+    Friend WithEvents menuEOdeferecelistWholeParties As ToolStripMenuItem
+    Friend WithEvents menuPowerConvertion As ToolStripMenuItem
+    Friend WithEvents panelMain As Panel
+    Friend WithEvents menuChangeDesktop As ToolStripMenuItem
+    Friend WithEvents menuPayroll As ToolStripMenuItem
+    Friend WithEvents menuPayrollAttendence As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator51 As ToolStripSeparator
+    Friend WithEvents menuStudents As ToolStripMenuItem
+    Friend WithEvents menuStudentNewAddmission As ToolStripMenuItem
+    Friend WithEvents menuStudentAddmissionList As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator52 As ToolStripSeparator
+    Friend WithEvents menuFaculrySalaryEntry As ToolStripMenuItem
+    Friend WithEvents menuFacultySalaryList As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator53 As ToolStripSeparator
+    Friend WithEvents menuFacultyReports As ToolStripMenuItem
+    Friend WithEvents menuFacultySalarySummary As ToolStripMenuItem
+    Friend WithEvents menuFacultySalaryRegister As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator54 As ToolStripSeparator
+    Friend WithEvents menuCoursesReports As ToolStripMenuItem
+    Friend WithEvents menuCourseSalarySummary As ToolStripMenuItem
+    Friend WithEvents menuCourseSalaryRegister As ToolStripMenuItem
+    Friend WithEvents menuOutstandingClassWise As ToolStripMenuItem
+    Friend WithEvents menuInventoryBooks As ToolStripMenuItem
+    Friend WithEvents SalesBookInventoryMenu As ToolStripMenuItem
+    Friend WithEvents SalesInvoiceInventoryMenu As ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class OpticalDetailForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panelItemHeader As System.Windows.Forms.Panel
+    Friend WithEvents txtDelDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtEntryDate As System.Windows.Forms.MaskedTextBox
+    Public WithEvents txtF_rate As System.Windows.Forms.TextBox
+    Public WithEvents lblF_amount As System.Windows.Forms.Label
+    Public WithEvents txtF_qty As System.Windows.Forms.TextBox
+    Friend WithEvents panelPartyDetail As System.Windows.Forms.Panel
+    Friend WithEvents lblMobile As System.Windows.Forms.Label
+    Friend WithEvents lblCity As System.Windows.Forms.Label
+    Friend WithEvents lblAddress1 As System.Windows.Forms.Label
+    Friend WithEvents lblAddress As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Public WithEvents txtAdvance As System.Windows.Forms.TextBox
+    Public WithEvents lblAdvance As System.Windows.Forms.Label
+    Public WithEvents txtDueAmount As System.Windows.Forms.TextBox
+    Public WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents panelTotals As System.Windows.Forms.Panel
+    Public WithEvents txtStatus As System.Windows.Forms.TextBox
+    Public WithEvents lblStatus As System.Windows.Forms.Label
+    Public WithEvents lblAmount As System.Windows.Forms.Label
+    Public WithEvents lblRate As System.Windows.Forms.Label
+    Public WithEvents lblQty As System.Windows.Forms.Label
+    Public WithEvents lblAdd As System.Windows.Forms.Label
+    Public WithEvents lblAxis As System.Windows.Forms.Label
+    Public WithEvents lblCyl As System.Windows.Forms.Label
+    Public WithEvents txtPatName As System.Windows.Forms.TextBox
+    Public WithEvents lblPatMobile As System.Windows.Forms.Label
+    Public WithEvents txtDoctName As System.Windows.Forms.TextBox
+    Public WithEvents lblDoctName As System.Windows.Forms.Label
+    Public WithEvents txtPatMobile As System.Windows.Forms.TextBox
+    Public WithEvents lblPatName As System.Windows.Forms.Label
+    Public WithEvents txtRefNo As System.Windows.Forms.TextBox
+    Public WithEvents lblRefNo As System.Windows.Forms.Label
+    Public WithEvents txtAddDoct As System.Windows.Forms.TextBox
+    Public WithEvents lblAddDoct As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class OpticalJobListForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtFilterDoctorRef As TextBox
+    Friend WithEvents txtFilterPatientMobile As TextBox
+    Friend WithEvents Label24 As Label
+    Friend WithEvents txtFilterPatientName As TextBox
+    Friend WithEvents Label26 As Label
+    Friend WithEvents txtFilterDoctorName As TextBox
+    Friend WithEvents Label32 As Label
+    Friend WithEvents Label33 As Label
+    Friend WithEvents txtFilterNoTo As TextBox
+    Friend WithEvents Label34 As Label
+    Friend WithEvents txtFilterNoFrom As TextBox
+    Friend WithEvents Label35 As Label
+    Friend WithEvents txtFilterPatientAddress As TextBox
+    Friend WithEvents Label36 As Label
+    Friend WithEvents txtFilterGreater As TextBox
+    Friend WithEvents txtFilterDateTo As MaskedTextBox
+    Friend WithEvents Label37 As Label
+    Friend WithEvents txtFilterDateFrom As MaskedTextBox
+    Friend WithEvents Label38 As Label
+    Friend WithEvents Label39 As Label
+    Friend WithEvents btnFilterCancel As Button
+    Friend WithEvents btnFilterOk As Button
+    Public WithEvents panelShadow As Panel
+    Friend WithEvents panelModTop As Panel
+    Public WithEvents lblStsHead As Label
+    Public WithEvents lblLpHed As Label
+    Public WithEvents lblJpHed As Label
+    Public WithEvents lblAmountHed As Label
+    Public WithEvents lblCityHed As Label
+    Public WithEvents lblNameHed As Label
+    Public WithEvents lblDateHed As Label
+    Public WithEvents lblNoHed As Label
+    Public WithEvents Check1 As CheckBox
+    Friend WithEvents DGV As DataGridView
+    Friend WithEvents panelSearch As Panel
+    Public WithEvents lblFind1 As Label
+    Public WithEvents lblFind2 As Label
+    Public WithEvents lblSearch As Label
+    Friend WithEvents panelLeft As Panel
+    Friend WithEvents lblInfo4 As Label
+    Friend WithEvents lblInfo3 As Label
+    Friend WithEvents lblInfo2 As Label
+    Friend WithEvents lblInfo1 As Label
+    Friend WithEvents lblInfo4Hed As Label
+    Friend WithEvents lblInfo3Hed As Label
+    Friend WithEvents lblInfo2Hed As Label
+    Friend WithEvents lblInfo1Hed As Label
+    Friend WithEvents lblNetAmount As Label
+End Class

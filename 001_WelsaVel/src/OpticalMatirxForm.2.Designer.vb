@@ -1,0 +1,50 @@
+Partial Class OpticalMatirxForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents panelFooter As Panel
+    Friend WithEvents Label3 As Windows.Forms.Label
+    Friend WithEvents Label2 As Windows.Forms.Label
+    Friend WithEvents lblHedName As Windows.Forms.Label
+    Friend WithEvents lblAmount As Windows.Forms.Label
+    Friend WithEvents lblRate As Windows.Forms.Label
+    Friend WithEvents lblQty As Windows.Forms.Label
+    Friend WithEvents lblName As Windows.Forms.Label
+    Friend WithEvents Timer1 As Windows.Forms.Timer
+    Friend WithEvents btnEmail As Windows.Forms.Button
+    Friend WithEvents btnOrderQuit As Windows.Forms.Button
+    Friend WithEvents btnOrderExcel As Windows.Forms.Button
+    Friend WithEvents btnOrderView As Windows.Forms.Button
+    Friend WithEvents btnOrderPrint As Windows.Forms.Button
+    Friend WithEvents LinkLabel1 As Windows.Forms.LinkLabel
+    Friend WithEvents lblHoriHead As Windows.Forms.Label
+    Friend WithEvents lblTitle As Windows.Forms.Label
+    Friend WithEvents lblV1 As Windows.Forms.Label
+    Friend WithEvents lblV2 As Windows.Forms.Label
+    Friend WithEvents panelRates As Windows.Forms.Panel
+    Friend WithEvents Label4 As Windows.Forms.Label
+    Friend WithEvents txtRate As Windows.Forms.TextBox
+    Friend WithEvents panelShadow As Windows.Forms.Panel
+    Friend WithEvents lblStore As Windows.Forms.Label
+    Friend WithEvents lblInfo As Windows.Forms.Label
+    Friend WithEvents lblCompbination As Windows.Forms.Label
+    Friend WithEvents btnImport As Windows.Forms.Button
+    Friend WithEvents panelImport As Windows.Forms.Panel
+    Friend WithEvents txtSheet As Windows.Forms.TextBox
+    Friend WithEvents Label9 As Windows.Forms.Label
+    Friend WithEvents Label7 As Windows.Forms.Label
+    Friend WithEvents btnImpQuit As Windows.Forms.Button
+    Friend WithEvents btnImpSheet As Windows.Forms.Button
+    Friend WithEvents BtnRange As Windows.Forms.Button
+    Friend WithEvents panelPowerRange As Windows.Forms.Panel
+    Friend WithEvents btnPowerSaveNo As Windows.Forms.Button
+    Friend WithEvents btnPowerSaveYes As Windows.Forms.Button
+    Public WithEvents txtAddTo As Windows.Forms.TextBox
+    Public WithEvents txtCylTo As Windows.Forms.TextBox
+    Public WithEvents txtAddFrom As Windows.Forms.TextBox
+    Public WithEvents txtCylFrom As Windows.Forms.TextBox
+    Public WithEvents txtAxisTo As Windows.Forms.TextBox
+    Public WithEvents txtSphTo As Windows.Forms.TextBox
+    Public WithEvents TxtEyeBoth As Windows.Forms.TextBox
+    Public WithEvents txtAxisFrom As Windows.Forms.TextBox
+End Class

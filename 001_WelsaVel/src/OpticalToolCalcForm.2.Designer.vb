@@ -1,0 +1,50 @@
+Partial Class OpticalToolCalcForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents Timer1 As System.Windows.Forms.Timer
+    Public WithEvents lblQty As System.Windows.Forms.Label
+    Public WithEvents lblAdd As System.Windows.Forms.Label
+    Public WithEvents lblAxis As System.Windows.Forms.Label
+    Public WithEvents lblCyl As System.Windows.Forms.Label
+    Friend WithEvents panelItemHeader As System.Windows.Forms.Panel
+    Public WithEvents lblSph As System.Windows.Forms.Label
+    Public WithEvents lblItemName As System.Windows.Forms.Label
+    Public WithEvents lblDia As System.Windows.Forms.Label
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents btnCancelNo As System.Windows.Forms.Button
+    Public WithEvents lblDuplicate As System.Windows.Forms.Label
+    Public WithEvents txtR_sph As System.Windows.Forms.TextBox
+    Public WithEvents txtDiaL As System.Windows.Forms.TextBox
+    Public WithEvents txtDiaR As System.Windows.Forms.TextBox
+    Public WithEvents txtF_name As System.Windows.Forms.TextBox
+    Public WithEvents txtItemNameR As System.Windows.Forms.TextBox
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents Label35 As System.Windows.Forms.Label
+    Public WithEvents Label36 As System.Windows.Forms.Label
+    Public WithEvents btnCancelYes As System.Windows.Forms.Button
+    Public WithEvents Label43 As System.Windows.Forms.Label
+    Public WithEvents panelCancel As System.Windows.Forms.Panel
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents btnDeleteYes As System.Windows.Forms.Button
+    Public WithEvents btnDeleteNo As System.Windows.Forms.Button
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents panelDelete As System.Windows.Forms.Panel
+    Public WithEvents btnModifyExitTransaction As System.Windows.Forms.Button
+    Public WithEvents btnModifyBillNoTransaction As System.Windows.Forms.Button
+    Public WithEvents btnModifyStatusTransaction As System.Windows.Forms.Button
+    Public WithEvents btnModifyPartyTransaction As System.Windows.Forms.Button
+    Public WithEvents btnModifyDateTransaction As System.Windows.Forms.Button
+    Public WithEvents btnDetailTransaction As System.Windows.Forms.Button
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

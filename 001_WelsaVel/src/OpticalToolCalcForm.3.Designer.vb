@@ -1,0 +1,50 @@
+Partial Class OpticalToolCalcForm
+  Inherits System.Windows.Forms.Form
+
+  Public WithEvents lblRound As Label
+    Public WithEvents panelModify As Panel
+    Public WithEvents btnDeleteTransaction As Button
+    Public WithEvents btnCancelTransaction As Button
+    Public WithEvents btnPrintTransation As Button
+    Public WithEvents btnModifyTransaction As Button
+    Friend WithEvents lblConverted As Label
+    Public WithEvents panelPrintShadow As Panel
+    Public WithEvents txtItemNameL As TextBox
+    Public WithEvents btnExitMain As Button
+    Friend WithEvents panelTotals As Panel
+    Public WithEvents txtDueAmount As TextBox
+    Public WithEvents Label16 As Label
+    Public WithEvents Label29 As Label
+    Public WithEvents Label10 As Label
+    Public WithEvents txtAdvance As TextBox
+    Public WithEvents Label17 As Label
+    Public WithEvents lblAdvance As Label
+    Public WithEvents Label18 As Label
+    Public WithEvents txtGrossTotal As TextBox
+    Public WithEvents txtDisAmo As TextBox
+    Public WithEvents txtTaxAmo As TextBox
+    Public WithEvents txtNetAmo As TextBox
+    Public WithEvents txtDisPer As TextBox
+    Friend WithEvents lblTitle As Label
+    Public WithEvents btnSave As Button
+    Public WithEvents txtL_axis As TextBox
+    Public WithEvents panelEntryItem As Panel
+    Public WithEvents txtL_cyl As TextBox
+    Public WithEvents txtRemarkBlank As TextBox
+    Public WithEvents txtL_sph As TextBox
+    Public WithEvents txtR_qty As TextBox
+    Public WithEvents txtR_add As TextBox
+    Public WithEvents txtR_axis As TextBox
+    Public WithEvents txtR_cyl As TextBox
+    Public WithEvents txtL_qty As TextBox
+    Public WithEvents txtL_add As TextBox
+    Public WithEvents lblLeftEye As Label
+    Public WithEvents lblRightEye As Label
+    Public WithEvents lblRemarkHead As Label
+    Public WithEvents lblFrameName As Label
+    Public WithEvents ToolTip1 As ToolTip
+    Public WithEvents Label21 As Label
+    Public WithEvents btnJobPrintSingle As Button
+    Public WithEvents panelPrintBut As Panel
+    Public WithEvents txtFormatNameJOB As TextBox
+End Class

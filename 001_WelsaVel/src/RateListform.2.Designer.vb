@@ -1,0 +1,49 @@
+Partial Class RateListform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents panelHeader As System.Windows.Forms.Panel
+    Friend WithEvents panelFooter As System.Windows.Forms.Panel
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Public WithEvents lblHed2 As System.Windows.Forms.Label
+    Public WithEvents lblHed5 As System.Windows.Forms.Label
+    Public WithEvents lblHed4 As System.Windows.Forms.Label
+    Public WithEvents lblHed3 As System.Windows.Forms.Label
+    Public WithEvents lblItemNameHed As System.Windows.Forms.Label
+    Public WithEvents lblHed1 As System.Windows.Forms.Label
+    Friend WithEvents panelRates As System.Windows.Forms.Panel
+    Public WithEvents txtCost As System.Windows.Forms.TextBox
+    Public WithEvents txtPurRate As System.Windows.Forms.TextBox
+    Public WithEvents txtMRP As System.Windows.Forms.TextBox
+    Public WithEvents txtIrate As System.Windows.Forms.TextBox
+    Public WithEvents txtHrate As System.Windows.Forms.TextBox
+    Public WithEvents txtGrate As System.Windows.Forms.TextBox
+    Public WithEvents txtFrate As System.Windows.Forms.TextBox
+    Public WithEvents txtErate As System.Windows.Forms.TextBox
+    Public WithEvents txtDrate As System.Windows.Forms.TextBox
+    Public WithEvents txtCrate As System.Windows.Forms.TextBox
+    Public WithEvents txtBrate As System.Windows.Forms.TextBox
+    Public WithEvents txtArate As System.Windows.Forms.TextBox
+    Public WithEvents DTPicker2 As System.Windows.Forms.DateTimePicker
+    Public WithEvents DTPicker1 As System.Windows.Forms.DateTimePicker
+    Public WithEvents Label28 As System.Windows.Forms.Label
+    Public WithEvents Label27 As System.Windows.Forms.Label
+    Public WithEvents Label26 As System.Windows.Forms.Label
+    Public WithEvents Label13 As System.Windows.Forms.Label
+    Public WithEvents Label12 As System.Windows.Forms.Label
+    Public WithEvents Label11 As System.Windows.Forms.Label
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents Label9 As System.Windows.Forms.Label
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents Label6 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents lblHeaderRates As System.Windows.Forms.Label
+    Friend WithEvents txtDateFrom As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtDateTo As System.Windows.Forms.MaskedTextBox
+    Public WithEvents Label25 As System.Windows.Forms.Label
+    Public WithEvents Label24 As System.Windows.Forms.Label
+    Public WithEvents Label23 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,525 @@
+Partial Class SecondarySalesReportForm
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.Label6 = New System.Windows.Forms.Label()
+        Me.txtCompany = New System.Windows.Forms.TextBox()
+        Me.txtReportFor = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.panelControlReport = New System.Windows.Forms.Panel()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.txtOther = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtMrReport = New System.Windows.Forms.TextBox()
+        Me.txtCityReport = New System.Windows.Forms.TextBox()
+        Me.Label15 = New System.Windows.Forms.Label()
+        Me.txtPartyReport = New System.Windows.Forms.TextBox()
+        Me.Label37 = New System.Windows.Forms.Label()
+        Me.txtRoutReport = New System.Windows.Forms.TextBox()
+        Me.Label44 = New System.Windows.Forms.Label()
+        Me.txtAreaRerpot = New System.Windows.Forms.TextBox()
+        Me.Label49 = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
+        Me.txtTotalReport = New System.Windows.Forms.TextBox()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.txtOrderReport = New System.Windows.Forms.TextBox()
+        Me.txtCashCreditReport = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.txtNumberTo = New System.Windows.Forms.TextBox()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.txtNumberFrom = New System.Windows.Forms.TextBox()
+        Me.Label11 = New System.Windows.Forms.Label()
+        Me.txtItemsReport = New System.Windows.Forms.TextBox()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.txtFormatReport = New System.Windows.Forms.TextBox()
+        Me.txtDateTo = New System.Windows.Forms.MaskedTextBox()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.txtDateFrom = New System.Windows.Forms.MaskedTextBox()
+        Me.Label14 = New System.Windows.Forms.Label()
+        Me.lblTitle = New System.Windows.Forms.Label()
+        Me.btnCancelReort = New System.Windows.Forms.Button()
+        Me.btnPreviewReport = New System.Windows.Forms.Button()
+        Me.PrintDocument1 = New System.Drawing.Printing.PrintDocument()
+        Me.panelControlReport.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Label6
+        '
+        Me.Label6.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label6.Location = New System.Drawing.Point(9, 462)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(153, 23)
+        Me.Label6.TabIndex = 40
+        Me.Label6.Text = "Company     :"
+        '
+        'txtCompany
+        '
+        Me.txtCompany.BackColor = System.Drawing.Color.LightCyan
+        Me.txtCompany.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtCompany.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtCompany.ForeColor = System.Drawing.Color.Navy
+        Me.txtCompany.Location = New System.Drawing.Point(168, 462)
+        Me.txtCompany.Name = "txtCompany"
+        Me.txtCompany.ReadOnly = True
+        Me.txtCompany.Size = New System.Drawing.Size(117, 22)
+        Me.txtCompany.TabIndex = 16
+        Me.txtCompany.Text = "All"
+        '
+        'txtReportFor
+        '
+        Me.txtReportFor.BackColor = System.Drawing.Color.LightCyan
+        Me.txtReportFor.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtReportFor.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtReportFor.ForeColor = System.Drawing.Color.Navy
+        Me.txtReportFor.Location = New System.Drawing.Point(167, 100)
+        Me.txtReportFor.Name = "txtReportFor"
+        Me.txtReportFor.ReadOnly = True
+        Me.txtReportFor.Size = New System.Drawing.Size(301, 22)
+        Me.txtReportFor.TabIndex = 4
+        Me.txtReportFor.Text = "SALE - S/R - S/W"
+        '
+        'Label3
+        '
+        Me.Label3.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(8, 100)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(163, 23)
+        Me.Label3.TabIndex = 38
+        Me.Label3.Text = "Report For  :"
+        '
+        'panelControlReport
+        '
+        Me.panelControlReport.BackColor = System.Drawing.Color.LightCyan
+        Me.panelControlReport.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.panelControlReport.Controls.Add(Me.Label6)
+        Me.panelControlReport.Controls.Add(Me.txtCompany)
+        Me.panelControlReport.Controls.Add(Me.txtReportFor)
+        Me.panelControlReport.Controls.Add(Me.Label3)
+        Me.panelControlReport.Controls.Add(Me.Label4)
+        Me.panelControlReport.Controls.Add(Me.txtOther)
+        Me.panelControlReport.Controls.Add(Me.Label1)
+        Me.panelControlReport.Controls.Add(Me.txtMrReport)
+        Me.panelControlReport.Controls.Add(Me.txtCityReport)
+        Me.panelControlReport.Controls.Add(Me.Label15)
+        Me.panelControlReport.Controls.Add(Me.txtPartyReport)
+        Me.panelControlReport.Controls.Add(Me.Label37)
+        Me.panelControlReport.Controls.Add(Me.txtRoutReport)
+        Me.panelControlReport.Controls.Add(Me.Label44)
+        Me.panelControlReport.Controls.Add(Me.txtAreaRerpot)
+        Me.panelControlReport.Controls.Add(Me.Label49)
+        Me.panelControlReport.Controls.Add(Me.Label20)
+        Me.panelControlReport.Controls.Add(Me.txtTotalReport)
+        Me.panelControlReport.Controls.Add(Me.Label19)
+        Me.panelControlReport.Controls.Add(Me.txtOrderReport)
+        Me.panelControlReport.Controls.Add(Me.txtCashCreditReport)
+        Me.panelControlReport.Controls.Add(Me.Label2)
+        Me.panelControlReport.Controls.Add(Me.Label5)
+        Me.panelControlReport.Controls.Add(Me.txtNumberTo)
+        Me.panelControlReport.Controls.Add(Me.Label10)
+        Me.panelControlReport.Controls.Add(Me.txtNumberFrom)
+        Me.panelControlReport.Controls.Add(Me.Label11)
+        Me.panelControlReport.Controls.Add(Me.txtItemsReport)
+        Me.panelControlReport.Controls.Add(Me.Label12)
+        Me.panelControlReport.Controls.Add(Me.txtFormatReport)
+        Me.panelControlReport.Controls.Add(Me.txtDateTo)
+        Me.panelControlReport.Controls.Add(Me.Label13)
+        Me.panelControlReport.Controls.Add(Me.txtDateFrom)
+        Me.panelControlReport.Controls.Add(Me.Label14)
+        Me.panelControlReport.Controls.Add(Me.lblTitle)
+        Me.panelControlReport.Controls.Add(Me.btnCancelReort)
+        Me.panelControlReport.Controls.Add(Me.btnPreviewReport)
+        Me.panelControlReport.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.panelControlReport.Location = New System.Drawing.Point(0, 0)
+        Me.panelControlReport.Name = "panelControlReport"
+        Me.panelControlReport.Size = New System.Drawing.Size(490, 550)
+        Me.panelControlReport.TabIndex = 91
+        '
+        'Label4
+        '
+        Me.Label4.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(8, 131)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(153, 23)
+        Me.Label4.TabIndex = 37
+        Me.Label4.Text = "Others      :"
+        '
+        'txtOther
+        '
+        Me.txtOther.BackColor = System.Drawing.Color.LightCyan
+        Me.txtOther.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtOther.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtOther.ForeColor = System.Drawing.Color.Navy
+        Me.txtOther.Location = New System.Drawing.Point(167, 131)
+        Me.txtOther.Name = "txtOther"
+        Me.txtOther.ReadOnly = True
+        Me.txtOther.Size = New System.Drawing.Size(113, 22)
+        Me.txtOther.TabIndex = 5
+        Me.txtOther.Text = "NO"
+        '
+        'Label1
+        '
+        Me.Label1.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(9, 432)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(153, 23)
+        Me.Label1.TabIndex = 34
+        Me.Label1.Text = "Sal.Man     :"
+        '
+        'txtMrReport
+        '
+        Me.txtMrReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtMrReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtMrReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtMrReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtMrReport.Location = New System.Drawing.Point(168, 432)
+        Me.txtMrReport.Name = "txtMrReport"
+        Me.txtMrReport.ReadOnly = True
+        Me.txtMrReport.Size = New System.Drawing.Size(117, 22)
+        Me.txtMrReport.TabIndex = 15
+        Me.txtMrReport.Text = "All"
+        '
+        'txtCityReport
+        '
+        Me.txtCityReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtCityReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtCityReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtCityReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtCityReport.Location = New System.Drawing.Point(168, 342)
+        Me.txtCityReport.Name = "txtCityReport"
+        Me.txtCityReport.ReadOnly = True
+        Me.txtCityReport.Size = New System.Drawing.Size(117, 22)
+        Me.txtCityReport.TabIndex = 12
+        Me.txtCityReport.Text = "All"
+        '
+        'Label15
+        '
+        Me.Label15.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label15.Location = New System.Drawing.Point(9, 342)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(153, 23)
+        Me.Label15.TabIndex = 33
+        Me.Label15.Text = "Station     :"
+        '
+        'txtPartyReport
+        '
+        Me.txtPartyReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtPartyReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtPartyReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtPartyReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtPartyReport.Location = New System.Drawing.Point(168, 312)
+        Me.txtPartyReport.Name = "txtPartyReport"
+        Me.txtPartyReport.ReadOnly = True
+        Me.txtPartyReport.Size = New System.Drawing.Size(117, 22)
+        Me.txtPartyReport.TabIndex = 11
+        Me.txtPartyReport.Text = "All"
+        '
+        'Label37
+        '
+        Me.Label37.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label37.Location = New System.Drawing.Point(9, 312)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(153, 23)
+        Me.Label37.TabIndex = 32
+        Me.Label37.Text = "Party       :"
+        '
+        'txtRoutReport
+        '
+        Me.txtRoutReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtRoutReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtRoutReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtRoutReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtRoutReport.Location = New System.Drawing.Point(167, 402)
+        Me.txtRoutReport.Name = "txtRoutReport"
+        Me.txtRoutReport.ReadOnly = True
+        Me.txtRoutReport.Size = New System.Drawing.Size(117, 22)
+        Me.txtRoutReport.TabIndex = 14
+        Me.txtRoutReport.Text = "All"
+        '
+        'Label44
+        '
+        Me.Label44.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label44.Location = New System.Drawing.Point(8, 402)
+        Me.Label44.Name = "Label44"
+        Me.Label44.Size = New System.Drawing.Size(153, 23)
+        Me.Label44.TabIndex = 31
+        Me.Label44.Text = "Rout        :"
+        '
+        'txtAreaRerpot
+        '
+        Me.txtAreaRerpot.BackColor = System.Drawing.Color.LightCyan
+        Me.txtAreaRerpot.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtAreaRerpot.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtAreaRerpot.ForeColor = System.Drawing.Color.Navy
+        Me.txtAreaRerpot.Location = New System.Drawing.Point(168, 372)
+        Me.txtAreaRerpot.Name = "txtAreaRerpot"
+        Me.txtAreaRerpot.ReadOnly = True
+        Me.txtAreaRerpot.Size = New System.Drawing.Size(117, 22)
+        Me.txtAreaRerpot.TabIndex = 13
+        Me.txtAreaRerpot.Text = "All"
+        '
+        'Label49
+        '
+        Me.Label49.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label49.Location = New System.Drawing.Point(9, 372)
+        Me.Label49.Name = "Label49"
+        Me.Label49.Size = New System.Drawing.Size(153, 23)
+        Me.Label49.TabIndex = 30
+        Me.Label49.Text = "Area        :"
+        '
+        'Label20
+        '
+        Me.Label20.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label20.Location = New System.Drawing.Point(8, 282)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(153, 23)
+        Me.Label20.TabIndex = 24
+        Me.Label20.Text = "Order Total :"
+        '
+        'txtTotalReport
+        '
+        Me.txtTotalReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtTotalReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtTotalReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtTotalReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtTotalReport.Location = New System.Drawing.Point(167, 282)
+        Me.txtTotalReport.Name = "txtTotalReport"
+        Me.txtTotalReport.ReadOnly = True
+        Me.txtTotalReport.Size = New System.Drawing.Size(128, 22)
+        Me.txtTotalReport.TabIndex = 10
+        Me.txtTotalReport.Text = "No"
+        '
+        'Label19
+        '
+        Me.Label19.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label19.Location = New System.Drawing.Point(8, 252)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(153, 23)
+        Me.Label19.TabIndex = 22
+        Me.Label19.Text = "Order By    :"
+        '
+        'txtOrderReport
+        '
+        Me.txtOrderReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtOrderReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtOrderReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtOrderReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtOrderReport.Location = New System.Drawing.Point(167, 252)
+        Me.txtOrderReport.Name = "txtOrderReport"
+        Me.txtOrderReport.ReadOnly = True
+        Me.txtOrderReport.Size = New System.Drawing.Size(128, 22)
+        Me.txtOrderReport.TabIndex = 9
+        Me.txtOrderReport.Text = "Date"
+        '
+        'txtCashCreditReport
+        '
+        Me.txtCashCreditReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtCashCreditReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtCashCreditReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtCashCreditReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtCashCreditReport.Location = New System.Drawing.Point(167, 192)
+        Me.txtCashCreditReport.Name = "txtCashCreditReport"
+        Me.txtCashCreditReport.ReadOnly = True
+        Me.txtCashCreditReport.Size = New System.Drawing.Size(128, 22)
+        Me.txtCashCreditReport.TabIndex = 7
+        Me.txtCashCreditReport.Text = "Both"
+        '
+        'Label2
+        '
+        Me.Label2.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(8, 192)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(153, 23)
+        Me.Label2.TabIndex = 17
+        Me.Label2.Text = "Cash/Credit :"
+        '
+        'Label5
+        '
+        Me.Label5.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(292, 70)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(54, 23)
+        Me.Label5.TabIndex = 16
+        Me.Label5.Text = "To :"
+        '
+        'txtNumberTo
+        '
+        Me.txtNumberTo.BackColor = System.Drawing.Color.LightCyan
+        Me.txtNumberTo.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtNumberTo.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtNumberTo.ForeColor = System.Drawing.Color.Navy
+        Me.txtNumberTo.Location = New System.Drawing.Point(344, 70)
+        Me.txtNumberTo.Name = "txtNumberTo"
+        Me.txtNumberTo.Size = New System.Drawing.Size(113, 22)
+        Me.txtNumberTo.TabIndex = 3
+        '
+        'Label10
+        '
+        Me.Label10.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.Location = New System.Drawing.Point(8, 70)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(153, 23)
+        Me.Label10.TabIndex = 13
+        Me.Label10.Text = "Number From :"
+        '
+        'txtNumberFrom
+        '
+        Me.txtNumberFrom.BackColor = System.Drawing.Color.LightCyan
+        Me.txtNumberFrom.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtNumberFrom.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtNumberFrom.ForeColor = System.Drawing.Color.Navy
+        Me.txtNumberFrom.Location = New System.Drawing.Point(167, 70)
+        Me.txtNumberFrom.Name = "txtNumberFrom"
+        Me.txtNumberFrom.Size = New System.Drawing.Size(113, 22)
+        Me.txtNumberFrom.TabIndex = 2
+        '
+        'Label11
+        '
+        Me.Label11.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label11.Location = New System.Drawing.Point(8, 162)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(153, 23)
+        Me.Label11.TabIndex = 9
+        Me.Label11.Text = "Report Type :"
+        '
+        'txtItemsReport
+        '
+        Me.txtItemsReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtItemsReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtItemsReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtItemsReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtItemsReport.Location = New System.Drawing.Point(167, 222)
+        Me.txtItemsReport.Name = "txtItemsReport"
+        Me.txtItemsReport.ReadOnly = True
+        Me.txtItemsReport.Size = New System.Drawing.Size(128, 22)
+        Me.txtItemsReport.TabIndex = 8
+        Me.txtItemsReport.Text = "No"
+        '
+        'Label12
+        '
+        Me.Label12.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.Location = New System.Drawing.Point(8, 222)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(153, 23)
+        Me.Label12.TabIndex = 11
+        Me.Label12.Text = "With Item   :"
+        '
+        'txtFormatReport
+        '
+        Me.txtFormatReport.BackColor = System.Drawing.Color.LightCyan
+        Me.txtFormatReport.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtFormatReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtFormatReport.ForeColor = System.Drawing.Color.Navy
+        Me.txtFormatReport.Location = New System.Drawing.Point(167, 162)
+        Me.txtFormatReport.Name = "txtFormatReport"
+        Me.txtFormatReport.ReadOnly = True
+        Me.txtFormatReport.Size = New System.Drawing.Size(290, 22)
+        Me.txtFormatReport.TabIndex = 6
+        Me.txtFormatReport.Text = "Summary"
+        '
+        'txtDateTo
+        '
+        Me.txtDateTo.BackColor = System.Drawing.Color.LightCyan
+        Me.txtDateTo.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtDateTo.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtDateTo.ForeColor = System.Drawing.Color.Navy
+        Me.txtDateTo.InsertKeyMode = System.Windows.Forms.InsertKeyMode.Overwrite
+        Me.txtDateTo.Location = New System.Drawing.Point(354, 40)
+        Me.txtDateTo.Mask = "00-00-0000"
+        Me.txtDateTo.Name = "txtDateTo"
+        Me.txtDateTo.Size = New System.Drawing.Size(114, 22)
+        Me.txtDateTo.TabIndex = 1
+        '
+        'Label13
+        '
+        Me.Label13.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label13.Location = New System.Drawing.Point(292, 40)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(54, 23)
+        Me.Label13.TabIndex = 7
+        Me.Label13.Text = "To :"
+        '
+        'txtDateFrom
+        '
+        Me.txtDateFrom.BackColor = System.Drawing.Color.LightCyan
+        Me.txtDateFrom.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.txtDateFrom.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtDateFrom.ForeColor = System.Drawing.Color.Navy
+        Me.txtDateFrom.InsertKeyMode = System.Windows.Forms.InsertKeyMode.Overwrite
+        Me.txtDateFrom.Location = New System.Drawing.Point(167, 40)
+        Me.txtDateFrom.Mask = "00-00-0000"
+        Me.txtDateFrom.Name = "txtDateFrom"
+        Me.txtDateFrom.Size = New System.Drawing.Size(114, 22)
+        Me.txtDateFrom.TabIndex = 0
+        '
+        'Label14
+        '
+        Me.Label14.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label14.Location = New System.Drawing.Point(8, 40)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(153, 23)
+        Me.Label14.TabIndex = 5
+        Me.Label14.Text = "Report From :"
+        '
+        'lblTitle
+        '
+        Me.lblTitle.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(64, Byte), Integer))
+        Me.lblTitle.Dock = System.Windows.Forms.DockStyle.Top
+        Me.lblTitle.Font = New System.Drawing.Font("Courier New", 18.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblTitle.ForeColor = System.Drawing.Color.White
+        Me.lblTitle.Location = New System.Drawing.Point(0, 0)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(488, 32)
+        Me.lblTitle.TabIndex = 4
+        Me.lblTitle.Text = "Controls"
+        Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'btnCancelReort
+        '
+        Me.btnCancelReort.BackColor = System.Drawing.Color.White
+        Me.btnCancelReort.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnCancelReort.ForeColor = System.Drawing.Color.Blue
+        Me.btnCancelReort.Location = New System.Drawing.Point(310, 497)
+        Me.btnCancelReort.Name = "btnCancelReort"
+        Me.btnCancelReort.Size = New System.Drawing.Size(110, 33)
+        Me.btnCancelReort.TabIndex = 19
+        Me.btnCancelReort.Text = "&Cancel"
+        Me.btnCancelReort.UseVisualStyleBackColor = False
+        '
+        'btnPreviewReport
+        '
+        Me.btnPreviewReport.BackColor = System.Drawing.Color.White
+        Me.btnPreviewReport.Font = New System.Drawing.Font("Courier New", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnPreviewReport.ForeColor = System.Drawing.Color.Blue
+        Me.btnPreviewReport.Location = New System.Drawing.Point(58, 497)
+        Me.btnPreviewReport.Name = "btnPreviewReport"
+        Me.btnPreviewReport.Size = New System.Drawing.Size(222, 33)
+        Me.btnPreviewReport.TabIndex = 17
+        Me.btnPreviewReport.Text = "&Generate Excel"
+        Me.btnPreviewReport.UseVisualStyleBackColor = False
+        '
+        'SecondarySalesReportForm
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
+        Me.ClientSize = New System.Drawing.Size(490, 550)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.panelControlReport)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "SecondarySalesReportForm"
+        Me.panelControlReport.ResumeLayout(False)
+        Me.panelControlReport.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Label6 As Label
+    Friend WithEvents txtCompany As TextBox
+    Friend WithEvents txtReportFor As TextBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents panelControlReport As Panel
+End Class

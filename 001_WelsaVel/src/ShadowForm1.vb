@@ -1,0 +1,28 @@
+Imports System.Windows
+Public Class ShadowForm1
+    Sub New()
+
+        InitializeComponent()
+
+        Me.MdiParent = MainMdi
+        mainform.Show()
+    End Sub
+    Sub ShadoAlign(ByRef callForm As Form)
+        callForm.Show()
+        callForm.Activate()
+        Me.Left = callForm.Left + 15
+        Me.Top = callForm.Top + 15
+        Me.Width = callForm.Width
+        Me.Height = callForm.Height
+        Me.Enabled = False
+
+    End Sub
+    Private Sub ShadowForm1_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+        Me.Width = 0
+        Me.Height = 0
+        ' The / yields a Double that is rounded to even on assignment, so a mainwidth of 1025
+        ' gives 512.
+        Me.Left = mainwidth / 2
+        Me.Top = mainheight / 2
+    End Sub
+End Class

@@ -1,0 +1,53 @@
+Partial Class ShoeDistributorStockMatrixForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnImpSheet As Button
+    Friend WithEvents panelImport As Panel
+    Friend WithEvents btnImpQuit As Button
+    Friend WithEvents txtSheet As TextBox
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents btnPowerSaveNo As Button
+    Friend WithEvents btnPowerSaveYes As Button
+    Public WithEvents txtAddTo As TextBox
+    Friend WithEvents lblCompbination As Label
+    Public WithEvents txtCylTo As TextBox
+    Public WithEvents txtAddFrom As TextBox
+    Public WithEvents txtCylFrom As TextBox
+    Public WithEvents txtAxisTo As TextBox
+    Public WithEvents txtSphTo As TextBox
+    Public WithEvents TxtEyeBoth As TextBox
+    Public WithEvents txtAxisFrom As TextBox
+    Public WithEvents txtSphFrom As TextBox
+    Public WithEvents Label71 As Label
+    Public WithEvents Label42 As Label
+    Public WithEvents Label38 As Label
+    Public WithEvents Label41 As Label
+    Friend WithEvents Label35 As Label
+    Friend WithEvents panelPowerRange As Panel
+    Public WithEvents Label37 As Label
+    Friend WithEvents lblStore As Label
+    Friend WithEvents panelShadow As Panel
+    Friend WithEvents DGV As DataGridView
+    Friend WithEvents panelFooter As Panel
+    Friend WithEvents lblInfo As Label
+    Friend WithEvents btnEmail As Button
+    Friend WithEvents btnOrderQuit As Button
+    Friend WithEvents btnOrderExcel As Button
+    Friend WithEvents btnOrderView As Button
+    Friend WithEvents btnOrderPrint As Button
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents panelRates As Panel
+    Friend WithEvents txtRate As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lblTitle As Label
+    Friend WithEvents lblV2 As Label
+    Friend WithEvents lblV1 As Label
+    Friend WithEvents lblHoriHead As Label
+    Public WithEvents panelUpTo As Panel
+    Friend WithEvents txtUpToDate As MaskedTextBox
+    Friend WithEvents calUpToDate As DateTimePicker
+    Public WithEvents Label12 As Label
+    Public WithEvents Label21 As Label
+    Public WithEvents panelProgress As Panel
+End Class

@@ -1,0 +1,50 @@
+Partial Class StitchingForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Label25 As System.Windows.Forms.Label
+    Public WithEvents txtM14 As System.Windows.Forms.TextBox
+    Friend WithEvents panelPay As System.Windows.Forms.Panel
+    Public WithEvents txtPayRemark As System.Windows.Forms.TextBox
+    Public WithEvents txtPayAmount As System.Windows.Forms.TextBox
+    Public WithEvents txtPayTask As System.Windows.Forms.TextBox
+    Friend WithEvents txtPayDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnPaySave As System.Windows.Forms.Button
+    Friend WithEvents btnPayQuit As System.Windows.Forms.Button
+    Friend WithEvents panelCash As System.Windows.Forms.Panel
+    Friend WithEvents btnPaymentDelete As System.Windows.Forms.Button
+    Friend WithEvents DGV_Payment As System.Windows.Forms.DataGridView
+    Friend WithEvents btnPaymentEdit As System.Windows.Forms.Button
+    Friend WithEvents btnPaymentAdd As System.Windows.Forms.Button
+    Public WithEvents Label24 As System.Windows.Forms.Label
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents Label23 As System.Windows.Forms.Label
+    Public WithEvents Label22 As System.Windows.Forms.Label
+    Public WithEvents Label20 As System.Windows.Forms.Label
+    Public WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents panelDetail As System.Windows.Forms.Panel
+    Friend WithEvents txtDelDate As System.Windows.Forms.MaskedTextBox
+    Public WithEvents lblDelDate As System.Windows.Forms.Label
+    Public WithEvents txtItemAmount As System.Windows.Forms.TextBox
+    Public WithEvents lblHedAmount As System.Windows.Forms.Label
+    Public WithEvents txtTailor As System.Windows.Forms.TextBox
+    Public WithEvents lblHedTailor As System.Windows.Forms.Label
+    Public WithEvents txtDress As System.Windows.Forms.TextBox
+    Public WithEvents lblHedDress As System.Windows.Forms.Label
+    Public WithEvents lblTrialDate As System.Windows.Forms.Label
+    Friend WithEvents txtTrialDate As System.Windows.Forms.MaskedTextBox
+    Public WithEvents txtSecurity As System.Windows.Forms.TextBox
+    Public WithEvents Label19 As System.Windows.Forms.Label
+    Public WithEvents Label18 As System.Windows.Forms.Label
+    Public WithEvents Label17 As System.Windows.Forms.Label
+    Public WithEvents Label16 As System.Windows.Forms.Label
+    Public WithEvents Label26 As System.Windows.Forms.Label
+    Public WithEvents Label15 As System.Windows.Forms.Label
+    Public WithEvents txtRemark As System.Windows.Forms.TextBox
+    Public WithEvents Label14 As System.Windows.Forms.Label
+    Public WithEvents lblDetail As System.Windows.Forms.Label
+    Friend WithEvents panelSave As System.Windows.Forms.Panel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnSave As System.Windows.Forms.Button
+    Friend WithEvents btnQuit As System.Windows.Forms.Button
+End Class

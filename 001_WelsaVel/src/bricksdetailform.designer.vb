@@ -1,0 +1,50 @@
+Partial Class bricksdetailform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents cmbOutTransName As ComboBox
+    Public WithEvents Label38 As Label
+    Public WithEvents Label36 As Label
+    Public WithEvents Label35 As Label
+    Public WithEvents Label34 As Label
+    Public WithEvents Label33 As Label
+    Public WithEvents Label32 As Label
+    Public WithEvents Label31 As Label
+    Public WithEvents panelOutputDetail As Panel
+    Public WithEvents btnFillUpdate As Button
+    Public WithEvents txtFillX4 As TextBox
+    Public WithEvents txtFillX3 As TextBox
+    Public WithEvents txtFillX2 As TextBox
+    Public WithEvents txtFillX1 As TextBox
+    Public WithEvents cmbFillTransName As ComboBox
+    Public WithEvents cmbFillManufName As ComboBox
+    Public WithEvents Label54 As Label
+    Public WithEvents Label30 As Label
+    Public WithEvents Label29 As Label
+    Public WithEvents Label28 As Label
+    Public WithEvents Label27 As Label
+    Public WithEvents Label24 As Label
+    Public WithEvents Label23 As Label
+    Public WithEvents Label22 As Label
+    Public WithEvents Label21 As Label
+    Public WithEvents Label20 As Label
+    Public WithEvents Label19 As Label
+    Public WithEvents panelInputDetail As Panel
+    Public WithEvents txtFillBit As TextBox
+    Public WithEvents txtFillPcs As TextBox
+    Public WithEvents txtBricksFilling As TextBox
+    Public WithEvents txtFillLineX As TextBox
+    Public WithEvents txtFillLineY As TextBox
+    Public WithEvents txtOutput As TextBox
+    Public WithEvents txtOutLineX As TextBox
+    Public WithEvents txtOutLineY As TextBox
+    Public WithEvents txtOutPcs As TextBox
+    Public WithEvents txtBlkFill As TextBox
+    Public WithEvents txtBlkOut As TextBox
+    Public WithEvents txtWast As TextBox
+    Public WithEvents lblSalesPcs As Label
+    Public WithEvents lblSalesOutSide As Label
+    Public WithEvents lblSalesInside As Label
+    Public WithEvents Label50 As Label
+    Public WithEvents Label49 As Label
+    Public WithEvents Label48 As Label
+End Class

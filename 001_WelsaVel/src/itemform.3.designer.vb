@@ -1,0 +1,50 @@
+Partial Class itemform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents btnBatchDetail As System.Windows.Forms.Button
+    Public WithEvents btnRegister As System.Windows.Forms.Button
+    Public WithEvents txtStock As System.Windows.Forms.TextBox
+    Public WithEvents panelWait As System.Windows.Forms.Panel
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents panelSalt As System.Windows.Forms.Panel
+    Public WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtSalt As System.Windows.Forms.TextBox
+    Friend WithEvents lblSalt As System.Windows.Forms.Label
+    Public WithEvents lblSchh1 As System.Windows.Forms.Label
+    Public WithEvents lblSchH1Hed As System.Windows.Forms.Label
+    Public WithEvents lblSchh As System.Windows.Forms.Label
+    Public WithEvents lblSchhHed As System.Windows.Forms.Label
+    Public WithEvents lblNarco As System.Windows.Forms.Label
+    Public WithEvents lblNarcoHed As System.Windows.Forms.Label
+    Public WithEvents panelFilter As System.Windows.Forms.Panel
+    Friend WithEvents txtCodeType As System.Windows.Forms.TextBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents txtNameType As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Public WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents txtPackType As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtMRPType As System.Windows.Forms.TextBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents txtCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtMrpTo As System.Windows.Forms.TextBox
+    Friend WithEvents txtMrpFrom As System.Windows.Forms.TextBox
+    Friend WithEvents txtPacking As System.Windows.Forms.TextBox
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Public WithEvents btnMatrix As System.Windows.Forms.Button
+    Public WithEvents Label25 As System.Windows.Forms.Label
+    Public WithEvents lblSaltName As System.Windows.Forms.Label
+    Public WithEvents Label26 As System.Windows.Forms.Label
+    Public WithEvents lblShortage As System.Windows.Forms.Label
+    Public WithEvents Label29 As System.Windows.Forms.Label
+    Public WithEvents panelChangeSearch As System.Windows.Forms.Panel
+    Public WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtSeachMethod As System.Windows.Forms.TextBox
+    Friend WithEvents panelCommands As System.Windows.Forms.Panel
+    Friend WithEvents LblLedgerCmd As System.Windows.Forms.Label
+    Friend WithEvents LblSaltCmd As System.Windows.Forms.Label
+    Friend WithEvents LblCategCmd As System.Windows.Forms.Label
+    Friend WithEvents LblFindCmd As System.Windows.Forms.Label
+End Class

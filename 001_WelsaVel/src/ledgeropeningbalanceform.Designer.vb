@@ -1,0 +1,57 @@
+Partial Class ledgeropeningbalanceform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents panelHeder As System.Windows.Forms.Panel
+    Public WithEvents lblCreditHed As System.Windows.Forms.Label
+    Public WithEvents lblDebitHed As System.Windows.Forms.Label
+    Public WithEvents lblCityHed As System.Windows.Forms.Label
+    Friend WithEvents panelSearch As System.Windows.Forms.Panel
+    Public WithEvents panelCity As System.Windows.Forms.Panel
+    Friend WithEvents panelDetail As System.Windows.Forms.Panel
+    Public WithEvents lblCreditTotal As System.Windows.Forms.Label
+    Public WithEvents lblDebitTotal As System.Windows.Forms.Label
+    Public WithEvents lblDiffrence As System.Windows.Forms.Label
+    Friend WithEvents panelPartyDetail As System.Windows.Forms.Panel
+    Public WithEvents lblAdd1 As System.Windows.Forms.Label
+    Friend WithEvents pbPdf As System.Windows.Forms.PictureBox
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Friend WithEvents pbExcel As System.Windows.Forms.PictureBox
+    Public WithEvents lblPhone As System.Windows.Forms.Label
+    Public WithEvents lblContact As System.Windows.Forms.Label
+    Public WithEvents lblAdd2 As System.Windows.Forms.Label
+    Public WithEvents lblGroup As System.Windows.Forms.Label
+    Public WithEvents panelPrint As System.Windows.Forms.Panel
+    Public WithEvents txtGroupWise As System.Windows.Forms.TextBox
+    Public WithEvents lblHedPrint As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnQuit As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnView As System.Windows.Forms.Button
+    Public WithEvents txtBalOnly As System.Windows.Forms.TextBox
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lblTop As System.Windows.Forms.Label
+    Friend WithEvents lblBott As System.Windows.Forms.Label
+    Friend WithEvents panelOutStanding As System.Windows.Forms.Panel
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents panelOutHeader As System.Windows.Forms.Panel
+    Friend WithEvents lblRemark As System.Windows.Forms.Label
+    Friend WithEvents lblBalance As System.Windows.Forms.Label
+    Friend WithEvents lblDueDate As System.Windows.Forms.Label
+    Friend WithEvents lblInvoiceAmount As System.Windows.Forms.Label
+    Friend WithEvents lblInvoiceDate As System.Windows.Forms.Label
+    Friend WithEvents lblInvoiceNo As System.Windows.Forms.Label
+    Public WithEvents panelDays As System.Windows.Forms.Panel
+    Public WithEvents panelInvAmt As System.Windows.Forms.Panel
+    Public WithEvents panelDate As System.Windows.Forms.Panel
+    Public WithEvents panelBalance As System.Windows.Forms.Panel
+    Friend WithEvents panelDGV As System.Windows.Forms.Panel
+    Friend WithEvents txtRemark As System.Windows.Forms.TextBox
+    Friend WithEvents txtInvType As System.Windows.Forms.TextBox
+    Friend WithEvents txtDays As System.Windows.Forms.TextBox
+    Friend WithEvents txtDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents txtInvAMt As System.Windows.Forms.TextBox
+    Friend WithEvents txtInvNo As System.Windows.Forms.TextBox
+    Friend WithEvents ODGV As System.Windows.Forms.DataGridView
+    Public WithEvents panelRemark As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,54 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DailyAnalysisPatientSummaryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DailyAnalysisPatientGroupSummaryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DailyAnalysisPatientProductSummaryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents separatorPatient As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuDailyPurchaseReports As ToolStripMenuItem
+    Friend WithEvents menuDailyWorking As ToolStripMenuItem
+    Friend WithEvents menuDailyInventoryReports As ToolStripMenuItem
+    Public WithEvents menuReportManager As ToolStripMenuItem
+    Public WithEvents menuSalesAnalysis As ToolStripMenuItem
+    Public WithEvents menuPurhcaseReports As ToolStripMenuItem
+    Public WithEvents menuInventoryReports As ToolStripMenuItem
+    Public WithEvents menuAccountsReports As ToolStripMenuItem
+    Public WithEvents menuLetters As ToolStripMenuItem
+    Public WithEvents menuOtherReports As ToolStripMenuItem
+    Public WithEvents hmssetup As ToolStripMenuItem
+    Public WithEvents oper_name As ToolStripMenuItem
+    Public WithEvents generaterollno As ToolStripMenuItem
+    Public WithEvents shrt As ToolStripMenuItem
+    Public WithEvents nothingtodo As ToolStripMenuItem
+    Public WithEvents mnuSetupsChangemenustyle As ToolStripMenuItem
+    Public WithEvents softcontrol As ToolStripMenuItem
+    Public WithEvents menuPrinterSetup As ToolStripMenuItem
+    Public WithEvents menuControls As ToolStripMenuItem
+    Public WithEvents menuFormats As ToolStripMenuItem
+    Friend WithEvents ThemesMenu As ToolStripMenuItem
+    Public WithEvents menuDataTransfer As ToolStripMenuItem
+    Friend WithEvents DirectCommandToolStripMenuItem As ToolStripMenuItem
+    Public WithEvents htkeys As ToolStripMenuItem
+    Public WithEvents CalenderMenu As ToolStripMenuItem
+    Public WithEvents MenuChangeUser As ToolStripMenuItem
+    Public WithEvents directquit As ToolStripMenuItem
+    Friend WithEvents menuHelp As ToolStripMenuItem
+    Friend WithEvents menuAbout As ToolStripMenuItem
+    Friend WithEvents menuLicenseAgr As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As ToolStripSeparator
+    Public WithEvents imgLogo As PictureBox
+    Friend WithEvents ToolStripSeparator23 As ToolStripSeparator
+    Friend WithEvents menuUitilities As ToolStripMenuItem
+    Friend WithEvents menuCarryBalance As ToolStripMenuItem
+    Friend WithEvents menuMrSalesStatement As ToolStripMenuItem
+    Friend WithEvents menuMrSalesSummary As ToolStripMenuItem
+    Friend WithEvents menuMrSalesGroupSummary As ToolStripMenuItem
+    Friend WithEvents menuMrSalesProductSummary As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents menuPartySalesStatement As ToolStripMenuItem
+    Friend WithEvents menuPartySalesSummary As ToolStripMenuItem
+    Friend WithEvents menuPartyGroupSalesSummary As ToolStripMenuItem
+    Friend WithEvents menuPartyProductSalesSummary As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents menuGroupSalesSummary As ToolStripMenuItem
+End Class

@@ -1,0 +1,50 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuGroupSalManSalesSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGroupPartySalesSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGroupProductSalesSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuDaySalesSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMonthlySalesSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuBillWiseSalesStatement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuClaimIssueStatement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuClaimReceiveStatement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuClaimDiffSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSupplierStatement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSupplierSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSupplierGroupSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSupplierProcudtSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuGroupPurchaseSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGroupSupplierSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGroupProductPurchaseSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuDayPurchaseSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMonthlyPurchaseSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuBillWisePurchaseStatement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMultiBillPrinting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDispatchSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuStockSalesAnalysys As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuPendingChallan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChallanToBill As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTodayPurSaleStock As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuNegativeStockReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDumpStockReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPartyNotVisited As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHospitalMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuConsultantMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuConsultantSaringMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuConsultantSpecializationMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuConsultantDepartmentMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHospitalCaseMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHospitalChargesGroupMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHospitalChargesMaster As System.Windows.Forms.ToolStripMenuItem
+End Class

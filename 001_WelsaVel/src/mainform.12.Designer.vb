@@ -1,0 +1,50 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuOPD As ToolStripMenuItem
+    Friend WithEvents menuIPD As ToolStripMenuItem
+    Friend WithEvents menuOpdTransaction As ToolStripMenuItem
+    Friend WithEvents menuOpdNew As ToolStripMenuItem
+    Friend WithEvents menuOpdRegister As ToolStripMenuItem
+    Friend WithEvents menuOpdReports As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator33 As ToolStripSeparator
+    Friend WithEvents menuRoomMaster As ToolStripMenuItem
+    Friend WithEvents menuIPDTransaction As ToolStripMenuItem
+    Friend WithEvents menuIpdReports As ToolStripMenuItem
+    Friend WithEvents menuIPDRegistration As ToolStripMenuItem
+    Friend WithEvents menuIPDregister As ToolStripMenuItem
+    Friend WithEvents menuChangeYear As ToolStripMenuItem
+    Friend WithEvents menuPriceListAllItem As ToolStripMenuItem
+    Friend WithEvents menuPriceListCompany As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator34 As ToolStripSeparator
+    Friend WithEvents DailySalesDiscountReports As ToolStripMenuItem
+    Friend WithEvents menuDiscountItemSummary As ToolStripMenuItem
+    Friend WithEvents menuDiscountPartySummary As ToolStripMenuItem
+    Friend WithEvents menuDiscountBillStatement As ToolStripMenuItem
+    Friend WithEvents menuDisccountBillSummary As ToolStripMenuItem
+    Friend WithEvents menuProductPartySummary As ToolStripMenuItem
+    Friend WithEvents menuSetOfItems As ToolStripMenuItem
+    Friend WithEvents menuCalc As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator35 As ToolStripSeparator
+    Friend WithEvents menuRentIssue As ToolStripMenuItem
+    Friend WithEvents menuSepratorRent As ToolStripSeparator
+    Friend WithEvents menuRentIssueNew As ToolStripMenuItem
+    Friend WithEvents menuRentIssueModify As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As ToolStripSeparator
+    Friend WithEvents menuNewUpdates As ToolStripMenuItem
+    Friend WithEvents menuStockSalesAnalysisDateWise As ToolStripMenuItem
+    Friend WithEvents SeperatorSaleOrderImport As ToolStripSeparator
+    Friend WithEvents menuSaleOrderImport As ToolStripMenuItem
+    Friend WithEvents menuGeneralAccounts As ToolStripMenuItem
+    Friend WithEvents menuMultiEditing As ToolStripMenuItem
+    Friend WithEvents menuMultiEditing_ItemMaster As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As ToolStripSeparator
+    Friend WithEvents menuMultiEditing_ItemWiseCompany As ToolStripMenuItem
+    Friend WithEvents menuCRM As ToolStripMenuItem
+    Friend WithEvents menuCRM_Customers As ToolStripMenuItem
+    Friend WithEvents menuDailyOtherReports As ToolStripMenuItem
+    Friend WithEvents menuOtherLedgerListReport As ToolStripMenuItem
+    Friend WithEvents menuOtherSalManListReport As ToolStripMenuItem
+    Friend WithEvents menuOtherAreaListReport As ToolStripMenuItem
+    Friend WithEvents menuOtherRoutListReport As ToolStripMenuItem
+End Class

@@ -1,0 +1,51 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuOItherAcGroupListReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuOtherItemListReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOtherGroupListReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuManagementAnalysis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOperatorLogBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents brickstran As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents dailybricksmenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents newdailybricksmenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents modifydailybricksmenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuBricksManuf As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuBricksManufNew As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuBricksManufModify As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuLaborInReport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuLaborOutReport As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuManufReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuStitching As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuStitchingNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuStitchingModify As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sepratorStitching As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sepratorStore As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuStoreList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuStitchingTailorDressMapping As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuStitchingTailorBooking As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuMergeAccounts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeAccountsLedger As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeAccountsAcGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeAccountsArea As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeAccountsRout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeAccountsSalMan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeInventory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeInventoryItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeInventoryBatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeInventoryGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMergeInventoryCategary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuReUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuReUpdateBatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuRentReports As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuRestaurentBilling As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents separatorRestaurent As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuImportExport As System.Windows.Forms.ToolStripMenuItem
+End Class

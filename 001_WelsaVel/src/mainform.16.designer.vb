@@ -1,0 +1,49 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuDiagnosisMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisTestMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisCategaryMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisSubSpecialityMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisLabMaster As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisTransaction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisLabRegistration As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisLabRegister As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator57 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuDiagnosisLabTestValue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDiagnosisReports As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFeesEmi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFeesEmiStructure As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFeesEmiStructureList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuJobCard As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents jobEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents jobModifyMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SepreatorJobImport As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuImportJob As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuExportJob As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPersonalDirectory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMembers As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMembersGroups As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutStandingClassCust As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSMSsetups As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuUploadDataToServer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuOnlineCustomerSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWaterWorks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWMR4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWledgers As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWOutStanding As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWBillGenerator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWSubmit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuWWCustomers As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEntryDate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuExportHO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportBO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMiscReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCancledBillReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuMissingBillReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDateMissMatchReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator61 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,56 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuImportReceiptFromApp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportSalePERFETTI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportPurchasePERFETTI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuGSTCreditStatus As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContentsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents IndexToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CustomizeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UndoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RedoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator75 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator76 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintPreviewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents toolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSubGroupSalesSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportPaymentFromApp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuImportSalesReturnApp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuImportPurchaseApp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportUploadWineStore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWineReports As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuParchaReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWineRDReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWineDiscountReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuDownloadDataFromServer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWrongDateInventoryBills As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWDisableBill As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuGSTnewForms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuImportSaleUNICHARM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuLogout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuStockOpeningBarcode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWWCustomersSeries As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents PbCustLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents DgvComp As System.Windows.Forms.DataGridView
+End Class

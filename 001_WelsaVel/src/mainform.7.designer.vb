@@ -1,0 +1,53 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents modifyIssueMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuOtherReceive As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents newReceiveMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents modifyReceiveMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menuSalesOrder As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents newSalOrdermenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents modifySalOrdermenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuPurchaseOrder As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents newPurOrderMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents modifyPurOrdermenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LicenceMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LicenceNewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LicenceModifyMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents accounts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuvoucherentrysystem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menureceipt As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menupayment As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menujournal As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuDebitNote As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuCreditNote As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuContra As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSalesAccounts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuPurchaseAccount As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuTDSJournal As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuIntrestJournal As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents singleaccounts As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents singleaccountsentry As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents singleaccountsStud As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuPDCReceipt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPDCPayment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuChequeDeposited As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeReceiptDepositeSlip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeReceiptDepositeReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeReceiptDateWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeReceiptSingleParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeReceiptAllParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequePaymentSlip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequePaymentReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequePaymentDateWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequePaymentSingleParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequePaymentAllParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuAdvanceCheque As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdvanceChequeSupplier As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdvaceChequeCustomer As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuAdvanceChequeSupplierDateWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdvanceChequeSupplierSingle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdvanceChequeSupplierAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuAdvanceChequeCustomerDateWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdvanceChequeCustomerSingle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuAdvanceChequeCustomerAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeDishonored As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeDishonoredSlip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeDishonoredReport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeDishonoredDateWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeDishonoredSignleParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuChequeDishonoredAllParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuPlannings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPlanningsFund As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuPlanningsBank As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents books As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menucashbankbook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents sep3 As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents menustudent_ledger As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuallledgers As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents entrybooks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DayBookToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectedBookMenu As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents journalbook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents receiptbook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents paymentbook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents contraBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents debitNoteBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents creditNoteBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents salesBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents purchaseBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents feesbook As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuItemDayBook As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuSaleRegister As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuPerchaseRegister As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuTaxRegister As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuCollectionInterest As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents menuOutstanding As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutstandingDebWholeParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutstandingDebSingleParty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutstandingDebMRWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutstandingDebAreaWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutstandingDebRoutWise As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuOutstandingDebBillTaging As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuOutstandingCredWholeParty As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class mainform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents menuOutstandingCredSingleParty As ToolStripMenuItem
+    Public WithEvents menuDebtorsLedgers As ToolStripMenuItem
+    Public WithEvents menuCreditorsLedger As ToolStripMenuItem
+    Public WithEvents menuGroupwiseLedger As ToolStripMenuItem
+    Friend WithEvents menuDepriciation As ToolStripMenuItem
+    Friend WithEvents menuTFormatPrinting As ToolStripMenuItem
+    Friend WithEvents menuTFormatCashBank As ToolStripMenuItem
+    Friend WithEvents menuTFormatDaySalePurchase As ToolStripMenuItem
+    Friend WithEvents menuTFormatAnyLedger As ToolStripMenuItem
+    Public WithEvents menuMultiPrinting As ToolStripMenuItem
+    Friend WithEvents menuMultiPrintingLedger As ToolStripMenuItem
+    Friend WithEvents menuMultiPrintingVoucher As ToolStripMenuItem
+    Public WithEvents menuBankReconciliation As ToolStripMenuItem
+    Public WithEvents menuFinalBooks As ToolStripMenuItem
+    Public WithEvents menuTrialBalance As ToolStripMenuItem
+    Public WithEvents menuPandL As ToolStripMenuItem
+    Public WithEvents menuBalanceSheet As ToolStripMenuItem
+    Friend WithEvents menuGroupSummary As ToolStripMenuItem
+    Public WithEvents menuRatioAnalysis As ToolStripMenuItem
+    Public WithEvents menuFundFlow As ToolStripMenuItem
+    Friend WithEvents menuFlowCash As ToolStripMenuItem
+    Friend WithEvents menuFlowBank As ToolStripMenuItem
+    Friend WithEvents menuFlowCashBank As ToolStripMenuItem
+    Friend WithEvents menuFlowFund As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents menuComparisons As ToolStripMenuItem
+    Public WithEvents menuLedgerAnalysis As ToolStripMenuItem
+    Friend WithEvents menuAuditor As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As ToolStripSeparator
+    Friend WithEvents menuFormIssRec As ToolStripMenuItem
+    Friend WithEvents menuRegisterSummary As ToolStripMenuItem
+    Friend WithEvents menuTDSReports As ToolStripMenuItem
+    Public WithEvents menuVATFORMS As ToolStripMenuItem
+    Friend WithEvents Inventeries As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents menuPartyTransactions As ToolStripMenuItem
+    Friend WithEvents menuPartyTransactionInvoice As ToolStripMenuItem
+    Friend WithEvents menuPartyTransactionChallan As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents menuBarCode As ToolStripMenuItem
+    Friend WithEvents menuOrderForm As ToolStripMenuItem
+    Friend WithEvents DailyAnalysisMenu As ToolStripMenuItem
+    Friend WithEvents menuDailySalesReports As ToolStripMenuItem
+    Friend WithEvents DailyAnalysisDoctorSalesStatementMenu As ToolStripMenuItem
+    Friend WithEvents DailyAnalysisDoctorSalesSummaryMenu As ToolStripMenuItem
+    Friend WithEvents DailyAnalysisDoctorGroupSummaryMenu As ToolStripMenuItem
+    Friend WithEvents DailyAnalysisDoctorProductSummaryMenu As ToolStripMenuItem
+    Friend WithEvents separatorDcotor As ToolStripSeparator
+    Friend WithEvents DailyAnalysisPatientStatementMenu As ToolStripMenuItem
+End Class

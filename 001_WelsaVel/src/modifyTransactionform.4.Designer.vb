@@ -1,0 +1,50 @@
+Partial Class modifyTransactionform
+     Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtLabelDatePrint As MaskedTextBox
+    Friend WithEvents Label59 As Label
+    Friend WithEvents txtLabelFormatName As TextBox
+    Friend WithEvents txtFormatName As TextBox
+    Friend WithEvents txtEXTRACOPY As TextBox
+    Friend WithEvents txtTRIPLICATE As TextBox
+    Friend WithEvents txtDUPLICATE As TextBox
+    Friend WithEvents Label66 As Label
+    Friend WithEvents Label65 As Label
+    Friend WithEvents Label63 As Label
+    Friend WithEvents Label67 As Label
+    Friend WithEvents txtCompReport As TextBox
+    Friend WithEvents lblMR As Label
+    Public WithEvents panelMR As Panel
+    Friend WithEvents Label68 As Label
+    Friend WithEvents txtSelected As TextBox
+    Friend WithEvents lblCancel As Label
+    Friend WithEvents DGV_TOTAL As DataGridView
+    Friend WithEvents DGV_OTHER As DataGridView
+    Friend WithEvents colTotHed As DataGridViewTextBoxColumn
+    Friend WithEvents colTotColon As DataGridViewTextBoxColumn
+    Friend WithEvents colTotValue As DataGridViewTextBoxColumn
+    Friend WithEvents colHed As DataGridViewTextBoxColumn
+    Friend WithEvents colColon As DataGridViewTextBoxColumn
+    Friend WithEvents colValue As DataGridViewTextBoxColumn
+    Public WithEvents lblComp As Label
+    Friend WithEvents PanelCommands As Panel
+    Friend WithEvents LblOutstandingCmd As Label
+    Friend WithEvents LblModifyCmd As Label
+    Friend WithEvents LblPrintCmd As Label
+    Friend WithEvents LblTransportCmd As Label
+    Friend WithEvents LblRportCmd As Label
+    Friend WithEvents LblFilterCmd As Label
+    Friend WithEvents LblEwayBillCmd As Label
+    Friend WithEvents LblExportCmd As Label
+    Friend WithEvents LblLedgerCmd As Label
+    Friend WithEvents LblModifyPartyCmd As Label
+    Friend WithEvents DGV_PARTY As DataGridView
+    Friend WithEvents PHead As DataGridViewTextBoxColumn
+    Friend WithEvents PIcon As DataGridViewImageColumn
+    Friend WithEvents PartyColon As DataGridViewTextBoxColumn
+    Friend WithEvents PValue As DataGridViewTextBoxColumn
+    Friend WithEvents PbQrCode As PictureBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents TxtEWayBillFilter As TextBox
+    Friend WithEvents Label6 As Label
+End Class

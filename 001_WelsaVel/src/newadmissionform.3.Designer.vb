@@ -1,0 +1,50 @@
+Partial Class newadmissionform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Label9 As Label
+    Public WithEvents txtMName1 As TextBox
+    Public WithEvents txtFname1 As TextBox
+    Public WithEvents btnFImage As Button
+    Public WithEvents pbFimage As PictureBox
+    Public WithEvents Label22 As Label
+    Public WithEvents Label23 As Label
+    Friend WithEvents txtFatherAnnDATE As MaskedTextBox
+    Public WithEvents Label13 As Label
+    Public WithEvents txtFPhone As TextBox
+    Public WithEvents Label20 As Label
+    Public WithEvents txtFmobile As TextBox
+    Public WithEvents Label18 As Label
+    Public WithEvents txtFIncome As TextBox
+    Public WithEvents Label16 As Label
+    Public WithEvents txtFOccu As TextBox
+    Public WithEvents Label14 As Label
+    Public WithEvents txtMPhone As TextBox
+    Public WithEvents Label29 As Label
+    Public WithEvents txtMMobile As TextBox
+    Public WithEvents Label28 As Label
+    Public WithEvents txtMIncome As TextBox
+    Public WithEvents Label27 As Label
+    Public WithEvents txtMoccu As TextBox
+    Public WithEvents Label26 As Label
+    Friend WithEvents txtMDOB As MaskedTextBox
+    Public WithEvents Label24 As Label
+    Public WithEvents btnMImage As Button
+    Public WithEvents pbMImage As PictureBox
+    Public WithEvents txtMobile As TextBox
+    Public WithEvents Label3 As Label
+    Friend WithEvents Timer1 As Timer
+    Public WithEvents panelShadow As Panel
+    Public WithEvents txtEmail As TextBox
+    Public WithEvents Label25 As Label
+    Friend WithEvents sn As DataGridViewTextBoxColumn
+    Friend WithEvents Degree As DataGridViewTextBoxColumn
+    Friend WithEvents University As DataGridViewTextBoxColumn
+    Friend WithEvents PYear As DataGridViewTextBoxColumn
+    Friend WithEvents Subjects As DataGridViewTextBoxColumn
+    Friend WithEvents Result As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As DataGridViewTextBoxColumn
+End Class

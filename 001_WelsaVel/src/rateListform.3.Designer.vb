@@ -1,0 +1,53 @@
+Partial Class RateListform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents Label22 As Label
+    Public WithEvents Label21 As Label
+    Public WithEvents Label20 As Label
+    Public WithEvents Label19 As Label
+    Public WithEvents Label18 As Label
+    Public WithEvents Label17 As Label
+    Public WithEvents Label16 As Label
+    Public WithEvents Label15 As Label
+    Public WithEvents Label14 As Label
+    Friend WithEvents panelMenu As Panel
+    Friend WithEvents btnCancel As Button
+    Friend WithEvents btnPreviewFinal As Button
+    Friend WithEvents btnPrintFinal As Button
+    Friend WithEvents DGV_Print As DataGridView
+    Public WithEvents lblGroup As Label
+    Public WithEvents Label2 As Label
+    Friend WithEvents panelSearch As Panel
+    Public WithEvents lblSearch As Label
+    Public WithEvents Label1 As Label
+    Public WithEvents Label29 As Label
+    Friend WithEvents pbPrint As PictureBox
+    Friend WithEvents panelPrintButton As Panel
+    Friend WithEvents btnExport As Button
+    Friend WithEvents panelCustomizeRate As Panel
+    Public WithEvents txtPrintCost As TextBox
+    Public WithEvents txtPrintPurRate As TextBox
+    Public WithEvents txtPrintMrp As TextBox
+    Public WithEvents txtPrintRateI As TextBox
+    Public WithEvents txtPrintRateH As TextBox
+    Public WithEvents txtPrintRateG As TextBox
+    Public WithEvents txtPrintRateF As TextBox
+    Public WithEvents txtPrintRateE As TextBox
+    Public WithEvents txtPrintRateD As TextBox
+    Public WithEvents txtPrintRateC As TextBox
+    Public WithEvents txtPrintRateB As TextBox
+    Public WithEvents txtPrintRateA As TextBox
+    Public WithEvents Label30 As Label
+    Public WithEvents Label31 As Label
+    Public WithEvents Label32 As Label
+    Public WithEvents Label33 As Label
+    Public WithEvents Label34 As Label
+    Public WithEvents Label35 As Label
+    Public WithEvents Label36 As Label
+    Public WithEvents Label37 As Label
+    Public WithEvents Label40 As Label
+    Public WithEvents Label41 As Label
+    Public WithEvents Label42 As Label
+    Public WithEvents Label43 As Label
+    Public WithEvents Label44 As Label
+End Class

@@ -1,0 +1,49 @@
+Partial Class singleledgerform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents panelHeder As System.Windows.Forms.Panel
+    Friend WithEvents panelButton As System.Windows.Forms.Panel
+    Friend WithEvents DGV As System.Windows.Forms.DataGridView
+    Friend WithEvents panelLeft As System.Windows.Forms.Panel
+    Friend WithEvents pbEmail As System.Windows.Forms.PictureBox
+    Friend WithEvents pbSMS As System.Windows.Forms.PictureBox
+    Public WithEvents lblHedDate As System.Windows.Forms.Label
+    Public WithEvents lblHedCredit As System.Windows.Forms.Label
+    Public WithEvents lblHedBalance As System.Windows.Forms.Label
+    Friend WithEvents panelRemarkChange As System.Windows.Forms.Panel
+    Public WithEvents txtRemark2 As System.Windows.Forms.TextBox
+    Public WithEvents txtRemark1 As System.Windows.Forms.TextBox
+    Public WithEvents lblRemTitle As System.Windows.Forms.Label
+    Friend WithEvents pbPrint As System.Windows.Forms.PictureBox
+    Friend WithEvents pbExcel As System.Windows.Forms.PictureBox
+    Friend WithEvents Chart1 As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents cmbGraphStyle As System.Windows.Forms.ComboBox
+    Public WithEvents panelPrintControl As System.Windows.Forms.Panel
+    Public WithEvents Label25 As System.Windows.Forms.Label
+    Public WithEvents txtStar As System.Windows.Forms.TextBox
+    Public WithEvents Label23 As System.Windows.Forms.Label
+    Public WithEvents txtPEno As System.Windows.Forms.TextBox
+    Public WithEvents Label22 As System.Windows.Forms.Label
+    Public WithEvents txtPBno As System.Windows.Forms.TextBox
+    Public WithEvents Label18 As System.Windows.Forms.Label
+    Public WithEvents txtPSno As System.Windows.Forms.TextBox
+    Public WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents txtPVch As System.Windows.Forms.TextBox
+    Public WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As WavesButton
+    Friend WithEvents btnView As WavesButton
+    Public WithEvents txtPage As System.Windows.Forms.TextBox
+    Public WithEvents txtStyle As System.Windows.Forms.TextBox
+    Public WithEvents Label31 As System.Windows.Forms.Label
+    Public WithEvents Label30 As System.Windows.Forms.Label
+    Public WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents panelPrintShadow As System.Windows.Forms.Panel
+    Public WithEvents panelOthers As System.Windows.Forms.Panel
+    Public WithEvents txtOthers As System.Windows.Forms.TextBox
+    Public WithEvents txtLast As System.Windows.Forms.TextBox
+    Public WithEvents Label38 As System.Windows.Forms.Label
+    Public WithEvents Label39 As System.Windows.Forms.Label
+    Public WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents DateTimePicker2 As DateTimePicker
+    Friend WithEvents DateTimePicker1 As DateTimePicker
+End Class

@@ -1,0 +1,55 @@
+Partial Class singleledgerform
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents txtFiltOthers As TextBox
+    Public WithEvents Label16 As Label
+    Public WithEvents LblHedCreditLess As Label
+    Public WithEvents LblHedDebitLess As Label
+    Public WithEvents FrmCreditLess As Panel
+    Public WithEvents FrmDebitLess As Panel
+    Friend WithEvents TxtRecDate As MaskedTextBox
+    Friend WithEvents PanelReconcile As Panel
+    Public WithEvents Label24 As Label
+    Public WithEvents Label50 As Label
+    Public WithEvents Label51 As Label
+    Public WithEvents Label52 As Label
+    Public WithEvents Label53 As Label
+    Public WithEvents LblRecBalance As Label
+    Public WithEvents LblRecCredit As Label
+    Public WithEvents LblRecDebit As Label
+    Public WithEvents LblRecOpening As Label
+    Public WithEvents TxtOrderBy As TextBox
+    Public WithEvents Label48 As Label
+    Public WithEvents TxtSlipNo As TextBox
+    Public WithEvents Label47 As Label
+    Public WithEvents LblRecCreditCount As Label
+    Public WithEvents LblRecDebitCount As Label
+    Friend WithEvents PanelCommands As Panel
+    Friend WithEvents LblOutstandingCmd As Label
+    Friend WithEvents LblModifyCmd As Label
+    Friend WithEvents LblSummaryCmd As Label
+    Friend WithEvents LblPdcCmd As Label
+    Friend WithEvents LblUnDoLineCmd As Label
+    Friend WithEvents LblDelLineCmd As Label
+    Friend WithEvents LblFilterCmd As Label
+    Friend WithEvents LblStyleCmd As Label
+    Friend WithEvents LblDetailCmd As Label
+    Friend WithEvents LblCopyVoucherCmd As Label
+    Friend WithEvents LblNewVoucherCmd As Label
+    Public WithEvents lblCount As Label
+    Public WithEvents lblRem1 As Label
+    Public WithEvents lblAgainst As Label
+    Public WithEvents Label12 As Label
+    Public WithEvents Label14 As Label
+    Public WithEvents LblPhone As Label
+    Public WithEvents LblGstNo As Label
+    Friend WithEvents DGV_TOTAL As DataGridView
+    Friend WithEvents colTotHed As DataGridViewTextBoxColumn
+    Friend WithEvents colTotColon As DataGridViewTextBoxColumn
+    Friend WithEvents colTotValue As DataGridViewTextBoxColumn
+    Friend WithEvents BtnExport As WavesButton
+    Friend WithEvents LblDateUpto As Label
+    Public WithEvents TxtRemark As TextBox
+    Public WithEvents Label1 As Label
+    Public WithEvents TxtReceipt As TextBox
+End Class

@@ -1,0 +1,50 @@
+Partial Class transactionform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtImportShow As TextBox
+    Friend WithEvents Label53 As Label
+    Friend WithEvents txtImportBase As TextBox
+    Friend WithEvents Label54 As Label
+    Friend WithEvents txtImportFrom As TextBox
+    Friend WithEvents Label55 As Label
+    Friend WithEvents Label63 As Label
+    Public WithEvents txtBillToCode As TextBox
+    Friend WithEvents panelItemWise As Panel
+    Friend WithEvents Label56 As Label
+    Friend WithEvents Label57 As Label
+    Friend WithEvents txtItemWiseSalMan As TextBox
+    Friend WithEvents lblItemWiseSalManName As Label
+    Public WithEvents panelRateChange As Panel
+    Public WithEvents Label51 As Label
+    Public WithEvents btnRateChangeDont As WavesButton
+    Public WithEvents btnRateChangeList As WavesButton
+    Public WithEvents btnRateChangeParty As WavesButton
+    Public WithEvents Label58 As Label
+    Friend WithEvents txtItemDetailLBT As TextBox
+    Friend WithEvents lblLbtHead As Label
+    Public WithEvents txtBillEntryNo As TextBox
+    Public WithEvents Label12 As Label
+    Public WithEvents lblPartyAddress As Label
+    Public WithEvents lblPartyOutStanding As Label
+    Public WithEvents lblChallanMulit As Label
+    Friend WithEvents panelLineCode As Panel
+    Friend WithEvents panelLineAmount As Panel
+    Friend WithEvents panelLineDis As Panel
+    Friend WithEvents panelLineRate As Panel
+    Friend WithEvents panelLineQty As Panel
+    Friend WithEvents panelLineQty1 As Panel
+    Friend WithEvents panelLineBatch As Panel
+    Friend WithEvents lblStoreItemWise As Label
+    Friend WithEvents panelChallan As Panel
+    Friend WithEvents txtChlno As TextBox
+    Friend WithEvents Label29 As Label
+    Friend WithEvents Label59 As Label
+    Friend WithEvents txtVDisType1 As TextBox
+    Friend WithEvents txtVDisType2 As TextBox
+    Public WithEvents btnSaveQuit As WavesButton
+    Friend WithEvents panelRateABC As Panel
+    Friend WithEvents txtRateABC As TextBox
+    Friend WithEvents lblRateABC As Label
+    Friend WithEvents Label27 As Label
+    Friend WithEvents rateDGV As DataGridView
+End Class

@@ -1,0 +1,49 @@
+Partial Class transactionform
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents rateName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents rate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents Label26 As System.Windows.Forms.Label
+    Public WithEvents Label60 As System.Windows.Forms.Label
+    Public WithEvents Label61 As System.Windows.Forms.Label
+    Public WithEvents Label62 As System.Windows.Forms.Label
+    Public WithEvents Label64 As System.Windows.Forms.Label
+    Public WithEvents Label65 As System.Windows.Forms.Label
+    Public WithEvents Label66 As System.Windows.Forms.Label
+    Public WithEvents txtOther3Name As System.Windows.Forms.TextBox
+    Public WithEvents txtOther1Name As System.Windows.Forms.TextBox
+    Public WithEvents txtOther2Name As System.Windows.Forms.TextBox
+    Friend WithEvents txtExtraOnUnit As System.Windows.Forms.TextBox
+    Friend WithEvents txtExtraCharge As System.Windows.Forms.TextBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Public WithEvents panelPurOrder As System.Windows.Forms.Panel
+    Public WithEvents Label68 As System.Windows.Forms.Label
+    Public WithEvents Label69 As System.Windows.Forms.Label
+    Public WithEvents BtnPurOrder_Generate As WavesButton
+    Public WithEvents btnPrintMatrix As WavesButton
+    Public WithEvents txtRoundOff As System.Windows.Forms.TextBox
+    Friend WithEvents panelSearch As System.Windows.Forms.Panel
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents txtSearchTextIn As System.Windows.Forms.TextBox
+    Friend WithEvents txtSearchText As System.Windows.Forms.TextBox
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents txtSearchWhere As System.Windows.Forms.TextBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents txtStockRecDate As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents panelTransactionDetail As System.Windows.Forms.Panel
+    Public WithEvents lblPhn As System.Windows.Forms.Label
+    Public WithEvents lblAdd2 As System.Windows.Forms.Label
+    Public WithEvents lblAdd1 As System.Windows.Forms.Label
+    Public WithEvents lblPartyName As System.Windows.Forms.Label
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents DGVitem As System.Windows.Forms.DataGridView
+    Friend WithEvents DGVLedger As System.Windows.Forms.DataGridView
+    Public WithEvents lblLedType As System.Windows.Forms.Label
+    Friend WithEvents DGVsales As System.Windows.Forms.DataGridView
+    Public WithEvents lblProductSummary As System.Windows.Forms.Label
+    Public WithEvents lblCreditSales As System.Windows.Forms.Label
+    Friend WithEvents panelItemBatchDetail As System.Windows.Forms.Panel
+    Public WithEvents txtOtherAddLess3Per As System.Windows.Forms.TextBox
+    Public WithEvents txtOtherAddLess2Per As System.Windows.Forms.TextBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class waves_payroll
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents lbl_hld As Label
+    Friend WithEvents lb_hld_col As Label
+    Friend WithEvents lbl_absnt As Label
+    Friend WithEvents lbl_off As Label
+    Friend WithEvents lbl_absnt_col As Label
+    Friend WithEvents lbl_fill_att_coll As Label
+    Friend WithEvents lbl_off_col As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents cmb_weekOff As ComboBox
+    Friend WithEvents cmb_year As ComboBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents cmb_mnth As ComboBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents DGV_PAYROLL As DataGridView
+    Friend WithEvents TabPage2 As TabPage
+    Friend WithEvents DGV_SALARY As DataGridView
+    Friend WithEvents btnSalBack As Button
+    Friend WithEvents btnSalPrintSheet As Button
+    Friend WithEvents btnSalPrintSlip As Button
+    Friend WithEvents btnSalUpdate As Button
+    Friend WithEvents lblTitle As Label
+    Friend WithEvents panelButton As Panel
+    Friend WithEvents btnAttGen As Button
+    Friend WithEvents btnAttEdit As Button
+    Friend WithEvents btnAttExit As Button
+    Friend WithEvents btnAttSubmit As Button
+    Friend WithEvents panelSalaryButton As Panel
+    Friend WithEvents panelTime As Panel
+    Friend WithEvents btnTimeSubmit As Button
+    Friend WithEvents Label20 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents lbl_date As Label
+    Friend WithEvents dtp_chkout As DateTimePicker
+    Friend WithEvents dtp_chkIn As DateTimePicker
+    Friend WithEvents lbl_fill_coll As Label
+    Friend WithEvents Label15 As Label
+    Friend WithEvents panelAttLabel As Panel
+    Friend WithEvents panelMain As Panel
+    Friend WithEvents panelAttFooter As Panel
+    Friend WithEvents panelAttHeader As Panel
+    Friend WithEvents panelSalFooter As Panel
+    Friend WithEvents lbl_late_col As Label
+    Friend WithEvents lbl_col As Label
+    Friend WithEvents btnImport As Button
+    Friend WithEvents panelImportDayWise As Panel
+    Friend WithEvents Label4 As Label
+    Friend WithEvents panelShadow As Panel
+    Friend WithEvents btnImportDayWise As Button
+End Class

@@ -1,0 +1,54 @@
+Partial Class BillingForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents CLoseApp_PictureBox As PictureBox
+    Friend WithEvents PanelUser As Panel
+    Friend WithEvents TxtBarcode As TextBox
+    Friend WithEvents PanelSearch As Panel
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents LblDate As Label
+    Friend WithEvents PanelKeyBoard As Panel
+    Friend WithEvents PictNum1 As PictureBox
+    Friend WithEvents PictNum4 As PictureBox
+    Friend WithEvents PictNum3 As PictureBox
+    Friend WithEvents PictNum2 As PictureBox
+    Friend WithEvents PictNumClear As PictureBox
+    Friend WithEvents PictNum6 As PictureBox
+    Friend WithEvents PictNumDec As PictureBox
+    Friend WithEvents PictNum0 As PictureBox
+    Friend WithEvents PictNum5 As PictureBox
+    Friend WithEvents PictNum9 As PictureBox
+    Friend WithEvents PictNum8 As PictureBox
+    Friend WithEvents PictNum7 As PictureBox
+    Friend WithEvents PictNumEnter As PictureBox
+    Friend WithEvents PictNumBack As PictureBox
+    Friend WithEvents DGV As DataGridView
+    Friend WithEvents LblUser As Label
+    Friend WithEvents RePrint_PictureBox As PictureBox
+    Friend WithEvents LogOff_PictureBox As PictureBox
+    Friend WithEvents StartNewBill_PictureBox5 As PictureBox
+    Friend WithEvents ReturnProduct_PictureBox As PictureBox
+    Friend WithEvents SaveBill_PictureBox As PictureBox
+    Friend WithEvents Resume_PictureBox As PictureBox
+    Friend WithEvents PanelPayments As Panel
+    Friend WithEvents PictureBox13 As PictureBox
+    Friend WithEvents GoGopay_Button As Button
+    Friend WithEvents ReturnFromPayment_PictureBox As PictureBox
+    Friend WithEvents PanelTotals As Panel
+    Public WithEvents txtRoundOff As TextBox
+    Public WithEvents lblBillAmountHeader As Label
+    Public WithEvents lblNetAmount As Label
+    Public WithEvents Label26 As Label
+    Public WithEvents Label60 As Label
+    Public WithEvents lblItemDisTotalHed As Label
+    Public WithEvents lblVatTotalHed As Label
+    Public WithEvents Label62 As Label
+    Public WithEvents lblSubTotalHed As Label
+    Public WithEvents lblTotalSub As Label
+    Public WithEvents lblTotalItemDiscount As Label
+    Public WithEvents txtTotalVat As TextBox
+    Friend WithEvents PanelQty As Panel
+    Friend WithEvents PictureBox9 As PictureBox
+End Class
