@@ -25,7 +25,16 @@ namespace CaldaTro.Services
         /// (...)" with the raw body on a non-success status, or "Library Error: ..." if anything
         /// throws. Callers must tell these apart by content.
         /// </summary>
-        public async Task<string> UpdateMainfile_ChallanJsonAsync(ApiModels.UpdateMainfileChallanJson_Request data)
+        public Task<string> UpdateMainfile_ChallanJsonAsync(ApiModels.UpdateMainfileChallanJson_Request data)
+        {
+            return PostURI(ServiceUrl, data);
+        }
+
+        /// <summary>
+        /// The same request posted to the given service address (003's POS upload passes
+        /// ServerAPI &amp; "POS/UploadPosSale"); the answer reads as for UpdateMainfile_ChallanJsonAsync.
+        /// </summary>
+        public async Task<string> PostURI(string url, ApiModels.UpdateMainfileChallanJson_Request data)
         {
             try
             {
@@ -43,7 +52,7 @@ namespace CaldaTro.Services
                   </soap:Body>
                 </soap:Envelope>";
 
-                using (var request = new HttpRequestMessage(HttpMethod.Post, ServiceUrl))
+                using (var request = new HttpRequestMessage(HttpMethod.Post, url))
                 {
                     // The SOAPAction value must keep its surrounding quotes and match the
                     // operation element name in the body.

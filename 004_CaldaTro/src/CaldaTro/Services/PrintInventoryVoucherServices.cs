@@ -22,7 +22,17 @@ namespace CaldaTro.Services
         /// Every outcome is a list of strings: instructions on success, or a single error message.
         /// A null request returns an error without calling the service.
         /// </summary>
-        public async Task<List<string>> PrintInventoryVoucherAsync(PrintInventoryVoucherModel.InventoryPrintRequest data)
+        public Task<List<string>> PrintInventoryVoucherAsync(PrintInventoryVoucherModel.InventoryPrintRequest data)
+        {
+            return PostURI(ServiceUrl, data);
+        }
+
+        /// <summary>
+        /// The same request posted to the given service address (003's bill print passes
+        /// ServerAPI &amp; "PrintInventoryVoucher/PrintPurchaseVoucher"); the answer reads as for
+        /// PrintInventoryVoucherAsync.
+        /// </summary>
+        public async Task<List<string>> PostURI(string url, PrintInventoryVoucherModel.InventoryPrintRequest data)
         {
             var errorList = new List<string>();
             if (data == null) { errorList.Add("Error: Data object is null"); return errorList; }
@@ -43,7 +53,7 @@ namespace CaldaTro.Services
                   </soap:Body>
                 </soap:Envelope>";
 
-                var request = new HttpRequestMessage(HttpMethod.Post, ServiceUrl);
+                var request = new HttpRequestMessage(HttpMethod.Post, url);
                 request.Headers.Add("SOAPAction", "\"https://erp-service.example/PrintInventoryVoucherJson\"");
                 request.Content = new StringContent(soapEnvelope, Encoding.UTF8, "text/xml");
 
