@@ -1,4 +1,5 @@
 using System;
+using System.Configuration;
 using System.Data;
 using System.Data.Common;
 
@@ -14,11 +15,33 @@ namespace CaldaTro.Services
         public const string ProviderName = "System.Data.OleDb";
 
         /// <summary>
+        /// The factory that the program's configuration names for ProviderName. The entry is
+        /// taken from the system.data section itself: Mono's DbProviderFactories.GetFactory(name)
+        /// keeps its own OleDb factory (which throws) even where the configuration replaces it.
+        /// </summary>
+        public static DbProviderFactory Factory()
+        {
+            var section = ConfigurationManager.GetSection("system.data") as DataSet;
+            DataTable providers = section?.Tables["DbProviderFactories"];
+            if (providers != null)
+            {
+                foreach (DataRow row in providers.Rows)
+                {
+                    if (string.Equals(row["InvariantName"] as string, ProviderName, StringComparison.OrdinalIgnoreCase))
+                    {
+                        return DbProviderFactories.GetFactory(row);
+                    }
+                }
+            }
+            return DbProviderFactories.GetFactory(ProviderName);
+        }
+
+        /// <summary>
         /// Opens the database; a failed open reaches the caller.
         /// </summary>
         public static DbConnection Open(string connectionString)
         {
-            DbConnection conn = DbProviderFactories.GetFactory(ProviderName).CreateConnection();
+            DbConnection conn = Factory().CreateConnection();
             conn.ConnectionString = connectionString;
             conn.Open();
             return conn;
@@ -36,8 +59,8 @@ namespace CaldaTro.Services
                 cmd.CommandText = sql;
                 foreach (object value in values)
                 {
+                    // Unnamed: the provider binds it to the next ? mark.
                     DbParameter p = cmd.CreateParameter();
-                    p.ParameterName = "?";
                     p.Value = value;
                     cmd.Parameters.Add(p);
                 }
