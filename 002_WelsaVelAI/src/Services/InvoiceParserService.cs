@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Configuration;
 using System.IO;
 using System.Linq;
 using System.Threading.Tasks;
@@ -12,7 +13,9 @@ namespace WelsaVel.AI.Services
     public class InvoiceParserService
     {
         // ⚠️ अपना Endpoint URL नीचे पेस्ट करें
-        private readonly string _endpoint = "https://invoice-parser.example/";
+        // The program's appSettings key FormRecognizerEndpoint names the service; without it the
+        // local stand-in (stubs/FormRecognizer) on this machine is used.
+        private readonly string _endpoint = ConfigurationManager.AppSettings["FormRecognizerEndpoint"] ?? "http://localhost:5080/";
 
         // ⚠️ अपनी Azure Key 1 नीचे पेस्ट करें
         private readonly string _apiKey = "<AZURE_FORM_RECOGNIZER_KEY>";
