@@ -12,7 +12,7 @@ namespace CaldaTro.Models
     public class UserPowersClass
     {
         /// <summary>
-        /// The MasterMenu flags ("H" hides a menu item), text starting empty.
+        /// The MasterMenu powers, text starting empty: "H" in a flag hides its menu item.
         /// </summary>
         public class MasterMenuClass
         {
@@ -40,7 +40,7 @@ namespace CaldaTro.Models
         }
 
         /// <summary>
-        /// The TransactionMenu flags ("H" hides a menu item), text starting empty.
+        /// The TransactionMenu powers, text starting empty: "H" in a flag hides its menu item.
         /// </summary>
         public class TransactionMenuClass
         {
@@ -118,7 +118,7 @@ namespace CaldaTro.Models
         }
 
         /// <summary>
-        /// The AccountsMenu flags ("H" hides a menu item), text starting empty.
+        /// The AccountsMenu powers, text starting empty: "H" in a flag hides its menu item.
         /// </summary>
         public class AccountsMenuClass
         {
@@ -169,7 +169,7 @@ namespace CaldaTro.Models
         }
 
         /// <summary>
-        /// The DailyAnalysisMenu flags ("H" hides a menu item), text starting empty.
+        /// The DailyAnalysisMenu powers, text starting empty: "H" in a flag hides its menu item.
         /// </summary>
         public class DailyAnalysisMenuClass
         {
@@ -179,7 +179,7 @@ namespace CaldaTro.Models
         }
 
         /// <summary>
-        /// The SetupsMenu flags ("H" hides a menu item), text starting empty.
+        /// The SetupsMenu powers, text starting empty: "H" in a flag hides its menu item.
         /// </summary>
         public class SetupsMenuClass
         {
@@ -188,7 +188,7 @@ namespace CaldaTro.Models
         }
 
         /// <summary>
-        /// The ReportsMenu flags ("H" hides a menu item), text starting empty.
+        /// The ReportsMenu powers, text starting empty: "H" in a flag hides its menu item.
         /// </summary>
         public class ReportsMenuClass
         {
