@@ -660,7 +660,7 @@ Public Class AreaListForm
         Dim myAreaCodeList As String = String.Empty
         ' Only rows shown in the grid are read. While a search filter is on, ticked areas outside
         ' it are not collected.
-        For s = 0 To DGV.Rows.Count - 1
+        For s As Integer = 0 To DGV.Rows.Count - 1
             If Not DGV.Item("check", s).Value Is Nothing Then
                 If DGV.Item("check", s).Value = True Then
                     myAreaCodeList = myAreaCodeList & "'" & DGV.Item("code", s).Value & "',"

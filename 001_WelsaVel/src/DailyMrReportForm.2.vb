@@ -6,13 +6,6 @@ Imports OfficeOpenXml.Table
 Partial Public Class DailyMrReportForm
     Inherits System.Windows.Forms.Form
 
-    Public mySeries As String
-    Public myMrId As String
-    Public myGroupCodeList As String
-    Public myAreaCodeList As String
-    Public myRoutCodeList As String
-    Public myOperatorList As String
-
     Private Sub btnPreviewReport_Leave(sender As Object, e As EventArgs)
         sender.BackColor = Color.White
         sender.ForeColor = Color.Blue

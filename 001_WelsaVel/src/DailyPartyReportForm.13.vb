@@ -5,9 +5,6 @@ Imports WelsaVel.CompanyModule
 Partial Public Class DailyPartyReportForm
     Inherits System.Windows.Forms.Form
 
-    Dim tf As Double
-    Dim tqf As Double
-
     Public Sub Report_GroupSummary(ByVal pp As String)
 
         Dim report As New PrintDocument()

@@ -10,9 +10,6 @@ Imports System.Deployment.Internal.CodeSigning
 Partial Public Class DailyPartyReportForm
     Inherits System.Windows.Forms.Form
 
-    Dim tq1 As Double
-    Dim tq2 As Double
-
     Public Function Data_ProductSummary() As DataTable
         Dim dt As New DataTable
         Try

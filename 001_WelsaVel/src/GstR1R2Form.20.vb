@@ -13,7 +13,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports WelsaVel.GstCommonCodes
 Imports WavesWhatsApp
 Imports EPPlus = OfficeOpenXml
-Imports Newtonsoft = Newtonsoft.Json
+Imports Newtonsoft.Json
 
 
 Partial Public Class GstR1R2Form

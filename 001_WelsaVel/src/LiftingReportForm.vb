@@ -27,7 +27,7 @@ Public Class LiftingReportForm
     ''' </summary>
     Private Function GetData(ByVal compids As List(Of LiftingModel.CompIdandBranchNames)) As String
         Dim jsonlist As New List(Of JsonList)
-        For Each itm In compids
+        For Each itm As LiftingModel.CompIdandBranchNames In compids
             Dim itemList As New JsonList()
             With itemList.eKyc
                 .A = "MTcyLjE2LjAuNDQ="
@@ -113,7 +113,7 @@ Public Class LiftingReportForm
         ' Rebuilt on every click so branches from an earlier run do not carry over into the
         ' request or the view.
         ListOfIds = New List(Of LiftingModel.CompIdandBranchNames)
-        For Each itm In yearList
+        For Each itm As String In yearList
             Dim _id As New LiftingModel.CompIdandBranchNames
             _id.Id = Split(itm, ";")(0)
             _id.BranchName = Split(itm, ";")(1)

@@ -72,9 +72,4 @@ Partial Friend Class mainform
 	''' </summary>
 	Dim num As String
 	
-	Dim filename As String
-	''' <summary>
-	''' This is a third, separate path holder. Setting filenm or filename does not fill it.
-	''' </summary>
-	Dim importFileName As String
 End Class

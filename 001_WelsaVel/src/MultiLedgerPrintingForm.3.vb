@@ -3,10 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class MultiLedgerPrintingForm
     Inherits System.Windows.Forms.Form
 
-    Dim colorMybaseTextFore As Color
-    Dim colorMybaseSelectedBack As Color
-    Dim colorMybaseSelectedFore As Color
-
     Private Sub getdetailled()
         On Error Resume Next
         ' On Error Resume Next makes any failing line here be skipped, so one bad cell never stops

@@ -4,19 +4,13 @@ Partial Public Class OpticalToolCalcForm
     Inherits Form
 
     '''''''''''''''''''''''''' ITEM
-    Public myItemR_SmsCode, myItemR_Name, myItemR_CodeName, myItemR_Packing, myItemR_Unit, myItemR_Taxt,
-       myItemR_TaxIE, myItemR_TaxCT, myItemR_Taxcie As String
-    Public myOldItemR_Code, myItemR_Code, myItemR_Tax, myItemR_TaxC, myItemR_Mrp,
-        myItemR_Pack, myItemR_RateA, myItemR_RateB, myItemR_RateC, myItemR_RateD, myItemR_RateE,
-            myItemR_RateF, myItemR_RateG, myItemR_RateH, myItemR_RateI, myItemR_SRate As Double
+    Public myItemR_SmsCode As String
+    Public myOldItemR_Code As Double
 
-    Public myItemL_SmsCode, myItemL_Name, myItemL_CodeName, myItemL_Packing, myItemL_Unit, myItemL_Taxt,
-        myItemL_TaxIE, myItemL_TaxCT, myItemL_Taxcie As String
-    Public myOldItemL_Code, myItemL_Code, myItemL_Tax, myItemL_TaxC, myItemL_Mrp,
-        myItemL_Pack, myItemL_RateA, myItemL_RateB, myItemL_RateC, myItemL_RateD, myItemL_RateE,
-            myItemL_RateF, myItemL_RateG, myItemL_RateH, myItemL_RateI, myItemL_SRate As Double
+    Public myItemL_SmsCode As String
+    Public myOldItemL_Code As Double
 
-    Public WithEvents txtF_qty, txtR_sph, txtDiaL, txtDiaR, txtF_name, txtItemNameR, txtItemNameL, txtL_sph As TextBox
+    Public WithEvents txtF_qty As TextBox
 
     ''' <summary>
     ''' Loads one lens product by code. An eye of "L" fills only the left-eye fields. Any other

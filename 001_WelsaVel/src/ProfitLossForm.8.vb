@@ -4,8 +4,6 @@ Imports Ionic.Zip
 Partial Class ProfitLossForm
     Inherits System.Windows.Forms.Form
 
-    Private Old_Opntype As String
-    Private BAL As Double
 
     Public Sub UpdateGroup(ord As String)
         Dim myOpening As Double = 0

@@ -1,4 +1,4 @@
-Partial Public Class SalePurchaseRegisterForm
+Partial Friend Class SalePurchaseRegisterForm
     Inherits System.Windows.Forms.Form
 
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown

@@ -3,7 +3,7 @@ Imports Newtonsoft.Json
 Imports WelsaVel.SalesBL
 Imports CaldaTro
 Imports System.Dynamic
-Partial Public Class SalePurchaseRegisterForm
+Partial Friend Class SalePurchaseRegisterForm
     Inherits System.Windows.Forms.Form
 
 

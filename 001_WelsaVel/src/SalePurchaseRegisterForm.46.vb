@@ -21,7 +21,7 @@ Partial Class SalePurchaseRegisterForm
 
         ' When the template file is missing, it is unpacked from the zip beside the executable.
         ' Flag 4 suppresses the shell progress dialog.
-        If Not IO.File.Exists(My.Application.Info.DirectoryPath & "\lskjgt.dll") Then
+        If Not System.IO.File.Exists(My.Application.Info.DirectoryPath & "\lskjgt.dll") Then
             Dim ssl = New Shell32.Shell()
 
             Dim fold_ =

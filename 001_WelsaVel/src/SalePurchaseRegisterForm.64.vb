@@ -17,7 +17,7 @@ Imports CyvaVio
 Imports System.ServiceModel
 
 
-Partial Public Class SalePurchaseRegisterForm
+Partial Friend Class SalePurchaseRegisterForm
     Inherits System.Windows.Forms.Form
 
     Public Sub Fill_DGV_GST_RCMBook()

@@ -404,7 +404,7 @@ Public Class SaltListForm
         If Not (KeyAscii = Keys.F2 Or KeyAscii = Keys.Up Or KeyAscii = Keys.Down Or KeyAscii = Keys.PageDown Or KeyAscii = Keys.PageUp Or (KeyAscii = 43 And meLoadAs = "multiselect") Or (KeyAscii = 45 And meLoadAs = "multiselect") Or (KeyAscii = 42 And meLoadAs = "multiselect") Or (KeyAscii = 47 And meLoadAs = "multiselect") Or (KeyAscii = Keys.Space And meLoadAs = "multiselect")) Then
             If KeyAscii <> Keys.Enter And KeyAscii <> Keys.Escape And KeyAscii <> Keys.F2 And KeyAscii <> Keys.F3 Then
                 'add
-                If KeyAscii = Microsoft.VisualBasic.vbKeyBack Then
+                If KeyAscii = Keys.Back Then
                     Dim hh4 As Short = CShort(Len(lblSearch.Text))
                     If hh4 > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, hh4 - 1)
                 ElseIf KeyAscii <> Keys.Escape And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Up And KeyAscii <> Keys.Down And KeyAscii <> Keys.Left And KeyAscii <> Keys.Right And KeyAscii <> Keys.Delete And KeyAscii <> Keys.PageUp And KeyAscii <> Keys.PageDown And KeyAscii <> Keys.Menu And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.End And KeyAscii <> Keys.Home Then

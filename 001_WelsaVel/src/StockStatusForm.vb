@@ -123,30 +123,5 @@ Partial Public Class StockStatusForm
 
     Dim meBalanceOnly As String
     Dim totalValue As Double
-    ''' <summary>
-    ''' Each of the twelve names takes the single As Double at the end, so all start at 0 with no
-    ''' further initialising.
-    ''' </summary>
-    Dim opeF As Double
-    Dim opeV As Double
-    Dim recF As Double
-    Dim recV As Double
-    Dim isuF As Double
-    Dim isuV As Double
-    Dim balF As Double
-    Dim balV As Double
-
-    ''' <summary>
-    ''' These totals start at 0 only when a new form instance is created. Nothing here clears them
-    ''' between two runs on the same instance, so any code that refills the grid must zero them
-    ''' first or they will carry over the previous figures.
-    ''' </summary>
-    Dim opeVtot As Double
-    Dim recQtot As Double
-    Dim recVtot As Double
-    Dim isuQtot As Double
-    Dim isuVtot As Double
-    Dim balQtot As Double
-    Dim balVtot As Double
 
 End Class

@@ -1,7 +1,7 @@
 Imports System.Security.Policy
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports WelsaVel.AI
-Partial Public Class transactionform
+Partial Friend Class transactionform
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
@@ -38,15 +38,15 @@ Partial Public Class transactionform
 
                 ' Modify modes pick the number series from CheckChallan for this form index. The
                 ' new-entry branches use MeAsChallan instead.
-                Dim mychtype As String = IIf(CheckChallan.Item(TFindex) = False, "vcn", "challan")
+                Dim mychtype As String = IIf(CheckChallan(TFindex) = False, "vcn", "challan")
 
                 ' For types P and D the duplicate search is limited to rows whose codep equals
                 ' MyPartyCode, so the same number may exist under another party. Other types are
                 ' checked across all parties.
-                If mdistype.Item(TFindex) = "P" Or mdistype.Item(TFindex) = "D" Then
-                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "codep", MyPartyCode, "=", mdistype.Item(TFindex))
+                If mdistype(TFindex) = "P" Or mdistype(TFindex) = "D" Then
+                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "codep", MyPartyCode, "=", mdistype(TFindex))
                 Else
-                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "", "", "", mdistype.Item(TFindex))
+                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "", "", "", mdistype(TFindex))
                 End If
 
                 ' False from CheckBillNo_AllType means the number is free. True leads to the
@@ -89,12 +89,12 @@ Partial Public Class transactionform
             If txtBillNo.Text <> oldBillNo Then
                 Dim mydupb As Boolean = False
 
-                Dim mychtype As String = IIf(CheckChallan.Item(TFindex) = False, "vcn", "challan")
+                Dim mychtype As String = IIf(CheckChallan(TFindex) = False, "vcn", "challan")
 
-                If mdistype.Item(TFindex) = "P" Or mdistype.Item(TFindex) = "D" Then
-                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "codep", MyPartyCode, "=", mdistype.Item(TFindex))
+                If mdistype(TFindex) = "P" Or mdistype(TFindex) = "D" Then
+                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "codep", MyPartyCode, "=", mdistype(TFindex))
                 Else
-                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "", "", "", mdistype.Item(TFindex))
+                    mydupb = CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "", "", "", mdistype(TFindex))
                 End If
                 If mydupb = False Then
 
@@ -138,10 +138,10 @@ Partial Public Class transactionform
                 Call Shado("chlno")
                 txtChlno.Focus()
                 panelHeader.Enabled = False
-            ElseIf Setting.Store <> "01" And Setting.StoreAsk = "I" And mdistype.Item(TFindex) <> "V" And mdistype.Item(TFindex) <> "X" Then
+            ElseIf Setting.Store <> "01" And Setting.StoreAsk = "I" And mdistype(TFindex) <> "V" And mdistype(TFindex) <> "X" Then
                 ' Type L with party code 165 shows both the store-from and store-to fields. Every
                 ' other case that reaches here hides the store-to field.
-                If mdistype.Item(TFindex) = "L" And MyPartyCode = "165" Then
+                If mdistype(TFindex) = "L" And MyPartyCode = "165" Then
 
                     Call Shado("Store")
                     panelStore.Visible = True
@@ -175,7 +175,7 @@ Partial Public Class transactionform
                     panelHeader.Enabled = False
 
                 End If
-            ElseIf Setting.AskPatient = "Y" And InStr(comptype, "PETROL PUMP") = 0 And (mdistype.Item(TFindex) = "S" Or mdistype.Item(TFindex) = "R" Or mdistype.Item(TFindex) = "W" Or mdistype.Item(TFindex) = "O" Or mdistype.Item(TFindex) = "L") Then
+            ElseIf Setting.AskPatient = "Y" And InStr(comptype, "PETROL PUMP") = 0 And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L") Then
                 If Setting.CustomerMobileFirst = "Y" Then
                     txtGeneral2.Focus()
                 Else
@@ -212,7 +212,7 @@ Partial Public Class transactionform
                     panelHeader.Enabled = False
                 End If
             End If
-        ElseIf mdistype.Item(TFindex) = "P" Or mdistype.Item(TFindex) = "D" Then
+        ElseIf mdistype(TFindex) = "P" Or mdistype(TFindex) = "D" Then
             ' When meEscFromBillNo is set, no check runs and the number box is cleared.
             If Not meEscFromBillNo Then
                 MyTransNo = Microsoft.VisualBasic.Trim(txtBillNo.Text)
@@ -221,7 +221,7 @@ Partial Public Class transactionform
 
                 ' For P and D a free number is taken without a confirmation prompt, unlike the
                 ' final branch.
-                If CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "codep", MyPartyCode, "=", mdistype.Item(TFindex)) = False Then
+                If CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "codep", MyPartyCode, "=", mdistype(TFindex)) = False Then
                     If Setting.AskSalesman = "Y" Then
                         txtSalesMan.Focus()
                     ElseIf Microsoft.VisualBasic.Trim(MyPartyOrdno) <> "C2" Then
@@ -234,8 +234,8 @@ Partial Public Class transactionform
                         Call Shado("chlno")
                         txtChlno.Focus()
                         panelHeader.Enabled = False
-                    ElseIf Setting.Store <> "01" And Setting.StoreAsk = "I" And mdistype.Item(TFindex) <> "V" And mdistype.Item(TFindex) <> "X" Then
-                        If mdistype.Item(TFindex) = "L" And MyPartyCode = "165" Then
+                    ElseIf Setting.Store <> "01" And Setting.StoreAsk = "I" And mdistype(TFindex) <> "V" And mdistype(TFindex) <> "X" Then
+                        If mdistype(TFindex) = "L" And MyPartyCode = "165" Then
                             Call Shado("Store")
                             panelStore.Visible = True
                             If txtStoreFrom.Text.Length = 0 Then
@@ -262,7 +262,7 @@ Partial Public Class transactionform
                             txtStoreTo.Visible = False
                             panelHeader.Enabled = False
                         End If
-                    ElseIf Setting.AskPatient = "Y" And InStr(comptype, "PETROL PUMP") = 0 And (mdistype.Item(TFindex) = "S" Or mdistype.Item(TFindex) = "R" Or mdistype.Item(TFindex) = "W" Or mdistype.Item(TFindex) = "O" Or mdistype.Item(TFindex) = "L") Then
+                    ElseIf Setting.AskPatient = "Y" And InStr(comptype, "PETROL PUMP") = 0 And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L") Then
                         If Setting.CustomerMobileFirst = "Y" Then
                             txtGeneral2.Focus()
                         Else
@@ -319,8 +319,8 @@ Partial Public Class transactionform
                     Call Shado("chlno")
                     txtChlno.Focus()
                     panelHeader.Enabled = False
-                ElseIf Setting.Store <> "01" And Setting.StoreAsk = "I" And mdistype.Item(TFindex) <> "V" And mdistype.Item(TFindex) <> "X" Then
-                    If mdistype.Item(TFindex) = "L" And MyPartyCode = "165" Then
+                ElseIf Setting.Store <> "01" And Setting.StoreAsk = "I" And mdistype(TFindex) <> "V" And mdistype(TFindex) <> "X" Then
+                    If mdistype(TFindex) = "L" And MyPartyCode = "165" Then
 
                         Call Shado("Store")
                         panelStore.Visible = True
@@ -350,7 +350,7 @@ Partial Public Class transactionform
                         panelHeader.Enabled = False
 
                     End If
-                ElseIf Setting.AskPatient = "Y" And InStr(comptype, "PETROL PUMP") = 0 And (mdistype.Item(TFindex) = "S" Or mdistype.Item(TFindex) = "R" Or mdistype.Item(TFindex) = "W" Or mdistype.Item(TFindex) = "O" Or mdistype.Item(TFindex) = "L") Then
+                ElseIf Setting.AskPatient = "Y" And InStr(comptype, "PETROL PUMP") = 0 And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L") Then
                     If Setting.CustomerMobileFirst = "Y" Then
                         txtGeneral2.Focus()
                     Else
@@ -388,7 +388,7 @@ Partial Public Class transactionform
             ' A changed number for other types is checked across all parties and must be
             ' confirmed. Declining restores MyTransNo.
             Dim mychtype As String = IIf(MeAsChallan = False, "vcn", "challan")
-            If CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "", "", "", mdistype.Item(TFindex)) = False Then
+            If CheckBillNo_AllType("mdis", mychtype, txtBillNo.Text, "=", "", "", "", mdistype(TFindex)) = False Then
 
                 If MsgBox("WANT TO CHANGE BILL NO.", MsgBoxStyle.YesNo, "Change bill no.") = MsgBoxResult.Yes Then
                     checkbillno = "change"

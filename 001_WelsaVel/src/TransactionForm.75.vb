@@ -1,4 +1,4 @@
-Partial Public Class transactionform
+Partial Friend Class transactionform
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

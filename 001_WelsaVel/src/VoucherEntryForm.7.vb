@@ -1,4 +1,3 @@
-Imports System.Drawing.FontStyle
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports WelsaVel.transactionmodule

@@ -2,8 +2,6 @@ Imports System.Drawing.Printing
 
 Partial Module VoucherPrintingModule
 
-    Friend Property ppc As System.Drawing.Printing.PreviewPrintController
-
 
     Function ConcatenateTextHeader(ByVal txtValue As String, ByVal typ As String) As String
         Dim ThisStr As String = txtValue : Dim J As Integer = 0 : Dim K As Integer = 0 : Dim L As String = String.Empty : Dim M As String = String.Empty

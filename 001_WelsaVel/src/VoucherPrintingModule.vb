@@ -84,7 +84,7 @@ Partial Module VoucherPrintingModule
                 ' The voucher number is formatted with the invariant culture so the SQL always
                 ' gets a dot as the decimal separator. A non-numeric myvch fails CDbl and ends in
                 ' the outer Catch.
-                Bquery = "select v.*,l.scode,l.lname,l.city,l.[add],l.add1,l.add2,l.city,l.sthed,l.stno,l.csthed,l.cstno,l.dlhed,l.dlno,l.office,l.phone,l.mobile,l.email,l.web,l.area as larea,l.rout as lrout,l.balance,l.baltype,l.confir from vouchers as v,ledgername as l where v.voucher=" & CDbl(myvch).ToString(Globalization.CultureInfo.InvariantCulture) & " AND l.id=v.pcode "
+                Bquery = "select v.*,l.scode,l.lname,l.city,l.[add],l.add1,l.add2,l.city,l.sthed,l.stno,l.csthed,l.cstno,l.dlhed,l.dlno,l.office,l.phone,l.mobile,l.email,l.web,l.area as larea,l.rout as lrout,l.balance,l.baltype,l.confir from vouchers as v,ledgername as l where v.voucher=" & CDbl(myvch).ToString(System.Globalization.CultureInfo.InvariantCulture) & " AND l.id=v.pcode "
                 ' An empty MyUnid leaves the unid filter off, so every line with this voucher
                 ' number is read.
                 If MyUnid.Length > 0 Then

@@ -5,10 +5,6 @@ Imports System.Data.OleDb
 ''' </summary>
 Module WavesSelfDoctor
 
-    ''' <summary>
-    ''' This text is appended to the ALTER TABLE statement as the type of the new nid column.
-    ''' </summary>
-    Private doubleDatatype As String
 
     Public Sub update_ErrorsInProbat()
         ' Every pass resets the progress window to 0 %. Only the voucher posting pass moves it

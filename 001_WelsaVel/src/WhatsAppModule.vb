@@ -838,7 +838,7 @@ a:
             Dim myBodyParameters_header As New Request_SendInteractiveWhatsApp.MyTemplate.BodyParameters
             myBodyParameters_header.type = "body"
 
-            For Each itm In MyWabaTemplateClass.Variables
+            For Each itm As String In MyWabaTemplateClass.Variables
                 Dim MyParameters_Body As New Request_SendInteractiveWhatsApp.MyTemplate.BodyParameters.MyParameters
                 MyParameters_Body.type = "text"
                 MyParameters_Body.text = "*" + itm + "*"

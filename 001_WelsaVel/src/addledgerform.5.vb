@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Data.OleDb
 
-Partial Public Class addledgerform
+Partial Friend Class addledgerform
     Inherits System.Windows.Forms.Form
 
     ''' <summary>

@@ -71,22 +71,22 @@ Partial Module item_module
                 workSheet.Column(7).Style.HorizontalAlignment = ExcelHorizontalAlignment.Right
                 workSheet.Column(8).Style.HorizontalAlignment = ExcelHorizontalAlignment.Right
                 workSheet.Cells(r, 1).Value = compname
-                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, Drawing.Color.Navy, Drawing.Color.White, 13)
+                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, System.Drawing.Color.Navy, System.Drawing.Color.White, 13)
                 r += 1
                 workSheet.Cells(r, 1).Value = companyadd
-                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, Drawing.Color.Navy, Drawing.Color.White, 2)
+                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, System.Drawing.Color.Navy, System.Drawing.Color.White, 2)
                 r += 1
                 workSheet.Cells(r, 1).Value = companyAdd1 + " " + companyAdd2
-                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, Drawing.Color.Navy, Drawing.Color.White, 2)
+                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, System.Drawing.Color.Navy, System.Drawing.Color.White, 2)
                 r += 1
                 workSheet.Cells(r, 1).Value = p._title
-                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, Drawing.Color.Navy, Drawing.Color.White, 2)
+                FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, System.Drawing.Color.Navy, System.Drawing.Color.White, 2)
                 ' The store line gets its own row only when a store name is given. Because r
                 ' advances inside this block, no blank row is left when there is no store.
                 If p._storename IsNot Nothing AndAlso p._storename.Length > 0 Then
                     r += 1
                     workSheet.Cells(r, 1).Value = "Store : " + p._storename
-                    FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, Drawing.Color.Navy, Drawing.Color.White, 2)
+                    FormatRow(r, colSpan, workSheet, StyleExcel.Merge, StyleExcelAlign.Centre, System.Drawing.Color.Navy, System.Drawing.Color.White, 2)
                 End If
                 ' The heading row sits directly below the last header line.
                 r += 1
@@ -94,42 +94,42 @@ Partial Module item_module
 
                 c += 1
                 workSheet.Cells(r, c).Value = "NUMBER"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Left, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Left, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "DATE"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Centre, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Centre, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "Description"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Centre, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Centre, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "CITY"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Left, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Left, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "TYPE"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Centre, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Centre, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "RECEIVE"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "ISSUE"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 c += 1
                 workSheet.Cells(r, c).Value = "BALANCE"
-                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
 
                 ' The batch heading uses the same "YES" test as colSpan and the batch cell in each
                 ' data row. All three must change together.
                 If p._text1 = "YES" Then
                     c += 1
                     workSheet.Cells(r, c).Value = UCase(Setting.BatchHeading)
-                    FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                    FormatRow(r, c, workSheet, StyleExcel.TopHeading, StyleExcelAlign.Right, System.Drawing.Color.Blue, System.Drawing.Color.WhiteSmoke, 4)
                 End If
 
                 ' Each voucher gets one row below the headings, and c restarts at column 1 for

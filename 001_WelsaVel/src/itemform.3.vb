@@ -2,7 +2,7 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports MaterialSkin
 Imports WavesControlsLib
 Imports OfficeOpenXml
-Partial Public Class itemform
+Partial Friend Class itemform
     Inherits System.Windows.Forms.Form
 
     Sub AlignMe_TransactionFrom()

@@ -3,7 +3,7 @@ Imports System.Linq
 Imports System.Windows.Forms.ComponentModel.Com2Interop
 Imports CaldaTro.JsonModule
 Imports WelsaVel.createNewSaleForm
-Partial Public Class mainform
+Partial Friend Class mainform
 
 
     Public Sub menuGSTDebitNoteSalesBook_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuGSTDebitNoteSalesBook.Click

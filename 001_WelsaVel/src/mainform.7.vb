@@ -9,7 +9,7 @@ Imports System.Net.Mail
 Imports System.Xml.Serialization
 Imports System.Net.Http
 
-Partial Public Class mainform
+Partial Friend Class mainform
     Inherits System.Windows.Forms.Form
 
     Private Sub menuPurchaesEdit_Click(sender As Object, e As EventArgs) Handles menuPurchaesEdit.Click

@@ -14,10 +14,6 @@ Module modBillFormatVariables
 
     Public dtMdoc As DataTable
     Public dtPrnSetup As DataTable
-    Public DtTreeViewSetting As DataTable
-    Public dtButPath As DataTable
-    Public dtWABATemplate As DataTable
-    Public dtWABASetups As DataTable
     ''' <summary>
     ''' Builds the four stock and ledger report settings in memory, with an empty answer and a
     ''' default, so nothing is read from the database.

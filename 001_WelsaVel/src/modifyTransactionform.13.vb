@@ -61,7 +61,7 @@ Partial Class modifyTransactionform
     Private Sub txtFormatReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtFormatReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
         ChangeTextForAll(Me, rKeyCode, txtFormatReport, "Summary,Party Summary,Party Register,Dispatch Summary,Register,Transport Details,Summary with QTY,Bill-Group-Product Wise,Summary 2 Col")
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             txtCashCreditReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then txtNumberTo.Focus()
@@ -69,7 +69,7 @@ Partial Class modifyTransactionform
     Private Sub txtCashCreditReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCashCreditReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
         ChangeTextForAll(Me, rKeyCode, txtCashCreditReport, "Both,Cash,Credit")
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             txtItemsReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then txtFormatReport.Focus()
@@ -79,7 +79,7 @@ Partial Class modifyTransactionform
         ' "Batch" is offered only for the Party Summary and Party Register formats.
         ChangeTextForAll(Me, rKeyCode, txtItemsReport, IIf(txtFormatReport.Text = "Party Summary" Or txtFormatReport.Text = "Party Register", "No,Yes,Batch", "No,Yes"))
 
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             txtOrderReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then txtCashCreditReport.Focus()
@@ -93,7 +93,7 @@ Partial Class modifyTransactionform
             ChangeTextForAll(Me, rKeyCode, txtOrderReport, "Date,Party,Station,Status")
         End If
 
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             txtTotalReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then txtItemsReport.Focus()
@@ -101,7 +101,7 @@ Partial Class modifyTransactionform
     Private Sub txtTotalReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTotalReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
         ChangeTextForAll(Me, rKeyCode, txtTotalReport, "No,Yes")
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             txtPartyReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then txtOrderReport.Focus()
@@ -111,7 +111,7 @@ Partial Class modifyTransactionform
 
         ' Enter is handled before ChangeTextForAll runs. The branch therefore sees the value as it
         ' was when the key was pressed.
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             If txtPartyReport.Text = "Selected" Then
                 ' The filter code passed to the party list depends on the document type and on
                 ' Setting.Realcust. Without Realcust = "Y" every party is listed.
@@ -156,7 +156,7 @@ Partial Class modifyTransactionform
     End Sub
     Private Sub txtCityReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCityReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             If txtCityReport.Text = "Selected" Then
                 ShadowForm3.Close()
                 ShadowForm3.Show()
@@ -177,7 +177,7 @@ Partial Class modifyTransactionform
     Private Sub txtAreaReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtAreaRerpot.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
 
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             If txtAreaRerpot.Text = "Selected" Then
                 ShadowForm2.Close()
                 ShadowForm2.Show()
@@ -197,7 +197,7 @@ Partial Class modifyTransactionform
     End Sub
     Private Sub txtRoutReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRoutReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             If txtRoutReport.Text = "Selected" Then
                 ShadowForm2.Close()
                 ShadowForm2.Show()
@@ -217,7 +217,7 @@ Partial Class modifyTransactionform
     Private Sub txtMrReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtMrReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
 
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             If txtMrReport.Text = "Selected" Then
                 ShadowForm3.Close()
                 ShadowForm3.Show()
@@ -237,7 +237,7 @@ Partial Class modifyTransactionform
     Private Sub txtCompReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCompReport.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
 
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
             If txtCompReport.Text = "Selected" Then
                 ' The form is disabled first, so the empty-list path below has to re-enable it.
                 Me.Enabled = False
@@ -266,7 +266,7 @@ Partial Class modifyTransactionform
     Private Sub txtRemarkCond_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRemarkCond.KeyDown
         Dim rKeyCode As Integer = e.KeyCode
         ChangeTextForAll(Me, rKeyCode, txtRemarkCond, "Not Req.,Exact,In Start,Any Where,Item Rem")
-        If (Microsoft.VisualBasic.KeyCodeConstants.vbKeyReturn = rKeyCode) Then
+        If (Keys.Return = rKeyCode) Then
 
             ' "Not Req." skips the remark text.
             If txtRemarkCond.Text <> "Not Req." Then

@@ -4,7 +4,7 @@ Imports WelsaVel.departmentmodule
 Imports System.Data.OleDb
 Imports System.Drawing.Printing
 Imports MaterialSkin.Controls
-Imports System.Runtime.Remoting.Context
+Imports System.Runtime.Remoting.Contexts
 Imports System.Runtime.InteropServices
 Imports Ionic.Zip
 Imports NCalc2

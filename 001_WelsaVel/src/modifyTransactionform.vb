@@ -179,7 +179,6 @@ Partial Friend Class modifyTransactionform
     Private totOther As Double
     Private totRoff As Double
     Private totTotal As Double
-    Private totCreditB As Double
 
     Private lenOfNo As Integer
     Private pos As Integer

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Imports Newtonsoft.Json
 Imports Newtonsoft.Json.Linq
 Imports WelsaVel.AI
-Partial Public Class transactionform
+Partial Friend Class transactionform
     ''' <summary>
     ''' Loads the header row, payment modes, item lines and extra details of one bill or challan
     ''' into the form fields and module variables. When mdrr is given, that row is used as the

@@ -8,7 +8,7 @@ Imports WelsaVel.expensesModule
 Imports WelsaVel.transactionmodule
 Imports WelsaVel.GridSearchModule
 
-Partial Public Class transactionform
+Partial Friend Class transactionform
     Inherits System.Windows.Forms.Form
 
 

@@ -190,16 +190,16 @@ Partial Public Class wavesAdvancePayrollForm
                                     ' gives "*", and 75 minutes late gives "H". Empty boxes count
                                     ' as 0.
                                     If (chkin = extm) Then
-                                        DGV_PAYROLL.Item("Day" & Day(dted), row.Index).Value = "P"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(dted), row.Index).Value = "P"
                                     ElseIf DateDiff(DateInterval.Minute, extm, dted) <= Val(txtLMin.Text) And DateDiff(DateInterval.Minute, chkout, chkin) <= Val(txtLMin.Text) Then
 
-                                        DGV_PAYROLL.Item("Day" & Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "P"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "P"
                                     ElseIf DateDiff(DateInterval.Minute, extm, dted) > Val(txtHMin.Text) Then
-                                        DGV_PAYROLL.Item("Day" & Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "H"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "H"
                                     ElseIf DateDiff(DateInterval.Minute, extm, dted) > Val(txtLMin.Text) Then
-                                        DGV_PAYROLL.Item("Day" & Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "*"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "*"
                                     Else
-                                        DGV_PAYROLL.Item("Day" & Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "A*"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(row1(arr("PY_TIMEIN"))), row.Index).Value = "A*"
                                     End If
 
                                     flg = True

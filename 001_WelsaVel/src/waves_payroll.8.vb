@@ -217,16 +217,16 @@ Partial Public Class waves_payroll
                                     ' Equal shift in and out times mean no fixed shift, so any
                                     ' punch counts as present.
                                     If ssInTime = ssOutTime Then
-                                        DGV_PAYROLL.Item("Day" & Day(chkintime), row.Index).Value = "P"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(chkintime), row.Index).Value = "P"
                                     ElseIf DateDiff(DateInterval.Minute, ssInTime, chkintime) <= Val(txtLMin.Text) And _
                                         DateDiff(DateInterval.Minute, chkouttime, ssOutTime) <= Val(txtLMin.Text) Then
-                                        DGV_PAYROLL.Item("Day" & Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "P"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "P"
                                     ElseIf DateDiff(DateInterval.Minute, ssInTime, chkintime) > Val(txtHMin.Text) Then
-                                        DGV_PAYROLL.Item("Day" & Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "H"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "H"
                                     ElseIf DateDiff(DateInterval.Minute, ssInTime, chkintime) > Val(txtLMin.Text) Then
-                                        DGV_PAYROLL.Item("Day" & Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "*"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "*"
                                     Else
-                                        DGV_PAYROLL.Item("Day" & Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "A*"
+                                        DGV_PAYROLL.Item("Day" & DateAndTime.Day(dtrow.Item(arr("PY_TIMEIN"))), row.Index).Value = "A*"
                                     End If
                                     ' This is set only when the employee has an empSalMst row.
                                     ' Without one, days with punches are still marked "A" below.

@@ -6,7 +6,6 @@ Imports Microsoft.VisualBasic.FileIO
 
 Partial Module PrintingModule
 
-    Friend Property ppc As PreviewPrintController
     ''' <summary>
     ''' Returns the first volume discount for "BF_VDISA1", the second for "BF_VDISA2" and their sum
     ''' for any other name. All three stay 0 when stp_VolumeDisAsk is "N".

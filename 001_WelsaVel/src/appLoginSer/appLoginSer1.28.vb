@@ -48,12 +48,6 @@ Namespace appLoginSer
         
         Private GetItems_RateOperationCompleted As System.Threading.SendOrPostCallback
         
-        ''' <summary>
-        ''' Only MyPrintSetups sends this value, as a SOAP header, because only its SoapHeader
-        ''' attribute names this property. The attribute finds the property by that string, so
-        ''' renaming the property without updating the string breaks the client.
-        ''' </summary>
-        Public Property User1Value() As User1
         
         ''' <summary>
         ''' The action URI and namespaces go on the wire as the SOAPAction header and the XML
