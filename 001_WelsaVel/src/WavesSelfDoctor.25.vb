@@ -5,7 +5,6 @@ Imports System.Data.OleDb
 ''' </summary>
 Module WavesSelfDoctor
 
-
     Public Sub update_ErrorsInProbat()
         ' Every pass resets the progress window to 0 %. Only the voucher posting pass moves it
         ' forward.

@@ -48,7 +48,6 @@ Namespace appLoginSer
         
         Private GetItems_RateOperationCompleted As System.Threading.SendOrPostCallback
         
-        
         ''' <summary>
         ''' The action URI and namespaces go on the wire as the SOAPAction header and the XML
         ''' namespaces of the request and response, so they must match what the service declares. In
