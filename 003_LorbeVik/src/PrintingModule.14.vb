@@ -76,23 +76,23 @@ Partial Module PrintingModule
                            subtotal = Group.Sum(Function(p) p.Field(Of Double)("ammmount")),
                            taxamount = Group.Sum(Function(p) p.Field(Of Double)("sstaamo")),
                            taxONamount = Group.Sum(Function(p) p.Field(Of Double)("sfrate") * p.Field(Of Double)("qty"))
-        For Each rw In query
+        For Each r As Object In query
             ' Returns are subtracted, the same sign rule as Dis_Message.
-            If (tranType = "S" And rw.flag = "5") Or (tranType = "L" And rw.flag = "5") Or (tranType = "P" And rw.flag = "9") Or (tranType = "D" And rw.flag = "9") Then
+            If (tranType = "S" And r.flag = "5") Or (tranType = "L" And r.flag = "5") Or (tranType = "P" And r.flag = "9") Or (tranType = "D" And r.flag = "9") Then
                 If txxx = "V" Then
-                    divi = divi - rw.taxONamount
+                    divi = divi - r.taxONamount
                 ElseIf txxx = "O" Then
-                    divi = divi - rw.subtotal
+                    divi = divi - r.subtotal
                 ElseIf txxx = "T" Then
-                    divi = divi - rw.taxamount
+                    divi = divi - r.taxamount
                 End If
             Else
                 If txxx = "V" Then
-                    divi = divi + rw.taxONamount
+                    divi = divi + r.taxONamount
                 ElseIf txxx = "O" Then
-                    divi = divi + rw.subtotal
+                    divi = divi + r.subtotal
                 ElseIf txxx = "T" Then
-                    divi = divi + rw.taxamount
+                    divi = divi + r.taxamount
                 End If
 
             End If
@@ -116,18 +116,18 @@ Partial Module PrintingModule
                            subtotal = Group.Sum(Function(p) p.Field(Of Double)("rate_qty")),
                            disamo = Group.Sum(Function(p) p.Field(Of Double)("abcsamo"))
 
-        For Each rw In query
-            If (tranType = "S" And rw.flag = "5") Or (tranType = "L" And rw.flag = "5") Or (tranType = "P" And rw.flag = "9") Or (tranType = "D" And rw.flag = "9") Then
+        For Each r As Object In query
+            If (tranType = "S" And r.flag = "5") Or (tranType = "L" And r.flag = "5") Or (tranType = "P" And r.flag = "9") Or (tranType = "D" And r.flag = "9") Then
                 If amoType = "A" Then
-                    divi = divi - rw.subtotal
+                    divi = divi - r.subtotal
                 ElseIf amoType = "D" Then
-                    divi = divi - rw.disamo
+                    divi = divi - r.disamo
                 End If
             Else
                 If amoType = "A" Then
-                    divi = divi + rw.subtotal
+                    divi = divi + r.subtotal
                 ElseIf amoType = "D" Then
-                    divi = divi + rw.disamo
+                    divi = divi + r.disamo
                 End If
             End If
         Next
