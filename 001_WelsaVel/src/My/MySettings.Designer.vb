@@ -43,7 +43,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://api.erpservice.example/v1/apps/appLoginSer1.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/apps/appLoginSer1.asmx")>  _
         Public ReadOnly Property Waves_appLoginSer_appLoginSer1() As String
             Get
                 Return CType(Me("Waves_appLoginSer_appLoginSer1"),String)

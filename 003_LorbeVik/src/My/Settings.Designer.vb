@@ -40,9 +40,9 @@ Namespace My
         End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
-         Global.System.Diagnostics.DebuggerNonUserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://billing.example/apps/appLoginSer1.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/apps/appLoginSer1.asmx")>  _
         Public ReadOnly Property LorbeVik_myWebService_appLoginSer1() As String
             Get
                 Return CType(Me("LorbeVik_myWebService_appLoginSer1"),String)
