@@ -386,16 +386,21 @@ def op_GetWhatsAppApi_Balance(p):
 
 # ---------------------------------------------------------------- images, time, version
 
-def op_UploadImagefile(p):
+def op_UploadImagefile(p, folder_name=None):
     k = ekyc(p.get("myjson"))
     name = os.path.basename(str(k.get("fileName", "")))
     if not name or not k.get("imageData"):
         return "NO"
-    folder = os.path.join(DATA_DIR, "images", re.sub(r"[^A-Za-z0-9_-]", "_", str(k.get("folderName", "")) or "_"))
+    folder = os.path.join(DATA_DIR, "images", re.sub(r"[^A-Za-z0-9_-]", "_", folder_name or str(k.get("folderName", "")) or "_"))
     os.makedirs(folder, exist_ok=True)
     with open(os.path.join(folder, name), "wb") as f:
         f.write(base64.b64decode(k["imageData"]))
     return "YES"
+
+
+def op_UploadImagefile_Addvertise(p):
+    """The customer-display advertisements, served back by GET /images/Addvertise/<file>."""
+    return op_UploadImagefile(p, "Addvertise")
 
 
 def op_GetImagefile_Addvertise(p):
@@ -419,6 +424,153 @@ def op_getVersion(p):
     return open(path).read().strip() if os.path.exists(path) else "-"
 
 
+# ---------------------------------------------------------------- WeldaLio loyalty cards
+
+CARD_COLUMNS = ["cname", "cadd", "cmobile", "cemail", "cdis", "disScotch", "cimage"]
+
+
+def op_Get_WeldaLioCustomerInfo(p):
+    """The card holder registered in the store; the service's "Not found" row when the card is unknown."""
+    c = (jload(p.get("strs")) or {}).get("custinfo") or {}
+    rows = [d for _, _, _, d in get_docs("card", "and k=?", (str(c.get("cardno", "")),))]
+    if not rows:
+        rows = [{"cname": "Not found", "cadd": "", "cmobile": "", "cemail": "", "cdis": 0, "disScotch": 0, "cimage": ""}]
+    return DataSetResult([table("Table", rows[-1:], CARD_COLUMNS)])
+
+
+def op_GetDiscountStructureRenrelix_WeldaLio(p):
+    """Discount % for an item line of a card holder: the card's discount, from the store (0 for no card)."""
+    k = ekyc(p.get("strs"))
+    cards = [d for _, _, _, d in get_docs("card") if str(d.get("cemail", "")) == str(k.get("userMobile", "")) or
+             str(d.get("cmobile", "")) == str(k.get("userMobile", ""))]
+    return "%g" % float(cards[-1].get("cdis", 0)) if cards and k.get("userMobile") else "0"
+
+
+def op_Update_WeldaLioBilling(p):
+    d = jload(p.get("strs"))
+    if not isinstance(d, dict) or not isinstance(d.get("details"), list):
+        return "NO"
+    put_doc("cardbill", "", "", "", d)
+    return "YES"
+
+
+def op_SendFCMData_RenrelixPaymentfromWaves(p):
+    """A payment request pushed to the customer's phone: kept in the store's outbox."""
+    k = ekyc(p.get("strs"))
+    put_doc("fcm", k.get("loginid", ""), k.get("branch", ""), k.get("tomobile", ""), k)
+    return "YES"
+
+
+# ---------------------------------------------------------------- orders placed through the app
+
+ORDER_COLUMNS = ["id", "eno", "ostatus", "city", "retid", "retname", "retcity", "lname", "balance"]
+
+
+def op_get_orderlist_agent(p):
+    rows = [d for _, _, _, d in get_docs("order", "and licno=? and branch=? and k=?",
+                                           (p.get("loginId", ""), p.get("branch", ""), p.get("task", "")))]
+    return DataSetResult([table("Table", rows, ORDER_COLUMNS)])
+
+
+def op_set_cart_final_retailer_Downloaded(p):
+    n = 0
+    with LOCK, store() as con:
+        for rowid, data in con.execute("select rowid, data from docs where kind='order' and licno=? and branch=?",
+                                       (p.get("loginId", ""), p.get("branch", ""))).fetchall():
+            d = json.loads(data)
+            if str(d.get("eno")) in (p.get("eno", ""), p.get("eno", "").rstrip("0").rstrip(".")):
+                d["ostatus"] = p.get("ostatus", "")
+                con.execute("update docs set data=? where rowid=?", (json.dumps(d), rowid))
+                n += 1
+    return "YES" if n else "NO"
+
+
+# ---------------------------------------------------------------- supplier (EVSANO) lists: only what the store holds
+
+def op_GetPurchaseFrom_EVSANO(p):
+    k = ekyc(p.get("strs"))
+    rows = [d for _, _, _, d in get_docs("evsano_purchase", "and k=?", (str(k.get("shopCode", "")),))]
+    return DataSetResult([table("order", rows, ["Invoice_No", "Invoice_Date", "Invoice_Amount", "brand_code",
+                                                "brand_Name", "partyName", "partycity", "partyBranch", "status"])])
+
+
+def op_GetPriceListFrom_EVSANO(p):
+    rows = [d for _, _, _, d in get_docs("evsano_price")]
+    return DataSetResult([table("Table", rows, ["item_name", "batch"])])
+
+
+def op_GetNewMrpListFrom_EVSANO(p):
+    return json.dumps([d for _, _, _, d in get_docs("evsano_mrp")])
+
+
+# ---------------------------------------------------------------- e-way bill API login and WhatsApp sending (paid)
+
+def op_Get_EwayBillDetails(p):
+    """The GSP login is given only while credits remain; otherwise the service's low-balance row."""
+    k = ekyc(p.get("info")) or (jload(p.get("info")) or {})
+    lic = k.get("loginid", k.get("licno", k.get("E", ""))) if isinstance(k, dict) else ""
+    logins = [d for _, _, _, d in get_docs("gsp", "and licno=?", (str(lic),))]
+    if credits("ewb", lic) - consumed("ewb", lic) <= 0 or not logins:
+        logins = [{"gspname": "Balance", "aspuser": "", "asppass": "", "baseurl": ""}]
+    return DataSetResult([table("Table", logins[-1:], ["gspname", "aspuser", "asppass", "baseurl"])])
+
+
+class TaskResult(str):
+    """A TaskOfString answer: the type has no members, so its element is empty."""
+
+
+def op_Send_WhatsApp_Template_BusinessApi(p):
+    k = ekyc(p.get("myjson")) or (jload(p.get("myjson")) or {})
+    lic = k.get("loginid", k.get("licno", "")) if isinstance(k, dict) else ""
+    sent = credits("whatsapp", lic) - consumed("whatsapp", lic) > 0
+    put_doc("whatsapp" if sent else "whatsapp_unsent", lic, "", "", {"request": p.get("myjson"), "sent": sent})
+    return TaskResult("")
+
+
+def op_GetAppShareMessage(p):
+    k = ekyc(p.get("sts"))
+    msgs = [d.get("text", "") for _, _, _, d in get_docs("appmessage", "and k=?", (str(k.get("appname", "")),))]
+    return msgs[-1] if msgs else ""
+
+# ---------------------------------------------------------------- app logins of customers and salesmen
+
+def app_user_key(u):
+    return "%s|%s|%s" % (u.get("Stype", ""), u.get("UserId", ""), u.get("UserMobile", ""))
+
+
+def op_CreateCustomerSalesMan_AppLogin(p):
+    u = jload(p.get("strs"))
+    if not isinstance(u, dict) or not u.get("UserMobile"):
+        return reply(False, "No mobile number")
+    del_docs("appuser", "and licno=? and branch=? and k=?", (str(u.get("Custid", "")), str(u.get("Custbranch", "")), app_user_key(u)))
+    put_doc("appuser", u.get("Custid", ""), u.get("Custbranch", ""), app_user_key(u), u)
+    return reply(True, "Saved")
+
+
+def op_DeleteCustomerSalesMan_AppLogin(p):
+    u = jload(p.get("strs")) or {}
+    n = del_docs("appuser", "and licno=? and branch=? and k=?", (str(u.get("Custid", "")), str(u.get("Custbranch", "")), app_user_key(u)))
+    return reply(n > 0, "Deleted" if n else "Not found")
+
+
+def op_GetListStatusCustomerSalesMan_AppLogin(p):
+    q = jload(p.get("strs")) or {}
+    out = []
+    for _, _, _, u in get_docs("appuser", "and licno=? and branch=?", (str(q.get("Custid", "")), str(q.get("Custbranch", "")))):
+        if not q.get("Dtype") or u.get("Stype") == q.get("Dtype"):
+            out.append({"Status": True, "Message": u.get("UserMobile", ""), "UniqueId": u.get("UserId", ""),
+                        "Stock": u.get("Stock", ""), "Mf1": u.get("Mf1", ""), "Mf2": u.get("Mf2", "")})
+    return json.dumps(out)
+
+
+def op_GetOnlineCustomers(p):
+    """CustomerOnlineLogBookForm passes (user, licence, company, company name) in the server fields."""
+    rows = [{"lname": u.get("Lname", ""), "city": u.get("Lcity", ""), "mobile": u.get("UserMobile", ""),
+             "userid": u.get("UserId", ""), "accType": u.get("Stype", "")}
+            for _, _, _, u in get_docs("appuser", "and licno=? and branch=?", (p.get("serDb", ""), p.get("serUs", "")))]
+    return DataSetResult([table("Table", rows, ["lname", "city", "mobile", "userid", "accType"])])
+
+
 def op_Get_ServerDetails(p):
     """The server and image-host details registered in the store for this licence and company (none until registered)."""
     rows = [d for _, _, _, d in get_docs("server", "and licno=? and branch=?", (str(p.get("info1", "")), str(p.get("info2", ""))))]
@@ -428,22 +580,78 @@ def op_Get_ServerDetails(p):
 
 HOST_PORT = "127.0.0.1:8731"
 
-OPS = dict((name[3:], fn) for name, fn in globals().items() if name.startswith("op_"))
-OPS.update(REFUSALS)
 
 
-# ---------------------------------------------------------------- REST base (MainModule.ServerAPI, 004 ApiManager)
+# ---------------------------------------------------------------- POS sales (003 BillingForm through 004, SOAP or REST)
+
+def pos_upload(data):
+    """Stores a POS sale; answers "Submited Succesfuly::<voucher>;;<unid>;;<vcn>" as BillingForm reads it."""
+    if not isinstance(data, dict) or not isinstance(data.get("itemsDetail"), list) or not data["itemsDetail"]:
+        return "No items in the sale"
+    k = data.get("eKyc") or {}
+    lic, comp = str(k.get("E", "")), str(k.get("F", ""))
+    voucher = len(get_docs("possale", "and licno=? and branch=?", (lic, comp))) + 1
+    unid = "%s%s%06d" % (lic, comp, voucher)
+    vcn = str(voucher)
+    put_doc("possale", lic, comp, unid, {"voucher": voucher, "unid": unid, "vcn": vcn, "sale": data})
+    return "Submited Succesfuly::%d;;%s;;%s" % (voucher, unid, vcn)
+
+
+def num(v):
+    try:
+        return float(v)
+    except (TypeError, ValueError):
+        return 0.0
+
+
+def pos_print(req):
+    """The print commands (DrawText(x,y,w,'font',size,style,align,a,b,c,'text')) of a stored sale."""
+    k = (req or {}).get("eKyc") or {}
+    found = [d for _, _, _, d in get_docs("possale", "and licno=? and branch=? and k=?",
+                                         (str(k.get("E", "")), str(k.get("F", "")), str(k.get("unid", ""))))]
+    if not found:
+        return []
+    sale = found[-1]
+    info = sale["sale"].get("custInfo") or {}
+
+    def text(y, s, w=280, size=9, bold=0, align=0, x=0):
+        return "DrawText(%d,%d,%d,'Arial',%g,%d,%d,0,0,0,'%s')" % (x, y, w, size, bold, align, str(s).replace("'", "`"))
+
+    cmds = [text(0, k.get("mainName", ""), size=11, bold=1, align=2),
+            text(22, "Bill No: %s   Date: %s" % (sale["vcn"], info.get("eDate", ""))),
+            text(40, info.get("custName", "") or "")]
+    y, total = 62, 0.0
+    for it in sale["sale"]["itemsDetail"]:
+        amount = num(it.get("qty")) * num(it.get("rate")) * (1 - num(it.get("disc")) / 100)
+        total += amount
+        cmds.append(text(y, "%s %s  %g x %g" % (it.get("id", ""), it.get("size", "") or "", num(it.get("qty")), num(it.get("rate"))), w=200))
+        cmds.append(text(y, "%.2f" % amount, w=80, align=1, x=200))
+        y += 18
+    cmds.append(text(y + 4, "Total", bold=1, w=200))
+    cmds.append(text(y + 4, "%.2f" % total, bold=1, w=80, align=1, x=200))
+    return cmds
+
+
+def op_UpdateMainFile_ChallanJson(p):
+    return pos_upload(jload(p.get("myJson")))
+
+
+def op_PrintInventoryVoucherJson(p):
+    rows = [{"fld": c, "fldhead": ""} for c in pos_print(jload(p.get("strs")))]
+    return DataSetResult([table("mdoc", rows, ["fld", "fldhead"])])
+
 
 def rest(path, body):
-    data = jload(body)
-    if path.endswith("POS/UploadPosSale"):
-        if not isinstance(data, dict):
-            return 400, {"Status": False, "Message": "No sale"}
-        put_doc("possale", "", "", "", data)
-        return 200, {"Status": True, "Message": "Saved"}
-    if path.endswith("PrintInventoryVoucher/PrintPurchaseVoucher"):
-        return 200, [json.dumps(d) for _, _, _, d in get_docs("possale")]
-    return 404, {"Status": False, "Message": "Not found"}
+    """The REST base MainModule.ServerAPI: <base>POS/UploadPosSale and <base>PrintInventoryVoucher/PrintPurchaseVoucher."""
+    if path.endswith("/POS/UploadPosSale"):
+        return 200, pos_upload(jload(body))
+    if path.endswith("/PrintInventoryVoucher/PrintPurchaseVoucher"):
+        return 200, pos_print(jload(body))
+    return 404, "Not found"
+
+
+OPS = dict((name[3:], fn) for name, fn in globals().items() if name.startswith("op_"))
+OPS.update(REFUSALS)
 
 
 # ---------------------------------------------------------------- HTTP
