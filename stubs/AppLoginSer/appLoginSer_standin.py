@@ -250,43 +250,69 @@ def op_getDataFromServer_QueryExecution(p):
     return DataSetResult([table("Table", rows, names)])
 
 
-# ---------------------------------------------------------------- master and voucher uploads (WavesSyncForm)
+# ---------------------------------------------------------------- master and voucher uploads (WavesSyncForm): rows into the server database
 
-def upload_rows(kind, *texts):
-    items = []
-    for t in texts:
-        d = jload(t)
-        if d is None:
-            return False
-        items.append(d)
-    first = items[0] if isinstance(items[0], dict) else (items[0][0] if items[0] else {})
-    lic = first.get("licno", first.get("LicNo", first.get("E", ""))) if isinstance(first, dict) else ""
-    put_doc(kind, lic, "", "", items if len(items) > 1 else items[0])
+def insert_objects(ser_db, tname, objects):
+    """Writes objects (one row each) into table tname of the server database; rows with the same key
+    (voucher, else code, else id) are replaced. Nested lists are kept as JSON text."""
+    objects = [o for o in objects or [] if isinstance(o, dict)]
+    if not tname or not re.match(r"^[\w]+$", tname):
+        return False
+    cols = []
+    for o in objects:
+        for c in o:
+            if c not in cols:
+                cols.append(c)
+    con = server_db(ser_db)
+    with LOCK, con:
+        con.execute("create table if not exists [%s] (%s)" % (tname, ",".join("[%s]" % c for c in cols) or "[id]"))
+        have = [r[1].lower() for r in con.execute("pragma table_info([%s])" % tname)]
+        for c in cols:
+            if c.lower() not in have:
+                con.execute("alter table [%s] add column [%s]" % (tname, c))
+        key = next((c for k in ("voucher", "code", "id") for c in cols if c.lower() == k), None)
+        if key:
+            con.executemany("delete from [%s] where [%s]=?" % (tname, key), [(o.get(key),) for o in objects])
+        for o in objects:
+            vals = [json.dumps(o.get(c)) if isinstance(o.get(c), (list, dict)) else o.get(c) for c in cols]
+            con.execute("insert into [%s] (%s) values (%s)" % (tname, ",".join("[%s]" % c for c in cols),
+                                                              ",".join("?" * len(cols))), vals)
     return True
 
 
+def upload_list(text, list_key):
+    d = jload(text)
+    if not isinstance(d, dict) or not isinstance(d.get(list_key), list):
+        return False
+    return insert_objects(d.get("SerDb"), d.get("TableName"), d[list_key])
+
+
 def op_UploadData_ItemInsert(p):
-    return upload_rows("item", p.get("strs"))
+    return upload_list(p.get("strs"), "ItemClass")
 
 
 def op_UploadData_BatchInsert(p):
-    return upload_rows("batch", p.get("strs"))
+    return upload_list(p.get("strs"), "BatchClass")
 
 
 def op_UploadData_InventoryEntryInsert(p):
-    return upload_rows("inventory", p.get("mstrs"), p.get("dstrs"))
+    m, d = jload(p.get("mstrs")), jload(p.get("dstrs"))
+    if not isinstance(m, dict) or not isinstance(d, dict):
+        return False
+    return (insert_objects(m.get("SerDb"), m.get("TableName"), m.get("MdisTranListClass")) and
+            insert_objects(m.get("SerDb"), m.get("DisTableName"), d.get("DisTransactionClass")))
 
 
 def op_UploadData_AccountsVouchersInsert(p):
-    return upload_rows("vouchers", p.get("vstrs"))
+    return upload_list(p.get("vstrs"), "VouchersListClass")
 
 
 def op_UploadData_AccountsPendingsInsert(p):
-    return upload_rows("pendings", p.get("pstrs"))
+    return upload_list(p.get("pstrs"), "PendingsListClass")
 
 
 def op_UploadData_AccountsPendInsert(p):
-    return upload_rows("pend", p.get("pstrs"))
+    return upload_list(p.get("pstrs"), "PendListClass")
 
 
 # ---------------------------------------------------------------- transactions sent to a party (WIS) and their import
