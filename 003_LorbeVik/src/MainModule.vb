@@ -26,6 +26,7 @@ Module MainModule
     Public EcServerUserPass As String
     Public connectionStringLogin As String
     Public connectionString As String
+    Public ServerAPI As String = My.Settings.ServerAPI
     Public connectionStringLocal As String
     Public loginDt As New DataTable
     Public dbPass As String = String.Empty

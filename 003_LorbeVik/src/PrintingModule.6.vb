@@ -12,7 +12,7 @@ Partial Module PrintingModule
     ''' DmpPrintingModule.rowno, prnStatus on disDs_AP), so these must be reset before a new job.
     ''' The last page resets them itself.
     ''' </summary>
-    Public Sub Print_LaserPage_New(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Public Sub Print_LaserPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
         ' Starts from identity so the scale below is the only transform on the page.
         e.Graphics.ResetTransform()

@@ -40,12 +40,24 @@ Namespace My
         End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
-         Global.System.Diagnostics.DebuggerNonUserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
          Global.System.Configuration.DefaultSettingValueAttribute("https://billing.example/apps/appLoginSer1.asmx")>  _
         Public ReadOnly Property LorbeVik_myWebService_appLoginSer1() As String
             Get
                 Return CType(Me("LorbeVik_myWebService_appLoginSer1"),String)
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Base address of the REST services (POS/UploadPosSale, PrintInventoryVoucher/...); MainModule.ServerAPI.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8713/api/")>  _
+        Public ReadOnly Property ServerAPI() As String
+            Get
+                Return CType(Me("ServerAPI"),String)
             End Get
         End Property
     End Class
