@@ -21,6 +21,7 @@ Public Class CalcForm
         If e.KeyCode = Keys.Enter Then
             If meLoadObj IsNot Nothing AndAlso LblResult.Text.Length > 0 Then meLoadObj.Text = LblResult.Text
             e.Handled = True
+            e.SuppressKeyPress = True
             Me.Close()
         ElseIf e.KeyCode = Keys.Escape Then
             e.Handled = True

@@ -89,7 +89,13 @@ Partial Module Transactionfunctions
             col = col.Trim
             If row.Table.Columns.Contains(col) AndAlso Not IsDBNull(row(col)) AndAlso row(col) IsNot Nothing Then
                 names.Add("[" & col & "]")
-                cmd.Parameters.AddWithValue("@" & col, row(col))
+                If TypeOf row(col) Is Date Then
+                    ' Jet takes dates as OleDbType.Date; the DBTimeStamp that AddWithValue picks
+                    ' fails on times with milliseconds.
+                    cmd.Parameters.Add("@" & col, OleDbType.Date).Value = row(col)
+                Else
+                    cmd.Parameters.AddWithValue("@" & col, row(col))
+                End If
             End If
         Next
         cmd.CommandText = "insert into " & table & "(" & String.Join(",", names) & ") values(" & String.Join(",", Enumerable.Repeat("?", names.Count)) & ")"
