@@ -257,19 +257,28 @@ Partial Public Class BillingForm
     End Sub
 
     ''' <summary>
-    ''' Choosing the cash mode puts the amount still to pay in the received box.
+    ''' Moving to a pay mode brings the amount still to pay up to date; choosing the cash mode puts
+    ''' it in the received box.
     ''' </summary>
     Private Sub DGV_pay_SelectionChanged(sender As Object, e As EventArgs) Handles DGV_pay.SelectionChanged
         If DGV_pay.CurrentRow Is Nothing Then Exit Sub
+        update_Cash()
         If (DGV_pay.CurrentRow.Cells("ordno").Value & String.Empty) = "C2" Then
             txtRec.Text = Format(Val(LblPendingAmount.Text), "0." & StrDup(stp_deci, "0"))
         End If
     End Sub
 
     ''' <summary>
+    ''' A new bill amount (the payment panel opening) sets the amount still to pay.
+    ''' </summary>
+    Private Sub LblBillAmount_TextChanged(sender As Object, e As EventArgs) Handles LblBillAmount.TextChanged
+        update_Cash()
+    End Sub
+
+    ''' <summary>
     ''' A negative amount (short payment, change owed) shows in red, others in the designer's blue.
     ''' </summary>
-    Private Sub PaymentAmount_TextChanged(sender As Object, e As EventArgs) Handles LblBillAmount.TextChanged, LblPendingAmount.TextChanged, LblReturn.TextChanged
+    Private Sub PaymentAmount_TextChanged(sender As Object, e As EventArgs) Handles LblPendingAmount.TextChanged, LblReturn.TextChanged
         sender.ForeColor = IIf(Val(sender.Text) < 0, Color.Red, Color.Blue)
     End Sub
 
