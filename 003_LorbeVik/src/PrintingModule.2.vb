@@ -49,8 +49,8 @@ Partial Module PrintingModule
                 Dim x As Integer = 0
                 ' fn parses with Val, which reads only the leading number. For example, "12.5mm"
                 ' gives 12.5, and "abc" or an empty string gives 0. fn1 keeps the raw text.
-                Dim fn As New Func(Of Integer, Double)(Function(y) Val(dr(y).Item("misc2").ToString))
-                Dim fn1 As New Func(Of Integer, String)(Function(y) dr(y).Item("misc2").ToString)
+                Dim fn As New Func(Of Integer, Double)(Function(y) Val(dr(y).Item("misc").ToString))
+                Dim fn1 As New Func(Of Integer, String)(Function(y) dr(y).Item("misc").ToString)
                 ' Each step reads a row only while rows remain. If a format has fewer rows, the
                 ' later globals are not cleared and keep whatever an earlier load left in them.
                 If x < dr.Length Then ftp_headLine = fn.Invoke(x) : x += 1

@@ -8,8 +8,8 @@ Partial Module Transactionfunctions
     ''' lines only when stp_DeletedItems is "Y") in one transaction, and returns the lines as
     ''' DisTransactionClass. Each line is stamped with the bill's unid,
     ''' voucher, number, date and party. Pay modes and account vouchers are written afterwards
-    ''' (DisTransactionClass.writePragati, insertIntoVoucherEntry). A failed save rolls back,
-    ''' shows the message and throws, so the caller's save reports failure.
+    ''' (DisTransactionClass.writePragati, insertIntoVoucherEntry). A failed save rolls back
+    ''' and throws; the caller shows the message and reports the bill not saved.
     ''' </summary>
     Public Function BillUpdate(ByVal unid As String, ByVal voucherno As Double, ByVal tranno As String, ByVal mdistype As String, ByVal mdisDt As DataTable, ByVal disDt As DataTable, ByVal series As String, ByVal billdate As Date) As List(Of DisTransactionClass)
         Dim disList As New List(Of DisTransactionClass)
@@ -68,7 +68,6 @@ Partial Module Transactionfunctions
                         transaction1.Rollback()
                     Catch
                     End Try
-                    MsgBox(ex.Message)
                     Throw
                 End Try
             End Using
