@@ -100,7 +100,6 @@ Module SetupsModule
     Public stp_WidthRateInTransaction As Integer
     Public stp_withitemintransaction As String
     Public currencyFormat As String
-    Public currencyFormatRounded As String
 
     Public ftp_PixelLine As Integer
     Public ftp_TotLine As Integer
@@ -319,7 +318,6 @@ Module SetupsModule
                 End If
             Next
             currencyFormat = "##,##,##,##,##,##0." & New String(CChar("0"), stp_deci)
-            currencyFormatRounded = "##,##,##,##,##,##0"
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
