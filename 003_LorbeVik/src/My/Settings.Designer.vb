@@ -48,6 +48,18 @@ Namespace My
                 Return CType(Me("LorbeVik_myWebService_appLoginSer1"),String)
             End Get
         End Property
+
+        ''' <summary>
+        ''' Base address of the REST services (POS/UploadPosSale, PrintInventoryVoucher/...); MainModule.ServerAPI.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/api/")>  _
+        Public ReadOnly Property ServerAPI() As String
+            Get
+                Return CType(Me("ServerAPI"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
