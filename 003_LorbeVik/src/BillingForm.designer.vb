@@ -191,7 +191,7 @@ Partial Class BillingForm
         Me.DeleteItem_PictureBox = New System.Windows.Forms.PictureBox()
         Me.TableLayoutPanel5 = New System.Windows.Forms.TableLayoutPanel()
         Me.PbRefresh = New System.Windows.Forms.PictureBox()
-        Me.PanelBarcode = New LorbeVik.WavesPanel()
+        Me.PanelBarcode = New WavesControlsLib.WavesControls.WavesPanel()
         Me.TxtBarcode = New System.Windows.Forms.TextBox()
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn()

@@ -23,12 +23,12 @@ Partial Class QtyRateChangeUC
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
-        Me.GalsaNo2 = New LorbeVik.GalsaNo()
+        Me.GalsaNo2 = New GalsaNo()
         Me.TxtRate = New System.Windows.Forms.TextBox()
         Me.TxtQty = New System.Windows.Forms.TextBox()
-        Me.TitleBar1 = New LorbeVik.TitleBar()
-        Me.BtnChange = New LorbeVik.WavesButton()
-        Me.GalsaNo1 = New LorbeVik.GalsaNo()
+        Me.TitleBar1 = New TitleBar()
+        Me.BtnChange = New WavesButton()
+        Me.GalsaNo1 = New GalsaNo()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
         '
