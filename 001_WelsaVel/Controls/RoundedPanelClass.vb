@@ -3,7 +3,8 @@ Imports System.Drawing.Drawing2D
 ''' <summary>
 ''' A panel with rounded corners: Edge is the corner diameter, capped to the panel's smaller side
 ''' (so an Edge at least that large on a square panel makes a circle). The panel is clipped to the
-''' rounded shape and outlined in BorderColor.
+''' rounded shape and outlined in BorderColor. The corners outside the shape are also painted in
+''' the parent's colour, since Mono does not clip child windows to a Region.
 ''' </summary>
 Public Class RoundedPanelClass : Inherits Panel
 
@@ -59,6 +60,12 @@ Public Class RoundedPanelClass : Inherits Panel
               borderPath = GetFigurePath(rect, diameter),
               pen As New Pen(_borderColor, 1)
             Region = New Region(regionPath)
+            If Parent IsNot Nothing Then
+                Using outside As New Region(ClientRectangle), brush As New SolidBrush(Parent.BackColor)
+                    outside.Exclude(borderPath)
+                    e.Graphics.FillRegion(brush, outside)
+                End Using
+            End If
             e.Graphics.DrawPath(pen, borderPath)
         End Using
     End Sub

@@ -101,6 +101,11 @@ Public Class WavesPicBox : Inherits PictureBox
             penBorder.DashStyle = _borderLineStyle
             penBorder.DashCap = _borderCapStyle
             Region = New Region(pathRegion)
+            ' Mono does not clip child windows to a Region, so the corners are painted over too.
+            Using outside As New Region(ClientRectangle), brush As New SolidBrush(penSmooth.Color)
+                outside.Exclude(pathRegion)
+                g.FillRegion(brush, outside)
+            End Using
             ' A ring in the parent's colour along the clipped edge smooths the circle's outline.
             g.DrawEllipse(penSmooth, rectContour)
             If _borderSize > 0 Then g.DrawEllipse(penBorder, rectBorder)

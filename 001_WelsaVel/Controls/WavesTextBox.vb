@@ -263,6 +263,11 @@ Public Class WavesTextBox : Inherits UserControl
                   penSurface As New Pen(If(Parent IsNot Nothing, Parent.BackColor, BackColor), 2),
                   penBorder As New Pen(color, _borderSize)
                 Region = New Region(pathSurface)
+                ' Mono does not clip child windows to a Region, so the corners are painted over too.
+                Using outside As New Region(ClientRectangle), brush As New SolidBrush(penSurface.Color)
+                    outside.Exclude(pathSurface)
+                    g.FillRegion(brush, outside)
+                End Using
                 g.DrawPath(penSurface, pathSurface)
                 If _borderSize >= 1 Then
                     If _underLinedStyle Then
