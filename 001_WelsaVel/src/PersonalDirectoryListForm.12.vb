@@ -154,7 +154,7 @@ Partial Public Class PersonalDirectoryListForm
             Else
                 If Open = "pdf" Then
                     ' Only pages 1 to 10 are published.
-                    worksheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, PDFFilename, Excel.XlFixedFormatQuality.xlQualityMinimum, IncludeDocProperties:=True, IgnorePrintAreas:=True, From:=1, [To]:=10, OpenAfterPublish:=True)
+                    worksheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, PDFFilename, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, IncludeDocProperties:=True, IgnorePrintAreas:=True, From:=1, [To]:=10, OpenAfterPublish:=True)
                 Else
                     workbook.SaveAs(ExcelFilename)
 
