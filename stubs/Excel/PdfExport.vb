@@ -30,9 +30,12 @@ Namespace Global.Microsoft.Office.Interop.Excel
                 Throw New COMException("Document not saved. The folder of '" & target & "' does not exist.", &H800A03EC)
             End If
             FontFiles.Register()
-            For Each ws In sheets
-                ws.Calculate()
-            Next
+            Try
+                For Each ws In sheets
+                    ws.Calculate()
+                Next
+            Catch ex As OfficeOpenXml.FormulaParsing.Exceptions.CircularReferenceException
+            End Try
             Using doc As New PdfDocument()
                 Dim pages As New List(Of PageDraw)
                 For Each ws In sheets

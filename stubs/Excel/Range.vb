@@ -194,6 +194,13 @@ Namespace Global.Microsoft.Office.Interop.Excel
                     Next
                     Return
                 End If
+                If arr IsNot Nothing AndAlso arr.Rank = 1 AndAlso Not TypeOf v Is String Then
+                    ' A one-dimensional array fills the first row of the range, as in Excel
+                    For c = 0 To Math.Min(arr.Length, C2 - C1 + 1) - 1
+                        Store(Sheet.Cells(R1, C1 + c), arr.GetValue(arr.GetLowerBound(0) + c))
+                    Next
+                    Return
+                End If
                 Dim u = UsedPart(True)
                 For r = u.Item1 To u.Item3
                     For c = u.Item2 To u.Item4

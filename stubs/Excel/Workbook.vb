@@ -152,8 +152,11 @@ Namespace Global.Microsoft.Office.Interop.Excel
             End If
             Dim dir = IO.Path.GetDirectoryName(target)
             If Not Directory.Exists(dir) Then Throw New COMException("Microsoft Excel cannot access the file '" & target & "'. The folder does not exist.", &H800A03EC)
-            ' Excel stores each formula's result with it
-            Package.Workbook.Calculate()
+            ' Excel stores each formula's result with it (a circular reference leaves the results out, as Excel warns and saves)
+            Try
+                Package.Workbook.Calculate()
+            Catch ex As OfficeOpenXml.FormulaParsing.Exceptions.CircularReferenceException
+            End Try
             File.WriteAllBytes(target, Package.GetAsByteArray())
             FullName = target
             _name = IO.Path.GetFileName(target)
