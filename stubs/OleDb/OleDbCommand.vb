@@ -1,0 +1,272 @@
+' Stand-in for System.Data.OleDb.OleDbCommand: runs the Jet (or, on a SQLOLEDB connection, T-SQL)
+' command text on the connection's SQLite file after JetSql has rewritten it; ? and @name
+' parameters are bound by position as OLE DB binds them. Part of stubs/OleDb.
+Imports System.ComponentModel
+Imports System.Data.Common
+Imports Microsoft.Data.Sqlite
+
+Namespace Global.System.Data.OleDb
+
+    Public NotInheritable Class OleDbCommand
+        Inherits DbCommand
+        Implements ICloneable
+
+        Private _text As String = ""
+        Private _connection As OleDbConnection
+        Private _transaction As OleDbTransaction
+        Private ReadOnly _parameters As New OleDbParameterCollection()
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(cmdText As String)
+            CommandText = cmdText
+        End Sub
+
+        Public Sub New(cmdText As String, connection As OleDbConnection)
+            CommandText = cmdText
+            _connection = connection
+        End Sub
+
+        Public Sub New(cmdText As String, connection As OleDbConnection, transaction As OleDbTransaction)
+            CommandText = cmdText
+            _connection = connection
+            _transaction = transaction
+        End Sub
+
+        <DefaultValue("")>
+        Public Overrides Property CommandText As String
+            Get
+                Return _text
+            End Get
+            Set(value As String)
+                _text = If(value, "")
+            End Set
+        End Property
+
+        Public Overrides Property CommandTimeout As Integer = 30
+        Public Overrides Property CommandType As CommandType = CommandType.Text
+        Public Overrides Property DesignTimeVisible As Boolean = True
+        Public Overrides Property UpdatedRowSource As UpdateRowSource = UpdateRowSource.Both
+
+        Public Shadows Property Connection As OleDbConnection
+            Get
+                Return _connection
+            End Get
+            Set(value As OleDbConnection)
+                _connection = value
+            End Set
+        End Property
+
+        Protected Overrides Property DbConnection As DbConnection
+            Get
+                Return _connection
+            End Get
+            Set(value As DbConnection)
+                _connection = CType(value, OleDbConnection)
+            End Set
+        End Property
+
+        Public Shadows Property Transaction As OleDbTransaction
+            Get
+                Return _transaction
+            End Get
+            Set(value As OleDbTransaction)
+                _transaction = value
+            End Set
+        End Property
+
+        Protected Overrides Property DbTransaction As DbTransaction
+            Get
+                Return _transaction
+            End Get
+            Set(value As DbTransaction)
+                _transaction = CType(value, OleDbTransaction)
+            End Set
+        End Property
+
+        Public Shadows ReadOnly Property Parameters As OleDbParameterCollection
+            Get
+                Return _parameters
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property DbParameterCollection As DbParameterCollection
+            Get
+                Return _parameters
+            End Get
+        End Property
+
+        Public Shadows Function CreateParameter() As OleDbParameter
+            Return New OleDbParameter()
+        End Function
+
+        Protected Overrides Function CreateDbParameter() As DbParameter
+            Return CreateParameter()
+        End Function
+
+        Public Overrides Sub Cancel()
+        End Sub
+
+        Public Overrides Sub Prepare()
+        End Sub
+
+        Public Overrides Function ExecuteNonQuery() As Integer
+            Dim affected As Integer = 0
+            For Each st In Steps()
+                affected += Run(st)
+            Next
+            Return affected
+        End Function
+
+        Public Overrides Function ExecuteScalar() As Object
+            Using r = ExecuteReader()
+                If r.Read() AndAlso r.FieldCount > 0 Then Return r.GetValue(0)
+            End Using
+            Return Nothing
+        End Function
+
+        Public Shadows Function ExecuteReader() As OleDbDataReader
+            Return ExecuteReader(CommandBehavior.Default)
+        End Function
+
+        Public Shadows Function ExecuteReader(behavior As CommandBehavior) As OleDbDataReader
+            Dim all = Steps()
+            For i = 0 To all.Count - 2
+                Run(all(i))
+            Next
+            Dim last = all(all.Count - 1)
+            If last.Kind <> JetStepKind.Sql Then
+                Dim n = Run(last)
+                Return New OleDbDataReader(n, behavior, _connection)
+            End If
+            Try
+                Using cmd = SqliteCommand(last.Sql)
+                    Using r = cmd.ExecuteReader()
+                        Return New OleDbDataReader(r, behavior, _connection)
+                    End Using
+                End Using
+            Catch ex As SqliteException
+                Throw Wrap(ex)
+            End Try
+        End Function
+
+        Protected Overrides Function ExecuteDbDataReader(behavior As CommandBehavior) As DbDataReader
+            Return ExecuteReader(behavior)
+        End Function
+
+        Private Function Steps() As List(Of JetStep)
+            If _connection Is Nothing Then Throw New InvalidOperationException("ExecuteReader: Connection property has not been initialized.")
+            If _connection.State <> ConnectionState.Open Then Throw New InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.")
+            If _text.Trim().Length = 0 Then Throw New InvalidOperationException("ExecuteReader: CommandText property has not been initialized")
+            Dim text = _text
+            If CommandType = CommandType.TableDirect Then text = "select * from [" & _text & "]"
+            Dim r = JetSql.Translate(text, _connection.IsServer)
+            If r.Count = 0 Then Throw JetFiles.Fail("Invalid SQL statement; expected 'DELETE', 'INSERT', 'PROCEDURE', 'SELECT', or 'UPDATE'.", -1002)
+            Return r
+        End Function
+
+        Private Function SqliteCommand(sql As String) As SqliteCommand
+            Dim cmd = _connection.Sqlite.CreateCommand()
+            cmd.CommandText = sql
+            cmd.CommandTimeout = CommandTimeout
+            Dim tx = _connection.CurrentTransaction
+            If tx IsNot Nothing Then cmd.Transaction = tx.Sqlite
+            For i = 0 To _parameters.Count - 1
+                Dim p = _parameters(i)
+                cmd.Parameters.AddWithValue("@p" & i, JetValues.ToStorage(p.Value, p.OleDbType, p.TypeSet))
+            Next
+            Return cmd
+        End Function
+
+        Private Shared Function Wrap(ex As SqliteException) As OleDbException
+            Dim m = Text.RegularExpressions.Regex.Replace(ex.Message, "^SQLite Error \d+: '(.*)'\.?$", "$1", Text.RegularExpressions.RegexOptions.Singleline)
+            Return JetFiles.Fail(m, ex.SqliteErrorCode, ex)
+        End Function
+
+        Private Function Run(st As JetStep) As Integer
+            Try
+                Select Case st.Kind
+                    Case JetStepKind.Sql
+                        Using cmd = SqliteCommand(st.Sql)
+                            Return cmd.ExecuteNonQuery()
+                        End Using
+                    Case JetStepKind.Password
+                        JetFiles.SetPassword(_connection.Sqlite, Tx(), st.A, st.B)
+                        Return 0
+                    Case JetStepKind.AlterColumn
+                        JetSchema.AlterColumn(_connection.Sqlite, Tx(), st.A, st.B, st.C)
+                        Return 0
+                    Case JetStepKind.AddCounter
+                        JetSchema.AddCounter(_connection.Sqlite, Tx(), st.A, st.B)
+                        Return 0
+                    Case JetStepKind.CreateDatabase
+                        JetSchema.CreateDatabase(st.A)
+                        Return 0
+                    Case JetStepKind.SelectInto
+                        Return SelectInto(st)
+                End Select
+            Catch ex As SqliteException
+                Throw Wrap(ex)
+            End Try
+            Return 0
+        End Function
+
+        Private Function Tx() As SqliteTransaction
+            Return If(_connection.CurrentTransaction Is Nothing, Nothing, _connection.CurrentTransaction.Sqlite)
+        End Function
+
+        ''' <summary>SELECT ... INTO t [IN 'file']: a new table with the declared types of the query's columns.</summary>
+        Private Function SelectInto(st As JetStep) As Integer
+            Dim target As String = "main.[" & st.A & "]"
+            If st.B IsNot Nothing Then
+                Dim path = JetFiles.MapPath(st.B)
+                If Not IO.File.Exists(path) Then Throw JetFiles.Fail("Could not find file '" & st.B & "'.", -1811939326)
+                Using a = SqliteCommand("ATTACH DATABASE @file AS jetin")
+                    a.Parameters.AddWithValue("@file", path)
+                    a.ExecuteNonQuery()
+                End Using
+                target = "jetin.[" & st.A & "]"
+            End If
+            Try
+                Dim cols As New List(Of String)
+                Using cmd = SqliteCommand(st.Sql)
+                    Using r = cmd.ExecuteReader()
+                        For i = 0 To r.FieldCount - 1
+                            Dim decl As String = ""
+                            Try
+                                decl = r.GetDataTypeName(i)
+                            Catch ex As Exception
+                            End Try
+                            If JetValues.ClrType(decl) Is Nothing Then decl = ""
+                            If JetValues.ClrType(decl) Is GetType(String) Then decl &= " collate nocase"
+                            cols.Add("[" & r.GetName(i) & "] " & decl)
+                        Next
+                    End Using
+                End Using
+                Using cmd = SqliteCommand("CREATE TABLE " & target & " (" & String.Join(", ", cols) & ")")
+                    cmd.ExecuteNonQuery()
+                End Using
+                Using cmd = SqliteCommand("INSERT INTO " & target & " " & st.Sql)
+                    Return cmd.ExecuteNonQuery()
+                End Using
+            Finally
+                If st.B IsNot Nothing Then
+                    Using d = SqliteCommand("DETACH DATABASE jetin")
+                        d.ExecuteNonQuery()
+                    End Using
+                End If
+            End Try
+        End Function
+
+        Public Function Clone() As Object Implements ICloneable.Clone
+            Dim c As New OleDbCommand(_text, _connection, _transaction) With {.CommandTimeout = CommandTimeout, .CommandType = CommandType}
+            For Each p As OleDbParameter In _parameters
+                c.Parameters.Add(New OleDbParameter(p.ParameterName, p.Value) With {.OleDbType = p.OleDbType})
+            Next
+            Return c
+        End Function
+
+    End Class
+
+End Namespace
