@@ -75,6 +75,10 @@ Namespace Global.System.Data.OleDb
             "into", "join", "limit", "union", "distinct", "top", "inner", "left", "right", "outer", "exists",
             "all", "update", "insert", "delete", "escape"}
 
+        Private Shared ReadOnly SqliteWords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "limit", "offset", "returning", "nothing", "notnull", "indexed", "glob", "regexp", "match", "raise",
+            "window", "filter", "over", "exclude", "generated", "materialized"}
+
         Private Shared ReadOnly TextTypes As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
             "text", "varchar", "char", "nvarchar", "nchar", "string", "alphanumeric", "character"}
 
@@ -93,6 +97,8 @@ Namespace Global.System.Data.OleDb
             Dim paramNo As Integer = 0
             For Each t As JetTok In toks
                 If t.Kind = JetTokKind.Param Then t.Text = "@p" & paramNo : paramNo += 1
+                ' words SQLite reserves and Jet and SQL Server take as names
+                If t.Kind = JetTokKind.Word AndAlso SqliteWords.Contains(t.Text) Then t.Kind = JetTokKind.Quoted : t.Text = "[" & t.Text & "]"
             Next
             For Each stmt As List(Of JetTok) In SplitTop(toks, ";")
                 If Trimmed(stmt).Count > 0 Then TranslateStatement(Trimmed(stmt), tsql, steps)
@@ -282,6 +288,8 @@ Namespace Global.System.Data.OleDb
                         steps.Add(st)
                     Next
                 End If
+            ElseIf first = "update" AndAlso s.Any(Function(t) t.IsWord("join")) Then
+                UpdateJoin(toks, tsql, steps)
             ElseIf first = "select" Then
                 SelectStatement(toks, tsql, steps)
             Else
@@ -296,6 +304,45 @@ Namespace Global.System.Data.OleDb
                 End If
                 steps.Add(New JetStep(JetStepKind.Sql, Expressions(toks, tsql)))
             End If
+        End Sub
+
+        ''' <summary>
+        ''' Jet's UPDATE a AS x LEFT|INNER JOIN b AS y ON cond SET x.c = expr [WHERE w] becomes
+        ''' UPDATE a AS x SET c = (SELECT expr FROM b AS y WHERE cond) [WHERE w], which gives the
+        ''' unmatched rows of a LEFT JOIN Null as Jet does; an INNER JOIN updates matched rows only.
+        ''' </summary>
+        Private Shared Sub UpdateJoin(toks As List(Of JetTok), tsql As Boolean, steps As List(Of JetStep))
+            Dim depth = 0
+            Dim joinAt = -1, onAt = -1, setAt = -1, whereAt = -1
+            For i = 0 To toks.Count - 1
+                If toks(i).IsP("(") Then depth += 1
+                If toks(i).IsP(")") Then depth -= 1
+                If depth <> 0 Then Continue For
+                If joinAt < 0 AndAlso toks(i).IsWord("join") Then joinAt = i
+                If joinAt >= 0 AndAlso onAt < 0 AndAlso toks(i).IsWord("on") Then onAt = i
+                If onAt >= 0 AndAlso setAt < 0 AndAlso toks(i).IsWord("set") Then setAt = i
+                If setAt >= 0 AndAlso whereAt < 0 AndAlso toks(i).IsWord("where") Then whereAt = i
+            Next
+            If onAt < 0 OrElse setAt < 0 Then
+                steps.Add(New JetStep(JetStepKind.Sql, Expressions(toks, tsql))) : Return
+            End If
+            Dim kindAt = joinAt - 1
+            While kindAt > 0 AndAlso (toks(kindAt).Kind = JetTokKind.Space OrElse toks(kindAt).IsWord("outer")) : kindAt -= 1 : End While
+            Dim inner = Not toks(kindAt).IsWord("left")
+            Dim target = Join(toks.GetRange(1, If(toks(kindAt).IsWord("left", "inner", "right"), kindAt, joinAt) - 1))
+            Dim other = Join(toks.GetRange(joinAt + 1, onAt - joinAt - 1))
+            Dim cond = Join(toks.GetRange(onAt + 1, setAt - onAt - 1))
+            Dim assignEnd = If(whereAt < 0, toks.Count, whereAt)
+            Dim sets As New List(Of String)
+            For Each a In SplitTop(toks.GetRange(setAt + 1, assignEnd - setAt - 1), ",")
+                Dim eq = a.FindIndex(Function(t) t.IsP("="))
+                Dim col = a.GetRange(0, eq).Where(Function(t) t.Kind <> JetTokKind.Space).Last().Text
+                sets.Add(col & " = (SELECT " & Join(a.GetRange(eq + 1, a.Count - eq - 1)) & " FROM " & other & " WHERE " & cond & " LIMIT 1)")
+            Next
+            Dim where As String = If(whereAt < 0, "", Join(toks.GetRange(whereAt + 1, toks.Count - whereAt - 1)))
+            If inner Then where = If(where.Length > 0, "(" & where & ") AND ", "") & "EXISTS (SELECT 1 FROM " & other & " WHERE " & cond & ")"
+            Dim sql = "UPDATE " & target & " SET " & String.Join(", ", sets) & If(where.Length > 0, " WHERE " & where, "")
+            steps.Add(New JetStep(JetStepKind.Sql, Expressions(Tokenize(sql, True), tsql)))
         End Sub
 
         Private Shared Function PasswordArg(t As JetTok) As String

@@ -86,11 +86,11 @@ Namespace Global.System.Data.OleDb
         ''' <summary>
         ''' Jet's type for a declared column type. SQLite's reader names a column without a declared
         ''' type by its storage class in upper case (INTEGER, REAL, TEXT, BLOB); the stand-in writes every
-        ''' declared type in lower case, so an upper-case name means "no declared type" (Nothing).
+        ''' declared type in lower case, so those four upper-case names mean "no declared type" (Nothing).
         ''' </summary>
         Friend Shared Function ClrType(decl As String) As Type
             If String.IsNullOrEmpty(decl) Then Return Nothing
-            If decl = decl.ToUpperInvariant() AndAlso decl <> decl.ToLowerInvariant() Then Return Nothing
+            If decl = "INTEGER" OrElse decl = "REAL" OrElse decl = "TEXT" OrElse decl = "BLOB" Then Return Nothing
             Dim d As String = decl.ToLowerInvariant()
             Dim w As String = d.Split(" "c)(0)
             Select Case w

@@ -138,7 +138,8 @@ Namespace Global.System.Data.OleDb
 
         Private Sub OpenServer(catalog As String)
             Dim path As String = JetFiles.ServerFile(catalog)
-            If catalog.Length = 0 OrElse Not File.Exists(path) Then
+            If String.Equals(catalog, "master", StringComparison.OrdinalIgnoreCase) AndAlso Not File.Exists(path) Then path = ":memory:"
+            If catalog.Length = 0 OrElse (path <> ":memory:" AndAlso Not File.Exists(path)) Then
                 Throw JetFiles.Fail("Cannot open database """ & catalog & """ requested by the login. The login failed.", 4060)
             End If
             Sqlite = JetFiles.OpenSqlite(path)
@@ -356,7 +357,7 @@ Namespace Global.System.Data.OleDb
                 names.Add(n.Replace("]", ")").Replace(".", "#"))
                 Dim kind As String = Nothing
                 For r = top To last.Row
-                    Dim v = ws.Cells(r, c).Value
+                    Dim v = CellValue(ws.Cells(r, c))
                     If v Is Nothing Then Continue For
                     Dim k = If(TypeOf v Is DateTime, "date", If(TypeOf v Is Double OrElse TypeOf v Is Decimal OrElse TypeOf v Is Integer, "double", "text"))
                     If kind Is Nothing Then
@@ -378,7 +379,7 @@ Namespace Global.System.Data.OleDb
                     For c = first.Column To last.Column
                         Dim i = c - first.Column
                         Dim cell = ws.Cells(r, c)
-                        Dim v As Object = If(kinds(i) = "text" AndAlso cell.Value IsNot Nothing, cell.Text, cell.Value)
+                        Dim v As Object = If(kinds(i) = "text" AndAlso cell.Value IsNot Nothing, cell.Text, CellValue(cell))
                         cmd.Parameters.AddWithValue("@c" & i, JetValues.ToStorage(v, OleDbType.Empty, False))
                     Next
                     cmd.ExecuteNonQuery()
@@ -386,6 +387,18 @@ Namespace Global.System.Data.OleDb
                 tx.Commit()
             End Using
         End Sub
+
+        ''' <summary>A cell's value; a number shown in a date format is a date, as Excel shows it.</summary>
+        Private Shared Function CellValue(cell As OfficeOpenXml.ExcelRange) As Object
+            Dim v = cell.Value
+            If TypeOf v Is Double Then
+                Dim f As String = Text.RegularExpressions.Regex.Replace(If(cell.Style.Numberformat.Format, ""), "\[[^\]]*\]|""[^""]*""", "")
+                If Not f.Equals("General", StringComparison.OrdinalIgnoreCase) AndAlso Text.RegularExpressions.Regex.IsMatch(f, "[dy]|m(?![^hs]*s)", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                    Return DateTime.FromOADate(CDbl(v))
+                End If
+            End If
+            Return v
+        End Function
 
     End Class
 

@@ -90,8 +90,6 @@ Namespace Global.System.Data.OleDb
         Public Overrides Property SourceColumnNullMapping As Boolean
         Public Overrides Property SourceVersion As DataRowVersion = DataRowVersion.Current
         Public Overrides Property Value As Object
-        Public Property Precision As Byte
-        Public Property Scale As Byte
 
         Public Function Clone() As Object Implements ICloneable.Clone
             Dim p As New OleDbParameter(ParameterName, Value) With {.Direction = Direction, .Size = Size, .SourceColumn = SourceColumn, .SourceVersion = SourceVersion}
