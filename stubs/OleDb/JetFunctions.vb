@@ -198,6 +198,8 @@ Namespace Global.System.Data.OleDb
                            If TypeOf x Is Long AndAlso TypeOf y Is Long Then Return CLng(x) + CLng(y)
                            Return Num(x) + Num(y)
                        End Function)
+            add("isnumeric", Function(a) Bool(Has(a, 0) AndAlso VB.Information.IsNumeric(a(0))))
+            add("sqlisnumeric", Function(a) If(Has(a, 0) AndAlso VB.Information.IsNumeric(a(0)), 1L, 0L))
             add("cat", Function(a) If(Has(a, 0), Str(a(0)), "") & If(Has(a, 1), Str(a(1)), ""))
         End Sub
 

@@ -67,11 +67,11 @@ Namespace Global.System.Data.OleDb
             "year", "month", "day", "hour", "minute", "second", "weekday", "datepart", "dateadd", "datediff",
             "format", "cdate", "datevalue", "date", "now", "mid", "left", "right", "len", "val", "strcomp",
             "iif", "isnull", "nz", "ucase", "lcase", "instr", "clng", "cint", "cdbl", "cstr", "ccur", "int",
-            "fix", "substring", "charindex", "getdate", "convert"}
+            "fix", "substring", "charindex", "getdate", "convert", "isnumeric"}
 
         Private Shared ReadOnly Boundaries As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
-            "select", "from", "where", "and", "or", "not", "as", "on", "by", "having", "then", "else", "when",
-            "end", "case", "between", "in", "like", "is", "set", "values", "order", "group", "desc", "asc",
+            "select", "from", "where", "and", "or", "not", "as", "on", "by", "having", "then", "else", "when", "end",
+            "between", "in", "like", "is", "set", "values", "order", "group", "desc", "asc",
             "into", "join", "limit", "union", "distinct", "top", "inner", "left", "right", "outer", "exists",
             "all", "update", "insert", "delete", "escape"}
 
@@ -97,8 +97,6 @@ Namespace Global.System.Data.OleDb
             Dim paramNo As Integer = 0
             For Each t As JetTok In toks
                 If t.Kind = JetTokKind.Param Then t.Text = "@p" & paramNo : paramNo += 1
-                ' words SQLite reserves and Jet and SQL Server take as names
-                If t.Kind = JetTokKind.Word AndAlso SqliteWords.Contains(t.Text) Then t.Kind = JetTokKind.Quoted : t.Text = "[" & t.Text & "]"
             Next
             For Each stmt As List(Of JetTok) In SplitTop(toks, ";")
                 If Trimmed(stmt).Count > 0 Then TranslateStatement(Trimmed(stmt), tsql, steps)
@@ -257,8 +255,26 @@ Namespace Global.System.Data.OleDb
         ' ---------------------------------------------------------------- statements
 
         Private Shared Sub TranslateStatement(toks As List(Of JetTok), tsql As Boolean, steps As List(Of JetStep))
+            Dim first As String = toks(0).Lower
+            ' words SQLite reserves and Jet and SQL Server take as names (ADD only outside ALTER TABLE)
+            For Each t In toks
+                If t.Kind = JetTokKind.Word AndAlso (SqliteWords.Contains(t.Text) OrElse (first <> "alter" AndAlso t.IsWord("add"))) Then
+                    t.Kind = JetTokKind.Quoted : t.Text = "[" & t.Text & "]"
+                End If
+            Next
+            If tsql Then ServerHints(toks)
+            If Not tsql Then
+                ' CASE is no keyword in Jet (a table is named so), and GROUP names a column where no BY follows
+                For i = 0 To toks.Count - 1
+                    Dim prev = i - 1
+                    While prev >= 0 AndAlso toks(prev).Kind = JetTokKind.Space : prev -= 1 : End While
+                    Dim asName = prev >= 0 AndAlso toks(prev).IsWord("from", "join", "into", "update", "table")
+                    If (toks(i).IsWord("case") AndAlso asName) OrElse (toks(i).IsWord("group") AndAlso Not (NextIdx(toks, i) < toks.Count AndAlso toks(NextIdx(toks, i)).IsWord("by"))) Then
+                        toks(i).Kind = JetTokKind.Quoted : toks(i).Text = "[" & toks(i).Text & "]"
+                    End If
+                Next
+            End If
             Dim s = Solid(toks)
-            Dim first As String = s(0).Lower
             If first = "alter" AndAlso s.Count >= 3 AndAlso s(1).IsWord("database") AndAlso s(2).IsWord("password") Then
                 Dim newPwd As String = If(s.Count > 3, PasswordArg(s(3)), "")
                 Dim oldPwd As String = If(s.Count > 4, PasswordArg(s(4)), "")
@@ -288,11 +304,12 @@ Namespace Global.System.Data.OleDb
                         steps.Add(st)
                     Next
                 End If
-            ElseIf first = "update" AndAlso s.Any(Function(t) t.IsWord("join")) Then
+            ElseIf first = "update" AndAlso UpdatesSeveral(toks) Then
                 UpdateJoin(toks, tsql, steps)
             ElseIf first = "select" Then
                 SelectStatement(toks, tsql, steps)
             Else
+                If first = "update" Then UnqualifySet(toks)
                 If first = "delete" Then
                     ' DELETE * FROM t and DELETE t.* FROM t
                     Dim j = NextIdx(toks, 0)
@@ -306,43 +323,132 @@ Namespace Global.System.Data.OleDb
             End If
         End Sub
 
+        ''' <summary>True for an UPDATE of one table by the rows of another (a join before SET, a list of
+        ''' tables before SET, or SQL Server's UPDATE ... SET ... FROM).</summary>
+        Private Shared Function UpdatesSeveral(toks As List(Of JetTok)) As Boolean
+            Dim depth = 0
+            Dim seenSet = False
+            For Each t In toks
+                If t.IsP("(") Then depth += 1
+                If t.IsP(")") Then depth -= 1
+                If depth <> 0 Then Continue For
+                If t.IsWord("set") Then seenSet = True
+                If Not seenSet AndAlso (t.IsWord("join") OrElse t.IsP(",")) Then Return True
+                If seenSet AndAlso t.IsWord("from") Then Return True
+                If t.IsWord("where") Then Return False
+            Next
+            Return False
+        End Function
+
         ''' <summary>
-        ''' Jet's UPDATE a AS x LEFT|INNER JOIN b AS y ON cond SET x.c = expr [WHERE w] becomes
-        ''' UPDATE a AS x SET c = (SELECT expr FROM b AS y WHERE cond) [WHERE w], which gives the
-        ''' unmatched rows of a LEFT JOIN Null as Jet does; an INNER JOIN updates matched rows only.
+        ''' An UPDATE of one table from another, in SQLite's form: each column set gets a subquery over the
+        ''' other tables, and only rows with a match change, except that Jet's LEFT JOIN gives the rows
+        ''' without one Null. Jet: UPDATE a AS x LEFT|INNER JOIN b AS y ON c SET ... and UPDATE a, b SET ...
+        ''' WHERE c; SQL Server: UPDATE x SET ... FROM a AS x INNER JOIN b AS y ON c [WHERE w].
         ''' </summary>
         Private Shared Sub UpdateJoin(toks As List(Of JetTok), tsql As Boolean, steps As List(Of JetStep))
             Dim depth = 0
-            Dim joinAt = -1, onAt = -1, setAt = -1, whereAt = -1
+            Dim setAt = -1, fromAt = -1, whereAt = -1
             For i = 0 To toks.Count - 1
                 If toks(i).IsP("(") Then depth += 1
                 If toks(i).IsP(")") Then depth -= 1
                 If depth <> 0 Then Continue For
-                If joinAt < 0 AndAlso toks(i).IsWord("join") Then joinAt = i
-                If joinAt >= 0 AndAlso onAt < 0 AndAlso toks(i).IsWord("on") Then onAt = i
-                If onAt >= 0 AndAlso setAt < 0 AndAlso toks(i).IsWord("set") Then setAt = i
+                If setAt < 0 AndAlso toks(i).IsWord("set") Then setAt = i
+                If setAt >= 0 AndAlso fromAt < 0 AndAlso whereAt < 0 AndAlso toks(i).IsWord("from") Then fromAt = i
                 If setAt >= 0 AndAlso whereAt < 0 AndAlso toks(i).IsWord("where") Then whereAt = i
             Next
-            If onAt < 0 OrElse setAt < 0 Then
-                steps.Add(New JetStep(JetStepKind.Sql, Expressions(toks, tsql))) : Return
+            Dim assignEnd = If(fromAt > 0, fromAt, If(whereAt < 0, toks.Count, whereAt))
+            Dim sources As List(Of JetTok)
+            If fromAt > 0 Then
+                sources = toks.GetRange(fromAt + 1, If(whereAt < 0, toks.Count, whereAt) - fromAt - 1)
+            Else
+                sources = toks.GetRange(1, setAt - 1)
             End If
-            Dim kindAt = joinAt - 1
-            While kindAt > 0 AndAlso (toks(kindAt).Kind = JetTokKind.Space OrElse toks(kindAt).IsWord("outer")) : kindAt -= 1 : End While
-            Dim inner = Not toks(kindAt).IsWord("left")
-            Dim target = Join(toks.GetRange(1, If(toks(kindAt).IsWord("left", "inner", "right"), kindAt, joinAt) - 1))
-            Dim other = Join(toks.GetRange(joinAt + 1, onAt - joinAt - 1))
-            Dim cond = Join(toks.GetRange(onAt + 1, setAt - onAt - 1))
-            Dim assignEnd = If(whereAt < 0, toks.Count, whereAt)
+            Dim where As String = If(whereAt < 0, "", Join(toks.GetRange(whereAt + 1, toks.Count - whereAt - 1)))
+            ' the tables: "name [as] alias" items, joined by commas or JOIN ... ON
+            Dim tables As New List(Of String)
+            Dim conds As New List(Of String)
+            Dim inner = True
+            Dim cur As New List(Of JetTok)
+            Dim d = 0
+            Dim inOn = False
+            For Each t In sources.Concat({New JetTok(JetTokKind.Punct, ",")})
+                If t.IsP("(") Then d += 1
+                If t.IsP(")") Then d -= 1
+                If d = 0 AndAlso (t.IsP(",") OrElse t.IsWord("join", "on", "left", "inner", "right", "outer")) Then
+                    If inOn AndAlso Not t.IsWord("on") Then conds.Add(Join(cur)) Else If Not inOn AndAlso Join(cur).Length > 0 Then tables.Add(Join(cur))
+                    If inOn AndAlso Not t.IsWord("on") Then inOn = False
+                    If t.IsWord("on") Then inOn = True
+                    If t.IsWord("left") Then inner = False
+                    cur = New List(Of JetTok)
+                Else
+                    cur.Add(t)
+                End If
+            Next
+            If where.Length > 0 Then conds.Add(where)
+            ' the table updated: the one whose name or alias qualifies the first column set (or, for
+            ' SQL Server, the name after UPDATE)
+            Dim firstSet = toks.GetRange(setAt + 1, assignEnd - setAt - 1)
+            Dim qualifier As String = If(fromAt > 0, Solid(toks)(1).Text, "")
+            Dim dot = firstSet.FindIndex(Function(t) t.IsP("."))
+            If fromAt < 0 AndAlso dot > 0 Then qualifier = firstSet(dot - 1).Text
+            qualifier = Unquote(qualifier)
+            Dim targetIdx = tables.FindIndex(Function(t) Tokenize(t, True).Where(Function(x) x.Kind <> JetTokKind.Space).Any(Function(x) String.Equals(Unquote(x.Text), qualifier, StringComparison.OrdinalIgnoreCase)))
+            If targetIdx < 0 Then targetIdx = 0
+            Dim target = tables(targetIdx)
+            tables.RemoveAt(targetIdx)
+            Dim others = String.Join(", ", tables)
+            Dim cond = String.Join(" AND ", conds.Select(Function(c) "(" & c & ")"))
+            If cond.Length = 0 Then cond = "1=1"
             Dim sets As New List(Of String)
-            For Each a In SplitTop(toks.GetRange(setAt + 1, assignEnd - setAt - 1), ",")
+            For Each a In SplitTop(firstSet, ",")
                 Dim eq = a.FindIndex(Function(t) t.IsP("="))
                 Dim col = a.GetRange(0, eq).Where(Function(t) t.Kind <> JetTokKind.Space).Last().Text
-                sets.Add(col & " = (SELECT " & Join(a.GetRange(eq + 1, a.Count - eq - 1)) & " FROM " & other & " WHERE " & cond & " LIMIT 1)")
+                sets.Add(col & " = (SELECT " & Join(a.GetRange(eq + 1, a.Count - eq - 1)) & " FROM " & others & " WHERE " & cond & " LIMIT 1)")
             Next
-            Dim where As String = If(whereAt < 0, "", Join(toks.GetRange(whereAt + 1, toks.Count - whereAt - 1)))
-            If inner Then where = If(where.Length > 0, "(" & where & ") AND ", "") & "EXISTS (SELECT 1 FROM " & other & " WHERE " & cond & ")"
-            Dim sql = "UPDATE " & target & " SET " & String.Join(", ", sets) & If(where.Length > 0, " WHERE " & where, "")
+            Dim sql = "UPDATE " & target & " SET " & String.Join(", ", sets)
+            If inner Then sql &= " WHERE EXISTS (SELECT 1 FROM " & others & " WHERE " & cond & ")"
             steps.Add(New JetStep(JetStepKind.Sql, Expressions(Tokenize(sql, True), tsql)))
+        End Sub
+
+        ''' <summary>UPDATE t AS x SET x.c = ...: SQLite takes the column set without its table.</summary>
+        Private Shared Sub UnqualifySet(toks As List(Of JetTok))
+            Dim depth = 0
+            Dim inSet = False
+            Dim lhs = True
+            Dim i = 0
+            While i < toks.Count
+                Dim t = toks(i)
+                If t.IsP("(") Then depth += 1
+                If t.IsP(")") Then depth -= 1
+                If depth = 0 Then
+                    If t.IsWord("set") Then inSet = True : lhs = True
+                    If t.IsWord("where", "from") Then inSet = False
+                    If inSet AndAlso t.IsP("=") Then lhs = False
+                    If inSet AndAlso t.IsP(",") Then lhs = True
+                    If inSet AndAlso lhs AndAlso t.IsP(".") AndAlso i > 0 Then
+                        toks.RemoveRange(i - 1, 2) : i -= 1 : Continue While
+                    End If
+                End If
+                i += 1
+            End While
+        End Sub
+
+        ''' <summary>SQL Server's table hints and index options, which SQLite has no use for.</summary>
+        Private Shared Sub ServerHints(toks As List(Of JetTok))
+            For i = toks.Count - 1 To 0 Step -1
+                Dim t = toks(i)
+                If t.IsWord("nonclustered", "clustered") Then
+                    toks.RemoveAt(i)
+                ElseIf t.IsWord("with", "include") Then
+                    Dim j = NextIdx(toks, i)
+                    If j < toks.Count AndAlso toks(j).IsP("(") Then
+                        Dim c = CloseOf(toks, j)
+                        Dim inside = toks.GetRange(j, c - j + 1)
+                        If t.IsWord("include") OrElse inside.Any(Function(x) x.IsWord("nolock", "tablock", "holdlock", "updlock", "rowlock", "readpast", "xlock")) Then toks.RemoveRange(i, c - i + 1)
+                    End If
+                End If
+            Next
         End Sub
 
         Private Shared Function PasswordArg(t As JetTok) As String
@@ -536,7 +642,8 @@ Namespace Global.System.Data.OleDb
                 Return
             End If
             If Not Functions.Contains(name) Then Return
-            toks(i).Text = "jet_" & name
+            ' IsNumeric is True (-1) in Jet and 1 in SQL Server
+            toks(i).Text = "jet_" & If(tsql AndAlso name = "isnumeric", "sqlisnumeric", name)
             Dim a = NextIdx(toks, open)
             If a >= toks.Count Then Return
             If name = "convert" Then
@@ -621,6 +728,21 @@ Namespace Global.System.Data.OleDb
                     Dim inner = Expr(toks, i, True)
                     cur.Append("(" & inner.Trim() & ")")
                     afterOperand = True
+                ElseIf t.IsWord("case") Then
+                    ' CASE ... END is one operand; its parts are written out on their own
+                    Dim nest = 0
+                    Dim j = i
+                    Do
+                        If toks(j).IsWord("case") Then nest += 1
+                        If toks(j).IsWord("end") Then nest -= 1
+                        If nest = 0 OrElse j = toks.Count - 1 Then Exit Do
+                        j += 1
+                    Loop
+                    Dim body = toks.GetRange(i + 1, Math.Max(0, j - i - 1))
+                    Dim k = 0
+                    cur.Append("CASE " & Expr(body, k, False).Trim() & " END")
+                    afterOperand = True
+                    i = j
                 ElseIf (t.IsP("+") OrElse t.IsP("-") OrElse t.IsP("&")) AndAlso afterOperand Then
                     operands.Add(cur.ToString()) : ops.Add(t.Text) : cur.Clear()
                     afterOperand = False

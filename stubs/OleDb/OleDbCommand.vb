@@ -161,7 +161,12 @@ Namespace Global.System.Data.OleDb
             If _text.Trim().Length = 0 Then Throw New InvalidOperationException("ExecuteReader: CommandText property has not been initialized")
             Dim text = _text
             If CommandType = CommandType.TableDirect Then text = "select * from [" & _text & "]"
-            Dim r = JetSql.Translate(text, _connection.IsServer)
+            Dim r As List(Of JetStep)
+            Try
+                r = JetSql.Translate(text, _connection.IsServer)
+            Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidOperationException
+                Throw JetFiles.Fail("Syntax error in SQL statement.", -524553244, ex)
+            End Try
             If r.Count = 0 Then Throw JetFiles.Fail("Invalid SQL statement; expected 'DELETE', 'INSERT', 'PROCEDURE', 'SELECT', or 'UPDATE'.", -1002)
             Return r
         End Function

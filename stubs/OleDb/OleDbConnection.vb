@@ -148,10 +148,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Overrides Sub ChangeDatabase(databaseName As String)
-            If Not IsServer Then Throw New InvalidOperationException("ChangeDatabase requires an open SQL Server connection.")
-            Close()
-            OpenServer(databaseName)
-            _state = ConnectionState.Open
+            Throw New NotSupportedException("ChangeDatabase: the program opens each catalog through its own connection string.")
         End Sub
 
         Public Overrides Sub Close()

@@ -34,33 +34,6 @@ Namespace Global.System.Data.OleDb
             End Set
         End Property
 
-        Public Shadows Property InsertCommand As OleDbCommand
-            Get
-                Return CType(MyBase.InsertCommand, OleDbCommand)
-            End Get
-            Set(value As OleDbCommand)
-                MyBase.InsertCommand = value
-            End Set
-        End Property
-
-        Public Shadows Property UpdateCommand As OleDbCommand
-            Get
-                Return CType(MyBase.UpdateCommand, OleDbCommand)
-            End Get
-            Set(value As OleDbCommand)
-                MyBase.UpdateCommand = value
-            End Set
-        End Property
-
-        Public Shadows Property DeleteCommand As OleDbCommand
-            Get
-                Return CType(MyBase.DeleteCommand, OleDbCommand)
-            End Get
-            Set(value As OleDbCommand)
-                MyBase.DeleteCommand = value
-            End Set
-        End Property
-
         Protected Overrides Sub OnRowUpdating(value As RowUpdatingEventArgs)
             RaiseEvent RowUpdating(Me, value)
         End Sub
