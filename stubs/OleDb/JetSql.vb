@@ -52,6 +52,9 @@ Namespace Global.System.Data.OleDb
         Public A As String
         Public B As String
         Public C As String
+        ''' <summary>Parameter name (@pN) to the column it goes to, and the tables of the statement.</summary>
+        Public ParamColumns As Dictionary(Of String, String)
+        Public Tables As List(Of String)
         Public Sub New(kind As JetStepKind, sql As String, Optional a As String = Nothing, Optional b As String = Nothing, Optional c As String = Nothing)
             Me.Kind = kind : Me.Sql = sql : Me.A = a : Me.B = b : Me.C = c
         End Sub
@@ -99,7 +102,11 @@ Namespace Global.System.Data.OleDb
                 If t.Kind = JetTokKind.Param Then t.Text = "@p" & paramNo : paramNo += 1
             Next
             For Each stmt As List(Of JetTok) In SplitTop(toks, ";")
-                If Trimmed(stmt).Count > 0 Then TranslateStatement(Trimmed(stmt), tsql, steps)
+                If Trimmed(stmt).Count = 0 Then Continue For
+                Dim firstStep = steps.Count
+                Dim original = Trimmed(stmt).Select(Function(t) New JetTok(t.Kind, t.Text)).ToList()
+                TranslateStatement(Trimmed(stmt), tsql, steps)
+                ParamTargets(original, steps, firstStep)
             Next
             SyncLock CacheLock
                 If Cache.Count > 5000 Then Cache.Clear()
@@ -253,6 +260,57 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' ---------------------------------------------------------------- statements
+
+        ''' <summary>
+        ''' For each parameter of a statement, the column it is written to or compared with, and the
+        ''' tables the statement names: a text value bound to a date column is then stored as a date,
+        ''' as Jet converts it.
+        ''' </summary>
+        Private Shared Sub ParamTargets(toks As List(Of JetTok), steps As List(Of JetStep), firstStep As Integer)
+            Dim cols As New Dictionary(Of String, String)
+            Dim tables As New List(Of String)
+            Dim s = Solid(toks)
+            Dim inFrom = False
+            For i = 0 To s.Count - 1
+                Dim t = s(i)
+                If t.IsWord("from", "join", "update", "into") Then
+                    inFrom = t.IsWord("from")
+                    If i + 1 < s.Count AndAlso (s(i + 1).Kind = JetTokKind.Word OrElse s(i + 1).Kind = JetTokKind.Quoted) Then tables.Add(Unquote(s(i + 1).Text))
+                ElseIf inFrom AndAlso t.IsP(",") AndAlso i + 1 < s.Count AndAlso (s(i + 1).Kind = JetTokKind.Word OrElse s(i + 1).Kind = JetTokKind.Quoted) Then
+                    tables.Add(Unquote(s(i + 1).Text))
+                ElseIf t.IsWord("where", "group", "order", "on", "having") OrElse t.IsP("(") Then
+                    inFrom = False
+                End If
+                If t.Kind <> JetTokKind.Param OrElse i < 2 Then Continue For
+                Dim prev = s(i - 1)
+                If prev.IsP("=") OrElse prev.IsP("<") OrElse prev.IsP(">") OrElse prev.IsP("<=") OrElse prev.IsP(">=") OrElse prev.IsP("<>") OrElse prev.IsWord("between") Then
+                    If s(i - 2).Kind = JetTokKind.Word OrElse s(i - 2).Kind = JetTokKind.Quoted Then cols(t.Text) = Unquote(s(i - 2).Text)
+                ElseIf prev.IsWord("and") AndAlso s(i - 2).Kind = JetTokKind.Param AndAlso i >= 4 AndAlso s(i - 3).IsWord("between") AndAlso cols.ContainsKey(s(i - 2).Text) Then
+                    cols(t.Text) = cols(s(i - 2).Text)
+                End If
+            Next
+            ' INSERT INTO t (c1, c2, ...) VALUES (?, ?, ...)
+            If s.Count > 0 AndAlso s(0).IsWord("insert") Then
+                Dim open = toks.FindIndex(Function(x) x.IsP("("))
+                Dim vals = toks.FindIndex(Function(x) x.IsWord("values"))
+                If open > 0 AndAlso vals > open Then
+                    Dim names = SplitTop(toks.GetRange(open + 1, CloseOf(toks, open) - open - 1), ",")
+                    Dim vOpen = toks.FindIndex(vals, Function(x) x.IsP("("))
+                    If vOpen > 0 Then
+                        Dim items = SplitTop(toks.GetRange(vOpen + 1, CloseOf(toks, vOpen) - vOpen - 1), ",")
+                        For k = 0 To Math.Min(names.Count, items.Count) - 1
+                            If items(k).Count = 1 AndAlso items(k)(0).Kind = JetTokKind.Param AndAlso names(k).Count > 0 Then cols(items(k)(0).Text) = Unquote(names(k).Last().Text)
+                        Next
+                    End If
+                End If
+            End If
+            If cols.Count = 0 OrElse tables.Count = 0 Then Return
+            For k = firstStep To steps.Count - 1
+                steps(k).ParamColumns = cols
+                steps(k).Tables = tables
+            Next
+        End Sub
+
 
         Private Shared Sub TranslateStatement(toks As List(Of JetTok), tsql As Boolean, steps As List(Of JetStep))
             Dim first As String = toks(0).Lower

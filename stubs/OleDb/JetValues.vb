@@ -8,6 +8,8 @@ Namespace Global.System.Data.OleDb
     Friend NotInheritable Class JetValues
 
         Private Shared ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
+        Private Shared ReadOnly DayFirst As String() = {"d-M-yyyy", "d/M/yyyy", "d.M.yyyy", "d-M-yy", "d/M/yy", "d-MMM-yyyy", "d-MMM-yy", "d MMM yyyy", "d/MMM/yyyy",
+            "d-M-yyyy H:m:s", "d/M/yyyy H:m:s", "d-M-yyyy h:m:s tt", "d/M/yyyy h:m:s tt", "d-M-yyyy H:m", "d/M/yyyy H:m"}
 
         ''' <summary>Dates are stored as text in this one form, so that they compare and sort as Jet's do.</summary>
         Friend Shared Function DateText(d As DateTime) As String
@@ -30,6 +32,8 @@ Namespace Global.System.Data.OleDb
             If s.Length = 0 Then Return Nothing
             Dim d As DateTime
             If DateTime.TryParseExact(s, {"yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss.FFFFFFF", "yyyy-MM-ddTHH:mm:ss"}, Inv, DateTimeStyles.None, d) Then Return d
+            ' the program writes dates as text day first (Format(x, "dd-MM-yyyy")), as its Windows locale did
+            If DateTime.TryParseExact(s, DayFirst, Inv, DateTimeStyles.AllowWhiteSpaces, d) Then Return d
             If DateTime.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, d) Then Return d
             If DateTime.TryParse(s, Inv, DateTimeStyles.None, d) Then Return d
             Dim n As Double
@@ -91,7 +95,7 @@ Namespace Global.System.Data.OleDb
         Friend Shared Function ClrType(decl As String) As Type
             If String.IsNullOrEmpty(decl) Then Return Nothing
             If decl = "INTEGER" OrElse decl = "REAL" OrElse decl = "TEXT" OrElse decl = "BLOB" Then Return Nothing
-            Dim d As String = decl.ToLowerInvariant()
+            Dim d As String = decl.ToLowerInvariant().Split("("c)(0).Trim()
             Dim w As String = d.Split(" "c)(0)
             Select Case w
                 Case "text", "varchar", "char", "nvarchar", "nchar", "memo", "longtext", "string", "alphanumeric", "character", "note", "ntext", "longchar"

@@ -141,7 +141,7 @@ Namespace Global.System.Data.OleDb
                 Return New OleDbDataReader(n, behavior, _connection)
             End If
             Try
-                Using cmd = SqliteCommand(last.Sql)
+                Using cmd = SqliteCommand(last.Sql, last)
                     Using r = cmd.ExecuteReader()
                         Return New OleDbDataReader(r, behavior, _connection)
                     End Using
@@ -171,7 +171,7 @@ Namespace Global.System.Data.OleDb
             Return r
         End Function
 
-        Private Function SqliteCommand(sql As String) As SqliteCommand
+        Private Function SqliteCommand(sql As String, Optional st As JetStep = Nothing) As SqliteCommand
             Dim cmd = _connection.Sqlite.CreateCommand()
             cmd.CommandText = sql
             cmd.CommandTimeout = CommandTimeout
@@ -179,7 +179,16 @@ Namespace Global.System.Data.OleDb
             If tx IsNot Nothing Then cmd.Transaction = tx.Sqlite
             For i = 0 To _parameters.Count - 1
                 Dim p = _parameters(i)
-                cmd.Parameters.AddWithValue("@p" & i, JetValues.ToStorage(p.Value, p.OleDbType, p.TypeSet))
+                Dim v As Object = JetValues.ToStorage(p.Value, p.OleDbType, p.TypeSet)
+                Dim col As String = Nothing
+                If TypeOf v Is String AndAlso Not p.TypeSet AndAlso st IsNot Nothing AndAlso st.ParamColumns IsNot Nothing AndAlso st.ParamColumns.TryGetValue("@p" & i, col) Then
+                    ' Jet stores text given for a date column as a date
+                    If _connection.ColumnType(st.Tables, col) Is GetType(DateTime) Then
+                        Dim d = JetValues.ToDate(v)
+                        If d.HasValue Then v = JetValues.DateText(d.Value)
+                    End If
+                End If
+                cmd.Parameters.AddWithValue("@p" & i, v)
             Next
             Return cmd
         End Function
@@ -193,22 +202,26 @@ Namespace Global.System.Data.OleDb
             Try
                 Select Case st.Kind
                     Case JetStepKind.Sql
-                        Using cmd = SqliteCommand(st.Sql)
+                        If Text.RegularExpressions.Regex.IsMatch(st.Sql, "^\s*(create|alter|drop)\b", Text.RegularExpressions.RegexOptions.IgnoreCase) Then _connection.Columns.Clear()
+                        Using cmd = SqliteCommand(st.Sql, st)
                             Return cmd.ExecuteNonQuery()
                         End Using
                     Case JetStepKind.Password
                         JetFiles.SetPassword(_connection.Sqlite, Tx(), st.A, st.B)
                         Return 0
                     Case JetStepKind.AlterColumn
+                        _connection.Columns.Clear()
                         JetSchema.AlterColumn(_connection.Sqlite, Tx(), st.A, st.B, st.C)
                         Return 0
                     Case JetStepKind.AddCounter
+                        _connection.Columns.Clear()
                         JetSchema.AddCounter(_connection.Sqlite, Tx(), st.A, st.B)
                         Return 0
                     Case JetStepKind.CreateDatabase
                         JetSchema.CreateDatabase(st.A)
                         Return 0
                     Case JetStepKind.SelectInto
+                        _connection.Columns.Clear()
                         Return SelectInto(st)
                 End Select
             Catch ex As SqliteException

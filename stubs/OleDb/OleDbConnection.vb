@@ -226,6 +226,33 @@ Namespace Global.System.Data.OleDb
             Return dt
         End Function
 
+        ''' <summary>Declared column types by table (lower case), read as needed and dropped after DDL.</summary>
+        Friend ReadOnly Columns As New Dictionary(Of String, Dictionary(Of String, String))
+
+        ''' <summary>Jet's type of a column of one of the tables, or Nothing.</summary>
+        Friend Function ColumnType(tables As List(Of String), column As String) As Type
+            For Each t In tables
+                Dim key = t.ToLowerInvariant()
+                Dim cols As Dictionary(Of String, String) = Nothing
+                If Not Columns.TryGetValue(key, cols) Then
+                    cols = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                    Using cmd = Sqlite.CreateCommand()
+                        cmd.CommandText = "select name, type from pragma_table_info(@t)"
+                        cmd.Parameters.AddWithValue("@t", t)
+                        Using r = cmd.ExecuteReader()
+                            While r.Read()
+                                cols(r.GetString(0)) = If(r.IsDBNull(1), "", r.GetString(1))
+                            End While
+                        End Using
+                    End Using
+                    Columns(key) = cols
+                End If
+                Dim decl As String = Nothing
+                If cols.TryGetValue(column, decl) Then Return JetValues.ClrType(decl)
+            Next
+            Return Nothing
+        End Function
+
         Public Function Clone() As Object Implements ICloneable.Clone
             Return New OleDbConnection(_connectionString)
         End Function
