@@ -164,7 +164,7 @@ Namespace Global.System.Data.OleDb
             Dim r As List(Of JetStep)
             Try
                 r = JetSql.Translate(text, _connection.IsServer)
-            Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidOperationException
+            Catch ex As Exception When Not TypeOf ex Is OleDbException
                 Throw JetFiles.Fail("Syntax error in SQL statement.", -524553244, ex)
             End Try
             If r.Count = 0 Then Throw JetFiles.Fail("Invalid SQL statement; expected 'DELETE', 'INSERT', 'PROCEDURE', 'SELECT', or 'UPDATE'.", -1002)
