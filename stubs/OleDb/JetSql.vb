@@ -752,6 +752,17 @@ Namespace Global.System.Data.OleDb
             If pending.TryGetValue(0, rest) Then toks.Add(New JetTok(JetTokKind.Space, " LIMIT " & rest))
         End Sub
 
+        ''' <summary>Index of the END that closes the CASE at index i, or -1.</summary>
+        Private Shared Function EndOfCase(toks As List(Of JetTok), i As Integer) As Integer
+            Dim nest = 0
+            For j = i To toks.Count - 1
+                If toks(j).IsWord("case") Then nest += 1
+                If toks(j).IsWord("end") Then nest -= 1
+                If nest = 0 Then Return j
+            Next
+            Return -1
+        End Function
+
         ''' <summary>Writes a token range back as text, folding + and &amp; chains into jet_add/jet_cat.</summary>
         Private Shared Function Expr(toks As List(Of JetTok), ByRef i As Integer, inParen As Boolean) As String
             Dim out As New StringBuilder
@@ -786,16 +797,9 @@ Namespace Global.System.Data.OleDb
                     Dim inner = Expr(toks, i, True)
                     cur.Append("(" & inner.Trim() & ")")
                     afterOperand = True
-                ElseIf t.IsWord("case") Then
+                ElseIf t.IsWord("case") AndAlso EndOfCase(toks, i) > 0 Then
                     ' CASE ... END is one operand; its parts are written out on their own
-                    Dim nest = 0
-                    Dim j = i
-                    Do
-                        If toks(j).IsWord("case") Then nest += 1
-                        If toks(j).IsWord("end") Then nest -= 1
-                        If nest = 0 OrElse j = toks.Count - 1 Then Exit Do
-                        j += 1
-                    Loop
+                    Dim j = EndOfCase(toks, i)
                     Dim body = toks.GetRange(i + 1, Math.Max(0, j - i - 1))
                     Dim k = 0
                     cur.Append("CASE " & Expr(body, k, False).Trim() & " END")
