@@ -9,7 +9,6 @@ Namespace Global.System.Data.OleDb
 
     Public NotInheritable Class OleDbCommand
         Inherits DbCommand
-        Implements ICloneable
 
         Private _text As String = ""
         Private _connection As OleDbConnection
@@ -160,7 +159,6 @@ Namespace Global.System.Data.OleDb
             If _connection.State <> ConnectionState.Open Then Throw New InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.")
             If _text.Trim().Length = 0 Then Throw New InvalidOperationException("ExecuteReader: CommandText property has not been initialized")
             Dim text = _text
-            If CommandType = CommandType.TableDirect Then text = "select * from [" & _text & "]"
             Dim r As List(Of JetStep)
             Try
                 r = JetSql.Translate(text, _connection.IsServer)
@@ -277,13 +275,6 @@ Namespace Global.System.Data.OleDb
             End Try
         End Function
 
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Dim c As New OleDbCommand(_text, _connection, _transaction) With {.CommandTimeout = CommandTimeout, .CommandType = CommandType}
-            For Each p As OleDbParameter In _parameters
-                c.Parameters.Add(New OleDbParameter(p.ParameterName, p.Value) With {.OleDbType = p.OleDbType})
-            Next
-            Return c
-        End Function
 
     End Class
 

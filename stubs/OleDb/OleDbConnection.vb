@@ -15,7 +15,6 @@ Namespace Global.System.Data.OleDb
 
     Public NotInheritable Class OleDbConnection
         Inherits DbConnection
-        Implements ICloneable
 
         Private _connectionString As String = ""
         Private _state As ConnectionState = ConnectionState.Closed
@@ -253,9 +252,12 @@ Namespace Global.System.Data.OleDb
             Return Nothing
         End Function
 
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Return New OleDbConnection(_connectionString)
+        ''' <summary>GetSchema("Tables"): the tables (or sheets) as GetOleDbSchemaTable lists them.</summary>
+        Public Overrides Function GetSchema(collectionName As String) As DataTable
+            If String.Equals(collectionName, "Tables", StringComparison.OrdinalIgnoreCase) Then Return GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+            Return MyBase.GetSchema(collectionName)
         End Function
+
 
     End Class
 

@@ -6,7 +6,6 @@ Namespace Global.System.Data.OleDb
 
     Public NotInheritable Class OleDbDataAdapter
         Inherits DbDataAdapter
-        Implements ICloneable
 
         Public Event RowUpdating As EventHandler(Of RowUpdatingEventArgs)
 
@@ -38,9 +37,6 @@ Namespace Global.System.Data.OleDb
             RaiseEvent RowUpdating(Me, value)
         End Sub
 
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Return New OleDbDataAdapter(If(SelectCommand Is Nothing, Nothing, CType(SelectCommand.Clone(), OleDbCommand)))
-        End Function
 
     End Class
 

@@ -7,7 +7,6 @@ Namespace Global.System.Data.OleDb
 
     Public NotInheritable Class OleDbParameter
         Inherits DbParameter
-        Implements ICloneable
 
         Private _type As OleDbType = OleDbType.VarWChar
         Friend TypeSet As Boolean
@@ -91,11 +90,6 @@ Namespace Global.System.Data.OleDb
         Public Overrides Property SourceVersion As DataRowVersion = DataRowVersion.Current
         Public Overrides Property Value As Object
 
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Dim p As New OleDbParameter(ParameterName, Value) With {.Direction = Direction, .Size = Size, .SourceColumn = SourceColumn, .SourceVersion = SourceVersion}
-            p._type = _type : p.TypeSet = TypeSet
-            Return p
-        End Function
 
         Public Overrides Function ToString() As String
             Return ParameterName
