@@ -24,16 +24,6 @@ Namespace Global.System.Data.OleDb
             OleDbType = dataType
         End Sub
 
-        Public Sub New(name As String, dataType As OleDbType, size As Integer)
-            Me.New(name, dataType)
-            Me.Size = size
-        End Sub
-
-        Public Sub New(name As String, dataType As OleDbType, size As Integer, sourceColumn As String)
-            Me.New(name, dataType, size)
-            Me.SourceColumn = sourceColumn
-        End Sub
-
         Public Property OleDbType As OleDbType
             Get
                 Return _type
@@ -109,14 +99,6 @@ Namespace Global.System.Data.OleDb
 
         Public Overloads Function Add(name As String, dataType As OleDbType) As OleDbParameter
             Return Add(New OleDbParameter(name, dataType))
-        End Function
-
-        Public Overloads Function Add(name As String, dataType As OleDbType, size As Integer) As OleDbParameter
-            Return Add(New OleDbParameter(name, dataType, size))
-        End Function
-
-        Public Overloads Function Add(name As String, dataType As OleDbType, size As Integer, sourceColumn As String) As OleDbParameter
-            Return Add(New OleDbParameter(name, dataType, size, sourceColumn))
         End Function
 
         Public Function AddWithValue(name As String, value As Object) As OleDbParameter
