@@ -8,7 +8,7 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 export MONO_IOMAP=all
 passed=0; failed=0; status=0
 for dll in tests/*.Tests/bin/Debug/net48/*.Tests.dll; do
-  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1) || status=1
+  out=$(timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1) || status=1
   echo "$out"
   sum=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -n 1)
   [ -n "$sum" ] || { status=1; continue; }

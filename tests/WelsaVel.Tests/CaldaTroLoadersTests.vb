@@ -1,34 +1,15 @@
-Imports System.Data.Common
-Imports System.IO
 Imports CaldaTro.Models
 Imports CaldaTro.Services
 
 ' The setups and powers loaders read a company or login database through the provider registered
-' as "System.Data.OleDb" (in the programs, the OleDb stand-in). The test project's App.config points
-' that name at Mono's SQLite provider, and the slipno and powers rows sit in a SQLite file.
+' as "System.Data.OleDb.StandIn": the program's OleDb stand-in (the test project's App.config, as
+' the program's own).
 Public Class CaldaTroLoadersTests
-    Implements IDisposable
 
-    Private ReadOnly dbFile As String = Path.GetTempFileName()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        File.Delete(dbFile)
-    End Sub
+    Private ReadOnly cs As String = JetTestDb.Create("HMS-T01")
 
     Private Sub Exec(sql As String, ParamArray values() As Object)
-        Using conn = DbProviderFactories.GetFactory("Mono.Data.Sqlite").CreateConnection()
-            conn.ConnectionString = "Data Source=" & dbFile
-            conn.Open()
-            Using cmd = conn.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        JetTestDb.Run(cs, sql, values)
     End Sub
 
     ' slipno with every column Load_Setups reads, as text defaulting to empty.
@@ -49,7 +30,7 @@ Public Class CaldaTroLoadersTests
     <Fact>
     Public Sub LoadSetups_ReadsSlipnoRowsIntoSettings()
         MakeSlipno(Mf1("3"c))
-        Dim s As Settings = SettingsDataLoader.LoadSetups("Data Source=" & dbFile)
+        Dim s As Settings = SettingsDataLoader.LoadSetups(cs)
         Assert.Equal("Y", s.Itmcode)
         Assert.Equal("Y", s.Askbatch)
         Assert.Equal(CShort(3), s.Deci)
@@ -71,7 +52,7 @@ Public Class CaldaTroLoadersTests
         ' A letter where Deci's digit belongs stops the parse there, as in Load_Setups: the flags
         ' before it are kept, Deci and everything after it (row 2 too) keep their defaults.
         MakeSlipno(Mf1("X"c))
-        Dim s As Settings = SettingsDataLoader.LoadSetups("Data Source=" & dbFile)
+        Dim s As Settings = SettingsDataLoader.LoadSetups(cs)
         Assert.Equal("Y", s.Askbatch)
         Assert.Equal(CShort(2), s.Deci)
         Assert.Equal(CShort(0), s.DaysOfDelv)
@@ -86,7 +67,7 @@ Public Class CaldaTroLoadersTests
         Exec("insert into powers (userid, username, pow1, pow9, godwon, sstime, ssptime, sbDay) values (7, ' 9876543210 ', ?, '12.5', 'Y1', '15', '5', '3650')", New String(pow1))
         Exec("insert into powers (userid, pow1, sstime, ssptime) values (8, 'YYYY', '0', '0')")
 
-        Dim p As UserPowersClass = UserPowersService.GetUserPower(7, True, "Data Source=" & dbFile)
+        Dim p As UserPowersClass = UserPowersService.GetUserPower(7, True, cs)
         Assert.Equal("9876543210", p.UserMobileNo)
         Assert.Equal("H", p.MasterMenu.ItemAdd)
         Assert.Equal("03", p.UserWiseSeries)
@@ -95,7 +76,7 @@ Public Class CaldaTroLoadersTests
         Assert.Equal(12.5, p.MaximumDiscount)
         Assert.Equal(15.0, p.LogOff)
         ' A user with no powers row gets the defaults.
-        Assert.Equal("", UserPowersService.GetUserPower(9, True, "Data Source=" & dbFile).MasterMenu.ItemAdd)
+        Assert.Equal("", UserPowersService.GetUserPower(9, True, cs).MasterMenu.ItemAdd)
     End Sub
 
 End Class

@@ -1,5 +1,4 @@
 using System;
-using System.Configuration;
 using System.Data;
 using System.Data.Common;
 
@@ -7,32 +6,16 @@ namespace CaldaTro.Services
 {
     /// <summary>
     /// Reads the program's Access databases from C#. The connection comes from the provider that
-    /// the program's configuration registers under "System.Data.OleDb" (the OleDb stand-in), and
-    /// only the System.Data.Common base classes are used, with Jet's positional ? parameters.
+    /// the program's configuration registers as "System.Data.OleDb.StandIn" (the OleDb stand-in;
+    /// Mono keeps its own factory under "System.Data.OleDb"), and only the System.Data.Common base
+    /// classes are used, with Jet's positional ? parameters.
     /// </summary>
     internal static class DatabaseReader
     {
-        public const string ProviderName = "System.Data.OleDb";
+        public const string ProviderName = "System.Data.OleDb.StandIn";
 
-        /// <summary>
-        /// The factory that the program's configuration names for ProviderName. The entry is
-        /// taken from the system.data section itself: Mono's DbProviderFactories.GetFactory(name)
-        /// keeps its own OleDb factory (which throws) even where the configuration replaces it.
-        /// </summary>
         public static DbProviderFactory Factory()
         {
-            var section = ConfigurationManager.GetSection("system.data") as DataSet;
-            DataTable providers = section?.Tables["DbProviderFactories"];
-            if (providers != null)
-            {
-                foreach (DataRow row in providers.Rows)
-                {
-                    if (string.Equals(row["InvariantName"] as string, ProviderName, StringComparison.OrdinalIgnoreCase))
-                    {
-                        return DbProviderFactories.GetFactory(row);
-                    }
-                }
-            }
             return DbProviderFactories.GetFactory(ProviderName);
         }
 
