@@ -76,7 +76,7 @@ Partial Module PrintingModule
                            subtotal = Group.Sum(Function(p) p.Field(Of Double)("ammmount")),
                            taxamount = Group.Sum(Function(p) p.Field(Of Double)("sstaamo")),
                            taxONamount = Group.Sum(Function(p) p.Field(Of Double)("sfrate") * p.Field(Of Double)("qty"))
-        For Each r In query
+        For Each r As Object In query
             ' Returns are subtracted, the same sign rule as Dis_Message.
             If (tranType = "S" And r.flag = "5") Or (tranType = "L" And r.flag = "5") Or (tranType = "P" And r.flag = "9") Or (tranType = "D" And r.flag = "9") Then
                 If txxx = "V" Then
@@ -116,7 +116,7 @@ Partial Module PrintingModule
                            subtotal = Group.Sum(Function(p) p.Field(Of Double)("rate_qty")),
                            disamo = Group.Sum(Function(p) p.Field(Of Double)("abcsamo"))
 
-        For Each r In query
+        For Each r As Object In query
             If (tranType = "S" And r.flag = "5") Or (tranType = "L" And r.flag = "5") Or (tranType = "P" And r.flag = "9") Or (tranType = "D" And r.flag = "9") Then
                 If amoType = "A" Then
                     divi = divi - r.subtotal
