@@ -1,0 +1,2 @@
+-- blank.mdb: the empty database waves_sms_setups.chk_filexist copies to Data\waves_sms.mdb. No code opens
+-- that file or names a table in it, so it has no tables and no password.

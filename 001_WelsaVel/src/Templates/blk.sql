@@ -1,0 +1,4 @@
+-- blk.dll: the empty scratch database. CompanyModule.__TempConnection_For_Reports/_For_Accounts copy it to
+-- Temp\<n>.mdb, and the exports (mainform, DataImportExportForm, SqlServerBackupModule, transactionmodule) copy
+-- it to the file they write; each then creates its own tables in the copy. It has no tables and no password:
+-- every caller opens the copy without one.
