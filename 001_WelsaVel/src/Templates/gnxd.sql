@@ -107,7 +107,7 @@ create table ledgername (
     phone text(255),
     phone1 text(255),
     price text(255),
-    rate double,
+    rate text(255),
     reasion text(255),
     ref text(255),
     remark text(255),
@@ -203,7 +203,7 @@ create table items (
     product text(255),
     purdis text(255),
     purinex text(255),
-    purtax text(255),
+    purtax double,
     qtrsche text(255),
     qty double,
     qtyonunit text(255),
@@ -221,10 +221,10 @@ create table items (
     rlnqty double,
     rpcsqty double,
     saldis text(255),
-    salexi double,
+    salexi text(255),
     salfix text(255),
     salinex text(255),
-    saltax text(255),
+    saltax double,
     salvdis text(255),
     salvdis1 text(255),
     schh text(255),
@@ -381,7 +381,7 @@ create table probat (
     prate double,
     product text(255),
     purinex text(255),
-    purtax text(255),
+    purtax double,
     qty double,
     qtyonunit text(255),
     rackno text(255),
@@ -397,7 +397,7 @@ create table probat (
     rlnqty double,
     rpcsqty double,
     salinex text(255),
-    saltax text(255),
+    saltax double,
     smscode text(255),
     sph text(255),
     status text(255),
@@ -464,10 +464,10 @@ create table probat (
     stq_o double,
     stq_y double,
     supcode text(255),
-    supdat text(255),
+    supdat date,
     supinvo text(255),
     syncs text(255),
-    taxc double,
+    taxc text(255),
     taxl text(255),
     tempid counter,
     tqty double,
@@ -511,12 +511,12 @@ create table optrate (
     addd text(255),
     axis text(255),
     batchno text(255),
-    code text(255),
+    code double,
     cyl text(255),
     disc1 double,
     disc2 double,
     pcode text(255),
-    ratea text(255),
+    ratea double,
     sph text(255),
     syncs text(255));
 
@@ -603,7 +603,7 @@ create table slipno (
     voucher double);
 
 create table supportall (
-    aper text(255),
+    aper double,
     box_b double,
     bper double,
     ceby text(255),
@@ -613,7 +613,7 @@ create table supportall (
     code text(255),
     cper double,
     dfrom date,
-    disc1o double,
+    disc1o text(255),
     disc2d text(255),
     disc2o double,
     dper double,
@@ -687,7 +687,7 @@ create table glmonth (
     credit double,
     [date] date,
     debit double,
-    rough double,
+    rough text(255),
     rough1 double);
 
 create table vouchers (
@@ -696,7 +696,7 @@ create table vouchers (
     asm text(255),
     bankb text(255),
     bankn text(255),
-    book double,
+    book text(255),
     ccode text(255),
     cd text(255),
     cdt text(255),
@@ -710,7 +710,7 @@ create table vouchers (
     debit double,
     e_date date,
     e_no double,
-    eno text(255),
+    eno double,
     entryfrom text(255),
     entryno text(255),
     entrysno double,
@@ -776,7 +776,7 @@ create table mdis (
     cedt text(255),
     cgstt double,
     challan text(255),
-    chdate text(255),
+    chdate date,
     chlno text(255),
     cmby text(255),
     cmdt text(255),
@@ -859,10 +859,10 @@ create table mdis (
     invtype text(255),
     irn text(255),
     isbachat text(255),
-    isuedate date,
+    isuedate text(255),
     itemdis double,
     lbta double,
-    lrda text(255),
+    lrda date,
     lrno text(255),
     ltype text(255),
     misc1 text(255),
@@ -894,7 +894,7 @@ create table mdis (
     remark3 text(255),
     remark4 text(255),
     remodate text(255),
-    rfndexia text(255),
+    rfndexia double,
     round double,
     rout text(255),
     salinvamt double,
@@ -938,7 +938,7 @@ create table dis (
     bedp double,
     bedyn text(255),
     cardno text(255),
-    cdate text(255),
+    cdate date,
     ceby text(255),
     cedt text(255),
     cgstp double,
@@ -1011,7 +1011,7 @@ create table dis (
     rem8 text(255),
     rout text(255),
     rsm text(255),
-    sdiscount text(255),
+    sdiscount double,
     sed double,
     sfrate double,
     sgstp double,
@@ -1025,7 +1025,7 @@ create table dis (
     stssr text(255),
     svdis double,
     svdis1 double,
-    tax double,
+    tax text(255),
     transfer text(255),
     uncheck text(255),
     unid text(255),
@@ -1089,7 +1089,7 @@ create table pend (
     remark text(255),
     rout text(255),
     srno text(255),
-    svoucher text(255),
+    svoucher double,
     syncs text(255),
     [type] text(255),
     unid text(255),
@@ -1104,15 +1104,15 @@ create table waterbills (
     adddate date,
     amount double,
     anndate date,
-    [avg] double,
-    c_red text(255),
+    [avg] text(255),
+    c_red double,
     ceby text(255),
     cedt text(255),
     city text(255),
     cmby text(255),
     cmdt text(255),
     cno double,
-    consm text(255),
+    consm double,
     country text(255),
     damount double,
     [date] date,
@@ -1160,8 +1160,8 @@ create table waterbills (
     rebet double,
     recpt double,
     s_no text(255),
-    series double,
-    [size] double,
+    series text(255),
+    [size] text(255),
     so text(255),
     state text(255),
     status text(255),
@@ -1194,7 +1194,7 @@ create table bricks_mt (
     tordname text(255),
     tordno text(255),
     trate text(255),
-    voucher text(255),
+    voucher double,
     vtype text(255));
 
 create table bricksdetail (
@@ -1226,15 +1226,15 @@ create table bricksdetail (
     sales_chimni double,
     sales_pcs_chatte double,
     sales_qty_total double,
-    voucher text(255));
+    voucher double);
 
 create table classes (
     classname text(255),
     fees double,
     groupyn text(255),
-    id text(255),
+    id double,
     misc1 text(255),
-    no1 text(255));
+    no1 double);
 
 create table students (
     city text(255),
@@ -1263,14 +1263,14 @@ create table students (
     voucher text(255));
 
 create table feesstruct (
-    classid text(255),
-    fees text(255),
+    classid double,
+    fees double,
     ledname text(255),
     misc1 text(255),
-    struno text(255));
+    struno double);
 
 create table subjects (
-    id text(255),
+    id double,
     subject text(255));
 
 -- Setup rows 1 and 2: Load_Setups, SetDefault_Setups and the setup forms read and update them by srno;
