@@ -75,6 +75,7 @@ create table company (
     panno text(255),
     pass text(255),
     pincode text(255),
+    regdetail text(255),
     remarkrepo text(255),
     shname text(255),
     shortdesc text(255),
