@@ -1278,5 +1278,14 @@ create table subjects (
 insert into slipno (srno) values (1);
 insert into slipno (srno) values (2);
 
+-- The account groups the code names together with their codes (ProcessForm and the ledger imports set
+-- MyOrdno and txtAcGroup in pairs); each one's parent is its code less the last character, as for the groups
+-- WavesSelfDoctor.CheckPermanentAcGroup adds (C61 and C62 under C6, D4 under D), and like those they start
+-- at zero. The code names no other group of the chart.
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C1', 'BANK ACCOUNTS', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C6', 'SUNDRY DEBTORS', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D31', 'SUNDRY CREDITORS', 'D3', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D32', 'SUNDRY CREDITORS (FIELD STAFF)', 'D3', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+
 -- The password the program's connection strings name (CompanyModule.dbPass, Module1.init).
 alter database password [YOUR_DB_PASSWORD] null;
