@@ -1,6 +1,6 @@
 -- gnx.dll: the login database. LoginForm.DirCheck copies it to DATA\HMSLOGIN.MDB when that file is missing;
--- CreatePassword then adds the users, and WavesSelfDoctor (Update_NewTables_NewFields_HMSLOGIN) the tables it
--- creates itself (usercompany, uset, userlog, setups, ...). The columns are the ones the code reads and writes.
+-- CreatePassword then adds the users, and WavesSelfDoctor the tables it creates itself (userlog, UserCompany, ...).
+-- The columns are the ones the code reads and writes.
 -- Jet DDL as the OleDb stand-in (stubs/OleDb) runs it; one statement per ';' at a line's end, '--' lines are notes.
 
 create table login (
