@@ -11,7 +11,7 @@ Partial Public Class AutoUploadDataToServerForm
     ''' "_" &amp; compid &amp; "_" &amp; tName, so licNo 12, compid 3 and "items" give
     ''' "l12_3_items".
     ''' </summary>
-    Private Function sync_CheckDataTables(dt As DataTable, tName As String, filedName As String, conSql As OleDbConnection) As Boolean
+    Friend Shared Function sync_CheckDataTables(dt As DataTable, tName As String, filedName As String, conSql As OleDbConnection) As Boolean
         Dim f = False
         Dim cmdSql As OleDbCommand = New System.Data.OleDb.OleDbCommand
         Dim dtSql As DataTable = New Data.DataTable

@@ -7,6 +7,12 @@ Imports WelsaVel.appLoginSer
 Partial Public Class AutoUploadDataToServerForm
     Inherits System.Windows.Forms.Form
 
+    ' The sync server's address, database, user and password, as in WavesSyncForm.
+    Private SP As String = String.Empty
+    Private SDB As String = String.Empty
+    Private SUI As String = String.Empty
+    Private SUP As String = String.Empty
+
 #Region "Synch inventory"
     Private Sub sync_Inventory(ByVal conString As String)
         Dim CN As New OleDbConnection

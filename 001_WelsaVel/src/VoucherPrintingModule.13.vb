@@ -47,7 +47,7 @@ Partial Module VoucherPrintingModule
     End Sub
 
 #Region "printFunctions as original Waves"
-    Public Sub printVoucher_DMPformat()
+    Public Sub print_DMPformat()
         Dim fileNumber As Short = FreeFile()
         Dim rnd As New Random()
         ' The random number gives each print its own file. The temp folder must already exist, and

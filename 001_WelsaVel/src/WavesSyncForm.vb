@@ -9,6 +9,11 @@ Partial Public Class WavesSyncForm
     Private SDB As String = String.Empty
     Private SUI As String = String.Empty
     Private SUP As String = String.Empty
+
+    ''' <summary>The server-table check of AutoUploadDataToServerForm, which both uploads share.</summary>
+    Private Function sync_CheckDataTables(dt As DataTable, tName As String, filedName As String, conSql As OleDb.OleDbConnection) As Boolean
+        Return AutoUploadDataToServerForm.sync_CheckDataTables(dt, tName, filedName, conSql)
+    End Function
     Private ConString As String = String.Empty
     Private InvMastTrue As Boolean = False
     Private InvEntryTrue As Boolean = False

@@ -39,6 +39,16 @@ Partial Module transactionmodule
     Public pcbIndex As Double
     Public hsnIndex As Integer
     Public ledIndex As Integer
+    Public spIndex As Integer
+    Public slIndex As Integer
+    Public alIndex As Integer
+    Public pdcIndexPost As Integer
+    Public ISPindex As Integer
+    Public intIndex As Integer
+    ' The ledger list's filter ("All", "C6", "D31", ...) handed to ledgerform.saveformload;
+    ' realold keeps the one F7 left.
+    Public real As String = "All"
+    Public realold As String = String.Empty
     Public VFindex As Integer
     Public SEindex As Integer
     Public gIndex As Integer
@@ -379,6 +389,12 @@ Partial Module transactionmodule
     Public newPendingChallanBillForm(100) As PendingChallanBillForm
     Public newHSNSACList(100) As HsnSacListForm
     Public newLedgerForm(100) As ledgerform
+    Public newSelectPeriodForm(100) As Selectperiodform
+    Public newSingleLedgerDisplayForm(100) As singleledgerform
+    Public newAllLedgerForm(100) As AllLedgerFormNew
+    Public newPDCpostForm(50) As PDCpostForm
+    Public newISPForm(20) As ISPForm
+    Public newInterestForm(20) As InterestForm
     Public newVchForm(100) As VoucherEntryForm
     Public newAcSEForm(100) As AccountSingleEntryForm
     Public newGSTDetailForm(100) As GSTdetailsForm
