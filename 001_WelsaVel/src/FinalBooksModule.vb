@@ -170,4 +170,6 @@ Module FinalBooksModule
     Public ordidxPL As Integer
     Public arrnoGS As Short
     Public ordidxGS As Integer
+    ' Debit less credit of all opening balances, shown as the opening difference by the final books.
+    Public OpeningDiff As Double
 End Module
