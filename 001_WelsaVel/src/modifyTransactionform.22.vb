@@ -22,6 +22,9 @@ Imports System.Web.UI.WebControls
 Partial Class modifyTransactionform
     Inherits Form
 
+    ' The last column of the export table (titles and bands span up to it).
+    Private R_ColSum As Integer
+
     ''' <summary>
     ''' Builds the "Summary" sheet from repDt, saves it under Exports and opens it. Returns True
     ''' only when both saving and opening succeed, and False on any caught error.

@@ -130,6 +130,7 @@ Partial Class singleledgerform
 
     Private rowPerPage As Integer
     Private curPage As Integer
+    Private totalPage As Integer
     Private curRow As Integer
     Private repDr As DataRow
     Private rowCount As Double
