@@ -27,13 +27,11 @@ Public Module SharedExport
     End Enum
 
     Public Enum FontStype
-        Regular
         Bold
         Italic
-        Underline
     End Enum
 
-    ' Excel's own constants (XlBordersIndex, XlLineStyle, XlBorderWeight, XlHAlign, xlNone).
+    ' Excel's own constants (XlBordersIndex, XlLineStyle, XlBorderWeight, XlHAlign).
     Private Const xlEdgeLeft As Integer = 7
     Private Const xlEdgeTop As Integer = 8
     Private Const xlEdgeBottom As Integer = 9
@@ -41,7 +39,6 @@ Public Module SharedExport
     Private Const xlContinuous As Integer = 1
     Private Const xlThin As Integer = 2
     Private Const xlHAlignCenter As Integer = -4108
-    Private Const xlNone As Integer = -4142
 
     Public Const BaseFontSize As Integer = 10
 
@@ -97,7 +94,6 @@ Public Module SharedExport
         ApplyStyle(rng, style, frame, colorFont, colorBack, iIncreaseFont)
         rng.Font.Bold = (fontStyle = FontStype.Bold)
         rng.Font.Italic = (fontStyle = FontStype.Italic)
-        rng.Font.Underline = (fontStyle = FontStype.Underline)
     End Sub
 
     ''' <summary>The EPPlus exports (item_module): the second argument is the alignment.</summary>
@@ -129,11 +125,7 @@ Public Module SharedExport
         rng.Font.Italic = (style = StyleExcel.Ledger)
         rng.Font.Color = ColorTranslator.ToOle(colorFont)
         ' A transparent back colour leaves the cell unfilled.
-        If colorBack.A = 0 Then
-            rng.Interior.ColorIndex = xlNone
-        Else
-            rng.Interior.Color = ColorTranslator.ToOle(colorBack)
-        End If
+        If colorBack.A <> 0 Then rng.Interior.Color = ColorTranslator.ToOle(colorBack)
         If style = StyleExcel.Merge Then
             rng.MergeCells = True
             rng.HorizontalAlignment = xlHAlignCenter
