@@ -193,6 +193,10 @@ Module CompanyModule
                 End
             End If
         End Try
+        ' The modules shared with LorbeVik (LedgerModule) read LorbeVik's own copies.
+        LorbeVik.MainModule.connectionString = connectionString
+        LorbeVik.MainModule.connectionStringLogin = connectionStringLogin
+        LorbeVik.MainModule.CompId = compid
         GetUserSetting(usid)
 
         ' A new table is created on every call, so rows from a previously opened company are
