@@ -18,6 +18,31 @@ Partial Module LedgerModule
     ' The ledgers as last loaded, kept apart for the search lists (DataTable_Ledgers fills it).
     Public dtLedgerFind As DataTable
 
+    ''' <summary>
+    ''' Adds the display columns WelsaVel's ledger lists show and keep up to date
+    ''' (transactionmodule.LedgerBalanceUpdate_dtLedger): the balance and its side only when above
+    ''' zero (balance1, baltype1), and the balance under its side with "-" on the other (debitv,
+    ''' creditv), in currencyFormat.
+    ''' </summary>
+    Public Sub AddLedgerDisplayColumns(ByVal dt As DataTable)
+        For Each c As String In {"balance1", "baltype1", "debitv", "creditv"}
+            If Not dt.Columns.Contains(c) Then dt.Columns.Add(c, GetType(String))
+        Next
+        For Each dr As DataRow In dt.Rows
+            Dim bal As Double = Val(dr("balance") & String.Empty)
+            Dim side As String = dr("baltype") & String.Empty
+            dr("debitv") = If(side = "Dr" AndAlso bal > 0, Format(bal, currencyFormat), "-")
+            dr("creditv") = If(side = "Cr" AndAlso bal > 0, Format(bal, currencyFormat), "-")
+            If bal > 0 Then
+                dr("balance1") = Format(bal, currencyFormat)
+                dr("baltype1") = side
+            Else
+                dr("balance1") = String.Empty
+                dr("baltype1") = String.Empty
+            End If
+        Next
+    End Sub
+
     ' The payment machines (PosMachines) and the ledgers mapped to them (PosMacnMapping).
     Public dtPosMachines As DataTable
     Public dtPosMappings As DataTable

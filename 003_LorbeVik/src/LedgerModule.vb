@@ -20,6 +20,7 @@ Module LedgerModule
         Dim da As New OleDbDataAdapter(cmd)
         dtLedger = New DataTable
         da.Fill(dtLedger)
+        AddLedgerDisplayColumns(dtLedger)
         dtLedgerFind = dtLedger.Copy()
         cn.Close()
     End Sub
