@@ -140,4 +140,23 @@ Partial Friend Class addledgerform
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Deletes the ledger MyLedgerId from ledgername. The ledger list checks for postings before it
+    ''' opens this form for a delete; the caller reloads dtLedger afterwards.
+    ''' </summary>
+    Public Sub delledger()
+        Try
+            anychangeindata = "Yes"
+            Dim cn As New OleDbConnection(connectionString)
+            cn.Open()
+            Dim cmd As New OleDbCommand("delete from ledgername where id=?", cn)
+            cmd.Parameters.AddWithValue("@id", MyLedgerId)
+            cmd.ExecuteNonQuery()
+            cn.Close()
+            myDataChange = "yes"
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
 End Class
