@@ -20,6 +20,8 @@ Module LedgerModule
         Dim da As New OleDbDataAdapter(cmd)
         dtLedger = New DataTable
         da.Fill(dtLedger)
+        AddLedgerDisplayColumns(dtLedger)
+        dtLedgerFind = dtLedger.Copy()
         cn.Close()
     End Sub
     Public Sub DataTable_AcGroup()
