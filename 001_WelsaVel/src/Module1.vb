@@ -189,6 +189,7 @@ Module Module1
         mainform.Show()
         ShadowForm.ShadoAlign(LoginForm)
         SystemParametersInfo(97, -1, CStr(1), 0)
+        Application.Run(MainMdi)
     End Sub
     Public Sub init()
         Try

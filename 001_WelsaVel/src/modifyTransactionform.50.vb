@@ -42,8 +42,8 @@ Partial Class modifyTransactionform
         End If
 
         DesignChart()
-        Me.pleasewaitform.Close()
-        Me.WaitShadow.Close()
+        pleasewaitform.Close()
+        WaitShadow.Close()
         Me.Enabled = True
 
 

@@ -1,0 +1,88 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' The start-up steps between the login database and the desktop that LoginForm, MainMdi and
+''' mainform call: the users (loginDt), the companies and years (CompDT, CompUserDT), the licence
+''' holder and dealer on the desktop, and the menus of the opened company's type.
+''' </summary>
+Module StartUpModule
+
+    ''' <summary>The rows of table login (id, name, pass, soft, remark, used, ...).</summary>
+    Public loginDt As New DataTable
+
+    ''' <summary>Reads table login of the login database into loginDt, off the window thread.</summary>
+    Public Async Function GetTableLogin() As Task(Of Boolean)
+        Dim dt As DataTable = Await Task.Run(Function()
+                                                 Dim t As New DataTable
+                                                 Using cn As New OleDbConnection(connectionStringLogin)
+                                                     Dim da As New OleDbDataAdapter("select * from login order by id", cn)
+                                                     da.Fill(t)
+                                                 End Using
+                                                 Return t
+                                             End Function)
+        loginDt = dt
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Shows the licence holder (or DEMO) and the dealer on the desktop and the licence type and
+    ''' version in the header, from what GetLicenseInfo read.
+    ''' </summary>
+    Public Sub mscdlrnm()
+        SetLicenseInfo()
+    End Sub
+
+    ''' <summary>
+    ''' Reads the company and year rows (table company) and the per-user company rights
+    ''' (usercompany) of the login database into CompDT and CompUserDT.
+    ''' </summary>
+    Public Sub Load_CompanyTables()
+        Dim comp As New DataTable
+        Dim users As New DataTable
+        Using cn As New OleDbConnection(connectionStringLogin)
+            cn.Open()
+            Dim da As New OleDbDataAdapter("select * from company order by id", cn)
+            da.Fill(comp)
+            Dim daU As New OleDbDataAdapter("select * from usercompany", cn)
+            daU.Fill(users)
+        End Using
+        CompDT = comp
+        CompUserDT = users
+    End Sub
+
+    ''' <summary>
+    ''' The top menus that belong to one line of business, and the company types (comptype, as the
+    ''' rest of the program tests it) that show them. Menus not listed here are common to all.
+    ''' </summary>
+    Public Function IsMenuForCompanyType(menuName As String, companyType As String) As Boolean
+        Dim typ As String = UCase(companyType & String.Empty)
+        Select Case menuName
+            Case "menuStudents"
+                Return InStr(typ, "SCHOOL") > 0
+            Case "menuLoanDetails"
+                Return InStr(typ, "FINANCE") > 0
+            Case "brickstran"
+                Return InStr(typ, "BRICKS") > 0
+            Case "menuOPD", "menuIPD"
+                Return InStr(typ, "HOSPITAL") > 0
+            Case "menuDiagnosis"
+                Return InStr(typ, "HOSPITAL") > 0 OrElse InStr(typ, "LABORATORY") > 0
+            Case "menuPucTransaction"
+                Return InStr(typ, "PUC") > 0
+            Case Else
+                Return True
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' Puts the menu bar back after a company is opened (unloadframe hid and disabled it): every top
+    ''' menu enabled, the ones of another line of business hidden.
+    ''' </summary>
+    Public Sub menuload(companyType As String)
+        For Each item As ToolStripItem In mainform.MainMenu.Items
+            item.Enabled = True
+            item.Visible = IsMenuForCompanyType(item.Name, companyType)
+        Next
+        mainform.MainMenu.Visible = True
+    End Sub
+End Module
