@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 ''' mainform call: the users (loginDt), the companies and years (CompDT, CompUserDT), the licence
 ''' holder and dealer on the desktop, and the menus of the opened company's type.
 ''' </summary>
-Module StartUpModule
+Partial Module StartUpModule
 
     ''' <summary>The rows of table login (id, name, pass, soft, remark, used, ...).</summary>
     Public loginDt As New DataTable
@@ -49,30 +49,6 @@ Module StartUpModule
         CompDT = comp
         CompUserDT = users
     End Sub
-
-    ''' <summary>
-    ''' The top menus that belong to one line of business, and the company types (comptype, as the
-    ''' rest of the program tests it) that show them. Menus not listed here are common to all.
-    ''' </summary>
-    Public Function IsMenuForCompanyType(menuName As String, companyType As String) As Boolean
-        Dim typ As String = UCase(companyType & String.Empty)
-        Select Case menuName
-            Case "menuStudents"
-                Return InStr(typ, "SCHOOL") > 0
-            Case "menuLoanDetails"
-                Return InStr(typ, "FINANCE") > 0
-            Case "brickstran"
-                Return InStr(typ, "BRICKS") > 0
-            Case "menuOPD", "menuIPD"
-                Return InStr(typ, "HOSPITAL") > 0
-            Case "menuDiagnosis"
-                Return InStr(typ, "HOSPITAL") > 0 OrElse InStr(typ, "LABORATORY") > 0
-            Case "menuPucTransaction"
-                Return InStr(typ, "PUC") > 0
-            Case Else
-                Return True
-        End Select
-    End Function
 
     ''' <summary>
     ''' Puts the menu bar back after a company is opened (unloadframe hid and disabled it): every top
