@@ -114,7 +114,7 @@ Public Class newcompanyform
     ''' <summary>
     ''' Saves the company (saveform's Yes). "edit" rewrites the company row. "new"/"directAdd" add
     ''' the company row and its first year row, marked unregistered when a licence file is loaded
-    ''' that does not name the company, and copy the template data file for the year.
+    ''' that does not name the company, copy the template data file for the year and open it.
     ''' </summary>
     Public Sub compaddedit()
         With myCompany
@@ -158,7 +158,11 @@ Public Class newcompanyform
             UpdateComapny(myCompany)
             compid = myCompany.Id
             copyhmstonewdata(myCompany.Compname)
+            ' The new company is the active one: its details, year and data connection are loaded
+            ' for the structure update that saveform runs next.
             Load_CompanyTables()
+            getcompname()
+            getcompYear()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
