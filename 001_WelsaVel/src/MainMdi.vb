@@ -37,12 +37,21 @@ Public Class MainMdi
 
     ''' <summary>
     ''' The start-up work that needs no window, run by CodeSplashForm's worker: the licence file
-    ''' (DEMO when there is none) and the embedded fonts of the desktop grids.
+    ''' (DEMO when there is none), this machine's id and the embedded fonts of the desktop grids.
     ''' </summary>
     Public Sub BgwDesigns_DoWork(sender As Object, e As DoWorkEventArgs)
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         worker.ReportProgress(10, "Reading licence...")
         GetLicenseInfo()
+        ' This machine's id, which a remembered login (login.remark) is matched on. Mono has no WMI:
+        ' GetDriveSerialNumber then throws before its own Try, and the serial stays empty as each
+        ' failing part of it does.
+        Dim serial As String = String.Empty
+        Try
+            serial = GetDriveSerialNumber()
+        Catch ex As NotImplementedException
+        End Try
+        myComputerNameHDDSerial = My.Computer.Name & serial
         worker.ReportProgress(60, "Loading fonts...")
         LoadEmbeddedFont()
         worker.ReportProgress(100, "Starting...")
