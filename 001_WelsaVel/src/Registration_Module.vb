@@ -37,7 +37,7 @@ Module Registration_Module
                                                          For Each dr As DataRow In comps.Rows
                                                              Dim id As String = Trim(dr("id") & String.Empty)
                                                              Dim prefix As String = If(id.Length = 5, Mid(id, 1, 2), Mid(id, 1, 1))
-                                                             Dim cmd As New OleDbCommand("update company set regdetail=? where mid(id,1," & prefix.Length & ")=? and len(id)=" & id.Length, cn)
+                                                             Dim cmd As New OleDbCommand("update company set regdetail=? where " & SubstringCmd & "(id,1," & prefix.Length & ")=? and len(id)=" & id.Length, cn)
                                                              cmd.Parameters.AddWithValue("@regdetail", If(LicenceNamesCompany(dr("compname") & String.Empty), "", "Un/Reg"))
                                                              cmd.Parameters.AddWithValue("@prefix", prefix)
                                                              cmd.ExecuteNonQuery()
