@@ -293,7 +293,7 @@ Module MainModule
                 Loop
             Else
 
-                connectionStringLogin = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyPath & "\DATA\HMSLOGIN.MDB;Jet OLEDB:Database Password=LOGIN_DB_PASSWORD;"
+                connectionStringLogin = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyPath & "\DATA\HMSLOGIN.MDB;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
                 Do
                     Try
                         Dim con As New OleDbConnection
@@ -316,11 +316,11 @@ Module MainModule
                         Exit Do
                     Catch ex As Exception
                         Dim cn As New OleDbConnection
-                        cn.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyPath & "\DATA\HMSLOGIN.MDB;Jet OLEDB:Database Password=LOGIN_DB_OLD_PASSWORD;Mode=Share Deny Read|Share Deny Write;"
+                        cn.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyPath & "\DATA\HMSLOGIN.MDB;Jet OLEDB:Database Password=YOUR_OLD_DB_PASSWORD;Mode=Share Deny Read|Share Deny Write;"
                         cn.Open()
                         Dim alt1 As New OleDbCommand
                         alt1.Connection = cn
-                        alt1.CommandText = "alter database password [LOGIN_DB_PASSWORD][LOGIN_DB_OLD_PASSWORD]"
+                        alt1.CommandText = "alter database password [YOUR_DB_PASSWORD][YOUR_OLD_DB_PASSWORD]"
                         alt1.ExecuteNonQuery()
                         cn.Close()
                     End Try
@@ -362,7 +362,7 @@ Module MainModule
                 connectionString = "Provider=SQLOLEDB;Data Source=" & ServerPath & ";Initial Catalog=" & ServerDataBase & "_hms_" & CompId & ";uid=" & ServerUserId & ";password=" & ServerUserPass
 
             Else
-                dbPass = "COMPANY_DB_PASSWORD"
+                dbPass = "YOUR_DB_PASSWORD"
                 If compdataPath.Length > 0 Then
                     If InStr(compdataPath, ":\") > 0 Then
                         connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & compdataPath & "\hms-" & CompId & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
@@ -370,7 +370,7 @@ Module MainModule
                         connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\" & compdataPath & "\hms-" & CompId & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
                     End If
                 Else
-                    connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & MyPath & "\data\hms-" & CompId & ".MDB;Jet OLEDB:Database Password=COMPANY_DB_PASSWORD;"
+                    connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & MyPath & "\data\hms-" & CompId & ".MDB;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
                 End If
                 'dual connection for change old password and new password
                 Do
@@ -382,11 +382,11 @@ Module MainModule
                         Exit Do
                     Catch ex As Exception
                         Dim cn As New OleDbConnection
-                        cn.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyPath & "\DATA\hms-" & CompId & ".MDB;Jet OLEDB:Database Password=COMPANY_DB_OLD_PASSWORD;Mode=Share Deny Read|Share Deny Write;"
+                        cn.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyPath & "\DATA\hms-" & CompId & ".MDB;Jet OLEDB:Database Password=YOUR_OLD_DB_PASSWORD;Mode=Share Deny Read|Share Deny Write;"
                         cn.Open()
                         Dim alt1 As New OleDbCommand
                         alt1.Connection = cn
-                        alt1.CommandText = "alter database password [COMPANY_DB_PASSWORD][COMPANY_DB_OLD_PASSWORD]"
+                        alt1.CommandText = "alter database password [YOUR_DB_PASSWORD][YOUR_OLD_DB_PASSWORD]"
                         alt1.ExecuteNonQuery()
                         cn.Close()
                     End Try
