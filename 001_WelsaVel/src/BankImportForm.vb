@@ -45,7 +45,7 @@ Public Class BankImportForm
             Me.Enabled = False
             real = "All"
             ledIndex += 1
-            newLedgerForm(ledIndex) = New ledgerform(Me)
+            newLedgerForm(ledIndex) = New ledgerform()
             newLedgerForm(ledIndex).Owner = Me
             newLedgerForm(ledIndex).meLoadAs = Me.Name
             newLedgerForm(ledIndex).meLoadFrom = "SelectForBank"

@@ -2,7 +2,7 @@ Module ColorMenuModule
     ''' <summary>
     ''' Each member's integer value is written out, so adding or reordering members does not
     ''' silently renumber the others. The language accepts any integer converted to this type, e.g.
-    ''' CType(19, ColorMenu). Such a value matches no branch in the routines below and, like
+    ''' CType(20, ColorMenu). Such a value matches no branch in the routines below and, like
     ''' Special, changes none of the colour fields.
     ''' </summary>
     Enum ColorMenu
@@ -25,6 +25,7 @@ Module ColorMenuModule
         ProfitLoss = 16
         BalanceSheet = 17
         Register = 18
+        Simple = 19
     End Enum
     ''' <summary>
     ''' These six fields are module-wide and shared by every form. Each call to

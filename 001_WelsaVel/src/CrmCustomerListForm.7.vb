@@ -175,11 +175,11 @@ Partial Public Class CrmCustomerListForm
             Dim bb As New DataTable
             aa.Fill(bb)
             If bb.Rows.Count = 0 Then
-                Call CreateCustomer_FromImport(Dr.Item("gene1"), Dr.Item("gene2"), Dr.Item("gene3"))
+                Call StudentListForm.CreateCustomer_FromImport(Dr.Item("gene1"), Dr.Item("gene2"), Dr.Item("gene3"))
             Else
                 ' When several customers match, the job record is linked to the first one
                 ' returned.
-                Call Create_PowerFromImport(bb.Rows(0).Item("cid"), Dr.Item("gene1"), Dr.Item("gene2"), Dr.Item("gene3"))
+                Call StudentListForm.Create_PowerFromImport(bb.Rows(0).Item("cid"), Dr.Item("gene1"), Dr.Item("gene2"), Dr.Item("gene3"))
             End If
         Next
         ' An exception inside the loop ends the import early. Customers and records already

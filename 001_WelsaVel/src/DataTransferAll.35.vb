@@ -11,7 +11,7 @@ Partial Module DataTransferAll 'Import Export
     Sub MargItem_ImportCSV()
         Dim command As OleDbCommand = New OleDbCommand
         Dim command1 As OleDbCommand = New OleDbCommand
-        Dim adp As DataAdapter = New OleDbDataAdapter
+        Dim adp As Common.DataAdapter = New OleDbDataAdapter
         Dim ds As DataSet = New DataSet
 
         mainform.Refresh()

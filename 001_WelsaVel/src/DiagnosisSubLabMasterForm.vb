@@ -290,12 +290,12 @@ Public Class DiagnosisSubLabMasterForm
         End If
     End Sub
     Private Sub txtLabName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLabname.KeyDown
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             txtLabMst.Focus()
         End If
     End Sub
     Private Sub txtLabMst_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLabMst.KeyDown
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             txtAcName.Focus()
         ElseIf e.KeyCode = Keys.Up Then
             txtLabname.Focus()
@@ -323,7 +323,7 @@ Public Class DiagnosisSubLabMasterForm
         End If
     End Sub
     Private Sub txtAcName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAcName.KeyDown
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             txtRepName.Focus()
         ElseIf e.KeyCode = Keys.Up Then
             txtLabMst.Focus()
@@ -343,7 +343,7 @@ Public Class DiagnosisSubLabMasterForm
         End If
     End Sub
     Private Sub txtRepName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRepName.KeyDown
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             txtRemark.Focus()
         End If
         If e.KeyCode = Keys.Up Then
@@ -353,9 +353,9 @@ Public Class DiagnosisSubLabMasterForm
 
     Private Sub txtRemark_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRemark.KeyDown
         ' Enter in the last box saves, the same as the Save button.
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             If txtLabname.Text.Length > 0 Then
-                If e.KeyCode = vbKeyReturn Then
+                If e.KeyCode = Keys.Return Then
                     Add_Consultant()
                     fill_DGV()
                     panelDetail.Enabled = False

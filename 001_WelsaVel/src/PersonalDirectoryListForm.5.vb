@@ -485,11 +485,11 @@ Partial Public Class PersonalDirectoryListForm
             Dim dt2 As New DataTable
             adapt2.Fill(dt2)
             If dt2.Rows.Count = 0 Then
-                CreateCustomer_FromImport(r.Item("gene1"), r.Item("gene2"), r.Item("gene3"))
+                StudentListForm.CreateCustomer_FromImport(r.Item("gene1"), r.Item("gene2"), r.Item("gene3"))
 
             Else
                 ' When several customers match, only the first one returned is used.
-                Create_PowerFromImport(dt2.Rows(0).Item("code"), r.Item("gene1"), r.Item("gene2"), r.Item("gene3"))
+                StudentListForm.Create_PowerFromImport(dt2.Rows(0).Item("code"), r.Item("gene1"), r.Item("gene2"), r.Item("gene3"))
             End If
 
         Next

@@ -167,7 +167,7 @@ Partial Public Class StockStatusForm
         ' Key codes 48 to 57 are the top-row digits. Those, 46 and Backspace pass; every other
         ' key, including Enter and Escape after they are handled above, is marked handled.
         If keyAscii < Asc("0") Or keyAscii > Asc("9") Then
-            If keyAscii <> 46 And keyAscii <> vbKeyBack Then keyAscii = 0
+            If keyAscii <> 46 And keyAscii <> Keys.Back Then keyAscii = 0
         End If
 
         If keyAscii = 0 Then

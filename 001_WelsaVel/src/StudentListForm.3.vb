@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 Partial Friend Class StudentListForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub CreateCustomer_FromImport(gene1 As String, gene2 As String, gene3 As String)
+    Friend Shared Sub CreateCustomer_FromImport(gene1 As String, gene2 As String, gene3 As String)
         Try
 
             Dim conn As New OleDbConnection
@@ -93,7 +93,7 @@ Partial Friend Class StudentListForm
 
     End Sub
 
-    Private Sub Create_PowerFromImport(ccode As Double, gene1 As String, gene2 As String, gene3 As String)
+    Friend Shared Sub Create_PowerFromImport(ccode As Double, gene1 As String, gene2 As String, gene3 As String)
         Try
             Dim Fcon As OleDbConnection
             Dim Cmd As OleDbCommand

@@ -117,14 +117,37 @@ Partial Class modifyTransactionform
                 Dim sumCN As Integer = 7
                 Me.R_ColSum = sumCN
                 If Me.txtRemarkCond.Text <> "Not Req." Then Me.R_ColSum = Me.R_ColSum + 4
-                Dim wsSet = New AddSetTitle(AddressOf Me.SetTitle)
+                ' A title line: merged across the table, centred, then the next row.
+                Dim wsSet = Sub(text As String, size As Single, bold As Boolean)
+                                With ws.Cells(R, 1, R, Me.R_ColSum)
+                                    .Merge = True : .Value = text
+                                    .Style.Font.Size = size : .Style.Font.Bold = bold : .Style.Font.Color.SetColor(colorDark)
+                                    .Style.HorizontalAlignment = ExcelHorizontalAlignment.Center
+                                End With
+                                R = R + 1
+                            End Sub
                 wsSet(compname, 16, True)
                 wsSet(companyadd, 11, False)
                 wsSet(companyAdd1 & " " & companyAdd2, 11, False)
                 wsSet("Summary From " & repDateFrom & " To " & repDateTo, 12, True)
 
                 R = R + 1
-                Dim wsSetSummCel = New AddSetSummCell(AddressOf Me.SetSummCell)
+                ' A card: caption over value, each merged from column c1 to c2, rows cardRow and cardRow + 1.
+                Dim wsSetSummCel = Sub(cardRow As Integer, c1 As Integer, c2 As Integer, caption As String, value As String, valueColor As Color)
+                                       With ws.Cells(cardRow, c1, cardRow, c2)
+                                           .Merge = True : .Value = caption
+                                           .Style.Font.Color.SetColor(colorMuted) : .Style.HorizontalAlignment = ExcelHorizontalAlignment.Center
+                                       End With
+                                       With ws.Cells(cardRow + 1, c1, cardRow + 1, c2)
+                                           .Merge = True : .Value = value
+                                           .Style.Font.Size = 16 : .Style.Font.Bold = True : .Style.Font.Color.SetColor(valueColor)
+                                           .Style.HorizontalAlignment = ExcelHorizontalAlignment.Center
+                                       End With
+                                       With ws.Cells(cardRow, c1, cardRow + 1, c2)
+                                           .Style.Fill.PatternType = ExcelFillStyle.Solid : .Style.Fill.BackgroundColor.SetColor(cBlue)
+                                           .Style.Border.BorderAround(ExcelBorderStyle.Thin, colorBorder)
+                                       End With
+                                   End Sub
                 ws.Row(R).Height = 45
                 ' The card receives revenue already formatted as text, so that cell holds a
                 ' string, not a number.
@@ -178,7 +201,12 @@ Partial Class modifyTransactionform
                 totCash = 0 : Me.totCr = 0
                 R = R + 1
                 Dim altRow As Boolean = False
-                Dim WsSetRowtbl = New AddSetRowtbl(AddressOf Me.SetRowtbl)
+                ' A table cell of the current row R: amounts in the money format.
+                Dim WsSetRowtbl = Sub(col As Integer, value As Object, isMoney As Boolean, align As ExcelHorizontalAlignment)
+                                      ws.Cells(R, col).Value = value
+                                      If isMoney Then ws.Cells(R, col).Style.Numberformat.Format = moneyFmt
+                                      ws.Cells(R, col).Style.HorizontalAlignment = align
+                                  End Sub
                 ' Rows are written in repDt order, so item and subtotal rows appear under
                 ' whichever job row precedes them.
                 For Each row As DataRow In repDt.Rows
