@@ -33,25 +33,25 @@ Partial Public Class TdsTcsForm
             ' The zip's contents are unpacked into the application folder only when the template
             ' file is missing. The check uses a lower-case name and the copy uses an upper-case
             ' one; these resolve to the same file on a case-insensitive Windows file system.
-            If System.IO.File.Exists(Application.Info.DirectoryPath & "\lskjgtrV1-8.dll") = False Then
+            If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\lskjgtrV1-8.dll") = False Then
                 Dim SA As Shell32.Shell = New Shell32.Shell
                 Dim FolderF, FolderD As Shell32.Folder
-                FolderF = SA.NameSpace(Application.Info.DirectoryPath)
-                FolderD = SA.NameSpace(Application.Info.DirectoryPath & "\GST_NEW.ZIP")
+                FolderF = SA.NameSpace(My.Application.Info.DirectoryPath)
+                FolderD = SA.NameSpace(My.Application.Info.DirectoryPath & "\GST_NEW.ZIP")
                 FolderF.CopyHere(FolderD.Items, 4)
             End If
             Dim R As Random = New Random
             ' The output name carries the month name of myDateFrom and a random number, so
             ' repeated runs for one month normally get distinct files in the Exports folder.
-            Dim w As String = Application.Info.DirectoryPath & "\Exports\GSTR1_" & MonthName(Month(myDateFrom)) & R.Next & ".xlsx"
+            Dim w As String = My.Application.Info.DirectoryPath & "\Exports\GSTR1_" & MonthName(Month(myDateFrom)) & R.Next & ".xlsx"
             Dim appExcel As New Excel.Application  'creates object for excel application
             Dim repFn As String 'report filename
             repFn = R.Next & ".xlsx"
             ' The template is copied under a random .xlsx name into TEMP and only that copy is
             ' opened, so the shipped file is never written. This runs before the Try below. A
             ' missing TEMP folder or template therefore raises out of this handler.
-            System.IO.File.Copy(Application.Info.DirectoryPath & "\LSKJgtrV1-8.DLL", Application.Info.DirectoryPath & "\TEMP\" & repFn)   'make copy of template
-            Dim workBk As Excel.Workbook = appExcel.Workbooks.Open(Application.Info.DirectoryPath & "\temp\" & repFn)
+            System.IO.File.Copy(My.Application.Info.DirectoryPath & "\LSKJgtrV1-8.DLL", My.Application.Info.DirectoryPath & "\TEMP\" & repFn)   'make copy of template
+            Dim workBk As Excel.Workbook = appExcel.Workbooks.Open(My.Application.Info.DirectoryPath & "\temp\" & repFn)
             'declare variables to work with worksheet
             Dim workSht As Excel.Worksheet = Nothing
             ' Prompts are turned off so SaveAs and overwrites cannot stop the run waiting for
