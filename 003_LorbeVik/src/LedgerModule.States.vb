@@ -81,4 +81,72 @@ Partial Module LedgerModule
         Next
     End Sub
 
+    ''' <summary>
+    ''' Writes the ledger list a ReportExportArugumentType carries (_dt, the rows the list shows) into
+    ''' the workbook _filename: the title, the order it is sorted by (_text1), then code, name, city,
+    ''' debit and credit of each ledger. Runs on the worker thread; the result is the argument.
+    ''' </summary>
+    Public Sub AllLedgerReportExport_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Dim args As ReportExportArugumentType = e.Argument
+        Dim cols As New List(Of String)
+        Dim heads As New List(Of String)
+        For Each c As String() In {New String() {"scode", "Code"}, New String() {"lname", "Name"}, New String() {"city", "City"}, New String() {"debitv", "Debit"}, New String() {"creditv", "Credit"}}
+            If args._dt.Columns.Contains(c(0)) Then
+                cols.Add(c(0))
+                heads.Add(c(1))
+            End If
+        Next
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(args._filename))
+        Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(args._filename))
+            Dim ws = pkg.Workbook.Worksheets.Add("Ledgers")
+            Dim row As Integer = 1
+            ws.Cells(row, 1).Value = args._title
+            ws.Cells(row, 1).Style.Font.Bold = True
+            If args._text1.Length > 0 Then
+                row += 1
+                ws.Cells(row, 1).Value = "Order By : " & args._text1
+            End If
+            row += 1
+            For i As Integer = 0 To heads.Count - 1
+                ws.Cells(row, i + 1).Value = heads(i)
+                ws.Cells(row, i + 1).Style.Font.Bold = True
+            Next
+            For Each r As DataRow In args._dt.Rows
+                row += 1
+                For i As Integer = 0 To cols.Count - 1
+                    ws.Cells(row, i + 1).Value = r(cols(i)) & String.Empty
+                Next
+            Next
+            If cols.Count > 0 Then ws.Cells(1, 1, row, cols.Count).AutoFitColumns()
+            pkg.Save()
+        End Using
+        e.Result = args
+    End Sub
+
+    ''' <summary>
+    ''' Back on the window thread: closes the wait message the list put up, gives the list its keys
+    ''' back, tells the user (or the error), and opens the file when _open is "yes".
+    ''' </summary>
+    Public Sub AllLedgerReportExport_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        Dim waitForms As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            If StrComp(f.Name, "pleasewaitform", CompareMethod.Text) = 0 OrElse StrComp(f.Name, "WaitShadow", CompareMethod.Text) = 0 Then
+                waitForms.Add(f)
+            ElseIf StrComp(f.Name, "AllLedgerFormNew", CompareMethod.Text) = 0 Then
+                f.Enabled = True
+                f.Activate()
+            End If
+        Next
+        For Each f As Form In waitForms
+            f.Close()
+        Next
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+            Exit Sub
+        End If
+        Dim args As ReportExportArugumentType = e.Result
+        MsgBox(args._msg & vbCrLf & args._filename)
+        If args._open = "yes" Then Process.Start(args._filename)
+    End Sub
+
 End Module
