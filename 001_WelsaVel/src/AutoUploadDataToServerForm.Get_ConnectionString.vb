@@ -1,18 +1,18 @@
+''' <summary>
+''' The server database the upload writes to: the one Get_ServerDetails returns for this licence and
+''' company (fields through the program's own EncryptDecrypt, as DirectCommandForm opens it).
+''' </summary>
 Partial Public Class AutoUploadDataToServerForm
-    Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The company's cloud SQL Server, as the licence server names it (Get_ServerDetails; the
-    ''' details come encrypted), in the SQLOLEDB form the download to Access uses. Empty when the
-    ''' server gives no details, so the run uploads nothing.
-    ''' </summary>
+    ''' <summary>Empty when the server is unknown, unreachable or not ONLINE, so that run is skipped.</summary>
     Private Function Get_ConnectionString() As String
         Try
-            If Not Get_ServerDetails() Then Return String.Empty
-            Return "Provider=SQLOLEDB;Data Source=" & EncryptDecrypt.DecryptData(ServInfo.ip) & ";Initial Catalog=" & EncryptDecrypt.DecryptData(ServInfo.database) & ";uid=" & EncryptDecrypt.DecryptData(ServInfo.user) & ";password=" & EncryptDecrypt.DecryptData(ServInfo.pass)
+            If Get_ServerDetails() AndAlso ServInfo.dType = "ONLINE" Then
+                Return "Provider=SQLOLEDB;" + "Data Source=" + EncryptDecrypt.DecryptData(ServInfo.ip) + ";Initial Catalog=" + EncryptDecrypt.DecryptData(ServInfo.database) + ";uid=" + EncryptDecrypt.DecryptData(ServInfo.user) + ";password=" + EncryptDecrypt.DecryptData(ServInfo.pass)
+            End If
         Catch ex As Exception
-            Return String.Empty
         End Try
+        Return String.Empty
     End Function
 
 End Class
