@@ -759,7 +759,7 @@ Partial Class BillingForm
         '
         Me.Batch.HeaderText = "Size"
         Me.Batch.MinimumWidth = 6
-        Me.Batch.Name = "Batch"
+        Me.Batch.Name = "batch"
         Me.Batch.Width = 60
         '
         'sph
@@ -1023,7 +1023,7 @@ Partial Class BillingForm
         Me.Image.HeaderText = "Image"
         Me.Image.ImageLayout = System.Windows.Forms.DataGridViewImageCellLayout.Zoom
         Me.Image.MinimumWidth = 6
-        Me.Image.Name = "Image"
+        Me.Image.Name = "image"
         Me.Image.ReadOnly = True
         Me.Image.Width = 125
         '
@@ -1037,7 +1037,7 @@ Partial Class BillingForm
         Me.Lname.DefaultCellStyle = DataGridViewCellStyle17
         Me.Lname.HeaderText = "Name"
         Me.Lname.MinimumWidth = 6
-        Me.Lname.Name = "Lname"
+        Me.Lname.Name = "lname"
         Me.Lname.ReadOnly = True
         Me.Lname.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.Lname.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
