@@ -26,88 +26,88 @@ Partial Friend Class CreateNewFinancialYear
         pleasewaitform.lblMsg2.Text = "Checking Ledger Balances"
         ' Task.Start runs the step on a thread-pool thread, so the step methods must not touch
         ' form controls. The label updates run after Await resumes on the caller's context.
-        Dim cbsTask = New Task(Of Boolean)(AddressOf cbs)
+        Dim cbsTask = New Task(Of Boolean)(AddressOf LedgerClosingbal)
         cbsTask.Start()
         Dim outvalue As Boolean = Await cbsTask
 
         pleasewaitform.lblMsg2.Text = "Checking Ledger Outstandings"
-        Dim cbtTask = New Task(Of Boolean)(AddressOf cbt)
+        Dim cbtTask = New Task(Of Boolean)(AddressOf Outstanding)
         cbtTask.Start()
         Dim outvalue1 As Boolean = Await cbtTask
 
         pleasewaitform.lblMsg2.Text = "Checking Item Closing"
-        Dim cbuTask = New Task(Of Boolean)(AddressOf cbu)
+        Dim cbuTask = New Task(Of Boolean)(AddressOf ItemClosingBal)
         cbuTask.Start()
         Dim outvalue2 As Boolean = Await cbuTask
 
         pleasewaitform.lblMsg2.Text = "Checking Scrape Closing"
-        Dim cbvTask = New Task(Of Boolean)(AddressOf cbv)
+        Dim cbvTask = New Task(Of Boolean)(AddressOf ScrapeWaste)
         cbvTask.Start()
         Dim outvalue3 As Boolean = Await cbvTask
 
         pleasewaitform.lblMsg2.Text = "Checking Party Not In Transaction"
-        Dim cbwTask = New Task(Of Boolean)(AddressOf cbw)
+        Dim cbwTask = New Task(Of Boolean)(AddressOf PNotInTransaction)
         cbwTask.Start()
         Dim outvalue4 As Boolean = Await cbwTask
 
         pleasewaitform.lblMsg2.Text = "Checking Item Not In Transaction"
-        Dim cbxTask = New Task(Of Boolean)(AddressOf cbx)
+        Dim cbxTask = New Task(Of Boolean)(AddressOf ItemnotinTransact)
         cbxTask.Start()
         Dim outvalue5 As Boolean = Await cbxTask
 
 
         pleasewaitform.lblMsg2.Text = "Checking Sale Challan"
-        Dim cbyTask = New Task(Of Boolean)(AddressOf cby)
+        Dim cbyTask = New Task(Of Boolean)(AddressOf SaleChallan)
         cbyTask.Start()
         Dim outvalue6 As Boolean = Await cbyTask
 
 
         pleasewaitform.lblMsg2.Text = "Checking Sale Return Challan"
-        Dim cbzTask = New Task(Of Boolean)(AddressOf cbz)
+        Dim cbzTask = New Task(Of Boolean)(AddressOf Salereturn)
         cbzTask.Start()
         Dim outvalue60 As Boolean = Await cbzTask
 
         pleasewaitform.lblMsg2.Text = "Checking Sale Scrape Challan"
-        Dim ccaTask = New Task(Of Boolean)(AddressOf cca)
+        Dim ccaTask = New Task(Of Boolean)(AddressOf SaleScrapewaste)
         ccaTask.Start()
         Dim outvalue7 As Boolean = Await ccaTask
 
         pleasewaitform.lblMsg2.Text = "Checking Replace Issue Challan"
-        Dim ccbTask = New Task(Of Boolean)(AddressOf ccb)
+        Dim ccbTask = New Task(Of Boolean)(AddressOf ReplaceIssue)
         ccbTask.Start()
         Dim outvalue8 As Boolean = Await ccbTask
 
 
         pleasewaitform.lblMsg2.Text = "Checking Purchase Challan"
-        Dim cccTask = New Task(Of Boolean)(AddressOf ccc)
+        Dim cccTask = New Task(Of Boolean)(AddressOf PurChallan)
         cccTask.Start()
         Dim outvalue9 As Boolean = Await cccTask
 
 
         pleasewaitform.lblMsg2.Text = "Checking Purchase Return Challan"
-        Dim ccdTask = New Task(Of Boolean)(AddressOf ccd)
+        Dim ccdTask = New Task(Of Boolean)(AddressOf PurReturn)
         ccdTask.Start()
         Dim outvalue70 As Boolean = Await ccdTask
 
         pleasewaitform.lblMsg2.Text = "Checking Purchase Scrape Challan"
-        Dim cceTask = New Task(Of Boolean)(AddressOf cce)
+        Dim cceTask = New Task(Of Boolean)(AddressOf PurScrapeWaste)
         cceTask.Start()
         Dim outvalue72 As Boolean = Await cceTask
 
 
         pleasewaitform.lblMsg2.Text = "Checking Replace Receive Challan"
-        Dim ccfTask = New Task(Of Boolean)(AddressOf ccf)
+        Dim ccfTask = New Task(Of Boolean)(AddressOf ReplaceRecieve)
         ccfTask.Start()
         Dim outvalue71 As Boolean = Await ccfTask
 
         pleasewaitform.lblMsg2.Text = "Checking Sale Order"
-        Dim ccgTask = New Task(Of Boolean)(AddressOf ccg)
+        Dim ccgTask = New Task(Of Boolean)(AddressOf SaleOrder)
         ccgTask.Start()
         Dim outvalue10 As Boolean = Await ccgTask
 
 
         pleasewaitform.lblMsg2.Text = "Checking Purchase Order"
-        Dim cchTask = New Task(Of Boolean)(AddressOf cch)
+        Dim cchTask = New Task(Of Boolean)(AddressOf PurchaseOrder)
         cchTask.Start()
         Dim outvalue11 As Boolean = Await cchTask
 
@@ -115,13 +115,13 @@ Partial Friend Class CreateNewFinancialYear
         ' then skipped.
         If InStr(comptype, "WATER WORKS") > 0 Then
             pleasewaitform.lblMsg2.Text = "Checking Water Bills"
-            Dim cciTask = New Task(Of Boolean)(AddressOf cci)
+            Dim cciTask = New Task(Of Boolean)(AddressOf WaterBills_Transfer)
             cciTask.Start()
             Dim outvalue12 As Boolean = Await cciTask
         End If
 
         pleasewaitform.lblMsg2.Text = "Checking Old Records"
-        Dim ccjTask = New Task(Of Boolean)(AddressOf ccj)
+        Dim ccjTask = New Task(Of Boolean)(AddressOf DeleteOldRecord)
         ccjTask.Start()
         Dim outvalue13 As Boolean = Await ccjTask
 
@@ -133,22 +133,22 @@ Partial Friend Class CreateNewFinancialYear
     ''' </summary>
     Public Async Function CarryBalances() As Task(Of Boolean)
         pleasewaitform.lblMsg2.Text = "Checking Ledger Balance"
-        Dim tsk67 = New Task(Of Boolean)(AddressOf cck)
+        Dim tsk67 = New Task(Of Boolean)(AddressOf CarryLedgerBalances)
         tsk67.Start()
         Dim obj67 = Await tsk67
         pleasewaitform.lblMsg2.Text = "Checking Item Balance"
-        Dim tsk68 = New Task(Of Boolean)(AddressOf ccl)
+        Dim tsk68 = New Task(Of Boolean)(AddressOf CarryItemBalances)
         tsk68.Start()
         Dim obj68 = Await tsk68
         pleasewaitform.lblMsg2.Text = "Checking Ledger Outstandings"
-        Dim tsk69 = New Task(Of Boolean)(AddressOf ccm)
+        Dim tsk69 = New Task(Of Boolean)(AddressOf Carry_Outstanding)
         tsk69.Start()
         Dim obj69 = Await tsk69
         ' Runs the extra step only when comptype contains "FINANCE". The label text repeats the
         ' previous step's text.
         If InStr(comptype, "FINANCE") > 0 Then
             pleasewaitform.lblMsg2.Text = "Checking Ledger Outstandings"
-            Dim tsk69A = New Task(Of Boolean)(AddressOf ccn)
+            Dim tsk69A = New Task(Of Boolean)(AddressOf CarryLoansFinance)
             tsk69A.Start()
             Dim obj69A = Await tsk69A
         End If

@@ -337,9 +337,9 @@ Partial Public Class JobImportExportForm
         End If
 
         ' Net is advance (cash) plus due (final).
-        lblNetAmount.Text = Format(DGV("cash", DGV.CurrentRow.Index).Value + DGV("final", DGV.CurrentRow.Index).Value, FormatString)
-        lblAdvAmount.Text = Format((DGV("cash", DGV.CurrentRow.Index).Value), FormatString)
-        lblDueAmount.Text = Format((DGV("final", DGV.CurrentRow.Index).Value), FormatString)
+        lblNetAmount.Text = Format(DGV("cash", DGV.CurrentRow.Index).Value + DGV("final", DGV.CurrentRow.Index).Value, currencyFormat)
+        lblAdvAmount.Text = Format((DGV("cash", DGV.CurrentRow.Index).Value), currencyFormat)
+        lblDueAmount.Text = Format((DGV("final", DGV.CurrentRow.Index).Value), currencyFormat)
         lblDelvDate.Text = Format((DGV("odate", DGV.CurrentRow.Index).Value), "dd-MM-yyyy")
     End Sub
     Private Sub DGV_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV.KeyPress

@@ -72,8 +72,8 @@ Partial Class MetreReadingModifyForm
                             FSW.WriteLine(Space(16) + """docDate"":""" & Replace(Format(dre("date"), "dd/MM/yyyy"), "-", "/") & """,")
                             FSW.WriteLine(Space(16) + """fromGstin"":""" & Trim(CompGSTno) & """,")
                             FSW.WriteLine(Space(16) + """fromTrdName"":""" & compname & """,")
-                            FSW.WriteLine(Space(16) + """fromAddr1"":""" & COMPADD1 & """,")
-                            FSW.WriteLine(Space(16) + """fromAddr2"":""" & COMPADD2 & """,")
+                            FSW.WriteLine(Space(16) + """fromAddr1"":""" & companyAdd1 & """,")
+                            FSW.WriteLine(Space(16) + """fromAddr2"":""" & companyAdd2 & """,")
                             FSW.WriteLine(Space(16) + """fromPlace"":""" & compcity & """,")
                             FSW.WriteLine(Space(16) + """fromPincode"":" & CompPinCode & ",")
                             ' The state code is the numeric value of the first two characters of

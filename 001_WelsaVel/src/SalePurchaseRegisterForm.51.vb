@@ -159,7 +159,7 @@ Partial Friend Class SalePurchaseRegisterForm
         ColumnCnt = ColumnCnt + 1
         ws.Cells(rowCntr, 6).MergeCells = True
         ws.Cells(rowCntr, 6).FONT.Name = "Courier New"
-        ws.Cells(rowCntr, 6).Value = wavesver
+        ws.Cells(rowCntr, 6).Value = myVersion
         FormatRow_Merge(rowCntr, 1, ws, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 6)
 
 

@@ -48,10 +48,10 @@ Partial Friend Class SalePurchaseRegisterForm
 
         fnt = New Font("Arial", 10, FontStyle.Regular)
         y = y + 40
-        sizef1 = e.Graphics.MeasureString(COMPADDALL, fnt)
+        sizef1 = e.Graphics.MeasureString(companyAddAll, fnt)
         b1 = New SolidBrush(Color.Black)
         bdl = New Point(50 + ((800 - sizef1.Width) / 2), y)
-        e.Graphics.DrawString(COMPADDALL, fnt, b1, bdl)
+        e.Graphics.DrawString(companyAddAll, fnt, b1, bdl)
 
         y = y + 20
 

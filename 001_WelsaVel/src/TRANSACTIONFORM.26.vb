@@ -13,7 +13,7 @@ Partial Friend Class transactionform
         If InStr(txtBillNo.Text, "J-") > 0 Or InStr(txtBillNo.Text, "H-") > 0 Then
             Try
                 Dim Test = New Melvario.Transaction() With {.token = ""}
-                Test.properties.Restaurant = New Melvario.Transaction.PropertiesClass.RestaurantClass With {.res_name = compname, .address = COMPADD1 + COMPADD2 + compcity, .contact_information = compMobile, .restID = ("L" & CuInfo.licNo & Split(txtBillNo.Text, "-")(0))}
+                Test.properties.Restaurant = New Melvario.Transaction.PropertiesClass.RestaurantClass With {.res_name = compname, .address = companyAdd1 + companyAdd2 + compcity, .contact_information = compMobile, .restID = ("L" & CuInfo.licNo & Split(txtBillNo.Text, "-")(0))}
                 Test.properties.Customer = New Melvario.Transaction.PropertiesClass.CustomerClass With {.name = txtGeneral1.Text, .address = txtGeneral3.Text, .phone = txtGeneral2.Text}
                 ' Item discounts and the bill discount are summed, and core_total is the subtotal
                 ' minus that sum: subtotal 1000, item discounts 50 and bill discount 100 give 150

@@ -564,7 +564,7 @@ Partial Class modifyTransactionform
             Else
                 If repFormat = "Summary" Then
                     pleasewaitform.lblMsg2.Text = "Generating Excel"
-                    Dim t As New Task(Of Boolean)(AddressOf ccs)
+                    Dim t As New Task(Of Boolean)(AddressOf ReportExport_SUMMERY)
                     t.Start()
                     Await t
                 ElseIf repFormat = "Register" Then
