@@ -201,7 +201,7 @@ Partial Public Class DailyPartyReportForm
             i += 1
             xlWorkSheet.Cells(j, 1).FONT.Name = "Courier New"
             xlWorkSheet.Cells(j, 1).Value = "Our software: Waves 01234567890"
-            FormatRow_Merge(j, 1, xlWorkSheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, , 3)
+            FormatRow_Merge(j, 1, xlWorkSheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 3)
 
             If Open = "excel" Then
                 xlWorkBook.SaveAs(ExcelFilename)

@@ -212,7 +212,7 @@ Partial Public Class DoctorReportForm
             c = c + 1
             exsheet.Cells(r, 1).FONT.Name = "Courier New"
             exsheet.Cells(r, 1).Value = "Our software: Waves 01234567890"
-            FormatRow_Merge(r, 1, exsheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, , 3)
+            FormatRow_Merge(r, 1, exsheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 3)
 
             If Open = "excel" Then
                 exbook.SaveAs(ExcelFilename)

@@ -169,7 +169,7 @@ Partial Class Entrybookform
             exSheet.Cells(rw, 6).MergeCells = True
             exSheet.Cells(rw, 6).FONT.Name = "Courier New"
             exSheet.Cells(rw, 6).Value = "Our software: Northwind Systems 0000000000"
-            FormatRow_Merge(rw, 1, exSheet, StyleExcel.Merge, StyleExcel.SubHeading, Drawing.Color.Blue, Drawing.Color.White, , 6)
+            FormatRow_Merge(rw, 1, exSheet, StyleExcel.Merge, StyleExcel.SubHeading, Drawing.Color.Blue, Drawing.Color.White, 0, 6)
 
             If Open = "excel" Then
                 exBook.SaveAs(myfile)

@@ -209,7 +209,7 @@ Partial Public Class GroupSummeryForm
                 linFt = linFt + 18
                 ' Indents by level with dashes and cuts the name to 50 characters. With level 2
                 ' the text becomes "-- " followed by the name.
-                ln1 = StrDup(Val(row("lavel")), "-") + " " + Mid(row("lname"), 1, 50)
+                ln1 = StrDup(CInt(Val(row("lavel"))), "-") + " " + Mid(row("lname"), 1, 50)
                 size = New SizeF
                 size = e.Graphics.MeasureString(ln1, fnt)
                 br = New SolidBrush(Color.Black)
@@ -302,7 +302,7 @@ Partial Public Class GroupSummeryForm
                 fnt = New Font("Arial", 9, FontStyle.Regular)
                 cnt += 1
                 linFt = linFt + 18
-                ln1 = StrDup(Val(row("lavel")), "-") + " " + Mid(row("lname"), 1, 50)
+                ln1 = StrDup(CInt(Val(row("lavel"))), "-") + " " + Mid(row("lname"), 1, 50)
                 size = New SizeF
                 size = e.Graphics.MeasureString(ln1, fnt)
                 br = New SolidBrush(Color.Black)

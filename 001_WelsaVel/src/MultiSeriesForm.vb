@@ -237,10 +237,10 @@ Public Class MultiSeriesForm
                 ShadowForm3.Close()
 
             ElseIf meLoadAs = "transactionModify" Then
-                ' A "Select All" row calls GetSeriesByCode without arguments instead of passing a
-                ' code.
+                ' A "Select All" row takes no series: an empty SeriesClass, as GetSeriesByCode gives
+                ' when no row matches.
                 If Trim(DGV("sname", DGV.CurrentRow.Index).Value) = "Select All" Then
-                    modTranForm(mTFind).MySeries = GetSeriesByCode()
+                    modTranForm(mTFind).MySeries = New SeriesClass
                 Else
                     modTranForm(mTFind).MySeries = GetSeriesByCode("", DGV("code", DGV.CurrentRow.Index).Value, mySeriesFor)
                 End If
@@ -261,7 +261,7 @@ Public Class MultiSeriesForm
                 meFocusTo.focus()
                 ' The new entry number is taken for the chosen series, after mySeries has been
                 ' set.
-                OpticalDetailForm.txtEntryNo.Text = GetNewBillNo("J", True, , DGV("parnam", DGV.CurrentRow.Index).Value & String.Empty)
+                OpticalDetailForm.txtEntryNo.Text = GetNewBillNo("J", True, "no", DGV("parnam", DGV.CurrentRow.Index).Value & String.Empty)
                 Me.Close()
 
                 ShadowForm3.Close()

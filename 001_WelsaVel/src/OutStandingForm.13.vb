@@ -84,26 +84,26 @@ Partial Public Class OutStandingForm
 
         ' Select returns a fixed, sorted array. Marks made on later rows are still seen by the
         ' check on the next line.
-        For Each dRow As DataRow In ttDt.Select("", tempIndex)
-            If dRow("xxxTemp") = "NO" Then
+        For Each dRowS As DataRow In ttDt.Select("", tempIndex)
+            If dRowS("xxxTemp") = "NO" Then
                 EmiCount += 1
 
                 ' A customer header row is added only when the trimmed lname+city key changes from
                 ' the previous processed row.
-                If str <> Trim(dRow("lname") & dRow("city") & String.Empty) Then
+                If str <> Trim(dRowS("lname") & dRowS("city") & String.Empty) Then
                     custno = 1
 
                     ' Group headings are checked only on a customer change, and only for the AREA,
                     ' ROUT and CITY orders.
-                    If (txtIndexOnPrint.Text = "AREA" And str1 <> dRow("areaName")) Or (txtIndexOnPrint.Text = "ROUT" And str1 <> dRow("routName")) Or (txtIndexOnPrint.Text = "CITY" And str1 <> dRow("city") & String.Empty) Then
+                    If (txtIndexOnPrint.Text = "AREA" And str1 <> dRowS("areaName")) Or (txtIndexOnPrint.Text = "ROUT" And str1 <> dRowS("routName")) Or (txtIndexOnPrint.Text = "CITY" And str1 <> dRowS("city") & String.Empty) Then
                         dt.Rows.Add()
                         Dim drow1 As DataRow = dt.Rows(dt.Rows.Count - 1)
                         If txtIndexOnPrint.Text = "AREA" Then
-                            drow1("lname") = dRow("areaNAme") & String.Empty
+                            drow1("lname") = dRowS("areaNAme") & String.Empty
                         ElseIf txtIndexOnPrint.Text = "ROUT" Then
-                            drow1("lname") = dRow("routNAme") & String.Empty
+                            drow1("lname") = dRowS("routNAme") & String.Empty
                         ElseIf txtIndexOnPrint.Text = "CITY" Then
-                            drow1("lname") = dRow("city") & String.Empty
+                            drow1("lname") = dRowS("city") & String.Empty
                         End If
                         drow1("row") = "index"
                         drow1 = Nothing
@@ -114,13 +114,13 @@ Partial Public Class OutStandingForm
 
                     drow("sno") = sno
 
-                    drow("lname") = dRow("lname")
-                    drow("add") = dRow("add") & String.Empty
-                    drow("city") = dRow("city") & String.Empty
+                    drow("lname") = dRowS("lname")
+                    drow("add") = dRowS("add") & String.Empty
+                    drow("city") = dRowS("city") & String.Empty
 
                     ' The four numbers are joined by two spaces, and each two-space run then
                     ' becomes ", ". Trim removes only outer blanks.
-                    drow("phone") = Replace(Trim(dRow("mobile") & "  " & dRow("office") & "  " & dRow("phone1") & "  " & dRow("phone")), "  ", ", ")
+                    drow("phone") = Replace(Trim(dRowS("mobile") & "  " & dRowS("office") & "  " & dRowS("phone1") & "  " & dRowS("phone")), "  ", ", ")
 
 
                     drow("row") = "main"
@@ -132,16 +132,16 @@ Partial Public Class OutStandingForm
                         dt.Rows.Add()
                         Dim drow1 As DataRow = dt.Rows(dt.Rows.Count - 1)
 
-                        drow1("lname") = dRow("add") & String.Empty
-                        drow1("add") = dRow("add1") & String.Empty
-                        drow1("city") = dRow("city") & String.Empty
-                        drow1("phone") = Replace(Trim(dRow("mobile") & "  " & dRow("office") & "  " & dRow("phone1") & "  " & dRow("phone")), "  ", ", ")
+                        drow1("lname") = dRowS("add") & String.Empty
+                        drow1("add") = dRowS("add1") & String.Empty
+                        drow1("city") = dRowS("city") & String.Empty
+                        drow1("phone") = Replace(Trim(dRowS("mobile") & "  " & dRowS("office") & "  " & dRowS("phone1") & "  " & dRowS("phone")), "  ", ", ")
 
                         drow1("row") = "add"
 
                         If InStr(comptype, "FINANCE COMPANY") > 0 Then
                             Dim msDt() As DataRow
-                            msDt = mloanDt.Select("code='" & dRow("ord") & "'")
+                            msDt = mloanDt.Select("code='" & dRowS("ord") & "'")
                             For Each dRow10 As DataRow In msDt
                                 ' When several loan rows share the code, the last one wins.
                                 drow1("phone") = dRow10("txtMake") & " " & dRow10("txtModel") & " " & dRow10("txtVehicleNo") & "  (" & Trim(dRow10("txtG1name") & " " & dRow10("txtG1mobile") & " " & dRow10("txtG1phone")) & ") "
@@ -153,7 +153,7 @@ Partial Public Class OutStandingForm
 
                     If txtLastRec.Text = "YES" Then
                         Dim rDt As New DataTable
-                        rDt = LastReceipt_Get(dRow("id"), dRow("ordno"))
+                        rDt = LastReceipt_Get(dRowS("id"), dRowS("ordno"))
                         If rDt.Rows.Count > 0 Then
                             Dim rRow As DataRow = rDt.Rows(0)
 
@@ -165,7 +165,7 @@ Partial Public Class OutStandingForm
                             drow1("vcn") = Trim(Mid(rRow("vchno") & " " & rRow("remark"), 1, 20))
                             ' The ordno prefix decides whether the last entry is shown as a credit
                             ' receipt or a debit payment.
-                            If Mid(dRow("ordno"), 1, 2) = "C6" Then
+                            If Mid(dRowS("ordno"), 1, 2) = "C6" Then
                                 drow1("city") = "Rcpt"
                                 drow1("final") = rRow("credit")
                                 drow1("balance") = rRow("credit")
@@ -187,7 +187,7 @@ Partial Public Class OutStandingForm
 
                 ' Only the first matching row in unsorted table order is used, because of the Exit
                 ' For below.
-                For Each dRow1 As DataRow In ttDt.Select("ordno='" & dRow("ordno") & "' and id='" & dRow("id") & "'", "")
+                For Each dRow1 As DataRow In ttDt.Select("ordno='" & dRowS("ordno") & "' and id='" & dRowS("id") & "'", "")
                     dt.Rows.Add()
                     Dim drow As DataRow = dt.Rows(dt.Rows.Count - 1)
 
@@ -221,7 +221,7 @@ Partial Public Class OutStandingForm
 
                     Dim xEmiCount As Integer = 0
                     Dim xEmiBalance As Double = 0
-                    For Each dRow2 As DataRow In ttDt.Select("ordno='" & dRow("ordno") & "' and id='" & dRow("id") & "'", "")
+                    For Each dRow2 As DataRow In ttDt.Select("ordno='" & dRowS("ordno") & "' and id='" & dRowS("id") & "'", "")
                         xEmiCount += 1
                         xEmiBalance += dRow2("balance")
                         dRow2("xxxTemp") = "YES"
@@ -232,7 +232,7 @@ Partial Public Class OutStandingForm
                     drow("balance") = xEmiBalance
 
                     dRow1("xxxTemp") = "YES"
-                    For Each dRowx As DataRow In mloanDt.Select("vcn='" & dRow("vcn") & "' and code='" & dRow("id") & "'")
+                    For Each dRowx As DataRow In mloanDt.Select("vcn='" & dRowS("vcn") & "' and code='" & dRowS("id") & "'")
                         drow("emistotal") = dRowx("actuleEmi")
                         drow("emistart") = dRowx("emifromdate")
                     Next
@@ -245,7 +245,7 @@ Partial Public Class OutStandingForm
 
                 If txtAdjusment.Text = "ALL" Or (txtAdjusment.Text = "PENDALL") Then
                     If myDtPend.Rows.Count > 0 Then
-                        For Each dRow1 As DataRow In myDtPend.Select("adjvoucher=" & dRow("voucher"), "")
+                        For Each dRow1 As DataRow In myDtPend.Select("adjvoucher=" & dRowS("voucher"), "")
                             dt.Rows.Add()
                             Dim drow As DataRow = dt.Rows(dt.Rows.Count - 1)
 
@@ -260,7 +260,7 @@ Partial Public Class OutStandingForm
                             drow("comulative") = ""
                             ' This column holds the day gap between the instalment date and the
                             ' adjustment date, not a date.
-                            drow("duedate") = DateDiff(DateInterval.Day, dRow("dDate"), dRow1("e_date"))
+                            drow("duedate") = DateDiff(DateInterval.Day, dRowS("dDate"), dRow1("e_date"))
 
                             drow("duedays") = DateDiff(DateInterval.Day, dRow1("E_date"), Date.Today.Date)
                             drow("row") = "subi"
@@ -272,13 +272,13 @@ Partial Public Class OutStandingForm
 
                 custno += 1
 
-                str = Trim(dRow("lname") & dRow("city") & String.Empty)
+                str = Trim(dRowS("lname") & dRowS("city") & String.Empty)
                 If txtIndexOnPrint.Text = "AREA" Then
-                    str1 = dRow("areaNAme") & String.Empty
+                    str1 = dRowS("areaNAme") & String.Empty
                 ElseIf txtIndexOnPrint.Text = "ROUT" Then
-                    str1 = dRow("routNAme") & String.Empty
+                    str1 = dRowS("routNAme") & String.Empty
                 ElseIf txtIndexOnPrint.Text = "CITY" Then
-                    str1 = dRow("city") & String.Empty
+                    str1 = dRowS("city") & String.Empty
                 End If
 
                 Dim xt As Double = EmiCount

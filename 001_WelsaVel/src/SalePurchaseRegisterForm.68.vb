@@ -8,7 +8,7 @@ Partial Class SalePurchaseRegisterForm
         Dim dsreport As DataSet = New DataSet
 
         ' The task stays cold until Start queues it, and Await hands back its data set.
-        Dim loadTask As New Task(Of DataSet)(Function() GstR1_Sales_SummeryGetData_SUBFUNCTION)
+        Dim loadTask As New Task(Of DataSet)(Function() GstR1_Sales_SummeryGettingData())
         loadTask.Start()
         dsreport = Await loadTask
 

@@ -264,9 +264,9 @@ Partial Public Class SingleItemLedgerForm
             End With
         End If
 
-        lblOpening.Text = Format((myOpe), "0." & StrDup(Val(setupmodule.Setting.DeciStock), "0"))
-        lblTotalSale.Text = Format(a, "0." & StrDup(Val(setupmodule.Setting.DeciStock), "0"))
-        lblTotalPurchase.Text = Format(b, "0." & StrDup(Val(setupmodule.Setting.DeciStock), "0"))
+        lblOpening.Text = Format((myOpe), "0." & StrDup(CInt(Val(setupmodule.Setting.DeciStock)), "0"))
+        lblTotalSale.Text = Format(a, "0." & StrDup(CInt(Val(setupmodule.Setting.DeciStock)), "0"))
+        lblTotalPurchase.Text = Format(b, "0." & StrDup(CInt(Val(setupmodule.Setting.DeciStock)), "0"))
         ' The closing figure is opening plus receipts minus issues, unlike balQty, which has no
         ' opening.
         lblBalance.Text = Format((myOpe + b - a), "0." & StrDup(setupmodule.Setting.DeciStock, "0"))

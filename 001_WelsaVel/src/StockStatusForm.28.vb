@@ -35,7 +35,7 @@ Partial Public Class StockStatusForm
 
             ' The "batch" suffix and "value" prefix of myLoadList are tested again in every
             ' section below. Change all of them together or the columns shift.
-            If Right(myLoadList, 5) = "batch" Then
+            If Strings.Right(myLoadList, 5) = "batch" Then
                 If setupmodule.Setting.AskExp = "Y" Then totCol += 1
                 'Batch maintain
                 totCol += 1
@@ -47,7 +47,7 @@ Partial Public Class StockStatusForm
             totCol += 1
 
 
-            If Left(myLoadList, 5) = "value" Then
+            If Strings.Left(myLoadList, 5) = "value" Then
                 'Rate
                 totCol += 1
                 'value
@@ -68,14 +68,14 @@ Partial Public Class StockStatusForm
                 xlsheet.Columns("C").ColumnWidth = 30
                 xlsheet.Columns("C").WrapText = True
                 xlsheet.Columns("D").ColumnWidth = 15
-                If Right(myLoadList, 5) = "batch" Then
+                If Strings.Right(myLoadList, 5) = "batch" Then
                     If setupmodule.Setting.AskExp = "Y" Then xlsheet.Columns("E").ColumnWidth = 8
                     xlsheet.Columns("F").ColumnWidth = 10
                 End If
                 xlsheet.Columns("G").ColumnWidth = 10
                 xlsheet.Columns("H").ColumnWidth = 8
 
-                If Left(myLoadList, 5) = "value" Then
+                If Strings.Left(myLoadList, 5) = "value" Then
                     xlsheet.Columns("I").ColumnWidth = 10
                     xlsheet.Columns("J").ColumnWidth = 10
                 End If
@@ -88,13 +88,13 @@ Partial Public Class StockStatusForm
                 xlsheet.Columns("B").ColumnWidth = 30
                 xlsheet.Columns("B").WrapText = True
                 xlsheet.Columns("C").ColumnWidth = 15
-                If Right(myLoadList, 5) = "batch" Then
+                If Strings.Right(myLoadList, 5) = "batch" Then
                     If setupmodule.Setting.AskExp = "Y" Then xlsheet.Columns("D").ColumnWidth = 8
                     xlsheet.Columns("E").ColumnWidth = 10
                 End If
                 xlsheet.Columns("F").ColumnWidth = 10
                 xlsheet.Columns("G").ColumnWidth = 8
-                If Left(myLoadList, 5) = "value" Then
+                If Strings.Left(myLoadList, 5) = "value" Then
                     xlsheet.Columns("H").ColumnWidth = 10
                     xlsheet.Columns("I").ColumnWidth = 10
                 End If
@@ -159,7 +159,7 @@ Partial Public Class StockStatusForm
             xlsheet.Cells(rowindx, colindx).Value = "Packing"
             SharedExport.FormatRow(rowindx, colindx, xlsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.WhiteSmoke, 4)
 
-            If Right(myLoadList, 5) = "batch" Then
+            If Strings.Right(myLoadList, 5) = "batch" Then
                 If setupmodule.Setting.AskExp = "Y" Then
                     colindx = colindx + 1
                     xlsheet.Cells(rowindx, colindx).Value = "Exp."
@@ -180,7 +180,7 @@ Partial Public Class StockStatusForm
             xlsheet.Cells(rowindx, colindx).Value = "Unit"
             SharedExport.FormatRow(rowindx, colindx, xlsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.WhiteSmoke, 4)
 
-            If Left(myLoadList, 5) = "value" Then
+            If Strings.Left(myLoadList, 5) = "value" Then
                 colindx = colindx + 1
                 xlsheet.Cells(rowindx, colindx).Value = "Rate"
                 SharedExport.FormatRow(rowindx, colindx, xlsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -226,7 +226,7 @@ Partial Public Class StockStatusForm
                 xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
                 xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
 
-                If Right(myLoadList, 5) = "batch" Then
+                If Strings.Right(myLoadList, 5) = "batch" Then
                     If setupmodule.Setting.AskExp = "Y" Then
                         colindx = colindx + 1
                         xlsheet.Cells(rowindx, colindx).Value = dr("exp")
@@ -268,7 +268,7 @@ Partial Public Class StockStatusForm
                 xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
                 xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
 
-                If Left(myLoadList, 5) = "value" Then
+                If Strings.Left(myLoadList, 5) = "value" Then
                     colindx = colindx + 1
                     ' The rate column is picked by the Rate member rather than a fixed column
                     ' name.
@@ -308,7 +308,7 @@ Partial Public Class StockStatusForm
             xlsheet.Cells(rowindx, colindx).Value = "Total"
             SharedExport.FormatRow(rowindx, colindx, xlsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.WhiteSmoke, 4)
 
-            If Right(myLoadList, 5) = "batch" Then
+            If Strings.Right(myLoadList, 5) = "batch" Then
                 If setupmodule.Setting.AskExp = "Y" Then
                     colindx = colindx + 1
                     xlsheet.Cells(rowindx, colindx).Value = ""
@@ -329,7 +329,7 @@ Partial Public Class StockStatusForm
             xlsheet.Cells(rowindx, colindx).Value = ""
             SharedExport.FormatRow(rowindx, colindx, xlsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
 
-            If Left(myLoadList, 5) = "value" Then
+            If Strings.Left(myLoadList, 5) = "value" Then
                 colindx = colindx + 1
                 xlsheet.Cells(rowindx, colindx).Value = ""
                 SharedExport.FormatRow(rowindx, colindx, xlsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)

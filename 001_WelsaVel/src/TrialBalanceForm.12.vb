@@ -202,7 +202,7 @@ Partial Public Class TrialBalanceForm
 
                 ' Two dashes per level. For example, level 2 gives "---- " before the name. Names
                 ' are cut to 50 characters so they stay left of the first amount column.
-                PrnStr = StrDup(Val(dr("lavel")) * 2, "-") & " " & Trim(Mid(dr("lname"), 1, 50))
+                PrnStr = StrDup(CInt(Val(dr("lavel")) * 2), "-") & " " & Trim(Mid(dr("lname"), 1, 50))
                 size = e.Graphics.MeasureString(PrnStr, myFont)
                 sb = New SolidBrush(Color.Black)
                 pt1 = New Point(50, myPrintMoveY)
@@ -225,14 +225,14 @@ Partial Public Class TrialBalanceForm
                         ' Amounts are right-aligned, so trailing underscores push deeper levels
                         ' further left. The count is level / 2 converted to Integer with VB
                         ' rounding: level 1 gives 0, level 3 gives 2.
-                        PrnStr = Format(Val(dr("debit")), "0." & StrDup(Setting.Deci, "0")) & StrDup(Val(dr("lavel")) / 2, "_")
+                        PrnStr = Format(Val(dr("debit")), "0." & StrDup(Setting.Deci, "0")) & StrDup(CInt(Val(dr("lavel")) / 2), "_")
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
                         pt1 = New Point(385 + (100 - size.Width), myPrintMoveY)
                         e.Graphics.DrawString(PrnStr, myFont, sb, pt1)
                     End If
                     If Val(dr("credit")) <> 0 Then
-                        PrnStr = Format(Val(dr("credit")), "0." & StrDup(Setting.Deci, "0")) & StrDup(Val(dr("lavel")) / 2, "_")
+                        PrnStr = Format(Val(dr("credit")), "0." & StrDup(Setting.Deci, "0")) & StrDup(CInt(Val(dr("lavel")) / 2), "_")
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
                         pt1 = New Point(485 + (100 - size.Width), myPrintMoveY)
@@ -245,7 +245,7 @@ Partial Public Class TrialBalanceForm
                     If Val(dr("balance")) <> 0 Then
                         ' The closing figure is padded by one underscore per level. Level-0
                         ' figures end flush at the column edge.
-                        PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(Val(dr("lavel")), "_")
+                        PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(CInt(Val(dr("lavel"))), "_")
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
                         pt1 = New Point(585 + (100 - size.Width), myPrintMoveY)
@@ -263,7 +263,7 @@ Partial Public Class TrialBalanceForm
 
                 Else
                     If Val(dr("balance")) <> 0 Then
-                        PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(Val(dr("lavel")), "_")
+                        PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(CInt(Val(dr("lavel"))), "_")
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
                         pt1 = New Point(685 + (100 - size.Width), myPrintMoveY)
@@ -301,7 +301,7 @@ Partial Public Class TrialBalanceForm
                 myPrintMoveY += 18
                 ' Two extra dashes so a ledger is indented one step deeper than a group at the
                 ' same level.
-                PrnStr = StrDup(Val(dr("lavel")) * 2 + 2, "-") & " " & Trim(Mid(dr("lname"), 1, 50))
+                PrnStr = StrDup(CInt(Val(dr("lavel")) * 2 + 2), "-") & " " & Trim(Mid(dr("lname"), 1, 50))
                 size = e.Graphics.MeasureString(PrnStr, myFont)
                 sb = New SolidBrush(Color.Black)
                 pt1 = New Point(50, myPrintMoveY)
@@ -345,7 +345,7 @@ Partial Public Class TrialBalanceForm
                 Else
                     If dr("baltype") = "Dr" Then
                         If Val(dr("balance")) <> 0 Then
-                            PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(Val(dr("lavel")), "_")
+                            PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(CInt(Val(dr("lavel"))), "_")
                             size = e.Graphics.MeasureString(PrnStr, myFont)
                             sb = New SolidBrush(Color.Black)
                             pt1 = New Point(585 + (100 - size.Width), myPrintMoveY)
@@ -354,7 +354,7 @@ Partial Public Class TrialBalanceForm
 
                     Else
                         If Val(dr("balance")) <> 0 Then
-                            PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(Val(dr("lavel")), "_")
+                            PrnStr = Format(Val(dr("balance")), "0." & StrDup(Setting.Deci, "0")) & StrDup(CInt(Val(dr("lavel"))), "_")
                             size = e.Graphics.MeasureString(PrnStr, myFont)
                             sb = New SolidBrush(Color.Black)
                             pt1 = New Point(685 + (100 - size.Width), myPrintMoveY)

@@ -169,7 +169,7 @@ Partial Friend Class modifyTransactionform
         eDGV.Left = 10
         eDGV.Top = 10
         eDGV.RowTemplate.Height = 30
-        FormatDataGridView(eDGV, StyleGrid.Regular, ePanel.BackColor, , , , , 4)
+        FormatDataGridView(eDGV, StyleGrid.Regular, ePanel.BackColor, "Calibri", Color.Black, Color.Black, Color.White, 4)
         ' RGB uses 255 for any part above 255, so a white panel gives alternate rows of RGB(245,
         ' 255, 245).
         eDGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(ePanel.BackColor.R - 10, ePanel.BackColor.G + 10, ePanel.BackColor.B - 10))

@@ -268,7 +268,7 @@ Partial Friend Class singleledgerform
             ' reads only the leading number, so "500.00 Dr" gives 500. For example, opening "500
             ' Dr", debit 200 and credit 100 give 600, printed "600.00 Dr". A negative result
             ' prints as its absolute value with "Cr".
-            If Right(myOpeningText, 2) = "Dr" Then
+            If Strings.Right(myOpeningText, 2) = "Dr" Then
                 carrBalance = Val(myOpeningText) + carrDebit - carrCredit
             Else
                 carrBalance = carrDebit - (carrCredit + Val(myOpeningText))
@@ -555,7 +555,7 @@ Partial Friend Class singleledgerform
 
             ' The balance is recomputed from the cumulative totals, not added to the previous
             ' carrBalance, so each page shows the balance up to that point.
-            If Right(myOpeningText, 2) = "Dr" Then
+            If Strings.Right(myOpeningText, 2) = "Dr" Then
                 carrBalance = Val(myOpeningText) + carrDebit - carrCredit
             Else
                 carrBalance = carrDebit - (carrCredit + Val(myOpeningText))
@@ -606,7 +606,7 @@ Partial Friend Class singleledgerform
             PointA = New Point(leftMargin + 535 + (100 - Sizef.Width), CInt(Y))
             e.Graphics.DrawString(bStr, F, BK, PointA)
 
-            If Right(myOpeningText, 2) = "Dr" Then
+            If Strings.Right(myOpeningText, 2) = "Dr" Then
                 carrBalance = Val(myOpeningText) + carrDebit - carrCredit
             Else
                 carrBalance = carrDebit - (carrCredit + Val(myOpeningText))
