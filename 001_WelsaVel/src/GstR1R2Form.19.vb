@@ -6,7 +6,7 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class GstR1R2Form
 
     Public Async Function GstR1_GetData() As Task(Of Boolean)
-        Dim gstTask As New Task(Of Boolean)(Function() GstR1_GetData1())
+        Dim gstTask As New Task(Of Boolean)(Function() GstR1_GettingData())
         gstTask.Start()
         Return Await gstTask
     End Function
@@ -78,11 +78,11 @@ Partial Public Class GstR1R2Form
         If myFormName = "gstr1" Then
             ' The New Task is cold, so it does no work until Start; Start queues it on the thread
             ' pool and the Await below resumes on the UI thread.
-            gstTask = New Task(Of Boolean)(Function() GstR1())
+            gstTask = New Task(Of Boolean)(Function() TemplateGenerating(myProgress, myMaxCount, MyProgressName))
         ElseIf myFormName = "gstr3b" Then
-            gstTask = New Task(Of Boolean)(Function() GstR3B())
+            gstTask = New Task(Of Boolean)(Function() TemplateGenerating(myProgress, myMaxCount, MyProgressName))
         Else
-            gstTask = New Task(Of Boolean)(Function() GstR2())
+            gstTask = New Task(Of Boolean)(Function() TemplateGenerating(myProgress, myMaxCount, MyProgressName))
         End If
         gstTask.Start()
         result = Await gstTask
@@ -108,11 +108,11 @@ Partial Public Class GstR1R2Form
         Dim result As Boolean = False
         Dim gstTask As Task(Of Boolean)
         If myFormName = "gstr1" Then
-            gstTask = New Task(Of Boolean)(Function() GstR1_JSON())
+            gstTask = New Task(Of Boolean)(Function() GstR1_JsonGenerating(myProgress, myMaxCount, MyProgressName))
         ElseIf myFormName = "gstr3b" Then
-            gstTask = New Task(Of Boolean)(Function() GstR3B())
+            gstTask = New Task(Of Boolean)(Function() GstR1_JsonGenerating(myProgress, myMaxCount, MyProgressName))
         Else
-            gstTask = New Task(Of Boolean)(Function() GstR2())
+            gstTask = New Task(Of Boolean)(Function() GstR1_JsonGenerating(myProgress, myMaxCount, MyProgressName))
         End If
         gstTask.Start()
         result = Await gstTask

@@ -218,7 +218,7 @@ Partial Public Class StockSalesAnalysisForm
                 ShadowForm2.Close()
                 ShadowForm2.Show()
                 ItemGroupListForm.loadFor = "selectgroup"
-                ItemGroupListForm.meCallFrom = "StockSalesAnalysisForm"
+                ItemGroupListForm.meCallFrom = Me.Name
                 ShadowForm2.ShadoAlign(ItemGroupListForm)
                 ItemGroupListForm.DGV.Focus()
                 If ItemGroupListForm.DGV.Rows.Count <= 0 Then

@@ -56,6 +56,7 @@ Partial Public Class StockStatusForm
     Dim colorMybaseTextFore As Color
 
     Dim colorMybaseSelectedBack As Color
+    Dim ledgerloadtype As String
     Dim colorMybaseSelectedFore As Color
     Dim ColorMybaseSelectedForeDGV As Color
 
