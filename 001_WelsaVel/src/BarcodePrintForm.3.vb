@@ -115,13 +115,13 @@ Partial Public Class BarcodePrintForm
             Case "BI_PROD"
                 ' Left cuts the trimmed name to Vari_Length characters. With length 12, a
                 ' 20-character name keeps its first 12.
-                modBillFormating.Print_Text = Left(Trim(r("billName")), modBillFormating.Vari_Length)
+                modBillFormating.Print_Text = Microsoft.VisualBasic.Left(Trim(r("billName")), modBillFormating.Vari_Length)
 
             Case "BI_PROD1"
-                modBillFormating.Print_Text = Left(Trim(r("billName")), modBillFormating.Vari_Length)
+                modBillFormating.Print_Text = Microsoft.VisualBasic.Left(Trim(r("billName")), modBillFormating.Vari_Length)
 
             Case "BI_PROD2"
-                modBillFormating.Print_Text = Left(Trim(r("billName")), modBillFormating.Vari_Length)
+                modBillFormating.Print_Text = Microsoft.VisualBasic.Left(Trim(r("billName")), modBillFormating.Vari_Length)
             Case "OT_DIA"
                 modBillFormating.Print_Text = Trim(r("RSM"))
 
@@ -151,13 +151,13 @@ Partial Public Class BarcodePrintForm
                 ' The code is cut to Vari_Length and then wrapped in asterisks, so the text is two
                 ' characters longer. A length of 8 gives 10 characters. The DLL variants send the
                 ' bare code.
-                modBillFormating.Print_Text = "*" & Trim(Left(r("barcode"), modBillFormating.Vari_Length)) & "*"
+                modBillFormating.Print_Text = "*" & Trim(Microsoft.VisualBasic.Left(r("barcode"), modBillFormating.Vari_Length)) & "*"
             Case "BI_BARCODEDLL"
-                modBillFormating.Print_Text = Trim(Left(r("barcode"), modBillFormating.Vari_Length))
+                modBillFormating.Print_Text = Trim(Microsoft.VisualBasic.Left(r("barcode"), modBillFormating.Vari_Length))
             Case "BI_BARCODE2"
-                modBillFormating.Print_Text = "*" & Trim(Left(r("barcode2"), modBillFormating.Vari_Length)) & "*"
+                modBillFormating.Print_Text = "*" & Trim(Microsoft.VisualBasic.Left(r("barcode2"), modBillFormating.Vari_Length)) & "*"
             Case "BI_BARCODE2DLL"
-                modBillFormating.Print_Text = Trim(Left(r("barcode2"), modBillFormating.Vari_Length))
+                modBillFormating.Print_Text = Trim(Microsoft.VisualBasic.Left(r("barcode2"), modBillFormating.Vari_Length))
 
 
             Case "BI_BATCH"

@@ -82,6 +82,7 @@ Module Module1
     Public ledgerordnoid As String
     Public ledgertype As String
     Public ledgerid As String
+    Public ledgercode As String
     Public LedgerAddress As String
     Public sindex As Object, ledgervouch As Double
     Public classfees

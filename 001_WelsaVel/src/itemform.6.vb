@@ -455,7 +455,7 @@ Partial Friend Class itemform
                         newTranForm(TFindex).DGV.Focus()
 
                     ElseIf (setupmodule.Setting.AskExtraItemDetailAt = "B" And (setupmodule.Setting.AskExtraItemDetail = "Y" Or setupmodule.Setting.AskExtraItemDetail = "I" Or (setupmodule.Setting.AskExtraItemDetail = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "D")))) And (DGV.Item("secondType", DGV.CurrentRow.Index).Value & String.Empty = "YES") Then
-                        Call_ExtraDetail()
+                        newTranForm(TFindex).Call_ExtraDetail()
                     ElseIf setupmodule.Setting.AskItemWiseBatch = "Y" And (UCase(DGV.Item("secondType", DGV.CurrentRow.Index).Value & String.Empty) = "NO") Then
                         Batchform.Close()
                         ShadowForm1.Close()
@@ -624,7 +624,7 @@ NewItemSearch:
                     ' Without batch asking, BagWeightInTransaction Y hands the pick to the weight
                     ' entry and stops here.
                     If setupmodule.Setting.BagWeightInTransaction = "Y" Then
-                        Call_ExtraDetailWeight()
+                        newTranForm(TFindex).Call_ExtraDetailWeight()
                         Me.Visible = False
                         ShadowForm.Close()
                         Return

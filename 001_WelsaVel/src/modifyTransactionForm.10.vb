@@ -85,7 +85,7 @@ Partial Friend Class modifyTransactionform
 
     Private Sub btnSelectedPeriod_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles btnAccept.KeyPress, btnCancel.KeyPress
         ' Escape goes back to the main form like Cancel, but leaves TFindex unchanged.
-        If Asc(e.KeyChar) = KeybordCode.Escape Then
+        If Asc(e.KeyChar) = Keys.Escape Then
             loadframe()
             mainform.Enabled = True
             mainform.Activate()

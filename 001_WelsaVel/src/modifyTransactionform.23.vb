@@ -31,24 +31,24 @@ Partial Class modifyTransactionform
         Dim fontName As String = "Segoe UI"
 
         ' Base Structural Colors
-        Dim headerBack As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#2c3e50")
-        Dim headerFore As Drawing.Color = System.Drawing.Color.White
+        Dim headerBack As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#2c3e50")
+        Dim headerFore As System.Drawing.Color = System.Drawing.Color.White
 
-        Dim jobOdd As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#f4f6f7")
-        Dim jobEven As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#d5dbdb")
-        Dim txtMuted As Drawing.Color = System.Drawing.Color.Gray
+        Dim jobOdd As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#f4f6f7")
+        Dim jobEven As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#d5dbdb")
+        Dim txtMuted As System.Drawing.Color = System.Drawing.Color.Gray
 
         ' Semantic Text Colors (Accent Colors)
-        Dim txtAccent As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#2c3e50")   ' Dark Blue for Stats
-        Dim txtPositive As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#27ae60") ' Green for Amounts
-        Dim txtNegative As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#c0392b") ' Red for Tax
+        Dim txtAccent As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#2c3e50")   ' Dark Blue for Stats
+        Dim txtPositive As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#27ae60") ' Green for Amounts
+        Dim txtNegative As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#c0392b") ' Red for Tax
 
         ' Hierarchy Row Backgrounds
-        Dim rowAltBack As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#f8f9fa")
-        Dim rowBack As Drawing.Color = System.Drawing.Color.White
-        Dim itemBack As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#eaf2f8")
-        Dim totalBack As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#fff3cd")
-        Dim grandBack As Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#d5d8dc") ' Highlighted Footer
+        Dim rowAltBack As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#f8f9fa")
+        Dim rowBack As System.Drawing.Color = System.Drawing.Color.White
+        Dim itemBack As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#eaf2f8")
+        Dim totalBack As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#fff3cd")
+        Dim grandBack As System.Drawing.Color = System.Drawing.ColorTranslator.FromHtml("#d5d8dc") ' Highlighted Footer
 
         ' --- 2. PREPARATION ---
         Try
@@ -117,7 +117,7 @@ Partial Class modifyTransactionform
 
                 ' One KPI takes up three rows from rIndex: the label at the top and the value
                 ' below it. Rows are not advanced inside the helper.
-                Dim printKPI = Sub(startCol As Integer, endCol As Integer, lbl As String, val As String, valColor As Drawing.Color)
+                Dim printKPI = Sub(startCol As Integer, endCol As Integer, lbl As String, val As String, valColor As System.Drawing.Color)
                                    ' Label (Top Mid)
                                    With worksheet.Cells(rIndex, startCol, rIndex + 1, endCol)
                                        .Merge = True
@@ -237,7 +237,7 @@ Partial Class modifyTransactionform
                         cIndex = 1
 
                         ' Row Background (Zebra)
-                        Dim rowColor As Drawing.Color = If(isZebraSwapped, rowAltBack, rowBack)
+                        Dim rowColor As System.Drawing.Color = If(isZebraSwapped, rowAltBack, rowBack)
 
                         ' The stripe spans maxCols, so remark columns get the row colour too.
                         With worksheet.Cells(rIndex, 1, rIndex, maxCols)

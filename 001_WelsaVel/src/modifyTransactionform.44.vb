@@ -30,10 +30,10 @@ Partial Friend Class modifyTransactionform
             Case "COMPADD1" : Print_Text = companyadd
             Case "COMPADD2" : Print_Text = companyAdd1
             Case "COMPADDALL" : Print_Text = Trim(companyadd) & " " & Trim(companyAdd1)
-            Case "COMPTIN" : Print_Text = Left(comptin, Vari_Length)
-            Case "COMPPHONE" : Print_Text = Left(compphon, Vari_Length)
-            Case "COMPEMAIL" : Print_Text = Left(compemail, Vari_Length)
-            Case "COMPWEB" : Print_Text = Left(compweb, Vari_Length)
+            Case "COMPTIN" : Print_Text = Microsoft.VisualBasic.Left(comptin, Vari_Length)
+            Case "COMPPHONE" : Print_Text = Microsoft.VisualBasic.Left(compphon, Vari_Length)
+            Case "COMPEMAIL" : Print_Text = Microsoft.VisualBasic.Left(compemail, Vari_Length)
+            Case "COMPWEB" : Print_Text = Microsoft.VisualBasic.Left(compweb, Vari_Length)
             Case "COMPJURI"
                 Dim a = compjuri & ""
                 ' Math.Min keeps Substring inside the string. For example, "ABC" with Vari_Length
@@ -51,21 +51,21 @@ Partial Friend Class modifyTransactionform
             Case "BH_PARTYA2"
                 Dim a = Convert.ToString(row1("add2"))
                 Print_Text = a.Substring(0, Math.Min(Vari_Length, a.Length))
-            Case "BH_PARTYA23" : Print_Text = Left(row1("add2") & "" & row1("add3"), Vari_Length)
-            Case "BH_PARADDALL" : Print_Text = Left(row1("add1") & "" & row1("add2") & "" & row1("add3"), Vari_Length)
-            Case "BH_PARTYCT" : Print_Text = Left(row1("lcity").ToString, Vari_Length)
+            Case "BH_PARTYA23" : Print_Text = Microsoft.VisualBasic.Left(row1("add2") & "" & row1("add3"), Vari_Length)
+            Case "BH_PARADDALL" : Print_Text = Microsoft.VisualBasic.Left(row1("add1") & "" & row1("add2") & "" & row1("add3"), Vari_Length)
+            Case "BH_PARTYCT" : Print_Text = Microsoft.VisualBasic.Left(row1("lcity").ToString, Vari_Length)
             Case "BH_PARTYPINCODE"
                 Dim a = Convert.ToString(row1("paradd2"))
                 Print_Text = a.Substring(0, Math.Min(Vari_Length, a.Length))
-            Case "BH_PARTYCONT" : Print_Text = Left(row1("cont").ToString, Vari_Length)
-            Case "BH_PARTYTIN" : Print_Text = Left(LTrim(row1("sthed")) + " : " & row1("tin"), Vari_Length)
-            Case "BH_PARTYCST" : Print_Text = Left(LTrim(row1("csthed")) + " : " & row1("cstno"), Vari_Length)
-            Case "BH_PARTYDL" : Print_Text = Left(LTrim(row1("dlhed")) + " : " & row1("dlno"), Vari_Length)
-            Case "BH_PARTYPHO" : Print_Text = Left("Phone : " & row1("phone1"), Vari_Length)
-            Case "BH_PARTYPHR" : Print_Text = Left("Res. : " & row1("phone2"), Vari_Length)
-            Case "BH_PARTYPHM" : Print_Text = Left("Mobile : " & row1("phone4"), Vari_Length)
-            Case "BH_PARTYEMAIL" : Print_Text = Left("E-mail : " & row1("email"), Vari_Length)
-            Case "BH_PARTYWEB" : Print_Text = Left("Web : " & row1("web"), Vari_Length)
+            Case "BH_PARTYCONT" : Print_Text = Microsoft.VisualBasic.Left(row1("cont").ToString, Vari_Length)
+            Case "BH_PARTYTIN" : Print_Text = Microsoft.VisualBasic.Left(LTrim(row1("sthed")) + " : " & row1("tin"), Vari_Length)
+            Case "BH_PARTYCST" : Print_Text = Microsoft.VisualBasic.Left(LTrim(row1("csthed")) + " : " & row1("cstno"), Vari_Length)
+            Case "BH_PARTYDL" : Print_Text = Microsoft.VisualBasic.Left(LTrim(row1("dlhed")) + " : " & row1("dlno"), Vari_Length)
+            Case "BH_PARTYPHO" : Print_Text = Microsoft.VisualBasic.Left("Phone : " & row1("phone1"), Vari_Length)
+            Case "BH_PARTYPHR" : Print_Text = Microsoft.VisualBasic.Left("Res. : " & row1("phone2"), Vari_Length)
+            Case "BH_PARTYPHM" : Print_Text = Microsoft.VisualBasic.Left("Mobile : " & row1("phone4"), Vari_Length)
+            Case "BH_PARTYEMAIL" : Print_Text = Microsoft.VisualBasic.Left("E-mail : " & row1("email"), Vari_Length)
+            Case "BH_PARTYWEB" : Print_Text = Microsoft.VisualBasic.Left("Web : " & row1("web"), Vari_Length)
             Case "BH_STATUS" : Print_Text = Trim(row1("status")) & ""
             Case "BH_NO"
                 ' The challan number takes precedence, and vcn is used only when challan is
@@ -88,7 +88,7 @@ Partial Friend Class modifyTransactionform
                 Else
                     Print_Text = Format(row1("cDate"), "dd-MM-yyyy")
                 End If
-            Case "BH_TPT" : Print_Text = Left(row1("transport").ToString, Vari_Length)
+            Case "BH_TPT" : Print_Text = Microsoft.VisualBasic.Left(row1("transport").ToString, Vari_Length)
             Case "BH_CASES" : Print_Text = row1("nocs")
             Case "BH_PM" : Print_Text = row1("pm")
             Case "BH_ORDBY" : Print_Text = row1("book")

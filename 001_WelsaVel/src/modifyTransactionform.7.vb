@@ -327,7 +327,7 @@ Partial Friend Class modifyTransactionform
 
                             For Each item As DataRow In myDt.Rows
                                 item("notUploaded") = False
-                                If myList.FirstOrDefault(Function(x) (x.vcn = item("vcn"))) Is Nothing Then
+                                If myList.FirstOrDefault(Function(x) (x.Invoice_No = item("vcn"))) Is Nothing Then
                                     item("lname") += vbCrLf + " (NOT UPLOADED)"
                                     item("notUploaded") = True
                                 End If

@@ -46,6 +46,7 @@ Partial Module transactionmodule
     Public ISPindex As Integer
     Public intIndex As Integer
     Public SSindex As Integer
+    Public brIndex As Integer
     ' The ledger list's filter ("All", "C6", "D31", ...) handed to ledgerform.saveformload;
     ' realold keeps the one F7 left.
     Public real As String = "All"

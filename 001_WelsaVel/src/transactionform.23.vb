@@ -125,14 +125,14 @@ Partial Friend Class transactionform
             ' issues, R/W/C/D/X receives. Any other type leaves the rate box as it was. Only sales
             ' lines load the cost.
             If mdistype(TFindex) = "S" Then 'sales invoice
-                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(Setting.DecimalSales, "0"))
-                txtItemCost.Text = Format(DGV.Item("lprate", RowIndex).Value, "0." & StrDup(Setting.DecimalSales, "0"))
+                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(CInt(Val(Setting.DecimalSales)), "0"))
+                txtItemCost.Text = Format(DGV.Item("lprate", RowIndex).Value, "0." & StrDup(CInt(Val(Setting.DecimalSales)), "0"))
             ElseIf mdistype(TFindex) = "P" Then
-                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(Setting.DecimalPurchase, "0"))
+                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(CInt(Val(Setting.DecimalPurchase)), "0"))
             ElseIf mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L" Or mdistype(TFindex) = "V" Then
-                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(Setting.DecimalIssues, "0"))
+                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(CInt(Val(Setting.DecimalIssues)), "0"))
             ElseIf mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D" Or mdistype(TFindex) = "X" Then
-                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(Setting.DecimalReceives, "0"))
+                txtItemRate.Text = Format(DGV.Item("rate", RowIndex).Value, "0." & StrDup(CInt(Val(Setting.DecimalReceives)), "0"))
             End If
 
             MyItemSrate = Val(DGV.Item("rate", RowIndex).Value)
@@ -243,13 +243,13 @@ Partial Friend Class transactionform
             txtItemQty.Text = Format(Val(0), "0." & StrDup(Setting.DeciStock, "0"))
             txtItemQtyFree.Text = Format(Val(0), "0." & StrDup(Setting.DeciStock, "0"))
             If mdistype(TFindex) = "S" Then 'sales invoice
-                txtItemRate.Text = Format(Val(0), "0." & StrDup(Setting.DecimalSales, "0"))
+                txtItemRate.Text = Format(Val(0), "0." & StrDup(CInt(Val(Setting.DecimalSales)), "0"))
             ElseIf mdistype(TFindex) = "P" Then
-                txtItemRate.Text = Format(Val(0), "0." & StrDup(Setting.DecimalPurchase, "0"))
+                txtItemRate.Text = Format(Val(0), "0." & StrDup(CInt(Val(Setting.DecimalPurchase)), "0"))
             ElseIf mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L" Or mdistype(TFindex) = "V" Then
-                txtItemRate.Text = Format(Val(0), "0." & StrDup(Setting.DecimalIssues, "0"))
+                txtItemRate.Text = Format(Val(0), "0." & StrDup(CInt(Val(Setting.DecimalIssues)), "0"))
             ElseIf mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D" Or mdistype(TFindex) = "X" Then
-                txtItemRate.Text = Format(Val(0), "0." & StrDup(Setting.DecimalReceives, "0"))
+                txtItemRate.Text = Format(Val(0), "0." & StrDup(CInt(Val(Setting.DecimalReceives)), "0"))
             End If
             myItemLPRate = Val(0)
             txtItemDis1.Text = Format(Val(0), "0." & StrDup(2, "0"))
@@ -280,12 +280,12 @@ Partial Friend Class transactionform
             If txtType.Text = "LOCAL" Then
                 ' These GST reads use DGV.CurrentRow rather than RowIndex, so they assume both
                 ' point to the same row.
-                txtItemDetaiSGST.Text = Format(DGV.Item("sgstp", DGV.CurrentRow.Index).Value, "0." & StrDup(Setting.DecimalGSTper, "0"))
-                txtItemDetaiCGST.Text = Format(DGV.Item("cgstp", DGV.CurrentRow.Index).Value, "0." & StrDup(Setting.DecimalGSTper, "0"))
+                txtItemDetaiSGST.Text = Format(DGV.Item("sgstp", DGV.CurrentRow.Index).Value, "0." & StrDup(CInt(Val(Setting.DecimalGSTper)), "0"))
+                txtItemDetaiCGST.Text = Format(DGV.Item("cgstp", DGV.CurrentRow.Index).Value, "0." & StrDup(CInt(Val(Setting.DecimalGSTper)), "0"))
 
             ElseIf txtType.Text = "CENTRAL" Then
 
-                txtItemDetailTax.Text = Format(DGV.Item("igstp", DGV.CurrentRow.Index).Value, "0." & StrDup(Setting.DecimalGSTper, "0"))
+                txtItemDetailTax.Text = Format(DGV.Item("igstp", DGV.CurrentRow.Index).Value, "0." & StrDup(CInt(Val(Setting.DecimalGSTper)), "0"))
 
             End If
 

@@ -346,7 +346,7 @@ Partial Friend Class transactionform
 
         Dim c1 As Object = (From item In c)
         Dim sstart As Integer = 0
-        For Each s In c1
+        For Each s As DataRow In c1
             Try
                 ' misc1 - 1 is the grid index. A failure here moves on to the next match instead
                 ' of stopping the search.

@@ -812,15 +812,15 @@ Partial Class transactionform
             If mdistype(TFindex) = "S" Then
                 ' Rate decimals follow the type group. A type outside all four lists keeps the
                 ' current rate text, which the cost box then copies.
-                txtItemRate.Text = Format(0, "0." & StrDup(Setting.DecimalSales, "0"))
+                txtItemRate.Text = Format(0, "0." & StrDup(CInt(Val(Setting.DecimalSales)), "0"))
             ElseIf mdistype(TFindex) = "P" Then
-                txtItemRate.Text = Format(0, "0." & StrDup(Setting.DecimalPurchase, "0"))
+                txtItemRate.Text = Format(0, "0." & StrDup(CInt(Val(Setting.DecimalPurchase)), "0"))
             ElseIf mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L" Or mdistype(TFindex) = "V" Then ' Issue Types
 
-                txtItemRate.Text = Format(0, "0." & StrDup(Setting.DecimalIssues, "0"))
+                txtItemRate.Text = Format(0, "0." & StrDup(CInt(Val(Setting.DecimalIssues)), "0"))
             ElseIf mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D" Or mdistype(TFindex) = "X" Then  'Recieve Types
 
-                txtItemRate.Text = Format(0, "0." & StrDup(Setting.DecimalReceives, "0"))
+                txtItemRate.Text = Format(0, "0." & StrDup(CInt(Val(Setting.DecimalReceives)), "0"))
             End If
 
             txtItemCost.Text = txtItemRate.Text

@@ -149,7 +149,7 @@ Partial Friend Class transactionform
     ''' Opens the extra-detail dialog for this line. myDisNo is the one-based line number that
     ''' Update_ExtraDetail filters on as disno.
     ''' </summary>
-    Private Sub Call_ExtraDetail()
+    Friend Sub Call_ExtraDetail()
         MyBatch = "new"
         ' this form is not use as sub form on request b'cause of Many form links for U/s TP.1148
         ' therefore this form will be use on All three Flow Testing Form New Form Values Save After Throuh 
@@ -216,7 +216,7 @@ Partial Friend Class transactionform
     ''' Opens the weight dialog. Unlike Call_ExtraDetail, this form is disabled before the dialog is
     ''' shown.
     ''' </summary>
-    Private Sub Call_ExtraDetailWeight()
+    Friend Sub Call_ExtraDetailWeight()
         ' this form is not use as sub form on request b'cause of Many form links for U/s TP.1148
         ' therefore this form will be use on All three Flow Testing Form New Form Values Save After 
         ' SaveIteminDis Method function "20Nov2010"

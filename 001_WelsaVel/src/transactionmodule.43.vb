@@ -44,7 +44,7 @@ Partial Module transactionmodule
                     If myRow.Item("invtype") = "G" Then
                         ' The task is started explicitly and runs off the UI thread. Await then
                         ' resumes here on the caller's context.
-                        Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_Sales_Goods(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno))
+                        Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_Sales_GST(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno, myDtPayModesVoucher))
                         myTask.Start()
                         myAccountVoucherClasses = Await myTask
                     Else
@@ -53,18 +53,18 @@ Partial Module transactionmodule
                 ElseIf myRow.Item("Type").ToString = "P" Or myRow.Item("Type").ToString = "B" Or myRow.Item("Type").ToString = "Q" Or myRow.Item("Type").ToString = "C" Or
                 myRow.Item("Type").ToString = "CP" Or myRow.Item("Type").ToString = "DP" Then
                     If myRow.Item("invtype") = "G" Then
-                        Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_Purchase_Goods(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno))
+                        Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_Purchase_GST(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno))
                         myTask.Start()
                         myAccountVoucherClasses = Await myTask
                     Else
                         BillUpdate_Accounts_Purchase(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno)
                     End If
                 ElseIf myRow.Item("Type").ToString = "L" And Setting.OtherIssueInAccounts = "Y" Then
-                    Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_OtherIssues(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno))
+                    Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_OthersIssue(myDtMdisForVoucher, voucherno, entryno))
                     myTask.Start()
                     myAccountVoucherClasses = Await myTask
                 ElseIf myRow.Item("Type").ToString = "D" And Setting.OtherReceiveInAccounts = "Y" Then
-                    Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_OtherReceipt(myDtMdisForVoucher, myDtDisForVoucher, voucherno, entryno))
+                    Dim myTask As New Task(Of List(Of AccountVoucherClass))(Function() BillUpdate_Accounts_OthersReceive(myDtMdisForVoucher, voucherno, entryno))
                     myTask.Start()
                     myAccountVoucherClasses = Await myTask
                 End If
