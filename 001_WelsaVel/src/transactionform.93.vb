@@ -781,13 +781,11 @@ Partial Friend Class transactionform
                     myMtrans = Await BillUpdate_Accounts(Me.MyVoucherNo, Me.MyTransNo, mdistype, Me.mydtMdis, Me.dtDis, Me.myDtPayModes)
                 End If
 
-                ' BillUpdate runs inside a task started on the thread pool, and its Result is
-                ' waited on there, so the UI thread only awaits. An exception surfaces at the
-                ' Await and leaves add False.
+                ' InsertTransaction runs inside a task started on the thread pool, so the UI
+                ' thread only awaits. An exception surfaces at the Await and leaves add False.
                 Dim BillTask As New Task(Of Boolean)(
                       Function()
-                          Return BillUpdate(MyVoucherNo, MyTransNo, MyData, Nothing, myMdis, myMtrans,
-                       MyPaymodes, Nothing, transactionmodule.TransactionModuleName.Transactionform, False, Me.MyCheckTransaction).Result
+                          Return InsertTransaction(MyData, myMdis, MyPaymodes, myMtrans)
                       End Function)
                 BillTask.Start()
                 add = Await BillTask
