@@ -1,0 +1,70 @@
+Partial Class newadmissionform
+    ''' <summary>
+    ''' Fills the form for editing the student myStudId: the ledger row (name, scholar code,
+    ''' addresses, city, mobile, e-mail, group) and the students row (class, state, country,
+    ''' parents' details and photos). The callers set myStudId and myScholar, then Show, then call
+    ''' this.
+    ''' </summary>
+    Public Sub Fill_Form_ForModify()
+        Dim led As New DataTable, std As New DataTable
+        Using cn As New OleDb.OleDbConnection(connectionString)
+            cn.Open()
+            Dim cmd As New OleDb.OleDbCommand("select * from ledgername where id=?", cn)
+            cmd.Parameters.AddWithValue("@id", myStudId & "")
+            Dim da As New OleDb.OleDbDataAdapter(cmd)
+            da.Fill(led)
+            cmd = New OleDb.OleDbCommand("select * from students where sid=?", cn)
+            cmd.Parameters.AddWithValue("@sid", myStudId & "")
+            da = New OleDb.OleDbDataAdapter(cmd)
+            da.Fill(std)
+        End Using
+        If led.Rows.Count > 0 Then
+            With led.Rows(0)
+                txtSName.Text = .Item("lname") & ""
+                txtScholar.Text = .Item("scode") & ""
+                txtPadd1.Text = .Item("add") & ""
+                txtPadd2.Text = .Item("add1") & ""
+                txtLadd.Text = .Item("add2") & ""
+                txtCity.Text = .Item("city") & ""
+                txtMobile.Text = .Item("mobile") & ""
+                txtEmail.Text = .Item("email") & ""
+                myAcGroup = .Item("group") & ""
+                txtAcGroup.Text = myAcGroup
+            End With
+        End If
+        If std.Rows.Count > 0 Then
+            With std.Rows(0)
+                myScholar = IIf((.Item("enrol") & "").Length > 0, .Item("enrol") & "", myScholar)
+                myVoucher = Val(.Item("voucher") & "")
+                txtClassName.Text = .Item("class") & ""
+                myClassId = Val(.Item("classid") & "")
+                txtState.Text = .Item("states") & ""
+                txtCountry.Text = .Item("country") & ""
+                If (.Item("email") & "").Length > 0 Then txtEmail.Text = .Item("email") & ""
+                txtFPhone.Text = .Item("fphone") & ""
+                txtFmobile.Text = .Item("fmobile") & ""
+                txtFIncome.Text = .Item("fincome") & ""
+                txtFOccu.Text = .Item("foccu") & ""
+                txtMPhone.Text = .Item("mphone") & ""
+                txtMMobile.Text = .Item("mmobile") & ""
+                txtMIncome.Text = .Item("mincome") & ""
+                txtMoccu.Text = .Item("moccu") & ""
+                If IsDate(.Item("fdob")) Then txtFDOB.Text = Format(CDate(.Item("fdob")), "dd/MM/yyyy")
+                If IsDate(.Item("mdob")) Then txtMDOB.Text = Format(CDate(.Item("mdob")), "dd/MM/yyyy")
+                If IsDate(.Item("fanni")) Then txtFatherAnnDATE.Text = Format(CDate(.Item("fanni")), "dd/MM/yyyy")
+                mySimagePath = .Item("image") & ""
+                myFimagePath = .Item("fimage") & ""
+                myMimagePath = .Item("mimage") & ""
+            End With
+            For Each pic As KeyValuePair(Of PictureBox, String) In {New KeyValuePair(Of PictureBox, String)(pbSImage, mySimagePath),
+                                                                 New KeyValuePair(Of PictureBox, String)(pbFimage, myFimagePath),
+                                                                 New KeyValuePair(Of PictureBox, String)(pbMImage, myMimagePath)}
+                If pic.Value.Length > 0 AndAlso IO.File.Exists(pic.Value) Then
+                    Using img As Image = Image.FromFile(pic.Value)
+                        pic.Key.Image = New Bitmap(img)
+                    End Using
+                End If
+            Next
+        End If
+    End Sub
+End Class
