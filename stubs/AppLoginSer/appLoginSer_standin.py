@@ -167,6 +167,9 @@ REFUSALS = {
     # Module1.init / MainModule: no row, no cloud server
     "GetLskjtconus": lambda p: DataSetResult([table("Table", [], ["a", "b", "c", "d", "e"])]),
     "UploadRegistration_New": refuse_no,
+    # PayQrCodeForm (Pay AMC online): no payment intent is issued here, and the status check answers unpaid
+    "Mygogoupi_initiated": lambda p: "",
+    "Lskjwavespaysts": refuse_no,
 }
 
 
