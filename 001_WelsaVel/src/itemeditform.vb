@@ -343,6 +343,47 @@ Partial Friend Class itemeditform
         Me.Close()
     End Sub
 
+    ' Group, category, salt and HSN/SAC are chosen in their lists, opened the way the other
+    ' forms open them ("addedititem" / the caller's name); True when a list was opened.
+    Private Function OpenPicker(ByVal box As Control) As Boolean
+        If box Is txtGroup Then
+            Me.Enabled = False
+            ShadowForm2.Close()
+            ShadowForm2.Show()
+            ItemGroupListForm.loadFor = "addedititem"
+            ShadowForm2.ShadoAlign(ItemGroupListForm)
+            ItemGroupListForm.DGV.Focus()
+        ElseIf box Is txtCateg1 Then
+            Me.Enabled = False
+            categaryListForm.meLoadAs = "addedititem"
+            categaryListForm.meLoadFrom = Me
+            ShadowForm2.ShadoAlign(categaryListForm)
+            categaryListForm.DGV.Focus()
+        ElseIf box Is txtSalt Then
+            Me.Enabled = False
+            SaltListForm.meLoadAs = "addedititem"
+            SaltListForm.meLoadFrom = Me.Name
+            ShadowForm2.ShadoAlign(SaltListForm)
+            SaltListForm.DGV.Focus()
+        ElseIf box Is txtHSNSAC Then
+            Me.Enabled = False
+            hsnIndex = hsnIndex + 1
+            newHSNSACList(hsnIndex) = New HsnSacListForm
+            newHSNSACList(hsnIndex).meCallFrom = Me.Name
+            newHSNSACList(hsnIndex).loadFor = "selecthsn"
+            IndexShadow = IndexShadow + 1
+            newShadowForm(IndexShadow) = New ShadowForm
+            newShadowForm(IndexShadow).Show()
+            newShadowForm(IndexShadow).ShadoAlign(newHSNSACList(hsnIndex))
+            newHSNSACList(hsnIndex).Show()
+            newHSNSACList(hsnIndex).load_HSNLIST()
+            newHSNSACList(hsnIndex).DGV.Focus()
+        Else
+            Return False
+        End If
+        Return True
+    End Function
+
     ' Enter moves to the next box; Enter on the last box asks to save. Escape closes.
     Private Sub itemeditform_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If panelSave.Visible OrElse panelDelete.Visible Then Exit Sub
@@ -352,7 +393,9 @@ Partial Friend Class itemeditform
         ElseIf e.KeyCode = Keys.Enter AndAlso TypeOf Me.ActiveControl Is TextBox Then
             e.Handled = True
             e.SuppressKeyPress = True
-            If Me.ActiveControl Is txtRemark2 Then
+            If OpenPicker(Me.ActiveControl) Then
+                ' The list hands the choice back and re-enables this form.
+            ElseIf Me.ActiveControl Is txtRemark2 Then
                 panelMain.Enabled = False
                 Shadow("save")
                 btnSaveYes.Focus()
