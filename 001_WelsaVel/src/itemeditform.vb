@@ -175,7 +175,7 @@ Partial Friend Class itemeditform
             .CodeName = IIf(Trim(txtCode.Text) = "", Trim(txtItemName.Text), Trim(txtCode.Text))
             .Barcode = Trim(txtBarcode.Text)
             .Billname = Trim(txtItemName.Text)
-            .Product = Trim(txtItemName.Text)
+            .Product = Replace(ReplaceSpecialCharWithBlank(Trim(txtItemName.Text)), " ", "")
             .Packing = Trim(txtPacking.Text)
             .Unit = Trim(txtUnit.Text)
             .Unit2 = Trim(txtUnit2.Text)
