@@ -150,374 +150,158 @@ Partial Class GroupSummeryForm
         Me.panelFooterTotals.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Label19
+        'lblTitle
         '
-        Me.Label19.Location = New System.Drawing.Point(8, 8)
-        Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(110, 20)
-        Me.Label19.Text = "Label19"
+        Me.lblTitle.Location = New System.Drawing.Point(8, 8)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(110, 20)
+        Me.lblTitle.Text = "Group Summary"
         '
-        'Label11
+        'lblCompanyName
         '
-        Me.Label11.Location = New System.Drawing.Point(126, 8)
-        Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(110, 20)
-        Me.Label11.Text = "Label11"
+        Me.lblCompanyName.Location = New System.Drawing.Point(126, 8)
+        Me.lblCompanyName.Name = "lblCompanyName"
+        Me.lblCompanyName.Size = New System.Drawing.Size(110, 20)
+        Me.lblCompanyName.Text = "lblCompanyName"
         '
-        'Label12
+        'lblCompanyAdd
         '
-        Me.Label12.Location = New System.Drawing.Point(244, 8)
-        Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(110, 20)
-        Me.Label12.Text = "Label12"
+        Me.lblCompanyAdd.Location = New System.Drawing.Point(244, 8)
+        Me.lblCompanyAdd.Name = "lblCompanyAdd"
+        Me.lblCompanyAdd.Size = New System.Drawing.Size(110, 20)
+        Me.lblCompanyAdd.Text = "lblCompanyAdd"
         '
-        'Label13
+        'lblCompPhone
         '
-        Me.Label13.Location = New System.Drawing.Point(362, 8)
-        Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(110, 20)
-        Me.Label13.Text = "Label13"
+        Me.lblCompPhone.Location = New System.Drawing.Point(362, 8)
+        Me.lblCompPhone.Name = "lblCompPhone"
+        Me.lblCompPhone.Size = New System.Drawing.Size(110, 20)
+        Me.lblCompPhone.Text = "lblCompPhone"
         '
-        'Label14
+        'pbExcel
         '
-        Me.Label14.Location = New System.Drawing.Point(8, 36)
-        Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(110, 20)
-        Me.Label14.Text = "Label14"
+        Me.pbExcel.Location = New System.Drawing.Point(480, 8)
+        Me.pbExcel.Name = "pbExcel"
+        Me.pbExcel.Size = New System.Drawing.Size(28, 28)
+        Me.pbExcel.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbExcel.TabStop = False
         '
-        'Label15
+        'pbPrint
         '
-        Me.Label15.Location = New System.Drawing.Point(126, 36)
-        Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(110, 20)
-        Me.Label15.Text = "Label15"
+        Me.pbPrint.Location = New System.Drawing.Point(516, 8)
+        Me.pbPrint.Name = "pbPrint"
+        Me.pbPrint.Size = New System.Drawing.Size(28, 28)
+        Me.pbPrint.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbPrint.TabStop = False
         '
-        'Label16
+        'pbPDF
         '
-        Me.Label16.Location = New System.Drawing.Point(244, 36)
-        Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(110, 20)
-        Me.Label16.Text = "Label16"
+        Me.pbPDF.Location = New System.Drawing.Point(552, 8)
+        Me.pbPDF.Name = "pbPDF"
+        Me.pbPDF.Size = New System.Drawing.Size(28, 28)
+        Me.pbPDF.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbPDF.TabStop = False
         '
-        'Label17
+        'lblUpto
         '
-        Me.Label17.Location = New System.Drawing.Point(362, 36)
-        Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(110, 20)
-        Me.Label17.Text = "Label17"
+        Me.lblUpto.Location = New System.Drawing.Point(588, 8)
+        Me.lblUpto.Name = "lblUpto"
+        Me.lblUpto.Size = New System.Drawing.Size(110, 20)
+        Me.lblUpto.Text = "lblUpto"
         '
-        'lblDiffVert
+        'panelDebit
         '
-        Me.lblDiffVert.Location = New System.Drawing.Point(8, 8)
-        Me.lblDiffVert.Name = "lblDiffVert"
-        Me.lblDiffVert.Size = New System.Drawing.Size(110, 20)
-        Me.lblDiffVert.Text = "lblDiffVert"
+        Me.panelDebit.Location = New System.Drawing.Point(8, 8)
+        Me.panelDebit.Name = "panelDebit"
+        Me.panelDebit.Size = New System.Drawing.Size(2, 22)
+        '
+        'panelCredit
+        '
+        Me.panelCredit.Location = New System.Drawing.Point(18, 8)
+        Me.panelCredit.Name = "panelCredit"
+        Me.panelCredit.Size = New System.Drawing.Size(2, 22)
+        '
+        'lblDebit
+        '
+        Me.lblDebit.Location = New System.Drawing.Point(28, 8)
+        Me.lblDebit.Name = "lblDebit"
+        Me.lblDebit.Size = New System.Drawing.Size(110, 20)
+        Me.lblDebit.Text = "Debit"
+        '
+        'lblCredit
+        '
+        Me.lblCredit.Location = New System.Drawing.Point(146, 8)
+        Me.lblCredit.Name = "lblCredit"
+        Me.lblCredit.Size = New System.Drawing.Size(110, 20)
+        Me.lblCredit.Text = "Credit"
+        '
+        'lblNetProfitLossHed
+        '
+        Me.lblNetProfitLossHed.Location = New System.Drawing.Point(264, 8)
+        Me.lblNetProfitLossHed.Name = "lblNetProfitLossHed"
+        Me.lblNetProfitLossHed.Size = New System.Drawing.Size(110, 20)
+        Me.lblNetProfitLossHed.Text = "Net Profit/Loss"
+        '
+        'DGV
+        '
+        Me.DGV.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DGV.Name = "DGV"
+        Me.DGV.Size = New System.Drawing.Size(600, 300)
+        Me.DGV.TabIndex = 0
+        Me.DGV.AllowUserToAddRows = False
+        Me.DGV.AllowUserToDeleteRows = False
+        Me.DGV.BackgroundColor = System.Drawing.Color.White
+        Me.DGV.ColumnHeadersVisible = False
+        Me.DGV.RowHeadersVisible = False
+        Me.DGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        '
+        'DGV_Trial
+        '
+        Me.DGV_Trial.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DGV_Trial.Name = "DGV_Trial"
+        Me.DGV_Trial.Size = New System.Drawing.Size(600, 300)
+        Me.DGV_Trial.TabIndex = 1
+        Me.DGV_Trial.AllowUserToAddRows = False
+        Me.DGV_Trial.AllowUserToDeleteRows = False
+        Me.DGV_Trial.BackgroundColor = System.Drawing.Color.White
+        Me.DGV_Trial.ColumnHeadersVisible = False
+        Me.DGV_Trial.RowHeadersVisible = False
+        Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         '
         'Label1
         '
-        Me.Label1.Location = New System.Drawing.Point(126, 8)
+        Me.Label1.Location = New System.Drawing.Point(8, 8)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(110, 20)
         Me.Label1.Text = "Total"
         '
         'lblDebitTotal
         '
-        Me.lblDebitTotal.Location = New System.Drawing.Point(244, 8)
+        Me.lblDebitTotal.Location = New System.Drawing.Point(126, 8)
         Me.lblDebitTotal.Name = "lblDebitTotal"
         Me.lblDebitTotal.Size = New System.Drawing.Size(110, 20)
         Me.lblDebitTotal.Text = "lblDebitTotal"
         '
         'lblCreditTotal
         '
-        Me.lblCreditTotal.Location = New System.Drawing.Point(362, 8)
+        Me.lblCreditTotal.Location = New System.Drawing.Point(244, 8)
         Me.lblCreditTotal.Name = "lblCreditTotal"
         Me.lblCreditTotal.Size = New System.Drawing.Size(110, 20)
         Me.lblCreditTotal.Text = "lblCreditTotal"
         '
+        'lblDiffVert
+        '
+        Me.lblDiffVert.Location = New System.Drawing.Point(362, 8)
+        Me.lblDiffVert.Name = "lblDiffVert"
+        Me.lblDiffVert.Size = New System.Drawing.Size(110, 20)
+        Me.lblDiffVert.Text = "lblDiffVert"
+        '
         'lblNetProfitLossAmt
         '
-        Me.lblNetProfitLossAmt.Location = New System.Drawing.Point(8, 36)
+        Me.lblNetProfitLossAmt.Location = New System.Drawing.Point(480, 8)
         Me.lblNetProfitLossAmt.Name = "lblNetProfitLossAmt"
         Me.lblNetProfitLossAmt.Size = New System.Drawing.Size(110, 20)
         Me.lblNetProfitLossAmt.Text = "lblNetProfitLossAmt"
-        '
-        'btnMonthly
-        '
-        Me.btnMonthly.Location = New System.Drawing.Point(8, 8)
-        Me.btnMonthly.Name = "btnMonthly"
-        Me.btnMonthly.Size = New System.Drawing.Size(80, 26)
-        Me.btnMonthly.TabIndex = 0
-        Me.btnMonthly.Text = "Monthly"
-        Me.btnMonthly.UseVisualStyleBackColor = True
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(96, 8)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(80, 26)
-        Me.btnCancel.TabIndex = 1
-        Me.btnCancel.Text = "Cancel"
-        Me.btnCancel.UseVisualStyleBackColor = True
-        '
-        'btnLedger
-        '
-        Me.btnLedger.Location = New System.Drawing.Point(184, 8)
-        Me.btnLedger.Name = "btnLedger"
-        Me.btnLedger.Size = New System.Drawing.Size(80, 26)
-        Me.btnLedger.TabIndex = 2
-        Me.btnLedger.Text = "Ledger"
-        Me.btnLedger.UseVisualStyleBackColor = True
-        '
-        'Label18
-        '
-        Me.Label18.Location = New System.Drawing.Point(272, 8)
-        Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(110, 20)
-        Me.Label18.Text = "Select Period"
-        '
-        'Label23
-        '
-        Me.Label23.Location = New System.Drawing.Point(390, 8)
-        Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(110, 20)
-        Me.Label23.Text = "From"
-        '
-        'Label24
-        '
-        Me.Label24.Location = New System.Drawing.Point(8, 36)
-        Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(110, 20)
-        Me.Label24.Text = "To"
-        '
-        'DateTimePicker2
-        '
-        Me.DateTimePicker2.Location = New System.Drawing.Point(126, 36)
-        Me.DateTimePicker2.Name = "DateTimePicker2"
-        Me.DateTimePicker2.Size = New System.Drawing.Size(18, 22)
-        Me.DateTimePicker2.TabIndex = 3
-        '
-        'DateTimePicker1
-        '
-        Me.DateTimePicker1.Location = New System.Drawing.Point(152, 36)
-        Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.DateTimePicker1.Size = New System.Drawing.Size(18, 22)
-        Me.DateTimePicker1.TabIndex = 4
-        '
-        'txtDateTo
-        '
-        Me.txtDateTo.Location = New System.Drawing.Point(178, 36)
-        Me.txtDateTo.Name = "txtDateTo"
-        Me.txtDateTo.Size = New System.Drawing.Size(90, 22)
-        Me.txtDateTo.TabIndex = 5
-        Me.txtDateTo.Mask = "00/00/0000"
-        '
-        'txtDateFrom
-        '
-        Me.txtDateFrom.Location = New System.Drawing.Point(276, 36)
-        Me.txtDateFrom.Name = "txtDateFrom"
-        Me.txtDateFrom.Size = New System.Drawing.Size(90, 22)
-        Me.txtDateFrom.TabIndex = 6
-        Me.txtDateFrom.Mask = "00/00/0000"
-        '
-        'panelSelectPeriod
-        '
-        Me.panelSelectPeriod.Location = New System.Drawing.Point(8, 8)
-        Me.panelSelectPeriod.Name = "panelSelectPeriod"
-        Me.panelSelectPeriod.Size = New System.Drawing.Size(300, 120)
-        Me.panelSelectPeriod.Visible = False
-        Me.panelSelectPeriod.Controls.Add(Me.txtDateFrom)
-        Me.panelSelectPeriod.Controls.Add(Me.txtDateTo)
-        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker1)
-        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker2)
-        Me.panelSelectPeriod.Controls.Add(Me.Label24)
-        Me.panelSelectPeriod.Controls.Add(Me.Label23)
-        Me.panelSelectPeriod.Controls.Add(Me.Label18)
-        Me.panelSelectPeriod.Controls.Add(Me.btnLedger)
-        Me.panelSelectPeriod.Controls.Add(Me.btnCancel)
-        Me.panelSelectPeriod.Controls.Add(Me.btnMonthly)
-        '
-        'panelShadow
-        '
-        Me.panelShadow.Location = New System.Drawing.Point(316, 8)
-        Me.panelShadow.Name = "panelShadow"
-        Me.panelShadow.Size = New System.Drawing.Size(300, 120)
-        Me.panelShadow.Visible = False
-        '
-        'panelFooterLeft
-        '
-        Me.panelFooterLeft.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.panelFooterLeft.Name = "panelFooterLeft"
-        Me.panelFooterLeft.Size = New System.Drawing.Size(300, 30)
-        Me.panelFooterLeft.Visible = False
-        Me.panelFooterLeft.Controls.Add(Me.lblDiffGroup)
-        Me.panelFooterLeft.Controls.Add(Me.lblUnderGroup)
-        Me.panelFooterLeft.Controls.Add(Me.Label6)
-        Me.panelFooterLeft.Controls.Add(Me.Label5)
-        Me.panelFooterLeft.Controls.Add(Me.Label3)
-        '
-        'panelPrintControl
-        '
-        Me.panelPrintControl.Location = New System.Drawing.Point(8, 136)
-        Me.panelPrintControl.Name = "panelPrintControl"
-        Me.panelPrintControl.Size = New System.Drawing.Size(300, 120)
-        Me.panelPrintControl.Visible = False
-        Me.panelPrintControl.Controls.Add(Me.lblTop)
-        Me.panelPrintControl.Controls.Add(Me.lblBott)
-        Me.panelPrintControl.Controls.Add(Me.Label30)
-        Me.panelPrintControl.Controls.Add(Me.Label31)
-        Me.panelPrintControl.Controls.Add(Me.txtPrintFormat)
-        Me.panelPrintControl.Controls.Add(Me.btnView)
-        Me.panelPrintControl.Controls.Add(Me.btnCancelPrint)
-        Me.panelPrintControl.Controls.Add(Me.Label4)
-        Me.panelPrintControl.Controls.Add(Me.Label7)
-        Me.panelPrintControl.Controls.Add(Me.Label8)
-        Me.panelPrintControl.Controls.Add(Me.Label9)
-        Me.panelPrintControl.Controls.Add(Me.txtPrintOpening)
-        Me.panelPrintControl.Controls.Add(Me.txtPrintTrans)
-        Me.panelPrintControl.Controls.Add(Me.txtPrintClosing)
-        Me.panelPrintControl.Controls.Add(Me.txtBalance)
-        Me.panelPrintControl.Controls.Add(Me.btnPrint)
-        Me.panelPrintControl.Controls.Add(Me.btnExcel)
-        '
-        'panelMain
-        '
-        Me.panelMain.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.panelMain.Name = "panelMain"
-        Me.panelMain.Size = New System.Drawing.Size(300, 120)
-        Me.panelMain.Controls.Add(Me.DGV_Trial)
-        Me.panelMain.Controls.Add(Me.DGV)
-        '
-        'panelHeaderLine
-        '
-        Me.panelHeaderLine.Dock = System.Windows.Forms.DockStyle.Top
-        Me.panelHeaderLine.Name = "panelHeaderLine"
-        Me.panelHeaderLine.Size = New System.Drawing.Size(300, 26)
-        Me.panelHeaderLine.Controls.Add(Me.lblDebit)
-        Me.panelHeaderLine.Controls.Add(Me.lblCredit)
-        Me.panelHeaderLine.Controls.Add(Me.panelCredit)
-        Me.panelHeaderLine.Controls.Add(Me.panelDebit)
-        Me.panelHeaderLine.Controls.Add(Me.lblNetProfitLossHed)
-        '
-        'panelBack
-        '
-        Me.panelBack.Dock = System.Windows.Forms.DockStyle.Top
-        Me.panelBack.Name = "panelBack"
-        Me.panelBack.Size = New System.Drawing.Size(300, 70)
-        Me.panelBack.Controls.Add(Me.pbPrint)
-        Me.panelBack.Controls.Add(Me.pbPDF)
-        Me.panelBack.Controls.Add(Me.lblTitle)
-        Me.panelBack.Controls.Add(Me.lblCompanyName)
-        Me.panelBack.Controls.Add(Me.lblCompanyAdd)
-        Me.panelBack.Controls.Add(Me.lblCompPhone)
-        Me.panelBack.Controls.Add(Me.pbExcel)
-        Me.panelBack.Controls.Add(Me.lblUpto)
-        '
-        'panelSearch
-        '
-        Me.panelSearch.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.panelSearch.Name = "panelSearch"
-        Me.panelSearch.Size = New System.Drawing.Size(300, 26)
-        Me.panelSearch.Controls.Add(Me.Label2)
-        Me.panelSearch.Controls.Add(Me.lblSearch)
-        '
-        'panelFooterRight
-        '
-        Me.panelFooterRight.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.panelFooterRight.Name = "panelFooterRight"
-        Me.panelFooterRight.Size = New System.Drawing.Size(300, 30)
-        Me.panelFooterRight.Visible = False
-        Me.panelFooterRight.Controls.Add(Me.Label17)
-        Me.panelFooterRight.Controls.Add(Me.Label16)
-        Me.panelFooterRight.Controls.Add(Me.Label15)
-        Me.panelFooterRight.Controls.Add(Me.Label14)
-        Me.panelFooterRight.Controls.Add(Me.Label13)
-        Me.panelFooterRight.Controls.Add(Me.Label12)
-        Me.panelFooterRight.Controls.Add(Me.Label11)
-        Me.panelFooterRight.Controls.Add(Me.Label19)
-        '
-        'panelFooterTotals
-        '
-        Me.panelFooterTotals.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.panelFooterTotals.Name = "panelFooterTotals"
-        Me.panelFooterTotals.Size = New System.Drawing.Size(300, 30)
-        Me.panelFooterTotals.Controls.Add(Me.lblNetProfitLossAmt)
-        Me.panelFooterTotals.Controls.Add(Me.lblCreditTotal)
-        Me.panelFooterTotals.Controls.Add(Me.lblDebitTotal)
-        Me.panelFooterTotals.Controls.Add(Me.Label1)
-        Me.panelFooterTotals.Controls.Add(Me.lblDiffVert)
-        '
-        'lblUpto
-        '
-        Me.lblUpto.Location = New System.Drawing.Point(8, 8)
-        Me.lblUpto.Name = "lblUpto"
-        Me.lblUpto.Size = New System.Drawing.Size(110, 20)
-        Me.lblUpto.Text = "lblUpto"
-        '
-        'pbExcel
-        '
-        Me.pbExcel.Location = New System.Drawing.Point(126, 8)
-        Me.pbExcel.Name = "pbExcel"
-        Me.pbExcel.Size = New System.Drawing.Size(28, 28)
-        Me.pbExcel.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbExcel.TabStop = False
-        '
-        'lblCompPhone
-        '
-        Me.lblCompPhone.Location = New System.Drawing.Point(162, 8)
-        Me.lblCompPhone.Name = "lblCompPhone"
-        Me.lblCompPhone.Size = New System.Drawing.Size(110, 20)
-        Me.lblCompPhone.Text = "lblCompPhone"
-        '
-        'lblCompanyAdd
-        '
-        Me.lblCompanyAdd.Location = New System.Drawing.Point(280, 8)
-        Me.lblCompanyAdd.Name = "lblCompanyAdd"
-        Me.lblCompanyAdd.Size = New System.Drawing.Size(110, 20)
-        Me.lblCompanyAdd.Text = "lblCompanyAdd"
-        '
-        'lblCompanyName
-        '
-        Me.lblCompanyName.Location = New System.Drawing.Point(398, 8)
-        Me.lblCompanyName.Name = "lblCompanyName"
-        Me.lblCompanyName.Size = New System.Drawing.Size(110, 20)
-        Me.lblCompanyName.Text = "lblCompanyName"
-        '
-        'lblTitle
-        '
-        Me.lblTitle.Location = New System.Drawing.Point(8, 36)
-        Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(110, 20)
-        Me.lblTitle.Text = "Group Summary"
-        '
-        'pbPDF
-        '
-        Me.pbPDF.Location = New System.Drawing.Point(126, 36)
-        Me.pbPDF.Name = "pbPDF"
-        Me.pbPDF.Size = New System.Drawing.Size(28, 28)
-        Me.pbPDF.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbPDF.TabStop = False
-        '
-        'pbPrint
-        '
-        Me.pbPrint.Location = New System.Drawing.Point(162, 36)
-        Me.pbPrint.Name = "pbPrint"
-        Me.pbPrint.Size = New System.Drawing.Size(28, 28)
-        Me.pbPrint.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbPrint.TabStop = False
-        '
-        'lblSearch
-        '
-        Me.lblSearch.Location = New System.Drawing.Point(8, 8)
-        Me.lblSearch.Name = "lblSearch"
-        Me.lblSearch.Size = New System.Drawing.Size(110, 20)
-        Me.lblSearch.Text = ""
-        '
-        'Label2
-        '
-        Me.Label2.Location = New System.Drawing.Point(126, 8)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(110, 20)
-        Me.Label2.Text = "Search"
         '
         'Label3
         '
@@ -549,196 +333,412 @@ Partial Class GroupSummeryForm
         '
         'lblDiffGroup
         '
-        Me.lblDiffGroup.Location = New System.Drawing.Point(8, 36)
+        Me.lblDiffGroup.Location = New System.Drawing.Point(480, 8)
         Me.lblDiffGroup.Name = "lblDiffGroup"
         Me.lblDiffGroup.Size = New System.Drawing.Size(110, 20)
         Me.lblDiffGroup.Text = "lblDiffGroup"
         '
-        'lblNetProfitLossHed
+        'Label11
         '
-        Me.lblNetProfitLossHed.Location = New System.Drawing.Point(8, 8)
-        Me.lblNetProfitLossHed.Name = "lblNetProfitLossHed"
-        Me.lblNetProfitLossHed.Size = New System.Drawing.Size(110, 20)
-        Me.lblNetProfitLossHed.Text = "Net Profit/Loss"
+        Me.Label11.Location = New System.Drawing.Point(8, 8)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(110, 20)
+        Me.Label11.Text = "Label11"
         '
-        'panelDebit
+        'Label12
         '
-        Me.panelDebit.Location = New System.Drawing.Point(126, 8)
-        Me.panelDebit.Name = "panelDebit"
-        Me.panelDebit.Size = New System.Drawing.Size(300, 120)
+        Me.Label12.Location = New System.Drawing.Point(126, 8)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(110, 20)
+        Me.Label12.Text = "Label12"
         '
-        'panelCredit
+        'Label13
         '
-        Me.panelCredit.Location = New System.Drawing.Point(8, 136)
-        Me.panelCredit.Name = "panelCredit"
-        Me.panelCredit.Size = New System.Drawing.Size(300, 120)
+        Me.Label13.Location = New System.Drawing.Point(244, 8)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(110, 20)
+        Me.Label13.Text = "Label13"
         '
-        'lblCredit
+        'Label14
         '
-        Me.lblCredit.Location = New System.Drawing.Point(316, 136)
-        Me.lblCredit.Name = "lblCredit"
-        Me.lblCredit.Size = New System.Drawing.Size(110, 20)
-        Me.lblCredit.Text = "Credit"
+        Me.Label14.Location = New System.Drawing.Point(362, 8)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(110, 20)
+        Me.Label14.Text = "Label14"
         '
-        'lblDebit
+        'Label15
         '
-        Me.lblDebit.Location = New System.Drawing.Point(434, 136)
-        Me.lblDebit.Name = "lblDebit"
-        Me.lblDebit.Size = New System.Drawing.Size(110, 20)
-        Me.lblDebit.Text = "Debit"
+        Me.Label15.Location = New System.Drawing.Point(480, 8)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(110, 20)
+        Me.Label15.Text = "Label15"
         '
-        'btnExcel
+        'Label16
         '
-        Me.btnExcel.Location = New System.Drawing.Point(8, 8)
-        Me.btnExcel.Name = "btnExcel"
-        Me.btnExcel.Size = New System.Drawing.Size(80, 26)
-        Me.btnExcel.TabIndex = 7
-        Me.btnExcel.Text = "Excel"
-        Me.btnExcel.UseVisualStyleBackColor = True
+        Me.Label16.Location = New System.Drawing.Point(598, 8)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(110, 20)
+        Me.Label16.Text = "Label16"
         '
-        'btnPrint
+        'Label17
         '
-        Me.btnPrint.Location = New System.Drawing.Point(96, 8)
-        Me.btnPrint.Name = "btnPrint"
-        Me.btnPrint.Size = New System.Drawing.Size(80, 26)
-        Me.btnPrint.TabIndex = 8
-        Me.btnPrint.Text = "Print"
-        Me.btnPrint.UseVisualStyleBackColor = True
+        Me.Label17.Location = New System.Drawing.Point(716, 8)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(110, 20)
+        Me.Label17.Text = "Label17"
         '
-        'txtBalance
+        'Label19
         '
-        Me.txtBalance.Location = New System.Drawing.Point(184, 8)
-        Me.txtBalance.Name = "txtBalance"
-        Me.txtBalance.Size = New System.Drawing.Size(110, 22)
-        Me.txtBalance.TabIndex = 9
+        Me.Label19.Location = New System.Drawing.Point(8, 36)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(110, 20)
+        Me.Label19.Text = "Label19"
         '
-        'txtPrintClosing
+        'Label2
         '
-        Me.txtPrintClosing.Location = New System.Drawing.Point(302, 8)
-        Me.txtPrintClosing.Name = "txtPrintClosing"
-        Me.txtPrintClosing.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintClosing.TabIndex = 10
+        Me.Label2.Location = New System.Drawing.Point(8, 8)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(110, 20)
+        Me.Label2.Text = "Search"
         '
-        'txtPrintTrans
+        'lblSearch
         '
-        Me.txtPrintTrans.Location = New System.Drawing.Point(420, 8)
-        Me.txtPrintTrans.Name = "txtPrintTrans"
-        Me.txtPrintTrans.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintTrans.TabIndex = 11
+        Me.lblSearch.Location = New System.Drawing.Point(126, 8)
+        Me.lblSearch.Name = "lblSearch"
+        Me.lblSearch.Size = New System.Drawing.Size(110, 20)
+        Me.lblSearch.Text = ""
         '
-        'txtPrintOpening
+        'Label18
         '
-        Me.txtPrintOpening.Location = New System.Drawing.Point(8, 38)
-        Me.txtPrintOpening.Name = "txtPrintOpening"
-        Me.txtPrintOpening.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintOpening.TabIndex = 12
+        Me.Label18.Location = New System.Drawing.Point(8, 8)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(110, 20)
+        Me.Label18.Text = "Select Period"
         '
-        'Label9
+        'Label23
         '
-        Me.Label9.Location = New System.Drawing.Point(126, 38)
-        Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(110, 20)
-        Me.Label9.Text = "Label9"
+        Me.Label23.Location = New System.Drawing.Point(126, 8)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(110, 20)
+        Me.Label23.Text = "From"
         '
-        'Label8
+        'Label24
         '
-        Me.Label8.Location = New System.Drawing.Point(244, 38)
-        Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(110, 20)
-        Me.Label8.Text = "Label8"
+        Me.Label24.Location = New System.Drawing.Point(244, 8)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(110, 20)
+        Me.Label24.Text = "To"
         '
-        'Label7
+        'txtDateFrom
         '
-        Me.Label7.Location = New System.Drawing.Point(362, 38)
-        Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(110, 20)
-        Me.Label7.Text = "Label7"
+        Me.txtDateFrom.Location = New System.Drawing.Point(362, 8)
+        Me.txtDateFrom.Name = "txtDateFrom"
+        Me.txtDateFrom.Size = New System.Drawing.Size(90, 22)
+        Me.txtDateFrom.TabIndex = 2
+        Me.txtDateFrom.Mask = "00/00/0000"
         '
-        'Label4
+        'DateTimePicker1
         '
-        Me.Label4.Location = New System.Drawing.Point(8, 66)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(110, 20)
-        Me.Label4.Text = "Label4"
+        Me.DateTimePicker1.Location = New System.Drawing.Point(460, 8)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(18, 22)
+        Me.DateTimePicker1.TabIndex = 3
+        '
+        'txtDateTo
+        '
+        Me.txtDateTo.Location = New System.Drawing.Point(486, 8)
+        Me.txtDateTo.Name = "txtDateTo"
+        Me.txtDateTo.Size = New System.Drawing.Size(90, 22)
+        Me.txtDateTo.TabIndex = 4
+        Me.txtDateTo.Mask = "00/00/0000"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(584, 8)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(18, 22)
+        Me.DateTimePicker2.TabIndex = 5
+        '
+        'btnMonthly
+        '
+        Me.btnMonthly.Location = New System.Drawing.Point(610, 8)
+        Me.btnMonthly.Name = "btnMonthly"
+        Me.btnMonthly.Size = New System.Drawing.Size(80, 26)
+        Me.btnMonthly.TabIndex = 6
+        Me.btnMonthly.Text = "Monthly"
+        Me.btnMonthly.UseVisualStyleBackColor = True
+        '
+        'btnLedger
+        '
+        Me.btnLedger.Location = New System.Drawing.Point(698, 8)
+        Me.btnLedger.Name = "btnLedger"
+        Me.btnLedger.Size = New System.Drawing.Size(80, 26)
+        Me.btnLedger.TabIndex = 7
+        Me.btnLedger.Text = "Ledger"
+        Me.btnLedger.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(786, 8)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(80, 26)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.UseVisualStyleBackColor = True
         '
         'btnCancelPrint
         '
-        Me.btnCancelPrint.Location = New System.Drawing.Point(126, 66)
+        Me.btnCancelPrint.Location = New System.Drawing.Point(8, 8)
         Me.btnCancelPrint.Name = "btnCancelPrint"
         Me.btnCancelPrint.Size = New System.Drawing.Size(80, 26)
-        Me.btnCancelPrint.TabIndex = 13
+        Me.btnCancelPrint.TabIndex = 9
         Me.btnCancelPrint.Text = "Cancel"
         Me.btnCancelPrint.UseVisualStyleBackColor = True
         '
         'btnView
         '
-        Me.btnView.Location = New System.Drawing.Point(214, 66)
+        Me.btnView.Location = New System.Drawing.Point(96, 8)
         Me.btnView.Name = "btnView"
         Me.btnView.Size = New System.Drawing.Size(80, 26)
-        Me.btnView.TabIndex = 14
+        Me.btnView.TabIndex = 10
         Me.btnView.Text = "View"
         Me.btnView.UseVisualStyleBackColor = True
         '
-        'txtPrintFormat
+        'btnExcel
         '
-        Me.txtPrintFormat.Location = New System.Drawing.Point(302, 66)
-        Me.txtPrintFormat.Name = "txtPrintFormat"
-        Me.txtPrintFormat.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintFormat.TabIndex = 15
+        Me.btnExcel.Location = New System.Drawing.Point(184, 8)
+        Me.btnExcel.Name = "btnExcel"
+        Me.btnExcel.Size = New System.Drawing.Size(80, 26)
+        Me.btnExcel.TabIndex = 11
+        Me.btnExcel.Text = "Excel"
+        Me.btnExcel.UseVisualStyleBackColor = True
         '
-        'Label31
+        'btnPrint
         '
-        Me.Label31.Location = New System.Drawing.Point(420, 66)
-        Me.Label31.Name = "Label31"
-        Me.Label31.Size = New System.Drawing.Size(110, 20)
-        Me.Label31.Text = "Label31"
-        '
-        'Label30
-        '
-        Me.Label30.Location = New System.Drawing.Point(8, 94)
-        Me.Label30.Name = "Label30"
-        Me.Label30.Size = New System.Drawing.Size(110, 20)
-        Me.Label30.Text = "Label30"
-        '
-        'lblBott
-        '
-        Me.lblBott.Location = New System.Drawing.Point(126, 94)
-        Me.lblBott.Name = "lblBott"
-        Me.lblBott.Size = New System.Drawing.Size(110, 20)
-        Me.lblBott.Text = "lblBott"
+        Me.btnPrint.Location = New System.Drawing.Point(272, 8)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(80, 26)
+        Me.btnPrint.TabIndex = 12
+        Me.btnPrint.Text = "Print"
+        Me.btnPrint.UseVisualStyleBackColor = True
         '
         'lblTop
         '
-        Me.lblTop.Location = New System.Drawing.Point(244, 94)
+        Me.lblTop.Location = New System.Drawing.Point(360, 8)
         Me.lblTop.Name = "lblTop"
         Me.lblTop.Size = New System.Drawing.Size(110, 20)
         Me.lblTop.Text = "lblTop"
         '
-        'DGV_Trial
+        'lblBott
         '
-        Me.DGV_Trial.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.DGV_Trial.Name = "DGV_Trial"
-        Me.DGV_Trial.Size = New System.Drawing.Size(600, 300)
-        Me.DGV_Trial.TabIndex = 16
-        Me.DGV_Trial.AllowUserToAddRows = False
-        Me.DGV_Trial.AllowUserToDeleteRows = False
-        Me.DGV_Trial.BackgroundColor = System.Drawing.Color.White
-        Me.DGV_Trial.ColumnHeadersVisible = False
-        Me.DGV_Trial.RowHeadersVisible = False
-        Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.lblBott.Location = New System.Drawing.Point(478, 8)
+        Me.lblBott.Name = "lblBott"
+        Me.lblBott.Size = New System.Drawing.Size(110, 20)
+        Me.lblBott.Text = "lblBott"
         '
-        'DGV
+        'Label30
         '
-        Me.DGV.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.DGV.Name = "DGV"
-        Me.DGV.Size = New System.Drawing.Size(600, 300)
-        Me.DGV.TabIndex = 17
-        Me.DGV.AllowUserToAddRows = False
-        Me.DGV.AllowUserToDeleteRows = False
-        Me.DGV.BackgroundColor = System.Drawing.Color.White
-        Me.DGV.ColumnHeadersVisible = False
-        Me.DGV.RowHeadersVisible = False
-        Me.DGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.Label30.Location = New System.Drawing.Point(596, 8)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(110, 20)
+        Me.Label30.Text = "Label30"
+        '
+        'Label31
+        '
+        Me.Label31.Location = New System.Drawing.Point(714, 8)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(110, 20)
+        Me.Label31.Text = "Label31"
+        '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(8, 36)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(110, 20)
+        Me.Label4.Text = "Label4"
+        '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(126, 36)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(110, 20)
+        Me.Label7.Text = "Label7"
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(244, 36)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(110, 20)
+        Me.Label8.Text = "Label8"
+        '
+        'Label9
+        '
+        Me.Label9.Location = New System.Drawing.Point(362, 36)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(110, 20)
+        Me.Label9.Text = "Label9"
+        '
+        'txtPrintFormat
+        '
+        Me.txtPrintFormat.Location = New System.Drawing.Point(480, 36)
+        Me.txtPrintFormat.Name = "txtPrintFormat"
+        Me.txtPrintFormat.Size = New System.Drawing.Size(110, 22)
+        Me.txtPrintFormat.TabIndex = 13
+        '
+        'txtBalance
+        '
+        Me.txtBalance.Location = New System.Drawing.Point(598, 36)
+        Me.txtBalance.Name = "txtBalance"
+        Me.txtBalance.Size = New System.Drawing.Size(110, 22)
+        Me.txtBalance.TabIndex = 14
+        '
+        'txtPrintClosing
+        '
+        Me.txtPrintClosing.Location = New System.Drawing.Point(716, 36)
+        Me.txtPrintClosing.Name = "txtPrintClosing"
+        Me.txtPrintClosing.Size = New System.Drawing.Size(110, 22)
+        Me.txtPrintClosing.TabIndex = 15
+        '
+        'txtPrintTrans
+        '
+        Me.txtPrintTrans.Location = New System.Drawing.Point(8, 66)
+        Me.txtPrintTrans.Name = "txtPrintTrans"
+        Me.txtPrintTrans.Size = New System.Drawing.Size(110, 22)
+        Me.txtPrintTrans.TabIndex = 16
+        '
+        'txtPrintOpening
+        '
+        Me.txtPrintOpening.Location = New System.Drawing.Point(126, 66)
+        Me.txtPrintOpening.Name = "txtPrintOpening"
+        Me.txtPrintOpening.Size = New System.Drawing.Size(110, 22)
+        Me.txtPrintOpening.TabIndex = 17
+        '
+        'panelShadow
+        '
+        Me.panelShadow.Location = New System.Drawing.Point(8, 8)
+        Me.panelShadow.Name = "panelShadow"
+        Me.panelShadow.Size = New System.Drawing.Size(300, 120)
+        Me.panelShadow.Visible = False
+        '
+        'panelSelectPeriod
+        '
+        Me.panelSelectPeriod.Location = New System.Drawing.Point(316, 8)
+        Me.panelSelectPeriod.Name = "panelSelectPeriod"
+        Me.panelSelectPeriod.Size = New System.Drawing.Size(420, 120)
+        Me.panelSelectPeriod.Visible = False
+        Me.panelSelectPeriod.Controls.Add(Me.btnCancel)
+        Me.panelSelectPeriod.Controls.Add(Me.btnLedger)
+        Me.panelSelectPeriod.Controls.Add(Me.btnMonthly)
+        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker2)
+        Me.panelSelectPeriod.Controls.Add(Me.txtDateTo)
+        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker1)
+        Me.panelSelectPeriod.Controls.Add(Me.txtDateFrom)
+        Me.panelSelectPeriod.Controls.Add(Me.Label24)
+        Me.panelSelectPeriod.Controls.Add(Me.Label23)
+        Me.panelSelectPeriod.Controls.Add(Me.Label18)
+        '
+        'panelFooterLeft
+        '
+        Me.panelFooterLeft.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.panelFooterLeft.Name = "panelFooterLeft"
+        Me.panelFooterLeft.Size = New System.Drawing.Size(300, 30)
+        Me.panelFooterLeft.Visible = False
+        Me.panelFooterLeft.Controls.Add(Me.lblDiffGroup)
+        Me.panelFooterLeft.Controls.Add(Me.lblUnderGroup)
+        Me.panelFooterLeft.Controls.Add(Me.Label6)
+        Me.panelFooterLeft.Controls.Add(Me.Label5)
+        Me.panelFooterLeft.Controls.Add(Me.Label3)
+        '
+        'panelPrintControl
+        '
+        Me.panelPrintControl.Location = New System.Drawing.Point(8, 156)
+        Me.panelPrintControl.Name = "panelPrintControl"
+        Me.panelPrintControl.Size = New System.Drawing.Size(600, 140)
+        Me.panelPrintControl.Visible = False
+        Me.panelPrintControl.Controls.Add(Me.txtPrintOpening)
+        Me.panelPrintControl.Controls.Add(Me.txtPrintTrans)
+        Me.panelPrintControl.Controls.Add(Me.txtPrintClosing)
+        Me.panelPrintControl.Controls.Add(Me.txtBalance)
+        Me.panelPrintControl.Controls.Add(Me.txtPrintFormat)
+        Me.panelPrintControl.Controls.Add(Me.Label9)
+        Me.panelPrintControl.Controls.Add(Me.Label8)
+        Me.panelPrintControl.Controls.Add(Me.Label7)
+        Me.panelPrintControl.Controls.Add(Me.Label4)
+        Me.panelPrintControl.Controls.Add(Me.Label31)
+        Me.panelPrintControl.Controls.Add(Me.Label30)
+        Me.panelPrintControl.Controls.Add(Me.lblBott)
+        Me.panelPrintControl.Controls.Add(Me.lblTop)
+        Me.panelPrintControl.Controls.Add(Me.btnPrint)
+        Me.panelPrintControl.Controls.Add(Me.btnExcel)
+        Me.panelPrintControl.Controls.Add(Me.btnView)
+        Me.panelPrintControl.Controls.Add(Me.btnCancelPrint)
+        '
+        'panelMain
+        '
+        Me.panelMain.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.panelMain.Name = "panelMain"
+        Me.panelMain.Size = New System.Drawing.Size(300, 120)
+        Me.panelMain.Controls.Add(Me.DGV)
+        Me.panelMain.Controls.Add(Me.DGV_Trial)
+        '
+        'panelHeaderLine
+        '
+        Me.panelHeaderLine.Dock = System.Windows.Forms.DockStyle.Top
+        Me.panelHeaderLine.Name = "panelHeaderLine"
+        Me.panelHeaderLine.Size = New System.Drawing.Size(300, 26)
+        Me.panelHeaderLine.Controls.Add(Me.lblNetProfitLossHed)
+        Me.panelHeaderLine.Controls.Add(Me.lblCredit)
+        Me.panelHeaderLine.Controls.Add(Me.lblDebit)
+        Me.panelHeaderLine.Controls.Add(Me.panelCredit)
+        Me.panelHeaderLine.Controls.Add(Me.panelDebit)
+        '
+        'panelBack
+        '
+        Me.panelBack.Dock = System.Windows.Forms.DockStyle.Top
+        Me.panelBack.Name = "panelBack"
+        Me.panelBack.Size = New System.Drawing.Size(300, 70)
+        Me.panelBack.Controls.Add(Me.lblUpto)
+        Me.panelBack.Controls.Add(Me.pbPDF)
+        Me.panelBack.Controls.Add(Me.pbPrint)
+        Me.panelBack.Controls.Add(Me.pbExcel)
+        Me.panelBack.Controls.Add(Me.lblCompPhone)
+        Me.panelBack.Controls.Add(Me.lblCompanyAdd)
+        Me.panelBack.Controls.Add(Me.lblCompanyName)
+        Me.panelBack.Controls.Add(Me.lblTitle)
+        '
+        'panelSearch
+        '
+        Me.panelSearch.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.panelSearch.Name = "panelSearch"
+        Me.panelSearch.Size = New System.Drawing.Size(300, 26)
+        Me.panelSearch.Controls.Add(Me.lblSearch)
+        Me.panelSearch.Controls.Add(Me.Label2)
+        '
+        'panelFooterRight
+        '
+        Me.panelFooterRight.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.panelFooterRight.Name = "panelFooterRight"
+        Me.panelFooterRight.Size = New System.Drawing.Size(300, 30)
+        Me.panelFooterRight.Visible = False
+        Me.panelFooterRight.Controls.Add(Me.Label19)
+        Me.panelFooterRight.Controls.Add(Me.Label17)
+        Me.panelFooterRight.Controls.Add(Me.Label16)
+        Me.panelFooterRight.Controls.Add(Me.Label15)
+        Me.panelFooterRight.Controls.Add(Me.Label14)
+        Me.panelFooterRight.Controls.Add(Me.Label13)
+        Me.panelFooterRight.Controls.Add(Me.Label12)
+        Me.panelFooterRight.Controls.Add(Me.Label11)
+        '
+        'panelFooterTotals
+        '
+        Me.panelFooterTotals.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.panelFooterTotals.Name = "panelFooterTotals"
+        Me.panelFooterTotals.Size = New System.Drawing.Size(300, 30)
+        Me.panelFooterTotals.Controls.Add(Me.lblNetProfitLossAmt)
+        Me.panelFooterTotals.Controls.Add(Me.lblDiffVert)
+        Me.panelFooterTotals.Controls.Add(Me.lblCreditTotal)
+        Me.panelFooterTotals.Controls.Add(Me.lblDebitTotal)
+        Me.panelFooterTotals.Controls.Add(Me.Label1)
         '
         'GroupSummeryForm
         '
@@ -746,8 +746,8 @@ Partial Class GroupSummeryForm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Controls.Add(Me.panelPrintControl)
-        Me.Controls.Add(Me.panelShadow)
         Me.Controls.Add(Me.panelSelectPeriod)
+        Me.Controls.Add(Me.panelShadow)
         Me.Controls.Add(Me.panelMain)
         Me.Controls.Add(Me.panelFooterLeft)
         Me.Controls.Add(Me.panelHeaderLine)

@@ -167,33 +167,510 @@ Partial Class TrialBalanceForm
         Me.panelPrintControl.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Label31
+        'lblTitle
         '
-        Me.Label31.Location = New System.Drawing.Point(8, 8)
-        Me.Label31.Name = "Label31"
-        Me.Label31.Size = New System.Drawing.Size(110, 20)
-        Me.Label31.Text = "Label31"
+        Me.lblTitle.Location = New System.Drawing.Point(8, 8)
+        Me.lblTitle.Name = "lblTitle"
+        Me.lblTitle.Size = New System.Drawing.Size(110, 20)
+        Me.lblTitle.Text = "Trial Balance"
+        '
+        'lblCompanyName
+        '
+        Me.lblCompanyName.Location = New System.Drawing.Point(126, 8)
+        Me.lblCompanyName.Name = "lblCompanyName"
+        Me.lblCompanyName.Size = New System.Drawing.Size(110, 20)
+        Me.lblCompanyName.Text = "lblCompanyName"
+        '
+        'lblCompanyAdd
+        '
+        Me.lblCompanyAdd.Location = New System.Drawing.Point(244, 8)
+        Me.lblCompanyAdd.Name = "lblCompanyAdd"
+        Me.lblCompanyAdd.Size = New System.Drawing.Size(110, 20)
+        Me.lblCompanyAdd.Text = "lblCompanyAdd"
+        '
+        'lblCompPhone
+        '
+        Me.lblCompPhone.Location = New System.Drawing.Point(362, 8)
+        Me.lblCompPhone.Name = "lblCompPhone"
+        Me.lblCompPhone.Size = New System.Drawing.Size(110, 20)
+        Me.lblCompPhone.Text = "lblCompPhone"
+        '
+        'pbExcel
+        '
+        Me.pbExcel.Location = New System.Drawing.Point(480, 8)
+        Me.pbExcel.Name = "pbExcel"
+        Me.pbExcel.Size = New System.Drawing.Size(28, 28)
+        Me.pbExcel.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbExcel.TabStop = False
+        '
+        'pbPrint
+        '
+        Me.pbPrint.Location = New System.Drawing.Point(516, 8)
+        Me.pbPrint.Name = "pbPrint"
+        Me.pbPrint.Size = New System.Drawing.Size(28, 28)
+        Me.pbPrint.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbPrint.TabStop = False
+        '
+        'pbPDF
+        '
+        Me.pbPDF.Location = New System.Drawing.Point(552, 8)
+        Me.pbPDF.Name = "pbPDF"
+        Me.pbPDF.Size = New System.Drawing.Size(28, 28)
+        Me.pbPDF.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbPDF.TabStop = False
+        '
+        'pbReturn
+        '
+        Me.pbReturn.Location = New System.Drawing.Point(588, 8)
+        Me.pbReturn.Name = "pbReturn"
+        Me.pbReturn.Size = New System.Drawing.Size(28, 28)
+        Me.pbReturn.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.pbReturn.TabStop = False
+        '
+        'lblUpto
+        '
+        Me.lblUpto.Location = New System.Drawing.Point(624, 8)
+        Me.lblUpto.Name = "lblUpto"
+        Me.lblUpto.Size = New System.Drawing.Size(110, 20)
+        Me.lblUpto.Text = "lblUpto"
+        '
+        'panelDebit
+        '
+        Me.panelDebit.Location = New System.Drawing.Point(8, 8)
+        Me.panelDebit.Name = "panelDebit"
+        Me.panelDebit.Size = New System.Drawing.Size(2, 22)
+        '
+        'panelCredit
+        '
+        Me.panelCredit.Location = New System.Drawing.Point(18, 8)
+        Me.panelCredit.Name = "panelCredit"
+        Me.panelCredit.Size = New System.Drawing.Size(2, 22)
+        '
+        'lblDebit
+        '
+        Me.lblDebit.Location = New System.Drawing.Point(28, 8)
+        Me.lblDebit.Name = "lblDebit"
+        Me.lblDebit.Size = New System.Drawing.Size(110, 20)
+        Me.lblDebit.Text = "Debit"
+        '
+        'lblCredit
+        '
+        Me.lblCredit.Location = New System.Drawing.Point(146, 8)
+        Me.lblCredit.Name = "lblCredit"
+        Me.lblCredit.Size = New System.Drawing.Size(110, 20)
+        Me.lblCredit.Text = "Credit"
+        '
+        'lblNetProfitLossHed
+        '
+        Me.lblNetProfitLossHed.Location = New System.Drawing.Point(264, 8)
+        Me.lblNetProfitLossHed.Name = "lblNetProfitLossHed"
+        Me.lblNetProfitLossHed.Size = New System.Drawing.Size(110, 20)
+        Me.lblNetProfitLossHed.Text = "Net Profit/Loss"
+        '
+        'DGV
+        '
+        Me.DGV.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DGV.Name = "DGV"
+        Me.DGV.Size = New System.Drawing.Size(600, 300)
+        Me.DGV.TabIndex = 0
+        Me.DGV.AllowUserToAddRows = False
+        Me.DGV.AllowUserToDeleteRows = False
+        Me.DGV.BackgroundColor = System.Drawing.Color.White
+        Me.DGV.ColumnHeadersVisible = False
+        Me.DGV.RowHeadersVisible = False
+        Me.DGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        '
+        'DGV_Trial
+        '
+        Me.DGV_Trial.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DGV_Trial.Name = "DGV_Trial"
+        Me.DGV_Trial.Size = New System.Drawing.Size(600, 300)
+        Me.DGV_Trial.TabIndex = 1
+        Me.DGV_Trial.AllowUserToAddRows = False
+        Me.DGV_Trial.AllowUserToDeleteRows = False
+        Me.DGV_Trial.BackgroundColor = System.Drawing.Color.White
+        Me.DGV_Trial.ColumnHeadersVisible = False
+        Me.DGV_Trial.RowHeadersVisible = False
+        Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(8, 8)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(110, 20)
+        Me.Label1.Text = "Total"
+        '
+        'lblDebitTotal
+        '
+        Me.lblDebitTotal.Location = New System.Drawing.Point(126, 8)
+        Me.lblDebitTotal.Name = "lblDebitTotal"
+        Me.lblDebitTotal.Size = New System.Drawing.Size(110, 20)
+        Me.lblDebitTotal.Text = "lblDebitTotal"
+        '
+        'lblCreditTotal
+        '
+        Me.lblCreditTotal.Location = New System.Drawing.Point(244, 8)
+        Me.lblCreditTotal.Name = "lblCreditTotal"
+        Me.lblCreditTotal.Size = New System.Drawing.Size(110, 20)
+        Me.lblCreditTotal.Text = "lblCreditTotal"
+        '
+        'lblDiffVert
+        '
+        Me.lblDiffVert.Location = New System.Drawing.Point(362, 8)
+        Me.lblDiffVert.Name = "lblDiffVert"
+        Me.lblDiffVert.Size = New System.Drawing.Size(110, 20)
+        Me.lblDiffVert.Text = "lblDiffVert"
+        '
+        'lblNetProfitLossAmt
+        '
+        Me.lblNetProfitLossAmt.Location = New System.Drawing.Point(480, 8)
+        Me.lblNetProfitLossAmt.Name = "lblNetProfitLossAmt"
+        Me.lblNetProfitLossAmt.Size = New System.Drawing.Size(110, 20)
+        Me.lblNetProfitLossAmt.Text = "lblNetProfitLossAmt"
+        '
+        'Label3
+        '
+        Me.Label3.Location = New System.Drawing.Point(8, 8)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(110, 20)
+        Me.Label3.Text = "Label3"
+        '
+        'Label5
+        '
+        Me.Label5.Location = New System.Drawing.Point(126, 8)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(110, 20)
+        Me.Label5.Text = "Label5"
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(244, 8)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(110, 20)
+        Me.Label6.Text = "Label6"
+        '
+        'lblUnderGroup
+        '
+        Me.lblUnderGroup.Location = New System.Drawing.Point(362, 8)
+        Me.lblUnderGroup.Name = "lblUnderGroup"
+        Me.lblUnderGroup.Size = New System.Drawing.Size(110, 20)
+        Me.lblUnderGroup.Text = "lblUnderGroup"
+        '
+        'lblDiffGroup
+        '
+        Me.lblDiffGroup.Location = New System.Drawing.Point(480, 8)
+        Me.lblDiffGroup.Name = "lblDiffGroup"
+        Me.lblDiffGroup.Size = New System.Drawing.Size(110, 20)
+        Me.lblDiffGroup.Text = "lblDiffGroup"
+        '
+        'Label11
+        '
+        Me.Label11.Location = New System.Drawing.Point(8, 8)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(110, 20)
+        Me.Label11.Text = "Label11"
+        '
+        'Label12
+        '
+        Me.Label12.Location = New System.Drawing.Point(126, 8)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(110, 20)
+        Me.Label12.Text = "Label12"
+        '
+        'Label13
+        '
+        Me.Label13.Location = New System.Drawing.Point(244, 8)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(110, 20)
+        Me.Label13.Text = "Label13"
+        '
+        'Label14
+        '
+        Me.Label14.Location = New System.Drawing.Point(362, 8)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(110, 20)
+        Me.Label14.Text = "Label14"
+        '
+        'Label15
+        '
+        Me.Label15.Location = New System.Drawing.Point(480, 8)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(110, 20)
+        Me.Label15.Text = "Label15"
+        '
+        'Label16
+        '
+        Me.Label16.Location = New System.Drawing.Point(598, 8)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(110, 20)
+        Me.Label16.Text = "Label16"
+        '
+        'Label17
+        '
+        Me.Label17.Location = New System.Drawing.Point(716, 8)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(110, 20)
+        Me.Label17.Text = "Label17"
+        '
+        'Label19
+        '
+        Me.Label19.Location = New System.Drawing.Point(8, 36)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(110, 20)
+        Me.Label19.Text = "Label19"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(8, 8)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(110, 20)
+        Me.Label2.Text = "Search"
+        '
+        'lblSearch
+        '
+        Me.lblSearch.Location = New System.Drawing.Point(126, 8)
+        Me.lblSearch.Name = "lblSearch"
+        Me.lblSearch.Size = New System.Drawing.Size(110, 20)
+        Me.lblSearch.Text = ""
+        '
+        'Label18
+        '
+        Me.Label18.Location = New System.Drawing.Point(8, 8)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(110, 20)
+        Me.Label18.Text = "Select Period"
+        '
+        'Label23
+        '
+        Me.Label23.Location = New System.Drawing.Point(126, 8)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(110, 20)
+        Me.Label23.Text = "From"
+        '
+        'Label24
+        '
+        Me.Label24.Location = New System.Drawing.Point(244, 8)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(110, 20)
+        Me.Label24.Text = "To"
+        '
+        'txtDateFrom
+        '
+        Me.txtDateFrom.Location = New System.Drawing.Point(362, 8)
+        Me.txtDateFrom.Name = "txtDateFrom"
+        Me.txtDateFrom.Size = New System.Drawing.Size(90, 22)
+        Me.txtDateFrom.TabIndex = 2
+        Me.txtDateFrom.Mask = "00/00/0000"
+        '
+        'DateTimePicker1
+        '
+        Me.DateTimePicker1.Location = New System.Drawing.Point(460, 8)
+        Me.DateTimePicker1.Name = "DateTimePicker1"
+        Me.DateTimePicker1.Size = New System.Drawing.Size(18, 22)
+        Me.DateTimePicker1.TabIndex = 3
+        '
+        'txtDateTo
+        '
+        Me.txtDateTo.Location = New System.Drawing.Point(486, 8)
+        Me.txtDateTo.Name = "txtDateTo"
+        Me.txtDateTo.Size = New System.Drawing.Size(90, 22)
+        Me.txtDateTo.TabIndex = 4
+        Me.txtDateTo.Mask = "00/00/0000"
+        '
+        'DateTimePicker2
+        '
+        Me.DateTimePicker2.Location = New System.Drawing.Point(584, 8)
+        Me.DateTimePicker2.Name = "DateTimePicker2"
+        Me.DateTimePicker2.Size = New System.Drawing.Size(18, 22)
+        Me.DateTimePicker2.TabIndex = 5
+        '
+        'btnMonthly
+        '
+        Me.btnMonthly.Location = New System.Drawing.Point(610, 8)
+        Me.btnMonthly.Name = "btnMonthly"
+        Me.btnMonthly.Size = New System.Drawing.Size(80, 26)
+        Me.btnMonthly.TabIndex = 6
+        Me.btnMonthly.Text = "Monthly"
+        Me.btnMonthly.UseVisualStyleBackColor = True
+        '
+        'btnLedger
+        '
+        Me.btnLedger.Location = New System.Drawing.Point(698, 8)
+        Me.btnLedger.Name = "btnLedger"
+        Me.btnLedger.Size = New System.Drawing.Size(80, 26)
+        Me.btnLedger.TabIndex = 7
+        Me.btnLedger.Text = "Ledger"
+        Me.btnLedger.UseVisualStyleBackColor = True
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Location = New System.Drawing.Point(786, 8)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(80, 26)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'Label10
+        '
+        Me.Label10.Location = New System.Drawing.Point(8, 8)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(110, 20)
+        Me.Label10.Text = "Label10"
+        '
+        'Label26
+        '
+        Me.Label26.Location = New System.Drawing.Point(126, 8)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(110, 20)
+        Me.Label26.Text = "Label26"
+        '
+        'Label27
+        '
+        Me.Label27.Location = New System.Drawing.Point(244, 8)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(110, 20)
+        Me.Label27.Text = "Label27"
+        '
+        'Label28
+        '
+        Me.Label28.Location = New System.Drawing.Point(362, 8)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(110, 20)
+        Me.Label28.Text = "Label28"
+        '
+        'Label32
+        '
+        Me.Label32.Location = New System.Drawing.Point(480, 8)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(110, 20)
+        Me.Label32.Text = "Label32"
+        '
+        'txtFiltFrom
+        '
+        Me.txtFiltFrom.Location = New System.Drawing.Point(598, 8)
+        Me.txtFiltFrom.Name = "txtFiltFrom"
+        Me.txtFiltFrom.Size = New System.Drawing.Size(90, 22)
+        Me.txtFiltFrom.TabIndex = 9
+        Me.txtFiltFrom.Mask = "00/00/0000"
+        '
+        'DateTimePicker3
+        '
+        Me.DateTimePicker3.Location = New System.Drawing.Point(696, 8)
+        Me.DateTimePicker3.Name = "DateTimePicker3"
+        Me.DateTimePicker3.Size = New System.Drawing.Size(18, 22)
+        Me.DateTimePicker3.TabIndex = 10
+        '
+        'txtFiltTo
+        '
+        Me.txtFiltTo.Location = New System.Drawing.Point(722, 8)
+        Me.txtFiltTo.Name = "txtFiltTo"
+        Me.txtFiltTo.Size = New System.Drawing.Size(90, 22)
+        Me.txtFiltTo.TabIndex = 11
+        Me.txtFiltTo.Mask = "00/00/0000"
+        '
+        'DateTimePicker4
+        '
+        Me.DateTimePicker4.Location = New System.Drawing.Point(820, 8)
+        Me.DateTimePicker4.Name = "DateTimePicker4"
+        Me.DateTimePicker4.Size = New System.Drawing.Size(18, 22)
+        Me.DateTimePicker4.TabIndex = 12
+        '
+        'txtFiltOpe
+        '
+        Me.txtFiltOpe.Location = New System.Drawing.Point(8, 38)
+        Me.txtFiltOpe.Name = "txtFiltOpe"
+        Me.txtFiltOpe.Size = New System.Drawing.Size(110, 22)
+        Me.txtFiltOpe.TabIndex = 13
+        '
+        'txtFiltBal
+        '
+        Me.txtFiltBal.Location = New System.Drawing.Point(126, 38)
+        Me.txtFiltBal.Name = "txtFiltBal"
+        Me.txtFiltBal.Size = New System.Drawing.Size(110, 22)
+        Me.txtFiltBal.TabIndex = 14
+        '
+        'btnFiltOk
+        '
+        Me.btnFiltOk.Location = New System.Drawing.Point(244, 38)
+        Me.btnFiltOk.Name = "btnFiltOk"
+        Me.btnFiltOk.Size = New System.Drawing.Size(80, 26)
+        Me.btnFiltOk.TabIndex = 15
+        Me.btnFiltOk.Text = "OK"
+        Me.btnFiltOk.UseVisualStyleBackColor = True
+        '
+        'btnFiltCancel
+        '
+        Me.btnFiltCancel.Location = New System.Drawing.Point(332, 38)
+        Me.btnFiltCancel.Name = "btnFiltCancel"
+        Me.btnFiltCancel.Size = New System.Drawing.Size(80, 26)
+        Me.btnFiltCancel.TabIndex = 16
+        Me.btnFiltCancel.Text = "Cancel"
+        Me.btnFiltCancel.UseVisualStyleBackColor = True
+        '
+        'btnCancelPrint
+        '
+        Me.btnCancelPrint.Location = New System.Drawing.Point(8, 8)
+        Me.btnCancelPrint.Name = "btnCancelPrint"
+        Me.btnCancelPrint.Size = New System.Drawing.Size(80, 26)
+        Me.btnCancelPrint.TabIndex = 17
+        Me.btnCancelPrint.Text = "Cancel"
+        Me.btnCancelPrint.UseVisualStyleBackColor = True
+        '
+        'btnView
+        '
+        Me.btnView.Location = New System.Drawing.Point(96, 8)
+        Me.btnView.Name = "btnView"
+        Me.btnView.Size = New System.Drawing.Size(80, 26)
+        Me.btnView.TabIndex = 18
+        Me.btnView.Text = "View"
+        Me.btnView.UseVisualStyleBackColor = True
+        '
+        'btnExcel
+        '
+        Me.btnExcel.Location = New System.Drawing.Point(184, 8)
+        Me.btnExcel.Name = "btnExcel"
+        Me.btnExcel.Size = New System.Drawing.Size(80, 26)
+        Me.btnExcel.TabIndex = 19
+        Me.btnExcel.Text = "Excel"
+        Me.btnExcel.UseVisualStyleBackColor = True
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Location = New System.Drawing.Point(272, 8)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(80, 26)
+        Me.btnPrint.TabIndex = 20
+        Me.btnPrint.Text = "Print"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
+        'lblTop
+        '
+        Me.lblTop.Location = New System.Drawing.Point(360, 8)
+        Me.lblTop.Name = "lblTop"
+        Me.lblTop.Size = New System.Drawing.Size(110, 20)
+        Me.lblTop.Text = "lblTop"
+        '
+        'lblBott
+        '
+        Me.lblBott.Location = New System.Drawing.Point(478, 8)
+        Me.lblBott.Name = "lblBott"
+        Me.lblBott.Size = New System.Drawing.Size(110, 20)
+        Me.lblBott.Text = "lblBott"
         '
         'Label30
         '
-        Me.Label30.Location = New System.Drawing.Point(126, 8)
+        Me.Label30.Location = New System.Drawing.Point(596, 8)
         Me.Label30.Name = "Label30"
         Me.Label30.Size = New System.Drawing.Size(110, 20)
         Me.Label30.Text = "Label30"
         '
-        'Label8
+        'Label31
         '
-        Me.Label8.Location = New System.Drawing.Point(244, 8)
-        Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(110, 20)
-        Me.Label8.Text = "Label8"
-        '
-        'Label7
-        '
-        Me.Label7.Location = New System.Drawing.Point(362, 8)
-        Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(110, 20)
-        Me.Label7.Text = "Label7"
+        Me.Label31.Location = New System.Drawing.Point(714, 8)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(110, 20)
+        Me.Label31.Text = "Label31"
         '
         'Label4
         '
@@ -202,239 +679,136 @@ Partial Class TrialBalanceForm
         Me.Label4.Size = New System.Drawing.Size(110, 20)
         Me.Label4.Text = "Label4"
         '
+        'Label7
+        '
+        Me.Label7.Location = New System.Drawing.Point(126, 36)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(110, 20)
+        Me.Label7.Text = "Label7"
+        '
+        'Label8
+        '
+        Me.Label8.Location = New System.Drawing.Point(244, 36)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(110, 20)
+        Me.Label8.Text = "Label8"
+        '
         'txtBalance
         '
-        Me.txtBalance.Location = New System.Drawing.Point(126, 36)
+        Me.txtBalance.Location = New System.Drawing.Point(362, 36)
         Me.txtBalance.Name = "txtBalance"
         Me.txtBalance.Size = New System.Drawing.Size(110, 22)
-        Me.txtBalance.TabIndex = 0
+        Me.txtBalance.TabIndex = 21
         '
         'txtPrintClosing
         '
-        Me.txtPrintClosing.Location = New System.Drawing.Point(244, 36)
+        Me.txtPrintClosing.Location = New System.Drawing.Point(480, 36)
         Me.txtPrintClosing.Name = "txtPrintClosing"
         Me.txtPrintClosing.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintClosing.TabIndex = 1
+        Me.txtPrintClosing.TabIndex = 22
         '
         'txtPrintTrans
         '
-        Me.txtPrintTrans.Location = New System.Drawing.Point(362, 36)
+        Me.txtPrintTrans.Location = New System.Drawing.Point(598, 36)
         Me.txtPrintTrans.Name = "txtPrintTrans"
         Me.txtPrintTrans.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintTrans.TabIndex = 2
+        Me.txtPrintTrans.TabIndex = 23
         '
         'txtPrintOpening
         '
-        Me.txtPrintOpening.Location = New System.Drawing.Point(8, 66)
+        Me.txtPrintOpening.Location = New System.Drawing.Point(716, 36)
         Me.txtPrintOpening.Name = "txtPrintOpening"
         Me.txtPrintOpening.Size = New System.Drawing.Size(110, 22)
-        Me.txtPrintOpening.TabIndex = 3
+        Me.txtPrintOpening.TabIndex = 24
         '
-        'btnCancelPrint
+        'panelShadow
         '
-        Me.btnCancelPrint.Location = New System.Drawing.Point(126, 66)
-        Me.btnCancelPrint.Name = "btnCancelPrint"
-        Me.btnCancelPrint.Size = New System.Drawing.Size(80, 26)
-        Me.btnCancelPrint.TabIndex = 4
-        Me.btnCancelPrint.Text = "Cancel"
-        Me.btnCancelPrint.UseVisualStyleBackColor = True
-        '
-        'btnView
-        '
-        Me.btnView.Location = New System.Drawing.Point(214, 66)
-        Me.btnView.Name = "btnView"
-        Me.btnView.Size = New System.Drawing.Size(80, 26)
-        Me.btnView.TabIndex = 5
-        Me.btnView.Text = "View"
-        Me.btnView.UseVisualStyleBackColor = True
-        '
-        'btnExcel
-        '
-        Me.btnExcel.Location = New System.Drawing.Point(302, 66)
-        Me.btnExcel.Name = "btnExcel"
-        Me.btnExcel.Size = New System.Drawing.Size(80, 26)
-        Me.btnExcel.TabIndex = 6
-        Me.btnExcel.Text = "Excel"
-        Me.btnExcel.UseVisualStyleBackColor = True
-        '
-        'btnPrint
-        '
-        Me.btnPrint.Location = New System.Drawing.Point(390, 66)
-        Me.btnPrint.Name = "btnPrint"
-        Me.btnPrint.Size = New System.Drawing.Size(80, 26)
-        Me.btnPrint.TabIndex = 7
-        Me.btnPrint.Text = "Print"
-        Me.btnPrint.UseVisualStyleBackColor = True
-        '
-        'lblBott
-        '
-        Me.lblBott.Location = New System.Drawing.Point(8, 94)
-        Me.lblBott.Name = "lblBott"
-        Me.lblBott.Size = New System.Drawing.Size(110, 20)
-        Me.lblBott.Text = "lblBott"
-        '
-        'lblTop
-        '
-        Me.lblTop.Location = New System.Drawing.Point(126, 94)
-        Me.lblTop.Name = "lblTop"
-        Me.lblTop.Size = New System.Drawing.Size(110, 20)
-        Me.lblTop.Text = "lblTop"
-        '
-        'lblUpto
-        '
-        Me.lblUpto.Location = New System.Drawing.Point(8, 8)
-        Me.lblUpto.Name = "lblUpto"
-        Me.lblUpto.Size = New System.Drawing.Size(110, 20)
-        Me.lblUpto.Text = "lblUpto"
-        '
-        'pbExcel
-        '
-        Me.pbExcel.Location = New System.Drawing.Point(126, 8)
-        Me.pbExcel.Name = "pbExcel"
-        Me.pbExcel.Size = New System.Drawing.Size(28, 28)
-        Me.pbExcel.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbExcel.TabStop = False
-        '
-        'pbPrint
-        '
-        Me.pbPrint.Location = New System.Drawing.Point(162, 8)
-        Me.pbPrint.Name = "pbPrint"
-        Me.pbPrint.Size = New System.Drawing.Size(28, 28)
-        Me.pbPrint.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbPrint.TabStop = False
-        '
-        'pbPDF
-        '
-        Me.pbPDF.Location = New System.Drawing.Point(198, 8)
-        Me.pbPDF.Name = "pbPDF"
-        Me.pbPDF.Size = New System.Drawing.Size(28, 28)
-        Me.pbPDF.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbPDF.TabStop = False
-        '
-        'lblCompPhone
-        '
-        Me.lblCompPhone.Location = New System.Drawing.Point(234, 8)
-        Me.lblCompPhone.Name = "lblCompPhone"
-        Me.lblCompPhone.Size = New System.Drawing.Size(110, 20)
-        Me.lblCompPhone.Text = "lblCompPhone"
-        '
-        'lblCompanyAdd
-        '
-        Me.lblCompanyAdd.Location = New System.Drawing.Point(352, 8)
-        Me.lblCompanyAdd.Name = "lblCompanyAdd"
-        Me.lblCompanyAdd.Size = New System.Drawing.Size(110, 20)
-        Me.lblCompanyAdd.Text = "lblCompanyAdd"
-        '
-        'lblCompanyName
-        '
-        Me.lblCompanyName.Location = New System.Drawing.Point(8, 36)
-        Me.lblCompanyName.Name = "lblCompanyName"
-        Me.lblCompanyName.Size = New System.Drawing.Size(110, 20)
-        Me.lblCompanyName.Text = "lblCompanyName"
-        '
-        'lblTitle
-        '
-        Me.lblTitle.Location = New System.Drawing.Point(126, 36)
-        Me.lblTitle.Name = "lblTitle"
-        Me.lblTitle.Size = New System.Drawing.Size(110, 20)
-        Me.lblTitle.Text = "Trial Balance"
-        '
-        'pbReturn
-        '
-        Me.pbReturn.Location = New System.Drawing.Point(244, 36)
-        Me.pbReturn.Name = "pbReturn"
-        Me.pbReturn.Size = New System.Drawing.Size(28, 28)
-        Me.pbReturn.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.pbReturn.TabStop = False
+        Me.panelShadow.Location = New System.Drawing.Point(8, 8)
+        Me.panelShadow.Name = "panelShadow"
+        Me.panelShadow.Size = New System.Drawing.Size(300, 120)
+        Me.panelShadow.Visible = False
         '
         'panelFilter
         '
-        Me.panelFilter.Location = New System.Drawing.Point(8, 8)
+        Me.panelFilter.Location = New System.Drawing.Point(316, 8)
         Me.panelFilter.Name = "panelFilter"
-        Me.panelFilter.Size = New System.Drawing.Size(300, 120)
+        Me.panelFilter.Size = New System.Drawing.Size(560, 120)
         Me.panelFilter.Visible = False
-        Me.panelFilter.Controls.Add(Me.txtFiltFrom)
-        Me.panelFilter.Controls.Add(Me.txtFiltTo)
+        Me.panelFilter.Controls.Add(Me.btnFiltCancel)
+        Me.panelFilter.Controls.Add(Me.btnFiltOk)
+        Me.panelFilter.Controls.Add(Me.txtFiltBal)
+        Me.panelFilter.Controls.Add(Me.txtFiltOpe)
         Me.panelFilter.Controls.Add(Me.DateTimePicker4)
+        Me.panelFilter.Controls.Add(Me.txtFiltTo)
         Me.panelFilter.Controls.Add(Me.DateTimePicker3)
+        Me.panelFilter.Controls.Add(Me.txtFiltFrom)
+        Me.panelFilter.Controls.Add(Me.Label32)
+        Me.panelFilter.Controls.Add(Me.Label28)
         Me.panelFilter.Controls.Add(Me.Label27)
         Me.panelFilter.Controls.Add(Me.Label26)
         Me.panelFilter.Controls.Add(Me.Label10)
-        Me.panelFilter.Controls.Add(Me.btnFiltOk)
-        Me.panelFilter.Controls.Add(Me.btnFiltCancel)
-        Me.panelFilter.Controls.Add(Me.Label32)
-        Me.panelFilter.Controls.Add(Me.Label28)
-        Me.panelFilter.Controls.Add(Me.txtFiltBal)
-        Me.panelFilter.Controls.Add(Me.txtFiltOpe)
         '
         'panelSelectPeriod
         '
-        Me.panelSelectPeriod.Location = New System.Drawing.Point(316, 8)
+        Me.panelSelectPeriod.Location = New System.Drawing.Point(8, 136)
         Me.panelSelectPeriod.Name = "panelSelectPeriod"
-        Me.panelSelectPeriod.Size = New System.Drawing.Size(300, 120)
+        Me.panelSelectPeriod.Size = New System.Drawing.Size(420, 120)
         Me.panelSelectPeriod.Visible = False
+        Me.panelSelectPeriod.Controls.Add(Me.btnCancel)
+        Me.panelSelectPeriod.Controls.Add(Me.btnLedger)
+        Me.panelSelectPeriod.Controls.Add(Me.btnMonthly)
+        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker2)
+        Me.panelSelectPeriod.Controls.Add(Me.txtDateTo)
+        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker1)
+        Me.panelSelectPeriod.Controls.Add(Me.txtDateFrom)
         Me.panelSelectPeriod.Controls.Add(Me.Label24)
         Me.panelSelectPeriod.Controls.Add(Me.Label23)
         Me.panelSelectPeriod.Controls.Add(Me.Label18)
-        Me.panelSelectPeriod.Controls.Add(Me.btnLedger)
-        Me.panelSelectPeriod.Controls.Add(Me.btnCancel)
-        Me.panelSelectPeriod.Controls.Add(Me.txtDateFrom)
-        Me.panelSelectPeriod.Controls.Add(Me.txtDateTo)
-        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker1)
-        Me.panelSelectPeriod.Controls.Add(Me.DateTimePicker2)
-        Me.panelSelectPeriod.Controls.Add(Me.btnMonthly)
         '
         'panelBack
         '
         Me.panelBack.Dock = System.Windows.Forms.DockStyle.Top
         Me.panelBack.Name = "panelBack"
         Me.panelBack.Size = New System.Drawing.Size(300, 70)
+        Me.panelBack.Controls.Add(Me.lblUpto)
         Me.panelBack.Controls.Add(Me.pbReturn)
-        Me.panelBack.Controls.Add(Me.lblTitle)
-        Me.panelBack.Controls.Add(Me.lblCompanyName)
-        Me.panelBack.Controls.Add(Me.lblCompanyAdd)
-        Me.panelBack.Controls.Add(Me.lblCompPhone)
         Me.panelBack.Controls.Add(Me.pbPDF)
         Me.panelBack.Controls.Add(Me.pbPrint)
         Me.panelBack.Controls.Add(Me.pbExcel)
-        Me.panelBack.Controls.Add(Me.lblUpto)
-        '
-        'panelShadow
-        '
-        Me.panelShadow.Location = New System.Drawing.Point(8, 136)
-        Me.panelShadow.Name = "panelShadow"
-        Me.panelShadow.Size = New System.Drawing.Size(300, 120)
-        Me.panelShadow.Visible = False
+        Me.panelBack.Controls.Add(Me.lblCompPhone)
+        Me.panelBack.Controls.Add(Me.lblCompanyAdd)
+        Me.panelBack.Controls.Add(Me.lblCompanyName)
+        Me.panelBack.Controls.Add(Me.lblTitle)
         '
         'panelMain
         '
         Me.panelMain.Dock = System.Windows.Forms.DockStyle.Fill
         Me.panelMain.Name = "panelMain"
         Me.panelMain.Size = New System.Drawing.Size(300, 120)
-        Me.panelMain.Controls.Add(Me.DGV_Trial)
         Me.panelMain.Controls.Add(Me.DGV)
+        Me.panelMain.Controls.Add(Me.DGV_Trial)
         '
         'panelHeaderLine
         '
         Me.panelHeaderLine.Dock = System.Windows.Forms.DockStyle.Top
         Me.panelHeaderLine.Name = "panelHeaderLine"
         Me.panelHeaderLine.Size = New System.Drawing.Size(300, 26)
-        Me.panelHeaderLine.Controls.Add(Me.lblDebit)
-        Me.panelHeaderLine.Controls.Add(Me.lblCredit)
         Me.panelHeaderLine.Controls.Add(Me.lblNetProfitLossHed)
-        Me.panelHeaderLine.Controls.Add(Me.panelDebit)
+        Me.panelHeaderLine.Controls.Add(Me.lblCredit)
+        Me.panelHeaderLine.Controls.Add(Me.lblDebit)
         Me.panelHeaderLine.Controls.Add(Me.panelCredit)
+        Me.panelHeaderLine.Controls.Add(Me.panelDebit)
         '
         'panelFooterTotals
         '
         Me.panelFooterTotals.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.panelFooterTotals.Name = "panelFooterTotals"
         Me.panelFooterTotals.Size = New System.Drawing.Size(300, 30)
+        Me.panelFooterTotals.Controls.Add(Me.lblNetProfitLossAmt)
+        Me.panelFooterTotals.Controls.Add(Me.lblDiffVert)
         Me.panelFooterTotals.Controls.Add(Me.lblCreditTotal)
         Me.panelFooterTotals.Controls.Add(Me.lblDebitTotal)
         Me.panelFooterTotals.Controls.Add(Me.Label1)
-        Me.panelFooterTotals.Controls.Add(Me.lblDiffVert)
-        Me.panelFooterTotals.Controls.Add(Me.lblNetProfitLossAmt)
         '
         'panelFooterLeft
         '
@@ -468,404 +842,30 @@ Partial Class TrialBalanceForm
         Me.panelSearch.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.panelSearch.Name = "panelSearch"
         Me.panelSearch.Size = New System.Drawing.Size(300, 26)
-        Me.panelSearch.Controls.Add(Me.Label2)
         Me.panelSearch.Controls.Add(Me.lblSearch)
+        Me.panelSearch.Controls.Add(Me.Label2)
         '
         'panelPrintControl
         '
-        Me.panelPrintControl.Location = New System.Drawing.Point(316, 136)
+        Me.panelPrintControl.Location = New System.Drawing.Point(8, 284)
         Me.panelPrintControl.Name = "panelPrintControl"
-        Me.panelPrintControl.Size = New System.Drawing.Size(300, 120)
+        Me.panelPrintControl.Size = New System.Drawing.Size(600, 140)
         Me.panelPrintControl.Visible = False
-        Me.panelPrintControl.Controls.Add(Me.lblTop)
-        Me.panelPrintControl.Controls.Add(Me.lblBott)
-        Me.panelPrintControl.Controls.Add(Me.btnPrint)
-        Me.panelPrintControl.Controls.Add(Me.btnExcel)
-        Me.panelPrintControl.Controls.Add(Me.btnView)
-        Me.panelPrintControl.Controls.Add(Me.btnCancelPrint)
         Me.panelPrintControl.Controls.Add(Me.txtPrintOpening)
         Me.panelPrintControl.Controls.Add(Me.txtPrintTrans)
         Me.panelPrintControl.Controls.Add(Me.txtPrintClosing)
         Me.panelPrintControl.Controls.Add(Me.txtBalance)
-        Me.panelPrintControl.Controls.Add(Me.Label4)
-        Me.panelPrintControl.Controls.Add(Me.Label7)
         Me.panelPrintControl.Controls.Add(Me.Label8)
-        Me.panelPrintControl.Controls.Add(Me.Label30)
+        Me.panelPrintControl.Controls.Add(Me.Label7)
+        Me.panelPrintControl.Controls.Add(Me.Label4)
         Me.panelPrintControl.Controls.Add(Me.Label31)
-        '
-        'txtFiltOpe
-        '
-        Me.txtFiltOpe.Location = New System.Drawing.Point(8, 8)
-        Me.txtFiltOpe.Name = "txtFiltOpe"
-        Me.txtFiltOpe.Size = New System.Drawing.Size(110, 22)
-        Me.txtFiltOpe.TabIndex = 8
-        '
-        'txtFiltBal
-        '
-        Me.txtFiltBal.Location = New System.Drawing.Point(126, 8)
-        Me.txtFiltBal.Name = "txtFiltBal"
-        Me.txtFiltBal.Size = New System.Drawing.Size(110, 22)
-        Me.txtFiltBal.TabIndex = 9
-        '
-        'Label28
-        '
-        Me.Label28.Location = New System.Drawing.Point(244, 8)
-        Me.Label28.Name = "Label28"
-        Me.Label28.Size = New System.Drawing.Size(110, 20)
-        Me.Label28.Text = "Label28"
-        '
-        'Label32
-        '
-        Me.Label32.Location = New System.Drawing.Point(362, 8)
-        Me.Label32.Name = "Label32"
-        Me.Label32.Size = New System.Drawing.Size(110, 20)
-        Me.Label32.Text = "Label32"
-        '
-        'btnFiltCancel
-        '
-        Me.btnFiltCancel.Location = New System.Drawing.Point(480, 8)
-        Me.btnFiltCancel.Name = "btnFiltCancel"
-        Me.btnFiltCancel.Size = New System.Drawing.Size(80, 26)
-        Me.btnFiltCancel.TabIndex = 10
-        Me.btnFiltCancel.Text = "Cancel"
-        Me.btnFiltCancel.UseVisualStyleBackColor = True
-        '
-        'btnFiltOk
-        '
-        Me.btnFiltOk.Location = New System.Drawing.Point(8, 42)
-        Me.btnFiltOk.Name = "btnFiltOk"
-        Me.btnFiltOk.Size = New System.Drawing.Size(80, 26)
-        Me.btnFiltOk.TabIndex = 11
-        Me.btnFiltOk.Text = "OK"
-        Me.btnFiltOk.UseVisualStyleBackColor = True
-        '
-        'Label10
-        '
-        Me.Label10.Location = New System.Drawing.Point(96, 42)
-        Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(110, 20)
-        Me.Label10.Text = "Label10"
-        '
-        'Label26
-        '
-        Me.Label26.Location = New System.Drawing.Point(214, 42)
-        Me.Label26.Name = "Label26"
-        Me.Label26.Size = New System.Drawing.Size(110, 20)
-        Me.Label26.Text = "Label26"
-        '
-        'Label27
-        '
-        Me.Label27.Location = New System.Drawing.Point(332, 42)
-        Me.Label27.Name = "Label27"
-        Me.Label27.Size = New System.Drawing.Size(110, 20)
-        Me.Label27.Text = "Label27"
-        '
-        'DateTimePicker3
-        '
-        Me.DateTimePicker3.Location = New System.Drawing.Point(450, 42)
-        Me.DateTimePicker3.Name = "DateTimePicker3"
-        Me.DateTimePicker3.Size = New System.Drawing.Size(18, 22)
-        Me.DateTimePicker3.TabIndex = 12
-        '
-        'DateTimePicker4
-        '
-        Me.DateTimePicker4.Location = New System.Drawing.Point(476, 42)
-        Me.DateTimePicker4.Name = "DateTimePicker4"
-        Me.DateTimePicker4.Size = New System.Drawing.Size(18, 22)
-        Me.DateTimePicker4.TabIndex = 13
-        '
-        'txtFiltTo
-        '
-        Me.txtFiltTo.Location = New System.Drawing.Point(8, 72)
-        Me.txtFiltTo.Name = "txtFiltTo"
-        Me.txtFiltTo.Size = New System.Drawing.Size(90, 22)
-        Me.txtFiltTo.TabIndex = 14
-        Me.txtFiltTo.Mask = "00/00/0000"
-        '
-        'txtFiltFrom
-        '
-        Me.txtFiltFrom.Location = New System.Drawing.Point(106, 72)
-        Me.txtFiltFrom.Name = "txtFiltFrom"
-        Me.txtFiltFrom.Size = New System.Drawing.Size(90, 22)
-        Me.txtFiltFrom.TabIndex = 15
-        Me.txtFiltFrom.Mask = "00/00/0000"
-        '
-        'btnMonthly
-        '
-        Me.btnMonthly.Location = New System.Drawing.Point(8, 8)
-        Me.btnMonthly.Name = "btnMonthly"
-        Me.btnMonthly.Size = New System.Drawing.Size(80, 26)
-        Me.btnMonthly.TabIndex = 16
-        Me.btnMonthly.Text = "Monthly"
-        Me.btnMonthly.UseVisualStyleBackColor = True
-        '
-        'DateTimePicker2
-        '
-        Me.DateTimePicker2.Location = New System.Drawing.Point(96, 8)
-        Me.DateTimePicker2.Name = "DateTimePicker2"
-        Me.DateTimePicker2.Size = New System.Drawing.Size(18, 22)
-        Me.DateTimePicker2.TabIndex = 17
-        '
-        'DateTimePicker1
-        '
-        Me.DateTimePicker1.Location = New System.Drawing.Point(122, 8)
-        Me.DateTimePicker1.Name = "DateTimePicker1"
-        Me.DateTimePicker1.Size = New System.Drawing.Size(18, 22)
-        Me.DateTimePicker1.TabIndex = 18
-        '
-        'txtDateTo
-        '
-        Me.txtDateTo.Location = New System.Drawing.Point(148, 8)
-        Me.txtDateTo.Name = "txtDateTo"
-        Me.txtDateTo.Size = New System.Drawing.Size(90, 22)
-        Me.txtDateTo.TabIndex = 19
-        Me.txtDateTo.Mask = "00/00/0000"
-        '
-        'txtDateFrom
-        '
-        Me.txtDateFrom.Location = New System.Drawing.Point(246, 8)
-        Me.txtDateFrom.Name = "txtDateFrom"
-        Me.txtDateFrom.Size = New System.Drawing.Size(90, 22)
-        Me.txtDateFrom.TabIndex = 20
-        Me.txtDateFrom.Mask = "00/00/0000"
-        '
-        'btnCancel
-        '
-        Me.btnCancel.Location = New System.Drawing.Point(344, 8)
-        Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(80, 26)
-        Me.btnCancel.TabIndex = 21
-        Me.btnCancel.Text = "Cancel"
-        Me.btnCancel.UseVisualStyleBackColor = True
-        '
-        'btnLedger
-        '
-        Me.btnLedger.Location = New System.Drawing.Point(432, 8)
-        Me.btnLedger.Name = "btnLedger"
-        Me.btnLedger.Size = New System.Drawing.Size(80, 26)
-        Me.btnLedger.TabIndex = 22
-        Me.btnLedger.Text = "Ledger"
-        Me.btnLedger.UseVisualStyleBackColor = True
-        '
-        'Label18
-        '
-        Me.Label18.Location = New System.Drawing.Point(8, 36)
-        Me.Label18.Name = "Label18"
-        Me.Label18.Size = New System.Drawing.Size(110, 20)
-        Me.Label18.Text = "Select Period"
-        '
-        'Label23
-        '
-        Me.Label23.Location = New System.Drawing.Point(126, 36)
-        Me.Label23.Name = "Label23"
-        Me.Label23.Size = New System.Drawing.Size(110, 20)
-        Me.Label23.Text = "From"
-        '
-        'Label24
-        '
-        Me.Label24.Location = New System.Drawing.Point(244, 36)
-        Me.Label24.Name = "Label24"
-        Me.Label24.Size = New System.Drawing.Size(110, 20)
-        Me.Label24.Text = "To"
-        '
-        'lblNetProfitLossAmt
-        '
-        Me.lblNetProfitLossAmt.Location = New System.Drawing.Point(8, 8)
-        Me.lblNetProfitLossAmt.Name = "lblNetProfitLossAmt"
-        Me.lblNetProfitLossAmt.Size = New System.Drawing.Size(110, 20)
-        Me.lblNetProfitLossAmt.Text = "lblNetProfitLossAmt"
-        '
-        'lblDiffVert
-        '
-        Me.lblDiffVert.Location = New System.Drawing.Point(126, 8)
-        Me.lblDiffVert.Name = "lblDiffVert"
-        Me.lblDiffVert.Size = New System.Drawing.Size(110, 20)
-        Me.lblDiffVert.Text = "lblDiffVert"
-        '
-        'Label1
-        '
-        Me.Label1.Location = New System.Drawing.Point(244, 8)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(110, 20)
-        Me.Label1.Text = "Total"
-        '
-        'lblDebitTotal
-        '
-        Me.lblDebitTotal.Location = New System.Drawing.Point(362, 8)
-        Me.lblDebitTotal.Name = "lblDebitTotal"
-        Me.lblDebitTotal.Size = New System.Drawing.Size(110, 20)
-        Me.lblDebitTotal.Text = "lblDebitTotal"
-        '
-        'lblCreditTotal
-        '
-        Me.lblCreditTotal.Location = New System.Drawing.Point(8, 36)
-        Me.lblCreditTotal.Name = "lblCreditTotal"
-        Me.lblCreditTotal.Size = New System.Drawing.Size(110, 20)
-        Me.lblCreditTotal.Text = "lblCreditTotal"
-        '
-        'panelCredit
-        '
-        Me.panelCredit.Location = New System.Drawing.Point(8, 8)
-        Me.panelCredit.Name = "panelCredit"
-        Me.panelCredit.Size = New System.Drawing.Size(300, 120)
-        '
-        'panelDebit
-        '
-        Me.panelDebit.Location = New System.Drawing.Point(8, 136)
-        Me.panelDebit.Name = "panelDebit"
-        Me.panelDebit.Size = New System.Drawing.Size(300, 120)
-        '
-        'lblNetProfitLossHed
-        '
-        Me.lblNetProfitLossHed.Location = New System.Drawing.Point(316, 136)
-        Me.lblNetProfitLossHed.Name = "lblNetProfitLossHed"
-        Me.lblNetProfitLossHed.Size = New System.Drawing.Size(110, 20)
-        Me.lblNetProfitLossHed.Text = "Net Profit/Loss"
-        '
-        'lblCredit
-        '
-        Me.lblCredit.Location = New System.Drawing.Point(434, 136)
-        Me.lblCredit.Name = "lblCredit"
-        Me.lblCredit.Size = New System.Drawing.Size(110, 20)
-        Me.lblCredit.Text = "Credit"
-        '
-        'lblDebit
-        '
-        Me.lblDebit.Location = New System.Drawing.Point(8, 164)
-        Me.lblDebit.Name = "lblDebit"
-        Me.lblDebit.Size = New System.Drawing.Size(110, 20)
-        Me.lblDebit.Text = "Debit"
-        '
-        'DGV_Trial
-        '
-        Me.DGV_Trial.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.DGV_Trial.Name = "DGV_Trial"
-        Me.DGV_Trial.Size = New System.Drawing.Size(600, 300)
-        Me.DGV_Trial.TabIndex = 23
-        Me.DGV_Trial.AllowUserToAddRows = False
-        Me.DGV_Trial.AllowUserToDeleteRows = False
-        Me.DGV_Trial.BackgroundColor = System.Drawing.Color.White
-        Me.DGV_Trial.ColumnHeadersVisible = False
-        Me.DGV_Trial.RowHeadersVisible = False
-        Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        '
-        'DGV
-        '
-        Me.DGV.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.DGV.Name = "DGV"
-        Me.DGV.Size = New System.Drawing.Size(600, 300)
-        Me.DGV.TabIndex = 24
-        Me.DGV.AllowUserToAddRows = False
-        Me.DGV.AllowUserToDeleteRows = False
-        Me.DGV.BackgroundColor = System.Drawing.Color.White
-        Me.DGV.ColumnHeadersVisible = False
-        Me.DGV.RowHeadersVisible = False
-        Me.DGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        '
-        'Label3
-        '
-        Me.Label3.Location = New System.Drawing.Point(8, 8)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(110, 20)
-        Me.Label3.Text = "Label3"
-        '
-        'Label5
-        '
-        Me.Label5.Location = New System.Drawing.Point(126, 8)
-        Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(110, 20)
-        Me.Label5.Text = "Label5"
-        '
-        'Label6
-        '
-        Me.Label6.Location = New System.Drawing.Point(244, 8)
-        Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(110, 20)
-        Me.Label6.Text = "Label6"
-        '
-        'lblUnderGroup
-        '
-        Me.lblUnderGroup.Location = New System.Drawing.Point(362, 8)
-        Me.lblUnderGroup.Name = "lblUnderGroup"
-        Me.lblUnderGroup.Size = New System.Drawing.Size(110, 20)
-        Me.lblUnderGroup.Text = "lblUnderGroup"
-        '
-        'lblDiffGroup
-        '
-        Me.lblDiffGroup.Location = New System.Drawing.Point(8, 36)
-        Me.lblDiffGroup.Name = "lblDiffGroup"
-        Me.lblDiffGroup.Size = New System.Drawing.Size(110, 20)
-        Me.lblDiffGroup.Text = "lblDiffGroup"
-        '
-        'lblSearch
-        '
-        Me.lblSearch.Location = New System.Drawing.Point(8, 8)
-        Me.lblSearch.Name = "lblSearch"
-        Me.lblSearch.Size = New System.Drawing.Size(110, 20)
-        Me.lblSearch.Text = ""
-        '
-        'Label2
-        '
-        Me.Label2.Location = New System.Drawing.Point(126, 8)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(110, 20)
-        Me.Label2.Text = "Search"
-        '
-        'Label11
-        '
-        Me.Label11.Location = New System.Drawing.Point(8, 8)
-        Me.Label11.Name = "Label11"
-        Me.Label11.Size = New System.Drawing.Size(110, 20)
-        Me.Label11.Text = "Label11"
-        '
-        'Label12
-        '
-        Me.Label12.Location = New System.Drawing.Point(126, 8)
-        Me.Label12.Name = "Label12"
-        Me.Label12.Size = New System.Drawing.Size(110, 20)
-        Me.Label12.Text = "Label12"
-        '
-        'Label13
-        '
-        Me.Label13.Location = New System.Drawing.Point(244, 8)
-        Me.Label13.Name = "Label13"
-        Me.Label13.Size = New System.Drawing.Size(110, 20)
-        Me.Label13.Text = "Label13"
-        '
-        'Label14
-        '
-        Me.Label14.Location = New System.Drawing.Point(362, 8)
-        Me.Label14.Name = "Label14"
-        Me.Label14.Size = New System.Drawing.Size(110, 20)
-        Me.Label14.Text = "Label14"
-        '
-        'Label15
-        '
-        Me.Label15.Location = New System.Drawing.Point(8, 36)
-        Me.Label15.Name = "Label15"
-        Me.Label15.Size = New System.Drawing.Size(110, 20)
-        Me.Label15.Text = "Label15"
-        '
-        'Label16
-        '
-        Me.Label16.Location = New System.Drawing.Point(126, 36)
-        Me.Label16.Name = "Label16"
-        Me.Label16.Size = New System.Drawing.Size(110, 20)
-        Me.Label16.Text = "Label16"
-        '
-        'Label17
-        '
-        Me.Label17.Location = New System.Drawing.Point(244, 36)
-        Me.Label17.Name = "Label17"
-        Me.Label17.Size = New System.Drawing.Size(110, 20)
-        Me.Label17.Text = "Label17"
-        '
-        'Label19
-        '
-        Me.Label19.Location = New System.Drawing.Point(362, 36)
-        Me.Label19.Name = "Label19"
-        Me.Label19.Size = New System.Drawing.Size(110, 20)
-        Me.Label19.Text = "Label19"
+        Me.panelPrintControl.Controls.Add(Me.Label30)
+        Me.panelPrintControl.Controls.Add(Me.lblBott)
+        Me.panelPrintControl.Controls.Add(Me.lblTop)
+        Me.panelPrintControl.Controls.Add(Me.btnPrint)
+        Me.panelPrintControl.Controls.Add(Me.btnExcel)
+        Me.panelPrintControl.Controls.Add(Me.btnView)
+        Me.panelPrintControl.Controls.Add(Me.btnCancelPrint)
         '
         'TrialBalanceForm
         '
@@ -873,9 +873,9 @@ Partial Class TrialBalanceForm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Controls.Add(Me.panelPrintControl)
-        Me.Controls.Add(Me.panelShadow)
         Me.Controls.Add(Me.panelSelectPeriod)
         Me.Controls.Add(Me.panelFilter)
+        Me.Controls.Add(Me.panelShadow)
         Me.Controls.Add(Me.panelMain)
         Me.Controls.Add(Me.panelBack)
         Me.Controls.Add(Me.panelHeaderLine)
