@@ -267,6 +267,7 @@ Partial Class GroupSummeryForm
         Me.DGV_Trial.ColumnHeadersVisible = False
         Me.DGV_Trial.RowHeadersVisible = False
         Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.DGV_Trial.Visible = False
         '
         'Label1
         '
