@@ -214,8 +214,73 @@ Namespace Global.WavesControlsLib
         End Property
     End Class
 
+    ''' <summary>The colours (and their ARGB twins the designer sets) of a pressed or selected button.</summary>
+    Public MustInherit Class ButtonStateAppearance
+        Public Property Border As Color
+        <Browsable(False)>
+        Public Property intBorder As Integer
+            Get
+                Return Border.ToArgb()
+            End Get
+            Set(value As Integer)
+                Border = Color.FromArgb(value)
+            End Set
+        End Property
+        Public Property BorderHighlight As Color
+        <Browsable(False)>
+        Public Property intBorderHighlight As Integer
+            Get
+                Return BorderHighlight.ToArgb()
+            End Get
+            Set(value As Integer)
+                BorderHighlight = Color.FromArgb(value)
+            End Set
+        End Property
+        Public Property GradientBegin As Color
+        <Browsable(False)>
+        Public Property intGradientBegin As Integer
+            Get
+                Return GradientBegin.ToArgb()
+            End Get
+            Set(value As Integer)
+                GradientBegin = Color.FromArgb(value)
+            End Set
+        End Property
+        Public Property GradientEnd As Color
+        <Browsable(False)>
+        Public Property intGradientEnd As Integer
+            Get
+                Return GradientEnd.ToArgb()
+            End Get
+            Set(value As Integer)
+                GradientEnd = Color.FromArgb(value)
+            End Set
+        End Property
+        Public Property GradientMiddle As Color
+        <Browsable(False)>
+        Public Property intGradientMiddle As Integer
+            Get
+                Return GradientMiddle.ToArgb()
+            End Get
+            Set(value As Integer)
+                GradientMiddle = Color.FromArgb(value)
+            End Set
+        End Property
+        Public Property Highlight As Color
+        <Browsable(False)>
+        Public Property intHighlight As Integer
+            Get
+                Return Highlight.ToArgb()
+            End Get
+            Set(value As Integer)
+                Highlight = Color.FromArgb(value)
+            End Set
+        End Property
+    End Class
+
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class ButtonPressedAppearance
+        Inherits ButtonStateAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             Border = defaults.ButtonPressedBorder
             BorderHighlight = defaults.ButtonPressedHighlightBorder
@@ -224,70 +289,11 @@ Namespace Global.WavesControlsLib
             GradientMiddle = defaults.ButtonPressedGradientMiddle
             Highlight = defaults.ButtonPressedHighlight
         End Sub
-        Public Property Border As Color
-        <Browsable(False)>
-        Public Property intBorder As Integer
-            Get
-                Return Border.ToArgb()
-            End Get
-            Set(value As Integer)
-                Border = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property BorderHighlight As Color
-        <Browsable(False)>
-        Public Property intBorderHighlight As Integer
-            Get
-                Return BorderHighlight.ToArgb()
-            End Get
-            Set(value As Integer)
-                BorderHighlight = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientBegin As Color
-        <Browsable(False)>
-        Public Property intGradientBegin As Integer
-            Get
-                Return GradientBegin.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientBegin = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientEnd As Color
-        <Browsable(False)>
-        Public Property intGradientEnd As Integer
-            Get
-                Return GradientEnd.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientEnd = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientMiddle As Color
-        <Browsable(False)>
-        Public Property intGradientMiddle As Integer
-            Get
-                Return GradientMiddle.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientMiddle = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property Highlight As Color
-        <Browsable(False)>
-        Public Property intHighlight As Integer
-            Get
-                Return Highlight.ToArgb()
-            End Get
-            Set(value As Integer)
-                Highlight = Color.FromArgb(value)
-            End Set
-        End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class ButtonSelectedAppearance
+        Inherits ButtonStateAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             Border = defaults.ButtonSelectedBorder
             BorderHighlight = defaults.ButtonSelectedHighlightBorder
@@ -296,74 +302,10 @@ Namespace Global.WavesControlsLib
             GradientMiddle = defaults.ButtonSelectedGradientMiddle
             Highlight = defaults.ButtonSelectedHighlight
         End Sub
-        Public Property Border As Color
-        <Browsable(False)>
-        Public Property intBorder As Integer
-            Get
-                Return Border.ToArgb()
-            End Get
-            Set(value As Integer)
-                Border = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property BorderHighlight As Color
-        <Browsable(False)>
-        Public Property intBorderHighlight As Integer
-            Get
-                Return BorderHighlight.ToArgb()
-            End Get
-            Set(value As Integer)
-                BorderHighlight = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientBegin As Color
-        <Browsable(False)>
-        Public Property intGradientBegin As Integer
-            Get
-                Return GradientBegin.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientBegin = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientEnd As Color
-        <Browsable(False)>
-        Public Property intGradientEnd As Integer
-            Get
-                Return GradientEnd.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientEnd = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientMiddle As Color
-        <Browsable(False)>
-        Public Property intGradientMiddle As Integer
-            Get
-                Return GradientMiddle.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientMiddle = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property Highlight As Color
-        <Browsable(False)>
-        Public Property intHighlight As Integer
-            Get
-                Return Highlight.ToArgb()
-            End Get
-            Set(value As Integer)
-                Highlight = Color.FromArgb(value)
-            End Set
-        End Property
     End Class
 
-    <TypeConverter(GetType(ExpandableObjectConverter))>
-    Public Class GripAppearanceProperties
-        Public Sub New(defaults As ProfessionalColorTable)
-            Dark = defaults.GripDark
-            Light = defaults.GripLight
-        End Sub
+    ''' <summary>The colours (and their ARGB twins the designer sets) of the dark and light lines of a grip or separator.</summary>
+    Public MustInherit Class DarkLightAppearance
         Public Property Dark As Color
         <Browsable(False)>
         Public Property intDark As Integer
@@ -387,12 +329,16 @@ Namespace Global.WavesControlsLib
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
-    Public Class ImageMarginNormalAppearance
+    Public Class GripAppearanceProperties
+        Inherits DarkLightAppearance
         Public Sub New(defaults As ProfessionalColorTable)
-            GradientBegin = defaults.ImageMarginGradientBegin
-            GradientEnd = defaults.ImageMarginGradientEnd
-            GradientMiddle = defaults.ImageMarginGradientMiddle
+            Dark = defaults.GripDark
+            Light = defaults.GripLight
         End Sub
+    End Class
+
+    ''' <summary>The colours (and their ARGB twins the designer sets) of a three-stop gradient.</summary>
+    Public MustInherit Class GradientAppearance
         Public Property GradientBegin As Color
         <Browsable(False)>
         Public Property intGradientBegin As Integer
@@ -426,42 +372,23 @@ Namespace Global.WavesControlsLib
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
+    Public Class ImageMarginNormalAppearance
+        Inherits GradientAppearance
+        Public Sub New(defaults As ProfessionalColorTable)
+            GradientBegin = defaults.ImageMarginGradientBegin
+            GradientEnd = defaults.ImageMarginGradientEnd
+            GradientMiddle = defaults.ImageMarginGradientMiddle
+        End Sub
+    End Class
+
+    <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class ImageMarginRevealedAppearance
+        Inherits GradientAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             GradientBegin = defaults.ImageMarginRevealedGradientBegin
             GradientEnd = defaults.ImageMarginRevealedGradientEnd
             GradientMiddle = defaults.ImageMarginRevealedGradientMiddle
         End Sub
-        Public Property GradientBegin As Color
-        <Browsable(False)>
-        Public Property intGradientBegin As Integer
-            Get
-                Return GradientBegin.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientBegin = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientEnd As Color
-        <Browsable(False)>
-        Public Property intGradientEnd As Integer
-            Get
-                Return GradientEnd.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientEnd = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientMiddle As Color
-        <Browsable(False)>
-        Public Property intGradientMiddle As Integer
-            Get
-                Return GradientMiddle.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientMiddle = Color.FromArgb(value)
-            End Set
-        End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
@@ -588,11 +515,16 @@ Namespace Global.WavesControlsLib
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class OverflowButtonAppearanceProperties
+        Inherits GradientAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             GradientBegin = defaults.OverflowButtonGradientBegin
             GradientEnd = defaults.OverflowButtonGradientEnd
             GradientMiddle = defaults.OverflowButtonGradientMiddle
         End Sub
+    End Class
+
+    ''' <summary>The colours (and their ARGB twins the designer sets) of a two-stop gradient.</summary>
+    Public MustInherit Class GradientPairAppearance
         Public Property GradientBegin As Color
         <Browsable(False)>
         Public Property intGradientBegin As Integer
@@ -611,102 +543,35 @@ Namespace Global.WavesControlsLib
             End Get
             Set(value As Integer)
                 GradientEnd = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientMiddle As Color
-        <Browsable(False)>
-        Public Property intGradientMiddle As Integer
-            Get
-                Return GradientMiddle.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientMiddle = Color.FromArgb(value)
             End Set
         End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class RaftingContainerAppearanceProperties
+        Inherits GradientPairAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             GradientBegin = defaults.RaftingContainerGradientBegin
             GradientEnd = defaults.RaftingContainerGradientEnd
         End Sub
-        Public Property GradientBegin As Color
-        <Browsable(False)>
-        Public Property intGradientBegin As Integer
-            Get
-                Return GradientBegin.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientBegin = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientEnd As Color
-        <Browsable(False)>
-        Public Property intGradientEnd As Integer
-            Get
-                Return GradientEnd.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientEnd = Color.FromArgb(value)
-            End Set
-        End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class SeparatorAppearanceProperties
+        Inherits DarkLightAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             Dark = defaults.SeparatorDark
             Light = defaults.SeparatorLight
         End Sub
-        Public Property Dark As Color
-        <Browsable(False)>
-        Public Property intDark As Integer
-            Get
-                Return Dark.ToArgb()
-            End Get
-            Set(value As Integer)
-                Dark = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property Light As Color
-        <Browsable(False)>
-        Public Property intLight As Integer
-            Get
-                Return Light.ToArgb()
-            End Get
-            Set(value As Integer)
-                Light = Color.FromArgb(value)
-            End Set
-        End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
     Public Class StatusStripAppearanceProperties
+        Inherits GradientPairAppearance
         Public Sub New(defaults As ProfessionalColorTable)
             GradientBegin = defaults.StatusStripGradientBegin
             GradientEnd = defaults.StatusStripGradientEnd
         End Sub
-        Public Property GradientBegin As Color
-        <Browsable(False)>
-        Public Property intGradientBegin As Integer
-            Get
-                Return GradientBegin.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientBegin = Color.FromArgb(value)
-            End Set
-        End Property
-        Public Property GradientEnd As Color
-        <Browsable(False)>
-        Public Property intGradientEnd As Integer
-            Get
-                Return GradientEnd.ToArgb()
-            End Get
-            Set(value As Integer)
-                GradientEnd = Color.FromArgb(value)
-            End Set
-        End Property
     End Class
 
     <TypeConverter(GetType(ExpandableObjectConverter))>
