@@ -6,7 +6,7 @@ Partial Friend Class StudentListForm
 
 #Region "KeyDown Event "
 
-    Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
 
         ' This shared handler sees every key before the form's own handling below.
         Call JetLoad_KeyDown(e.KeyCode, sender, Me)

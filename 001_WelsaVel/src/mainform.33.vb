@@ -55,7 +55,7 @@ Partial Friend Class mainform
         End If
         Me.Enabled = False
         unloadframe()
-        clsIdx = clsIdx + 1
+        sbaIndex = sbaIndex + 1
         newSchoolBatchAddFrom(sbaIndex) = New SchoolNewBatchForm
         newSchoolBatchAddFrom(sbaIndex).meLoadAs = "add"
         ' Here the caller is passed as the form object itself, where the class list gets only
