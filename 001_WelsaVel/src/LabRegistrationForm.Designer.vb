@@ -171,6 +171,7 @@ Partial Class LabRegistrationForm
         Me.txtSex.Location = New System.Drawing.Point(702, 56)
         Me.txtSex.Name = "txtSex"
         Me.txtSex.Size = New System.Drawing.Size(96, 24)
+        Me.txtSex.ReadOnly = True
         Me.txtSex.TabIndex = 3
         '
         'lblMobile
@@ -273,7 +274,7 @@ Partial Class LabRegistrationForm
         Me.DGV.ReadOnly = True
         Me.DGV.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DGV.Size = New System.Drawing.Size(794, 250)
-        Me.DGV.TabIndex = 7
+        Me.DGV.TabIndex = 9
         '
         'lblTotalHead
         '

@@ -37,6 +37,8 @@ Partial Friend Class LabRegistrationForm
         For Each t As TextBox In {txtLab, txtPName, txtAge, txtSex, txtMobile, txtDoctorName, txtRefBy, txtTestName, txtRate}
             t.Text = ""
         Next
+        ' Space steps the sex through its list, starting from the first item.
+        txtSex.Text = "MALE"
         myLabId = 0 : myDoctCode = 0 : myRefCode = 0 : myTestId = 0
         myCategaryIds = String.Empty
         DGV.Rows.Clear()
