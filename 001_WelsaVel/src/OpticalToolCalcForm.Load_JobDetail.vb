@@ -5,9 +5,9 @@ Partial Public Class OpticalToolCalcForm
 
     ''' <summary>
     ''' Loads the saved job (voucher vch, job number chl) back into the form as UPDATE_DIS wrote it:
-    ''' the mdis header (remark1 is the blank remark), the right (batch R), left (L) and frame (F) dis lines, and whether a bill
-    ''' has taken the job (a dis line of another voucher with this challan: "C") or another user
-    ''' holds it (account "S"); otherwise "N".
+    ''' the mdis header (remark1 is the blank remark), the right (batch R), left (L) and frame (F)
+    ''' dis lines, and whether a bill has taken the job (a dis line of another voucher with this
+    ''' challan: "C") or another user holds it (account "S"); otherwise "N".
     ''' </summary>
     Public Sub Load_JobDetail(ByVal vch As Double, ByVal chl As String)
         Dim dtM As New DataTable, dtD As New DataTable, dtC As New DataTable
