@@ -596,7 +596,7 @@ Partial Public Class SaleImportForm
                                     newTranForm(TFindex).txtItemAmount.Text = Format(Val(iRow.Item("amount")), "0." & StrDup(IIf(meLoadAs = "purchase", Setting.DecimalPurchase, Setting.DecimalSales), "0"))
                                     newTranForm(TFindex).amountEnter = True
                                     newTranForm(TFindex).amountEnterQtyRate = "R"
-                                    newTranForm(TFindex).txtItemRate.Text = Format(Val(newTranForm(TFindex).txtItemAmount.Text) / Val(newTranForm(TFindex).txtItemQty.Text), "0." & StrDup(Setting.DecimalSales, "0"))
+                                    newTranForm(TFindex).txtItemRate.Text = Format(Val(newTranForm(TFindex).txtItemAmount.Text) / Val(newTranForm(TFindex).txtItemQty.Text), "0." & StrDup(CInt(Setting.DecimalSales), "0"))
                                 End If
                                 ' This runs after the per-source rate block, so for AMUL and
                                 ' godrej it decides the rate. Those sources get no rate from the

@@ -532,6 +532,31 @@ def op_GetNewMrpListFrom_EVSANO(p):
     return json.dumps([d for _, _, _, d in get_docs("evsano_mrp")])
 
 
+def op_SetInvoiceDetailsTo_EVSANO(p):
+    """Sale bills a wine store sends to the excise system (IEMS): kept per shop code and bill number."""
+    d = jload(p.get("strs"))
+    k = ekyc(p.get("strs"))
+    shop = str(k.get("shopCode", ""))
+    invoices = d.get("invoices") if isinstance(d, dict) else None
+    if not shop or not isinstance(invoices, list) or not invoices:
+        return reply(False, "Shop code and invoices are required")
+    for inv in invoices:  # a resent bill replaces the one stored
+        del_docs("evsano_sale", "and k=? and branch=?", (shop, str(inv.get("Invoice_No", ""))))
+        put_doc("evsano_sale", "", inv.get("Invoice_No", ""), shop, inv)
+    return reply(True, "%d invoice(s) saved" % len(invoices))
+
+
+def op_GetInvoiceDetailsFrom_EVSANO(p):
+    """The bills IEMS holds from this shop dated within eKyc dateFrom..dateTo."""
+    k = ekyc(p.get("strs"))
+    lo, hi = parse_date(k.get("dateFrom", "")), parse_date(k.get("dateTo", ""))
+    rows = [d for _, _, _, d in get_docs("evsano_sale", "and k=?", (str(k.get("shopCode", "")),))
+            if lo and hi and parse_date(d.get("Invoice_Date", "")) and lo <= parse_date(d.get("Invoice_Date", "")) <= hi]
+    return DataSetResult([table("Table", [{"Invoice_No": d.get("Invoice_No", ""), "Invoice_Date": d.get("Invoice_Date", ""),
+                                           "Invoice_Amount": d.get("Invoice_Amount", 0)} for d in rows],
+                                ["Invoice_No", "Invoice_Date", "Invoice_Amount"])])
+
+
 # ---------------------------------------------------------------- e-way bill API login and WhatsApp sending (paid)
 
 def op_Get_EwayBillDetails(p):
@@ -676,6 +701,11 @@ def rest(path, body):
         return 200, pos_upload(jload(body))
     if path.endswith("/PrintInventoryVoucher/PrintPurchaseVoucher"):
         return 200, pos_print(jload(body))
+    if path.split("?")[0].endswith("/WovvTech/UploadSalesCsv"):  # modifyTransactionform's WovvTech sales CSV
+        lines = [ln for ln in body.splitlines()[1:] if ln.strip()]
+        shop = path.split("shop=", 1)[1] if "shop=" in path else ""
+        put_doc("wovvtech_sales", "", "", shop, {"csv": body})
+        return 200, {"Status": bool(lines), "Message": "%d sale line(s) received" % len(lines)}
     return 404, "Not found"
 
 

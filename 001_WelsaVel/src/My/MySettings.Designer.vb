@@ -50,6 +50,16 @@ Namespace My
             End Get
         End Property
         
+        ''' <summary>Where the WovvTech sales upload posts its CSV (modifyTransactionform); the local stand-in (stubs/AppLoginSer).</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WovvTech/UploadSalesCsv")>  _
+        Public ReadOnly Property WovvTech_SalesUpload() As String
+            Get
+                Return CType(Me("WovvTech_SalesUpload"),String)
+            End Get
+        End Property
+        
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("50")>  _
