@@ -77,8 +77,8 @@ Public Class ISPbillingForm
             DGV("plan", r).Value = kv.Value("billname") & ""
             DGV("rate", r).Value = Format(Val(kv.Value("ratea") & ""), "0.00")
             DGV("bcycle", r).Value = kv.Value("bcycle") & ""
-            DGV("lastbill", r).Value = IIf(IsDBNull(kv.Value("lastbill")), "", Format(kv.Value("lastbill"), "dd-MM-yyyy"))
-            DGV("duedate", r).Value = IIf(kv.Key = Date.MinValue, "", Format(kv.Key, "dd-MM-yyyy"))
+            DGV("lastbill", r).Value = If(IsDBNull(kv.Value("lastbill")), "", Format(kv.Value("lastbill"), "dd-MM-yyyy"))
+            DGV("duedate", r).Value = If(kv.Key = Date.MinValue, "", Format(kv.Key, "dd-MM-yyyy"))
             DGV("codep", r).Value = kv.Value("codep") & ""
         Next
         lblTitle.Text = "AUTO BILLING : " & DGV.Rows.Count & " BILLS DUE UPTO " & txtDateFrom.Text
