@@ -41,6 +41,10 @@ Module modBillFormating
     Public sn As Integer
     Public totalItemsInBill As Integer
 
+    ' Running bill totals (BF_ fields) that the label and job-card routines print plus the current
+    ' line's value: discounts 1 and 2, sub-total, quantity, free quantity, MRP and tax.
+    Public BF_DISA1, BF_DISA2, BF_SUBTOTAL, BF_TOTQTY, BF_TOTFQT, BF_TOTMRP, BF_TAXAMO As Double
+
     ' Paged reports: rows to print and the pages they make.
     Public totalRows As Integer
     Public totalPage As Integer

@@ -1,7 +1,9 @@
 /*
  * Stand-in for the winspool.drv calls of RawPrinterHelper (003 LorbeVik.vb): raw printing of
  * D.M.P. bills (OpenPrinterW, StartDocPrinterW, StartPagePrinter, WritePrinter,
- * EndPagePrinter, EndDocPrinter, ClosePrinter). Windows hands the bytes to the printer's
+ * EndPagePrinter, EndDocPrinter, ClosePrinter), and of WavesPrinterSetupForm.GetPrinterInfo
+ * (001): GetPrinterW level 2, which names the printer and gives as its port the spool folder
+ * its documents go to. Windows hands the bytes to the printer's
  * spooler; here each document becomes a file in the spool folder, named after the printer and
  * the job: $WINSPOOL_DIR, or ./spool under the working folder, e.g. spool/EPSON_LX-300-1.prn.
  * Mono loads it in place of winspool.Drv through the dllmap in LorbeVik's App.config; the
@@ -14,8 +16,18 @@
 
 typedef struct {
     char name[256];
+    unsigned short wname[256];
     FILE *out;
 } printer_t;
+
+/* PRINTER_INFO_2W: the strings are UTF-16 and follow the structure in the caller's buffer. */
+typedef struct {
+    unsigned short *pServerName, *pPrinterName, *pShareName, *pPortName, *pDriverName, *pComment, *pLocation;
+    void *pDevMode;
+    unsigned short *pSepFile, *pPrintProcessor, *pDatatype, *pParameters;
+    void *pSecurityDescriptor;
+    unsigned int Attributes, Priority, DefaultPriority, StartTime, UntilTime, Status, cJobs, AveragePPM;
+} PRINTER_INFO_2W;
 
 typedef struct {
     const unsigned short *pDocName;
@@ -24,6 +36,12 @@ typedef struct {
 } DOCINFOW;
 
 static int job_no;
+
+static const char *spool_dir(void)
+{
+    const char *dir = getenv("WINSPOOL_DIR");
+    return (dir && *dir) ? dir : "spool";
+}
 
 /* UTF-16 printer name to a file-name-safe ASCII name. */
 static void safe_name(const unsigned short *w, char *out, size_t n)
@@ -46,6 +64,12 @@ int OpenPrinterW(const unsigned short *pPrinterName, void **phPrinter, void *pDe
     if (!p)
         return 0;
     safe_name(pPrinterName, p->name, sizeof p->name);
+    if (pPrinterName) {
+        size_t i = 0;
+        for (; pPrinterName[i] && i + 1 < 256; i++)
+            p->wname[i] = pPrinterName[i];
+        p->wname[i] = 0;
+    }
     *phPrinter = p;
     return 1;
 }
@@ -55,12 +79,10 @@ int StartDocPrinterW(void *hPrinter, unsigned int Level, DOCINFOW *pDocInfo)
     (void)Level;
     (void)pDocInfo;
     printer_t *p = hPrinter;
-    const char *dir = getenv("WINSPOOL_DIR");
+    const char *dir = spool_dir();
     char path[1024];
     if (!p)
         return 0;
-    if (!dir || !*dir)
-        dir = "spool";
     mkdir(dir, 0777);
     snprintf(path, sizeof path, "%s/%s-%d.prn", dir, p->name, ++job_no);
     p->out = fopen(path, "wb");
@@ -110,5 +132,39 @@ int ClosePrinter(void *hPrinter)
     if (p->out)
         fclose(p->out);
     free(p);
+    return 1;
+}
+
+/* Level 2 only. With too small a buffer it sets *pcbNeeded and fails, as Windows does. */
+int GetPrinterW(void *hPrinter, unsigned int Level, unsigned char *pPrinter, unsigned int cbBuf, unsigned int *pcbNeeded)
+{
+    printer_t *p = hPrinter;
+    char port[1024];
+    size_t nlen = 0, plen, need, i;
+    unsigned short *w;
+    PRINTER_INFO_2W *pi;
+    if (!p || Level != 2)
+        return 0;
+    snprintf(port, sizeof port, "%s/", spool_dir());
+    while (p->wname[nlen])
+        nlen++;
+    plen = strlen(port);
+    need = sizeof(PRINTER_INFO_2W) + (nlen + 1 + plen + 1) * sizeof(unsigned short);
+    if (pcbNeeded)
+        *pcbNeeded = (unsigned int)need;
+    if (!pPrinter || cbBuf < need)
+        return 0;
+    memset(pPrinter, 0, need);
+    pi = (PRINTER_INFO_2W *)pPrinter;
+    w = (unsigned short *)(pPrinter + sizeof(PRINTER_INFO_2W));
+    pi->pPrinterName = w;
+    for (i = 0; i < nlen; i++)
+        *w++ = p->wname[i];
+    *w++ = 0;
+    pi->pPortName = w;
+    for (i = 0; i < plen; i++)
+        *w++ = (unsigned char)port[i];
+    *w = 0;
+    pi->Priority = pi->DefaultPriority = 1;
     return 1;
 }
