@@ -85,7 +85,7 @@ Partial Public Class AllLedgerFormNew
                 AllLedgerIDX = DGV.CurrentRow.Index
                 LedgerIdSearch = DGV.Item("ID", DGV.CurrentRow.Index).Value
             End If
-            If meLoadFrom = mainform.transactionform.Name Then
+            If meLoadFrom = transactionform.Name Then
                 newTranForm(TFIndex).Enabled = True
                 newTranForm(TFIndex).DGV.Focus()
             Else

@@ -154,10 +154,10 @@ Partial Friend Class transactionform
         Dim weldaLioReturn As Boolean = False
 
         Try
-            ' GetBatchatApi runs on a worker thread. Await resumes on the UI thread, so the label
+            ' GetBatchatNetworkInfo runs on a worker thread. Await resumes on the UI thread, so the label
             ' updates below are allowed.
             Dim task As New Task(Of String)(Function()
-                                                Return GetBatchatApi(info)
+                                                Return GetBatchatNetworkInfo(info)
                                             End Function)
             task.Start()
             weldaLioData = Await task

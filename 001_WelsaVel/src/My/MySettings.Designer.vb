@@ -68,5 +68,15 @@ Namespace My
                 Return CType(Me("WelsaVel_YesIntent_YesIntent"),String)
             End Get
         End Property
+        
+        '''<summary>Base address of the QR payment service (QrScanService) that ScanQrControl calls.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/api")>  _
+        Public ReadOnly Property QrScanApi() As String
+            Get
+                Return CType(Me("QrScanApi"),String)
+            End Get
+        End Property
     End Class
 End Namespace
