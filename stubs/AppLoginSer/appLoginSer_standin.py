@@ -670,12 +670,36 @@ def op_PrintInventoryVoucherJson(p):
     return DataSetResult([table("mdoc", rows, ["fld", "fldhead"])])
 
 
+def qr_scan(action, req):
+    """The QR payment service (005 QrScanService, 001 ScanQrControl): a customer's QR names a transaction kept in the
+    store for the shop (licence LoginId, branch Branch); process answers it (and holds it as scanned), update-status
+    marks it taken, cancel-scan gives a scanned one back. Nothing here issues such transactions, so an unknown QR
+    answers Success false."""
+    req = req or {}
+    lic, branch, qr = str(req.get("LoginId", "")), str(req.get("Branch", "")), str((req.get("QR") or {}).get("QR", ""))
+    found = [d for _, _, _, d in get_docs("qrtran", "and licno=? and branch=? and k=?", (lic, branch, qr))]
+    if not found:
+        return {"Success": False, "Message": "QR not found", "Data": None}
+    tran = found[-1]
+    if action == "process" and tran.get("status") == "taken":
+        return {"Success": False, "Message": "QR already used", "Data": None}
+    if tran.get("status") != "taken":
+        tran["status"] = {"process": "scanned", "update-status": "taken"}.get(action, "")
+        del_docs("qrtran", "and licno=? and branch=? and k=?", (lic, branch, qr))
+        put_doc("qrtran", lic, branch, qr, tran)
+    return {"Success": True, "Message": "", "Data": tran}
+
+
 def rest(path, body):
-    """The REST base MainModule.ServerAPI: <base>POS/UploadPosSale and <base>PrintInventoryVoucher/PrintPurchaseVoucher."""
+    """The REST base MainModule.ServerAPI: <base>POS/UploadPosSale and <base>PrintInventoryVoucher/PrintPurchaseVoucher;
+    the QR payment base (001 setting QrScanApi): <base>/QR/process, /QR/update-status, /QR/cancel-scan."""
     if path.endswith("/POS/UploadPosSale"):
         return 200, pos_upload(jload(body))
     if path.endswith("/PrintInventoryVoucher/PrintPurchaseVoucher"):
         return 200, pos_print(jload(body))
+    for action in ("process", "update-status", "cancel-scan"):
+        if path.endswith("/QR/" + action):
+            return 200, qr_scan(action, jload(body))
     return 404, "Not found"
 
 
