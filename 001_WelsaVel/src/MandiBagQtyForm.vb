@@ -42,8 +42,8 @@ Public Class MandiBagQtyForm
             DGV.Columns(coln).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Next
 
-        ' A line weighed before (modify, or the same line entered again) shows its rows.
-        If myDt IsNot Nothing Then
+        ' A line being modified shows the weights saved for it; a new line starts empty.
+        If meLoadas = "modify" AndAlso myDt IsNot Nothing Then
             For Each r As DataRow In myDt.Select("code=" & myItemCode & " and disno=" & myDisNo, "sno")
                 DGV.Rows.Add(r("sno"), r("info1"), r("info2"))
                 txtLess.Text = Val(r("info3") & String.Empty)

@@ -105,7 +105,8 @@ Public Class ScanQrControl
         tf.panelShadow.Visible = False
         tf.DGV.Enabled = True
         tf.DGV.Focus()
-        Me.Dispose()
+        ' Disposed once the key event that closed the box has returned.
+        tf.BeginInvoke(New MethodInvoker(AddressOf Me.Dispose))
     End Sub
 
 End Class
