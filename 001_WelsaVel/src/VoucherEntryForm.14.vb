@@ -177,7 +177,7 @@ Partial Class VoucherEntryForm
         If (myBook = "I" Or myBook = "O") AndAlso myType = "K" Or
             (myBook = "DS" Or myBook = "CS") AndAlso myType = " S" Or
          (myBook = "DP" Or myBook = "CP") AndAlso myType = " P" Or (myBook = "RC" Or myBook = "RV") AndAlso myType = "Y" Then
-            Call GSTdetails()
+            Call get_GSTdetails()
         End If
     End Sub
 End Class
