@@ -25,6 +25,9 @@ Public Class LedgerSearchGSTINForm
             Next
         End If
         DGV.DataSource = found
+        ' The columns exist only once the grid is on a shown form (the hint text is set while the
+        ' form is still being built).
+        If Not DGV.Columns.Contains("lname") Then Exit Sub
         DGV.Columns("lname").HeaderText = "LEDGER NAME"
         DGV.Columns("lname").Width = 300
         DGV.Columns("city").HeaderText = "CITY"
