@@ -18,6 +18,7 @@ Partial Friend Class ledgerform
             ids.Add("'" & Replace(DGV.Item("id", DGV.CurrentRow.Index).Value & String.Empty, "'", "''") & "'")
         End If
         Dim idList As String = String.Join(",", ids)
+        Dim currentName As String = DGV.Item("lname", DGV.CurrentRow.Index).Value & String.Empty
 
         newLedgerForm(ledIndex).Close()
         ledIndex = ledIndex - 1
@@ -84,6 +85,19 @@ Partial Friend Class ledgerform
             Case "MetreReadingModifyFormReport"
                 MetreReadingModifyForm.myPartyCodeListReport = idList
                 MetreReadingModifyForm.Enabled = True
+            Case "SingleItemLedgerForm"
+                newSingleItemLedgerForm(silIndex).myPartyCodeListReport = idList
+                focusTo = newSingleItemLedgerForm(silIndex).txtFiltCity
+            Case DataImportExportForm.Name
+                DataImportExportForm.myPartyCodeList = idList
+                focusTo = DataImportExportForm.txtTfPurchase
+            Case "FacultySalaryReportForm"
+                FacultySalaryReportForm.myFacultyCodeList = idList
+                focusTo = FacultySalaryReportForm.txtCourse
+            Case "NearExpiryStockReportForm"
+                ' This report filters its supplier by name.
+                NearExpiryStockReportForm.txtSupplier.Text = currentName
+                focusTo = NearExpiryStockReportForm.btnPreviewReport
             Case "FacultyPayrolListFormReport"
                 FacultyPayrolListForm.myPartyCodeListReport = idList
                 FacultyPayrolListForm.Enabled = True
