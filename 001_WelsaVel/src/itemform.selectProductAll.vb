@@ -39,6 +39,9 @@ Partial Friend Class itemform
             modTranForm(mTFind).MyItemCodeListReport = codeList
             modTranForm(mTFind).Enabled = True
             modTranForm(mTFind).txtRemarkCond.Focus()
+        ElseIf meCallFrom = PetrolPumpDayWiseRatesForm.Name Then
+            PetrolPumpDayWiseRatesForm.myItemCodeList = codeList
+            PetrolPumpDayWiseRatesForm.Do_Report()
         End If
     End Sub
 End Class
