@@ -71,10 +71,11 @@ Public Class MainMdi
     ''' <summary>
     ''' After a login: reads the companies and years (table company) and the user's company rights
     ''' (usercompany) from the login database, names the user in the header, then goes on to the
-    ''' calendar and the company/year choice.
+    ''' calendar and the company/year choice, to which the calendar returns (returnfrom_calend).
     ''' </summary>
     Public Sub CompanyCreation()
         LblUser.Text = currentuserNAME
+        returnfrom_calend = "companyform"
         Load_CompanyTables()
         calander_showhide_function()
     End Sub

@@ -129,7 +129,7 @@ Module Module1
     Public checkcalender As Short
 
     '--------
-    Private Declare Function SystemParametersInfo Lib "User32" Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal uParam As Integer, ByVal lpvParam As Object, ByVal fuWinIni As Integer) As Integer
+    Private Declare Function SystemParametersInfo Lib "User32" Alias "SystemParametersInfoA" (ByVal uAction As Integer, ByVal uParam As Integer, <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.AsAny)> ByVal lpvParam As Object, ByVal fuWinIni As Integer) As Integer
     '---
     Public DataFrom As String 'Server or Local
     Public DataFromCloud As Boolean = False

@@ -34,9 +34,11 @@ Partial Module StartUpModule
 
     ''' <summary>
     ''' Reads the company and year rows (table company) and the per-user company rights
-    ''' (usercompany) of the login database into CompDT and CompUserDT.
+    ''' (usercompany) of the login database into CompDT and CompUserDT; usercompany is made first
+    ''' when the login database lacks it (WavesSelfDoctor.CreateTable_UserWiseCompany).
     ''' </summary>
     Public Sub Load_CompanyTables()
+        CreateTable_UserWiseCompany()
         Dim comp As New DataTable
         Dim users As New DataTable
         Using cn As New OleDbConnection(connectionStringLogin)

@@ -159,8 +159,10 @@ Public Class newcompanyform
             compid = myCompany.Id
             copyhmstonewdata(myCompany.Compname)
             ' The new company is the active one: its details, year and data connection are loaded
-            ' for the structure update that saveform runs next.
+            ' for the structure update that saveform runs next. The open company list shows it too
+            ' (under Mono saveform's Close leaves the disabled list open).
             Load_CompanyTables()
+            companyform.Load_CompanyList()
             getcompname()
             getcompYear()
         Catch ex As Exception

@@ -1,5 +1,5 @@
 -- gnx.dll: the login database. LoginForm.DirCheck copies it to DATA\HMSLOGIN.MDB when that file is missing;
--- CreatePassword then adds the users, and WavesSelfDoctor the tables it creates itself (userlog, UserCompany, ...).
+-- CreatePassword then adds the users, and WavesSelfDoctor the tables it creates itself (UserCompany, ...).
 -- The columns are the ones the code reads and writes.
 -- Jet DDL as the OleDb stand-in (stubs/OleDb) runs it; one statement per ';' at a line's end, '--' lines are notes.
 
@@ -42,14 +42,14 @@ create table company (
     compdata text(255),
     compdl text(255),
     compemail text(255),
-    compfrom date,
+    compfrom text(255),
     compjuri text(255),
     compmdl text(255),
     compmobile text(255),
     compname text(255),
     compphone text(255),
     comptin text(255),
-    compto date,
+    compto text(255),
     comptype text(255),
     compweb text(255),
     cont text(255),
@@ -177,6 +177,12 @@ create table calender (
     starttime date,
     status text(255),
     [user] text(255));
+
+-- The operators' log book, with WavesSelfDoctor's columns: a new company's updation writes to it
+-- (PowerModule.LogIn_LogOut) before any structure check has run.
+create table userlog (sno counter, [type] text(255), ext text(255), edatet text(255), usr text(255), trantype text(255),
+    tranNo text(255), tranDt text(255), tranAmt text(255), tranStatus text(255), tranParty text(255), misc1 text(255),
+    misc2 text(255), misc3 text(255), misc4 text(255));
 
 -- The password the program's connection strings name (CompanyModule.dbPass, Module1.init).
 alter database password [YOUR_DB_PASSWORD] null;

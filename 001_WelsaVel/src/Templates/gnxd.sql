@@ -1300,6 +1300,16 @@ create table subjects (
     id double,
     subject text(255));
 
+-- Two tables WavesSelfDoctor creates (Update_NewTables_NewFields, with these columns and syncs) that its
+-- Updation_All_Accounting_Functions updates, which a new company (saveform) runs before any structure check.
+create table customer (status text(255), code double, cname text(255), fname text(255), add1 text(255), add2 text(255),
+    city text(255), state text(255), country text(255), lcode text(255), mrcode text(255), dob date, married text(255),
+    anndate date, edate date, dsc text(255), mf1 text(255), mf2 text(255), mf3 text(255), mf4 text(255), mf5 text(255),
+    mf6 text(255), mf7 text(255), mf8 text(255), mf9 text(255), mf10 text(255), syncs text(255));
+
+create table hsnmst (code text(255), details text(255), codetype text(255), gst text(255), id counter, ceby text(255),
+    cedt text(255), cmby text(255), cmdt text(255), syncs text(255));
+
 -- Setup rows 1 and 2: Load_Setups, SetDefault_Setups and the setup forms read and update them by srno;
 -- WavesSelfDoctor fills in their default values.
 insert into slipno (srno) values (1);
