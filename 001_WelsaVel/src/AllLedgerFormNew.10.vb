@@ -101,7 +101,7 @@ Partial Public Class AllLedgerFormNew
                         ' typed. For example, "00123" keeps its leading zeros instead of becoming
                         ' 123.
                         sheet.Cells(rowindex1, columnindex1).numberformat = "@"
-                        sheet.Cells(rowindex1, columnindex1).Value = ReportGrid("areaName", aa).Value
+                        sheet.Cells(rowindex1, columnindex1).Value = ReportGrid("areaname", aa).Value
                         sheet.Cells(rowindex1, columnindex1).Font.Color = Color.Blue
                         sheet.Cells(rowindex1, columnindex1).Font.Size = 13
                     End If

@@ -411,7 +411,7 @@ Public Class AndroidOrderImportForm
         For i = 0 To DGV.Rows.Count - 1
             If DGV.Item("check", i).Value = True Then
                 ords = ords & ",?"
-                ordValues.Add(DGV.Item("ono", i).Value)
+                ordValues.Add(DGV.Item("ONO", i).Value)
                 ordno = ordno + 1
             End If
         Next

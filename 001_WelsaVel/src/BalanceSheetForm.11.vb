@@ -132,13 +132,13 @@ Partial Class BalanceSheetForm
                 With prnDt.Rows(prnDt.Rows.Count - 1)
                     ' Every line gets 0 here.
                     .Item("sno") = 0
-                    .Item("lname") = row.Cells("glName").Value & String.Empty
+                    .Item("lname") = row.Cells("glname").Value & String.Empty
                     .Item("opening") = row.Cells("Oope").Value & String.Empty
                     .Item("optype") = row.Cells("OopType").Value & String.Empty
                     .Item("debit") = row.Cells("debit").Value & String.Empty
                     .Item("credit") = row.Cells("credit").Value & String.Empty
-                    .Item("Ldebit") = row.Cells("Ldebit").Value & String.Empty
-                    .Item("Lcredit") = row.Cells("Lcredit").Value & String.Empty
+                    .Item("Ldebit") = row.Cells("ldebit").Value & String.Empty
+                    .Item("Lcredit") = row.Cells("lcredit").Value & String.Empty
                     .Item("balance") = row.Cells("Obal").Value & String.Empty
                     .Item("baltype") = row.Cells("ObalType").Value & String.Empty
                     .Item("lavel") = row.Cells("oind").Value & String.Empty

@@ -53,7 +53,7 @@ Partial Friend Class BalanceSheetForm
                 With prnDt.Rows(prnDt.Rows.Count - 1)
                     .Item("sno") = 0
                     ' Concatenating String.Empty turns a Nothing cell value into "".
-                    .Item("lname") = MyRow.Cells("glName").Value & String.Empty
+                    .Item("lname") = MyRow.Cells("glname").Value & String.Empty
                     .Item("opening") = 0
                     .Item("optype") = ""
                     .Item("debit") = MyRow.Cells("debit").Value & String.Empty

@@ -96,7 +96,7 @@ Partial Friend Class BalanceSheetForm
         DGV.Columns.Add("canExpanded", "")
         ' Column lookup by name ignores case, so "canexpanded" finds the "canExpanded" column
         ' added above.
-        DGV.Columns("canexpanded").Visible = False
+        DGV.Columns("canExpanded").Visible = False
 
         DGV.Columns.Add("seno", "")
         DGV.Columns("seno").Visible = False

@@ -124,7 +124,7 @@ Partial Class BalanceSheetForm
         DGV_VERT.Columns.Add("canExpanded", "")
         ' Lookup of a grid column by name ignores case, so "canexpanded" finds the "canExpanded"
         ' column.
-        DGV_VERT.Columns("canexpanded").Visible = False
+        DGV_VERT.Columns("canExpanded").Visible = False
 
         DGV_VERT.Columns.Add("seno", "")
         DGV_VERT.Columns("seno").Visible = False
@@ -278,7 +278,7 @@ Partial Class BalanceSheetForm
         DGV_GP.Columns("expanded").Visible = False
 
         DGV_GP.Columns.Add("canExpanded", "")
-        DGV_GP.Columns("canexpanded").Visible = False
+        DGV_GP.Columns("canExpanded").Visible = False
 
         DGV_GP.Columns.Add("seno", "")
         DGV_GP.Columns("seno").Visible = False
@@ -353,7 +353,7 @@ Partial Class BalanceSheetForm
         DGV_GL.Columns("expanded").Visible = False
 
         DGV_GL.Columns.Add("canExpanded", "")
-        DGV_GL.Columns("canexpanded").Visible = False
+        DGV_GL.Columns("canExpanded").Visible = False
 
         DGV_GL.Columns.Add("seno", "")
         DGV_GL.Columns("seno").Visible = False

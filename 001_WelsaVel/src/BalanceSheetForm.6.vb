@@ -105,7 +105,7 @@ Partial Class BalanceSheetForm
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = dr("ordno")
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = dr("ordno")
                             ' None of the rows this method adds can be expanded.
-                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = dr("ordno")
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -127,7 +127,7 @@ Partial Class BalanceSheetForm
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "led"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = ""
-                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -150,7 +150,7 @@ Partial Class BalanceSheetForm
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "led"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = ""
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = ""
-                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = ""
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -177,7 +177,7 @@ Partial Class BalanceSheetForm
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "led"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = ""
-                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -205,7 +205,7 @@ Partial Class BalanceSheetForm
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "maingroups"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = dr("ordno")
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = dr("ordno")
-                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = dr("ordno")
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -225,7 +225,7 @@ Partial Class BalanceSheetForm
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "led"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = ""
-                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -245,7 +245,7 @@ Partial Class BalanceSheetForm
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "led"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = ""
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = ""
-                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = ""
                             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"
@@ -270,7 +270,7 @@ Partial Class BalanceSheetForm
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("typ").Value = "led"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = ""
-                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = ""
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = "2"

@@ -84,7 +84,7 @@ Partial Friend Class BalanceSheetForm
             mainindex = DGV_VERT.Rows.Count - 1
             currentMainGroup = dr("ordno")
             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = dr("ordno")
-            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "YES"
+            DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "YES"
             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
             DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = dr("ordno")
             ' oind records ind at the time the row is written. It is 0 for main groups as long as
@@ -190,7 +190,7 @@ Partial Friend Class BalanceSheetForm
                     DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = dr8("id")
                     Dim mainfledindex As Double = DGV_VERT.Rows.Count - 1
                     DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = currentMainGroup
-                    DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                    DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                     DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
                     DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("seno").Value = currentMainGroup
                     DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("oind").Value = ind
@@ -315,7 +315,7 @@ Partial Friend Class BalanceSheetForm
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("ordno").Value = dra("ordno")
                                 Dim subsubgroupindex As Double = DGV_VERT.Rows.Count - 1
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = dra("ordno")
-                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "YES"
+                                DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "YES"
 
                                 DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
 
@@ -418,7 +418,7 @@ Partial Friend Class BalanceSheetForm
                                         ' carry the sub-group's code in eno and are marked
                                         ' expandable.
                                         DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("eno").Value = belongto(ind)
-                                        DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canexpanded").Value = "YES"
+                                        DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("canExpanded").Value = "YES"
 
                                         DGV_VERT.Rows(DGV_VERT.Rows.Count - 1).Cells("expanded").Value = "NO"
 

@@ -27,8 +27,8 @@ Partial Class Batchform
                                                    DGV("sph", DGV.CurrentRow.Index).Value & "" = newTranForm(TFindex).txtSph.Text And
                                                    DGV("cyl", DGV.CurrentRow.Index).Value & "" = newTranForm(TFindex).txtCyl.Text And
                                                    DGV("axis", DGV.CurrentRow.Index).Value & "" = newTranForm(TFindex).txtAxis.Text And
-                                                   DGV("addd", DGV.CurrentRow.Index).Value & "" = newTranForm(TFindex).txtAdd.Text, Val(Val(DGV("avStock", DGV.CurrentRow.Index).Value) + IIf(newTranForm(TFindex).myListModify, Val(newTranForm(TFindex).txtItemQty.Text) + Val(newTranForm(TFindex).txtItemQtyFree.Text), 0)) < 1, Val(DGV("avstock", DGV.CurrentRow.Index).Value) < 1), IIf(MyItem.Code = newTranForm(TFindex).MyItemCode And
-                                                      DGV("batchno", DGV.CurrentRow.Index).Value & String.Empty = newTranForm(TFindex).txtItemBatch.Text, Val(Val(DGV("avstock", DGV.CurrentRow.Index).Value) + IIf(newTranForm(TFindex).myListModify, Val(newTranForm(TFindex).txtItemQty.Text) + Val(newTranForm(TFindex).txtItemQtyFree.Text), 0)) < 1, Val(DGV("avstock", DGV.CurrentRow.Index).Value) < 1)) Then
+                                                   DGV("addd", DGV.CurrentRow.Index).Value & "" = newTranForm(TFindex).txtAdd.Text, Val(Val(DGV("avStock", DGV.CurrentRow.Index).Value) + IIf(newTranForm(TFindex).myListModify, Val(newTranForm(TFindex).txtItemQty.Text) + Val(newTranForm(TFindex).txtItemQtyFree.Text), 0)) < 1, Val(DGV("avStock", DGV.CurrentRow.Index).Value) < 1), IIf(MyItem.Code = newTranForm(TFindex).MyItemCode And
+                                                      DGV("batchno", DGV.CurrentRow.Index).Value & String.Empty = newTranForm(TFindex).txtItemBatch.Text, Val(Val(DGV("avStock", DGV.CurrentRow.Index).Value) + IIf(newTranForm(TFindex).myListModify, Val(newTranForm(TFindex).txtItemQty.Text) + Val(newTranForm(TFindex).txtItemQtyFree.Text), 0)) < 1, Val(DGV("avStock", DGV.CurrentRow.Index).Value) < 1)) Then
                     MsgBox("Stock Negative Not Allowed")
                 Else
                     If meLoadFrom = "transaction" Then
@@ -184,8 +184,8 @@ Partial Class Batchform
                 ' F3 passes on its own. The non-blank stock test applies only to Enter from the
                 ' opening-balance form, so Enter edits rows that already have stock. Without
                 ' ItemEdit permission, nothing happens and no message is shown.
-                If keyCode = 114 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" And (Not (IsDBNull(DGV("avstock", DGV.CurrentRow.Index).Value) = True) _
-                    AndAlso (Trim(DGV("avstock", DGV.CurrentRow.Index).Value) <> String.Empty)) Then
+                If keyCode = 114 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" And (Not (IsDBNull(DGV("avStock", DGV.CurrentRow.Index).Value) = True) _
+                    AndAlso (Trim(DGV("avStock", DGV.CurrentRow.Index).Value) <> String.Empty)) Then
                     Enabled = False
                     Focus()
                     ShadowForm2.Close()
@@ -222,7 +222,7 @@ Partial Class Batchform
             ' F2 always adds a new batch, while Enter adds only on a row whose stock is blank.
             ' Because this test and the edit test are exclusive, Enter opens at most one of the
             ' two.
-            If keyCode = 113 Or (keyCode = 13 AndAlso meLoadFrom = "ItemOpeningBalanceForm") And Trim(DGV("avstock", DGV.CurrentRow.Index).Value & String.Empty) = String.Empty Then
+            If keyCode = 113 Or (keyCode = 13 AndAlso meLoadFrom = "ItemOpeningBalanceForm") And Trim(DGV("avStock", DGV.CurrentRow.Index).Value & String.Empty) = String.Empty Then
                 If (UserPower.MasterMenu.ItemAdd = "Y") Then
                     Enabled = False
                     Focus()

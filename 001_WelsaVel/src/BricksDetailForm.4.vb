@@ -358,7 +358,7 @@ Partial Friend Class bricksdetailform
             DGV2.Rows.Add()
             Dim rowa As DataGridViewRow = DGV2.Rows(DGV2.Rows.Count - 1)
             rowa.Cells("colID").Value = dr("sno")
-            rowa.Cells("colname").Value = Trim(dr("mname").ToString)
+            rowa.Cells("colName").Value = Trim(dr("mname").ToString)
 
             rowa.Cells("colqty_x1").Value = IIf(dr("qty_x1") = 0, "", dr("qty_x1"))
             rowa.Cells("colqty_x2").Value = IIf(dr("qty_x2") = 0, "", dr("qty_x2"))

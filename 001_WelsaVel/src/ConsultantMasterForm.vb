@@ -307,7 +307,7 @@ Public Class ConsultantMasterForm
 
       ' The natuName cell gets natuCode directly. Nature is stored as the combo text itself (see
       ' @natuCode), so no lookup is needed to show it again.
-      DGV.Rows(DGV.Rows.Count - 1).Cells("natuName").Value = drow("natuCode")
+      DGV.Rows(DGV.Rows.Count - 1).Cells("natuname").Value = drow("natuCode")
 
       ' Each grid row runs its own department lookup. A missing department shows as an empty
       ' string.
@@ -317,9 +317,9 @@ Public Class ConsultantMasterForm
       Dim ds1 As New DataSet
       adp1.Fill(ds1, "cons")
       If ds1.Tables("cons").Rows.Count > 0 Then
-        DGV.Rows(DGV.Rows.Count - 1).Cells("depaName").Value = ds1.Tables("cons").Rows(0).Item("dname").ToString
+        DGV.Rows(DGV.Rows.Count - 1).Cells("depaname").Value = ds1.Tables("cons").Rows(0).Item("dname").ToString
       Else
-        DGV.Rows(DGV.Rows.Count - 1).Cells("depaName").Value = ""
+        DGV.Rows(DGV.Rows.Count - 1).Cells("depaname").Value = ""
       End If
 
       ' The specialization lookup also runs per row, with the same empty-string fallback.
@@ -329,9 +329,9 @@ Public Class ConsultantMasterForm
       Dim ds2 As New DataSet
       adp2.Fill(ds2, "cons")
       If ds2.Tables("cons").Rows.Count > 0 Then
-        DGV.Rows(DGV.Rows.Count - 1).Cells("speName").Value = ds2.Tables("cons").Rows(0).Item("sname").ToString
+        DGV.Rows(DGV.Rows.Count - 1).Cells("spename").Value = ds2.Tables("cons").Rows(0).Item("sname").ToString
       Else
-        DGV.Rows(DGV.Rows.Count - 1).Cells("speName").Value = ""
+        DGV.Rows(DGV.Rows.Count - 1).Cells("spename").Value = ""
       End If
 
     Next
@@ -373,15 +373,15 @@ Public Class ConsultantMasterForm
     txtMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value
     txtPhone.Text = DGV.Item("phone", DGV.CurrentRow.Index).Value
     txtEmail.Text = DGV.Item("email", DGV.CurrentRow.Index).Value
-    txtOpdAmount.Text = DGV.Item("opdamount", DGV.CurrentRow.Index).Value
-    txtCasuAmount.Text = DGV.Item("casuamount", DGV.CurrentRow.Index).Value
+    txtOpdAmount.Text = DGV.Item("opdAmount", DGV.CurrentRow.Index).Value
+    txtCasuAmount.Text = DGV.Item("casuAmount", DGV.CurrentRow.Index).Value
     txtStatus.Text = DGV.Item("status", DGV.CurrentRow.Index).Value
 
     ' On a DropDownList combo, setting Text selects a matching item only. A name that is not in
     ' the list does not become the shown value.
-    cmbDepartMent.Text = DGV.Item("depaName", DGV.CurrentRow.Index).Value
-    cmbSpeci.Text = DGV.Item("speName", DGV.CurrentRow.Index).Value
-    cmbNature.Text = DGV.Item("natuName", DGV.CurrentRow.Index).Value
+    cmbDepartMent.Text = DGV.Item("depaname", DGV.CurrentRow.Index).Value
+    cmbSpeci.Text = DGV.Item("spename", DGV.CurrentRow.Index).Value
+    cmbNature.Text = DGV.Item("natuname", DGV.CurrentRow.Index).Value
 
   End Sub
 

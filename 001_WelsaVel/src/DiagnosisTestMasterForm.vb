@@ -246,7 +246,7 @@ Public Class DiagnosisTestMasterForm
         txtTestName.Text = DGV.Item("Lname", DGV.CurrentRow.Index).Value
         txtCatName.Text = DGV.Item("sname", DGV.CurrentRow.Index).Value
         txtSubCat.Text = DGV.Item("subcat", DGV.CurrentRow.Index).Value
-        txtUnit.Text = DGV.Item("unit", DGV.CurrentRow.Index).Value
+        txtUnit.Text = DGV.Item("Unit", DGV.CurrentRow.Index).Value
         txtRate.Text = Format(Val(DGV.Item("rate", DGV.CurrentRow.Index).Value), "0.00")
         txtRateEdit.Text = DGV.Item("rateEdit", DGV.CurrentRow.Index).Value
         txtDisc.Text = DGV.Item("disc", DGV.CurrentRow.Index).Value
@@ -279,7 +279,7 @@ Public Class DiagnosisTestMasterForm
             With DGV_TEST.Rows(DGV_TEST.Rows.Count - 2)
                 .Cells("srno").Value = row("lid")
                 .Cells("tname").Value = row("lname")
-                .Cells("unit").Value = row("unit")
+                .Cells("Unit").Value = row("unit")
                 ' A sub-test's range is stored in the rate (from) and days (to) columns of
                 ' testMstSub. The save loops in Add_Lab use the same mapping, so change both
                 ' together.
@@ -518,7 +518,7 @@ Public Class DiagnosisTestMasterForm
                         cmd.Parameters.AddWithValue("@id", myId)
                         cmd.Parameters.AddWithValue("@lid", row.Cells("srno").Value)
                         cmd.Parameters.AddWithValue("@lname", row.Cells("tname").Value)
-                        cmd.Parameters.AddWithValue("@unit", row.Cells("unit").Value)
+                        cmd.Parameters.AddWithValue("@unit", row.Cells("Unit").Value)
                         ' Val reads the leading number and gives 0 for text with none. Val("12.5
                         ' mg") is 12.5 and Val("high") is 0.
                         cmd.Parameters.AddWithValue("@rate", Val(row.Cells("rangFrom").Value))
@@ -585,7 +585,7 @@ Public Class DiagnosisTestMasterForm
                         cmd.Parameters.AddWithValue("@id", myId)
                         cmd.Parameters.AddWithValue("@lid", row.Cells("srno").Value)
                         cmd.Parameters.AddWithValue("@lname", row.Cells("tname").Value)
-                        cmd.Parameters.AddWithValue("@unit", row.Cells("unit").Value)
+                        cmd.Parameters.AddWithValue("@unit", row.Cells("Unit").Value)
                         cmd.Parameters.AddWithValue("@rate", Val(row.Cells("rangFrom").Value))
                         cmd.Parameters.AddWithValue("@days", Val(row.Cells("rangTo").Value))
                         cmd.ExecuteNonQuery()

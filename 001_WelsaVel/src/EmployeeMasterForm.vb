@@ -418,7 +418,7 @@ Public Class EmployeeMasterForm
                     ' The serial number and column letter continue from the last row, not from the
                     ' row count, so a loaded or copied template keeps its own sequence. Example: a
                     ' last row of 4 with letter "D" gives 5 and "E".
-                    .Cells("colsno").Value = Val(DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 2).Cells("colsno").Value) + 1
+                    .Cells("colSno").Value = Val(DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 2).Cells("colSno").Value) + 1
                     .Cells("colType").Value = Chr(Asc(DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 2).Cells("colType").Value) + 1)
                 Else
                     .Cells("colSno").Value = 1

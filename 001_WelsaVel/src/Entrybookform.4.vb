@@ -16,8 +16,8 @@ Partial Friend Class Entrybookform
                 vouchIDX = DGV.CurrentRow.Index
                 ' Only the book is trimmed. CheckType is compared as it stands because the voucher
                 ' branch matches values with a leading space, such as " A" and " E".
-                checkBook = Trim(DGV("coltype", DGV.CurrentRow.Index).Value)
-                CheckType = DGV("coLBookType", DGV.CurrentRow.Index).Value
+                checkBook = Trim(DGV("colType", DGV.CurrentRow.Index).Value)
+                CheckType = DGV("colbookType", DGV.CurrentRow.Index).Value
 
                 ' And binds tighter than Or, so each book is tested only with its paired type.
                 ' This branch must come before the voucher branch, which accepts D/N and C/N with
@@ -156,14 +156,14 @@ Partial Friend Class Entrybookform
                     newVchForm(VFindex).myVoucherNo = Val(DGV("colVoucher", DGV.CurrentRow.Index).Value)
                     newVchForm(VFindex).meNewModify = "modify"
                     newVchForm(VFindex).meLoadAs = "DayBook"
-                    newVchForm(VFindex).meAsPDC = DGV("isPdc", DGV.CurrentRow.Index).Value & String.Empty
+                    newVchForm(VFindex).meAsPDC = DGV("isPDC", DGV.CurrentRow.Index).Value & String.Empty
                     newVchForm(VFindex).meCallFrom = Me
                     newVchForm(VFindex).meFocusTo = DGV
                     ' The voucher is loaded before Show, and its list and grid are filled after
                     ' Show. Keep this order the same in both copies.
-                    newVchForm(VFindex).VoucherModify(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colBook", DGV.CurrentRow.Index).Value)
+                    newVchForm(VFindex).VoucherModify(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colbook", DGV.CurrentRow.Index).Value)
                     newVchForm(VFindex).Show()
-                    newVchForm(VFindex).VoucherModify_LoadList(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colBook", DGV.CurrentRow.Index).Value, "")
+                    newVchForm(VFindex).VoucherModify_LoadList(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colbook", DGV.CurrentRow.Index).Value, "")
                     newVchForm(VFindex).VoucherModify_GridUpdate()
                     newVchForm(VFindex).controldisable()
                     newVchForm(VFindex).txtCD.Visible = False
@@ -186,12 +186,12 @@ Partial Friend Class Entrybookform
                 newVchForm(VFindex).myVoucherNo = Val(DGV("colVoucher", DGV.CurrentRow.Index).Value)
                 newVchForm(VFindex).meNewModify = "modify"
                 newVchForm(VFindex).meLoadAs = "DayBook"
-                newVchForm(VFindex).meAsPDC = DGV("isPdc", DGV.CurrentRow.Index).Value & String.Empty
+                newVchForm(VFindex).meAsPDC = DGV("isPDC", DGV.CurrentRow.Index).Value & String.Empty
                 newVchForm(VFindex).meCallFrom = Me
                 newVchForm(VFindex).meFocusTo = DGV
-                newVchForm(VFindex).VoucherModify(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colBook", DGV.CurrentRow.Index).Value)
+                newVchForm(VFindex).VoucherModify(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colbook", DGV.CurrentRow.Index).Value)
                 newVchForm(VFindex).Show()
-                newVchForm(VFindex).VoucherModify_LoadList(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colBook", DGV.CurrentRow.Index).Value, "")
+                newVchForm(VFindex).VoucherModify_LoadList(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colbook", DGV.CurrentRow.Index).Value, "")
                 newVchForm(VFindex).VoucherModify_GridUpdate()
                 newVchForm(VFindex).controldisable()
                 newVchForm(VFindex).txtCD.Visible = False
@@ -287,7 +287,7 @@ Partial Friend Class Entrybookform
         End Select
         ' Moving the current cell to the top visible row raises SelectionChanged, so getdetail
         ' runs on every wheel notch.
-        DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("colname")
+        DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("colName")
         DGV.Focus()
     End Sub
 

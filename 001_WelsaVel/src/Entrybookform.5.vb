@@ -318,7 +318,7 @@ Partial Friend Class Entrybookform
 
                         ' Each ledger row whose id matches gives one sheet line. No match writes
                         ' nothing for this voucher, and several matches write several lines.
-                        For Each rowLeg As DataRow In dtLedger.Select("id='" & objrow.Cells("colId").Value & "'")
+                        For Each rowLeg As DataRow In dtLedger.Select("id='" & objrow.Cells("colID").Value & "'")
 
                             ' aRow starts at 0, so the first payment lands in row 1 and the sheet
                             ' has no header row.

@@ -285,9 +285,9 @@ Public Class EwayBillForm
                 .Cells("ShowName").Value = dr.Item("lname") & vbCrLf & dr.Item("city") & " " & dr.Item("pincode") & vbCrLf & dr.Item("gstno") & vbCrLf & dr.Item("sts")
                 If Trim(dr.Item("irn") & String.Empty).Length > 0 Then
                     .Cells("ShowName").Value += vbCrLf & "E-Invoice IRN: " & dr.Item("irn")
-                    .Cells("irn").Value = (dr.Item("irn"))
+                    .Cells("IRN").Value = (dr.Item("irn"))
                 Else
-                    .Cells("irn").Value = ""
+                    .Cells("IRN").Value = ""
                 End If
                 ' The consignee is used only when the setting is "Y" and the customer name is not
                 ' blank. Visibility is reassigned on every row, so the last row decides HeadDGV's
@@ -305,7 +305,7 @@ Public Class EwayBillForm
                     Else
                         ' Column lookup by name is case-insensitive, so this writes the
                         ' ShipTogstno cell.
-                        .Cells("ShipToGstno").Value = dr.Item("sgstno")
+                        .Cells("ShipTogstno").Value = dr.Item("sgstno")
                     End If
                     .Cells("ShipToState").Value = dr.Item("sstate")
                     HeadDGV.Columns("sname").Visible = True
@@ -326,7 +326,7 @@ Public Class EwayBillForm
                 .Cells("add1").Value = dr.Item("add1")
                 .Cells("add2").Value = dr.Item("add2")
                 .Cells("city").Value = dr.Item("city")
-                .Cells("pincode").Value = dr.Item("pincode")
+                .Cells("Pincode").Value = dr.Item("pincode")
                 If Trim(dr.Item("gstno") & String.Empty).Length = 0 Then
                     .Cells("partygstin").Value = "URP"
                 Else
@@ -550,7 +550,7 @@ Public Class EwayBillForm
             objEWB.toAddr2 = dr.Cells("add2").Value
             objEWB.toPlace = dr.Cells("city").Value
             Try
-                objEWB.toPincode = CInt(dr.Cells("pincode").Value)
+                objEWB.toPincode = CInt(dr.Cells("Pincode").Value)
             Catch ex As Exception
                 MsgBox(dr.Cells("lname").Value & " Pincode Error")
                 Exit Sub
@@ -569,9 +569,9 @@ Public Class EwayBillForm
             Try
                 ' Ship-to fields are sent only under the same condition LoadData used to fill
                 ' them. Any error here leaves them unset.
-                If setupmodule.Setting.CRMasConsignee = "Y" AndAlso Trim(dr.Cells("shiptoparty").Value & String.Empty).Length > 0 Then
-                    objEWB.shipToTradeName = dr.Cells("shiptoparty").Value
-                    objEWB.shipToGSTIN = dr.Cells("shiptogstno").Value
+                If setupmodule.Setting.CRMasConsignee = "Y" AndAlso Trim(dr.Cells("ShipToParty").Value & String.Empty).Length > 0 Then
+                    objEWB.shipToTradeName = dr.Cells("ShipToParty").Value
+                    objEWB.shipToGSTIN = dr.Cells("ShipTogstno").Value
                 End If
             Catch ex As Exception
 

@@ -324,11 +324,11 @@ Public Class FacultyPayrolForm
                     cmd.Parameters.AddWithValue("@cid", Val(DGV("cid", i).Value))
                     cmd.Parameters.AddWithValue("@sect", DGV("sect", i).Value)
                     cmd.Parameters.AddWithValue("@qty", Val(DGV("qty", i).Value))
-                    cmd.Parameters.AddWithValue("@qtyIn", DGV("qtyIn", i).Value)
+                    cmd.Parameters.AddWithValue("@qtyIn", DGV("qtyIN", i).Value)
                     cmd.Parameters.AddWithValue("@qtyOut", DGV("qtyOut", i).Value)
                     cmd.Parameters.AddWithValue("@rate", Val(DGV("rate", i).Value))
                     cmd.Parameters.AddWithValue("@amount", Val(DGV("amount", i).Value))
-                    cmd.Parameters.AddWithValue("@subVoucher", Val(DGV("subVoucher", i).Value))
+                    cmd.Parameters.AddWithValue("@subVoucher", Val(DGV("subvoucher", i).Value))
                     If meLoadAs = "new" Then
                         cmd.Parameters.AddWithValue("@ceby", EncryptData(currentuserNAME))
                         cmd.Parameters.AddWithValue("@cedt", EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
@@ -345,7 +345,7 @@ Public Class FacultyPayrolForm
                     ' subVoucher, and posts nothing if the row is absent.
                     cmd.ExecuteNonQuery()
 
-                    Call StudentVOUCHERupdate(Val(DGV("subVoucher", i).Value), DGV("cname", i).Value & "-" & DGV("sect", i).Value)
+                    Call StudentVOUCHERupdate(Val(DGV("subvoucher", i).Value), DGV("cname", i).Value & "-" & DGV("sect", i).Value)
                 End If
             Next
             con.Close()
@@ -885,8 +885,8 @@ Public Class FacultyPayrolForm
             Dim currowDGV As DataGridViewRow
             With DGV
                 currowDGV = .Rows(.CurrentRow.Index)
-                currowDGV.Cells("Lname").Value = txtLName.Text
-                currowDGV.Cells("Cname").Value = txtCourse.Text
+                currowDGV.Cells("lname").Value = txtLName.Text
+                currowDGV.Cells("cname").Value = txtCourse.Text
                 currowDGV.Cells("sect").Value = txtSection.Text
                 currowDGV.Cells("rate").Value = Val(txtRate.Text)
                 ' Unit is typed as hours.minutes, not as a decimal fraction of an hour. The part
@@ -897,7 +897,7 @@ Public Class FacultyPayrolForm
                 ' This stores qty back in hours.minutes form, so minutes of 60 or more carry into
                 ' hours. For example, 1.75 is 135 minutes and is stored as 2.15.
                 currowDGV.Cells("qty").Value = myminutes \ 60 + (myminutes Mod 60) / 100
-                currowDGV.Cells("qtyIn").Value = dtp_chkIn.Text
+                currowDGV.Cells("qtyIN").Value = dtp_chkIn.Text
                 currowDGV.Cells("qtyOut").Value = dtp_chkout.Text
                 ' Pay is charged per minute at the hourly rate. For example, 150 minutes at rate
                 ' 120 gives 150*(120/60) = 300.
@@ -912,7 +912,7 @@ Public Class FacultyPayrolForm
                 ' instead of adding new ones.
                 If currowDGV.Cells("voucher").Value = Nothing Then
                     currowDGV.Cells("voucher").Value = myVoucher
-                    currowDGV.Cells("subVoucher").Value = GetVoucherNo()
+                    currowDGV.Cells("subvoucher").Value = GetVoucherNo()
                 End If
 
             End With
@@ -1071,7 +1071,7 @@ Public Class FacultyPayrolForm
                 txtUnit.Text = DGV.Item("qty", DGV.CurrentRow.Index).Value
                 ' A stored time shorter than three characters counts as missing, and the picker
                 ' gets the current time instead.
-                dtp_chkIn.Text = IIf(DGV.Item("qtyIn", DGV.CurrentRow.Index).Value.ToString.Length > 2, DGV.Item("qtyIn", DGV.CurrentRow.Index).Value, Format(Now, "hh:MM tt"))
+                dtp_chkIn.Text = IIf(DGV.Item("qtyIN", DGV.CurrentRow.Index).Value.ToString.Length > 2, DGV.Item("qtyIN", DGV.CurrentRow.Index).Value, Format(Now, "hh:MM tt"))
                 dtp_chkout.Text = IIf(DGV.Item("qtyOut", DGV.CurrentRow.Index).Value.ToString.Length > 2, DGV.Item("qtyOut", DGV.CurrentRow.Index).Value, Format(Now, "hh:MM tt"))
                 txtRate.Text = Format(Val(DGV.Item("rate", DGV.CurrentRow.Index).Value), "0.00")
                 txtAmount.Text = Format(Val(DGV.Item("amount", DGV.CurrentRow.Index).Value), "0.00")
@@ -1152,11 +1152,11 @@ Public Class FacultyPayrolForm
                         .Cells("cname").Value = r1.Item("classname")
                         .Cells("sect").Value = r1.Item("sect")
                         .Cells("qty").Value = r1.Item("qty")
-                        .Cells("qtyIn").Value = r1.Item("qtyIn")
+                        .Cells("qtyIN").Value = r1.Item("qtyIn")
                         .Cells("qtyOut").Value = r1.Item("qtyOut")
                         .Cells("rate").Value = r1.Item("rate")
                         .Cells("amount").Value = r1.Item("amount")
-                        .Cells("subVoucher").Value = r1.Item("subVoucher")
+                        .Cells("subvoucher").Value = r1.Item("subVoucher")
                         lblTotalAmount.Text = Format(Val(lblTotalAmount.Text) + r1.Item("amount"), "0.00")
                         lblTotalUnit.Text = Format(Val(lblTotalUnit.Text) + r1.Item("qty"), "0.00")
                         ' Entry number, date and creator are copied from every detail row, and the

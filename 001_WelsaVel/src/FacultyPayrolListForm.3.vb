@@ -236,11 +236,11 @@ Partial Public Class FacultyPayrolListForm
         i = i + 1
         ' Column lookup by name ignores case, so "Date" and "Amount" find the "date" and "amount"
         ' columns.
-        DGV.Columns("Date").DisplayIndex = i
-        DGV.Columns("Date").Width = lblDate.Width
-        DGV.Columns("Date").Visible = True
-        DGV.Columns("Date").DefaultCellStyle.Format = "D"
-        DGV.Columns("Date").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("date").DisplayIndex = i
+        DGV.Columns("date").Width = lblDate.Width
+        DGV.Columns("date").Visible = True
+        DGV.Columns("date").DefaultCellStyle.Format = "D"
+        DGV.Columns("date").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         i = i + 1
         DGV.Columns("nos").DisplayIndex = i
@@ -257,12 +257,12 @@ Partial Public Class FacultyPayrolListForm
         DGV.Columns("qty").DefaultCellStyle.Format = "N2"
 
         i = i + 1
-        DGV.Columns("Amount").DisplayIndex = i
-        DGV.Columns("Amount").Width = lblAmount.Width
-        DGV.Columns("Amount").Visible = True
-        DGV.Columns("Amount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("amount").DisplayIndex = i
+        DGV.Columns("amount").Width = lblAmount.Width
+        DGV.Columns("amount").Visible = True
+        DGV.Columns("amount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         ' Amounts use Setting.Deci decimals, while the totals always show two.
-        DGV.Columns("Amount").DefaultCellStyle.Format = "N" & Setting.Deci
+        DGV.Columns("amount").DefaultCellStyle.Format = "N" & Setting.Deci
 
 
     End Sub

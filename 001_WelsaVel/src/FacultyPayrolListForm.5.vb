@@ -56,7 +56,7 @@ Partial Public Class FacultyPayrolListForm
                     lblDueDate.Text = Format(DateAdd(DateInterval.Day, DGV.Item("duedays", DGV.CurrentRow.Index).Value, Convert.ToDateTime(DGV.Item("date", DGV.CurrentRow.Index).Value)), "dd-MMM-yyyy")
                 Else
                     lblDueDays.Text = "0"
-                    lblDueDate.Text = Format(DGV.Item("Date", DGV.CurrentRow.Index).Value, "dd-MMM-yyyy")
+                    lblDueDate.Text = Format(DGV.Item("date", DGV.CurrentRow.Index).Value, "dd-MMM-yyyy")
                 End If
             End If
 
@@ -276,7 +276,7 @@ Partial Public Class FacultyPayrolListForm
                 ' The last row ends up at the bottom of the view, e.g. 50 rows with 20 displayed
                 ' start the view at row 29.
                 DGV.FirstDisplayedScrollingRowIndex = DGV.Rows.Count - DGV.DisplayedRowCount(True) - 1
-                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("Lname")
+                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
             End If
 
             If KCode = Keys.Home Then

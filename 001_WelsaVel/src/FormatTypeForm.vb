@@ -35,21 +35,21 @@ Friend Class FormatTypeForm
         ' The row count must match the fifteen texts and the letters A to O below; adding an entry
         ' also needs a letter and a branch in DGV_KeyDown.
         DGV.Rows.Add(15)
-        DGV.Rows(0).Cells("MNU").Value = "INVOICE"
-        DGV.Rows(1).Cells("MNU").Value = "CHALLAN"
-        DGV.Rows(2).Cells("MNU").Value = "ESTIMATE"
-        DGV.Rows(3).Cells("MNU").Value = "JOB CARD"
-        DGV.Rows(4).Cells("MNU").Value = "LABEL FOR ITEMS"
-        DGV.Rows(5).Cells("MNU").Value = "LABEL FOR LEDGERS"
-        DGV.Rows(6).Cells("MNU").Value = "CHEQUE FORMAT"
-        DGV.Rows(7).Cells("MNU").Value = "VOUCHER FORMAT"
-        DGV.Rows(8).Cells("MNU").Value = "RECEIPT FORMAT"
-        DGV.Rows(9).Cells("MNU").Value = "ADVISE FORMAT"
-        DGV.Rows(10).Cells("MNU").Value = "BANK LATER"
-        DGV.Rows(11).Cells("MNU").Value = "COVER NOTE"
-        DGV.Rows(12).Cells("MNU").Value = "ADMISSION FORM"
-        DGV.Rows(13).Cells("MNU").Value = "OPD IPD FORMAT"
-        DGV.Rows(14).Cells("MNU").Value = "DEFAULT SETUPS"
+        DGV.Rows(0).Cells("mnu").Value = "INVOICE"
+        DGV.Rows(1).Cells("mnu").Value = "CHALLAN"
+        DGV.Rows(2).Cells("mnu").Value = "ESTIMATE"
+        DGV.Rows(3).Cells("mnu").Value = "JOB CARD"
+        DGV.Rows(4).Cells("mnu").Value = "LABEL FOR ITEMS"
+        DGV.Rows(5).Cells("mnu").Value = "LABEL FOR LEDGERS"
+        DGV.Rows(6).Cells("mnu").Value = "CHEQUE FORMAT"
+        DGV.Rows(7).Cells("mnu").Value = "VOUCHER FORMAT"
+        DGV.Rows(8).Cells("mnu").Value = "RECEIPT FORMAT"
+        DGV.Rows(9).Cells("mnu").Value = "ADVISE FORMAT"
+        DGV.Rows(10).Cells("mnu").Value = "BANK LATER"
+        DGV.Rows(11).Cells("mnu").Value = "COVER NOTE"
+        DGV.Rows(12).Cells("mnu").Value = "ADMISSION FORM"
+        DGV.Rows(13).Cells("mnu").Value = "OPD IPD FORMAT"
+        DGV.Rows(14).Cells("mnu").Value = "DEFAULT SETUPS"
 
         DGV.Rows(0).Cells("sno").Value = "A"
         DGV.Rows(1).Cells("sno").Value = "B"
@@ -118,7 +118,7 @@ Friend Class FormatTypeForm
         If key = 13 Then
             ' The choice is matched on its text, so renaming "DEFAULT SETUPS" breaks this branch.
             ' Column names match without regard to case, so "MNU" finds "mnu".
-            If Trim(DGV("MNU", DGV.CurrentRow.Index).Value) = "DEFAULT SETUPS" Then
+            If Trim(DGV("mnu", DGV.CurrentRow.Index).Value) = "DEFAULT SETUPS" Then
                 Me.Close()
                 ShadowForm.Close()
                 DefaultFormatNameForm.Show()
@@ -126,7 +126,7 @@ Friend Class FormatTypeForm
                 Exit Sub
             End If
             ' The row text itself becomes formatTyp, so menu wording is the value passed on.
-            formatTyp = Trim(DGV("MNU", DGV.CurrentRow.Index).Value)
+            formatTyp = Trim(DGV("mnu", DGV.CurrentRow.Index).Value)
             FormatListForm.meLoadAs = Me.Name
             FormatListForm.Show()
             FormatListForm.DGV.Focus()

@@ -72,7 +72,7 @@ Partial Public Class GPreportForm
                 nCol = nCol + 1
                 ' Text format keeps names that look like numbers or dates as written.
                 xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
-                xlsWorkSheet.Cells(nRow, nCol).Value = DGV.Item("Name", i).Value
+                xlsWorkSheet.Cells(nRow, nCol).Value = DGV.Item("name", i).Value
                 SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 nCol = nCol + 1

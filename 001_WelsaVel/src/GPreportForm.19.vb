@@ -83,7 +83,7 @@ Partial Public Class GPreportForm
                 Col += 1
                 ' Text format keeps the particular exactly as shown in the grid.
                 ws.Cells(row, Col).style.numberformat = "@"
-                ws.Cells(row, Col).Value = Me.DGV.Item("Name", i).Value
+                ws.Cells(row, Col).Value = Me.DGV.Item("name", i).Value
                 FormatRow(row, Col, ws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 Col += 1

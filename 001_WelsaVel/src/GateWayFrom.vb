@@ -64,7 +64,7 @@ Friend Class GateWayFrom
         Dim KeyCode As Short = e.KeyCode
         ' This runs on every key, not only Enter. Mid takes the second character, the letter after
         ' the leading space, so " E. NEW FINANCIAL YEAR" gives "E".
-        YearMenuChoice = Mid(Me.DGV("menu", Me.DGV.CurrentRow.Index).Value, 2, 1)
+        YearMenuChoice = Mid(Me.DGV("MENU", Me.DGV.CurrentRow.Index).Value, 2, 1)
         If KeyCode = Keys.Escape Then
             Me.Close()
             ShadowForm.Close()

@@ -259,7 +259,7 @@ Public Class HospitalChargesForm
             DGV.Rows(DGV.Rows.Count - 1).Cells("rateedit").Value = r("redit")
             DGV.Rows(DGV.Rows.Count - 1).Cells("rate").Value = r("rate")
             DGV.Rows(DGV.Rows.Count - 1).Cells("dis").Value = r("dis")
-            DGV.Rows(DGV.Rows.Count - 1).Cells("disMax").Value = r("disMax")
+            DGV.Rows(DGV.Rows.Count - 1).Cells("dismax").Value = r("disMax")
             DGV.Rows(DGV.Rows.Count - 1).Cells("ch1").Value = r("ch1")
             DGV.Rows(DGV.Rows.Count - 1).Cells("ch2").Value = r("ch2")
             DGV.Rows(DGV.Rows.Count - 1).Cells("ch3").Value = r("ch3")

@@ -50,10 +50,10 @@ Public Class ImportFormatMenuForm
         Me.DGV.Rows.Add(4)
 
         ' Column lookup by name ignores case, so "MNU" finds "mnu".
-        Me.DGV.Rows(0).Cells("MNU").Value = "FORMAT"
-        Me.DGV.Rows(1).Cells("MNU").Value = "IMPORT FORMAT"
-        Me.DGV.Rows(2).Cells("MNU").Value = "EXPORT FORMAT"
-        Me.DGV.Rows(3).Cells("MNU").Value = "DELETE FORMAT"
+        Me.DGV.Rows(0).Cells("mnu").Value = "FORMAT"
+        Me.DGV.Rows(1).Cells("mnu").Value = "IMPORT FORMAT"
+        Me.DGV.Rows(2).Cells("mnu").Value = "EXPORT FORMAT"
+        Me.DGV.Rows(3).Cells("mnu").Value = "DELETE FORMAT"
 
         Me.DGV.Rows(0).Cells("sno").Value = "A"
         Me.DGV.Rows(1).Cells("sno").Value = "B"
@@ -94,7 +94,7 @@ Public Class ImportFormatMenuForm
         If ky = Keys.Enter Then
             ' Rows are matched by their shown text, so renaming a menu label also changes which
             ' row opens the editor.
-            If Trim(Me.DGV("MNU", Me.DGV.CurrentRow.Index).Value) = "FORMAT" Then
+            If Trim(Me.DGV("mnu", Me.DGV.CurrentRow.Index).Value) = "FORMAT" Then
 
                 Me.Enabled = False
                 ' These values are set before Show so the editor has them when it loads.

@@ -65,14 +65,14 @@ Public Class ImportItemMasterMenuForm
             DGV.Rows.Add(6)
             ' Cells("MNU") finds the column added as "mnu" because DataGridView column-name lookup
             ' ignores case.
-            DGV.Rows(0).Cells("MNU").Value = "ITEM MASTER FORMAT"
-            DGV.Rows(1).Cells("MNU").Value = "IMPORT ITEM MASTER"
+            DGV.Rows(0).Cells("mnu").Value = "ITEM MASTER FORMAT"
+            DGV.Rows(1).Cells("mnu").Value = "IMPORT ITEM MASTER"
             ' The batch rows take their caption from Setting.BatchHeading, upper-cased, so the
             ' wording follows that setting.
-            DGV.Rows(2).Cells("MNU").Value = UCase(Setting.BatchHeading) & " MASTER FORMAT"
-            DGV.Rows(3).Cells("MNU").Value = "IMPORT " & UCase(Setting.BatchHeading) & " MASTER"
-            DGV.Rows(4).Cells("MNU").Value = "GROUP MASTER FORMAT"
-            DGV.Rows(5).Cells("MNU").Value = "IMPORT GROUP MASTER"
+            DGV.Rows(2).Cells("mnu").Value = UCase(Setting.BatchHeading) & " MASTER FORMAT"
+            DGV.Rows(3).Cells("mnu").Value = "IMPORT " & UCase(Setting.BatchHeading) & " MASTER"
+            DGV.Rows(4).Cells("mnu").Value = "GROUP MASTER FORMAT"
+            DGV.Rows(5).Cells("mnu").Value = "IMPORT GROUP MASTER"
 
             DGV.Rows(0).Cells("sno").Value = "A"
             DGV.Rows(1).Cells("sno").Value = "B"
@@ -84,13 +84,13 @@ Public Class ImportItemMasterMenuForm
         ElseIf meLoadAs = "LEDGER" Or meLoadAs = "CREDITOR" Or meLoadAs = "LEDGERWITHACGROUP" Then
             lblTitle.Text = "IMPORT LEDGER MENU"
             DGV.Rows.Add(6)
-            DGV.Rows(0).Cells("MNU").Value = "DEBTOR MASTER FORMAT"
-            DGV.Rows(1).Cells("MNU").Value = "DEBTOR LEDGER MASTER"
-            DGV.Rows(2).Cells("MNU").Value = "CREDITOR MASTER FORMAT"
-            DGV.Rows(3).Cells("MNU").Value = "CREDITOR LEDGER MASTER"
+            DGV.Rows(0).Cells("mnu").Value = "DEBTOR MASTER FORMAT"
+            DGV.Rows(1).Cells("mnu").Value = "DEBTOR LEDGER MASTER"
+            DGV.Rows(2).Cells("mnu").Value = "CREDITOR MASTER FORMAT"
+            DGV.Rows(3).Cells("mnu").Value = "CREDITOR LEDGER MASTER"
 
-            DGV.Rows(4).Cells("MNU").Value = "LEDGER WITH ACGROUP CODE FORMAT"
-            DGV.Rows(5).Cells("MNU").Value = "LEDGER WITH ACGROUP CODE MASTER"
+            DGV.Rows(4).Cells("mnu").Value = "LEDGER WITH ACGROUP CODE FORMAT"
+            DGV.Rows(5).Cells("mnu").Value = "LEDGER WITH ACGROUP CODE MASTER"
 
             DGV.Rows(0).Cells("sno").Value = "A"
             DGV.Rows(1).Cells("sno").Value = "B"
@@ -101,7 +101,7 @@ Public Class ImportItemMasterMenuForm
         ElseIf meLoadAs = "TRANSACTION" Then
             lblTitle.Text = "IMPORT TRANSACTION MENU"
             DGV.Rows.Add(1)
-            DGV.Rows(0).Cells("MNU").Value = "TRANSACTION FORMAT"
+            DGV.Rows(0).Cells("mnu").Value = "TRANSACTION FORMAT"
             DGV.Rows(0).Cells("sno").Value = "A"
 
         End If
@@ -153,7 +153,7 @@ Public Class ImportItemMasterMenuForm
         If ci = KeyEnter Then
             'fix bug 11 03 2017 changes
             If meLoadAs = "ITEM" Or meLoadAs = "BATCH" Or meLoadAs = "GROUP" Then 'DEfault
-                If Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "A" Then
+                If Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "A" Then
                     ' Every menu choice hands the list form the same three values: this form's
                     ' name, the master type in myFormatFor, and "format" for the template or
                     ' "import" for loading data.
@@ -167,7 +167,7 @@ Public Class ImportItemMasterMenuForm
                     Me.Close()
                     ShadowForm.Close()
 
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "C" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "C" Then
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "BATCH"
                     ImportFormatListForm.myWork = "format"
@@ -176,7 +176,7 @@ Public Class ImportItemMasterMenuForm
                     Me.Close()
                     ShadowForm.Close()
 
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "E" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "E" Then
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "GROUP"
                     ImportFormatListForm.myWork = "format"
@@ -184,7 +184,7 @@ Public Class ImportItemMasterMenuForm
                     ImportFormatListForm.DGV.Focus()
                     Me.Close()
                     ShadowForm.Close()
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "B" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "B" Then
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "ITEM"
                     ImportFormatListForm.myWork = "import"
@@ -193,7 +193,7 @@ Public Class ImportItemMasterMenuForm
                     Me.Close()
                     ShadowForm.Close()
 
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "D" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "D" Then
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "BATCH"
                     ImportFormatListForm.myWork = "import"
@@ -202,7 +202,7 @@ Public Class ImportItemMasterMenuForm
                     Me.Close()
                     ShadowForm.Close()
 
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "F" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "F" Then
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "GROUP"
                     ImportFormatListForm.myWork = "import"
@@ -213,7 +213,7 @@ Public Class ImportItemMasterMenuForm
 
                 End If
             ElseIf meLoadAs = "LEDGER" Or meLoadAs = "CREDITOR" Or meLoadAs = "LEDGERWITHACGROUP" Then
-                If Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "A" Then
+                If Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "A" Then
 
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "LEDGER"
@@ -222,7 +222,7 @@ Public Class ImportItemMasterMenuForm
                     ImportFormatListForm.DGV.Focus()
                     Me.Close()
                     ShadowForm.Close()
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "B" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "B" Then
 
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "LEDGER"
@@ -231,7 +231,7 @@ Public Class ImportItemMasterMenuForm
                     ImportFormatListForm.DGV.Focus()
                     Me.Close()
                     ShadowForm.Close()
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "C" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "C" Then
 
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "CREDITOR"
@@ -240,7 +240,7 @@ Public Class ImportItemMasterMenuForm
                     ImportFormatListForm.DGV.Focus()
                     Me.Close()
                     ShadowForm.Close()
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "D" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "D" Then
 
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "CREDITOR"
@@ -249,7 +249,7 @@ Public Class ImportItemMasterMenuForm
                     ImportFormatListForm.DGV.Focus()
                     Me.Close()
                     ShadowForm.Close()
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "E" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "E" Then
 
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "LEDGERWITHACGROUP"
@@ -258,7 +258,7 @@ Public Class ImportItemMasterMenuForm
                     ImportFormatListForm.DGV.Focus()
                     Me.Close()
                     ShadowForm.Close()
-                ElseIf Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "F" Then
+                ElseIf Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "F" Then
 
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "LEDGERWITHACGROUP"
@@ -271,7 +271,7 @@ Public Class ImportItemMasterMenuForm
 
             ElseIf meLoadAs = "TRANSACTION" Then
                 ' The transaction menu offers only the template, so A is the only letter acted on.
-                If Trim(DGV.Item("SNO", DGV.CurrentRow.Index).Value) = "A" Then
+                If Trim(DGV.Item("sno", DGV.CurrentRow.Index).Value) = "A" Then
                     ImportFormatListForm.meLoadAs = Me.Name
                     ImportFormatListForm.myFormatFor = "TRANSACTION"
                     ImportFormatListForm.myWork = "format"

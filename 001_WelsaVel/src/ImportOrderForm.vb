@@ -160,7 +160,7 @@ Public Class ImportOrderForm
                 DGV.Rows(DGV.Rows.Count - 1).Cells("ADV_amount").Value = Val(row("PAYMENT_REC") & "") - Val(row("ADV_AMOUNT") & "")
                 DGV.Rows(DGV.Rows.Count - 1).Cells("duedays").Value = row("due_days")
                 DGV.Rows(DGV.Rows.Count - 1).Cells("mrname").Value = row("employee_name")
-                DGV.Rows(DGV.Rows.Count - 1).Cells("ono").Value = row("ono")
+                DGV.Rows(DGV.Rows.Count - 1).Cells("ONO").Value = row("ono")
 
                 ' Red rows are blocked from checking by the key and click handlers.
                 If Trim(row("order_status")) = "N" And row("ADV_AMOUNT") > 0 Then
@@ -242,7 +242,7 @@ Public Class ImportOrderForm
             cmd.Connection = ImportCon
             cmd.CommandText = "select * from maorder where trackid=? "
             ' maorder.trackid holds the ono of the selected order.
-            cmd.Parameters.AddWithValue("@trackid", DGV("ono", DGV.CurrentRow.Index).Value)
+            cmd.Parameters.AddWithValue("@trackid", DGV("ONO", DGV.CurrentRow.Index).Value)
             Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd)
             Dim ds As New DataSet
             da.Fill(ds, "order")
@@ -392,9 +392,9 @@ Public Class ImportOrderForm
                     DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("add").Value = ""
                     ' Sub rows carry the parent's customer name, address and city.
                     ' Check_MapParty_Voucher maps with these, and main rows leave them empty.
-                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("sublname").Value = row("cust_name")
-                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("subadd").Value = row("cust_add")
-                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("subcity").Value = row("cust_city")
+                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("SUBlname").Value = row("cust_name")
+                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("SUBadd").Value = row("cust_add")
+                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("SUBcity").Value = row("cust_city")
                     DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("amount").Value = Format(Val(subrow("advance_amt")), "0.00")
                     DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("remark").Value = subrow("mode") & "  " & subrow("remarks")
                     ' Sub rows keep the parent gaid. Clearing or deleting a checked sub row
@@ -409,7 +409,7 @@ Public Class ImportOrderForm
 
             Next
             If DGV_Accounts.Rows.Count > 0 Then
-                DGV_Accounts.CurrentCell = DGV_Accounts.Rows(0).Cells("LNAME")
+                DGV_Accounts.CurrentCell = DGV_Accounts.Rows(0).Cells("lname")
             End If
             panelMessage.Visible = False
             panelShadow.Visible = False
@@ -561,7 +561,7 @@ Public Class ImportOrderForm
             Shadow("amount")
             ' Prefilled with the absolute advance difference at Setting.Deci decimals. For
             ' example, with Deci 2 a value of -300 shows "300.00".
-            txtAmount.Text = Format(Math.Abs(Val(DGV("adv_amount", DGV.CurrentRow.Index).Value)), "0." & New String("0", Setting.Deci))
+            txtAmount.Text = Format(Math.Abs(Val(DGV("ADV_amount", DGV.CurrentRow.Index).Value)), "0." & New String("0", Setting.Deci))
             txtAmount.Focus()
 
         End If
@@ -713,7 +713,7 @@ Public Class ImportOrderForm
                 ' Builds the IN list for the queries below. The leading "0" means the list is
                 ' never empty and needs no comma handling, and Val forces each ono to a number.
                 ' For example, checked onos 12 and 15 give "0,12,15".
-                qty = qty & "," & Val(DGV("ono", i).Value)
+                qty = qty & "," & Val(DGV("ONO", i).Value)
                 A = A + 1
             End If
         Next
@@ -808,13 +808,13 @@ Public Class ImportOrderForm
         Dim mapCity As String
 
         If meLoadAs = "accounts" Then
-            mapName = DGV_Accounts("sublname", DGV_Accounts.CurrentRow.Index).Value & ""
-            mapAdd = DGV_Accounts("subAdd", DGV_Accounts.CurrentRow.Index).Value & ""
-            mapCity = DGV_Accounts("subCity", DGV_Accounts.CurrentRow.Index).Value & ""
+            mapName = DGV_Accounts("SUBlname", DGV_Accounts.CurrentRow.Index).Value & ""
+            mapAdd = DGV_Accounts("SUBadd", DGV_Accounts.CurrentRow.Index).Value & ""
+            mapCity = DGV_Accounts("SUBcity", DGV_Accounts.CurrentRow.Index).Value & ""
         Else
             mapName = DGV("lname", DGV.CurrentRow.Index).Value & ""
-            mapAdd = DGV("Add", DGV.CurrentRow.Index).Value & ""
-            mapCity = DGV("City", DGV.CurrentRow.Index).Value & ""
+            mapAdd = DGV("add", DGV.CurrentRow.Index).Value & ""
+            mapCity = DGV("city", DGV.CurrentRow.Index).Value & ""
         End If
         ' A party is matched on exact name, address and city. Empty cells are passed as "" because
         ' of the & "" above.
@@ -845,7 +845,7 @@ Public Class ImportOrderForm
                 mapKey = DGV_Accounts("gaid", DGV_Accounts.CurrentRow.Index).Value
             Else
                 SQL1 = "select customer_name,address,city from f_order_master where ono in(?) group by customer_name,address,city"
-                mapKey = DGV("ono", DGV.CurrentRow.Index).Value
+                mapKey = DGV("ONO", DGV.CurrentRow.Index).Value
             End If
 
             Dim da1 As OleDbDataAdapter = New OleDbDataAdapter(SQL1, ImportCon)
@@ -1011,7 +1011,7 @@ Public Class ImportOrderForm
                 Dim da As OleDbDataAdapter = New OleDbDataAdapter(sql, ImportCon1)
                 da.SelectCommand.Parameters.AddWithValue("@name", DGV("lname", i).Value & "")
                 da.SelectCommand.Parameters.AddWithValue("@add", DGV("add", i).Value & "")
-                da.SelectCommand.Parameters.AddWithValue("@city", DGV("City", i).Value & "")
+                da.SelectCommand.Parameters.AddWithValue("@city", DGV("city", i).Value & "")
                 Dim dds As New DataSet
                 da.Fill(dds, "map")
 
@@ -1063,7 +1063,7 @@ Public Class ImportOrderForm
 
                         sql = "select * from maorder where trackid=?"
                         Dim da1 As OleDbDataAdapter = New OleDbDataAdapter(sql, ImportCon)
-                        da1.SelectCommand.Parameters.AddWithValue("@trackid", DGV("ono", i).Value)
+                        da1.SelectCommand.Parameters.AddWithValue("@trackid", DGV("ONO", i).Value)
                         Dim ds1 As New DataSet
                         da1.Fill(ds1, "item")
 
@@ -1121,7 +1121,7 @@ Public Class ImportOrderForm
                 cmdupdatevch = New OleDbCommand
                 cmdupdatevch.Connection = ImportCon
                 cmdupdatevch.CommandText = "update F_order_master set order_status='D' WHERE ono=?"
-                cmdupdatevch.Parameters.AddWithValue("@a", DGV("ono", i).Value)
+                cmdupdatevch.Parameters.AddWithValue("@a", DGV("ONO", i).Value)
                 cmdupdatevch.ExecuteNonQuery()
             End If
         Next

@@ -22,7 +22,7 @@ Partial Public Class JobImportExportForm
             For Each row As DataGridViewRow In DGV.Rows
                 ' When auto-import is checked or indeterminate, every grid row is imported whether
                 ' ticked or not. When it is unchecked, only ticked rows are imported.
-                If CheckAutoImport.CheckState <> CheckState.Unchecked Or (CheckAutoImport.CheckState = CheckState.Unchecked And row.Cells("colcheck").Value = True) Then
+                If CheckAutoImport.CheckState <> CheckState.Unchecked Or (CheckAutoImport.CheckState = CheckState.Unchecked And row.Cells("colCheck").Value = True) Then
                     If myDataType = "sale" Then
                         ' voucher is placed in the filter unquoted and challan quoted, so voucher
                         ' must be numeric text.
@@ -1448,7 +1448,7 @@ Partial Public Class JobImportExportForm
                     Else
                         ' Job cards import only ticked rows whose uncheck is still "N", whatever
                         ' the auto-import state.
-                        If row.Cells("colcheck").Value = True And row.Cells("uncheck").Value = "N" Then
+                        If row.Cells("colCheck").Value = True And row.Cells("uncheck").Value = "N" Then
                             Dim mdr As DataRow() = myDt.Select("voucher=" & row.Cells("voucher").Value & " and challan='" & row.Cells("challan").Value & "'")
                             For dq As Integer = 0 To mdr.Length - 1
                                 Dim dr As DataRow = mdr(dq)
@@ -1619,7 +1619,7 @@ Partial Public Class JobImportExportForm
             newVchForm(VFindex).Show()
             For Each vrow As DataGridViewRow In DGV.Rows
                 ' Only ticked rows are imported here, whatever the auto-import state.
-                If vrow.Cells("colcheck").Value = True Then
+                If vrow.Cells("colCheck").Value = True Then
                     newVchForm(VFindex).align()
                     newVchForm(VFindex).DGV_Load()
                     newVchForm(VFindex).DGV_SelectionChanged()

@@ -96,12 +96,12 @@ Partial Public Class LoanDueEmiSummaryForm
 
             ' Name gives up 200 pixels so that the 200-pixel City column fits under the same
             ' header width.
-            DGV.Columns("name").Width = Me.lblName.Width - 200
-            DGV.Columns("name").Visible = True
+            DGV.Columns("Name").Width = Me.lblName.Width - 200
+            DGV.Columns("Name").Visible = True
             ' Column lookup by name ignores case, so "name", "city" and "dueEmi" find the columns
             ' added as "Name", "City" and "dueemi".
-            DGV.Columns("name").DisplayIndex = Lcol
-            DGV.Columns("name").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("Name").DisplayIndex = Lcol
+            DGV.Columns("Name").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Lcol = Lcol + 1
 
             DGV.Columns("city").Width = 200
@@ -138,10 +138,10 @@ Partial Public Class LoanDueEmiSummaryForm
             DGV.Columns("overdue").DisplayIndex = Lcol
             DGV.Columns("overdue").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Lcol = Lcol + 1
-            DGV.Columns("overDueAmount").Width = Me.LblOverDueAmount.Width
-            DGV.Columns("overDueAmount").Visible = True
-            DGV.Columns("overDueAmount").DisplayIndex = Lcol
-            DGV.Columns("overDueAmount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("overdueamount").Width = Me.LblOverDueAmount.Width
+            DGV.Columns("overdueamount").Visible = True
+            DGV.Columns("overdueamount").DisplayIndex = Lcol
+            DGV.Columns("overdueamount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Lcol = Lcol + 1
             DGV.Columns("recemi").Width = Me.LblRecEmi.Width
             DGV.Columns("recemi").Visible = True
@@ -204,9 +204,9 @@ Partial Public Class LoanDueEmiSummaryForm
                         .Cells("no").Value = ROW("vcn")
                         .Cells("vcn").Value = ROW("vcn")
                         ' A null emifromdate throws here, and the whole load stops in the Catch.
-                        .Cells("date").Value = Format(Convert.ToDateTime(ROW("emifromdate")), "dd-MM-yy")
+                        .Cells("Date").Value = Format(Convert.ToDateTime(ROW("emifromdate")), "dd-MM-yy")
                         .Cells("remark").Value = String.Empty
-                        .Cells("name").Value = ROW("lname")
+                        .Cells("Name").Value = ROW("lname")
                         .Cells("emiamt").Value = ROW("emiAmount")
                         .Cells("totalemi").Value = ROW("actuleEmi")
                         .Cells("dueemi").Value = ROW("dueemi")
@@ -214,13 +214,13 @@ Partial Public Class LoanDueEmiSummaryForm
                         ' into "1234.50".
                         .Cells("balance").Value = Format(ROW("balance"), "0." & New String("0", Setting.Deci))
                         .Cells("overdue").Value = ROW("overdueemi")
-                        .Cells("overdueAmount").Value = ROW("overbalance")
+                        .Cells("overdueamount").Value = ROW("overbalance")
                         ' Received EMIs are total minus due. For example, 12 total with 4 due
                         ' gives 8.
                         .Cells("recemi").Value = ROW("actuleEmi") - ROW("dueemi")
 
-                        .Cells("voucher").Value = ROW("voucher")
-                        .Cells("svoucher").Value = 0
+                        .Cells("Voucher").Value = ROW("voucher")
+                        .Cells("sVoucher").Value = 0
                         .Cells("Add1").Value = ROW("add")
                         .Cells("Add2").Value = ROW("add1")
                         .Cells("City").Value = ROW("city")
@@ -242,7 +242,7 @@ Partial Public Class LoanDueEmiSummaryForm
                         Dim drr11 As DataRow
                         For Each drr11 In dr
                             ROW("routName") = drr11("sname")
-                            .Cells("rout").Value = drr11("sname")
+                            .Cells("Rout").Value = drr11("sname")
                         Next
 
                     End With

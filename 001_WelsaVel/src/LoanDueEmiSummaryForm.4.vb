@@ -6,11 +6,11 @@ Partial Public Class LoanDueEmiSummaryForm
             ' Any failure is swallowed, for example when no row is current or a cell cannot be
             ' shown as text. Labels set before the failing line keep their new values, and the
             ' rest keep the previous customer's.
-            lblNameBot.Text = DGV.Item("name", DGV.CurrentRow.Index).Value
-            lblAdd1.Text = DGV.Item("add1", DGV.CurrentRow.Index).Value
-            lblAdd2.Text = DGV.Item("add2", DGV.CurrentRow.Index).Value
+            lblNameBot.Text = DGV.Item("Name", DGV.CurrentRow.Index).Value
+            lblAdd1.Text = DGV.Item("Add1", DGV.CurrentRow.Index).Value
+            lblAdd2.Text = DGV.Item("Add2", DGV.CurrentRow.Index).Value
             lblCity.Text = DGV.Item("city", DGV.CurrentRow.Index).Value
-            lblCont.Text = DGV.Item("contact", DGV.CurrentRow.Index).Value
+            lblCont.Text = DGV.Item("Contact", DGV.CurrentRow.Index).Value
             lblPhone.Text = DGV.Item("phone", DGV.CurrentRow.Index).Value
 
 
@@ -119,11 +119,11 @@ Partial Public Class LoanDueEmiSummaryForm
                                     ' @cdt against cedt) play no part.
                                     cmdpnlty.CommandText = "INSERT INTO penalty(edate,emidate, vcn, code, voucher, svoucher, pnltvoucher, pnltSvoucher, overdays , emidue, intonemi, pnltamount, ceby, cedt, cmby, cmdt) VALUES(? , ? , ? , ? , ? , ? , ? , ? ,?, ?,?,?,?,?,?,?)"
                                     cmdpnlty.Parameters.AddWithValue("@edate", Convert.ToDateTime(voucherDate, DateCulture))
-                                    cmdpnlty.Parameters.AddWithValue("@emidate", Convert.ToDateTime(row.Cells("date").Value, DateCulture))
+                                    cmdpnlty.Parameters.AddWithValue("@emidate", Convert.ToDateTime(row.Cells("Date").Value, DateCulture))
                                     cmdpnlty.Parameters.AddWithValue("@vcn", row.Cells("vcn").Value)
                                     cmdpnlty.Parameters.AddWithValue("@code", row.Cells("codep").Value)
-                                    cmdpnlty.Parameters.AddWithValue("@voucher", row.Cells("voucher").Value)
-                                    cmdpnlty.Parameters.AddWithValue("@svoucher", row.Cells("svoucher").Value)
+                                    cmdpnlty.Parameters.AddWithValue("@voucher", row.Cells("Voucher").Value)
+                                    cmdpnlty.Parameters.AddWithValue("@svoucher", row.Cells("sVoucher").Value)
                                     cmdpnlty.Parameters.AddWithValue("@pnltvoucher", novc)
                                     cmdpnlty.Parameters.AddWithValue("@pnltSvoucher", novc_pend)
                                     cmdpnlty.Parameters.AddWithValue("@overdays", row.Cells("over").Value)
@@ -160,7 +160,7 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd_.Parameters.AddWithValue("@type", " Z")
                                     cmd_.Parameters.AddWithValue("@cd", "Dr")
                                     cmd_.Parameters.AddWithValue("@remark", row.Cells("no").Value)
-                                    cmd_.Parameters.AddWithValue("@remark1", "Penalty on Emi of Date " & row.Cells("date").Value)
+                                    cmd_.Parameters.AddWithValue("@remark1", "Penalty on Emi of Date " & row.Cells("Date").Value)
                                     cmd_.Parameters.AddWithValue("@chqno", "")
                                     cmd_.Parameters.AddWithValue("@bankn", "")
                                     cmd_.Parameters.AddWithValue("@bankb", "")
@@ -199,7 +199,7 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd2.Parameters.AddWithValue("@type", " Z")
                                     cmd2.Parameters.AddWithValue("@cd", "Cr")
                                     cmd2.Parameters.AddWithValue("@remark", row.Cells("no").Value)
-                                    cmd2.Parameters.AddWithValue("@remark1", "Penalty on Emi of Date " & row.Cells("date").Value)
+                                    cmd2.Parameters.AddWithValue("@remark1", "Penalty on Emi of Date " & row.Cells("Date").Value)
                                     cmd2.Parameters.AddWithValue("@chqno", "")
                                     cmd2.Parameters.AddWithValue("@bankn", "")
                                     cmd2.Parameters.AddWithValue("@bankb", "")

@@ -456,9 +456,9 @@ Partial Public Class LoanListForm
 
         'Align column lname
         myDisIndex = myDisIndex + 1
-        DGV.Columns("Lname").DisplayIndex = myDisIndex
-        DGV.Columns("Lname").Width = lblPartyName.Width
-        DGV.Columns("Lname").Visible = True
+        DGV.Columns("lname").DisplayIndex = myDisIndex
+        DGV.Columns("lname").Width = lblPartyName.Width
+        DGV.Columns("lname").Visible = True
 
         'Align column city
         If Me.Width >= 1130 Then

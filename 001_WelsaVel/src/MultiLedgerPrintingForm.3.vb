@@ -9,7 +9,7 @@ Partial Public Class MultiLedgerPrintingForm
         ' the rest of the labels from filling. IIf evaluates both branches, so each cell is read
         ' twice. A DBNull cell becomes an empty string.
         lblAddress.Text = IIf(IsDBNull(DGV.Item("colAdd", DGV.CurrentRow.Index).Value), "", DGV.Item("colAdd", DGV.CurrentRow.Index).Value)
-        lblCity.Text = IIf(IsDBNull(DGV.Item("colAdd2", DGV.CurrentRow.Index).Value), "", DGV.Item("colAdd2", DGV.CurrentRow.Index).Value)
+        lblCity.Text = IIf(IsDBNull(DGV.Item("coladd2", DGV.CurrentRow.Index).Value), "", DGV.Item("coladd2", DGV.CurrentRow.Index).Value)
         lblPhone.Text = IIf(IsDBNull(DGV.Item("colPhone", DGV.CurrentRow.Index).Value), "", DGV.Item("colPhone", DGV.CurrentRow.Index).Value)
         lblTin.Text = IIf(IsDBNull(DGV.Item("colTin", DGV.CurrentRow.Index).Value), "", DGV.Item("colTin", DGV.CurrentRow.Index).Value)
         lblArea.Text = IIf(IsDBNull(DGV.Item("colArea", DGV.CurrentRow.Index).Value), "", DGV.Item("colArea", DGV.CurrentRow.Index).Value)
@@ -17,12 +17,12 @@ Partial Public Class MultiLedgerPrintingForm
 
         ' These balance cells are assigned without a DBNull check. A DBNull here raises an error
         ' that is skipped, and the label keeps the text from the previously selected row.
-        lblOPEING.Text = DGV.Item("op", DGV.CurrentRow.Index).Value
-        Label21.Text = DGV.Item("colOptype", DGV.CurrentRow.Index).Value
-        lblDEBIT.Text = DGV.Item("db", DGV.CurrentRow.Index).Value
-        lblCREDIT.Text = DGV.Item("cd", DGV.CurrentRow.Index).Value
-        lblBALANCE.Text = DGV.Item("bl", DGV.CurrentRow.Index).Value
-        Label22.Text = DGV.Item("colBaltype", DGV.CurrentRow.Index).Value
+        lblOPEING.Text = DGV.Item("OP", DGV.CurrentRow.Index).Value
+        Label21.Text = DGV.Item("coloptype", DGV.CurrentRow.Index).Value
+        lblDEBIT.Text = DGV.Item("DB", DGV.CurrentRow.Index).Value
+        lblCREDIT.Text = DGV.Item("CD", DGV.CurrentRow.Index).Value
+        lblBALANCE.Text = DGV.Item("BL", DGV.CurrentRow.Index).Value
+        Label22.Text = DGV.Item("colbaltype", DGV.CurrentRow.Index).Value
     End Sub
 
     Private Sub btnLedger_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnLedger.Click

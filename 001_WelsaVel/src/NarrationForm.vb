@@ -272,7 +272,7 @@ Public Class NarrationForm
         ' loop below.
         For i = 0 To DGV.Rows.Count - 1
             X = Strings.Len(Trim(lblSearch.Text))
-            If Strings.Left(DGV.Item("Sname", i).Value, X) = Trim(lblSearch.Text) And X > 0 Then
+            If Strings.Left(DGV.Item("sname", i).Value, X) = Trim(lblSearch.Text) And X > 0 Then
 
             Else
                 DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Blue
@@ -285,9 +285,9 @@ Public Class NarrationForm
                 For i = 0 To DGV.Rows.Count - 1
                     ' typ lets only the first matching row become current. Later matches are only
                     ' coloured red.
-                    If Strings.Left(DGV.Item("Sname", i).Value, X) = Trim(lblSearch.Text) And typ = 0 Then
+                    If Strings.Left(DGV.Item("sname", i).Value, X) = Trim(lblSearch.Text) And typ = 0 Then
                         DGV.Rows(i).Selected = True
-                        DGV.CurrentCell = DGV.Rows(i).Cells("Sname")
+                        DGV.CurrentCell = DGV.Rows(i).Cells("sname")
                         ' Scrolling keeps the match seven rows below the top where possible. For
                         ' example, a match at row 20 puts row 13 first, and a match at row 5 puts
                         ' row 0 first.
@@ -297,7 +297,7 @@ Public Class NarrationForm
                         End If
                         typ = 1
                     End If
-                    If Strings.Left(DGV.Item("Sname", i).Value, X) = Trim(lblSearch.Text) And X > 0 Then
+                    If Strings.Left(DGV.Item("sname", i).Value, X) = Trim(lblSearch.Text) And X > 0 Then
                         DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Red
                     End If
                 Next

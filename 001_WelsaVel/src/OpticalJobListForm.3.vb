@@ -190,9 +190,9 @@ Partial Public Class OpticalJobListForm
             DGV.Columns("chdate").DefaultCellStyle.Format = "dd-MM-yy"
 
             colIndex = colIndex + 1
-            DGV.Columns("Lname").Visible = True
-            DGV.Columns("Lname").Width = lblNameHed.Width
-            DGV.Columns("Lname").DisplayIndex = colIndex
+            DGV.Columns("lname").Visible = True
+            DGV.Columns("lname").Width = lblNameHed.Width
+            DGV.Columns("lname").DisplayIndex = colIndex
 
             colIndex = colIndex + 1
             DGV.Columns("city").Visible = True
@@ -241,9 +241,9 @@ Partial Public Class OpticalJobListForm
             If dv.Count > 0 Then
                 ' A JobInd of 0, or one past the last row, selects the last row instead.
                 If JobInd <= dv.Count - 1 And JobInd > 0 Then
-                    DGV.CurrentCell = DGV.Rows(JobInd).Cells("LNAME")
+                    DGV.CurrentCell = DGV.Rows(JobInd).Cells("lname")
                 Else
-                    DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("LNAME")
+                    DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
                 End If
             End If
 

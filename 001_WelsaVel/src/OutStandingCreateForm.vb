@@ -213,9 +213,9 @@ Public Class OutStandingCreateForm
         DGV.Columns("adamount").DisplayIndex = 2
         DGV.Columns("adamount").Width = lblAdjustAmount.Width - txtAdjType.Width
         DGV.Columns("adamount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("adjType").Visible = True
-        DGV.Columns("adjType").DisplayIndex = 3
-        DGV.Columns("adjType").Width = txtAdjType.Width
+        DGV.Columns("adjtype").Visible = True
+        DGV.Columns("adjtype").DisplayIndex = 3
+        DGV.Columns("adjtype").Width = txtAdjType.Width
         DGV.Columns("remark").Visible = True
         DGV.Columns("remark").DisplayIndex = 4
         DGV.Columns("remark").Width = lblRemark.Width
@@ -272,9 +272,9 @@ Public Class OutStandingCreateForm
                     dgvRow.Cells("amtType").Value = IIf(Val(row("final")) < 0, "Cr", "Dr")
                     dgvRow.Cells("duedate").Value = Format(Convert.ToDateTime(row("duedate")), "dd-MM-yy")
                     dgvRow.Cells("adamount").Value = IIf(Val(row("advance")) > 0, Format(Val(row("advance")), "0." & New String("0", Setting.Deci)), "")
-                    dgvRow.Cells("adjType").Value = row("cd") & String.Empty
+                    dgvRow.Cells("adjtype").Value = row("cd") & String.Empty
                     dgvRow.Cells("balance").Value = Format(Math.Abs(Val(row("balance"))) - Val(row("advance")), "0." & New String("0", Setting.Deci))
-                    dgvRow.Cells("balType").Value = IIf(Val(row("balance")) < 0, "Cr", "Dr")
+                    dgvRow.Cells("baltype").Value = IIf(Val(row("balance")) < 0, "Cr", "Dr")
                     dgvRow.Cells("remark").Value = row("remark")
                     dgvRow.Cells("voucher").Value = row("voucher")
                     dgvRow.Cells("svoucher").Value = row("svoucher")

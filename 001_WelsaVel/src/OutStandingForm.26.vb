@@ -124,7 +124,7 @@ Partial Public Class OutStandingForm
 
             If DGV.Rows.Count > 0 Then
                 DGV.Rows(0).Selected = True
-                DGV.CurrentCell = DGV.Rows(0).Cells("date")
+                DGV.CurrentCell = DGV.Rows(0).Cells("Date")
             End If
             ' This is called directly so the selection-dependent display refreshes even when no
             ' row exists and no selection event is raised.

@@ -285,10 +285,10 @@ Partial Public Class OutStandingForm
             ' The name and city columns together fill the name header: the city column takes a
             ' fixed 200 and the name column gets the rest. lblName.Width must exceed 200 by at
             ' least the column's minimum width, or setting Width throws.
-            DGV.Columns("name").Width = lblName.Width - 200
-            DGV.Columns("name").Visible = True
-            DGV.Columns("name").DisplayIndex = Di
-            DGV.Columns("name").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("Name").Width = lblName.Width - 200
+            DGV.Columns("Name").Visible = True
+            DGV.Columns("Name").DisplayIndex = Di
+            DGV.Columns("Name").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             '========================================================
             Di = Di + 1
             DGV.Columns("city").Width = 200
@@ -351,10 +351,10 @@ Partial Public Class OutStandingForm
         DGV.Columns("balance").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         '========================================================
         Di = Di + 1
-        DGV.Columns("dueDate").Width = lblDate.Width
-        DGV.Columns("dueDate").Visible = True
-        DGV.Columns("dueDate").DisplayIndex = Di
-        DGV.Columns("dueDate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("duedate").Width = lblDate.Width
+        DGV.Columns("duedate").Visible = True
+        DGV.Columns("duedate").DisplayIndex = Di
+        DGV.Columns("duedate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Di = Di + 1
         '========================================================
         DGV.Columns("over").Width = lblOD.Width

@@ -70,8 +70,8 @@ Partial Public Class OutStandingForm
             balamt = 0
             ' "-" marks an empty Receive cell. A nonzero received amount opens the popup instead
             ' of the transaction and voucher.
-            If DGV.Item("Receive", DGV.CurrentRow.Index).Value.ToString <> "-" Then
-                balamt = Convert.ToDecimal(DGV.Item("Receive", DGV.CurrentRow.Index).Value)
+            If DGV.Item("receive", DGV.CurrentRow.Index).Value.ToString <> "-" Then
+                balamt = Convert.ToDecimal(DGV.Item("receive", DGV.CurrentRow.Index).Value)
             End If
             modifyBillVoucher = Val(DGV.Item("Voucher", DGV.CurrentRow.Index).Value)
             unid = DGV.Item("unid", DGV.CurrentRow.Index).Value
@@ -241,11 +241,11 @@ Partial Public Class OutStandingForm
         ' If any cell can't be shown, the labels after it keep the previous row's values.
         Try
             If DGV.CurrentRow IsNot Nothing Then
-                lblNameBot.Text = DGV.Item("name", DGV.CurrentRow.Index).Value
-                lblAdd1.Text = DGV.Item("add1", DGV.CurrentRow.Index).Value
-                lblAdd2.Text = DGV.Item("add2", DGV.CurrentRow.Index).Value
+                lblNameBot.Text = DGV.Item("Name", DGV.CurrentRow.Index).Value
+                lblAdd1.Text = DGV.Item("Add1", DGV.CurrentRow.Index).Value
+                lblAdd2.Text = DGV.Item("Add2", DGV.CurrentRow.Index).Value
                 lblCity.Text = DGV.Item("city", DGV.CurrentRow.Index).Value
-                lblCont.Text = DGV.Item("contact", DGV.CurrentRow.Index).Value
+                lblCont.Text = DGV.Item("Contact", DGV.CurrentRow.Index).Value
                 lblPhone.Text = DGV.Item("phone", DGV.CurrentRow.Index).Value
             End If
         Catch ex As Exception

@@ -222,16 +222,16 @@ Public Class OutstandingAdjustForm
         ' AlignMe.
         If meLoadAs = "pending" Then
             DGV.Columns("adamount").Visible = False
-            DGV.Columns("adjType").Visible = False
+            DGV.Columns("adjtype").Visible = False
         Else
             DGV.Columns("adamount").Visible = True
             DGV.Columns("adamount").DisplayIndex = 5
             DGV.Columns("adamount").Width = lblAdjustAmount.Width - txtAdjType.Width
             DGV.Columns("adamount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("adjType").Visible = True
-            DGV.Columns("adjType").DisplayIndex = 6
-            DGV.Columns("adjType").Width = txtAdjType.Width
-            DGV.Columns("adjType").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("adjtype").Visible = True
+            DGV.Columns("adjtype").DisplayIndex = 6
+            DGV.Columns("adjtype").Width = txtAdjType.Width
+            DGV.Columns("adjtype").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End If
         DGV.Columns("remark").Visible = True
         DGV.Columns("remark").DisplayIndex = 7
@@ -298,11 +298,11 @@ Public Class OutstandingAdjustForm
                         ' The adjusted amount stays blank unless an advance greater than 0 is
                         ' recorded.
                         .Cells("adamount").Value = IIf(Val(ro.Item("advance")) > 0, Format(Val(ro.Item("advance")), "0." & New String("0", Setting.Deci)), "")
-                        .Cells("adjType").Value = ro.Item("cd") & String.Empty
+                        .Cells("adjtype").Value = ro.Item("cd") & String.Empty
                         ' The shown balance is the unsigned balance less what is already adjusted.
                         ' A balance of -800 with an advance of 300 shows as 500 Cr.
                         .Cells("balance").Value = Format(Math.Abs(Val(ro.Item("balance"))) - Val(ro.Item("advance")), "0." & New String("0", Setting.Deci))
-                        .Cells("balType").Value = IIf(Val(ro.Item("balance")) < 0, "Cr", "Dr")
+                        .Cells("baltype").Value = IIf(Val(ro.Item("balance")) < 0, "Cr", "Dr")
                         .Cells("remark").Value = ro.Item("remark")
                         .Cells("voucher").Value = ro.Item("voucher")
                         .Cells("svoucher").Value = ro.Item("svoucher")
@@ -462,7 +462,7 @@ Public Class OutstandingAdjustForm
                     txtRemark.Text = ""
                     ' Due days are the gap between the row's date and its due date, for example
                     ' 01-04-24 to 16-04-24 gives 15.
-                    txtDays.Text = DateDiff(DateInterval.Day, DGV("date", DGV.CurrentRow.Index).Value, DGV("dueDate", DGV.CurrentRow.Index).Value)
+                    txtDays.Text = DateDiff(DateInterval.Day, DGV("date", DGV.CurrentRow.Index).Value, DGV("duedate", DGV.CurrentRow.Index).Value)
                 End If
                 txtInvNo.Visible = True : txtDate.Visible = True
                 txtInvAMt.Visible = True : txtInvType.Visible = True
@@ -475,7 +475,7 @@ Public Class OutstandingAdjustForm
                 ' it is 600, and with pending 200 it is 200. A negative pending proposes 0.
                 If Val(DGV("adamount", DGV.CurrentRow.Index).Value & String.Empty) <> 0 Then
                     txtAdjAmount.Text = Format(Val(DGV("adamount", DGV.CurrentRow.Index).Value), "0." & New String("0", Setting.Deci))
-                    txtAdjType.Text = DGV("adjType", DGV.CurrentRow.Index).Value & String.Empty
+                    txtAdjType.Text = DGV("adjtype", DGV.CurrentRow.Index).Value & String.Empty
                     txtRemark.Text = DGV("remark", DGV.CurrentRow.Index).Value & String.Empty
                 ElseIf Val(lblPending.Text) > Val(DGV("balance", DGV.CurrentRow.Index).Value) Then
                     txtAdjAmount.Text = Format(Val(DGV("balance", DGV.CurrentRow.Index).Value), "0." & New String("0", Setting.Deci))
@@ -486,7 +486,7 @@ Public Class OutstandingAdjustForm
                     ElseIf Trim(DGV("baltype", DGV.CurrentRow.Index).Value & String.Empty) = "Dr" Then
                         txtAdjType.Text = "Cr"
                     Else
-                        txtAdjType.Text = DGV("adjType", DGV.CurrentRow.Index).Value & String.Empty
+                        txtAdjType.Text = DGV("adjtype", DGV.CurrentRow.Index).Value & String.Empty
                     End If
                     txtRemark.Text = ""
                 ElseIf Val(lblPending.Text) >= 0 And Val(lblPending.Text) <= Val(DGV("balance", DGV.CurrentRow.Index).Value) Then
@@ -496,7 +496,7 @@ Public Class OutstandingAdjustForm
                     ElseIf Trim(DGV("baltype", DGV.CurrentRow.Index).Value & String.Empty) = "Dr" Then
                         txtAdjType.Text = "Cr"
                     Else
-                        txtAdjType.Text = DGV("adjType", DGV.CurrentRow.Index).Value & String.Empty
+                        txtAdjType.Text = DGV("adjtype", DGV.CurrentRow.Index).Value & String.Empty
                     End If
                     txtRemark.Text = ""
                 Else

@@ -28,11 +28,11 @@ Public Class PUCForm
         ' Six rows are added but only five get a serial number, so the sixth row's SNO stays
         ' empty.
         DGV.Rows.Add(6)
-        DGV.Rows(0).Cells("SNO").Value = "1"
-        DGV.Rows(1).Cells("SNO").Value = "2"
-        DGV.Rows(2).Cells("SNO").Value = "3"
-        DGV.Rows(3).Cells("SNO").Value = "4"
-        DGV.Rows(4).Cells("SNO").Value = "5"
+        DGV.Rows(0).Cells("sno").Value = "1"
+        DGV.Rows(1).Cells("sno").Value = "2"
+        DGV.Rows(2).Cells("sno").Value = "3"
+        DGV.Rows(3).Cells("sno").Value = "4"
+        DGV.Rows(4).Cells("sno").Value = "5"
         txtResult.Text = "PASS"
         txtDate.Value = Today.Date
         txtTime.Value = Now
@@ -95,11 +95,11 @@ Public Class PUCForm
         myImageServerPath = String.Empty
         DGV.Rows.Clear()
         DGV.Rows.Add(6)
-        DGV.Rows(0).Cells("SNO").Value = "1"
-        DGV.Rows(1).Cells("SNO").Value = "2"
-        DGV.Rows(2).Cells("SNO").Value = "3"
-        DGV.Rows(3).Cells("SNO").Value = "4"
-        DGV.Rows(4).Cells("SNO").Value = "5"
+        DGV.Rows(0).Cells("sno").Value = "1"
+        DGV.Rows(1).Cells("sno").Value = "2"
+        DGV.Rows(2).Cells("sno").Value = "3"
+        DGV.Rows(3).Cells("sno").Value = "4"
+        DGV.Rows(4).Cells("sno").Value = "5"
         txtResult.Text = "PASS"
         ' In "multi" mode the date, time, validity and PUC number are left as they are. Only the
         ' entry fields, photo and grid are reset.

@@ -377,14 +377,14 @@ Public Class PartyHistoryForm
                 DGV.Rows.Add()
                 With DGV.Rows(DGV.Rows.Count - 1)
                     .Cells("no").Value = ro.Item("vcn")
-                    .Cells("date").Value = Format(Convert.ToDateTime(ro.Item("dDate")), "dd-MM-yy")
+                    .Cells("Date").Value = Format(Convert.ToDateTime(ro.Item("dDate")), "dd-MM-yy")
                     ' Shows the absolute amount, while mTotal keeps the sign. With Setting.Deci =
                     ' 2 the format is "0.00", so 1234.5 shows as "1234.50".
                     .Cells("balance").Value = Format(Math.Abs(ro.Item("balance")), "0." & New String("0", Setting.Deci))
                     ' Days past the due date. It is negative for bills not yet due.
                     .Cells("over").Value = DateDiff(DateInterval.Day, ro.Item("duedate"), Today.Date)
-                    .Cells("voucher").Value = ro.Item("voucher")
-                    .Cells("svoucher").Value = ro.Item("svoucher")
+                    .Cells("Voucher").Value = ro.Item("voucher")
+                    .Cells("sVoucher").Value = ro.Item("svoucher")
                 End With
                 mTotal += ro.Item("balance")
                 mCount += 1

@@ -231,7 +231,7 @@ Partial Class ProfitLossForm
             DGV_Detail.Columns("grp").Visible = False
             DGV_Detail.Columns("id").Visible = False
             DGV_Detail.Columns("ind").Visible = False
-            DGV_Detail.Columns("type").Visible = False
+            DGV_Detail.Columns("TYPE").Visible = False
             DGV_Detail.Columns("parnam").Visible = False
             DGV_Detail.RowTemplate.Height = 28
 

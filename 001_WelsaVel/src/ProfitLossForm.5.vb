@@ -58,7 +58,7 @@ Partial Friend Class ProfitLossForm
                 DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("cd").Value = row_glgroups("credit")
                 DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("bl").Value = row_glgroups("balance")
                 DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("bltp").Value = row_glgroups("baltype")
-                DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("type").Value = "group"
+                DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("TYPE").Value = "group"
                 DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("parnam").Value = checkloadgroup_profit
             Next row_glgroups
             ' Ledger rows follow all the group rows, and the type cell tells them apart. For a
@@ -82,7 +82,7 @@ Partial Friend Class ProfitLossForm
                     DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("cd").Value = row_glledger("credit")
                     DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("bl").Value = row_glledger("balance")
                     DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("bltp").Value = row_glledger("baltype")
-                    DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("type").Value = "ledger"
+                    DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("TYPE").Value = "ledger"
                     DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("parnam").Value = checkloadgroup_profit
                 Next row_glledger
             End If
@@ -170,7 +170,7 @@ Partial Friend Class ProfitLossForm
             DGV_Detail.Columns("drcr").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DGV_Detail.Columns("drcr").DefaultCellStyle.Format = "0." & New String("0", Setting.Deci)
             DGV_Detail.Columns("ind").Visible = False
-            DGV_Detail.Columns("type").Visible = False
+            DGV_Detail.Columns("TYPE").Visible = False
             DGV_Detail.Columns("ordno").Visible = False
             DGV_Detail.Columns("grp").Visible = False
             DGV_Detail.Columns("parnam").Visible = False
@@ -223,7 +223,7 @@ Partial Friend Class ProfitLossForm
                 DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("drcr").Value = "Dr"
             End If
 
-            DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("type").Value = "closing"
+            DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("TYPE").Value = "closing"
             DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("parnam").Value = checkloadgroup_profit
             DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("dt").Value = Convert.ToDateTime(row("date"))
             DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("rough1").Value = row("rough1")
@@ -232,7 +232,7 @@ Partial Friend Class ProfitLossForm
         ' The query sorts ascending, so the last row is the latest month, and making it current
         ' scrolls it into view.
         If DGV_Detail.Rows.Count > 0 Then
-            DGV_Detail.CurrentCell = DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("MONTH")
+            DGV_Detail.CurrentCell = DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Cells("month")
             DGV_Detail.Rows(DGV_Detail.Rows.Count - 1).Selected = True
         End If
 

@@ -130,7 +130,7 @@ Partial Friend Class ProfitLossForm
         lblDebit.Text = Format(DGV_Detail.Item("db", DGV_Detail.CurrentRow.Index).Value, "0." & New String("0", Setting.Deci)) & "   "
         lblCredit.Text = Format(DGV_Detail.Item("cd", DGV_Detail.CurrentRow.Index).Value, "0." & New String("0", Setting.Deci)) & "   "
         lblBalance.Text = Format(DGV_Detail.Item("bl", DGV_Detail.CurrentRow.Index).Value, "0." & New String("0", Setting.Deci)) & " " & DGV_Detail.Item("bltp", DGV_Detail.CurrentRow.Index).Value
-        lblUnder.Text = DGV_Detail.Item("PARNAM", DGV_Detail.CurrentRow.Index).Value
+        lblUnder.Text = DGV_Detail.Item("parnam", DGV_Detail.CurrentRow.Index).Value
         ' Places the closing-stock box over the current visible row. For example, row 12 with row
         ' 10 first displayed gives Top = DGV_Detail.Top + 56.
         txtClosingStock.Top = DGV_Detail.Top + (DGV_Detail.CurrentRow.Index - DGV_Detail.FirstDisplayedScrollingRowIndex) * 28

@@ -46,13 +46,13 @@ Public Class RentReportMenuForm
         ' Seven rows; the letters A to G set below and the row indices in DGV_KeyDown must stay in
         ' step.
         DGV.Rows.Add(7)
-        DGV.Rows(0).Cells("MNU").Value = "Collection Report"
-        DGV.Rows(1).Cells("MNU").Value = "Payment Report"
-        DGV.Rows(2).Cells("MNU").Value = "Booking Report"
-        DGV.Rows(3).Cells("MNU").Value = "Delevery Report"
-        DGV.Rows(4).Cells("MNU").Value = "Receive Report"
-        DGV.Rows(5).Cells("MNU").Value = "Item Wise Delevery"
-        DGV.Rows(6).Cells("MNU").Value = "Item Wise Receive"
+        DGV.Rows(0).Cells("mnu").Value = "Collection Report"
+        DGV.Rows(1).Cells("mnu").Value = "Payment Report"
+        DGV.Rows(2).Cells("mnu").Value = "Booking Report"
+        DGV.Rows(3).Cells("mnu").Value = "Delevery Report"
+        DGV.Rows(4).Cells("mnu").Value = "Receive Report"
+        DGV.Rows(5).Cells("mnu").Value = "Item Wise Delevery"
+        DGV.Rows(6).Cells("mnu").Value = "Item Wise Receive"
 
 
         DGV.Rows(0).Cells("sno").Value = "A"
@@ -108,7 +108,7 @@ Public Class RentReportMenuForm
 
             ' The row's visible text becomes myReportType, so renaming or retyping a menu label
             ' changes the value the report form receives.
-            RentReportsForm.myReportType = Trim(CStr(DGV.Item("MNU", DGV.CurrentRow.Index).Value))
+            RentReportsForm.myReportType = Trim(CStr(DGV.Item("mnu", DGV.CurrentRow.Index).Value))
             ReportShadowForm.Close()
             ReportShadowForm.Show()
             ReportShadowForm.ShadoAlign(RentReportsForm)

@@ -274,8 +274,8 @@ Public Class RoomMasterForm
         On Error Resume Next
         txtPatientName.Text = DGV.Item("name", DGV.CurrentRow.Index).Value
         ' Grid column names are matched without regard to case, so "RT" finds the "rt" column.
-        cmbRoomType.Text = DGV.Item("RT", DGV.CurrentRow.Index).Value
-        cmbNS.Text = DGV.Item("NS", DGV.CurrentRow.Index).Value
+        cmbRoomType.Text = DGV.Item("rt", DGV.CurrentRow.Index).Value
+        cmbNS.Text = DGV.Item("ns", DGV.CurrentRow.Index).Value
     End Sub
 
     Private Sub txtAll_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPatientName.Enter

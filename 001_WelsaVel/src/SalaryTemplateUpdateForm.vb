@@ -119,7 +119,7 @@ Public Class SalaryTemplateUpdateForm
                 comm.Parameters.AddWithValue("@b", DRow.Cells("colFormula").Value & String.Empty)
                 comm.Parameters.AddWithValue("@c", DRow.Cells("colSno").Value)
                 comm.Parameters.AddWithValue("@d", DRow.Cells("colType").Value)
-                comm.Parameters.AddWithValue("@e", DRow.Cells("eHead").Value)
+                comm.Parameters.AddWithValue("@e", DRow.Cells("ehead").Value)
                 comm.Parameters.AddWithValue("@f", DRow.Cells("eFormula").Value)
                 comm.ExecuteNonQuery()
             Next

@@ -65,9 +65,9 @@ Partial Public Class SaleImportForm
                     DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("add").Value = ""
                     ' Sub rows show "type --> no" as their name. The customer details are copied
                     ' into the sub columns so that they stay available for the row.
-                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("sublname").Value = dmain("cust_name")
-                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("subadd").Value = dmain("cust_add")
-                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("subcity").Value = dmain("cust_city")
+                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("SUBlname").Value = dmain("cust_name")
+                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("SUBadd").Value = dmain("cust_add")
+                    DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("SUBcity").Value = dmain("cust_city")
                     ' Amounts are shown with two decimals here, while the F2 edit box uses
                     ' Setting.Deci decimals.
                     DGV_Accounts.Rows(DGV_Accounts.Rows.Count - 1).Cells("amount").Value = Format(Val(drow("advance_amt")), "0.00")
@@ -83,7 +83,7 @@ Partial Public Class SaleImportForm
             ' A current cell is set so the first row is selected. The selection handler is then
             ' called directly to fill the detail labels for it.
             If DGV_Accounts.Rows.Count > 0 Then
-                DGV_Accounts.CurrentCell = DGV_Accounts.Rows(0).Cells("LNAME")
+                DGV_Accounts.CurrentCell = DGV_Accounts.Rows(0).Cells("lname")
             End If
             panelMessage.Visible = False
             panelShadow.Visible = False

@@ -37,13 +37,13 @@ Partial Public Class SaleImportForm
         If meLoadAs = "accounts" Then
             ' Appending "" turns a DBNull or Nothing cell into an empty string, so a blank field
             ' is matched as empty text rather than failing the lookup.
-            mapName = DGV_Accounts.Item("sublname", DGV_Accounts.CurrentRow.Index).Value & ""
-            mapAdd = DGV_Accounts.Item("subAdd", DGV_Accounts.CurrentRow.Index).Value & ""
-            mapCity = DGV_Accounts.Item("subCity", DGV_Accounts.CurrentRow.Index).Value & ""
+            mapName = DGV_Accounts.Item("SUBlname", DGV_Accounts.CurrentRow.Index).Value & ""
+            mapAdd = DGV_Accounts.Item("SUBadd", DGV_Accounts.CurrentRow.Index).Value & ""
+            mapCity = DGV_Accounts.Item("SUBcity", DGV_Accounts.CurrentRow.Index).Value & ""
         Else
             mapName = DGV.Item("lname", DGV.CurrentRow.Index).Value & ""
-            mapAdd = DGV.Item("Add", DGV.CurrentRow.Index).Value & ""
-            mapCity = DGV.Item("City", DGV.CurrentRow.Index).Value & ""
+            mapAdd = DGV.Item("add", DGV.CurrentRow.Index).Value & ""
+            mapCity = DGV.Item("city", DGV.CurrentRow.Index).Value & ""
         End If
         ' OleDb binds ? placeholders by position, so the three parameters below must be added in
         ' name, address, city order. Their "@" names are not used for matching.

@@ -88,7 +88,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 newSingleLedgerDisplayForm(slIndex).myToDate = Format(DateSerial(DGVN("yr", DGVN.CurrentRow.Index).Value, DGVN("mth", DGVN.CurrentRow.Index).Value + 1, 0), "dd-MM-yyyy")
             End If
 
-            newSingleLedgerDisplayForm(slIndex).MyPartyCode = DGVN("ordno", DGVN.CurrentRow.Index).Value
+            newSingleLedgerDisplayForm(slIndex).MyPartyCode = DGVN("ORDNO", DGVN.CurrentRow.Index).Value
             newSingleLedgerDisplayForm(slIndex).MyPartyUnder = ""
 
             newSingleLedgerDisplayForm(slIndex).loadVoucherOf_Single_ledger()

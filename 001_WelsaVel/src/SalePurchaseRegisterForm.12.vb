@@ -265,7 +265,7 @@ Partial Class SalePurchaseRegisterForm
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         ' Cells("name") finds the column added as "NAME" because DataGridView
                         ' column lookups by name ignore case.
-                        .Cells("name").Value = "Invoices for outward supply"
+                        .Cells("NAME").Value = "Invoices for outward supply"
                         .Cells("srfrom").Value = dtr("vcn")
                         .Cells("srto").Value = ""
 
@@ -293,7 +293,7 @@ Partial Class SalePurchaseRegisterForm
                         tcan = 0
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
-                            .Cells("name").Value = "Invoices for outward supply"
+                            .Cells("NAME").Value = "Invoices for outward supply"
                             .Cells("srfrom").Value = dtr("vcn")
                             .Cells("srto").Value = ""
 
@@ -357,7 +357,7 @@ Partial Class SalePurchaseRegisterForm
                 If sln = 0 Then
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
-                        .Cells("name").Value = "Credit Note"
+                        .Cells("NAME").Value = "Credit Note"
                         .Cells("srfrom").Value = dtr("vcn")
                         .Cells("srto").Value = ""
 
@@ -379,7 +379,7 @@ Partial Class SalePurchaseRegisterForm
                         tcan = 0
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
-                            .Cells("name").Value = "Credit Note"
+                            .Cells("NAME").Value = "Credit Note"
                             .Cells("srfrom").Value = dtr("vcn")
                             .Cells("srto").Value = ""
 

@@ -70,9 +70,9 @@ Partial Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "B 2 B  Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "B 2 B  Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
 
         Dim iC As Integer = 0, ggg As Double = 0, pigst As Double = 0
@@ -105,8 +105,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("vchType").Value = rr5!type
                         .Cells("voucher").Value = rr5!voucher
                         .Cells("unid").Value = rr5!unid
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = rr5!lname
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = rr5!lname
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
 
@@ -151,8 +151,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("vchType").Value = rr5!type
                         .Cells("voucher").Value = rr5!voucher
                         .Cells("unid").Value = rr5!unid
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = rr5!lname
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = rr5!lname
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
 
@@ -230,8 +230,8 @@ Partial Class SalePurchaseRegisterForm
                 .Cells("vchType").Value = rr5!mybook
                 .Cells("voucher").Value = rr5!voucher
                 .Cells("unid").Value = rr5!unid
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = rr5!lname
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = rr5!lname
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
 

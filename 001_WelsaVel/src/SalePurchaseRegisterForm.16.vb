@@ -86,9 +86,9 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Total"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Total"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             Dim billCount As Integer = 0
             Dim lastVoucher As Double = 0
@@ -118,8 +118,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = dr("voucher")
                         .Cells("unid").Value = dr("unid")
                         .Cells("vchType").Value = dr("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = dr("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = dr("lname")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
                         .Cells("gstin").Value = dr("gstno")
@@ -155,8 +155,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = dr("voucher")
                         .Cells("unid").Value = dr("unid")
                         .Cells("vchType").Value = dr("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = dr("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = dr("lname")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
                         .Cells("gstin").Value = dr("gstno")
@@ -197,7 +197,7 @@ Partial Class SalePurchaseRegisterForm
                 ' The tax amount column totals the IGST, SGST and CGST sums. It excludes cess,
                 ' which is shown separately.
                 .Cells("namount").Value = Format(totIgst + totSgst + totCgst, "0.00")
-                .Cells("Ntax").Value = Format(totCess, "0.00")
+                .Cells("ntax").Value = Format(totCess, "0.00")
             End With
             ' Freezing row 0 keeps the totals visible while the bills scroll.
             DGVN.Rows(0).Frozen = True

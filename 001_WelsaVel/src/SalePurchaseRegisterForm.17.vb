@@ -70,7 +70,7 @@ Partial Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
                         ' Fields are not quoted, so a comma in the name would shift every later
                         ' column. Here it becomes a space.
-                        w.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & COMMA)
+                        w.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & COMMA)
 
                         w.Write(.Cells("gstin").Value & String.Empty & COMMA)
                         w.Write(.Cells("invno").Value & String.Empty & COMMA)

@@ -59,13 +59,13 @@ Partial Friend Class SalePurchaseRegisterForm
                 myDgvIndex += 1
                 myDGV_At(myDgvIndex) = "group"
                 ' The group's ordno is kept at the new level alongside its label.
-                myDGV_Ordno(myDgvIndex) = DGV.Item("ordno", DGV.CurrentRow.Index).Value
-                fill_Ledger(DGV.Item("ordno", DGV.CurrentRow.Index).Value)
+                myDGV_Ordno(myDgvIndex) = DGV.Item("ORDNO", DGV.CurrentRow.Index).Value
+                fill_Ledger(DGV.Item("ORDNO", DGV.CurrentRow.Index).Value)
                 panelWait.Visible = False
                 panelShadow.Visible = False
                 e.Handled = True
             ElseIf DGV.Item("typ", DGV.CurrentRow.Index).Value = "ledger" Then
-                Single_ledgerid = DGV.Item("ordno", DGV.CurrentRow.Index).Value
+                Single_ledgerid = DGV.Item("ORDNO", DGV.CurrentRow.Index).Value
                 ' This form stays disabled while the period selection is open; meCallFrom and
                 ' meFocusTo tell that form where to return.
                 Me.Enabled = False

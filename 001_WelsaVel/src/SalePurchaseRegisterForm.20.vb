@@ -76,9 +76,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "HSN/SAC (B2B) Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "HSN/SAC (B2B) Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         If ds_Grouping.Tables("led").Columns.Count > 0 Then
             ds_Grouping.Tables("led").Columns.Add("lname", GetType(String))
@@ -122,9 +122,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' the totals for the same key.
                 If dr("flag") = "9" Then
                     With DGVN.Rows(DGVN.Rows.Count - 1)
-                        .Cells("ordno").Value = ""
+                        .Cells("ORDNO").Value = ""
                         .Cells("hsn").Value = dr("hsn") & String.Empty
-                        .Cells("name").Value = dr("code")
+                        .Cells("NAME").Value = dr("code")
                         .Cells("desc").Value = dr("details")
                         ' The mth and yr cells receive the from and to dates of the range.
                         .Cells("mth").Value = myDateFrom
@@ -166,9 +166,9 @@ Partial Friend Class SalePurchaseRegisterForm
                     End With
                 Else
                     With DGVN.Rows(DGVN.Rows.Count - 1)
-                        .Cells("ordno").Value = ""
+                        .Cells("ORDNO").Value = ""
                         .Cells("hsn").Value = dr("hsn") & String.Empty
-                        .Cells("name").Value = dr("code")
+                        .Cells("NAME").Value = dr("code")
                         .Cells("desc").Value = dr("details")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
@@ -224,10 +224,10 @@ Partial Friend Class SalePurchaseRegisterForm
                 cnt += 1
             End If
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("ordno").Value = ""
+                .Cells("ORDNO").Value = ""
                 ' HSN comes from hsnid in this pass, not from the item master.
                 .Cells("hsn").Value = dr("hsnid") & String.Empty
-                .Cells("name").Value = dr("code")
+                .Cells("NAME").Value = dr("code")
                 .Cells("desc").Value = dr("details")
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo

@@ -95,9 +95,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "HSN/SAC " & myHsnCode & " Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "HSN/SAC " & myHsnCode & " Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         Dim cnt1 As Int32 = 0
         Dim tmpname As String = String.Empty
@@ -116,9 +116,9 @@ Partial Friend Class SalePurchaseRegisterForm
             If row1("flag") = "9" Then
                 cnt1 += 1
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
+                    .Cells("ORDNO").Value = ""
                     .Cells("code").Value = row1("code")
-                    .Cells("name").Value = row1("billname")
+                    .Cells("NAME").Value = row1("billname")
                     .Cells("desc").Value = row1("name")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
@@ -154,9 +154,9 @@ Partial Friend Class SalePurchaseRegisterForm
 
             Else
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
+                    .Cells("ORDNO").Value = ""
                     .Cells("code").Value = row1("code")
-                    .Cells("name").Value = row1("billname")
+                    .Cells("NAME").Value = row1("billname")
                     .Cells("desc").Value = row1("name")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
@@ -227,9 +227,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 cnt1 += 1
             End If
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("ordno").Value = ""
+                .Cells("ORDNO").Value = ""
                 .Cells("code").Value = row1("code")
-                .Cells("name").Value = row1("billname")
+                .Cells("NAME").Value = row1("billname")
                 .Cells("desc").Value = ""
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo

@@ -60,9 +60,9 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = myItemName & " Total"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = myItemName & " Total"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
 
             Dim cnt As Integer = 0
@@ -87,9 +87,9 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("vchType").Value = dtr!type
                         .Cells("voucher").Value = dtr!voucher
                         .Cells("unid").Value = dtr!unid
-                        .Cells("ordno").Value = ""
+                        .Cells("ORDNO").Value = ""
                         .Cells("code").Value = dtr!code
-                        .Cells("name").Value = dtr!vcn
+                        .Cells("NAME").Value = dtr!vcn
                         .Cells("desc").Value = Format(Convert.ToDateTime(dtr!date), "dd-MM-yy")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
@@ -128,9 +128,9 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("vchType").Value = dtr!type
                         .Cells("voucher").Value = dtr!voucher
                         .Cells("unid").Value = dtr!unid
-                        .Cells("ordno").Value = ""
+                        .Cells("ORDNO").Value = ""
                         .Cells("code").Value = dtr!code
-                        .Cells("name").Value = dtr!vcn
+                        .Cells("NAME").Value = dtr!vcn
                         .Cells("desc").Value = Format(Convert.ToDateTime(dtr!date), "dd-MM-yy")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo

@@ -60,9 +60,9 @@ Partial Class SalePurchaseRegisterForm
         ' "gstr2b2b", and its totals are written only after both loops.
         With Me.DGVN.Rows(Me.DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "B 2 B  Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "B 2 B  Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
 
         Dim incounter As Integer = 0
@@ -94,8 +94,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("vchType").Value = dr.Item("type")
                         .Cells("voucher").Value = dr.Item("voucher")
                         .Cells("unid").Value = dr.Item("unid")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = dr.Item("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = dr.Item("lname")
                         ' mth and yr receive the period start and end dates.
                         .Cells("mth").Value = Me.myDateFrom
                         .Cells("yr").Value = Me.myDateTo
@@ -140,8 +140,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("vchType").Value = dr.Item("type")
                         .Cells("voucher").Value = dr.Item("voucher")
                         .Cells("unid").Value = dr.Item("unid")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = dr.Item("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = dr.Item("lname")
                         .Cells("mth").Value = Me.myDateFrom
                         .Cells("yr").Value = Me.myDateTo
                         .Cells("gstin").Value = dr.Item("gstno")
@@ -203,8 +203,8 @@ Partial Class SalePurchaseRegisterForm
                 .Cells("vchType").Value = dr.Item("mybook")
                 .Cells("voucher").Value = dr.Item("voucher")
                 .Cells("unid").Value = dr.Item("unid")
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = dr.Item("lname")
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = dr.Item("lname")
                 .Cells("mth").Value = Me.myDateFrom
                 .Cells("yr").Value = Me.myDateTo
                 If Trim(dr.Item("gstno") & String.Empty).Length > 0 And Trim(dr.Item("gstno") & String.Empty).Length <> 15 Then

@@ -69,9 +69,9 @@ Partial Friend Class SalePurchaseRegisterForm
         ' the clear and before any data row, because the later code writes to Rows(0).
         DGVN.Rows.Add()
         DGVN.Rows(DGVN.Rows.Count - 1).Cells("typ").Value = "head"
-        DGVN.Rows(DGVN.Rows.Count - 1).Cells("ordno").Value = "head"
-        DGVN.Rows(DGVN.Rows.Count - 1).Cells("name").Value = "GSTR-2  Total"
-        DGVN.Rows(DGVN.Rows.Count - 1).Cells("name").Style.ForeColor = System.Drawing.Color.Red
+        DGVN.Rows(DGVN.Rows.Count - 1).Cells("ORDNO").Value = "head"
+        DGVN.Rows(DGVN.Rows.Count - 1).Cells("NAME").Value = "GSTR-2  Total"
+        DGVN.Rows(DGVN.Rows.Count - 1).Cells("NAME").Style.ForeColor = System.Drawing.Color.Red
 
 
         Dim v As Integer = 0
@@ -97,8 +97,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = rowLed("voucher")
                         .Cells("unid").Value = rowLed("unid")
                         .Cells("vchType").Value = rowLed("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = rowLed("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = rowLed("lname")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
 
@@ -121,7 +121,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(CStr(rowLed("igstamo") & String.Empty)), currencyFormat)
                         .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(CStr(rowLed("sgstamo") & String.Empty)), currencyFormat)
                         .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(CStr(rowLed("cgstamo") & String.Empty)), currencyFormat)
-                        .Cells("nAmount").Value = Format(Val(Replace(CStr(.Cells("nAmount").Value & String.Empty), ",", "")) + (Val(rowLed("igstamo")) + Val(rowLed("sgstamo")) + Val(rowLed("cgstamo"))), currencyFormat)
+                        .Cells("namount").Value = Format(Val(Replace(CStr(.Cells("namount").Value & String.Empty), ",", "")) + (Val(rowLed("igstamo")) + Val(rowLed("sgstamo")) + Val(rowLed("cgstamo"))), currencyFormat)
 
                         ' Shows "- " when cess plus additional cess is not above zero.
                         .Cells("ntax").Value = IIf(Val(rowLed("cess") + rowLed("adcess")) > 0.0, Format(Val(rowLed("cess") + rowLed("adcess")), currencyFormat), "- ")
@@ -153,8 +153,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = rowLed("voucher")
                         .Cells("unid").Value = rowLed("unid")
                         .Cells("vchType").Value = rowLed("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = rowLed("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = rowLed("lname")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
 
@@ -170,7 +170,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(CStr(rowLed("igstamo") & String.Empty)), currencyFormat)
                         .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(CStr(rowLed("sgstamo") & String.Empty)), currencyFormat)
                         .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(CStr(rowLed("cgstamo") & String.Empty)), currencyFormat)
-                        .Cells("nAmount").Value = Format(Val(Replace(CStr(.Cells("nAmount").Value & String.Empty), ",", "")) + (Val(rowLed("igstamo")) + Val(rowLed("sgstamo")) + Val(rowLed("cgstamo"))), currencyFormat)
+                        .Cells("namount").Value = Format(Val(Replace(CStr(.Cells("namount").Value & String.Empty), ",", "")) + (Val(rowLed("igstamo")) + Val(rowLed("sgstamo")) + Val(rowLed("cgstamo"))), currencyFormat)
                         Taxable = Taxable + Val(rowLed("taxable"))
 
                         .Cells("ntax").Value = IIf(Val(rowLed("cess") + rowLed("adcess")) > 0.0, Format(Val(rowLed("cess") + rowLed("adcess")), currencyFormat), "- ")
@@ -245,8 +245,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("voucher").Value = dRow("voucher")
                 .Cells("unid").Value = dRow("unid")
                 .Cells("vchType").Value = dRow("mybook")
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = dRow("lname")
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = dRow("lname")
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
 
@@ -264,7 +264,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(CStr(dRow("igstamo") & String.Empty)), currencyFormat)
                 .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(CStr(dRow("sgstamo") & String.Empty)), currencyFormat)
                 .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(CStr(dRow("cgstamo") & String.Empty)), currencyFormat)
-                .Cells("nAmount").Value = Format(Val(Replace(CStr(.Cells("nAmount").Value & String.Empty), ",", "")) + (Val(dRow("igstamo")) + Val(dRow("sgstamo")) + Val(dRow("cgstamo"))), currencyFormat)
+                .Cells("namount").Value = Format(Val(Replace(CStr(.Cells("namount").Value & String.Empty), ",", "")) + (Val(dRow("igstamo")) + Val(dRow("sgstamo")) + Val(dRow("cgstamo"))), currencyFormat)
 
 
                 ' Journal rows carry no cess, so the cell shows "- " and NTax gets nothing.
@@ -300,8 +300,8 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows(0).Cells("cgst").Value = Format(CGST, "0.00")
         DGVN.Rows(0).Cells("sgst").Value = Format(SGST, "0.00")
         ' The total tax is IGST + SGST + CGST. For example, 0 + 45 + 45 gives "90.00".
-        DGVN.Rows(0).Cells("nAmount").Value = Format(IGST + SGST + CGST, "0.00")
-        DGVN.Rows(0).Cells("Ntax").Value = Format(NTax, "0.00")
+        DGVN.Rows(0).Cells("namount").Value = Format(IGST + SGST + CGST, "0.00")
+        DGVN.Rows(0).Cells("ntax").Value = Format(NTax, "0.00")
         ' Freezing keeps the totals row in view while the list scrolls.
         DGVN.Rows(0).Frozen = True
 

@@ -295,8 +295,8 @@ Partial Class SalePurchaseRegisterForm
                 DGV.Rows.Add()
                 With DGV.Rows(DGV.Rows.Count - 1)
 
-                    .Cells("ordno").Value = rs("ordno")
-                    .Cells("name").Value = rs("parnam")
+                    .Cells("ORDNO").Value = rs("ordno")
+                    .Cells("NAME").Value = rs("parnam")
 
                     If Not IsDBNull(rs("debitd")) Then
                         ' The format gets Setting.Deci decimal places. For example, Deci 2 gives
@@ -355,9 +355,9 @@ Partial Class SalePurchaseRegisterForm
                     .DefaultCellStyle.ForeColor = ColorTranslator.FromOle(RGB(ColorTextFore.R + 80, ColorTextFore.G + 80, ColorTextFore.B + 80))
                     ' For ledger rows the ordno column holds the ledger id, and typ tells the two
                     ' row kinds apart.
-                    .Cells("ordno").Value = rsc("id")
+                    .Cells("ORDNO").Value = rsc("id")
 
-                    .Cells("name").Value = "-" & rsc("lname")
+                    .Cells("NAME").Value = "-" & rsc("lname")
 
                     If Not IsDBNull(rsc("debitd")) Then
                         .Cells("debit").Value = IIf(rsc("debitd") > 0, Format(rsc("debitd"), "0." & New String("0", Setting.Deci)), "- ")

@@ -53,9 +53,9 @@ Partial Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "Purchase Return Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "Purchase Return Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         '================ for Purchase Return ========================
         Dim i As Integer = 0
@@ -83,8 +83,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = row("voucher")
                         .Cells("unid").Value = row("unid")
                         .Cells("vchType").Value = row("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = row("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = row("lname")
                         ' mth and yr hold the full from and to dates of the range, not a month or
                         ' year number.
                         .Cells("mth").Value = myDateFrom
@@ -133,8 +133,8 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = row("voucher")
                         .Cells("unid").Value = row("unid")
                         .Cells("vchType").Value = row("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = row("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = row("lname")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
                         .Cells("gstin").Value = row("gstno")
@@ -205,8 +205,8 @@ Partial Class SalePurchaseRegisterForm
                 .Cells("voucher").Value = gstRow("voucher")
                 .Cells("unid").Value = gstRow("unid")
                 .Cells("vchType").Value = gstRow("mybook")
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = gstRow("lname")
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = gstRow("lname")
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
                 .Cells("gstin").Value = gstRow("gstno")
@@ -268,7 +268,7 @@ Partial Class SalePurchaseRegisterForm
         DGVN.Rows(0).Cells("cgst").Value = Format(mcgstamo, "0.00")
         DGVN.Rows(0).Cells("sgst").Value = Format(msgstamo, "0.00")
         DGVN.Rows(0).Cells("namount").Value = Format(migstamo + msgstamo + mcgstamo, "0.00")
-        DGVN.Rows(0).Cells("Ntax").Value = Format(mcess, "0.00")
+        DGVN.Rows(0).Cells("ntax").Value = Format(mcess, "0.00")
 
         ' Freezing keeps the totals row in view while the grid scrolls.
         DGVN.Rows(0).Frozen = True

@@ -106,11 +106,11 @@ Partial Class SalePurchaseRegisterForm
                             .Cells("voucher").Value = drow("voucher")
                             .Cells("unid").Value = drow("unid")
                             .Cells("vchType").Value = drow("type")
-                            .Cells("ordno").Value = ""
+                            .Cells("ORDNO").Value = ""
                             ' The mth and yr cells hold the period's start and end dates.
                             .Cells("mth").Value = myDateFrom
                             .Cells("yr").Value = myDateTo
-                            .Cells("name").Value = drow("lname")
+                            .Cells("NAME").Value = drow("lname")
                             .Cells("gstin").Value = drow("gstno")
                             .Cells("invno").Value = drow("vcn")
                             .Cells("invdate").Value = Format(drow("date"), "dd-MMM-yy")
@@ -127,11 +127,11 @@ Partial Class SalePurchaseRegisterForm
                                         ' number and invoice number as the key.
                                         drR2 = dsjson.Tables("invoice").Select("prt='NO' and ctin='" & drow("gstno") & "' AND invno='" & drow("vcn") & "'", "")
                                         For Each drrow2 In drR2
-                                            .Cells("oname").Value = drrow2("cname")
-                                            .Cells("ogstin").Value = drrow2("ctin")
-                                            .Cells("oinvno").Value = drrow2("invno")
-                                            .Cells("oinvdate").Value = Format(drrow2("invdt"), "dd-MMM-yy")
-                                            .Cells("oinvamount").Value = Format(Val(drrow2("invamt") & String.Empty), currencyFormat)
+                                            .Cells("Oname").Value = drrow2("cname")
+                                            .Cells("Ogstin").Value = drrow2("ctin")
+                                            .Cells("Oinvno").Value = drrow2("invno")
+                                            .Cells("Oinvdate").Value = Format(drrow2("invdt"), "dd-MMM-yy")
+                                            .Cells("Oinvamount").Value = Format(Val(drrow2("invamt") & String.Empty), currencyFormat)
                                             ' Setting a matched filed row to "YES" keeps it from
                                             ' matching a second local entry with the same tax and
                                             ' invoice number. It also keeps it out of the leftover
@@ -157,11 +157,11 @@ Partial Class SalePurchaseRegisterForm
                                         ' and f10 the amount.
                                         drR2 = dsjson.Tables("invoice").Select("prt='NO' and f3='" & drow("gstno") & "' AND f6='" & drow("vcn") & "'", "")
                                         For Each drrow2 In drR2
-                                            .Cells("oname").Value = drrow2("F2")
-                                            .Cells("ogstin").Value = drrow2("f3")
-                                            .Cells("oinvno").Value = drrow2("f6")
-                                            .Cells("oinvdate").Value = Format(Convert.ToDateTime(drrow2("f9")), "dd-MMM-yy")
-                                            .Cells("oinvamount").Value = Format(Val(drrow2("f10") & String.Empty), currencyFormat)
+                                            .Cells("Oname").Value = drrow2("F2")
+                                            .Cells("Ogstin").Value = drrow2("f3")
+                                            .Cells("Oinvno").Value = drrow2("f6")
+                                            .Cells("Oinvdate").Value = Format(Convert.ToDateTime(drrow2("f9")), "dd-MMM-yy")
+                                            .Cells("Oinvamount").Value = Format(Val(drrow2("f10") & String.Empty), currencyFormat)
                                             drrow2("prt") = "YES"
                                             found = True
                                         Next
@@ -201,17 +201,17 @@ Partial Class SalePurchaseRegisterForm
                                 With DGVN.Rows(DGVN.Rows.Count - 1)
                                     .Cells("voucher").Value = 0
                                     If IO.Path.GetExtension(path) = ".json" Then
-                                        .Cells("oname").Value = dro("cname")
-                                        .Cells("ogstin").Value = dro("ctin")
-                                        .Cells("oinvno").Value = dro("invno")
-                                        .Cells("oinvdate").Value = Format(Convert.ToDateTime(dro("invdt")), "dd-MMM-yy")
-                                        .Cells("oinvamount").Value = Format(Val(dro("invamt") & String.Empty), currencyFormat)
+                                        .Cells("Oname").Value = dro("cname")
+                                        .Cells("Ogstin").Value = dro("ctin")
+                                        .Cells("Oinvno").Value = dro("invno")
+                                        .Cells("Oinvdate").Value = Format(Convert.ToDateTime(dro("invdt")), "dd-MMM-yy")
+                                        .Cells("Oinvamount").Value = Format(Val(dro("invamt") & String.Empty), currencyFormat)
                                     Else
-                                        .Cells("oname").Value = dro("F2")
-                                        .Cells("ogstin").Value = dro("f3")
-                                        .Cells("oinvno").Value = dro("f6")
-                                        .Cells("oinvdate").Value = Format(Convert.ToDateTime(dro("f9")), "dd-MMM-yy")
-                                        .Cells("oinvamount").Value = Format(Val(dro("f10") & String.Empty), currencyFormat)
+                                        .Cells("Oname").Value = dro("F2")
+                                        .Cells("Ogstin").Value = dro("f3")
+                                        .Cells("Oinvno").Value = dro("f6")
+                                        .Cells("Oinvdate").Value = Format(Convert.ToDateTime(dro("f9")), "dd-MMM-yy")
+                                        .Cells("Oinvamount").Value = Format(Val(dro("f10") & String.Empty), currencyFormat)
                                     End If
                                     If row Mod 2 = 0 Then
                                         .DefaultCellStyle.ForeColor = Color.DarkRed
@@ -234,19 +234,19 @@ Partial Class SalePurchaseRegisterForm
             .Cells("voucher").Value = ""
             .Cells("unid").Value = ""
             .Cells("vchType").Value = ""
-            .Cells("ordno").Value = ""
+            .Cells("ORDNO").Value = ""
             .Cells("mth").Value = myDateFrom
             .Cells("yr").Value = myDateTo
-            .Cells("name").Value = ""
+            .Cells("NAME").Value = ""
             .Cells("gstin").Value = ""
             .Cells("invno").Value = ""
             .Cells("invdate").Value = ""
             .Cells("amount").Value = ""
-            .Cells("oname").Value = ""
-            .Cells("ogstin").Value = ""
-            .Cells("oinvno").Value = ""
-            .Cells("oinvdate").Value = ""
-            .Cells("oinvamount").Value = ""
+            .Cells("Oname").Value = ""
+            .Cells("Ogstin").Value = ""
+            .Cells("Oinvno").Value = ""
+            .Cells("Oinvdate").Value = ""
+            .Cells("Oinvamount").Value = ""
         End With
         Dim cmd4 As New OleDbCommand
         ' Both branches send the same query text.
@@ -281,10 +281,10 @@ Partial Class SalePurchaseRegisterForm
                             .Cells("voucher").Value = drow4("voucher")
                             .Cells("unid").Value = drow4("unid")
                             .Cells("vchType").Value = drow4("mybook")
-                            .Cells("ordno").Value = ""
+                            .Cells("ORDNO").Value = ""
                             .Cells("mth").Value = myDateFrom
                             .Cells("yr").Value = myDateTo
-                            .Cells("name").Value = drow4("lname")
+                            .Cells("NAME").Value = drow4("lname")
                             .Cells("gstin").Value = drow4("gstno")
                             ' Journal entries are matched by their vcn, not by d.invno, so vcn
                             ' must carry the supplier's invoice number for a match.
@@ -299,11 +299,11 @@ Partial Class SalePurchaseRegisterForm
                                         Dim drR2() As DataRow
                                         drR2 = dsjson.Tables("invoice").Select("prt='NO' and ctin='" & drow4("gstno") & "' AND invno='" & drow4("vcn") & "'", "")
                                         For Each drrow2 In drR2
-                                            .Cells("oname").Value = drrow2("cname")
-                                            .Cells("ogstin").Value = drrow2("ctin")
-                                            .Cells("oinvno").Value = drrow2("invno")
-                                            .Cells("oinvdate").Value = Format(drrow2("invdt"), "dd-MMM-yy")
-                                            .Cells("oinvamount").Value = Format(Val(drrow2("invamt") & String.Empty), currencyFormat)
+                                            .Cells("Oname").Value = drrow2("cname")
+                                            .Cells("Ogstin").Value = drrow2("ctin")
+                                            .Cells("Oinvno").Value = drrow2("invno")
+                                            .Cells("Oinvdate").Value = Format(drrow2("invdt"), "dd-MMM-yy")
+                                            .Cells("Oinvamount").Value = Format(Val(drrow2("invamt") & String.Empty), currencyFormat)
                                             drrow2("prt") = "YES"
                                             found = True
                                         Next
@@ -317,11 +317,11 @@ Partial Class SalePurchaseRegisterForm
                                         Dim drR2() As DataRow
                                         drR2 = dsjson.Tables("invoice").Select("prt='NO' and f3='" & drow4("gstno") & "' AND f6='" & drow4("vcn") & "'", "")
                                         For Each drrow2 In drR2
-                                            .Cells("oname").Value = drrow2("F2")
-                                            .Cells("ogstin").Value = drrow2("f3")
-                                            .Cells("oinvno").Value = drrow2("f6")
-                                            .Cells("oinvdate").Value = Format(Convert.ToDateTime(drrow2("f9")), "dd-MMM-yy")
-                                            .Cells("oinvamount").Value = Format(Val(drrow2("f10") & String.Empty), currencyFormat)
+                                            .Cells("Oname").Value = drrow2("F2")
+                                            .Cells("Ogstin").Value = drrow2("f3")
+                                            .Cells("Oinvno").Value = drrow2("f6")
+                                            .Cells("Oinvdate").Value = Format(Convert.ToDateTime(drrow2("f9")), "dd-MMM-yy")
+                                            .Cells("Oinvamount").Value = Format(Val(drrow2("f10") & String.Empty), currencyFormat)
                                             drrow2("prt") = "YES"
                                             found = True
                                         Next
@@ -351,17 +351,17 @@ Partial Class SalePurchaseRegisterForm
                                 With DGVN.Rows(DGVN.Rows.Count - 1)
                                     .Cells("voucher").Value = 0
                                     If IO.Path.GetExtension(path) = ".json" Then
-                                        .Cells("oname").Value = dro("cname")
-                                        .Cells("ogstin").Value = dro("ctin")
-                                        .Cells("oinvno").Value = dro("invno")
-                                        .Cells("oinvdate").Value = Format(Convert.ToDateTime(dro("invdt")), "dd-MMM-yy")
-                                        .Cells("oinvamount").Value = Format(Val(dro("invamt") & String.Empty), currencyFormat)
+                                        .Cells("Oname").Value = dro("cname")
+                                        .Cells("Ogstin").Value = dro("ctin")
+                                        .Cells("Oinvno").Value = dro("invno")
+                                        .Cells("Oinvdate").Value = Format(Convert.ToDateTime(dro("invdt")), "dd-MMM-yy")
+                                        .Cells("Oinvamount").Value = Format(Val(dro("invamt") & String.Empty), currencyFormat)
                                     Else
-                                        .Cells("oname").Value = dro("F2")
-                                        .Cells("ogstin").Value = dro("f3")
-                                        .Cells("oinvno").Value = dro("f6")
-                                        .Cells("oinvdate").Value = Format(Convert.ToDateTime(dro("f9")), "dd-MMM-yy")
-                                        .Cells("oinvamount").Value = Format(Val(dro("f10") & String.Empty), currencyFormat)
+                                        .Cells("Oname").Value = dro("F2")
+                                        .Cells("Ogstin").Value = dro("f3")
+                                        .Cells("Oinvno").Value = dro("f6")
+                                        .Cells("Oinvdate").Value = Format(Convert.ToDateTime(dro("f9")), "dd-MMM-yy")
+                                        .Cells("Oinvamount").Value = Format(Val(dro("f10") & String.Empty), currencyFormat)
                                     End If
                                     If row Mod 2 = 0 Then
                                         .DefaultCellStyle.ForeColor = Color.DarkRed
@@ -389,17 +389,17 @@ Partial Class SalePurchaseRegisterForm
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("voucher").Value = 0
                             If IO.Path.GetExtension(path) = ".json" Then
-                                .Cells("oname").Value = dro("cname")
-                                .Cells("ogstin").Value = dro("ctin")
-                                .Cells("oinvno").Value = dro("invno")
-                                .Cells("oinvdate").Value = Format(Convert.ToDateTime(dro("invdt")), "dd-MMM-yy")
-                                .Cells("oinvamount").Value = Format(Val(dro("invamt") & String.Empty), currencyFormat)
+                                .Cells("Oname").Value = dro("cname")
+                                .Cells("Ogstin").Value = dro("ctin")
+                                .Cells("Oinvno").Value = dro("invno")
+                                .Cells("Oinvdate").Value = Format(Convert.ToDateTime(dro("invdt")), "dd-MMM-yy")
+                                .Cells("Oinvamount").Value = Format(Val(dro("invamt") & String.Empty), currencyFormat)
                             Else
-                                .Cells("oname").Value = dro("F2")
-                                .Cells("ogstin").Value = dro("f3")
-                                .Cells("oinvno").Value = dro("f6")
-                                .Cells("oinvdate").Value = Format(Convert.ToDateTime(dro("f9")), "dd-MMM-yy")
-                                .Cells("oinvamount").Value = Format(Val(dro("f10") & String.Empty), currencyFormat)
+                                .Cells("Oname").Value = dro("F2")
+                                .Cells("Ogstin").Value = dro("f3")
+                                .Cells("Oinvno").Value = dro("f6")
+                                .Cells("Oinvdate").Value = Format(Convert.ToDateTime(dro("f9")), "dd-MMM-yy")
+                                .Cells("Oinvamount").Value = Format(Val(dro("f10") & String.Empty), currencyFormat)
                             End If
 
                             .DefaultCellStyle.ForeColor = Color.Red

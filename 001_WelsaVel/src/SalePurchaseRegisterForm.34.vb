@@ -54,11 +54,11 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
+            .Cells("ORDNO").Value = "head"
             ' The head row is tagged "head" in typ and ordno, which sets it apart from the item
             ' rows tagged hsn2item.
-            .Cells("name").Value = "HSN/SAC " & myHsnCode & " Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("NAME").Value = "HSN/SAC " & myHsnCode & " Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         Dim qtyQty As Double = 0, qtyTaxable As Double = 0
         Dim i As Integer = 0
@@ -76,9 +76,9 @@ Partial Friend Class SalePurchaseRegisterForm
             If dtr("flag") = "5" Then
                 i += 1
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
+                    .Cells("ORDNO").Value = ""
                     .Cells("code").Value = dtr("code")
-                    .Cells("name").Value = dtr("billname")
+                    .Cells("NAME").Value = dtr("billname")
                     .Cells("desc").Value = dtr("name")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
@@ -115,9 +115,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 End With
             Else
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
+                    .Cells("ORDNO").Value = ""
                     .Cells("code").Value = dtr("code")
-                    .Cells("name").Value = dtr("billname")
+                    .Cells("NAME").Value = dtr("billname")
                     .Cells("desc").Value = dtr("name")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
@@ -172,9 +172,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 i += 1
             End If
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("ordno").Value = ""
+                .Cells("ORDNO").Value = ""
                 .Cells("code").Value = dtr("code")
-                .Cells("name").Value = dtr("billname")
+                .Cells("NAME").Value = dtr("billname")
                 .Cells("desc").Value = ""
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo

@@ -85,9 +85,9 @@ Partial Class SalePurchaseRegisterForm
             Dim myRow As DataGridViewRow
             myRow = Me.DGVN.Rows(DGVN.Rows.Count - 1)
             myRow.Cells("typ").Value = "head"
-            myRow.Cells("ordno").Value = "head"
-            myRow.Cells("name").Value = myItemName & " Total"
-            myRow.Cells("name").Style.ForeColor = Color.Red
+            myRow.Cells("ORDNO").Value = "head"
+            myRow.Cells("NAME").Value = myItemName & " Total"
+            myRow.Cells("NAME").Style.ForeColor = Color.Red
 
             j = 0
             Dim oldbill As String = String.Empty
@@ -114,10 +114,10 @@ Partial Class SalePurchaseRegisterForm
                     myRow2.Cells("voucher").Value = row!voucher
                     myRow2.Cells("unid").Value = row!unid
 
-                    myRow2.Cells("ordno").Value = String.Empty
+                    myRow2.Cells("ORDNO").Value = String.Empty
 
                     myRow2.Cells("code").Value = row!code
-                    myRow2.Cells("name").Value = row!vcn
+                    myRow2.Cells("NAME").Value = row!vcn
 
                     myRow2.Cells("desc").Value = Format(Convert.ToDateTime(row!date), "dd-MM-yy")
 
@@ -166,10 +166,10 @@ Partial Class SalePurchaseRegisterForm
                     myRow4.Cells("voucher").Value = row!voucher
                     myRow4.Cells("unid").Value = row!unid
 
-                    myRow4.Cells("ordno").Value = String.Empty
+                    myRow4.Cells("ORDNO").Value = String.Empty
 
                     myRow4.Cells("code").Value = row!code
-                    myRow4.Cells("name").Value = row!vcn
+                    myRow4.Cells("NAME").Value = row!vcn
 
                     myRow4.Cells("desc").Value = Format(Convert.ToDateTime(row!date), "dd-MM-yy")
 

@@ -447,7 +447,7 @@ Partial Class SalePurchaseRegisterForm
 
                         ' Commas inside the name become spaces so the field does not split into
                         ' two CSV columns.
-                        sr.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & ",")
+                        sr.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & ",")
                         sr.Write(.Cells("gstin").Value & String.Empty & ",")
                         sr.Write(.Cells("invno").Value & String.Empty & ",")
                         sr.Write(.Cells("invdate").Value & String.Empty & ",")

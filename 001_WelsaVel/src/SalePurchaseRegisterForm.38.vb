@@ -78,9 +78,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "Sales Return Summary Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "Sales Return Summary Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         If dset.Tables("led").Rows.Count > 0 Then
             ' The sort on date, vcn, igstp, sgstp keeps rows of the same voucher and rate next to
@@ -101,8 +101,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = ro1.Item("voucher")
                         .Cells("unid").Value = ro1.Item("unid")
                         .Cells("vchType").Value = ro1.Item("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = ro1.Item("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = ro1.Item("lname")
                         ' The mth and yr cells get the period's from and to dates.
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
@@ -141,8 +141,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = ro1.Item("voucher")
                         .Cells("unid").Value = ro1.Item("unid")
                         .Cells("vchType").Value = ro1.Item("type")
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = ro1.Item("lname")
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = ro1.Item("lname")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
                         .Cells("gstin").Value = ro1.Item("gstno")
@@ -178,7 +178,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("cgst").Value = Format(totalcgstamo, "0.00")
                 .Cells("sgst").Value = Format(totalsgstamo, "0.00")
                 .Cells("namount").Value = Format(totaligstamo + totalsgstamo + totalcgstamo, "0.00")
-                .Cells("Ntax").Value = Format(totalntaxamo, "0.00")
+                .Cells("ntax").Value = Format(totalntaxamo, "0.00")
             End With
             ' Freezing keeps the totals row visible while scrolling.
             DGVN.Rows(0).Frozen = True
@@ -227,8 +227,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("voucher").Value = ro1.Item("voucher")
                 .Cells("unid").Value = ro1.Item("unid")
                 .Cells("vchType").Value = ro1.Item("mybook")
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = ro1.Item("lname")
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = ro1.Item("lname")
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
                 .Cells("gstin").Value = ro1.Item("gstno")
@@ -288,7 +288,7 @@ Partial Friend Class SalePurchaseRegisterForm
             .Cells("cgst").Value = Format(totalcgstamo, "0.00")
             .Cells("sgst").Value = Format(totalsgstamo, "0.00")
             .Cells("namount").Value = Format(totaligstamo + totalsgstamo + totalcgstamo, "0.00")
-            .Cells("Ntax").Value = Format(totalntaxamo, "0.00")
+            .Cells("ntax").Value = Format(totalntaxamo, "0.00")
 
 
         End With

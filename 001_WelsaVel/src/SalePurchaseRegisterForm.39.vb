@@ -58,7 +58,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
                         ' Fields are written unquoted, so a comma in the name would split it into
                         ' two fields. It is replaced with a space instead.
-                        writer.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & ",")
+                        writer.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & ",")
                         writer.Write(.Cells("gstin").Value & String.Empty & ",")
                         writer.Write(.Cells("invno").Value & String.Empty & ",")
                         writer.Write(.Cells("invdate").Value & String.Empty & ",")

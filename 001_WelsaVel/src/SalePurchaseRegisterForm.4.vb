@@ -244,8 +244,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 rw = DGV.Rows(DGV.Rows.Count - 1)
                 ' The hidden ORDNO column holds the ledger id, not its ordno. Column lookup by
                 ' name ignores case, so "ordno" and "name" find ORDNO and NAME.
-                rw.Cells("ordno").Value = drc("id")
-                rw.Cells("name").Value = drc("lname")
+                rw.Cells("ORDNO").Value = drc("id")
+                rw.Cells("NAME").Value = drc("lname")
 
 
                 '              debit credit

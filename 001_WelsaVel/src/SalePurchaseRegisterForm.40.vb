@@ -67,9 +67,9 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows.Item(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sales Summary Total"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sales Summary Total"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             Dim sno As Integer = 0
             Dim voucher As Double = 0.0
@@ -206,7 +206,7 @@ Partial Class SalePurchaseRegisterForm
             For Each dr As DataRow In dtSumm.Rows
                 DGVN.Rows.Add()
                 With DGVN.Rows.Item(DGVN.Rows.Count - 1)
-                    .Cells("name").Value = dr("fromno")
+                    .Cells("NAME").Value = dr("fromno")
                     .Cells("gstin").Value = dr("tono")
                     .Cells("invdate").Value = dr("date")
                     .Cells("rate").Value = dr("rate")
@@ -240,7 +240,7 @@ Partial Class SalePurchaseRegisterForm
                 .Cells("cgst").Value = Format(totCgsts, "0.00")
                 .Cells("sgst").Value = Format(totSgsts, "0.00")
                 .Cells("namount").Value = Format(totIgsts + totSgsts + totCgsts, "0.00")
-                .Cells("Ntax").Value = Format(totCess, "0.00")
+                .Cells("ntax").Value = Format(totCess, "0.00")
             End With
             ' Freezing row 0 keeps the count and totals visible while the grid scrolls.
             DGVN.Rows.Item(0).Frozen = True

@@ -61,7 +61,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         pleasewaitform.pgBar.Value = mInt
                         pleasewaitform.Refresh()
 
-                        tw.Write(.Cells("name").Value & String.Empty & ",")
+                        tw.Write(.Cells("NAME").Value & String.Empty & ",")
                         tw.Write(.Cells("gstin").Value & String.Empty & ",")
                         tw.Write(.Cells("invdate").Value & String.Empty & ",")
                         ' Commas are stripped from numbers so a thousands separator does not split
@@ -89,7 +89,7 @@ Partial Friend Class SalePurchaseRegisterForm
             With DGVN.Rows(0)
                 ' Row 0 is written again as the closing line under the TOTAL marker, whatever its
                 ' typ. With an empty grid, Rows(0) throws and the Catch reports it.
-                tw.Write(.Cells("name").Value & String.Empty & ",")
+                tw.Write(.Cells("NAME").Value & String.Empty & ",")
                 tw.Write(.Cells("gstin").Value & String.Empty & ",")
                 tw.Write(.Cells("invdate").Value & String.Empty & ",")
                 tw.Write(Replace(.Cells("amount").Value, ",", "") + ",")

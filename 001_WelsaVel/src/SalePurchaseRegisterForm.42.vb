@@ -86,7 +86,7 @@ Partial Friend Class SalePurchaseRegisterForm
                             pleasewaitform.Refresh()
 
                             ws.Cells(5 + i, 1).Value = .Cells("gstin").Value & String.Empty
-                            ws.Cells(5 + i, 2).Value = .Cells("name").Value & String.Empty
+                            ws.Cells(5 + i, 2).Value = .Cells("NAME").Value & String.Empty
                             ws.Cells(5 + i, 3).Value = .Cells("invno").Value & String.Empty
                             ws.Cells(5 + i, 4).Value = .Cells("invdate").Value & String.Empty
                             ' Thousands separators are stripped before Val, and Val gives 0 for an
@@ -209,12 +209,12 @@ Partial Friend Class SalePurchaseRegisterForm
                     If oRow.Cells("typ").Value = "b2cs" Then
 
                         With oRow
-                            pleasewaitform.lblMsg2.Text = .Cells("name").Value & String.Empty
+                            pleasewaitform.lblMsg2.Text = .Cells("NAME").Value & String.Empty
                             pleasewaitform.pgBar.Value = i
                             pleasewaitform.pgBar.Refresh()
                             pleasewaitform.Refresh()
 
-                            ws.Cells(5 + i, 1).Value = .Cells("name").Value & String.Empty
+                            ws.Cells(5 + i, 1).Value = .Cells("NAME").Value & String.Empty
                             ws.Cells(5 + i, 2).Value = .Cells("states").Value & String.Empty
                             ws.Cells(5 + i, 3).Value = ""
                             ws.Cells(5 + i, 4).Value = Math.Round(Val(Replace(.Cells("rtax").Value, ",", "")), 2)
@@ -268,7 +268,7 @@ Partial Friend Class SalePurchaseRegisterForm
                             pleasewaitform.Refresh()
 
                             ws.Cells(5 + i, 1).Value = .Cells("gstin").Value & String.Empty
-                            ws.Cells(5 + i, 2).Value = .Cells("name").Value & String.Empty
+                            ws.Cells(5 + i, 2).Value = .Cells("NAME").Value & String.Empty
                             ws.Cells(5 + i, 3).Value = .Cells("cdno").Value & String.Empty
                             ws.Cells(5 + i, 4).Value = .Cells("cddate").Value & String.Empty
                             ws.Cells(5 + i, 5).Value = .Cells("doctype").Value
@@ -434,7 +434,7 @@ Partial Friend Class SalePurchaseRegisterForm
                             pleasewaitform.Refresh()
 
                             ' Commas are removed from the code and description text.
-                            ws.Cells(5 + i, 1).Value = Replace(.Cells("name").Value & String.Empty, ",", "")
+                            ws.Cells(5 + i, 1).Value = Replace(.Cells("NAME").Value & String.Empty, ",", "")
                             ws.Cells(5 + i, 2).Value = Replace(.Cells("desc").Value & String.Empty, ",", "")
                             ws.Cells(5 + i, 3).Value = .Cells("uqc").Value & String.Empty
                             ws.Cells(5 + i, 4).Value = .Cells("tqty").Value & String.Empty
@@ -505,7 +505,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
 
                             ' Commas are removed from the name and the series start.
-                            ws.Cells(5 + i, 1).Value = Replace(.Cells("name").Value & String.Empty, ",", "")
+                            ws.Cells(5 + i, 1).Value = Replace(.Cells("NAME").Value & String.Empty, ",", "")
                             ws.Cells(5 + i, 2).Value = Replace(.Cells("srfrom").Value & String.Empty, ",", "")
                             ws.Cells(5 + i, 3).Value = .Cells("srto").Value & String.Empty
                             ws.Cells(5 + i, 4).Value = .Cells("totalcount").Value & String.Empty

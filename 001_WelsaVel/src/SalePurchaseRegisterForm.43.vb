@@ -156,7 +156,7 @@ Partial Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
 
 
-                        CSVFILE.Write(.Cells("name").Value & String.Empty & ",")
+                        CSVFILE.Write(.Cells("NAME").Value & String.Empty & ",")
                         CSVFILE.Write(.Cells("states").Value & String.Empty & ",")
                         CSVFILE.Write(Replace(.Cells("rtax").Value, ",", "") & ",")
                         CSVFILE.Write(Replace(.Cells("namount").Value, ",", "") & ",")

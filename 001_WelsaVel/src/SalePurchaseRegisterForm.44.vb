@@ -41,7 +41,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
                         ' Commas in the name become spaces since fields are unquoted; in the
                         ' amount columns they are dropped, so "1,234.50" is written as "1234.50".
-                        sWriter.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & ",")
+                        sWriter.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & ",")
                         sWriter.Write(Replace(.Cells("nilrate").Value, ",", "") & ",")
                         sWriter.Write(Replace(.Cells("exempted").Value, ",", "") & ",")
                         sWriter.Write(Replace(.Cells("nongst").Value, ",", "") & ",")
@@ -114,7 +114,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
                         ' Appending String.Empty turns an empty cell into "" before Replace;
                         ' commas are removed because fields are not quoted.
-                        objWriter.Write(Replace(.Cells("name").Value & String.Empty, ",", "") & ",")
+                        objWriter.Write(Replace(.Cells("NAME").Value & String.Empty, ",", "") & ",")
                         objWriter.Write(Replace(.Cells("desc").Value & String.Empty, ",", "") & ",")
                         objWriter.Write(.Cells("uqc").Value & String.Empty & ",")
                         objWriter.Write(.Cells("tqty").Value & String.Empty & ",")
@@ -204,7 +204,7 @@ Partial Friend Class SalePurchaseRegisterForm
                     With r
                         pleasewaitform.pgBar.Value = i
                         pleasewaitform.Refresh()
-                        objWriter.Write(Replace(.Cells("name").Value & String.Empty, ",", "") & ",")
+                        objWriter.Write(Replace(.Cells("NAME").Value & String.Empty, ",", "") & ",")
                         objWriter.Write(Replace(.Cells("desc").Value & String.Empty, ",", "") & ",")
                         objWriter.Write(.Cells("uqc").Value & String.Empty & ",")
                         objWriter.Write(.Cells("tqty").Value & String.Empty & ",")

@@ -140,7 +140,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
                         ' Commas are stripped from name and description so free text cannot split
                         ' a field.
-                        writer.Write(Replace(.Cells("name").Value & String.Empty, ",", "") & ",")
+                        writer.Write(Replace(.Cells("NAME").Value & String.Empty, ",", "") & ",")
                         writer.Write(Replace(.Cells("desc").Value & String.Empty, ",", "") & ",")
                         writer.Write(.Cells("uqc").Value & String.Empty & ",")
                         writer.Write(.Cells("tqty").Value & String.Empty & ",")

@@ -148,9 +148,9 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R.Cells("typ").Value = "head"
-            R.Cells("ordno").Value = "head"
-            R.Cells("name").Value = "Sales"
-            R.Cells("name").Style.ForeColor = Color.Red
+            R.Cells("ORDNO").Value = "head"
+            R.Cells("NAME").Value = "Sales"
+            R.Cells("NAME").Style.ForeColor = Color.Red
             Dim cnt As Integer = 0
             ' The SQL orders by month before year, so this Select re-sorts by year then month.
             ' That makes a month break fire once per month, even across a year end. The filter
@@ -167,10 +167,10 @@ Partial Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         Dim R69 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
                         R69.Cells("typ").Value = "total"
-                        R69.Cells("ordno").Value = "total"
-                        R69.Cells("name").Value = "Output Totals of Month"
+                        R69.Cells("ORDNO").Value = "total"
+                        R69.Cells("NAME").Value = "Output Totals of Month"
                         R69.DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                        R69.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                        R69.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                         ' In the sales pass tot_debit holds the sum of ledger credits and
                         ' tot_credit the sum of ledger debits; the columns here follow that swap.
                         R69.Cells("amount").Value = IIf(tot_debit <> 0, Format(tot_debit, setupmodule.currencyFormat), "- ")
@@ -195,16 +195,16 @@ Partial Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     Dim R7 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
                     R7.Cells("typ").Value = "head1"
-                    R7.Cells("ordno").Value = "head1"
-                    R7.Cells("name").Value = "  " & MonthName(dsRow1("mth")) & ", " & dsRow1("yr")
-                    R7.Cells("name").Style.ForeColor = Color.DarkRed
+                    R7.Cells("ORDNO").Value = "head1"
+                    R7.Cells("NAME").Value = "  " & MonthName(dsRow1("mth")) & ", " & dsRow1("yr")
+                    R7.Cells("NAME").Style.ForeColor = Color.DarkRed
                 End If
 
 
                 DGVN.Rows.Add()
                 Dim R8 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
-                R8.Cells("ordno").Value = dsRow1("id")
-                R8.Cells("name").Value = "     " & dsRow1("lname")
+                R8.Cells("ORDNO").Value = dsRow1("id")
+                R8.Cells("NAME").Value = "     " & dsRow1("lname")
                 R8.Cells("mth").Value = dsRow1("mth")
                 R8.Cells("yr").Value = dsRow1("yr")
 
@@ -299,10 +299,10 @@ Partial Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     Dim R69 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
                     R69.Cells("typ").Value = "total"
-                    R69.Cells("ordno").Value = "total"
-                    R69.Cells("name").Value = "Output Totals of Month"
+                    R69.Cells("ORDNO").Value = "total"
+                    R69.Cells("NAME").Value = "Output Totals of Month"
                     R69.DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                    R69.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                    R69.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     R69.Cells("amount").Value = IIf(tot_debit <> 0, Format(tot_debit, setupmodule.currencyFormat), "- ")
                     R69.Cells("tax").Value = IIf(tot_rtaxd <> 0, Format(tot_rtaxd, setupmodule.currencyFormat), "- ")
                     R69.Cells("ramount").Value = IIf(tot_credit <> 0, Format(tot_credit, setupmodule.currencyFormat), "- ")
@@ -329,14 +329,14 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R19b As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R19b.Cells("typ").Value = "blank"
-            R19b.Cells("ordno").Value = "blank"
+            R19b.Cells("ORDNO").Value = "blank"
             DGVN.Rows.Add()
             Dim R9c As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R9c.Cells("typ").Value = "gtotal"
-            R9c.Cells("ordno").Value = "gtotal"
-            R9c.Cells("name").Value = "Output Totals of Sales"
+            R9c.Cells("ORDNO").Value = "gtotal"
+            R9c.Cells("NAME").Value = "Output Totals of Sales"
             R9c.DefaultCellStyle.ForeColor = Color.DarkMagenta
-            R9c.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+            R9c.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
             ' Grand sales totals use the same swap as the monthly rows: "amount" shows total
             ' credits and "ramount" total debits.
             R9c.Cells("amount").Value = IIf(gtot_credit <> 0, Format(gtot_credit, setupmodule.currencyFormat), "- ")
@@ -349,9 +349,9 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R10 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R10.Cells("typ").Value = "head"
-            R10.Cells("ordno").Value = "head"
-            R10.Cells("name").Value = "Purchase"
-            R10.Cells("name").Style.ForeColor = Color.Red
+            R10.Cells("ORDNO").Value = "head"
+            R10.Cells("NAME").Value = "Purchase"
+            R10.Cells("NAME").Style.ForeColor = Color.Red
             ' Reset so the purchase pass opens its own first month heading. The monthly tot_
             ' values were already zeroed by the last sales total.
             MTH = 0
@@ -366,10 +366,10 @@ Partial Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         Dim R69 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
                         R69.Cells("typ").Value = "total"
-                        R69.Cells("ordno").Value = "total"
-                        R69.Cells("name").Value = "Input Totals of Month"
+                        R69.Cells("ORDNO").Value = "total"
+                        R69.Cells("NAME").Value = "Input Totals of Month"
                         R69.DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                        R69.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                        R69.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                         R69.Cells("amount").Value = IIf(tot_debit <> 0, Format(tot_debit, setupmodule.currencyFormat), "- ")
                         R69.Cells("tax").Value = IIf(tot_rtaxd <> 0, Format(tot_rtaxd, setupmodule.currencyFormat), "- ")
                         R69.Cells("ramount").Value = IIf(tot_credit <> 0, Format(tot_credit, setupmodule.currencyFormat), "- ")
@@ -392,15 +392,15 @@ Partial Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     Dim R7 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
                     R7.Cells("typ").Value = "head1"
-                    R7.Cells("ordno").Value = "head1"
-                    R7.Cells("name").Value = "  " & MonthName(dsRow2("mth")) & ", " & dsRow2("yr")
-                    R7.Cells("name").Style.ForeColor = Color.DarkRed
+                    R7.Cells("ORDNO").Value = "head1"
+                    R7.Cells("NAME").Value = "  " & MonthName(dsRow2("mth")) & ", " & dsRow2("yr")
+                    R7.Cells("NAME").Style.ForeColor = Color.DarkRed
                 End If
 
                 DGVN.Rows.Add()
                 Dim R11 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
-                R11.Cells("ordno").Value = dsRow2("id")
-                R11.Cells("name").Value = "     " & dsRow2("lname")
+                R11.Cells("ORDNO").Value = dsRow2("id")
+                R11.Cells("NAME").Value = "     " & dsRow2("lname")
                 R11.Cells("mth").Value = dsRow2("mth")
                 R11.Cells("yr").Value = dsRow2("yr")
 
@@ -502,10 +502,10 @@ Partial Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     Dim R69 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
                     R69.Cells("typ").Value = "total"
-                    R69.Cells("ordno").Value = "total"
-                    R69.Cells("name").Value = "Input Totals of Month"
+                    R69.Cells("ORDNO").Value = "total"
+                    R69.Cells("NAME").Value = "Input Totals of Month"
                     R69.DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                    R69.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                    R69.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     R69.Cells("amount").Value = IIf(tot_debit <> 0, Format(tot_debit, setupmodule.currencyFormat), "- ")
                     R69.Cells("tax").Value = IIf(tot_rtaxd <> 0, Format(tot_rtaxd, setupmodule.currencyFormat), "- ")
                     R69.Cells("ramount").Value = IIf(tot_credit <> 0, Format(tot_credit, setupmodule.currencyFormat), "- ")
@@ -533,14 +533,14 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R19b2 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R19b2.Cells("typ").Value = "blank"
-            R19b2.Cells("ordno").Value = "blank"
+            R19b2.Cells("ORDNO").Value = "blank"
             DGVN.Rows.Add()
             Dim R9c2 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R9c2.Cells("typ").Value = "gtotal"
-            R9c2.Cells("ordno").Value = "gtotal"
-            R9c2.Cells("name").Value = "Input Totals of Purchase"
+            R9c2.Cells("ORDNO").Value = "gtotal"
+            R9c2.Cells("NAME").Value = "Input Totals of Purchase"
             R9c2.DefaultCellStyle.ForeColor = Color.DarkMagenta
-            R9c2.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+            R9c2.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
             R9c2.Cells("amount").Value = IIf(ptot_credita <> 0, Format(ptot_credita, setupmodule.currencyFormat), "- ")
             R9c2.Cells("tax").Value = IIf(ptot_rtaxca <> 0, Format(ptot_rtaxca, setupmodule.currencyFormat), "- ")
             R9c2.Cells("ramount").Value = IIf(ptot_debita <> 0, Format(ptot_debita, setupmodule.currencyFormat), "- ")
@@ -551,27 +551,27 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R960 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R960.Cells("typ").Value = "blank"
-            R960.Cells("ordno").Value = "blank"
+            R960.Cells("ORDNO").Value = "blank"
             R960.Height = 40
 
             'SALE & PURCHASE SUMMERY
             DGVN.Rows.Add()
             Dim R960h As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R960h.Cells("typ").Value = "head"
-            R960h.Cells("ordno").Value = "head"
-            R960h.Cells("name").Value = "Sale & Purchase Summery"
+            R960h.Cells("ORDNO").Value = "head"
+            R960h.Cells("NAME").Value = "Sale & Purchase Summery"
 
-            R960h.Cells("name").Style.ForeColor = Color.DarkSlateBlue
+            R960h.Cells("NAME").Style.ForeColor = Color.DarkSlateBlue
 
             'ITS STOTAL
             DGVN.Rows.Add()
             ' The summary repeats the sales and purchase grand totals with the same values.
             Dim R91 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R91.Cells("typ").Value = "stotal"
-            R91.Cells("ordno").Value = "stotal"
-            R91.Cells("name").Value = "     Output Totals from Sales"
+            R91.Cells("ORDNO").Value = "stotal"
+            R91.Cells("NAME").Value = "     Output Totals from Sales"
             R91.DefaultCellStyle.ForeColor = Color.DodgerBlue
-            R91.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+            R91.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             R91.Cells("amount").Value = IIf(gtot_credit <> 0, Format(gtot_credit, setupmodule.currencyFormat), "- ")
             R91.Cells("tax").Value = IIf(gtot_rtaxc <> 0, Format(gtot_rtaxc, setupmodule.currencyFormat), "- ")
             R91.Cells("ramount").Value = IIf(gtot_debit <> 0, Format(gtot_debit, setupmodule.currencyFormat), "- ")
@@ -583,10 +583,10 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R911 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R911.Cells("typ").Value = "stotal"
-            R911.Cells("ordno").Value = "stotal"
-            R911.Cells("name").Value = "     Input Totals from Purchase"
+            R911.Cells("ORDNO").Value = "stotal"
+            R911.Cells("NAME").Value = "     Input Totals from Purchase"
             R911.DefaultCellStyle.ForeColor = Color.DodgerBlue
-            R911.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+            R911.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             R911.Cells("amount").Value = IIf(ptot_credita <> 0, Format(ptot_credita, setupmodule.currencyFormat), "- ")
             R911.Cells("tax").Value = IIf(ptot_rtaxca <> 0, Format(ptot_rtaxca, setupmodule.currencyFormat), "- ")
             R911.Cells("ramount").Value = IIf(ptot_debita <> 0, Format(ptot_debita, setupmodule.currencyFormat), "- ")
@@ -602,8 +602,8 @@ Partial Class SalePurchaseRegisterForm
             For Each dsRow12 As DataRow In ds.Tables("led").Select("prt='NO'", "lname")
                 DGVN.Rows.Add()
                 Dim R12 As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
-                R12.Cells("ordno").Value = dsRow12("id")
-                R12.Cells("name").Value = "     " & dsRow12("lname") & " IN " & MonthName(dsRow12("mth")) & ", " & dsRow12("yr")
+                R12.Cells("ORDNO").Value = dsRow12("id")
+                R12.Cells("NAME").Value = "     " & dsRow12("lname") & " IN " & MonthName(dsRow12("mth")) & ", " & dsRow12("yr")
                 R12.Cells("mth").Value = dsRow12("mth")
                 R12.Cells("yr").Value = dsRow12("yr")
                 R12.Cells("ramount").Value = "- "
@@ -652,7 +652,7 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             Dim R960c As DataGridViewRow = DGVN.Rows(DGVN.Rows.Count - 1)
             R960c.Cells("typ").Value = "blank"
-            R960c.Cells("ordno").Value = "blank"
+            R960c.Cells("ORDNO").Value = "blank"
             R960c.Height = 40
 
 
@@ -663,11 +663,11 @@ Partial Class SalePurchaseRegisterForm
             Dim net_dbppayble As Double = gtot_netd - ptot_netda
 
             R10h.Cells("typ").Value = "gtotal"
-            R10h.Cells("ordno").Value = "gtotal"
+            R10h.Cells("ORDNO").Value = "gtotal"
 
 
             R10h.DefaultCellStyle.ForeColor = Color.DodgerBlue
-            R10h.Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+            R10h.Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             R10h.Height = 40
             R10h.DefaultCellStyle.Font = New Font("Arial", 16, FontStyle.Bold)
 
@@ -677,7 +677,7 @@ Partial Class SalePurchaseRegisterForm
             ' The label appears only for a positive result. Zero shows "- ", and a negative amount
             ' shows without a label.
             If net_dbppayble > 0 Then
-                R10h.Cells("name").Value = "         Net Tax Payable Is"
+                R10h.Cells("NAME").Value = "         Net Tax Payable Is"
             End If
 
 

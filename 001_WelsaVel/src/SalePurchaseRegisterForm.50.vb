@@ -49,12 +49,12 @@ Partial Friend Class SalePurchaseRegisterForm
         If e.KeyCode = Keys.Return Then
             ' Any typ beginning with "ledger" opens that ledger by ordno and acgrp.
             If Mid(DGVN.Item("typ", DGVN.CurrentRow.Index).Value, 1, 6) = "ledger" Then
-                fill_LedgerSelected(DGVN.Item("ordno", DGVN.CurrentRow.Index).Value, DGVN.Item("acgrp", DGVN.CurrentRow.Index).Value)
+                fill_LedgerSelected(DGVN.Item("ORDNO", DGVN.CurrentRow.Index).Value, DGVN.Item("acgrp", DGVN.CurrentRow.Index).Value)
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "b2b" Then
                 ' Appending String.Empty turns a null unid into an empty string before Trim. b2b
                 ' rows pass invno as the bill number.
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "b2cs" Then
                 ' B2CS rows have no single bill, so the bill-wise list is filtered by the row's
@@ -67,51 +67,51 @@ Partial Friend Class SalePurchaseRegisterForm
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "cdnr" Then
                 ' Credit and debit note rows pass cdno, not invno, as the bill number.
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("cdno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("cdno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "cdnur" Then
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("cdno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("cdno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "hsnitembill" Then
                 ' HSN bill rows keep the bill number in the name column.
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("name", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("NAME", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "hsn2itembill" Then
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("name", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("NAME", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "gstr2b2b" Or DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "gstr2PR" Then
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "gstr1ss" Or DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "gstr1sRs" Then
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "cformisu" Then
-                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchtype", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
+                GoTo_Bill(DGVN.Item("voucher", DGVN.CurrentRow.Index).Value, DGVN.Item("invno", DGVN.CurrentRow.Index).Value, DGVN.Item("vchType", DGVN.CurrentRow.Index).Value, Trim(DGVN.Item("unid", DGVN.CurrentRow.Index).Value & String.Empty))
                 e.Handled = True
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "hsn" Then
                 ' Val on the rate gives 0 for an empty or non-numeric cell instead of throwing.
                 myHsn = CStr(DGVN.Item("hsn", DGVN.CurrentRow.Index).Value)
                 myUnit = CStr(DGVN.Item("uqc", DGVN.CurrentRow.Index).Value)
                 myHsnGst = Val(DGVN.Item("rate", DGVN.CurrentRow.Index).Value & String.Empty)
-                myHsnCode = CStr(DGVN.Item("name", DGVN.CurrentRow.Index).Value)
+                myHsnCode = CStr(DGVN.Item("NAME", DGVN.CurrentRow.Index).Value)
                 fill_Ledger_NewFormat_GSTR1_HSN_Details()
                 DGV.Focus()
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "hsnitem" Then
                 ' CDbl requires the code cell to hold a number.
                 myItemCode = CDbl(DGVN.Item("code", DGVN.CurrentRow.Index).Value)
-                myItemName = CStr(DGVN.Item("name", DGVN.CurrentRow.Index).Value)
+                myItemName = CStr(DGVN.Item("NAME", DGVN.CurrentRow.Index).Value)
                 fill_Ledger_NewFormat_GSTR1_HSN_Details_BillWise()
                 DGV.Focus()
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "hsn2" Then
                 myHsn = CStr(DGVN.Item("hsn", DGVN.CurrentRow.Index).Value)
                 myUnit = CStr(DGVN.Item("uqc", DGVN.CurrentRow.Index).Value)
                 myHsnGst = Val(DGVN.Item("rate", DGVN.CurrentRow.Index).Value & String.Empty)
-                myHsnCode = CStr(DGVN.Item("name", DGVN.CurrentRow.Index).Value)
+                myHsnCode = CStr(DGVN.Item("NAME", DGVN.CurrentRow.Index).Value)
                 fill_Ledger_NewFormat_GSTR2_HSN_Details()
                 DGV.Focus()
             ElseIf DGVN.Item("typ", DGVN.CurrentRow.Index).Value = "hsn2item" Then
                 myItemCode = CDbl(DGVN.Item("code", DGVN.CurrentRow.Index).Value)
-                myItemName = CStr(DGVN.Item("name", DGVN.CurrentRow.Index).Value)
+                myItemName = CStr(DGVN.Item("NAME", DGVN.CurrentRow.Index).Value)
                 Fill_Ledger_NewFormat_GSTR2_HSN_Details_BillWise()
                 DGV.Focus()
             End If
@@ -279,11 +279,11 @@ Partial Friend Class SalePurchaseRegisterForm
         ' Home and End select and focus the first or last row through its name cell.
         If e.KeyCode = Keys.End Then
             DGVN.Rows(DGVN.Rows.Count - 1).Selected = True
-            DGVN.CurrentCell = DGVN.Rows(DGVN.Rows.Count - 1).Cells("name")
+            DGVN.CurrentCell = DGVN.Rows(DGVN.Rows.Count - 1).Cells("NAME")
         End If
         If e.KeyCode = Keys.Home Then
             DGVN.Rows(0).Selected = True
-            DGVN.CurrentCell = DGVN.Rows(0).Cells("name")
+            DGVN.CurrentCell = DGVN.Rows(0).Cells("NAME")
         End If
         ' The sound marks an attempt to move past either end of the grid.
         If e.KeyCode = Keys.Down Then

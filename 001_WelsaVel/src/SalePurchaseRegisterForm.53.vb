@@ -80,7 +80,7 @@ Partial Friend Class SalePurchaseRegisterForm
             For cntr As Integer = 0 To DGV.Rows.Count - 1
                 RowCount = RowCount + 1
                 ColumnCount = 0
-                ColumnCount = ColumnCount + 1 : ObjWorkSheet.Cells(RowCount, ColumnCount).style.numberformat = "@" : ObjWorkSheet.Cells(RowCount, ColumnCount).Value = DGV.Item("Name", cntr).Value : SharedExport.FormatRow(RowCount, ColumnCount, ObjWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
+                ColumnCount = ColumnCount + 1 : ObjWorkSheet.Cells(RowCount, ColumnCount).style.numberformat = "@" : ObjWorkSheet.Cells(RowCount, ColumnCount).Value = DGV.Item("NAME", cntr).Value : SharedExport.FormatRow(RowCount, ColumnCount, ObjWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                 ColumnCount = ColumnCount + 1 : ObjWorkSheet.Cells(RowCount, ColumnCount).style.numberformat = "#.00" : ObjWorkSheet.Cells(RowCount, ColumnCount).Value = DGV.Item("debit", cntr).Value : SharedExport.FormatRow(RowCount, ColumnCount, ObjWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ColumnCount = ColumnCount + 1 : ObjWorkSheet.Cells(RowCount, ColumnCount).style.numberformat = "#.00" : ObjWorkSheet.Cells(RowCount, ColumnCount).Value = DGV.Item("credit", cntr).Value : SharedExport.FormatRow(RowCount, ColumnCount, ObjWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ' Balance is written with text format, while its total below uses "#.00".

@@ -103,7 +103,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' The "@" text format keeps Excel from converting the account name into a number
                 ' or a date.
                 xlWorkSheet.Cells(J, INT).style.numberformat = "@"
-                xlWorkSheet.Cells(J, INT).Value() = DGV.Item("Name", i).Value
+                xlWorkSheet.Cells(J, INT).Value() = DGV.Item("NAME", i).Value
                 Call FormatRow(J, INT, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 INT = INT + 1 '1

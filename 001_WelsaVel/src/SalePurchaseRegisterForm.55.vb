@@ -227,11 +227,11 @@ Partial Friend Class SalePurchaseRegisterForm
                 LineRowCount = LineRowCount + 1
                 fnt = New Font("Arial", 12, FontStyle.Bold)
                 y = y + 18
-                str = DGVN.Item("name", i).Value
+                str = DGVN.Item("NAME", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 ' Heading colours come from the name cell's own style. Total rows below take
                 ' theirs from the row's default style.
-                b1 = New SolidBrush(DGVN.Rows(i).Cells("name").Style.ForeColor)
+                b1 = New SolidBrush(DGVN.Rows(i).Cells("NAME").Style.ForeColor)
                 bdl = New Point(50, y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
 
@@ -241,9 +241,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 fnt = New Font("Arial", 11, FontStyle.Regular)
                 y = y + 18
 
-                str = DGVN.Item("name", i).Value
+                str = DGVN.Item("NAME", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
-                b1 = New SolidBrush(DGVN.Rows(i).Cells("name").Style.ForeColor)
+                b1 = New SolidBrush(DGVN.Rows(i).Cells("NAME").Style.ForeColor)
                 bdl = New Point(50, y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
 
@@ -266,7 +266,7 @@ Partial Friend Class SalePurchaseRegisterForm
                     e.Graphics.FillRectangle(fillRectangle, imgRect)
                 End If
 
-                str = DGVN.Item("name", i).Value
+                str = DGVN.Item("NAME", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 b1 = New SolidBrush(Color.Black)
                 bdl = New Point(50, y)
@@ -299,13 +299,13 @@ Partial Friend Class SalePurchaseRegisterForm
                 bdl = New Point(510 + (80 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
 
-                str = DGVN.Item("Namount", i).Value
+                str = DGVN.Item("namount", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 b1 = New SolidBrush(Color.Black)
                 bdl = New Point(590 + (110 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
 
-                str = DGVN.Item("Ntax", i).Value
+                str = DGVN.Item("ntax", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 b1 = New SolidBrush(Color.Black)
                 bdl = New Point(700 + (90 - sizef1.Width), y)
@@ -330,7 +330,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
                 fnt = New Font("Arial", 8, FontStyle.Bold)
 
-                str = DGVN.Item("name", i).Value
+                str = DGVN.Item("NAME", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 b1 = New SolidBrush(DGVN.Rows(i).DefaultCellStyle.ForeColor)
                 ' The label is right-aligned within 50..190 so it ends next to the first figure
@@ -372,7 +372,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 bdl1 = New Point(bdl.X + sizef1.Width, y - 5)
                 e.Graphics.DrawLine(p, bdl, bdl1)
 
-                str = DGVN.Item("Namount", i).Value
+                str = DGVN.Item("namount", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 bdl = New Point(590 + (110 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
@@ -380,7 +380,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 bdl1 = New Point(bdl.X + sizef1.Width, y - 5)
                 e.Graphics.DrawLine(p, bdl, bdl1)
 
-                str = DGVN.Item("Ntax", i).Value
+                str = DGVN.Item("ntax", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 bdl = New Point(700 + (90 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
@@ -394,7 +394,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 fnt = New Font("Arial Narrow", 10, FontStyle.Bold)
                 y = y + 23
 
-                str = DGVN.Item("name", i).Value
+                str = DGVN.Item("NAME", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 b1 = New SolidBrush(DGVN.Rows(i).DefaultCellStyle.ForeColor)
                 bdl = New Point(50, y)
@@ -446,7 +446,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 bdl1 = New Point(bdl.X + sizef1.Width, y - 2)
                 e.Graphics.DrawLine(New Pen(Brushes.Black, 2), bdl, bdl1)
 
-                str = DGVN.Item("Namount", i).Value
+                str = DGVN.Item("namount", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 bdl = New Point(590 + (110 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
@@ -458,7 +458,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 e.Graphics.DrawLine(New Pen(Brushes.Black, 2), bdl, bdl1)
 
 
-                str = DGVN.Item("Ntax", i).Value
+                str = DGVN.Item("ntax", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 bdl = New Point(700 + (90 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
@@ -486,7 +486,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
                 fnt = New Font("Arial", 8, FontStyle.Bold)
 
-                str = DGVN.Item("name", i).Value
+                str = DGVN.Item("NAME", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 b1 = New SolidBrush(DGVN.Rows(i).DefaultCellStyle.ForeColor)
                 bdl = New Point(50 + (140 - sizef1.Width), y)
@@ -513,12 +513,12 @@ Partial Friend Class SalePurchaseRegisterForm
                 e.Graphics.DrawString(str, fnt, b1, bdl)
 
 
-                str = DGVN.Item("Namount", i).Value
+                str = DGVN.Item("namount", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 bdl = New Point(590 + (110 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)
 
-                str = DGVN.Item("Ntax", i).Value
+                str = DGVN.Item("ntax", i).Value
                 sizef1 = e.Graphics.MeasureString(str, fnt)
                 bdl = New Point(700 + (90 - sizef1.Width), y)
                 e.Graphics.DrawString(str, fnt, b1, bdl)

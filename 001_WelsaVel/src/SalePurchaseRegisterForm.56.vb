@@ -87,10 +87,10 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' The text format stops Excel from turning numeric-looking names into numbers and
                 ' dropping their leading zeros.
                 xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "@"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = DGVN.Item("Name", rowGrid).Value
+                xlWorkSheet.Cells(XTGY, XTGX).Value = DGVN.Item("NAME", rowGrid).Value
                 ' The grid cell's ForeColor is passed along, so highlighted rows keep their colour
                 ' in the sheet.
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, DGVN.Item("name", rowGrid).Style.ForeColor, Color.White, 0)
+                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, DGVN.Item("NAME", rowGrid).Style.ForeColor, Color.White, 0)
                 XTGX += 1
                 xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
                 ' The grid shows amounts with thousands separators. Removing them lets Excel read

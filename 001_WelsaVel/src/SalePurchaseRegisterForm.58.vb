@@ -58,9 +58,9 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Totals"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Totals"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             Dim mycnt As Integer = 0
             ' Starts at 0, so the first row opens a grid row for any nonzero voucher.
@@ -75,8 +75,8 @@ Partial Friend Class SalePurchaseRegisterForm
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("voucher").Value = rsLed!voucher
                         .Cells("vchType").Value = rsLed!type
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = rsLed!lname
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = rsLed!lname
                         ' These two cells hold the whole date range, not a month and a year.
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
@@ -183,7 +183,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' Commas in names become spaces and thousand separators are stripped from
                         ' amounts, so each value stays in one column and reads as a number. Every
                         ' line ends with a comma, as the header does.
-                        myWriter.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & ",")
+                        myWriter.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & ",")
                         myWriter.Write(.Cells("gstin").Value & String.Empty & ",")
                         myWriter.Write(.Cells("invno").Value & String.Empty & ",")
                         myWriter.Write(.Cells("invdate").Value & String.Empty & ",")

@@ -90,9 +90,9 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sales"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sales"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             Dim cont As Integer = 0
             ' Sorting by yr,mth keeps each quarter's rows together, and the quarter-change test
@@ -107,10 +107,10 @@ Partial Friend Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "total"
-                            .Cells("ordno").Value = "total"
-                            .Cells("name").Value = "Output Totals of Quarter"
+                            .Cells("ORDNO").Value = "total"
+                            .Cells("NAME").Value = "Output Totals of Quarter"
                             .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                            .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             .Cells("amount").Value = IIf((G_Cr <> 0), Format(CDbl(G_Cr), currencyFormat), "- ")
                             .Cells("tax").Value = IIf(G_Dr <> 0, Format(CDbl(G_Dr), currencyFormat), "- ")
                             .Cells("ramount").Value = IIf(R_G_Dr <> 0, Format(CDbl(R_G_Dr), currencyFormat), "- ")
@@ -130,25 +130,25 @@ Partial Friend Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "blank"
-                            .Cells("ordno").Value = "blank"
+                            .Cells("ORDNO").Value = "blank"
                         End With
                     End If
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "head1"
-                        .Cells("ordno").Value = "head1"
+                        .Cells("ORDNO").Value = "head1"
                         ' Quarters are labelled on a year that starts in April: calendar quarter 2
                         ' is I, 3 is II, 4 is III and 1 (Jan-Mar) is IV. The year shown is the
                         ' calendar year of the entries, so Jan.-Mar. carries the later year. Any
                         ' other value gives an empty label.
-                        .Cells("name").Value = "  " & IIf(myRow("mth") = 2, "I (First) Quarter April-June " & myRow("yr"), IIf(myRow("mth") = 3, "II (Second) Quarter July-Sep. " & myRow("yr"), IIf(myRow("mth") = 4, "III (Third) Quarter Oct.-Dec. " & myRow("yr"), IIf(myRow("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & myRow("yr"), ""))))
-                        .Cells("name").Style.ForeColor = Color.DarkRed
+                        .Cells("NAME").Value = "  " & IIf(myRow("mth") = 2, "I (First) Quarter April-June " & myRow("yr"), IIf(myRow("mth") = 3, "II (Second) Quarter July-Sep. " & myRow("yr"), IIf(myRow("mth") = 4, "III (Third) Quarter Oct.-Dec. " & myRow("yr"), IIf(myRow("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & myRow("yr"), ""))))
+                        .Cells("NAME").Style.ForeColor = Color.DarkRed
                     End With
                 End If
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = myRow("id")
-                    .Cells("name").Value = "     " & myRow("lname")
+                    .Cells("ORDNO").Value = myRow("id")
+                    .Cells("NAME").Value = "     " & myRow("lname")
                     .Cells("mth").Value = myRow("mth")
                     .Cells("yr").Value = myRow("yr")
                     ' For sales ledgers, credits are sales and debits are returns. The purchase
@@ -230,10 +230,10 @@ Partial Friend Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "total"
-                        .Cells("ordno").Value = "total"
-                        .Cells("name").Value = "Output Totals of Quarter"
+                        .Cells("ORDNO").Value = "total"
+                        .Cells("NAME").Value = "Output Totals of Quarter"
                         .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                        .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                        .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                         .Cells("amount").Value = IIf((G_Cr <> 0), Format(CDbl(G_Cr), currencyFormat), "- ")
                         .Cells("tax").Value = IIf(G_Dr <> 0, Format(CDbl(G_Dr), currencyFormat), "- ")
                         .Cells("ramount").Value = IIf(R_G_Dr <> 0, Format(CDbl(R_G_Dr), currencyFormat), "- ")
@@ -251,7 +251,7 @@ Partial Friend Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "blank"
-                        .Cells("ordno").Value = "blank"
+                        .Cells("ORDNO").Value = "blank"
                     End With
                 End If
                 ' Stored after the row has been handled, so the next row can detect a quarter
@@ -264,10 +264,10 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
-                .Cells("name").Value = "Output Totals of Sales"
+                .Cells("ORDNO").Value = "gtotal"
+                .Cells("NAME").Value = "Output Totals of Sales"
                 .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 .Cells("amount").Value = IIf(Sale_Amt <> 0, Format(CDbl(Sale_Amt), currencyFormat), "- ")
                 .Cells("tax").Value = IIf(Sale_Tax <> 0, Format(CDbl(Sale_Tax), currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(Sale_RAmt <> 0, Format(CDbl(Sale_RAmt), currencyFormat), "- ")
@@ -278,16 +278,16 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
             End With
             'vat ledger report stop
 
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Purchase"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Purchase"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
 
             'vat ledger report start 
@@ -303,10 +303,10 @@ Partial Friend Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "total"
-                            .Cells("ordno").Value = "total"
-                            .Cells("name").Value = "Input Totals of Quarter"
+                            .Cells("ORDNO").Value = "total"
+                            .Cells("NAME").Value = "Input Totals of Quarter"
                             .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                            .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             .Cells("amount").Value = IIf((G_Cr <> 0), Format(CDbl(G_Cr), currencyFormat), "- ")
                             .Cells("tax").Value = IIf(G_Dr <> 0, Format(CDbl(G_Dr), currencyFormat), "- ")
                             .Cells("ramount").Value = IIf(R_G_Dr <> 0, Format(CDbl(R_G_Dr), currencyFormat), "- ")
@@ -324,21 +324,21 @@ Partial Friend Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "blank"
-                            .Cells("ordno").Value = "blank"
+                            .Cells("ORDNO").Value = "blank"
                         End With
                     End If
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "head1"
-                        .Cells("ordno").Value = "head1"
-                        .Cells("name").Value = "  " & IIf(myRow("mth") = 2, "I (First) Quarter April-June " & myRow("yr"), IIf(myRow("mth") = 3, "II (Second) Quarter July-Sep. " & myRow("yr"), IIf(myRow("mth") = 4, "III (Third) Quarter Oct.-Dec. " & myRow("yr"), IIf(myRow("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & myRow("yr"), ""))))
-                        .Cells("name").Style.ForeColor = Color.DarkRed
+                        .Cells("ORDNO").Value = "head1"
+                        .Cells("NAME").Value = "  " & IIf(myRow("mth") = 2, "I (First) Quarter April-June " & myRow("yr"), IIf(myRow("mth") = 3, "II (Second) Quarter July-Sep. " & myRow("yr"), IIf(myRow("mth") = 4, "III (Third) Quarter Oct.-Dec. " & myRow("yr"), IIf(myRow("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & myRow("yr"), ""))))
+                        .Cells("NAME").Style.ForeColor = Color.DarkRed
                     End With
                 End If
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = myRow("id")
-                    .Cells("name").Value = "     " & myRow("lname")
+                    .Cells("ORDNO").Value = myRow("id")
+                    .Cells("NAME").Value = "     " & myRow("lname")
                     .Cells("mth").Value = myRow("mth")
                     .Cells("yr").Value = myRow("yr")
                     ' For purchase ledgers, debits are purchases and credits are returns, so the
@@ -405,10 +405,10 @@ Partial Friend Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "total"
-                        .Cells("ordno").Value = "total"
-                        .Cells("name").Value = "Input Totals of Quarter"
+                        .Cells("ORDNO").Value = "total"
+                        .Cells("NAME").Value = "Input Totals of Quarter"
                         .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                        .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                        .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                         .Cells("amount").Value = IIf((G_Cr <> 0), Format(CDbl(G_Cr), currencyFormat), "- ")
                         .Cells("tax").Value = IIf(G_Dr <> 0, Format(CDbl(G_Dr), currencyFormat), "- ")
                         .Cells("ramount").Value = IIf(R_G_Dr <> 0, Format(CDbl(R_G_Dr), currencyFormat), "- ")
@@ -426,7 +426,7 @@ Partial Friend Class SalePurchaseRegisterForm
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "blank"
-                        .Cells("ordno").Value = "blank"
+                        .Cells("ORDNO").Value = "blank"
                     End With
                 End If
                 prim_mth = myRow("mth")
@@ -436,10 +436,10 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
-                .Cells("name").Value = "Input Totals of Purchase"
+                .Cells("ORDNO").Value = "gtotal"
+                .Cells("NAME").Value = "Input Totals of Purchase"
                 .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 .Cells("amount").Value = IIf((Pur_Amt <> 0), Format(CDbl(Pur_Amt), currencyFormat), "- ")
                 .Cells("tax").Value = IIf(Pur_Tax <> 0, Format(CDbl(Pur_Tax), currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(Pur_RAmt <> 0, Format(CDbl(Pur_RAmt), currencyFormat), "- ")
@@ -451,24 +451,24 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
                 .Height = 40
             End With
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sale & Purchase Summery"
-                .Cells("name").Style.ForeColor = Color.DarkSlateBlue
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sale & Purchase Summery"
+                .Cells("NAME").Style.ForeColor = Color.DarkSlateBlue
             End With
             'vat ledger report stop
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "stotal"
-                .Cells("ordno").Value = "stotal"
-                .Cells("name").Value = "     Output Totals from Sales"
+                .Cells("ORDNO").Value = "stotal"
+                .Cells("NAME").Value = "     Output Totals from Sales"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf(Sale_Amt <> 0, Format(CDbl(Sale_Amt), currencyFormat), "- ")
                 .Cells("tax").Value = IIf(Sale_Tax <> 0, Format(CDbl(Sale_Tax), currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(Sale_RAmt <> 0, Format(CDbl(Sale_RAmt), currencyFormat), "- ")
@@ -479,10 +479,10 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "stotal"
-                .Cells("ordno").Value = "stotal"
-                .Cells("name").Value = "     Input Totals from Purchase"
+                .Cells("ORDNO").Value = "stotal"
+                .Cells("NAME").Value = "     Input Totals from Purchase"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf((Pur_Amt <> 0), Format(CDbl(Pur_Amt), currencyFormat), "- ")
                 .Cells("tax").Value = IIf(Pur_Tax <> 0, Format(CDbl(Pur_Tax), currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(Pur_RAmt <> 0, Format(CDbl(Pur_RAmt), currencyFormat), "- ")
@@ -498,8 +498,8 @@ Partial Friend Class SalePurchaseRegisterForm
             For Each myRow As DataRow In dataset.Tables("led").Select("prt='NO'", "lname")
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = myRow("id")
-                    .Cells("name").Value = "     " & myRow("lname") & " IN " & IIf(myRow("mth") = 2, "I (First) Quarter April-June " & myRow("yr"), IIf(myRow("mth") = 3, "II (Second) Quarter July-Sep. " & myRow("yr"), IIf(myRow("mth") = 4, "III (Third) Quarter Oct.-Dec. " & myRow("yr"), IIf(myRow("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & myRow("yr"), ""))))
+                    .Cells("ORDNO").Value = myRow("id")
+                    .Cells("NAME").Value = "     " & myRow("lname") & " IN " & IIf(myRow("mth") = 2, "I (First) Quarter April-June " & myRow("yr"), IIf(myRow("mth") = 3, "II (Second) Quarter July-Sep. " & myRow("yr"), IIf(myRow("mth") = 4, "III (Third) Quarter Oct.-Dec. " & myRow("yr"), IIf(myRow("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & myRow("yr"), ""))))
                     .Cells("mth").Value = myRow("mth")
                     .Cells("yr").Value = myRow("yr")
                     .Cells("ramount").Value = "- "
@@ -544,7 +544,7 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
                 .Height = 40
             End With
 
@@ -557,14 +557,14 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' label.
                 Net_Tax = Sale_NTax - Pur_NTax
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
+                .Cells("ORDNO").Value = "gtotal"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Height = 40
                 .DefaultCellStyle.Font = New Drawing.Font("Arial", 16, FontStyle.Bold)
                 .Cells("ntax").Value = IIf((Net_Tax <> 0), Format(CDbl(Net_Tax), currencyFormat), "- ")
                 If Net_Tax > 0 Then
-                    .Cells("name").Value = "         Net Tax Payable Is"
+                    .Cells("NAME").Value = "         Net Tax Payable Is"
                 End If
             End With
         End If

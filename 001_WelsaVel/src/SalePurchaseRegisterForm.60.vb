@@ -26,8 +26,8 @@ Partial Friend Class SalePurchaseRegisterForm
 
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "Input Book Total" : .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "Input Book Total" : .Cells("NAME").Style.ForeColor = Color.Red
         End With
 
         Dim cnt As Integer = 0
@@ -66,8 +66,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 If unid <> .Item("voucher") Then nigsta += Val(.Item("pamount") & String.Empty) : naval += 1 : cnt += 1
                 With DGVN.Rows(DGVN.Rows.Count - 1)
                     .Cells("voucher").Value = dro.Item("voucher")
-                    .Cells("unid").Value = dro.Item("unid") : .Cells("vchType").Value = dro.Item("mybook") : .Cells("ordno").Value = ""
-                    .Cells("name").Value = dro.Item("lname")
+                    .Cells("unid").Value = dro.Item("unid") : .Cells("vchType").Value = dro.Item("mybook") : .Cells("ORDNO").Value = ""
+                    .Cells("NAME").Value = dro.Item("lname")
                     .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
                     .Cells("gstin").Value = dro.Item("gstno")
                     .Cells("invno").Value = dro.Item("vcn")
@@ -121,7 +121,7 @@ Partial Friend Class SalePurchaseRegisterForm
             .Cells("cgst").Value = Format((cga), "0.00")
             .Cells("sgst").Value = Format((sga), "0.00")
             .Cells("namount").Value = Format(iga + sga + cga, "0.00")
-            .Cells("Ntax").Value = Format(naval1, "0.00")
+            .Cells("ntax").Value = Format(naval1, "0.00")
         End With
 
         ' Frozen keeps the totals row in view while scrolling.
@@ -169,7 +169,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' Fields are joined with bare commas and no quoting, so commas inside a
                         ' value would shift the columns. They are replaced or removed before
                         ' writing.
-                        WriteCSV.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty + ",")
+                        WriteCSV.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty + ",")
                         WriteCSV.Write(.Cells("gstin").Value & String.Empty & ",")
                         WriteCSV.Write(.Cells("invno").Value & String.Empty & ",")
                         WriteCSV.Write(.Cells("invdate").Value & String.Empty & ",")

@@ -51,9 +51,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "RCM Book Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "RCM Book Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         Dim Count As Integer = 0, Voucher As Double = 0, totalCount As Double = 0, totalamo As Double = 0, ttaxt As Double = 0
         cmd = New OleDbCommand
@@ -91,8 +91,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("voucher").Value = dr("voucher")
                 .Cells("unid").Value = dr("unid")
                 .Cells("vchType").Value = dr("mybook")
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = dr("lname")
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = dr("lname")
                 ' mth and yr hold the start and end of the selected range, not a month and a year.
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
@@ -150,7 +150,7 @@ Partial Friend Class SalePurchaseRegisterForm
             .Cells("cgst").Value = Format(cgstTo, "0.00")
             .Cells("sgst").Value = Format(sgstTo, "0.00")
             .Cells("namount").Value = Format(igstTo + sgstTo + cgstTo, "0.00")
-            .Cells("Ntax").Value = Format(gstTo, "0.00")
+            .Cells("ntax").Value = Format(gstTo, "0.00")
         End With
         ' Freezing keeps the totals row in view while scrolling.
         DGVN.Rows(0).Frozen = True
@@ -202,7 +202,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
                         ' Fields are not quoted. Commas in the name become spaces, and commas in
                         ' the other fields are removed so the column count stays fixed.
-                        monthwisewriter.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty + ",")
+                        monthwisewriter.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty + ",")
                         monthwisewriter.Write(.Cells("gstin").Value & String.Empty & ",")
                         monthwisewriter.Write(.Cells("invno").Value & String.Empty & ",")
                         monthwisewriter.Write(.Cells("invdate").Value & String.Empty & ",")

@@ -67,9 +67,9 @@ Partial Friend Class SalePurchaseRegisterForm
         ' Rows(0).
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "Reversal Book Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "Reversal Book Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
 
         End With
 
@@ -120,9 +120,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("unid").Value = DRow("unid")
                 .Cells("vchType").Value = DRow("mybook")
 
-                .Cells("ordno").Value = ""
+                .Cells("ORDNO").Value = ""
 
-                .Cells("name").Value = DRow("lname")
+                .Cells("NAME").Value = DRow("lname")
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
                 .Cells("gstin").Value = DRow("gstno")
@@ -190,7 +190,7 @@ Partial Friend Class SalePurchaseRegisterForm
             .Cells("cgst").Value = Format(gcgst, "0.00")
             .Cells("sgst").Value = Format(gsgst, "0.00")
             .Cells("namount").Value = Format((gigst + gsgst + gcgst), "0.00")
-            .Cells("Ntax").Value = Format(gcess, "0.00")
+            .Cells("ntax").Value = Format(gcess, "0.00")
         End With
         ' Freezing keeps the totals row visible while the list scrolls.
         DGVN.Rows(0).Frozen = True
@@ -264,7 +264,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
                         ' The file has no quoting, so commas inside a party name are turned into
                         ' spaces to keep the column count.
-                        outstream.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & ",")
+                        outstream.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & ",")
                         outstream.Write(.Cells("gstin").Value & String.Empty & ",")
                         outstream.Write(.Cells("invno").Value & String.Empty & ",")
                         outstream.Write(.Cells("invdate").Value & String.Empty & ",")

@@ -42,9 +42,9 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sales Summary Total"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sales Summary Total"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             ' avc starts at 0, so the first data row opens a new grid row unless its voucher is 0
             ' and its rate key is 0.
@@ -72,8 +72,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = row!voucher
                         .Cells("unid").Value = row!unid
                         .Cells("vchType").Value = row!type
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = row!lname
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = row!lname
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
                         .Cells("gstin").Value = row!gstno
@@ -118,8 +118,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("voucher").Value = row!voucher
                         .Cells("unid").Value = row!unid
                         .Cells("vchType").Value = row!type
-                        .Cells("ordno").Value = ""
-                        .Cells("name").Value = row!lname
+                        .Cells("ORDNO").Value = ""
+                        .Cells("NAME").Value = row!lname
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
                         .Cells("gstin").Value = row!gstno
@@ -162,7 +162,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("cgst").Value = Format(cgstToT, "0.00")
                 .Cells("sgst").Value = Format(sgstToT, "0.00")
                 .Cells("namount").Value = Format(igstToT + sgstToT + cgstToT, "0.00")
-                .Cells("Ntax").Value = Format(cessToT, "0.00")
+                .Cells("ntax").Value = Format(cessToT, "0.00")
             End With
             ' Freezing keeps the totals row visible while scrolling.
             DGVN.Rows(0).Frozen = True

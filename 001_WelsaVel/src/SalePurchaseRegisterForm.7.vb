@@ -89,9 +89,9 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sales"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sales"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             Dim lcnt As Integer = 0
             ' DataTable.Select accepts SUBSTRING in its filter expressions. J6 ledgers fill the
@@ -100,10 +100,10 @@ Partial Friend Class SalePurchaseRegisterForm
             For Each sdr As DataRow In srmdr
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = sdr("id")
+                    .Cells("ORDNO").Value = sdr("id")
                     .Cells("acgrp").Value = sdr("ordno")
                     ' The leading spaces indent ledger names under their heading row.
-                    .Cells("name").Value = "     " & sdr("lname")
+                    .Cells("NAME").Value = "     " & sdr("lname")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
                     If meLoadAs = "gst" Then
@@ -278,10 +278,10 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' is always filled.
                 If meLoadAs = "gst" Then
                     .Cells("typ").Value = "gtotal"
-                    .Cells("ordno").Value = "gtotal"
-                    .Cells("name").Value = "Output Totals of Sales"
+                    .Cells("ORDNO").Value = "gtotal"
+                    .Cells("NAME").Value = "Output Totals of Sales"
                     .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                    .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                     .Cells("amount").Value = IIf(gstot <> 0, Format(gstot, currencyFormat), "- ")
                     .Cells("tax").Value = IIf(gtottax <> 0, Format(gtottax, currencyFormat), "- ")
                     .Cells("ramount").Value = IIf(gsrtot <> 0, Format(gsrtot, currencyFormat), "- ")
@@ -293,14 +293,14 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
             End With
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Purchase"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Purchase"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
             lcnt = 0
             ' The purchase section mirrors the sales one with debit and credit swapped, since
@@ -309,9 +309,9 @@ Partial Friend Class SalePurchaseRegisterForm
             For Each sdr As DataRow In srmdrp
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = sdr("id")
+                    .Cells("ORDNO").Value = sdr("id")
                     .Cells("acgrp").Value = sdr("ordno")
-                    .Cells("name").Value = "     " & sdr("lname")
+                    .Cells("NAME").Value = "     " & sdr("lname")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
                     If meLoadAs = "gst" Then
@@ -464,10 +464,10 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
-                .Cells("name").Value = "Input Totals of Purchase"
+                .Cells("ORDNO").Value = "gtotal"
+                .Cells("NAME").Value = "Input Totals of Purchase"
                 .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 .Cells("amount").Value = IIf(gptot <> 0, Format(gptot, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(gtaxptot <> 0, Format(gtaxptot, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(gprtot <> 0, Format(gprtot, currencyFormat), "- ")
@@ -479,23 +479,23 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
                 .Height = 40
             End With
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sale & Purchase Summery"
-                .Cells("name").Style.ForeColor = Color.DarkSlateBlue
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sale & Purchase Summery"
+                .Cells("NAME").Style.ForeColor = Color.DarkSlateBlue
             End With
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "stotal"
-                .Cells("ordno").Value = "stotal"
-                .Cells("name").Value = "     Output Totals from Sales"
+                .Cells("ORDNO").Value = "stotal"
+                .Cells("NAME").Value = "     Output Totals from Sales"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf(gstot <> 0, Format(gstot, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(gtottax <> 0, Format(gtottax, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(gsrtot <> 0, Format(gsrtot, currencyFormat), "- ")
@@ -506,10 +506,10 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "stotal"
-                .Cells("ordno").Value = "stotal"
-                .Cells("name").Value = "     Input Totals from Purchase"
+                .Cells("ORDNO").Value = "stotal"
+                .Cells("NAME").Value = "     Input Totals from Purchase"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf(gptot <> 0, Format(gptot, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(gtaxptot <> 0, Format(gtaxptot, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(gprtot <> 0, Format(gprtot, currencyFormat), "- ")
@@ -522,9 +522,9 @@ Partial Friend Class SalePurchaseRegisterForm
             For Each sdr As DataRow In srmdrn
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = sdr("id")
+                    .Cells("ORDNO").Value = sdr("id")
                     .Cells("acgrp").Value = sdr("ordno")
-                    .Cells("name").Value = "     " & sdr("lname")
+                    .Cells("NAME").Value = "     " & sdr("lname")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
                     .Cells("ramount").Value = "- "
@@ -563,7 +563,7 @@ Partial Friend Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
                 .Height = 40
             End With
             DGVN.Rows.Add()
@@ -574,16 +574,16 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' gntax only, so they do not change this figure.
                 Dim fin_tot As Double = gnamt - gnpamt
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
+                .Cells("ORDNO").Value = "gtotal"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Height = 40
                 .DefaultCellStyle.Font = New Font("Arial Narrow", 16, FontStyle.Bold)
                 ' The label is set only when fin_tot is positive. When it is zero or negative, the
                 ' name cell stays empty.
                 .Cells("ntax").Value = IIf(fin_tot <> 0, Format(Math.Abs(fin_tot), currencyFormat), "- ") & IIf(fin_tot < 0, "(+)", "")
                 If fin_tot > 0 Then
-                    .Cells("name").Value = "         Net Tax Payable Is"
+                    .Cells("NAME").Value = "         Net Tax Payable Is"
                 End If
             End With
         End If

@@ -94,9 +94,9 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sales"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sales"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
 
             Dim scn As Integer = 0
@@ -116,9 +116,9 @@ Partial Class SalePurchaseRegisterForm
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "total"
                             .Cells("acgrp").Value = "total"
-                            .Cells("name").Value = "Output Totals of Month"
+                            .Cells("NAME").Value = "Output Totals of Month"
                             .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                            .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             ' A zero shows as "- " rather than a formatted 0, here and in every
                             ' total.
                             .Cells("amount").Value = IIf(output <> 0, Format(output, currencyFormat), "- ")
@@ -140,23 +140,23 @@ Partial Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "blank"
-                            .Cells("ordno").Value = "blank"
+                            .Cells("ORDNO").Value = "blank"
                         End With
                     End If
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "head1"
                         .Cells("acgrp").Value = "head1"
-                        .Cells("name").Value = "  " & MonthName(sp("mth"), False) & "-" & sp("yr")
-                        .Cells("name").Style.ForeColor = Color.DarkRed
+                        .Cells("NAME").Value = "  " & MonthName(sp("mth"), False) & "-" & sp("yr")
+                        .Cells("NAME").Style.ForeColor = Color.DarkRed
                     End With
                 End If
 
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = sp("id")
+                    .Cells("ORDNO").Value = sp("id")
                     .Cells("acgrp").Value = sp("ordno")
-                    .Cells("name").Value = "     " & sp("lname")
+                    .Cells("NAME").Value = "     " & sp("lname")
                     ' The mth and yr cells carry the report's from and to dates, not a month and a
                     ' year.
                     .Cells("mth").Value = myDateFrom
@@ -353,9 +353,9 @@ Partial Class SalePurchaseRegisterForm
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "total"
                 .Cells("acgrp").Value = "total"
-                .Cells("name").Value = "Output Totals of Month"
+                .Cells("NAME").Value = "Output Totals of Month"
                 .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Cells("amount").Value = IIf(output <> 0, Format(output, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(soutputtax <> 0, Format(soutputtax, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(outputr <> 0, Format(outputr, currencyFormat), "- ")
@@ -377,10 +377,10 @@ Partial Class SalePurchaseRegisterForm
                 ' Outside "gst" mode this row is added but left without a type or values.
                 If meLoadAs = "gst" Then
                     .Cells("typ").Value = "gtotal"
-                    .Cells("ordno").Value = "gtotal"
-                    .Cells("name").Value = "Output Totals of Sales"
+                    .Cells("ORDNO").Value = "gtotal"
+                    .Cells("NAME").Value = "Output Totals of Sales"
                     .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                    .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
 
                     .Cells("amount").Value = IIf(soutputtaxnongstn <> 0, Format(soutputtaxnongstn, currencyFormat), "- ")
                     .Cells("tax").Value = IIf(soutputtaxgstn <> 0, Format(soutputtaxgstn, currencyFormat), "- ")
@@ -394,15 +394,15 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
             End With
 
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Purchase"
-                .Cells("name").Style.ForeColor = Color.Red
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Purchase"
+                .Cells("NAME").Style.ForeColor = Color.Red
             End With
 
             ' Resets the break state so the first purchase row opens its own month heading.
@@ -417,9 +417,9 @@ Partial Class SalePurchaseRegisterForm
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "total"
                             .Cells("acgrp").Value = "total"
-                            .Cells("name").Value = "Input Totals of Month"
+                            .Cells("NAME").Value = "Input Totals of Month"
                             .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                            .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
 
                             .Cells("amount").Value = IIf(output <> 0, Format(output, currencyFormat), "- ")
                             .Cells("tax").Value = IIf(soutputtax <> 0, Format(soutputtax, currencyFormat), "- ")
@@ -438,24 +438,24 @@ Partial Class SalePurchaseRegisterForm
                         DGVN.Rows.Add()
                         With DGVN.Rows(DGVN.Rows.Count - 1)
                             .Cells("typ").Value = "blank"
-                            .Cells("ordno").Value = "blank"
+                            .Cells("ORDNO").Value = "blank"
                         End With
                     End If
                     DGVN.Rows.Add()
                     With DGVN.Rows(DGVN.Rows.Count - 1)
                         .Cells("typ").Value = "head1"
                         .Cells("acgrp").Value = "head1"
-                        .Cells("name").Value = "  " & MonthName(sp("mth"), False) & "-" & sp("yr")
-                        .Cells("name").Style.ForeColor = Color.DarkRed
+                        .Cells("NAME").Value = "  " & MonthName(sp("mth"), False) & "-" & sp("yr")
+                        .Cells("NAME").Style.ForeColor = Color.DarkRed
                     End With
                 End If
 
 
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = sp("id")
+                    .Cells("ORDNO").Value = sp("id")
                     .Cells("acgrp").Value = sp("ordno")
-                    .Cells("name").Value = "     " & sp("lname")
+                    .Cells("NAME").Value = "     " & sp("lname")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
 
@@ -618,9 +618,9 @@ Partial Class SalePurchaseRegisterForm
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "total"
                 .Cells("acgrp").Value = "total"
-                .Cells("name").Value = "Input Totals of Month"
+                .Cells("NAME").Value = "Input Totals of Month"
                 .DefaultCellStyle.ForeColor = Color.DarkGoldenrod
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Cells("amount").Value = IIf(output <> 0, Format(output, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(soutputtax <> 0, Format(soutputtax, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(outputr <> 0, Format(outputr, currencyFormat), "- ")
@@ -640,10 +640,10 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
-                .Cells("name").Value = "Input Totals of Purchase"
+                .Cells("ORDNO").Value = "gtotal"
+                .Cells("NAME").Value = "Input Totals of Purchase"
                 .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 .Cells("amount").Value = IIf(sinputtaxnongstn <> 0, Format(sinputtaxnongstn, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(sinputtaxgstn <> 0, Format(sinputtaxgstn, currencyFormat), "- ")
 
@@ -656,16 +656,16 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
                 .Height = 40
             End With
 
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "head"
-                .Cells("ordno").Value = "head"
-                .Cells("name").Value = "Sale & Purchase Summery"
-                .Cells("name").Style.ForeColor = Color.DarkSlateBlue
+                .Cells("ORDNO").Value = "head"
+                .Cells("NAME").Value = "Sale & Purchase Summery"
+                .Cells("NAME").Style.ForeColor = Color.DarkSlateBlue
             End With
 
 
@@ -674,10 +674,10 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "stotal"
-                .Cells("ordno").Value = "stotal"
-                .Cells("name").Value = "     Output Totals from Sales"
+                .Cells("ORDNO").Value = "stotal"
+                .Cells("NAME").Value = "     Output Totals from Sales"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf(soutputtaxnongstn <> 0, Format(soutputtaxnongstn, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(soutputtaxgstn <> 0, Format(soutputtaxgstn, currencyFormat), "- ")
 
@@ -691,10 +691,10 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "stotal"
-                .Cells("ordno").Value = "stotal"
-                .Cells("name").Value = "     Input Totals from Purchase"
+                .Cells("ORDNO").Value = "stotal"
+                .Cells("NAME").Value = "     Input Totals from Purchase"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 .Cells("amount").Value = IIf(sinputtaxnongstn <> 0, Format(sinputtaxnongstn, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(sinputtaxgstn <> 0, Format(sinputtaxgstn, currencyFormat), "- ")
@@ -711,9 +711,9 @@ Partial Class SalePurchaseRegisterForm
             For Each sp As DataRow In sdw.Tables("led").Select("prt='NO'", "lname")
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = sp("id")
+                    .Cells("ORDNO").Value = sp("id")
                     .Cells("acgrp").Value = sp("ordno")
-                    .Cells("name").Value = "     " & sp("lname")
+                    .Cells("NAME").Value = "     " & sp("lname")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
                     .Cells("ramount").Value = "- "
@@ -760,7 +760,7 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 .Cells("typ").Value = "blank"
-                .Cells("ordno").Value = "blank"
+                .Cells("ORDNO").Value = "blank"
                 .Height = 40
             End With
 
@@ -773,15 +773,15 @@ Partial Class SalePurchaseRegisterForm
                 bal = sdwreb - pdwreb
 
                 .Cells("typ").Value = "gtotal"
-                .Cells("ordno").Value = "gtotal"
+                .Cells("ORDNO").Value = "gtotal"
                 .DefaultCellStyle.ForeColor = Color.DodgerBlue
 
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Height = 40
                 .DefaultCellStyle.Font = New Font("Arial Narrow", 16, FontStyle.Bold)
                 .Cells("ntax").Value = IIf(bal <> 0, Format(Math.Abs(bal), currencyFormat), "- ") & IIf(bal < 0, "(+)", "")
 
-                If bal > 0 Then .Cells("name").Value = "         Net Tax Payable Is"
+                If bal > 0 Then .Cells("NAME").Value = "         Net Tax Payable Is"
             End With
 
         End If

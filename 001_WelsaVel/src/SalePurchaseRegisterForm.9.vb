@@ -53,7 +53,7 @@ Partial Friend Class SalePurchaseRegisterForm
             'Firstly Calculated Sale Vat And Taxation
             DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
                 ' typ tags each row's kind: head, head1, ledgery, total, gtotal, stotal or blank.
-                .Cells("typ").Value = "head" : .Cells("ordno").Value = "head" : .Cells("name").Value = "Sales" : .Cells("name").Style.ForeColor = Color.Red
+                .Cells("typ").Value = "head" : .Cells("ORDNO").Value = "head" : .Cells("NAME").Value = "Sales" : .Cells("NAME").Style.ForeColor = Color.Red
             End With
             Dim fd7 As Integer = 0
             ' The yr,mth sort is in calendar order, so Jan-Mar of a year is listed before
@@ -67,8 +67,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 If lastdate <> r("mth") Or lastdatey <> r("yr") Then
                     If fd7 > 0 Then
                         DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                            .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("name").Value = "Output Totals of Quarter"
-                            .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("NAME").Value = "Output Totals of Quarter"
+                            .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             ' A zero total shows "- " instead of a formatted zero.
                             .Cells("amount").Value = IIf(tamount <> 0, Format(tamount, currencyFormat), "- ")
                             .Cells("tax").Value = IIf(tedumamount <> 0, Format(tedumamount, currencyFormat), "- ")
@@ -84,7 +84,7 @@ Partial Friend Class SalePurchaseRegisterForm
                             tamountr = 0 : tedumamountr = 0 : tcesampleA = 0
                         End With
                         DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                            .Cells("typ").Value = "blank" : .Cells("ordno").Value = "blank"
+                            .Cells("typ").Value = "blank" : .Cells("ORDNO").Value = "blank"
                         End With
                     End If
                     DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
@@ -92,15 +92,15 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' For example, 15 May 2023 gives mth 2, shown as "I (First) Quarter
                         ' April-June 2023". 10 Feb 2024 gives mth 1, shown as "IV (Fourth) Quarter
                         ' Jan.-Mar. 2024".
-                        .Cells("typ").Value = "head1" : .Cells("acgrp").Value = "head1" : .Cells("name").Value = "  " & IIf(r("mth") = 2, "I (First) Quarter April-June " & r("yr"), IIf(r("mth") = 3, "II (Second) Quarter July-Sep. " & r("yr"), IIf(r("mth") = 4, "III (Third) Quarter Oct.-Dec. " & r("yr"), IIf(r("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & r("yr"), ""))))
-                        .Cells("name").Style.ForeColor = Color.DarkRed
+                        .Cells("typ").Value = "head1" : .Cells("acgrp").Value = "head1" : .Cells("NAME").Value = "  " & IIf(r("mth") = 2, "I (First) Quarter April-June " & r("yr"), IIf(r("mth") = 3, "II (Second) Quarter July-Sep. " & r("yr"), IIf(r("mth") = 4, "III (Third) Quarter Oct.-Dec. " & r("yr"), IIf(r("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & r("yr"), ""))))
+                        .Cells("NAME").Style.ForeColor = Color.DarkRed
                     End With
                 End If
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = r("id") : .Cells("acgrp").Value = r("ordno")
+                    .Cells("ORDNO").Value = r("id") : .Cells("acgrp").Value = r("ordno")
                     ' The mth and yr cells hold the report date range, not the row's quarter.
-                    .Cells("name").Value = "     " & r("lname") : .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
+                    .Cells("NAME").Value = "     " & r("lname") : .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
                     If meLoadAs = "gst" Then
                         'First Taken For Front Colum Calculation
                         If IsDBNull(r("creditd")) = False Then
@@ -247,8 +247,8 @@ Partial Friend Class SalePurchaseRegisterForm
             ' The loop only writes a total when the quarter changes, so the last quarter is closed
             ' here. With no J6 rows, this row shows "- " in every column.
             DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("name").Value = "Output Totals of Quarter"
-                .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("NAME").Value = "Output Totals of Quarter"
+                .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Cells("amount").Value = IIf(tamount <> 0, Format(tamount, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(tedumamount <> 0, Format(tedumamount, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(tcesample <> 0, Format(tcesample, currencyFormat), "- ")
@@ -266,10 +266,10 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' The section grand total is filled only in gst mode. Otherwise the row stays
                 ' empty.
                 If meLoadAs = "gst" Then
-                    .Cells("typ").Value = "gtotal" : .Cells("ordno").Value = "gtotal"
-                    .Cells("name").Value = "Output Totals of Sales"
+                    .Cells("typ").Value = "gtotal" : .Cells("ORDNO").Value = "gtotal"
+                    .Cells("NAME").Value = "Output Totals of Sales"
                     .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                    .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                    .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                     .Cells("amount").Value = IIf(icesample <> 0, Format(icesample, currencyFormat), "- ")
                     .Cells("tax").Value = IIf(icesample2 <> 0, Format(icesample2, currencyFormat), "- ")
                     .Cells("ramount").Value = IIf(tcesampler <> 0, Format(tcesampler, currencyFormat), "- ")
@@ -282,11 +282,11 @@ Partial Friend Class SalePurchaseRegisterForm
             End With
 
             DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "blank" : .Cells("ordno").Value = "blank"
+                .Cells("typ").Value = "blank" : .Cells("ORDNO").Value = "blank"
             End With
             '              Purchase Head Added
             DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "head" : .Cells("ordno").Value = "head" : .Cells("name").Value = "Purchase" : .Cells("name").Style.ForeColor = Color.Red
+                .Cells("typ").Value = "head" : .Cells("ORDNO").Value = "head" : .Cells("NAME").Value = "Purchase" : .Cells("NAME").Style.ForeColor = Color.Red
             End With
 
             ' Both counters are reset so the first purchase quarter does not close a sales
@@ -298,8 +298,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 If lastdate <> r("mth") Or lastdatey <> r("yr") Then
                     If fd7 > 0 Then
                         DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                            .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("name").Value = "Input Totals of Quarter"
-                            .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                            .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("NAME").Value = "Input Totals of Quarter"
+                            .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                             .Cells("amount").Value = IIf(tamount <> 0, Format(tamount, currencyFormat), "- ")
                             .Cells("tax").Value = IIf(tedumamount <> 0, Format(tedumamount, currencyFormat), "- ")
                             .Cells("ramount").Value = IIf(tcesample <> 0, Format(tcesample, currencyFormat), "- ")
@@ -310,18 +310,18 @@ Partial Friend Class SalePurchaseRegisterForm
                             tamountr = 0 : tedumamountr = 0 : tcesampleA = 0
                         End With
                         DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                            .Cells("typ").Value = "blank" : .Cells("ordno").Value = "blank"
+                            .Cells("typ").Value = "blank" : .Cells("ORDNO").Value = "blank"
                         End With
                     End If
                     DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                        .Cells("typ").Value = "head1" : .Cells("acgrp").Value = "head1" : .Cells("name").Value = "  " & IIf(r("mth") = 2, "I (First) Quarter April-June " & r("yr"), IIf(r("mth") = 3, "II (Second) Quarter July-Sep. " & r("yr"), IIf(r("mth") = 4, "III (Third) Quarter Oct.-Dec. " & r("yr"), IIf(r("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & r("yr"), ""))))
-                        .Cells("name").Style.ForeColor = Color.DarkRed
+                        .Cells("typ").Value = "head1" : .Cells("acgrp").Value = "head1" : .Cells("NAME").Value = "  " & IIf(r("mth") = 2, "I (First) Quarter April-June " & r("yr"), IIf(r("mth") = 3, "II (Second) Quarter July-Sep. " & r("yr"), IIf(r("mth") = 4, "III (Third) Quarter Oct.-Dec. " & r("yr"), IIf(r("mth") = 1, "IV (Fourth) Quarter Jan.-Mar. " & r("yr"), ""))))
+                        .Cells("NAME").Style.ForeColor = Color.DarkRed
                     End With
                 End If
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = r("id") : .Cells("acgrp").Value = r("ordno")
-                    .Cells("name").Value = "     " & r("lname") : .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
+                    .Cells("ORDNO").Value = r("id") : .Cells("acgrp").Value = r("ordno")
+                    .Cells("NAME").Value = "     " & r("lname") : .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
                     If meLoadAs = "gst" Then
                         ' Purchases reverse the sign used for sales: debit minus credit.
                         If Val(r("debitd") & String.Empty) > 0.0 Then
@@ -440,8 +440,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 lastdate = r("mth") : lastdatey = r("yr") : fd7 += 1
             Next
             DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("name").Value = "Input Totals of Quarter"
-                .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                .Cells("typ").Value = "total" : .Cells("acgrp").Value = "total" : .Cells("NAME").Value = "Input Totals of Quarter"
+                .DefaultCellStyle.ForeColor = Color.DarkGoldenrod : .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleRight
                 .Cells("amount").Value = IIf(tamount <> 0, Format(tamount, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(tedumamount <> 0, Format(tedumamount, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(tcesample <> 0, Format(tcesample, currencyFormat), "- ")
@@ -453,9 +453,9 @@ Partial Friend Class SalePurchaseRegisterForm
             End With
 
             DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "gtotal" : .Cells("ordno").Value = "gtotal"
-                .Cells("name").Value = "Input Totals of Purchase" : .DefaultCellStyle.ForeColor = Color.DarkMagenta
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                .Cells("typ").Value = "gtotal" : .Cells("ORDNO").Value = "gtotal"
+                .Cells("NAME").Value = "Input Totals of Purchase" : .DefaultCellStyle.ForeColor = Color.DarkMagenta
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                 .Cells("amount").Value = IIf(ptamount <> 0, Format(ptamount, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(ptedumamount <> 0, Format(ptedumamount, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(ptcesample <> 0, Format(ptcesample, currencyFormat), "- ")
@@ -467,12 +467,12 @@ Partial Friend Class SalePurchaseRegisterForm
             End With
 
             ' This tall blank row separates the sections from the summary.
-            DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1) : .Cells("typ").Value = "blank" : .Cells("ordno").Value = "blank" : .Height = 40 : End With
-            DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1) : .Cells("typ").Value = "head" : .Cells("ordno").Value = "head" : .Cells("name").Value = "Sale & Purchase Summery" : .Cells("name").Style.ForeColor = Color.DarkSlateBlue : End With
+            DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1) : .Cells("typ").Value = "blank" : .Cells("ORDNO").Value = "blank" : .Height = 40 : End With
+            DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1) : .Cells("typ").Value = "head" : .Cells("ORDNO").Value = "head" : .Cells("NAME").Value = "Sale & Purchase Summery" : .Cells("NAME").Style.ForeColor = Color.DarkSlateBlue : End With
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "stotal" : .Cells("ordno").Value = "stotal" : .Cells("name").Value = "     Output Totals from Sales" : .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("typ").Value = "stotal" : .Cells("ORDNO").Value = "stotal" : .Cells("NAME").Value = "     Output Totals from Sales" : .DefaultCellStyle.ForeColor = Color.DodgerBlue
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf(icesample <> 0, Format(icesample, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(icesample2 <> 0, Format(icesample2, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(tcesampler <> 0, Format(tcesampler, currencyFormat), "- ")
@@ -485,8 +485,8 @@ Partial Friend Class SalePurchaseRegisterForm
 
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("typ").Value = "stotal" : .Cells("ordno").Value = "stotal" : .Cells("name").Value = "     Input Totals from Purchase"
-                .DefaultCellStyle.ForeColor = Color.DodgerBlue : .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
+                .Cells("typ").Value = "stotal" : .Cells("ORDNO").Value = "stotal" : .Cells("NAME").Value = "     Input Totals from Purchase"
+                .DefaultCellStyle.ForeColor = Color.DodgerBlue : .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 .Cells("amount").Value = IIf(ptamount <> 0, Format(ptamount, currencyFormat), "- ")
                 .Cells("tax").Value = IIf(ptedumamount <> 0, Format(ptedumamount, currencyFormat), "- ")
                 .Cells("ramount").Value = IIf(ptcesample <> 0, Format(ptcesample, currencyFormat), "- ")
@@ -503,8 +503,8 @@ Partial Friend Class SalePurchaseRegisterForm
             For Each r As DataRow In ds.Tables("led").Select("prt='NO'", "lname")
                 DGVN.Rows.Add()
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = r("id") : .Cells("acgrp").Value = r("ordno")
-                    .Cells("name").Value = "     " & r("lname") : .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
+                    .Cells("ORDNO").Value = r("id") : .Cells("acgrp").Value = r("ordno")
+                    .Cells("NAME").Value = "     " & r("lname") : .Cells("mth").Value = myDateFrom : .Cells("yr").Value = myDateTo
                     .Cells("ramount").Value = "- " : .Cells("amount").Value = "- " : r("prt") = "YES"
                     If IsDBNull(r("debitd")) = False Then
                         If Val(r("debitd")) > 0 Then
@@ -527,17 +527,17 @@ Partial Friend Class SalePurchaseRegisterForm
                 End With
             Next
 
-            DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1) : .Cells("typ").Value = "blank" : .Cells("ordno").Value = "blank" : .Height = 40 : End With
+            DGVN.Rows.Add() : With DGVN.Rows(DGVN.Rows.Count - 1) : .Cells("typ").Value = "blank" : .Cells("ORDNO").Value = "blank" : .Height = 40 : End With
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
                 ' Net payable is total output tax minus total input tax. For example, 18,000 -
                 ' 12,500 = 5,500, shown as 5,500 with the label. If the result is -2,000, it shows
                 ' 2,000(+) with no label. Zero shows "- ".
                 Dim diffamt As Double = iamount - ptedumamounta
-                .Cells("typ").Value = "gtotal" : .Cells("ordno").Value = "gtotal" : .DefaultCellStyle.ForeColor = Color.DodgerBlue
-                .Cells("name").Style.Alignment = DataGridViewContentAlignment.MiddleLeft : .Height = 40 : .DefaultCellStyle.Font = New Font("Arial Narrow", 16, FontStyle.Bold)
+                .Cells("typ").Value = "gtotal" : .Cells("ORDNO").Value = "gtotal" : .DefaultCellStyle.ForeColor = Color.DodgerBlue
+                .Cells("NAME").Style.Alignment = DataGridViewContentAlignment.MiddleLeft : .Height = 40 : .DefaultCellStyle.Font = New Font("Arial Narrow", 16, FontStyle.Bold)
                 .Cells("ntax").Value = IIf(diffamt <> 0, Format(Math.Abs(diffamt), currencyFormat), "- ") & IIf(diffamt < 0, "(+)", "")
-                If diffamt > 0 Then .Cells("name").Value = "         Net Tax Payable Is"
+                If diffamt > 0 Then .Cells("NAME").Value = "         Net Tax Payable Is"
             End With
         End If
         ' These closing steps run whether or not any rows were found.

@@ -97,9 +97,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(0)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = title
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = title
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
 
         Dim lastvoucher As Double = 0, gsttaxrate As Double = 0
@@ -118,8 +118,8 @@ Partial Friend Class SalePurchaseRegisterForm
             End If
             Dim sign As Integer = If(adds, 1, -1)
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = r("lname") & String.Empty
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = r("lname") & String.Empty
                 .Cells("gstin").Value = r("gstno") & String.Empty
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
@@ -156,8 +156,8 @@ Partial Friend Class SalePurchaseRegisterForm
             End If
             Dim sign As Integer = If(debit, 1, -1)
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = r("lname") & String.Empty
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = r("lname") & String.Empty
                 .Cells("gstin").Value = r("gstno") & String.Empty
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo

@@ -118,8 +118,8 @@ Partial Friend Class SalePurchaseRegisterForm
         For k As Integer = 0 To 3
             DGVN.Rows.Add()
             With DGVN.Rows(DGVN.Rows.Count - 1)
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = names(k)
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = names(k)
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
                 .Cells("nilrate").Value = Format(0, currencyFormat)

@@ -48,9 +48,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "B 2 C (S)  Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "B 2 C (S)  Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
 
         Dim I As Integer = 0
@@ -126,8 +126,8 @@ Partial Friend Class SalePurchaseRegisterForm
             ' another flag shows 800.
             If (row("flag") = "9") Then
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
-                    .Cells("name").Value = "OE"
+                    .Cells("ORDNO").Value = ""
+                    .Cells("NAME").Value = "OE"
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
                     .Cells("states").Value = row("paradd")
@@ -149,8 +149,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 End With
             Else
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
-                    .Cells("name").Value = "OE"
+                    .Cells("ORDNO").Value = ""
+                    .Cells("NAME").Value = "OE"
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
                     .Cells("states").Value = row("paradd")

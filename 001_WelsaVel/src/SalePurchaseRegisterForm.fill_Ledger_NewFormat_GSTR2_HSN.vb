@@ -97,9 +97,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "HSN/SAC  Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "HSN/SAC  Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
         Dim Tigst As Double = 0, Tcgst As Double = 0, Tsgst As Double = 0, Tcess As Double = 0, I As Int32 = 0
         Dim PreHSN$ = String.Empty, Tbill As Double = 0, pHighValue As Double = 0
@@ -120,9 +120,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' totals.
                 If Rw!flag = "5" Then
                     With DGVN.Rows(DGVN.Rows.Count - 1)
-                        .Cells("ordno").Value = ""
+                        .Cells("ORDNO").Value = ""
                         .Cells("hsn").Value = Rw!hsn & String.Empty
-                        .Cells("name").Value = Rw!code
+                        .Cells("NAME").Value = Rw!code
                         .Cells("desc").Value = Rw!details
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
@@ -157,9 +157,9 @@ Partial Friend Class SalePurchaseRegisterForm
                     ' Same layout as above with the signs reversed. A group with a flag "5" row of
                     ' taxable 1000 and another row of 200 shows 800.00.
                     With DGVN.Rows(DGVN.Rows.Count - 1)
-                        .Cells("ordno").Value = ""
+                        .Cells("ORDNO").Value = ""
                         .Cells("hsn").Value = Rw!hsn & String.Empty
-                        .Cells("name").Value = Rw!code
+                        .Cells("NAME").Value = Rw!code
                         .Cells("desc").Value = Rw!details
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
@@ -233,9 +233,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 End If
 
                 With DGVN.Rows(DGVN.Rows.Count - 1)
-                    .Cells("ordno").Value = ""
+                    .Cells("ORDNO").Value = ""
                     .Cells("hsn").Value = Rw!hsnid & String.Empty
-                    .Cells("name").Value = Rw!code
+                    .Cells("NAME").Value = Rw!code
                     .Cells("desc").Value = Rw!details
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo

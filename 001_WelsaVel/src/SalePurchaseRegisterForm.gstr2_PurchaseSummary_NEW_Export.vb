@@ -62,7 +62,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' The CSV fields are never quoted, so a comma would split a field. Commas
                         ' in names become spaces. Commas in numbers are dropped, so "1,25,000.00"
                         ' is written as "125000.00".
-                        fr.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty & ",")
+                        fr.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty & ",")
 
                         fr.Write(.Cells("gstin").Value & String.Empty & ",")
                         fr.Write(.Cells("invno").Value & String.Empty & ",")

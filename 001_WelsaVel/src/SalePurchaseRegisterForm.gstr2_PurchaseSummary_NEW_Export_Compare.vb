@@ -49,7 +49,7 @@ Partial Friend Class SalePurchaseRegisterForm
             'Export the values from the Grid in csv 
             For Each dr In DGVN.Rows
                 ' The blank separator row (no name on either side) is skipped.
-                If (dr.Cells("name").Value & String.Empty) <> "" Or (dr.Cells("oname").Value & String.Empty) <> "" Then
+                If (dr.Cells("NAME").Value & String.Empty) <> "" Or (dr.Cells("Oname").Value & String.Empty) <> "" Then
                     With dr
                         ' Adding String.Empty turns an empty cell's Nothing into "".
                         pleasewaitform.lblMsg2.Text = .Cells("invno").Value & String.Empty
@@ -59,16 +59,16 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' The CSV fields are never quoted, so a comma would split a field. Commas
                         ' in names become spaces. Commas in numbers are dropped, so "1,25,000.00"
                         ' is written as "125000.00".
-                        fr.Write(Replace(.Cells("name").Value & String.Empty, ",", " ") & ",")
+                        fr.Write(Replace(.Cells("NAME").Value & String.Empty, ",", " ") & ",")
                         fr.Write(.Cells("gstin").Value & String.Empty & ",")
                         fr.Write(.Cells("invno").Value & String.Empty & ",")
                         fr.Write(.Cells("invdate").Value & String.Empty & ",")
                         fr.Write(Replace(.Cells("amount").Value & String.Empty, ",", "") & ",")
-                        fr.Write(Replace(.Cells("oname").Value & String.Empty, ",", " ") & ",")
-                        fr.Write(.Cells("ogstin").Value & String.Empty & ",")
-                        fr.Write(.Cells("oinvno").Value & String.Empty & ",")
-                        fr.Write(.Cells("oinvdate").Value & String.Empty & ",")
-                        fr.Write(Replace(.Cells("oinvamount").Value & String.Empty, ",", "") & ",")
+                        fr.Write(Replace(.Cells("Oname").Value & String.Empty, ",", " ") & ",")
+                        fr.Write(.Cells("Ogstin").Value & String.Empty & ",")
+                        fr.Write(.Cells("Oinvno").Value & String.Empty & ",")
+                        fr.Write(.Cells("Oinvdate").Value & String.Empty & ",")
+                        fr.Write(Replace(.Cells("Oinvamount").Value & String.Empty, ",", "") & ",")
                         fr.Write(Environment.NewLine)
 
                     End With

@@ -42,9 +42,9 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows.Add()
         With DGVN.Rows(DGVN.Rows.Count - 1)
             .Cells("typ").Value = "head"
-            .Cells("ordno").Value = "head"
-            .Cells("name").Value = "Output Book Total"
-            .Cells("name").Style.ForeColor = Color.Red
+            .Cells("ORDNO").Value = "head"
+            .Cells("NAME").Value = "Output Book Total"
+            .Cells("NAME").Style.ForeColor = Color.Red
         End With
 
         Dim i As Integer = 0
@@ -90,8 +90,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("voucher").Value = row.Item("voucher")
                 .Cells("unid").Value = row.Item("unid")
                 .Cells("vchType").Value = row.Item("mybook")
-                .Cells("ordno").Value = ""
-                .Cells("name").Value = row.Item("lname")
+                .Cells("ORDNO").Value = ""
+                .Cells("NAME").Value = row.Item("lname")
                 .Cells("mth").Value = myDateFrom
                 .Cells("yr").Value = myDateTo
                 .Cells("gstin").Value = row.Item("gstno")
@@ -156,7 +156,7 @@ Partial Friend Class SalePurchaseRegisterForm
             .Cells("cgst").Value = Format(c1, "0.00")
             .Cells("sgst").Value = Format(n1, "0.00")
             .Cells("namount").Value = Format(i1 + n1 + c1, "0.00")
-            .Cells("Ntax").Value = Format(u1, "0.00")
+            .Cells("ntax").Value = Format(u1, "0.00")
         End With
         DGVN.Rows(0).Frozen = True
 
@@ -211,7 +211,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         pleasewaitform.Refresh()
                         ' The CSV has no quoting, so a comma inside a value would shift the
                         ' columns. Names get a space in its place and other values drop it.
-                        sw.Write(Replace(.Cells("name").Value, ",", " ") & String.Empty + ",")
+                        sw.Write(Replace(.Cells("NAME").Value, ",", " ") & String.Empty + ",")
                         sw.Write(.Cells("gstin").Value & String.Empty & ",")
                         sw.Write(.Cells("invno").Value & String.Empty & ",")
                         sw.Write(.Cells("invdate").Value & String.Empty & ",")

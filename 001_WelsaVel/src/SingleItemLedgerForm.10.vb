@@ -386,15 +386,15 @@ Partial Public Class SingleItemLedgerForm
             ' last row is selected. A larger count selects row silItemIndex. The scroll keeps the
             ' selection about three rows below the top.
             If DGV.Rows.Count = silItemIndex Then
-                DGV.CurrentCell = DGV.Rows(silItemIndex - 1).Cells("coldate")
+                DGV.CurrentCell = DGV.Rows(silItemIndex - 1).Cells("colDate")
                 DGV.FirstDisplayedScrollingRowIndex = IIf(silItemIndex > 3, silItemIndex - 3, 0)
             ElseIf DGV.Rows.Count >= silItemIndex Then
-                DGV.CurrentCell = DGV.Rows(silItemIndex).Cells("coldate")
+                DGV.CurrentCell = DGV.Rows(silItemIndex).Cells("colDate")
                 DGV.FirstDisplayedScrollingRowIndex = IIf(silItemIndex > 3, silItemIndex - 3, 0)
             Else
                 ' Used when the saved index is beyond the rows now shown, such as after a narrower
                 ' filter.
-                DGV.CurrentCell = DGV.Rows(0).Cells("coldate")
+                DGV.CurrentCell = DGV.Rows(0).Cells("colDate")
             End If
 
             ' Calls the selection handler directly so it runs once for the restored current cell.

@@ -51,10 +51,10 @@ Partial Public Class SingleItemLedgerForm
 
         ' The balance column is shown only when the setting is exactly "Y".
         If Setting.MaintainStockItems = "Y" Then
-            DGV.Columns("balQty").Visible = True
-            DGV.Columns("balQty").DisplayIndex = 9
-            DGV.Columns("balQty").Width = lblHedBalance.Width
-            DGV.Columns("balQty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("balqty").Visible = True
+            DGV.Columns("balqty").DisplayIndex = 9
+            DGV.Columns("balqty").Width = lblHedBalance.Width
+            DGV.Columns("balqty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End If
     End Sub
     Private Sub Image1_Click()

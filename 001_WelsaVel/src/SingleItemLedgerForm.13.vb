@@ -192,7 +192,7 @@ Partial Public Class SingleItemLedgerForm
                         ' first row is selected.
                         If meLoadForParty = "monthly" Or meLoadForParty = "daily" Then
                             MonthlyViewDesign()
-                            DGV.CurrentCell = DGV.Rows(0).Cells("coldate")
+                            DGV.CurrentCell = DGV.Rows(0).Cells("colDate")
                         Else
                             SetDefaultsControlStates()
                             DGV.CurrentCell = DGV.Rows(0).Cells("lname")
@@ -241,8 +241,8 @@ Partial Public Class SingleItemLedgerForm
 
                 DGV.Columns("colDebit").Visible = True
                 DGV.Columns("colCredit").Visible = True
-                DGV.Columns("totRec").Visible = False
-                DGV.Columns("totIsu").Visible = False
+                DGV.Columns("totrec").Visible = False
+                DGV.Columns("totisu").Visible = False
 
                 ' The display order is set explicitly so the swapped columns sit between type and
                 ' balance.
@@ -250,24 +250,24 @@ Partial Public Class SingleItemLedgerForm
                 DGV.Columns("colNo").DisplayIndex = 1
                 DGV.Columns("colName").DisplayIndex = 2
                 DGV.Columns("colCity").DisplayIndex = 3
-                DGV.Columns("Dtype").DisplayIndex = 4
+                DGV.Columns("dtype").DisplayIndex = 4
                 DGV.Columns("colDebit").DisplayIndex = 5
                 DGV.Columns("colCredit").DisplayIndex = 6
                 DGV.Columns("colBal").DisplayIndex = 7
             Else
                 free = "sep"
 
-                DGV.Columns("totRec").Visible = True
-                DGV.Columns("totIsu").Visible = True
+                DGV.Columns("totrec").Visible = True
+                DGV.Columns("totisu").Visible = True
                 DGV.Columns("colDebit").Visible = False
                 DGV.Columns("colCredit").Visible = False
                 DGV.Columns("colDate").DisplayIndex = 0
                 DGV.Columns("colNo").DisplayIndex = 1
                 DGV.Columns("colName").DisplayIndex = 2
                 DGV.Columns("colCity").DisplayIndex = 3
-                DGV.Columns("Dtype").DisplayIndex = 4
-                DGV.Columns("totRec").DisplayIndex = 5
-                DGV.Columns("totIsu").DisplayIndex = 6
+                DGV.Columns("dtype").DisplayIndex = 4
+                DGV.Columns("totrec").DisplayIndex = 5
+                DGV.Columns("totisu").DisplayIndex = 6
                 DGV.Columns("colBal").DisplayIndex = 7
             End If
         End If
@@ -290,7 +290,7 @@ Partial Public Class SingleItemLedgerForm
                             lblBatch.Text = ""
                         End If
                     Else
-                        If Not IsDBNull(DGV.Item("Batch", DGV.CurrentRow.Index).Value) Then
+                        If Not IsDBNull(DGV.Item("batch", DGV.CurrentRow.Index).Value) Then
                             lblBatch.Text = DGV.Item("batch", DGV.CurrentRow.Index).Value
                         Else
                             lblBatch.Text = ""
@@ -391,16 +391,16 @@ Partial Public Class SingleItemLedgerForm
 
             ' Concatenating an empty string turns a null cell value into an empty string before
             ' the comparison. The same applies to the length test below.
-            If Trim(DGV.Item("dType", e.RowIndex).Value & String.Empty) = "S/R" Then
+            If Trim(DGV.Item("dtype", e.RowIndex).Value & String.Empty) = "S/R" Then
                 DGV.Rows.Item(e.RowIndex).DefaultCellStyle.ForeColor = Color.Red
-            ElseIf Trim(DGV.Item("dType", e.RowIndex).Value & String.Empty) = "P/R" Then
+            ElseIf Trim(DGV.Item("dtype", e.RowIndex).Value & String.Empty) = "P/R" Then
                 DGV.Rows.Item(e.RowIndex).DefaultCellStyle.ForeColor = Color.OrangeRed
-            ElseIf Trim(DGV.Item("dType", e.RowIndex).Value & String.Empty) = "Purc" Then
+            ElseIf Trim(DGV.Item("dtype", e.RowIndex).Value & String.Empty) = "Purc" Then
                 DGV.Rows.Item(e.RowIndex).DefaultCellStyle.ForeColor = Color.DarkBlue
             End If
             ' Balances longer than 8 characters get a narrower font so they fit the cell.
-            If Trim(DGV.Item("balQty", e.RowIndex).Value & String.Empty).Length > 8 Then
-                DGV.Rows.Item(e.RowIndex).Cells("balQty").Style.Font = New Font("Arial Narrow", 12)
+            If Trim(DGV.Item("balqty", e.RowIndex).Value & String.Empty).Length > 8 Then
+                DGV.Rows.Item(e.RowIndex).Cells("balqty").Style.Font = New Font("Arial Narrow", 12)
             End If
 
         End If

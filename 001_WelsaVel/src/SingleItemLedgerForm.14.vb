@@ -107,8 +107,8 @@ Partial Public Class SingleItemLedgerForm
                     .Item("sno") = i
                     .Item("date") = R.Cells("colDate").Value
                     .Item("vcn") = R.Cells("vcn").Value
-                    .Item("lname") = R.Cells("lName").Value
-                    .Item("city") = R.Cells("City").Value
+                    .Item("lname") = R.Cells("lname").Value
+                    .Item("city") = R.Cells("city").Value
                     .Item("batch") = R.Cells("batch").Value
                     If txtQty.Text = "NO" Then
                         .Item("debit") = R.Cells("colDebit").Value
@@ -123,13 +123,13 @@ Partial Public Class SingleItemLedgerForm
                     ' into 0. Rows dropped by the filter never reach here, so they do not affect
                     ' the balance.
                     If R.Cells("flag").Value = "O" Then
-                        BAL = Val(R.Cells("balQty").Value)
+                        BAL = Val(R.Cells("balqty").Value)
                         .Item("bal") = BAL
                     ElseIf R.Cells("flag").Value = "5" Then
-                        BAL = BAL + Val(R.Cells("coldebit").Value)
+                        BAL = BAL + Val(R.Cells("colDebit").Value)
                         .Item("bal") = BAL
                     Else
-                        BAL = BAL - Val(R.Cells("colcredit").Value)
+                        BAL = BAL - Val(R.Cells("colCredit").Value)
                         .Item("bal") = BAL
                     End If
 

@@ -251,8 +251,8 @@ Partial Public Class SingleItemLedgerForm
                 If meLoadForParty <> "yes" Then
                     .Item("icode") = row.Cells("Name").Value & String.Empty
                 End If
-                .Item("lname") = row.Cells("lName").Value
-                .Item("city") = row.Cells("City").Value
+                .Item("lname") = row.Cells("lname").Value
+                .Item("city") = row.Cells("city").Value
                 .Item("debit") = row.Cells("colDebit").Value
                 .Item("credit") = row.Cells("colCredit").Value
                 ' For the "monthly" load the balance stays empty. Otherwise it is taken from the

@@ -60,10 +60,10 @@ Partial Public Class SingleItemLedgerForm
                         BAL = Val(row.Cells("colBal").Value)
                         .Item("bal") = BAL
                     ElseIf row.Cells("flag").Value = "5" Then
-                        BAL = BAL + Val(row.Cells("coldebit").Value)
+                        BAL = BAL + Val(row.Cells("colDebit").Value)
                         .Item("bal") = BAL
                     Else
-                        BAL = BAL - Val(row.Cells("colcredit").Value)
+                        BAL = BAL - Val(row.Cells("colCredit").Value)
                         .Item("bal") = BAL
                     End If
 

@@ -32,17 +32,17 @@ Partial Public Class SingleItemLedgerForm
         DGV.Columns("vcn").Width = lblHedNo.Width
         DGV.Columns("vcn").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-        DGV.Columns("lName").Visible = True
-        DGV.Columns("lName").DisplayIndex = 2
+        DGV.Columns("lname").Visible = True
+        DGV.Columns("lname").DisplayIndex = 2
 
-        DGV.Columns("City").Visible = True
-        DGV.Columns("City").DisplayIndex = 3
-        DGV.Columns("City").Width = LblHedCity.Width
+        DGV.Columns("city").Visible = True
+        DGV.Columns("city").DisplayIndex = 3
+        DGV.Columns("city").Width = LblHedCity.Width
 
-        DGV.Columns("Dtype").Visible = True
-        DGV.Columns("Dtype").DisplayIndex = 4
-        DGV.Columns("Dtype").Width = lblHedType.Width
-        DGV.Columns("Dtype").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("dtype").Visible = True
+        DGV.Columns("dtype").DisplayIndex = 4
+        DGV.Columns("dtype").Width = lblHedType.Width
+        DGV.Columns("dtype").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         DGV.Columns("colDebit").Visible = True
         ' Display indexes 5 and 6 are not assigned here.
@@ -59,16 +59,16 @@ Partial Public Class SingleItemLedgerForm
         ' The balance column appears only when stock items are maintained. Its width follows the
         ' balance header.
         If Setting.MaintainStockItems = "Y" Then
-            DGV.Columns("balQty").Visible = True
-            DGV.Columns("balQty").DisplayIndex = 9
-            DGV.Columns("balQty").Width = lblHedBalance.Width
-            DGV.Columns("balQty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("balqty").Visible = True
+            DGV.Columns("balqty").DisplayIndex = 9
+            DGV.Columns("balqty").Width = lblHedBalance.Width
+            DGV.Columns("balqty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End If
 
-        DGV.Columns("totRec").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("totIsu").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("totRec").Width = lblHedDebit.Width
-        DGV.Columns("totIsu").Width = lblHedCredit.Width
+        DGV.Columns("totrec").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("totisu").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("totrec").Width = lblHedDebit.Width
+        DGV.Columns("totisu").Width = lblHedCredit.Width
 
         Try
             ' If the grid has no "name" column, the exception is swallowed and the remaining
@@ -76,7 +76,7 @@ Partial Public Class SingleItemLedgerForm
             If (meLoadForParty = "yes" Or meLoadForParty = "dispatch" Or meLoadForParty = "items" Or meLoadForParty = "monthly" Or meLoadForParty = "group") And myLevel = 2 Then
                 DGV.Columns("colDate").Visible = False
                 DGV.Columns("vcn").Visible = False
-                DGV.Columns("Dtype").Visible = False
+                DGV.Columns("dtype").Visible = False
                 ' The name column is shown only when the Itmcode setting is not "N".
                 If Setting.Itmcode <> "N" Then
                     DGV.Columns("name").Visible = True
@@ -91,7 +91,7 @@ Partial Public Class SingleItemLedgerForm
         ' At level 1 the rate column takes the balance column's place at index 9, and the header
         ' text changes to match.
         If (meLoadForParty = "yes" Or meLoadForParty = "dispatch" Or meLoadForParty = "items" Or meLoadForParty = "monthly" Or meLoadForParty = "group") And myLevel = 1 Then
-            DGV.Columns("balQty").Visible = False
+            DGV.Columns("balqty").Visible = False
             DGV.Columns("rate").Visible = True
             DGV.Columns("rate").DisplayIndex = 9
             DGV.Columns("rate").Width = lblHedBalance.Width
@@ -104,15 +104,15 @@ Partial Public Class SingleItemLedgerForm
                 ' 150 is taken off because the name column shown above is 150 wide. If the column
                 ' lookup fails, the party column gets the full header width.
                 If DGV.Columns("Name").Visible = True Then
-                    DGV.Columns("lName").Width = lblHedName.Width - 150
+                    DGV.Columns("lname").Width = lblHedName.Width - 150
                 Else
-                    DGV.Columns("lName").Width = lblHedName.Width
+                    DGV.Columns("lname").Width = lblHedName.Width
                 End If
             Catch ex As Exception
-                DGV.Columns("lName").Width = lblHedName.Width
+                DGV.Columns("lname").Width = lblHedName.Width
             End Try
         Else
-            DGV.Columns("lName").Width = lblHedName.Width
+            DGV.Columns("lname").Width = lblHedName.Width
         End If
 
     End Sub

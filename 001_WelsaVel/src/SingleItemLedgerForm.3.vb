@@ -206,14 +206,14 @@ Partial Public Class SingleItemLedgerForm
             myDetailRow.Cells("cost").Value = ""
             myDetailRow.Cells("deal").Value = ""
             myDetailRow.Cells("conv").Value = ""
-            myDetailRow.Cells("totRec").Value = ""
-            myDetailRow.Cells("totIsu").Value = ""
+            myDetailRow.Cells("totrec").Value = ""
+            myDetailRow.Cells("totisu").Value = ""
             myDetailRow.Cells("flag").Value = "O"
             myDetailRow.Cells("flg").Value = "O"
             myDetailRow.Cells("srno").Value = "O"
             myDetailRow.Cells("type").Value = "O"
             ' Flag "O" and voucher "0" mark the synthetic opening row.
-            myDetailRow.Cells("Dtype").Value = "Open"
+            myDetailRow.Cells("dtype").Value = "Open"
 
             myDetailRow = Nothing
         End If
@@ -328,11 +328,11 @@ Partial Public Class SingleItemLedgerForm
             ' A non-zero free quantity is shown as "qty+free". A row whose flag is neither "5" nor
             ' "9" shows "-" in both columns, though it still reduces BAL.
             If row("free") <> 0 Then
-                myDetailRow1.Cells("totRec").Value = IIf(row("FLAG") = "5", row("qty") & "+" & row("free"), "-")
-                myDetailRow1.Cells("totIsu").Value = IIf(row("FLAG") = "9", row("qty") & "+" & row("free"), "-")
+                myDetailRow1.Cells("totrec").Value = IIf(row("FLAG") = "5", row("qty") & "+" & row("free"), "-")
+                myDetailRow1.Cells("totisu").Value = IIf(row("FLAG") = "9", row("qty") & "+" & row("free"), "-")
             Else
-                myDetailRow1.Cells("totRec").Value = IIf(row("FLAG") = "5", row("qty"), "-")
-                myDetailRow1.Cells("totIsu").Value = IIf(row("FLAG") = "9", row("qty"), "-")
+                myDetailRow1.Cells("totrec").Value = IIf(row("FLAG") = "5", row("qty"), "-")
+                myDetailRow1.Cells("totisu").Value = IIf(row("FLAG") = "9", row("qty"), "-")
             End If
             myDetailRow1.Cells("flag").Value = row("FLAG")
             myDetailRow1.Cells("flg").Value = row("FLG")
@@ -342,7 +342,7 @@ Partial Public Class SingleItemLedgerForm
             ' The same type code is labelled by direction only for S and P. For example, "S" is
             ' "S/R" on a receipt but "Sale" on an issue.
             If row("flag") = "5" Then
-                myDetailRow1.Cells("Dtype").Value = IIf(row("type") = "S", "S/R" _
+                myDetailRow1.Cells("dtype").Value = IIf(row("type") = "S", "S/R" _
                                                      , IIf(row("type") = "P", "Purc" _
                                                      , IIf(row("type") = "R", "S/R" _
                                                      , IIf(row("type") = "B", "P/R" _
@@ -353,7 +353,7 @@ Partial Public Class SingleItemLedgerForm
                                                      , IIf(row("type") = "L", "O/I" _
                                                      , IIf(row("type") = "D", "O/R", ""))))))))))
             Else
-                myDetailRow1.Cells("Dtype").Value = IIf(row("type") = "S", "Sale" _
+                myDetailRow1.Cells("dtype").Value = IIf(row("type") = "S", "Sale" _
                                                      , IIf(row("type") = "P", "P/R" _
                                                      , IIf(row("type") = "R", "S/R" _
                                                      , IIf(row("type") = "B", "P/R" _

@@ -242,11 +242,11 @@ Partial Public Class SingleItemLedgerForm
                 ' This column shows the average rate, matching the "Avg.Rate" header.
                 .Cells("colBal").Value = Format(dr1("rate"), "0." & New String("0", Setting.DeciStock))
                 If dr1("flag") = "5" Then
-                    .Cells("Dtype").Value = IIf(dr1("flg") = "R", "S/R", IIf(dr1("flg") = "P", "Purc", IIf(dr1("flg") = "R", "S/R", IIf(dr1("flg") = "B", "P/R", IIf(dr1("flg") = "W", "S/RW", IIf(dr1("flg") = "Q", "P/RW", IIf(dr1("flg") = "O", "R/I", IIf(dr1("flg") = "C", "R/R", IIf(dr1("flg") = "L", "O/I", IIf(dr1("flg") = "D", "O/R", ""))))))))))
+                    .Cells("dtype").Value = IIf(dr1("flg") = "R", "S/R", IIf(dr1("flg") = "P", "Purc", IIf(dr1("flg") = "R", "S/R", IIf(dr1("flg") = "B", "P/R", IIf(dr1("flg") = "W", "S/RW", IIf(dr1("flg") = "Q", "P/RW", IIf(dr1("flg") = "O", "R/I", IIf(dr1("flg") = "C", "R/R", IIf(dr1("flg") = "L", "O/I", IIf(dr1("flg") = "D", "O/R", ""))))))))))
 
                 Else
 
-                    .Cells("Dtype").Value = IIf(dr1("flg") = "S", "Sale", IIf(dr1("flg") = "P", "P/R", IIf(dr1("flg") = "R", "S/R", IIf(dr1("flg") = "B", "P/R", IIf(dr1("flg") = "W", "S/RW", IIf(dr1("flg") = "Q", "P/RW", IIf(dr1("flg") = "O", "R/I", IIf(dr1("flg") = "C", "R/R", IIf(dr1("flg") = "L", "O/I", IIf(dr1("flg") = "D", "O/R", ""))))))))))
+                    .Cells("dtype").Value = IIf(dr1("flg") = "S", "Sale", IIf(dr1("flg") = "P", "P/R", IIf(dr1("flg") = "R", "S/R", IIf(dr1("flg") = "B", "P/R", IIf(dr1("flg") = "W", "S/RW", IIf(dr1("flg") = "Q", "P/RW", IIf(dr1("flg") = "O", "R/I", IIf(dr1("flg") = "C", "R/R", IIf(dr1("flg") = "L", "O/I", IIf(dr1("flg") = "D", "O/R", ""))))))))))
 
                 End If
 

@@ -259,9 +259,9 @@ Partial Public Class SingleItemLedgerForm
             dr.Cells("totrec").Value = ""
             dr.Cells("totisu").Value = ""
             dr.Cells("totisu").Value = ""
-            dr.Cells("lName").Value = "Record Not Found"
+            dr.Cells("lname").Value = "Record Not Found"
             ' A Voucher value of "not" marks this as a placeholder row rather than a real entry.
-            dr.Cells("Voucher").Value = "not"
+            dr.Cells("voucher").Value = "not"
             dr.Cells("flg").Value = ""
             dr.Cells("flag").Value = ""
         End If

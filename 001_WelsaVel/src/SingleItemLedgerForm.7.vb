@@ -257,8 +257,8 @@ Partial Public Class SingleItemLedgerForm
                 .Cells("totrec").Value = ""
                 .Cells("totisu").Value = ""
                 .Cells("totisu").Value = ""
-                .Cells("lName").Value = "Record Not Found"
-                .Cells("Voucher").Value = "not"
+                .Cells("lname").Value = "Record Not Found"
+                .Cells("voucher").Value = "not"
                 .Cells("flg").Value = ""
                 .Cells("flag").Value = ""
             End With

@@ -243,8 +243,8 @@ Partial Public Class SingleItemLedgerForm
             r.Cells("totrec").Value = ""
             r.Cells("totisu").Value = ""
             r.Cells("totisu").Value = ""
-            r.Cells("lName").Value = "Record Not Found"
-            r.Cells("Voucher").Value = "not"
+            r.Cells("lname").Value = "Record Not Found"
+            r.Cells("voucher").Value = "not"
             r.Cells("flg").Value = ""
             r.Cells("flag").Value = ""
         End If

@@ -343,13 +343,13 @@ Partial Public Class SingleItemLedgerForm
             ' the last row is chosen; if it is past the end, row 0 is chosen. Row 0 always exists
             ' in this branch.
             If DGV.Rows.Count = silItemIndex Then
-                DGV.CurrentCell = DGV.Rows(silItemIndex - 1).Cells("coldate")
+                DGV.CurrentCell = DGV.Rows(silItemIndex - 1).Cells("colDate")
                 DGV.FirstDisplayedScrollingRowIndex = IIf(silItemIndex > 3, silItemIndex - 3, 0)
             ElseIf DGV.Rows.Count >= silItemIndex Then
-                DGV.CurrentCell = DGV.Rows(silItemIndex).Cells("coldate")
+                DGV.CurrentCell = DGV.Rows(silItemIndex).Cells("colDate")
                 DGV.FirstDisplayedScrollingRowIndex = IIf(silItemIndex > 3, silItemIndex - 3, 0)
             Else
-                DGV.CurrentCell = DGV.Rows(0).Cells("coldate")
+                DGV.CurrentCell = DGV.Rows(0).Cells("colDate")
             End If
             ' Runs the selection handler for the row chosen above.
             DGV_SelectionChanged(DGV, New System.EventArgs)

@@ -305,7 +305,7 @@ Partial Friend Class singleledgerform
 
 
                 If txtPVch.Text = "Yes" Then
-                    tStr = DGV("colVchno", ii).Value
+                    tStr = DGV("colVchNo", ii).Value
                     s = New SizeF(e.Graphics.MeasureString(tStr, f))
                     brss = New SolidBrush(Color.Black)
                     p1 = New Point(CInt(BRGR + 90), CInt(AMTT))
@@ -315,7 +315,7 @@ Partial Friend Class singleledgerform
                 ' In "Head + Narration" style the ledger head goes on this line and the narration
                 ' goes on a second line below it.
                 If txtStyle.Text = "Head + Narration" Then
-                    tStr = Mid(DGV("colPName1", ii).Value, 1, 30)
+                    tStr = Mid(DGV("colPname1", ii).Value, 1, 30)
                     s = New SizeF(e.Graphics.MeasureString(tStr, f))
                     brss = New SolidBrush(Color.Black)
                     If txtPVch.Text = "Yes" Then
@@ -366,7 +366,7 @@ Partial Friend Class singleledgerform
 
                 ' The balance cell prints the grid's colBaltype text as it is. It is not
                 ' recomputed here.
-                tStr = DGV("colBaltype", ii).Value
+                tStr = DGV("colbaltype", ii).Value
                 s = New SizeF(e.Graphics.MeasureString(tStr, f))
                 brss = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(BRGR + 410 + (90 - (s.Width))), CInt(AMTT))

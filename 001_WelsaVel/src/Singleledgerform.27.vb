@@ -381,7 +381,7 @@ Partial Friend Class singleledgerform
                 e.Graphics.DrawString(Str, curFont, myBrush, Loc)
 
                 If txtPVch.Text = "Yes" Then
-                    Str = DGV("colVchno", rowIndex).Value
+                    Str = DGV("colVchNo", rowIndex).Value
                     stringSizef = New SizeF()
                     stringSizef = e.Graphics.MeasureString(Str, curFont)
                     myBrush = New SolidBrush(Color.Black)
@@ -392,7 +392,7 @@ Partial Friend Class singleledgerform
                 ' In "Head + Narration" style the head goes on the row's own line. The narration
                 ' follows on an extra line below.
                 If txtStyle.Text = "Head + Narration" Then
-                    Str = Mid(DGV("colPName1", rowIndex).Value, 1, 30)
+                    Str = Mid(DGV("colPname1", rowIndex).Value, 1, 30)
                     stringSizef = New SizeF()
                     stringSizef = e.Graphics.MeasureString(Str, curFont)
                     myBrush = New SolidBrush(Color.Black)
@@ -430,7 +430,7 @@ Partial Friend Class singleledgerform
                 e.Graphics.DrawString(Str, curFont, myBrush, Loc)
 
                 stringSizef = New SizeF()
-                Str = DGV("colBaltype", rowIndex).Value
+                Str = DGV("colbaltype", rowIndex).Value
                 stringSizef = e.Graphics.MeasureString(Str, curFont)
                 myBrush = New SolidBrush(Color.Black)
                 Loc = New Point(685 + (100 - stringSizef.Width), startY)

@@ -126,8 +126,8 @@ Partial Public Class StockStatusForm
                     ' value as 0.
                     ItemBalance = Val(DGV("bal", DGV.CurrentRow.Index).Value & "")
                     ItemOpening = Val(DGV("opening", DGV.CurrentRow.Index).Value & "")
-                    ItemPurchaseTot = Val(DGV("O_y", DGV.CurrentRow.Index).Value & "")
-                    ItemSalesTot = Val(DGV("B_y", DGV.CurrentRow.Index).Value & "")
+                    ItemPurchaseTot = Val(DGV("o_y", DGV.CurrentRow.Index).Value & "")
+                    ItemSalesTot = Val(DGV("b_y", DGV.CurrentRow.Index).Value & "")
 
                     If (Setting.Askbatch = "Y") Then
                         Shadow("choice")

@@ -303,11 +303,11 @@ Partial Public Class StockStatusForm
                     lblBalance.Text = Format(Val(DGV.Item("bal", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
                 Else
                     lblOpening.Text = Format(Val(DGV.Item("opening", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
-                    lblTotalSale.Text = Format(Val(DGV.Item("O_y", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
-                    lblTotalPurchase.Text = Format(Val(DGV.Item("B_y", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
+                    lblTotalSale.Text = Format(Val(DGV.Item("o_y", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
+                    lblTotalPurchase.Text = Format(Val(DGV.Item("b_y", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
                     lblBalance.Text = Format(Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty), "0." & StrDup(Setting.DeciStock, "0"))
                 End If
-                Dim imgUrl = New Images() With {.myImageLocal = Trim(DGV.Item("ImageS", DGV.CurrentRow.Index).Value & String.Empty), .myImageServer = Trim(DGV.Item("imgServer", DGV.CurrentRow.Index).Value & String.Empty)}
+                Dim imgUrl = New Images() With {.myImageLocal = Trim(DGV.Item("images", DGV.CurrentRow.Index).Value & String.Empty), .myImageServer = Trim(DGV.Item("imgServer", DGV.CurrentRow.Index).Value & String.Empty)}
                 ' A new worker starts on every selection change so the picture loads off the UI
                 ' thread. Earlier workers are not cancelled.
                 Dim uu = New System.ComponentModel.BackgroundWorker()

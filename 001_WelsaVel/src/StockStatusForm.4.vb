@@ -67,9 +67,9 @@ Partial Public Class StockStatusForm
         End If
 
         k = k + 1
-        DGV.Columns("billName").DisplayIndex = k
-        DGV.Columns("billName").Visible = True
-        DGV.Columns("billName").Width = lblProductName.Width
+        DGV.Columns("billname").DisplayIndex = k
+        DGV.Columns("billname").Visible = True
+        DGV.Columns("billname").Width = lblProductName.Width
         ' Any list ending in "tax" always falls through to the packing column, whatever WithItem
         ' says.
         If Setting.WithItem = "C" And Microsoft.VisualBasic.Right(myLoadList, 3) <> "tax" Then
@@ -202,7 +202,7 @@ Partial Public Class StockStatusForm
         End If
 
         k = k + 1
-        DGV.Columns("billName").DisplayIndex = k
+        DGV.Columns("billname").DisplayIndex = k
 
         If Setting.WithItem = "C" Then
             k = k + 1
@@ -461,9 +461,9 @@ Partial Public Class StockStatusForm
         DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(colorMybaseBack.R - 10, colorMybaseBack.G - 10, colorMybaseBack.B - 10))
 
         k = k + 1
-        DGV.Columns("billName").DisplayIndex = k
-        DGV.Columns("billName").Visible = True
-        DGV.Columns("billName").Width = lblProductName.Width
+        DGV.Columns("billname").DisplayIndex = k
+        DGV.Columns("billname").Visible = True
+        DGV.Columns("billname").Width = lblProductName.Width
 
         k = k + 1
         DGV.Columns("balance").DisplayIndex = k

@@ -289,7 +289,7 @@ Public Class TempChallanForm
 
                 cc += 1
                 DGV.Columns.Add("Sign", "Sign") : DGV.Columns("Sign").Width = 20 : DGV.Columns("Sign").Visible = True : DGV.Columns("Sign").DisplayIndex = cc
-                DGV.Columns("sign").DefaultCellStyle.ForeColor = System.Drawing.Color.Purple : DGV.Columns("sign").DefaultCellStyle.Font = New Font("Arial", 10, FontStyle.Bold)
+                DGV.Columns("Sign").DefaultCellStyle.ForeColor = System.Drawing.Color.Purple : DGV.Columns("Sign").DefaultCellStyle.Font = New Font("Arial", 10, FontStyle.Bold)
             Else
                 cc += 1
                 DGV.Columns("billname").Visible = True
@@ -298,7 +298,7 @@ Public Class TempChallanForm
 
                 cc += 1
                 DGV.Columns.Add("Sign", "Sign") : DGV.Columns("Sign").Width = 20 : DGV.Columns("Sign").Visible = True : DGV.Columns("Sign").DisplayIndex = cc
-                DGV.Columns("sign").DefaultCellStyle.ForeColor = System.Drawing.Color.Purple : DGV.Columns("sign").DefaultCellStyle.Font = New Font("Arial", 10, FontStyle.Bold)
+                DGV.Columns("Sign").DefaultCellStyle.ForeColor = System.Drawing.Color.Purple : DGV.Columns("Sign").DefaultCellStyle.Font = New Font("Arial", 10, FontStyle.Bold)
             End If
 
             If Setting.Withitemintransaction = "P" Then

@@ -105,9 +105,9 @@ Partial Class transactionform
             If modTranForm(mTFind).DGV.Rows.Count > 0 Then
                 If mctr > 0 AndAlso mctr = modTranForm(mTFind).DGV.Rows.Count Then
                     modTranForm(mTFind).DGV.Rows(mctr - 1).Selected = True
-                    modTranForm(mTFind).DGV.CurrentCell = modTranForm(mTFind).DGV.Rows(mctr - 1).Cells("lname")
+                    modTranForm(mTFind).DGV.CurrentCell = modTranForm(mTFind).DGV.Rows(mctr - 1).Cells("lName")
                 Else
-                    modTranForm(mTFind).DGV.CurrentCell = modTranForm(mTFind).DGV.Rows(mctr).Cells("lname")
+                    modTranForm(mTFind).DGV.CurrentCell = modTranForm(mTFind).DGV.Rows(mctr).Cells("lName")
                     modTranForm(mTFind).DGV.Rows(mctr).Selected = True
                 End If
                 modTranForm(mTFind).DGV.Focus()

@@ -312,7 +312,7 @@ Partial Public Class TrialBalanceForm
                 prnDt.Rows.Add()
                 With prnDt.Rows(prnDt.Rows.Count - 1)
                     .Item("sno") = 0
-                    .Item("lname") = dgvr.Cells("glName").Value
+                    .Item("lname") = dgvr.Cells("glname").Value
                     .Item("opening") = dgvr.Cells("Oope").Value
                     .Item("optype") = dgvr.Cells("OopType").Value
                     .Item("debit") = dgvr.Cells("Odebit").Value

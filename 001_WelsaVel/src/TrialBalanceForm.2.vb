@@ -129,7 +129,7 @@ Partial Public Class TrialBalanceForm
 
         DGV.Columns.Add("canExpanded", "")
         ' Column lookup by name ignores case, so this finds "canExpanded".
-        DGV.Columns("canexpanded").Visible = False
+        DGV.Columns("canExpanded").Visible = False
 
         DGV.Columns.Add("seno", "")
         DGV.Columns("seno").Visible = False

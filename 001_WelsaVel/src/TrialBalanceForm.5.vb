@@ -61,7 +61,7 @@ Partial Public Class TrialBalanceForm
             eno = _DGV.Rows.Count - 1
             cseno = dr("ordno")
             _DGV.Rows(_DGV.Rows.Count - 1).Cells("eno").Value = dr("ordno")
-            _DGV.Rows(_DGV.Rows.Count - 1).Cells("canexpanded").Value = "YES"
+            _DGV.Rows(_DGV.Rows.Count - 1).Cells("canExpanded").Value = "YES"
             _DGV.Rows(_DGV.Rows.Count - 1).Cells("expanded").Value = "NO"
             ' seno carries the top-level group's ordno on every row beneath it, and oind carries
             ' the depth.
@@ -94,7 +94,7 @@ Partial Public Class TrialBalanceForm
                     _DGV.Rows(_DGV.Rows.Count - 1).Cells("typ").Value = "led" : _DGV.Rows(_DGV.Rows.Count - 1).Cells("ordno").Value = drLed("id")
                     _DGV.Rows(_DGV.Rows.Count - 1).DefaultCellStyle.Font = New Font("Courier New", 12, FontStyle.Italic)
                     ensp = _DGV.Rows.Count - 1
-                    _DGV.Rows(_DGV.Rows.Count - 1).Cells("eno").Value = cseno : _DGV.Rows(_DGV.Rows.Count - 1).Cells("canexpanded").Value = "NO"
+                    _DGV.Rows(_DGV.Rows.Count - 1).Cells("eno").Value = cseno : _DGV.Rows(_DGV.Rows.Count - 1).Cells("canExpanded").Value = "NO"
                     _DGV.Rows(_DGV.Rows.Count - 1).Cells("expanded").Value = "NO"
                     _DGV.Rows(_DGV.Rows.Count - 1).Cells("seno").Value = cseno : _DGV.Rows(_DGV.Rows.Count - 1).Cells("oind").Value = arrYes : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Oope").Value = drLed("opening")
                     _DGV.Rows(_DGV.Rows.Count - 1).Cells("OopType").Value = drLed("optype") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Odebit").Value = drLed("debit") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Ocredit").Value = drLed("credit")
@@ -125,7 +125,7 @@ Partial Public Class TrialBalanceForm
                                 If drGrp("baltype") = "Cr" And drGrp("balance") <> 0 Then _DGV.Rows(_DGV.Rows.Count - 1).Cells("credit").Value = Format(drGrp("balance"), "0." & New String("0", Setting.Deci)) & Space(arrYes * 2) Else _DGV.Rows(_DGV.Rows.Count - 1).Cells("credit").Value = "-"
                                 _DGV.Rows(_DGV.Rows.Count - 1).Cells("typ").Value = "groups" : _DGV.Rows(_DGV.Rows.Count - 1).Cells("ordno").Value = drGrp("ordno")
                                 _DGV.Rows(_DGV.Rows.Count - 1).DefaultCellStyle.Font = New Font("Courier New", 14, FontStyle.Regular) : ensp = _DGV.Rows.Count - 1
-                                _DGV.Rows(_DGV.Rows.Count - 1).Cells("eno").Value = drGrp("ordno") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("canexpanded").Value = "YES"
+                                _DGV.Rows(_DGV.Rows.Count - 1).Cells("eno").Value = drGrp("ordno") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("canExpanded").Value = "YES"
                                 _DGV.Rows(_DGV.Rows.Count - 1).Cells("expanded").Value = "NO"
                                 _DGV.Rows(_DGV.Rows.Count - 1).Cells("seno").Value = cseno : _DGV.Rows(_DGV.Rows.Count - 1).Cells("oind").Value = arrYes : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Oope").Value = drGrp("opning")
                                 _DGV.Rows(_DGV.Rows.Count - 1).Cells("OopType").Value = drGrp("optype") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Odebit").Value = drGrp("debit") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Ocredit").Value = drGrp("credit")
@@ -151,7 +151,7 @@ Partial Public Class TrialBalanceForm
                                         _DGV.Rows(_DGV.Rows.Count - 1).DefaultCellStyle.Font = New Font("Courier New", 12, FontStyle.Italic)
                                         ensp = _DGV.Rows.Count - 1
                                         _DGV.Rows(_DGV.Rows.Count - 1).Cells("eno").Value = array(arrYes)
-                                        _DGV.Rows(_DGV.Rows.Count - 1).Cells("canexpanded").Value = "YES"
+                                        _DGV.Rows(_DGV.Rows.Count - 1).Cells("canExpanded").Value = "YES"
                                         _DGV.Rows(_DGV.Rows.Count - 1).Cells("expanded").Value = "NO"
                                         _DGV.Rows(_DGV.Rows.Count - 1).Cells("seno").Value = cseno : _DGV.Rows(_DGV.Rows.Count - 1).Cells("oind").Value = arrYes : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Oope").Value = drl("opening")
                                         _DGV.Rows(_DGV.Rows.Count - 1).Cells("OopType").Value = drl("optype") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Odebit").Value = drl("debit") : _DGV.Rows(_DGV.Rows.Count - 1).Cells("Ocredit").Value = drl("credit")

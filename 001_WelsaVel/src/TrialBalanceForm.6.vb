@@ -223,7 +223,7 @@ Partial Public Class TrialBalanceForm
         If e.KeyCode = Keys.Enter And e.Modifiers = Keys.Shift Then
             ' Shift+Enter toggles inline rows, and only on rows flagged canExpanded = "YES".
             If DGV_Trial.Item("canExpanded", DGV_Trial.CurrentRow.Index).Value = "YES" Then
-                If DGV_Trial.Item("Expanded", DGV_Trial.CurrentRow.Index).Value = "NO" Then
+                If DGV_Trial.Item("expanded", DGV_Trial.CurrentRow.Index).Value = "NO" Then
                     InsertRow(DGV_Trial, DGV_Trial.Rows(DGV_Trial.CurrentRow.Index))
                 Else
                     InsertedRow_Remove()

@@ -110,7 +110,7 @@ l1:
             ' Both columns hold the strings "YES" and "NO". Rows that cannot expand ignore the
             ' key, but Handled is still set.
             If DGV("canExpanded", DGV.CurrentRow.Index).Value = "YES" Then
-                If DGV("Expanded", DGV.CurrentRow.Index).Value = "NO" Then
+                If DGV("expanded", DGV.CurrentRow.Index).Value = "NO" Then
                     InsertRow(DGV, DGV.Rows(DGV.CurrentRow.Index))
                 Else
                     InsertedRow_Remove()

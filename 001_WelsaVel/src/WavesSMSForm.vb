@@ -161,7 +161,7 @@ Public Class WavesSMSForm
         ' Sending reads the freshly built preview grid, so every recipient gets exactly the text
         ' the preview shows.
         For Each viewDGVRow As DataGridViewRow In viewDGV.Rows
-            Dim viewDGVMobile As String = viewDGVRow.Cells("mobile").Value & ""
+            Dim viewDGVMobile As String = viewDGVRow.Cells("Mobile").Value & ""
             Dim viewDGVMessage As String = viewDGVRow.Cells("msg").Value & ""
 
             If rbtnSchedule.Checked = True Then
@@ -367,7 +367,7 @@ Public Class WavesSMSForm
         viewDGV.DefaultCellStyle.Font = New Font("Arial", 8, FontStyle.Regular)
         viewDGV.ColumnHeadersDefaultCellStyle.Font = New Font("Arial", 8, FontStyle.Regular)
         ' The message column gets the form width left over after the sno and mobile columns.
-        viewDGV.Columns("msg").Width = Me.Width - viewDGV.Columns("sno").Width - viewDGV.Columns("mobile").Width - 10
+        viewDGV.Columns("msg").Width = Me.Width - viewDGV.Columns("sno").Width - viewDGV.Columns("Mobile").Width - 10
         Dim sno As Double = 1
         ' The preview is rebuilt from scratch each time it is called.
         viewDGV.Rows.Clear()
@@ -454,8 +454,8 @@ Public Class WavesSMSForm
                             viewDGV.Rows.Add()
                             Dim vDGVRow As DataGridViewRow = viewDGV.Rows(viewDGV.Rows.Count - 1)
                             vDGVRow.Cells("sno").Value = sno
-                            vDGVRow.Cells("mobile").Value = Mobile
-                            vDGVRow.Cells("length").Value = Len(Trim(msg))
+                            vDGVRow.Cells("Mobile").Value = Mobile
+                            vDGVRow.Cells("Length").Value = Len(Trim(msg))
                             vDGVRow.Cells("msg").Value = msg
                         End If
                         ' sno advances even for rows left out, so serial numbers can have gaps in
@@ -475,8 +475,8 @@ Public Class WavesSMSForm
                     viewDGV.Rows.Add()
                     Dim vDGVRow As DataGridViewRow = viewDGV.Rows(viewDGV.Rows.Count - 1)
                     vDGVRow.Cells("sno").Value = 1
-                    vDGVRow.Cells("mobile").Value = Mobile
-                    vDGVRow.Cells("length").Value = Len(Trim(msg))
+                    vDGVRow.Cells("Mobile").Value = Mobile
+                    vDGVRow.Cells("Length").Value = Len(Trim(msg))
                     vDGVRow.Cells("msg").Value = msg
                 End If
                 Mobile = ""
@@ -487,8 +487,8 @@ Public Class WavesSMSForm
                     viewDGV.Rows.Add()
                     Dim vDGVRow As DataGridViewRow = viewDGV.Rows(viewDGV.Rows.Count - 1)
                     vDGVRow.Cells("sno").Value = 1
-                    vDGVRow.Cells("mobile").Value = Mobile
-                    vDGVRow.Cells("length").Value = Len(Trim(msg))
+                    vDGVRow.Cells("Mobile").Value = Mobile
+                    vDGVRow.Cells("Length").Value = Len(Trim(msg))
                     vDGVRow.Cells("msg").Value = msg
                 End If
                 Mobile = ""
@@ -499,8 +499,8 @@ Public Class WavesSMSForm
                     viewDGV.Rows.Add()
                     Dim vDGVRow As DataGridViewRow = viewDGV.Rows(viewDGV.Rows.Count - 1)
                     vDGVRow.Cells("sno").Value = 3
-                    vDGVRow.Cells("mobile").Value = Mobile
-                    vDGVRow.Cells("length").Value = Len(Trim(msg))
+                    vDGVRow.Cells("Mobile").Value = Mobile
+                    vDGVRow.Cells("Length").Value = Len(Trim(msg))
                     vDGVRow.Cells("msg").Value = msg
                 End If
             End If
@@ -548,8 +548,8 @@ Public Class WavesSMSForm
                     viewDGV.Rows.Add()
                     Dim vDGVRow As DataGridViewRow = viewDGV.Rows(viewDGV.Rows.Count - 1)
                     vDGVRow.Cells("sno").Value = sno
-                    vDGVRow.Cells("mobile").Value = Mobile
-                    vDGVRow.Cells("length").Value = Len(Trim(msg))
+                    vDGVRow.Cells("Mobile").Value = Mobile
+                    vDGVRow.Cells("Length").Value = Len(Trim(msg))
                     vDGVRow.Cells("msg").Value = msg
                     ' Only this branch marks long rows. A trimmed message of 160 or more
                     ' characters turns the row red.
@@ -584,7 +584,7 @@ Public Class WavesSMSForm
             ' The text is URL-encoded after the company info is appended, below two line breaks,
             ' so the line breaks are encoded as well.
             Dim message As String = HttpUtility.UrlEncode(viewDGV.Rows(e.RowIndex).Cells("msg").Value & vbCrLf & vbCrLf & GetWhatsAppCompanyInfo())
-            WhatsAppModule.SendWhatsAppMessage(viewDGV.Rows(e.RowIndex).Cells("mobile").Value, message, "", "", "", "")
+            WhatsAppModule.SendWhatsAppMessage(viewDGV.Rows(e.RowIndex).Cells("Mobile").Value, message, "", "", "", "")
         End If
     End Sub
 End Class

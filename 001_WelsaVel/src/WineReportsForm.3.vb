@@ -165,11 +165,11 @@ Partial Public Class WineReportsForm
         DGV.Columns("RTpc").Width = w6
         ' Column names are looked up without regard to case, so "Rtpq" finds "RTpq". Two columns
         ' whose names differ only by case cannot be told apart by name.
-        DGV.Columns("Rtpq").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpn").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpm").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpq").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpn").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpm").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         DGV.Columns.Add("Apq", "Q")
         DGV.Columns.Add("App", "P")
@@ -261,37 +261,37 @@ Partial Public Class WineReportsForm
 
             ' These names match the "Tpq" columns because lookups ignore case. The same holds for
             ' "cpq", "spq" and "apq".
-            .Cells("tpq").Value = "Q"
-            .Cells("tpp").Value = "P"
-            .Cells("tpn").Value = "N"
-            .Cells("tpm").Value = "M"
-            .Cells("tpc").Value = "Can"
+            .Cells("Tpq").Value = "Q"
+            .Cells("Tpp").Value = "P"
+            .Cells("Tpn").Value = "N"
+            .Cells("Tpm").Value = "M"
+            .Cells("Tpc").Value = "Can"
 
 
-            .Cells("tpq").Style.BackColor = Color.HotPink
-            .Cells("tpp").Style.BackColor = Color.HotPink
-            .Cells("tpn").Style.BackColor = Color.HotPink
-            .Cells("tpm").Style.BackColor = Color.HotPink
-            .Cells("tpc").Style.BackColor = Color.HotPink
+            .Cells("Tpq").Style.BackColor = Color.HotPink
+            .Cells("Tpp").Style.BackColor = Color.HotPink
+            .Cells("Tpn").Style.BackColor = Color.HotPink
+            .Cells("Tpm").Style.BackColor = Color.HotPink
+            .Cells("Tpc").Style.BackColor = Color.HotPink
 
 
-            .Cells("cpq").Value = "Q"
-            .Cells("cpp").Value = "P"
-            .Cells("cpn").Value = "N"
-            .Cells("cpm").Value = "M"
-            .Cells("cpc").Value = "Can"
+            .Cells("Cpq").Value = "Q"
+            .Cells("Cpp").Value = "P"
+            .Cells("Cpn").Value = "N"
+            .Cells("Cpm").Value = "M"
+            .Cells("Cpc").Value = "Can"
 
-            .Cells("spq").Value = "Q"
-            .Cells("spp").Value = "P"
-            .Cells("spn").Value = "N"
-            .Cells("spm").Value = "M"
-            .Cells("spc").Value = "Can"
+            .Cells("Spq").Value = "Q"
+            .Cells("Spp").Value = "P"
+            .Cells("Spn").Value = "N"
+            .Cells("Spm").Value = "M"
+            .Cells("Spc").Value = "Can"
 
-            .Cells("spq").Style.BackColor = Color.HotPink
-            .Cells("spp").Style.BackColor = Color.HotPink
-            .Cells("spn").Style.BackColor = Color.HotPink
-            .Cells("spm").Style.BackColor = Color.HotPink
-            .Cells("spc").Style.BackColor = Color.HotPink
+            .Cells("Spq").Style.BackColor = Color.HotPink
+            .Cells("Spp").Style.BackColor = Color.HotPink
+            .Cells("Spn").Style.BackColor = Color.HotPink
+            .Cells("Spm").Style.BackColor = Color.HotPink
+            .Cells("Spc").Style.BackColor = Color.HotPink
 
             .Cells("RTpq").Value = "Q"
             .Cells("RTpp").Value = "P"
@@ -300,18 +300,18 @@ Partial Public Class WineReportsForm
             .Cells("RTpc").Value = "Can"
 
 
-            .Cells("apq").Value = "Q"
-            .Cells("app").Value = "P"
-            .Cells("apn").Value = "N"
-            .Cells("apm").Value = "M"
-            .Cells("apc").Value = "Can"
+            .Cells("Apq").Value = "Q"
+            .Cells("App").Value = "P"
+            .Cells("Apn").Value = "N"
+            .Cells("Apm").Value = "M"
+            .Cells("Apc").Value = "Can"
 
 
-            .Cells("apq").Style.BackColor = Color.HotPink
-            .Cells("app").Style.BackColor = Color.HotPink
-            .Cells("apn").Style.BackColor = Color.HotPink
-            .Cells("apm").Style.BackColor = Color.HotPink
-            .Cells("apc").Style.BackColor = Color.HotPink
+            .Cells("Apq").Style.BackColor = Color.HotPink
+            .Cells("App").Style.BackColor = Color.HotPink
+            .Cells("Apn").Style.BackColor = Color.HotPink
+            .Cells("Apm").Style.BackColor = Color.HotPink
+            .Cells("Apc").Style.BackColor = Color.HotPink
 
             .Cells("amount").Value = "Total"
             ' Lets "Total" wrap within the width taken from Label8.
@@ -367,10 +367,10 @@ Partial Public Class WineReportsForm
         DGVA.Rows.Add()
         With DGVA.Rows(DGVA.Rows.Count - 1)
             .DefaultCellStyle.Font = New Font("Arial", 12)
-            .Cells("Lname").Value = "Description"
+            .Cells("lname").Value = "Description"
             .Cells("debit").Value = "Debit"
             .Cells("credit").Value = "Credit"
-            .Cells("Lname2").Value = "Description"
+            .Cells("lname2").Value = "Description"
             .Cells("debit2").Value = "Debit"
             .Cells("credit2").Value = "Credit"
             .Height = 30

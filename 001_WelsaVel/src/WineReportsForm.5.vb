@@ -241,94 +241,94 @@ Partial Public Class WineReportsForm
 
                         ws1.Cells(RowStart, Colstart).Value = Row.Cells("sno").Value
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = Row.Cells("Lname").Value
+                        ws1.Cells(RowStart, Colstart).Value = Row.Cells("lname").Value
                         Colstart += 1
                         ' Unlike the other value cells, this one also blanks negative opening Q,
                         ' because it tests > 0 rather than = 0.
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("OPQ").Value) > 0, Val(Row.Cells("OPQ").Value), "")
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("opq").Value) > 0, Val(Row.Cells("opq").Value), "")
                         Colstart += 1
                         ' Val reads the leading number of the cell's text, so text with no leading
                         ' number gives 0. Zero is written as an empty string rather than 0, so a
                         ' cell holds either a Double or "".
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("OPP").Value) = 0, "", Val(Row.Cells("OPP").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("opp").Value) = 0, "", Val(Row.Cells("opp").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("OPN").Value) = 0, "", Val(Row.Cells("OPN").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("opn").Value) = 0, "", Val(Row.Cells("opn").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("OPM").Value) = 0, "", Val(Row.Cells("OPM").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("opm").Value) = 0, "", Val(Row.Cells("opm").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("OPC").Value) = 0, "", Val(Row.Cells("OPC").Value))
-                        Colstart += 1
-
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RPQ").Value) = 0, "", Val(Row.Cells("RPQ").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RPP").Value) = 0, "", Val(Row.Cells("RPP").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RPN").Value) = 0, "", Val(Row.Cells("RPN").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RPM").Value) = 0, "", Val(Row.Cells("RPM").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RPC").Value) = 0, "", Val(Row.Cells("RPC").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("opc").Value) = 0, "", Val(Row.Cells("opc").Value))
                         Colstart += 1
 
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("TPQ").Value) = 0, "", Val(Row.Cells("TPQ").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Rpq").Value) = 0, "", Val(Row.Cells("Rpq").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("TPP").Value) = 0, "", Val(Row.Cells("TPP").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Rpp").Value) = 0, "", Val(Row.Cells("Rpp").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("TPN").Value) = 0, "", Val(Row.Cells("TPN").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Rpn").Value) = 0, "", Val(Row.Cells("Rpn").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("TPM").Value) = 0, "", Val(Row.Cells("TPM").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Rpm").Value) = 0, "", Val(Row.Cells("Rpm").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("TPC").Value) = 0, "", Val(Row.Cells("TPC").Value))
-                        Colstart += 1
-
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("CPQ").Value) = 0, "", Val(Row.Cells("CPQ").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("CPP").Value) = 0, "", Val(Row.Cells("CPP").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("CPN").Value) = 0, "", Val(Row.Cells("CPN").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("CPM").Value) = 0, "", Val(Row.Cells("CPM").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("CPC").Value) = 0, "", Val(Row.Cells("CPC").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Rpc").Value) = 0, "", Val(Row.Cells("Rpc").Value))
                         Colstart += 1
 
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("SPQ").Value) = 0, "", Val(Row.Cells("SPQ").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Tpq").Value) = 0, "", Val(Row.Cells("Tpq").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("SPP").Value) = 0, "", Val(Row.Cells("SPP").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Tpp").Value) = 0, "", Val(Row.Cells("Tpp").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("SPN").Value) = 0, "", Val(Row.Cells("SPN").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Tpn").Value) = 0, "", Val(Row.Cells("Tpn").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("SPM").Value) = 0, "", Val(Row.Cells("SPM").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Tpm").Value) = 0, "", Val(Row.Cells("Tpm").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("SPC").Value) = 0, "", Val(Row.Cells("SPC").Value))
-                        Colstart += 1
-
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTPQ").Value) = 0, "", Val(Row.Cells("RTPQ").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTPP").Value) = 0, "", Val(Row.Cells("RTPP").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTPN").Value) = 0, "", Val(Row.Cells("RTPN").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTPM").Value) = 0, "", Val(Row.Cells("RTPM").Value))
-                        Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTPC").Value) = 0, "", Val(Row.Cells("RTPC").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Tpc").Value) = 0, "", Val(Row.Cells("Tpc").Value))
                         Colstart += 1
 
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Cpq").Value) = 0, "", Val(Row.Cells("Cpq").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Cpp").Value) = 0, "", Val(Row.Cells("Cpp").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Cpn").Value) = 0, "", Val(Row.Cells("Cpn").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Cpm").Value) = 0, "", Val(Row.Cells("Cpm").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Cpc").Value) = 0, "", Val(Row.Cells("Cpc").Value))
+                        Colstart += 1
 
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("APQ").Value) = 0, "", Val(Row.Cells("APQ").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Spq").Value) = 0, "", Val(Row.Cells("Spq").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("APP").Value) = 0, "", Val(Row.Cells("APP").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Spp").Value) = 0, "", Val(Row.Cells("Spp").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("APN").Value) = 0, "", Val(Row.Cells("APN").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Spn").Value) = 0, "", Val(Row.Cells("Spn").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("APM").Value) = 0, "", Val(Row.Cells("APM").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Spm").Value) = 0, "", Val(Row.Cells("Spm").Value))
                         Colstart += 1
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("APC").Value) = 0, "", Val(Row.Cells("APC").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Spc").Value) = 0, "", Val(Row.Cells("Spc").Value))
+                        Colstart += 1
+
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTpq").Value) = 0, "", Val(Row.Cells("RTpq").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTpp").Value) = 0, "", Val(Row.Cells("RTpp").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTpn").Value) = 0, "", Val(Row.Cells("RTpn").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTpm").Value) = 0, "", Val(Row.Cells("RTpm").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("RTpc").Value) = 0, "", Val(Row.Cells("RTpc").Value))
+                        Colstart += 1
+
+
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Apq").Value) = 0, "", Val(Row.Cells("Apq").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("App").Value) = 0, "", Val(Row.Cells("App").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Apn").Value) = 0, "", Val(Row.Cells("Apn").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Apm").Value) = 0, "", Val(Row.Cells("Apm").Value))
+                        Colstart += 1
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("Apc").Value) = 0, "", Val(Row.Cells("Apc").Value))
                         Colstart += 1
 
                         ' AMOUNT goes into column 38, under the "Total" heading, not inside the
                         ' five AMOUNT size columns.
-                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("AMOUNT").Value) = 0, "", Val(Row.Cells("AMOUNT").Value))
+                        ws1.Cells(RowStart, Colstart).Value = IIf(Val(Row.Cells("amount").Value) = 0, "", Val(Row.Cells("amount").Value))
 
                         Colstart += 1
 

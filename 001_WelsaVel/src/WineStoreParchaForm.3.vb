@@ -187,11 +187,11 @@ Partial Public Class WineStoreParchaForm
         ' DataGridView looks up columns by name without regard to case, so "Rtpq", "tpq" and "cpq"
         ' reach the columns added as "RTpq", "Tpq" and "Cpq". A rename must keep the letters the
         ' same, or these lookups throw.
-        DGV.Columns("Rtpq").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpn").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpm").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        DGV.Columns("Rtpc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpq").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpn").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpm").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("RTpc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         ' Amount columns and the single total amount column are also absent in rate mode.
         If meLoadAs <> "rate" Then
@@ -294,35 +294,35 @@ Partial Public Class WineStoreParchaForm
                 .Cells("Rpm").Value = "M"
                 .Cells("Rpc").Value = "Can"
 
-                .Cells("tpq").Value = "Q"
-                .Cells("tpp").Value = "P"
-                .Cells("tpn").Value = "N"
-                .Cells("tpm").Value = "M"
-                .Cells("tpc").Value = "Can"
+                .Cells("Tpq").Value = "Q"
+                .Cells("Tpp").Value = "P"
+                .Cells("Tpn").Value = "N"
+                .Cells("Tpm").Value = "M"
+                .Cells("Tpc").Value = "Can"
 
-                .Cells("tpq").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("tpp").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("tpn").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("tpm").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("tpc").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Tpq").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Tpp").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Tpn").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Tpm").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Tpc").Style.BackColor = System.Drawing.Color.HotPink
             End If
 
-            .Cells("cpq").Value = "Q"
-            .Cells("cpp").Value = "P"
-            .Cells("cpn").Value = "N"
-            .Cells("cpm").Value = "M"
-            .Cells("cpc").Value = "Can"
+            .Cells("Cpq").Value = "Q"
+            .Cells("Cpp").Value = "P"
+            .Cells("Cpn").Value = "N"
+            .Cells("Cpm").Value = "M"
+            .Cells("Cpc").Value = "Can"
 
-            .Cells("spq").Value = "Q"
-            .Cells("spp").Value = "P"
-            .Cells("spn").Value = "N"
-            .Cells("spm").Value = "M"
-            .Cells("spc").Value = "Can"
-            .Cells("spq").Style.BackColor = System.Drawing.Color.HotPink
-            .Cells("spp").Style.BackColor = System.Drawing.Color.HotPink
-            .Cells("spn").Style.BackColor = System.Drawing.Color.HotPink
-            .Cells("spm").Style.BackColor = System.Drawing.Color.HotPink
-            .Cells("spc").Style.BackColor = System.Drawing.Color.HotPink
+            .Cells("Spq").Value = "Q"
+            .Cells("Spp").Value = "P"
+            .Cells("Spn").Value = "N"
+            .Cells("Spm").Value = "M"
+            .Cells("Spc").Value = "Can"
+            .Cells("Spq").Style.BackColor = System.Drawing.Color.HotPink
+            .Cells("Spp").Style.BackColor = System.Drawing.Color.HotPink
+            .Cells("Spn").Style.BackColor = System.Drawing.Color.HotPink
+            .Cells("Spm").Style.BackColor = System.Drawing.Color.HotPink
+            .Cells("Spc").Style.BackColor = System.Drawing.Color.HotPink
 
             .Cells("RTpq").Value = "Q"
             .Cells("RTpp").Value = "P"
@@ -331,16 +331,16 @@ Partial Public Class WineStoreParchaForm
             .Cells("RTpc").Value = "Can"
 
             If meLoadAs <> "rate" Then
-                .Cells("apq").Value = "Q"
-                .Cells("app").Value = "P"
-                .Cells("apn").Value = "N"
-                .Cells("apm").Value = "M"
-                .Cells("apc").Value = "Can"
-                .Cells("apq").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("app").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("apn").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("apm").Style.BackColor = System.Drawing.Color.HotPink
-                .Cells("apc").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Apq").Value = "Q"
+                .Cells("App").Value = "P"
+                .Cells("Apn").Value = "N"
+                .Cells("Apm").Value = "M"
+                .Cells("Apc").Value = "Can"
+                .Cells("Apq").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("App").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Apn").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Apm").Style.BackColor = System.Drawing.Color.HotPink
+                .Cells("Apc").Style.BackColor = System.Drawing.Color.HotPink
 
                 ' Wrapping lets the heading text break within the single total amount column.
                 .Cells("amount").Value = "Total"

@@ -181,72 +181,72 @@ Partial Public Class WineStoreParchaForm
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
 
-                    Forapp = rowitem.Cells("Lname").Value
+                    Forapp = rowitem.Cells("lname").Value
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
 
                     ' Val turns blank or non-numeric text into 0, and any rate of 0 or less is
                     ' left as an empty cell. IIf evaluates both branches, so the Val call always
                     ' runs.
-                    Forapp = IIf(Val(rowitem.Cells("cPQ").Value) > 0, Val(rowitem.Cells("cPQ").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Cpq").Value) > 0, Val(rowitem.Cells("Cpq").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("cPP").Value) > 0, Val(rowitem.Cells("cPP").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Cpp").Value) > 0, Val(rowitem.Cells("Cpp").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("cPN").Value) > 0, Val(rowitem.Cells("cPN").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Cpn").Value) > 0, Val(rowitem.Cells("Cpn").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("cPM").Value) > 0, Val(rowitem.Cells("cPM").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Cpm").Value) > 0, Val(rowitem.Cells("Cpm").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("sPQ").Value) > 0, Val(rowitem.Cells("sPQ").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Spq").Value) > 0, Val(rowitem.Cells("Spq").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ' M.R.P. figures are shown in IndianRed to set them apart from the purchase
                     ' and sale rates.
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
-                    Forapp = IIf(Val(rowitem.Cells("sPP").Value) > 0, Val(rowitem.Cells("sPP").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Spp").Value) > 0, Val(rowitem.Cells("Spp").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
-                    Forapp = IIf(Val(rowitem.Cells("sPN").Value) > 0, Val(rowitem.Cells("sPN").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Spn").Value) > 0, Val(rowitem.Cells("Spn").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
-                    Forapp = IIf(Val(rowitem.Cells("sPM").Value) > 0, Val(rowitem.Cells("sPM").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("Spm").Value) > 0, Val(rowitem.Cells("Spm").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
                     'rt
-                    Forapp = IIf(Val(rowitem.Cells("rTPQ").Value) > 0, Val(rowitem.Cells("rTPQ").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("RTpq").Value) > 0, Val(rowitem.Cells("RTpq").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("rTPP").Value) > 0, Val(rowitem.Cells("rTPP").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("RTpp").Value) > 0, Val(rowitem.Cells("RTpp").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("rTPN").Value) > 0, Val(rowitem.Cells("rTPN").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("RTpn").Value) > 0, Val(rowitem.Cells("RTpn").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
 
-                    Forapp = IIf(Val(rowitem.Cells("rTPM").Value) > 0, Val(rowitem.Cells("rTPM").Value), "")
+                    Forapp = IIf(Val(rowitem.Cells("RTpm").Value) > 0, Val(rowitem.Cells("RTpm").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"

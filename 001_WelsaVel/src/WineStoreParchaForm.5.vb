@@ -140,48 +140,48 @@ Partial Public Class WineStoreParchaForm
                     ' Each bottle size becomes its own invoice line with its own rate and batch.
                     ' With spq=3 and spp=0, only one line is added: quantity 3, rate rtpq, batch
                     ' Q.
-                    If Val(row.Cells("spq").Value & String.Empty) > 0 Then
+                    If Val(row.Cells("Spq").Value & String.Empty) > 0 Then
                         newTranForm(TFindex).MyItemCode = row.Cells("code").Value
                         newTranForm(TFindex).update_itemdetail(False)
-                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("spq").Value & String.Empty)
+                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("Spq").Value & String.Empty)
                         newTranForm(TFindex).txtItemQtyFree.Text = "0.00"
-                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("rtpq").Value & String.Empty)
+                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("RTpq").Value & String.Empty)
                         newTranForm(TFindex).txtItemBatch.Text = "Q"
                         newTranForm(TFindex).MyBatch = "old"
                         newTranForm(TFindex).SaveItemInDis(False)
                         newTranForm(TFindex).Refresh()
                         newTranForm(TFindex).RowIndex += 1
                     End If
-                    If Val(row.Cells("spp").Value & String.Empty) > 0 Then
+                    If Val(row.Cells("Spp").Value & String.Empty) > 0 Then
                         newTranForm(TFindex).MyItemCode = row.Cells("code").Value
                         newTranForm(TFindex).update_itemdetail(False)
-                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("spp").Value & String.Empty)
+                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("Spp").Value & String.Empty)
                         newTranForm(TFindex).txtItemQtyFree.Text = "0.00"
-                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("rtpp").Value & String.Empty)
+                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("RTpp").Value & String.Empty)
                         newTranForm(TFindex).txtItemBatch.Text = "P"
                         newTranForm(TFindex).MyBatch = "old"
                         newTranForm(TFindex).SaveItemInDis(False)
                         newTranForm(TFindex).Refresh()
                         newTranForm(TFindex).RowIndex += 1
                     End If
-                    If Val(row.Cells("spn").Value & String.Empty) > 0 Then
+                    If Val(row.Cells("Spn").Value & String.Empty) > 0 Then
                         newTranForm(TFindex).MyItemCode = row.Cells("code").Value
                         newTranForm(TFindex).update_itemdetail(False)
-                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("spn").Value & String.Empty)
+                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("Spn").Value & String.Empty)
                         newTranForm(TFindex).txtItemQtyFree.Text = "0.00"
-                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("rtpn").Value & String.Empty)
+                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("RTpn").Value & String.Empty)
                         newTranForm(TFindex).txtItemBatch.Text = "N"
                         newTranForm(TFindex).MyBatch = "old"
                         newTranForm(TFindex).SaveItemInDis(False)
                         newTranForm(TFindex).Refresh()
                         newTranForm(TFindex).RowIndex += 1
                     End If
-                    If Val(row.Cells("spm").Value & String.Empty) > 0 Then
+                    If Val(row.Cells("Spm").Value & String.Empty) > 0 Then
                         newTranForm(TFindex).MyItemCode = row.Cells("code").Value
                         newTranForm(TFindex).update_itemdetail(False)
-                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("spm").Value & String.Empty)
+                        newTranForm(TFindex).txtItemQty.Text = Val(row.Cells("Spm").Value & String.Empty)
                         newTranForm(TFindex).txtItemQtyFree.Text = "0.00"
-                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("rtpm").Value & String.Empty)
+                        newTranForm(TFindex).txtItemRate.Text = Val(row.Cells("RTpm").Value & String.Empty)
                         ' Items whose group name contains BEER take the batch CAN instead of M.
                         newTranForm(TFindex).txtItemBatch.Text = IIf(InStr(row.Cells("gname").Value, "BEER") > 0, "CAN", "M")
                         newTranForm(TFindex).MyBatch = "old"

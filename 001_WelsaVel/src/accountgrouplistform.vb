@@ -44,7 +44,7 @@ Friend Class accountgrouplistform
         DGV.Columns.Add("colbaltype", "")
         ' DataGridView looks up column names without regard to case, so "colBalType" finds
         ' "colbaltype".
-        DGV.Columns("colBalType").Visible = False
+        DGV.Columns("colbaltype").Visible = False
 
         DGV.Columns.Add("colGroup", "")
         DGV.Columns("colGroup").Visible = False

@@ -287,7 +287,7 @@ Partial Friend Class ClassAddForm
             ' way.
             If txtClassName.Text <> "" Then
                 With DGV.Rows(DGV.CurrentRow.Index)
-                    .Cells("Lname").Value = myLedgerName
+                    .Cells("lname").Value = myLedgerName
                     ' The amount is stored as two-decimal text, so "12.5" becomes "12.50".
                     .Cells("amount").Value = Format(Val(txtAmount.Text), "0.00")
                     .Cells("disc").Value = txtDisc.Text
@@ -455,7 +455,7 @@ Partial Friend Class ClassAddForm
             For Each SR As DataRow In myDT.Rows
                 DGV.Rows.Add()
                 With DGV.Rows(DGV.Rows.Count - 1)
-                    .Cells("Lname").Value = SR("lname")
+                    .Cells("lname").Value = SR("lname")
                     .Cells("amount").Value = Format(Val(SR("fees")), "0.00")
                     ' A missing discount flag loads as discountable.
                     If Not IsDBNull(SR("misc1")) Then

@@ -382,8 +382,8 @@ Public Class CompanyWiseTaxEditForm
             DGV.Columns("taxO").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DGV.Columns("inexO").Visible = True
             DGV.Columns("inexO").Width = lblInexO.Width
-            DGV.Columns("typegst").Visible = True
-            DGV.Columns("typegst").Width = lblTypeC.Width
+            DGV.Columns("typeGST").Visible = True
+            DGV.Columns("typeGST").Width = lblTypeC.Width
             DGV.Columns("taxI").Visible = True
             DGV.Columns("taxI").Width = lblTaxC.Width
             DGV.Columns("taxI").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -405,10 +405,10 @@ Public Class CompanyWiseTaxEditForm
             DGV.Columns("taxO").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DGV.Columns("inexO").Visible = True
             DGV.Columns("inexO").Width = lblInexO.Width
-            DGV.Columns("inexOP").Visible = True
-            DGV.Columns("inexOP").Width = lblHsn.Width
-            DGV.Columns("typegst").Visible = True
-            DGV.Columns("typegst").Width = lblTypeC.Width
+            DGV.Columns("inexOp").Visible = True
+            DGV.Columns("inexOp").Width = lblHsn.Width
+            DGV.Columns("typeGST").Visible = True
+            DGV.Columns("typeGST").Width = lblTypeC.Width
             DGV.Columns("taxI").Visible = True
             DGV.Columns("taxI").Width = lblTaxC.Width
             DGV.Columns("taxI").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -424,10 +424,10 @@ Public Class CompanyWiseTaxEditForm
             DGV.Columns("taxO").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DGV.Columns("inexO").Visible = True
             DGV.Columns("inexO").Width = lblInexO.Width
-            DGV.Columns("inexOP").Visible = True
-            DGV.Columns("inexOP").Width = lblHsn.Width
-            DGV.Columns("typegst").Visible = True
-            DGV.Columns("typegst").Width = lblTypeC.Width
+            DGV.Columns("inexOp").Visible = True
+            DGV.Columns("inexOp").Width = lblHsn.Width
+            DGV.Columns("typeGST").Visible = True
+            DGV.Columns("typeGST").Width = lblTypeC.Width
             DGV.Columns("inexCgs").Visible = True
             DGV.Columns("inexCgs").Width = lblInexC.Width
             DGV.Columns("taxI").Visible = True
@@ -573,9 +573,9 @@ Public Class CompanyWiseTaxEditForm
                     .Cells("inexO").Value = r("salinex")
                     ' A blank gsttype is shown and saved as "Taxable".
                     If Trim(r("gsttype") & String.Empty).Length > 0 Then
-                        .Cells("typeGst").Value = r("gsttype")
+                        .Cells("typeGST").Value = r("gsttype")
                     Else
-                        .Cells("typeGst").Value = "Taxable"
+                        .Cells("typeGST").Value = "Taxable"
                     End If
                     .Cells("taxI").Value = Val(r("igst") & String.Empty)
                     .Cells("inexCgs").Value = r("sgstinex") & String.Empty
@@ -593,13 +593,13 @@ Public Class CompanyWiseTaxEditForm
                 ElseIf meLoadAs = "gst" Then
                     .Cells("taxO").Value = r("igst")
                     .Cells("inexO").Value = r("sgstinex")
-                    .Cells("inexOP").Value = r("pgstinex")
+                    .Cells("inexOp").Value = r("pgstinex")
                     If Trim(r("gsttype") & String.Empty).Length > 0 Then
                         .Cells("typeO").Value = r("gsttype")
-                        .Cells("typeGst").Value = r("gsttype")
+                        .Cells("typeGST").Value = r("gsttype")
                     Else
                         .Cells("typeO").Value = "Taxable"
-                        .Cells("typeGst").Value = "Taxable"
+                        .Cells("typeGST").Value = "Taxable"
                     End If
                     .Cells("taxI").Value = Val(r("igst") & String.Empty)
                     .Cells("inexCgs").Value = r("sgstinex") & String.Empty
@@ -609,7 +609,7 @@ Public Class CompanyWiseTaxEditForm
                 ElseIf meLoadAs = "rate" Then
                     .Cells("taxO").Value = r("igst")
                     .Cells("inexO").Value = r("sgstinex")
-                    .Cells("inexOP").Value = r("pgstinex")
+                    .Cells("inexOp").Value = r("pgstinex")
                     If Trim(r("gsttype") & String.Empty).Length > 0 Then
                         .Cells("typeO").Value = r("gsttype")
                     Else
@@ -617,9 +617,9 @@ Public Class CompanyWiseTaxEditForm
                     End If
                     ' Rate rows start as A-Rate from "A-Rate + X %" with X 0 and 2 decimals. X 0
                     ' keeps a row out of the save until the user sets it.
-                    .Cells("typegst").Value = "A-Rate"
-                    .Cells("taxi").Value = 0
-                    .Cells("inexcgs").Value = "A-Rate + X %"
+                    .Cells("typeGST").Value = "A-Rate"
+                    .Cells("taxI").Value = 0
+                    .Cells("inexCgs").Value = "A-Rate + X %"
                     .Cells("typeSP").Value = "SALES"
                     .Cells("hsn").Value = 2
                 ElseIf meLoadAs = "state" Then
@@ -864,27 +864,27 @@ Public Class CompanyWiseTaxEditForm
             txtTax.Text = DGV("taxC", DGV.CurrentRow.Index).Value
             txtInex.Text = DGV("inexC", DGV.CurrentRow.Index).Value
         ElseIf meLoadAs = "vat" Then
-            txtType.Text = DGV("typegst", DGV.CurrentRow.Index).Value
-            txtTax.Text = DGV("taxi", DGV.CurrentRow.Index).Value
+            txtType.Text = DGV("typeGST", DGV.CurrentRow.Index).Value
+            txtTax.Text = DGV("taxI", DGV.CurrentRow.Index).Value
             txtInex.Text = DGV("inexCgs", DGV.CurrentRow.Index).Value
             txtInexCg.Text = DGV("inexCgp", DGV.CurrentRow.Index).Value
-            txtHSN.Text = DGV("HSNcode", DGV.CurrentRow.Index).Value
+            txtHSN.Text = DGV("hsncode", DGV.CurrentRow.Index).Value
             ' Keeps the row's HSN id and GST% so committing the row without picking a new HSN
             ' writes the same values back.
             myHsnCode = Val(DGV("hsn", DGV.CurrentRow.Index).Value & String.Empty)
             myHsnGST = Val(DGV("hsngst", DGV.CurrentRow.Index).Value & String.Empty)
         ElseIf meLoadAs = "gst" Then
-            txtType.Text = DGV("typegst", DGV.CurrentRow.Index).Value
-            txtTax.Text = DGV("taxi", DGV.CurrentRow.Index).Value
+            txtType.Text = DGV("typeGST", DGV.CurrentRow.Index).Value
+            txtTax.Text = DGV("taxI", DGV.CurrentRow.Index).Value
             txtInex.Text = DGV("inexCgs", DGV.CurrentRow.Index).Value
             txtInexCg.Text = DGV("inexCgp", DGV.CurrentRow.Index).Value
         ElseIf meLoadAs = "rate" Then
-            txtType.Text = DGV("typegst", DGV.CurrentRow.Index).Value
-            txtTax.Text = DGV("taxi", DGV.CurrentRow.Index).Value
+            txtType.Text = DGV("typeGST", DGV.CurrentRow.Index).Value
+            txtTax.Text = DGV("taxI", DGV.CurrentRow.Index).Value
             txtInex.Text = DGV("inexCgs", DGV.CurrentRow.Index).Value
             txtHSN.Text = DGV("hsn", DGV.CurrentRow.Index).Value
         ElseIf meLoadAs = "state" Then
-            txtType.Text = DGV("typec", DGV.CurrentRow.Index).Value
+            txtType.Text = DGV("typeC", DGV.CurrentRow.Index).Value
         End If
         txtType.Visible = False
         txtTax.Visible = False
@@ -1003,9 +1003,9 @@ Public Class CompanyWiseTaxEditForm
                     txtInexCg.Visible = False
                     txtHSN.Visible = False
                     If meLoadAs = "rate" Then
-                        DGV("typegst", DGV.CurrentRow.Index).Value = txtType.Text
-                        DGV("taxi", DGV.CurrentRow.Index).Value = txtTax.Text
-                        DGV("inexcgs", DGV.CurrentRow.Index).Value = txtInex.Text
+                        DGV("typeGST", DGV.CurrentRow.Index).Value = txtType.Text
+                        DGV("taxI", DGV.CurrentRow.Index).Value = txtTax.Text
+                        DGV("inexCgs", DGV.CurrentRow.Index).Value = txtInex.Text
                     Else
                         DGV("typeC", DGV.CurrentRow.Index).Value = txtType.Text
                         DGV("taxC", DGV.CurrentRow.Index).Value = txtTax.Text
@@ -1051,7 +1051,7 @@ Public Class CompanyWiseTaxEditForm
                 txtInexCg.Visible = False
                 txtHSN.Visible = False
 
-                DGV("typegst", DGV.CurrentRow.Index).Value = txtType.Text
+                DGV("typeGST", DGV.CurrentRow.Index).Value = txtType.Text
                 DGV("taxI", DGV.CurrentRow.Index).Value = txtTax.Text
                 DGV("inexCgs", DGV.CurrentRow.Index).Value = txtInex.Text
                 DGV("inexCgp", DGV.CurrentRow.Index).Value = txtInexCg.Text
@@ -1079,9 +1079,9 @@ Public Class CompanyWiseTaxEditForm
                 txtInexCg.Visible = False
                 txtHSN.Visible = False
                 If meLoadAs = "rate" Then
-                    DGV("typegst", DGV.CurrentRow.Index).Value = txtType.Text
-                    DGV("taxi", DGV.CurrentRow.Index).Value = txtTax.Text
-                    DGV("inexcgs", DGV.CurrentRow.Index).Value = txtInex.Text
+                    DGV("typeGST", DGV.CurrentRow.Index).Value = txtType.Text
+                    DGV("taxI", DGV.CurrentRow.Index).Value = txtTax.Text
+                    DGV("inexCgs", DGV.CurrentRow.Index).Value = txtInex.Text
                     DGV("hsn", DGV.CurrentRow.Index).Value = txtHSN.Text
                 Else
                     DGV("typeC", DGV.CurrentRow.Index).Value = txtType.Text
@@ -1103,7 +1103,7 @@ Public Class CompanyWiseTaxEditForm
                     txtInexCg.Visible = False
                     txtHSN.Visible = False
 
-                    DGV("typegst", DGV.CurrentRow.Index).Value = txtType.Text
+                    DGV("typeGST", DGV.CurrentRow.Index).Value = txtType.Text
                     DGV("taxI", DGV.CurrentRow.Index).Value = txtTax.Text
                     DGV("inexCgs", DGV.CurrentRow.Index).Value = txtInex.Text
                     DGV("inexCgp", DGV.CurrentRow.Index).Value = txtInexCg.Text
@@ -1208,12 +1208,12 @@ Public Class CompanyWiseTaxEditForm
                     If myHsnCodeList IsNot Nothing AndAlso myHsnCodeList.Length > 0 Then
                         cmd.CommandText = cmd.CommandText & " and hsn in(" & myHsnCodeList & ") "
                     End If
-                    cmd.Parameters.AddWithValue("@gsttype", DGV("typeGst", n).Value)
-                    cmd.Parameters.AddWithValue("@igst", DGV("taxi", n).Value)
+                    cmd.Parameters.AddWithValue("@gsttype", DGV("typeGST", n).Value)
+                    cmd.Parameters.AddWithValue("@igst", DGV("taxI", n).Value)
                     ' CGST and SGST are each half the IGST: 18 gives 9 and 9, and 5 gives 2.5 and
                     ' 2.5. Val reads the cell text, so non-numeric text becomes 0.
-                    cmd.Parameters.AddWithValue("@cgst", Val(DGV("taxi", n).Value) / 2)
-                    cmd.Parameters.AddWithValue("@sgst", Val(DGV("taxi", n).Value) / 2)
+                    cmd.Parameters.AddWithValue("@cgst", Val(DGV("taxI", n).Value) / 2)
+                    cmd.Parameters.AddWithValue("@sgst", Val(DGV("taxI", n).Value) / 2)
                     cmd.Parameters.AddWithValue("@sgstinex", DGV("inexCgs", n).Value)
                     cmd.Parameters.AddWithValue("@pgstinex", DGV("inexCgp", n).Value)
                     cmd.Parameters.AddWithValue("@hsn", DGV("hsn", n).Value)
@@ -1238,10 +1238,10 @@ Public Class CompanyWiseTaxEditForm
                     If myHsnCodeList IsNot Nothing AndAlso myHsnCodeList.Length > 0 Then
                         cmd.CommandText = cmd.CommandText & " and hsn in(" & myHsnCodeList & ") "
                     End If
-                    cmd.Parameters.AddWithValue("@gsttype", DGV("typeGst", n).Value)
-                    cmd.Parameters.AddWithValue("@igst", DGV("taxi", n).Value)
-                    cmd.Parameters.AddWithValue("@cgst", Val(DGV("taxi", n).Value) / 2)
-                    cmd.Parameters.AddWithValue("@sgst", Val(DGV("taxi", n).Value) / 2)
+                    cmd.Parameters.AddWithValue("@gsttype", DGV("typeGST", n).Value)
+                    cmd.Parameters.AddWithValue("@igst", DGV("taxI", n).Value)
+                    cmd.Parameters.AddWithValue("@cgst", Val(DGV("taxI", n).Value) / 2)
+                    cmd.Parameters.AddWithValue("@sgst", Val(DGV("taxI", n).Value) / 2)
                     cmd.Parameters.AddWithValue("@sgstinex", DGV("inexCgs", n).Value)
                     cmd.Parameters.AddWithValue("@pgstinex", DGV("inexCgp", n).Value)
                     cmd.Parameters.AddWithValue("@gsttypeo", DGV("typeO", n).Value)
@@ -1252,14 +1252,14 @@ Public Class CompanyWiseTaxEditForm
                 ElseIf meLoadAs = "rate" Then
                     ' Turns the chosen target label into its rate column. The labels must match
                     ' the list in txtType_KeyPress character for character.
-                    Dim rateA As String = IIf(DGV("typegst", n).Value = "A-Rate", "ratea", IIf(DGV("typegst", n).Value = "B-Rate", "rateb", IIf(DGV("typegst", n).Value = "C-Rate", "ratec", IIf(DGV("typegst", n).Value = "D-Rate", "rated", IIf(DGV("typegst", n).Value = "E-Rate", "ratee", IIf(DGV("typegst", n).Value = "F-Rate", "ratef", IIf(DGV("typegst", n).Value = "G-Rate", "rateg", IIf(DGV("typegst", n).Value = "H-Rate", "rateh", IIf(DGV("typegst", n).Value = "I-Rate", "ratei", IIf(DGV("typegst", n).Value = "Pur.Rate", "prate", ""))))))))))
+                    Dim rateA As String = IIf(DGV("typeGST", n).Value = "A-Rate", "ratea", IIf(DGV("typeGST", n).Value = "B-Rate", "rateb", IIf(DGV("typeGST", n).Value = "C-Rate", "ratec", IIf(DGV("typeGST", n).Value = "D-Rate", "rated", IIf(DGV("typeGST", n).Value = "E-Rate", "ratee", IIf(DGV("typeGST", n).Value = "F-Rate", "ratef", IIf(DGV("typeGST", n).Value = "G-Rate", "rateg", IIf(DGV("typeGST", n).Value = "H-Rate", "rateh", IIf(DGV("typeGST", n).Value = "I-Rate", "ratei", IIf(DGV("typeGST", n).Value = "Pur.Rate", "prate", ""))))))))))
                     ' InStr finds the source rate inside labels such as "C-Rate - X %", and
                     ' "M.R.P." maps to mrp. The labels come from the list in txtInex_KeyPress. IIf
                     ' evaluates every branch, which has no side effect here.
-                    Dim rateB As String = IIf(InStr(DGV("inexCGS", n).Value, "A-Rate") > 0, "ratea", IIf(InStr(DGV("inexCGS", n).Value, "B-Rate") > 0, "rateb", IIf(InStr(DGV("inexCGS", n).Value, "C-Rate") > 0, "ratec", IIf(InStr(DGV("inexCGS", n).Value, "D-Rate") > 0, "rated", IIf(InStr(DGV("inexCGS", n).Value, "E-Rate") > 0, "ratee", IIf(InStr(DGV("inexCGS", n).Value, "F-Rate") > 0, "ratef", IIf(InStr(DGV("inexCGS", n).Value, "G-Rate") > 0, "rateg", IIf(InStr(DGV("inexCGS", n).Value, "H-Rate") > 0, "rateh", IIf(InStr(DGV("inexCGS", n).Value, "I-Rate") > 0, "ratei", IIf(InStr(DGV("inexCGS", n).Value, "M.R.P.") > 0, "mrp", IIf(InStr(DGV("inexCGS", n).Value, "Pur.Rate") > 0, "prate", "")))))))))))
+                    Dim rateB As String = IIf(InStr(DGV("inexCgs", n).Value, "A-Rate") > 0, "ratea", IIf(InStr(DGV("inexCgs", n).Value, "B-Rate") > 0, "rateb", IIf(InStr(DGV("inexCgs", n).Value, "C-Rate") > 0, "ratec", IIf(InStr(DGV("inexCgs", n).Value, "D-Rate") > 0, "rated", IIf(InStr(DGV("inexCgs", n).Value, "E-Rate") > 0, "ratee", IIf(InStr(DGV("inexCgs", n).Value, "F-Rate") > 0, "ratef", IIf(InStr(DGV("inexCgs", n).Value, "G-Rate") > 0, "rateg", IIf(InStr(DGV("inexCgs", n).Value, "H-Rate") > 0, "rateh", IIf(InStr(DGV("inexCgs", n).Value, "I-Rate") > 0, "ratei", IIf(InStr(DGV("inexCgs", n).Value, "M.R.P.") > 0, "mrp", IIf(InStr(DGV("inexCgs", n).Value, "Pur.Rate") > 0, "prate", "")))))))))))
                     ' The sign is read from the label's " X %" suffix. A label with neither suffix
                     ' gives "", and the row is then skipped by the check below.
-                    Dim MOperator As String = IIf(InStr(DGV("inexCGS", n).Value, "- X %") > 0, "-", IIf(InStr(DGV("inexCGS", n).Value, "+ X %") > 0, "+", ""))
+                    Dim MOperator As String = IIf(InStr(DGV("inexCgs", n).Value, "- X %") > 0, "-", IIf(InStr(DGV("inexCgs", n).Value, "+ X %") > 0, "+", ""))
                     ' The decimal places come from txtHSN's text at save time and apply to every
                     ' row. The per-row hsn cell is not read here.
                     Dim decPlace As Double = Val(txtHSN.Text)
@@ -1270,7 +1270,7 @@ Public Class CompanyWiseTaxEditForm
                         rateA = "p." & rateA
                         rateB = "p." & rateB
                     End If
-                    Dim myTax As Double = Val(DGV("taxi", n).Value & String.Empty)
+                    Dim myTax As Double = Val(DGV("taxI", n).Value & String.Empty)
                     Dim cmdText As String = String.Empty
                     If MOperator = "-" Or MOperator = "+" Then
                         ' A row whose X % is 0 or blank runs no update. Every row starts at 0 when
@@ -1332,7 +1332,7 @@ Public Class CompanyWiseTaxEditForm
 
 
                 End If
-            ElseIf DGV("typeSP", n).Value = "STATES" And (Trim(DGV("typec", n).Value & String.Empty)).Length > 0 Then
+            ElseIf DGV("typeSP", n).Value = "STATES" And (Trim(DGV("typeC", n).Value & String.Empty)).Length > 0 Then
                 If meLoadAs = "state" Then
                     cmd = New OleDbCommand
                     cmd.Connection = cn
@@ -1362,7 +1362,7 @@ Public Class CompanyWiseTaxEditForm
                     ' Both parameters are named @paradd, but only order counts: the new state
                     ' fills SET, then the GSTIN prefix, then the old state name, matching the
                     ' three ? built above.
-                    cmd.Parameters.AddWithValue("@paradd", DGV("typec", n).Value & String.Empty)
+                    cmd.Parameters.AddWithValue("@paradd", DGV("typeC", n).Value & String.Empty)
                     cmd.Parameters.AddWithValue("@gstno", DGV("typeO", n).Value)
                     cmd.Parameters.AddWithValue("@paradd", DGV("taxO", n).Value)
                     cmd.ExecuteNonQuery()
@@ -1391,7 +1391,7 @@ Public Class CompanyWiseTaxEditForm
                 cmd.Parameters.AddWithValue("@purtaxa", DGV("taxO", n).Value)
                 cmd.Parameters.AddWithValue("@purinexa", DGV("inexO", n).Value)
                 cmd.ExecuteNonQuery()
-            ElseIf DGV("typeSP", n).Value = "packing" And (Trim(DGV("typec", n).Value & String.Empty)).Length > 0 Then
+            ElseIf DGV("typeSP", n).Value = "packing" And (Trim(DGV("typeC", n).Value & String.Empty)).Length > 0 Then
                 If meLoadAs = "packing" Then
                     cmd = New OleDbCommand
                     cmd.Connection = cn
@@ -1412,7 +1412,7 @@ Public Class CompanyWiseTaxEditForm
                     cmd.Parameters.AddWithValue("@b", DGV("typeO", n).Value)
                     cmd.ExecuteNonQuery()
                 End If
-            ElseIf DGV("typeSP", n).Value = "unit" And (Trim(DGV("typec", n).Value & String.Empty)).Length > 0 Then
+            ElseIf DGV("typeSP", n).Value = "unit" And (Trim(DGV("typeC", n).Value & String.Empty)).Length > 0 Then
                 If meLoadAs = "unit" Then
                     cmd = New OleDbCommand
                     cmd.Connection = cn
@@ -1443,7 +1443,7 @@ Public Class CompanyWiseTaxEditForm
             ' Marks a vat row red when its GST% differs from its HSN's GST%. Example: taxI 12
             ' against HSN 18 shows "HSN/SAC GST is 18%". Header rows read 0 for both and are
             ' painted blue.
-            If Val(DGV.Rows(e.RowIndex).Cells("TAXI").Value & String.Empty) <> Val(DGV.Rows(e.RowIndex).Cells("HSNGST").Value & String.Empty) Then
+            If Val(DGV.Rows(e.RowIndex).Cells("taxI").Value & String.Empty) <> Val(DGV.Rows(e.RowIndex).Cells("hsngst").Value & String.Empty) Then
                 DGV.Rows(e.RowIndex).DefaultCellStyle.ForeColor = Color.Red
                 DGV.Rows(e.RowIndex).Cells("error").Value = "TAX missmatch, HSN/SAC GST is " & Val(DGV.Rows(e.RowIndex).Cells("hsngst").Value & String.Empty) & "%"
             Else

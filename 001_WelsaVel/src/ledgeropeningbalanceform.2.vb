@@ -122,8 +122,8 @@ Partial Friend Class ledgeropeningbalanceform
                     .Cells("city").Value = r("city")
                     ' Only the column matching optype gets the amount. A zero opening, or the
                     ' other side, shows "-".
-                    .Cells("Debit").Value = IIf(r("optype") = "Dr", IIf(Val(r("opening")) <> 0, Format(r("opening"), "0." & New String("0", Setting.Deci)), "-"), "-")
-                    .Cells("Credit").Value = IIf(r("optype") = "Cr", IIf(Val(r("opening")) <> 0, Format(r("opening"), "0." & New String("0", Setting.Deci)), "-"), "-")
+                    .Cells("debit").Value = IIf(r("optype") = "Dr", IIf(Val(r("opening")) <> 0, Format(r("opening"), "0." & New String("0", Setting.Deci)), "-"), "-")
+                    .Cells("credit").Value = IIf(r("optype") = "Cr", IIf(Val(r("opening")) <> 0, Format(r("opening"), "0." & New String("0", Setting.Deci)), "-"), "-")
                     .Cells("opening").Value = r("opening")
                     .Cells("optype").Value = r("optype")
 

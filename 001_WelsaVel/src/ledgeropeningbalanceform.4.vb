@@ -55,7 +55,7 @@ Partial Friend Class ledgeropeningbalanceform
                     EventArgs.Handled = True
                 End If
             Case Keys.F3
-                MyLedgerId = DGV.Item("ID", DGV.CurrentRow.Index).Value
+                MyLedgerId = DGV.Item("id", DGV.CurrentRow.Index).Value
                 ' A True result from either SupportAll lookup (scode first, then tcode) blocks
                 ' editing here and shows the Sale/Purchase message instead.
                 Dim searchRes As Boolean = CheckOldRecord("SupportAll", "scode", MyLedgerId.ToString, 1)
@@ -72,8 +72,8 @@ Partial Friend Class ledgeropeningbalanceform
                         newStudAdmForm(stdIndex) = New newadmissionform
                         newStudAdmForm(stdIndex).meLoadAs = "edit"
                         newStudAdmForm(stdIndex).meLoadFrom = Me.Name
-                        newStudAdmForm(stdIndex).myStudId = DGV.Item("Id", DGV.CurrentRow.Index).Value
-                        newStudAdmForm(stdIndex).myScholar = DGV.Item("Scode", DGV.CurrentRow.Index).Value
+                        newStudAdmForm(stdIndex).myStudId = DGV.Item("id", DGV.CurrentRow.Index).Value
+                        newStudAdmForm(stdIndex).myScholar = DGV.Item("scode", DGV.CurrentRow.Index).Value
                         newStudAdmForm(stdIndex).Show()
 
                         newStudAdmForm(stdIndex).Fill_Form_ForModify()
@@ -113,7 +113,7 @@ Partial Friend Class ledgeropeningbalanceform
                     lblSearch.Text = ""
                     EventArgs.Handled = True
                     AllLedgerIDX = DGV.CurrentRow.Index
-                    Single_ledgerid = DGV.Item("ID", DGV.CurrentRow.Index).Value
+                    Single_ledgerid = DGV.Item("id", DGV.CurrentRow.Index).Value
                     Me.Enabled = False
 
                     spIndex += 1
@@ -139,7 +139,7 @@ Partial Friend Class ledgeropeningbalanceform
                 OutIndex += 1
                 newOutStandingForm(OutIndex) = New OutStandingForm
 
-                MyLedgerId = DGV.Item("Id", DGV.CurrentRow.Index).Value
+                MyLedgerId = DGV.Item("id", DGV.CurrentRow.Index).Value
                 ' The id is wrapped in single quotes as a one-item list, e.g. 57 becomes '57'.
                 newOutStandingForm(OutIndex).myPartyCodeList = "'" & MyLedgerId & "'"
                 newOutStandingForm(OutIndex).meLoadAs = "single"

@@ -362,12 +362,12 @@ Partial Class modifyTransactionform
 
 
             ii = ii + 1
-            DGV.Columns("Date").DisplayIndex = ii
-            DGV.Columns("Date").Width = lblDate.Width
-            DGV.Columns("Date").Visible = True
+            DGV.Columns("date").DisplayIndex = ii
+            DGV.Columns("date").Width = lblDate.Width
+            DGV.Columns("date").Visible = True
             ' Only the day and month are shown, so the year is not visible in the list.
-            DGV.Columns("Date").DefaultCellStyle.Format = "dd-MMM"
-            DGV.Columns("Date").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            DGV.Columns("date").DefaultCellStyle.Format = "dd-MMM"
+            DGV.Columns("date").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Else
             ii = ii + 1
             DGV.Columns("challan").DisplayIndex = ii
@@ -384,9 +384,9 @@ Partial Class modifyTransactionform
         End If
 
         ii = ii + 1
-        DGV.Columns("Lname").DisplayIndex = ii
-        DGV.Columns("Lname").Width = lblPartyName.Width
-        DGV.Columns("Lname").Visible = True
+        DGV.Columns("lname").DisplayIndex = ii
+        DGV.Columns("lname").Width = lblPartyName.Width
+        DGV.Columns("lname").Visible = True
 
         ' Keep this the same as the width test in alignform so the column appears exactly when
         ' lblCity does.

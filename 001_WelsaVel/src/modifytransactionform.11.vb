@@ -492,7 +492,7 @@ Partial Friend Class modifyTransactionform
                     newSelectPeriodForm(spIndex).meCallFrom = Me
                     newSelectPeriodForm(spIndex).meFocusTo = DGV
                     newSelectPeriodForm(spIndex).myLedgerId = Single_ledgerid
-                    newSelectPeriodForm(spIndex).myLedgerName = DGV.Item("lName", DGV.CurrentRow.Index).Value
+                    newSelectPeriodForm(spIndex).myLedgerName = DGV.Item("lname", DGV.CurrentRow.Index).Value
                     newSelectPeriodForm(spIndex).myLedgerCity = DGV.Item("lCity", DGV.CurrentRow.Index).Value
                     newSelectPeriodForm(spIndex).myLedgerLoadAs = Me.Name
                     IndexShadow = IndexShadow + 1
@@ -529,7 +529,7 @@ Partial Friend Class modifyTransactionform
                     DGV.FirstDisplayedScrollingRowIndex = DGV.Rows.Count - DGV.DisplayedRowCount(True) - 1
                 Catch ex As Exception
                 End Try
-                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("Lname")
+                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
             End If
             If kycode = Keys.Home Then
                 DGV.Rows(0).Selected = True

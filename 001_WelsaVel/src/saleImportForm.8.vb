@@ -41,7 +41,7 @@ Partial Public Class SaleImportForm
                 Dim mapAd1 As New OleDbDataAdapter(SqlQ, CompCon)
                 mapAd1.SelectCommand.Parameters.AddWithValue("@a", DGV.Item("lname", r).Value & String.Empty)
                 mapAd1.SelectCommand.Parameters.AddWithValue("@b", DGV.Item("add", r).Value & String.Empty)
-                mapAd1.SelectCommand.Parameters.AddWithValue("@c", DGV.Item("City", r).Value & String.Empty)
+                mapAd1.SelectCommand.Parameters.AddWithValue("@c", DGV.Item("city", r).Value & String.Empty)
                 Dim dsmap1 As New DataSet
                 mapAd1.Fill(dsmap1, "map")
                 If dsmap1.Tables("map").Rows.Count > 0 Then

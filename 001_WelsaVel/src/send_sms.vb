@@ -108,9 +108,9 @@ Public Class send_sms
         DGV_det.Columns("chk").Width = 30
 
         DGV_det.Columns.Add("SRNO", "")
-        DGV_det.Columns("srno").Width = lblSno.Width - 30 : DGV_det.Columns("srno").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV_det.Columns("SRNO").Width = lblSno.Width - 30 : DGV_det.Columns("SRNO").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGV_det.Columns.Add("CNAME", "")
-        DGV_det.Columns("cname").Width = lblSms.Width
+        DGV_det.Columns("CNAME").Width = lblSms.Width
 
         DGV_det.Columns.Add("Fname", "")
         DGV_det.Columns("Fname").Width = lblFather.Width

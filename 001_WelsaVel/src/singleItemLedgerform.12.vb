@@ -34,7 +34,7 @@ Partial Public Class SingleItemLedgerForm
                 ' Only dispatch mode also keeps the item name. In "yes" mode myItemName keeps its
                 ' previous value.
                 If meLoadForParty = "dispatch" Then
-                    myItemName = CStr(DGV("lName", DGV.CurrentRow.Index).Value)
+                    myItemName = CStr(DGV("lname", DGV.CurrentRow.Index).Value)
                 End If
                 loadVoucherOf_Single_ledgerItem()
             ElseIf meLoadForParty = "items" And myLevel = 2 Then
@@ -50,7 +50,7 @@ Partial Public Class SingleItemLedgerForm
                 loadVoucherOf_Single_ledgerItem()
             ElseIf (meLoadForParty = "monthly" AndAlso myLevel = 2) Then
                 ' Val of a blank or non-numeric SERNO is 0, so such rows do not drill down.
-                If Val(DGV("SERNO", DGV.CurrentRow.Index).Value) > 0 Then
+                If Val(DGV("serno", DGV.CurrentRow.Index).Value) > 0 Then
                     Try
                         silItemIndex = DGV.CurrentRow.Index
                     Catch ex As Exception
@@ -69,7 +69,7 @@ Partial Public Class SingleItemLedgerForm
                     loadVoucherOf_Single_ledgerItem()
                 End If
             ElseIf (meLoadForParty = "daily" AndAlso myLevel = 2) Then
-                If Val(DGV("SERNO", DGV.CurrentRow.Index).Value) > 0 Then
+                If Val(DGV("serno", DGV.CurrentRow.Index).Value) > 0 Then
                     Try
                         silItemIndex = DGV.CurrentRow.Index
                     Catch ex As Exception
@@ -91,10 +91,10 @@ Partial Public Class SingleItemLedgerForm
                 End Try
                 myLevel = 1
                 myItemCode = Val(DGV("code", DGV.CurrentRow.Index).Value)
-                myItemName = CStr(DGV("lName", DGV.CurrentRow.Index).Value)
+                myItemName = CStr(DGV("lname", DGV.CurrentRow.Index).Value)
                 loadVoucherOf_Single_ledgerItem()
 
-            ElseIf DGV("flg", DGV.CurrentRow.Index).Value <> "O" And Trim(DGV("Voucher", DGV.CurrentRow.Index).Value & String.Empty) <> "not" Then
+            ElseIf DGV("flg", DGV.CurrentRow.Index).Value <> "O" And Trim(DGV("voucher", DGV.CurrentRow.Index).Value & String.Empty) <> "not" Then
                 ' "M" rows only show a message and no transaction form is created.
                 If DGV("flg", DGV.CurrentRow.Index).Value = "M" Then
                     MsgBox("Rent entry can't View Here, Sorry")
@@ -106,8 +106,8 @@ Partial Public Class SingleItemLedgerForm
                     TFindex += 1
                     newTranForm(TFindex) = New transactionform
 
-                    modifyBillVoucher = Val(DGV("Voucher", DGV.CurrentRow.Index).Value)
-                    GetMeChallanOrNot(Val(DGV("Voucher", DGV.CurrentRow.Index).Value), DGV("vcn", DGV.CurrentRow.Index).Value)
+                    modifyBillVoucher = Val(DGV("voucher", DGV.CurrentRow.Index).Value)
+                    GetMeChallanOrNot(Val(DGV("voucher", DGV.CurrentRow.Index).Value), DGV("vcn", DGV.CurrentRow.Index).Value)
                     ' LoadChallan "N" opens the voucher with MeAsChallan = True. MeAsChallan is
                     ' set before getTransTypeDetail runs in both cases.
                     If LoadChallan = "N" Then
@@ -215,7 +215,7 @@ Partial Public Class SingleItemLedgerForm
                         ' caller recorded as the item ledger.
                         newTranForm(TFindex).MyCheckTransaction = "ItemLedger"
                         newTranForm(TFindex).myBaseLoad()
-                        newTranForm(TFindex).MyVoucherNo = Val(DGV("Voucher", DGV.CurrentRow.Index).Value)
+                        newTranForm(TFindex).MyVoucherNo = Val(DGV("voucher", DGV.CurrentRow.Index).Value)
                         newTranForm(TFindex).ModifyBill(modifyBillVoucher, DGV("vcn", DGV.CurrentRow.Index).Value, Trim(DGV("unid", DGV.CurrentRow.Index).Value & String.Empty), Nothing)
                         newTranForm(TFindex).MODIFY_BILL_BUTTONS()
                         ' The misc1 value of the row picks which line is highlighted in the opened
@@ -394,7 +394,7 @@ Partial Public Class SingleItemLedgerForm
         ' monthly level-2 view reacts to it, and other modes leave the key unhandled.
         If (keyvariable = Keys.D) Or (keyvariable = Keys.D And meLoadForParty = "monthly" And myLevel = 2) Then
             If meLoadForParty = "monthly" And myLevel = 2 Then
-                If Val(DGV("SERNO", DGV.CurrentRow.Index).Value) > 0 Then
+                If Val(DGV("serno", DGV.CurrentRow.Index).Value) > 0 Then
                     Try
                         silItemIndex = DGV.CurrentRow.Index
                     Catch ex As Exception

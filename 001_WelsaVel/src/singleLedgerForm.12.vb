@@ -14,7 +14,7 @@ Partial Class singleledgerform
             ' The "canExpanded" and "Expanded" columns hold "YES" or "NO". Rows that cannot be
             ' expanded ignore the key.
             If DGV("canExpanded", DGV.CurrentRow.Index).Value = "YES" Then
-                If DGV("Expanded", DGV.CurrentRow.Index).Value = "NO" Then
+                If DGV("expanded", DGV.CurrentRow.Index).Value = "NO" Then
                     InsertRow(DGV.Rows(DGV.CurrentRow.Index))
                 Else
                     InsertedRow_Remove()

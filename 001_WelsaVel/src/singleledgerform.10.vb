@@ -11,16 +11,16 @@ Partial Friend Class singleledgerform
             If DGV.Columns.Count > 0 Then
                 If DGV.Rows.Count > 0 Then
                     If DGV.CurrentRow Is Nothing = False Then
-                        If DGV("ledType", DGV.CurrentRow.Index).Value = "datewise" Then
+                        If DGV("LedType", DGV.CurrentRow.Index).Value = "datewise" Then
                             lblAgainst.Text = DGV("colPname1", DGV.CurrentRow.Index).Value
                             lblRem1.Text = DGV("colRem1", DGV.CurrentRow.Index).Value & DGV("colRem2", DGV.CurrentRow.Index).Value
 
                             ' checkBook and CheckType are form fields, so this overwrites the
                             ' values the double-click handler also uses.
-                            checkBook = Trim(DGV("coltype", DGV.CurrentRow.Index).Value)
+                            checkBook = Trim(DGV("colType", DGV.CurrentRow.Index).Value)
                             ' Concatenating with "" turns an empty cell into an empty string, so
                             ' the comparisons below do not fail on it.
-                            CheckType = DGV("coltyp", DGV.CurrentRow.Index).Value & ""
+                            CheckType = DGV("colTyp", DGV.CurrentRow.Index).Value & ""
 
                             ' This list is narrower than the one used on double-click. D/N or C/N
                             ' rows with YS or YP open as bills, but this label shows "Copy
@@ -76,8 +76,8 @@ Partial Friend Class singleledgerform
             If Convert.ToDateTime(DGV("colDate", DGV.CurrentRow.Index).Value) >= financialyearfrom Then
                 ' Records which grid row was opened.
                 VouchIDX = DGV.CurrentRow.Index
-                checkBook = Trim(DGV("coltype", DGV.CurrentRow.Index).Value)
-                CheckType = Trim(DGV("coltyp", DGV.CurrentRow.Index).Value)
+                checkBook = Trim(DGV("colType", DGV.CurrentRow.Index).Value)
+                CheckType = Trim(DGV("colTyp", DGV.CurrentRow.Index).Value)
                 If (checkBook = "Sale" And (CheckType = "YA" Or CheckType = "Y")) _
                 Or (checkBook = "Purc" And (CheckType = "YE")) _
                 Or (checkBook = "D/N" And CheckType = "YB") _
@@ -199,10 +199,10 @@ Partial Friend Class singleledgerform
                     newVchForm(VFindex).meFocusTo = DGV
                     ' The voucher is loaded before Show. The list and grid are filled after the
                     ' form is visible.
-                    newVchForm(VFindex).VoucherModify(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colBook", DGV.CurrentRow.Index).Value)
+                    newVchForm(VFindex).VoucherModify(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colbook", DGV.CurrentRow.Index).Value)
 
                     newVchForm(VFindex).Show()
-                    newVchForm(VFindex).VoucherModify_LoadList(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colBook", DGV.CurrentRow.Index).Value, "")
+                    newVchForm(VFindex).VoucherModify_LoadList(Val(DGV("colVoucher", DGV.CurrentRow.Index).Value), DGV("colbook", DGV.CurrentRow.Index).Value, "")
                     newVchForm(VFindex).VoucherModify_GridUpdate()
                     newVchForm(VFindex).controldisable()
                     newVchForm(VFindex).txtCD.Visible = False
@@ -227,11 +227,11 @@ Partial Friend Class singleledgerform
         ' Rows that are not datewise are monthly summary rows. colid is used as the year and
         ' colpcode1 as the month. The opening row has no month, so it loads nothing.
         If Trim(DGV("colPcode1", DGV.CurrentRow.Index).Value) <> "opening" Then
-            myFromDate = DateSerial(DGV("colid", DGV.CurrentRow.Index).Value, DGV("colpcode1", DGV.CurrentRow.Index).Value, 1)
+            myFromDate = DateSerial(DGV("colID", DGV.CurrentRow.Index).Value, DGV("colPcode1", DGV.CurrentRow.Index).Value, 1)
             ' Day 0 of the next month is the last day of this month. For example, colid 2024 and
             ' colpcode1 2 give 1 Feb 2024 to 29 Feb 2024. Month 12 rolls over to month 13, so day
             ' 0 is 31 Dec.
-            myToDate = DateSerial(DGV("colid", DGV.CurrentRow.Index).Value, DGV("colpcode1", DGV.CurrentRow.Index).Value + 1, 0)
+            myToDate = DateSerial(DGV("colID", DGV.CurrentRow.Index).Value, DGV("colPcode1", DGV.CurrentRow.Index).Value + 1, 0)
             loadVoucherOf_Single_ledger()
         End If
     End Sub

@@ -32,7 +32,7 @@ Partial Class singleledgerform
         ' stored encrypted and decrypted only for display.
         If KeyCode = 93 And DGV.Rows.Count > 0 Then
 
-            If Trim(DGV.Item("ledType", DGV.CurrentRow.Index).Value) = "datewise" Then
+            If Trim(DGV.Item("LedType", DGV.CurrentRow.Index).Value) = "datewise" Then
 
                 Me.Enabled = False
                 EntryByForm.meLoadFrom = Me
@@ -61,7 +61,7 @@ Partial Class singleledgerform
                 If Convert.ToDateTime(DGV.Item("colDate", DGV.CurrentRow.Index).Value) >= financialyearfrom Then
                     ' In reconciliation mode, Enter on any row except the opening one edits the
                     ' reconciliation date in place. F3 still opens the entry.
-                    If meLoadAsReco = True AndAlso KeyCode = Keys.Enter AndAlso Trim(DGV.Item("coltype", DGV.CurrentRow.Index).Value) <> "Opng" Then
+                    If meLoadAsReco = True AndAlso KeyCode = Keys.Enter AndAlso Trim(DGV.Item("colType", DGV.CurrentRow.Index).Value) <> "Opng" Then
                         ' The date box takes the row's saved reconciliation date. Failing that, it
                         ' keeps a date already typed, and failing that, it takes the row's own
                         ' date as dd-MM-yyyy.
@@ -69,7 +69,7 @@ Partial Class singleledgerform
                             TxtRecDate.Text = DGV.Item("rdate", DGV.CurrentRow.Index).Value
                         Else
                             If IsDate(TxtRecDate.Text) = False Then
-                                TxtRecDate.Text = Format(Convert.ToDateTime(DGV.Item("coldate", DGV.CurrentRow.Index).Value), "dd-MM-yyyy")
+                                TxtRecDate.Text = Format(Convert.ToDateTime(DGV.Item("colDate", DGV.CurrentRow.Index).Value), "dd-MM-yyyy")
                             End If
                         End If
 
@@ -117,11 +117,11 @@ Partial Class singleledgerform
                         MyEntryIndex = DGV.CurrentRow.Index
                         VouchIDX = DGV.CurrentRow.Index
 
-                        checkBook = Trim(DGV.Item("coltype", DGV.CurrentRow.Index).Value)
+                        checkBook = Trim(DGV.Item("colType", DGV.CurrentRow.Index).Value)
                         ' Appending "" turns a null cell into an empty string. The value is not
                         ' trimmed, so the codes below must match exactly, including the leading
                         ' space in codes such as " C" and " A".
-                        CheckType = DGV.Item("coltyp", DGV.CurrentRow.Index).Value & ""
+                        CheckType = DGV.Item("colTyp", DGV.CurrentRow.Index).Value & ""
                         ' The book in coltype and the type code in coltyp together pick the form.
                         ' This list opens the bill or challan in the transaction form, the next
                         ' list opens the voucher entry form, and any other pair opens nothing.
@@ -280,9 +280,9 @@ Partial Class singleledgerform
                             newVchForm(VFindex).meAsPDC = DGV.Item("isPDC", DGV.CurrentRow.Index).Value & String.Empty
                             newVchForm(VFindex).meCallFrom = Me
                             newVchForm(VFindex).meFocusTo = DGV
-                            newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value)
+                            newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value)
                             newVchForm(VFindex).Show()
-                            newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value, "")
+                            newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value, "")
                             newVchForm(VFindex).VoucherModify_GridUpdate()
                             newVchForm(VFindex).controldisable()
                             newVchForm(VFindex).txtCD.Visible = False
@@ -330,14 +330,14 @@ Partial Class singleledgerform
                             ' of the next month is the last day of this one, so month 2 of a leap
                             ' year ends on the 29th, and month 12 rolls to 13 and gives 31
                             ' December.
-                            myFromDate = DateSerial(DGV.Item("colid", DGV.CurrentRow.Index).Value, DGV.Item("colpcode1", DGV.CurrentRow.Index).Value, 1)
-                            myToDate = DateSerial(DGV.Item("colid", DGV.CurrentRow.Index).Value, DGV.Item("colpcode1", DGV.CurrentRow.Index).Value + 1, 0)
+                            myFromDate = DateSerial(DGV.Item("colID", DGV.CurrentRow.Index).Value, DGV.Item("colPcode1", DGV.CurrentRow.Index).Value, 1)
+                            myToDate = DateSerial(DGV.Item("colID", DGV.CurrentRow.Index).Value, DGV.Item("colPcode1", DGV.CurrentRow.Index).Value + 1, 0)
                         ElseIf meDate_Month = "daily" Then
                             MyDayIndex = DGV.CurrentRow.Index
                             ' A daily row covers only its own date, so the from and to dates are
                             ' the same.
-                            myFromDate = Convert.ToDateTime(DGV.Item("coldate", DGV.CurrentRow.Index).Value)
-                            myToDate = Convert.ToDateTime(DGV.Item("coldate", DGV.CurrentRow.Index).Value)
+                            myFromDate = Convert.ToDateTime(DGV.Item("colDate", DGV.CurrentRow.Index).Value)
+                            myToDate = Convert.ToDateTime(DGV.Item("colDate", DGV.CurrentRow.Index).Value)
                         End If
                     End If
                     loadVoucherOf_Single_ledger()
@@ -353,8 +353,8 @@ Partial Class singleledgerform
             If Trim(DGV.Item("colPcode1", DGV.CurrentRow.Index).Value) <> "opening" Then
 
                 MyMonthIndex = DGV.CurrentRow.Index
-                myFromDate = DateSerial(DGV.Item("colid", DGV.CurrentRow.Index).Value, DGV.Item("colpcode1", DGV.CurrentRow.Index).Value, 1)
-                myToDate = DateSerial(DGV.Item("colid", DGV.CurrentRow.Index).Value, DGV.Item("colpcode1", DGV.CurrentRow.Index).Value + 1, 0)
+                myFromDate = DateSerial(DGV.Item("colID", DGV.CurrentRow.Index).Value, DGV.Item("colPcode1", DGV.CurrentRow.Index).Value, 1)
+                myToDate = DateSerial(DGV.Item("colID", DGV.CurrentRow.Index).Value, DGV.Item("colPcode1", DGV.CurrentRow.Index).Value + 1, 0)
                 negative = False
                 loadVoucherOf_Single_Daily()
                 meDate_Month = "daily"
@@ -466,9 +466,9 @@ Partial Class singleledgerform
                 newVchForm(VFindex).meLoadAs = "Ledger"
                 newVchForm(VFindex).meCallFrom = Me
                 newVchForm(VFindex).meFocusTo = DGV
-                newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value)
+                newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value)
                 newVchForm(VFindex).Show()
-                newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value, "")
+                newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value, "")
                 newVchForm(VFindex).VoucherModify_GridUpdate()
                 newVchForm(VFindex).controldisable()
                 newVchForm(VFindex).txtCD.Visible = False

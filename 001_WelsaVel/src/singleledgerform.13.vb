@@ -75,12 +75,12 @@ Partial Class singleledgerform
                 DGV.CurrentCell = DGV.Rows(rowUndo(rowUndoId)).Cells("colDate")
                 rowUndoId -= 1
                 ReUpdate_Balances()
-            ElseIf (Asc(e.KeyChar) = 3 Or Asc(e.KeyChar) = 24) And Trim(DGV.Item("coltype", DGV.CurrentRow.Index).Value) <> "Opng" Then
+            ElseIf (Asc(e.KeyChar) = 3 Or Asc(e.KeyChar) = 24) And Trim(DGV.Item("colType", DGV.CurrentRow.Index).Value) <> "Opng" Then
                 ledgermodule.VouchIDX = DGV.CurrentRow.Index
-                checkBook = Trim(DGV.Item("coltype", DGV.CurrentRow.Index).Value)
+                checkBook = Trim(DGV.Item("colType", DGV.CurrentRow.Index).Value)
                 ' Concatenating with "" turns a null or DBNull cell into an empty string, so the
                 ' comparisons below never see Nothing.
-                CheckType = DGV.Item("coltyp", DGV.CurrentRow.Index).Value & ""
+                CheckType = DGV.Item("colTyp", DGV.CurrentRow.Index).Value & ""
                 ' And binds tighter than Or, so each book name is tested only against its own type
                 ' codes. A match opens a copy of the bill in the transaction form.
                 If checkBook = "Sale" And (CheckType = "YA" Or CheckType = "Y") Or checkBook = "Purc" And CheckType = "YE" Or checkBook = "D/N" And CheckType = "YB" Or checkBook = "C/N" And CheckType = "YF" _
@@ -134,9 +134,9 @@ Partial Class singleledgerform
                     newVchForm(VFindex).meNewModify = "new"
                     newVchForm(VFindex).meLoadAs = "Ledger"
                     newVchForm(VFindex).meAsDuplicate = True
-                    newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value)
+                    newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value)
                     newVchForm(VFindex).Show()
-                    newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value, "")
+                    newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value, "")
                     newVchForm(VFindex).VoucherModify_GridUpdate()
                     newVchForm(VFindex).txtCD.Visible = False
                     newVchForm(VFindex).txtRemark1.Enabled = False
@@ -149,7 +149,7 @@ Partial Class singleledgerform
                 ' The search starts below the current row and does not wrap. Only "dateWise" rows
                 ' are tested, on the first character, case-sensitively.
                 For r = DGV.CurrentRow.Index + 1 To DGV.Rows.Count - 1
-                    If DGV.Item("ledType", r).Value = "dateWise" Then
+                    If DGV.Item("LedType", r).Value = "dateWise" Then
                         If Mid(DGV.Item(SearchCollumn, r).Value & String.Empty, 1, 1) = e.KeyChar Then
                             DGV.Rows(r).Selected = True
                             DGV.CurrentCell = DGV.Rows(r).Cells(SearchCollumn)
@@ -194,7 +194,7 @@ Partial Class singleledgerform
         ' The first existing column among colname, newRem and bankRem becomes current, because a
         ' missing column name throws.
         Try
-            DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("colname")
+            DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("colName")
         Catch ex As Exception
             Try
                 DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("newRem")

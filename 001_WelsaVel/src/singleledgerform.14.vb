@@ -14,7 +14,7 @@ Partial Friend Class singleledgerform
         For i As Integer = 0 To DGV.Rows.Count - 1
             ' Hidden rows and rows with a blank type are left out of all totals. Their balance
             ' cell keeps whatever it held before.
-            If DGV.Rows(i).Visible = True And Trim(CStr(DGV.Item("coltype", i).Value)) <> "" Then
+            If DGV.Rows(i).Visible = True And Trim(CStr(DGV.Item("colType", i).Value)) <> "" Then
                 If Trim(CStr(DGV.Item("colPcode1", i).Value)) = "opening" Then
                     ' An opening row is signed by which side holds an amount, where "-" marks an
                     ' empty side. Commas are stripped first because Val stops at the first comma.

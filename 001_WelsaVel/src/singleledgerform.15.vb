@@ -14,8 +14,8 @@ Partial Friend Class singleledgerform
 
         ' Only the book is trimmed. CheckType keeps its leading space, so codes like " C" must
         ' match the stored value exactly.
-        checkBook = Trim(dr.Cells("coltype").Value)
-        CheckType = dr.Cells("coltyp").Value & ""
+        checkBook = Trim(dr.Cells("colType").Value)
+        CheckType = dr.Cells("colTyp").Value & ""
 
 
         Dim constr As New OleDbConnection
@@ -48,7 +48,7 @@ Partial Friend Class singleledgerform
             For Each Dr1 As DataRow In dt.Rows
 
                 ' Set only inside the loop, so an empty result leaves the line unexpanded.
-                DGV.Rows(i).Cells("Expanded").Value = "YES"
+                DGV.Rows(i).Cells("expanded").Value = "YES"
 
                 ' Incrementing before Insert places each detail row directly below the previous
                 ' one, keeping query order.
@@ -83,7 +83,7 @@ Partial Friend Class singleledgerform
                     .Cells("colbaltype").Value = Dr1("rate_qty_dis") & "  "
                     .Cells("colID").Value = dr.Cells("colID").Value
                     .Cells("colVoucher").Value = dr.Cells("colVoucher").Value
-                    .Cells("colVchno").Value = dr.Cells("colVchno").Value
+                    .Cells("colVchNo").Value = dr.Cells("colVchNo").Value
                     .Cells("colbook").Value = dr.Cells("colbook").Value
                     .Cells("colTyp").Value = dr.Cells("colTyp").Value
                     .Cells("colPname1").Value = dr.Cells("colPname1").Value
@@ -129,7 +129,7 @@ Partial Friend Class singleledgerform
             cmd.Fill(dt)
             For Each Dr2 As DataRow In dt.Rows
 
-                DGV.Rows(i).Cells("Expanded").Value = "YES"
+                DGV.Rows(i).Cells("expanded").Value = "YES"
 
                 i = i + 1
                 DGV.Rows.Insert(i, 1)
@@ -148,7 +148,7 @@ Partial Friend Class singleledgerform
                     .Cells("colbaltype").Value = ""
                     .Cells("colID").Value = dr.Cells("colID").Value
                     .Cells("colVoucher").Value = dr.Cells("colVoucher").Value
-                    .Cells("colVchno").Value = dr.Cells("colVchno").Value
+                    .Cells("colVchNo").Value = dr.Cells("colVchNo").Value
                     .Cells("colbook").Value = dr.Cells("colbook").Value
                     .Cells("colTyp").Value = dr.Cells("colTyp").Value
                     .Cells("colPname1").Value = dr.Cells("colPname1").Value
@@ -200,7 +200,7 @@ Partial Friend Class singleledgerform
             End Try
         Next
         ' Resetting to "NO" lets the line be expanded again.
-        DGV.Rows(i).Cells("Expanded").Value = "NO"
+        DGV.Rows(i).Cells("expanded").Value = "NO"
 
     End Sub
 End Class

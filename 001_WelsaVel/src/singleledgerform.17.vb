@@ -14,7 +14,7 @@ Partial Class singleledgerform
                 ' Moving the current cell to the previous row: setting CurrentCell throws when
                 ' that row does not exist (already on the first row) or the column cannot take the
                 ' cell, so the next named column is tried. If all three fail, check stays False.
-                DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index - 1).Cells("colname")
+                DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index - 1).Cells("colName")
             Catch ex As Exception
                 Try
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index - 1).Cells("newRem")
@@ -32,7 +32,7 @@ Partial Class singleledgerform
                 ' Same fallback through "colname", "newRem" and "bankRem" for the next row. On the
                 ' last row every attempt throws, and the ledger display is shown instead of
                 ' opening an entry.
-                DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("colname")
+                DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("colName")
             Catch ex As Exception
                 Try
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("newRem")
@@ -51,8 +51,8 @@ Partial Class singleledgerform
         WaitShadow.Refresh()
         pleasewaitform.Refresh()
         If check = True Then
-            checkBook = Trim(DGV.Item("coltype", DGV.CurrentRow.Index).Value)
-            CheckType = DGV.Item("coltyp", DGV.CurrentRow.Index).Value & ""
+            checkBook = Trim(DGV.Item("colType", DGV.CurrentRow.Index).Value)
+            CheckType = DGV.Item("colTyp", DGV.CurrentRow.Index).Value & ""
             ' CheckType is not trimmed, so a leading space is part of the code. This bill branch
             ' uses codes without one, like "YA". The voucher branch below uses codes with one,
             ' like " C".
@@ -228,14 +228,14 @@ Partial Class singleledgerform
                 newVchForm(VFindex).meLoadAs = "Ledger"
                 newVchForm(VFindex).meCallFrom = Me
                 newVchForm(VFindex).meFocusTo = DGV
-                newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value)
+                newVchForm(VFindex).VoucherModify(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value)
                 newVchForm(VFindex).Show()
                 If demo = False Then
                     newVchForm(VFindex).DGV_Load()
                 End If
                 ' The list load and grid update follow Show and DGV_Load. The form is then locked,
                 ' so the entry can be stepped through but not edited here.
-                newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colBook", DGV.CurrentRow.Index).Value, "")
+                newVchForm(VFindex).VoucherModify_LoadList(Val(DGV.Item("colVoucher", DGV.CurrentRow.Index).Value), DGV.Item("colbook", DGV.CurrentRow.Index).Value, "")
                 newVchForm(VFindex).VoucherModify_GridUpdate()
                 newVchForm(VFindex).controldisable()
                 newVchForm(VFindex).txtCD.Visible = False
@@ -321,7 +321,7 @@ Partial Class singleledgerform
                 End With
                 ' For book "S" with type "YA", the grid shows the first remark as a bill number,
                 ' e.g. "Bill No. 45".
-                If DGV.Item("colbook", DGV.CurrentRow.Index).Value = "S" And DGV.Item("coltyp", DGV.CurrentRow.Index).Value = "YA" Then
+                If DGV.Item("colbook", DGV.CurrentRow.Index).Value = "S" And DGV.Item("colTyp", DGV.CurrentRow.Index).Value = "YA" Then
                     DGV.Item("colName", DGV.CurrentRow.Index).Value = "Bill No. " & txtRemark1.Text
                 Else
                     ' Otherwise the remarks are joined with a comma only when both are non-blank.

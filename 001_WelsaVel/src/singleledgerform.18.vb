@@ -226,7 +226,7 @@ Partial Friend Class singleledgerform
 
                         If myStyle = "new" Then
                             colPosition += 1
-                            Sheet.Cells(rowposition, colPosition).Value = DGV.Rows(i).Cells("colPName1").Value
+                            Sheet.Cells(rowposition, colPosition).Value = DGV.Rows(i).Cells("colPname1").Value
 
                             colPosition += 1
                             Sheet.Cells(rowposition, colPosition).Value = DGV.Rows(i).Cells("colName").Value
@@ -266,7 +266,7 @@ Partial Friend Class singleledgerform
                             End If
                         End If
                         colPosition += 1
-                        Sheet.Cells(rowposition, colPosition).Value = DGV.Rows(i).Cells("colBalType").Value.ToString()
+                        Sheet.Cells(rowposition, colPosition).Value = DGV.Rows(i).Cells("colbaltype").Value.ToString()
                         Sheet.Cells(rowposition, colPosition).Style.HorizontalAlignment = ExcelHorizontalAlignment.Right ' Set horizontal alignment to right
                         ' Totals skip "-" cells and opening rows. Rows with an empty type still
                         ' count, and Val of blank text adds 0.

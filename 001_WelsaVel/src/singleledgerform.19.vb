@@ -216,7 +216,7 @@ Partial Friend Class singleledgerform
                     If myStyle = "new" Then
                         i = i + 1
                         oSheet.Cells(r, i).style.numberformat = "@"
-                        oSheet.Cells(r, i).Value = DGV.Item("colPName1", x).Value
+                        oSheet.Cells(r, i).Value = DGV.Item("colPname1", x).Value
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         i = i + 1
                         oSheet.Cells(r, i).style.numberformat = "@"
@@ -248,7 +248,7 @@ Partial Friend Class singleledgerform
 
                     i = i + 1
                     oSheet.Cells(r, i).style.numberformat = "@"
-                    oSheet.Cells(r, i).Value = Replace(DGV.Item("colBalType", x).Value, ",", "")
+                    oSheet.Cells(r, i).Value = Replace(DGV.Item("colbaltype", x).Value, ",", "")
                     FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     ' Only movements count toward the totals. Opening rows and "-" placeholders
                     ' are skipped. Commas are stripped because Val stops at the first comma:

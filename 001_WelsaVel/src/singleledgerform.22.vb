@@ -320,7 +320,7 @@ Partial Friend Class singleledgerform
                 Dim strbGene As Integer = leftMargin + 135
 
                 If txtPVch.Text = "Yes" Then
-                    bStr = DGV("colVchno", ii).Value
+                    bStr = DGV("colVchNo", ii).Value
                     Sizef = e.Graphics.MeasureString(bStr, F)
                     BK = New SolidBrush(Color.Black)
                     PointA = New Point(strbGene, CInt(Y))
@@ -352,9 +352,9 @@ Partial Friend Class singleledgerform
                         ' leftMargin. With a margin of 50 and no voucher column, strbGene is 305,
                         ' so names are cut to 35 characters.
                         If strbGene > 280 Then
-                            bStr = Mid(DGV("colPName1", ii).Value, 1, 35)
+                            bStr = Mid(DGV("colPname1", ii).Value, 1, 35)
                         Else
-                            bStr = Mid(DGV("colPName1", ii).Value, 1, 45)
+                            bStr = Mid(DGV("colPname1", ii).Value, 1, 45)
                         End If
                         Sizef = e.Graphics.MeasureString(bStr, New Font("Arial Narrow", 8, FontStyle.Regular))
                         BK = New SolidBrush(Color.Black)
@@ -380,9 +380,9 @@ Partial Friend Class singleledgerform
                     ' Both are at most 280, so names are cut to 55 characters.
                     If txtStyle.Text = "Head + Narration" Then
                         If strbGene > 280 Then
-                            bStr = Mid(DGV("colPName1", ii).Value, 1, 45)
+                            bStr = Mid(DGV("colPname1", ii).Value, 1, 45)
                         Else
-                            bStr = Mid(DGV("colPName1", ii).Value, 1, 55)
+                            bStr = Mid(DGV("colPname1", ii).Value, 1, 55)
                         End If
                         Sizef = e.Graphics.MeasureString(bStr, New Font("Arial Narrow", 8, FontStyle.Regular))
                         BK = New SolidBrush(Color.Black)
@@ -422,7 +422,7 @@ Partial Friend Class singleledgerform
 
                 ' colBaltype holds the already formatted running balance, which is printed as it
                 ' stands.
-                bStr = DGV("colBaltype", ii).Value
+                bStr = DGV("colbaltype", ii).Value
                 Sizef = e.Graphics.MeasureString(bStr, F)
                 BK = New SolidBrush(Color.Black)
                 PointA = New Point(leftMargin + 635 + (100 - Sizef.Width), CInt(Y))

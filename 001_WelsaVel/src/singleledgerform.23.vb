@@ -221,7 +221,7 @@ Partial Class singleledgerform
                     If myStyle = "new" Then
                         Col = Col + 1
                         xlsSheet.Cells(Row, Col).style.numberformat = "@"
-                        xlsSheet.Cells(Row, Col).Value = DGV.Item("colPName1", Counter).Value
+                        xlsSheet.Cells(Row, Col).Value = DGV.Item("colPname1", Counter).Value
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                         Col = Col + 1
@@ -254,7 +254,7 @@ Partial Class singleledgerform
                     End If
                     Col = Col + 1
                     xlsSheet.Cells(Row, Col).style.numberformat = "@"
-                    xlsSheet.Cells(Row, Col).Value = Replace(DGV.Item("colBalType", Counter).Value, ",", "")
+                    xlsSheet.Cells(Row, Col).Value = Replace(DGV.Item("colbaltype", Counter).Value, ",", "")
                     FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     ' The "-" placeholder and opening rows are left out of the totals. Val stops

@@ -360,7 +360,7 @@ Partial Class singleledgerform
                 e.Graphics.DrawString(strToPrint, MYFONT, myBrush, newPoint)
                 Dim vcx As Integer = lm + 135
                 If txtPVch.Text = "Yes" Then
-                    strToPrint = DGV("colVchno", i4).Value
+                    strToPrint = DGV("colVchNo", i4).Value
                     tsize = New SizeF(e.Graphics.MeasureString(strToPrint, MYFONT))
                     myBrush = New SolidBrush(Color.Black)
                     newPoint = New Point(vcx, actualheight)
@@ -394,9 +394,9 @@ Partial Class singleledgerform
                         ' cut length. With lm = 50, vcx here is 305 (no voucher) or 385 (voucher),
                         ' so 35 characters are kept. With a much smaller lm, 45 are kept.
                         If vcx > 280 Then
-                            strToPrint = Mid(DGV("colPName1", i4).Value, 1, 35)
+                            strToPrint = Mid(DGV("colPname1", i4).Value, 1, 35)
                         Else
-                            strToPrint = Mid(DGV("colPName1", i4).Value, 1, 45)
+                            strToPrint = Mid(DGV("colPname1", i4).Value, 1, 45)
 
                         End If
                         tsize = New SizeF(e.Graphics.MeasureString(strToPrint, New Font("Arial Narrow", 8, FontStyle.Regular)))
@@ -427,9 +427,9 @@ Partial Class singleledgerform
                         ' With lm = 50, vcx is 185 or 265 here, so 55 characters are kept. Raising
                         ' lm above 145 pushes vcx past 280 and cuts the text to 45.
                         If vcx > 280 Then
-                            strToPrint = Mid(DGV("colPName1", i4).Value, 1, 45)
+                            strToPrint = Mid(DGV("colPname1", i4).Value, 1, 45)
                         Else
-                            strToPrint = Mid(DGV("colPName1", i4).Value, 1, 55)
+                            strToPrint = Mid(DGV("colPname1", i4).Value, 1, 55)
 
                         End If
                         tsize = New SizeF(e.Graphics.MeasureString(strToPrint, New Font("Arial Narrow", 8, FontStyle.Regular)))
@@ -481,7 +481,7 @@ Partial Class singleledgerform
 
                 End If
 
-                strToPrint = DGV("colBaltype", i4).Value
+                strToPrint = DGV("colbaltype", i4).Value
 
                 tsize = New SizeF(e.Graphics.MeasureString(strToPrint, MYFONT))
                 myBrush = New SolidBrush(Color.Black)

@@ -267,7 +267,7 @@ Partial Friend Class singleledgerform
                     If myStyle = "new" Then
                         xCol = xCol + 1
                         xlWS.Cells(xRow, xCol).style.numberformat = "@"
-                        xlWS.Cells(xRow, xCol).Value() = DGV("colPName1", i).Value
+                        xlWS.Cells(xRow, xCol).Value() = DGV("colPname1", i).Value
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White, 0)
                         xCol = xCol + 1
                         xlWS.Cells(xRow, xCol).style.numberformat = "@"
@@ -306,7 +306,7 @@ Partial Friend Class singleledgerform
                     End If
                     xCol = xCol + 1
                     xlWS.Cells(xRow, xCol).style.numberformat = "@"
-                    xlWS.Cells(xRow, xCol).Value() = Replace(DGV("colBalType", i).Value, ",", "")
+                    xlWS.Cells(xRow, xCol).Value() = Replace(DGV("colbaltype", i).Value, ",", "")
                     FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.White, 0)
 
                     ' A "-" means no amount. Opening rows are left out so the opening balance does

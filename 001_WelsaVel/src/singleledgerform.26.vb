@@ -353,7 +353,7 @@ Partial Friend Class singleledgerform
 
                 '-------- Voucher .........
                 If txtPVch.Text = "Yes" Then
-                    myText = Convert.ToString(DGV.Item("colVchno", i).Value)
+                    myText = Convert.ToString(DGV.Item("colVchNo", i).Value)
                     p1SF = New SizeF(e.Graphics.MeasureString(myText, p1f))
                     p1b = New SolidBrush(Color.Black)
                     p1p = New Point(185, mPrintWidth)
@@ -363,7 +363,7 @@ Partial Friend Class singleledgerform
                 ' "Head + Narration" puts colPName1 on this line and colName on a second line
                 ' below. Other styles show only colName.
                 If txtStyle.Text = "Head + Narration" Then
-                    myText = Mid(Convert.ToString(DGV.Item("colPName1", i).Value), 1, 30)
+                    myText = Mid(Convert.ToString(DGV.Item("colPname1", i).Value), 1, 30)
                     p1SF = New SizeF(e.Graphics.MeasureString(myText, p1f))
                     p1b = New SolidBrush(Color.Black)
                     If txtPVch.Text = "Yes" Then
@@ -400,7 +400,7 @@ Partial Friend Class singleledgerform
                 p1p = New Point(585 + (100 - p1SF.Width), mPrintWidth)
                 e.Graphics.DrawString(myText, p1f, p1b, p1p)
 
-                myText = Convert.ToString(DGV.Item("colBaltype", i).Value)
+                myText = Convert.ToString(DGV.Item("colbaltype", i).Value)
                 p1SF = New SizeF(e.Graphics.MeasureString(myText, p1f))
                 p1b = New SolidBrush(Color.Black)
                 p1p = New Point(685 + (100 - p1SF.Width), mPrintWidth)

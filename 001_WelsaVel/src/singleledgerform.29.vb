@@ -293,7 +293,7 @@ Partial Friend Class singleledgerform
                 e.Graphics.DrawString(PrintText, RegularFont, blackBrush, nextPoint)
                 '
                 If txtPVch.Text = "Yes" Then
-                    PrintText = DGV("colVchno", rn).Value
+                    PrintText = DGV("colVchNo", rn).Value
                     metrics = e.Graphics.MeasureString(PrintText, RegularFont)
                     blackBrush = New SolidBrush(Color.Black)
                     nextPoint = New Point(XPosAdd + 90, YPos)
@@ -301,7 +301,7 @@ Partial Friend Class singleledgerform
                 End If
                 '
                 If txtStyle.Text = "Head + Narration" Then
-                    PrintText = Mid(DGV("colPName1", rn).Value, 1, 30)
+                    PrintText = Mid(DGV("colPname1", rn).Value, 1, 30)
                     metrics = e.Graphics.MeasureString(PrintText, RegularFont)
                     blackBrush = New SolidBrush(Color.Black)
                     If txtPVch.Text = "Yes" Then
@@ -337,7 +337,7 @@ Partial Friend Class singleledgerform
                 nextPoint = New Point(XPosAdd + 335 + (75 - metrics.Width), YPos)
                 e.Graphics.DrawString(PrintText, RegularFont, blackBrush, nextPoint)
                 '
-                PrintText = DGV("colBaltype", rn).Value
+                PrintText = DGV("colbaltype", rn).Value
                 metrics = e.Graphics.MeasureString(PrintText, RegularFont)
                 blackBrush = New SolidBrush(Color.Black)
                 nextPoint = New Point(XPosAdd + 410 + (90 - metrics.Width), YPos)

@@ -346,7 +346,7 @@ Partial Friend Class singleledgerform
 
                 Dim x As Integer = leftPadder + 135
                 If txtPVch.Text = "Yes" Then
-                    mystr = DGV("colVchno", iRow).Value
+                    mystr = DGV("colVchNo", iRow).Value
                     strSize = New SizeF(e.Graphics.MeasureString(mystr, pgFont))
                     brush = New SolidBrush(Color.Black)
                     point = New Point(x, topPadder)
@@ -375,9 +375,9 @@ Partial Friend Class singleledgerform
                         ' example, leftPadder 50 with a voucher column gives x = 50 + 135 + 80 +
                         ' 120 = 385, which keeps 35 characters.
                         If x > 280 Then
-                            mystr = Mid(DGV("colPName1", iRow).Value, 1, 35)
+                            mystr = Mid(DGV("colPname1", iRow).Value, 1, 35)
                         Else
-                            mystr = Mid(DGV("colPName1", iRow).Value, 1, 45)
+                            mystr = Mid(DGV("colPname1", iRow).Value, 1, 45)
                         End If
                         strSize = New SizeF(e.Graphics.MeasureString(mystr, New Font("Arial Narrow", 8, FontStyle.Regular)))
                         brush = New SolidBrush(Color.Black)
@@ -401,9 +401,9 @@ Partial Friend Class singleledgerform
                         ' Without the vehicle column, leftPadder 50 with a voucher gives x = 265,
                         ' which is not over 280, so 55 characters are kept.
                         If x > 280 Then
-                            mystr = Mid(DGV("colPName1", iRow).Value, 1, 45)
+                            mystr = Mid(DGV("colPname1", iRow).Value, 1, 45)
                         Else
-                            mystr = Mid(DGV("colPName1", iRow).Value, 1, 55)
+                            mystr = Mid(DGV("colPname1", iRow).Value, 1, 55)
                         End If
 
                         strSize = New SizeF(e.Graphics.MeasureString(mystr, New Font("Arial Narrow", 8, FontStyle.Regular)))
@@ -455,7 +455,7 @@ Partial Friend Class singleledgerform
 
 
 
-                mystr = DGV("colBaltype", iRow).Value
+                mystr = DGV("colbaltype", iRow).Value
                 strSize = New SizeF(e.Graphics.MeasureString(mystr, pgFont))
                 brush = New SolidBrush(Color.Black)
                 point = New Point(leftPadder + 660 + (80 - strSize.Width), topPadder)

@@ -261,7 +261,7 @@ Partial Class singleledgerform
                     If myStyle = "new" Then
                         columncount += 1
                         osheet.Cells(rowcount, columncount).style.numberformat = "@"
-                        osheet.Cells(rowcount, columncount).Value = DGV("colPName1", iRow).Value
+                        osheet.Cells(rowcount, columncount).Value = DGV("colPname1", iRow).Value
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)            'SubHeading
                         columncount += 1
                         osheet.Cells(rowcount, columncount).style.numberformat = "@"
@@ -302,7 +302,7 @@ Partial Class singleledgerform
                     osheet.Cells(rowcount, columncount).style.numberformat = "@"
                     ' The balance is written as text because the grid value can carry a suffix
                     ' beside the number.
-                    osheet.Cells(rowcount, columncount).Value = Replace(DGV("colBalType", iRow).Value, ",", "")
+                    osheet.Cells(rowcount, columncount).Value = Replace(DGV("colbaltype", iRow).Value, ",", "")
                     FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)            'SubHeading
 
                     ' Totals skip "Opng" rows and cells showing "-". Commas are removed before

@@ -248,7 +248,7 @@ Partial Class singleledgerform
                         With billDt.Rows(billDt.Rows.Count - 1)
                             .Item("typ") = "receipt"
                             .Item("date") = r.Cells("colDate").Value
-                            .Item("vcn") = r.Cells("colVchno").Value
+                            .Item("vcn") = r.Cells("colVchNo").Value
                             .Item("gene1") = ""
                             .Item("billname") = r.Cells("colName").Value
                             .Item("qty") = 0

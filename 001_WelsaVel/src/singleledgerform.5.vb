@@ -899,9 +899,9 @@ Partial Friend Class singleledgerform
                 .Cells("colVoucher").Value = dr("voucher")
                 .Cells("unid").Value = dr("unid")
                 If Not IsDBNull(dr("vchno")) Then
-                    .Cells("colVchno").Value = dr("vchNO")
+                    .Cells("colVchNo").Value = dr("vchNO")
                 Else
-                    .Cells("colVchno").Value = ""
+                    .Cells("colVchNo").Value = ""
                 End If
                 .Cells("colbook").Value = dr("book")
                 .Cells("colTyp").Value = dr("type")
@@ -940,7 +940,7 @@ Partial Friend Class singleledgerform
                 .Cells("mdt").Value = dr("mdt")
                 .Cells("eno").Value = dr("eno")
                 .Cells("canExpanded").Value = "YES"
-                .Cells("Expanded").Value = "NO"
+                .Cells("expanded").Value = "NO"
                 .Cells("seno").Value = i - 1
                 l = DGV.Rows.Count - 1
             End With
@@ -971,7 +971,7 @@ Partial Friend Class singleledgerform
                 For Each dr1 As DataRow In myDt1.Rows
                     ' The parent row is marked expanded only when at least one detail row follows
                     ' it. l is the parent's row index.
-                    DGV.Rows(l).Cells("Expanded").Value = "YES"
+                    DGV.Rows(l).Cells("expanded").Value = "YES"
                     DGV.Rows.Add()
                     With DGV.Rows(DGV.Rows.Count - 1)
                         ' Detail rows copy the parent's voucher, unid, vchno, book, type and seno,
@@ -1023,9 +1023,9 @@ Partial Friend Class singleledgerform
                         .Cells("colVoucher").Value = dr("voucher")
                         .Cells("unid").Value = dr("unid")
                         If Not IsDBNull(dr("vchno")) Then
-                            .Cells("colVchno").Value = dr("vchNO")
+                            .Cells("colVchNo").Value = dr("vchNO")
                         Else
-                            .Cells("colVchno").Value = ""
+                            .Cells("colVchNo").Value = ""
                         End If
                         .Cells("colbook").Value = dr("book")
                         .Cells("colTyp").Value = dr("type")
@@ -1073,9 +1073,9 @@ Partial Friend Class singleledgerform
                             .Cells("colVoucher").Value = dr("voucher")
                             .Cells("unid").Value = dr("unid")
                             If Not IsDBNull(dr("vchno")) Then
-                                .Cells("colVchno").Value = dr("vchNO")
+                                .Cells("colVchNo").Value = dr("vchNO")
                             Else
-                                .Cells("colVchno").Value = ""
+                                .Cells("colVchNo").Value = ""
                             End If
                             .Cells("colbook").Value = dr("book")
                             .Cells("colTyp").Value = dr("type")
@@ -1117,7 +1117,7 @@ Partial Friend Class singleledgerform
                     ' reads Add and a negative one Less. The ledger name comes from dtLedger by
                     ' id, and an unknown id adds no name.
                     If Val(dr1("othamt1") & String.Empty) <> 0 Then
-                        DGV.Rows(l).Cells("Expanded").Value = "YES"
+                        DGV.Rows(l).Cells("expanded").Value = "YES"
                         DGV.Rows.Add()
                         With DGV.Rows(DGV.Rows.Count - 1)
                             .Cells("colPcode1").Value = dr("pcode1")
@@ -1143,9 +1143,9 @@ Partial Friend Class singleledgerform
                             .Cells("colVoucher").Value = dr("voucher")
                             .Cells("unid").Value = dr("unid")
                             If Not IsDBNull(dr("vchno")) Then
-                                .Cells("colVchno").Value = dr("vchNO")
+                                .Cells("colVchNo").Value = dr("vchNO")
                             Else
-                                .Cells("colVchno").Value = ""
+                                .Cells("colVchNo").Value = ""
                             End If
                             .Cells("colbook").Value = dr("book")
                             .Cells("colTyp").Value = dr("type")
@@ -1174,7 +1174,7 @@ Partial Friend Class singleledgerform
                     End If
 
                     If Val(dr1("othamt2") & String.Empty) <> 0 Then
-                        DGV.Rows(l).Cells("Expanded").Value = "YES"
+                        DGV.Rows(l).Cells("expanded").Value = "YES"
                         DGV.Rows.Add()
                         With DGV.Rows(DGV.Rows.Count - 1)
                             .Cells("colPcode1").Value = dr("pcode1")
@@ -1200,9 +1200,9 @@ Partial Friend Class singleledgerform
                             .Cells("colVoucher").Value = dr("voucher")
                             .Cells("unid").Value = dr("unid")
                             If Not IsDBNull(dr("vchno")) Then
-                                .Cells("colVchno").Value = dr("vchNO")
+                                .Cells("colVchNo").Value = dr("vchNO")
                             Else
-                                .Cells("colVchno").Value = ""
+                                .Cells("colVchNo").Value = ""
                             End If
                             .Cells("colbook").Value = dr("book")
                             .Cells("colTyp").Value = dr("type")
@@ -1232,7 +1232,7 @@ Partial Friend Class singleledgerform
                     End If
 
                     If Val(dr1("othamt3") & String.Empty) <> 0 Then
-                        DGV.Rows(l).Cells("Expanded").Value = "YES"
+                        DGV.Rows(l).Cells("expanded").Value = "YES"
                         DGV.Rows.Add()
                         With DGV.Rows(DGV.Rows.Count - 1)
                             .Cells("colPcode1").Value = dr("pcode1")
@@ -1259,9 +1259,9 @@ Partial Friend Class singleledgerform
                             .Cells("colVoucher").Value = dr("voucher")
                             .Cells("unid").Value = dr("unid")
                             If Not IsDBNull(dr("vchno")) Then
-                                .Cells("colVchno").Value = dr("vchNO")
+                                .Cells("colVchNo").Value = dr("vchNO")
                             Else
-                                .Cells("colVchno").Value = ""
+                                .Cells("colVchNo").Value = ""
                             End If
                             .Cells("colbook").Value = dr("book")
                             .Cells("colTyp").Value = dr("type")
@@ -1311,7 +1311,7 @@ Partial Friend Class singleledgerform
                 myDt1 = New DataTable
                 da.Fill(myDt1)
                 For Each dr1 As DataRow In myDt1.Rows
-                    DGV.Rows(l).Cells("Expanded").Value = "YES"
+                    DGV.Rows(l).Cells("expanded").Value = "YES"
                     DGV.Rows.Add()
                     With DGV.Rows(DGV.Rows.Count - 1)
                         .Cells("colPcode1").Value = dr("pcode1")
@@ -1333,9 +1333,9 @@ Partial Friend Class singleledgerform
                         .Cells("colVoucher").Value = dr("voucher")
                         .Cells("unid").Value = dr("unid")
                         If Not IsDBNull(dr("vchno")) Then
-                            .Cells("colVchno").Value = dr("vchNO")
+                            .Cells("colVchNo").Value = dr("vchNO")
                         Else
-                            .Cells("colVchno").Value = ""
+                            .Cells("colVchNo").Value = ""
                         End If
                         .Cells("colbook").Value = dr("book")
                         .Cells("colTyp").Value = dr("type")

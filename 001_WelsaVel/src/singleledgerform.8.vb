@@ -297,9 +297,9 @@ Partial Class singleledgerform
                     .Cells("colID").Value = r1("voucher")
                     .Cells("colVoucher").Value = r1("voucher")
                     If Not IsDBNull(r1("vchno")) Then
-                        .Cells("colVchno").Value = r1("vchNO")
+                        .Cells("colVchNo").Value = r1("vchNO")
                     Else
-                        .Cells("colVchno").Value = ""
+                        .Cells("colVchNo").Value = ""
                     End If
                     .Cells("colbook").Value = r1("book")
                     .Cells("colTyp").Value = r1("type")
@@ -330,7 +330,7 @@ Partial Class singleledgerform
                     .Cells("eno").Value = r1("eno")
                     ' These flags mark the row as a collapsed entry that can be expanded.
                     .Cells("canExpanded").Value = "YES"
-                    .Cells("Expanded").Value = "NO"
+                    .Cells("expanded").Value = "NO"
                     ' seno is the zero-based position in myDt, not in the grid, so it has gaps
                     ' where rows were skipped.
                     .Cells("seno").Value = i - 1

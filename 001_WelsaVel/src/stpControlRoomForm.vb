@@ -180,10 +180,10 @@ Public Class stpControlRoomForm
                     .Cells("serial").Value = dr("serial")
                     .Cells("answer").Value = dr("answer") & String.Empty
                     .Cells("fldname").Value = dr("fldname")
-                    .Cells("position").Value = dr("position")
-                    .Cells("length").Value = dr("length")
+                    .Cells("Position").Value = dr("position")
+                    .Cells("Length").Value = dr("length")
                     .Cells("wocond").Value = dr("wocond") & String.Empty
-                    .Cells("position2").Value = dr("position2")
+                    .Cells("Position2").Value = dr("position2")
 
                 End With
 
@@ -303,7 +303,7 @@ Public Class stpControlRoomForm
             If DGV.Item("answer", DGV.CurrentRow.Index).Value & String.Empty = "" Then
                 def = ""
                 txtEdit.ReadOnly = False
-                txtEdit.MaxLength = Val(DGV.Item("length", DGV.CurrentRow.Index).Value)
+                txtEdit.MaxLength = Val(DGV.Item("Length", DGV.CurrentRow.Index).Value)
                 If InStr(UCase(DGV.Item("desc", DGV.CurrentRow.Index).Value), "PASSWORD") > 0 _
                     Or InStr(UCase(DGV.Item("desc", DGV.CurrentRow.Index).Value), "KILL") > 0 Then
                     txtEdit.PasswordChar = "*"
@@ -461,10 +461,10 @@ Public Class stpControlRoomForm
             If DGV.Item("no", i).Value <> "" Then
                 ' abcd holds the slot's start position and pos its length, both copied from the
                 ' hidden grid columns.
-                Dim abcd As String = DGV.Item("position", i).Value
+                Dim abcd As String = DGV.Item("Position", i).Value
                 Dim pos As Integer = DGV.Item("Length", i).Value
                 Dim strtosave As String = DGV.Item("cmd", i).Tag
-                For Each rw As DataRow In dtSlipno.Select("srno=" & DGV.Item("position2", i).Value)
+                For Each rw As DataRow In dtSlipno.Select("srno=" & DGV.Item("Position2", i).Value)
                     Dim fld As String = DGV.Item("fldname", i).Value
                     str = rw(fld) & Space(250)
                     ' Mid as a statement overwrites in place and never lengthens the string. The

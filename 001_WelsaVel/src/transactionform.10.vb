@@ -132,7 +132,7 @@ Partial Friend Class transactionform
             Dim curr As Double = modTranForm(mTFind).DGV.CurrentRow.Index
             modTranForm(mTFind).Fill(modTranForm(mTFind).MySeries.Series)
             If modTranForm(mTFind).DGV.Rows.Count > 0 Then
-                modTranForm(mTFind).DGV.CurrentCell = modTranForm(mTFind).DGV.Rows(curr).Cells("lname")
+                modTranForm(mTFind).DGV.CurrentCell = modTranForm(mTFind).DGV.Rows(curr).Cells("lName")
                 modTranForm(mTFind).DGV.Focus()
                 modTranForm(mTFind).Focus()
                 modTranForm(mTFind).GetBillDetail()

@@ -359,7 +359,7 @@ Partial Class transactionform
                         End If
                         DGV.Item("sstatax", RowIndex).Value = ""
                     End If
-                    DGV.Item("fsign", RowIndex).Value = ""
+                    DGV.Item("fSign", RowIndex).Value = ""
                     DGV.Item("free", RowIndex).Value = ""
                     DGV.Item("disc1", RowIndex).Value = ""
                     DGV.Item("disc2", RowIndex).Value = ""
@@ -385,7 +385,7 @@ Partial Class transactionform
                     Else
                         DGV.Item("qty", RowIndex).Value = ""
                     End If
-                    DGV.Item("fsign", RowIndex).Value = ""
+                    DGV.Item("fSign", RowIndex).Value = ""
                     DGV.Item("free", RowIndex).Value = ""
                     DGV.Item("disc1", RowIndex).Value = ""
                     DGV.Item("disc2", RowIndex).Value = ""
@@ -406,7 +406,7 @@ Partial Class transactionform
                     Else
                         DGV.Item("qty", RowIndex).Value = ""
                     End If
-                    DGV.Item("fsign", RowIndex).Value = ""
+                    DGV.Item("fSign", RowIndex).Value = ""
                     DGV.Item("free", RowIndex).Value = ""
                     DGV.Item("disc1", RowIndex).Value = ""
                     DGV.Item("disc2", RowIndex).Value = ""
@@ -440,7 +440,7 @@ Partial Class transactionform
                         DGV.Item("qty", RowIndex).Value = IIf(dtrow("decimal") = "Yes", Format(Val(dtrow("qty")), "0." & New String("0", setting.DeciStock)), dtrow("qty"))
                     End If
                     customerDisplayItemObj.ItemQty = dtrow("qty")
-                    DGV.Item("fsign", RowIndex).Value = "+"
+                    DGV.Item("fSign", RowIndex).Value = "+"
                     DGV.Item("free", RowIndex).Value = IIf(dtrow("decimal") = "Yes", Format(Val(dtrow("free")), "0." & New String("0", setting.DeciStock)), dtrow("free"))
                     DGV.Item("rate", RowIndex).Value = dtrow("rate")
                     customerDisplayItemObj.ItemRate = dtrow("rate")

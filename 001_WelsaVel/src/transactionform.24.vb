@@ -80,10 +80,10 @@ RetryS:
                 OldDeal_DGV.Columns("vcn").HeaderText = "Number"
                 OldDeal_DGV.Columns("vcn").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
 
-                OldDeal_DGV.Columns("date").Width = 70
-                OldDeal_DGV.Columns("date").DisplayIndex = x : x = x + 1
-                OldDeal_DGV.Columns("date").HeaderText = "Date"
-                OldDeal_DGV.Columns("date").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+                OldDeal_DGV.Columns("Date").Width = 70
+                OldDeal_DGV.Columns("Date").DisplayIndex = x : x = x + 1
+                OldDeal_DGV.Columns("Date").HeaderText = "Date"
+                OldDeal_DGV.Columns("Date").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
 
                 OldDeal_DGV.Columns("mrp").Width = 50
                 OldDeal_DGV.Columns("mrp").DisplayIndex = x : x = x + 1
@@ -147,10 +147,10 @@ RetryS:
 
                 ' In this branch lname comes from the join on d.mr, so it is shown under the
                 ' salesman heading.
-                OldDeal_DGV.Columns("lname").Width = 100
-                OldDeal_DGV.Columns("lname").DisplayIndex = x : x = x + 1
-                OldDeal_DGV.Columns("lname").HeaderText = "Sal.Man"
-                OldDeal_DGV.Columns("lname").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                OldDeal_DGV.Columns("lName").Width = 100
+                OldDeal_DGV.Columns("lName").DisplayIndex = x : x = x + 1
+                OldDeal_DGV.Columns("lName").HeaderText = "Sal.Man"
+                OldDeal_DGV.Columns("lName").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 OldDeal_DGV.Visible = True
 
@@ -198,18 +198,18 @@ RetryP:
                     ' character.
                     lblInformation.Font = New System.Drawing.Font("Courier New", 8, FontStyle.Regular)
                     Dim x As Integer = 0
-                    OldDeal_DGV.Columns("lname").Width = 145
-                    OldDeal_DGV.Columns("lname").DisplayIndex = x : x = x + 1
-                    OldDeal_DGV.Columns("lname").HeaderText = "Party Name"
+                    OldDeal_DGV.Columns("lName").Width = 145
+                    OldDeal_DGV.Columns("lName").DisplayIndex = x : x = x + 1
+                    OldDeal_DGV.Columns("lName").HeaderText = "Party Name"
 
                     OldDeal_DGV.Columns("vcn").Width = 98
                     OldDeal_DGV.Columns("vcn").DisplayIndex = x : x = x + 1
                     OldDeal_DGV.Columns("vcn").HeaderText = "Number"
 
-                    OldDeal_DGV.Columns("date").Width = 56
-                    OldDeal_DGV.Columns("date").DisplayIndex = x : x = x + 1
-                    OldDeal_DGV.Columns("date").DefaultCellStyle.Format = "dd-MM-yy"
-                    OldDeal_DGV.Columns("date").HeaderText = "Date"
+                    OldDeal_DGV.Columns("Date").Width = 56
+                    OldDeal_DGV.Columns("Date").DisplayIndex = x : x = x + 1
+                    OldDeal_DGV.Columns("Date").DefaultCellStyle.Format = "dd-MM-yy"
+                    OldDeal_DGV.Columns("Date").HeaderText = "Date"
 
                     OldDeal_DGV.Columns("mrp").Width = 50
                     OldDeal_DGV.Columns("mrp").DisplayIndex = x : x = x + 1

@@ -265,9 +265,9 @@ Partial Friend Class transactionform
         DGVsales.Columns("lName").DisplayIndex = 3
         DGVsales.Columns("lName").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
-        DGVsales.Columns("city").Width = 45
-        DGVsales.Columns("city").Visible = True
-        DGVsales.Columns("city").DisplayIndex = 4
+        DGVsales.Columns("City").Width = 45
+        DGVsales.Columns("City").Visible = True
+        DGVsales.Columns("City").DisplayIndex = 4
 
 
         DGVsales.Columns("namount").Width = 55
@@ -307,11 +307,11 @@ Partial Friend Class transactionform
             DGVsales.Rows.Add()
             With DGVsales.Rows(DGVsales.Rows.Count - 1)
                 .Cells("vcn").Value = row.Item("vcn")
-                .Cells("date").Value = Format(row.Item("date"), "dd-MMM")
-                .Cells("gene1").Value = row.Item("gene1")
-                .Cells("lname").Value = row.Item("lname")
+                .Cells("Date").Value = Format(row.Item("date"), "dd-MMM")
+                .Cells("Gene1").Value = row.Item("gene1")
+                .Cells("lName").Value = row.Item("lname")
                 ' DBNull city becomes an empty string.
-                .Cells("city").Value = row.Item("city") & String.Empty
+                .Cells("City").Value = row.Item("city") & String.Empty
                 .Cells("namount").Value = row.Item("namount")
 
             End With
@@ -352,11 +352,11 @@ Partial Friend Class transactionform
             DGVitem.Columns("item").DisplayIndex = 0
 
 
-            DGVitem.Columns("cash").Width = 75
-            DGVitem.Columns("cash").Visible = True
-            DGVitem.Columns("cash").DisplayIndex = 2
-            DGVitem.Columns("cash").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGVitem.Columns("cash").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGVitem.Columns("Cash").Width = 75
+            DGVitem.Columns("Cash").Visible = True
+            DGVitem.Columns("Cash").DisplayIndex = 2
+            DGVitem.Columns("Cash").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGVitem.Columns("Cash").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
             DGVitem.Columns("credit").Width = 75
@@ -421,14 +421,14 @@ Partial Friend Class transactionform
                     If row.Item("mfrmisc1") = "CASH" Then
                         ' Val of an empty cell is 0, so the first quantity starts the total from
                         ' zero.
-                        .Cells("cashO").Value = Val(.Cells("cashO").Value & String.Empty) + row.Item("qty")
+                        .Cells("CashO").Value = Val(.Cells("CashO").Value & String.Empty) + row.Item("qty")
                     Else
                         .Cells("creditO").Value = Val(.Cells("creditO").Value & String.Empty) + row.Item("qty")
                     End If
 
                     ' Both visible cells are rebuilt from the hidden totals after every row, so
                     ' they always show the full sum so far.
-                    .Cells("cash").Value = Val(.Cells("cashO").Value & String.Empty) & " " & unit
+                    .Cells("Cash").Value = Val(.Cells("CashO").Value & String.Empty) & " " & unit
                     .Cells("credit").Value = Val(.Cells("creditO").Value & String.Empty) & " " & unit
 
                 End With

@@ -273,7 +273,7 @@ Partial Friend Class transactionform
                 newSingleItemLedgerForm(silIndex).align()
                 newSingleItemLedgerForm(silIndex).SetDefaultsControlStates()
                 ' Rows(0) requires the item ledger grid to have at least one row.
-                newSingleItemLedgerForm(silIndex).DGV.CurrentCell = newSingleItemLedgerForm(silIndex).DGV.Rows(0).Cells("lname")
+                newSingleItemLedgerForm(silIndex).DGV.CurrentCell = newSingleItemLedgerForm(silIndex).DGV.Rows(0).Cells("lName")
             End If
             newSingleItemLedgerForm(silIndex).DGV.Focus()
         ElseIf MyCheckTransaction = "GrossProfit" Then

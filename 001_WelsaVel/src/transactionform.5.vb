@@ -460,7 +460,7 @@ Partial Class transactionform
                 newSingleItemLedgerForm(silIndex).align()
                 newSingleItemLedgerForm(silIndex).SetDefaultsControlStates()
                 ' Needs at least one row in the item ledger grid, or Rows(0) throws.
-                newSingleItemLedgerForm(silIndex).DGV.CurrentCell = newSingleItemLedgerForm(silIndex).DGV.Rows(0).Cells("lname")
+                newSingleItemLedgerForm(silIndex).DGV.CurrentCell = newSingleItemLedgerForm(silIndex).DGV.Rows(0).Cells("lName")
             End If
             newSingleItemLedgerForm(silIndex).DGV.Focus()
 

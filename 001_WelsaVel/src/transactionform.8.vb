@@ -181,7 +181,7 @@ Partial Class transactionform
                     newSingleItemLedgerForm(silIndex).align()
                     newSingleItemLedgerForm(silIndex).SetDefaultsControlStates()
                     ' Rows(0) needs at least one row in the item ledger grid.
-                    newSingleItemLedgerForm(silIndex).DGV.CurrentCell = newSingleItemLedgerForm(silIndex).DGV.Rows(0).Cells("lname")
+                    newSingleItemLedgerForm(silIndex).DGV.CurrentCell = newSingleItemLedgerForm(silIndex).DGV.Rows(0).Cells("lName")
                 End If
                 newSingleItemLedgerForm(silIndex).DGV.Focus()
             ElseIf MyCheckTransaction = "GrossProfit" Then

@@ -54,7 +54,7 @@ Partial Public Class TrialBalanceForm
         leddts = New DataSet
         tmpcmdled.Fill(leddts, "led")
 
-        _DGV.Rows(myinx).Cells("Expanded").Value = "YES"
+        _DGV.Rows(myinx).Cells("expanded").Value = "YES"
 
         For Each drled As DataRow In leddts.Tables("led").Rows
             myinx += 1
@@ -81,7 +81,7 @@ Partial Public Class TrialBalanceForm
                 .Cells("ordno").Value = drled.Item("id")
                 .DefaultCellStyle.Font = New Font("Courier New", 12, FontStyle.Italic)
                 .Cells("eno").Value = myFind_eno
-                .Cells("canexpanded").Value = "NO"
+                .Cells("canExpanded").Value = "NO"
                 .Cells("expanded").Value = "NO"
                 .Cells("seno").Value = myFind_seno
                 .Cells("oind").Value = myOindVal
@@ -136,7 +136,7 @@ Partial Public Class TrialBalanceForm
                         .DefaultCellStyle.Font = New Font("Courier New", 14, FontStyle.Regular)
                         .Cells("eno").Value = drAc.Item("ordno")
 
-                        .Cells("canexpanded").Value = "YES"
+                        .Cells("canExpanded").Value = "YES"
                         .Cells("expanded").Value = "NO"
                         .Cells("seno").Value = myFind_seno
                         .Cells("oind").Value = myOindVal
@@ -185,7 +185,7 @@ Partial Public Class TrialBalanceForm
             End Try
         Next
 
-        DGV_Trial.Rows(myCurInd).Cells("Expanded").Value = "NO"
+        DGV_Trial.Rows(myCurInd).Cells("expanded").Value = "NO"
     End Sub
 #End Region
 

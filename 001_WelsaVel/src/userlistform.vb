@@ -96,7 +96,7 @@ Friend Class userlistform
         DGV.Columns("userpass").Visible = False
 
         DGV.Columns.Add("userType", "usertype")
-        DGV.Columns("usertype").Visible = False
+        DGV.Columns("userType").Visible = False
     End Sub
     ''' <summary>
     ''' The form is sized and the print panels are hidden before the grid is filled.
@@ -157,7 +157,7 @@ Friend Class userlistform
             DGV.Item("username", i).Value = r("name")
             DGV.Item("userpass", i).Value = r("pass")
             DGV.Item("userid", i).Value = r("id")
-            DGV.Item("usertype", i).Value = r("usertype")
+            DGV.Item("userType", i).Value = r("usertype")
             r("prn") = "yes"
             DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Red
 
@@ -183,7 +183,7 @@ Friend Class userlistform
                 End If
 
                 DGV.Item("userid", i).Value = r1("id")
-                DGV.Item("usertype", i).Value = r1("usertype")
+                DGV.Item("userType", i).Value = r1("usertype")
                 If r1("id") = 1 Then
                 End If
 
@@ -217,7 +217,7 @@ Friend Class userlistform
             End If
 
             DGV.Item("userid", i).Value = r("id")
-            DGV.Item("usertype", i).Value = r("usertype")
+            DGV.Item("userType", i).Value = r("usertype")
             DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Purple
             If Mid(r("pow1"), 145, 1) <> "0" Then
                 For Each rcomp As DataRow In CompDT.Select("substring(id,1,1)='" & Mid(r("pow1"), 145, 1) & "' and type='ZZZZZ' ")
@@ -256,7 +256,7 @@ Friend Class userlistform
             Me.Enabled = False
             NewUserForm.meLoadAs = "new"
 
-            If Trim(DGV.Item("usertype", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
+            If Trim(DGV.Item("userType", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
                 NewUserForm.KeyPressUserFromList = DGV.Item("username", DGV.CurrentRow.Index).Value
             End If
             NewUserForm.txtName.Focus()
@@ -279,7 +279,7 @@ Friend Class userlistform
                 NewUserForm.myUserPass = DecryptData(DGV.Item("userpass", DGV.CurrentRow.Index).Value)
                 NewUserForm.myUserMobile = DGV.Item("usermobile", DGV.CurrentRow.Index).Value
 
-                NewUserForm.MyUserType = DGV.Item("usertype", DGV.CurrentRow.Index).Value
+                NewUserForm.MyUserType = DGV.Item("userType", DGV.CurrentRow.Index).Value
                 WaitShadow.ShadoAlign(NewUserForm)
                 NewUserForm.txtName.Focus()
                 e.Handled = True
@@ -289,7 +289,7 @@ Friend Class userlistform
             Me.Enabled = False
             NewUserForm.meLoadAs = "new"
 
-            If Trim(DGV.Item("usertype", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
+            If Trim(DGV.Item("userType", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
                 NewUserForm.KeyPressUserFromList = DGV.Item("username", DGV.CurrentRow.Index).Value
             End If
             NewUserForm.txtName.Focus()
@@ -303,7 +303,7 @@ Friend Class userlistform
                     MultiSelect()
                 Else
                     usid = Val(DGV.Item("userid", DGV.CurrentRow.Index).Value)
-                    PowerForm.MeAs = Trim(DGV.Item("usertype", DGV.CurrentRow.Index).Value & String.Empty)
+                    PowerForm.MeAs = Trim(DGV.Item("userType", DGV.CurrentRow.Index).Value & String.Empty)
                     PowerForm.myUserId = usid
                     PowerForm.myUserName = DGV.Item("username", DGV.CurrentRow.Index).Value
                     PowerForm.Show()
@@ -868,7 +868,7 @@ Friend Class userlistform
 
             ' Group rows get 18 extra units of space and a bold italic font, which is why
             ' Report_Operator counts groups twice.
-            If DGV.Item("userTYPE", i).Value & String.Empty = "group" Then
+            If DGV.Item("userType", i).Value & String.Empty = "group" Then
                 Y = Y + 18
                 BFont = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Italic)
                 Myprnline = DGV.Item("srno", i).Value & String.Empty
@@ -1235,7 +1235,7 @@ Friend Class userlistform
                 'increase to next column
                 rowincrease = rowincrease + 1
                 oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
-                oSheet.Cells(colincrease, rowincrease).Value = DGV.Item("usertype", i).Value
+                oSheet.Cells(colincrease, rowincrease).Value = DGV.Item("userType", i).Value
                 FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
             Next
 
@@ -1490,7 +1490,7 @@ Friend Class userlistform
         Me.Enabled = False
         NewUserForm.meLoadAs = "new"
 
-        If Trim(DGV.Item("usertype", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
+        If Trim(DGV.Item("userType", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
             NewUserForm.KeyPressUserFromList = DGV.Item("username", DGV.CurrentRow.Index).Value
         End If
         NewUserForm.txtName.Focus()
@@ -1502,7 +1502,7 @@ Friend Class userlistform
         Me.Enabled = False
         NewUserForm.meLoadAs = "new"
 
-        If Trim(DGV.Item("usertype", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
+        If Trim(DGV.Item("userType", DGV.CurrentRow.Index).Value & String.Empty) = "user" Then
             NewUserForm.KeyPressUserFromList = DGV.Item("username", DGV.CurrentRow.Index).Value
         End If
         NewUserForm.txtName.Focus()

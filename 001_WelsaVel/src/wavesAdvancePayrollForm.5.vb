@@ -363,7 +363,7 @@ Partial Public Class wavesAdvancePayrollForm
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = "select * from empTime where empId=? and attDate=?"
-        cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Item("empid", RowIndex).Value & String.Empty)
+        cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Item("empId", RowIndex).Value & String.Empty)
         ' Column 8 in March 2024 gives "05-March-2024".
         cmd.Parameters.AddWithValue("@a", Convert.ToDateTime(Format(colIndex - 3, "00") & "-" & MonthName(cmb_mnth.SelectedIndex, False) & "-" & cmb_year.Text))
         Dim dt As New DataTable

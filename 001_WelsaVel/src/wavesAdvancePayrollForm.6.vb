@@ -130,9 +130,9 @@ Partial Public Class wavesAdvancePayrollForm
                         ' cells stay empty, and Val treats them as 0 below.
                         Dim dr() As DataRow = dt_attend.Select("id='" & DGV_PAYROLL.Rows(i).Cells("empId").Value & "' ")
                         For Each r As DataRow In dr
-                            DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("othersadd").Value = r("salIncen")
+                            DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("OthersAdd").Value = r("salIncen")
                             DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("cr").Value = r("cr")
-                            DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("othersless").Value = r("salDeduct")
+                            DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("OthersLess").Value = r("salDeduct")
                             DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("tds").Value = r("tds")
                         Next
                         Dim sql As String = ""
@@ -222,7 +222,7 @@ Partial Public Class wavesAdvancePayrollForm
                         Dim rowIndex = DGV_SALARY.Rows.Count - 1
                         ' Gross is DV through KV plus othersAdd and cr. AV, BV and CV are not
                         ' included, and empty cells count as 0.
-                        DGV_SALARY.Rows(rowIndex).Cells("gross").Value = Val(DGV_SALARY.Rows(rowIndex).Cells("dv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("ev").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("fv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("gv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("hv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("Iv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("Jv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("kv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("othersAdd").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("cr").Value & String.Empty)
+                        DGV_SALARY.Rows(rowIndex).Cells("gross").Value = Val(DGV_SALARY.Rows(rowIndex).Cells("dv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("ev").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("fv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("gv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("hv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("Iv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("Jv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("kv").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("OthersAdd").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("cr").Value & String.Empty)
 
                         ' Reset first so that employees without pfreq = "YES" get zero PF.
                         DGV_SALARY.Rows(rowIndex).Cells("pffpf").Value = 0 '12% PF employer
@@ -243,7 +243,7 @@ Partial Public Class wavesAdvancePayrollForm
                             End If
                         Next
                         ' Pension and pfcompany are not deducted; only PF, othersLess and tds are.
-                        DGV_SALARY.Rows(rowIndex).Cells("totalLess").Value = (Val(DGV_SALARY.Rows(rowIndex).Cells("pffpf").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("othersLess").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("tds").Value & String.Empty))
+                        DGV_SALARY.Rows(rowIndex).Cells("totalLess").Value = (Val(DGV_SALARY.Rows(rowIndex).Cells("pffpf").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("OthersLess").Value & String.Empty) + Val(DGV_SALARY.Rows(rowIndex).Cells("tds").Value & String.Empty))
                         DGV_SALARY.Rows(rowIndex).Cells("netpay").Value = Math.Round(Val(DGV_SALARY.Rows(rowIndex).Cells("gross").Value & String.Empty) - Val(DGV_SALARY.Rows(rowIndex).Cells("totalLess").Value & String.Empty))
 
                     End If

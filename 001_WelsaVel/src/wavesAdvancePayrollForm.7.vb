@@ -110,7 +110,7 @@ Partial Public Class wavesAdvancePayrollForm
                     ' OLE DB binds "?" by position and ignores the parameter names. The last
                     ' placeholder, empId, takes the grid's eCode cell, and empCode takes the empId
                     ' cell.
-                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(i).Cells("eCode").Value)
+                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(i).Cells("ECODE").Value)
 
                     cmd.ExecuteNonQuery()
                 Next
@@ -156,7 +156,7 @@ Partial Public Class wavesAdvancePayrollForm
                     cmd.Parameters.AddWithValue("@DED", "0")
                     cmd.Parameters.AddWithValue("@INCEN", "0")
                     cmd.Parameters.AddWithValue("@EXTRA", "0")
-                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(i).Cells("eCode").Value)
+                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(i).Cells("ECODE").Value)
                     cmd.ExecuteNonQuery()
                 End If
 
@@ -236,10 +236,10 @@ Partial Public Class wavesAdvancePayrollForm
 
                 ' Val turns empty or non-numeric text into 0 and reads a leading number, so
                 ' "12abc" gives 12. Values bind by position in the order of the SET list.
-                cmd.Parameters.AddWithValue("@INCEN", Val(DGV_SALARY.Rows(i).Cells("othersadd").Value & String.Empty))
+                cmd.Parameters.AddWithValue("@INCEN", Val(DGV_SALARY.Rows(i).Cells("OthersAdd").Value & String.Empty))
                 cmd.Parameters.AddWithValue("@cr", Val(DGV_SALARY.Rows(i).Cells("cr").Value & String.Empty))
                 cmd.Parameters.AddWithValue("@pffpf", Val(DGV_SALARY.Rows(i).Cells("pffpf").Value & String.Empty))
-                cmd.Parameters.AddWithValue("@DED", Val(DGV_SALARY.Rows(i).Cells("othersless").Value & String.Empty))
+                cmd.Parameters.AddWithValue("@DED", Val(DGV_SALARY.Rows(i).Cells("OthersLess").Value & String.Empty))
                 cmd.Parameters.AddWithValue("@tds", Val(DGV_SALARY.Rows(i).Cells("tds").Value & String.Empty))
                 cmd.Parameters.AddWithValue("@voucer", Val(DGV_SALARY.Rows(i).Cells("voucher").Value & String.Empty))
                 cmd.Parameters.AddWithValue("@code", DGV_SALARY.Rows(i).Cells("empId").Value & String.Empty)

@@ -82,7 +82,7 @@ Partial Public Class waves_payroll
                     cmd.Parameters.AddWithValue("@INCEN", Val(DGV_PAYROLL.Rows(I).Cells("salIncen").Value & String.Empty))
                     cmd.Parameters.AddWithValue("@EXTRA", Val(DGV_PAYROLL.Rows(I).Cells("salExtra").Value & String.Empty))
                     cmd.Parameters.AddWithValue("@voucher", DGV_PAYROLL.Rows(I).Cells("voucher").Value)
-                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(I).Cells("eCode").Value)
+                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(I).Cells("ECODE").Value)
                     cmd.Parameters.AddWithValue("@rem1", DGV_PAYROLL.Rows(I).Cells("rem1").Value & String.Empty)
                     cmd.ExecuteNonQuery()
                 Next
@@ -120,7 +120,7 @@ Partial Public Class waves_payroll
                         cmd.Parameters.AddWithValue("@DED", "0")
                         cmd.Parameters.AddWithValue("@INCEN", "0")
                         cmd.Parameters.AddWithValue("@EXTRA", "0")
-                        cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(I).Cells("eCode").Value)
+                        cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(I).Cells("ECODE").Value)
                         cmd.ExecuteNonQuery()
                     End If
                 End If

@@ -93,7 +93,7 @@ Partial Public Class waves_payroll
                 For Each dRow As DataGridViewRow In DGV_SALARY.Rows
                     ' Only rows with a positive salary are posted. Empty, zero and negative
                     ' salaries are skipped and keep whatever voucher was saved above.
-                    If Val(dRow.Cells("sal").Value & "") > 0 Then
+                    If Val(dRow.Cells("SAL").Value & "") > 0 Then
                         newVchForm(VFindex).meVoucherBook = "JOURNAL"
                         newVchForm(VFindex).align()
                         newVchForm(VFindex).myVoucherNo = dRow.Cells("voucher").Value
@@ -123,7 +123,7 @@ Partial Public Class waves_payroll
                         newVchForm(VFindex).modifyvoucherentry(newVchForm(VFindex).di)
                         newVchForm(VFindex).txtParty.Visible = True
                         newVchForm(VFindex).lblBalance.Visible = True
-                        newVchForm(VFindex).txtCredit.Text = Math.Abs(dRow.Cells("sal").Value)
+                        newVchForm(VFindex).txtCredit.Text = Math.Abs(dRow.Cells("SAL").Value)
                         newVchForm(VFindex).txtDebit.Visible = False
                         newVchForm(VFindex).txtCredit.Visible = True
                         newVchForm(VFindex).txtCredit.Focus()
@@ -140,7 +140,7 @@ Partial Public Class waves_payroll
                         newVchForm(VFindex).modifyvoucherentry(newVchForm(VFindex).di)
                         newVchForm(VFindex).txtParty.Visible = True
                         newVchForm(VFindex).lblBalance.Visible = True
-                        newVchForm(VFindex).txtDebit.Text = Math.Abs(dRow.Cells("sal").Value)
+                        newVchForm(VFindex).txtDebit.Text = Math.Abs(dRow.Cells("SAL").Value)
                         newVchForm(VFindex).txtDebit.Visible = True
                         newVchForm(VFindex).txtCredit.Visible = False
                         newVchForm(VFindex).txtDebit.Focus()

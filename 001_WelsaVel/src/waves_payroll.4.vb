@@ -266,7 +266,7 @@ Partial Public Class waves_payroll
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = "select * from empTime where empId=? and attDate=?"
-        cmd.Parameters.AddWithValue("@e", DGV_PAYROLL.Item("empid", RowIndex).Value & String.Empty)
+        cmd.Parameters.AddWithValue("@e", DGV_PAYROLL.Item("empId", RowIndex).Value & String.Empty)
         ' Column 4 with March and 2024 selected gives "01-March-2024" before conversion.
         cmd.Parameters.AddWithValue("@a", Convert.ToDateTime((Format(colIndex - 3, "00") & "-" & MonthName(cmb_mnth.SelectedIndex) & "-" & cmb_year.Text)))
         Dim da As New DataTable

@@ -269,7 +269,7 @@ Partial Public Class waves_payroll
                 e.Graphics.DrawString(prString, prfont1, prBrush, prPoint)
 
                 'late
-                prString = DGV_SALARY.Rows(i).Cells("LATE").Value
+                prString = DGV_SALARY.Rows(i).Cells("Late").Value
                 prSize = e.Graphics.MeasureString(prString, prfont1)
                 prPoint = New Point(50 + 655 + (45 - prSize.Width), prFrom)
                 e.Graphics.DrawString(prString, prfont1, prBrush, prPoint)
@@ -300,7 +300,7 @@ Partial Public Class waves_payroll
                 prPoint = New Point(50 + 915 + (60 - prSize.Width), prFrom)
                 e.Graphics.DrawString(prString, prfont1, prBrush, prPoint)
 
-                prString = DGV_SALARY.Rows(i).Cells("sal").Value
+                prString = DGV_SALARY.Rows(i).Cells("SAL").Value
                 prSize = e.Graphics.MeasureString(prString, prfont1)
                 prPoint = New Point(50 + 975 + (75 - prSize.Width), prFrom)
                 e.Graphics.DrawString(prString, prfont1, prBrush, prPoint)

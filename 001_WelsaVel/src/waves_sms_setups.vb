@@ -151,10 +151,10 @@ Public Class waves_sms_setups
                         ' The hidden id is the key the edit save uses to update this template.
                         .Cells("id").Value = row("Id")
 
-                        .Cells("sname").Value = row("smsId")
+                        .Cells("sNAME").Value = row("smsId")
                         ' The visible Template column joins header, item and footer with single
                         ' spaces. The three parts are also kept in hidden columns for editing.
-                        .Cells("msg").Value = row("smsHead") & " " & row("smsItem") & " " & row("smsFoot")
+                        .Cells("MSG").Value = row("smsHead") & " " & row("smsItem") & " " & row("smsFoot")
                         ' Appending String.Empty turns a null column into an empty string. F3 can
                         ' then copy it straight into the text boxes.
                         .Cells("smsHead").Value = row("smsHead") & String.Empty
@@ -171,8 +171,8 @@ Public Class waves_sms_setups
 
                 With DGV_SMS.Rows(DGV_SMS.Rows.Count - 1)
                     .Cells("sno").Value = ""
-                    .Cells("sname").Value = ""
-                    .Cells("msg").Value = "Press F2 to create new"
+                    .Cells("sNAME").Value = ""
+                    .Cells("MSG").Value = "Press F2 to create new"
                 End With
             End If
 
@@ -263,7 +263,7 @@ Public Class waves_sms_setups
             Text_template_name.Focus()
         ElseIf e.KeyCode = Keys.F3 Then
             ' Fills the editor from the hidden columns of the current row.
-            Text_template_name.Text = DGV_SMS.Item("sname", DGV_SMS.CurrentRow.Index).Value
+            Text_template_name.Text = DGV_SMS.Item("sNAME", DGV_SMS.CurrentRow.Index).Value
             txtSmsHead.Text = DGV_SMS.Item("smsHead", DGV_SMS.CurrentRow.Index).Value
             txtSmsItem.Text = DGV_SMS.Item("smsItem", DGV_SMS.CurrentRow.Index).Value
             txtSmsFoot.Text = DGV_SMS.Item("smsFoot", DGV_SMS.CurrentRow.Index).Value
@@ -282,7 +282,7 @@ Public Class waves_sms_setups
             ' row 5 with row 2 as the first shown gives a top of 28 + DGV_Setup.Top + 3 * 28 =
             ' DGV_Setup.Top + 112.
             ComboBox1.Top = 28 + DGV_Setup.Top + (DGV_Setup.CurrentRow.Index - DGV_Setup.FirstDisplayedScrollingRowIndex) * 28
-            ComboBox1.Width = DGV_Setup.Columns("smsName").Width
+            ComboBox1.Width = DGV_Setup.Columns("smsname").Width
             ' Reloads the names each time so templates added on the other tab show up.
             load_SMSNAMe()
             ComboBox1.Visible = True
@@ -323,7 +323,7 @@ Public Class waves_sms_setups
         ElseIf e.KeyCode = 13 Then
             ' This changes the grid only. Nothing reaches the database until Ctrl+S and Yes. With
             ' no item picked, the DropDownList text is empty and the cell is cleared.
-            DGV_Setup.Item("smsName", DGV_Setup.CurrentRow.Index).Value = ComboBox1.Text
+            DGV_Setup.Item("smsname", DGV_Setup.CurrentRow.Index).Value = ComboBox1.Text
             ComboBox1.Visible = False
             DGV_Setup.Enabled = True
             DGV_Setup.Focus()
@@ -527,7 +527,7 @@ Public Class waves_sms_setups
             ' the Add order must match the placeholder order.
             s = "update smsDefSetups set smsName=? where sno=?"
             Dim cmd As New OleDbCommand(s, CN)
-            cmd.Parameters.AddWithValue("@smsName", DGV_Setup.Item("smsName", selectedrowindex).Value)
+            cmd.Parameters.AddWithValue("@smsName", DGV_Setup.Item("smsname", selectedrowindex).Value)
             cmd.Parameters.AddWithValue("@sno", DGV_Setup.Item("sno", selectedrowindex).Value)
             cmd.ExecuteNonQuery()
         Next

@@ -70,7 +70,7 @@ Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, 
                         .Cells("number").Value = myRow("challan")
                         .Cells("edate").Value = myRow("chdate")
                     End If
-                    .Cells("amount").Value = myRow("cash") + myRow("final")
+                    .Cells("Amount").Value = myRow("cash") + myRow("final")
                     .Cells("voucher").Value = myRow("voucher")
                     .Cells("unid").Value = myRow("unid")
                 End With
