@@ -57,6 +57,8 @@ Partial Module LedgerModule
             dtPosMappings = New DataTable
             da = New OleDbDataAdapter(New OleDbCommand("select * from PosMacnMapping", cn))
             da.Fill(dtPosMappings)
+        Catch ex As OleDbException
+            ' A company whose structure check has not run yet has no machine tables: none listed.
         Finally
             cn.Close()
         End Try
