@@ -1307,6 +1307,13 @@ create table customer (status text(255), code double, cname text(255), fname tex
     anndate date, edate date, dsc text(255), mf1 text(255), mf2 text(255), mf3 text(255), mf4 text(255), mf5 text(255),
     mf6 text(255), mf7 text(255), mf8 text(255), mf9 text(255), mf10 text(255), syncs text(255));
 
+-- The settings list (WavesSelfDoctor.update_newSetups_atDataUpdateOnly reads and fills it in the company database;
+-- Update_NewTables_NewFields_HMSLOGIN creates the same table, with these columns, only in the login database).
+create table setups ([type] text(255), mainm text(255), subm text(255), serial long, question text(255), answer text(255),
+    opt text(255), fldname text(255), [position] long, length long, [default] text(255), answer2 text(255),
+    fldname2 text(255), position2 long, length2 long, misc1 text(255), misc2 text(255), misc3 text(255), misc4 text(255),
+    style text(255));
+
 create table hsnmst (code text(255), details text(255), codetype text(255), gst text(255), id counter, ceby text(255),
     cedt text(255), cmby text(255), cmdt text(255), syncs text(255));
 
