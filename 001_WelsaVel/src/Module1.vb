@@ -813,10 +813,12 @@ CONNLOGIN1:
     ''' </summary>
     Public Function GetDriveSerialNumber() As String
         GetDriveSerialNumber = String.Empty
-        Dim query As New SelectQuery("Win32_processor")
-        Dim search As New ManagementObjectSearcher(query)
+        Dim query As SelectQuery
+        Dim search As ManagementObjectSearcher
         Dim info As ManagementObject
         Try
+            query = New SelectQuery("Win32_processor")
+            search = New ManagementObjectSearcher(query)
             For Each info In search.Get()
                 ' With several processors, the last one read wins.
                 GetDriveSerialNumber = info("processorId").ToString

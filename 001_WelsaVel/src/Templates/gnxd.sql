@@ -1317,6 +1317,27 @@ create table setups ([type] text(255), mainm text(255), subm text(255), serial l
 create table hsnmst (code text(255), details text(255), codetype text(255), gst text(255), id counter, ceby text(255),
     cedt text(255), cmby text(255), cmdt text(255), syncs text(255));
 
+-- The desktop buttons A-R of user 1, all still unassigned ("Nothing To Do"): DataTable_ButPath copies user 1's set
+-- to a user with fewer than five rows, and waits until there are five; Shortcut_ButtonForm assigns them.
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (1, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (2, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (3, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (4, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (5, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (6, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (7, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (8, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (9, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (10, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (11, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (12, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (13, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (14, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (15, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (16, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (17, '', '', 1, 'B', '');
+insert into butpath (id, commname, path, usid, tasktype, remark1) values (18, '', '', 1, 'B', '');
+
 -- Setup rows 1 and 2: Load_Setups, SetDefault_Setups and the setup forms read and update them by srno;
 -- WavesSelfDoctor fills in their default values.
 insert into slipno (srno) values (1);
