@@ -52,4 +52,15 @@ Public Class CompanyTemplateTests
         Assert.Equal("Dr", groups.Rows(1)("baltype"))
     End Sub
 
+    <Fact>
+    Public Sub ANewUserGetsUser1sDesktopButtons()
+        ' ProcessForm's printer-setup loader: a user with fewer than five buttons gets a copy of
+        ' user 1's set, which the template holds (A-R, unassigned).
+        CompanyModule.connectionString = ConnectionString("YOUR_DB_PASSWORD")
+        Module1.currentuserID = 2
+        modBillFormatVariables.DataTable_ButPath()
+        Assert.Equal(18, dtButPath.Rows.Count)
+        Assert.All(dtButPath.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(2.0, CDbl(r("usid"))))
+    End Sub
+
 End Class

@@ -12,4 +12,11 @@ Public Class StartUpModuleTests
         Assert.False(WelsaVel.StartUpModule.IsMenuForCompanyType("menuOPD", "LABORATORY"))
         Assert.True(WelsaVel.StartUpModule.IsMenuForCompanyType("accounts", ""))
     End Sub
+
+    ' The device check's fingerprint (ProcessForm.CheckOtpStatus) leaves out each part WMI cannot
+    ' give; under Mono none can, and the check must still get an answer.
+    <Fact>
+    Public Sub Device_fingerprint_leaves_out_what_WMI_cannot_read()
+        Assert.NotNull(WelsaVel.Module1.GetDriveSerialNumber())
+    End Sub
 End Class
