@@ -132,6 +132,9 @@ Public Class SharedFunctions
             ElseIf style = StyleGrid.StrikOut Then
                 .DefaultCellStyle.Font = New Drawing.Font(nameFont, 10 + iIncreaseFont, FontStyle.Strikeout)
             End If
+            ' New rows are at least as tall as the font: Mono draws no text in a row lower than its
+            ' font, where .NET draws it cut off.
+            If .DefaultCellStyle.Font IsNot Nothing Then .RowTemplate.Height = Math.Max(.RowTemplate.Height, .DefaultCellStyle.Font.Height + 2)
 
         End With
     End Sub
