@@ -12,4 +12,14 @@ Public Class SharedFunctionsTests
         Assert.Equal("", SharedFunctions.FormatAmountValue(0D))
     End Sub
 
+    ' The lists' grid style (16 pt bold for the company list): Mono draws no text in a row lower
+    ' than its font.
+    <Fact>
+    Public Sub FormatDataGridView_MakesRowsTallEnoughForTheFont()
+        Using dgv As New Windows.Forms.DataGridView
+            SharedFunctions.FormatDataGridView(dgv, SharedFunctions.StyleGrid.Bold, Drawing.Color.White, "Courier New", Drawing.Color.Black, Drawing.Color.Yellow, Drawing.Color.Black, 6)
+            Assert.True(dgv.RowTemplate.Height > dgv.DefaultCellStyle.Font.Height)
+        End Using
+    End Sub
+
 End Class
