@@ -1,13 +1,9 @@
 Partial Public Class Selectperiodform
 
     ''' <summary>
-    ''' The two boxes' own checks (selectperiodform.2.vb) are joined here, once the form exists.
+    ''' Cancel leaves without the date boxes' own checks (selectperiodform.2.vb).
     ''' </summary>
     Private Sub Selectperiodform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        AddHandler txtDateFrom.Validating, AddressOf txtDateFrom_Validating
-        AddHandler txtDateFrom.Validated, AddressOf txtDateFrom_Validated
-        AddHandler txtDateTo.Validating, AddressOf txtDateTo_Validating1
-        AddHandler txtDateTo.Validated, AddressOf txtDateTo_Validated1
         btnCancel.CausesValidation = False
     End Sub
 

@@ -134,7 +134,7 @@ Partial Public Class Selectperiodform
 
 
     End Sub
-    Private Sub txtDateFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtDateFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDateFrom.Validating
         Dim dt As Date
         ' On a parse failure, dt keeps its default value.
         DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
@@ -150,16 +150,16 @@ Partial Public Class Selectperiodform
         txtDateFrom.Text = Format(dt, "dd-MM-yyyy")
     End Sub
 
-    Private Sub txtDateFrom_Validated(sender As Object, e As EventArgs)
+    Private Sub txtDateFrom_Validated(sender As Object, e As EventArgs) Handles txtDateFrom.Validated
         ' Set only after validation has passed without being cancelled.
         dateValidated = True
     End Sub
 
-    Private Sub txtDateTo_Validated1(sender As Object, e As EventArgs)
+    Private Sub txtDateTo_Validated1(sender As Object, e As EventArgs) Handles txtDateTo.Validated
         dateValidated = True
     End Sub
 
-    Private Sub txtDateTo_Validating1(sender As Object, e As ComponentModel.CancelEventArgs)
+    Private Sub txtDateTo_Validating1(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtDateTo.Validating
         Dim dt As Date
         DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
         If IsDate(dt) = False Then
