@@ -130,8 +130,10 @@ Public Class CodeSplashForm
             nfi.NumberGroupSizes = {3, 2, 2, 2, 2, 2, 2}
             culture.NumberFormat = nfi
 
-            ' This sets the culture for the UI thread that runs OnLoad.
+            ' This sets the culture for the UI thread that runs OnLoad (Mono's Application.CurrentCulture
+            ' leaves the thread's culture as it is, so the thread's is set too).
             Application.CurrentCulture = culture
+            Threading.Thread.CurrentThread.CurrentCulture = culture
         Catch ex As Exception
         End Try
 

@@ -562,6 +562,8 @@ Public Class MyLoginForm
             dtfi.ShortTimePattern = "hh:mm tt"
             ci.DateTimeFormat = dtfi
             Application.CurrentCulture = ci
+            ' Mono's Application.CurrentCulture leaves the thread's culture as it is.
+            Threading.Thread.CurrentThread.CurrentCulture = ci
         Catch ex As Exception
 
         End Try

@@ -12,17 +12,8 @@ Public Class AppLoginSerTests
     Private ReadOnly url As String
 
     Public Sub New()
-        Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until File.Exists(Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py"))
-            dir = dir.Parent
-        Loop
         dataDir = Path.Combine(Path.GetTempPath(), "appLoginSerTests-" & Guid.NewGuid().ToString("N"))
-        Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py") & """ --port 0 --data """ & dataDir & """")
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        standin = Process.Start(psi)
-        ' The first line is "listening on <url>".
-        url = standin.StandardOutput.ReadLine().Split(" "c)(2)
+        standin = ProgramHost.StartWebStandIn(dataDir, url)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 Imports System.Threading
@@ -28,6 +29,7 @@ Public Class ProgramHost
     Private Shared uiThread As Thread
     Private Shared invoker As Control
     Private Shared savedState As Object()
+    Private Shared webStandIn As Process
 
     ''' <summary>The program's default form instances (My.Forms), which belong to the window thread.</summary>
     Friend Shared ReadOnly Property Forms As WelsaVel.My.MyProject.MyForms
@@ -60,7 +62,29 @@ Public Class ProgramHost
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        webStandIn?.Kill()
+        ' The window thread's loop ends before the test domain unloads.
+        invoker.Invoke(Sub() Application.ExitThread())
+        uiThread.Join(10000)
     End Sub
+
+    ''' <summary>
+    ''' Starts the local stand-in of the appLoginSer1 service (stubs/AppLoginSer) on a free port of
+    ''' 127.0.0.1 with its store in dataDir; url is its address. The caller ends the process.
+    ''' </summary>
+    Friend Shared Function StartWebStandIn(dataDir As String, ByRef url As String) As Process
+        Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until File.Exists(Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py"))
+            dir = dir.Parent
+        Loop
+        Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py") & """ --port 0 --data """ & dataDir & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        Dim standin = Process.Start(psi)
+        ' The first line is "listening on <url>".
+        url = standin.StandardOutput.ReadLine().Split(" "c)(2)
+        Return standin
+    End Function
 
     Private Shared Sub StartProgram()
         Dim folder = My.Application.Info.DirectoryPath
@@ -69,6 +93,11 @@ Public Class ProgramHost
         Next
         ' Module1.Main, up to its message loop: MainMdi's load starts the licence read and then
         ' LoginForm.DirCheck, init and CreatePassword, and shows the login box.
+        ' The web service's address settings of both programs point at the local stand-in.
+        Dim url As String = Nothing
+        webStandIn = StartWebStandIn(Path.Combine(folder, "Temp", "appLoginSer"), url)
+        WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+        LorbeVik.My.MySettings.Default("LorbeVik_myWebService_appLoginSer1") = url
         variableini()
         Forms.mainform.Show()
         WaitFor(Function() Forms.LoginForm.Visible AndAlso Forms.LoginForm.Enabled, "the login box")
@@ -87,9 +116,9 @@ Public Class ProgramHost
             .txtName.Text = "TEST TRADERS" : .txtShort.Text = "TEST" : .txtAdd.Text = "1 MAIN ROAD"
             .txtCity.Text = "PUNE" : .txtPin.Text = "411001" : .txtState.Text = "27-MAHARASHTRA"
             .txtMobile.Text = "9800000000" : .txtJuri.Text = "PUNE"
-            .compaddedit()
-            .Close()
+            PressKey(.txtTo, Keys.Enter)
         End With
+        Forms.saveform.saveb.PerformClick()
         Forms.companyform.Hide()
         ' The gateway's F (updation) then F8 on the year: the new company's structure.
         CompanyModule.Compdata()
@@ -167,7 +196,14 @@ Public Class ProgramHost
         Inherits SynchronizationContext
 
         Public Overrides Sub Post(d As SendOrPostCallback, state As Object)
-            invoker.BeginInvoke(d, state)
+            invoker.BeginInvoke(Sub()
+                                    Try
+                                        d(state)
+                                    Catch ex As Exception
+                                        ' An Async Sub's exception comes back here.
+                                        Dialogs.Add("Exception: " & ex.ToString())
+                                    End Try
+                                End Sub)
         End Sub
 
         Public Overrides Sub Send(d As SendOrPostCallback, state As Object)
