@@ -434,6 +434,9 @@ Friend Class changeuserform
 
     Private Sub TxtUser_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
         If Not Trim(ChangeUserControl1.TxtUserName.TextBox1.Text) = "" Then
+            ' Under Mono the focus moves only after validation, so TxtUser_Validated's Focus raises
+            ' Validating again: the name is checked and its lock held already.
+            If confirmuserpass = 1 AndAlso currentuserID > 0 AndAlso usertext2 = Trim(ChangeUserControl1.TxtUserName.TextBox1.Text) Then Exit Sub
             usertext2 = Trim(ChangeUserControl1.TxtUserName.TextBox1.Text)
             ' pass2 sets confirmuserpass, which TxtUser_Validated reads next, since Validating
             ' fires before Validated.

@@ -25,6 +25,7 @@ Public Class companyform
         DGV.Columns("compname").Width = 330
         DGV.Columns.Add("comptype", "TYPE")
         DGV.Columns("comptype").Width = 180
+        Load_CompanyTables()
         Load_CompanyList()
     End Sub
 

@@ -242,6 +242,7 @@ Partial Class mainform
     Sub menuLogout_Click(eventSender As Object, eventArgs As EventArgs) Handles menuLogout.Click
         ' Order matters here. The user is closed and the MDI labels are cleared before the screens
         ' are unloaded and last is shown.
+        Dim loggedOutId As Double = currentuserID
         CloseUser(currentuserID)
 
         MainMdi.LblUser.Text = ""
@@ -257,13 +258,13 @@ Partial Class mainform
         last.Show()
 
         ' The login table update runs in the background after last is shown. It has no completion
-        ' handler, so nothing waits for it. The worker reads currentuserID when it runs, so that
-        ' value must not change before the update finishes.
+        ' handler, so nothing waits for it. CloseUser has already set currentuserID to 0, so the
+        ' worker is handed the id of the user who logs out.
         Dim bgwLogout As New BackgroundWorker
 
         AddHandler bgwLogout.DoWork, AddressOf bgwLogout_DoWork
 
-        bgwLogout.RunWorkerAsync()
+        bgwLogout.RunWorkerAsync(loggedOutId)
 
     End Sub
 
@@ -353,9 +354,9 @@ Partial Class mainform
         cn.Open()
         Dim sqlString As String = ""
         Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
-        ' For currentuserID 3 this builds "update login set remark='' where id=3". It uses
+        ' For user 3 this builds "update login set remark='' where id=3". It uses
         ' connectionStringLogin, not the company data connection.
-        sqlString = "update login set remark='' where id=" & currentuserID
+        sqlString = "update login set remark='' where id=" & e.Argument
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = sqlString
