@@ -209,35 +209,6 @@ Public Class JobsSessionTests
         m.Invoke(target, {args})
     End Sub
 
-    ''' <summary>
-    ''' Answers the next file or folder dialog (a modal form of Windows Forms itself): with a file, its
-    ''' name is typed and Open pressed; without one, the dialog is cancelled.
-    ''' </summary>
-    Private Shared Sub AnswerFileDialogs(file As String)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If Not f.Visible OrElse Not f.Modal OrElse f.GetType().Assembly IsNot GetType(Form).Assembly OrElse f.GetType().Name = "MessageBoxForm" Then Continue For
-                                   t.Stop()
-                                   Dim box = AllControls(f).OfType(Of ComboBox)().FirstOrDefault()
-                                   Dim open = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open")
-                                   If file IsNot Nothing AndAlso box IsNot Nothing AndAlso open IsNot Nothing Then
-                                       box.Text = file
-                                       open.PerformClick()
-                                   Else
-                                       f.DialogResult = DialogResult.Cancel
-                                   End If
-                                   t.Dispose()
-                                   Exit For
-                               Next
-                           End Sub
-        t.Start()
-    End Sub
-
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     ''' <summary>Runs work with the program's web service pointed at a local stand-in (stubs/AppLoginSer) on its own data folder.</summary>
     Private Shared Sub WithStandIn(work As Action(Of String))
         Dim dir As New DirectoryInfo(AppContext.BaseDirectory)
