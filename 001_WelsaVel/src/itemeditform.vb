@@ -246,7 +246,7 @@ Partial Friend Class itemeditform
         ss.Rates.Lprate = 0 : ss.Lbt = 0
         ss.Ceby = EncryptDecrypt.EncryptData(currentuserNAME)
         ss.Cedt = EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss"))
-        ss.Edt = Format(Now.Date, "dd-MM-yyyy") : ss.Tqty = 0
+        ss.Edt = Now.Date : ss.Tqty = 0
         ss.TerHed = "" : ss.Images = ""
         With ss.Balances
             .Freeope = 0 : .Freebal = 0 : .O_y = 0 : .B_y = 0

@@ -1,0 +1,193 @@
+Imports System.Data.Common
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' Jobs C, D and E of the program (account masters, inventory masters, rates), run from mainform's
+' menu behind the licence check, on data named "C1 ...", "D2 ..." and so on.
+<Collection("program")>
+Public Class JobsMastersTests
+
+    ''' <summary>A typed character: the control's KeyPress handlers run as they do for the user's key.</summary>
+    Private Shared Sub TypeKey(target As Control, c As Char)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
+    End Sub
+
+    Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
+        Return ScalarIn(connectionString, sql, values)
+    End Function
+
+    Private Shared Function ScalarIn(database As String, sql As String, ParamArray values As Object()) As Object
+        Dim factory = CType(GetType(SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
+        Using cn = factory.CreateConnection()
+            cn.ConnectionString = database
+            cn.Open()
+            Using cmd = cn.CreateCommand()
+                cmd.CommandText = sql
+                For Each v In values
+                    Dim p = cmd.CreateParameter()
+                    p.Value = v
+                    cmd.Parameters.Add(p)
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Ledger add as the user does it: the name, Enter, the group picked in the list, PageDown, Yes.</summary>
+    Private Shared Sub AddLedger(name As String, group As String, Optional fill As Action(Of addledgerform) = Nothing)
+        ProgramHost.ClickMenu("ledadd")
+        Dim f = ProgramHost.Forms.addledgerform
+        f.txtLName.Text = name
+        TypeKey(f.txtLName, ChrW(13))
+        Dim g = ProgramHost.Forms.AcGroupListSimpleForm
+        g.lblSearch.Text = group
+        g.DirectSearch()
+        ProgramHost.PressKey(g.DGV, Keys.Enter)
+        If fill IsNot Nothing Then fill(f)
+        ProgramHost.PressKey(f.txtCity, Keys.PageDown)
+        f.btnSaveYes.PerformClick()
+        ' Esc leaves the form (ExitFromMe), which reloads the ledgers after a save.
+        TypeKey(f.txtLName, ChrW(27))
+    End Sub
+
+    ''' <summary>Puts the grid's current cell on the row whose column holds the value, as the arrow keys do.</summary>
+    Private Shared Sub SeekRow(dgv As DataGridView, column As String, value As String)
+        For Each r As DataGridViewRow In dgv.Rows
+            If CStr(r.Cells(column).Value & "") = value Then
+                dgv.CurrentCell = r.Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+                Return
+            End If
+        Next
+        Throw New Exception(value & " is not listed in " & dgv.FindForm().Name)
+    End Sub
+
+    <Fact>
+    Public Sub C1_LedgerAdd_WithGstNumber_IsSaved()
+        ProgramHost.Run(Sub()
+                            AddLedger("C1 RAM TRADERS", "SUNDRY DEBTORS", Sub(f)
+                                                                              f.txtCity.Text = "PUNE"
+                                                                              f.txtState.Text = "27-MAHARASHTRA"
+                                                                              f.txtGstin.Text = "27AAACR1234A1Z5"
+                                                                          End Sub)
+                            AddLedger("C1 SITA STORES", "SUNDRY CREDITORS", Sub(f) f.txtCity.Text = "NASIK")
+                            Assert.Equal("27AAACR1234A1Z5", Scalar("select gstno from ledgername where lname=?", "C1 RAM TRADERS"))
+                            Assert.Equal("NASIK", Scalar("select city from ledgername where lname=?", "C1 SITA STORES"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub C1_LedgerAdd_RefusesAnEmptyName()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("ledadd")
+                            Dim f = ProgramHost.Forms.addledgerform
+                            f.txtLName.Text = ""
+                            TypeKey(f.txtLName, ChrW(13))
+                            ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Ledger name blank not allowed"), "the refusal")
+                            Assert.False(ProgramHost.Forms.AcGroupListSimpleForm.Visible)
+                            f.Close()
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub C1_LedgerEdit_SavesTheChangedCity()
+        ProgramHost.Run(Sub()
+                            AddLedger("C1 EDIT TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                            ProgramHost.ClickMenu("lededit")
+                            Dim list = newLedgerForm(ledIndex)
+                            SeekRow(list.DGV, "lname", "C1 EDIT TRADERS")
+                            ProgramHost.PressKey(list.DGV, Keys.Enter)
+                            Dim f = ProgramHost.Forms.addledgerform
+                            Assert.Equal("C1 EDIT TRADERS", f.txtLName.Text)
+                            f.txtCity.Text = "SATARA"
+                            ProgramHost.PressKey(f.txtCity, Keys.PageDown)
+                            f.btnSaveYes.PerformClick()
+                            Assert.Equal("SATARA", Scalar("select city from ledgername where lname=?", "C1 EDIT TRADERS"))
+                            ProgramHost.PressKey(list.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub C4_LedgerOpening_IsSaved()
+        ProgramHost.Run(Sub()
+                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS")
+                            ProgramHost.ClickMenu("menuLedgerOpening")
+                            Dim f = ProgramHost.Forms.ledgeropeningbalanceform
+                            SeekRow(f.DGV, "lname", "C4 OPENING TRADERS")
+                            ProgramHost.PressKey(f.DGV, Keys.Enter)
+                            f.txtOpening.Text = "1500"
+                            TypeKey(f.txtOpening, ChrW(13))
+                            f.txtOpType.Text = "Cr"
+                            TypeKey(f.txtOpType, ChrW(13))
+                            Assert.Equal(1500.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING TRADERS")))
+                            Assert.Equal("Cr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    ''' <summary>Item group add: the name, the HSN/SAC code, Enter and the "Save Group" question (Yes).</summary>
+    Private Shared Sub AddItemGroup(name As String)
+        ProgramHost.ClickMenu("groupaddmenu")
+        Dim g = ProgramHost.Forms.newgroupform
+        g.txtGroupName.Text = name
+        g.txtHSNSAC.Text = "1701"
+        TypeKey(g.txtHSNSAC, ChrW(13))
+        ProgramHost.PressKey(g.txtGroupName, Keys.Escape)
+    End Sub
+
+    ''' <summary>Item add: the boxes, the group picked in its list, Enter on the last box and Yes.</summary>
+    Private Shared Sub AddItem(name As String, group As String, mrp As String)
+        ProgramHost.ClickMenu("itemadd")
+        Dim f = ProgramHost.Forms.itemeditform
+        f.txtItemName.Text = name
+        f.txtPacking.Text = "1KG"
+        f.txtMRP.Text = mrp
+        f.txtPRate.Text = "40"
+        f.txtGroup.Focus()
+        ProgramHost.PressKey(f, Keys.Enter)
+        Dim list = ProgramHost.Forms.ItemGroupListForm
+        SeekRow(list.DGV, "sname", group)
+        ProgramHost.PressKey(list.DGV, Keys.Enter)
+        f.txtRemark2.Focus()
+        ProgramHost.PressKey(f, Keys.Enter)
+        Assert.True(f.panelSave.Visible)
+        f.btnSaveYes.PerformClick()
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub D2_ItemGroupAdd_IsSaved()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D2 SWEETS")
+                            Assert.Equal(1, CInt(Scalar("select count(*) from supportall where sgcode='GROUP' and sname=?", "D2 SWEETS")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub D1_ItemAdd_IsSavedUnderItsGroup()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D1 GROCERY")
+                            AddItem("D1 SUGAR 1KG", "D1 GROCERY", "45")
+                            Assert.Equal(45.0, CDbl(Scalar("select mrp from items where billname=?", "D1 SUGAR 1KG")))
+                            Assert.Equal(Scalar("select code from supportall where sgcode='GROUP' and sname=?", "D1 GROCERY") & "",
+                                         Scalar("select gcode from items where billname=?", "D1 SUGAR 1KG") & "")
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub E1_PriceList_ListsTheItem()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("E1 BEVERAGES")
+                            AddItem("E1 TEA 250G", "E1 BEVERAGES", "120")
+                            ' The price list is granted to the user as the powers screen does (pow1, 10th place "Y").
+                            Dim pow1 As String = CStr(ScalarIn(connectionStringLogin, "select pow1 from powers where userid=?", currentuserID) & "").PadRight(50)
+                            ScalarIn(connectionStringLogin, "update powers set pow1=? where userid=?", pow1.Substring(0, 9) & "Y" & pow1.Substring(10), currentuserID)
+                            UserPowerModule.power()
+                            ProgramHost.ClickMenu("menuPriceListAllItem")
+                            Dim f = ProgramHost.Forms.RateListform
+                            SeekRow(f.DGV, "billname", "E1 TEA 250G")
+                            f.Close()
+                        End Sub)
+    End Sub
+
+End Class
