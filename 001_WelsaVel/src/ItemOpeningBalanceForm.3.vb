@@ -278,6 +278,30 @@ Partial Public Class ItemOpeningBalanceForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' The item list's keys: Enter opens the stock box over the row's balance cell with the opening
+    ''' it holds (txtStock_KeyDown saves it), Escape closes the list and gives the main window back,
+    ''' as the ledger opening list does; F12 (calculator) and Ctrl+U go to JetLoad_KeyDown as there.
+    ''' </summary>
+    Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
+        JetLoadModule.JetLoad_KeyDown(e.KeyCode, DGV, Me)
+        If e.KeyCode = Keys.Escape Then
+            Close()
+            mainform.Enabled = True
+            mainform.Activate()
+            loadframe()
+        ElseIf e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
+            e.Handled = True
+            Dim cell As Rectangle = DGV.GetCellDisplayRectangle(DGV.Columns("balance").Index, DGV.CurrentRow.Index, False)
+            txtStock.SetBounds(DGV.Left + cell.Left, DGV.Top + cell.Top, cell.Width, cell.Height)
+            txtStock.Text = Val(DGV("avbalance", DGV.CurrentRow.Index).Value & String.Empty)
+            txtStock.Visible = True
+            txtStock.BringToFront()
+            DGV.Enabled = False
+            txtStock.Focus()
+        End If
+    End Sub
+
     Private Sub txtStock_KeyDown(sender As Object, e As KeyEventArgs) Handles txtStock.KeyDown
         Dim ch As Integer
 

@@ -42,8 +42,7 @@ Partial Public Class ItemOpeningBalanceForm
             Else
                 shown = Format(op, "0." & New String("0", Setting.DeciStock))
             End If
-            DGV.Rows.Add()
-            With DGV.Rows(DGV.Rows.Count - 1)
+            With DGV.Rows(DGV.Rows.Add())
                 .Cells("code").Value = r("code")
                 .Cells("name").Value = r("name") & String.Empty
                 .Cells("billname").Value = r("billname") & String.Empty

@@ -151,17 +151,17 @@ Friend Class PriceListQtyWise
         DGV.Columns("billname").Width = lblItemNameHed.Width
         DGV.Columns("billname").DisplayIndex = 1
 
-        DGV.Columns("DateFrom").Visible = True
-        DGV.Columns("DateFrom").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        DGV.Columns("DateFrom").Width = lblHedDF.Width
-        DGV.Columns("DateFrom").DisplayIndex = 2
-        DGV.Columns("DateFrom").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
+        DGV.Columns("datefrom").Visible = True
+        DGV.Columns("datefrom").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("datefrom").Width = lblHedDF.Width
+        DGV.Columns("datefrom").DisplayIndex = 2
+        DGV.Columns("datefrom").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
 
-        DGV.Columns("DateTo").Visible = True
-        DGV.Columns("DateTo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        DGV.Columns("DateTo").Width = lblHedDT.Width
-        DGV.Columns("DateTo").DisplayIndex = 3
-        DGV.Columns("DateTo").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
+        DGV.Columns("dateto").Visible = True
+        DGV.Columns("dateto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("dateto").Width = lblHedDT.Width
+        DGV.Columns("dateto").DisplayIndex = 3
+        DGV.Columns("dateto").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
 
         DGV.Columns("edisc1").Visible = True
         DGV.Columns("edisc1").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight

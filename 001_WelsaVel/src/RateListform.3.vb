@@ -198,17 +198,17 @@ Partial Class RateListform
                     Me.DGV.Columns("billname").Width = Me.lblItemNameHed.Width - 30
                     Me.DGV.Columns("billname").DisplayIndex = 1
                 End If
-                Me.DGV.Columns("DateFrom").Visible = True
-                Me.DGV.Columns("DateFrom").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-                Me.DGV.Columns("DateFrom").Width = Me.lblHed1.Width
-                Me.DGV.Columns("DateFrom").DisplayIndex = 3
-                Me.DGV.Columns("DateFrom").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
+                Me.DGV.Columns("datefrom").Visible = True
+                Me.DGV.Columns("datefrom").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                Me.DGV.Columns("datefrom").Width = Me.lblHed1.Width
+                Me.DGV.Columns("datefrom").DisplayIndex = 3
+                Me.DGV.Columns("datefrom").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
 
-                Me.DGV.Columns("DateTo").Visible = True
-                Me.DGV.Columns("DateTo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-                Me.DGV.Columns("DateTo").Width = Me.lblHed2.Width
-                Me.DGV.Columns("DateTo").DisplayIndex = 4
-                Me.DGV.Columns("DateTo").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
+                Me.DGV.Columns("dateto").Visible = True
+                Me.DGV.Columns("dateto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                Me.DGV.Columns("dateto").Width = Me.lblHed2.Width
+                Me.DGV.Columns("dateto").DisplayIndex = 4
+                Me.DGV.Columns("dateto").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
 
                 Me.DGV.Columns("ratea").Visible = True
                 Me.DGV.Columns("ratea").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -291,16 +291,16 @@ Partial Class RateListform
                     Me.DGV.Columns("billname").Width = Me.lblItemNameHed.Width - 30
                     Me.DGV.Columns("billname").DisplayIndex = 1
                 End If
-                Me.DGV.Columns("DateFrom").Visible = True
-                Me.DGV.Columns("DateFrom").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-                Me.DGV.Columns("DateFrom").Width = Me.lblHed1.Width
-                Me.DGV.Columns("DateFrom").DisplayIndex = 3
-                Me.DGV.Columns("DateFrom").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
-                Me.DGV.Columns("DateTo").Visible = True
-                Me.DGV.Columns("DateTo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-                Me.DGV.Columns("DateTo").Width = Me.lblHed2.Width
-                Me.DGV.Columns("DateTo").DisplayIndex = 4
-                Me.DGV.Columns("DateTo").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
+                Me.DGV.Columns("datefrom").Visible = True
+                Me.DGV.Columns("datefrom").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                Me.DGV.Columns("datefrom").Width = Me.lblHed1.Width
+                Me.DGV.Columns("datefrom").DisplayIndex = 3
+                Me.DGV.Columns("datefrom").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
+                Me.DGV.Columns("dateto").Visible = True
+                Me.DGV.Columns("dateto").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+                Me.DGV.Columns("dateto").Width = Me.lblHed2.Width
+                Me.DGV.Columns("dateto").DisplayIndex = 4
+                Me.DGV.Columns("dateto").DefaultCellStyle.Format = Format(0, "dd-MM-yyyy")
                 Me.DGV.Columns("ratea").Visible = True
                 Me.DGV.Columns("ratea").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 Me.DGV.Columns("ratea").Width = Me.lblHed3.Width

@@ -18,8 +18,8 @@ Partial Class RateListform
                 DGV("billname", DgvSrno).Value = myItemName
                 ' Both date boxes must hold text Convert.ToDateTime accepts, or this throws.
                 ' Nothing in this method catches it.
-                DGV("DateFrom", DgvSrno).Value = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
-                DGV("DateTo", DgvSrno).Value = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
+                DGV("datefrom", DgvSrno).Value = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
+                DGV("dateto", DgvSrno).Value = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
                 DGV("mrp", DgvSrno).Value = Val(txtMRP.Text)
                 DGV("prate", DgvSrno).Value = Val(txtPurRate.Text)
                 DGV("ratea", DgvSrno).Value = Val(txtArate.Text)
@@ -120,8 +120,8 @@ Partial Class RateListform
                 DTPicker2.Visible = True
                 txtDateFrom.Visible = True
                 txtDateTo.Visible = True
-                txtDateFrom.Text = Format(DGV("DateFrom", DGV.CurrentRow.Index).Value, "dd-MM-yyyy")
-                txtDateTo.Text = Format(DGV("DateTo", DGV.CurrentRow.Index).Value, "dd-MM-yyyy")
+                txtDateFrom.Text = Format(DGV("datefrom", DGV.CurrentRow.Index).Value, "dd-MM-yyyy")
+                txtDateTo.Text = Format(DGV("dateto", DGV.CurrentRow.Index).Value, "dd-MM-yyyy")
                 ' Appending String.Empty turns a DBNull cell into "" so Val gives 0. With
                 ' Setting.Deci = 2 the format is "0.00", so 12.5 shows as "12.50".
                 txtArate.Text = Format(Val(DGV("ratea", DGV.CurrentRow.Index).Value & String.Empty), "0." & New String("0", Setting.Deci))

@@ -384,6 +384,16 @@ Partial Friend Class itemeditform
         Return True
     End Function
 
+    ' mainform's item add disables the main window and shows ShadowForm behind this window,
+    ' leaving both to it: closing gives them back.
+    Private Sub itemeditform_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If meLoadFrom = mainform.Name Then
+            ShadowForm.Close()
+            mainform.Enabled = True
+            mainform.Activate()
+        End If
+    End Sub
+
     ' Enter moves to the next box; Enter on the last box asks to save. Escape closes.
     Private Sub itemeditform_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If panelSave.Visible OrElse panelDelete.Visible Then Exit Sub

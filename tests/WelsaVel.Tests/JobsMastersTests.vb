@@ -85,7 +85,7 @@ Public Class JobsMastersTests
                             TypeKey(f.txtLName, ChrW(13))
                             ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Ledger name blank not allowed"), "the refusal")
                             Assert.False(ProgramHost.Forms.AcGroupListSimpleForm.Visible)
-                            f.Close()
+                            TypeKey(f.txtLName, ChrW(27))
                         End Sub)
     End Sub
 
@@ -179,14 +179,111 @@ Public Class JobsMastersTests
         ProgramHost.Run(Sub()
                             AddItemGroup("E1 BEVERAGES")
                             AddItem("E1 TEA 250G", "E1 BEVERAGES", "120")
-                            ' The price list is granted to the user as the powers screen does (pow1, 10th place "Y").
-                            Dim pow1 As String = CStr(ScalarIn(connectionStringLogin, "select pow1 from powers where userid=?", currentuserID) & "").PadRight(50)
-                            ScalarIn(connectionStringLogin, "update powers set pow1=? where userid=?", pow1.Substring(0, 9) & "Y" & pow1.Substring(10), currentuserID)
-                            UserPowerModule.power()
+                            Grant(10)
                             ProgramHost.ClickMenu("menuPriceListAllItem")
                             Dim f = ProgramHost.Forms.RateListform
                             SeekRow(f.DGV, "billname", "E1 TEA 250G")
                             f.Close()
+                        End Sub)
+    End Sub
+
+    ''' <summary>A right the powers screen grants: place n of the user's pow1 set to "Y", and the powers read again.</summary>
+    Private Shared Sub Grant(place As Integer)
+        Dim pow1 As String = CStr(ScalarIn(connectionStringLogin, "select pow1 from powers where userid=?", currentuserID) & "").PadRight(50)
+        ScalarIn(connectionStringLogin, "update powers set pow1=? where userid=?", pow1.Substring(0, place - 1) & "Y" & pow1.Substring(place), currentuserID)
+        UserPowerModule.power()
+    End Sub
+
+    <Fact>
+    Public Sub C2_SaleLedgerAdd_WithoutAnUnderGroup_IsRefused()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuSalesAdd")
+                            Dim f = ProgramHost.Forms.SalePurchaseLedgerAddForm
+                            f.txtShortName.Text = "C2 GST 5"
+                            f.txtTax.Text = "5"
+                            f.txtLedger.Text = "C2 SALES 5%"
+                            TypeKey(f.txtBillHead, ChrW(13))
+                            Assert.Contains(ProgramHost.Dialogs, Function(d) d.EndsWith("Blank not allowed"))
+                            Assert.Equal(0, CInt(Scalar("select count(*) from ledgername where lname=?", "C2 SALES 5%")))
+                            f.Close()
+                            ProgramHost.Forms.ShadowForm1.Close()
+                            ProgramHost.Forms.mainform.Enabled = True
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub C3_AccountGroupRename_IsSaved()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuaccountgroupedit")
+                            Dim f = ProgramHost.Forms.accountgrouplistform
+                            SeekRow(f.DGV, "colName", "BANK ACCOUNTS")
+                            ProgramHost.PressKey(f.DGV, Keys.Enter)
+                            f.Text1.Text = "C3 BANK ACCOUNTS"
+                            TypeKey(f.Text1, ChrW(13))
+                            Assert.Equal("C3 BANK ACCOUNTS", Scalar("select parnam from acgroup where ordno='C1'"))
+                            SeekRow(f.DGV, "colName", "C3 BANK ACCOUNTS")
+                            ProgramHost.PressKey(f.DGV, Keys.Enter)
+                            f.Text1.Text = "BANK ACCOUNTS"
+                            TypeKey(f.Text1, ChrW(13))
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub D3_HsnSacList_IsShown()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuHSNSACcodeList")
+                            Dim f = newHSNSACList(hsnIndex)
+                            Assert.True(f.Visible)
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub E2_PartyPriceList_OpensForTheChosenParty()
+        ProgramHost.Run(Sub()
+                            AddLedger("E2 PARTY TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                            Grant(12)
+                            ProgramHost.ClickMenu("PartyWisePriceListMenu")
+                            SeekRow(newLedgerForm(ledIndex).DGV, "lname", "E2 PARTY TRADERS")
+                            ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                            Dim f = ProgramHost.Forms.partyPriceListForm
+                            Assert.True(f.Enabled)
+                            Assert.Equal("E2 PARTY TRADERS", f.MyPartyName)
+                            f.Close()
+                            ProgramHost.Forms.mainform.Enabled = True
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub E3_QtyWisePriceList_IsShown()
+        ProgramHost.Run(Sub()
+                            Grant(13)
+                            ProgramHost.ClickMenu("QtyWisePriceListMenu")
+                            Assert.True(ProgramHost.Forms.PriceListQtyWise.Visible)
+                            ProgramHost.Forms.PriceListQtyWise.Close()
+                            ProgramHost.Forms.mainform.Enabled = True
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub E4_FormulaList_IsShown()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuSetOfItems")
+                            Assert.True(ProgramHost.Forms.setofItemsForm.Visible)
+                            ProgramHost.Forms.setofItemsForm.Close()
+                            ProgramHost.Forms.mainform.Enabled = True
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub E1_DateWisePriceList_IsShown()
+        ProgramHost.Run(Sub()
+                            Grant(11)
+                            ProgramHost.ClickMenu("menuRateListDate")
+                            Assert.True(ProgramHost.Forms.RateListform.DGV.Columns("datefrom").Visible)
+                            ProgramHost.Forms.RateListform.Close()
+                            ProgramHost.Forms.mainform.Enabled = True
                         End Sub)
     End Sub
 
