@@ -121,8 +121,7 @@ Partial Class transactionform
 
         ' GST labels are used only when GST is switched on and the bill date is on or after its
         ' start date; otherwise the VAT labels are used.
-        If Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) And
-            Setting.GstApply = "Y" Then
+        If Setting.GstApply = "Y" AndAlso Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
             meAsGst = "yes"
             lblItemTaxHead.Text = "GST%"
             lblVatTotalHed.Text = "TOTAL GST      :"

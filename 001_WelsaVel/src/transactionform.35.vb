@@ -351,7 +351,7 @@ Partial Friend Class transactionform
 
             ' GST applies only when the setting is on and the bill date is on or after
             ' GstApplyFromDate. meAsGst also gates the party-state check at the end.
-            If Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) And Setting.GstApply = "Y" Then
+            If Setting.GstApply = "Y" AndAlso Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
                 meAsGst = "yes"
                 lblItemTaxHead.Text = "GST%"
                 lblVatTotalHed.Text = "TOTAL GST      :"

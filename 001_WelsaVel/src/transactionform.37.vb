@@ -279,7 +279,7 @@ Partial Friend Class transactionform
             ' GST mode is decided from the bill date already on screen, not from the voucher row
             ' read here. txtBillDate must hold a valid date before this call, or the conversion
             ' throws.
-            If Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) And Setting.GstApply = "Y" Then
+            If Setting.GstApply = "Y" AndAlso Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
                 meAsGst = "yes"
                 lblItemTaxHead.Text = "GST%"
                 lblVatTotalHed.Text = "TOTAL GST      :"

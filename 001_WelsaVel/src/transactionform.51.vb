@@ -385,5 +385,23 @@ Partial Class transactionform
         sender.forecolor = colorMybaseTextFore
     End Sub
 
+    ' The bill and stock-receipt dates, checked as their Enter moves focus on: a text that is no
+    ' dd-MM-yyyy date keeps the focus; a date is moved into the financial year and written back.
+    ' Validated sets dateValidated, which the Enter handlers read after moving focus.
+    Private Sub txtBillDate_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtBillDate.Validating, txtStockRecDate.Validating
+        Dim res As Date
+        If Not Date.TryParseExact(sender.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.None, res) Then
+            MsgBox("PLEASE FEED A VALID DATE")
+            e.Cancel = True
+            sender.Focus()
+        Else
+            sender.Text = Format(Check_DateFromValidated(res), "dd-MM-yyyy")
+        End If
+    End Sub
+
+    Private Sub txtBillDate_Validated(sender As Object, e As EventArgs) Handles txtBillDate.Validated, txtStockRecDate.Validated
+        dateValidated = True
+    End Sub
+
 
 End Class
