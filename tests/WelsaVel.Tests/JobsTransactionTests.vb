@@ -33,4 +33,60 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    ' Clicks a "new" menu item and returns the entry it opened, checked open with no error notice.
+    Private Shared Function OpenEntry(menu As String, type As String) As transactionform
+        ProgramHost.Dialogs.Clear()
+        ProgramHost.ClickMenu(menu)
+        Dim f = newTranForm(TFindex)
+        If Not f.Visible OrElse mdistype(TFindex) <> type Then
+            CloseEntry(f)
+            Assert.Fail(menu & " did not open a " & type & " entry: " & String.Join(" | ", ProgramHost.Dialogs))
+        End If
+        Return f
+    End Function
+
+    ' F4: Purchase > New Bill opens a purchase invoice whose number the user types.
+    <Fact>
+    Public Sub NewPurchaseBill_OpensWithAnEditableBillNumber()
+        ProgramHost.Run(Sub()
+                            Dim f = OpenEntry("newPurchaseMenu", "P")
+                            Try
+                                Assert.Equal("PURCHASE INVOICE ENTRY", f.MyTransTitle)
+                                Assert.False(f.MeAsChallan)
+                                Assert.False(f.txtBillNo.ReadOnly)
+                            Finally
+                                CloseEntry(f)
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' F5: Sales Return (credit note) opens its own entry on today's date.
+    <Fact>
+    Public Sub NewSalesReturn_OpensAsACreditNote()
+        ProgramHost.Run(Sub()
+                            Dim f = OpenEntry("newSalesReturnMenu", "R")
+                            Try
+                                Assert.Equal(" SALE RETURN(CREDIT NOTE) ENTRY", f.MyTransTitle)
+                                Assert.Equal(Format(Today, "dd-MM-yyyy"), f.txtBillDate.Text)
+                            Finally
+                                CloseEntry(f)
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' F6 and F7: Other Issue and Sale Order open as challans (no accounts posting).
+    <Fact>
+    Public Sub OtherIssueAndSaleOrder_OpenAsChallans()
+        ProgramHost.Run(Sub()
+                            For Each m In {({"newIssueMenu", "L"}), ({"newSalOrdermenu", "V"})}
+                                Dim f = OpenEntry(m(0), m(1))
+                                Try
+                                    Assert.True(f.MeAsChallan, m(0))
+                                Finally
+                                    CloseEntry(f)
+                                End Try
+                            Next
+                        End Sub)
+    End Sub
+
 End Class
