@@ -50,7 +50,7 @@ Partial Friend Class mainform
 
 #End Region
 
-    Private Sub menuRestaurentBilling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuRestaurentBilling.Click
+    Private Sub menuRestaurentBilling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuRestaurentBilling.Click, menuPendingChallan.Click, menuChallanToBill.Click
         If shortClick = 1 Then
             Shortcut_ButtonForm.Text1.Text = "Restaurent Billing"
             butpat = "menuRestaurentBilling_click"
