@@ -89,4 +89,43 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    ' The party for the bills, made through the ledger master's own save (addledgerform.ledadd, as
+    ' the ledger imports call it): the row lands under Sundry Debtors with its city.
+    <Fact>
+    Public Sub Party_SavedThroughTheLedgerMaster()
+        ProgramHost.Run(Sub()
+                            With ProgramHost.Forms.addledgerform
+                                .txtLName.Text = "F PARTY ONE" : .txtCity.Text = "PUNE"
+                                .MyOrdno = "C6" : .txtAcGroup.Text = "SUNDRY DEBTORS"
+                                .ledadd()
+                                .Close()
+                            End With
+                            Dim t = Rows("select ordno, city, baltype from ledgername where lname=?", "F PARTY ONE")
+                            Assert.Equal(1, t.Rows.Count)
+                            Assert.Equal("C6", t.Rows(0)("ordno").ToString())
+                            Assert.Equal("PUNE", t.Rows(0)("city").ToString())
+                            Assert.Equal("Dr", t.Rows(0)("baltype").ToString())
+                        End Sub)
+    End Sub
+
+    ' The company's database through the program's own OleDb (its provider factory).
+    Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
+        Dim factory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), Data.Common.DbProviderFactory)
+        Using con = factory.CreateConnection()
+            con.ConnectionString = connectionString
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = sql
+                For Each v In values
+                    Dim p = cmd.CreateParameter()
+                    p.Value = v
+                    cmd.Parameters.Add(p)
+                Next
+                Dim t As New DataTable
+                t.Load(cmd.ExecuteReader())
+                Return t
+            End Using
+        End Using
+    End Function
+
 End Class
