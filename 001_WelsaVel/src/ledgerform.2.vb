@@ -79,12 +79,12 @@ Partial Friend Class ledgerform
         DGV.Columns("city").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
         I = I + 1
-        DGV.Columns("Balance1").Width = lblHeaderBalance.Width - 40
-        DGV.Columns("Balance1").Visible = True
-        DGV.Columns("Balance1").DisplayIndex = I
+        DGV.Columns("balance1").Width = lblHeaderBalance.Width - 40
+        DGV.Columns("balance1").Visible = True
+        DGV.Columns("balance1").DisplayIndex = I
         ' With Deci = 2 this builds "0.00", so balances show two decimals.
-        DGV.Columns("Balance1").DefaultCellStyle.Format = Format(0, "0." & New String("0"c, Setting.Deci))
-        DGV.Columns("Balance1").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("balance1").DefaultCellStyle.Format = Format(0, "0." & New String("0"c, Setting.Deci))
+        DGV.Columns("balance1").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         I = I + 1
         DGV.Columns("baltype1").Width = 35
@@ -95,7 +95,7 @@ Partial Friend Class ledgerform
         ' The balance columns still get a width and an order above, so turning them back on needs
         ' only Visible.
         If Setting.LedgerBalanceInLedgerWindow = "N" Then
-            DGV.Columns("Balance1").Visible = False
+            DGV.Columns("balance1").Visible = False
             DGV.Columns("baltype1").Visible = False
         End If
 

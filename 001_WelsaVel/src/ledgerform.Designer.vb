@@ -103,6 +103,7 @@ Partial Class ledgerform
         '
         'DGV
         '
+        Me.DGV.AllowUserToAddRows = False
         Me.DGV.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DGV.Location = New System.Drawing.Point(7, 65)
         Me.DGV.Name = "DGV"
