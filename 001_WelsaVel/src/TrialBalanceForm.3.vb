@@ -101,9 +101,7 @@ Partial Public Class TrialBalanceForm
         DGV_Trial.Columns.Add("expanded", "")
         DGV_Trial.Columns.Item("expanded").Visible = False
         DGV_Trial.Columns.Add("canExpanded", "")
-        ' Column lookup by name ignores case, so "canexpanded" finds the column added as
-        ' "canExpanded".
-        DGV_Trial.Columns.Item("canexpanded").Visible = False
+        DGV_Trial.Columns.Item("canExpanded").Visible = False
         DGV_Trial.Columns.Add("seno", "")
         DGV_Trial.Columns.Item("seno").Visible = False
 

@@ -142,4 +142,19 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TrialBalance_OpensFromTheMenuWithEqualTotals()
+        RunIndian(Sub()
+                      SaveJournal("100")
+                      Dim shown = ProgramHost.Dialogs.Count
+                      ProgramHost.ClickMenu("menuTrialBalance")
+                      Dim tb = newTrialBalanceForm(tbInd)
+                      Assert.True(tb.Visible)
+                      Assert.Empty(ProgramHost.Dialogs.Skip(shown))
+                      Assert.Equal(tb.lblDebitTotal.Text, tb.lblCreditTotal.Text)
+                      tb.Close()
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
 End Class
