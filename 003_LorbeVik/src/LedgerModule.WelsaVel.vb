@@ -22,12 +22,13 @@ Partial Module LedgerModule
     ''' Adds the display columns WelsaVel's ledger lists show and keep up to date
     ''' (transactionmodule.LedgerBalanceUpdate_dtLedger): the balance and its side only when above
     ''' zero (balance1, baltype1), and the balance under its side with "-" on the other (debitv,
-    ''' creditv), in currencyFormat.
+    ''' creditv), in currencyFormat; and the tick column (check) the lists' multi-select starts from.
     ''' </summary>
     Public Sub AddLedgerDisplayColumns(ByVal dt As DataTable)
         For Each c As String In {"balance1", "baltype1", "debitv", "creditv"}
             If Not dt.Columns.Contains(c) Then dt.Columns.Add(c, GetType(String))
         Next
+        If Not dt.Columns.Contains("check") Then dt.Columns.Add("check", GetType(Boolean))
         For Each dr As DataRow In dt.Rows
             Dim bal As Double = Val(dr("balance") & String.Empty)
             Dim side As String = dr("baltype") & String.Empty

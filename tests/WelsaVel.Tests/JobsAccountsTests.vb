@@ -157,4 +157,20 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    <Fact>
+    Public Sub DebtorsLedgers_ListTheDebtorWithItsBalance()
+        RunIndian(Sub()
+                      SaveJournal("100")
+                      ProgramHost.ClickMenu("menuDebtorsLedgers")
+                      Dim al = newAllLedgerForm(alIndex)
+                      Assert.True(al.Visible)
+                      Dim row = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G RAM TRADERS")
+                      Dim balance = Query("select balance from ledgername where lname='G RAM TRADERS'").Rows(0)(0)
+                      Assert.Equal(CDbl(balance), Val(CStr(row.Cells("balance").Value).Replace(",", "")))
+                      al.Close()
+                      alIndex -= 1
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
 End Class
