@@ -50,14 +50,14 @@ Partial Public Class SingleItemLedgerForm
         If meLoadForParty = "yes" Or meLoadForParty = "group" Then
             lblHedName.Text = "Product Description"
             lblHedBalance.Text = "Rate"
-            cm.CommandText = "select d.unid,D.date,D.vcn,0 as serno,'' AS colDebit,'' as colCredit,'' as dType," & _
-                "'' as totRec,'' as totIsu,'' as colDate, '' as balQty,D.code,D.flag,D.flg,D.qty,D.free,d.rate_qty_dis,D.voucher," & _
+            cm.CommandText = "select d.unid,D.date,D.vcn,0 as serno,'' AS colDebit,'' as colCredit,'' as dtype," & _
+                "'' as totrec,'' as totisu,'' as colDate, '' as balqty,D.code,D.flag,D.flg,D.qty,D.free,d.rate_qty_dis,D.voucher," & _
                 "D.Batch,d.sph,d.cyl,d.axis,d.addd,D.exp,D.Challan,D.Cdate,D.mrp,D.rate,D.Pack,d.misc1,d.rem1,d.rem2,d.rem3,d.rem4," & _
                 "d.rem5,d.rem6,d.rem7,d.rem8,i.billname as lname,i.packing as city from dis as D,items as i " & _
                 "WHERE d.flg<>'X' and d.flg<>'V' and D.flag<>'1' AND D.code = " & myItemCode & " AND D.Date>=? AND D.Date<=? and i.code= D.code AND d.mfritem<>'DELETE' and D.mfritem<>'CANCEL' "
         Else
-            cm.CommandText = "select '' as colDate,d.unid,d.godwon,D.vcn,L.lname,L.city,'' as dType,'' AS colDebit,'' as colCredit," & _
-                "'' as totRec,'' as totIsu, '' as balQty,0 as serno,D.date,D.code,D.flag,D.flg,D.qty,D.free,d.rate_qty_dis,D.voucher,D.Batch," & _
+            cm.CommandText = "select '' as colDate,d.unid,d.godwon,D.vcn,L.lname,L.city,'' as dtype,'' AS colDebit,'' as colCredit," & _
+                "'' as totrec,'' as totisu, '' as balqty,0 as serno,D.date,D.code,D.flag,D.flg,D.qty,D.free,d.rate_qty_dis,D.voucher,D.Batch," & _
                 "d.sph,d.cyl,d.axis,d.addd,D.exp,D.Challan,D.Cdate,D.mrp,D.rate,D.Pack," & _
                 "d.misc1,d.rem1,d.rem2,d.rem3,d.rem4,d.rem5,d.rem6,d.rem7,d.rem8 " & _
             "from dis as D left join Ledgername as L on L.id= D.codep " & _

@@ -131,7 +131,17 @@ Namespace Global.System.Data.OleDb
                     Dim close As Char = If(c = "["c, "]"c, "`"c)
                     Dim j = sql.IndexOf(close, i + 1)
                     If j < 0 Then j = n - 1
-                    r.Add(New JetTok(JetTokKind.Quoted, "[" & sql.Substring(i + 1, j - i - 1) & "]")) : i = j + 1
+                    Dim inner As String = sql.Substring(i + 1, j - i - 1)
+                    Dim dot As Integer = inner.IndexOf("."c)
+                    If c = "["c AndAlso dot > 0 AndAlso dot < inner.Length - 1 AndAlso inner.IndexOf(" "c) < 0 Then
+                        ' Jet reads [m.type] as m.[type]: the table's alias, then its column.
+                        r.Add(New JetTok(JetTokKind.Word, inner.Substring(0, dot)))
+                        r.Add(New JetTok(JetTokKind.Punct, "."))
+                        r.Add(New JetTok(JetTokKind.Quoted, "[" & inner.Substring(dot + 1) & "]"))
+                    Else
+                        r.Add(New JetTok(JetTokKind.Quoted, "[" & inner & "]"))
+                    End If
+                    i = j + 1
                 ElseIf c = "'"c OrElse c = """"c Then
                     Dim sb As New StringBuilder
                     Dim j = i + 1

@@ -94,6 +94,7 @@ create table ledgername (
     mr text(255),
     no1 double,
     no2 double,
+    no3 double,
     office text(255),
     office1 text(255),
     opening double,

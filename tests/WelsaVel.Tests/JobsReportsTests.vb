@@ -1,0 +1,265 @@
+Imports System.Data.Common
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' Groups J, K and L: registers, GST returns, inventory reports and daily analysis, each opened from
+' its menu item, on a purchase and a sale made through the program's own writers: the masters by
+' the import's CreateLedger/CreateItem, the bills by the writers transactionform's save uses
+' (transactionform itself cannot save under Mono: its save reads SalePurchaseRegisterForm.Name,
+' whose Chart Mono does not implement).
+<Collection("program")>
+Public Class JobsReportsTests
+
+    ' The program's own System.Data.OleDb (its Jet stand-in), through its provider factory.
+    Private Shared ReadOnly Db As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
+    Private Shared dataMade As Boolean
+    Friend Shared ItemCode As Double
+    Friend Shared PartyCode As String
+
+    Private Shared Function Table(sql As String, ParamArray values As Object()) As DataTable
+        Dim dt As New DataTable
+        Using cn = Db.CreateConnection()
+            cn.ConnectionString = connectionString
+            cn.Open()
+            Using cmd = cn.CreateCommand()
+                cmd.CommandText = sql
+                For Each v In values
+                    Dim p = cmd.CreateParameter()
+                    p.Value = v
+                    cmd.Parameters.Add(p)
+                Next
+                dt.Load(cmd.ExecuteReader())
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    Private Shared Sub Exec(sql As String, ParamArray values As Object())
+        Using cn = Db.CreateConnection()
+            cn.ConnectionString = connectionString
+            cn.Open()
+            Using cmd = cn.CreateCommand()
+                cmd.CommandText = sql
+                For Each v In values
+                    Dim p = cmd.CreateParameter()
+                    p.Value = v
+                    cmd.Parameters.Add(p)
+                Next
+                If cmd.ExecuteNonQuery() <> 1 Then Throw New Exception("not one row: " & sql)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>A row of the table with every field empty (0, "", or the bill date), as a new bill's rows start.</summary>
+    Private Shared Function BlankRow(dt As DataTable, billDate As Date) As DataRow
+        Dim r = dt.NewRow()
+        For Each c As DataColumn In dt.Columns
+            If c.DataType Is GetType(String) Then
+                r(c) = ""
+            ElseIf c.DataType Is GetType(Date) Then
+                r(c) = billDate
+            ElseIf c.DataType Is GetType(Boolean) Then
+                r(c) = False
+            Else
+                r(c) = 0
+            End If
+        Next
+        dt.Rows.Add(r)
+        Return r
+    End Function
+
+    ''' <summary>
+    ''' A GST bill of one line at 5% (local: SGST and CGST 2.5% each), saved through the program's own
+    ''' writers as transactionform.Update_mainbillfile uses them: BillUpdate_Accounts posts the
+    ''' ledgers, InsertTransactionMdis writes header, line and vouchers in one transaction, and
+    ''' update_StockDis_CodeWise restates the item's stock (as MainMdi.backgroundStock_DoWork does).
+    ''' </summary>
+    Private Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date)
+        Dim taxable = qty * rate, half = Math.Round(taxable * 0.025, 2), total = taxable + 2 * half
+        Dim voucherNo = GetVoucherNo()
+        Dim unid = New UniqueRandomString().Generate()
+        Dim mdisDt = Table("select * from mdis where 1=0")
+        Dim m = BlankRow(mdisDt, billDate)
+        m("type") = type : m("invtype") = "G" : m("codep") = partyCode : m("voucher") = voucherNo : m("vcn") = billNo
+        m("status") = "CREDIT" : m("final") = total : m("cash") = 0 : m("salun") = "LOCAL" : m("unid") = unid
+        m("amountt") = taxable : m("taxamo") = 2 * half : m("sgstt") = half : m("cgstt") = half : m("account") = "Y" : m("canc") = "N"
+        Dim disDt = Table("select * from dis where 1=0")
+        Dim d = BlankRow(disDt, billDate)
+        d("flg") = If(type = "S", "G", "P") : d("flag") = If(type = "S", "9", "5") : d("code") = ItemCode : d("qty") = qty : d("rate") = rate
+        d("tax") = "TES" : d("sgstp") = 2.5 : d("cgstp") = 2.5 : d("sgstt") = half : d("cgstt") = half
+        d("amount") = total : d("ammmount") = taxable : d("rate_qty_dis") = taxable : d("voucher") = voucherNo : d("vcn") = billNo : d("codep") = partyCode
+        DataTable_Mdis()
+        Dim posting = BillUpdate_Accounts(voucherNo, billNo, type, mdisDt, disDt, dtPayModes)
+        ProgramHost.WaitFor(Function() posting.IsCompleted, "the bill's account posting")
+        Dim mdis As New MdisTransactionClass With {.Unid = unid, .Invtype = "G", .Type = type, .Codep = partyCode, .Voucher = voucherNo,
+            .Svoucher = GetVoucherNo_Pend(), .Round = 0, .Cash = 0, .Final = total, .Account = "Y", .Status = "CREDIT", .Canc = "N", .Uncheck = "N",
+            .Syncs = "N", .Date = Format(billDate, "dd-MM-yyyy"), .PDate = Format(billDate, "dd-MM-yyyy"), .Vcn = billNo,
+            .Ceby = EncryptData(currentuserNAME), .Cedt = EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss"))}
+        With mdis.Taxes
+            .Salun = "LOCAL" : .Amountt = taxable : .Taxamo = 2 * half : .Sgstt = half : .Cgstt = half
+        End With
+        Dim line As New DisTransactionClass With {.Unid = unid, .Flg = d("flg"), .Flag = d("flag"), .Vcn = billNo, .Date = mdis.Date, .Voucher = voucherNo,
+            .Codep = partyCode, .Code = ItemCode, .Rate = rate, .Amount = total, .Ammmount = taxable, .Rate_qty_dis = taxable, .Rate_qty = taxable, .Misc1 = "1", .Uncheck = "N"}
+        line.Quantity.Qty = qty
+        With line.Taxes
+            .Tax = "TES" : .Sgstp = 2.5 : .Cgstp = 2.5 : .Sgstt = half : .Cgstt = half
+        End With
+        If Not InsertTransactionMdis("new", mdis, New List(Of DisTransactionClass) From {line}, posting.Result, New List(Of PayModesClass)) Then
+            Throw New Exception("bill " & billNo & " not saved")
+        End If
+        update_StockDis_CodeWise(ItemCode)
+        ' As Update_mainbillfile moves them on a bill's save.
+        If myLastTransactionDateInventoryBills < billDate Then myLastTransactionDateInventoryBills = billDate
+        If myLastTransactionDateAccounts < billDate Then myLastTransactionDateAccounts = billDate
+    End Sub
+
+    ''' <summary>Party, item, a purchase of 10 at 100 and a sale of 4 at 150 (5% GST), once.</summary>
+    Friend Shared Sub MakeData()
+        If dataMade Then Return
+        dataMade = True
+        ' SetUps > GST: GST applies, from 01-07-2017 (a new company's setups leave both empty, and
+        ' LoadSetups stops at row 1's empty fields before it reads them: set as the setup screen leaves them).
+        Exec("update slipno set pwdkiler=? where srno=2", "01-07-2017")
+        Setting.GstApply = "Y"
+        Setting.GstApplyFromDate = "01-07-2017"
+        ' SetUps > Calculations: two decimals for sale, purchase, issue rates and GST percentages.
+        Setting.DecimalSales = "2" : Setting.DecimalPurchase = "2" : Setting.DecimalIssues = "2" : Setting.DecimalGSTper = "2"
+        ' SetUps > Inventory: stock is kept, in one store.
+        Setting.MaintainStockItems = "Y" : Setting.Store = "01"
+        CreateLedger("J RAM TRADERS", "1 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000001", "", "27AAAPJ1234C1Z5")
+        PartyCode = Table("select id from ledgername where lname=?", "J RAM TRADERS").Rows(0)(0).ToString
+        CreateLedger("J SHYAM SUPPLIERS", "2 MG ROAD", "", "", "C5", "AcName", "PUNE", "9800000002")
+        Dim supplier = Table("select id from ledgername where lname=?", "J SHYAM SUPPLIERS").Rows(0)(0).ToString
+        CreateItem("J SOAP", "J SOAP", 200, 150, 100, "T", 5, "J GROUP", "3401")
+        ItemCode = CDbl(Table("select code from items where billname=?", "J SOAP").Rows(0)(0))
+        LorbeVik.LedgerModule.DataTable_Ledgers()
+        DataTable_Items(0, "")
+        SaveBill("P", supplier, "JP1", 10, 100, Today)
+        SaveBill("S", PartyCode, "JS1", 4, 150, Today)
+    End Sub
+
+    ''' <summary>
+    ''' Runs a job on the window thread with the data made, dates read day first as the program's
+    ''' users' machines read them (the culture is put back after).
+    ''' </summary>
+    Private Shared Sub Job(work As Action)
+        ProgramHost.Run(Sub()
+                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+                            Try
+                                MakeData()
+                                work()
+                            Finally
+                                Threading.Thread.CurrentThread.CurrentCulture = culture
+                            End Try
+                        End Sub)
+    End Sub
+
+    Private Shared Function ReportTable(f As Form) As DataTable
+        Return CType(f.GetType().GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+    End Function
+
+    Private Shared Function RowOf(g As DataGridView, column As String, text As String) As DataGridViewRow
+        Return g.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(column).Value).Trim = text)
+    End Function
+
+    ''' <summary>Inventories > Whole Total Stock, then Enter on the item: the period picker (myWork "items").</summary>
+    Private Shared Function ItemLedgerPeriod() As Selectperiodform
+        ProgramHost.ClickMenu("WholeTotalStockMenu")
+        Dim s = ProgramHost.Forms.StockStatusForm
+        s.DGV.CurrentCell = RowOf(s.DGV, "billname", "J SOAP").Cells("billname")
+        ProgramHost.PressKey(s.DGV, Keys.Enter)
+        Return newSelectPeriodForm(spIndex)
+    End Function
+
+    <Fact>
+    Public Sub J2_Gstr1_ShowsTheSaleAsB2B()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuGSTform")
+            Dim l = ProgramHost.Forms.VatAndSTListForm
+            l.DGV.CurrentCell = RowOf(l.DGV, "heading", "GST-R1").Cells("heading")
+            ProgramHost.PressKey(l.DGV, Keys.Enter)
+            newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+            ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
+            Dim b2b = ProgramHost.Forms.GstR1R2Form.DGV.Rows(0)
+            Assert.Equal("600.00", b2b.Cells("taxable").Value)
+            Assert.Equal("15.00", b2b.Cells("cgst").Value)
+            Assert.Equal("15.00", b2b.Cells("sgst").Value)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub K1_StockStatus_ShowsPurchaseLessSale()
+        Job(Sub()
+            ProgramHost.ClickMenu("WholeTotalStockMenu")
+            Assert.Equal(6.0, Val(RowOf(ProgramHost.Forms.StockStatusForm.DGV, "billname", "J SOAP").Cells("bal").Value & ""))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub K2_ItemLedger_ListsBothBills()
+        Job(Sub()
+            ItemLedgerPeriod().btnAccept.PerformClick()
+            Dim g = newSingleItemLedgerForm(silIndex).DGV
+            Dim bills = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("vcn").Value).Trim).ToList()
+            Assert.Contains("JP1", bills)
+            Assert.Contains("JS1", bills)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L1_PartySummary_ShowsTheCreditSale()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuPartySalesSummary")
+            Dim f = ProgramHost.Forms.DailyPartyReportForm
+            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+            f.txtDateTo.Text = f.txtDateFrom.Text
+            f.btnPreviewReport.PerformClick()
+            Dim row = ReportTable(f).Select("lname='J RAM TRADERS'").Single()
+            Assert.Equal("630.00", row("final"))
+            Assert.Equal("630.00", row("total"))
+            ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L1_PartySummary_EmptyPeriod_SaysNoRecord()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuPartySalesSummary")
+            Dim f = ProgramHost.Forms.DailyPartyReportForm
+            f.txtDateFrom.Text = Format(financialyearfrom, "dd-MM-yyyy")
+            f.txtDateTo.Text = f.txtDateFrom.Text
+            Dim before = ProgramHost.Dialogs.Count
+            f.btnPreviewReport.PerformClick()
+            Assert.Contains("No record found", ProgramHost.Dialogs.Skip(before))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L1_DaySummary_ShowsTheCreditSale()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuDaySalesSummary")
+            Dim f = ProgramHost.Forms.DailyDayMonthBillWiseReportForm
+            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+            f.txtDateTo.Text = f.txtDateFrom.Text
+            f.btnPreviewReport.PerformClick()
+            Dim row = ReportTable(f).Select("date='" & Format(Today, "dd-MM-yyyy") & "'").Single()
+            Assert.Equal(630.0, Val(row("creditSale")))
+            Assert.Equal(630.0, Val(row("creditTotal")))
+            ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L1_ProductSummary_ShowsQuantityAndAmount()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuProductSalesSummary")
+            Dim f = ProgramHost.Forms.DailyGroupReportForm
+            Assert.Equal(Format(Today, "dd-MM-yyyy"), f.txtDateFrom.Text)
+            f.btnPreviewReport.PerformClick()
+            Dim row = RowOf(f.DGV, "sname", "J SOAP")
+            Assert.Equal("4.00", row.Cells("creditQ").Value)
+            Assert.Equal("630.00", row.Cells("creditA").Value)
+        End Sub)
+    End Sub
+End Class
