@@ -262,4 +262,35 @@ Public Class JobsReportsTests
             Assert.Equal("630.00", row.Cells("creditA").Value)
         End Sub)
     End Sub
+    <Fact>
+    Public Sub J2_Gstr3B_ShowsOutwardTaxAndInputCredit()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuGSTform")
+            Dim l = ProgramHost.Forms.VatAndSTListForm
+            l.DGV.CurrentCell = RowOf(l.DGV, "heading", "GST-R3-B").Cells("heading")
+            ProgramHost.PressKey(l.DGV, Keys.Enter)
+            newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+            ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-3B's data", 30)
+            Dim g = ProgramHost.Forms.GstR1R2Form.DGV
+            Dim outward = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("descp").Value).StartsWith("( a) Outward taxable"))
+            Assert.Equal("600.00", outward.Cells("taxable").Value)
+            Assert.Equal("15.00", outward.Cells("cgst").Value)
+            Dim itc = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("descp").Value).StartsWith("( 5) All other ITC"))
+            Assert.Equal("25.00", itc.Cells("sgst").Value)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L2_SupplierSummary_ShowsThePurchase()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuSupplierSummary")
+            Dim f = ProgramHost.Forms.DailySupplierReportForm
+            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+            f.txtDateTo.Text = f.txtDateFrom.Text
+            f.btnPreviewReport.PerformClick()
+            Dim row = ReportTable(f).Rows.Cast(Of DataRow).Single(Function(r) r(1).ToString = "J SHYAM SUPPLIERS")
+            Assert.Equal("1050.00", row(4).ToString)
+            If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+        End Sub)
+    End Sub
 End Class
