@@ -171,7 +171,8 @@ Partial Public Class StockStatusForm
             DGV.Columns("diff").DefaultCellStyle.Format = Format("0." & StrDup(Setting.Deci, "0"), "")
             DGV.Columns("diff").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
-        Else
+        ElseIf lblRate.Width > 0 Then
+            ' A zero-width rate label (the total and group lists) leaves rate and amount hidden, as for unit.
             k = k + 1
             DGV.Columns(Rate).DisplayIndex = k
             DGV.Columns(Rate).Visible = True

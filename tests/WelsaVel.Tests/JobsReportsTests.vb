@@ -191,8 +191,10 @@ Public Class JobsReportsTests
     <Fact>
     Public Sub K1_StockStatus_ShowsPurchaseLessSale()
         Job(Sub()
+            Dim before = ProgramHost.Dialogs.Count
             ProgramHost.ClickMenu("WholeTotalStockMenu")
             Assert.Equal(6.0, Val(RowOf(ProgramHost.Forms.StockStatusForm.DGV, "billname", "J SOAP").Cells("bal").Value & ""))
+            Assert.Empty(ProgramHost.Dialogs.Skip(before))
         End Sub)
     End Sub
 
