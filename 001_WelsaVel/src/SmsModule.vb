@@ -66,7 +66,7 @@ Module SmsModule
 
         SmsFILE = My.Application.Info.DirectoryPath + "\SMSAPI" + compid + ".TXT"
         ' Line order is fixed: send URL, then change-password URL, then balance URL.
-        FileOpen(27, UCase(SmsFILE), OpenMode.Input)
+        FileOpen(27, SmsFILE, OpenMode.Input)
         Try
             mySmsApi = LineInput(27)
             ' mySmsApiFound is True only when the first line was read.

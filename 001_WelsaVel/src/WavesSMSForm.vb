@@ -189,7 +189,7 @@ Public Class WavesSMSForm
         ElseIf meLoadFrom = "AllLedgerFormNew" Then
             newAllLedgerForm(alIndex).Enabled = True
             meFocusTo.focus()
-        ElseIf meLoadFrom = OutStandingForm.Name Then
+        ElseIf meLoadFrom = NameOf(OutStandingForm) Then
             newOutStandingForm(OutIndex).Enabled = True
             meFocusTo.focus()
         ElseIf meLoadFrom = PersonalDirectoryListForm.Name Then

@@ -147,7 +147,7 @@ Public Class waves_sms_setups
                     DGV_SMS.Rows.Add()
 
                     With DGV_SMS.Rows(DGV_SMS.Rows.Count - 1)
-                        .Cells("sno").Value = sno
+                        .Cells("Sno").Value = sno
                         ' The hidden id is the key the edit save uses to update this template.
                         .Cells("id").Value = row("Id")
 
@@ -170,7 +170,7 @@ Public Class waves_sms_setups
                 DGV_SMS.Rows.Add()
 
                 With DGV_SMS.Rows(DGV_SMS.Rows.Count - 1)
-                    .Cells("sno").Value = ""
+                    .Cells("Sno").Value = ""
                     .Cells("sNAME").Value = ""
                     .Cells("MSG").Value = "Press F2 to create new"
                 End With
@@ -186,7 +186,7 @@ Public Class waves_sms_setups
         DGV_Setup.Columns.Clear()
         DGV_Setup.Columns.Add("SNO", "SNO")
         DGV_Setup.Columns("SNO").Width = 50
-        DGV_Setup.Columns("sno").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV_Setup.Columns("SNO").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
         DGV_Setup.Columns.Add("field", "Template For")
         DGV_Setup.Columns("field").Width = Me.Width - 200
@@ -220,7 +220,7 @@ Public Class waves_sms_setups
                 DGV_Setup.Rows.Add()
 
                 With DGV_Setup.Rows(DGV_Setup.Rows.Count - 1)
-                    .Cells("sno").Value = row("sno")
+                    .Cells("SNO").Value = row("sno")
                     .Cells("field").Value = row("field")
                     .Cells("smsname").Value = row("smsname")
                 End With
@@ -528,7 +528,7 @@ Public Class waves_sms_setups
             s = "update smsDefSetups set smsName=? where sno=?"
             Dim cmd As New OleDbCommand(s, CN)
             cmd.Parameters.AddWithValue("@smsName", DGV_Setup.Item("smsname", selectedrowindex).Value)
-            cmd.Parameters.AddWithValue("@sno", DGV_Setup.Item("sno", selectedrowindex).Value)
+            cmd.Parameters.AddWithValue("@sno", DGV_Setup.Item("SNO", selectedrowindex).Value)
             cmd.ExecuteNonQuery()
         Next
 

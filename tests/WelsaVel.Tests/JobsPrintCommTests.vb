@@ -1,0 +1,228 @@
+Imports System.Data.Common
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' Groups M, N (printing, export, formats, barcodes, e-invoice, e-way bill) and O, P (WhatsApp,
+' SMS, e-mail, directory, bank import, payment machines), run from mainform's menu behind the
+' licence check (ProgramHost), on data of this group ("M ..."). SMS and WhatsApp go to the
+' message-gateway stand-in (stubs/MessageGateway) on the WhatsApp helper's 127.0.0.1:8082.
+<Collection("program")>
+Public Class JobsPrintCommTests
+    Implements IClassFixture(Of JobsPrintCommTests.Gateway)
+
+    Private ReadOnly gw As Gateway
+
+    Public Sub New(gateway As Gateway)
+        gw = gateway
+    End Sub
+
+    ''' <summary>The message-gateway stand-in, started for this class with an empty store.</summary>
+    Public Class Gateway
+        Implements IDisposable
+        Public ReadOnly Received As String
+        Private ReadOnly standin As Process
+
+        Public Sub New()
+            Dim dir = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+            Do Until dir Is Nothing OrElse Directory.Exists(Path.Combine(dir.FullName, "stubs"))
+                dir = dir.Parent
+            Loop
+            Dim data = Path.Combine(Path.GetTempPath(), "m-gateway-" & Guid.NewGuid().ToString("N"))
+            Received = Path.Combine(data, "received.jsonl")
+            Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "MessageGateway", "gateway_standin.py") & """ --port 8082 --data """ & data & """")
+            psi.UseShellExecute = False : psi.RedirectStandardOutput = True
+            standin = Process.Start(psi)
+            standin.StandardOutput.ReadLine()
+        End Sub
+
+        Public Function Arrived() As String
+            Return If(File.Exists(Received), File.ReadAllText(Received), "")
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If Not standin.HasExited Then standin.Kill()
+        End Sub
+    End Class
+
+    Private Shared ReadOnly Factory As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
+
+    Private Shared Function Scalar(sql As String, ParamArray values() As Object) As Object
+        Using con = Factory.CreateConnection()
+            con.ConnectionString = connectionString
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = sql
+                For Each v In values
+                    Dim p = cmd.CreateParameter()
+                    p.Value = v
+                    cmd.Parameters.Add(p)
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Raises a control's protected On... event method, as the user's action does.</summary>
+    Private Shared Sub Raise(target As Object, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>Master > Directory > Members, F2, the name and mobile, Ctrl+S and Yes, then Escape twice.</summary>
+    Private Shared Sub NewMember(name As String, mobile As String)
+        ProgramHost.ClickMenu("menuMembers")
+        ProgramHost.PressKey(ProgramHost.Forms.PersonalDirectoryListForm.DGV, Keys.F2)
+        Dim f = ProgramHost.Forms.PersonalDirectoryCreateForm
+        f.txtCname.Text = name : f.txtMobile.Text = mobile
+        Raise(f.txtCname, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
+        f.btnSaveYes.PerformClick()
+        ProgramHost.PressKey(f.txtCname, Keys.Escape)
+        ProgramHost.PressKey(ProgramHost.Forms.PersonalDirectoryListForm.DGV, Keys.Escape)
+    End Sub
+
+    ''' <summary>Master > Directory > Members, the member's row and F3: the member's form.</summary>
+    Private Shared Function OpenMember(name As String) As PersonalDirectoryCreateForm
+        ProgramHost.ClickMenu("menuMembers")
+        Dim list = ProgramHost.Forms.PersonalDirectoryListForm.DGV
+        list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("cname").Value) = name).Cells("cname")
+        ProgramHost.PressKey(list, Keys.F3)
+        Return ProgramHost.Forms.PersonalDirectoryCreateForm
+    End Function
+
+    <Fact>
+    Public Sub DirectoryMember_IsSaved()
+        ProgramHost.Run(Sub()
+                            NewMember("M RAVI KUMAR", "9811100001")
+                            Assert.Equal("9811100001", CStr(Scalar("select mobile from members where cname=?", "M RAVI KUMAR")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MemberSms_And_WhatsApp_ReachTheGateways()
+        ProgramHost.Run(Sub()
+                            ' The SMS gateway's address as SMSAPI<compid>.TXT gives it (send, change password, balance).
+                            File.WriteAllLines(Path.Combine(My.Application.Info.DirectoryPath, "SMSAPI" & compid & ".TXT"),
+                                               {"http://127.0.0.1:8082/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]",
+                                                "http://127.0.0.1:8082/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]",
+                                                "http://127.0.0.1:8082/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"})
+                            get_SmsApi()
+                            Setting.WhatsAppUsing3PartyApp = "P"
+                            NewMember("M SITA DEVI", "9811100002")
+                            Dim m = OpenMember("M SITA DEVI")
+                            Raise(m.linkSms, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(m.linkSms.Links(0)))
+                            Dim s = ProgramHost.Forms.WavesSMSForm
+                            Assert.Equal("9811100002", s.txtTo.Text)
+                            s.btnView.PerformClick()
+                            Raise(s.viewDGV, "OnCellClick", New DataGridViewCellEventArgs(4, 0))
+                            ProgramHost.WaitFor(Function() gw.Arrived().Contains("/send"), "the WhatsApp message")
+                            s.btnViewOk.PerformClick()
+                            s.btnSendSms.PerformClick()
+                            ProgramHost.WaitFor(Function() gw.Arrived().Contains("/messageapi.asp"), "the SMS")
+                            Dim arrived = gw.Arrived()
+                            Console.WriteLine(arrived)
+                            Assert.Contains("""mobile"": ""9811100002"", ""message"": ""Dear M SITA DEVI Thanks for Connecting with us", arrived)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MemberEmail_EmptyAddressIsRefused_AndAbsentServerReported()
+        ProgramHost.Run(Sub()
+                            NewMember("M GOPAL DAS", "9811100003")
+                            Dim m = OpenMember("M GOPAL DAS")
+                            Raise(m.linkEmail, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(m.linkEmail.Links(0)))
+                            Dim c = ProgramHost.Forms.EmailCreateForm
+                            If c.Visible Then
+                                ' No sender yet: the account list opens the new-account form.
+                                c.txtEmail.Text = "m.shop@localhost" : c.txtSmtpName.Text = "127.0.0.1" : c.txtSmtpPort.Text = "2599"
+                                c.txtPassword.Text = "M MAILPASS" : c.txtReType.Text = "M MAILPASS"
+                                c.btnSaveEmail.PerformClick()
+                                c.btnQuit.PerformClick()
+                            End If
+                            ProgramHost.PressKey(ProgramHost.Forms.EmailListForm.DGV, Keys.Enter)
+                            Dim w = ProgramHost.Forms.WavesMailerForm
+                            Assert.Equal("m.shop@localhost", w.txtFrom.Text)
+                            Assert.Equal("", w.txtTo.Text)
+                            w.btnSend.PerformClick()
+                            Assert.Contains("Please enter the receiver's e-mail", ProgramHost.Dialogs)
+                            w.txtTo.Text = "m.gopal@localhost"
+                            w.btnSend.PerformClick()
+                            Console.WriteLine(String.Join(" | ", ProgramHost.Dialogs))
+                            Assert.Contains(ProgramHost.Dialogs, Function(d) d.StartsWith("Email Sending Failed"))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BankStatement_HdfcRowsAreRead()
+        Dim book = Path.Combine(Path.GetTempPath(), "m-hdfc-" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(book))
+            Dim ws = pkg.Workbook.Worksheets.Add("Statement")
+            ws.Cells(1, 1).Value = "M BANK STATEMENT"
+            For r = 2 To 24
+                ws.Cells(r, 1).Value = "M heading " & r
+            Next
+            ws.Cells(25, 2).Value = "NEFT-N0001-M ACME TRADERS-PUNE" : ws.Cells(25, 3).Value = "N0001" : ws.Cells(25, 4).Value = New Date(2026, 4, 5) : ws.Cells(25, 6).Value = "1,500.00"
+            ws.Cells(26, 2).Value = "IMPS/I0002/M BETA STORES/X" : ws.Cells(26, 3).Value = "I0002" : ws.Cells(26, 4).Value = New Date(2026, 4, 6) : ws.Cells(26, 5).Value = 250
+            ws.Cells(28, 2).Value = "M after the blank row"
+            ws.Cells("D25:D26").Style.Numberformat.Format = "dd-mm-yyyy"
+            pkg.Save()
+        End Using
+        ProgramHost.Run(Sub()
+                            Dim f As New BankImportForm With {.MeLoadFrom = ProgramHost.Forms.mainform}
+                            f.Show()
+                            Dim rows = f.GetListData_HDFC(book, 1).Result
+                            f.BtnClose.PerformClick()
+                            Assert.Equal(2, rows.Count)
+                            Assert.Equal({1500.0, 0.0, New Date(2026, 4, 5)}, {rows(0).Credit, rows(0).Debit, CObj(rows(0).Edate)})
+                            Assert.Equal("M ACME TRADERS", rows(0).LnameFrom)
+                            Assert.Equal({0.0, 250.0}, {rows(1).Credit, rows(1).Debit})
+                            Assert.Equal("M BETA STORES", rows(1).LnameFrom)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EwbLoginSetup_IsSavedForItsKind()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuEWBloginSetup")
+                            Dim f = ProgramHost.Forms.EwayBillUserSettingForm
+                            f.txtName.Text = "M EWBUSER" : f.txtPassword.Text = "M PASS1" : f.txtRePass.Text = "M PASS1"
+                            f.btnSave.PerformClick()
+                            Assert.Equal(1, CInt(Scalar("select count(*) from gstLogins where usertype=? and username=?",
+                                                        EncryptDecrypt.EncryptData("ewb"), EncryptDecrypt.EncryptData("M EWBUSER"))))
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PaymentMachine_IsAddedAndListed()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("MenuPOSMachines")
+                            Dim f = ProgramHost.Forms.PosMachineList
+                            ProgramHost.WaitFor(Function() f.DGV.DataSource IsNot Nothing OrElse f.Controls.OfType(Of NewPosMachine).Any(), "the machine list")
+                            If Not f.Controls.OfType(Of NewPosMachine).Any(Function(x) x.Visible) Then f.BtnAddNew.PerformClick()
+                            Dim m = f.Controls.OfType(Of NewPosMachine).Last()
+                            m.TxtSerial.Texts = "M SER-0001" : m.TxtIMEI.Texts = "M IMEI-77" : m.TxtStoreId.Texts = "M ST1"
+                            m.TxtClientID.Texts = "M CL1" : m.TxtMerchantPOS.Texts = "M POS1" : m.TxtToken.Texts = "M TOK" : m.TxtMerchantID.Texts = "4455"
+                            m.BtnSave.PerformClick()
+                            ProgramHost.WaitFor(Function() f.DGV.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("serialno").Value) = "M SER-0001"), "the new machine in the list")
+                            Assert.Equal("PineLabs", CStr(Scalar("select posby from PosMachines where serialno=? and merchantid=4455", "M SER-0001")))
+                            f.TitleBar1.BtnClose.PerformClick()
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SmsTemplate_IsSavedAndListed()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuSMSsetups")
+                            Dim f = ProgramHost.Forms.waves_sms_setups
+                            ProgramHost.PressKey(f.DGV_SMS, Keys.F2)
+                            f.Text_template_name.Text = "M BILLSMS" : f.txtSmsHead.Text = "M Dear customer" : f.txtSmsItem.Text = "bill" : f.txtSmsFoot.Text = "thanks"
+                            f.btnSaveTemplate.PerformClick()
+                            Assert.Contains(f.DGV_SMS.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("MSG").Value) = "M Dear customer bill thanks")
+                            Assert.Equal("M Dear customer", CStr(Scalar("select smsHead from smsTmpMst where smsid=?", "M BILLSMS")))
+                            ProgramHost.PressKey(f.DGV_SMS, Keys.Escape)
+                        End Sub)
+    End Sub
+
+End Class
