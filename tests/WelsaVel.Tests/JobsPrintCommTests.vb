@@ -91,6 +91,39 @@ Public Class JobsPrintCommTests
         Return ProgramHost.Forms.PersonalDirectoryCreateForm
     End Function
 
+    ''' <summary>The SMS gateway's addresses as SMSAPI<compid>.TXT gives them (send, change password, balance), read by the program's loader.</summary>
+    Private Shared Sub PointSmsAtGateway()
+        File.WriteAllLines(Path.Combine(My.Application.Info.DirectoryPath, "SMSAPI" & compid & ".TXT"),
+                           {"http://127.0.0.1:8082/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]",
+                            "http://127.0.0.1:8082/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]",
+                            "http://127.0.0.1:8082/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"})
+        get_SmsApi()
+    End Sub
+
+    <Fact>
+    Public Sub SmsBalance_IsAskedOfTheGateway()
+        ProgramHost.Run(Sub()
+                            PointSmsAtGateway()
+                            ProgramHost.Dialogs.Clear()
+                            ProgramHost.ClickMenu("menuSmsBalance")
+                            Assert.Equal({"0"}, ProgramHost.Dialogs)
+                            Assert.Contains("""path"": ""/balanceapi.asp""", gw.Arrived())
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Formats_AreLeftToTheSoftwareProvider()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuFormats")
+                            Dim f = ProgramHost.Forms.ONLYFORSOFTform
+                            Assert.True(f.Visible)
+                            Assert.StartsWith("Print formats can be changed by the software provider only.", f.lblMessage.Text)
+                            f.btnOk.PerformClick()
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub DirectoryMember_IsSaved()
         ProgramHost.Run(Sub()
@@ -102,12 +135,7 @@ Public Class JobsPrintCommTests
     <Fact>
     Public Sub MemberSms_And_WhatsApp_ReachTheGateways()
         ProgramHost.Run(Sub()
-                            ' The SMS gateway's address as SMSAPI<compid>.TXT gives it (send, change password, balance).
-                            File.WriteAllLines(Path.Combine(My.Application.Info.DirectoryPath, "SMSAPI" & compid & ".TXT"),
-                                               {"http://127.0.0.1:8082/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]",
-                                                "http://127.0.0.1:8082/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]",
-                                                "http://127.0.0.1:8082/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"})
-                            get_SmsApi()
+                            PointSmsAtGateway()
                             Setting.WhatsAppUsing3PartyApp = "P"
                             NewMember("M SITA DEVI", "9811100002")
                             Dim m = OpenMember("M SITA DEVI")
