@@ -52,8 +52,9 @@ Public Class StopForm
 
         AddHandler wavPlayer.LoadCompleted, AddressOf wavPlayer_LoadCompleted
         ' The alert shows without waiting for the file to load, and the sound plays once loading
-        ' completes.
-        wavPlayer.LoadAsync()
+        ' completes. A missing sound file is left unplayed (Mono's LoadAsync would fail on a worker
+        ' thread and end the program).
+        If IO.File.Exists(wavPlayer.SoundLocation) Then wavPlayer.LoadAsync()
     End Sub
     Private Sub btnOK_Click(sender As Object, e As EventArgs)
         Me.Close()
