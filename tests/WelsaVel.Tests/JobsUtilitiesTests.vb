@@ -135,9 +135,7 @@ Public Class JobsUtilitiesTests
                             Dim f = ProgramHost.Forms.ReArrangeBillNoForm
                             f.txtTask.Text = "RE-ARRANGE" : f.txtDoFor.Text = "SALE" : f.txtSearies.Text = "S" : f.txtLength.Text = "3"
                             f.txtType.Text = "UPDATE MY BILL NUMBER"
-                            Dim st = String.Join("|", New Object() {f.btnOK.CanSelect, f.Enabled, f.Visible, ProgramHost.Forms.MainMdi.Enabled, ProgramHost.Forms.MainMdi.Visible})
                             f.btnOK.PerformClick()
-                            If CStr(Scalar(connectionString, "SELECT vcn FROM mdis WHERE voucher=9101")) <> "S001" Then Throw New Exception(st & " / " & String.Join(",", Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).Select(Function(x) x.Name & ":" & x.Enabled)))
                             Assert.Equal("S001", Scalar(connectionString, "SELECT vcn FROM mdis WHERE voucher=9101"))
                             Assert.Equal("S002", Scalar(connectionString, "SELECT vcn FROM mdis WHERE voucher=9103"))
                             Assert.Equal("S002", Scalar(connectionString, "SELECT remark FROM vouchers WHERE voucher=9103"))
@@ -184,6 +182,26 @@ Public Class JobsUtilitiesTests
                             Assert.False(Application.OpenForms.OfType(Of softsetupmenuform).Any())
                             Assert.True(ProgramHost.Forms.StopForm.Visible)
                             ProgramHost.PressKey(ProgramHost.Forms.StopForm, Keys.Enter)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
+                        End Sub)
+    End Sub
+
+    ' T4: Import from BO of a file that holds no branch data stops with the import's own message
+    ' (the error text) and leaves the screen usable.
+    <Fact>
+    Public Sub ImportFromBO_OfAnEmptyFileSaysSo()
+        ProgramHost.Run(Sub()
+                            Dim empty = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "S-empty.wvs")
+                            File.WriteAllBytes(empty, {})
+                            ProgramHost.Dialogs.Clear()
+                            ProgramHost.ClickMenu("menuImportBO")
+                            Dim f = ProgramHost.Forms.DataImportExportForm
+                            nextFile = empty
+                            WithDialogs(Sub() f.btnImport.PerformClick())
+                            ProgramHost.WaitFor(Function() f.Enabled, "the import")
+                            Assert.Contains(ProgramHost.Dialogs, Function(d) d IsNot Nothing AndAlso d.Contains("tempBrToHo"))
+                            f.Button2.PerformClick()
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
                             Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
                         End Sub)
