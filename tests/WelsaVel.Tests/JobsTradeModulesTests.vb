@@ -1,0 +1,177 @@
+Imports System.Data.Common
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' The trade modules (W1-W20 of the jobs list) run from mainform's menus behind the licence check.
+<Collection("program")>
+Public Class JobsTradeModulesTests
+
+    Private Shared ReadOnly Factory As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
+
+    Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
+        Using con = Factory.CreateConnection()
+            con.ConnectionString = connectionString
+            con.Open()
+            Using cmd = con.CreateCommand()
+                cmd.CommandText = sql
+                For Each v In values
+                    Dim p = cmd.CreateParameter()
+                    p.Value = v
+                    cmd.Parameters.Add(p)
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>The company's type set through the program's company edit, the work run, and the type put back.</summary>
+    Private Shared Sub AsCompanyType(typ As String, work As Action)
+        Dim old = comptype
+        SetCompanyType(typ)
+        Try
+            work()
+        Finally
+            SetCompanyType(old)
+        End Try
+    End Sub
+
+    Private Shared Sub SetCompanyType(typ As String)
+        With ProgramHost.Forms.newcompanyform
+            .CheckComp = "edit" : .meLoadAs = "directedit"
+            .Show()
+            .LoadDetail(compid)
+            .txtComptype.Text = typ
+            .compaddedit()
+            .Close()
+        End With
+        ' The gateway's updation (F8) after a type change: the type's own tables.
+        WavesSelfDoctor.Structure_Verification()
+        ProgramHost.Forms.IndexUpdateForm.Close()
+        ProgramHost.Forms.mainform.Enabled = True
+    End Sub
+
+    ' W10: a diesel PUC certificate saved under the next number of its series, with its detail rows.
+    <Fact>
+    Public Sub PucDiesel_IsSavedWithItsNumber()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuNewPUC")
+                            Dim f = ProgramHost.Forms.PUCForm
+                            f.txtCname.Text = "W PUC OWNER" : f.txtMobile.Text = "9800000017"
+                            f.txtFuelType.Text = "DIESEL" : f.txtVehicleNo.Text = "W MH12 AB 1717"
+                            f.txtMake.Text = "TATA" : f.txtModel.Text = "ACE" : f.txtYear.Text = "2020"
+                            Dim no = f.txtPucNo.Text
+                            f.btnSave.PerformClick()
+                            Assert.Equal(no, CStr(Scalar("select puctext from puc where vehicleno=?", "W MH12 AB 1717")))
+                            Assert.Equal(65.0, CDbl(Scalar("select fees from puc where vehicleno=?", "W MH12 AB 1717")))
+                            Assert.Equal(6, CInt(Scalar("select count(*) from pucDetail where vehicleno=?", "W MH12 AB 1717")))
+                            f.btnExit.PerformClick()
+                        End Sub)
+    End Sub
+
+    ' W17: a complaint entered from the complaint list (F2) and saved.
+    <Fact>
+    Public Sub Complaint_IsSavedFromTheList()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuComplainList")
+                            ProgramHost.PressKey(ProgramHost.Forms.ComplainListForm.DGV, Keys.F2)
+                            Dim f = ProgramHost.Forms.ComplainForm
+                            f.txtCname.Text = "W CRM CUSTOMER" : f.txtPhone.Text = "9800000171"
+                            f.txtStatus.Text = "ACTIVE"
+                            ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                            Assert.False(f.panelSave.Visible)        ' no complaint text: no save prompt
+                            f.txtQuery1.Text = "W NO DIAL TONE"
+                            ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                            Assert.True(f.panelSave.Visible)
+                            f.btnSaveYes.PerformClick()
+                            Assert.Equal("9800000171", CStr(Scalar("select mobile from complains where complain=?", "W NO DIAL TONE")))
+                            ProgramHost.PressKey(f.txtCname, Keys.Escape)
+                            ProgramHost.PressKey(ProgramHost.Forms.ComplainListForm.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    ' W11: a pump's metre (nozzle) added on the metre-reading screen and listed for the day's readings.
+    <Fact>
+    Public Sub MetreReading_NewMetreIsListedForTheDay()
+        ProgramHost.Run(Sub()
+                            ' The program's splash sets a day-first culture through Application.CurrentCulture, which
+                            ' under Mono does not reach the thread; the form's dd-MM-yyyy dates need it.
+                            Dim keep = Threading.Thread.CurrentThread.CurrentCulture
+                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                            Try
+                            ProgramHost.ClickMenu("menuNewMeterReading")
+                            Dim f = ProgramHost.Forms.MetreReadingForm
+                            Assert.True(IsDate(f.txtBillDate.Text), f.txtBillDate.Text)     ' the day the form offers
+                            f.btnAddNozel.PerformClick()
+                            f.txtMetre.Text = "W NOZZLE 1" : f.txtOpening.Text = "1000"
+                            f.btnOkMetre.PerformClick()
+                            Assert.Equal("1000", CStr(Scalar("select opred from metremst where metrenm=?", "W NOZZLE 1")))
+                            f.btnCancelMetre.PerformClick()
+                            ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                            Assert.Contains(f.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value & "") = "W NOZZLE 1" OrElse r.Cells.Cast(Of DataGridViewCell).Any(Function(c) CStr(c.Value & "") = "W NOZZLE 1"))
+                            ProgramHost.PressKey(f.txtBillDate, Keys.Escape)
+                            Finally
+                                Threading.Thread.CurrentThread.CurrentCulture = keep
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' W2/W3: in a hospital company, a consultant and a diagnosis test master saved; a blank name is refused.
+    <Fact>
+    Public Sub Hospital_ConsultantAndTestMasterAreSaved()
+        ProgramHost.Run(Sub()
+                            AsCompanyType("HOSPITAL",
+                                Sub()
+                                    ProgramHost.ClickMenu("menuConsultantMaster")
+                                    Dim c = ProgramHost.Forms.ConsultantMasterForm
+                                    c.btnAdd.PerformClick()
+                                    c.btnSave.PerformClick()
+                                    Assert.Contains("Name Blank Not Allowed", ProgramHost.Dialogs)
+                                    c.btnAdd.PerformClick()
+                                    c.txtPatientName.Text = "w dr asha" : c.txtMobile.Text = "9800000172" : c.txtOpdAmount.Text = "300"
+                                    c.btnSave.PerformClick()
+                                    Assert.Equal(300.0, CDbl(Scalar("select opdAmount from consultant where cname=?", "W DR ASHA")))
+                                    c.btnExit.PerformClick()
+
+                                    ProgramHost.ClickMenu("menuDiagnosisTestMaster")
+                                    Dim t = ProgramHost.Forms.DiagnosisTestMasterForm
+                                    t.btnAdd.PerformClick()
+                                    t.txtTestName.Text = "W HAEMOGLOBIN" : t.txtRate.Text = "150"
+                                    t.btnSave.PerformClick()
+                                    Assert.Equal("150", CStr(Scalar("select rate from testMst where lname=?", "W HAEMOGLOBIN")))
+                                    t.btnExit.PerformClick()
+                                End Sub)
+                        End Sub)
+    End Sub
+
+    ' W5: a stitching booking saved as a type T entry with its customer.
+    <Fact>
+    Public Sub Stitching_BookingIsSaved()
+        ProgramHost.Run(Sub()
+                            DayFirst(Sub()
+                                         ProgramHost.ClickMenu("menuStitchingNew")
+                                         Dim f = ProgramHost.Forms.StitchingForm
+                                         f.txtTask.Text = "Booking" : f.txtEntryDate.Text = Now.ToString("dd/MM/yyyy HH:mm")
+                                         f.txtPatName.Text = "W STITCH CUSTOMER" : f.txtMobile.Text = "9800000173"
+                                         f.txtNetAmount.Text = "500" : f.txtAdvance.Text = "200"
+                                         f.btnSave.PerformClick()
+                                         Assert.Equal(200.0, CDbl(Scalar("select cash from mdis where type='T' and gene1=?", "W STITCH CUSTOMER")))
+                                         Assert.Equal("9800000173", CStr(Scalar("select gene2 from mdis where type='T' and gene1=?", "W STITCH CUSTOMER")))
+                                         f.Close()
+                                         ProgramHost.Forms.mainform.Enabled = True
+                                     End Sub)
+                        End Sub)
+    End Sub
+
+    ''' <summary>The program's splash sets a day-first culture through Application.CurrentCulture, which under
+    ''' Mono does not reach the thread; the forms' dd-MM-yyyy dates need it.</summary>
+    Private Shared Sub DayFirst(work As Action)
+        Dim keep = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            work()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = keep
+        End Try
+    End Sub
+
+End Class
