@@ -89,7 +89,7 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' W11: a pump's metre (nozzle) added on the metre-reading screen and listed for the day's readings.
+    ' W11: a pump's metre (nozzle) added on the metre-reading screen, listed for the day, and its reading saved.
     <Fact>
     Public Sub MetreReading_NewMetreIsListedForTheDay()
         ProgramHost.Run(Sub()
@@ -107,7 +107,13 @@ Public Class JobsTradeModulesTests
                             Assert.Equal("1000", CStr(Scalar("select opred from metremst where metrenm=?", "W NOZZLE 1")))
                             f.btnCancelMetre.PerformClick()
                             ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
-                            Assert.Contains(f.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells(0).Value & "") = "W NOZZLE 1" OrElse r.Cells.Cast(Of DataGridViewCell).Any(Function(c) CStr(c.Value & "") = "W NOZZLE 1"))
+                            Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("mname").Value & "") = "W NOZZLE 1")
+                            Assert.Equal("1000", CStr(row.Cells("opn").Value & ""))     ' the day starts at the opening reading
+                            row.Cells("cls").Value = "1150" : row.Cells("disp").Value = "150" : row.Cells("test").Value = "5"
+                            PressChar(f.DGV, ChrW(19))        ' Ctrl+S: the save panel
+                            f.btnSaveBill.PerformClick()
+                            Dim mid = row.Cells("mid").Value
+                            Assert.Equal(145.0, CDbl(Scalar("select def from redpetrol where metreid=? and cl_red=?", mid, 1150.0)))
                             ProgramHost.PressKey(f.txtBillDate, Keys.Escape)
                             Finally
                                 Threading.Thread.CurrentThread.CurrentCulture = keep
@@ -172,6 +178,41 @@ Public Class JobsTradeModulesTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = keep
         End Try
+    End Sub
+
+    ' W6: an optical job with the right eye's power saved as a job (J) line; no customer chosen is refused.
+    <Fact>
+    Public Sub OpticalJob_IsSavedWithItsPower()
+        ProgramHost.Run(Sub()
+                            DayFirst(Sub()
+                                         ProgramHost.ClickMenu("jobEntryMenu")
+                                         Dim f = ProgramHost.Forms.OpticalDetailForm
+                                         f.txtPartyName.Text = "Select Customer"
+                                         f.btnSave.PerformClick()
+                                         Assert.Contains("Please Select any Customer or Create New", ProgramHost.Dialogs)
+                                         f.txtPartyName.Text = "W OPTICAL PARTY" : f.txtPatName.Text = "W OPTICAL PATIENT"
+                                         f.txtItemNameR.Text = "W LENS" : f.txtR_qty.Text = "1" : f.txtR_rate.Text = "800"
+                                         f.txtR_sph.Text = "-1.25" : f.txtR_cyl.Text = "-0.50" : f.txtR_axis.Text = "90"
+                                         f.txtStatus.Text = "CASH"
+                                         ' The GST start date of Setups (GST, row 2): a new company has none, and the job's
+                                         ' tax step compares the entry date with it.
+                                         Dim keepGst = Setting.GstApplyFromDate
+                                         Setting.GstApplyFromDate = "01-07-2017"
+                                         Try
+                                             f.btnSave.PerformClick()
+                                         Finally
+                                             Setting.GstApplyFromDate = keepGst
+                                         End Try
+                                         Assert.Equal("-0.50", CStr(Scalar("select cyl from dis where flg='J' and vcn=? and sph=?", f.txtEntryNo.Text, "-1.25")))
+                                         f.btnExitPrint.PerformClick()
+                                         f.btnExitMain.PerformClick()
+                                     End Sub)
+                        End Sub)
+    End Sub
+
+    ''' <summary>A typed character: the control's KeyPress handlers run as they do for the user's key.</summary>
+    Private Shared Sub PressChar(target As Control, c As Char)
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
     End Sub
 
 End Class
