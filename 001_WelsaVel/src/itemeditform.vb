@@ -246,7 +246,7 @@ Partial Friend Class itemeditform
         ss.Rates.Lprate = 0 : ss.Lbt = 0
         ss.Ceby = EncryptDecrypt.EncryptData(currentuserNAME)
         ss.Cedt = EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss"))
-        ss.Edt = Format(Now.Date, "dd-MM-yyyy") : ss.Tqty = 0
+        ss.Edt = Now.Date : ss.Tqty = 0
         ss.TerHed = "" : ss.Images = ""
         With ss.Balances
             .Freeope = 0 : .Freebal = 0 : .O_y = 0 : .B_y = 0
@@ -383,6 +383,16 @@ Partial Friend Class itemeditform
         End If
         Return True
     End Function
+
+    ' mainform's item add disables the main window and shows ShadowForm behind this window,
+    ' leaving both to it: closing gives them back.
+    Private Sub itemeditform_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If meLoadFrom = mainform.Name Then
+            ShadowForm.Close()
+            mainform.Enabled = True
+            mainform.Activate()
+        End If
+    End Sub
 
     ' Enter moves to the next box; Enter on the last box asks to save. Escape closes.
     Private Sub itemeditform_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
