@@ -33,7 +33,7 @@ Public Class JobsPrintCommTests
             Dim data = Path.Combine(Path.GetTempPath(), "m-gateway-" & Guid.NewGuid().ToString("N"))
             Received = Path.Combine(data, "received.jsonl")
             Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "MessageGateway", "gateway_standin.py") & """ --port 8082 --data """ & data & """")
-            psi.UseShellExecute = False : psi.RedirectStandardOutput = True
+            psi.UseShellExecute = False : psi.RedirectStandardOutput = True : psi.RedirectStandardError = True
             standin = Process.Start(psi)
             standin.StandardOutput.ReadLine()
         End Sub

@@ -211,20 +211,14 @@ Public Class JobsSessionTests
 
     ''' <summary>Runs work with the program's web service pointed at a local stand-in (stubs/AppLoginSer) on its own data folder.</summary>
     Private Shared Sub WithStandIn(work As Action(Of String))
-        Dim dir As New DirectoryInfo(AppContext.BaseDirectory)
-        Do Until File.Exists(Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py"))
-            dir = dir.Parent
-        Loop
         Dim dataDir = Path.Combine(Path.GetTempPath(), "w10-standin-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dataDir)
-        Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py") & """ --port 0 --data """ & dataDir & """") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True}
-        Dim p = Process.Start(psi)
+        Dim url As String = Nothing
+        Dim p = ProgramHost.StartWebStandIn(dataDir, url)
         Dim settings = WelsaVel.My.MySettings.Default
         Dim oldUrl = settings.Waves_appLoginSer_appLoginSer1
         Try
-            Dim line = p.StandardOutput.ReadLine()
-            settings("Waves_appLoginSer_appLoginSer1") = line.Substring(line.IndexOf("http"))
+            settings("Waves_appLoginSer_appLoginSer1") = url
             work(dataDir)
         Finally
             settings("Waves_appLoginSer_appLoginSer1") = oldUrl

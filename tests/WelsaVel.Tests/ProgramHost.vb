@@ -80,6 +80,8 @@ Public Class ProgramHost
         Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py") & """ --port 0 --data """ & dataDir & """")
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
+        ' Its error output too, so that a stand-in left running does not hold the runner's output open.
+        psi.RedirectStandardError = True
         Dim standin = Process.Start(psi)
         ' The first line is "listening on <url>".
         url = standin.StandardOutput.ReadLine().Split(" "c)(2)
