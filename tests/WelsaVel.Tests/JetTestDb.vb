@@ -16,21 +16,40 @@ Friend Module JetTestDb
         Return "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & Path.Combine(folder, name & ".mdb").Replace("/", "\") & ";"
     End Function
 
-    ''' <summary>Runs one statement, ? parameters taking values in order.</summary>
-    Public Sub Run(connectionString As String, sql As String, ParamArray values() As Object)
-        Using con = Factory.CreateConnection()
-            con.ConnectionString = connectionString
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
+    ''' <summary>Runs one statement, ? parameters taking values in order; returns the rows it touched.</summary>
+    Public Function Run(connectionString As String, sql As String, ParamArray values() As Object) As Integer
+        Using con = Factory.CreateConnection(), cmd = Command(con, connectionString, sql, values)
+            Return cmd.ExecuteNonQuery()
         End Using
-    End Sub
+    End Function
+
+    ''' <summary>The first value of one query.</summary>
+    Public Function Scalar(connectionString As String, sql As String, ParamArray values() As Object) As Object
+        Using con = Factory.CreateConnection(), cmd = Command(con, connectionString, sql, values)
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>The rows of one query.</summary>
+    Public Function Table(connectionString As String, sql As String, ParamArray values() As Object) As DataTable
+        Using con = Factory.CreateConnection(), cmd = Command(con, connectionString, sql, values)
+            Dim t As New DataTable
+            t.Load(cmd.ExecuteReader())
+            Return t
+        End Using
+    End Function
+
+    Private Function Command(con As DbConnection, connectionString As String, sql As String, values() As Object) As DbCommand
+        con.ConnectionString = connectionString
+        con.Open()
+        Dim cmd = con.CreateCommand()
+        cmd.CommandText = sql
+        For Each v In values
+            Dim p = cmd.CreateParameter()
+            p.Value = v
+            cmd.Parameters.Add(p)
+        Next
+        Return cmd
+    End Function
 
 End Module

@@ -8,8 +8,6 @@ Imports WelsaVel
 <Collection("program")>
 Public Class JobsAccountsTests
 
-    Private Shared ReadOnly Factory As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
-
     ''' <summary>A typed character: the control's KeyPress handlers run as for the user's key.</summary>
     Private Shared Sub TypeKey(target As Control, ch As Char)
         GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(ch)})
@@ -17,23 +15,7 @@ Public Class JobsAccountsTests
 
     ''' <summary>Rows of a query on the company's database.</summary>
     Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
-        Using con = Factory.CreateConnection()
-            con.ConnectionString = connectionString
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                Dim t As New DataTable()
-                Using r = cmd.ExecuteReader()
-                    t.Load(r)
-                End Using
-                Return t
-            End Using
-        End Using
+        Return JetTestDb.Table(connectionString, sql, values)
     End Function
 
     ''' <summary>Runs work on the window thread under the Indian locale in which the program reads its dd-MM-yyyy dates.</summary>

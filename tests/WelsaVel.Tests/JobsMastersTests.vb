@@ -18,20 +18,7 @@ Public Class JobsMastersTests
     End Function
 
     Private Shared Function ScalarIn(database As String, sql As String, ParamArray values As Object()) As Object
-        Dim factory = CType(GetType(SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
-        Using cn = factory.CreateConnection()
-            cn.ConnectionString = database
-            cn.Open()
-            Using cmd = cn.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
+        Return JetTestDb.Scalar(database, sql, values)
     End Function
 
     ''' <summary>Ledger add as the user does it: the name, Enter, the group picked in the list, PageDown, Yes.</summary>

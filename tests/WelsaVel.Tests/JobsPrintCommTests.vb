@@ -47,22 +47,8 @@ Public Class JobsPrintCommTests
         End Sub
     End Class
 
-    Private Shared ReadOnly Factory As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
-
     Private Shared Function Scalar(sql As String, ParamArray values() As Object) As Object
-        Using con = Factory.CreateConnection()
-            con.ConnectionString = connectionString
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
+        Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
     ''' <summary>Raises a control's protected On... event method, as the user's action does.</summary>

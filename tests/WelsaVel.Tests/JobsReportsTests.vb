@@ -10,44 +10,16 @@ Imports WelsaVel
 <Collection("program")>
 Public Class JobsReportsTests
 
-    ' The program's own System.Data.OleDb (its Jet stand-in), through its provider factory.
-    Private Shared ReadOnly Db As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
     Private Shared dataMade As Boolean
     Friend Shared ItemCode As Double
     Friend Shared PartyCode As String
 
     Private Shared Function Table(sql As String, ParamArray values As Object()) As DataTable
-        Dim dt As New DataTable
-        Using cn = Db.CreateConnection()
-            cn.ConnectionString = connectionString
-            cn.Open()
-            Using cmd = cn.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                dt.Load(cmd.ExecuteReader())
-            End Using
-        End Using
-        Return dt
+        Return JetTestDb.Table(connectionString, sql, values)
     End Function
 
     Private Shared Sub Exec(sql As String, ParamArray values As Object())
-        Using cn = Db.CreateConnection()
-            cn.ConnectionString = connectionString
-            cn.Open()
-            Using cmd = cn.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                If cmd.ExecuteNonQuery() <> 1 Then Throw New Exception("not one row: " & sql)
-            End Using
-        End Using
+        If JetTestDb.Run(connectionString, sql, values) <> 1 Then Throw New Exception("not one row: " & sql)
     End Sub
 
     ''' <summary>A row of the table with every field empty (0, "", or the bill date), as a new bill's rows start.</summary>

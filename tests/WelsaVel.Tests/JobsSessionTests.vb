@@ -41,7 +41,7 @@ Public Class JobsSessionTests
     <Fact>
     Public Sub Logout_ClearsTheRememberedLoginAndShowsTheClosingScreen()
         ProgramHost.Run(Sub()
-                            Exec(connectionStringLogin, "update login set remark='W10' where id=1")
+                            JetTestDb.Run(connectionStringLogin, "update login set remark='W10' where id=1")
                             ProgramHost.ClickMenu("menuLogout")
                             Dim l = ProgramHost.Forms.last
                             Assert.True(l.Visible)
@@ -190,17 +190,7 @@ Public Class JobsSessionTests
     End Function
 
     Private Shared Function CountIn(cs As String, sql As String) As Integer
-        Return CInt(Exec(cs, sql, True))
-    End Function
-
-    ''' <summary>SQL through the program's own OleDb (its stand-in).</summary>
-    Private Shared Function Exec(cs As String, sql As String, Optional scalar As Boolean = False) As Object
-        Using cn = CType(Activator.CreateInstance(GetType(SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbConnection"), cs), DbConnection)
-            cn.Open()
-            Dim cmd = cn.CreateCommand()
-            cmd.CommandText = sql
-            Return If(scalar, cmd.ExecuteScalar(), cmd.ExecuteNonQuery())
-        End Using
+        Return CInt(JetTestDb.Scalar(cs, sql))
     End Function
 
     ''' <summary>Raises a control's event as the user's action does (a protected On... method).</summary>

@@ -6,22 +6,8 @@ Imports WelsaVel
 <Collection("program")>
 Public Class JobsTradeModulesTests
 
-    Private Shared ReadOnly Factory As DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), DbProviderFactory)
-
     Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
-        Using con = Factory.CreateConnection()
-            con.ConnectionString = connectionString
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
+        Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
     ''' <summary>The company's type set through the program's company edit, the work run, and the type put back.</summary>

@@ -111,22 +111,7 @@ Public Class JobsTransactionTests
 
     ' The company's database through the program's own OleDb (its provider factory).
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
-        Dim factory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), Data.Common.DbProviderFactory)
-        Using con = factory.CreateConnection()
-            con.ConnectionString = connectionString
-            con.Open()
-            Using cmd = con.CreateCommand()
-                cmd.CommandText = sql
-                For Each v In values
-                    Dim p = cmd.CreateParameter()
-                    p.Value = v
-                    cmd.Parameters.Add(p)
-                Next
-                Dim t As New DataTable
-                t.Load(cmd.ExecuteReader())
-                Return t
-            End Using
-        End Using
+        Return JetTestDb.Table(connectionString, sql, values)
     End Function
 
 End Class

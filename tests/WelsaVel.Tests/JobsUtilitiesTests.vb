@@ -35,32 +35,12 @@ Public Class JobsUtilitiesTests
         End Try
     End Sub
 
-    ''' <summary>The program's own OleDb (its Jet stand-in), through its provider factory.</summary>
-    Private Shared ReadOnly Factory As Common.DbProviderFactory = CType(GetType(WelsaVel.SharedFunctions).Assembly.GetType("System.Data.OleDb.OleDbFactory").GetField("Instance").GetValue(Nothing), Common.DbProviderFactory)
-
-    Private Shared Function Command(cn As Common.DbConnection, sql As String, values As Object()) As Common.DbCommand
-        Dim cmd = cn.CreateCommand()
-        cmd.CommandText = sql
-        For Each v In values
-            Dim p = cmd.CreateParameter()
-            p.Value = v
-            cmd.Parameters.Add(p)
-        Next
-        Return cmd
-    End Function
-
     Private Shared Function Scalar(cs As String, sql As String) As Object
-        Using cn = Factory.CreateConnection()
-            cn.ConnectionString = cs : cn.Open()
-            Return Command(cn, sql, {}).ExecuteScalar()
-        End Using
+        Return JetTestDb.Scalar(cs, sql)
     End Function
 
     Private Shared Sub Execute(cs As String, sql As String, ParamArray values As Object())
-        Using cn = Factory.CreateConnection()
-            cn.ConnectionString = cs : cn.Open()
-            Command(cn, sql, values).ExecuteNonQuery()
-        End Using
+        JetTestDb.Run(cs, sql, values)
     End Sub
 
     ' U7: Direct Command runs the typed SQL on the company and lists a SELECT's rows.

@@ -13,47 +13,15 @@ Public Class PosBillingTests
     End Property
 
     Private Shared Function Scalar(sql As String) As Object
-        Dim factory = Data.Common.DbProviderFactories.GetFactory("System.Data.OleDb.StandIn")
-        Using cn = factory.CreateConnection(), cmd = cn.CreateCommand()
-            cn.ConnectionString = connectionString
-            cn.Open()
-            cmd.CommandText = sql
-            Return cmd.ExecuteScalar()
-        End Using
+        Return JetTestDb.Scalar(connectionString, sql)
     End Function
-
-    Private Shared Sub Execute(sql As String, ParamArray values() As Object)
-        Dim factory = Data.Common.DbProviderFactories.GetFactory("System.Data.OleDb.StandIn")
-        Using cn = factory.CreateConnection(), cmd = cn.CreateCommand()
-            cn.ConnectionString = connectionString
-            cn.Open()
-            cmd.CommandText = sql
-            For Each v In values
-                Dim p = cmd.CreateParameter()
-                p.Value = v
-                cmd.Parameters.Add(p)
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
 
     ''' <summary>A row of the company's table with every column zero or empty except the values given.</summary>
     Private Shared Sub InsertRow(table As String, values As Dictionary(Of String, Object))
-        Dim factory = Data.Common.DbProviderFactories.GetFactory("System.Data.OleDb.StandIn")
-        Using cn = factory.CreateConnection(), cmd = cn.CreateCommand()
-            cn.ConnectionString = connectionString
-            cn.Open()
-            cmd.CommandText = "select * from " & table & " where 1=0"
-            Dim shape As New DataTable
-            shape.Load(cmd.ExecuteReader())
-            cmd.CommandText = "insert into " & table & "(" & String.Join(",", shape.Columns.Cast(Of DataColumn).Select(Function(c) "[" & c.ColumnName & "]")) & ") values(" & String.Join(",", shape.Columns.Cast(Of DataColumn).Select(Function(c) "?")) & ")"
-            For Each c As DataColumn In shape.Columns
-                Dim p = cmd.CreateParameter()
-                If Not values.TryGetValue(c.ColumnName.ToLower(), p.Value) Then p.Value = If(c.DataType Is GetType(String), CObj(""), If(c.DataType Is GetType(DateTime), CObj(Today), CObj(0)))
-                cmd.Parameters.Add(p)
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
+        Dim columns = JetTestDb.Table(connectionString, "select * from " & table & " where 1=0").Columns.Cast(Of DataColumn).ToList()
+        Dim row = columns.Select(Function(c) If(values.ContainsKey(c.ColumnName.ToLower()), values(c.ColumnName.ToLower()),
+                                                If(c.DataType Is GetType(String), CObj(""), If(c.DataType Is GetType(DateTime), CObj(Today), CObj(0))))).ToArray()
+        JetTestDb.Run(connectionString, "insert into " & table & "(" & String.Join(",", columns.Select(Function(c) "[" & c.ColumnName & "]")) & ") values(" & String.Join(",", columns.Select(Function(c) "?")) & ")", row)
     End Sub
 
     <Fact>
@@ -62,7 +30,7 @@ Public Class PosBillingTests
                             InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9101}, {"name", "POS1"}, {"barcode", "8900001"}, {"billname", "POS SOAP"}, {"unit", "PCS"}, {"ratea", 55}, {"mrp", 60}, {"pack", 1}})
                             InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9102}, {"name", "POS2"}, {"barcode", "8900002"}, {"billname", "POS OIL"}, {"unit", "PCS"}, {"ratea", 110}, {"mrp", 120}, {"pack", 1}})
                             ' 001's setup "Barcode Qty" (slipno mf7): a scan adds one.
-                            Execute("update slipno set mf7=? where srno=1", "1")
+                            JetTestDb.Run(connectionString, "update slipno set mf7=? where srno=1", "1")
                             ' The login: 001's host holds ADMIN's lock file (USER1.txt), so the POS signs in as WAVES.
                             Pos.MyLoginForm.Show()
                             ProgramHost.WaitFor(Function() LorbeVik.MainModule.loginDt.Rows.Count > 0 AndAlso Pos.MyLoginForm.TxtInput.Enabled, "the POS login")
