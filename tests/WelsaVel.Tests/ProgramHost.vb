@@ -73,6 +73,10 @@ Public Class ProgramHost
     ''' 127.0.0.1 with its store in dataDir; url is its address. The caller ends the process.
     ''' </summary>
     Friend Shared Function StartWebStandIn(dataDir As String, ByRef url As String) As Process
+        ' Under Mono a web-service call in a domain without an entry assembly (the test domain) swaps in
+        ' the web configuration, which lacks the test config's provider table: DbProviderFactories
+        ' reads that table once, so it is read here, before the first call.
+        Data.Common.DbProviderFactories.GetFactoryClasses()
         Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
         Do Until File.Exists(Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py"))
             dir = dir.Parent
