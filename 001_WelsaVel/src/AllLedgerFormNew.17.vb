@@ -124,7 +124,7 @@ Partial Public Class AllLedgerFormNew
             comm.Parameters.AddWithValue("@gsthead", txtGstinHead.Text)
             comm.Parameters.AddWithValue("@gstno", txtGstin.Text)
             ' Appending String.Empty turns a DBNull id into an empty string instead of throwing.
-            comm.Parameters.AddWithValue("@id", DGV.Item("ID", DGV.CurrentRow.Index).Value & String.Empty)
+            comm.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value & String.Empty)
             comm.ExecuteNonQuery()
             ' Only the number is cleared; the head text stays for the next entry.
             txtGstin.Text = ""

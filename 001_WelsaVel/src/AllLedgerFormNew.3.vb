@@ -17,13 +17,13 @@ Partial Public Class AllLedgerFormNew
         If Setting.AskLedgerCode <> "N" Then
             ' Scode is shown only when ledger codes are enabled. FieldList includes scode under
             ' the same condition.
-            myCounter += 1 : DGV.Columns("Scode").Width = lblCode.Width - 30 : DGV.Columns("Scode").Visible = True : DGV.Columns("Scode").DisplayIndex = myCounter : DGV.Columns("Scode").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-            DGV.Columns("lName").Width = lblNameHed.Width
+            myCounter += 1 : DGV.Columns("scode").Width = lblCode.Width - 30 : DGV.Columns("scode").Visible = True : DGV.Columns("scode").DisplayIndex = myCounter : DGV.Columns("scode").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("lname").Width = lblNameHed.Width
         Else
-            DGV.Columns("lName").Width = lblNameHed.Width - 30
+            DGV.Columns("lname").Width = lblNameHed.Width - 30
         End If
-        myCounter += 1 : DGV.Columns("lName").Visible = True : DGV.Columns("lName").DisplayIndex = myCounter : DGV.Columns("lName").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-        myCounter += 1 : DGV.Columns("City").Width = lblCityHed.Width : DGV.Columns("City").Visible = True : DGV.Columns("City").DisplayIndex = myCounter : DGV.Columns("City").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        myCounter += 1 : DGV.Columns("lname").Visible = True : DGV.Columns("lname").DisplayIndex = myCounter : DGV.Columns("lname").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        myCounter += 1 : DGV.Columns("city").Width = lblCityHed.Width : DGV.Columns("city").Visible = True : DGV.Columns("city").DisplayIndex = myCounter : DGV.Columns("city").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
         If myRecord = "multiprint" Then
             ' The two date columns share the debit header's width, so the balance and baltype
@@ -39,8 +39,8 @@ Partial Public Class AllLedgerFormNew
             myCounter += 1 : DGV.Columns("gsthead").Width = lblDebitHed.Width : DGV.Columns("gsthead").Visible = True : DGV.Columns("gsthead").DisplayIndex = myCounter : DGV.Columns("gsthead").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             myCounter += 1 : DGV.Columns("gstno").Width = lblCreditHed.Width : DGV.Columns("gstno").Visible = True : DGV.Columns("gstno").DisplayIndex = myCounter : DGV.Columns("gstno").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         Else
-            myCounter += 1 : DGV.Columns("Debitv").Width = lblDebitHed.Width : DGV.Columns("Debitv").Visible = True : DGV.Columns("Debitv").DisplayIndex = myCounter : DGV.Columns("Debitv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            myCounter += 1 : DGV.Columns("Creditv").Width = lblCreditHed.Width : DGV.Columns("Creditv").Visible = True : DGV.Columns("Creditv").DisplayIndex = myCounter : DGV.Columns("Creditv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            myCounter += 1 : DGV.Columns("debitv").Width = lblDebitHed.Width : DGV.Columns("debitv").Visible = True : DGV.Columns("debitv").DisplayIndex = myCounter : DGV.Columns("debitv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            myCounter += 1 : DGV.Columns("creditv").Width = lblCreditHed.Width : DGV.Columns("creditv").Visible = True : DGV.Columns("creditv").DisplayIndex = myCounter : DGV.Columns("creditv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End If
         For x As Integer = 0 To DGV.Columns.Count - 1
             ' Hidden columns are numbered after the visible ones, so display indices stay unique
@@ -49,7 +49,7 @@ Partial Public Class AllLedgerFormNew
 
         Next
         If DGV.Rows.Count > 0 Then
-            DGV.CurrentCell = DGV.Rows(0).Cells("lName")
+            DGV.CurrentCell = DGV.Rows(0).Cells("lname")
             DGV.Rows(0).Selected = True
         End If
 
@@ -254,7 +254,7 @@ Partial Public Class AllLedgerFormNew
             ' ToTable(False, ...) keeps duplicate rows.
             DGV.DataSource = dv.ToTable(False, FieldList)
             If dv.Count > 0 Then
-                DGV.CurrentCell = DGV.Rows(0).Cells("lName")
+                DGV.CurrentCell = DGV.Rows(0).Cells("lname")
                 DGV.Rows(0).Selected = True
             End If
 
@@ -327,9 +327,9 @@ Partial Public Class AllLedgerFormNew
             Else
                 ' A stored index past the last row falls back to row 0.
                 If DGV.Rows.Count - 1 >= AllLedgerIDX Then
-                    DGV.CurrentCell = DGV.Rows(AllLedgerIDX).Cells("lName")
+                    DGV.CurrentCell = DGV.Rows(AllLedgerIDX).Cells("lname")
                 Else
-                    DGV.CurrentCell = DGV.Rows(0).Cells("lName")
+                    DGV.CurrentCell = DGV.Rows(0).Cells("lname")
                 End If
             End If
             lblCount.Text = DGV.Rows.Count

@@ -369,8 +369,8 @@ Partial Public Class AllLedgerFormNew
         ' The row index and ledger id are stored before this form is disabled, so the selection
         ' can be found again later.
         AllLedgerIDX = DGV.CurrentRow.Index
-        LedgerIdSearch = DGV("ID", DGV.CurrentRow.Index).Value
-        Single_ledgerid = DGV("ID", DGV.CurrentRow.Index).Value
+        LedgerIdSearch = DGV("id", DGV.CurrentRow.Index).Value
+        Single_ledgerid = DGV("id", DGV.CurrentRow.Index).Value
         Me.Enabled = False
 
         ' Each opening takes a new slot in the period-form and shadow arrays. The period form gets
@@ -381,8 +381,8 @@ Partial Public Class AllLedgerFormNew
         newSelectPeriodForm(spIndex).meCallFrom = Me
         newSelectPeriodForm(spIndex).meFocusTo = DGV
         newSelectPeriodForm(spIndex).myLedgerId = Single_ledgerid
-        newSelectPeriodForm(spIndex).myLedgerName = DGV("lName", DGV.CurrentRow.Index).Value
-        newSelectPeriodForm(spIndex).myLedgerCity = DGV("City", DGV.CurrentRow.Index).Value
+        newSelectPeriodForm(spIndex).myLedgerName = DGV("lname", DGV.CurrentRow.Index).Value
+        newSelectPeriodForm(spIndex).myLedgerCity = DGV("city", DGV.CurrentRow.Index).Value
         newSelectPeriodForm(spIndex).myLedgerLoadAs = "All"
         IndexShadow = IndexShadow + 1
         newShadowForm(IndexShadow) = New ShadowForm

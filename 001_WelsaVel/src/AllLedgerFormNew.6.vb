@@ -42,13 +42,13 @@ Partial Public Class AllLedgerFormNew
                     MsgBox("Please select any record then press enter", vbCritical)
                 Else
                     AllLedgerIDX = DGV.CurrentRow.Index
-                    LedgerIdSearch = DGV.Item("ID", DGV.CurrentRow.Index).Value
-                    Single_ledgerid = DGV.Item("ID", DGV.CurrentRow.Index).Value
+                    LedgerIdSearch = DGV.Item("id", DGV.CurrentRow.Index).Value
+                    Single_ledgerid = DGV.Item("id", DGV.CurrentRow.Index).Value
                     Me.Enabled = False
                     ' The counter is raised before the form is created, so each open period form
                     ' gets its own slot.
                     spIndex = spIndex + 1 : newSelectPeriodForm(spIndex) = New Selectperiodform
-                    newSelectPeriodForm(spIndex).myWork = "ledger" : newSelectPeriodForm(spIndex).meCallFrom = Me : newSelectPeriodForm(spIndex).meFocusTo = DGV : newSelectPeriodForm(spIndex).myLedgerId = Single_ledgerid : newSelectPeriodForm(spIndex).myLedgerOrdno = DGV.Item("ordno", DGV.CurrentRow.Index).Value : newSelectPeriodForm(spIndex).myLedgerName = DGV.Item("lName", DGV.CurrentRow.Index).Value : newSelectPeriodForm(spIndex).myLedgerCity = DGV.Item("City", DGV.CurrentRow.Index).Value : newSelectPeriodForm(spIndex).myLedgerLoadAs = "All"
+                    newSelectPeriodForm(spIndex).myWork = "ledger" : newSelectPeriodForm(spIndex).meCallFrom = Me : newSelectPeriodForm(spIndex).meFocusTo = DGV : newSelectPeriodForm(spIndex).myLedgerId = Single_ledgerid : newSelectPeriodForm(spIndex).myLedgerOrdno = DGV.Item("ordno", DGV.CurrentRow.Index).Value : newSelectPeriodForm(spIndex).myLedgerName = DGV.Item("lname", DGV.CurrentRow.Index).Value : newSelectPeriodForm(spIndex).myLedgerCity = DGV.Item("city", DGV.CurrentRow.Index).Value : newSelectPeriodForm(spIndex).myLedgerLoadAs = "All"
                     IndexShadow = IndexShadow + 1
                     newShadowForm(IndexShadow) = New ShadowForm : newShadowForm(IndexShadow).Show()
                     newSelectPeriodForm(spIndex).txtDateFrom.Text = txtFiltFrom.Text
@@ -83,7 +83,7 @@ Partial Public Class AllLedgerFormNew
         If lastkeycode = 27 Then
             If DGV.CurrentRow IsNot Nothing Then
                 AllLedgerIDX = DGV.CurrentRow.Index
-                LedgerIdSearch = DGV.Item("ID", DGV.CurrentRow.Index).Value
+                LedgerIdSearch = DGV.Item("id", DGV.CurrentRow.Index).Value
             End If
             If meLoadFrom = transactionform.Name Then
                 newTranForm(TFIndex).Enabled = True
@@ -120,8 +120,8 @@ Partial Public Class AllLedgerFormNew
                 WaitShadow.ShadoAlign(StopForm)
             Else
                 AllLedgerIDX = DGV.CurrentRow.Index
-                LedgerIdSearch = DGV.Item("ID", DGV.CurrentRow.Index).Value
-                MyLedgerId = DGV.Item("ID", DGV.CurrentRow.Index).Value
+                LedgerIdSearch = DGV.Item("id", DGV.CurrentRow.Index).Value
+                MyLedgerId = DGV.Item("id", DGV.CurrentRow.Index).Value
                 ' A ledger referenced as scode or tcode in SupportAll is blocked from editing
                 ' here. Student ledgers open the admission form instead of the ledger form.
                 Dim Checkedr As Boolean = CheckOldRecord("SupportAll", "scode", MyLedgerId.ToString, 1)
@@ -131,7 +131,7 @@ Partial Public Class AllLedgerFormNew
                         Me.Enabled = False
                         stdIndex = stdIndex + 1
                         newStudAdmForm(stdIndex) = New newadmissionform
-                        newStudAdmForm(stdIndex).meLoadAs = "edit" : newStudAdmForm(stdIndex).meLoadFrom = Me.Name : newStudAdmForm(stdIndex).myStudId = DGV.Item("Id", DGV.CurrentRow.Index).Value : newStudAdmForm(stdIndex).myScholar = DGV.Item("Scode", DGV.CurrentRow.Index).Value
+                        newStudAdmForm(stdIndex).meLoadAs = "edit" : newStudAdmForm(stdIndex).meLoadFrom = Me.Name : newStudAdmForm(stdIndex).myStudId = DGV.Item("id", DGV.CurrentRow.Index).Value : newStudAdmForm(stdIndex).myScholar = DGV.Item("scode", DGV.CurrentRow.Index).Value
                         newStudAdmForm(stdIndex).Show() : newStudAdmForm(stdIndex).Fill_Form_ForModify() : newStudAdmForm(stdIndex).txtSName.Focus()
                     Else
                         ShadowForm1.Close() : ShadowForm1.Show()
@@ -159,10 +159,10 @@ Partial Public Class AllLedgerFormNew
             ' F1 recomputes the balance of the current ledger and the group totals, using the
             ' server variants when DataFrom is "server", and then reloads the list.
             If DataFrom = "server" Then
-                Call Ledger_Balance_atDataUpdateOnlyServer(DGV.Item("Id", DGV.CurrentRow.Index).Value, String.Empty, False)
+                Call Ledger_Balance_atDataUpdateOnlyServer(DGV.Item("id", DGV.CurrentRow.Index).Value, String.Empty, False)
                 Call update_AcGroups_atDataUpdateOnlyServer(False)
             Else
-                Call Ledger_Balance_atDataUpdateOnly(DGV.Item("Id", DGV.CurrentRow.Index).Value, String.Empty, False)
+                Call Ledger_Balance_atDataUpdateOnly(DGV.Item("id", DGV.CurrentRow.Index).Value, String.Empty, False)
                 Call update_AcGroups_atDataUpdateOnly(False)
             End If
             dataTable_Ledgers() : updateAlllist()
@@ -182,7 +182,7 @@ Partial Public Class AllLedgerFormNew
         ElseIf lastkeycode = 117 Then
             OutIndex = OutIndex + 1
             newOutStandingForm(OutIndex) = New OutStandingForm
-            MyLedgerId = DGV.Item("Id", DGV.CurrentRow.Index).Value
+            MyLedgerId = DGV.Item("id", DGV.CurrentRow.Index).Value
             ' The party list is a quoted id list that holds one entry.
             newOutStandingForm(OutIndex).myPartyCodeList = "'" & MyLedgerId & "'"
             newOutStandingForm(OutIndex).meLoadAs = "single" : newOutStandingForm(OutIndex).meLoadFrom = Me : newOutStandingForm(OutIndex).meFocusTo = DGV : newOutStandingForm(OutIndex).Show() : newOutStandingForm(OutIndex).Fill()
@@ -196,7 +196,7 @@ Partial Public Class AllLedgerFormNew
         ElseIf lastkeycode = 119 Then
             design_EwayPanel() : eDGV.Focus()
         ElseIf lastkeycode = 120 Then
-            AllLedgerIDX = DGV.CurrentRow.Index : LedgerIdSearch = DGV.Item("ID", DGV.CurrentRow.Index).Value : Me.Enabled = False
+            AllLedgerIDX = DGV.CurrentRow.Index : LedgerIdSearch = DGV.Item("id", DGV.CurrentRow.Index).Value : Me.Enabled = False
             ShadowForm2.Close() : ShadowForm2.Show()
             AcGroupListSimpleForm.meLoadFrom = Me.Name : AcGroupListSimpleForm.meLoadAs = "multiselect" : ShadowForm2.ShadoAlign(AcGroupListSimpleForm)
             ' The group picker starts out filtered by the group text currently shown on this form.
@@ -262,11 +262,11 @@ Partial Public Class AllLedgerFormNew
             ' End and Home also set CurrentCell so the caret moves to the lName column. On an
             ' empty grid the failing index is skipped by the error handler.
             DGV.Rows(DGV.Rows.Count - 1).Selected = True
-            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lName")
+            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
         End If
         If lastkeycode = 36 Then
             DGV.Rows(0).Selected = True
-            DGV.CurrentCell = DGV.Rows(0).Cells("lName")
+            DGV.CurrentCell = DGV.Rows(0).Cells("lname")
         End If
         ' Up and Down are not marked handled, so the grid still moves. The sound only signals that
         ' an edge row has been reached.

@@ -23,8 +23,8 @@ Partial Public Class AllLedgerFormNew
             ' Tab opens the interest statement for the current row. This form stays disabled until
             ' the child form gives control back.
             AllLedgerIDX = DGV.CurrentRow.Index
-            LedgerIdSearch = DGV("ID", DGV.CurrentRow.Index).Value
-            Single_ledgerid = DGV("ID", DGV.CurrentRow.Index).Value
+            LedgerIdSearch = DGV("id", DGV.CurrentRow.Index).Value
+            Single_ledgerid = DGV("id", DGV.CurrentRow.Index).Value
             Me.Enabled = False
             intIndex = intIndex + 1
             newInterestForm(intIndex) = New InterestForm
@@ -32,8 +32,8 @@ Partial Public Class AllLedgerFormNew
             newInterestForm(intIndex).meCallFrom = Me
             newInterestForm(intIndex).meFocusTo = DGV
             newInterestForm(intIndex).myLedgerId = Single_ledgerid
-            newInterestForm(intIndex).myLedgerName = DGV("lName", DGV.CurrentRow.Index).Value
-            newInterestForm(intIndex).myLedgerCity = DGV("City", DGV.CurrentRow.Index).Value
+            newInterestForm(intIndex).myLedgerName = DGV("lname", DGV.CurrentRow.Index).Value
+            newInterestForm(intIndex).myLedgerCity = DGV("city", DGV.CurrentRow.Index).Value
             newInterestForm(intIndex).myLedgerLoadAs = "All"
             IndexShadow = IndexShadow + 1
             newShadowForm(IndexShadow) = New ShadowForm
@@ -112,8 +112,8 @@ Partial Public Class AllLedgerFormNew
             newISPForm(ISPindex) = New ISPForm
             newISPForm(ISPindex).meLoadAs = "edit"
             newISPForm(ISPindex).meLoadFrom = Me
-            newISPForm(ISPindex).myPartyCode = DGV("Id", DGV.CurrentRow.Index).Value
-            newISPForm(ISPindex).lblTitle.Text = "LEDGER NAME : " & DGV("LName", DGV.CurrentRow.Index).Value
+            newISPForm(ISPindex).myPartyCode = DGV("id", DGV.CurrentRow.Index).Value
+            newISPForm(ISPindex).lblTitle.Text = "LEDGER NAME : " & DGV("lname", DGV.CurrentRow.Index).Value
             newISPForm(ISPindex).FillMe()
             newISPForm(ISPindex).Show()
             newISPForm(ISPindex).txtPlan.Focus()

@@ -13,7 +13,7 @@ Partial Public Class AllLedgerFormNew
                 If DGV.Rows.Count > 0 Then
                     Dim i As Integer = DGV.CurrentRow.Index
 
-                    lblAddress.Text = Trim(DGV.Item("Add", i).Value & " " & DGV.Item("Add1", i).Value & " " & DGV.Item("city", i).Value & " " & DGV.Item("paradd2", i).Value)
+                    lblAddress.Text = Trim(DGV.Item("add", i).Value & " " & DGV.Item("add1", i).Value & " " & DGV.Item("city", i).Value & " " & DGV.Item("paradd2", i).Value)
                     lblWhatsApp.Text = DGV.Item("phone", i).Value & ""
                     lblPhone.Text = Trim(DGV.Item("mobile", i).Value & " " & DGV.Item("office", i).Value & " " & DGV.Item("office1", i).Value)
 
@@ -52,20 +52,20 @@ Partial Public Class AllLedgerFormNew
                     End If
 
 
-                    If DGV.Item("Area", i).Value & String.Empty <> String.Empty Then
+                    If DGV.Item("area", i).Value & String.Empty <> String.Empty Then
                         ' The label is cleared first so a code with no matching AREA row leaves it
                         ' empty. If several rows match, the last one wins.
                         lblArea.Text = ""
-                        For Each dr As DataRow In dtSupportAll.Select("sgcode='AREA' and code='" & DGV.Item("Area", i).Value & "' ")
+                        For Each dr As DataRow In dtSupportAll.Select("sgcode='AREA' and code='" & DGV.Item("area", i).Value & "' ")
                             lblArea.Text = (dr("parnam"))
                         Next
                     Else
                         lblArea.Text = ""
                     End If
-                    If DGV.Item("Rout", i).Value & String.Empty <> String.Empty Then
+                    If DGV.Item("rout", i).Value & String.Empty <> String.Empty Then
                         ' Each matching route name is appended after the area text with ", " in
                         ' between.
-                        For Each dr As DataRow In dtSupportAll.Select("sgcode='ROUTE' and code='" & DGV.Item("Rout", i).Value & "' ")
+                        For Each dr As DataRow In dtSupportAll.Select("sgcode='ROUTE' and code='" & DGV.Item("rout", i).Value & "' ")
                             lblArea.Text = lblArea.Text & ", " & (dr("parnam"))
                         Next
                     End If
@@ -81,7 +81,7 @@ Partial Public Class AllLedgerFormNew
                     ' If starting the image worker fails, the no-photo icon is shown instead.
                     Try
                         Dim param As New Images
-                        param.myImageLocal = Trim(DGV("Image", i).Value & String.Empty)
+                        param.myImageLocal = Trim(DGV("image", i).Value & String.Empty)
 
                         Dim bg As New BackgroundWorker
                         AddHandler bg.DoWork, AddressOf BgImage_DoWork
@@ -107,7 +107,7 @@ Partial Public Class AllLedgerFormNew
                             oleDbAdapter = New OleDbDataAdapter(myComm, conn)
                             ' OLE DB binds "?" placeholders by position, so the "@id" name does
                             ' not matter; only the order of parameters does.
-                            oleDbAdapter.SelectCommand.Parameters.AddWithValue("@id", DGV.Item("Id", i).Value & "")
+                            oleDbAdapter.SelectCommand.Parameters.AddWithValue("@id", DGV.Item("id", i).Value & "")
                             oleDbDataSet = New DataSet()
                             oleDbAdapter.Fill(oleDbDataSet, "item")
                             conn.Close()
@@ -139,11 +139,11 @@ Partial Public Class AllLedgerFormNew
 
                     End If
                     lblOPEING.Text = Format(DGV.Item("opening", i).Value, currencyFormat)
-                    Label21.Text = DGV.Item("Optype", i).Value
+                    Label21.Text = DGV.Item("optype", i).Value
                     lblDEBIT.Text = Format(DGV.Item("debit", i).Value, currencyFormat)
                     lblCREDIT.Text = Format(DGV.Item("credit", i).Value, currencyFormat)
                     lblBALANCE.Text = Format(DGV.Item("balance", i).Value, currencyFormat)
-                    Label22.Text = DGV.Item("Baltype", i).Value
+                    Label22.Text = DGV.Item("baltype", i).Value
                     DGV.Refresh()
                     PanelFooter.Refresh()
                     lblSearch.Refresh()
@@ -246,7 +246,7 @@ Partial Public Class AllLedgerFormNew
         ' Colours Creditv red for ordno starting "C6" with a Cr balance, and debitv red for ordno
         ' starting "D31" with a Dr balance.
         If (Mid(DGV.Item("ordno", e.RowIndex).Value, 1, 2) = "C6") And DGV.Item("baltype", e.RowIndex).Value = "Cr" Then
-            DGV.Rows(e.RowIndex).Cells("Creditv").Style.ForeColor = Color.Red
+            DGV.Rows(e.RowIndex).Cells("creditv").Style.ForeColor = Color.Red
         ElseIf (Mid(DGV.Item("ordno", e.RowIndex).Value, 1, 3) = "D31") And DGV.Item("baltype", e.RowIndex).Value = "Dr" Then
             DGV.Rows(e.RowIndex).Cells("debitv").Style.ForeColor = Color.Red
         End If

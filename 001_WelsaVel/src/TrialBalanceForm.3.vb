@@ -141,6 +141,9 @@ Partial Public Class TrialBalanceForm
         myPos = "trial"
         ordnoArrayTB(arrnoTB) = "trailbalance"
         Call getDiffInOpening()
+        ' The group table is read again, as the balance sheet does: postings update acgroup in the
+        ' database (Update_Bill_Acgroup), not the table loaded at the start.
+        dataTable_AcGroup()
         Load_TrialBalance()
         Call designHeadingFrame()
     End Sub

@@ -76,17 +76,32 @@ Public Class JobsAccountsTests
         Return f
     End Function
 
-    ''' <summary>A balanced journal (debit to the first ledger, credit to the second) saved with Enter and Yes; returns its number.</summary>
+    ''' <summary>A ledger's balance, Dr positive (0 for a ledger not yet made).</summary>
+    Private Shared Function Signed(name As String) As Double
+        Dim t = Query("select balance, baltype from ledgername where lname=?", name)
+        Return If(t.Rows.Count = 0, 0, If(CStr(t.Rows(0)("baltype")) = "Dr", 1, -1) * CDbl(t.Rows(0)("balance")))
+    End Function
+
+    ''' <summary>
+    ''' A balanced journal (debit to the first ledger, credit to the second) saved with Enter and Yes; returns its number
+    ''' once the form's balance worker has posted both ledgers and their groups have stayed unchanged for a moment.
+    ''' </summary>
     Private Shared Function SaveJournal(amount As String) As String
+        Dim dr = Signed("G RAM TRADERS"), cr = Signed("G SHYAM SUPPLIERS")
         Dim f = OpenJournal()
         Dim no = f.txtVchNo.Text
         EnterLine(f, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", amount)
-        EnterLine(f, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS", amount)
+        EnterLine(f, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", amount)
         TypeKey(f.txtRemark1, ChrW(13))
         ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
         Assert.True(f.panelSave.Visible)
         f.btnSaveYes.PerformClick()
-        ProgramHost.WaitFor(Function() Query("select voucher from vouchers where vchno=?", no).Rows.Count = 2, "the saved voucher", 30)
+        Dim groups As String = Nothing, since = Now
+        ProgramHost.WaitFor(Function()
+                                Dim g = String.Join(";", Query("select debit, credit from acgroup order by ordno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "/" & r(1)))
+                                If g <> groups Then groups = g : since = Now
+                                Return Signed("G RAM TRADERS") = dr + CDbl(amount) AndAlso Signed("G SHYAM SUPPLIERS") = cr - CDbl(amount) AndAlso (Now - since).TotalSeconds > 1
+                            End Function, "the posted voucher", 30)
         ' The entry form stays open for the next voucher; Esc on its date leaves it.
         ProgramHost.PressKey(f.txtDate, Keys.Escape)
         Return no
@@ -95,14 +110,12 @@ Public Class JobsAccountsTests
     <Fact>
     Public Sub Journal_IsSavedToBothLedgers()
         RunIndian(Sub()
-                      Dim before = Query("select balance, baltype from ledgername where lname='G RAM TRADERS'")
+                      Dim before = Signed("G RAM TRADERS")
                       Dim no = SaveJournal("1000")
                       Dim saved = Query("select l.lname, v.book, v.cd, v.debit, v.credit from vouchers v, ledgername l where l.id=v.pcode and v.vchno=? order by v.e_no", no)
                       Assert.Equal({"G RAM TRADERS", "J", "Dr", "1000", "0"}, saved.Rows(0).ItemArray.Select(Function(v) CStr(v)).ToArray())
                       Assert.Equal({"G SHYAM SUPPLIERS", "J", "Cr", "0", "1000"}, saved.Rows(1).ItemArray.Select(Function(v) CStr(v)).ToArray())
-                      Dim opening As Double = If(before.Rows.Count = 0, 0, If(CStr(before.Rows(0)("baltype")) = "Dr", 1, -1) * CDbl(before.Rows(0)("balance")))
-                      Dim after = Query("select balance, baltype from ledgername where lname='G RAM TRADERS'").Rows(0)
-                      Assert.Equal(opening + 1000, If(CStr(after("baltype")) = "Dr", 1, -1) * CDbl(after("balance")))
+                      Assert.Equal(before + 1000, Signed("G RAM TRADERS"))
                   End Sub)
     End Sub
 
@@ -111,7 +124,7 @@ Public Class JobsAccountsTests
         RunIndian(Sub()
                       Dim f = OpenJournal()
                       EnterLine(f, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "500")
-                      EnterLine(f, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS", "300")
+                      EnterLine(f, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "300")
                       ' The form adds a third line on the short side and keeps the entry in the grid.
                       Assert.Equal(3, f.DGV.Rows.Count)
                       Assert.True(f.txtCD.Visible)
@@ -124,15 +137,26 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>The names in a grid's column, as shown.</summary>
+    Private Shared Function Shown(dgv As DataGridView, column As String) As String()
+        Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(column).Value & "")).ToArray()
+    End Function
+
     <Fact>
-    Public Sub TrialBalance_OpensFromTheMenuWithEqualTotals()
+    Public Sub TrialBalance_ListsTheGroupsWithEqualTotals()
         RunIndian(Sub()
                       SaveJournal("100")
-                      Dim shown = ProgramHost.Dialogs.Count
+                      Dim before = ProgramHost.Dialogs.Count
                       ProgramHost.ClickMenu("menuTrialBalance")
                       Dim tb = newTrialBalanceForm(tbInd)
-                      Assert.True(tb.Visible)
-                      Assert.Empty(ProgramHost.Dialogs.Skip(shown))
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Dim groups = Shown(tb.DGV_Trial, "glname")
+                      Assert.Contains("CURRENT ASSETS", groups)
+                      Assert.Contains("CURRENT LIABILITIES", groups)
+                      ' The debtor's group and the creditor's reach their top groups in the list.
+                      Dim assets = tb.DGV_Trial.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("ordno").Value) = "C")
+                      Assert.Equal(CDbl(Query("select balance from acgroup where ordno='C'").Rows(0)(0)), Val(CStr(assets.Cells("debit").Value)))
+                      Assert.True(Val(tb.lblDebitTotal.Text) >= 100)
                       Assert.Equal(tb.lblDebitTotal.Text, tb.lblCreditTotal.Text)
                       tb.Close()
                       ProgramHost.Forms.mainform.Enabled = True
@@ -140,15 +164,51 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
-    Public Sub DebtorsLedgers_ListTheDebtorWithItsBalance()
+    Public Sub ProfitAndLoss_ShowsItsAccounts()
+        RunIndian(Sub()
+                      ProgramHost.ClickMenu("menuPandL")
+                      Dim pl = newProfitLossForm(plInd)
+                      Assert.Equal({"OPENING STOCK", "PURCHASE A/c."}, Shown(pl.DGV_GP, "name").Take(2).ToArray())
+                      Assert.Equal({"SALES A/c.", "CLOSING STOCK"}, Shown(pl.DGV_GL, "name").Take(2).ToArray())
+                      pl.Close()
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BalanceSheet_ShowsItsGroups()
+        RunIndian(Sub()
+                      SaveJournal("100")
+                      ProgramHost.ClickMenu("menuBalanceSheet")
+                      Dim bs = newBalanceSheetForm(bsInd)
+                      ' Liabilities on the left (capital, current liabilities, loans), assets on the right.
+                      Assert.Equal({"Capital Account", "Current Liabilities", "Loans (Liability)"}, Shown(bs.DGV_GP, "name").Where(Function(n) n.Length > 0).Take(3).ToArray())
+                      Assert.Equal({"Current Assets", "Fixed Assets", "Investments"}, Shown(bs.DGV_GL, "name").Where(Function(n) n.Length > 0).Take(3).ToArray())
+                      bs.Close()
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DebtorsLedgers_ListTheDebtor_AndEnterOpensItsLedger()
         RunIndian(Sub()
                       SaveJournal("100")
                       ProgramHost.ClickMenu("menuDebtorsLedgers")
                       Dim al = newAllLedgerForm(alIndex)
                       Assert.True(al.Visible)
                       Dim row = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G RAM TRADERS")
-                      Dim balance = Query("select balance from ledgername where lname='G RAM TRADERS'").Rows(0)(0)
-                      Assert.Equal(CDbl(balance), Val(CStr(row.Cells("balance").Value).Replace(",", "")))
+                      Dim led = Query("select id, balance from ledgername where lname='G RAM TRADERS'").Rows(0)
+                      Assert.Equal(CDbl(led("balance")), Val(CStr(row.Cells("balance").Value).Replace(",", "")))
+                      al.DGV.CurrentCell = row.Cells("lname")
+                      Dim before = ProgramHost.Dialogs.Count
+                      ProgramHost.PressKey(al.DGV, Keys.Enter)
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      ' Enter asks the ledger's period first.
+                      Dim period = newSelectPeriodForm(spIndex)
+                      Assert.True(period.Visible)
+                      Assert.Equal(CStr(led("id")), CStr(period.myLedgerId))
+                      Assert.Equal("G RAM TRADERS", period.myLedgerName)
+                      period.btnCancel.PerformClick()
                       al.Close()
                       alIndex -= 1
                       ProgramHost.Forms.mainform.Enabled = True

@@ -181,17 +181,35 @@ Public Class JobsMastersTests
         UserPowerModule.power()
     End Sub
 
+    ''' <summary>A group picked in the list a key on the box opens: its name searched, Enter.</summary>
+    Private Shared Sub PickGroup(box As Control, group As String)
+        TypeKey(box, "x"c)
+        Dim g = ProgramHost.Forms.AcGroupListSimpleForm
+        g.lblSearch.Text = group
+        g.DirectSearch()
+        Assert.Equal(group, CStr(g.DGV.CurrentRow.Cells("parnam").Value))
+        ProgramHost.PressKey(g.DGV, Keys.Enter)
+    End Sub
+
     <Fact>
-    Public Sub C2_SaleLedgerAdd_WithoutAnUnderGroup_IsRefused()
+    Public Sub C2_SaleLedgerAdd_IsSavedUnderItsGroup()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuSalesAdd")
                             Dim f = ProgramHost.Forms.SalePurchaseLedgerAddForm
                             f.txtShortName.Text = "C2 GST 5"
                             f.txtTax.Text = "5"
-                            f.txtLedger.Text = "C2 SALES 5%"
                             TypeKey(f.txtBillHead, ChrW(13))
-                            Assert.Contains(ProgramHost.Dialogs, Function(d) d.EndsWith("Blank not allowed"))
-                            Assert.Equal(0, CInt(Scalar("select count(*) from ledgername where lname=?", "C2 SALES 5%")))
+                            Assert.Contains(ProgramHost.Dialogs, Function(d) d.StartsWith("Sale Under") AndAlso d.EndsWith("Blank not allowed"))
+                            ' The sale groups under J6 and the tax groups under D1 are offered.
+                            PickGroup(f.txtUnder, "SALES (LOCAL)")
+                            Assert.Equal("SALES (LOCAL) 5 %", f.txtLedger.Text)
+                            f.txtLedger.Text = "C2 SALES 5%"
+                            PickGroup(f.txtTaxUnder, "DUTIES & TAXES (LOCAL)")
+                            f.txtTaxLedger.Text = "C2 OUTPUT TAX 5%"
+                            TypeKey(f.txtBillHead, ChrW(13))
+                            Assert.Equal("J62", Scalar("select ordno from ledgername where lname=?", "C2 SALES 5%"))
+                            Assert.Equal("D12", Scalar("select ordno from ledgername where lname=?", "C2 OUTPUT TAX 5%"))
+                            Assert.Equal("J62", Scalar("select sgcode from supportall where parnam=?", "C2 GST 5"))
                             f.Close()
                             ProgramHost.Forms.ShadowForm1.Close()
                             ProgramHost.Forms.mainform.Enabled = True

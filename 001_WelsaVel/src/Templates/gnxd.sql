@@ -1346,14 +1346,54 @@ insert into butpath (id, commname, path, usid, tasktype, remark1) values (18, ''
 insert into slipno (srno) values (1);
 insert into slipno (srno) values (2);
 
--- The account groups the code names together with their codes (ProcessForm and the ledger imports set
--- MyOrdno and txtAcGroup in pairs); each one's parent is its code less the last character, as for the groups
--- WavesSelfDoctor.CheckPermanentAcGroup adds (C61 and C62 under C6, D4 under D), and like those they start
--- at zero. The code names no other group of the chart.
+-- The chart of accounts: the groups whose codes the code names, each under its code less the last character
+-- ([group], blank at the top, where Update_Bill_Acgroup's walk up stops), as CheckPermanentAcGroup adds C61, C62
+-- under C6 and D4 under D; like those they start at zero. Top groups: B, D, G on the liabilities side and C, E,
+-- F, K on the assets side (BalanceSheetForm), I the profit and loss carried to it, J the trading and profit and
+-- loss accounts (ProfitLossForm: C5 stock, J5 purchase, J6 sales, J11/J12 direct/indirect expenses under J1,
+-- J3/J4 direct/indirect income). The names are the code's own: the ledger imports' pairs (C1, C6, D3, D31, D32),
+-- the group codes of the old-data import (DataTransferAll.16: CAPAC B, CASHB C2, DEPAS C3, LOANA C4, TAXLB D1,
+-- FIXAS E, INVST F, SECLN G2, USECL G3, BANKO bank, anything else K), CheckPermanentLedger's ledgers (CASH in C2,
+-- STOCK-IN-HAND in C5, EXCISE P.L.A. in D13, PROFIT AND LOSS A/C in I, SUSPENCE AC in K), the P&L's headings, and
+-- LOCAL/CENTRAL for J62/J61, J52/J51 and D12/D11 (SalePurchaseRegister, the GST sale/purchase types). G1 is the
+-- bank group on the liabilities side (the cash and bank books take C1, G1 and C2). A and H, which the final
+-- accounts also list, are named nowhere and left out.
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('B', 'CAPITAL ACCOUNT', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C', 'CURRENT ASSETS', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
 insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C1', 'BANK ACCOUNTS', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C2', 'CASH IN HAND', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C3', 'DEPOSITS', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C4', 'LOANS & ADVANCES', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C5', 'STOCK IN HAND', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
 insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('C6', 'SUNDRY DEBTORS', 'C', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
-insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D31', 'SUNDRY CREDITORS', 'D3', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D', 'CURRENT LIABILITIES', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D1', 'DUTIES & TAXES', 'D', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D11', 'DUTIES & TAXES (CENTRAL)', 'D1', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D12', 'DUTIES & TAXES (LOCAL)', 'D1', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D13', 'DUTIES & TAXES (EXCISE)', 'D1', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D3', 'SUNDRY CREDITORS', 'D', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D31', 'SUNDRY CREDITORS (SUPPLIERS)', 'D3', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
 insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('D32', 'SUNDRY CREDITORS (FIELD STAFF)', 'D3', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('E', 'FIXED ASSETS', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('F', 'INVESTMENTS', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('G', 'LOANS (LIABILITY)', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('G1', 'BANK OD ACCOUNTS', 'G', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('G2', 'SECURED LOANS', 'G', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('G3', 'UNSECURED LOANS', 'G', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('I', 'PROFIT & LOSS A/C', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J', 'TRADING, PROFIT & LOSS A/C', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J1', 'EXPENCES', 'J', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J11', 'EXPENCES (DIRECT)', 'J1', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J12', 'EXPENCES (INDIRECT)', 'J1', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J3', 'INCOME (DIRECT)', 'J', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J4', 'INCOME (INDIRECT)', 'J', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J5', 'PURCHASE', 'J', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J51', 'PURCHASE (CENTRAL)', 'J5', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J52', 'PURCHASE (LOCAL)', 'J5', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J6', 'SALES', 'J', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J61', 'SALES (CENTRAL)', 'J6', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J62', 'SALES (LOCAL)', 'J6', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
+insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('K', 'SUSPENSE ACCOUNT', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
 
 -- The password the program's connection strings name (CompanyModule.dbPass, Module1.init).
 alter database password [YOUR_DB_PASSWORD] null;
