@@ -292,7 +292,6 @@ Partial Class TrialBalanceForm
         Me.DGV_Trial.ColumnHeadersVisible = False
         Me.DGV_Trial.RowHeadersVisible = False
         Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DGV_Trial.Visible = False
         '
         'Label1
         '

@@ -150,6 +150,7 @@ Public Class JobsAccountsTests
                       ProgramHost.ClickMenu("menuTrialBalance")
                       Dim tb = newTrialBalanceForm(tbInd)
                       Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Assert.True(tb.DGV_Trial.Visible)
                       Dim groups = Shown(tb.DGV_Trial, "glname")
                       Assert.Contains("CURRENT ASSETS", groups)
                       Assert.Contains("CURRENT LIABILITIES", groups)
