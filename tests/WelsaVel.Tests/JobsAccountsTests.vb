@@ -83,15 +83,15 @@ Public Class JobsAccountsTests
     End Function
 
     ''' <summary>
-    ''' A balanced journal (debit to the first ledger, credit to the second) saved with Enter and Yes; returns its number
+    ''' A balanced journal (debit to the debtor, credit to the supplier or the ledger named) saved with Enter and Yes; returns its number
     ''' once the form's balance worker has posted both ledgers and their groups have stayed unchanged for a moment.
     ''' </summary>
-    Private Shared Function SaveJournal(amount As String) As String
-        Dim dr = Signed("G RAM TRADERS"), cr = Signed("G SHYAM SUPPLIERS")
+    Private Shared Function SaveJournal(amount As String, Optional credit As String = "G SHYAM SUPPLIERS", Optional ordno As String = "D31", Optional group As String = "SUNDRY CREDITORS (SUPPLIERS)") As String
+        Dim dr = Signed("G RAM TRADERS"), cr = Signed(credit)
         Dim f = OpenJournal()
         Dim no = f.txtVchNo.Text
         EnterLine(f, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", amount)
-        EnterLine(f, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", amount)
+        EnterLine(f, "Cr", credit, ordno, group, amount)
         TypeKey(f.txtRemark1, ChrW(13))
         ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
         Assert.True(f.panelSave.Visible)
@@ -100,7 +100,7 @@ Public Class JobsAccountsTests
         ProgramHost.WaitFor(Function()
                                 Dim g = String.Join(";", Query("select debit, credit from acgroup order by ordno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "/" & r(1)))
                                 If g <> groups Then groups = g : since = Now
-                                Return Signed("G RAM TRADERS") = dr + CDbl(amount) AndAlso Signed("G SHYAM SUPPLIERS") = cr - CDbl(amount) AndAlso (Now - since).TotalSeconds > 1
+                                Return Signed("G RAM TRADERS") = dr + CDbl(amount) AndAlso Signed(credit) = cr - CDbl(amount) AndAlso (Now - since).TotalSeconds > 1
                             End Function, "the posted voucher", 30)
         ' The entry form stays open for the next voucher; Esc on its date leaves it.
         ProgramHost.PressKey(f.txtDate, Keys.Escape)
@@ -165,26 +165,34 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
-    Public Sub ProfitAndLoss_ShowsItsAccounts()
+    Public Sub ProfitAndLoss_ShowsItsAccounts_WithTheSales()
         RunIndian(Sub()
+                      SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
                       ProgramHost.ClickMenu("menuPandL")
                       Dim pl = newProfitLossForm(plInd)
                       Assert.Equal({"OPENING STOCK", "PURCHASE A/c."}, Shown(pl.DGV_GP, "name").Take(2).ToArray())
                       Assert.Equal({"SALES A/c.", "CLOSING STOCK"}, Shown(pl.DGV_GL, "name").Take(2).ToArray())
+                      ' The sales account shows the sales groups' total, the journal's 500 among it.
+                      Dim sales = CDbl(Query("select balance from acgroup where ordno='J6'").Rows(0)(0))
+                      Assert.True(sales >= 500)
+                      Assert.Equal(sales, CDbl(pl.DGV_GL.Rows(0).Cells("amt").Value))
                       pl.Close()
                       ProgramHost.Forms.mainform.Enabled = True
                   End Sub)
     End Sub
 
     <Fact>
-    Public Sub BalanceSheet_ShowsItsGroups()
+    Public Sub BalanceSheet_ShowsItsGroups_AndBalances()
         RunIndian(Sub()
-                      SaveJournal("100")
+                      SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
                       ProgramHost.ClickMenu("menuBalanceSheet")
                       Dim bs = newBalanceSheetForm(bsInd)
-                      ' Liabilities on the left (capital, current liabilities, loans), assets on the right.
-                      Assert.Equal({"Capital Account", "Current Liabilities", "Loans (Liability)"}, Shown(bs.DGV_GP, "name").Where(Function(n) n.Length > 0).Take(3).ToArray())
-                      Assert.Equal({"Current Assets", "Fixed Assets", "Investments"}, Shown(bs.DGV_GL, "name").Where(Function(n) n.Length > 0).Take(3).ToArray())
+                      ' Liabilities on the left (capital, current liabilities, loans, the profit or loss), assets on the right.
+                      Dim liabilities = Shown(bs.DGV_GP, "name")
+                      Assert.Equal({"Capital Account", "Current Liabilities", "Loans (Liability)"}, liabilities.Take(3).ToArray())
+                      Assert.Contains(liabilities, Function(n) n.StartsWith("Profit & Loss A/C (NET"))
+                      Assert.Equal({"Current Assets", "Fixed Assets", "Investments"}, Shown(bs.DGV_GL, "name").Take(3).ToArray())
+                      Assert.Equal(bs.lblAssetTotal.Text, bs.lblLiabilityTotal.Text)
                       bs.Close()
                       ProgramHost.Forms.mainform.Enabled = True
                   End Sub)
