@@ -86,7 +86,8 @@ Public Class JobsAccountsTests
         ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
         Assert.True(f.panelSave.Visible)
         f.btnSaveYes.PerformClick()
-        ProgramHost.WaitFor(Function() Query("select voucher from vouchers where vchno=?", no).Rows.Count = 2, "the saved voucher", 30)
+        ' The save goes on (ledger balances) after the voucher rows, until its wait box closes.
+        ProgramHost.WaitFor(Function() Query("select voucher from vouchers where vchno=?", no).Rows.Count = 2 AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the saved voucher", 30)
         ' The entry form stays open for the next voucher; Esc on its date leaves it.
         ProgramHost.PressKey(f.txtDate, Keys.Escape)
         Return no
