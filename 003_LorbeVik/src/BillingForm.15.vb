@@ -59,9 +59,6 @@ Partial Public Class BillingForm
             printDtMdis = MyDtMdis.Copy
             printDtBdis = MyDtDisDGV.Copy
             PrintingModule.PrintType = 27
-            Dim ftype As String = String.Empty
-            Dim fname As String = String.Empty
-            Call load_fromat_Setups(ftype, fname, PrintType)
             Dim doc As Printing.PrintDocument = format_LaserAll(PrintType, MyTranNo, MyVoucherNo, 1, False, "", "")
             If ftp_Dmp = "Y" Then
                 print_DMPformat()

@@ -150,7 +150,7 @@ Module MainModule
             'SERIAL  COM PORT
             Try
                 If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\COMPORTS.TXT") = True Then
-                    FileSystem.FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\COMPORTS.TXT"), OpenMode.Input)
+                    FileSystem.FileOpen(16, My.Application.Info.DirectoryPath & "\COMPORTS.TXT", OpenMode.Input)
                     Try
                         MyAppComPort = LineInput(16)
                         MyAppComPortBitRate = LineInput(16)

@@ -586,7 +586,7 @@ Public Class MyLoginForm
                 CustomerDisplay = True
                 ' The first line of CUSTOMERDISPLAY.TXT names the customer display screen. Any
                 ' read error turns the display off.
-                FileOpen(13, UCase(My.Application.Info.DirectoryPath & "\CUSTOMERDISPLAY.TXT"), OpenMode.Input)
+                FileOpen(13, My.Application.Info.DirectoryPath & "\CUSTOMERDISPLAY.TXT", OpenMode.Input)
                 CustomerDisplayScreen = LineInput(13)
                 FileClose(13)
                 Dim pathString = My.Application.Info.DirectoryPath & "\MySlideshow"

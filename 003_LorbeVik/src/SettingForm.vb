@@ -61,7 +61,7 @@ Public Class SettingForm
     Private Sub BtnApply_Click(sender As Object, e As EventArgs) Handles BtnApply.Click
         ' The final Else is reached only when the toggle is on but no port is chosen.
         If Me.TbComOnOff.Checked = True AndAlso Me.CmbComPort.Text.Trim.Length > 0 Then
-            Dim filePath As String = My.Application.Info.DirectoryPath & "\COMPORTS.txt"
+            Dim filePath As String = My.Application.Info.DirectoryPath & "\COMPORTS.TXT"
             If File.Exists(filePath) Then
                 File.Delete(filePath)
             End If
@@ -72,15 +72,17 @@ Public Class SettingForm
             myfsport.Flush()
             myfsport.Close()
             MyAppComPort = Me.CmbComPort.Text
+            MyAppComPortBitRate = Me.CmbBitRate.Text
             GetQtyComPort = True
             ' Both save paths leave through BtnCancel, so the caller is always re-enabled and
             ' focused.
             BtnCancel.PerformClick()
         ElseIf Me.TbComOnOff.Checked = False Then
-            Dim filePath As String = My.Application.Info.DirectoryPath & "\COMPORTS.txt"
+            Dim filePath As String = My.Application.Info.DirectoryPath & "\COMPORTS.TXT"
             If File.Exists(filePath) Then
                 File.Delete(filePath)
             End If
+            GetQtyComPort = False
             BtnCancel.PerformClick()
         Else
             If Me.CmbComPort.Text.Trim.Length = 0 Then

@@ -1,10 +1,14 @@
+Imports System.IO
 Imports System.Windows.Forms
 Imports WelsaVel
 
 ' 003, the POS, started in the program folder beside 001 on the company ProgramHost made: its login,
-' BillingForm, items found by barcode, a bill paid in cash and saved behind the licence check.
+' BillingForm, items found by barcode, a bill paid in cash and saved behind the licence check, its
+' print, the customer display and the settings screen.
 <Collection("program")>
 Public Class PosBillingTests
+
+    Private Shared started As Boolean
 
     Private Shared ReadOnly Property Pos As LorbeVik.My.MyProject.MyForms
         Get
@@ -24,53 +28,174 @@ Public Class PosBillingTests
         JetTestDb.Run(connectionString, "insert into " & table & "(" & String.Join(",", columns.Select(Function(c) "[" & c.ColumnName & "]")) & ") values(" & String.Join(",", columns.Select(Function(c) "?")) & ")", row)
     End Sub
 
+    Private Shared Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' The POS started once (on the window thread): a customer display on screen 1 (CUSTOMERDISPLAY.TXT, which
+    ''' the login reads), two items, the login and BillingForm.
+    ''' </summary>
+    Private Shared Sub StartPos()
+        If started Then Exit Sub
+        File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CUSTOMERDISPLAY.TXT"), "1" & vbCrLf)
+        InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9101}, {"name", "POS1"}, {"barcode", "8900001"}, {"billname", "POS SOAP"}, {"unit", "PCS"}, {"ratea", 55}, {"mrp", 60}, {"pack", 1}})
+        InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9102}, {"name", "POS2"}, {"barcode", "8900002"}, {"billname", "POS OIL"}, {"unit", "PCS"}, {"ratea", 110}, {"mrp", 120}, {"pack", 1}})
+        ' 001's setup "Barcode Qty" (slipno mf7): a scan adds one.
+        JetTestDb.Run(connectionString, "update slipno set mf7=? where srno=1", "1")
+        ' The login: 001's host holds ADMIN's lock file (USER1.txt), so the POS signs in as WAVES.
+        Pos.MyLoginForm.Show()
+        ProgramHost.WaitFor(Function() LorbeVik.MainModule.loginDt.Rows.Count > 0 AndAlso Pos.MyLoginForm.TxtInput.Enabled, "the POS login")
+        For Each entry In {"WAVES", "WAVES"}
+            ProgramHost.WaitFor(Function() Pos.MyLoginForm.Enabled, "the login box")
+            Pos.MyLoginForm.TxtInput.Text = entry
+            ProgramHost.PressKey(Pos.MyLoginForm.TxtInput, Keys.Enter)
+        Next
+        ProgramHost.WaitFor(Function() Pos.BillingForm.Visible AndAlso Pos.BillingForm.TxtBarcode.Enabled, "BillingForm")
+        started = True
+    End Sub
+
+    Private Shared Sub Scan(ParamArray codes() As String)
+        For Each code In codes
+            Pos.BillingForm.TxtBarcode.Text = code
+            ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.Enter)
+        Next
+    End Sub
+
+    ''' <summary>Save: the licence check refuses; behind it what its pass does, then cash 500 received and Enter.</summary>
+    Private Shared Sub PayCash(lines As Integer)
+        Click(Pos.BillingForm.SaveBill_PictureBox)
+        Assert.Contains("Please renew your license for continue!", ProgramHost.Dialogs)
+        With Pos.BillingForm
+            ' Behind the check: what its pass does (SaveBill_PictureBox_Click).
+            .TotalItem_Label1.Text = lines
+            .TotalQtyFinal_Label.Text = .QtyTotal_Label.Text
+            .LblBillAmount.Text = Format(Val(.lblNetAmount.Text), "0." & StrDup(LorbeVik.SetupsModule.stp_deci, "0"))
+            .txtRec.Text = 0
+            .Saving_Label.Text = .lblTotalItemDiscount.Text
+            .AlignPanelPayments()
+            .PanelPayments.Visible = True
+            .PanelPayments.BringToFront()
+            .Panel1.Enabled = False
+            .DGV_pay.Enabled = True
+            .DGV_pay.Focus()
+            ' Cash: Enter on the cash row (C2), 500 received, Enter.
+            .DGV_pay.CurrentCell = .DGV_pay.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ordno").Value) = "C2").Cells("lname")
+            ProgramHost.PressKey(.DGV_pay, Keys.Enter)
+            .txtRec.Text = "500"
+            ProgramHost.PressKey(.txtRec, Keys.Enter)
+            Assert.Equal(500 - Val(.LblBillAmount.Text), Val(.LblReturn.Text))
+        End With
+    End Sub
+
     <Fact>
     Public Sub ABillOfTwoItemsPaidInCashIsSavedBehindTheLicenceCheck()
         ProgramHost.Run(Sub()
-                            InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9101}, {"name", "POS1"}, {"barcode", "8900001"}, {"billname", "POS SOAP"}, {"unit", "PCS"}, {"ratea", 55}, {"mrp", 60}, {"pack", 1}})
-                            InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9102}, {"name", "POS2"}, {"barcode", "8900002"}, {"billname", "POS OIL"}, {"unit", "PCS"}, {"ratea", 110}, {"mrp", 120}, {"pack", 1}})
-                            ' 001's setup "Barcode Qty" (slipno mf7): a scan adds one.
-                            JetTestDb.Run(connectionString, "update slipno set mf7=? where srno=1", "1")
-                            ' The login: 001's host holds ADMIN's lock file (USER1.txt), so the POS signs in as WAVES.
-                            Pos.MyLoginForm.Show()
-                            ProgramHost.WaitFor(Function() LorbeVik.MainModule.loginDt.Rows.Count > 0 AndAlso Pos.MyLoginForm.TxtInput.Enabled, "the POS login")
-                            For Each entry In {"WAVES", "WAVES"}
-                                ProgramHost.WaitFor(Function() Pos.MyLoginForm.Enabled, "the login box")
-                                Pos.MyLoginForm.TxtInput.Text = entry
-                                ProgramHost.PressKey(Pos.MyLoginForm.TxtInput, Keys.Enter)
-                            Next
-                            ProgramHost.WaitFor(Function() Pos.BillingForm.Visible AndAlso Pos.BillingForm.TxtBarcode.Enabled, "BillingForm")
-                            For Each code In {"8900001", "8900002", "8900001"}
-                                Pos.BillingForm.TxtBarcode.Text = code
-                                ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.Enter)
-                            Next
+                            StartPos()
+                            Dim lines = CInt(Scalar("select count(*) from dis where code in (9101,9102)"))
+                            Dim amount = Val(Scalar("select sum(amount) from dis where code in (9101,9102)") & "")
+                            Dim notices = ProgramHost.Dialogs.Count
+                            Dim bills = CInt(Scalar("select count(*) from mdis where unid in (select unid from dis where code=9102)"))
+                            Scan("8900001", "8900002", "8900001")
                             Assert.Equal(220.0, Val(Pos.BillingForm.lblNetAmount.Text))
-                            ' Save: the licence check (a year from the licence date) refuses with no licence file.
-                            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Pos.BillingForm.SaveBill_PictureBox, {EventArgs.Empty})
-                            Assert.Contains("Please renew your license for continue!", ProgramHost.Dialogs)
-                            With Pos.BillingForm
-                                ' Behind the check: what its pass does (SaveBill_PictureBox_Click).
-                                .TotalItem_Label1.Text = 3
-                                .TotalQtyFinal_Label.Text = .QtyTotal_Label.Text
-                                .LblBillAmount.Text = Format(Val(.lblNetAmount.Text), "0." & StrDup(LorbeVik.SetupsModule.stp_deci, "0"))
-                                .txtRec.Text = 0
-                                .Saving_Label.Text = .lblTotalItemDiscount.Text
-                                .AlignPanelPayments()
-                                .PanelPayments.Visible = True
-                                .PanelPayments.BringToFront()
-                                .Panel1.Enabled = False
-                                .DGV_pay.Enabled = True
-                                .DGV_pay.Focus()
-                                ' Cash: Enter on the cash row (C2), 500 received, Enter.
-                                .DGV_pay.CurrentCell = .DGV_pay.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ordno").Value) = "C2").Cells("lname")
-                                ProgramHost.PressKey(.DGV_pay, Keys.Enter)
-                                .txtRec.Text = "500"
-                                ProgramHost.PressKey(.txtRec, Keys.Enter)
-                                Assert.Equal(280.0, Val(.LblReturn.Text))
+                            PayCash(3)
+                            ProgramHost.WaitFor(Function() CInt(Scalar("select count(*) from dis where code in (9101,9102)")) = lines + 3, "the bill's lines")
+                            Assert.Equal(amount + 220.0, CDbl(Scalar("select sum(amount) from dis where code in (9101,9102)")))
+                            Assert.Equal(bills + 1, CInt(Scalar("select count(*) from mdis where unid in (select unid from dis where code=9102)")))
+                            ' The print: a new company's retail bill (DEFAULT 27) names no format, so it is not found (once), and the
+                            ' layout then fails on its zero item lines.
+                            ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(notices).Any(Function(d) d.StartsWith("Format Error")), "the print")
+                            Assert.Single(ProgramHost.Dialogs.Skip(notices), "Format Not Found")
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheSavedBillPrintsInItsDmpFormatToThePrinterSpool()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            ' 001's format screens: a new INVOICE format "W23 POS" whose page settings formatPageSettingFORM's
+                            ' load writes, "Print This format as DMP" (setting 33) Y, two item columns as the layout editor
+                            ' (FORMATform) saves them, and the default of the retail bill (27) as DefaultFormatNameForm sets it.
+                            WelsaVel.modBillFormating.formatTyp = "INVOICE" : WelsaVel.modBillFormating.FormatName = "W23 POS"
+                            NewSetupUpdateModule.update_Format_PageSetting()
+                            JetTestDb.Run(connectionString, "update mdoc set misc='Y' where frmtype='INVOICE' and frmname='W23 POS' and frmhead='SETTING' and sno=33")
+                            Dim sno = 1
+                            For Each field In {"DT1(0,20,[BI_PROD.20])", "DT2(22,8,[BI_RATE.8.2])"}
+                                JetTestDb.Run(connectionString, "insert into mdoc(frmtype,field,frmhead,frmname,sno,details,syncs) values(?,?,?,?,?,?,?)", "INVOICE", field, "C. ITEMS", "W23 POS", sno, "", "N")
+                                sno += 1
+                            Next
+                            JetTestDb.Run(connectionString, "update mdoc set frmname=? where frmtype='DEFAULT' and sno=27", "W23 POS")
+                            Try
+                                ' F5 reloads the POS's tables (the formats among them).
+                                ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.F5)
+                                ProgramHost.WaitFor(Function() Pos.BillingForm.TxtBarcode.Enabled, "the reload")
+                                Dim since = Date.UtcNow.AddSeconds(-1)
+                                Scan("8900002")
+                                PayCash(1)
+                                ' No printer is set up for the format's port (prnSetup), so the bill goes raw to the unnamed
+                                ' printer: the winspool stand-in's spool file.
+                                Dim spool = Path.Combine(Directory.GetCurrentDirectory(), "spool")
+                                Dim printed As String = Nothing
+                                ProgramHost.WaitFor(Function()
+                                                        printed = If(Directory.Exists(spool), Directory.GetFiles(spool, "printer-*.prn").FirstOrDefault(Function(f) File.GetLastWriteTimeUtc(f) >= since), Nothing)
+                                                        Return printed IsNot Nothing AndAlso File.ReadAllText(printed).Contains(Chr(12))
+                                                    End Function, "the spool file")
+                                Assert.Matches("(?m)^POS OIL +110\.00\r?$", File.ReadAllText(printed))
+                            Finally
+                                JetTestDb.Run(connectionString, "update mdoc set frmname='' where frmtype='DEFAULT' and sno=27")
+                                ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.F5)
+                                ProgramHost.WaitFor(Function() Pos.BillingForm.TxtBarcode.Enabled, "the reload")
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheCustomerDisplayShowsTheScannedLineAndClearsAfterTheSave()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            Scan("8900001")
+                            With Pos.BillingForm.MyCustomerDisplayForm
+                                ' Screen 1 is not there under Xvfb: the display takes the first screen.
+                                Assert.True(.Visible)
+                                Dim line = .FlowLayoutPanel1.Controls.OfType(Of LorbeVik.CustomerDisplayBilledItem).Single()
+                                Assert.Equal("POS SOAP", line.ProductName)
+                                Assert.Equal(55.0, Val(.Label4.Text))
+                                PayCash(1)
+                                ProgramHost.WaitFor(Function() .FlowLayoutPanel1.Controls.Count = 0, "the display cleared")
                             End With
-                            ProgramHost.WaitFor(Function() CInt(Scalar("select count(*) from dis where code in (9101,9102)")) = 3, "the bill's lines")
-                            Assert.Equal(220.0, CDbl(Scalar("select sum(amount) from dis where code in (9101,9102)")))
-                            Assert.Equal(1, CInt(Scalar("select count(*) from mdis where unid in (select unid from dis where code=9102)")))
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheScaleSettingSavedInSettingFormIsReadBack()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            Click(Pos.BillingForm.PbSetting)
+                            Dim sf = Application.OpenForms.OfType(Of LorbeVik.SettingForm).Last()
+                            Assert.False(Pos.BillingForm.Enabled)
+                            sf.TbComOnOff.Checked = True
+                            If sf.CmbComPort.Items.Count = 0 Then
+                                ' No serial port on this machine: the form's own answer.
+                                sf.BtnApply.PerformClick()
+                                Assert.Contains("Please select COM port", ProgramHost.Dialogs)
+                                sf.BtnCancel.PerformClick()
+                                Return
+                            End If
+                            sf.CmbComPort.SelectedIndex = 0
+                            Dim port = sf.CmbComPort.Text
+                            sf.CmbBitRate.Text = "4800"
+                            sf.BtnApply.PerformClick()
+                            Assert.True(Pos.BillingForm.Enabled)
+                            Assert.Equal({port, "4800"}, File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COMPORTS.TXT")))
+                            ' Opened again, the form shows what was saved.
+                            Click(Pos.BillingForm.PbSetting)
+                            sf = Application.OpenForms.OfType(Of LorbeVik.SettingForm).Last()
+                            Assert.Equal({port, "4800", "True"}, {sf.CmbComPort.Text, sf.CmbBitRate.Text, sf.TbComOnOff.Checked.ToString()})
+                            ' Off again: the file goes and the scale is no longer read.
+                            sf.TbComOnOff.Checked = False
+                            sf.BtnApply.PerformClick()
+                            Assert.False(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COMPORTS.TXT")))
+                            Assert.False(LorbeVik.MainModule.GetQtyComPort)
                         End Sub)
     End Sub
 
