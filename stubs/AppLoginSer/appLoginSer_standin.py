@@ -1,6 +1,6 @@
 #!/usr/bin/env python3
 """Stands in for the appLoginSer1.asmx SOAP web service (001 appLoginSer.appLoginSer1, 003 myWebService.appLoginSer1),
-and for the REST base MainModule.ServerAPI (POS/UploadPosSale, PrintInventoryVoucher/PrintPurchaseVoucher).
+and for the base MainModule.ServerAPI (POS/UploadPosSale, PrintInventoryVoucher/PrintPurchaseVoucher: the same SOAP).
 
 SOAP 1.1 over HTTP on 127.0.0.1, written from the proxies' callers. What an upload sends is stored in SQLite files in
 the data folder; downloads, imports, lists and balances are read from that store. Licence, registration, device-OTP and
@@ -716,12 +716,7 @@ def qr_scan(action, req):
 
 
 def rest(path, body):
-    """The REST base MainModule.ServerAPI: <base>POS/UploadPosSale and <base>PrintInventoryVoucher/PrintPurchaseVoucher;
-    the QR payment base (001 setting QrScanApi): <base>/QR/process, /QR/update-status, /QR/cancel-scan."""
-    if path.endswith("/POS/UploadPosSale"):
-        return 200, pos_upload(jload(body))
-    if path.endswith("/PrintInventoryVoucher/PrintPurchaseVoucher"):
-        return 200, pos_print(jload(body))
+    """The QR payment base (001 setting QrScanApi): <base>/QR/process, /QR/update-status, /QR/cancel-scan."""
     if path.split("?")[0].endswith("/WovvTech/UploadSalesCsv"):  # modifyTransactionform's WovvTech sales CSV
         lines = [ln for ln in body.splitlines()[1:] if ln.strip()]
         shop = path.split("shop=", 1)[1] if "shop=" in path else ""
@@ -768,7 +763,8 @@ class Handler(BaseHTTPRequestHandler):
 
     def do_POST(self):
         body = self.rfile.read(int(self.headers.get("Content-Length") or 0)).decode("utf-8")
-        if not self.path.lower().endswith(".asmx"):
+        # 004's PostURI methods post their SOAP envelopes to paths under ServerAPI (POS/UploadPosSale, ...).
+        if not self.path.lower().endswith(".asmx") and not body.lstrip().startswith("<"):
             code, obj = rest(self.path, body)
             return self.send(code, json.dumps(obj), "application/json; charset=utf-8")
         try:
