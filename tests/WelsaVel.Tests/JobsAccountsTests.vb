@@ -201,7 +201,7 @@ Public Class JobsAccountsTests
     <Fact>
     Public Sub DebtorsLedgers_ListTheDebtor_AndEnterOpensItsLedger()
         RunIndian(Sub()
-                      SaveJournal("100")
+                      Dim no = SaveJournal("100")
                       ProgramHost.ClickMenu("menuDebtorsLedgers")
                       Dim al = newAllLedgerForm(alIndex)
                       Assert.True(al.Visible)
@@ -217,7 +217,16 @@ Public Class JobsAccountsTests
                       Assert.True(period.Visible)
                       Assert.Equal(CStr(led("id")), CStr(period.myLedgerId))
                       Assert.Equal("G RAM TRADERS", period.myLedgerName)
-                      period.btnCancel.PerformClick()
+                      period.btnAccept.PerformClick()
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                      Assert.True(ledger.Visible)
+                      Assert.Equal(CStr(led("id")), CStr(ledger.MyPartyCode))
+                      ' The journal's line, and the running balance reaching the ledger's balance.
+                      Dim lines = ledger.DGV.Rows.Cast(Of DataGridViewRow).ToList()
+                      Assert.Contains(lines, Function(r) CStr(r.Cells("colVchNo").Value) = no AndAlso CStr(r.Cells("colDebit").Value) = "100.00" AndAlso CStr(r.Cells("colPname1").Value) = "G SHYAM SUPPLIERS")
+                      Assert.Contains(lines, Function(r) CStr(r.Cells("colbaltype").Value) = Format(CDbl(led("balance")), currencyFormat) & " Dr")
+                      ProgramHost.PressKey(ledger.DGV, Keys.Escape)
                       al.Close()
                       alIndex -= 1
                       ProgramHost.Forms.mainform.Enabled = True
