@@ -9,7 +9,10 @@ Partial Module NewSetupUpdateModule
     ''' as softsetupmenuform names them) and its default. "@" marks a setting with no default. The
     ''' columns Load_Setups reads whole into a setting get a default, since an empty one stops it
     ''' there: the transaction column widths as transactionform is designed (and 1020 for the form,
-    ''' the width it treats as the default), theme 01, no barcode quantity and no expiry days.
+    ''' the width it treats as the default), theme 01, no barcode quantity and the expiry days 30
+    ''' and 90 that update_ErrorsInSlipno gives. The numbers it converts from mf1 start as
+    ''' SetupsModel.Settings starts them (Deci and Deci Stock 2, Days Of Delv 0), and Itmcode is N
+    ''' (no item codes), which keeps the first place of mf1 filled: the writer trims the field.
     ''' The e-mail and SMS passwords are kept by their own setup forms and are not listed.
     ''' </summary>
     Public Sub setups_Rearange()
@@ -22,11 +25,11 @@ Partial Module NewSetupUpdateModule
         Put_Setup(2, "ACCOUNTING", "Other Add Less2 Ledger Code", "footi2", 1, 50, 1, "@")
         Put_Setup(3, "ACCOUNTING", "Other Add Less3 Ledger Code", "footi3", 1, 50, 1, "@")
         Put_Setup(4, "GENERAL", "Theme", "mf12", 1, 50, 1, "01")
-        Put_Setup(5, "GENERAL", "Itmcode", "mf1", 1, 1, 1, "@")
+        Put_Setup(5, "GENERAL", "Itmcode", "mf1", 1, 1, 1, "N")
         Put_Setup(6, "GENERAL", "Realcust", "mf1", 2, 1, 1, "@")
         Put_Setup(7, "BATCH", "Askbatch", "mf1", 3, 1, 1, "@")
         Put_Setup(8, "TRANSACTION", "Withitemintransaction", "mf1", 4, 1, 1, "@")
-        Put_Setup(9, "CALCULATIONS", "Deci", "mf1", 5, 1, 1, "@")
+        Put_Setup(9, "CALCULATIONS", "Deci", "mf1", 5, 1, 1, "2")
         Put_Setup(10, "GENERAL", "Oth Effect1", "mf1", 6, 1, 1, "@")
         Put_Setup(11, "GENERAL", "Oth Effect2", "mf1", 7, 1, 1, "@")
         Put_Setup(12, "GENERAL", "Oth Effect3", "mf1", 8, 1, 1, "@")
@@ -59,7 +62,7 @@ Partial Module NewSetupUpdateModule
         Put_Setup(39, "CALCULATIONS", "Rates From", "mf1", 22, 1, 1, "@")
         Put_Setup(40, "GENERAL", "With Item", "mf1", 23, 1, 1, "@")
         Put_Setup(41, "CALCULATIONS", "Bill Rate", "mf1", 24, 1, 1, "@")
-        Put_Setup(42, "GENERAL", "Days Of Delv", "mf1", 25, 2, 1, "@")
+        Put_Setup(42, "GENERAL", "Days Of Delv", "mf1", 25, 2, 1, "0")
         Put_Setup(43, "JOBCARD", "Job Entry No", "mf1", 27, 1, 1, "@")
         Put_Setup(44, "JOBCARD", "Job Frame", "mf1", 28, 1, 1, "@")
         Put_Setup(45, "GENERAL", "Pur Chall No", "mf1", 29, 1, 1, "@")
@@ -67,7 +70,7 @@ Partial Module NewSetupUpdateModule
         Put_Setup(47, "EMAIL", "Email Signature", "misc19", 1, 50, 1, "@")
         Put_Setup(48, "EMAIL", "Email Smtp Name", "misc15", 1, 50, 1, "@")
         Put_Setup(49, "EMAIL", "Email Smtp Port", "misc16", 1, 50, 1, "@")
-        Put_Setup(50, "CALCULATIONS", "Deci Stock", "mf1", 30, 1, 1, "@")
+        Put_Setup(50, "CALCULATIONS", "Deci Stock", "mf1", 30, 1, 1, "2")
         Put_Setup(51, "GENERAL", "Barcode", "mf1", 31, 1, 1, "@")
         Put_Setup(52, "GENERAL", "Barcode From", "mf6", 1, 12, 1, "@")
         Put_Setup(53, "GENERAL", "Print All", "mf1", 32, 1, 1, "@")
@@ -182,8 +185,8 @@ Partial Module NewSetupUpdateModule
         Put_Setup(162, "GENERAL", "Salt", "mf1", 124, 1, 1, "@")
         Put_Setup(163, "VAT", "Excise Account", "mf1", 125, 1, 1, "@")
         Put_Setup(164, "GENERAL", "Maintain Print No", "mf1", 126, 1, 1, "@")
-        Put_Setup(165, "BATCH", "Exp Day Sales", "expdays", 1, 10, 1, "0")
-        Put_Setup(166, "BATCH", "Exp Day Pur", "expdayp", 1, 10, 1, "0")
+        Put_Setup(165, "BATCH", "Exp Day Sales", "expdays", 1, 10, 1, "30")
+        Put_Setup(166, "BATCH", "Exp Day Pur", "expdayp", 1, 10, 1, "90")
         Put_Setup(167, "BATCH", "Exp Day Sales Indicate", "mf1", 127, 1, 1, "@")
         Put_Setup(168, "BATCH", "Exp Day Pur Indicate", "mf1", 128, 1, 1, "@")
         Put_Setup(169, "GENERAL", "Counter Retail Sale", "mf1", 129, 1, 1, "@")

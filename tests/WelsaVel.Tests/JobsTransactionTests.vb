@@ -109,6 +109,22 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    ' A new company's settings as its start leaves them: update_newSetups_atDataUpdateOnly writes the
+    ' built-in defaults into slipno, so the loader reads row 1 to its end and row 2 too.
+    <Fact>
+    Public Sub NewCompany_SettingsAreLoadedWhole()
+        ProgramHost.Run(Sub()
+                            Dim s = CaldaTro.Services.SettingsDataLoader.LoadSetups(connectionString)
+                            Assert.Equal("N", s.Itmcode)
+                            Assert.Equal(2S, s.Deci)
+                            Assert.Equal(2S, s.DeciStock)
+                            Assert.Equal("30", s.ExpDaySales)
+                            Assert.Equal("1020", s.WidthTransactionForm)
+                            ' Row 2: an empty item limit reads as 999.
+                            Assert.Equal("999", s.HowManyItemsInSales)
+                        End Sub)
+    End Sub
+
     ' The company's database through the program's own OleDb (its provider factory).
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
         Return JetTestDb.Table(connectionString, sql, values)
