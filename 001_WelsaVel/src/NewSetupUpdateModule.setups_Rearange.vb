@@ -11,8 +11,10 @@ Partial Module NewSetupUpdateModule
     ''' there: the transaction column widths as transactionform is designed (and 1020 for the form,
     ''' the width it treats as the default), theme 01, no barcode quantity and the expiry days 30
     ''' and 90 that update_ErrorsInSlipno gives. The numbers it converts from mf1 start as
-    ''' SetupsModel.Settings starts them (Deci and Deci Stock 2, Days Of Delv 0), and Itmcode is N
-    ''' (no item codes), which keeps the first place of mf1 filled: the writer trims the field.
+    ''' SetupsModel.Settings starts them (Deci and Deci Stock 2, Days Of Delv 0), the decimal counts
+    ''' the entry forms build number formats from (sales, purchase, issues, receives, discounts, GST
+    ''' percent) are Deci's 2, and Itmcode N (no item codes) and Bill Entry Date A (automatic; only
+    ''' M is tested) keep the first place of mf1 and mf8 filled: the writer trims the field.
     ''' The e-mail and SMS passwords are kept by their own setup forms and are not listed.
     ''' </summary>
     Public Sub setups_Rearange()
@@ -293,10 +295,10 @@ Partial Module NewSetupUpdateModule
         Put_Setup(270, "GENERAL", "School Ac Group", "mf1", 221, 1, 1, "@")
         Put_Setup(271, "GENERAL", "School Like College", "mf1", 222, 1, 1, "@")
         Put_Setup(272, "ACCOUNTING", "Voucher No On Entry No", "mf1", 223, 1, 1, "@")
-        Put_Setup(273, "CALCULATIONS", "Decimal Sales", "mf1", 224, 1, 1, "@")
-        Put_Setup(274, "CALCULATIONS", "Decimal Purchase", "mf1", 225, 1, 1, "@")
-        Put_Setup(275, "CALCULATIONS", "Decimal Issues", "mf1", 226, 1, 1, "@")
-        Put_Setup(276, "CALCULATIONS", "Decimal Receives", "mf1", 227, 1, 1, "@")
+        Put_Setup(273, "CALCULATIONS", "Decimal Sales", "mf1", 224, 1, 1, "2")
+        Put_Setup(274, "CALCULATIONS", "Decimal Purchase", "mf1", 225, 1, 1, "2")
+        Put_Setup(275, "CALCULATIONS", "Decimal Issues", "mf1", 226, 1, 1, "2")
+        Put_Setup(276, "CALCULATIONS", "Decimal Receives", "mf1", 227, 1, 1, "2")
         Put_Setup(277, "ACCOUNTING", "Duplicate In Single Entry", "mf1", 228, 1, 1, "@")
         Put_Setup(278, "ACCOUNTING", "Ledger Code In Ledger", "mf1", 229, 1, 1, "@")
         Put_Setup(279, "ACCOUNTING", "Group Of Accounts", "mf1", 230, 1, 1, "@")
@@ -307,7 +309,7 @@ Partial Module NewSetupUpdateModule
         Put_Setup(284, "VAT", "Excise Before After Vat", "mf1", 234, 1, 1, "@")
         Put_Setup(285, "TRANSACTION", "Auto Diff Billor Challan", "mf1", 235, 1, 1, "@")
         Put_Setup(286, "TRANSACTION", "Auto Diffrent Bill Print", "mf1", 236, 1, 1, "@")
-        Put_Setup(287, "TRANSACTION", "Bill Entry Date Auto Manual", "mf8", 1, 1, 1, "@")
+        Put_Setup(287, "TRANSACTION", "Bill Entry Date Auto Manual", "mf8", 1, 1, 1, "A")
         Put_Setup(288, "TRANSACTION", "Purchase Order Godwon Wise", "mf8", 2, 1, 1, "@")
         Put_Setup(289, "TRANSACTION", "Width Transaction Form", "tranw", 1, 10, 1, "1020")
         Put_Setup(290, "GENERAL", "Stock Receive Date", "mf8", 3, 1, 1, "@")
@@ -406,14 +408,14 @@ Partial Module NewSetupUpdateModule
         Put_Setup(383, "GENERAL", "Ipd Amount", "mf8", 96, 2, 1, "@")
         Put_Setup(384, "GENERAL", "Opd Direct Save", "mf8", 98, 1, 1, "@")
         Put_Setup(385, "GENERAL", "Show Stock In Second Unit If Conv", "mf8", 99, 1, 1, "@")
-        Put_Setup(386, "TRANSACTION", "Tax Column In Sales", "mf8", 100, 1, 1, "@")
-        Put_Setup(387, "TRANSACTION", "Tax Column In Purchase", "mf8", 101, 1, 1, "@")
+        Put_Setup(386, "TRANSACTION", "Tax Column In Sales", "mf8", 100, 1, 1, "Y")
+        Put_Setup(387, "TRANSACTION", "Tax Column In Purchase", "mf8", 101, 1, 1, "Y")
         Put_Setup(388, "TRANSACTION", "Packing Column In Sales", "mf8", 102, 1, 1, "@")
         Put_Setup(389, "TRANSACTION", "Packing Column In Purchase", "mf8", 103, 1, 1, "@")
         Put_Setup(390, "TRANSACTION", "Width Tax In Transaction", "taxw", 1, 10, 1, "62")
         Put_Setup(391, "TRANSACTION", "Width Packing In Transaction", "packingw", 1, 10, 1, "105")
-        Put_Setup(392, "CALCULATIONS", "Decimal Discount Sales", "mf8", 104, 1, 1, "@")
-        Put_Setup(393, "CALCULATIONS", "Decimal Discount Purchase", "mf8", 105, 1, 1, "@")
+        Put_Setup(392, "CALCULATIONS", "Decimal Discount Sales", "mf8", 104, 1, 1, "2")
+        Put_Setup(393, "CALCULATIONS", "Decimal Discount Purchase", "mf8", 105, 1, 1, "2")
         Put_Setup(394, "GENERAL", "Import Sale Amul Import Key Sale", "mf8", 106, 1, 1, "@")
         Put_Setup(395, "CALCULATIONS", "Sale Return To Purchase Rate", "mf8", 107, 1, 1, "@")
         Put_Setup(396, "ACCOUNTING", "Item Remark In Ledger", "mf8", 108, 1, 1, "@")
@@ -518,7 +520,7 @@ Partial Module NewSetupUpdateModule
         Put_Setup(495, "TRANSACTION", "Whats App To Bill To Shipped To Auto", "mf8", 207, 1, 1, "@")
         Put_Setup(496, "GENERAL", "Whats App With Message", "mf8", 208, 1, 1, "@")
         Put_Setup(497, "TRANSACTION", "Whats App With Message Of Bill", "mf8", 209, 1, 1, "@")
-        Put_Setup(498, "GST", "Decimal GSTper", "mf8", 210, 1, 1, "@")
+        Put_Setup(498, "GST", "Decimal GSTper", "mf8", 210, 1, 1, "2")
         Put_Setup(499, "GENERAL", "Tax On Free Qty", "mf8", 211, 1, 1, "@")
         Put_Setup(500, "BATCH", "Minimum Order From Master Or Batch", "mf8", 212, 1, 1, "@")
         Put_Setup(501, "TRANSACTION", "Notification To Sales Man", "mf8", 213, 1, 1, "@")

@@ -68,10 +68,10 @@ Partial Friend Class transactionform
                 DGV.Columns("billname").Width = lblItemName.Width - 20
 
                 smno = smno + 1
-                DGV.Columns.Add("Sign", "Sign")
-                DGV.Columns("Sign").Width = 20
-                DGV.Columns("Sign").Visible = True
-                DGV.Columns("Sign").DisplayIndex = smno
+                DGV.Columns.Add("sign", "Sign")
+                DGV.Columns("sign").Width = 20
+                DGV.Columns("sign").Visible = True
+                DGV.Columns("sign").DisplayIndex = smno
                 DGV.Columns("sign").DefaultCellStyle.ForeColor = Color.Purple
                 DGV.Columns("sign").DefaultCellStyle.Font = New Font("Arial", 10, FontStyle.Bold)
             Else
@@ -81,10 +81,10 @@ Partial Friend Class transactionform
                 DGV.Columns("billname").Width = lblItemName.Width - 20
 
                 smno = smno + 1
-                DGV.Columns.Add("Sign", "Sign")
-                DGV.Columns("Sign").Width = 20
-                DGV.Columns("Sign").Visible = True
-                DGV.Columns("Sign").DisplayIndex = smno
+                DGV.Columns.Add("sign", "Sign")
+                DGV.Columns("sign").Width = 20
+                DGV.Columns("sign").Visible = True
+                DGV.Columns("sign").DisplayIndex = smno
                 DGV.Columns("sign").DefaultCellStyle.ForeColor = Color.Purple
                 DGV.Columns("sign").DefaultCellStyle.Font = New Font("Arial", 10, FontStyle.Bold)
             End If

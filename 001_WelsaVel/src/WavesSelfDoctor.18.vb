@@ -118,10 +118,11 @@ Partial Module WavesSelfDoctor
                     If Trim(setup_Default(I)) <> "@" Then
                         ' The row index is position2 minus 1, so srno 1 is row 0 and srno 2 is row
                         ' 1 under the order by srno. position2 must not exceed the slipno row
-                        ' count. The 20 padding spaces let the slot start past the current end of
-                        ' the stored text. For example, stored "AB" with position 5, length 3 and
-                        ' default "X" gives "AB  X" followed by spaces.
-                        rr_wholeLine = m_slip10Dataset.Tables("slipno_Table").Rows(Val(setup_RowNo(I)) - 1).Item(setup_fldname(I)).ToString & Space(20)
+                        ' count. The 250 padding spaces (as the setups screen pads) let the slot
+                        ' start past the current end of the stored text, also where the entries
+                        ' before it have no default. For example, stored "AB" with position 5,
+                        ' length 3 and default "X" gives "AB  X" followed by spaces.
+                        rr_wholeLine = m_slip10Dataset.Tables("slipno_Table").Rows(Val(setup_RowNo(I)) - 1).Item(setup_fldname(I)).ToString & Space(250)
                         Mid(rr_wholeLine, Val(setup_position(I)), Val(setup_lenght(I))) = Trim(setup_Default(I))
                         Dim cmd_update = New OleDbCommand
                         cmd_update.Connection = mConnection

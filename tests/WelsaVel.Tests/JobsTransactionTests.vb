@@ -28,6 +28,8 @@ Public Class JobsTransactionTests
                                 ' Other groups' tests may have saved sale bills already: a number is offered, not a fixed one.
                                 Assert.NotEqual("", f.txtBillNo.Text.Trim())
                                 Assert.DoesNotContain(ProgramHost.Dialogs, Function(d) d.Contains("DateTime"))
+                                ' The grid's layout from the setups ran to its end (its last column is there).
+                                Assert.True(f.DGV.Columns.Contains("sstatax"), ProgramHost.Forms.ErrorInfoForm.lblDetail.Text)
                             Finally
                                 CloseEntry(f)
                             End Try

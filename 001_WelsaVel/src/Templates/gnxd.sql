@@ -1312,10 +1312,11 @@ create table customer (status text(255), code double, cname text(255), fname tex
 
 -- The settings list (WavesSelfDoctor.update_newSetups_atDataUpdateOnly reads and fills it in the company database;
 -- Update_NewTables_NewFields_HMSLOGIN creates the same table, with these columns, only in the login database).
+-- wocond: the setups screen (stpControlRoomForm) lists it and marks in it a setting changed since the list was read.
 create table setups ([type] text(255), mainm text(255), subm text(255), serial long, question text(255), answer text(255),
     opt text(255), fldname text(255), [position] long, length long, [default] text(255), answer2 text(255),
     fldname2 text(255), position2 long, length2 long, misc1 text(255), misc2 text(255), misc3 text(255), misc4 text(255),
-    style text(255));
+    style text(255), wocond text(255));
 
 create table hsnmst (code text(255), details text(255), codetype text(255), gst text(255), id counter, ceby text(255),
     cedt text(255), cmby text(255), cmdt text(255), syncs text(255));
