@@ -28,6 +28,8 @@ Public Class JobsTransactionTests
                                 ' Other groups' tests may have saved sale bills already: a number is offered, not a fixed one.
                                 Assert.NotEqual("", f.txtBillNo.Text.Trim())
                                 Assert.DoesNotContain(ProgramHost.Dialogs, Function(d) d.Contains("DateTime"))
+                                ' The grid's layout from the setups ran to its end (its last column is there).
+                                Assert.True(f.DGV.Columns.Contains("sstatax"), ProgramHost.Forms.ErrorInfoForm.lblDetail.Text)
                             Finally
                                 CloseEntry(f)
                             End Try
@@ -106,6 +108,22 @@ Public Class JobsTransactionTests
                             Assert.Equal("C6", t.Rows(0)("ordno").ToString())
                             Assert.Equal("PUNE", t.Rows(0)("city").ToString())
                             Assert.Equal("Dr", t.Rows(0)("baltype").ToString())
+                        End Sub)
+    End Sub
+
+    ' A new company's settings as its start leaves them: update_newSetups_atDataUpdateOnly writes the
+    ' built-in defaults into slipno, so the loader reads row 1 to its end and row 2 too.
+    <Fact>
+    Public Sub NewCompany_SettingsAreLoadedWhole()
+        ProgramHost.Run(Sub()
+                            Dim s = CaldaTro.Services.SettingsDataLoader.LoadSetups(connectionString)
+                            Assert.Equal("N", s.Itmcode)
+                            Assert.Equal(2S, s.Deci)
+                            Assert.Equal(2S, s.DeciStock)
+                            Assert.Equal("30", s.ExpDaySales)
+                            Assert.Equal("1020", s.WidthTransactionForm)
+                            ' Row 2: an empty item limit reads as 999.
+                            Assert.Equal("999", s.HowManyItemsInSales)
                         End Sub)
     End Sub
 
