@@ -233,4 +233,27 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    <Fact>
+    Public Sub TrialBalance_EnterOnAGroup_ListsItsSubgroups()
+        RunIndian(Sub()
+                      SaveJournal("100")
+                      ProgramHost.ClickMenu("menuTrialBalance")
+                      Dim tb = newTrialBalanceForm(tbInd)
+                      tb.DGV_Trial.Focus()
+                      Application.DoEvents()
+                      tb.DGV_Trial.CurrentCell = tb.DGV_Trial.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("ordno").Value) = "C").Cells("glname")
+                      Try
+                          ProgramHost.PressKey(tb.DGV_Trial, Keys.Enter)
+                      Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is ArgumentOutOfRangeException
+                          ' Mono's grid moves on after the Enter its handler marked handled (README), and fails on the grid the handler hid.
+                      End Try
+                      Assert.True(tb.DGV.Visible)
+                      Assert.Equal({"BANK ACCOUNTS", "CASH IN HAND", "DEPOSITS", "LOANS & ADVANCES"}, Shown(tb.DGV, "glname").Take(4).ToArray())
+                      Dim debtors = tb.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("ordno").Value) = "C6")
+                      Assert.Equal(CDbl(Query("select balance from acgroup where ordno='C6'").Rows(0)(0)), Val(CStr(debtors.Cells("debit").Value)))
+                      tb.Close()
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
 End Class
