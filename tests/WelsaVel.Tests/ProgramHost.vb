@@ -97,6 +97,9 @@ Public Class ProgramHost
         For Each d In {"DATA", "Temp", "Exports"}
             If Directory.Exists(Path.Combine(folder, d)) Then Directory.Delete(Path.Combine(folder, d), True)
         Next
+        ' Mono's file dialogs rewrite ~/.recently-used without truncating it, so a shorter list left by a run from
+        ' another folder leaves a tail that makes every later file dialog throw.
+        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".recently-used"))
         ' Module1.Main, up to its message loop: MainMdi's load starts the licence read and then
         ' LoginForm.DirCheck, init and CreatePassword, and shows the login box.
         ' The web service's address settings of both programs point at the local stand-in.
