@@ -435,9 +435,9 @@ Partial Public Class wavesAdvancePayrollForm
                     lbl_absnt_col.Visible = False
                     lbl_absnt.Visible = False
                     lbl_col.Visible = False
-                    ' The Auto Choice column is hidden by zero width in this mode, not removed, so
-                    ' day columns keep their j+4 position.
-                    DGV_PAYROLL.Columns("cmb").Width = 0
+                    ' The Auto Choice column is narrowed to the grid's minimum width in this mode, not
+                    ' removed, so day columns keep their j+4 position.
+                    DGV_PAYROLL.Columns("cmb").Width = DGV_PAYROLL.Columns("cmb").MinimumWidth
                     DGV_PAYROLL.Columns("cmb").ReadOnly = True
 
                     For i = 0 To dt_attend.Rows.Count - 1

@@ -139,7 +139,8 @@ Partial Public Class waves_payroll
                         dataco.HeaderText = j.ToString() + " " + hd
                         DGV_PAYROLL.Columns.Add(dataco)
                         If DGV_PAYROLL.Columns("Day" & j).HeaderText = j.ToString() + " " + off_day Then
-                            DGV_PAYROLL.Columns("Day" & j).Width = 2
+                            ' A width below MinimumWidth stands as MinimumWidth (the grid raises it; Mono's throws).
+                            DGV_PAYROLL.Columns("Day" & j).Width = Math.Max(2, DGV_PAYROLL.Columns("Day" & j).MinimumWidth)
                         End If
                         DGV_PAYROLL.Columns("Day" & j).Width = 49
                         ' The first two characters are "7 " for single-digit days and "12" for
@@ -281,8 +282,8 @@ Partial Public Class waves_payroll
                         lbl_absnt_col.Visible = False
                         lbl_absnt.Visible = False
                         lbl_col.Visible = False
-                        ' This path shows no choice column, so it is hidden and locked.
-                        DGV_PAYROLL.Columns("cmb").Width = 0
+                        ' This path shows no choice column, so it is narrowed to the grid's minimum width and locked.
+                        DGV_PAYROLL.Columns("cmb").Width = DGV_PAYROLL.Columns("cmb").MinimumWidth
                         DGV_PAYROLL.Columns("cmb").ReadOnly = True
                         For i = 0 To dt_attend.Rows.Count - 1
                             DGV_PAYROLL.Rows.Add()

@@ -201,4 +201,78 @@ Public Class JobsTradeModulesTests
         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
     End Sub
 
+
+    ''' <summary>Ledger add as the user does it: the name, Enter, the group picked in the list, PageDown, Yes, Esc.</summary>
+    Private Shared Sub AddLedger(name As String, group As String)
+        ProgramHost.ClickMenu("ledadd")
+        Dim f = ProgramHost.Forms.addledgerform
+        f.txtLName.Text = name
+        PressChar(f.txtLName, ChrW(13))
+        Dim g = ProgramHost.Forms.AcGroupListSimpleForm
+        g.lblSearch.Text = group
+        g.DirectSearch()
+        ProgramHost.PressKey(g.DGV, Keys.Enter)
+        ProgramHost.PressKey(f.txtCity, Keys.PageDown)
+        f.btnSaveYes.PerformClick()
+        PressChar(f.txtLName, ChrW(27))
+    End Sub
+
+    ''' <summary>Puts the grid's current cell on the row whose column holds the value, as the arrow keys do.</summary>
+    Private Shared Sub SeekRow(dgv As DataGridView, column As String, value As String)
+        For Each r As DataGridViewRow In dgv.Rows
+            If CStr(r.Cells(column).Value & "") = value Then
+                dgv.CurrentCell = r.Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+                Return
+            End If
+        Next
+        Throw New Exception(value & " is not listed in " & dgv.FindForm().Name)
+    End Sub
+
+    ' W8: an employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
+    <Fact>
+    Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
+        ProgramHost.Run(Sub()
+                            AddLedger("W8 RAVI", "SUNDRY CREDITORS (FIELD STAFF)")
+                            Dim id = Scalar("select id from ledgername where lname=?", "W8 RAVI")
+                            ProgramHost.ClickMenu("menuPayrollEmployee")
+                            Dim list = newLedgerForm(ledIndex)
+                            SeekRow(list.DGV, "lname", "W8 RAVI")
+                            ProgramHost.PressKey(list.DGV, Keys.F3)
+                            Dim a = ProgramHost.Forms.addledgerform
+                            ProgramHost.PressKey(a.txtCity, Keys.PageDown)
+                            a.btnSaveYes.PerformClick()
+                            Dim e = ProgramHost.Forms.EmployeeMasterForm
+                            Assert.Equal("W8 RAVI", e.txtName.Text)
+                            e.txtFather.Text = "W8 SHYAM" : e.txtDesig.Text = "W8 CLERK" : e.txtDepart.Text = "W8 ACCOUNTS"
+                            PressChar(e.txtFather, ChrW(19))
+                            e.btnSave.PerformClick()
+                            Assert.Equal("W8 CLERK", CStr(Scalar("select desig from empSalMst where empId=?", CStr(id))))
+                            ' The month's sheet hour-wise (Setups' payroll calculation other than "D"), then day-wise:
+                            ' day 1 marked present and submitted.
+                            Dim keep = Setting.PayrolCalc
+                            Dim p = ProgramHost.Forms.waves_payroll
+                            Try
+                                Setting.PayrolCalc = ""
+                                ProgramHost.ClickMenu("menuPayrollAttendence")
+                                ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the hour-wise sheet", 20)
+                                Assert.Contains("W8 RAVI", p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("eNAME").Value & "")))
+                                p.btnAttExit.PerformClick()
+                                Setting.PayrolCalc = "D"
+                                ProgramHost.ClickMenu("menuPayrollAttendence")
+                                p = ProgramHost.Forms.waves_payroll
+                                ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the attendance sheet", 20)
+                                Dim row = p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("eNAME").Value & "") = "W8 RAVI")
+                                p.btnAttEdit.PerformClick()
+                                row.Cells("Day1").Value = "P"
+                                p.btnAttSubmit.PerformClick()
+                                ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Attendence Update Successfully"), "the submit", 20)
+                                Assert.Equal("P", CStr(Scalar("select Day1 from empAttend where empCode=? and empYear=?", CStr(id), CStr(Now.Year))))
+                                p.btnAttExit.PerformClick()
+                            Finally
+                                Setting.PayrolCalc = keep
+                            End Try
+                        End Sub)
+    End Sub
+
+
 End Class
