@@ -275,4 +275,48 @@ Public Class JobsTradeModulesTests
     End Sub
 
 
+    ' W7: a loan for a debtor picked from the loan-create ledger list: 100000 at 12% reducing for a year gives
+    ' 12 EMIs of 8885, saved with its schedule and listed; its delete stays behind the refused OTP permission.
+    <Fact>
+    Public Sub Loan_IsCreatedWithItsScheduleAndListed()
+        ProgramHost.Run(Sub()
+                            DayFirst(Sub()
+                                         AddLedger("W7 LOAN PARTY", "SUNDRY DEBTORS")
+                                         ProgramHost.ClickMenu("menuCreateALoan")
+                                         Dim list = newLedgerForm(ledIndex)
+                                         SeekRow(list.DGV, "lname", "W7 LOAN PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim f = ProgramHost.Forms.LoanCreateForm
+                                         Assert.Equal("W7 LOAN PARTY", f.myLedgerName)
+                                         f.txtLoanAmount.Text = "100000" : f.txtIntRate.Text = "12" : f.txtYear.Text = "1"
+                                         f.txtEMIperYear.Text = "12" : f.txtPeriodType.Text = "Year" : f.txtIntType.Text = "Reducing"
+                                         f.txtFromDate.Text = "01-04-2026"
+                                         f.btnCalculate.PerformClick()
+                                         Assert.Equal("8885", f.txtEmiAmount.Text)
+                                         Assert.Equal(12, f.DGV.Rows.Count)
+                                         f.txtLoanNumber.Text = "W7001" : f.txtEntryDate.Text = "01-04-2026"
+                                         f.btnSaveYes.PerformClick()
+                                         Assert.Equal(100000.0, CDbl(Scalar("select loanamount from mloan where vcn=?", "W7001")))
+                                         Assert.Equal(12, CInt(Scalar("select count(*) from dloan where vcn=?", "W7001")))
+                                         Assert.Equal(8885.0, CDbl(Scalar("select balance from pendings where vcn=? and invtype='I' and ddate=?", "W7001", New Date(2026, 5, 1))))
+                                         f.Close()
+
+                                         ' The list opens on running files (party balance above 0, which the accounts updation
+                                         ' sets); F7 twice lists all files. Delete asks the licence server's permission (OTP):
+                                         ' its stand-in refuses, so the loan stays.
+                                         ProgramHost.ClickMenu("menuListofLoans")
+                                         Dim l = ProgramHost.Forms.LoanListForm
+                                         ProgramHost.PressKey(l.DGV, Keys.F7)
+                                         ProgramHost.PressKey(l.DGV, Keys.F7)
+                                         SeekRow(l.DGV, "vcn", "W7001")
+                                         ProgramHost.PressKey(l.DGV, Keys.Delete)
+                                         Assert.Equal(1, CInt(Scalar("select count(*) from mloan where vcn=?", "W7001")))
+                                         ' Mono's form close validates every box, the report panel's date boxes too (unset
+                                         ' until a report is asked for); .NET validates the active control only.
+                                         l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                                         ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                     End Sub)
+                        End Sub)
+    End Sub
+
 End Class
