@@ -201,4 +201,122 @@ Public Class JobsTradeModulesTests
         GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
     End Sub
 
+
+    ''' <summary>Ledger add as the user does it: the name, Enter, the group picked in the list, PageDown, Yes, Esc.</summary>
+    Private Shared Sub AddLedger(name As String, group As String)
+        ProgramHost.ClickMenu("ledadd")
+        Dim f = ProgramHost.Forms.addledgerform
+        f.txtLName.Text = name
+        PressChar(f.txtLName, ChrW(13))
+        Dim g = ProgramHost.Forms.AcGroupListSimpleForm
+        g.lblSearch.Text = group
+        g.DirectSearch()
+        ProgramHost.PressKey(g.DGV, Keys.Enter)
+        ProgramHost.PressKey(f.txtCity, Keys.PageDown)
+        f.btnSaveYes.PerformClick()
+        PressChar(f.txtLName, ChrW(27))
+    End Sub
+
+    ''' <summary>Puts the grid's current cell on the row whose column holds the value, as the arrow keys do.</summary>
+    Private Shared Sub SeekRow(dgv As DataGridView, column As String, value As String)
+        For Each r As DataGridViewRow In dgv.Rows
+            If CStr(r.Cells(column).Value & "") = value Then
+                dgv.CurrentCell = r.Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+                Return
+            End If
+        Next
+        Throw New Exception(value & " is not listed in " & dgv.FindForm().Name)
+    End Sub
+
+    ' W8: an employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
+    <Fact>
+    Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
+        ProgramHost.Run(Sub()
+                            AddLedger("W8 RAVI", "SUNDRY CREDITORS (FIELD STAFF)")
+                            Dim id = Scalar("select id from ledgername where lname=?", "W8 RAVI")
+                            ProgramHost.ClickMenu("menuPayrollEmployee")
+                            Dim list = newLedgerForm(ledIndex)
+                            SeekRow(list.DGV, "lname", "W8 RAVI")
+                            ProgramHost.PressKey(list.DGV, Keys.F3)
+                            Dim a = ProgramHost.Forms.addledgerform
+                            ProgramHost.PressKey(a.txtCity, Keys.PageDown)
+                            a.btnSaveYes.PerformClick()
+                            Dim e = ProgramHost.Forms.EmployeeMasterForm
+                            Assert.Equal("W8 RAVI", e.txtName.Text)
+                            e.txtFather.Text = "W8 SHYAM" : e.txtDesig.Text = "W8 CLERK" : e.txtDepart.Text = "W8 ACCOUNTS"
+                            PressChar(e.txtFather, ChrW(19))
+                            e.btnSave.PerformClick()
+                            Assert.Equal("W8 CLERK", CStr(Scalar("select desig from empSalMst where empId=?", CStr(id))))
+                            ' The month's sheet hour-wise (Setups' payroll calculation other than "D"), then day-wise:
+                            ' day 1 marked present and submitted.
+                            Dim keep = Setting.PayrolCalc
+                            Dim p = ProgramHost.Forms.waves_payroll
+                            Try
+                                Setting.PayrolCalc = ""
+                                ProgramHost.ClickMenu("menuPayrollAttendence")
+                                ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the hour-wise sheet", 20)
+                                Assert.Contains("W8 RAVI", p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("eNAME").Value & "")))
+                                p.btnAttExit.PerformClick()
+                                Setting.PayrolCalc = "D"
+                                ProgramHost.ClickMenu("menuPayrollAttendence")
+                                p = ProgramHost.Forms.waves_payroll
+                                ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the attendance sheet", 20)
+                                Dim row = p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("eNAME").Value & "") = "W8 RAVI")
+                                p.btnAttEdit.PerformClick()
+                                row.Cells("Day1").Value = "P"
+                                p.btnAttSubmit.PerformClick()
+                                ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Attendence Update Successfully"), "the submit", 20)
+                                Assert.Equal("P", CStr(Scalar("select Day1 from empAttend where empCode=? and empYear=?", CStr(id), CStr(Now.Year))))
+                                p.btnAttExit.PerformClick()
+                            Finally
+                                Setting.PayrolCalc = keep
+                            End Try
+                        End Sub)
+    End Sub
+
+
+    ' W7: a loan for a debtor picked from the loan-create ledger list: 100000 at 12% reducing for a year gives
+    ' 12 EMIs of 8885, saved with its schedule and listed; its delete stays behind the refused OTP permission.
+    <Fact>
+    Public Sub Loan_IsCreatedWithItsScheduleAndListed()
+        ProgramHost.Run(Sub()
+                            DayFirst(Sub()
+                                         AddLedger("W7 LOAN PARTY", "SUNDRY DEBTORS")
+                                         ProgramHost.ClickMenu("menuCreateALoan")
+                                         Dim list = newLedgerForm(ledIndex)
+                                         SeekRow(list.DGV, "lname", "W7 LOAN PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim f = ProgramHost.Forms.LoanCreateForm
+                                         Assert.Equal("W7 LOAN PARTY", f.myLedgerName)
+                                         f.txtLoanAmount.Text = "100000" : f.txtIntRate.Text = "12" : f.txtYear.Text = "1"
+                                         f.txtEMIperYear.Text = "12" : f.txtPeriodType.Text = "Year" : f.txtIntType.Text = "Reducing"
+                                         f.txtFromDate.Text = "01-04-2026"
+                                         f.btnCalculate.PerformClick()
+                                         Assert.Equal("8885", f.txtEmiAmount.Text)
+                                         Assert.Equal(12, f.DGV.Rows.Count)
+                                         f.txtLoanNumber.Text = "W7001" : f.txtEntryDate.Text = "01-04-2026"
+                                         f.btnSaveYes.PerformClick()
+                                         Assert.Equal(100000.0, CDbl(Scalar("select loanamount from mloan where vcn=?", "W7001")))
+                                         Assert.Equal(12, CInt(Scalar("select count(*) from dloan where vcn=?", "W7001")))
+                                         Assert.Equal(8885.0, CDbl(Scalar("select balance from pendings where vcn=? and invtype='I' and ddate=?", "W7001", New Date(2026, 5, 1))))
+                                         f.Close()
+
+                                         ' The list opens on running files (party balance above 0, which the accounts updation
+                                         ' sets); F7 twice lists all files. Delete asks the licence server's permission (OTP):
+                                         ' its stand-in refuses, so the loan stays.
+                                         ProgramHost.ClickMenu("menuListofLoans")
+                                         Dim l = ProgramHost.Forms.LoanListForm
+                                         ProgramHost.PressKey(l.DGV, Keys.F7)
+                                         ProgramHost.PressKey(l.DGV, Keys.F7)
+                                         SeekRow(l.DGV, "vcn", "W7001")
+                                         ProgramHost.PressKey(l.DGV, Keys.Delete)
+                                         Assert.Equal(1, CInt(Scalar("select count(*) from mloan where vcn=?", "W7001")))
+                                         ' Mono's form close validates every box, the report panel's date boxes too (unset
+                                         ' until a report is asked for); .NET validates the active control only.
+                                         l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                                         ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                     End Sub)
+                        End Sub)
+    End Sub
+
 End Class
