@@ -249,7 +249,7 @@ Partial Class Entrybookform
                 dispindex = dispindex + 1
                 DGV.Columns("City").DisplayIndex = dispindex
                 DGV.Columns("colName").Width = lblHedName.Width - 150
-                DGV.Columns("CITY").Visible = True
+                DGV.Columns("City").Visible = True
             End If
 
             dispindex = dispindex + 1

@@ -261,11 +261,11 @@ Partial Public Class OutStandingForm
 
         Dim Di As Integer = 0
         '========================================================
-        DGV.Columns("check").Visible = True
-        DGV.Columns("check").Width = 30
+        DGV.Columns("Check").Visible = True
+        DGV.Columns("Check").Width = 30
         ' DisplayIndex is handed out in the same left-to-right order as the header labels. Each
         ' block below increments Di before using it, so grid and header columns line up.
-        DGV.Columns("check").DisplayIndex = Di
+        DGV.Columns("Check").DisplayIndex = Di
         Di = Di + 1
         '========================================================
         DGV.Columns("Date").Width = lblDate.Width
@@ -275,10 +275,10 @@ Partial Public Class OutStandingForm
         DGV.Columns("Date").DefaultCellStyle.Format = Format("dd-MM-yy")
         Di = Di + 1
         '========================================================
-        DGV.Columns("no").Width = lblNo.Width
-        DGV.Columns("no").Visible = True
-        DGV.Columns("no").DisplayIndex = Di
-        DGV.Columns("no").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+        DGV.Columns("No").Width = lblNo.Width
+        DGV.Columns("No").Visible = True
+        DGV.Columns("No").DisplayIndex = Di
+        DGV.Columns("No").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         '========================================================
         If meLoadAs <> "single" Then
             Di = Di + 1
@@ -291,87 +291,87 @@ Partial Public Class OutStandingForm
             DGV.Columns("Name").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             '========================================================
             Di = Di + 1
-            DGV.Columns("city").Width = 200
-            DGV.Columns("city").Visible = True
-            DGV.Columns("city").DisplayIndex = Di
-            DGV.Columns("city").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("City").Width = 200
+            DGV.Columns("City").Visible = True
+            DGV.Columns("City").DisplayIndex = Di
+            DGV.Columns("City").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             '========================================================
             If InStr(comptype, "FINANCE") Then
                 Di = Di + 1
-                DGV.Columns("principal").Width = LblPrincipal.Width
-                DGV.Columns("principal").Visible = True
-                DGV.Columns("principal").DisplayIndex = Di
-                DGV.Columns("principal").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                DGV.Columns("Principal").Width = LblPrincipal.Width
+                DGV.Columns("Principal").Visible = True
+                DGV.Columns("Principal").DisplayIndex = Di
+                DGV.Columns("Principal").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 '========================================================
                 Di = Di + 1
-                DGV.Columns("interest").Width = LblInterest.Width
-                DGV.Columns("interest").Visible = True
-                DGV.Columns("interest").DisplayIndex = Di
-                DGV.Columns("interest").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                DGV.Columns("Interest").Width = LblInterest.Width
+                DGV.Columns("Interest").Visible = True
+                DGV.Columns("Interest").DisplayIndex = Di
+                DGV.Columns("Interest").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 '========================================================
             End If
         Else
             If InStr(comptype, "FINANCE") Then
                 Di = Di + 1
-                DGV.Columns("principal").Width = LblPrincipal.Width
-                DGV.Columns("principal").Visible = True
-                DGV.Columns("principal").DisplayIndex = Di
-                DGV.Columns("principal").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                DGV.Columns("Principal").Width = LblPrincipal.Width
+                DGV.Columns("Principal").Visible = True
+                DGV.Columns("Principal").DisplayIndex = Di
+                DGV.Columns("Principal").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 '========================================================
                 Di = Di + 1
-                DGV.Columns("interest").Width = LblInterest.Width
-                DGV.Columns("interest").Visible = True
-                DGV.Columns("interest").DisplayIndex = Di
-                DGV.Columns("interest").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                DGV.Columns("Interest").Width = LblInterest.Width
+                DGV.Columns("Interest").Visible = True
+                DGV.Columns("Interest").DisplayIndex = Di
+                DGV.Columns("Interest").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 '========================================================
             End If
             Di = Di + 1
-            DGV.Columns("final").Width = lblFinal.Width
-            DGV.Columns("final").Visible = True
-            DGV.Columns("final").DisplayIndex = Di
-            DGV.Columns("final").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Final").Width = lblFinal.Width
+            DGV.Columns("Final").Visible = True
+            DGV.Columns("Final").DisplayIndex = Di
+            DGV.Columns("Final").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             '========================================================
             Di = Di + 1
-            DGV.Columns("receive").Width = lblRec.Width
-            DGV.Columns("receive").Visible = True
-            DGV.Columns("receive").DisplayIndex = Di
-            DGV.Columns("receive").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Receive").Width = lblRec.Width
+            DGV.Columns("Receive").Visible = True
+            DGV.Columns("Receive").DisplayIndex = Di
+            DGV.Columns("Receive").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             '========================================================
             Di = Di + 1
-            DGV.Columns("recPDC").Width = lblRecPDC.Width
-            DGV.Columns("recPDC").Visible = True
-            DGV.Columns("recPDC").DisplayIndex = Di
-            DGV.Columns("recPDC").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("RecPDC").Width = lblRecPDC.Width
+            DGV.Columns("RecPDC").Visible = True
+            DGV.Columns("RecPDC").DisplayIndex = Di
+            DGV.Columns("RecPDC").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             '========================================================
         End If
         Di = Di + 1
-        DGV.Columns("balance").Width = lblBalance.Width
-        DGV.Columns("balance").Visible = True
-        DGV.Columns("balance").DisplayIndex = Di
-        DGV.Columns("balance").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("Balance").Width = lblBalance.Width
+        DGV.Columns("Balance").Visible = True
+        DGV.Columns("Balance").DisplayIndex = Di
+        DGV.Columns("Balance").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         '========================================================
         Di = Di + 1
-        DGV.Columns("duedate").Width = lblDate.Width
-        DGV.Columns("duedate").Visible = True
-        DGV.Columns("duedate").DisplayIndex = Di
-        DGV.Columns("duedate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("Duedate").Width = lblDate.Width
+        DGV.Columns("Duedate").Visible = True
+        DGV.Columns("Duedate").DisplayIndex = Di
+        DGV.Columns("Duedate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         Di = Di + 1
         '========================================================
-        DGV.Columns("over").Width = lblOD.Width
-        DGV.Columns("over").Visible = True
-        DGV.Columns("over").DisplayIndex = Di
-        DGV.Columns("over").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        DGV.Columns("Over").Width = lblOD.Width
+        DGV.Columns("Over").Visible = True
+        DGV.Columns("Over").DisplayIndex = Di
+        DGV.Columns("Over").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         '========================================================
         Di = Di + 1
-        DGV.Columns("pdc").Width = lblPd.Width
-        DGV.Columns("pdc").Visible = True
-        DGV.Columns("pdc").DisplayIndex = Di
+        DGV.Columns("Pdc").Width = lblPd.Width
+        DGV.Columns("Pdc").Visible = True
+        DGV.Columns("Pdc").DisplayIndex = Di
         ' Penalty amounts are right-aligned like the other figures; otherwise the column is
         ' left-aligned.
         If myWorkAsPenalty = "yes" Then
-            DGV.Columns("pdc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Pdc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Else
-            DGV.Columns("pdc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("Pdc").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End If
 
 

@@ -172,6 +172,9 @@ Partial Class modifyTransactionform
                 If mySearchVariable = vbNullString Then mySearchVariable = "vcn"
             End If
         End If
+        ' The number and date columns the list's queries name: the challan's or the bill's.
+        vcnname = If(meChallan, "challan", "vcn")
+        datename = If(meChallan, "chdate", "date")
     End Sub
 
 End Class

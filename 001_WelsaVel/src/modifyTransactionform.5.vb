@@ -376,11 +376,11 @@ Partial Class modifyTransactionform
             DGV.Columns("challan").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
             ii = ii + 1
-            DGV.Columns("chDate").DisplayIndex = ii
-            DGV.Columns("chDate").Width = lblDate.Width
-            DGV.Columns("chDate").Visible = True
-            DGV.Columns("chDate").DefaultCellStyle.Format = "dd-MMM"
-            DGV.Columns("chDate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            DGV.Columns("chdate").DisplayIndex = ii
+            DGV.Columns("chdate").Width = lblDate.Width
+            DGV.Columns("chdate").Visible = True
+            DGV.Columns("chdate").DefaultCellStyle.Format = "dd-MMM"
+            DGV.Columns("chdate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         End If
 
         ii = ii + 1
@@ -392,11 +392,11 @@ Partial Class modifyTransactionform
         ' lblCity does.
         If Width >= 1130 Then
             ii = ii + 1
-            DGV.Columns("lcity").DisplayIndex = ii
-            DGV.Columns("lcity").Width = lblCity.Width
-            DGV.Columns("lcity").Visible = True
+            DGV.Columns("Lcity").DisplayIndex = ii
+            DGV.Columns("Lcity").Width = lblCity.Width
+            DGV.Columns("Lcity").Visible = True
 
-            DGV.Columns("lcity").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("Lcity").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End If
 
         ' This depends on alignform having set lblMR.Visible first.
@@ -427,10 +427,10 @@ Partial Class modifyTransactionform
 
         If Setting.MaintainPrintNo = "Y" Or Setting.MaintainPrintNo = "C" Then
             ii = ii + 1
-            DGV.Columns("prtNo").DisplayIndex = ii
-            DGV.Columns("prtNo").Width = lblPrn.Width
-            DGV.Columns("prtNo").Visible = True
-            DGV.Columns("prtNo").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            DGV.Columns("prtno").DisplayIndex = ii
+            DGV.Columns("prtno").Width = lblPrn.Width
+            DGV.Columns("prtno").Visible = True
+            DGV.Columns("prtno").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         End If
     End Sub
 End Class

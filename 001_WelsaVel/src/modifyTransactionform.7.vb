@@ -34,7 +34,7 @@ Partial Friend Class modifyTransactionform
         Dim vbnull = "''"
 
         Dim GetValue As Func(Of String, String, String) = Function(myFieldName As String, isNull As String) _
-                                                                  If(DataFromServer, $"ISNULL({myFieldName},{isNull})", $"IIf(IsDBNull({myFieldName}),'',cstr({myFieldName}))")
+                                                                  If(DataFromServer, $"ISNULL({myFieldName},{isNull})", $"IIf(IsNull({myFieldName}),'',cstr({myFieldName}))")
 
         If myOrderNumberTrack IsNot Nothing Then
             Dim searchFields = New List(Of String) From {

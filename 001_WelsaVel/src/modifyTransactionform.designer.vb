@@ -455,6 +455,7 @@ Partial Class modifyTransactionform
         '
         'DGV
         '
+        Me.DGV.AllowUserToAddRows = False
         Me.DGV.AllowUserToDeleteRows = False
         Me.DGV.AllowUserToOrderColumns = True
         Me.DGV.AllowUserToResizeColumns = False

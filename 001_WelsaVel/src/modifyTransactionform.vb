@@ -152,7 +152,7 @@ Partial Friend Class modifyTransactionform
     Private repNoFrom As String
     Private repNoTo As String
     Private repNoFromTO As String
-    Private filtNoFromTo As String
+    Private filtNoFromTo As String = String.Empty
     Private repItem As String
     Private repStatus As String
     Private repOrder As String

@@ -1,0 +1,80 @@
+Imports System.ComponentModel
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' The forms that hold a chart (stubs/Charting stands in for Mono's), opened from their menus on the
+' purchase JP1 and credit sale JS1 that JobsReportsTests.MakeData saves through the program's writers:
+' the sale register (J), the day book (H), modify sale bills (F), debtors' outstanding, the single
+' ledger (H) and the gross profit analysis (L).
+<Collection("program")>
+Public Class JobsChartFormsTests
+
+    ''' <summary>Runs a job on the window thread with the bills made, dates read day first (culture put back after).</summary>
+    Private Shared Sub Job(work As Action)
+        ProgramHost.Run(Sub()
+                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+                            Try
+                                JobsReportsTests.MakeData()
+                                work()
+                            Finally
+                                Threading.Thread.CurrentThread.CurrentCulture = culture
+                            End Try
+                        End Sub)
+    End Sub
+
+    Private Shared Function Texts(g As DataGridView, column As String) As List(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(column).Value).Trim).ToList()
+    End Function
+
+    <Fact>
+    Public Sub J_SaleRegister_ShowsTheMonthsSale()
+        Job(Sub()
+                Dim before = ProgramHost.Dialogs.Count
+                ProgramHost.ClickMenu("menuSaleRegister")
+                Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+                Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("month").Value) = MonthName(Today.Month) & " " & Today.Year)
+                Assert.Equal(600.0, Val(CStr(row.Cells("credit").Value)), 2)
+                Assert.Equal(600.0, f.Chart1.Series("Credit").Points.Single(Function(p) p.AxisLabel = MonthName(Today.Month, True)).YValues(0), 2)
+                Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                f.Close()
+                ProgramHost.Forms.mainform.Enabled = True
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub H_DayBook_ListsBothBillsVouchers()
+        Job(Sub()
+                Dim before = ProgramHost.Dialogs.Count
+                ProgramHost.ClickMenu("DayBookToolStripMenuItem")
+                newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                Dim g = ProgramHost.Forms.EntryBookForm.DGV
+                Assert.Contains("Sale", Texts(g, "colType"))
+                Assert.Contains("Purc", Texts(g, "colType"))
+                Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                ProgramHost.Forms.EntryBookForm.Close()
+                ProgramHost.Forms.mainform.Enabled = True
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F_ModifySales_ListsTheBill()
+        Job(Sub()
+                ' SetUps > Transaction: the number column's width, as the setup screen leaves it (256).
+                Setting.WidthNumberModifyTran = "256"
+                Dim before = ProgramHost.Dialogs.Count
+                ProgramHost.ClickMenu("modifysalesmenu")
+                Dim f = modTranForm(mTFind)
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                f.btnAccept.PerformClick()
+                ProgramHost.WaitFor(Function() f.Enabled, "the bill list")
+                Assert.Equal({"JS1"}, Texts(f.DGV, "vcn"))
+                Assert.Equal("J RAM TRADERS", Texts(f.DGV, "lname").Single())
+                Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                ' Cancel leaves the list. Mono validates every box of a closing form, the hidden report
+                ' dates too (empty here, which their Validating cannot parse); .NET only the focused one.
+                f.AutoValidate = AutoValidate.Disable
+                f.btnCancel.PerformClick()
+            End Sub)
+    End Sub
+End Class
