@@ -344,9 +344,11 @@ Partial Class itemform
             ' shows the error.
             dtItemClone = itemDtFind.Copy
 
-            dtItemClone.Columns.Add("balance1", GetType(System.String))
+            ' The balance shown and the stock a pick is checked against: the store's (or whole)
+            ' balance plus b_d less o_d, as the list's query and filter reckon it.
+            dtItemClone.Columns.Add("balance1", GetType(System.String), storeQ & "+b_d-o_d")
 
-            dtItemClone.Columns.Add("avStock", GetType(System.Double))
+            dtItemClone.Columns.Add("avStock", GetType(System.Double), storeQ & "+b_d-o_d")
 
             dtItemClone.Columns.Add("srno", GetType(System.Double))
 

@@ -205,7 +205,7 @@ Partial Class transactionform
                 DGV.Item("area", RowIndex).Value = dtrow("area")
                 DGV.Item("mr", RowIndex).Value = dtrow("mr")
                 DGV.Item("asm", RowIndex).Value = dtrow("asm")
-                DGV.Item("Rsm", RowIndex).Value = dtrow("rsm")
+                DGV.Item("rsm", RowIndex).Value = dtrow("rsm")
                 DGV.Item("misc4", RowIndex).Value = dtrow("misc4")
                 DGV.Item("misc5", RowIndex).Value = dtrow("misc5")
                 DGV.Item("challan", RowIndex).Value = dtrow("challan")

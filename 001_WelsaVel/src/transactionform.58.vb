@@ -111,7 +111,7 @@ Partial Friend Class transactionform
                         lblInfo7.Text = ""
                     End If
 
-                    If Not IsDBNull(DGV("CDATE", DGV.CurrentRow.Index).Value) Then
+                    If Not IsDBNull(DGV("cdate", DGV.CurrentRow.Index).Value) Then
                         lblInfo8.Text = Format(Convert.ToDateTime(DGV("cdate", DGV.CurrentRow.Index).Value), "dd-MM-yy")
                     Else
                         lblInfo8.Text = ""

@@ -920,6 +920,8 @@ create table mdis (
     vcn text(255),
     voucher double);
 
+-- dis: transactionform's grid takes its columns from this table, so the names its lookups spell in mixed case
+-- (wtQty, htQty, lnQty, pcsQty, qtyOnUnit, vdisT1, vdisT2) are declared so (Mono finds grid columns case-sensitively).
 create table dis (
     abcsamo double,
     addd text(255),
@@ -974,14 +976,14 @@ create table dis (
     hecessa double,
     hecesshed text(255),
     hecessp double,
-    htqty double,
+    htQty double,
     id counter,
     igstp double,
     igstt double,
     isbachat text(255),
     lbta double,
     lbtp double,
-    lnqty double,
+    lnQty double,
     lprate double,
     mfd date,
     mfrcode text(255),
@@ -998,9 +1000,9 @@ create table dis (
     nera text(255),
     othexp text(255),
     pack double,
-    pcsqty double,
+    pcsQty double,
     qty double,
-    qtyonunit text(255),
+    qtyOnUnit text(255),
     rate double,
     rate_qty double,
     rate_qty_dis double,
@@ -1034,10 +1036,10 @@ create table dis (
     unid text(255),
     vcn text(255),
     vdisamo double,
-    vdist1 text(255),
-    vdist2 text(255),
+    vdisT1 text(255),
+    vdisT2 text(255),
     voucher double,
-    wtqty double);
+    wtQty double);
 
 create table pendings (
     acgroup text(255),
