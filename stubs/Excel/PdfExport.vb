@@ -291,11 +291,8 @@ Namespace Global.Microsoft.Office.Interop.Excel
                     End If
                 Next
                 If faces.Count = 0 Then Return
-                If GlobalFontSettings.FontResolver Is Nothing Then
-                    GlobalFontSettings.FontResolver = New FontFiles()
-                ElseIf GlobalFontSettings.FallbackFontResolver Is Nothing Then
-                    GlobalFontSettings.FallbackFontResolver = New FontFiles()
-                End If
+                ' Another stand-in's resolver, set first, serves every family with the same faces (PDFsharp refuses a second one once used).
+                If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New FontFiles()
             End SyncLock
         End Sub
 

@@ -106,11 +106,8 @@ Namespace Global.TaxProEWB.API
                     End If
                 Next
                 If faces.Count = 0 Then Return
-                If GlobalFontSettings.FontResolver Is Nothing Then
-                    GlobalFontSettings.FontResolver = New EwbFonts()
-                ElseIf GlobalFontSettings.FallbackFontResolver Is Nothing Then
-                    GlobalFontSettings.FallbackFontResolver = New EwbFonts()
-                End If
+                ' Another stand-in's resolver, set first, serves every family with the same faces (PDFsharp refuses a second one once used).
+                If GlobalFontSettings.FontResolver Is Nothing Then GlobalFontSettings.FontResolver = New EwbFonts()
             End SyncLock
         End Sub
 
