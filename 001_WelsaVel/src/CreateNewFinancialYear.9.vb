@@ -3,6 +3,13 @@ Imports System.Data.SqlClient
 Partial Friend Class CreateNewFinancialYear
     Inherits System.Windows.Forms.Form
 
+    ' _Call closes the form while it is disabled; Mono's Form ignores WM_CLOSE then (.NET closes
+    ' it), so the form is enabled again as its close message arrives, as the shadow forms are.
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        If m.Msg = &H10 Then Enabled = True ' WM_CLOSE
+        MyBase.WndProc(m)
+    End Sub
+
     ''' <summary>
     ''' Runs one of two flows chosen by meLoadAs. As an Async Sub it cannot be awaited, so the
     ''' caller regains control at the first Await.

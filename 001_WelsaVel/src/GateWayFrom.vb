@@ -7,6 +7,12 @@ Friend Class GateWayFrom
     Dim colorMybaseSelectedBack As Color
     Dim colorMybaseSelectedFore As Color
     Dim ColorMybaseSelectedForeDGV As Color
+    ' E (new year) closes the gateway while it is disabled; Mono's Form ignores WM_CLOSE then (.NET
+    ' closes it), so the gateway is enabled again as its close message arrives, as the shadow forms are.
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        If m.Msg = &H10 Then Enabled = True ' WM_CLOSE
+        MyBase.WndProc(m)
+    End Sub
     'Main Form loaded 
     Private Sub GateWayFrom_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
