@@ -97,9 +97,12 @@ Public Class ProgramHost
         For Each d In {"DATA", "Temp", "Exports"}
             If Directory.Exists(Path.Combine(folder, d)) Then Directory.Delete(Path.Combine(folder, d), True)
         Next
-        ' Mono's file dialogs rewrite ~/.recently-used without truncating it, so a shorter list left by a run from
-        ' another folder leaves a tail that makes every later file dialog throw.
-        File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".recently-used"))
+        ' Mono's file dialogs keep the user's recent files and last folder: ~/.recently-used, rewritten without
+        ' truncating (a shorter list from a run in another folder leaves a tail that makes every later dialog throw),
+        ' and ~/.mono/mwf_config (a last folder that no longer exists stops the dialog on a warning box).
+        Dim home = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
+        File.Delete(Path.Combine(home, ".recently-used"))
+        File.Delete(Path.Combine(home, ".mono", "mwf_config"))
         ' Module1.Main, up to its message loop: MainMdi's load starts the licence read and then
         ' LoginForm.DirCheck, init and CreatePassword, and shows the login box.
         ' The web service's address settings of both programs point at the local stand-in.
