@@ -140,7 +140,7 @@ Partial Public Class waves_payroll
                         DGV_PAYROLL.Columns.Add(dataco)
                         If DGV_PAYROLL.Columns("Day" & j).HeaderText = j.ToString() + " " + off_day Then
                             ' A width below MinimumWidth stands as MinimumWidth (the grid raises it; Mono's throws).
-                            DGV_PAYROLL.Columns("Day" & j).Width = Math.Max(2, DGV_PAYROLL.Columns("Day" & j).MinimumWidth)
+                            DGV_PAYROLL.Columns("Day" & j).Width = DGV_PAYROLL.Columns("Day" & j).MinimumWidth
                         End If
                         DGV_PAYROLL.Columns("Day" & j).Width = 49
                         ' The first two characters are "7 " for single-digit days and "12" for
