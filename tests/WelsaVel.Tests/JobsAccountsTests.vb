@@ -8,28 +8,10 @@ Imports WelsaVel
 <Collection("program")>
 Public Class JobsAccountsTests
 
-    ''' <summary>A typed character: the control's KeyPress handlers run as for the user's key.</summary>
-    Private Shared Sub TypeKey(target As Control, ch As Char)
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(ch)})
-    End Sub
-
     ''' <summary>Rows of a query on the company's database.</summary>
     Private Shared Function Query(sql As String, ParamArray values() As Object) As DataTable
         Return JetTestDb.Table(connectionString, sql, values)
     End Function
-
-    ''' <summary>Runs work on the window thread under the Indian locale in which the program reads its dd-MM-yyyy dates.</summary>
-    Private Shared Sub RunIndian(work As Action)
-        ProgramHost.Run(Sub()
-                            Dim saved = Threading.Thread.CurrentThread.CurrentCulture
-                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-                            Try
-                                work()
-                            Finally
-                                Threading.Thread.CurrentThread.CurrentCulture = saved
-                            End Try
-                        End Sub)
-    End Sub
 
     ''' <summary>
     ''' In the open ledger picker: the ledger's row, or a new ledger (F2, name, group, on-account
@@ -47,7 +29,7 @@ Public Class JobsAccountsTests
             a.txtMethod.Text = "On Account"
             ProgramHost.PressKey(a.txtNote, Keys.PageDown)
             a.btnSaveYes.PerformClick()
-            TypeKey(a.txtNote, ChrW(27))
+            ProgramHost.TypeKey(a.txtNote, ChrW(27))
         Else
             picker.DGV.CurrentCell = row.Cells("lname")
         End If
@@ -63,7 +45,7 @@ Public Class JobsAccountsTests
         Assert.Equal(name, f.txtParty.Text)
         Dim box = If(side = "Dr", f.txtDebit, f.txtCredit)
         box.Text = amount
-        TypeKey(box, ChrW(13))
+        ProgramHost.TypeKey(box, ChrW(13))
     End Sub
 
     ''' <summary>The journal voucher from the Accounts menu, its date and number taken with Enter.</summary>
@@ -71,7 +53,7 @@ Public Class JobsAccountsTests
         ProgramHost.ClickMenu("menujournal")
         Dim f = newVchForm(VFindex)
         ProgramHost.PressKey(f.txtDate, Keys.Enter)
-        TypeKey(f.txtVchNo, ChrW(13))
+        ProgramHost.TypeKey(f.txtVchNo, ChrW(13))
         Assert.True(f.txtCD.Visible)
         Return f
     End Function
@@ -92,7 +74,7 @@ Public Class JobsAccountsTests
         Dim no = f.txtVchNo.Text
         EnterLine(f, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", amount)
         EnterLine(f, "Cr", credit, ordno, group, amount)
-        TypeKey(f.txtRemark1, ChrW(13))
+        ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
         ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
         Assert.True(f.panelSave.Visible)
         f.btnSaveYes.PerformClick()
@@ -109,7 +91,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub Journal_IsSavedToBothLedgers()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       Dim before = Signed("G RAM TRADERS")
                       Dim no = SaveJournal("1000")
                       Dim saved = Query("select l.lname, v.book, v.cd, v.debit, v.credit from vouchers v, ledgername l where l.id=v.pcode and v.vchno=? order by v.e_no", no)
@@ -121,7 +103,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub UnbalancedJournal_IsNotOfferedForSaving()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       Dim f = OpenJournal()
                       EnterLine(f, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "500")
                       EnterLine(f, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "300")
@@ -144,7 +126,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub TrialBalance_ListsTheGroupsWithEqualTotals()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       SaveJournal("100")
                       Dim before = ProgramHost.Dialogs.Count
                       ProgramHost.ClickMenu("menuTrialBalance")
@@ -166,7 +148,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub ProfitAndLoss_ShowsItsAccounts_WithTheSales()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
                       ProgramHost.ClickMenu("menuPandL")
                       Dim pl = newProfitLossForm(plInd)
@@ -183,7 +165,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub BalanceSheet_ShowsItsGroups_AndBalances()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
                       ProgramHost.ClickMenu("menuBalanceSheet")
                       Dim bs = newBalanceSheetForm(bsInd)
@@ -200,7 +182,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub DebtorsLedgers_ListTheDebtor_AndEnterOpensItsLedger()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       Dim no = SaveJournal("100")
                       ProgramHost.ClickMenu("menuDebtorsLedgers")
                       Dim al = newAllLedgerForm(alIndex)
@@ -235,7 +217,7 @@ Public Class JobsAccountsTests
 
     <Fact>
     Public Sub TrialBalance_EnterOnAGroup_ListsItsSubgroups()
-        RunIndian(Sub()
+        ProgramHost.RunDayFirst(Sub()
                       SaveJournal("100")
                       ProgramHost.ClickMenu("menuTrialBalance")
                       Dim tb = newTrialBalanceForm(tbInd)

@@ -11,16 +11,10 @@ Public Class JobsChartFormsTests
 
     ''' <summary>Runs a job on the window thread with the bills made, dates read day first (culture put back after).</summary>
     Private Shared Sub Job(work As Action)
-        ProgramHost.Run(Sub()
-                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-                            Try
-                                JobsReportsTests.MakeData()
-                                work()
-                            Finally
-                                Threading.Thread.CurrentThread.CurrentCulture = culture
-                            End Try
-                        End Sub)
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    work()
+                                End Sub)
     End Sub
 
     Private Shared Function Texts(g As DataGridView, column As String) As List(Of String)

@@ -17,16 +17,10 @@ Public Class JobsExportsTests
 
     ''' <summary>Runs a job on the window thread with the bills made, dates read day first as the program's users' machines read them.</summary>
     Private Shared Sub Job(work As Action)
-        ProgramHost.Run(Sub()
-                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-                            Try
-                                JobsReportsTests.MakeData()
-                                work()
-                            Finally
-                                Threading.Thread.CurrentThread.CurrentCulture = culture
-                            End Try
-                        End Sub)
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    work()
+                                End Sub)
     End Sub
 
     ''' <summary>The files of a folder that a job wrote (those not there before).</summary>

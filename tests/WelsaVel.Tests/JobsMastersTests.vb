@@ -9,9 +9,6 @@ Imports WelsaVel
 Public Class JobsMastersTests
 
     ''' <summary>A typed character: the control's KeyPress handlers run as they do for the user's key.</summary>
-    Private Shared Sub TypeKey(target As Control, c As Char)
-        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
-    End Sub
 
     Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
         Return ScalarIn(connectionString, sql, values)
@@ -22,11 +19,11 @@ Public Class JobsMastersTests
     End Function
 
     ''' <summary>Ledger add as the user does it: the name, Enter, the group picked in the list, PageDown, Yes.</summary>
-    Private Shared Sub AddLedger(name As String, group As String, Optional fill As Action(Of addledgerform) = Nothing)
+    Friend Shared Sub AddLedger(name As String, group As String, Optional fill As Action(Of addledgerform) = Nothing)
         ProgramHost.ClickMenu("ledadd")
         Dim f = ProgramHost.Forms.addledgerform
         f.txtLName.Text = name
-        TypeKey(f.txtLName, ChrW(13))
+        ProgramHost.TypeKey(f.txtLName, ChrW(13))
         Dim g = ProgramHost.Forms.AcGroupListSimpleForm
         g.lblSearch.Text = group
         g.DirectSearch()
@@ -35,11 +32,11 @@ Public Class JobsMastersTests
         ProgramHost.PressKey(f.txtCity, Keys.PageDown)
         f.btnSaveYes.PerformClick()
         ' Esc leaves the form (ExitFromMe), which reloads the ledgers after a save.
-        TypeKey(f.txtLName, ChrW(27))
+        ProgramHost.TypeKey(f.txtLName, ChrW(27))
     End Sub
 
     ''' <summary>Puts the grid's current cell on the row whose column holds the value, as the arrow keys do.</summary>
-    Private Shared Sub SeekRow(dgv As DataGridView, column As String, value As String)
+    Friend Shared Sub SeekRow(dgv As DataGridView, column As String, value As String)
         For Each r As DataGridViewRow In dgv.Rows
             If CStr(r.Cells(column).Value & "") = value Then
                 dgv.CurrentCell = r.Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
@@ -69,10 +66,10 @@ Public Class JobsMastersTests
                             ProgramHost.ClickMenu("ledadd")
                             Dim f = ProgramHost.Forms.addledgerform
                             f.txtLName.Text = ""
-                            TypeKey(f.txtLName, ChrW(13))
+                            ProgramHost.TypeKey(f.txtLName, ChrW(13))
                             ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Ledger name blank not allowed"), "the refusal")
                             Assert.False(ProgramHost.Forms.AcGroupListSimpleForm.Visible)
-                            TypeKey(f.txtLName, ChrW(27))
+                            ProgramHost.TypeKey(f.txtLName, ChrW(27))
                         End Sub)
     End Sub
 
@@ -103,9 +100,9 @@ Public Class JobsMastersTests
                             SeekRow(f.DGV, "lname", "C4 OPENING TRADERS")
                             ProgramHost.PressKey(f.DGV, Keys.Enter)
                             f.txtOpening.Text = "1500"
-                            TypeKey(f.txtOpening, ChrW(13))
+                            ProgramHost.TypeKey(f.txtOpening, ChrW(13))
                             f.txtOpType.Text = "Cr"
-                            TypeKey(f.txtOpType, ChrW(13))
+                            ProgramHost.TypeKey(f.txtOpType, ChrW(13))
                             Assert.Equal(1500.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING TRADERS")))
                             Assert.Equal("Cr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
                             ProgramHost.PressKey(f.DGV, Keys.Escape)
@@ -118,7 +115,7 @@ Public Class JobsMastersTests
         Dim g = ProgramHost.Forms.newgroupform
         g.txtGroupName.Text = name
         g.txtHSNSAC.Text = "1701"
-        TypeKey(g.txtHSNSAC, ChrW(13))
+        ProgramHost.TypeKey(g.txtHSNSAC, ChrW(13))
         ProgramHost.PressKey(g.txtGroupName, Keys.Escape)
     End Sub
 
@@ -183,7 +180,7 @@ Public Class JobsMastersTests
 
     ''' <summary>A group picked in the list a key on the box opens: its name searched, Enter.</summary>
     Private Shared Sub PickGroup(box As Control, group As String)
-        TypeKey(box, "x"c)
+        ProgramHost.TypeKey(box, "x"c)
         Dim g = ProgramHost.Forms.AcGroupListSimpleForm
         g.lblSearch.Text = group
         g.DirectSearch()
@@ -198,7 +195,7 @@ Public Class JobsMastersTests
                             Dim f = ProgramHost.Forms.SalePurchaseLedgerAddForm
                             f.txtShortName.Text = "C2 GST 5"
                             f.txtTax.Text = "5"
-                            TypeKey(f.txtBillHead, ChrW(13))
+                            ProgramHost.TypeKey(f.txtBillHead, ChrW(13))
                             Assert.Contains(ProgramHost.Dialogs, Function(d) d.StartsWith("Sale Under") AndAlso d.EndsWith("Blank not allowed"))
                             ' The sale groups under J6 and the tax groups under D1 are offered.
                             PickGroup(f.txtUnder, "SALES (LOCAL)")
@@ -206,7 +203,7 @@ Public Class JobsMastersTests
                             f.txtLedger.Text = "C2 SALES 5%"
                             PickGroup(f.txtTaxUnder, "DUTIES & TAXES (LOCAL)")
                             f.txtTaxLedger.Text = "C2 OUTPUT TAX 5%"
-                            TypeKey(f.txtBillHead, ChrW(13))
+                            ProgramHost.TypeKey(f.txtBillHead, ChrW(13))
                             Assert.Equal("J62", Scalar("select ordno from ledgername where lname=?", "C2 SALES 5%"))
                             Assert.Equal("D12", Scalar("select ordno from ledgername where lname=?", "C2 OUTPUT TAX 5%"))
                             Assert.Equal("J62", Scalar("select sgcode from supportall where parnam=?", "C2 GST 5"))
@@ -224,12 +221,12 @@ Public Class JobsMastersTests
                             SeekRow(f.DGV, "colName", "BANK ACCOUNTS")
                             ProgramHost.PressKey(f.DGV, Keys.Enter)
                             f.Text1.Text = "C3 BANK ACCOUNTS"
-                            TypeKey(f.Text1, ChrW(13))
+                            ProgramHost.TypeKey(f.Text1, ChrW(13))
                             Assert.Equal("C3 BANK ACCOUNTS", Scalar("select parnam from acgroup where ordno='C1'"))
                             SeekRow(f.DGV, "colName", "C3 BANK ACCOUNTS")
                             ProgramHost.PressKey(f.DGV, Keys.Enter)
                             f.Text1.Text = "BANK ACCOUNTS"
-                            TypeKey(f.Text1, ChrW(13))
+                            ProgramHost.TypeKey(f.Text1, ChrW(13))
                             ProgramHost.PressKey(f.DGV, Keys.Escape)
                         End Sub)
     End Sub

@@ -115,16 +115,10 @@ Public Class JobsReportsTests
     ''' users' machines read them (the culture is put back after).
     ''' </summary>
     Private Shared Sub Job(work As Action)
-        ProgramHost.Run(Sub()
-                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-                            Try
-                                MakeData()
-                                work()
-                            Finally
-                                Threading.Thread.CurrentThread.CurrentCulture = culture
-                            End Try
-                        End Sub)
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    work()
+                                End Sub)
     End Sub
 
     Private Shared Function ReportTable(f As Form) As DataTable

@@ -96,7 +96,7 @@ Public Class JobsTradeModulesTests
                             Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("mname").Value & "") = "W NOZZLE 1")
                             Assert.Equal("1000", CStr(row.Cells("opn").Value & ""))     ' the day starts at the opening reading
                             row.Cells("cls").Value = "1150" : row.Cells("disp").Value = "150" : row.Cells("test").Value = "5"
-                            PressChar(f.DGV, ChrW(19))        ' Ctrl+S: the save panel
+                            ProgramHost.TypeKey(f.DGV, ChrW(19))        ' Ctrl+S: the save panel
                             f.btnSaveBill.PerformClick()
                             Dim mid = row.Cells("mid").Value
                             Assert.Equal(145.0, CDbl(Scalar("select def from redpetrol where metreid=? and cl_red=?", mid, 1150.0)))
@@ -196,47 +196,15 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ''' <summary>A typed character: the control's KeyPress handlers run as they do for the user's key.</summary>
-    Private Shared Sub PressChar(target As Control, c As Char)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
-    End Sub
-
-
-    ''' <summary>Ledger add as the user does it: the name, Enter, the group picked in the list, PageDown, Yes, Esc.</summary>
-    Private Shared Sub AddLedger(name As String, group As String)
-        ProgramHost.ClickMenu("ledadd")
-        Dim f = ProgramHost.Forms.addledgerform
-        f.txtLName.Text = name
-        PressChar(f.txtLName, ChrW(13))
-        Dim g = ProgramHost.Forms.AcGroupListSimpleForm
-        g.lblSearch.Text = group
-        g.DirectSearch()
-        ProgramHost.PressKey(g.DGV, Keys.Enter)
-        ProgramHost.PressKey(f.txtCity, Keys.PageDown)
-        f.btnSaveYes.PerformClick()
-        PressChar(f.txtLName, ChrW(27))
-    End Sub
-
-    ''' <summary>Puts the grid's current cell on the row whose column holds the value, as the arrow keys do.</summary>
-    Private Shared Sub SeekRow(dgv As DataGridView, column As String, value As String)
-        For Each r As DataGridViewRow In dgv.Rows
-            If CStr(r.Cells(column).Value & "") = value Then
-                dgv.CurrentCell = r.Cells(dgv.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
-                Return
-            End If
-        Next
-        Throw New Exception(value & " is not listed in " & dgv.FindForm().Name)
-    End Sub
-
     ' W8: an employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
         ProgramHost.Run(Sub()
-                            AddLedger("W8 RAVI", "SUNDRY CREDITORS (FIELD STAFF)")
+                            JobsMastersTests.AddLedger("W8 RAVI", "SUNDRY CREDITORS (FIELD STAFF)")
                             Dim id = Scalar("select id from ledgername where lname=?", "W8 RAVI")
                             ProgramHost.ClickMenu("menuPayrollEmployee")
                             Dim list = newLedgerForm(ledIndex)
-                            SeekRow(list.DGV, "lname", "W8 RAVI")
+                            JobsMastersTests.SeekRow(list.DGV, "lname", "W8 RAVI")
                             ProgramHost.PressKey(list.DGV, Keys.F3)
                             Dim a = ProgramHost.Forms.addledgerform
                             ProgramHost.PressKey(a.txtCity, Keys.PageDown)
@@ -244,7 +212,7 @@ Public Class JobsTradeModulesTests
                             Dim e = ProgramHost.Forms.EmployeeMasterForm
                             Assert.Equal("W8 RAVI", e.txtName.Text)
                             e.txtFather.Text = "W8 SHYAM" : e.txtDesig.Text = "W8 CLERK" : e.txtDepart.Text = "W8 ACCOUNTS"
-                            PressChar(e.txtFather, ChrW(19))
+                            ProgramHost.TypeKey(e.txtFather, ChrW(19))
                             e.btnSave.PerformClick()
                             Assert.Equal("W8 CLERK", CStr(Scalar("select desig from empSalMst where empId=?", CStr(id))))
                             ' The month's sheet hour-wise (Setups' payroll calculation other than "D"), then day-wise:
@@ -281,10 +249,10 @@ Public Class JobsTradeModulesTests
     Public Sub Loan_IsCreatedWithItsScheduleAndListed()
         ProgramHost.Run(Sub()
                             DayFirst(Sub()
-                                         AddLedger("W7 LOAN PARTY", "SUNDRY DEBTORS")
+                                         JobsMastersTests.AddLedger("W7 LOAN PARTY", "SUNDRY DEBTORS")
                                          ProgramHost.ClickMenu("menuCreateALoan")
                                          Dim list = newLedgerForm(ledIndex)
-                                         SeekRow(list.DGV, "lname", "W7 LOAN PARTY")
+                                         JobsMastersTests.SeekRow(list.DGV, "lname", "W7 LOAN PARTY")
                                          ProgramHost.PressKey(list.DGV, Keys.Enter)
                                          Dim f = ProgramHost.Forms.LoanCreateForm
                                          Assert.Equal("W7 LOAN PARTY", f.myLedgerName)
@@ -308,7 +276,7 @@ Public Class JobsTradeModulesTests
                                          Dim l = ProgramHost.Forms.LoanListForm
                                          ProgramHost.PressKey(l.DGV, Keys.F7)
                                          ProgramHost.PressKey(l.DGV, Keys.F7)
-                                         SeekRow(l.DGV, "vcn", "W7001")
+                                         JobsMastersTests.SeekRow(l.DGV, "vcn", "W7001")
                                          ProgramHost.PressKey(l.DGV, Keys.Delete)
                                          Assert.Equal(1, CInt(Scalar("select count(*) from mloan where vcn=?", "W7001")))
                                          ' Mono's form close validates every box, the report panel's date boxes too (unset

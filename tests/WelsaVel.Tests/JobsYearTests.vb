@@ -68,15 +68,7 @@ Public Class JobsYearTests
     ''' (under Mono its Application.CurrentCulture does not reach the thread; put back after).
     ''' </summary>
     Private Shared Sub Job(work As Action)
-        ProgramHost.Run(Sub()
-                            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-                            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
-                            Try
-                                work()
-                            Finally
-                                Threading.Thread.CurrentThread.CurrentCulture = culture
-                            End Try
-                        End Sub)
+        ProgramHost.RunDayFirst(work)
     End Sub
 
     Private Shared ReadOnly Property A01 As String

@@ -168,6 +168,22 @@ Public Class ProgramHost
         If failure IsNot Nothing Then Throw New Exception("On the window thread: " & failure.Message, failure)
     End Sub
 
+    ''' <summary>
+    ''' Run, with dates read day first (en-IN) while the work runs: the splash sets the program's culture on its
+    ''' own thread, which the host does not run. The window thread's culture is put back after.
+    ''' </summary>
+    Public Shared Sub RunDayFirst(work As Action)
+        Run(Sub()
+                Dim culture = Thread.CurrentThread.CurrentCulture
+                Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+                Try
+                    work()
+                Finally
+                    Thread.CurrentThread.CurrentCulture = culture
+                End Try
+            End Sub)
+    End Sub
+
     ''' <summary>Lets the window thread's queued work (workers' completions, timers) run until the condition holds.</summary>
     Public Shared Sub WaitFor(condition As Func(Of Boolean), what As String, Optional seconds As Integer = 60)
         Dim until = Now.AddSeconds(seconds)
@@ -188,6 +204,11 @@ Public Class ProgramHost
     ''' <summary>A key pressed in a control: its KeyDown handlers run as they do for the user's key.</summary>
     Public Shared Sub PressKey(target As Control, key As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>A typed character: raises the control's KeyPress as the user's key does.</summary>
+    Public Shared Sub TypeKey(target As Control, c As Char)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyPressEventArgs(c)})
     End Sub
 
     Private Shared Sub AnswerDialogs(sender As Object, e As EventArgs)
