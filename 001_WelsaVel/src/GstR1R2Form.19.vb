@@ -108,7 +108,7 @@ Partial Public Class GstR1R2Form
         Dim result As Boolean = False
         Dim gstTask As Task(Of Boolean)
         If myFormName = "gstr1" Then
-            gstTask = New Task(Of Boolean)(Function() GstR1_JsonGenerating(myProgress, myMaxCount, MyProgressName))
+            gstTask = New Task(Of Boolean)(Function() GSTR1_GenerateJson(myProgress, myMaxCount, MyProgressName))
         ElseIf myFormName = "gstr3b" Then
             gstTask = New Task(Of Boolean)(Function() GstR1_JsonGenerating(myProgress, myMaxCount, MyProgressName))
         Else

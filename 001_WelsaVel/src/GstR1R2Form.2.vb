@@ -88,11 +88,12 @@ Partial Public Class GstR1R2Form
     Private Sub DGV_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV.KeyPress
         JetLoad_KeyPress(Asc(e.KeyChar), Me.DGV, Me)
         ' Ctrl+letter arrives as its control code: Ctrl+E is 5, Ctrl+P is 16, Ctrl+T is 20, Ctrl+V
-        ' is 22.
+        ' is 22, Ctrl+J (the JSON label's shortcut) is 10.
         If Asc(e.KeyChar) = 5 Then LblExcel_Click(LblExcel, New EventArgs)
         If Asc(e.KeyChar) = 16 Then LblPrint_Click(LblPrint, New EventArgs)
         If Asc(e.KeyChar) = 20 Then LblTemplate_Click(LblTemplate, New EventArgs)
         If Asc(e.KeyChar) = 22 Then LblView_Click(LblView, New EventArgs)
+        If Asc(e.KeyChar) = 10 Then LblJson_Click(LblJson, New EventArgs)
     End Sub
     Private Sub DGV_DoubleClick(sender As Object, e As EventArgs) Handles DGV.DoubleClick
         ' Double-click sends Enter so it goes through the same sno routing in DGV_KeyDown.

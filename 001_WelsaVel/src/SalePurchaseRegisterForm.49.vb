@@ -195,11 +195,11 @@ Partial Class SalePurchaseRegisterForm
             MsgBox(ex.ToString)
         End Try
     End Sub
-    Private Sub DGVN_Enter(sender As Object, e As EventArgs)
+    Private Sub DGVN_Enter(sender As Object, e As EventArgs) Handles DGVN.Enter
         ' Shows the keyboard shortcuts in the main window's status bar while the grid has focus.
         MainMdi.ssCommand.Text = "Ctrl+P=Print AND Export,   F10=Filter"
     End Sub
-    Private Sub DGVN_Leave(sender As Object, e As EventArgs)
+    Private Sub DGVN_Leave(sender As Object, e As EventArgs) Handles DGVN.Leave
 
     End Sub
 End Class

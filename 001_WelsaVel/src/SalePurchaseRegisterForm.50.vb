@@ -12,7 +12,7 @@ Partial Friend Class SalePurchaseRegisterForm
     ''' JetLoad_KeyDown sees every key before the view-specific handling, so keys it acts on also
     ''' reach the branches below.
     ''' </summary>
-    Private Sub DGVN_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DGVN_KeyDown(sender As Object, e As KeyEventArgs) Handles DGVN.KeyDown
         JetLoadModule.JetLoad_KeyDown(e.KeyCode, DGVN, Me)
         If e.KeyCode = Keys.Escape Then
             ' In a drill-down view, Escape redraws the parent level instead of closing the form.
@@ -301,7 +301,7 @@ Partial Friend Class SalePurchaseRegisterForm
     ''' <summary>
     ''' JetLoad_KeyPress runs first and receives KeyAscii by value.
     ''' </summary>
-    Private Sub DGVN_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub DGVN_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGVN.KeyPress
         Dim KeyAscii As Integer = CInt(Asc(e.KeyChar))
         JetLoad_KeyPress(KeyAscii, DGVN, Me)
         ' KeyAscii 16 is the character Ctrl+P produces. The grid is disabled while the print or

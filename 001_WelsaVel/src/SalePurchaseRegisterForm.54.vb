@@ -241,7 +241,7 @@ Partial Friend Class SalePurchaseRegisterForm
         panelMain.Enabled = True
         DGVN.Focus()
     End Sub
-    Private Sub btnExcel_Click(sender As Object, e As EventArgs)
+    Private Sub btnExcel_Click(sender As Object, e As EventArgs) Handles btnExcel.Click
         panelPrint.Visible = False
         panelShadow.Visible = False
         Me.Refresh()

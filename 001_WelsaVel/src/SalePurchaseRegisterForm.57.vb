@@ -5,7 +5,7 @@ Partial Class SalePurchaseRegisterForm
     ''' Each branch is chosen only by meAs. A meAs value not listed exports nothing, but the wait
     ''' form still closes and the grid is enabled again.
     ''' </summary>
-    Private Sub btnExpotOnly_Click(sender As Object, e As EventArgs)
+    Private Sub btnExpotOnly_Click(sender As Object, e As EventArgs) Handles btnExpotOnly.Click
         ' The panel and shadow are hidden and the form is repainted before the export starts.
         ' Otherwise the export dialog stays drawn on screen while the report is being generated.
         panelExpotAll.Visible = False
@@ -73,7 +73,7 @@ Partial Class SalePurchaseRegisterForm
         DGVN.Focus()
     End Sub
 
-    Private Sub btnExportCancel_Click(sender As Object, e As EventArgs)
+    Private Sub btnExportCancel_Click(sender As Object, e As EventArgs) Handles btnExportCancel.Click
         panelExpotAll.Visible = False
         panelShadow.Visible = False
         DGVN.Enabled = True

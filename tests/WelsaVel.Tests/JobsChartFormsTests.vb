@@ -29,6 +29,7 @@ Public Class JobsChartFormsTests
                 Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
                 Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("month").Value) = MonthName(Today.Month) & " " & Today.Year)
                 Assert.Equal(600.0, Val(CStr(row.Cells("credit").Value)), 2)
+                Assert.Equal("600.00", f.lblTotCredit.Text)
                 Assert.Equal(600.0, f.Chart1.Series("Credit").Points.Single(Function(p) p.AxisLabel = MonthName(Today.Month, True)).YValues(0), 2)
                 Assert.Empty(ProgramHost.Dialogs.Skip(before))
                 f.Close()

@@ -138,14 +138,73 @@ Public Class JobsReportsTests
         Return newSelectPeriodForm(spIndex)
     End Function
 
+    ''' <summary>Final Books > GST Forms, Enter on a heading, Accept on its period (the financial year).</summary>
+    Private Shared Sub GstFormFor(heading As String)
+        ProgramHost.ClickMenu("menuGSTform")
+        Dim l = ProgramHost.Forms.VatAndSTListForm
+        l.DGV.CurrentCell = RowOf(l.DGV, "heading", heading).Cells("heading")
+        ProgramHost.PressKey(l.DGV, Keys.Enter)
+        newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+    End Sub
+
+    ''' <summary>The files of the program's Exports folder that a job wrote.</summary>
+    Private Shared Function NewExports(pattern As String, job As Action) As String()
+        Dim dir = IO.Path.Combine(My.Application.Info.DirectoryPath, "Exports")
+        IO.Directory.CreateDirectory(dir)
+        Dim before = IO.Directory.GetFiles(dir)
+        job()
+        Return IO.Directory.GetFiles(dir, pattern).Except(before).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub J1_GstSalesRegister_ShowsAndExportsTheSale()
+        Job(Sub()
+            GstFormFor("GST-SALES REGISTER")
+            Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+            ProgramHost.WaitFor(Function() f.Enabled, "the sales register", 30)
+            Dim bill = RowOf(f.DGVN, "invno", "JS1")
+            Assert.Equal({"J RAM TRADERS", "630.00", "600.00", "15.00", "15.00"},
+                         {"NAME", "amount", "taxable", "cgst", "sgst"}.Select(Function(c) CStr(bill.Cells(c).Value)))
+            ' Ctrl+P offers the export, "Sales Only" writes the register as a CSV for Excel.
+            Dim csv = NewExports("GSTR1_SalesSummary_*.csv", Sub()
+                                                                   ProgramHost.TypeKey(f.DGVN, ChrW(16))
+                                                                   f.btnExpotOnly.PerformClick()
+                                                               End Sub).Single()
+            Assert.Contains(IO.File.ReadAllLines(csv), Function(l) l.StartsWith("J RAM TRADERS,") AndAlso l.Contains(",JS1,") AndAlso l.Contains(",630.00,5.00,600.00,"))
+            ProgramHost.PressKey(f.DGVN, Keys.Escape)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J2_Gstr1_ExportsExcelAndJson()
+        Job(Sub()
+            GstFormFor("GST-R1")
+            ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
+            Dim g = ProgramHost.Forms.GstR1R2Form
+            ' Ctrl+E: the summary as a workbook.
+            Dim book = NewExports("GST_*.xlsx", Sub() ProgramHost.TypeKey(g.DGV, ChrW(5))).Single()
+            Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(book))
+                Dim cells = pkg.Workbook.Worksheets(1).Cells.Select(Function(c) c.Text).ToList()
+                Assert.Contains("600.00", cells)
+            End Using
+            ' Ctrl+J (Create JSON): the return as the portal's JSON.
+            Dim shown = ProgramHost.Dialogs.Count
+            ProgramHost.TypeKey(g.DGV, ChrW(10))
+            ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(shown).Any(Function(d) d.StartsWith("File Save at ")), "GSTR-1's JSON", 30)
+            Dim saved = ProgramHost.Dialogs.Skip(shown).First(Function(d) d.StartsWith("File Save at ")).Substring(13)
+            ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "the JSON's end", 30)
+            Dim json = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(saved))
+            Dim inv = json.SelectToken("b2b[*].inv[?(@.inum=='JS1')]")
+            Assert.Equal(630.0, CDbl(inv("val")))
+            Assert.Equal(600.0, CDbl(inv.SelectToken("itms[0].itm_det.txval")))
+            Assert.Equal(15.0, CDbl(inv.SelectToken("itms[0].itm_det.camt")))
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub J2_Gstr1_ShowsTheSaleAsB2B()
         Job(Sub()
-            ProgramHost.ClickMenu("menuGSTform")
-            Dim l = ProgramHost.Forms.VatAndSTListForm
-            l.DGV.CurrentCell = RowOf(l.DGV, "heading", "GST-R1").Cells("heading")
-            ProgramHost.PressKey(l.DGV, Keys.Enter)
-            newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+            GstFormFor("GST-R1")
             ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
             Dim b2b = ProgramHost.Forms.GstR1R2Form.DGV.Rows(0)
             Assert.Equal("600.00", b2b.Cells("taxable").Value)
@@ -172,6 +231,8 @@ Public Class JobsReportsTests
             Dim bills = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("vcn").Value).Trim).ToList()
             Assert.Contains("JP1", bills)
             Assert.Contains("JS1", bills)
+            ' The book's closing stock agrees with stock status: 10 purchased less 4 sold.
+            Assert.Equal("6.00", newSingleItemLedgerForm(silIndex).lblBalance.Text)
         End Sub)
     End Sub
 
