@@ -19,7 +19,7 @@ Partial Public Class WavesSyncForm
         Return False
     End Function
 
-    Private Sub BgwInvMast_DoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub BgwInvMast_DoWork(sender As Object, e As DoWorkEventArgs) Handles BgwInvMast.DoWork
         Using cn As New OleDbConnection(ConString)
             Try
                 cn.Open()
@@ -111,7 +111,7 @@ Partial Public Class WavesSyncForm
                     Dim codes As New StringBuilder("0")
                     For Each rw As DataRow In dt.Rows
                         Dim item As New ItemClass With {
-                            .Compcode = rw("compcode"),
+                            .Compcode = rw("compcode") & String.Empty,
                             .Code = Val(rw("code") & String.Empty),
                             .Status = Trim(rw("status") & String.Empty),
                                   .Online = Trim(rw("online") & String.Empty),

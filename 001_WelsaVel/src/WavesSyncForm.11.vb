@@ -1,14 +1,14 @@
 Partial Public Class WavesSyncForm
     Inherits Form
 
-    Private Sub BgwInvMast_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BgwInvMast_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BgwInvMast.ProgressChanged
         ' Values outside the bar's Minimum to Maximum range throw ArgumentOutOfRangeException.
         pgInvMast.Value = e.ProgressPercentage
         pgInvMast.Refresh()
     End Sub
 
     ' This event handler deals with the results of the background operation. 
-    Private Sub BgwInvMast_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BgwInvMast_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgwInvMast.RunWorkerCompleted
         ' Set before the check below so the inventory-master clause passes.
         InvMastTrue = True
         PbInvMast.Visible = True

@@ -11,13 +11,13 @@ Partial Public Class WavesSyncForm
     'Backgroundworker for AccountMaster 
 #Region " Backgroundworker "
     
-    Private Sub BgwAccountMast_ProgressChanged(sender As Object, e As ProgressChangedEventArgs)
+    Private Sub BgwAccountMast_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles BgwAccountMast.ProgressChanged
         ' Assigning a value outside the bar's Minimum to Maximum range throws.
         pgAccountMast.Value = e.ProgressPercentage
         pgAccountMast.Refresh()
     End Sub
 
-    Private Sub BgwAccountMast_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub BgwAccountMast_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BgwAccountMast.RunWorkerCompleted
         ' Set before the check below so this stage already counts as finished.
         AccMastTrue = True
         PbAccMast.Visible = True

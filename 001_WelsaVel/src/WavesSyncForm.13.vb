@@ -7,7 +7,7 @@ Imports WelsaVel.appLoginSer
 Partial Public Class WavesSyncForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub BgwInvEntry_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BgwInvEntry_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles BgwInvEntry.DoWork
         Dim qur As String = String.Empty
 
         Dim totrec As Double = 0

@@ -28,14 +28,14 @@ Partial Public Class WavesSyncForm
 
 
 #Region "BackgroundWorker for Inventory Entries "
-    Private Sub BgwInvEntry_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BgwInvEntry_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles BgwInvEntry.ProgressChanged
         ' ProgressPercentage must lie within the bar's Minimum and Maximum, or setting Value
         ' throws.
         pgInvEntry.Value = e.ProgressPercentage
         pgInvEntry.Refresh()
     End Sub
 
-    Private Sub BgwInvEntry_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BgwInvEntry_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgwInvEntry.RunWorkerCompleted
         ' This must be set before the check below, so that this stage counts as finished.
         InvEntryTrue = True
         PbInvEntry.Visible = True

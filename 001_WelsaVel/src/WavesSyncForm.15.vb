@@ -12,7 +12,7 @@ Imports WelsaVel.CompanyModule
 Partial Public Class WavesSyncForm
     Inherits Form
 
-    Private Sub BgwAccountEntry_DoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub BgwAccountEntry_DoWork(sender As Object, e As DoWorkEventArgs) Handles BgwAccountEntry.DoWork
 
         Dim WSEditCALL As New appLoginSer.appLoginSer1
         Dim ProgressInt As Double = 0

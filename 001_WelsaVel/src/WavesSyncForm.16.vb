@@ -11,12 +11,12 @@ Partial Public Class WavesSyncForm
 
     'Server Sync
 #Region "Server Sync"
-    Private Sub BgwAccountEntry_ProgressChanged(sender As Object, e As ProgressChangedEventArgs)
+    Private Sub BgwAccountEntry_ProgressChanged(sender As Object, e As ProgressChangedEventArgs) Handles BgwAccountEntry.ProgressChanged
         pgAccountEntry.Value = e.ProgressPercentage
         pgAccountEntry.Refresh()
     End Sub
 
-    Private Sub BgwAccountEntry_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub BgwAccountEntry_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BgwAccountEntry.RunWorkerCompleted
         AccEntryTrue = True
         PbAccEntry.Visible = True
         If CompInfoTrue = True Then
@@ -31,7 +31,7 @@ Partial Public Class WavesSyncForm
             Exit Sub
         End If
     End Sub
-    Private Sub BgwCompInfo_DoWork(sender As Object, e As DoWorkEventArgs)
+    Private Sub BgwCompInfo_DoWork(sender As Object, e As DoWorkEventArgs) Handles BgwCompInfo.DoWork
         Dim connection As New OleDbConnection
         Try
             connection = New OleDbConnection()

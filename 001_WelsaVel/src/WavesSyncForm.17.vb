@@ -7,7 +7,7 @@ Imports System.Security.Policy
 Partial Public Class WavesSyncForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub BgwCompInfo_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BgwCompInfo_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgwCompInfo.RunWorkerCompleted
         ' This is set before the check, so company details always counts as done.
         CompInfoTrue = True
         ' A step passes when its flag is True, or its box reads "NO" while the flag is False. And
@@ -22,7 +22,7 @@ Partial Public Class WavesSyncForm
         End If
     End Sub
 
-    Private Sub PictureBox1_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
         Me.Enabled = False
 
         WavesAppSettingForm.Show()

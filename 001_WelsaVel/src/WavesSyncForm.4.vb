@@ -119,8 +119,8 @@ Partial Public Class WavesSyncForm
 
             For Each r As DataRow In dt.Rows
                 isuploaded = False
-                If r("syncs") = "N" Or r("syncs") = "Y" And istablealter = True Then
-                    If r("syncs") = "N" Or istablealter = False Then
+                If SyncsOf(r) = "N" Or SyncsOf(r) = "Y" And istablealter = True Then
+                    If SyncsOf(r) = "N" Or istablealter = False Then
                         Try
                             un = un & "delete from l" & CuInfo.licNo & "_" & compid & "_ledgername where id='" & QuoteText(r("id")) & "' " & ";;del;;"
 
@@ -321,8 +321,8 @@ Partial Public Class WavesSyncForm
             For Each r As DataRow In dt.Rows
                 isuploaded = False
 
-                If r("syncs") = "N" Or r("syncs") = "Y" And isTableAlter = True Then
-                    If r("syncs") = "N" Or isTableAlter = False Then
+                If SyncsOf(r) = "N" Or SyncsOf(r) = "Y" And isTableAlter = True Then
+                    If SyncsOf(r) = "N" Or isTableAlter = False Then
                         Try
                             un = un & "delete from l" & CuInfo.licNo & "_" & compid & "_supportall where code='" & QuoteText(r("code")) & "' and sgcode='" & QuoteText(r("sgcode")) & "' " & ";;del;;"
 
@@ -517,7 +517,7 @@ Partial Public Class WavesSyncForm
             uploadCode = 0
             For Each r As DataRow In dt.Rows
                 isuploaded = False
-                If r("syncs") = "N" Or r("syncs") = "Y" And isTableUpdate = True Then
+                If SyncsOf(r) = "N" Or SyncsOf(r) = "Y" And isTableUpdate = True Then
                     If isTableUpdate = False Then
                         Try
 
@@ -704,8 +704,8 @@ Partial Public Class WavesSyncForm
 
                 For Each r As DataRow In dt.Rows
                     isuploaded = False
-                    If r("syncs") = "N" Or r("syncs") = "Y" And isTableUpdate = True Then
-                        If r("syncs") = "N" Or isTableUpdate = False Then
+                    If SyncsOf(r) = "N" Or SyncsOf(r) = "Y" And isTableUpdate = True Then
+                        If SyncsOf(r) = "N" Or isTableUpdate = False Then
                             Try
 
                                 un = un & "delete from l" & CuInfo.licNo & "_" & compid & "_customer where cid='" & r("cid") & "' " & ";;del;;"

@@ -10,8 +10,12 @@ Partial Public Class WavesSyncForm
     Private SUI As String = String.Empty
     Private SUP As String = String.Empty
 
-    ''' <summary>The server-table check of AutoUploadDataToServerForm, which both uploads share.</summary>
+    ''' <summary>
+    ''' The server-table check of AutoUploadDataToServerForm, which both uploads share. The entries'
+    ''' workers hand over the server connection closed (they only try it), so it is opened here.
+    ''' </summary>
     Private Function sync_CheckDataTables(dt As DataTable, tName As String, filedName As String, conSql As OleDb.OleDbConnection) As Boolean
+        If conSql.State = ConnectionState.Closed Then conSql.Open()
         Return AutoUploadDataToServerForm.sync_CheckDataTables(dt, tName, filedName, conSql)
     End Function
     Private ConString As String = String.Empty

@@ -6,7 +6,8 @@ SOAP 1.1 over HTTP on 127.0.0.1, written from the proxies' callers. What an uplo
 the data folder; downloads, imports, lists and balances are read from that store. Licence, registration, device-OTP and
 permission-OTP operations always answer as a refusing server does.
 
-usage: python3 appLoginSer_standin.py [--port 8731] [--data DIR] [--log]      (--port 0 picks a free port)
+usage: python3 appLoginSer_standin.py [--port 8731] [--data DIR] [--server-folder DIR] [--log]      (--port 0 picks a free port)
+--server-folder: serve the server databases of the uploads from the OleDb stand-in's SQL Server folder (OleDbServerFolder)
 The first line printed is "listening on http://127.0.0.1:<port>/apps/appLoginSer1.asmx".
 """
 import argparse
@@ -25,6 +26,7 @@ from xml.sax.saxutils import escape
 SOAP_NS = "http://schemas.xmlsoap.org/soap/envelope/"
 LOCK = threading.Lock()
 DATA_DIR = "."
+SERVER_FOLDER = ""
 LOG = False
 
 
@@ -54,8 +56,11 @@ def del_docs(kind, where, params):
 
 
 def server_db(ser_db):
-    """The database an UploadDataToServer call names (serDb): one SQLite file per name."""
+    """The database an UploadDataToServer call names (serDb): one SQLite file per name; with --server-folder,
+    the catalog <serDb>.db of the OleDb stand-in's SQL Server folder, which the program also opens directly."""
     name = re.sub(r"[^A-Za-z0-9_.-]", "_", ser_db or "default") or "default"
+    if SERVER_FOLDER:
+        return sqlite3.connect(os.path.join(SERVER_FOLDER, name + ".db"), timeout=30)
     return sqlite3.connect(os.path.join(DATA_DIR, "db_" + name + ".sqlite"))
 
 
@@ -255,10 +260,21 @@ def op_getDataFromServer_QueryExecution(p):
 
 # ---------------------------------------------------------------- master and voucher uploads (WavesSyncForm): rows into the server database
 
+def flatten(o):
+    row = {}
+    for k, v in o.items():
+        if isinstance(v, dict):
+            row.update(flatten(v))
+        else:
+            row[k] = v
+    return row
+
+
 def insert_objects(ser_db, tname, objects):
     """Writes objects (one row each) into table tname of the server database; rows with the same key
     (voucher, else code, else id) are replaced. Nested lists are kept as JSON text."""
-    objects = [o for o in objects or [] if isinstance(o, dict)]
+    # a nested class (Taxes, ExciseDuty, Quantity ..) holds columns of the same row
+    objects = [flatten(o) for o in objects or [] if isinstance(o, dict)]
     if not tname or not re.match(r"^[\w]+$", tname):
         return False
     cols = []
@@ -801,13 +817,15 @@ class Handler(BaseHTTPRequestHandler):
 
 
 def main():
-    global DATA_DIR, HOST_PORT, LOG
+    global DATA_DIR, HOST_PORT, LOG, SERVER_FOLDER
     ap = argparse.ArgumentParser(description="local stand-in for appLoginSer1.asmx")
     ap.add_argument("--port", type=int, default=8731)
     ap.add_argument("--data", default=os.path.join(os.path.dirname(os.path.abspath(__file__)), "data"))
     ap.add_argument("--log", action="store_true", help="log each request to stderr")
+    ap.add_argument("--server-folder", default="", help="the OleDb stand-in's SQL Server folder (OleDbServerFolder)")
     a = ap.parse_args()
     LOG = a.log
+    SERVER_FOLDER = os.path.abspath(a.server_folder) if a.server_folder else ""
     DATA_DIR = os.path.abspath(a.data)
     os.makedirs(DATA_DIR, exist_ok=True)
     srv = ThreadingHTTPServer(("127.0.0.1", a.port), Handler)
