@@ -260,13 +260,17 @@ def op_getDataFromServer_QueryExecution(p):
 
 # ---------------------------------------------------------------- master and voucher uploads (WavesSyncForm): rows into the server database
 
+# class members named otherwise than their column (ItemClass.CodeName holds items.name: WavesSyncForm.BgwInvMast_DoWork)
+COLUMN_OF = {"CodeName": "name"}
+
+
 def flatten(o):
     row = {}
     for k, v in o.items():
         if isinstance(v, dict):
             row.update(flatten(v))
         else:
-            row[k] = v
+            row[COLUMN_OF.get(k, k)] = v
     return row
 
 
@@ -284,11 +288,15 @@ def insert_objects(ser_db, tname, objects):
                 cols.append(c)
     con = server_db(ser_db)
     with LOCK, con:
-        con.execute("create table if not exists [%s] (%s)" % (tname, ",".join("[%s]" % c for c in cols) or "[id]"))
         have = [r[1].lower() for r in con.execute("pragma table_info([%s])" % tname)]
-        for c in cols:
-            if c.lower() not in have:
-                con.execute("alter table [%s] add column [%s]" % (tname, c))
+        if have:
+            # the table the program made (sync_CheckDataTables, from its own columns): members without a
+            # column are not stored, and the table keeps its columns (the program drops a table whose count differs)
+            cols = [c for c in cols if c.lower() in have]
+            if not cols:
+                return True
+        else:
+            con.execute("create table [%s] (%s)" % (tname, ",".join("[%s]" % c for c in cols) or "[id]"))
         key = next((c for k in ("voucher", "code", "id") for c in cols if c.lower() == k), None)
         if key:
             con.executemany("delete from [%s] where [%s]=?" % (tname, key), [(o.get(key),) for o in objects])

@@ -16,7 +16,7 @@ Public Class JobsSyncTests
     ''' <summary>The web stand-in with this licence's server registered (an OFFLINE server, as the sync is for).</summary>
     Private Shared Function StartService(dataDir As String, serverFolder As String, ByRef url As String) As Process
         Directory.CreateDirectory(dataDir)
-        Using con As New SqliteConnection("Data Source=" & Path.Combine(dataDir, "store.sqlite"))
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(dataDir, "store.sqlite") & ";Pooling=False")
             con.Open()
             Dim cmd = con.CreateCommand()
             cmd.CommandText = "create table docs (kind text, licno text, branch text, k text, data text, stamp text);" &
@@ -40,12 +40,16 @@ Public Class JobsSyncTests
         Return p
     End Function
 
-    <Fact>
-    Public Sub T1_SyncStoresTheDataAndTheDownloadReturnsIt()
-        Dim folder = My.Application.Info.DirectoryPath
+    Private Shared serverMade As Boolean
+    Private Shared ReadOnly Server As String = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=" & Catalog & ";uid=w30;password=w30"
+
+    ''' <summary>
+    ''' The data, an empty server database and its service, then the sync screen opened as menuSync_Click's pass
+    ''' (past AddOnn_VariFication("syncApp", "customer")) opens it; choose sets its boxes, Sync, then check.
+    ''' </summary>
+    Private Shared Sub Sync(choose As Action(Of WavesSyncForm), check As Action)
         Dim serverFolder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer")
-        Dim dataDir = Path.Combine(folder, "Temp", "w30-appLoginSer")
-        Dim server = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=" & Catalog & ";uid=w30;password=w30"
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "w30-appLoginSer")
         Dim service As Process = Nothing
         Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
         Try
@@ -53,16 +57,18 @@ Public Class JobsSyncTests
                 Sub()
                     JobsReportsTests.MakeData()
                     CreateLedger("W30 SYNC PARTY", "3 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000030")
-                    ' The customer's server database, empty.
-                    Directory.CreateDirectory(serverFolder)
-                    File.Delete(Path.Combine(serverFolder, Catalog & ".db"))
-                    JetTestDb.Run(server.Replace(Catalog, "master"), "create database " & Catalog)
+                    If Not serverMade Then
+                        ' The customer's server database, empty at this run's first sync (the program's rows are new).
+                        Directory.CreateDirectory(serverFolder)
+                        File.Delete(Path.Combine(serverFolder, Catalog & ".db"))
+                        JetTestDb.Run(Server.Replace(Catalog, "master"), "create database " & Catalog)
+                        serverMade = True
+                    End If
                     If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
                     Dim url As String = Nothing
                     service = StartService(dataDir, serverFolder, url)
                     WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
 
-                    ' menuSync_Click past AddOnn_VariFication("syncApp", "customer"): what its pass runs.
                     ProgramHost.Forms.mainform.Enabled = False
                     unloadframe()
                     ProgramHost.Forms.ShadowForm.Close()
@@ -71,29 +77,61 @@ Public Class JobsSyncTests
                     f.meLoadAs = "carry"
                     ProgramHost.Forms.ShadowForm.ShadoAlign(f)
                     f.txtInventory.Focus()
-                    Assert.Equal("YES", f.txtInventory.Text)
+                    choose(f)
                     f.btnSync.PerformClick()
                     ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Sync Completed"), "the sync", 120)
+                    ProgramHost.Dialogs.Clear()
                     Assert.True(ProgramHost.Forms.mainform.Enabled)
-
-                    ' What the server database holds now.
-                    Dim pre = "l" & CuInfo.licNo & "_" & compid & "_"
-                    Assert.Equal("PUNE", JetTestDb.Scalar(server, "select city from " & pre & "ledgername where lname=?", "W30 SYNC PARTY"))
-                    Dim bill = JetTestDb.Table(server, "select voucher, final from " & pre & "mdis where vcn=?", "JS1")
-                    Assert.Equal(630.0, CDbl(bill.Rows(0)("final")))
-                    Assert.True(CInt(JetTestDb.Scalar(server, "select count(*) from " & pre & "vouchers where voucher=?", bill.Rows(0)("voucher"))) > 0)
-
-                    ' Utilities > Convert Database > Download Data From Server: Converted\hms-<compid>.mdb.
-                    ProgramHost.ClickMenu("menuDownloadDataFromServer")
-                    Dim copy = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(folder, "Converted", "hms-" & compid & ".mdb").Replace("/", "\") & ";Jet OLEDB:Database Password=" & dbPass
-                    Assert.Equal("9800000030", JetTestDb.Scalar(copy, "select mobile from ledgername where lname=?", "W30 SYNC PARTY"))
-                    Assert.Equal(630.0, CDbl(JetTestDb.Scalar(copy, "select final from mdis where vcn=?", "JS1")))
+                    check()
                 End Sub)
         Finally
             WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
             ServInfo = New ServInfoClass
             If service IsNot Nothing Then service.Kill() : service.WaitForExit()
         End Try
+    End Sub
+
+    Private Shared Function Pre() As String
+        Return "l" & CuInfo.licNo & "_" & compid & "_"
+    End Function
+
+    <Fact>
+    Public Sub T1_SyncStoresTheDataAndTheDownloadReturnsIt()
+        Sync(Sub(f) Assert.Equal("YES", f.txtInventory.Text),
+             Sub()
+                 ' What the server database holds now.
+                 Assert.Equal("PUNE", JetTestDb.Scalar(Server, "select city from " & Pre() & "ledgername where lname=?", "W30 SYNC PARTY"))
+                 Dim bill = JetTestDb.Table(Server, "select voucher, final from " & Pre() & "mdis where vcn=?", "JS1")
+                 Assert.Equal(630.0, CDbl(bill.Rows(0)("final")))
+                 Assert.True(CInt(JetTestDb.Scalar(Server, "select count(*) from " & Pre() & "vouchers where voucher=?", bill.Rows(0)("voucher"))) > 0)
+
+                 ' Utilities > Convert Database > Download Data From Server: Converted\hms-<compid>.mdb.
+                 ProgramHost.ClickMenu("menuDownloadDataFromServer")
+                 Dim copy = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(My.Application.Info.DirectoryPath, "Converted", "hms-" & compid & ".mdb").Replace("/", "\") & ";Jet OLEDB:Database Password=" & dbPass
+                 Assert.Equal("9800000030", JetTestDb.Scalar(copy, "select mobile from ledgername where lname=?", "W30 SYNC PARTY"))
+                 Assert.Equal(630.0, CDbl(JetTestDb.Scalar(copy, "select final from mdis where vcn=?", "JS1")))
+                 Assert.Equal("J SOAP", JetTestDb.Scalar(copy, "select name from items where code=?", JobsReportsTests.ItemCode))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub T1_AMasterAnsweredNo_IsNotSentAndTheSyncStillCompletes()
+        ' N in the Accounts Master box (its KeyPress: YES,NO): a new ledger is not sent; the company details are.
+        Sync(Sub(f)
+                 CreateLedger("W30 NOT SENT", "4 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000031")
+                 ProgramHost.TypeKey(f.txtAccount, "N"c)
+                 Assert.Equal("NO", f.txtAccount.Text)
+             End Sub,
+             Sub()
+                 Dim sent As Object = 0
+                 Try
+                     sent = JetTestDb.Scalar(Server, "select count(*) from " & Pre() & "ledgername where lname=?", "W30 NOT SENT")
+                 Catch ex As Exception
+                     ' No ledger table yet: this run's first sync.
+                 End Try
+                 Assert.Equal(0, CInt(sent))
+                 Assert.Equal("TEST TRADERS", JetTestDb.Scalar(Server, "select compname from " & Pre() & "company"))
+             End Sub)
     End Sub
 
 End Class
