@@ -207,8 +207,10 @@ Partial Public Class BarcodePrintForm
         ' from position 5 fill slots 5 to 24 and stay on one page.
         If noOfPage * (ftp_horz * ftp_vert) < QTsum + myLabel - 1 Then noOfPage = noOfPage + 1
         Get_Printer_Setting_Name(ftp_LabelPrinterPort)
-        ' An empty name leaves the document on the system default printer.
-        If ftp_PrinterName.Length > 0 Then
+        ' An empty name leaves the document on the system default printer. Printer-command labels
+        ' (P) go raw to ftp_PrinterName and never print the document, so its printer is not set
+        ' for them (Mono refuses a printer name its CUPS does not know; .NET only marks it invalid).
+        If ftp_PrinterName.Length > 0 AndAlso ftp_LabelAsDLL <> "P" Then
             PrintDocument1.PrinterSettings.PrinterName = ftp_PrinterName
         End If
 

@@ -1,6 +1,11 @@
 Partial Friend Class modifyTransactionform
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>The command bar's E-Way/E-Invoice: the menu of e-way bill and e-invoice actions for the ticked bills.</summary>
+    Private Sub LblEwayBillCmd_Click(sender As Object, e As EventArgs) Handles LblEwayBillCmd.Click
+        design_EwayPanel()
+    End Sub
+
     Private Sub btnEwayCancel_Click(eventSender As Object, eventArgs As EventArgs)
         ePanel.Visible = False
         ePanel.Dispose()

@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -109,55 +110,278 @@ Public Class JobsExportsTests
     End Sub
 
     ''' <summary>
-    ''' The e-way bill screen for the sale JS1, opened as the modify screen's e-way panel opens it
-    ''' (that screen has a Chart, which Mono lacks): the checked vouchers and the transport details.
-    ''' The e-way bill login comes first (SetUps > GST LOGIN SETUPS > E-Way Bill), and what the
-    ''' portal checks is entered as the masters hold it: the party's state, pincode and GSTIN (whose
-    ''' check character the reports' data gets wrong) and the item's HSN.
+    ''' Transaction > Sale > Modify Bills for today with the sale JS1 ticked. What the portal checks is
+    ''' first entered as the masters hold it: the party's second address line, state, pincode and
+    ''' GSTIN (whose check character the reports' data gets wrong) and the item's HSN; and the
+    ''' e-way bill login (SetUps > GST LOGIN SETUPS > E-Way Bill).
     ''' </summary>
-    Private Shared Function EwayBillForSale() As EwayBillForm
+    Private Shared Function SaleListWithJS1() As modifyTransactionform
         ProgramHost.ClickMenu("menuEWBloginSetup")
         Dim login = ProgramHost.Forms.EwayBillUserSettingForm
         login.txtName.Text = "N EWBUSER" : login.txtPassword.Text = "N PASS1" : login.txtRePass.Text = "N PASS1"
         login.btnSave.PerformClick()
-        JetTestDb.Run(connectionString, "update ledgername set gstno=?, paradd=?, paradd2=? where lname=?", "27AAAPJ1234C1ZG", "27-MAHARASHTRA", "411001", "J RAM TRADERS")
+        JetTestDb.Run(connectionString, "update ledgername set add1=?, gstno=?, paradd=?, paradd2=? where lname=?", "CAMP AREA", "27AAAPJ1234C1ZG", "27-MAHARASHTRA", "411001", "J RAM TRADERS")
+        ' The HSN master's row (its id and nid alike: the e-way screen finds an item's HSN by nid, the
+        ' JSON and e-invoice by id), reloaded as the HSN master's save reloads it.
         If CInt(JetTestDb.Scalar(connectionString, "select count(*) from hsnmst where nid=9401")) = 0 Then
-            JetTestDb.Run(connectionString, "insert into hsnmst (nid, code, details, codetype, gst) values (9401, '3401', 'SOAP', 'HSN', '5')")
+            JetTestDb.Run(connectionString, "insert into hsnmst (id, nid, code, details, codetype, gst) values (9401, 9401, '3401', 'SOAP', 'HSN', '5')")
         End If
+        DataTable_HSNSAC()
         JetTestDb.Run(connectionString, "update items set hsn='9401' where billname=?", "J SOAP")
-        Dim f = ProgramHost.Forms.EwayBillForm
-        f.meLoadFrom = "modifyTransactionform"
-        f.meAsChallan = False
-        f.VoucherNumberS = "0," & JetTestDb.Scalar(connectionString, "select voucher from mdis where vcn=? and type='S'", "JS1").ToString
-        f.tptDetails.dist = "120" : f.tptDetails.vehno = "MH12AB1234" : f.tptDetails.mode = "Road"
-        f.tptDetails.id = "" : f.tptDetails.docno = "" : f.tptDetails.docdate = ""
-        f.Show()
+        ' SetUps > Transaction: the number column's width, as the setup screen leaves it (256).
+        Setting.WidthNumberModifyTran = "256"
+        ProgramHost.ClickMenu("modifysalesmenu")
+        Dim f = modTranForm(mTFind)
+        f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+        f.btnAccept.PerformClick()
+        ProgramHost.WaitFor(Function() f.Enabled, "the bill list")
+        f.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("vcn").Value) = "JS1").Cells("check").Value = True
         Return f
     End Function
 
+    ''' <summary>
+    ''' Cancel leaves the list. Mono validates every box of a closing form, the hidden report dates too
+    ''' (empty here, which their Validating cannot parse); .NET only the focused one.
+    ''' </summary>
+    Private Shared Sub CloseList(l As modifyTransactionform)
+        l.AutoValidate = AutoValidate.Disable
+        l.btnCancel.PerformClick()
+    End Sub
+
+    ''' <summary>The list's E-Way/E-Invoice command, then Enter on the action of that letter (the newest panel is in front).</summary>
+    Private Shared Sub EwayAction(f As modifyTransactionform, letter As String)
+        Raise(f.LblEwayBillCmd, "OnClick", EventArgs.Empty)
+        Dim menu = f.Controls.OfType(Of Panel).Where(Function(p) p.Visible).SelectMany(Function(p) p.Controls.OfType(Of DataGridView)).First(Function(g) g.Columns.Contains("cmd"))
+        menu.CurrentCell = menu.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("cmd").Value) = letter & ".").Cells("cmd")
+        ProgramHost.PressKey(menu, Keys.Enter)
+    End Sub
+
+    ''' <summary>The transport box an e-way action opens: 120 km by road in MH12AB1234, then its OK.</summary>
+    Private Shared Sub Transport(f As modifyTransactionform)
+        Dim t = f.Controls.OfType(Of Panel).Where(Function(p) p.Visible).SelectMany(Function(p) p.Controls.OfType(Of EWayBillUserControl)).First()
+        t.TxtDistance.Texts = "120" : t.TxtVehicle.Texts = "MH12AB1234"
+        t.BtnOk.PerformClick()
+    End Sub
+
     <Fact>
-    Public Sub N2_EwayBill_IsGeneratedAndItsNumberSaved()
+    Public Sub N2_EwayBill_IsGeneratedAndItsJsonWritten()
         Job(Sub()
-            ' The company's GSTIN, as its master holds it (the test company has none).
-            Dim gstin = CompGSTno
-            CompGSTno = "27AAACT1234A1Z1"
+            ' The company's GSTIN, as its master holds it (the test company has none); e-invoices not
+            ' required (SetUps: the e-way menu then offers A. direct generation, B. the JSON).
+            Dim gstin = CompGSTno, einv = Setting.EInvoiceRequired
+            CompGSTno = "27AAACT1234A1Z1" : Setting.EInvoiceRequired = "N"
             ' The local portal keeps its bills beside the program; those of earlier runs' companies go.
             If Directory.Exists(Path.Combine(Folder, "EWBPortal")) Then Directory.Delete(Path.Combine(Folder, "EWBPortal"), True)
             Try
-                Dim f = EwayBillForSale()
-                ' LoadSession asks the portal for a token (no stored one yet).
+                Dim l = SaleListWithJS1()
+                EwayAction(l, "A")
+                Transport(l)
+                Dim f = ProgramHost.Forms.EwayBillForm
+                ' LoadSession asks the portal for a token (no stored one yet); Generate.
                 ProgramHost.WaitFor(Function() f.EWBSession.EwbApiLoginDetails.EwbAuthToken IsNot Nothing, "the portal's token")
                 Raise(f.LblTemplate, "OnClick", EventArgs.Empty)
                 Dim row = f.DGV.Rows(0)
                 ProgramHost.WaitFor(Function() Convert.ToString(row.Cells("ewbno").Value) <> "", "the e-way bill number")
                 Dim number = Convert.ToString(row.Cells("ewbno").Value)
                 Assert.Matches("^[0-9]{12}$", number)
+                Assert.NotEqual("", Convert.ToString(row.Cells("ewbdate").Value))
                 Assert.Equal(number, Convert.ToString(JetTestDb.Scalar(connectionString, "select ewaybill from mdis where vcn=? and type='S'", "JS1")))
-                ProgramHost.WaitFor(Function() File.Exists(Path.Combine(Folder, "PrintEWB", number & ".pdf")), "the bill's PDF")
-                    f.Close()
+                ' The bill as printed (PrintEWB/<number>.pdf): valid to the end of tomorrow (one day for 120 km).
+                Dim pdf = Path.Combine(Folder, "PrintEWB", number & ".pdf")
+                ProgramHost.WaitFor(Function() File.Exists(pdf), "the bill's PDF")
+                Dim text = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+                Assert.Matches("Valid Upto:\s*" & Today.AddDays(1).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 11:59:59 PM", text)
+                Raise(f.LblBack, "OnClick", EventArgs.Empty)
+                ' B. E-Way Bill Json for the same bill: the portal's bulk-upload file under Exports.
+                Dim exports = Path.Combine(Folder, "Exports")
+                Directory.CreateDirectory(exports)
+                Dim before = Directory.GetFiles(exports)
+                EwayAction(l, "B")
+                Transport(l)
+                Dim json = File.ReadAllText(NewFiles(exports, "EWB_JSON_*.json", before).Single())
+                Dim bill = Newtonsoft.Json.Linq.JObject.Parse(json)("billLists").Single()
+                Assert.Equal({"JS1", "MH12AB1234", "27AAAPJ1234C1ZG"}, {CStr(bill("docNo")), CStr(bill("vehicleNo")), CStr(bill("toGstin"))})
+                Assert.Equal(3401, CInt(bill("itemList").Single()("hsnCode")))
+                Assert.Equal(630.0, CDbl(bill("totInvValue")))
+                CloseList(l)
             Finally
-                CompGSTno = gstin
+                CompGSTno = gstin : Setting.EInvoiceRequired = einv
             End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub N3_EInvoice_RequestIsBuiltForTheBill()
+        Job(Sub()
+            Dim einv = Setting.EInvoiceRequired
+            Setting.EInvoiceRequired = "Y"
+            Try
+                Dim l = SaleListWithJS1()
+                Dim exports = Path.Combine(Folder, "Exports")
+                Directory.CreateDirectory(exports)
+                Dim before = Directory.GetFiles(exports)
+                ' B. Create E-Invoice IRN: the e-invoice screen for the ticked bill, then Create.
+                EwayAction(l, "B")
+                Dim f = ProgramHost.Forms.EInvoiceForm
+                Assert.Equal("JS1", CStr(f.DGV.Rows(0).Cells("vcn").Value))
+                f.btnCreate.PerformClick()
+                Dim json = File.ReadAllText(NewFiles(exports, "EINV_JSON_*.json", before).Single())
+                Dim req = Newtonsoft.Json.Linq.JArray.Parse(json).Single()
+                Assert.Equal({"INV", "JS1", "27AAAPJ1234C1ZG"}, {CStr(req("DocDtls")("Typ")), CStr(req("DocDtls")("No")), CStr(req("BuyerDtls")("Gstin"))})
+                Assert.Equal("3401", CStr(req("ItemList").Single()("HsnCd")))
+                Assert.Equal(630.0, CDbl(req("ValDtls")("TotInvVal")))
+                Assert.True(l.Enabled)
+                CloseList(l)
+            Finally
+                Setting.EInvoiceRequired = einv
+            End Try
+        End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next InputBox (a plain modal form with a text box and OK) with a text, as the user types it.
+    ''' </summary>
+    Private Shared Sub AnswerInputBox(title As String, text As String)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Visible AndAlso f.Text = title AndAlso f.Controls.OfType(Of TextBox).Any() Then
+                                       t.Stop()
+                                       ProgramHost.Dialogs.Add(f.Controls.OfType(Of Label).First().Text)
+                                       f.Controls.OfType(Of TextBox).First().Text = text
+                                       f.DialogResult = DialogResult.OK
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>
+    ''' A new print format of a type (its letter on the format-type list) named name, made on the
+    ''' format screens as SetUps > Formats opens them for the software provider: menuFormats_Click's
+    ''' branch behind its provider-password check (currentuserNAMEformatPASS), which no code of the
+    ''' program passes (the menu itself opens ONLYFORSOFTform: Formats_AreLeftToTheSoftwareProvider).
+    ''' Returns the format's parts screen.
+    ''' </summary>
+    Private Shared Function NewFormat(letter As Keys, name As String) As CREATEFORMATform
+        With ProgramHost.Forms
+            unloadframe()
+            .ShadowForm.Close() : .mainform.Enabled = False : .ShadowForm.Show() : .ShadowForm.ShadoAlign(.FormatTypeForm)
+            ProgramHost.PressKey(.FormatTypeForm.DGV, letter)
+            ProgramHost.PressKey(.FormatListForm.DGV, Keys.F2)
+            .FormatListForm.txtName.Text = name : .FormatListForm.txtDetail.Text = name
+            ProgramHost.PressKey(.FormatListForm.txtDetail, Keys.Enter)
+            Return .CREATEFORMATform
+        End With
+    End Function
+
+    ''' <summary>Enter on a part (its letter) of the format's parts screen.</summary>
+    Private Shared Sub OpenPart(c As CREATEFORMATform, part As String)
+        c.DGV.CurrentCell = c.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("mnu").Value).StartsWith(part & ".")).Cells("mnu")
+        ProgramHost.PressKey(c.DGV, Keys.Enter)
+    End Sub
+
+    ''' <summary>Page settings (part A): each given setting (by its serial) entered in its box, then Ctrl+S.</summary>
+    Private Shared Sub PageSettings(c As CREATEFORMATform, values As Dictionary(Of Integer, String))
+        OpenPart(c, "A")
+        ' The settings screen opens on its search: Enter, Enter lists every setting.
+        Dim p = ProgramHost.Forms.formatPageSettingFORM
+        ProgramHost.PressKey(p.txtSearch, Keys.Enter)
+        ProgramHost.PressKey(p.txtWhere, Keys.Enter)
+        For Each v In values
+            Dim row = p.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells("serial").Value & "") = v.Key)
+            p.DGV.CurrentCell = row.Cells("srno")
+            ProgramHost.PressKey(p.DGV, Keys.Enter)
+            ' Mono's grid moves to the next row after the handled Enter (.NET does not): back to the edited row.
+            p.DGV.CurrentCell = row.Cells("srno")
+            p.txtEdit.Text = v.Value
+            ProgramHost.PressKey(p.txtEdit, Keys.Enter)
+        Next
+        ProgramHost.TypeKey(p.DGV, ChrW(19))
+    End Sub
+
+    ''' <summary>A part's lines typed into the layout editor (left open).</summary>
+    Private Shared Function PartLines(c As CREATEFORMATform, part As String, lines As String()) As FORMATform
+        OpenPart(c, part)
+        Dim f = ProgramHost.Forms.FORMATform
+        f.RichTextBox1.Text = String.Join(vbLf, lines)
+        ' A key in the editor shows the caret's line (LN-n), which the save keeps with the lines.
+        Raise(f.RichTextBox1, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.End))
+        Return f
+    End Function
+
+    ''' <summary>Escape on the parts screen, the format list and the format types: back to the main window.</summary>
+    Private Shared Sub CloseFormats(c As CREATEFORMATform)
+        ProgramHost.PressKey(c.DGV, Keys.Escape)
+        ProgramHost.PressKey(ProgramHost.Forms.FormatListForm.DGV, Keys.Escape)
+        ProgramHost.PressKey(ProgramHost.Forms.FormatTypeForm.DGV, Keys.Escape)
+    End Sub
+
+    <Fact>
+    Public Sub M4_NewDmpFormat_PreviewsTheBill()
+        Job(Sub()
+            ' SetUps > Formats, A (INVOICE), F2: "M DMP BILL", printed as D.M.P. (page setting 33), its
+            ' items part two columns; F2 in the layout editor previews bill JS1 in it.
+            Dim c = NewFormat(Keys.A, "M DMP BILL")
+            PageSettings(c, New Dictionary(Of Integer, String) From {{33, "Y"}})
+            Dim ed = PartLines(c, "C", {"DT1(0,20,[BI_PROD.20])", "DT2(22,8,[BI_RATE.8.2])"})
+            ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+            ' F2 in the layout editor (here of the header part, left empty) asks for the invoice number.
+            ed = PartLines(c, "B", {})
+            AnswerInputBox("Invoice No.", "JS1")
+            ProgramHost.PressKey(ed.RichTextBox1, Keys.F2)
+            Dim pv = ProgramHost.Forms.PrintPriviewForm
+            Assert.Equal("D.M.P.", pv.printerType)
+            Dim lines = pv.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("field").Value)).ToList()
+            ' The item lines follow the 5 heading lines (page setting 1).
+            Assert.Equal("J SOAP                150.00", lines(5))
+            Assert.Equal(36, lines.Count)
+            ProgramHost.PressKey(pv, Keys.Escape)
+            ProgramHost.TypeKey(ed.RichTextBox1, ChrW(27))
+            CloseFormats(c)
+            Assert.True(ProgramHost.Forms.mainform.Enabled)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M5_NewLabelFormat_PrintsLabelsOfTwoItems()
+        Job(Sub()
+            ' A second item beside the bills' J SOAP, by the item import's writer.
+            If CInt(JetTestDb.Scalar(connectionString, "select count(*) from items where billname=?", "M OIL")) = 0 Then
+                CreateItem("M OIL", "M OIL", 120, 100, 80, "T", 5, "J GROUP")
+            End If
+            ' The label printer is a device: port 11 as SetUps > Printer Setups saves it once the
+            ' printer is picked in the system's print dialog (Mono has none to offer), then reloaded.
+            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
+            JetTestDb.Run(connectionString, "delete from prnSetup where id=11 and cmp=?", cmp)
+            JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "M TSC", "DMP", "spool", "", 11, currentuserID, cmp)
+            DataTable_PrnSetup()
+            ' Format type E (LABEL FOR ITEMS): printed as printer commands (P) on port 11, one label's commands.
+            Dim c = NewFormat(Keys.E, "M TSC LABEL")
+            PageSettings(c, New Dictionary(Of Integer, String) From {{9, "P"}, {11, "11"}})
+            Dim ed = PartLines(c, "B", {"TEXT 10,10,""3"",0,1,1,""[BI_PROD.20]""", "PRINT 1"})
+            ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+            CloseFormats(c)
+            ' Inventories > Bar Code: Enter and 2 on J SOAP, Enter and 1 on M OIL, Ctrl+P, the format, from label 1, Print.
+            ProgramHost.ClickMenu("menuBarCode")
+            Dim b = ProgramHost.Forms.BarcodePrintForm
+            For Each item In {({"J SOAP", "2"}), ({"M OIL", "1"})}
+                b.DGV.CurrentCell = b.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("billname").Value) = item(0)).Cells("billname")
+                ProgramHost.TypeKey(b.DGV, ChrW(13))
+                b.txtQty.Text = item(1)
+                ProgramHost.TypeKey(b.txtQty, ChrW(13))
+            Next
+            Assert.Equal("3", b.lblSelQty.Text)
+            ProgramHost.TypeKey(b.DGV, ChrW(16))
+            b.txtFormat.Text = "M TSC LABEL" : b.txtLabelNo.Text = "1"
+            Dim since = Date.UtcNow.AddSeconds(-1)
+            b.btnPrint.PerformClick()
+            ' What the printer gets: the winspool stand-in's file, named after the printer and the job.
+            Dim spool = Path.Combine(Directory.GetCurrentDirectory(), "spool")
+            Dim sent = File.ReadAllText(Directory.GetFiles(spool, "M_TSC-*.prn").Single(Function(f) File.GetLastWriteTimeUtc(f) >= since))
+            Assert.Equal(2, Text.RegularExpressions.Regex.Matches(sent, """J SOAP""").Count)
+            Assert.Equal(1, Text.RegularExpressions.Regex.Matches(sent, """M OIL""").Count)
+            b.btnQuit.PerformClick()
         End Sub)
     End Sub
 
