@@ -148,7 +148,7 @@ Partial Friend Class VoucherEntryForm
 
     End Sub
 
-    Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
                 funExittoledgers("loop")
@@ -167,7 +167,7 @@ Partial Friend Class VoucherEntryForm
         e.Handled = True
     End Sub
 
-    Private Sub DGV_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) 
+    Private Sub DGV_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles DGV.KeyPress
         Dim pbKeyUpper As Short
         pbKeyUpper = Asc(eventArgs.KeyChar)
         di = DGV.CurrentRow.Index

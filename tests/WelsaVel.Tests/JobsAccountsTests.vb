@@ -1,5 +1,7 @@
 Imports System.Data.Common
+Imports System.IO
 Imports System.Reflection
+Imports OfficeOpenXml
 Imports System.Windows.Forms
 Imports WelsaVel
 
@@ -112,12 +114,111 @@ Public Class JobsAccountsTests
                       Assert.True(f.txtCD.Visible)
                       ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
                       Assert.False(f.panelSave.Visible)
+                      ' End on the lines (the form's own check) refuses to finish them.
+                      Dim before = ProgramHost.Dialogs.Count
+                      ProgramHost.PressKey(f.DGV, Keys.End)
+                      Assert.Equal({"Debit and Credit Missmatch"}, ProgramHost.Dialogs.Skip(before).ToArray())
+                      Assert.False(f.panelSave.Visible)
                       ' Esc leaves the lines (the exit question answered Yes), then the voucher.
                       ProgramHost.PressKey(f.txtCD, Keys.Escape)
                       If f.panelExit.Visible Then f.btnExitYes.PerformClick()
                       ProgramHost.PressKey(f.txtDate, Keys.Escape)
                   End Sub)
     End Sub
+
+    ''' <summary>A voucher of the book the menu item opens: the party's line, then the cash line, saved; the print panel is left open.</summary>
+    Private Shared Function SaveCashVoucher(menu As String, partySide As String, party As String, ordno As String, group As String, amount As String) As VoucherEntryForm
+        Dim cash = Signed("CASH")
+        ProgramHost.ClickMenu(menu)
+        Dim f = newVchForm(VFindex)
+        ProgramHost.PressKey(f.txtDate, Keys.Enter)
+        ProgramHost.TypeKey(f.txtVchNo, ChrW(13))
+        EnterLine(f, partySide, party, ordno, group, amount)
+        EnterLine(f, If(partySide = "Cr", "Dr", "Cr"), "CASH", "C2", "CASH IN HAND", amount)
+        ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
+        ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+        f.btnSaveYes.PerformClick()
+        ProgramHost.WaitFor(Function() f.panelPrint.Visible AndAlso Signed("CASH") = cash + If(partySide = "Cr", 1, -1) * CDbl(amount), "the saved voucher", 30)
+        Return f
+    End Function
+
+    ''' <summary>The print panel's button, the format screen's Preview, and the preview window's document; the preview then closed and the voucher left.</summary>
+    Private Shared Function Preview(f As VoucherEntryForm, button As Button) As String
+        button.PerformClick()
+        Dim before = ProgramHost.Dialogs.Count
+        ProgramHost.Forms.VoucherPrintingForm.btnPreview.PerformClick()
+        Dim pv = ProgramHost.Forms.PrintPriviewForm
+        Assert.True(pv.Visible)
+        ' The preview draws its page when shown.
+        ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(before).Any(Function(d) d.StartsWith("Settings to access printer")), "the preview's page", 10)
+        Dim name = pv.PrintPreviewControl1.Document.DocumentName
+        pv.btnClose.PerformClick()
+        ProgramHost.PressKey(f.btnPrintNo, Keys.Escape)
+        ProgramHost.PressKey(f.txtDate, Keys.Escape)
+        Return name
+    End Function
+
+    <Fact>
+    Public Sub ReceiptAndPayment_AreSavedPreviewed_AndRunInTheCashBook()
+        ProgramHost.RunDayFirst(Sub()
+                      ' "Voucher Print" on (Software Controls) offers the print after the save; the printer setup's row for
+                      ' this machine's ports stands for the printer its dialog would pick (none is installed here).
+                      Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name), print = setupmodule.Setting.VoucherPrint
+                      For port = 11 To 20
+                          JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "G PRINTER", "LASER", "G PRINTER", "A4", CStr(port), currentuserID, cmp)
+                      Next
+                      DataTable_PrnSetup()
+                      setupmodule.Setting.VoucherPrint = "Y"
+                      Try
+                          Dim before = ProgramHost.Dialogs.Count
+                          Dim r = SaveCashVoucher("menureceipt", "Cr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "200")
+                          Dim rno = r.txtVchNo.Text
+                          Assert.Equal("WAVES - NO-", Preview(r, r.btnPrintReceiptYes))
+                          Dim p = SaveCashVoucher("menupayment", "Dr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "150")
+                          Dim pno = p.txtVchNo.Text
+                          Assert.Equal("WAVES - NO-", Preview(p, p.btnPrintVoucherYes))
+                          ' A new company's default receipt/voucher formats name no layout, and Mono draws no preview page
+                          ' without an installed printer.
+                          Assert.Equal({"Format Not Found", "Settings to access printer 'G PRINTER' are not valid."}, ProgramHost.Dialogs.Skip(before).Distinct().ToArray())
+                          Assert.Equal({"R|Dr|200|0", "P|Cr|0|150"}, Query("select v.book, v.cd, v.debit, v.credit from vouchers v, ledgername l where l.id=v.pcode and l.lname='CASH' and v.vchno in (?,?) order by v.book desc", rno, pno).Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray)).ToArray())
+                          ' The cash book: CASH, Enter, the period accepted; each line's running balance follows from the one before.
+                          ProgramHost.ClickMenu("menucashbankbook")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          Dim lines = ledger.DGV.Rows.Cast(Of DataGridViewRow).ToList()
+                          Dim running = Function(x As DataGridViewRow) Val(CStr(x.Cells("colbaltype").Value).Replace(",", "")) * If(CStr(x.Cells("colbaltype").Value).EndsWith("Cr"), -1, 1)
+                          Dim ri = lines.FindIndex(Function(x) CStr(x.Cells("colVchNo").Value) = rno AndAlso CStr(x.Cells("colDebit").Value) = "200.00" AndAlso CStr(x.Cells("colPname1").Value) = "G RAM TRADERS")
+                          Dim pi = lines.FindIndex(Function(x) CStr(x.Cells("colVchNo").Value) = pno AndAlso CStr(x.Cells("colCredit").Value) = "150.00" AndAlso CStr(x.Cells("colPname1").Value) = "G SHYAM SUPPLIERS")
+                          Assert.True(ri >= 0 AndAlso pi > ri)
+                          Assert.Equal(If(ri = 0, 0, running(lines(ri - 1))) + 200, running(lines(ri)))
+                          Assert.Equal(running(lines(pi - 1)) - 150, running(lines(pi)))
+                          Assert.Equal(Signed("CASH"), running(lines.Last()))
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          setupmodule.Setting.VoucherPrint = print
+                          JetTestDb.Run(connectionString, "delete from prnSetup where nameprn='G PRINTER'")
+                          DataTable_PrnSetup()
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>The print panel (Ctrl+P on the grid), Excel, and the cell texts of the workbook it saved in Reports.</summary>
+    Private Shared Function Export(grid As DataGridView, excel As Button, name As String) As List(Of String)
+        Dim reports = Path.Combine(Directory.GetCurrentDirectory(), "Reports")
+        Dim before = Directory.GetFiles(reports, name & "_*")
+        ProgramHost.TypeKey(grid, ChrW(16))
+        Assert.True(excel.Visible)
+        excel.PerformClick()
+        Using pkg As New ExcelPackage(New FileInfo(Directory.GetFiles(reports, name & "_*").Except(before).Single()))
+            Return pkg.Workbook.Worksheets(1).Cells.Where(Function(c) c.Value IsNot Nothing).Select(Function(c) CStr(c.Value).Trim()).ToList()
+        End Using
+    End Function
 
     ''' <summary>The names in a grid's column, as shown.</summary>
     Private Shared Function Shown(dgv As DataGridView, column As String) As String()
@@ -141,6 +242,9 @@ Public Class JobsAccountsTests
                       Assert.Equal(CDbl(Query("select balance from acgroup where ordno='C'").Rows(0)(0)), Val(CStr(assets.Cells("debit").Value)))
                       Assert.True(Val(tb.lblDebitTotal.Text) >= 100)
                       Assert.Equal(tb.lblDebitTotal.Text, tb.lblCreditTotal.Text)
+                      Dim cells = Export(tb.DGV_Trial, tb.btnExcel, "TrialBalance")
+                      Assert.Contains("Trial Balance", cells)
+                      Assert.Contains(cells, Function(c) Val(c.Replace(",", "")) = Val(tb.lblDebitTotal.Text.Replace(",", "")))
                       tb.Close()
                       ProgramHost.Forms.mainform.Enabled = True
                   End Sub)
@@ -158,6 +262,8 @@ Public Class JobsAccountsTests
                       Dim sales = CDbl(Query("select balance from acgroup where ordno='J6'").Rows(0)(0))
                       Assert.True(sales >= 500)
                       Assert.Equal(sales, CDbl(pl.DGV_GL.Rows(0).Cells("amt").Value))
+                      Dim cells = Export(pl.DGV_GP, pl.btnExcel, "ProfitLoss")
+                      Assert.Contains(cells, Function(c) Val(c.Replace(",", "")) = sales)
                       pl.Close()
                       ProgramHost.Forms.mainform.Enabled = True
                   End Sub)
@@ -175,6 +281,8 @@ Public Class JobsAccountsTests
                       Assert.Contains(liabilities, Function(n) n.StartsWith("Profit & Loss A/C (NET"))
                       Assert.Equal({"Current Assets", "Fixed Assets", "Investments"}, Shown(bs.DGV_GL, "name").Take(3).ToArray())
                       Assert.Equal(bs.lblAssetTotal.Text, bs.lblLiabilityTotal.Text)
+                      Dim cells = Export(bs.DGV_GL, bs.btnExcel, "BalanceSheetTformat")
+                      Assert.Contains(cells, Function(c) Val(c.Replace(",", "")) = Val(bs.lblAssetTotal.Text.Replace(",", "")))
                       bs.Close()
                       ProgramHost.Forms.mainform.Enabled = True
                   End Sub)
