@@ -80,16 +80,21 @@ Public Class JobsAccountsTests
         ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
         Assert.True(f.panelSave.Visible)
         f.btnSaveYes.PerformClick()
-        Dim groups As String = Nothing, since = Now
-        ProgramHost.WaitFor(Function()
-                                Dim g = String.Join(";", Query("select debit, credit from acgroup order by ordno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "/" & r(1)))
-                                If g <> groups Then groups = g : since = Now
-                                Return Signed("G RAM TRADERS") = dr + CDbl(amount) AndAlso Signed(credit) = cr - CDbl(amount) AndAlso (Now - since).TotalSeconds > 1
-                            End Function, "the posted voucher", 30)
+        WaitPosted("G RAM TRADERS", dr + CDbl(amount), credit, cr - CDbl(amount))
         ' The entry form stays open for the next voucher; Esc on its date leaves it.
         ProgramHost.PressKey(f.txtDate, Keys.Escape)
         Return no
     End Function
+
+    ''' <summary>Waits until the form's balance worker has posted both ledgers and the groups have stayed unchanged for a moment.</summary>
+    Private Shared Sub WaitPosted(dr As String, drBalance As Double, cr As String, crBalance As Double)
+        Dim groups As String = Nothing, since = Now
+        ProgramHost.WaitFor(Function()
+                                Dim g = String.Join(";", Query("select debit, credit from acgroup order by ordno").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "/" & r(1)))
+                                If g <> groups Then groups = g : since = Now
+                                Return Signed(dr) = drBalance AndAlso Signed(cr) = crBalance AndAlso (Now - since).TotalSeconds > 1
+                            End Function, "the posted voucher", 30)
+    End Sub
 
     <Fact>
     Public Sub Journal_IsSavedToBothLedgers()
@@ -128,7 +133,7 @@ Public Class JobsAccountsTests
 
     ''' <summary>A voucher of the book the menu item opens: the party's line, then the cash line, saved; the print panel is left open.</summary>
     Private Shared Function SaveCashVoucher(menu As String, partySide As String, party As String, ordno As String, group As String, amount As String) As VoucherEntryForm
-        Dim cash = Signed("CASH")
+        Dim cash = Signed("CASH"), before = Signed(party), sign = If(partySide = "Cr", 1, -1)
         ProgramHost.ClickMenu(menu)
         Dim f = newVchForm(VFindex)
         ProgramHost.PressKey(f.txtDate, Keys.Enter)
@@ -138,7 +143,8 @@ Public Class JobsAccountsTests
         ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
         ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
         f.btnSaveYes.PerformClick()
-        ProgramHost.WaitFor(Function() f.panelPrint.Visible AndAlso Signed("CASH") = cash + If(partySide = "Cr", 1, -1) * CDbl(amount), "the saved voucher", 30)
+        ProgramHost.WaitFor(Function() f.panelPrint.Visible, "the print question", 30)
+        WaitPosted("CASH", cash + sign * CDbl(amount), party, before - sign * CDbl(amount))
         Return f
     End Function
 
@@ -159,7 +165,7 @@ Public Class JobsAccountsTests
     End Function
 
     <Fact>
-    Public Sub ReceiptAndPayment_AreSavedPreviewed_AndRunInTheCashBook()
+    Public Sub ReceiptPaymentJournal_AreSavedAndPreviewed_CashBookRunsThem()
         ProgramHost.RunDayFirst(Sub()
                       ' "Voucher Print" on (Software Controls) offers the print after the save; the printer setup's row for
                       ' this machine's ports stands for the printer its dialog would pick (none is installed here).
@@ -177,6 +183,16 @@ Public Class JobsAccountsTests
                           Dim p = SaveCashVoucher("menupayment", "Dr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "150")
                           Dim pno = p.txtVchNo.Text
                           Assert.Equal("WAVES - NO-", Preview(p, p.btnPrintVoucherYes))
+                          Dim dr = Signed("G RAM TRADERS"), cr = Signed("G SHYAM SUPPLIERS")
+                          Dim j = OpenJournal()
+                          EnterLine(j, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "50")
+                          EnterLine(j, "Cr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "50")
+                          ProgramHost.TypeKey(j.txtRemark1, ChrW(13))
+                          ProgramHost.PressKey(j.txtRemark2, Keys.Enter)
+                          j.btnSaveYes.PerformClick()
+                          ProgramHost.WaitFor(Function() j.panelPrint.Visible, "the print question", 30)
+                          WaitPosted("G RAM TRADERS", dr + 50, "G SHYAM SUPPLIERS", cr - 50)
+                          Assert.Equal("WAVES - NO-", Preview(j, j.btnPrintVoucherYes))
                           ' A new company's default receipt/voucher formats name no layout, and Mono draws no preview page
                           ' without an installed printer.
                           Assert.Equal({"Format Not Found", "Settings to access printer 'G PRINTER' are not valid."}, ProgramHost.Dialogs.Skip(before).Distinct().ToArray())
