@@ -23,6 +23,13 @@ Public Class NewUserForm
     Dim borderSize As Integer = 3
     Dim borderColor As Color = Color.RoyalBlue
 
+    ' Save closes the form while it is disabled; Mono's Form ignores WM_CLOSE then (.NET closes it),
+    ' so the form is enabled again as its close message arrives, as the shadow forms are.
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        If m.Msg = &H10 Then Enabled = True ' WM_CLOSE
+        MyBase.WndProc(m)
+    End Sub
+
     Public Sub New()
         InitializeComponent()
         ' The form opens as a child of MainMdi.

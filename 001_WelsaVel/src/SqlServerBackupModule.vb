@@ -200,6 +200,33 @@ Module SqlServerBackupModule
 
 
     End Sub
+    ''' <summary>
+    ''' Puts a year's backup file (Backup_YearWise's .wvs) back as the year's database: a copy of it,
+    ''' its password changed from the backup's to the company's, becomes hms-&lt;compCode&gt;.MDB in the
+    ''' folder where Compdata opens the year (the company's data folder, compdataPath, or DATA).
+    ''' </summary>
+    Public Sub Restore_YearWise(ByVal filePlace As String, ByVal compCode As String)
+        Dim folder As String = My.Application.Info.DirectoryPath & "\data"
+        If compdataPath.Length > 0 Then folder = If(InStr(compdataPath, ":\") > 0, compdataPath, My.Application.Info.DirectoryPath & "\" & compdataPath)
+        Dim tempFileName As String = My.Application.Info.DirectoryPath & "\Temp\" & New Random().Next & ".mdb"
+        Try
+            File.Copy(filePlace, tempFileName)
+            ' Jet only changes a database password on a file opened exclusively.
+            Using myConn As New OleDb.OleDbConnection("provider=microsoft.jet.OLEDB.4.0;data source=" & tempFileName & ";Jet OLEDB:Database Password=BACKUP_PASSWORD_PLACEHOLDER;Mode=Share Exclusive;")
+                myConn.Open()
+                Dim myCmd As New OleDb.OleDbCommand("alter database password [" & dbPass & "][BACKUP_PASSWORD_PLACEHOLDER]", myConn)
+                myCmd.ExecuteNonQuery()
+            End Using
+            Directory.CreateDirectory(folder)
+            File.Copy(tempFileName, folder & "\hms-" & compCode & ".MDB", True)
+            File.Delete(tempFileName)
+        Catch ex As Exception
+            ErrorInfoForm.lblLineNo.Text = "1"
+            ErrorInfoForm.lblOnPage.Text = "Backup Restore"
+            ErrorInfoForm.lblDetail.Text = "Restore"
+            ErrorInfoForm.ShowDialog()
+        End Try
+    End Sub
     Sub RestoreSqlDatabase(ByVal filename As String, ByVal path As String, ByVal comid As String)
         Dim sqlConn As New SqlConnection
         ' Connects to master because a database cannot be restored while a session is using it.

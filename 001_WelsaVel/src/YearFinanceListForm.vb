@@ -753,6 +753,8 @@ Friend Class YearFinanceListForm
         If DataFrom = "server" Then
 
             RestoreSqlDatabase(filenameforbackup, txtPath.Text, DGV.Item("id", DGV.CurrentRow.Index).Value)
+        Else
+            Restore_YearWise(txtPath.Text, DGV.Item("id", DGV.CurrentRow.Index).Value)
         End If
 
         WaitShadow.Close()

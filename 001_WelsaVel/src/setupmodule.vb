@@ -337,9 +337,9 @@ Module setupmodule
                         If UCase(col.ColumnName) = "VOUCHER" Or UCase(col.ColumnName) = "SVOUCHER" Or UCase(col.ColumnName) = "INVOICE" Or UCase(col.ColumnName) = "SRNO" Then
                         Else
                             If col.DataType Is GetType(String) Then
-                                ' String values are trimmed before saving, and a null becomes an
-                                ' empty string through the & "" concatenation.
-                                mycmd.Parameters.AddWithValue("@" & col.ColumnName, Trim(sRow(col.ColumnName) & ""))
+                                ' Trailing blanks are cut before saving (leading ones hold the
+                                ' first settings' places), and a null becomes an empty string.
+                                mycmd.Parameters.AddWithValue("@" & col.ColumnName, RTrim(sRow(col.ColumnName) & ""))
                             ElseIf col.DataType Is GetType(Double) Then
                                 ' Double and Integer columns both go out as OLE DB Double through
                                 ' Val. A null or non-numeric value is written as 0, and text like

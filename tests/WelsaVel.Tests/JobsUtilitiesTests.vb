@@ -60,21 +60,30 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' V5: the calculator works out what is typed and hands the result back on Enter.
+    ' V5: the calculator opened with F12 from a bill's field works out the typed expression and puts
+    ' the result into that field on Enter.
     <Fact>
-    Public Sub Calculator_WorksOutTheTypedExpression()
+    Public Sub Calculator_PutsTheExpressionsValueIntoTheBillField()
         ProgramHost.Run(Sub()
-                            ProgramHost.ClickMenu("menuCalc")
-                            Dim c = ProgramHost.Forms.CalcForm
-                            Assert.True(c.Visible)
-                            c.TxtExpression.Text = "12*3+4"
-                            Assert.Equal("40", c.LblResult.Text)
-                            c.TxtExpression.Text = "12*"
-                            Assert.Equal("", c.LblResult.Text)
-                            c.meLoadObj = Nothing
-                            ProgramHost.PressKey(c, Keys.Escape)
-                            Assert.True(ProgramHost.Forms.mainform.Enabled)
-                            Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
+                            ProgramHost.ClickMenu("newPurchaseMenu")
+                            Dim f = newTranForm(TFindex)
+                            Try
+                                ProgramHost.PressKey(f.txtItemRate, Keys.F12)
+                                Dim c = ProgramHost.Forms.CalcForm
+                                Assert.True(c.Visible)
+                                Assert.False(f.Enabled)
+                                c.TxtExpression.Text = "12*"
+                                Assert.Equal("", c.LblResult.Text)
+                                c.TxtExpression.Text = "12*3+4"
+                                Assert.Equal("40", c.LblResult.Text)
+                                ProgramHost.PressKey(c, Keys.Enter)
+                                Assert.Equal("40", f.txtItemRate.Text)
+                                Assert.True(f.Enabled)
+                            Finally
+                                f.Close()
+                                TFindex -= 1
+                                ProgramHost.Forms.mainform.Enabled = True
+                            End Try
                         End Sub)
     End Sub
 
@@ -125,10 +134,10 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' U2: Backup writes the year's tables into a .wvs file; a copy of it in a fresh folder holds
-    ' the same ledgers as the company.
+    ' U2: Backup writes the year into a .wvs file; the gateway's C (restore) puts that file back as the
+    ' year's database in the company's data folder, here a fresh one, with the same ledgers.
     <Fact>
-    Public Sub BackupYear_WritesTheYearsLedgersIntoTheBackupFile()
+    Public Sub BackupYear_IsRestoredIntoAFreshFolderWithTheSameLedgers()
         ProgramHost.Run(Sub()
                             Execute(connectionString, "DELETE FROM ledgername WHERE lname='S BACKUP PARTY'")
                             Execute(connectionString, "INSERT INTO ledgername (ordno, lname) VALUES (?, ?)", "S9101", "S BACKUP PARTY")
@@ -140,31 +149,140 @@ Public Class JobsUtilitiesTests
                             WithDialogs(Sub() ProgramHost.ClickMenu("menuBackupYear"))
                             Assert.Contains("Backup Complete", ProgramHost.Dialogs)
                             Dim wvs = Directory.GetFiles(folder, "Hms_A01_*.wvs").Single()
-                            Dim fresh = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "S-restored")
-                            Directory.CreateDirectory(fresh)
-                            File.Copy(wvs, Path.Combine(fresh, "hms-A01.MDB"), True)
-                            Dim restored = "provider=microsoft.jet.OLEDB.4.0;data source=" & Path.Combine(fresh, "hms-A01.MDB") & ";Jet OLEDB:Database Password=BACKUP_PASSWORD_PLACEHOLDER"
-                            Assert.Equal(Scalar(connectionString, "SELECT COUNT(*) FROM ledgername"), Scalar(restored, "SELECT COUNT(*) FROM ledgername"))
-                            Assert.Equal("S9101", Scalar(restored, "SELECT ordno FROM ledgername WHERE lname='S BACKUP PARTY'"))
-                            Assert.Equal("A01", Scalar(restored, "SELECT id FROM tempcomp"))
-                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Dim a01 = connectionString
+                            If Directory.Exists(Path.Combine(My.Application.Info.DirectoryPath, "Temp", "S-restored")) Then Directory.Delete(Path.Combine(My.Application.Info.DirectoryPath, "Temp", "S-restored"), True)
+                            ' The company's data folder (company.compdata) is a fresh folder.
+                            compdataPath = "Temp\S-restored"
+                            Try
+                                ProgramHost.TypeKey(ProgramHost.Forms.mainform.Buttons.Button0, "R"c)
+                                Dim g = ProgramHost.Forms.GateWayFrom
+                                g.DGV.CurrentCell = g.DGV("MENU", 2)
+                                ProgramHost.PressKey(g.DGV, Keys.Enter)
+                                Dim y = ProgramHost.Forms.YearFinanceListForm
+                                Assert.Equal(" RESTORE", y.lblTitle.Text)
+                                nextFile = wvs
+                                WithDialogs(Sub() ProgramHost.PressKey(y.DGV, Keys.Enter))
+                                Assert.Contains("Restore Complete", ProgramHost.Dialogs)
+                                ProgramHost.PressKey(y.DGV, Keys.Escape)
+                                ProgramHost.Forms.GateWayFrom.Close()
+                                ProgramHost.Forms.ShadowForm.Close()
+                                ' The year as the program opens it, now from the fresh folder.
+                                Compdata()
+                                Assert.Contains("S-restored", connectionString)
+                                Dim ledgers = Function(cs As String) String.Join("|", JetTestDb.Table(cs, "SELECT lname, ordno, balance FROM ledgername ORDER BY lname").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "," & r(1) & "," & r(2)))
+                                Assert.Contains("S BACKUP PARTY,S9101,", ledgers(connectionString))
+                                Assert.Equal(ledgers(a01), ledgers(connectionString))
+                            Finally
+                                compdataPath = ""
+                                Compdata()
+                                ProgramHost.Forms.mainform.Enabled = True
+                            End Try
                             Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
                         End Sub)
     End Sub
 
-    ' V1: Software Controls is for operator 1 only: another operator gets the stop notice and the
-    ' settings screen stays closed.
+    ' V1: a setting changed in Software Controls (Caption Rate I on the Calculations page) is saved by
+    ' the screen's Save and holds after the year is opened again, as a restart opens it.
     <Fact>
-    Public Sub SoftwareControls_StaysClosedForAnotherOperator()
+    Public Sub SoftwareControls_ASettingHoldsAfterARestart()
         ProgramHost.Run(Sub()
-                            currentuserID = 2
                             ProgramHost.ClickMenu("menuControls")
-                            Assert.False(Application.OpenForms.OfType(Of softsetupmenuform).Any())
-                            Assert.True(ProgramHost.Forms.StopForm.Visible)
-                            ProgramHost.PressKey(ProgramHost.Forms.StopForm, Keys.Enter)
+                            Dim m = ProgramHost.Forms.softsetupmenuform
+                            ProgramHost.TypeKey(m.btnCalculationSTP, "D"c)
+                            Dim f = ProgramHost.Forms.stpControlRoomForm
+                            f.txtSearch.Text = "Caption Rate I"
+                            ProgramHost.PressKey(f.txtSearch, Keys.Enter)
+                            ProgramHost.PressKey(f.txtWhere, Keys.Enter)
+                            Assert.Equal("CAPTION RATE I", f.DGV("desc", 0).Value)
+                            f.DGV.CurrentCell = f.DGV("no", 0)
+                            ProgramHost.PressKey(f.DGV, Keys.Enter)
+                            f.txtEdit.Text = "S RATE"
+                            ProgramHost.PressKey(f.txtEdit, Keys.Enter)
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            ProgramHost.TypeKey(m.btnCalculationSTP, ChrW(27))
+                            m.btnSave.PerformClick()
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
-                            Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
+                            Setting.CaptionRateI = ""
+                            ReopenYear()
+                            Assert.Equal("S RATE", Setting.CaptionRateI.Trim())
                         End Sub)
+    End Sub
+
+    ' V2: a new group with Purchase Bill New refused, made in Operators with its powers, and a new
+    ' user in it: the user logs in, and the purchase bill and Software Controls stay closed to him.
+    <Fact>
+    Public Sub NewOperatorWithFewerPowers_LogsInAndADeniedMenuStaysClosed()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("oper_name")
+                            Dim l = ProgramHost.Forms.userlistform
+                            ProgramHost.PressKey(l.DGV, Keys.F4)
+                            Dim n = ProgramHost.Forms.NewUserForm
+                            n.txtName.Text = "V2 CLERKS"
+                            n.btnSave.PerformClick()
+                            JobsMastersTests.SeekRow(l.DGV, "username", "V2 CLERKS")
+                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                            Dim p = ProgramHost.Forms.PowerForm
+                            p.txtSearch.Text = "Purchase Bill New"
+                            ProgramHost.PressKey(p.txtSearch, Keys.Enter)
+                            ProgramHost.PressKey(p.txtWhere, Keys.Enter)
+                            p.DGV.CurrentCell = p.DGV("srno", 1)
+                            ProgramHost.PressKey(p.DGV, Keys.Enter)
+                            ProgramHost.TypeKey(p.txtEdit, "N"c)
+                            ProgramHost.PressKey(p.txtEdit, Keys.Enter)
+                            ProgramHost.PressKey(p.DGV, Keys.Escape)
+                            Assert.Contains("Save Changes", ProgramHost.Dialogs)
+                            ProgramHost.PressKey(l.DGV, Keys.F2)
+                            n = ProgramHost.Forms.NewUserForm
+                            n.CmbGroup.Text = "V2 CLERKS"
+                            n.txtName.Text = "V2 CLERK" : n.txtPassword.Text = "V2PASS" : n.txtRePass.Text = "V2PASS"
+                            n.btnSave.PerformClick()
+                            l.BtnCLose.PerformClick()
+                            Dim tf = TFindex
+                            Try
+                                ' The login of a restart: the users read again, then the name, the password and the powers.
+                                UserPowerModule.CloseUser(currentuserID)
+                                Dim users = GetTableLogin()
+                                ProgramHost.WaitFor(Function() users.IsCompleted, "the users")
+                                pass2("V2 CLERK")
+                                pass3("V2PASS", currentuserID, False)
+                                Assert.Equal(1, confirmuserpass)
+                                UserPowerModule.power()
+                                Assert.Equal("N", UserPower.TransactionMenu.PurchaseBillNew)
+                                ProgramHost.ClickMenu("newPurchaseMenu")
+                                Assert.Equal(tf, TFindex)
+                                Assert.True(ProgramHost.Forms.StopForm.Visible)
+                                ProgramHost.PressKey(ProgramHost.Forms.StopForm, Keys.Enter)
+                                ProgramHost.ClickMenu("menuControls")
+                                Assert.False(Application.OpenForms.OfType(Of softsetupmenuform).Any())
+                                Assert.True(ProgramHost.Forms.StopForm.Visible)
+                                ProgramHost.PressKey(ProgramHost.Forms.StopForm, Keys.Enter)
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                UserPowerModule.CloseUser(currentuserID)
+                                pass2("ADMIN")
+                                pass3("ADMIN", currentuserID, False)
+                                UserPowerModule.power()
+                            End Try
+                            Assert.Equal(1, currentuserID)
+                            Assert.Equal("Y", UserPower.TransactionMenu.PurchaseBillNew)
+                        End Sub)
+    End Sub
+
+    ''' <summary>What a restart runs for the open year (getcompYear, Registration: ProcessForm's loaders up to the refusing licence check), then what its pass runs.</summary>
+    Private Shared Sub ReopenYear()
+        ProgramHost.Dialogs.Clear()
+        getcompYear()
+        Registration()
+        BehindTheLicenceCheck()
+    End Sub
+
+    Private Shared Sub BehindTheLicenceCheck()
+        ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("M Error Found") AndAlso ProgramHost.Forms.GateWayFrom.Visible, "the device-licence check")
+        ProgramHost.Forms.GateWayFrom.Close()
+        ProgramHost.Forms.ShadowForm.Close()
+        ProgramHost.Forms.mainform.Enabled = False
+        ProgramHost.Forms.mainform.loginload()
+        ProgramHost.Forms.mainform.Enabled = True
     End Sub
 
     ' T4: Import from BO of a file that holds no branch data stops with the import's own message
@@ -195,13 +313,8 @@ Public Class JobsUtilitiesTests
         ProgramHost.Run(Sub()
                             ProgramHost.Dialogs.Clear()
                             ProgramHost.ClickMenu("menuUpdationAccounts")
-                            ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("M Error Found") AndAlso ProgramHost.Forms.GateWayFrom.Visible, "the device-licence check")
+                            BehindTheLicenceCheck()
                             Assert.DoesNotContain(ProgramHost.Dialogs, Function(d) d IsNot Nothing AndAlso d <> "M Error Found")
-                            ProgramHost.Forms.GateWayFrom.Close()
-                            ProgramHost.Forms.ShadowForm.Close()
-                            ProgramHost.Forms.mainform.Enabled = False
-                            ProgramHost.Forms.mainform.loginload()
-                            ProgramHost.Forms.mainform.Enabled = True
                             Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
                         End Sub)
     End Sub
