@@ -280,8 +280,11 @@ Partial Public Class ItemOpeningBalanceForm
 
     ''' <summary>
     ''' The item list's keys: Enter opens the stock box over the row's balance cell with the opening
-    ''' it holds (txtStock_KeyDown saves it), Escape closes the list and gives the main window back,
-    ''' as the ledger opening list does; F12 (calculator) and Ctrl+U go to JetLoad_KeyDown as there.
+    ''' it holds (txtStock_KeyDown saves it), or, where stock is kept in batches (Askbatch, where the
+    ''' item list also refuses an opening typed inline), the item's batches in Batchform, whose Enter
+    ''' on a batch or on its blank last row asks that batch's opening; Escape closes the list and
+    ''' gives the main window back, as the ledger opening list does; F12 (calculator) and Ctrl+U go
+    ''' to JetLoad_KeyDown as there.
     ''' </summary>
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         JetLoadModule.JetLoad_KeyDown(e.KeyCode, DGV, Me)
@@ -290,8 +293,25 @@ Partial Public Class ItemOpeningBalanceForm
             mainform.Enabled = True
             mainform.Activate()
             loadframe()
+        ElseIf e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing AndAlso setupmodule.Setting.Askbatch = "Y" Then
+            e.Handled = True
+            Enabled = False
+            ShadowForm1.Close()
+            ShadowForm1.Show()
+            Batchform.myItemCode = DGV("code", DGV.CurrentRow.Index).Value
+            Batchform.myItemCodeName = DGV("name", DGV.CurrentRow.Index).Value & String.Empty
+            Batchform.myItemName = DGV("billname", DGV.CurrentRow.Index).Value & String.Empty
+            Batchform.myStore = myStore
+            Batchform.myStoreName = myStoreName
+            Batchform.meLoadFrom = Name
+            ShadowForm1.ShadoAlign(Batchform)
+            Batchform.DGV.Focus()
         ElseIf e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
             e.Handled = True
+            ' Mono's grid still moves to the next row after an Enter marked handled (.NET stays), and
+            ' txtStock_KeyDown saves on the current row: the row is put back once the grid has moved.
+            Dim row As Integer = DGV.CurrentRow.Index
+            BeginInvoke(Sub() DGV.CurrentCell = DGV("billname", row))
             Dim cell As Rectangle = DGV.GetCellDisplayRectangle(DGV.Columns("balance").Index, DGV.CurrentRow.Index, False)
             txtStock.SetBounds(DGV.Left + cell.Left, DGV.Top + cell.Top, cell.Width, cell.Height)
             txtStock.Text = Val(DGV("avbalance", DGV.CurrentRow.Index).Value & String.Empty)

@@ -1,6 +1,8 @@
 Imports System.Data.Common
+Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports OfficeOpenXml
 Imports WelsaVel
 
 ' Jobs C, D and E of the program (account masters, inventory masters, rates), run from mainform's
@@ -91,21 +93,40 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ''' <summary>Opening Balances > Ledger: Enter on the ledger, the amount, Enter, Dr or Cr, Enter.</summary>
+    Private Shared Sub GiveOpening(f As ledgeropeningbalanceform, name As String, amount As String, type As String)
+        SeekRow(f.DGV, "lname", name)
+        ProgramHost.PressKey(f.DGV, Keys.Enter)
+        f.txtOpening.Text = amount
+        ProgramHost.TypeKey(f.txtOpening, ChrW(13))
+        f.txtOpType.Text = type
+        ProgramHost.TypeKey(f.txtOpType, ChrW(13))
+    End Sub
+
     <Fact>
-    Public Sub C4_LedgerOpening_IsSaved()
+    Public Sub C4_LedgerOpenings_AreSavedAndListed()
         ProgramHost.Run(Sub()
-                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS")
+                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtGstin.Text = "27AAACO1234A1Z5")
+                            AddLedger("C4 OPENING STORES", "SUNDRY CREDITORS")
                             ProgramHost.ClickMenu("menuLedgerOpening")
                             Dim f = ProgramHost.Forms.ledgeropeningbalanceform
-                            SeekRow(f.DGV, "lname", "C4 OPENING TRADERS")
-                            ProgramHost.PressKey(f.DGV, Keys.Enter)
-                            f.txtOpening.Text = "1500"
-                            ProgramHost.TypeKey(f.txtOpening, ChrW(13))
-                            f.txtOpType.Text = "Cr"
-                            ProgramHost.TypeKey(f.txtOpType, ChrW(13))
+                            GiveOpening(f, "C4 OPENING TRADERS", "1500", "Dr")
+                            GiveOpening(f, "C4 OPENING STORES", "400", "Cr")
                             Assert.Equal(1500.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING TRADERS")))
-                            Assert.Equal("Cr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
+                            Assert.Equal("Dr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
+                            Assert.Equal(400.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING STORES")))
+                            Assert.Equal("Cr", Scalar("select optype from ledgername where lname=?", "C4 OPENING STORES"))
                             ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            ' The ledger list (Edit Ledger) shows both with their balances.
+                            ProgramHost.ClickMenu("lededit")
+                            Dim list = newLedgerForm(ledIndex)
+                            SeekRow(list.DGV, "lname", "C4 OPENING TRADERS")
+                            Assert.Equal(1500.0, CDbl(list.DGV.CurrentRow.Cells("balance1").Value))
+                            Assert.Equal("Dr", list.DGV.CurrentRow.Cells("baltype1").Value & "")
+                            SeekRow(list.DGV, "lname", "C4 OPENING STORES")
+                            Assert.Equal(400.0, CDbl(list.DGV.CurrentRow.Cells("balance1").Value))
+                            Assert.Equal("Cr", list.DGV.CurrentRow.Cells("baltype1").Value & "")
+                            ProgramHost.PressKey(list.DGV, Keys.Escape)
                         End Sub)
     End Sub
 
@@ -159,15 +180,92 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E1_PriceList_ListsTheItem()
+    Public Sub E1_PriceList_IsShownAndExported()
+        ProgramHost.RunDayFirst(Sub()
+                                    AddItemGroup("E1 BEVERAGES")
+                                    AddItem("E1 TEA 250G", "E1 BEVERAGES", "120")
+                                    Grant(10)
+                                    ProgramHost.ClickMenu("menuPriceListAllItem")
+                                    Dim f = ProgramHost.Forms.RateListform
+                                    SeekRow(f.DGV, "billname", "E1 TEA 250G")
+                                    ' Every row starts ticked; Ctrl+P opens the lists' menu, A the company-wise list, then Export.
+                                    ProgramHost.TypeKey(f.DGV, ChrW(16))
+                                    ProgramHost.PressKey(f.DGV_Print, Keys.A)
+                                    Dim reports = Path.Combine(My.Application.Info.DirectoryPath, "Reports")
+                                    Dim before = Directory.GetFiles(reports)
+                                    f.btnExport.PerformClick()
+                                    Dim book = Directory.GetFiles(reports, "Ledger_PriceList_*.xls").Except(before).Single()
+                                    Using pkg As New ExcelPackage(New FileInfo(book))
+                                        Dim sheet = pkg.Workbook.Worksheets(1)
+                                        Dim row = Enumerable.Range(1, sheet.Dimension.End.Row).Single(Function(r) CStr(sheet.Cells(r, 2).Value) = "E1 TEA 250G")
+                                        ' The item's group heads it; then packing, M.R.P. and rate.
+                                        Assert.Equal("E1 BEVERAGES", CStr(sheet.Cells(row - 1, 2).Value))
+                                        Assert.Equal(120.0, CDbl(sheet.Cells(row, 4).Value))
+                                    End Using
+                                    f.Close()
+                                    ProgramHost.Forms.mainform.Enabled = True
+                                End Sub)
+    End Sub
+
+    ''' <summary>Opening Balances > Stock Opening with one store (Setups > GENERAL "Store" 01: no store list) and
+    ''' stock kept in batches or not (Setups > BATCH "Askbatch"); both settings are put back after. The user's powers
+    ''' are read again as the next login reads them: the first login of a new install reads them before the structure
+    ''' update writes their defaults, and a new batch is then refused (no Item Add right).</summary>
+    Private Shared Sub StockOpening(askBatch As String, work As Action(Of ItemOpeningBalanceForm))
+        UserPowerModule.power()
+        Dim was = {setupmodule.Setting.Store, setupmodule.Setting.Askbatch}
+        setupmodule.Setting.Store = "01"
+        setupmodule.Setting.Askbatch = askBatch
+        Try
+            ProgramHost.ClickMenu("menuStockOpening")
+            work(ProgramHost.Forms.ItemOpeningBalanceForm)
+        Finally
+            setupmodule.Setting.Store = was(0)
+            setupmodule.Setting.Askbatch = was(1)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub D4_StockOpening_IsSavedForTheItemEntered()
         ProgramHost.Run(Sub()
-                            AddItemGroup("E1 BEVERAGES")
-                            AddItem("E1 TEA 250G", "E1 BEVERAGES", "120")
-                            Grant(10)
-                            ProgramHost.ClickMenu("menuPriceListAllItem")
-                            Dim f = ProgramHost.Forms.RateListform
-                            SeekRow(f.DGV, "billname", "E1 TEA 250G")
-                            f.Close()
+                            AddItemGroup("D4 OILS")
+                            AddItem("D4 OIL 1L", "D4 OILS", "150")
+                            AddItem("D4 OIL 5L", "D4 OILS", "700")
+                            StockOpening("N", Sub(f)
+                                                  SeekRow(f.DGV, "billname", "D4 OIL 1L")
+                                                  ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                  ProgramHost.WaitFor(Function() CStr(f.DGV.CurrentRow.Cells("billname").Value) = "D4 OIL 1L", "the row Enter was pressed on")
+                                                  f.txtStock.Text = "25"
+                                                  ProgramHost.PressKey(f.txtStock, Keys.Enter)
+                                                  Assert.Equal(25.0, CDbl(Scalar("select opening from items where billname=?", "D4 OIL 1L")))
+                                                  Assert.Equal(0.0, Val(Scalar("select opening from items where billname=?", "D4 OIL 5L") & ""))
+                                                  Assert.Equal("25.00", CStr(f.DGV.CurrentRow.Cells("balance").Value))
+                                                  ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                              End Sub)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub D5_BatchStockOpening_IsSavedInItsBatch()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D5 MEDICINES")
+                            AddItem("D5 SYRUP 100ML", "D5 MEDICINES", "90")
+                            StockOpening("Y", Sub(f)
+                                                  SeekRow(f.DGV, "billname", "D5 SYRUP 100ML")
+                                                  ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                  ' The item's batches and, current, a blank last row for a new one.
+                                                  Dim b = ProgramHost.Forms.Batchform
+                                                  ProgramHost.PressKey(b.DGV, Keys.Enter)
+                                                  Dim a = ProgramHost.Forms.batchaddform
+                                                  a.txtBatch.Text = "D5 B001"
+                                                  a.txtStock.Text = "12"
+                                                  ProgramHost.PressKey(a.txtStock, Keys.Enter)
+                                                  Assert.Equal(12.0, CDbl(Scalar("select opening from probat where batchno=?", "D5 B001")))
+                                                  Assert.Equal(12.0, CDbl(Scalar("select opening from items where billname=?", "D5 SYRUP 100ML")))
+                                                  SeekRow(b.DGV, "batchno", "D5 B001")
+                                                  ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                                  ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                              End Sub)
                         End Sub)
     End Sub
 
