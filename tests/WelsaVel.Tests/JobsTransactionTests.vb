@@ -127,6 +127,174 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    Private Shared dataMade As Boolean
+
+    ''' <summary>
+    ''' The parties through the ledger master (menu, name, group, save), two items through the item
+    ''' import's writer, and the setups these bills rest on, as the setup screens leave them:
+    ''' Software Controls' Save Accounts Y, stock kept in one store.
+    ''' </summary>
+    Private Shared Sub MakeData()
+        If dataMade Then Return
+        dataMade = True
+        Setting.SaveAccounts = "Y" : Setting.MaintainStockItems = "Y" : Setting.Store = "01"
+        JobsMastersTests.AddLedger("F1 RAM STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F5 GOPAL STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F4 SHYAM SUPPLIERS", "SUNDRY CREDITORS", Sub(l) l.txtCity.Text = "PUNE")
+        CreateItem("F1 SOAP", "F1 SOAP", 200, 150, 100, "T", 5, "F1 GROUP", "3401")
+        CreateItem("F1 OIL", "F1 OIL", 120, 90, 60, "T", 5, "F1 GROUP", "1507")
+        DataTable_Items(0, "")
+    End Sub
+
+    ''' <summary>The control that has the focus.</summary>
+    Private Shared Function Focused() As Control
+        Dim c As Control = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.ContainsFocus)
+        Do While TypeOf c Is ContainerControl AndAlso CType(c, ContainerControl).ActiveControl IsNot Nothing
+            c = CType(c, ContainerControl).ActiveControl
+        Loop
+        Return c
+    End Function
+
+    ''' <summary>Enter on each box the focus reaches until the grid has it: CREDIT as the status, billNo where a number is asked.</summary>
+    Private Shared Sub EnterToGrid(f As transactionform, billNo As String)
+        Dim seen As New List(Of String)
+        For i = 1 To 12
+            Dim c = Focused()
+            seen.Add(c?.Name & "=" & c?.Text)
+            If c Is Nothing OrElse c Is f.DGV Then Return
+            If c Is f.txtStatus Then c.Text = "CREDIT"
+            If c Is f.txtBillNo AndAlso billNo <> "" Then c.Text = billNo
+            ProgramHost.PressKey(c, Keys.Enter)
+            If Focused() Is c Then ProgramHost.TypeKey(c, ChrW(13))
+        Next
+        Assert.Fail("the grid was not reached: " & String.Join(",", seen) & " " & String.Join(" | ", ProgramHost.Dialogs))
+    End Sub
+
+    ''' <summary>
+    ''' A bill as the user keys it: the menu, Enter on the date (the ledger list, as the party is
+    ''' blank), the party picked, the header, then per item Space (the item list), the item, its
+    ''' quantity and Enter, then Ctrl+S and Save. Returns the entry, left open on its print panel.
+    ''' </summary>
+    Private Shared Function KeyBill(menu As String, type As String, party As String, billNo As String, qty As String, ParamArray items() As String) As transactionform
+        Dim f = OpenEntry(menu, type)
+        ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+        Dim l = newLedgerForm(ledIndex)
+        l.lblSearch.Text = party : l.DirectSerch()
+        If billNo <> "" Then f.txtBillNo.Text = billNo
+        ProgramHost.PressKey(l.DGV, Keys.Enter)
+        Assert.Equal(party, f.txtBillToName.Text)
+        ' Under Mono the picker's closing takes the focus off the number box the pick focused (types
+        ' other than S), whose Leave then checks the number: it is typed first, and the box gets the focus back.
+        If type <> "S" AndAlso f.ActiveControl Is Nothing Then f.txtBillNo.Focus()
+        EnterToGrid(f, billNo)
+        For Each item In items
+            ProgramHost.PressKey(f.DGV, Keys.Space)
+            Dim il = newItemListForm(ifIndex)
+            JobsMastersTests.SeekRow(il.DGV, "billname", item)
+            ProgramHost.PressKey(il.DGV, Keys.Enter)
+            f.txtItemQty.Text = qty
+            EnterToGrid(f, "")
+        Next
+        ProgramHost.TypeKey(f.DGV, ChrW(19))
+        Assert.True(f.panelSave.Visible, String.Join(" | ", ProgramHost.Dialogs))
+        f.btnSaveBill.PerformClick()
+        ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the save")
+        Return f
+    End Function
+
+    ''' <summary>Quit on the print panel (the entry is cleared for the next bill, its kept lines too), then the entry is closed.</summary>
+    Private Shared Sub QuitEntry(f As transactionform)
+        If f.panelPrint.Visible Then f.But_Quit.PerformClick()
+        CloseEntry(f)
+    End Sub
+
+    Private Shared Function Bill(type As String, party As String) As DataTable
+        Return Rows("select m.vcn, m.voucher, m.status, m.final, m.amountt from mdis m, ledgername l where l.id=m.codep and m.type=? and l.lname=?", type, party)
+    End Function
+
+    Private Shared Function Lines(t As DataTable) As String()
+        Return t.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray()
+    End Function
+
+    ' F1: a credit sale of 2 F1 SOAP at 150 and 2 F1 OIL at 90, 5% GST, keyed from the menu.
+    <Fact>
+    Public Sub F1_SaleBill_TwoItems_WritesBillStockVouchersAndPending()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim f = KeyBill("newsalesmenu", "S", "F1 RAM STORES", "", "2", "F1 SOAP", "F1 OIL")
+                                    Try
+                                        Dim m = Bill("S", "F1 RAM STORES")
+                                        Assert.Equal({"CREDIT 504 480"}, Lines(m.DefaultView.ToTable(False, "status", "final", "amountt")))
+                                        Dim v = m.Rows(0)("voucher")
+                                        ' Item lines (dis) and each item's stock down by 2.
+                                        Assert.Equal({"F1 OIL 2 189", "F1 SOAP 2 315"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=? order by i.billname", v)))
+                                        ProgramHost.WaitFor(Function() Rows("select balance from items where billname='F1 OIL'").Rows(0)(0).ToString() = "-2", "the stock worker")
+                                        ' Ledger postings: party Dr 504, sales Cr 480, output tax Cr 24.
+                                        Assert.Equal({"Dr 504", "Cr 480", "Cr 24"}, Lines(Rows("select distinct cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
+                                        ' The party's open bill.
+                                        ProgramHost.WaitFor(Function() Rows("select balance from pendings where voucher=?", v).Rows.Count = 1, "the outstanding worker")
+                                        Assert.True(f.panelPrint.Visible)
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F4: a purchase bill: the supplier's own number, 10 F1 SOAP at the purchase rate 100.
+    <Fact>
+    Public Sub F4_PurchaseBill_IsSavedUnderTheSuppliersNumber()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim f = KeyBill("newPurchaseMenu", "P", "F4 SHYAM SUPPLIERS", "F4P1", "10", "F1 SOAP")
+                                    Try
+                                        Dim m = Bill("P", "F4 SHYAM SUPPLIERS")
+                                        Assert.Equal({"F4P1 1050"}, Lines(m.DefaultView.ToTable(False, "vcn", "final")))
+                                        Assert.Equal({"10"}, Lines(Rows("select qty from dis where voucher=?", m.Rows(0)("voucher"))))
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F5: a sales return (credit note) of 1 F1 OIL from a party with no sale bill (with one, the
+    ' entry first lists the party's bills to return against).
+    <Fact>
+    Public Sub F5_SalesReturn_IsSavedAsACreditNote()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim f = KeyBill("newSalesReturnMenu", "R", "F5 GOPAL STORES", "", "1", "F1 OIL")
+                                    Try
+                                        Dim m = Bill("R", "F5 GOPAL STORES")
+                                        Assert.Equal({"94.5"}, Lines(m.DefaultView.ToTable(False, "final")))
+                                        Assert.Contains("Cr 94.5", Lines(Rows("select cd, debit + credit from vouchers where voucher=?", m.Rows(0)("voucher"))))
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' An entry without a party: Escape in the ledger list clears the party and sends the user back
+    ' to the date, and Enter there opens the list again, so no line can be keyed.
+    <Fact>
+    Public Sub NewSale_WithoutParty_GoesBackToTheLedgerList()
+        ProgramHost.Run(Sub()
+                            Dim f = OpenEntry("newsalesmenu", "S")
+                            Try
+                                ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                Dim first = ledIndex
+                                ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Escape)
+                                Assert.Equal("", f.txtBillToName.Text)
+                                Assert.Same(f.txtBillDate, Focused())
+                                ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                Assert.Equal(first, ledIndex)
+                                Assert.True(newLedgerForm(ledIndex).Visible)
+                                ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Escape)
+                            Finally
+                                CloseEntry(f)
+                            End Try
+                        End Sub)
+    End Sub
+
     ' The company's database through the program's own OleDb (its provider factory).
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
         Return JetTestDb.Table(connectionString, sql, values)
