@@ -100,10 +100,20 @@ Public Class MainMdi
     ''' <summary>
     ''' Posts a saved bill's accounts: builds its vouchers (BillUpdate_Accounts), writes them in
     ''' place of the old ones (InsertAccountingVoucher) and recalculates the balances of every
-    ''' ledger they touch and of the ledgers the bill left (_LedgerCodes).
+    ''' ledger they touch and of the ledgers the bill left (_LedgerCodes). A bill without GST is
+    ''' posted by BillUpdate_Accounts' own writers, which only add rows (the save has run them
+    ''' once already), so its old rows go first.
     ''' </summary>
     Public Sub BackGroundAccountsCreate_DoWork(sender As Object, e As DoWorkEventArgs)
         Dim arg As ArgumentType = CType(e.Argument, ArgumentType)
+        If arg._MdisDt.Rows.Count > 0 AndAlso arg._MdisDt.Rows(0)("invtype") & String.Empty <> "G" Then
+            Using cn As New OleDbConnection(connectionString)
+                cn.Open()
+                Dim cmd As New OleDbCommand("delete from vouchers where voucher=?", cn)
+                cmd.Parameters.AddWithValue("@voucher", arg._Voucher)
+                cmd.ExecuteNonQuery()
+            End Using
+        End If
         Dim vouchers As List(Of AccountVoucherClass) = BillUpdate_Accounts(arg._Voucher, arg._Vcn, arg._MdisType, arg._MdisDt, arg._DisDt, arg._PayModesDt).Result
         Dim ledgers As New List(Of String)
         If vouchers IsNot Nothing AndAlso vouchers.Count > 0 Then

@@ -230,7 +230,7 @@ Public Class JobsTransactionTests
                                         Assert.Equal({"F1 OIL 2 189", "F1 SOAP 2 315"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=? order by i.billname", v)))
                                         ProgramHost.WaitFor(Function() Rows("select balance from items where billname='F1 OIL'").Rows(0)(0).ToString() = "-2", "the stock worker")
                                         ' Ledger postings: party Dr 504, sales Cr 480, output tax Cr 24.
-                                        Assert.Equal({"Dr 504", "Cr 480", "Cr 24"}, Lines(Rows("select distinct cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
+                                        Assert.Equal({"Dr 504", "Cr 480", "Cr 24"}, Lines(Rows("select cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
                                         ' The party's open bill.
                                         ProgramHost.WaitFor(Function() Rows("select balance from pendings where voucher=?", v).Rows.Count = 1, "the outstanding worker")
                                         Assert.True(f.panelPrint.Visible)
