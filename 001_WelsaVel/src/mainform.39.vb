@@ -22,7 +22,9 @@ Partial Friend Class mainform
             Try
                 FileSystemObject = CreateObject("Scripting.FileSystemObject")
                 FileSystemObject.copyfile(srcfilepath, LicenseInfo1)
-                FileSystemObject.dispose()
+                ' Released, not disposed: the object has no Dispose, and the late-bound call threw into
+                ' the Catch below before the licence was read.
+                FileSystemObject = Nothing
 
                 ' The copied file is read before validation, so validation and the year lookup see
                 ' the imported licence.

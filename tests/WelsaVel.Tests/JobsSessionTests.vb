@@ -103,12 +103,18 @@ Public Class JobsSessionTests
     Public Sub CheckForUpdates_WithAnOlderVersionOnTheHost_SaysUpToDate()
         WithStandIn(Sub(dataDir)
                         Directory.CreateDirectory(Path.Combine(dataDir, "updates"))
-                        File.WriteAllText(Path.Combine(dataDir, "updates", "version.txt"), "01-01-2001")
-                        ProgramHost.Run(Sub()
-                                            ProgramHost.ClickMenu("MenuCheckUpdates")
-                                            ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the update check")
-                                            Assert.Contains("Your version is up to date", ProgramHost.Dialogs)
-                                        End Sub)
+                        ' An older version; then a newer one, which the demo (no licence date) is not offered:
+                        ' nothing is downloaded and the updater (outside this repository) is not started.
+                        For Each version In {"01-01-2001", "01-01-2030"}
+                            File.WriteAllText(Path.Combine(dataDir, "updates", "version.txt"), version)
+                            ProgramHost.Run(Sub()
+                                                ProgramHost.Dialogs.Clear()
+                                                ProgramHost.ClickMenu("MenuCheckUpdates")
+                                                ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the update check")
+                                                Assert.Equal({"Your version is up to date"}, ProgramHost.Dialogs)
+                                                Assert.False(File.Exists(Path.Combine(My.Application.Info.DirectoryPath, "Downloads", "WelsaVel.zip")))
+                                            End Sub)
+                        Next
                     End Sub)
     End Sub
 
@@ -153,7 +159,159 @@ Public Class JobsSessionTests
                     End Sub)
     End Sub
 
+    <Fact>
+    Public Sub SelectLicenceFile_AFileTheCodeCannotRead_IsRefusedAndTheDemoStays()
+        Dim picked = Path.Combine(Path.GetTempPath(), "w31-licence-" & Guid.NewGuid().ToString("N") & ".wvs")
+        File.WriteAllText(picked, "W31 NOT A LICENCE FILE")
+        Dim copied = Path.Combine(My.Application.Info.DirectoryPath, "LicenseInfo.wvs")
+        Try
+            ProgramHost.Run(Sub()
+                                ' Help > Select License File; the file dialog answered with the file's name and Open.
+                                JobsYearTests.AnswerFileDialog(picked)
+                                ProgramHost.ClickMenu("menuRegisterFromFile")
+                                ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the licence file's read")
+                                Assert.True(File.Exists(copied))
+                                Assert.Contains("Your License is Very old, For Using Latest Version Please Call Software Provider or Update Old Version", ProgramHost.Dialogs)
+                                Assert.False(foundexe)
+                                Assert.Equal("DEMO", CuInfo.licType)
+                                Assert.Equal(0, CountRows("select count(*) from company where regdetail='Un/Reg'"))
+                            End Sub)
+        Finally
+            File.Delete(picked)
+            File.Delete(copied)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DesktopButtons_EachLetterOpensTheJobItHolds()
+        ' Jobs for the buttons A-Q of user 1 (as the shortcut screen saves them), then each letter pressed on the desktop.
+        Dim jobs = {"ledadd_click", "itemadd_click", "menuaccountgroupedit_click", "menuHSNSACcodeList_click", "menuLedgerOpening_click",
+                    "menujournal_click", "menureceipt_click", "DayBookToolStripMenuItem_click", "menuDebtorsLedgers_click", "menuTrialBalance_click",
+                    "menuBalanceSheet_click", "menuPandL_click", "newsalesmenu_click", "newPurchaseMenu_click", "WholeTotalStockMenu_click",
+                    "menuControls_click", "MenuChangeUser_click"}
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim saved = JetTestDb.Table(connectionString, "select id,commname,path from butpath where usid=1 order by id")
+                                    Dim opened As New List(Of String)
+                                    Try
+                                        For i As Integer = 0 To jobs.Length - 1
+                                            JetTestDb.Run(connectionString, "update butpath set commname=?, path=? where usid=1 and id=?", "W31 JOB " & i, jobs(i), saved.Rows(i)("id"))
+                                        Next
+                                        ReopenA01()
+                                        Dim m = ProgramHost.Forms.mainform
+                                        Assert.Equal("Q. W31 Job 16", m.Buttons.Button16.Text)
+                                        For i As Integer = 0 To jobs.Length - 1
+                                            Dim before = VisibleForms()
+                                            Raise(m.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs(ChrW(AscW("A"c) + i)))
+                                            Dim shown = VisibleForms().Except(before).Where(Function(f) Not f.Name.Contains("Shadow")).ToList()
+                                            opened.Add(shown.FirstOrDefault()?.Name)
+                                            For Each f In Enumerable.Reverse(shown)
+                                                f.Close()
+                                            Next
+                                            For Each f In VisibleForms().Except(before).ToList()
+                                                f.Close()
+                                            Next
+                                            m.Enabled = True
+                                        Next
+                                        Assert.Equal("addledgerform | itemeditform | accountgrouplistform | HsnSacListForm | ledgeropeningbalanceform | " &
+                                                     "VoucherEntryForm | VoucherEntryForm | Selectperiodform | AllLedgerFormNew | TrialBalanceForm | " &
+                                                     "BalanceSheetForm | ProfitLossForm | transactionform | transactionform | itemform | softsetupmenuform | changeuserform",
+                                                     String.Join(" | ", opened))
+                                        ' R, the last, leaves the year for the gateway.
+                                        Raise(m.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                                        Assert.True(ProgramHost.Forms.GateWayFrom.Visible)
+                                    Finally
+                                        For Each r As DataRow In saved.Rows
+                                            JetTestDb.Run(connectionString, "update butpath set commname=?, path=? where usid=1 and id=?", r("commname"), r("path"), r("id"))
+                                        Next
+                                        ReopenA01()
+                                    End Try
+                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DesktopDashboards_EachIconShowsItsViewForAUserWithTheDesktopRight()
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim m = ProgramHost.Forms.mainform
+                                    Dim tabs = m.TableLayoutPanel4.Controls.OfType(Of DesktopTabUserControls)().Single()
+                                    Dim pow1 = CStr(JetTestDb.Scalar(connectionStringLogin, "select pow1 from powers where userid=1"))
+                                    Try
+                                        ' Without the right (a new user's), the graphs stay shut.
+                                        JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", Left(pow1.PadRight(70), 70) & " " & Mid(pow1, 72))
+                                        UserPowerModule.power()
+                                        Raise(tabs.PbGraph, "OnClick", EventArgs.Empty)
+                                        Assert.IsType(Of DesktopImageUserControl)(Assert.Single(m.panelMain.Controls.Cast(Of Control)()))
+                                        ' The users screen's Desktop right (place 71 of pow1), read as the login reads it.
+                                        JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", Left(pow1.PadRight(70), 70) & "Y" & Mid(pow1, 72))
+                                        UserPowerModule.power()
+                                        For Each view In {(tabs.PbGraph, GetType(CashBankGraphUserControl), "G"), (tabs.PbDebtor, GetType(DebtorCreditorsGraphsUserControl), "R"),
+                                                          (tabs.PbMoving, GetType(MisAnalysisUserControl), "H"), (tabs.PbNumberSummary, GetType(NumberSummaryUserControl), "A"),
+                                                          (tabs.PbTilesNew, GetType(TilesUserControl), "T"), (tabs.PbDesktop, GetType(DesktopImageUserControl), "D")}
+                                            Raise(view.Item1, "OnClick", EventArgs.Empty)
+                                            Assert.IsType(view.Item2, Assert.Single(m.panelMain.Controls.Cast(Of Control)()))
+                                            Assert.Equal(view.Item3, uset_Desktop)
+                                        Next
+                                    Finally
+                                        JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", pow1)
+                                        UserPowerModule.power()
+                                        Raise(tabs.PbDesktop, "OnClick", EventArgs.Empty)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Calendar_ReminderIsSavedAndListedForTheDay()
+        ProgramHost.RunDayFirst(Sub()
+                                    ProgramHost.ClickMenu("CalenderMenu")
+                                    Dim f = ProgramHost.Forms.calenderform
+                                    Raise(f.LblRemindersCmd, "OnClick", EventArgs.Empty)
+                                    Dim a = ProgramHost.Forms.AppointMentListForm
+                                    Assert.True(a.Visible)
+                                    ProgramHost.PressKey(a.DGV, Keys.F2)
+                                    a.txtTopic.Text = "W31 MEET RAM TRADERS"
+                                    ProgramHost.PressKey(a.txtReminder, Keys.Enter)
+                                    Try
+                                        Assert.Equal(1, CountRows("select count(*) from calender where misc1='aptm' and apointment='W31 MEET RAM TRADERS' and reminder=15"))
+                                        Assert.Equal("W31 MEET RAM TRADERS", a.DGV("topic", 0).Value)
+                                        ProgramHost.PressKey(a.DGV, Keys.Escape)
+                                        f.btnClose.PerformClick()
+                                        Assert.True(ProgramHost.Forms.mainform.Enabled)
+                                    Finally
+                                        JetTestDb.Run(connectionStringLogin, "delete from calender where apointment='W31 MEET RAM TRADERS'")
+                                    End Try
+                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Helpline_AtTheLoginAfterLogout_ShowsTheDealer()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuLogout")
+                            Raise(ProgramHost.Forms.last.PicLogin, "OnClick", EventArgs.Empty)
+                            Dim login = ProgramHost.Forms.LoginForm
+                            Assert.True(login.Visible)
+                            login.TxtInput.Text = "HELPLINE"
+                            ProgramHost.PressKey(login.TxtInput, Keys.Enter)
+                            Dim d = ProgramHost.Forms.DealerNameForm
+                            Assert.True(d.Visible)
+                            ' No licence file: the program's own helpline (GetLicenseInfo's defaults).
+                            Assert.Equal("Contoso Solutions", d.lblName.Text)
+                            Assert.Equal("Phone : 0000000000", d.lblPhone.Text)
+                            ProgramHost.PressKey(d, Keys.Space)
+                            login = ProgramHost.Forms.LoginForm
+                            Assert.True(login.Visible)
+                            For Each word In {"ADMIN", "ADMIN"}
+                                login.TxtInput.Text = word
+                                ProgramHost.PressKey(login.TxtInput, Keys.Enter)
+                            Next
+                            Assert.Equal(1, currentuserID)
+                            ReopenA01()
+                        End Sub)
+    End Sub
+
     ' ---- helpers
+
+    Private Shared Function VisibleForms() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f IsNot ProgramHost.Forms.mainform AndAlso f IsNot ProgramHost.Forms.MainMdi).ToList()
+    End Function
 
     ''' <summary>The lock screen's name (Enter moves on, and its Validating/Validated run) and password (the login button) for ADMIN.</summary>
     Private Shared Sub LogInAgain(f As changeuserform)

@@ -61,6 +61,46 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub DeleteYear_FromTheGateway_BacksItUpAndRemovesIt()
+        Job(Sub()
+                MakeData()
+                Dim folder = Path.Combine(Path.GetTempPath(), "w31-backup-" & Guid.NewGuid().ToString("N"))
+                Directory.CreateDirectory(folder)
+                Try
+                    CreateA02()
+                    ' The backup folder the program keeps with the company (the closing screen's choice).
+                    JetTestDb.Run(connectionStringLogin, "update company set backpath=? where type='ZZZZZ'", folder)
+                    ReopenA01()
+                    ' The desktop's R (the gateway), D, the year A02, Enter; the folder dialog answered OK.
+                    Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                    Dim g = ProgramHost.Forms.GateWayFrom
+                    g.DGV.CurrentCell = g.DGV("MENU", 3)
+                    ProgramHost.PressKey(g.DGV, Keys.Enter)
+                    Dim y = ProgramHost.Forms.YearFinanceListForm
+                    Assert.Equal(" DELETE", y.lblTitle.Text)
+                    Dim row = y.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id").Value) = "A02")
+                    y.DGV.CurrentCell = row.Cells("id")
+                    AnswerFileDialog()
+                    ProgramHost.PressKey(y.DGV, Keys.Enter)
+                    Assert.Equal(folder, y.txtPath.Text)
+                    ProgramHost.PressKey(y.txtPath, Keys.Enter)
+                    Assert.Contains("Company Deleted Succesfuly", ProgramHost.Dialogs)
+                    Assert.Equal(0, CInt(JetTestDb.Scalar(connectionStringLogin, "select count(*) from company where id='A02'")))
+                    Assert.False(File.Exists(Path.Combine(My.Application.Info.DirectoryPath, "DATA", "hms-A02.mdb")))
+                    ' The backup taken first (a database the program locks with its own password).
+                    Assert.True(New FileInfo(Assert.Single(Directory.GetFiles(folder, "Hms_A02_*.wvs*"))).Length > 0)
+                    Assert.True(ProgramHost.Forms.GateWayFrom.Visible)
+                Finally
+                    If CInt(JetTestDb.Scalar(connectionStringLogin, "select count(*) from company where id='A02'")) > 0 Then RemoveA02()
+                    JetTestDb.Run(connectionStringLogin, "update company set backpath='' where type='ZZZZZ'")
+                    JetTestDb.Run(YearDb("A01"), "delete from ledgername where id='7401'")
+                    ReopenA01()
+                    Directory.Delete(folder, True)
+                End Try
+            End Sub)
+    End Sub
+
     ' ---- helpers
 
     ''' <summary>
@@ -149,6 +189,39 @@ Public Class JobsYearTests
         ProgramHost.Forms.mainform.loginload()
         ProgramHost.Forms.mainform.Enabled = True
     End Sub
+
+    ''' <summary>
+    ''' Answers the next file or folder dialog (a modal form on the window thread) as the user does: types
+    ''' fileName into its name box when given, then presses its OK/Open button.
+    ''' </summary>
+    Friend Shared Sub AnswerFileDialog(Optional fileName As String = Nothing)
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm")
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               t.Dispose()
+                               Try
+                                   Dim all = AllControls(f)
+                                   ' The name box; the type box beside it takes a choice only.
+                                   If fileName IsNot Nothing Then all.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                                   all.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK" OrElse b.Text.Replace("&", "") = "Open").PerformClick()
+                               Catch
+                                   ' Not left open: the window thread would wait on it.
+                                   f.DialogResult = DialogResult.Cancel
+                               End Try
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function AllControls(c As Control) As List(Of Control)
+        Dim list As New List(Of Control)
+        For Each child As Control In c.Controls
+            list.Add(child)
+            list.AddRange(AllControls(child))
+        Next
+        Return list
+    End Function
 
     ''' <summary>Raises a control's event as the user's action does (a protected On... method).</summary>
     Private Shared Sub Raise(target As Control, method As String, args As EventArgs)
