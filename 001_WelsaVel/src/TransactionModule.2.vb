@@ -174,7 +174,9 @@ Partial Module transactionmodule
                     End Using
                 End Using
 
-                If billNo.Length > 0 Then Return billNo
+                ' An empty number (a purchase's, which the user types) is an answer too: the attempt
+                ' is not repeated, which without an exception would never end.
+                Return billNo
             Catch ex As Exception
                 ' Any exception uses up one of three attempts. After the third, the message is
                 ' shown and an empty string is returned.
