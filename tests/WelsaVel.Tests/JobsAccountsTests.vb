@@ -148,41 +148,56 @@ Public Class JobsAccountsTests
         Return f
     End Function
 
-    ''' <summary>The print panel's button, the format screen's Preview, and the preview window's document; the preview then closed and the voucher left.</summary>
-    Private Shared Function Preview(f As VoucherEntryForm, button As Button) As String
+    ''' <summary>The print panel's button, the format typed on the format screen, its Preview, and the preview window's
+    ''' document name and the pages it drew; the preview then closed and the voucher left.</summary>
+    Private Shared Function Preview(f As VoucherEntryForm, button As Button, format As String) As String
         button.PerformClick()
         Dim before = ProgramHost.Dialogs.Count
+        ProgramHost.Forms.VoucherPrintingForm.txtFormatName.Text = format
         ProgramHost.Forms.VoucherPrintingForm.btnPreview.PerformClick()
         Dim pv = ProgramHost.Forms.PrintPriviewForm
         Assert.True(pv.Visible)
-        ' The preview draws its page when shown.
-        ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(before).Any(Function(d) d.StartsWith("Settings to access printer")), "the preview's page", 10)
-        Dim name = pv.PrintPreviewControl1.Document.DocumentName
+        Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
+        Assert.Equal(New System.Drawing.Printing.PrinterSettings().PrinterName, doc.PrinterSettings.PrinterName)
+        AddHandler doc.PrintPage, Sub(s, e) pages += 1
+        AddHandler doc.EndPrint, Sub(s, e) ended = True
+        ' The preview draws its pages when shown.
+        ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+        Assert.Empty(ProgramHost.Dialogs.Skip(before))
         pv.btnClose.PerformClick()
         ProgramHost.PressKey(f.btnPrintNo, Keys.Escape)
         ProgramHost.PressKey(f.txtDate, Keys.Escape)
-        Return name
+        Return doc.DocumentName & "|" & pages
     End Function
 
     <Fact>
     Public Sub ReceiptPaymentJournal_AreSavedAndPreviewed_CashBookRunsThem()
         ProgramHost.RunDayFirst(Sub()
-                      ' "Voucher Print" on (Software Controls) offers the print after the save; the printer setup's row for
-                      ' this machine's ports stands for the printer its dialog would pick (none is installed here).
+                      ' "Voucher Print" on (Software Controls) offers the print after the save; the printer setup's rows for
+                      ' this machine's ports name the installed printer (its print dialog's pick).
                       Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name), print = setupmodule.Setting.VoucherPrint
+                      Dim printer = New System.Drawing.Printing.PrinterSettings().PrinterName
                       For port = 11 To 20
-                          JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "G PRINTER", "LASER", "G PRINTER", "A4", CStr(port), currentuserID, cmp)
+                          JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", printer, "LASER", "G PRINTER", "A4", CStr(port), currentuserID, cmp)
+                      Next
+                      ' A laser receipt format (I) and voucher format (H), made on the format screens: the page settings as
+                      ' offered, one line of text in the header.
+                      For Each fmt In {(Keys.I, "G RECEIPT LASER"), (Keys.H, "G VOUCHER LASER")}
+                          Dim c = JobsExportsTests.NewFormat(fmt.Item1, fmt.Item2)
+                          JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String))
+                          Dim ed = JobsExportsTests.PartLines(c, "B", {"DrawText(40,40,400,'CASH VOUCHER','Arial',14,1,0,0,0,0)"})
+                          ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+                          JobsExportsTests.CloseFormats(c)
                       Next
                       DataTable_PrnSetup()
                       setupmodule.Setting.VoucherPrint = "Y"
                       Try
-                          Dim before = ProgramHost.Dialogs.Count
                           Dim r = SaveCashVoucher("menureceipt", "Cr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "200")
                           Dim rno = r.txtVchNo.Text
-                          Assert.Equal("WAVES - NO-", Preview(r, r.btnPrintReceiptYes))
+                          Assert.Equal("WAVES - NO-|1", Preview(r, r.btnPrintReceiptYes, "G RECEIPT LASER"))
                           Dim p = SaveCashVoucher("menupayment", "Dr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "150")
                           Dim pno = p.txtVchNo.Text
-                          Assert.Equal("WAVES - NO-", Preview(p, p.btnPrintVoucherYes))
+                          Assert.Equal("WAVES - NO-|1", Preview(p, p.btnPrintVoucherYes, "G VOUCHER LASER"))
                           Dim dr = Signed("G RAM TRADERS"), cr = Signed("G SHYAM SUPPLIERS")
                           Dim j = OpenJournal()
                           EnterLine(j, "Dr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "50")
@@ -192,10 +207,7 @@ Public Class JobsAccountsTests
                           j.btnSaveYes.PerformClick()
                           ProgramHost.WaitFor(Function() j.panelPrint.Visible, "the print question", 30)
                           WaitPosted("G RAM TRADERS", dr + 50, "G SHYAM SUPPLIERS", cr - 50)
-                          Assert.Equal("WAVES - NO-", Preview(j, j.btnPrintVoucherYes))
-                          ' A new company's default receipt/voucher formats name no layout, and Mono draws no preview page
-                          ' without an installed printer.
-                          Assert.Equal({"Format Not Found", "Settings to access printer 'G PRINTER' are not valid."}, ProgramHost.Dialogs.Skip(before).Distinct().ToArray())
+                          Assert.Equal("WAVES - NO-|1", Preview(j, j.btnPrintVoucherYes, "G VOUCHER LASER"))
                           Assert.Equal({"R|Dr|200|0", "P|Cr|0|150"}, Query("select v.book, v.cd, v.debit, v.credit from vouchers v, ledgername l where l.id=v.pcode and l.lname='CASH' and v.vchno in (?,?) order by v.book desc", rno, pno).Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray)).ToArray())
                           ' The cash book: CASH, Enter, the period accepted; each line's running balance follows from the one before.
                           ProgramHost.ClickMenu("menucashbankbook")
@@ -217,10 +229,55 @@ Public Class JobsAccountsTests
                           alIndex -= 1
                       Finally
                           setupmodule.Setting.VoucherPrint = print
-                          JetTestDb.Run(connectionString, "delete from prnSetup where nameprn='G PRINTER'")
+                          JetTestDb.Run(connectionString, "delete from prnSetup where portprn='G PRINTER'")
                           DataTable_PrnSetup()
                           ProgramHost.Forms.mainform.Enabled = True
                       End Try
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LaserInvoiceFormat_PreviewsTheSaleBill()
+        ProgramHost.RunDayFirst(Sub()
+                      JobsReportsTests.MakeData()
+                      ' The printer setup's rows for this machine's ports name the installed printer (else its print dialog asks).
+                      Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name), printer = New System.Drawing.Printing.PrinterSettings().PrinterName
+                      For port = 11 To 20
+                          JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", printer, "LASER", "G LASER", "A4", CStr(port), currentuserID, cmp)
+                      Next
+                      DataTable_PrnSetup()
+                      ' SetUps > Formats, A (INVOICE), F2: "G LASER BILL", its page settings as offered (laser), a line of
+                      ' text in its header; F2 in the layout editor asks for the invoice number (JS1) and previews the bill.
+                      Dim c = JobsExportsTests.NewFormat(Keys.A, "G LASER BILL")
+                      JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String))
+                      Dim ed = JobsExportsTests.PartLines(c, "B", {"DrawText(40,40,400,'TAX INVOICE','Arial',14,1,0,0,0,0)"})
+                      Dim t As New Timer With {.Interval = 200}
+                      AddHandler t.Tick, Sub()
+                                             Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "Invoice No." AndAlso x.Controls.OfType(Of TextBox).Any())
+                                             If box Is Nothing Then Return
+                                             t.Stop()
+                                             box.Controls.OfType(Of TextBox).First().Text = "JS1"
+                                             box.DialogResult = DialogResult.OK
+                                         End Sub
+                      t.Start()
+                      Dim before = ProgramHost.Dialogs.Count
+                      ProgramHost.PressKey(ed.RichTextBox1, Keys.F2)
+                      Dim pv = ProgramHost.Forms.PrintPriviewForm
+                      Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
+                      JetTestDb.Run(connectionString, "delete from prnSetup where portprn='G LASER'")
+                      DataTable_PrnSetup()
+                      Assert.Equal(printer, doc.PrinterSettings.PrinterName)
+                      AddHandler doc.PrintPage, Sub(s, e) pages += 1
+                      AddHandler doc.EndPrint, Sub(s, e) ended = True
+                      ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+                      ' The page is drawn; the bill's variables stop at level 9 (the excise/batch values, NULL in JS1 as
+                      ' JobsReportsTests writes it): "Argument 'Expression' cannot be converted to type 'DBNull'".
+                      Assert.Equal({"Some problems found When Creatin Variable at Level 9"}, ProgramHost.Dialogs.Skip(before).Select(Function(d) d.Split(ChrW(13), ChrW(10))(0)).ToArray())
+                      Assert.Equal(1, pages)
+                      ProgramHost.PressKey(pv, Keys.Escape)
+                      ProgramHost.TypeKey(ed.RichTextBox1, ChrW(27))
+                      JobsExportsTests.CloseFormats(c)
+                      Assert.True(ProgramHost.Forms.mainform.Enabled)
                   End Sub)
     End Sub
 
