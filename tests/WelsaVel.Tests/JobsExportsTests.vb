@@ -263,7 +263,7 @@ Public Class JobsExportsTests
     ''' program passes (the menu itself opens ONLYFORSOFTform: Formats_AreLeftToTheSoftwareProvider).
     ''' Returns the format's parts screen.
     ''' </summary>
-    Private Shared Function NewFormat(letter As Keys, name As String) As CREATEFORMATform
+    Friend Shared Function NewFormat(letter As Keys, name As String) As CREATEFORMATform
         With ProgramHost.Forms
             unloadframe()
             .ShadowForm.Close() : .mainform.Enabled = False : .ShadowForm.Show() : .ShadowForm.ShadoAlign(.FormatTypeForm)
@@ -276,13 +276,13 @@ Public Class JobsExportsTests
     End Function
 
     ''' <summary>Enter on a part (its letter) of the format's parts screen.</summary>
-    Private Shared Sub OpenPart(c As CREATEFORMATform, part As String)
+    Friend Shared Sub OpenPart(c As CREATEFORMATform, part As String)
         c.DGV.CurrentCell = c.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("mnu").Value).StartsWith(part & ".")).Cells("mnu")
         ProgramHost.PressKey(c.DGV, Keys.Enter)
     End Sub
 
     ''' <summary>Page settings (part A): each given setting (by its serial) entered in its box, then Ctrl+S.</summary>
-    Private Shared Sub PageSettings(c As CREATEFORMATform, values As Dictionary(Of Integer, String))
+    Friend Shared Sub PageSettings(c As CREATEFORMATform, values As Dictionary(Of Integer, String))
         OpenPart(c, "A")
         ' The settings screen opens on its search: Enter, Enter lists every setting.
         Dim p = ProgramHost.Forms.formatPageSettingFORM
@@ -301,7 +301,7 @@ Public Class JobsExportsTests
     End Sub
 
     ''' <summary>A part's lines typed into the layout editor (left open).</summary>
-    Private Shared Function PartLines(c As CREATEFORMATform, part As String, lines As String()) As FORMATform
+    Friend Shared Function PartLines(c As CREATEFORMATform, part As String, lines As String()) As FORMATform
         OpenPart(c, part)
         Dim f = ProgramHost.Forms.FORMATform
         f.RichTextBox1.Text = String.Join(vbLf, lines)
@@ -311,7 +311,7 @@ Public Class JobsExportsTests
     End Function
 
     ''' <summary>Escape on the parts screen, the format list and the format types: back to the main window.</summary>
-    Private Shared Sub CloseFormats(c As CREATEFORMATform)
+    Friend Shared Sub CloseFormats(c As CREATEFORMATform)
         ProgramHost.PressKey(c.DGV, Keys.Escape)
         ProgramHost.PressKey(ProgramHost.Forms.FormatListForm.DGV, Keys.Escape)
         ProgramHost.PressKey(ProgramHost.Forms.FormatTypeForm.DGV, Keys.Escape)

@@ -140,6 +140,7 @@ Public Class JobsTransactionTests
         Setting.SaveAccounts = "Y" : Setting.MaintainStockItems = "Y" : Setting.Store = "01"
         JobsMastersTests.AddLedger("F1 RAM STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F5 GOPAL STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F3 HARI STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F4 SHYAM SUPPLIERS", "SUNDRY CREDITORS", Sub(l) l.txtCity.Text = "PUNE")
         CreateItem("F1 SOAP", "F1 SOAP", 200, 150, 100, "T", 5, "F1 GROUP", "3401")
         CreateItem("F1 OIL", "F1 OIL", 120, 90, 60, "T", 5, "F1 GROUP", "1507")
@@ -236,6 +237,112 @@ Public Class JobsTransactionTests
                                         Assert.True(f.panelPrint.Visible)
                                     Finally
                                         QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F3: Modify Sales lists the bill; Enter reopens it, Modify, Space on its line, quantity 3,
+    ' Ctrl+S and Save write it again under the same voucher.
+    <Fact>
+    Public Sub F3_SaleBill_ReopenedAndModified()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F3 HARI STORES", "", "2", "F1 SOAP"))
+                                    Dim before = Bill("S", "F3 HARI STORES")
+                                    Assert.Equal({"315"}, Lines(before.DefaultView.ToTable(False, "final")))
+                                    ' SetUps > Transaction: the number column's width, as the setup screen leaves it.
+                                    Setting.WidthNumberModifyTran = "256"
+                                    ' Users > Powers: sale bills may be modified and their lines edited (a new login's day
+                                    ' limit is empty, read as 0 days).
+                                    Dim oldDays = UserPower.SaleBillModifyUptoDays, oldEdit = UserPower.EditItemAfterEntry
+                                    UserPower.SaleBillModifyUptoDays = "999" : UserPower.EditItemAfterEntry = "Y"
+                                    ProgramHost.ClickMenu("modifysalesmenu")
+                                    Dim l = modTranForm(mTFind)
+                                    l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
+                                    l.btnAccept.PerformClick()
+                                    ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
+                                    JobsMastersTests.SeekRow(l.DGV, "vcn", before.Rows(0)("vcn").ToString())
+                                    ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                    Dim f = newTranForm(TFindex)
+                                    Assert.Equal("F3 HARI STORES", f.txtBillToName.Text)
+                                    f.btnModifyTransaction.PerformClick()
+                                    f.DGV.CurrentCell = f.DGV.Rows(0).Cells(f.DGV.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+                                    ProgramHost.PressKey(f.DGV, Keys.Space)
+                                    f.txtItemQty.Text = "3"
+                                    EnterToGrid(f, "")
+                                    ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                    f.btnSaveBill.PerformClick()
+                                    ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                    Dim after = Bill("S", "F3 HARI STORES")
+                                    Assert.Equal({before.Rows(0)("voucher").ToString() & " 472.5"}, Lines(after.DefaultView.ToTable(False, "voucher", "final")))
+                                    Dim v = after.Rows(0)("voucher")
+                                    Assert.Equal({"3 472.5"}, Lines(Rows("select qty, amount from dis where voucher=?", v)))
+                                    ' The postings rewritten once: party Dr 472.5, sales Cr 450, tax Cr 22.5.
+                                    Assert.Equal({"Dr 472.5", "Cr 450", "Cr 22.5"}, Lines(Rows("select cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
+                                    If Not f.IsDisposed Then QuitEntry(f)
+                                    ' Mono validates every box of a closing form, the list's empty report dates too.
+                                    l.AutoValidate = AutoValidate.Disable
+                                    l.btnCancel.PerformClick()
+                                    UserPower.SaleBillModifyUptoDays = oldDays : UserPower.EditItemAfterEntry = oldEdit
+                                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' SetUps > Formats (the branch behind its provider password, as JobsExportsTests opens it): a new
+    ''' INVOICE format printed as D.M.P. whose items part has the name and rate, then O (DEFAULT SETUPS),
+    ''' "Sale BILL", Enter and the format, Enter: the sale bill's print format. Returns the old default.
+    ''' </summary>
+    Private Shared Function DmpSaleFormat(name As String) As String
+        Dim c = JobsExportsTests.NewFormat(Keys.A, name)
+        JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String) From {{33, "Y"}})
+        Dim ed = JobsExportsTests.PartLines(c, "C", {"DT1(0,20,[BI_PROD.20])", "DT2(22,8,[BI_RATE.8.2])"})
+        ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+        JobsExportsTests.CloseFormats(c)
+        Dim old = Rows("select frmname from mdoc where frmtype='DEFAULT' and sno=1").Rows(0)(0) & ""
+        With ProgramHost.Forms
+            unloadframe()
+            .ShadowForm.Close() : .mainform.Enabled = False : .ShadowForm.Show() : .ShadowForm.ShadoAlign(.FormatTypeForm)
+            ProgramHost.PressKey(.FormatTypeForm.DGV, Keys.O)
+            Dim d = .DefaultFormatNameForm
+            d.txtSearch.Text = "Sale BILL"
+            ProgramHost.PressKey(d.txtSearch, Keys.Enter)
+            JobsMastersTests.SeekRow(d.DGV, "sno", "1")
+            ProgramHost.PressKey(d.DGV, Keys.Enter)
+            ' Mono's grid moves to the next row after the handled Enter (.NET does not): back to the row.
+            JobsMastersTests.SeekRow(d.DGV, "sno", "1")
+            JobsMastersTests.SeekRow(d.DGVNames, "frmname", name)
+            ProgramHost.PressKey(d.DGVNames, Keys.Enter)
+            ProgramHost.PressKey(d.DGV, Keys.Escape)
+        End With
+        Return old
+    End Function
+
+    ' F1: the saved bill printed to preview from its own print panel (View), in a D.M.P. format
+    ' made for it: the preview's text lines carry the items.
+    <Fact>
+    Public Sub F2_SaleBill_PrintedToPreview()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim old = DmpSaleFormat("F DMP BILL")
+                                    Assert.Equal("F DMP BILL", Rows("select frmname from mdoc where frmtype='DEFAULT' and sno=1").Rows(0)(0))
+                                    Dim f = KeyBill("newsalesmenu", "S", "F1 RAM STORES", "", "1", "F1 SOAP", "F1 OIL")
+                                    Try
+                                        Assert.True(f.panelPrint.Visible)
+                                        ProgramHost.Dialogs.Clear()
+                                        f.But_View.PerformClick()
+                                        Dim pv = ProgramHost.Forms.PrintPriviewForm
+                                        Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.Equal("D.M.P.", pv.printerType)
+                                        Dim text = pv.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("field").Value)).ToList()
+                                        ' Each item line: the name in 20 places, the rate from place 22.
+                                        Assert.Contains("F1 SOAP".PadRight(22) & "150.00", text)
+                                        Assert.Contains("F1 OIL".PadRight(22) & "90.00", text)
+                                        ProgramHost.PressKey(pv, Keys.Escape)
+                                    Finally
+                                        ' Escape on the preview gives the bill back to its entry, which has closed after the print.
+                                        If Not f.IsDisposed Then QuitEntry(f)
+                                        JetTestDb.Run(connectionString, "update mdoc set frmname=? where frmtype='DEFAULT' and sno=1", old)
+                                        DataTable_MDOC()
                                     End Try
                                 End Sub)
     End Sub
