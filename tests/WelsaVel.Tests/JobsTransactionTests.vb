@@ -141,6 +141,9 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F1 RAM STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F5 GOPAL STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F3 HARI STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F9 MOHAN STORES", "SUNDRY DEBTORS", Sub(l)
+                                                                            l.txtCity.Text = "PUNE" : l.txtStatus.Text = "CREDIT"
+                                                                        End Sub)
         JobsMastersTests.AddLedger("F4 SHYAM SUPPLIERS", "SUNDRY CREDITORS", Sub(l) l.txtCity.Text = "PUNE")
         CreateItem("F1 SOAP", "F1 SOAP", 200, 150, 100, "T", 5, "F1 GROUP", "3401")
         CreateItem("F1 OIL", "F1 OIL", 120, 90, 60, "T", 5, "F1 GROUP", "1507")
@@ -376,6 +379,50 @@ Public Class JobsTransactionTests
                                         Assert.Contains("Cr 94.5", Lines(Rows("select cd, debit + credit from vouchers where voucher=?", m.Rows(0)("voucher"))))
                                     Finally
                                         QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F9: a sale challan of 2 F1 SOAP, then Challan To Bill: F2 on the party makes a bill, which
+    ' loads the party's pending challan (SetUps > Transaction: Load Challan "A", automatic).
+    <Fact>
+    Public Sub F9_ChallanTurnedIntoABill()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    QuitEntry(KeyBill("newSaleChallanMenu", "S", "F9 MOHAN STORES", "", "2", "F1 SOAP"))
+                                    Dim challan = Rows("select m.voucher, m.challan, m.account, m.status, m.cash from mdis m, ledgername l where l.id=m.codep and l.lname=?", "F9 MOHAN STORES")
+                                    Assert.Equal(1, challan.Rows.Count)
+                                    ' Not yet billed (N), on credit (no cash carried into the bill as a split payment).
+                                    With challan.Rows(0)
+                                        Assert.True(.Item("account") & "" = "N" AndAlso Val(.Item("cash") & "") = 0, "challan: " & String.Join(" ", .ItemArray))
+                                    End With
+                                    Dim old = Setting.LoadChallan
+                                    Setting.LoadChallan = "A"
+                                    Try
+                                        ProgramHost.ClickMenu("menuChallanToBill")
+                                        Dim p = newPendingChallanBillForm(pcbIndex)
+                                        JobsMastersTests.SeekRow(p.DGV_CHALLAN, "lname", "F9 MOHAN STORES")
+                                        Assert.Equal("1", p.DGV_CHALLAN.CurrentRow.Cells("cnt").Value & "")
+                                        ProgramHost.PressKey(p.DGV_CHALLAN, Keys.F2)
+                                        Dim f = newTranForm(TFindex)
+                                        Assert.Equal("F9 MOHAN STORES", f.txtBillToName.Text)
+                                        ' Call_Bill queues Enter keys (SendKeys) for the entry: they are let through first.
+                                        Dim sw = Diagnostics.Stopwatch.StartNew()
+                                        Do While sw.ElapsedMilliseconds < 1000 : Application.DoEvents() : Loop
+                                        EnterToGrid(f, "")
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        Assert.True(f.panelSave.Visible, "status " & f.txtStatus.Text & ", advisor " & (f.MyCashAdvisor IsNot Nothing) & ", paymodes " & f.myDtPayModes.Rows.Count & ", lines " & String.Join(";", f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("billname").Value & " " & r.Cells("qty").Value & " " & r.Cells("tax").Value & " " & r.Cells("sstatax").Value & " " & r.Cells("rate").Value)) & ", pending " & f.myPendingVoucher & " " & String.Join(" | ", ProgramHost.Dialogs) & " " & String.Join(";", Lines(Rows("select d.ssta, d.tax, d.rate, d.amount from dis d, mdis m where d.voucher=m.voucher and m.voucher in (" & f.myPendingVoucher & ")"))))
+                                        f.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                        Dim m = Bill("S", "F9 MOHAN STORES")
+                                        ' The bill, and the challan moved onto its voucher as billed (C).
+                                        Assert.Equal({"C", "Y"}, Rows("select m.account from mdis m, ledgername l where l.id=m.codep and l.lname=? order by m.account", "F9 MOHAN STORES").Rows.Cast(Of DataRow).Select(Function(r) r(0) & "").ToArray())
+                                        Assert.Equal({"F1 SOAP 2 315"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=?", m.Rows(0)("voucher"))))
+                                        If Not f.IsDisposed Then QuitEntry(f)
+                                        ProgramHost.PressKey(p.DGV_CHALLAN, Keys.Escape)
+                                        p.btnExitWOsaveYES.PerformClick()
+                                    Finally
+                                        Setting.LoadChallan = old
                                     End Try
                                 End Sub)
     End Sub
