@@ -147,6 +147,9 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F4 SHYAM SUPPLIERS", "SUNDRY CREDITORS", Sub(l) l.txtCity.Text = "PUNE")
         CreateItem("F1 SOAP", "F1 SOAP", 200, 150, 100, "T", 5, "F1 GROUP", "3401")
         CreateItem("F1 OIL", "F1 OIL", 120, 90, 60, "T", 5, "F1 GROUP", "1507")
+        ' The schedule and narcotic marks as the item master writes them (the import's writer leaves
+        ' them empty, which a reopened bill's line cannot read).
+        JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname in (?, ?)", "F1 SOAP", "F1 OIL")
         DataTable_Items(0, "")
     End Sub
 
