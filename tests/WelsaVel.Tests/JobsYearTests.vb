@@ -72,6 +72,8 @@ Public Class JobsYearTests
                     ' The backup folder the program keeps with the company (the closing screen's choice).
                     JetTestDb.Run(connectionStringLogin, "update company set backpath=? where type='ZZZZZ'", folder)
                     ReopenA01()
+                    ' A year list another job left open would be shown again without its Load (and title).
+                    ProgramHost.Forms.YearFinanceListForm = Nothing
                     ' The desktop's R (the gateway), D, the year A02, Enter; the folder dialog answered OK.
                     Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
                     Dim g = ProgramHost.Forms.GateWayFrom
