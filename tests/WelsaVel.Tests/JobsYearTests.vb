@@ -72,8 +72,9 @@ Public Class JobsYearTests
                     ' The backup folder the program keeps with the company (the closing screen's choice).
                     JetTestDb.Run(connectionStringLogin, "update company set backpath=? where type='ZZZZZ'", folder)
                     ReopenA01()
-                    ' A year list another job left open would be shown again without its Load (and title).
-                    ProgramHost.Forms.YearFinanceListForm = Nothing
+                    ' Deleting a year is for operator 1 (ADMIN, as the host logs in); after some other jobs the
+                    ' year's reopening leaves currentuserID 0, and the gateway then says "You are not Authorised".
+                    currentuserID = 1
                     ' The desktop's R (the gateway), D, the year A02, Enter; the folder dialog answered OK.
                     Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
                     Dim g = ProgramHost.Forms.GateWayFrom
