@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports WelsaVel
 
@@ -15,10 +14,6 @@ Public Class JobsCommTests
         gw = gateway
     End Sub
 
-    Private Shared Sub Raise(target As Object, method As String, args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
-    End Sub
-
     ''' <summary>Transaction > Modify Sale Bills for today, JS1 opened (double click), then Print: the bill's print panel.</summary>
     Private Shared Function OpenBillPrintPanel() As transactionform
         Setting.WidthNumberModifyTran = "256"
@@ -31,7 +26,7 @@ Public Class JobsCommTests
         l.btnAccept.PerformClick()
         ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
         l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("vcn").Value) = "JS1").Cells("vcn")
-        Raise(l.DGV, "OnDoubleClick", EventArgs.Empty)
+        ProgramHost.Raise(l.DGV, "OnDoubleClick", EventArgs.Empty)
         Dim f = newTranForm(TFindex)
         Assert.Equal({"JS1", "630.00", ""}, {f.txtBillNo.Text, f.lblNetAmount.Text, f.lblOldBillAmountAmt.Text})
         f.btnPrintTransation.PerformClick()
@@ -39,20 +34,11 @@ Public Class JobsCommTests
         Return f
     End Function
 
-    ''' <summary>The SMS gateway's addresses as SMSAPI<compid>.TXT gives them, read by the program's loader.</summary>
-    Private Shared Sub PointSmsAtGateway()
-        IO.File.WriteAllLines(IO.Path.Combine(My.Application.Info.DirectoryPath, "SMSAPI" & compid & ".TXT"),
-                              {"http://127.0.0.1:8082/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]",
-                               "http://127.0.0.1:8082/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]",
-                               "http://127.0.0.1:8082/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"})
-        get_SmsApi()
-    End Sub
-
     <Fact>
     Public Sub Bill_IsSentBySmsAndWhatsApp()
         ProgramHost.RunDayFirst(Sub()
                                     JobsReportsTests.MakeData()
-                                    PointSmsAtGateway()
+                                    JobsPrintCommTests.PointSmsAtGateway()
                                     Dim viaWhatsApp = Setting.SendSmsUsingWhatsApp, helper = Setting.WhatsAppUsing3PartyApp
                                     Setting.SendSmsUsingWhatsApp = "N"
                                     Try

@@ -104,11 +104,6 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
-    ''' <summary>Raises a control's protected On... event method, as the user's action does.</summary>
-    Private Shared Sub Raise(target As Object, method As String, args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
-    End Sub
-
     ''' <summary>
     ''' Transaction > Sale > Modify Bills for today with the sale JS1 ticked. What the portal checks is
     ''' first entered as the masters hold it: the party's second address line, state, pincode and
@@ -150,7 +145,7 @@ Public Class JobsExportsTests
 
     ''' <summary>The list's E-Way/E-Invoice command, then Enter on the action of that letter (the newest panel is in front).</summary>
     Private Shared Sub EwayAction(f As modifyTransactionform, letter As String)
-        Raise(f.LblEwayBillCmd, "OnClick", EventArgs.Empty)
+        ProgramHost.Raise(f.LblEwayBillCmd, "OnClick", EventArgs.Empty)
         Dim menu = f.Controls.OfType(Of Panel).Where(Function(p) p.Visible).SelectMany(Function(p) p.Controls.OfType(Of DataGridView)).First(Function(g) g.Columns.Contains("cmd"))
         menu.CurrentCell = menu.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("cmd").Value) = letter & ".").Cells("cmd")
         ProgramHost.PressKey(menu, Keys.Enter)
@@ -179,7 +174,7 @@ Public Class JobsExportsTests
                 Dim f = ProgramHost.Forms.EwayBillForm
                 ' LoadSession asks the portal for a token (no stored one yet); Generate.
                 ProgramHost.WaitFor(Function() f.EWBSession.EwbApiLoginDetails.EwbAuthToken IsNot Nothing, "the portal's token")
-                Raise(f.LblTemplate, "OnClick", EventArgs.Empty)
+                ProgramHost.Raise(f.LblTemplate, "OnClick", EventArgs.Empty)
                 Dim row = f.DGV.Rows(0)
                 ProgramHost.WaitFor(Function() Convert.ToString(row.Cells("ewbno").Value) <> "", "the e-way bill number")
                 Dim number = Convert.ToString(row.Cells("ewbno").Value)
@@ -191,7 +186,7 @@ Public Class JobsExportsTests
                 ProgramHost.WaitFor(Function() File.Exists(pdf), "the bill's PDF")
                 Dim text = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
                 Assert.Matches("Valid Upto:\s*" & Today.AddDays(1).ToString("dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture) & " 11:59:59 PM", text)
-                Raise(f.LblBack, "OnClick", EventArgs.Empty)
+                ProgramHost.Raise(f.LblBack, "OnClick", EventArgs.Empty)
                 ' B. E-Way Bill Json for the same bill: the portal's bulk-upload file under Exports.
                 Dim exports = Path.Combine(Folder, "Exports")
                 Directory.CreateDirectory(exports)
@@ -306,7 +301,7 @@ Public Class JobsExportsTests
         Dim f = ProgramHost.Forms.FORMATform
         f.RichTextBox1.Text = String.Join(vbLf, lines)
         ' A key in the editor shows the caret's line (LN-n), which the save keeps with the lines.
-        Raise(f.RichTextBox1, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.End))
+        ProgramHost.Raise(f.RichTextBox1, "OnPreviewKeyDown", New PreviewKeyDownEventArgs(Keys.End))
         Return f
     End Function
 

@@ -51,18 +51,13 @@ Public Class JobsPrintCommTests
         Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
-    ''' <summary>Raises a control's protected On... event method, as the user's action does.</summary>
-    Private Shared Sub Raise(target As Object, method As String, args As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
-    End Sub
-
     ''' <summary>Master > Directory > Members, F2, the name and mobile, Ctrl+S and Yes, then Escape twice.</summary>
     Private Shared Sub NewMember(name As String, mobile As String)
         ProgramHost.ClickMenu("menuMembers")
         ProgramHost.PressKey(ProgramHost.Forms.PersonalDirectoryListForm.DGV, Keys.F2)
         Dim f = ProgramHost.Forms.PersonalDirectoryCreateForm
         f.txtCname.Text = name : f.txtMobile.Text = mobile
-        Raise(f.txtCname, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
+        ProgramHost.Raise(f.txtCname, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
         f.btnSaveYes.PerformClick()
         ProgramHost.PressKey(f.txtCname, Keys.Escape)
         ProgramHost.PressKey(ProgramHost.Forms.PersonalDirectoryListForm.DGV, Keys.Escape)
@@ -78,7 +73,7 @@ Public Class JobsPrintCommTests
     End Function
 
     ''' <summary>The SMS gateway's addresses as SMSAPI<compid>.TXT gives them (send, change password, balance), read by the program's loader.</summary>
-    Private Shared Sub PointSmsAtGateway()
+    Friend Shared Sub PointSmsAtGateway()
         File.WriteAllLines(Path.Combine(My.Application.Info.DirectoryPath, "SMSAPI" & compid & ".TXT"),
                            {"http://127.0.0.1:8082/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]",
                             "http://127.0.0.1:8082/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]",
@@ -125,11 +120,11 @@ Public Class JobsPrintCommTests
                             Setting.WhatsAppUsing3PartyApp = "P"
                             NewMember("M SITA DEVI", "9811100002")
                             Dim m = OpenMember("M SITA DEVI")
-                            Raise(m.linkSms, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(m.linkSms.Links(0)))
+                            ProgramHost.Raise(m.linkSms, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(m.linkSms.Links(0)))
                             Dim s = ProgramHost.Forms.WavesSMSForm
                             Assert.Equal("9811100002", s.txtTo.Text)
                             s.btnView.PerformClick()
-                            Raise(s.viewDGV, "OnCellClick", New DataGridViewCellEventArgs(4, 0))
+                            ProgramHost.Raise(s.viewDGV, "OnCellClick", New DataGridViewCellEventArgs(4, 0))
                             ProgramHost.WaitFor(Function() gw.Arrived().Contains("/send"), "the WhatsApp message")
                             s.btnViewOk.PerformClick()
                             s.btnSendSms.PerformClick()
@@ -145,7 +140,7 @@ Public Class JobsPrintCommTests
         ProgramHost.Run(Sub()
                             NewMember("M GOPAL DAS", "9811100003")
                             Dim m = OpenMember("M GOPAL DAS")
-                            Raise(m.linkEmail, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(m.linkEmail.Links(0)))
+                            ProgramHost.Raise(m.linkEmail, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(m.linkEmail.Links(0)))
                             Dim c = ProgramHost.Forms.EmailCreateForm
                             If c.Visible Then
                                 ' No sender yet: the account list opens the new-account form.

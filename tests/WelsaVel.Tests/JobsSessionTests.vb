@@ -71,9 +71,9 @@ Public Class JobsSessionTests
                             ProgramHost.ClickMenu("CalenderMenu")
                             Dim f = ProgramHost.Forms.calenderform
                             Assert.True(f.Visible)
-                            Raise(f.LblToDoCmd, "OnClick", EventArgs.Empty)
+                            ProgramHost.Raise(f.LblToDoCmd, "OnClick", EventArgs.Empty)
                             f.txtTodo.Text = "W10 CALL RAM TRADERS"
-                            Raise(f.txtTodo, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
+                            ProgramHost.Raise(f.txtTodo, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
                             Assert.Equal(1, CountRows("select count(*) from calender where misc1='todo' and remark='W10 CALL RAM TRADERS'"))
                             f.btnClose.PerformClick()
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
@@ -125,7 +125,7 @@ Public Class JobsSessionTests
                             Dim l = ProgramHost.Forms.last
                             Assert.True(l.Visible)
                             Assert.Equal("about", l.meLoadFrom)
-                            Raise(l, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
+                            ProgramHost.Raise(l, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
                             Assert.False(l.Visible)
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
                         End Sub)
@@ -201,7 +201,7 @@ Public Class JobsSessionTests
                                         Assert.Equal("Q. W31 Job 16", m.Buttons.Button16.Text)
                                         For i As Integer = 0 To jobs.Length - 1
                                             Dim before = VisibleForms()
-                                            Raise(m.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs(ChrW(AscW("A"c) + i)))
+                                            ProgramHost.Raise(m.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs(ChrW(AscW("A"c) + i)))
                                             Dim shown = VisibleForms().Except(before).Where(Function(f) Not f.Name.Contains("Shadow")).ToList()
                                             opened.Add(shown.FirstOrDefault()?.Name)
                                             For Each f In Enumerable.Reverse(shown)
@@ -217,7 +217,7 @@ Public Class JobsSessionTests
                                                      "BalanceSheetForm | ProfitLossForm | transactionform | transactionform | itemform | softsetupmenuform | changeuserform",
                                                      String.Join(" | ", opened))
                                         ' R, the last, leaves the year for the gateway.
-                                        Raise(m.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                                        ProgramHost.Raise(m.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
                                         Assert.True(ProgramHost.Forms.GateWayFrom.Visible)
                                     Finally
                                         For Each r As DataRow In saved.Rows
@@ -238,7 +238,7 @@ Public Class JobsSessionTests
                                         ' Without the right (a new user's), the graphs stay shut.
                                         JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", Left(pow1.PadRight(70), 70) & " " & Mid(pow1, 72))
                                         UserPowerModule.power()
-                                        Raise(tabs.PbGraph, "OnClick", EventArgs.Empty)
+                                        ProgramHost.Raise(tabs.PbGraph, "OnClick", EventArgs.Empty)
                                         Assert.IsType(Of DesktopImageUserControl)(Assert.Single(m.panelMain.Controls.Cast(Of Control)()))
                                         ' The users screen's Desktop right (place 71 of pow1), read as the login reads it.
                                         JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", Left(pow1.PadRight(70), 70) & "Y" & Mid(pow1, 72))
@@ -246,14 +246,14 @@ Public Class JobsSessionTests
                                         For Each view In {(tabs.PbGraph, GetType(CashBankGraphUserControl), "G"), (tabs.PbDebtor, GetType(DebtorCreditorsGraphsUserControl), "R"),
                                                           (tabs.PbMoving, GetType(MisAnalysisUserControl), "H"), (tabs.PbNumberSummary, GetType(NumberSummaryUserControl), "A"),
                                                           (tabs.PbTilesNew, GetType(TilesUserControl), "T"), (tabs.PbDesktop, GetType(DesktopImageUserControl), "D")}
-                                            Raise(view.Item1, "OnClick", EventArgs.Empty)
+                                            ProgramHost.Raise(view.Item1, "OnClick", EventArgs.Empty)
                                             Assert.IsType(view.Item2, Assert.Single(m.panelMain.Controls.Cast(Of Control)()))
                                             Assert.Equal(view.Item3, uset_Desktop)
                                         Next
                                     Finally
                                         JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", pow1)
                                         UserPowerModule.power()
-                                        Raise(tabs.PbDesktop, "OnClick", EventArgs.Empty)
+                                        ProgramHost.Raise(tabs.PbDesktop, "OnClick", EventArgs.Empty)
                                     End Try
                                 End Sub)
     End Sub
@@ -263,7 +263,7 @@ Public Class JobsSessionTests
         ProgramHost.RunDayFirst(Sub()
                                     ProgramHost.ClickMenu("CalenderMenu")
                                     Dim f = ProgramHost.Forms.calenderform
-                                    Raise(f.LblRemindersCmd, "OnClick", EventArgs.Empty)
+                                    ProgramHost.Raise(f.LblRemindersCmd, "OnClick", EventArgs.Empty)
                                     Dim a = ProgramHost.Forms.AppointMentListForm
                                     Assert.True(a.Visible)
                                     ProgramHost.PressKey(a.DGV, Keys.F2)
@@ -285,7 +285,7 @@ Public Class JobsSessionTests
     Public Sub Helpline_AtTheLoginAfterLogout_ShowsTheDealer()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuLogout")
-                            Raise(ProgramHost.Forms.last.PicLogin, "OnClick", EventArgs.Empty)
+                            ProgramHost.Raise(ProgramHost.Forms.last.PicLogin, "OnClick", EventArgs.Empty)
                             Dim login = ProgramHost.Forms.LoginForm
                             Assert.True(login.Visible)
                             login.TxtInput.Text = "HELPLINE"
@@ -318,7 +318,7 @@ Public Class JobsSessionTests
         Dim user = f.ChangeUserControl1.TxtUserName
         user.TextBox1.Focus()
         user.TextBox1.Text = "ADMIN"
-        Raise(user, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        ProgramHost.Raise(user, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
         Assert.Equal(1, confirmuserpass)
         f.ChangeUserControl1.TxtUserPass.TextBox1.Text = "ADMIN"
         f.ChangeUserControl1.BtnLogin.PerformClick()
@@ -350,12 +350,6 @@ Public Class JobsSessionTests
     Private Shared Function CountIn(cs As String, sql As String) As Integer
         Return CInt(JetTestDb.Scalar(cs, sql))
     End Function
-
-    ''' <summary>Raises a control's event as the user's action does (a protected On... method).</summary>
-    Private Shared Sub Raise(target As Control, method As String, args As EventArgs)
-        Dim m = target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing)
-        m.Invoke(target, {args})
-    End Sub
 
     ''' <summary>Runs work with the program's web service pointed at a local stand-in (stubs/AppLoginSer) on its own data folder.</summary>
     Private Shared Sub WithStandIn(work As Action(Of String))

@@ -76,7 +76,7 @@ Public Class JobsYearTests
                     ' year's reopening leaves currentuserID 0, and the gateway then says "You are not Authorised".
                     currentuserID = 1
                     ' The desktop's R (the gateway), D, the year A02, Enter; the folder dialog answered OK.
-                    Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                    ProgramHost.Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
                     Dim g = ProgramHost.Forms.GateWayFrom
                     g.DGV.CurrentCell = g.DGV("MENU", 3)
                     ProgramHost.PressKey(g.DGV, Keys.Enter)
@@ -153,7 +153,7 @@ Public Class JobsYearTests
 
     ''' <summary>The desktop's R (the gateway), E on it, Enter on the offered end date, Create and Yes.</summary>
     Private Shared Sub CreateA02()
-        Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+        ProgramHost.Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
         Dim g = ProgramHost.Forms.GateWayFrom
         Assert.True(g.Visible)
         g.DGV.CurrentCell = g.DGV("MENU", 4)
@@ -225,11 +225,5 @@ Public Class JobsYearTests
         Next
         Return list
     End Function
-
-    ''' <summary>Raises a control's event as the user's action does (a protected On... method).</summary>
-    Private Shared Sub Raise(target As Control, method As String, args As EventArgs)
-        Dim m = target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {args.GetType()}, Nothing)
-        m.Invoke(target, {args})
-    End Sub
 
 End Class
