@@ -11,7 +11,7 @@ Public Class JobsTradeModulesTests
     End Function
 
     ''' <summary>The company's type set through the program's company edit, the work run, and the type put back.</summary>
-    Private Shared Sub AsCompanyType(typ As String, work As Action)
+    Friend Shared Sub AsCompanyType(typ As String, work As Action)
         Dim old = comptype
         SetCompanyType(typ)
         Try
