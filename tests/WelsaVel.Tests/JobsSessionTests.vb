@@ -11,6 +11,13 @@ Imports WelsaVel
 ' another year or user leave the company A01 and ADMIN open as they found them.
 <Collection("program")>
 Public Class JobsSessionTests
+    Implements IClassFixture(Of JobsPrintCommTests.Gateway)
+
+    Private ReadOnly gw As JobsPrintCommTests.Gateway
+
+    Public Sub New(gateway As JobsPrintCommTests.Gateway)
+        gw = gateway
+    End Sub
 
     <Fact>
     Public Sub ChangeUser_LogsAdminInAgain()
@@ -119,12 +126,20 @@ Public Class JobsSessionTests
     End Sub
 
     <Fact>
-    Public Sub About_ShowsTheClosingScreenAndEscReturns()
+    Public Sub About_SupportReachesTheWhatsAppHelper_AndEscReturns()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuAbout")
                             Dim l = ProgramHost.Forms.last
                             Assert.True(l.Visible)
                             Assert.Equal("about", l.meLoadFrom)
+                            ' B6: the support picture sends the support number a message through the WhatsApp helper.
+                            Dim using3Party = Setting.WhatsAppUsing3PartyApp
+                            Setting.WhatsAppUsing3PartyApp = "P"
+                            ProgramHost.Raise(l.PicSupport, "OnClick", EventArgs.Empty)
+                            Setting.WhatsAppUsing3PartyApp = using3Party
+                            ProgramHost.WaitFor(Function() gw.Arrived().Contains("/send"), "the support message")
+                            Assert.Contains("""mobile"": ""9000000001""", gw.Arrived())
+                            Assert.True(l.Enabled)
                             ProgramHost.Raise(l, "OnKeyPress", New KeyPressEventArgs(ChrW(27)))
                             Assert.False(l.Visible)
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
