@@ -1,9 +1,13 @@
+Imports System.IO
+Imports System.Net
+Imports System.Security.Cryptography.X509Certificates
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' Group O: a bill sent by SMS and WhatsApp from the bill's own print panel
+' Group O: a bill sent by SMS, WhatsApp and e-mail from the bill's own print panel
 ' (Transaction > Modify Sale Bills, the bill, Print), to the message-gateway stand-in
-' (stubs/MessageGateway, HTTP on 127.0.0.1:8082). The bill and its party are JobsReportsTests.MakeData's.
+' (stubs/MessageGateway: HTTP on 127.0.0.1:8082, SMTP on 127.0.0.1:2525). The bill JS1 and its party
+' J RAM TRADERS are JobsReportsTests.MakeData's.
 <Collection("program")>
 Public Class JobsCommTests
     Implements IClassFixture(Of JobsPrintCommTests.Gateway)
@@ -14,21 +18,18 @@ Public Class JobsCommTests
         gw = gateway
     End Sub
 
-    ''' <summary>Transaction > Modify Sale Bills for today, JS1 opened (double click), then Print: the bill's print panel.</summary>
-    Private Shared Function OpenBillPrintPanel() As transactionform
+    ''' <summary>Transaction > Modify Sale Bills for today, the bill opened (double click), then Print: the bill's print panel.</summary>
+    Private Shared Function OpenBillPrintPanel(bill As String, net As String) As transactionform
         Setting.WidthNumberModifyTran = "256"
-        ' The bill's calculation type (mdis.ltype), "P" as the entry writes it for a new bill
-        ' (MakeData's writer leaves it empty, and the bill then totals its taxes only).
-        JetTestDb.Run(connectionString, "update mdis set ltype='P' where vcn='JS1' and type='S'")
         ProgramHost.ClickMenu("modifysalesmenu")
         Dim l = modTranForm(mTFind)
         l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
         l.btnAccept.PerformClick()
         ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
-        l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("vcn").Value) = "JS1").Cells("vcn")
+        l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("vcn").Value) = bill).Cells("vcn")
         ProgramHost.Raise(l.DGV, "OnDoubleClick", EventArgs.Empty)
         Dim f = newTranForm(TFindex)
-        Assert.Equal({"JS1", "630.00", ""}, {f.txtBillNo.Text, f.lblNetAmount.Text, f.lblOldBillAmountAmt.Text})
+        Assert.Equal({bill, net, ""}, {f.txtBillNo.Text, f.lblNetAmount.Text, f.lblOldBillAmountAmt.Text})
         f.btnPrintTransation.PerformClick()
         Assert.True(f.panelPrint.Visible)
         Return f
@@ -42,7 +43,7 @@ Public Class JobsCommTests
                                     Dim viaWhatsApp = Setting.SendSmsUsingWhatsApp, helper = Setting.WhatsAppUsing3PartyApp
                                     Setting.SendSmsUsingWhatsApp = "N"
                                     Try
-                                        Dim f = OpenBillPrintPanel()
+                                        Dim f = OpenBillPrintPanel("JS1", "630.00")
                                         ' SMS: the bill's message for the party's mobile, reviewed, then Send.
                                         f.btnPrint_Msg.PerformClick()
                                         Dim s = ProgramHost.Forms.WavesSMSForm
@@ -60,5 +61,99 @@ Public Class JobsCommTests
                                         Setting.SendSmsUsingWhatsApp = viaWhatsApp : Setting.WhatsAppUsing3PartyApp = helper
                                     End Try
                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Bill_IsSentByEmail()
+        ProgramHost.RunDayFirst(Sub()
+            JobsReportsTests.MakeData()
+            ' The bill's party gets an e-mail address, as the ledger master saves it (put back at the end).
+            JetTestDb.Run(connectionString, "update ledgername set email=? where lname=?", "q.ram@localhost", "J RAM TRADERS")
+            LorbeVik.LedgerModule.DataTable_Ledgers()
+            ' The company's logo, which the mail carries: reports\complogo.jpg, put there by the user (no code of the
+            ' program writes it; the desktop shows it as REPORTS\COMPLOGO.JPG); under the sender's own spelling, as
+            ' Mono's paths keep letter case.
+            Dim logo = Path.Combine(My.Application.Info.DirectoryPath, "reports", "complogo.jpg")
+            If Not File.Exists(logo) Then
+                Directory.CreateDirectory(Path.GetDirectoryName(logo))
+                Using b As New Drawing.Bitmap(8, 8) : b.Save(logo, Drawing.Imaging.ImageFormat.Jpeg) : End Using
+            End If
+            ' Port 12's printer, the CUPS printer "PDF", as SetUps > Printer Setups saves it once it is picked in the
+            ' system's print dialog (a modal dialog here), then reloaded.
+            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
+            JetTestDb.Run(connectionString, "delete from prnSetup where id=12 and cmp=?", cmp)
+            JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "PDF", "LASER", "PDF", "A4", 12, currentuserID, cmp)
+            DataTable_PrnSetup()
+            ' SetUps > Formats, A (INVOICE), F2: the laser format "Q LASER BILL" on port 12 (page setting 20), the
+            ' party's name in its header; then O (DEFAULT SETUPS): the sale bill's default format.
+            Dim c = JobsExportsTests.NewFormat(Keys.A, "Q LASER BILL")
+            JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String) From {{20, "12"}})
+            Dim ed = JobsExportsTests.PartLines(c, "B", {"DrawText(50,40,400,[BH_PARTYN.30],'Arial',12,1,0,0,0,0)"})
+            ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+            ProgramHost.TypeKey(ed.RichTextBox1, ChrW(27))
+            JobsExportsTests.CloseFormats(c)
+            Dim oldDefault = CStr(JetTestDb.Scalar(connectionString, "select frmname from mdoc where frmtype='DEFAULT' and sno=1") & "")
+            With ProgramHost.Forms
+                unloadframe()
+                .ShadowForm.Close() : .mainform.Enabled = False : .ShadowForm.Show() : .ShadowForm.ShadoAlign(.FormatTypeForm)
+                ProgramHost.PressKey(.FormatTypeForm.DGV, Keys.O)
+                Dim d = .DefaultFormatNameForm
+                d.DGV.CurrentCell = d.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CInt(r.Cells("sno").Value) = 1).Cells("field")
+                Dim bill = d.DGV.CurrentCell
+                ProgramHost.PressKey(d.DGV, Keys.Enter)
+                ' Mono's grid moves to the next row after the handled Enter (.NET does not): back to the sale bill's row.
+                d.DGV.CurrentCell = bill
+                d.DGVNames.CurrentCell = d.DGVNames.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("frmname").Value) = "Q LASER BILL").Cells(0)
+                ProgramHost.PressKey(d.DGVNames, Keys.Enter)
+                ProgramHost.PressKey(d.DGV, Keys.Escape)
+            End With
+            Dim pdfPrinter = Setting.PrintToPDF, trust = ServicePointManager.ServerCertificateValidationCallback
+            ' SetUps > Printer Setups > PRINTER FOR PDF: the CUPS printer "PDF".
+            Setting.PrintToPDF = "PDF"
+            ' Mono is told to trust the stand-in's own certificate (<data>/smtp.pem), no other.
+            Dim pem = File.ReadAllText(Path.Combine(Path.GetDirectoryName(gw.Received), "smtp.pem"))
+            Dim own As New X509Certificate2(Convert.FromBase64String(pem.Split({"-----BEGIN CERTIFICATE-----", "-----END CERTIFICATE-----"}, StringSplitOptions.None)(1)))
+            ServicePointManager.ServerCertificateValidationCallback = Function(sender, cert, chain, errors) cert IsNot Nothing AndAlso New X509Certificate2(cert).Thumbprint = own.Thumbprint
+            Try
+                Dim f = OpenBillPrintPanel("JS1", "630.00")
+                ProgramHost.Dialogs.Clear()
+                f.btnPrintEmail.PerformClick()
+                Dim w = ProgramHost.Forms.WavesMailerForm
+                Assert.True(w.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                Assert.Equal({"q.ram@localhost", "JS1"}, {w.txtTo.Text, w.txtSubject.Text})
+                Dim attached = CStr(w.DGV.Rows(0).Cells("note").Value)
+                ' The sender: a new account (F2 on the accounts, F2 again) on the stand-in's SMTP port, chosen with Enter.
+                ProgramHost.PressKey(w, Keys.F2)
+                If Not ProgramHost.Forms.EmailCreateForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.EmailListForm.DGV, Keys.F2)
+                Dim a = ProgramHost.Forms.EmailCreateForm
+                a.txtEmail.Text = "q.shop@localhost" : a.txtSmtpName.Text = "127.0.0.1" : a.txtSmtpPort.Text = "2525"
+                a.txtPassword.Text = "Q MAILPASS" : a.txtReType.Text = "Q MAILPASS"
+                a.btnSaveEmail.PerformClick()
+                a.btnQuit.PerformClick()
+                Dim list = ProgramHost.Forms.EmailListForm.DGV
+                list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("email").Value) = "q.shop@localhost").Cells("email")
+                ProgramHost.PressKey(list, Keys.Enter)
+                w.btnSend.PerformClick()
+                Console.WriteLine(String.Join(" | ", ProgramHost.Dialogs))
+                Assert.Contains("Send Success", ProgramHost.Dialogs)
+                Dim mail = gw.Arrived().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(x) x.Contains("""SMTP"""))
+                Console.WriteLine(mail)
+                Dim m = Newtonsoft.Json.Linq.JObject.Parse(mail)
+                Assert.Equal({"q.shop@localhost", "q.ram@localhost", "JS1"}, {CStr(m("from")), CStr(m("to")(0)), CStr(m("subject"))})
+                Assert.Contains("Please find herewith", CStr(m("text")))
+                ' The bill's PDF (the mailer's attachment row) is printed by Mono's PostScript printing, which takes the
+                ' program's Windows path as it is ("net48\EXPORTs\..."), so the mailer finds no file and sends none.
+                Assert.EndsWith(".pdf", attached)
+                Assert.Empty(m("attachments"))
+            Finally
+                Setting.PrintToPDF = pdfPrinter : ServicePointManager.ServerCertificateValidationCallback = trust
+                JetTestDb.Run(connectionString, "update mdoc set frmname=? where frmtype='DEFAULT' and sno=1", oldDefault)
+                ' The sender account goes (the members' mail test takes the first account, or makes its own when none).
+                JetTestDb.Run(connectionString, "delete from emailid where email=?", "q.shop@localhost")
+                JetTestDb.Run(connectionString, "update ledgername set email='' where lname=?", "J RAM TRADERS")
+                LorbeVik.LedgerModule.DataTable_Ledgers()
+                DataTable_MDOC()
+            End Try
+        End Sub)
     End Sub
 End Class

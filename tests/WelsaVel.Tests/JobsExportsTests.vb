@@ -233,6 +233,19 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub N3_EInvoiceCredits_AreAskedOfTheService()
+        ProgramHost.Run(Sub()
+                            ' The only e-invoice call the program makes (no code sends the request): SetUps' GST
+                            ' credit status asks the web service (the appLoginSer stand-in) for the API balance.
+                            ProgramHost.Dialogs.Clear()
+                            ProgramHost.ClickMenu("menuGSTCreditStatus")
+                            ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the balance")
+                            Console.WriteLine(String.Join(" | ", ProgramHost.Dialogs))
+                            Assert.Contains(ProgramHost.Dialogs, Function(d) Text.RegularExpressions.Regex.IsMatch(d, "^E-Way Bill and E-Invoice Api Balance is -?[0-9]+$"))
+                        End Sub)
+    End Sub
+
     ''' <summary>
     ''' Answers the next InputBox (a plain modal form with a text box and OK) with a text, as the user types it.
     ''' </summary>

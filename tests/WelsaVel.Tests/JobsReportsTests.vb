@@ -65,7 +65,7 @@ Public Class JobsReportsTests
         ProgramHost.WaitFor(Function() posting.IsCompleted, "the bill's account posting")
         Dim mdis As New MdisTransactionClass With {.Unid = unid, .Invtype = "G", .Type = type, .Codep = partyCode, .Voucher = voucherNo,
             .Svoucher = GetVoucherNo_Pend(), .Round = 0, .Cash = 0, .Final = total, .Account = "Y", .Status = "CREDIT", .Canc = "N", .Uncheck = "N",
-            .Syncs = "N", .Date = Format(billDate, "dd-MM-yyyy"), .PDate = Format(billDate, "dd-MM-yyyy"), .Vcn = billNo,
+            .Syncs = "N", .Date = Format(billDate, "dd-MM-yyyy"), .PDate = Format(billDate, "dd-MM-yyyy"), .Vcn = billNo, .Ltype = "P", .ExciseDuty = New MdisTransactionExciseDutyClass With {.Bedonp = "0"},
             .Ceby = EncryptData(currentuserNAME), .Cedt = EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss"))}
         With mdis.Taxes
             .Salun = "LOCAL" : .Amountt = taxable : .Taxamo = 2 * half : .Sgstt = half : .Cgstt = half
