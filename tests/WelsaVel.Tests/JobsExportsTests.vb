@@ -236,8 +236,8 @@ Public Class JobsExportsTests
     <Fact>
     Public Sub N3_EInvoiceCredits_AreAskedOfTheService()
         ProgramHost.Run(Sub()
-                            ' The only e-invoice call the program makes (no code sends the request): SetUps' GST
-                            ' credit status asks the web service (the appLoginSer stand-in) for the API balance.
+                            ' The only e-invoice call the program makes (no code sends the request): SetUps > GST LOGIN
+                            ' SETUPS > Check Credit Status asks the web service (the appLoginSer stand-in) for the API balance.
                             ProgramHost.Dialogs.Clear()
                             ProgramHost.ClickMenu("menuGSTCreditStatus")
                             ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the balance")
