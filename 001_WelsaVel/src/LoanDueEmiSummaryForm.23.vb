@@ -98,16 +98,14 @@ Partial Public Class LoanDueEmiSummaryForm
             ' header width.
             DGV.Columns("Name").Width = Me.lblName.Width - 200
             DGV.Columns("Name").Visible = True
-            ' Column lookup by name ignores case, so "name", "city" and "dueEmi" find the columns
-            ' added as "Name", "City" and "dueemi".
             DGV.Columns("Name").DisplayIndex = Lcol
             DGV.Columns("Name").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Lcol = Lcol + 1
 
-            DGV.Columns("city").Width = 200
-            DGV.Columns("city").Visible = True
-            DGV.Columns("city").DisplayIndex = Lcol
-            DGV.Columns("city").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("City").Width = 200
+            DGV.Columns("City").Visible = True
+            DGV.Columns("City").DisplayIndex = Lcol
+            DGV.Columns("City").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             Lcol = Lcol + 1
 
             DGV.Columns("emiamt").Width = Me.LblEmiAmount.Width
@@ -122,10 +120,10 @@ Partial Public Class LoanDueEmiSummaryForm
             DGV.Columns("totalemi").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Lcol = Lcol + 1
 
-            DGV.Columns("dueEmi").Width = Me.lblDueEmi.Width
-            DGV.Columns("dueEmi").Visible = True
-            DGV.Columns("dueEmi").DisplayIndex = Lcol
-            DGV.Columns("dueEmi").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("dueemi").Width = Me.lblDueEmi.Width
+            DGV.Columns("dueemi").Visible = True
+            DGV.Columns("dueemi").DisplayIndex = Lcol
+            DGV.Columns("dueemi").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Lcol = Lcol + 1
 
             DGV.Columns("balance").Width = Me.lblDueAmount.Width
@@ -236,7 +234,7 @@ Partial Public Class LoanDueEmiSummaryForm
                         Dim drr() As DataRow = dtSupportAll.Select("code='" & ROW("larea") & "' and sgcode='AREA'")
                         For Each drr1 In drr
                             ROW("areaName") = drr1("sname")
-                            .Cells("area").Value = drr1("sname")
+                            .Cells("Area").Value = drr1("sname")
                         Next
                         Dim dr() As System.Data.DataRow = dtSupportAll.Select("code='" & ROW("lrout") & "' and sgcode='ROUTE'")
                         Dim drr11 As DataRow

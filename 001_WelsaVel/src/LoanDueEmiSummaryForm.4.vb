@@ -9,9 +9,9 @@ Partial Public Class LoanDueEmiSummaryForm
             lblNameBot.Text = DGV.Item("Name", DGV.CurrentRow.Index).Value
             lblAdd1.Text = DGV.Item("Add1", DGV.CurrentRow.Index).Value
             lblAdd2.Text = DGV.Item("Add2", DGV.CurrentRow.Index).Value
-            lblCity.Text = DGV.Item("city", DGV.CurrentRow.Index).Value
+            lblCity.Text = DGV.Item("City", DGV.CurrentRow.Index).Value
             lblCont.Text = DGV.Item("Contact", DGV.CurrentRow.Index).Value
-            lblPhone.Text = DGV.Item("phone", DGV.CurrentRow.Index).Value
+            lblPhone.Text = DGV.Item("Phone", DGV.CurrentRow.Index).Value
 
 
         Catch ex As Exception

@@ -35,7 +35,7 @@ Partial Public Class StitchingForm
                 myEntryDate = DecryptData(dr("cedt") & String.Empty)
                 myVoucherNo = dr("voucher")
                 myEntryNo = dr("challan")
-                txtEntryDate.Text = Format(Convert.ToDateTime(dr("chdate")), "dd-MM-yyyy HH:MM")
+                txtEntryDate.Text = Format(Convert.ToDateTime(dr("chdate")), "dd-MM-yyyy HH:mm")
                 txtStatus.Text = dr("status")
                 ' codep, lname and the gene and remark2 columns are assigned without a null guard,
                 ' so they must hold values.
@@ -109,8 +109,8 @@ Partial Public Class StitchingForm
                         bk += 1
                     End If
                     DGV.Rows(DGV.Rows.Count - 1).Cells("qty").Value = dkr("qty")
-                    DGV.Rows(DGV.Rows.Count - 1).Cells("delDate").Value = Format(Convert.ToDateTime(dkr("exp")), "dd-MM-yyyy HH:MM")
-                    DGV.Rows(DGV.Rows.Count - 1).Cells("trialDate").Value = Format(Convert.ToDateTime(dkr("mfd")), "dd-MM-yyyy HH:MM")
+                    DGV.Rows(DGV.Rows.Count - 1).Cells("delDate").Value = Format(Convert.ToDateTime(dkr("exp")), "dd-MM-yyyy HH:mm")
+                    DGV.Rows(DGV.Rows.Count - 1).Cells("trialDate").Value = Format(Convert.ToDateTime(dkr("mfd")), "dd-MM-yyyy HH:mm")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("amount").Value = Format(dkr("rate_qty"), "0.00")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("sno").Value = dkr("misc1")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("code").Value = dkr("code")

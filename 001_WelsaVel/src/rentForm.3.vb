@@ -31,7 +31,7 @@ Partial Public Class rentForm
                 ' read by rentUpdate_Stocks.
                 myVoucherNo = vRow("voucher")
                 myEntryNo = vRow("challan")
-                txtEntryDate.Text = Format(Convert.ToDateTime(vRow("chdate")), "dd-MM-yyyy HH:MM")
+                txtEntryDate.Text = Format(Convert.ToDateTime(vRow("chdate")), "dd-MM-yyyy HH:mm")
                 txtStatus.Text = vRow("status")
                 myPartyCode = vRow("codep")
                 myPartyName = vRow("lname")
@@ -109,8 +109,8 @@ Partial Public Class rentForm
                     End If
                     DGV.Rows(DGV.Rows.Count - 1).Cells("size").Value = row("batch")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("qty").Value = row("qty")
-                    DGV.Rows(DGV.Rows.Count - 1).Cells("delDate").Value = Format(Convert.ToDateTime(row("mfd")), "dd-MM-yyyy HH:MM")
-                    DGV.Rows(DGV.Rows.Count - 1).Cells("recDate").Value = Format(Convert.ToDateTime(row("exp")), "dd-MM-yyyy HH:MM")
+                    DGV.Rows(DGV.Rows.Count - 1).Cells("delDate").Value = Format(Convert.ToDateTime(row("mfd")), "dd-MM-yyyy HH:mm")
+                    DGV.Rows(DGV.Rows.Count - 1).Cells("recDate").Value = Format(Convert.ToDateTime(row("exp")), "dd-MM-yyyy HH:mm")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("amount").Value = Format(row("rate_qty"), "0.00")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("sno").Value = row("misc1")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("code").Value = row("code")

@@ -135,42 +135,79 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' W5: a stitching booking saved as a type T entry with its customer.
+    ' W5: a stitching booking saved as a type T entry, then changed from the modify list: its one header row
+    ' carries the new advance and remark. A receipt with an amount and no cash is refused.
     <Fact>
-    Public Sub Stitching_BookingIsSaved()
-        ProgramHost.Run(Sub()
-                            DayFirst(Sub()
-                                         ProgramHost.ClickMenu("menuStitchingNew")
-                                         Dim f = ProgramHost.Forms.StitchingForm
-                                         f.txtTask.Text = "Booking" : f.txtEntryDate.Text = Now.ToString("dd/MM/yyyy HH:mm")
-                                         f.txtPatName.Text = "W STITCH CUSTOMER" : f.txtMobile.Text = "9800000173"
-                                         f.txtNetAmount.Text = "500" : f.txtAdvance.Text = "200"
-                                         f.btnSave.PerformClick()
-                                         Assert.Equal(200.0, CDbl(Scalar("select cash from mdis where type='T' and gene1=?", "W STITCH CUSTOMER")))
-                                         Assert.Equal("9800000173", CStr(Scalar("select gene2 from mdis where type='T' and gene1=?", "W STITCH CUSTOMER")))
-                                         f.Close()
-                                         ProgramHost.Forms.mainform.Enabled = True
-                                     End Sub)
-                        End Sub)
+    Public Sub Stitching_BookingIsSavedAndModified()
+        ProgramHost.RunDayFirst(Sub()
+                                    ProgramHost.ClickMenu("menuStitchingNew")
+                                    Dim f = ProgramHost.Forms.StitchingForm
+                                    ' No file picks the entry's party (its box is read only): the cash ledger.
+                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname='CASH'"))
+                                    f.txtPatName.Text = "W5 STITCH CUSTOMER" : f.txtMobile.Text = "9800000173"
+                                    f.txtNetAmount.Text = "500" : f.txtAdvance.Text = "200"
+                                    f.btnSave.PerformClick()
+                                    Dim no = f.txtEntryNo.Text
+                                    Assert.Equal(200.0, CDbl(Scalar("select cash from mdis where type='T' and challan=?", no)))
+                                    f.Close()
+
+                                    ProgramHost.ClickMenu("menuStitchingModify")
+                                    Dim m = ProgramHost.Forms.StitchingModifyForm
+                                    m.txtSearch.Text = no
+                                    ProgramHost.PressKey(m.DGV, Keys.Enter)
+                                    f = ProgramHost.Forms.StitchingForm
+                                    Assert.Equal("9800000173", f.txtMobile.Text)
+                                    f.txtAdvance.Text = "300" : f.txtRemark.Text = "W5 ALTERED"
+                                    f.btnSave.PerformClick()
+                                    Assert.Equal("300.0|W5 ALTERED|1", CStr(Scalar("select max(cash)||'|'||max(remark2)||'|'||count(*) from mdis where type='T' and challan=?", no)))
+                                    f.Close()
+                                    ProgramHost.PressKey(m.DGV, Keys.Escape)
+
+                                    ProgramHost.ClickMenu("menuStitchingNew")
+                                    f = ProgramHost.Forms.StitchingForm
+                                    f.txtTask.Text = "Receive" : f.txtNetAmount.Text = "500"
+                                    f.btnSave.PerformClick()
+                                    Assert.Contains("Please deposite cash Rs.500", ProgramHost.Dialogs)
+                                    f.Close()
+                                End Sub)
     End Sub
 
-    ''' <summary>The program's splash sets a day-first culture through Application.CurrentCulture, which under
-    ''' Mono does not reach the thread; the forms' dd-MM-yyyy dates need it.</summary>
-    Private Shared Sub DayFirst(work As Action)
-        Dim keep = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
-        Try
-            work()
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = keep
-        End Try
+    ' W4: a rent booking saved from its menu and found by the booking report (previewed); a period with no
+    ' bookings is refused.
+    <Fact>
+    Public Sub Rent_BookingIsSavedAndReported()
+        ProgramHost.RunDayFirst(Sub()
+                                    ProgramHost.ClickMenu("menuRentIssueNew")
+                                    Dim f = ProgramHost.Forms.rentForm
+                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname='CASH'"))
+                                    f.txtPatName.Text = "W4 RENT CUSTOMER" : f.txtMobile.Text = "9800000174"
+                                    f.txtNetAmount.Text = "1500" : f.txtAdvance.Text = "500"
+                                    f.btnSave.PerformClick()
+                                    Dim no = f.txtEntryNo.Text
+                                    Assert.Equal(1500.0, CDbl(Scalar("select final from mdis where type='M' and challan=?", no)))
+                                    f.Close()
+                                    ProgramHost.Forms.mainform.Enabled = True
+
+                                    ProgramHost.ClickMenu("menuRentReports")
+                                    ProgramHost.PressKey(ProgramHost.Forms.RentReportMenuForm.DGV, Keys.C)
+                                    Dim r = ProgramHost.Forms.RentReportsForm
+                                    r.txtDateFrom.Text = "01-04-2020" : r.txtDateTo.Text = "01-04-2020"
+                                    r.btnPreviewReport.PerformClick()
+                                    Assert.Contains("No record found", ProgramHost.Dialogs)
+                                    r.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : r.txtDateTo.Text = r.txtDateFrom.Text
+                                    r.btnPreviewReport.PerformClick()
+                                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                                    Assert.True(pv.Visible)
+                                    Assert.Equal(1, pv.totalPage)
+                                    pv.btnClose.PerformClick()
+                                    r.btnCancelReort.PerformClick()
+                                End Sub)
     End Sub
 
     ' W6: an optical job with the right eye's power saved as a job (J) line; no customer chosen is refused.
     <Fact>
     Public Sub OpticalJob_IsSavedWithItsPower()
-        ProgramHost.Run(Sub()
-                            DayFirst(Sub()
+        ProgramHost.RunDayFirst(Sub()
                                          ProgramHost.ClickMenu("jobEntryMenu")
                                          Dim f = ProgramHost.Forms.OpticalDetailForm
                                          f.txtPartyName.Text = "Select Customer"
@@ -193,7 +230,6 @@ Public Class JobsTradeModulesTests
                                          f.btnExitPrint.PerformClick()
                                          f.btnExitMain.PerformClick()
                                      End Sub)
-                        End Sub)
     End Sub
 
     ' W8: an employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
@@ -243,12 +279,12 @@ Public Class JobsTradeModulesTests
     End Sub
 
 
-    ' W7: a loan for a debtor picked from the loan-create ledger list: 100000 at 12% reducing for a year gives
-    ' 12 EMIs of 8885, saved with its schedule and listed; its delete stays behind the refused OTP permission.
+    ' W7: in a finance company, a loan for a debtor picked from the loan-create ledger list: 100000 at 12% reducing
+    ' for a year gives 12 EMIs of 8885, saved with its schedule and listed; its delete stays behind the refused OTP
+    ' permission; then it is foreclosed.
     <Fact>
-    Public Sub Loan_IsCreatedWithItsScheduleAndListed()
-        ProgramHost.Run(Sub()
-                            DayFirst(Sub()
+    Public Sub Loan_IsCreatedListedAndForeclosed()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
                                          JobsMastersTests.AddLedger("W7 LOAN PARTY", "SUNDRY DEBTORS")
                                          ProgramHost.ClickMenu("menuCreateALoan")
                                          Dim list = newLedgerForm(ledIndex)
@@ -283,8 +319,26 @@ Public Class JobsTradeModulesTests
                                          ' until a report is asked for); .NET validates the active control only.
                                          l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
                                          ProgramHost.PressKey(l.DGV, Keys.Escape)
-                                     End Sub)
-                        End Sub)
+
+                                         ' Foreclosed from its menu: a date that is none is refused; the loan's 12 unpaid EMIs
+                                         ' are closed under a foreclosure row, and the party has no running loan left.
+                                         ProgramHost.ClickMenu("MenuLoanForeClosure")
+                                         list = newLedgerForm(ledIndex)
+                                         JobsMastersTests.SeekRow(list.DGV, "lname", "W7 LOAN PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim fc = ProgramHost.Forms.LoanForeclosureForm
+                                         fc.txtDate.Text = "31-13-2026"
+                                         ProgramHost.PressKey(fc.txtDate, Keys.Enter)
+                                         Assert.Contains("PLEASE FEED A VALID DATE", ProgramHost.Dialogs)
+                                         fc.txtDate.Text = Format(Today, "dd-MM-yyyy")
+                                         ProgramHost.PressKey(fc.txtDate, Keys.Enter)
+                                         JobsMastersTests.SeekRow(fc.DGV, "vcn", "W7001")
+                                         Assert.Equal(12, CInt(fc.DGV.CurrentRow.Cells("emidue").Value))
+                                         ProgramHost.PressKey(fc.DGV, Keys.Enter)
+                                         Assert.Equal(12.0, CDbl(Scalar("select emidue from floan where vcn=?", "W7001")))
+                                         Assert.Contains("No running loan of W7 LOAN PARTY", ProgramHost.Dialogs)
+                                         ProgramHost.PressKey(fc.DGV, Keys.Escape)
+                                     End Sub))
     End Sub
 
 End Class

@@ -1,0 +1,48 @@
+' The entry's Load and close.
+Partial Public Class StitchingForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' A new entry draws its voucher number (slipno), which its header, lines and payments share, and
+    ''' offers the current date and time.
+    ''' </summary>
+    Private Sub StitchingForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Me.Left = 0 : Me.Top = 0 : Me.Width = mainwidth : Me.Height = mainheight
+        ' The grids' columns, under the names the entry's load and save read; lines come from the entry fields,
+        ' so the grid offers no blank row (the save writes every row).
+        DGV.AllowUserToAddRows = False
+        DGV.Columns.Clear()
+        For Each c As String() In New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"dress", "Dress"}, New String() {"tailor", "Tailor"}, New String() {"dsm", "dsm"},
+                New String() {"qty", "Qty"}, New String() {"trialDate", "Trial Date"}, New String() {"delDate", "Delivery Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}
+            DGV.Columns.Add(c(0), c(1))
+        Next
+        For Each c As String In {"chkIssue", "chkRec"}
+            DGV.Columns.Add(New DataGridViewCheckBoxColumn With {.Name = c, .HeaderText = IIf(c = "chkIssue", "Given", "Received")})
+        Next
+        For Each c As String In {"code", "dsm"}
+            If DGV.Columns.Contains(c) Then DGV.Columns(c).Visible = False
+        Next
+        DGV_Payment.Columns.Clear()
+        For Each c As String() In New String()() {New String() {"pdate", "Date"}, New String() {"debit", "Received"}, New String() {"credit", "Paid"}, New String() {"remark", "Remark"}}
+            DGV_Payment.Columns.Add(c(0), c(1))
+        Next
+        If meLoadAs = "new" Then
+            myVoucherNo = GetVoucherNo()
+            txtEntryDate.Text = Format(Now, "dd/MM/yyyy HH:mm")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Gives the window that opened the entry back: the modify list (its entries read again) or the main window.
+    ''' </summary>
+    Private Sub StitchingForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If meLoadFrom = StitchingModifyForm.Name Then
+            StitchingModifyForm.Enabled = True
+            StitchingModifyForm.Load_Entries()
+            StitchingModifyForm.DGV.Focus()
+        Else
+            mainform.Enabled = True
+            loadframe()
+        End If
+    End Sub
+End Class
