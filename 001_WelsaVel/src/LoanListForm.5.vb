@@ -447,12 +447,12 @@ Partial Public Class LoanListForm
 
         'Align column date
         myDisIndex = myDisIndex + 1
-        DGV.Columns("eDate").DisplayIndex = myDisIndex
+        DGV.Columns("edate").DisplayIndex = myDisIndex
 
-        DGV.Columns("eDate").Width = lblDate.Width
-        DGV.Columns("eDate").Visible = True
-        DGV.Columns("eDate").DefaultCellStyle.Format = "dd-MMM"
-        DGV.Columns("eDate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+        DGV.Columns("edate").Width = lblDate.Width
+        DGV.Columns("edate").Visible = True
+        DGV.Columns("edate").DefaultCellStyle.Format = "dd-MMM"
+        DGV.Columns("edate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         'Align column lname
         myDisIndex = myDisIndex + 1
@@ -490,13 +490,13 @@ Partial Public Class LoanListForm
 
             lblAmount.Text = "PENALTY AMOUNT"
             myDisIndex = myDisIndex + 1
-            DGV.Columns("pnltAmount").DisplayIndex = myDisIndex
-            DGV.Columns("pnltAmount").Width = lblAmount.Width
-            DGV.Columns("pnltAmount").Visible = True
-            DGV.Columns("pnltAmount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("pnltamount").DisplayIndex = myDisIndex
+            DGV.Columns("pnltamount").Width = lblAmount.Width
+            DGV.Columns("pnltamount").Visible = True
+            DGV.Columns("pnltamount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             ' Setting.Deci sets the decimal places. For example, 2 gives "N2" and shows 1234.5 as
             ' 1,234.50.
-            DGV.Columns("pnltAmount").DefaultCellStyle.Format = "N" & Setting.Deci
+            DGV.Columns("pnltamount").DefaultCellStyle.Format = "N" & Setting.Deci
 
 
         ElseIf meLoadAs = "foreclosure" Then
@@ -517,11 +517,11 @@ Partial Public Class LoanListForm
 
             lblAmount.Text = "PAID AMOUNT"
             myDisIndex = myDisIndex + 1
-            DGV.Columns("AmountDue").DisplayIndex = myDisIndex
-            DGV.Columns("AmountDue").Width = lblAmount.Width
-            DGV.Columns("AmountDue").Visible = True
-            DGV.Columns("AmountDue").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("AmountDue").DefaultCellStyle.Format = "N" & Setting.Deci
+            DGV.Columns("amountdue").DisplayIndex = myDisIndex
+            DGV.Columns("amountdue").Width = lblAmount.Width
+            DGV.Columns("amountdue").Visible = True
+            DGV.Columns("amountdue").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("amountdue").DefaultCellStyle.Format = "N" & Setting.Deci
 
         Else
 
@@ -539,11 +539,11 @@ Partial Public Class LoanListForm
 
             'loanAmount
             myDisIndex = myDisIndex + 1
-            DGV.Columns("loanAmount").DisplayIndex = myDisIndex
-            DGV.Columns("loanAmount").Width = lblAmount.Width
-            DGV.Columns("loanAmount").Visible = True
-            DGV.Columns("loanAmount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("loanAmount").DefaultCellStyle.Format = "N" & Setting.Deci
+            DGV.Columns("loanamount").DisplayIndex = myDisIndex
+            DGV.Columns("loanamount").Width = lblAmount.Width
+            DGV.Columns("loanamount").Visible = True
+            DGV.Columns("loanamount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("loanamount").DefaultCellStyle.Format = "N" & Setting.Deci
         End If
 
     End Sub

@@ -5,6 +5,20 @@ Partial Public Class rentForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' Gives the window that opened the entry back: the modify list (its entries read again) or the main window.
+    ''' </summary>
+    Private Sub rentForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If meLoadFrom = rentModifyForm.Name Then
+            rentModifyForm.Enabled = True
+            rentModifyForm.Load_Entries()
+            rentModifyForm.DGV.Focus()
+        Else
+            mainform.Enabled = True
+            loadframe()
+        End If
+    End Sub
+
+    ''' <summary>
     ''' A new entry draws its voucher number (slipno), which its header, lines and payments share, and
     ''' offers the current date and time.
     ''' </summary>

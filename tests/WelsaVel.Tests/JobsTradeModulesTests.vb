@@ -172,10 +172,10 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
-    ' W4: a rent booking saved from its menu and found by the booking report (previewed); a period with no
-    ' bookings is refused.
+    ' W4: a rent booking saved from its menu, changed from the modify list and found by the booking report
+    ' (previewed); a period with no bookings is refused.
     <Fact>
-    Public Sub Rent_BookingIsSavedAndReported()
+    Public Sub Rent_BookingIsSavedModifiedAndReported()
         ProgramHost.RunDayFirst(Sub()
                                     ProgramHost.ClickMenu("menuRentIssueNew")
                                     Dim f = ProgramHost.Forms.rentForm
@@ -186,7 +186,18 @@ Public Class JobsTradeModulesTests
                                     Dim no = f.txtEntryNo.Text
                                     Assert.Equal(1500.0, CDbl(Scalar("select final from mdis where type='M' and challan=?", no)))
                                     f.Close()
-                                    ProgramHost.Forms.mainform.Enabled = True
+
+                                    ProgramHost.ClickMenu("menuRentIssueModify")
+                                    Dim m = ProgramHost.Forms.rentModifyForm
+                                    m.txtSearch.Text = no
+                                    ProgramHost.PressKey(m.DGV, Keys.Enter)
+                                    f = ProgramHost.Forms.rentForm
+                                    Assert.Equal("W4 RENT CUSTOMER", f.txtPatName.Text)
+                                    f.txtRemark.Text = "W4 RETURN BY SUNDAY"
+                                    f.btnSave.PerformClick()
+                                    Assert.Equal("W4 RETURN BY SUNDAY|1", CStr(Scalar("select max(remark2)||'|'||count(*) from mdis where type='M' and challan=?", no)))
+                                    f.Close()
+                                    ProgramHost.PressKey(m.DGV, Keys.Escape)
 
                                     ProgramHost.ClickMenu("menuRentReports")
                                     ProgramHost.PressKey(ProgramHost.Forms.RentReportMenuForm.DGV, Keys.C)
@@ -281,7 +292,7 @@ Public Class JobsTradeModulesTests
 
     ' W7: in a finance company, a loan for a debtor picked from the loan-create ledger list: 100000 at 12% reducing
     ' for a year gives 12 EMIs of 8885, saved with its schedule and listed; its delete stays behind the refused OTP
-    ' permission; then it is foreclosed.
+    ' permission; then it is foreclosed and on the foreclosure list.
     <Fact>
     Public Sub Loan_IsCreatedListedAndForeclosed()
         ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
@@ -338,6 +349,12 @@ Public Class JobsTradeModulesTests
                                          Assert.Equal(12.0, CDbl(Scalar("select emidue from floan where vcn=?", "W7001")))
                                          Assert.Contains("No running loan of W7 LOAN PARTY", ProgramHost.Dialogs)
                                          ProgramHost.PressKey(fc.DGV, Keys.Escape)
+                                         ProgramHost.ClickMenu("MenuLoanListForeClosure")
+                                         l = ProgramHost.Forms.LoanListForm
+                                         JobsMastersTests.SeekRow(l.DGV, "vcn", "W7001")
+                                         l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                                         ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                         Assert.DoesNotContain(ProgramHost.Dialogs, Function(x) x.Contains("LoanListForm.Align_DGV_column"))
                                      End Sub))
     End Sub
 
