@@ -8,9 +8,9 @@ Partial Public Class StitchingForm
     ''' </summary>
     Private Sub StitchingForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0 : Me.Top = 0 : Me.Width = mainwidth : Me.Height = mainheight
-        ' The grids' columns, under the names the entry's load and save read; lines come from the entry fields,
-        ' so the grid offers no blank row (the save writes every row).
-        DGV.AllowUserToAddRows = False
+        ' The grids' columns, under the names the entry's load and save read; lines and payments come from the
+        ' entry fields and the payment panel, so the grids offer no blank row (the save writes every row).
+        DGV.AllowUserToAddRows = False : DGV_Payment.AllowUserToAddRows = False
         DGV.Columns.Clear()
         For Each c As String() In New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"dress", "Dress"}, New String() {"tailor", "Tailor"}, New String() {"dsm", "dsm"},
                 New String() {"qty", "Qty"}, New String() {"trialDate", "Trial Date"}, New String() {"delDate", "Delivery Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}

@@ -24,9 +24,9 @@ Partial Public Class rentForm
     ''' </summary>
     Private Sub rentForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0 : Me.Top = 0 : Me.Width = mainwidth : Me.Height = mainheight
-        ' The grids' columns, under the names the entry's load and save read; lines come from the entry fields,
-        ' so the grid offers no blank row (the save writes every row).
-        DGV.AllowUserToAddRows = False
+        ' The grids' columns, under the names the entry's load and save read; lines and payments come from the
+        ' entry fields and the payment panel, so the grids offer no blank row (the save writes every row).
+        DGV.AllowUserToAddRows = False : DGV_Payment.AllowUserToAddRows = False
         DGV.Columns.Clear()
         For Each c As String() In New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"barcode", "Barcode"}, New String() {"name", "Item"}, New String() {"size", "Size"},
                 New String() {"qty", "Qty"}, New String() {"delDate", "Delivery Date"}, New String() {"recDate", "Return Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}

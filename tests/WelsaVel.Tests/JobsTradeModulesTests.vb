@@ -140,10 +140,11 @@ Public Class JobsTradeModulesTests
     <Fact>
     Public Sub Stitching_BookingIsSavedAndModified()
         ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("W5 STITCH PARTY", "SUNDRY DEBTORS")
                                     ProgramHost.ClickMenu("menuStitchingNew")
                                     Dim f = ProgramHost.Forms.StitchingForm
-                                    ' No file picks the entry's party (its box is read only): the cash ledger.
-                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname='CASH'"))
+                                    ' No file picks the entry's party (its box is read only): a debtor made here.
+                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname=?", "W5 STITCH PARTY"))
                                     f.txtPatName.Text = "W5 STITCH CUSTOMER" : f.txtMobile.Text = "9800000173"
                                     f.txtNetAmount.Text = "500" : f.txtAdvance.Text = "200"
                                     f.btnSave.PerformClick()
@@ -177,9 +178,10 @@ Public Class JobsTradeModulesTests
     <Fact>
     Public Sub Rent_BookingIsSavedModifiedAndReported()
         ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("W4 RENT PARTY", "SUNDRY DEBTORS")
                                     ProgramHost.ClickMenu("menuRentIssueNew")
                                     Dim f = ProgramHost.Forms.rentForm
-                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname='CASH'"))
+                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname=?", "W4 RENT PARTY"))
                                     f.txtPatName.Text = "W4 RENT CUSTOMER" : f.txtMobile.Text = "9800000174"
                                     f.txtNetAmount.Text = "1500" : f.txtAdvance.Text = "500"
                                     f.btnSave.PerformClick()
@@ -196,6 +198,8 @@ Public Class JobsTradeModulesTests
                                     f.txtRemark.Text = "W4 RETURN BY SUNDAY"
                                     f.btnSave.PerformClick()
                                     Assert.Equal("W4 RETURN BY SUNDAY|1", CStr(Scalar("select max(remark2)||'|'||count(*) from mdis where type='M' and challan=?", no)))
+                                    ' The advance's cash line is written again with it, once.
+                                    Assert.Equal(500.0, CDbl(Scalar("select sum(credit) from vouchers where type='M' and pcode='2001' and vchno=?", no)))
                                     f.Close()
                                     ProgramHost.PressKey(m.DGV, Keys.Escape)
 
