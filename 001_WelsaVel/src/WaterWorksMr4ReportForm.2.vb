@@ -440,8 +440,8 @@ Partial Public Class WaterWorksMr4ReportForm
                 outst += row("nout")
                 cnt += row("cnt")
                 ' An empty filter sums dcnt over every type, including those shown as OTHERS. The
-                ' result is the same on every pass of the loop.
-                DCNT = dsm.Compute("sum(dcnt)", "")
+                ' result is the same on every pass of the loop; with no customer at rashi 0 it is 0.
+                DCNT = Val(dsm.Compute("sum(dcnt)", "") & String.Empty)
 
             Next
         End With

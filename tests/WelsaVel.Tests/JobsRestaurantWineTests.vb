@@ -127,7 +127,7 @@ Public Class JobsRestaurantWineTests
     End Sub
 
     ' W15: a customer made on the customer screen (a blank name refused), billed by the bill generator
-    ' (fixed 100 + rate 50 + rent 10 - rebate 5 = 155), a cash receipt of 155 entered and submitted.
+    ' (fixed 100 + rate 50 + rent 10 - rebate 5 = 155), a cash receipt of 155 entered and submitted, MR-4 previewed.
     <Fact>
     Public Sub WaterWorks_BillAndReceipt()
         ProgramHost.RunDayFirst(Sub()
@@ -191,6 +191,14 @@ Public Class JobsRestaurantWineTests
                                             Assert.Equal(155.0, CDbl(Scalar("select deposit from waterbills where id=?", id)))
                                             Assert.Equal(0.0, CDbl(Scalar("select nout from waterbills where id=?", id)))
                                             s.btnCancelReort.PerformClick()
+                                            ' MR-4, the month's statement by type, previewed.
+                                            ProgramHost.ClickMenu("menuWWMR4")
+                                            Dim m = ProgramHost.Forms.WaterWorksMr4ReportForm
+                                            m.txtFormatReport.Text = "LASER"
+                                            m.btnPreviewReport.PerformClick()
+                                            Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                            ProgramHost.Forms.PrintPriviewForm.btnClose.PerformClick()
+                                            m.btnCancelReort.PerformClick()
                                         End Sub)
                                 End Sub)
     End Sub
