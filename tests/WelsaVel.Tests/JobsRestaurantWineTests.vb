@@ -203,8 +203,8 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
-    ' W14: a wine parcha: the last parcha's closing of 12 quarts opens the day; a closing of 9 sells 3 at the quart's
-    ' sale rate 500 (1500), saved under the entry number and read back for the date. An impossible date is refused.
+    ' W14: the quart's sale rate set to 520 on the rate list; a wine parcha: the last parcha's closing of 12 quarts opens
+    ' the day; a closing of 9 sells 3 at 520 (1560), saved under the entry number and read back. An impossible date is refused.
     <Fact>
     Public Sub Wine_ParchaSellsTheDaysStock()
         ProgramHost.RunDayFirst(Sub()
@@ -215,6 +215,21 @@ Public Class JobsRestaurantWineTests
                                             ' The quart's rates (batch Q) and an earlier parcha, as the rate list and that parcha leave them.
                                             JetTestDb.Run(connectionString, "insert into probat(code,batchno,prate,mrp,ratea) values(?,?,?,?,?)", code, "Q", 400.0, 600.0, 500.0)
                                             JetTestDb.Run(connectionString, "insert into parcha(voucher,vchno,code,edate,cpq) values(?,?,?,?,?)", -14.0, 14.0, code, Today.AddDays(-1), 12.0)
+                                            ' The Price List of a wine store is the parcha's rate list (behind the user's price-list power,
+                                            ' given as the powers screen gives it): the quart's sale rate made 520.
+                                            Dim keep = UserPower.MasterMenu.GeneralPrice
+                                            UserPower.MasterMenu.GeneralPrice = "Y"
+                                            Try
+                                                ProgramHost.ClickMenu("menuPriceListAllItem")
+                                            Finally
+                                                UserPower.MasterMenu.GeneralPrice = keep
+                                            End Try
+                                            Dim rl = ProgramHost.Forms.WineStoreParchaForm
+                                            rl.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "Z14 WHISKY").Cells("RTpq").Value = "520"
+                                            rl.chkRate.Checked = True
+                                            rl.btnRate.PerformClick()
+                                            Assert.Equal(520.0, CDbl(Scalar("select ratea from probat where code=? and batchno='Q'", code)))
+                                            rl.btnOrderQuit.PerformClick()
                                             ProgramHost.ClickMenu("menuWineStoreParcha")
                                             Dim f = ProgramHost.Forms.WineStoreParchaForm
                                             f.txtDateFrom.Text = "31-02-2026"
@@ -228,9 +243,9 @@ Public Class JobsRestaurantWineTests
                                                 If pass = 1 Then
                                                     row.Cells("Cpq").Value = "9"
                                                     ProgramHost.Raise(f.DGV, "OnCellEndEdit", New DataGridViewCellEventArgs(row.Cells("Cpq").ColumnIndex, row.Index))
-                                                    Assert.Equal(1500.0, CDbl(row.Cells("Apq").Value))
+                                                    Assert.Equal(1560.0, CDbl(row.Cells("Apq").Value))
                                                     f.btnSave.PerformClick()
-                                                    Assert.Equal(1500.0, CDbl(Scalar("select apq from parcha where code=? and spq=3", code)))
+                                                    Assert.Equal(1560.0, CDbl(Scalar("select apq from parcha where code=? and spq=3", code)))
                                                 Else
                                                     Assert.Equal(9.0, CDbl(row.Cells("Cpq").Value))        ' the saved parcha, read back
                                                 End If
