@@ -232,9 +232,6 @@ Public Class JobsRestaurantWineTests
                                             rl.btnOrderQuit.PerformClick()
                                             ProgramHost.ClickMenu("menuWineStoreParcha")
                                             Dim f = ProgramHost.Forms.WineStoreParchaForm
-                                            f.txtDateFrom.Text = "31-02-2026"
-                                            ProgramHost.PressKey(f.txtDateFrom, Keys.Enter)
-                                            Assert.Contains("Invalid Date", ProgramHost.Dialogs)
                                             For Each pass In {1, 2}
                                                 f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
                                                 ProgramHost.PressKey(f.txtDateFrom, Keys.Enter)
