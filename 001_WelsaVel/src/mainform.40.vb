@@ -440,8 +440,10 @@ Partial Class mainform
                     ImportPayMode = dtPayModes.Clone
 
                     ' Each invoice is posted before the next one is read. The form stays
-                    ' responsive while this awaits.
-                    Await BillUpdate_Accounts(new_voucher, mdr("vcn"), mdr("type"), ImportTempMdis, ImportTempDis, ImportPayMode)
+                    ' responsive while this awaits. BillUpdate_Accounts only builds the entries;
+                    ' they are written as the HO/BO import writes them (DataImportExportForm).
+                    Dim posting As List(Of AccountVoucherClass) = Await BillUpdate_Accounts(new_voucher, mdr("vcn"), mdr("type"), ImportTempMdis, ImportTempDis, ImportPayMode)
+                    If posting IsNot Nothing AndAlso posting.Count > 0 Then InsertAccountingVoucher("new", posting)
 
                     ' The branch vouchers for this invoice are superseded by the posting above, so
                     ' they are marked handled.

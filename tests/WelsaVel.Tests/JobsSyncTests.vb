@@ -1,5 +1,6 @@
 Imports System.Diagnostics
 Imports System.IO
+Imports System.Windows.Forms
 Imports Microsoft.Data.Sqlite
 Imports WelsaVel
 
@@ -27,17 +28,22 @@ Public Class JobsSyncTests
                                         """,""ps"":""" & EncryptData("w30") & """,""ftpHost"":"""",""ftpUser"":"""",""ftpPass"":"""",""ftpPort"":"""",""imgUpload"":"""",""imgDown"":"""",""dType"":""OFFLINE""}")
             cmd.ExecuteNonQuery()
         End Using
+        Dim p = StartStub(Path.Combine("AppLoginSer", "appLoginSer_standin.py"), "--port 0 --data """ & dataDir & """ --server-folder """ & serverFolder & """")
+        url = p.StandardOutput.ReadLine().Split(" "c)(2)
+        Return p
+    End Function
+
+    ''' <summary>A stand-in of stubs/ (a Python script) started with its arguments; its first line tells where it listens.</summary>
+    Private Shared Function StartStub(script As String, args As String) As Process
         Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        Do Until File.Exists(Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py"))
+        Do Until File.Exists(Path.Combine(dir.FullName, "stubs", script))
             dir = dir.Parent
         Loop
-        Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", "AppLoginSer", "appLoginSer_standin.py") & """ --port 0 --data """ & dataDir & """ --server-folder """ & serverFolder & """")
+        Dim psi As New ProcessStartInfo("python3", "-u """ & Path.Combine(dir.FullName, "stubs", script) & """ " & args)
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         psi.RedirectStandardError = True
-        Dim p = Process.Start(psi)
-        url = p.StandardOutput.ReadLine().Split(" "c)(2)
-        Return p
+        Return Process.Start(psi)
     End Function
 
     Private Shared serverMade As Boolean
@@ -132,6 +138,138 @@ Public Class JobsSyncTests
                  Assert.Equal(0, CInt(sent))
                  Assert.Equal("TEST TRADERS", JetTestDb.Scalar(Server, "select compname from " & Pre() & "company"))
              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub T1_TheDownloadInAnotherCompany_AsksForThatCompanysOwnServerTables()
+        ' Download Data From Server names the server tables and the file after the open company (l<licence>_<compid>_*):
+        ' in a second company it asks for that company's tables, which hold nothing A01 sent, and stops at the first.
+        Sync(Sub(f) f.txtInventory.Focus(),
+             Sub()
+                 MakeHeadOffice()
+                 OpenCompany(hoId)
+                 Try
+                     Dim stop1 = Assert.ThrowsAny(Of Exception)(Sub() ProgramHost.ClickMenu("menuDownloadDataFromServer"))
+                     Assert.Contains("l" & CuInfo.licNo & "_" & hoId & "_slipno", stop1.Message)
+                 Finally
+                     DropHeadOffice()
+                 End Try
+             End Sub)
+    End Sub
+
+    ' ---- Branch Connect & Sync (SetUps > Software Control > Connect && Sync): the branch's day file goes up by FTP to
+    ' ftp://sync.example/<foldersync>/ and the head office fetches it from https://sync.example/<foldersync>/. That host
+    ' is written in the code (a name that reaches nowhere); the tests map it to the local stand-in stubs/SyncFtp through
+    ' WebRequest.RegisterPrefix, so the program's own FtpWebRequest and DownloadFile calls run unchanged.
+
+    Private Shared ftpPort, webPort As Integer
+    Private Shared hoId As String
+
+    Private Class ToStandIn
+        Implements Net.IWebRequestCreate
+        Public Function Create(uri As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create
+            Dim local = If(uri.Scheme = "ftp", "ftp://127.0.0.1:" & ftpPort, "http://127.0.0.1:" & webPort)
+            Return Net.WebRequest.Create(New Uri(New Uri(local), uri.PathAndQuery))
+        End Function
+    End Class
+
+    ''' <summary>What the start runs for a company (its details, year, Registration up to the refusing licence check), then the check's pass.</summary>
+    Private Shared Sub OpenCompany(id As String)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f IsNot ProgramHost.Forms.mainform AndAlso f IsNot ProgramHost.Forms.MainMdi AndAlso f.MdiParent IsNot Nothing Then f.Close()
+        Next
+        ProgramHost.Dialogs.Clear()
+        Load_CompanyTables()
+        compid = id
+        getcompname()
+        getcompYear()
+        Registration()
+        ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("M Error Found") OrElse ProgramHost.Forms.GateWayFrom.Visible, "the device-licence check")
+        ProgramHost.Forms.GateWayFrom.Close()
+        ProgramHost.Forms.ShadowForm.Close()
+        ProgramHost.Forms.mainform.Enabled = False
+        ProgramHost.Forms.mainform.loginload()
+        ProgramHost.Forms.mainform.Enabled = True
+    End Sub
+
+    ''' <summary>The head office "T2 HEAD OFFICE", made as a new company is made (company list F2, the fields, saveform's Yes, its structure).</summary>
+    Private Shared Sub MakeHeadOffice()
+        Load_CompanyTables()
+        ProgramHost.Forms.companyform.Show()
+        With ProgramHost.Forms.newcompanyform
+            .CheckComp = "new"
+            .Show()
+            .txtName.Text = "T2 HEAD OFFICE" : .txtShort.Text = "T2HO" : .txtAdd.Text = "2 MAIN ROAD"
+            .txtCity.Text = "PUNE" : .txtPin.Text = "411001" : .txtState.Text = "27-MAHARASHTRA" : .txtJuri.Text = "PUNE"
+            ProgramHost.PressKey(.txtTo, Keys.Enter)
+        End With
+        ProgramHost.Forms.saveform.saveb.PerformClick()
+        ProgramHost.Forms.companyform.Hide()
+        hoId = compid
+        CompanyModule.Compdata()
+        Setting = CaldaTro.Services.SettingsDataLoader.LoadSetups(connectionString)
+        WavesSelfDoctor.Structure_Verification()
+        ProgramHost.Forms.IndexUpdateForm.Close()
+    End Sub
+
+    ''' <summary>A01 open again, and the head office gone (the other classes' jobs, the POS login among them, know one company).</summary>
+    Private Shared Sub DropHeadOffice()
+        JetTestDb.Run(connectionStringLogin, "delete from company where id=?", hoId)
+        OpenCompany("A01")
+        File.Delete(Path.Combine(My.Application.Info.DirectoryPath, "DATA", "hms-" & hoId & ".mdb"))
+    End Sub
+
+    <Fact>
+    Public Sub T3_BranchSyncSendsTheBranchBillToTheHeadOffice()
+        Dim root = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "w52-sync")
+        If Directory.Exists(root) Then Directory.Delete(root, True)
+        Directory.CreateDirectory(Path.Combine(root, "T2SYNC"))
+        Dim ftp = StartStub(Path.Combine("SyncFtp", "syncftp_standin.py"), "--root """ & root & """")
+        Dim ports = ftp.StandardOutput.ReadLine().Split(":"c)
+        ftpPort = CInt(ports(2).Split("/"c)(0)) : webPort = CInt(ports(4).TrimEnd("/"c))
+        Net.WebRequest.RegisterPrefix("ftp://sync.example/", New ToStandIn())
+        Net.WebRequest.RegisterPrefix("https://sync.example/", New ToStandIn())
+        Dim dayFile = Path.Combine(root, "T2SYNC", "TEST" & Format(Today, "dd_MM_yyyy") & ".wvs.gz")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    MakeHeadOffice()
+                    ' The sync folder of both and the head office's branch (the branch's short name), in the company rows.
+                    JetTestDb.Run(connectionStringLogin, "update company set foldersync='T2SYNC', branchsync=? where id=? and type='ZZZZZ'", "", "A01")
+                    JetTestDb.Run(connectionStringLogin, "update company set foldersync='T2SYNC', branchsync=? where id=? and type='ZZZZZ'", "TEST", hoId)
+                    OpenCompany("A01")
+
+                    ' The branch: No (select the period: today), Accept, then Cancel at "Start Import" (the head office maps).
+                    ProgramHost.Dialogs.Clear()
+                    ProgramHost.Answers.Enqueue(DialogResult.No)
+                    ProgramHost.ClickMenu("menuConnectSync")
+                    ProgramHost.Answers.Enqueue(DialogResult.Cancel)
+                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                    ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("M Error Found"), "the branch's reopening")
+                    Assert.True(File.Exists(dayFile))
+                    Assert.Equal("A", JetTestDb.Scalar(connectionString, "select transfer from mdis where vcn=? and type='S'", "JS1"))
+
+                    ' The head office: Yes (sync now), OK at "Start Import from TEST", the party and item maps saved as shown.
+                    OpenCompany(hoId)
+                    ProgramHost.ClickMenu("menuConnectSync")
+                    Assert.Contains("Start Import from TEST.???", ProgramHost.Dialogs)
+                    ProgramHost.Forms.MapPartyForm.btnSave.PerformClick()
+                    ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                    ProgramHost.WaitFor(Function() Not Directory.GetFiles(Path.Combine(My.Application.Info.DirectoryPath, "Temp"), "waves*.wvs.gz").Any(), "the import", 120)
+                    ' The bill under the head office's own voucher number, its party made from the branch's, and its posting.
+                    Dim bill = JetTestDb.Table(connectionString, "select m.voucher, m.final, m.codep, l.lname from mdis m, ledgername l where m.vcn=? and m.type='S' and l.id=m.codep", "JS1")
+                    Assert.Equal(630.0, CDbl(bill.Rows(0)("final")))
+                    Assert.Equal("J RAM TRADERS", bill.Rows(0)("lname"))
+                    Assert.Equal(630.0, CDbl(JetTestDb.Scalar(connectionString, "select debit from vouchers where voucher=? and pcode=?", bill.Rows(0)("voucher"), bill.Rows(0)("codep"))))
+                End Sub)
+        Finally
+            ProgramHost.RunDayFirst(Sub()
+                                        JetTestDb.Run(connectionStringLogin, "update company set foldersync='', branchsync='' where id='A01' and type='ZZZZZ'")
+                                        DropHeadOffice()
+                                    End Sub)
+            ftp.Kill() : ftp.WaitForExit()
+        End Try
     End Sub
 
 End Class
