@@ -1,7 +1,7 @@
 Partial Class newadmissionform
     ''' <summary>
     ''' Fills the form for editing the student myStudId: the ledger row (name, scholar code,
-    ''' addresses, city, mobile, e-mail, group) and the students row (class, state, country,
+    ''' addresses, city, mobile, e-mail, group code and name) and the students row (class, state, country,
     ''' parents' details and photos). The callers set myStudId and myScholar, then Show, then call
     ''' this.
     ''' </summary>
@@ -28,8 +28,8 @@ Partial Class newadmissionform
                 txtCity.Text = .Item("city") & ""
                 txtMobile.Text = .Item("mobile") & ""
                 txtEmail.Text = .Item("email") & ""
-                myAcGroup = .Item("group") & ""
-                txtAcGroup.Text = myAcGroup
+                myAcGroup = .Item("ordno") & ""
+                txtAcGroup.Text = .Item("group") & ""
             End With
         End If
         If std.Rows.Count > 0 Then

@@ -1,0 +1,124 @@
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' W1-W3: school, hospital O.P.D. and diagnostics lab, each from its menu in a company of that type.
+<Collection("program")>
+Public Class JobsSchoolHospitalTests
+
+    Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
+        Return JetTestDb.Scalar(connectionString, sql, values)
+    End Function
+
+    ' W1: a class and a batch made, a student admitted into the class (a blank name refused first) and listed.
+    <Fact>
+    Public Sub School_StudentIsAdmittedAndListed()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    ProgramHost.ClickMenu("classedit")
+                    Dim list = newClassListForm(clsIdx)
+                    ProgramHost.PressKey(list.DGV, Keys.F2)
+                    Dim c = newClassAddFrom(AclsIdx)
+                    c.txtClassName.Text = "X1 CLASS ONE" : c.txtYear.Text = "YEAR"
+                    c.btnSave.PerformClick() : c.btnQuit.PerformClick()
+                    ProgramHost.PressKey(list.DGV, Keys.Escape)
+
+                    ProgramHost.ClickMenu("menuSchoolBatchList")
+                    Dim b = newSchoolBatchAddFrom(sbaIndex)
+                    b.txtClassName.Text = "X1 CLASS ONE"
+                    ProgramHost.PressKey(b.txtClassName, Keys.Enter)
+                    b.txtBatchName.Text = "X1 MORNING" : b.txtStartTime.Text = "08:00" : b.txtDuration.Text = "60" : b.txtMaxStd.Text = "30"
+                    b.btnSave.PerformClick()
+                    Dim cid = Scalar("select id from classes where classname=?", "X1 CLASS ONE")
+                    Assert.Equal(30.0, CDbl(Scalar("select maxStd from schBatch where batchName=? and cid=?", "X1 MORNING", cid)))
+                    b.btnQuit.PerformClick()
+
+                    ProgramHost.ClickMenu("menuStudentNewAddmission")
+                    Dim f = newStudAdmForm(stdIndex)
+                    ProgramHost.PressKey(f.txtSName, Keys.Enter)
+                    Assert.Contains("Student Name Blank Not Allowed", ProgramHost.Dialogs)
+                    f.txtSName.Text = "X1 RAHUL SHARMA" : f.txtFname.Text = "X1 MOHAN SHARMA" : f.txtCity.Text = "PUNE"
+                    f.txtMobile.Text = "9800000531" : f.txtDOB.Text = "05/06/2015" : f.txtClassName.Text = "X1 CLASS ONE"
+                    ProgramHost.PressKey(f.txtClassName, Keys.Enter)
+                    Assert.True(f.panelSave.Visible)
+                    f.btnSaveYes.PerformClick()
+                    Dim sid = CStr(Scalar("select sid from students where sname=?", "X1 RAHUL SHARMA"))
+                    Assert.Equal(CStr(cid), CStr(Scalar("select classid from students where sid=?", sid)))
+                    Assert.Equal("Student", CStr(Scalar("select [type] from ledgername where id=?", sid)))
+                    ProgramHost.PressKey(f.txtSName, Keys.Escape)
+
+                    ProgramHost.ClickMenu("menuStudentAddmissionList")
+                    Dim l = newStudentListForm(stdlIndex)
+                    Dim row = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sname").Value) = "X1 RAHUL SHARMA")
+                    Assert.Equal("9800000531", CStr(row.Cells("mobile").Value))
+                    ProgramHost.PressKey(l.DGV, Keys.Escape)
+                End Sub)
+        End Sub)
+    End Sub
+    ' W2: an O.P.D. patient registered (a registration without a patient refused first) and shown in the O.P.D. register.
+    <Fact>
+    Public Sub Hospital_OpdPatientIsRegisteredAndShown()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("HOSPITAL",
+                Sub()
+                    ProgramHost.ClickMenu("menuOpdNew")
+                    Dim f = newOPDForm(opdIndex)
+                    f.btnSave.PerformClick()
+                    Assert.Contains("Patient Name Blank Not Allowed", ProgramHost.Dialogs)
+                    f.txtPatientName.Text = "x2 sunita desai" : f.txtAge.Text = "34" : f.txtSex.Text = "F"
+                    f.txtCity.Text = "NASIK" : f.txtMobile.Text = "9800000532" : f.txtAmount.Text = "250"
+                    f.btnSave.PerformClick()
+                    Dim opdNo = Scalar("select opdno from opd where pname=?", "X2 SUNITA DESAI")
+                    Assert.EndsWith("Saved O.P.D. No. : " & CStr(opdNo), CStr(f.lblNumber.Tag))
+                    Assert.Equal(250.0, CDbl(Scalar("select amount from opd where opdno=?", opdNo)))
+                    f.btnExit.PerformClick()
+
+                    ProgramHost.ClickMenu("menuOpdRegister")
+                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                    Dim row = ProgramHost.Forms.OpdRegisterForm.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("pname").Value) = "X2 SUNITA DESAI")
+                    Assert.Equal("9800000532", CStr(row.Cells("mobile").Value))
+                    ProgramHost.PressKey(ProgramHost.Forms.OpdRegisterForm.DGV, Keys.Escape)
+                End Sub)
+        End Sub)
+    End Sub
+
+    ' W3: a lab and a test master made, then a lab registration of the test (one with no lab, patient or test refused first).
+    <Fact>
+    Public Sub Lab_RegistrationIsSaved()
+        ProgramHost.Run(Sub()
+            JobsTradeModulesTests.AsCompanyType("LABORATORY",
+                Sub()
+                    ProgramHost.ClickMenu("menuDiagnosisLabMaster")
+                    Dim m = ProgramHost.Forms.DiagnosisLabMasterForm
+                    m.btnAdd.PerformClick() : m.txtLabName.Text = "X3 CITY LAB" : m.btnSave.PerformClick() : m.btnExit.PerformClick()
+                    ProgramHost.ClickMenu("menuDiagnosisTestMaster")
+                    Dim t = ProgramHost.Forms.DiagnosisTestMasterForm
+                    t.btnAdd.PerformClick() : t.txtTestName.Text = "X3 GLUCOSE" : t.txtRate.Text = "80" : t.btnSave.PerformClick() : t.btnExit.PerformClick()
+
+                    ProgramHost.ClickMenu("menuDiagnosisLabRegistration")
+                    Dim f = ProgramHost.Forms.LabRegistrationForm
+                    f.btnSave.PerformClick()
+                    Assert.Contains("Lab, patient name and at least one test are needed", ProgramHost.Dialogs)
+                    Pick(f.txtLab, "X3 CITY LAB")
+                    f.txtPName.Text = "X3 ANIL JOSHI" : f.txtAge.Text = "40"
+                    ProgramHost.PressKey(f.DGV, Keys.Enter)
+                    Pick(f.txtTestName, "X3 GLUCOSE")
+                    ProgramHost.PressKey(f.txtRate, Keys.Enter)
+                    f.btnSave.PerformClick()
+                    Dim labNo = Scalar("select labno from lab where pname=?", "X3 ANIL JOSHI")
+                    Assert.Contains("Lab No. " & CStr(labNo) & " saved", ProgramHost.Dialogs)
+                    Dim testId = Scalar("select id from testMst where lname=?", "X3 GLUCOSE")
+                    Assert.Equal(80.0, CDbl(Scalar("select amount from labDis where labno=? and labid=?", labNo, testId)))
+                    f.btnQuit.PerformClick()
+                End Sub)
+        End Sub)
+    End Sub
+
+    ''' <summary>A key in a picked box opens its list; the named row is chosen with Enter.</summary>
+    Private Shared Sub Pick(box As TextBox, name As String)
+        ProgramHost.PressKey(box, Keys.A)
+        Dim p = newSelectionListForm(sltIndex)
+        p.DGV.CurrentCell = p.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(p.myFieldName).Value) = name).Cells(p.myFieldName)
+        ProgramHost.PressKey(p.DGV, Keys.Enter)
+    End Sub
+End Class
