@@ -69,7 +69,7 @@ Partial Friend Class StudentListForm
             newStudAdmForm(stdIndex) = New newadmissionform
             newStudAdmForm(stdIndex).meLoadAs = "edit"
             newStudAdmForm(stdIndex).meLoadFrom = Me.Name
-            newStudAdmForm(stdIndex).myStudId = DGV.Item("Sid", DGV.CurrentRow.Index).Value
+            newStudAdmForm(stdIndex).myStudId = DGV.Item("sid", DGV.CurrentRow.Index).Value
             newStudAdmForm(stdIndex).myScholar = DGV.Item("enrol", DGV.CurrentRow.Index).Value
             newStudAdmForm(stdIndex).Show()
 

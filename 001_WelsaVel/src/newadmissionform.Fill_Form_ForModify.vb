@@ -1,7 +1,7 @@
 Partial Class newadmissionform
     ''' <summary>
     ''' Fills the form for editing the student myStudId: the ledger row (name, scholar code,
-    ''' addresses, city, mobile, e-mail, group code and name) and the students row (class, state, country,
+    ''' addresses, city, mobile, e-mail, group code and name) and the students row (parents' names, gender, religion, category, remark, dates, class, state, country,
     ''' parents' details and photos). The callers set myStudId and myScholar, then Show, then call
     ''' this.
     ''' </summary>
@@ -36,6 +36,14 @@ Partial Class newadmissionform
             With std.Rows(0)
                 myScholar = IIf((.Item("enrol") & "").Length > 0, .Item("enrol") & "", myScholar)
                 myVoucher = Val(.Item("voucher") & "")
+                txtFname.Text = .Item("fname") & ""
+                txtMname.Text = .Item("mname") & ""
+                If (.Item("gender") & "").Length > 0 Then txtMF.Text = .Item("gender") & ""
+                txtReligion.Text = .Item("relegion") & ""
+                If (.Item("categ") & "").Length > 0 Then txtCategary.Text = .Item("categ") & ""
+                txtRemark.Text = .Item("remark") & ""
+                If IsDate(.Item("admidate")) Then txtAdmitDate.Text = Format(CDate(.Item("admidate")), "dd/MM/yyyy")
+                If IsDate(.Item("dob")) Then txtDOB.Text = Format(CDate(.Item("dob")), "dd/MM/yyyy")
                 txtClassName.Text = .Item("class") & ""
                 myClassId = Val(.Item("classid") & "")
                 txtState.Text = .Item("states") & ""

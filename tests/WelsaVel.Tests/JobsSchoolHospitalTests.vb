@@ -51,6 +51,15 @@ Public Class JobsSchoolHospitalTests
                     Dim l = newStudentListForm(stdlIndex)
                     Dim row = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sname").Value) = "X1 RAHUL SHARMA")
                     Assert.Equal("9800000531", CStr(row.Cells("mobile").Value))
+                    ' F3 edits the student: the form comes back filled, and a changed city is saved over the same row.
+                    l.DGV.CurrentCell = row.Cells("sname")
+                    ProgramHost.PressKey(l.DGV, Keys.F3)
+                    Dim g = newStudAdmForm(stdIndex)
+                    Assert.Equal("X1 MOHAN SHARMA", g.txtFname.Text) : Assert.Equal(#6/5/2015#, CDate(g.txtDOB.Text))
+                    g.txtCity.Text = "NASIK"
+                    ProgramHost.PressKey(g.txtClassName, Keys.Enter)
+                    g.btnSaveYes.PerformClick()
+                    Assert.Equal("NASIK|X1 MOHAN SHARMA", CStr(Scalar("select city from students where sid=?", sid)) & "|" & CStr(Scalar("select fname from students where sid=?", sid)))
                     ProgramHost.PressKey(l.DGV, Keys.Escape)
                 End Sub)
         End Sub)
