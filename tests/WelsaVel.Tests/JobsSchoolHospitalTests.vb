@@ -9,7 +9,7 @@ Public Class JobsSchoolHospitalTests
         Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
-    ' W1: a class and a batch made, a student admitted into the class (a blank name refused first) and listed.
+    ' W1: a class and a batch made, a student admitted into the class (a blank name refused first), listed, edited and deleted.
     <Fact>
     Public Sub School_StudentIsAdmittedAndListed()
         ProgramHost.RunDayFirst(Sub()
@@ -60,11 +60,16 @@ Public Class JobsSchoolHospitalTests
                     ProgramHost.PressKey(g.txtClassName, Keys.Enter)
                     g.btnSaveYes.PerformClick()
                     Assert.Equal("NASIK|X1 MOHAN SHARMA", CStr(Scalar("select city from students where sid=?", sid)) & "|" & CStr(Scalar("select fname from students where sid=?", sid)))
+                    ' Delete on the row, then Yes: the student and the ledger go.
+                    l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sid").Value) = sid).Cells("sname")
+                    ProgramHost.PressKey(l.DGV, Keys.Delete)
+                    l.btnDeleteYes.PerformClick()
+                    Assert.Equal(0, CInt(Scalar("select count(*) from ledgername where id=?", sid)) + CInt(Scalar("select count(*) from students where sid=?", sid)))
                     ProgramHost.PressKey(l.DGV, Keys.Escape)
                 End Sub)
         End Sub)
     End Sub
-    ' W2: an O.P.D. patient registered (a registration without a patient refused first) and shown in the O.P.D. register.
+    ' W2: an O.P.D. patient registered (a registration without a patient refused first), admitted in I.P.D., and shown in the O.P.D. register.
     <Fact>
     Public Sub Hospital_OpdPatientIsRegisteredAndShown()
         ProgramHost.RunDayFirst(Sub()
@@ -81,6 +86,14 @@ Public Class JobsSchoolHospitalTests
                     Assert.EndsWith("Saved O.P.D. No. : " & CStr(opdNo), CStr(f.lblNumber.Tag))
                     Assert.Equal(250.0, CDbl(Scalar("select amount from opd where opdno=?", opdNo)))
                     f.btnExit.PerformClick()
+                    ' The O.P.D. patient admitted in I.P.D. by the O.P.D. number.
+                    ProgramHost.ClickMenu("menuIPDRegistration")
+                    Dim i = newIPDForm(ipdIndex)
+                    i.txtOPDno.Text = CStr(opdNo)
+                    ProgramHost.Raise(i.txtOPDno, "OnValidated", EventArgs.Empty)
+                    i.btnSave.PerformClick()
+                    Assert.Equal("9800000532", CStr(Scalar("select mobile from ipd where pname=?", "X2 SUNITA DESAI")))
+                    i.btnExit.PerformClick()
 
                     ProgramHost.ClickMenu("menuOpdRegister")
                     newSelectPeriodForm(spIndex).btnAccept.PerformClick()
