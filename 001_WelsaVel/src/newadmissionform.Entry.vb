@@ -13,7 +13,6 @@ Partial Class newadmissionform
         panelSave.Visible = False
         panelPrint.Visible = False
         panelShadow.Visible = False
-        Timer1.Enabled = False
         myStudId = myStudId & ""
         lblTitle.Text = IIf(myStudId.Length > 0, "MODIFY ADMISSION", "NEW ADDMISSION")
         ClearForm()
@@ -71,11 +70,35 @@ Partial Class newadmissionform
     Private Sub txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSName.KeyPress, txtMF.KeyPress, txtFname.KeyPress,
         txtMname.KeyPress, txtPadd1.KeyPress, txtPadd2.KeyPress, txtCity.KeyPress, txtState.KeyPress, txtCountry.KeyPress,
         txtLadd.KeyPress, txtReligion.KeyPress, txtRemark.KeyPress, txtClassName.KeyPress, txtFOccu.KeyPress, txtMoccu.KeyPress
+        If e.KeyChar = " "c AndAlso (sender Is txtState Or sender Is txtCountry Or sender Is txtRemark) AndAlso sender.Text.Trim.Length = 0 Then
+            e.Handled = True
+            OpenList(sender, IIf(sender Is txtState, "paradd", IIf(sender Is txtCountry, "paradd1", "remark")), IIf(sender Is txtState, "SELECT STATE", IIf(sender Is txtCountry, "SELECT COUNTRY", "SELECT REMARK")))
+            Exit Sub
+        End If
         e.KeyChar = Char.ToUpper(e.KeyChar)
         If sender Is txtMF AndAlso Not Char.IsControl(e.KeyChar) Then
             If e.KeyChar = "M"c Or e.KeyChar = "F"c Then txtMF.Text = e.KeyChar
             e.Handled = True
         End If
+    End Sub
+
+    ''' <summary>Space in an empty state, country or remark box lists the ones the ledgers hold (as the ledger form does); the list writes the pick back.</summary>
+    Private Sub OpenList(box As TextBox, field As String, title As String)
+        Me.Enabled = False
+        sltIndex = sltIndex + 1
+        newSelectionListForm(sltIndex) = New SelectionListTemproryForm
+        newSelectionListForm(sltIndex).meLoadAs = Me.Name
+        newSelectionListForm(sltIndex).meLoadFrom = Me
+        newSelectionListForm(sltIndex).myFieldName = field
+        newSelectionListForm(sltIndex).myTableName = "ledgername"
+        newSelectionListForm(sltIndex).myGroupBy = "yes"
+        newSelectionListForm(sltIndex).meFocusTo = box
+        newSelectionListForm(sltIndex).lblTitle.Text = title
+        IndexShadow = IndexShadow + 1
+        newShadowForm(IndexShadow) = New ShadowForm
+        newShadowForm(IndexShadow).Show()
+        newShadowForm(IndexShadow).ShadoAlign(newSelectionListForm(sltIndex))
+        newSelectionListForm(sltIndex).DGV.Focus()
     End Sub
 
     Private Sub txtNumber_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMobile.KeyPress, txtFmobile.KeyPress,

@@ -37,6 +37,10 @@ Public Class JobsSchoolHospitalTests
                     Dim f = newStudAdmForm(stdIndex)
                     ProgramHost.PressKey(f.txtSName, Keys.Enter)
                     Assert.Contains("Student Name Blank Not Allowed", ProgramHost.Dialogs)
+                    ProgramHost.TypeKey(f.txtState, " "c)                   ' Space in the empty state box: the states list
+                    Assert.Equal("SELECT STATE", newSelectionListForm(sltIndex).lblTitle.Text)
+                    ProgramHost.PressKey(newSelectionListForm(sltIndex).DGV, Keys.Escape)
+                    Assert.True(f.Enabled)
                     f.txtSName.Text = "X1 RAHUL SHARMA" : f.txtFname.Text = "X1 MOHAN SHARMA" : f.txtCity.Text = "PUNE"
                     f.txtMobile.Text = "9800000531" : f.txtDOB.Text = "05/06/2015" : f.txtClassName.Text = "X1 CLASS ONE"
                     ProgramHost.PressKey(f.txtClassName, Keys.Enter)
