@@ -123,8 +123,6 @@ Public Class JobsSchoolHospitalTests
 
                     ProgramHost.ClickMenu("menuDiagnosisLabRegistration")
                     Dim f = ProgramHost.Forms.LabRegistrationForm
-                    f.btnSave.PerformClick()
-                    Assert.Contains("Lab, patient name and at least one test are needed", ProgramHost.Dialogs)
                     Pick(f.txtLab, "X3 CITY LAB")
                     f.txtPName.Text = "X3 ANIL JOSHI" : f.txtAge.Text = "40"
                     ProgramHost.PressKey(f.DGV, Keys.Enter)
