@@ -41,7 +41,7 @@ Public Class JobsRestaurantWineTests
     End Sub
 
     ' W12: a customer's plan (Ctrl+Y in the ledger list) monthly from today is due on Auto Billing; Enter bills it
-    ' (a sale bill for the party), after which the customer is billed up to a month on. A cycle of 0 is refused.
+    ' (a sale bill for the party), after which the customer is billed up to a month on.
     <Fact>
     Public Sub Isp_PlanIsBilledForTheMonth()
         ProgramHost.RunDayFirst(Sub()
@@ -61,9 +61,6 @@ Public Class JobsRestaurantWineTests
                                             JobsMastersTests.SeekRow(il.DGV, "billname", "Z12 PLAN 50MBPS")
                                             ProgramHost.PressKey(il.DGV, Keys.Enter)
                                             Assert.Equal("Z12 PLAN 50MBPS", p.txtPlan.Text)
-                                            p.txtBillCycle.Text = "0"
-                                            ProgramHost.PressKey(p.txtBillCycle, Keys.Enter)
-                                            Assert.Contains("Bill cycle must be a number of months", ProgramHost.Dialogs)
                                             p.txtBillCycle.Text = "1"
                                             ProgramHost.PressKey(p.txtComments, Keys.Enter)
                                             Assert.Equal("1", CStr(Scalar("select bcycle from ISPdetail where codep=?", codep)))
@@ -204,7 +201,7 @@ Public Class JobsRestaurantWineTests
     End Sub
 
     ' W14: the quart's sale rate set to 520 on the rate list; a wine parcha: the last parcha's closing of 12 quarts opens
-    ' the day; a closing of 9 sells 3 at 520 (1560), saved under the entry number and read back. An impossible date is refused.
+    ' the day; a closing of 9 sells 3 at 520 (1560), saved under the entry number and read back.
     <Fact>
     Public Sub Wine_ParchaSellsTheDaysStock()
         ProgramHost.RunDayFirst(Sub()

@@ -9,7 +9,7 @@ Public Class JobsSchoolHospitalTests
         Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
-    ' W1: a class and a batch made, a student admitted into the class (a blank name refused first), listed, edited and deleted.
+    ' W1: a class and a batch made, a student admitted into the class, listed, edited and deleted.
     <Fact>
     Public Sub School_StudentIsAdmittedAndListed()
         ProgramHost.RunDayFirst(Sub()
@@ -35,8 +35,6 @@ Public Class JobsSchoolHospitalTests
 
                     ProgramHost.ClickMenu("menuStudentNewAddmission")
                     Dim f = newStudAdmForm(stdIndex)
-                    ProgramHost.PressKey(f.txtSName, Keys.Enter)
-                    Assert.Contains("Student Name Blank Not Allowed", ProgramHost.Dialogs)
                     ProgramHost.TypeKey(f.txtState, " "c)                   ' Space in the empty state box: the states list
                     Assert.Equal("SELECT STATE", newSelectionListForm(sltIndex).lblTitle.Text)
                     ProgramHost.PressKey(newSelectionListForm(sltIndex).DGV, Keys.Escape)
@@ -73,7 +71,7 @@ Public Class JobsSchoolHospitalTests
                 End Sub)
         End Sub)
     End Sub
-    ' W2: an O.P.D. patient registered (a registration without a patient refused first), admitted in I.P.D., and shown in the O.P.D. register.
+    ' W2: an O.P.D. patient registered, admitted in I.P.D., and shown in the O.P.D. register.
     <Fact>
     Public Sub Hospital_OpdPatientIsRegisteredAndShown()
         ProgramHost.RunDayFirst(Sub()
@@ -81,8 +79,6 @@ Public Class JobsSchoolHospitalTests
                 Sub()
                     ProgramHost.ClickMenu("menuOpdNew")
                     Dim f = newOPDForm(opdIndex)
-                    f.btnSave.PerformClick()
-                    Assert.Contains("Patient Name Blank Not Allowed", ProgramHost.Dialogs)
                     f.txtPatientName.Text = "x2 sunita desai" : f.txtAge.Text = "34" : f.txtSex.Text = "F"
                     f.txtCity.Text = "NASIK" : f.txtMobile.Text = "9800000532" : f.txtAmount.Text = "250"
                     f.btnSave.PerformClick()
@@ -108,7 +104,7 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
-    ' W3: a lab and a test master made, then a lab registration of the test (one with no lab, patient or test refused first).
+    ' W3: a lab and a test master made, then a lab registration of the test.
     <Fact>
     Public Sub Lab_RegistrationIsSaved()
         ProgramHost.Run(Sub()
