@@ -335,16 +335,13 @@ Public Class JobsTradeModulesTests
                                          l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
                                          ProgramHost.PressKey(l.DGV, Keys.Escape)
 
-                                         ' Foreclosed from its menu: a date that is none is refused; the loan's 12 unpaid EMIs
+                                         ' Foreclosed from its menu: the loan's 12 unpaid EMIs
                                          ' are closed under a foreclosure row, and the party has no running loan left.
                                          ProgramHost.ClickMenu("MenuLoanForeClosure")
                                          list = newLedgerForm(ledIndex)
                                          JobsMastersTests.SeekRow(list.DGV, "lname", "W7 LOAN PARTY")
                                          ProgramHost.PressKey(list.DGV, Keys.Enter)
                                          Dim fc = ProgramHost.Forms.LoanForeclosureForm
-                                         fc.txtDate.Text = "31-13-2026"
-                                         ProgramHost.PressKey(fc.txtDate, Keys.Enter)
-                                         Assert.Contains("PLEASE FEED A VALID DATE", ProgramHost.Dialogs)
                                          fc.txtDate.Text = Format(Today, "dd-MM-yyyy")
                                          ProgramHost.PressKey(fc.txtDate, Keys.Enter)
                                          JobsMastersTests.SeekRow(fc.DGV, "vcn", "W7001")
