@@ -506,7 +506,8 @@ Public Class AndroidOrderImportForm
         impcon.ConnectionString = connectionString
         impcon.Open()
 
-        For I = 0 To DGV.Rows.Count - 1
+        ' The loop's own counter: Module1's Public i (an Object) is also set by the transaction form while it loads.
+        For I As Integer = 0 To DGV.Rows.Count - 1
             If DGV.Item("check", I).Value = True Then
                 ' Each order borrows the next transaction-form slot and gives it back after
                 ' saving, so TFindex ends the loop at the value it started with.

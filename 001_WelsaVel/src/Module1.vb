@@ -422,7 +422,8 @@ CONNLOGIN1:
         If ImportDataFrom = "server" Then
             ' COMPDATAORDER.TXT must hold five lines: path, database, user id, password, software.
             ' A shorter file raises an error, and inside init that ends the program.
-            FileOpen(17, UCase(My.Application.Info.DirectoryPath & "\COMPDATAORDER.TXT"), OpenMode.Input)
+            ' Opened by the path File.Exists found (the upper-cased path names another file where case counts).
+            FileOpen(17, My.Application.Info.DirectoryPath & "\COMPDATAORDER.TXT", OpenMode.Input)
             ImportServerPath = LineInput(17)
             ImportServerDataBase = LineInput(17)
             ImportServerUserId = LineInput(17)

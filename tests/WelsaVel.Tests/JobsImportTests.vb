@@ -1,0 +1,188 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Microsoft.Data.Sqlite
+Imports WelsaVel
+
+' Group S: imports, run from their menu items behind the licence check (ProgramHost).
+<Collection("program")>
+Public Class JobsImportTests
+
+    ''' <summary>Rows of a query on the company's database.</summary>
+    Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
+        Return JetTestDb.Table(connectionString, sql, values)
+    End Function
+
+    ''' <summary>Puts a document into a web-service stand-in's store (as the service's own side keeps it).</summary>
+    Private Shared Sub PutDoc(dataDir As String, kind As String, k As String, data As String)
+        Directory.CreateDirectory(dataDir)
+        Using con As New SqliteConnection("Data Source=" & Path.Combine(dataDir, "store.sqlite") & ";Pooling=False")
+            con.Open()
+            Dim cmd = con.CreateCommand()
+            cmd.CommandText = "create table if not exists docs (kind text, licno text, branch text, k text, data text, stamp text);" &
+                              "insert into docs values ($kind, $lic, $branch, $k, $data, '')"
+            cmd.Parameters.AddWithValue("$kind", kind)
+            cmd.Parameters.AddWithValue("$lic", CuInfo.licNo.ToString())
+            cmd.Parameters.AddWithValue("$branch", compid)
+            cmd.Parameters.AddWithValue("$k", k)
+            cmd.Parameters.AddWithValue("$data", data)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' S1: Sales Order > Import Sale Order. An order the app placed (the service's "CART" list, whose
+    ' "city" field carries the order date as the form reads it) is listed, marked, and Enter saves it as a sale order.
+    <Fact>
+    Public Sub S1_AnAppOrderIsImportedAsASaleOrder()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s1-appLoginSer")
+        Dim service As Diagnostics.Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    CreateLedger("S1 ORDER PARTY", "5 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000051")
+                    CreateItem("S1 ORDER SOAP", "S1 ORDER SOAP", 60, 50, 40, "T", 5, "S1 GROUP")
+                    LorbeVik.LedgerModule.DataTable_Ledgers()
+                    DataTable_Items(0, "")
+                    Dim party = Rows("select id from ledgername where lname=?", "S1 ORDER PARTY").Rows(0)(0).ToString()
+                    Dim item = Rows("select code from items where billname=?", "S1 ORDER SOAP").Rows(0)(0).ToString()
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    PutDoc(dataDir, "server", "1", "{""ip"":""127.0.0.1"",""db"":""S1"",""us"":""s1"",""ps"":""s1"",""ftpHost"":"""",""ftpUser"":"""",""ftpPass"":"""",""ftpPort"":"""",""imgUpload"":"""",""imgDown"":"""",""dType"":""OFFLINE""}")
+                    PutDoc(dataDir, "order", "CART", "{""id"":""" & item & """,""eno"":""51"",""ostatus"":""PENDING"",""city"":""" & Format(Today, "dd-MM-yyyy") &
+                           """,""retid"":""" & party & """,""retname"":""S1 ORDER PARTY"",""retcity"":""PUNE"",""lname"":""S1 ORDER SOAP"",""balance"":""3""}")
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    ProgramHost.ClickMenu("menuSaleOrderImport")
+                    Dim f = ProgramHost.Forms.AndroidOrderImportForm
+                    Assert.Equal(1, f.DGV.Rows.Count)
+                    Assert.Equal("S1 ORDER PARTY", f.DGV.Item("lname", 0).Value)
+                    f.DGV.CurrentCell = f.DGV.Rows(0).Cells("check")
+                    ProgramHost.TypeKey(f.DGV, "+"c)
+                    ProgramHost.PressKey(f.DGV, Keys.Enter)
+                    ProgramHost.WaitFor(Function() f.DGV.Rows.Count = 0 AndAlso f.Enabled, "the order's import", 120)
+                    Assert.Contains("Want to download marked order(s).", ProgramHost.Dialogs)
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+
+                    Dim line = Rows("select d.code, d.qty from mdis m, dis d where d.unid=m.unid and m.type='V' and m.codep=?", party)
+                    Assert.Equal(1, line.Rows.Count)
+                    Assert.Equal(item, line.Rows(0)("code").ToString())
+                    Assert.Equal(3.0, CDbl(line.Rows(0)("qty")))
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ServInfo = New ServInfoClass
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
+    ' S3: Utilities > Import Sale > AMUL (SaleImportForm) from the distributor's database that COMPDATAORDER.TXT
+    ' names (a SQL Server catalog of the OleDb stand-in): the period's invoice is listed, marked, its party and
+    ' item mapped (ledger and item lists, Enter), the salesman left unmapped, and the sale bill is written.
+    <Fact>
+    Public Sub S3_ADistributorSaleIsImportedAsABill()
+        Dim setting = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATAORDER.TXT")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    ' A ledger of the ledger master (the list shows those it marks as not hidden).
+                    JobsMastersTests.AddLedger("S3 SHOP LEDGER", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                    CreateItem("S3 MILK", "S3 MILK", 30, 25, 20, "", 0, "S3 GROUP")
+                    DataTable_Items(0, "")
+                    Dim dms = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=S3DMS;uid=s3;password=s3"
+                    File.Delete(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer", "S3DMS.db"))
+                    Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer"))
+                    JetTestDb.Run(dms.Replace("S3DMS", "master"), "create database S3DMS")
+                    For Each q In {"create table salesInvoice (salid int, salinvno varchar(20), salinvdate datetime, salnetamt float, rtrid int, smid int)",
+                                     "create table retailer (rtrid int, rtrname varchar(50), rtradd1 varchar(50))", "create table salesman (smid int, smname varchar(50))",
+                                     "create table product (prdid int, prdname varchar(50))", "insert into retailer values (7, 'S3 RETAILER', 'MARKET ROAD')",
+                                     "create table salesInvoiceProduct (salid int, prdid int, prdUnitMRP float, baseqty float, SalSchFreeQty float, PrdUnitSelRate float, PrdSplDiscAmount float, PrdCDAmount float, PrdSchDiscAmount float)",
+                                     "insert into salesman values (3, 'S3 SALESMAN')", "insert into product values (11, 'S3 DMS MILK')",
+                                     "insert into salesInvoiceProduct values (501, 11, 30, 4, 0, 25, 0, 0, 0)"}
+                        JetTestDb.Run(dms, q)
+                    Next
+                    ' Off today and the year's first day, of a tax-free item (the report jobs' tests total those days' sales and the year's tax).
+                    Dim billDay = CDate(financialyearfrom).AddDays(If(Today = CDate(financialyearfrom).AddDays(1), 2, 1))
+                    JetTestDb.Run(dms, "insert into salesInvoice values (501, 'S3B1', ?, 100, 7, 3)", billDay)
+                    File.WriteAllLines(setting, {"127.0.0.1", "S3DMS", "s3", "s3", "AMUL"})
+                    ImportDataSetting()
+                    ProgramHost.Dialogs.Clear()
+
+                    ProgramHost.ClickMenu("menuImportSaleAMUL")
+                    Dim f = ProgramHost.Forms.SaleImportForm
+                    Assert.True(f.panelSelectperiod.Visible)
+                    f.txtDateFrom.Text = Format(billDay, "dd-MM-yyyy")
+                    f.txtDateTo.Text = f.txtDateFrom.Text
+                    f.btnAccept.PerformClick()
+                    Assert.Equal("S3 RETAILER", f.DGV.Item("lname", 0).Value)
+                    f.DGV.CurrentCell = f.DGV.Rows(0).Cells("check")
+                    ProgramHost.TypeKey(f.DGV, "+"c)
+                    f.btnDownloadOrder.PerformClick()
+                    ProgramHost.PressKey(ProgramHost.Forms.MapPartyForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "S3 SHOP LEDGER")
+                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapPartyForm.btnSave.PerformClick()
+                    ProgramHost.Forms.MapMrForm.btnSave.PerformClick()
+                    ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "S3 MILK")
+                    ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                    ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the bill's import", 120)
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+
+                    Dim line = Rows("select l.lname, d.code, d.qty, m.final from mdis m, dis d, ledgername l where d.unid=m.unid and l.id=m.codep and m.type='S' and m.vcn=?", "S3B1")
+                    Assert.Equal(1, line.Rows.Count)
+                    Assert.Equal("S3 SHOP LEDGER", line.Rows(0)("lname"))
+                    Assert.Equal(4.0, CDbl(line.Rows(0)("qty")))
+                    Assert.Equal(100.0, CDbl(line.Rows(0)("final")))
+                    Assert.Equal(billDay, CDate(Rows("select [date] from mdis where type='S' and vcn=?", "S3B1").Rows(0)(0)))
+                End Sub)
+        Finally
+            File.Delete(setting)
+            ProgramHost.Run(AddressOf ImportDataSetting)
+        End Try
+    End Sub
+
+    ' S3: the period's dates are checked as they are left; Cancel goes back to the menu.
+    <Fact>
+    Public Sub S3_AnImpossibleDateIsRefused()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("menuImportSaleAMUL")
+                            Dim f = ProgramHost.Forms.SaleImportForm
+                            ProgramHost.Dialogs.Clear()
+                            f.txtDateFrom.Text = "31-02-2026"
+                            Dim leaving As New System.ComponentModel.CancelEventArgs
+                            ProgramHost.Raise(f.txtDateFrom, "OnValidating", leaving)
+                            Assert.True(leaving.Cancel)
+                            Assert.Equal({"PLEASE FEED A VALID DATE"}, ProgramHost.Dialogs.ToArray())
+                            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+                            f.btnCancel.PerformClick()
+                            Assert.True(f.IsDisposed)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+    ' S5: SetUps > Data Transfer (ImportDataForm), CSV entries from a folder whose slipno.csv is empty: the
+    ' routine's read of its first row fails and it says "Data on selected path, not found".
+    <Fact>
+    Public Sub S5_AnEmptyFileIsReportedAsNoDataOnThePath()
+        ProgramHost.Run(Sub()
+                            Dim folder = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s5-empty")
+                            Directory.CreateDirectory(folder)
+                            File.WriteAllText(Path.Combine(folder, "slipno.csv"), "")
+                            ProgramHost.Dialogs.Clear()
+                            ProgramHost.ClickMenu("menuDataTransfer")
+                            Dim f = ProgramHost.Forms.ImportDataForm
+                            f.ComboBox1.SelectedItem = "Marg : Entries (CSV)"
+                            f.txtPathFrom.Text = folder
+                            f.btnImport.PerformClick()
+                            Assert.Contains("Data on selected path, not found", ProgramHost.Dialogs)
+                            f.btnQuit.PerformClick()
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+End Class
