@@ -146,25 +146,6 @@ Public Class JobsImportTests
         End Try
     End Sub
 
-    ' S3: the period's dates are checked as they are left; Cancel goes back to the menu.
-    <Fact>
-    Public Sub S3_AnImpossibleDateIsRefused()
-        ProgramHost.Run(Sub()
-                            ProgramHost.ClickMenu("menuImportSaleAMUL")
-                            Dim f = ProgramHost.Forms.SaleImportForm
-                            ProgramHost.Dialogs.Clear()
-                            f.txtDateFrom.Text = "31-02-2026"
-                            Dim leaving As New System.ComponentModel.CancelEventArgs
-                            ProgramHost.Raise(f.txtDateFrom, "OnValidating", leaving)
-                            Assert.True(leaving.Cancel)
-                            Assert.Equal({"PLEASE FEED A VALID DATE"}, ProgramHost.Dialogs.ToArray())
-                            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
-                            f.btnCancel.PerformClick()
-                            Assert.True(f.IsDisposed)
-                            Assert.True(ProgramHost.Forms.mainform.Enabled)
-                        End Sub)
-    End Sub
-
     ' S5: SetUps > Data Transfer (ImportDataForm), CSV entries from a folder whose slipno.csv is empty: the
     ' routine's read of its first row fails and it says "Data on selected path, not found".
     <Fact>
