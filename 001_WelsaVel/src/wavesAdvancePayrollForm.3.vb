@@ -114,6 +114,9 @@ Partial Public Class wavesAdvancePayrollForm
             DGV_PAYROLL.Width = Me.Width - 20
             DGV_PAYROLL.Height = panelAttFooter.Top - DGV_PAYROLL.Top - 20
 
+            ' The rows go first: Mono's Columns.Clear moves the current cell through rows it has
+            ' already dropped (another month chosen on a loaded sheet).
+            DGV_PAYROLL.Rows.Clear()
             DGV_PAYROLL.Columns.Clear()
             DGV_PAYROLL.ColumnHeadersDefaultCellStyle.ForeColor = Color.Blue
 
@@ -498,6 +501,9 @@ Partial Public Class wavesAdvancePayrollForm
 
 
             cn.Close()
+            ' Under Mono the first cell (chk) is in edit mode from the first row's add and would
+            ' write back its unticked edit value when the edit ends: it is dropped here.
+            DGV_PAYROLL.CancelEdit()
             DGV_PAYROLL.ScrollBars = ScrollBars.Both
             DGV_PAYROLL.Enabled = False
 

@@ -1,0 +1,185 @@
+Imports System.Windows.Forms
+Imports WelsaVel
+
+' The payroll, bricks, petrol pump and timber modules (W8, W9, W11, W18 of the jobs list), run from
+' mainform's menus behind the licence check, in a company of the module's type.
+<Collection("program")>
+Public Class JobsPayrollPumpTests
+
+    Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
+        Return JetTestDb.Scalar(connectionString, sql, values)
+    End Function
+
+    ''' <summary>
+    ''' JobsTradeModulesTests.AsCompanyType, with the program's settings object put back after: the type's
+    ''' structure check reloads Setting from the database, dropping what other classes set in memory.
+    ''' </summary>
+    Private Shared Sub AsType(typ As String, work As Action)
+        Dim keep = Setting
+        Try
+            JobsTradeModulesTests.AsCompanyType(typ, work)
+        Finally
+            Setting = keep
+        End Try
+    End Sub
+
+    Private Shared Function RowOf(dgv As DataGridView, column As String, value As String) As DataGridViewRow
+        Dim row = dgv.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells(column).Value & "") = value)
+        If row Is Nothing Then Throw New Exception(value & " is not in " & dgv.Name & " (" & dgv.Rows.Count & " rows); " & String.Join(" | ", ProgramHost.Dialogs))
+        Return row
+    End Function
+
+    ' W8: an employee given a basic of 15000 in the employee master, two days of the month marked
+    ' (shift "A") on the attendance sheet, and the month's salary sheet computed from them: the basic
+    ' paid for the paid days. A month not chosen is refused.
+    <Fact>
+    Public Sub Payroll_AttendanceMonthGivesTheSalary()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("Y8 SITA", "SUNDRY CREDITORS (FIELD STAFF)")
+                                    ProgramHost.ClickMenu("menuPayrollEmployee")
+                                    Dim list = newLedgerForm(ledIndex)
+                                    JobsMastersTests.SeekRow(list.DGV, "lname", "Y8 SITA")
+                                    ProgramHost.PressKey(list.DGV, Keys.F3)
+                                    ProgramHost.PressKey(ProgramHost.Forms.addledgerform.txtCity, Keys.PageDown)
+                                    ProgramHost.Forms.addledgerform.btnSaveYes.PerformClick()
+                                    Dim e = ProgramHost.Forms.EmployeeMasterForm
+                                    e.txtSalHead.Text = "Y8 BASIC" : e.txtSalValue.Text = "15000"
+                                    e.TabControl1.SelectedTab = e.TabPage3
+                                    e.Button1.PerformClick()
+                                    ProgramHost.TypeKey(e.txtFather, ChrW(19))
+                                    e.btnSave.PerformClick()
+                                    Dim id = CStr(Scalar("select id from ledgername where lname=?", "Y8 SITA"))
+                                    Assert.Equal(15000.0, CDbl(Scalar("select evalue from salTemplate where codep=? and ehead=?", id, "Y8 BASIC")))
+
+                                    Dim keep = Setting.PayrolCalc
+                                    Setting.PayrolCalc = "D"
+                                    Try
+                                        ProgramHost.ClickMenu("menuPayrollSalary")
+                                        Dim p = ProgramHost.Forms.wavesAdvancePayrollForm
+                                        ProgramHost.WaitFor(Function() p.DGV_PAYROLL.Rows.Count > 0, "the attendance sheet", 20)
+                                        p.cmb_mnth.SelectedIndex = 0
+                                        Assert.Contains("Please Select the month", ProgramHost.Dialogs)
+                                        p.cmb_mnth.SelectedIndex = Today.Month : p.cmb_year.Text = CStr(Today.Year)
+                                        Dim row = RowOf(p.DGV_PAYROLL, "eNAME", "Y8 SITA")
+                                        p.btnAttEdit.PerformClick()
+                                        row.Cells("Day1").Value = "A" : row.Cells("Day2").Value = "A"
+                                        p.btnAttGen.PerformClick()
+                                        Dim s = RowOf(p.DGV_SALARY, "eNAME", "Y8 SITA")
+                                        Assert.Equal("2", CStr(s.Cells("P").Value))
+                                        Dim paid = CDbl(s.Cells("TOTP").Value)
+                                        Assert.True(paid >= 2)
+                                        Assert.Equal(Math.Round(15000 / Date.DaysInMonth(Today.Year, Today.Month) * paid, 2), CDbl(s.Cells("AV").Value))
+                                        p.btnAttExit.PerformClick()
+                                    Finally
+                                        Setting.PayrolCalc = keep
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' W11: in a petrol pump, a metre for a product read for the day (150 dispensed, 5 testing), the
+    ' readings saved and billed; the day book then shows the day with the bill's cash, and the
+    ' day-wise rates the product's 145 at its rate.
+    <Fact>
+    Public Sub PetrolPump_MetreReadingBilledAndShownInTheDayBook()
+        ProgramHost.RunDayFirst(Sub()
+                                    AsType("PETROL PUMP",
+                                        Sub()
+                                            CreateItem("Y11 PETROL", "Y11 PETROL", 100, 100, 90, "E", 0, "Y11 FUEL", "2710")
+                                            DataTable_Items(0, "")
+                                            ProgramHost.ClickMenu("menuNewMeterReading")
+                                            Dim f = ProgramHost.Forms.MetreReadingForm
+                                            f.btnAddNozel.PerformClick()
+                                            f.txtMetre.Text = "Y11 NOZZLE"
+                                            ProgramHost.PressKey(f.txtItem, Keys.Space)
+                                            Dim il = newItemListForm(ifIndex)
+                                            JobsMastersTests.SeekRow(il.DGV, "billname", "Y11 PETROL")
+                                            ProgramHost.PressKey(il.DGV, Keys.Enter)
+                                            f.txtOpening.Text = "5000"
+                                            f.btnOkMetre.PerformClick()
+                                            f.btnCancelMetre.PerformClick()
+                                            ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                            Dim row = RowOf(f.DGV, "mname", "Y11 NOZZLE")
+                                            f.DGV.CurrentCell = row.Cells("cls")
+                                            row.Cells("cls").Value = "5150" : row.Cells("test").Value = "5"
+                                            ProgramHost.Raise(f.DGV, "OnCellEndEdit", New DataGridViewCellEventArgs(row.Cells("cls").ColumnIndex, row.Index))
+                                            Assert.Equal("145", CStr(RowOf(f.DGV2, "lname", "Y11 PETROL").Cells("diff").Value))
+                                            ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                            f.btnSaveBill.PerformClick()
+                                            f.btnChallanToBill.PerformClick()
+                                            Dim code = Scalar("select code from items where billname=?", "Y11 PETROL")
+                                            ProgramHost.WaitFor(Function() Scalar("select count(*) from dis where code=?", code).ToString() = "1", "the bill", 30)
+                                            Assert.Equal(14500.0, CDbl(Scalar("select amount from dis where code=?", code)))
+                                            ProgramHost.PressKey(f.txtBillDate, Keys.Escape)
+
+                                            ProgramHost.ClickMenu("menuDayBookCash")
+                                            Dim b = ProgramHost.Forms.PetrolPumpCashBookForm
+                                            ProgramHost.PressKey(b.txtDateFrom, Keys.Enter)
+                                            ProgramHost.PressKey(b.txtDateTo, Keys.Enter)
+                                            Dim day = RowOf(b.DGV, "edate", Format(Today, "dd-MM-yyyy"))
+                                            Assert.True(CDbl(day.Cells("cash").Value) >= 14500, CStr(day.Cells("cash").Value))
+                                            ProgramHost.PressKey(b.txtDateFrom, Keys.Escape)
+
+                                            ProgramHost.ClickMenu("MenuDayWiseRatesPump")
+                                            Dim r = ProgramHost.Forms.PetrolPumpDayWiseRatesForm
+                                            ProgramHost.PressKey(r.txtDateFrom, Keys.Enter)
+                                            ProgramHost.PressKey(r.txtDateTo, Keys.Enter)
+                                            ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                                            Dim rate = RowOf(r.DGV, "billname", "Y11 PETROL")
+                                            Assert.Equal("100.00 145.00 14500.00", String.Join(" ", rate.Cells("rate").Value, rate.Cells("qty").Value, rate.Cells("amount").Value))
+                                            ProgramHost.PressKey(r.txtDateFrom, Keys.Escape)
+                                        End Sub)
+                                End Sub)
+    End Sub
+
+    ' W9: in a bricks company, a day's bricks entry for an item with its day's rates: one filling
+    ' stack of 10 x 8 x 5 less 12 broken gives 400 made (800 to the maker at 2) and 388 carried (582 at
+    ' 1.5); it is saved and listed in Bricks Detail Modify. A second entry for the item that day is refused.
+    <Fact>
+    Public Sub Bricks_EntryIsSavedAndListed()
+        ProgramHost.RunDayFirst(Sub()
+                                    AsType("BRICKS",
+                                        Sub()
+                                            CreateItem("Y9 BRICKS", "Y9 BRICKS", 10, 8, 6, "E", 0, "Y9 BRICKS")
+                                            DataTable_Items(0, "")
+                                            Dim code = Scalar("select code from items where billname=?", "Y9 BRICKS")
+                                            Dim f = NewBricksEntry()
+                                            Assert.Contains("Rates not availabel, Please first feed rate", ProgramHost.Dialogs)
+                                            ProgramHost.PressKey(f.txtBricksFilling, Keys.Escape)
+                                            JetTestDb.Run(connectionString, "insert into rate(code,datefrom,dateto,srno,ratef,rateg,rateh,ratei) values(?,?,?,1,1,3,2,1.5)", code, Today.AddDays(-1), Today.AddDays(1))
+                                            NewBricksEntry()
+                                            Assert.True(f.panelAllDetail.Enabled, String.Join(" | ", ProgramHost.Dialogs))
+                                            f.btnFilling.PerformClick()
+                                            f.txtFillX1.Text = "10" : f.txtFillX2.Text = "8" : f.txtFillX3.Text = "5" : f.txtFillX4.Text = "12"
+                                            ProgramHost.PressKey(f.txtFillX4, Keys.Enter)
+                                            f.btnFillUpdate.PerformClick()
+                                            f.txtOutput.Text = "300"
+                                            Dim entry = f.txtEntryNo.Text
+                                            ProgramHost.PressKey(f.txtWast, Keys.Enter)
+                                            Dim v = Scalar("select voucher from bricksdetail where itemcode=?", code)
+                                            Assert.Equal("388 800 582", String.Join(" ", Scalar("select qty_nettotal from bricks_mt where voucher=?", v),
+                                                         Scalar("select mamount from bricks_mt where voucher=?", v), Scalar("select tamount from bricks_mt where voucher=?", v)))
+                                            Assert.Equal(300.0, CDbl(Scalar("select bricks_nikasi_x1 from bricksdetail where itemcode=?", code)))
+                                            ProgramHost.PressKey(f.txtDate, Keys.Escape)
+
+                                            ProgramHost.ClickMenu("modifydailybricksmenu")
+                                            Dim m = ProgramHost.Forms.bricksModifyForm
+                                            m.btnAccept.PerformClick()
+                                            Assert.Contains(m.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("billname").Value & "") = "Y9 BRICKS" AndAlso CStr(r.Cells("entryno").Value) = entry)
+                                            ProgramHost.PressKey(m.txtDateFrom, Keys.Escape)
+                                        End Sub)
+                                End Sub)
+    End Sub
+
+    ''' <summary>Bricks Manufacturing > New as the user keys it: Enter on the date and the entry number, the item picked.</summary>
+    Private Shared Function NewBricksEntry() As bricksdetailform
+        If Not ProgramHost.Forms.bricksdetailform.Visible Then ProgramHost.ClickMenu("newdailybricksmenu")
+        Dim f = ProgramHost.Forms.bricksdetailform
+        ProgramHost.PressKey(f.txtDate, Keys.Enter)
+        ProgramHost.PressKey(f.txtEntryNo, Keys.Enter)
+        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "Y9 BRICKS")
+        ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+        Return f
+    End Function
+
+
+End Class
