@@ -10,19 +10,6 @@ Public Class JobsPayrollPumpTests
         Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
-    ''' <summary>
-    ''' JobsTradeModulesTests.AsCompanyType, with the program's settings object put back after: the type's
-    ''' structure check reloads Setting from the database, dropping what other classes set in memory.
-    ''' </summary>
-    Private Shared Sub AsType(typ As String, work As Action)
-        Dim keep = Setting
-        Try
-            JobsTradeModulesTests.AsCompanyType(typ, work)
-        Finally
-            Setting = keep
-        End Try
-    End Sub
-
     Private Shared Function RowOf(dgv As DataGridView, column As String, value As String) As DataGridViewRow
         Dim row = dgv.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells(column).Value & "") = value)
         If row Is Nothing Then Throw New Exception(value & " is not in " & dgv.Name & " (" & dgv.Rows.Count & " rows); " & String.Join(" | ", ProgramHost.Dialogs))
@@ -82,7 +69,7 @@ Public Class JobsPayrollPumpTests
     <Fact>
     Public Sub PetrolPump_MetreReadingBilledAndShownInTheDayBook()
         ProgramHost.RunDayFirst(Sub()
-                                    AsType("PETROL PUMP",
+                                    JobsTradeModulesTests.AsCompanyType("PETROL PUMP",
                                         Sub()
                                             CreateItem("Y11 PETROL", "Y11 PETROL", 100, 100, 90, "E", 0, "Y11 FUEL", "2710")
                                             DataTable_Items(0, "")
@@ -137,7 +124,7 @@ Public Class JobsPayrollPumpTests
     <Fact>
     Public Sub Bricks_EntryIsSavedAndListed()
         ProgramHost.RunDayFirst(Sub()
-                                    AsType("BRICKS",
+                                    JobsTradeModulesTests.AsCompanyType("BRICKS",
                                         Sub()
                                             CreateItem("Y9 BRICKS", "Y9 BRICKS", 10, 8, 6, "E", 0, "Y9 BRICKS")
                                             DataTable_Items(0, "")

@@ -10,14 +10,18 @@ Public Class JobsTradeModulesTests
         Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
-    ''' <summary>The company's type set through the program's company edit, the work run, and the type put back.</summary>
+    ''' <summary>
+    ''' The company's type set through the program's company edit, the work run, and the type put back, with the
+    ''' settings object too (the type's structure check reloads Setting, dropping what other classes set in memory).
+    ''' </summary>
     Friend Shared Sub AsCompanyType(typ As String, work As Action)
-        Dim old = comptype
+        Dim old = comptype, keep = Setting
         SetCompanyType(typ)
         Try
             work()
         Finally
             SetCompanyType(old)
+            Setting = keep
         End Try
     End Sub
 
