@@ -312,7 +312,7 @@ Partial Friend Class itemform
                 newTranForm(TFindex).MyItem = MyItem
                 ' secondType comes from the grid row here, while the other item fields come from
                 ' MyItem.
-                newTranForm(TFindex).myItemSecondryDetail = DGV.Item("secondType", DGV.CurrentRow.Index).Value & String.Empty
+                newTranForm(TFindex).myItemSecondryDetail = DGV.Item("secondtype", DGV.CurrentRow.Index).Value & String.Empty
                 ' With "F", the user must confirm a repeated item before anything is filled in.
                 ' With "I", the later branches only show a notice after the item is placed.
                 If setupmodule.Setting.ItemRepeatIndication = "F" Then
@@ -454,9 +454,9 @@ Partial Friend Class itemform
                         newTranForm(TFindex).DGV.Enabled = True
                         newTranForm(TFindex).DGV.Focus()
 
-                    ElseIf (setupmodule.Setting.AskExtraItemDetailAt = "B" And (setupmodule.Setting.AskExtraItemDetail = "Y" Or setupmodule.Setting.AskExtraItemDetail = "I" Or (setupmodule.Setting.AskExtraItemDetail = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "D")))) And (DGV.Item("secondType", DGV.CurrentRow.Index).Value & String.Empty = "YES") Then
+                    ElseIf (setupmodule.Setting.AskExtraItemDetailAt = "B" And (setupmodule.Setting.AskExtraItemDetail = "Y" Or setupmodule.Setting.AskExtraItemDetail = "I" Or (setupmodule.Setting.AskExtraItemDetail = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "D")))) And (DGV.Item("secondtype", DGV.CurrentRow.Index).Value & String.Empty = "YES") Then
                         newTranForm(TFindex).Call_ExtraDetail()
-                    ElseIf setupmodule.Setting.AskItemWiseBatch = "Y" And (UCase(DGV.Item("secondType", DGV.CurrentRow.Index).Value & String.Empty) = "NO") Then
+                    ElseIf setupmodule.Setting.AskItemWiseBatch = "Y" And (UCase(DGV.Item("secondtype", DGV.CurrentRow.Index).Value & String.Empty) = "NO") Then
                         Batchform.Close()
                         ShadowForm1.Close()
                         newTranForm(TFindex).Enabled = True

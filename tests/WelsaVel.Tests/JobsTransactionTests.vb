@@ -163,7 +163,7 @@ Public Class JobsTransactionTests
     End Function
 
     ''' <summary>Enter on each box the focus reaches until the grid has it: CREDIT as the status, billNo where a number is asked.</summary>
-    Private Shared Sub EnterToGrid(f As transactionform, billNo As String)
+    Friend Shared Sub EnterToGrid(f As transactionform, billNo As String)
         Dim seen As New List(Of String)
         For i = 1 To 12
             Dim c = Focused()
