@@ -24,24 +24,8 @@ Partial Public Class rentForm
     ''' </summary>
     Private Sub rentForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0 : Me.Top = 0 : Me.Width = mainwidth : Me.Height = mainheight
-        ' The grids' columns, under the names the entry's load and save read; lines and payments come from the
-        ' entry fields and the payment panel, so the grids offer no blank row (the save writes every row).
-        DGV.AllowUserToAddRows = False : DGV_Payment.AllowUserToAddRows = False
-        DGV.Columns.Clear()
-        For Each c As String() In New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"barcode", "Barcode"}, New String() {"name", "Item"}, New String() {"size", "Size"},
-                New String() {"qty", "Qty"}, New String() {"delDate", "Delivery Date"}, New String() {"recDate", "Return Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}
-            DGV.Columns.Add(c(0), c(1))
-        Next
-        For Each c As String In {"chkIssue", "chkRec"}
-            DGV.Columns.Add(New DataGridViewCheckBoxColumn With {.Name = c, .HeaderText = IIf(c = "chkIssue", "Issued", "Received")})
-        Next
-        For Each c As String In {"code", "dsm"}
-            If DGV.Columns.Contains(c) Then DGV.Columns(c).Visible = False
-        Next
-        DGV_Payment.Columns.Clear()
-        For Each c As String() In New String()() {New String() {"pdate", "Date"}, New String() {"debit", "Received"}, New String() {"credit", "Paid"}, New String() {"remark", "Remark"}}
-            DGV_Payment.Columns.Add(c(0), c(1))
-        Next
+        StitchingForm.SetUp_Grids(DGV, DGV_Payment, New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"barcode", "Barcode"}, New String() {"name", "Item"}, New String() {"size", "Size"},
+                New String() {"qty", "Qty"}, New String() {"delDate", "Delivery Date"}, New String() {"recDate", "Return Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}, "Issued")
         If meLoadAs = "new" Then
             myVoucherNo = GetVoucherNo()
             txtEntryDate.Text = Format(Now, "dd/MM/yyyy HH:mm")
