@@ -324,6 +324,10 @@ Namespace Global.System.Data.OleDb
 
         Private Shared Sub TranslateStatement(toks As List(Of JetTok), tsql As Boolean, steps As List(Of JetStep))
             Dim first As String = toks(0).Lower
+            If first = "create" AndAlso Solid(toks).Count > 3 AndAlso Solid(toks)(1).IsWord("procedure", "proc") Then
+                CreateProcedure(toks, steps)
+                Return
+            End If
             ' words SQLite reserves and Jet and SQL Server take as names (ADD only outside ALTER TABLE)
             For Each t In toks
                 If t.Kind = JetTokKind.Word AndAlso (SqliteWords.Contains(t.Text) OrElse (first <> "alter" AndAlso t.IsWord("add"))) Then
@@ -389,6 +393,22 @@ Namespace Global.System.Data.OleDb
                 End If
                 steps.Add(New JetStep(JetStepKind.Sql, Expressions(toks, tsql)))
             End If
+        End Sub
+
+        ''' <summary>CREATE PROCEDURE name [(p1 type, ...)] AS statement: Jet keeps the statement as a stored query (here a
+        ''' row of MSysProcedures), which EXEC name args runs with the arguments in place of the parameters (OleDbCommand).</summary>
+        Private Shared Sub CreateProcedure(toks As List(Of JetTok), steps As List(Of JetStep))
+            Dim asAt = toks.FindIndex(Function(t) t.IsWord("as"))
+            Dim open = toks.FindIndex(Function(t) t.IsP("("))
+            Dim params As New List(Of String)
+            If open > 0 AndAlso open < asAt Then
+                For Each p In SplitTop(toks.GetRange(open + 1, CloseOf(toks, open) - open - 1), ",")
+                    If p.Count > 0 Then params.Add(Unquote(p(0).Text))
+                Next
+            End If
+            steps.Add(New JetStep(JetStepKind.Sql, "CREATE TABLE IF NOT EXISTS MSysProcedures (name text primary key collate nocase, params text, body text)"))
+            steps.Add(New JetStep(JetStepKind.Sql, "INSERT OR REPLACE INTO MSysProcedures (name, params, body) VALUES (" & Quote(Unquote(Solid(toks)(2).Text)) & ", " &
+                                  Quote(String.Join(",", params)) & ", " & Quote(Join(toks.Skip(asAt + 1))) & ")"))
         End Sub
 
         ''' <summary>True for an UPDATE of one table by the rows of another (a join before SET, a list of

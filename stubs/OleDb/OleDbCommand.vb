@@ -158,7 +158,7 @@ Namespace Global.System.Data.OleDb
             If _connection Is Nothing Then Throw New InvalidOperationException("ExecuteReader: Connection property has not been initialized.")
             If _connection.State <> ConnectionState.Open Then Throw New InvalidOperationException("ExecuteReader requires an open and available Connection. The connection's current state is closed.")
             If _text.Trim().Length = 0 Then Throw New InvalidOperationException("ExecuteReader: CommandText property has not been initialized")
-            Dim text = _text
+            Dim text = WithProcedure(_text)
             Dim r As List(Of JetStep)
             Try
                 r = JetSql.Translate(text, _connection.IsServer)
@@ -167,6 +167,33 @@ Namespace Global.System.Data.OleDb
             End Try
             If r.Count = 0 Then Throw JetFiles.Fail("Invalid SQL statement; expected 'DELETE', 'INSERT', 'PROCEDURE', 'SELECT', or 'UPDATE'.", -1002)
             Return r
+        End Function
+
+        ''' <summary>EXEC[UTE] name args: the statement CREATE PROCEDURE kept under that name (JetSql.CreateProcedure), each
+        ''' parameter replaced by its argument, as Jet runs a stored query; any other text (or no such procedure) as it is.</summary>
+        Private Function WithProcedure(sql As String) As String
+            Dim m = Text.RegularExpressions.Regex.Match(sql, "^\s*exec(ute)?\s+\[?(\w+)\]?(.*)$", Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Singleline)
+            If Not m.Success Then Return sql
+            Dim names() As String, body As String
+            Try
+                Using cmd = _connection.Sqlite.CreateCommand()
+                    cmd.CommandText = "select params, body from MSysProcedures where name=@name"
+                    cmd.Parameters.AddWithValue("@name", m.Groups(2).Value)
+                    Using r = cmd.ExecuteReader()
+                        If Not r.Read() Then Return sql
+                        names = r.GetString(0).Split(","c) : body = r.GetString(1)
+                    End Using
+                End Using
+            Catch ex As SqliteException
+                Return sql
+            End Try
+            Dim args = JetSql.SplitTop(JetSql.Tokenize(m.Groups(3).Value, _connection.IsServer), ",")
+            Dim toks = JetSql.Tokenize(body, _connection.IsServer)
+            For Each t In toks
+                Dim k = Array.FindIndex(names, Function(n) n.Length > 0 AndAlso String.Equals(n, JetSql.Unquote(t.Text), StringComparison.OrdinalIgnoreCase))
+                If (t.Kind = JetTokKind.Word OrElse t.Kind = JetTokKind.Quoted) AndAlso k >= 0 AndAlso k < args.Count Then t.Text = JetSql.Join(args(k))
+            Next
+            Return JetSql.Join(toks)
         End Function
 
         Private Function SqliteCommand(sql As String, Optional st As JetStep = Nothing) As SqliteCommand

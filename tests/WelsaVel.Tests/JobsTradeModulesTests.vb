@@ -339,6 +339,16 @@ Public Class JobsTradeModulesTests
                                          l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
                                          ProgramHost.PressKey(l.DGV, Keys.Escape)
 
+                                         ' Due EMI Summary, OK on its filter (every party, to today): the loan's 12 unpaid EMIs, those due by today overdue.
+                                         ProgramHost.ClickMenu("MenuLoanDueEmiSummaryList")
+                                         Dim d = ProgramHost.Forms.LoanDueEmiSummaryForm
+                                         d.btnOk.PerformClick()
+                                         ProgramHost.WaitFor(Function() d.DGV.Columns.Contains("vcn") AndAlso d.DGV.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("vcn").Value) = "W7001"), "the due EMIs")
+                                         JobsMastersTests.SeekRow(d.DGV, "vcn", "W7001")
+                                         Assert.Equal(12, CInt(d.DGV.CurrentRow.Cells("dueemi").Value))
+                                         Assert.Equal(Enumerable.Range(1, 12).Count(Function(k) New Date(2026, 4, 1).AddMonths(k) <= Today), CInt(d.DGV.CurrentRow.Cells("overdue").Value))
+                                         ProgramHost.PressKey(d.DGV, Keys.Escape)
+
                                          ' Foreclosed from its menu: the loan's 12 unpaid EMIs
                                          ' are closed under a foreclosure row, and the party has no running loan left.
                                          ProgramHost.ClickMenu("MenuLoanForeClosure")

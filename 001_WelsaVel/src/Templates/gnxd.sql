@@ -1399,5 +1399,11 @@ insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balanc
 insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('J62', 'SALES (LOCAL)', 'J6', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
 insert into acgroup (ordno, parnam, [group], type, opning, debit, credit, balance, optype, baltype) values ('K', 'SUSPENSE ACCOUNT', '', 'Y', 0, 0, 0, 0, 'Dr', 'Dr');
 
+-- LoanDueEmiSummaryForm.LoadPendings runs EXEC [SpLoanDueEmiForSummaryPendings] <party code, 0 for every party>:
+-- each EMI of a loan (pendings with invtype 'I', one per EMI as LoanCreateForm and the loan import write them)
+-- with its due date and what is still due of it; MergeData counts and sums them per party (ord) and loan (vcn).
+create procedure SpLoanDueEmiForSummaryPendings (prmParty long) as
+select ord, vcn, svoucher, duedate, final, balance from pendings where invtype='I' and (prmParty=0 or ord=cstr(prmParty)) order by ord, vcn, duedate;
+
 -- The password the program's connection strings name (CompanyModule.dbPass, Module1.init).
 alter database password [YOUR_DB_PASSWORD] null;
