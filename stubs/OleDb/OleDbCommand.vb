@@ -177,6 +177,7 @@ Namespace Global.System.Data.OleDb
             Dim names() As String, body As String
             Try
                 Using cmd = _connection.Sqlite.CreateCommand()
+                    cmd.Transaction = Tx()
                     cmd.CommandText = "select params, body from MSysProcedures where name=@name"
                     cmd.Parameters.AddWithValue("@name", m.Groups(2).Value)
                     Using r = cmd.ExecuteReader()
