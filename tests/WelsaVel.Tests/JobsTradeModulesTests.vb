@@ -40,10 +40,10 @@ Public Class JobsTradeModulesTests
         ProgramHost.Forms.mainform.Enabled = True
     End Sub
 
-    ' W10: a diesel PUC certificate saved under the next number of its series, with its detail rows.
+    ' W10: a diesel PUC certificate saved under the next number of its series, with its detail rows, in a PUC company.
     <Fact>
     Public Sub PucDiesel_IsSavedWithItsNumber()
-        ProgramHost.Run(Sub()
+        ProgramHost.Run(Sub() AsCompanyType("PUC", Sub()
                             ProgramHost.ClickMenu("menuNewPUC")
                             Dim f = ProgramHost.Forms.PUCForm
                             f.txtCname.Text = "W PUC OWNER" : f.txtMobile.Text = "9800000017"
@@ -55,7 +55,7 @@ Public Class JobsTradeModulesTests
                             Assert.Equal(65.0, CDbl(Scalar("select fees from puc where vehicleno=?", "W MH12 AB 1717")))
                             Assert.Equal(6, CInt(Scalar("select count(*) from pucDetail where vehicleno=?", "W MH12 AB 1717")))
                             f.btnExit.PerformClick()
-                        End Sub)
+                        End Sub))
     End Sub
 
     ' W17: a complaint entered from the complaint list (F2) and saved.
