@@ -602,6 +602,8 @@ Public Class OutstandingAdjustForm
     End Sub
 
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
+        ' Mono's grid also raises this while the closing form leaves the MDI client, with no current row.
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         lblInvoiceNoDispl.Text = DGV("no", DGV.CurrentRow.Index).Value & String.Empty
     End Sub
 

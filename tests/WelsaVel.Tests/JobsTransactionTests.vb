@@ -183,6 +183,13 @@ Public Class JobsTransactionTests
     ''' quantity and Enter, then Ctrl+S and Save. Returns the entry, left open on its print panel.
     ''' </summary>
     Private Shared Function KeyBill(menu As String, type As String, party As String, billNo As String, qty As String, ParamArray items() As String) As transactionform
+        Dim f = KeyParty(menu, type, party, billNo)
+        EnterToGrid(f, billNo)
+        Return KeyLines(f, qty, items)
+    End Function
+
+    ''' <summary>The entry opened from the menu, Enter on the date and the party picked from the ledger list.</summary>
+    Private Shared Function KeyParty(menu As String, type As String, party As String, billNo As String) As transactionform
         Dim f = OpenEntry(menu, type)
         ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
         Dim l = newLedgerForm(ledIndex)
@@ -193,7 +200,11 @@ Public Class JobsTransactionTests
         ' Under Mono the picker's closing takes the focus off the number box the pick focused (types
         ' other than S), whose Leave then checks the number: it is typed first, and the box gets the focus back.
         If type <> "S" AndAlso f.ActiveControl Is Nothing Then f.txtBillNo.Focus()
-        EnterToGrid(f, billNo)
+        Return f
+    End Function
+
+    ''' <summary>Per item Space, the item, its quantity and Enter, then Ctrl+S and Save.</summary>
+    Private Shared Function KeyLines(f As transactionform, qty As String, ParamArray items() As String) As transactionform
         For Each item In items
             ProgramHost.PressKey(f.DGV, Keys.Space)
             Dim il = newItemListForm(ifIndex)
@@ -369,19 +380,41 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F5: a sales return (credit note) of 1 F1 OIL from a party with no sale bill (with one, the
-    ' entry first lists the party's bills to return against).
+    ' F5: a sales return (credit note) against a sale bill: after the party the entry lists the
+    ' party's bills; the bill picked loads its lines (2 F1 SOAP, 2 F1 OIL), Delete drops the soap
+    ' and the oil is returned.
     <Fact>
     Public Sub F5_SalesReturn_IsSavedAsACreditNote()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
-                                    Dim f = KeyBill("newSalesReturnMenu", "R", "F5 GOPAL STORES", "", "1", "F1 OIL")
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F5 GOPAL STORES", "", "2", "F1 SOAP", "F1 OIL"))
+                                    Dim sale = Bill("S", "F5 GOPAL STORES")
+                                    Dim f = KeyParty("newSalesReturnMenu", "R", "F5 GOPAL STORES", "")
+                                    Dim oldEdit = UserPower.EditItemAfterEntry
                                     Try
+                                        ' Enter reaches the bill list (PendingTransationsForm) and picks the one bill.
+                                        EnterToGrid(f, "")
+                                        Assert.Equal(sale.Rows(0)("vcn"), f.MyTranOtherDetails.MyCrInvoiceNo)
+                                        ' Users > Powers: lines may be edited after entry (Delete).
+                                        UserPower.EditItemAfterEntry = "Y"
+                                        JobsMastersTests.SeekRow(f.DGV, "billname", "F1 SOAP")
+                                        ProgramHost.PressKey(f.DGV, Keys.Delete)
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        ' The party's open bill is offered for adjustment (OutstandingAdjustForm): Escape leaves it unadjusted.
+                                        Dim a = ProgramHost.Forms.OutstandingAdjustForm
+                                        ProgramHost.WaitFor(Function() a.Visible, "the bills to adjust")
+                                        Assert.Equal(sale.Rows(0)("vcn"), a.DGV.Rows(0).Cells("no").Value)
+                                        ProgramHost.PressKey(a.DGV, Keys.Escape)
+                                        ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
                                         Dim m = Bill("R", "F5 GOPAL STORES")
-                                        Assert.Equal({"94.5"}, Lines(m.DefaultView.ToTable(False, "final")))
-                                        Assert.Contains("Cr 94.5", Lines(Rows("select cd, debit + credit from vouchers where voucher=?", m.Rows(0)("voucher"))))
+                                        Assert.Equal({"189"}, Lines(m.DefaultView.ToTable(False, "final")))
+                                        ' The party Cr 189, sales return Dr 180, tax Dr 9.
+                                        Assert.Equal({"Cr 189", "Dr 180", "Dr 9"}, Lines(Rows("select cd, debit + credit from vouchers where voucher=? order by 2 desc", m.Rows(0)("voucher"))))
                                     Finally
-                                        QuitEntry(f)
+                                        UserPower.EditItemAfterEntry = oldEdit
+                                        ' The entry closes itself after the save (as after a modified bill's).
+                                        If Not f.IsDisposed Then QuitEntry(f)
                                     End Try
                                 End Sub)
     End Sub

@@ -1041,14 +1041,18 @@ create table dis (
     voucher double,
     wtQty double);
 
+-- pendings: the outstanding lists (transactionform.Get_OutStanding, VoucherEntryForm.Get_OutStanding) copy select, asm,
+-- rsm and dsm from pendings.* into their tables.
 create table pendings (
     acgroup text(255),
     area text(255),
+    asm text(255),
     balance double,
     bankb text(255),
     bankn text(255),
     ccode text(255),
     ddate date,
+    dsm text(255),
     duedate date,
     duedays double,
     entryfrom text(255),
@@ -1067,6 +1071,8 @@ create table pendings (
     remark text(255),
     rough double,
     rout text(255),
+    rsm text(255),
+    [select] text(255),
     svoucher double,
     syncs text(255),
     [type] text(255),
