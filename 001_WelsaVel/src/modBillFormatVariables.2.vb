@@ -131,9 +131,12 @@ Module modBillFormatVariables
                 mstr = "select * from butpath where usid=? ORDER by id"
                 cmd = New OleDbCommand(mstr, conn)
                 cmd.Parameters.AddWithValue("@usid", currentuserID)
-                dtButPath = New DataTable
+                ' Filled before it is handed on: this runs on a start-up loader thread while the window
+                ' thread's buttons read dtButPath.
+                Dim filled As New DataTable
                 Dim dr = New OleDbDataAdapter(cmd)
-                dr.Fill(dtButPath)
+                dr.Fill(filled)
+                dtButPath = filled
 
                 ' Five rows is the least count treated as a complete button set.
                 If dtButPath.Rows.Count >= 5 Then Exit Do

@@ -51,6 +51,9 @@ Public Class ProgramHost
                                   Dim closer As New Windows.Forms.Timer With {.Interval = 100}
                                   AddHandler closer.Tick, AddressOf AnswerDialogs
                                   closer.Start()
+                                  ' An exception out of a window message is recorded as the async ones are (Mono
+                                  ' without a handler closes every form and may end this loop).
+                                  AddHandler Application.ThreadException, Sub(s, e) Dialogs.Add("Exception: " & e.Exception.ToString())
                                   ready.Set()
                                   Application.Run()
                               End Sub)
