@@ -118,7 +118,7 @@ Partial Class newadmissionform
         txtMIncome.KeyDown, txtMMobile.KeyDown, txtMPhone.KeyDown
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
-            CloseMe()
+            Me.Close()
             Exit Sub
         End If
         If sender Is txtCategary And e.KeyCode = Keys.Space Then
@@ -195,7 +195,7 @@ Partial Class newadmissionform
 
     Private Sub btnSaveQuit_Click(sender As Object, e As EventArgs) Handles btnSaveQuit.Click
         HideSave()
-        CloseMe()
+        Me.Close()
     End Sub
 
     Private Sub btnSaveYes_Click(sender As Object, e As EventArgs) Handles btnSaveYes.Click
@@ -219,7 +219,7 @@ Partial Class newadmissionform
             tabControl.SelectedTab = tabGeneral
             txtSName.Focus()
         Else
-            CloseMe()
+            Me.Close()
         End If
     End Sub
 
@@ -236,8 +236,7 @@ Partial Class newadmissionform
             Dim isNew As Boolean = myStudId.Length = 0
             Dim cmd As OleDbCommand
             If isNew Then
-                cmd = New OleDbCommand("SELECT TOP 1 ID FROM ledgername ORDER BY val(ID) DESC", cn)
-                myStudId = CStr(Val(cmd.ExecuteScalar() & "") + 1)
+                myStudId = new_LedgerCode()
                 cmd = New OleDbCommand("insert into ledgername(lname,scode,[add],add1,add2,city,mobile,email,ordno,ordnoid,[group],[type],status,optype,opening,debit,credit,balance,baltype,sendsms,syncs,misc,ceby,cedt,cmby,cmdt,id) values(?,?,?,?,?,?,?,?,?,?,?,'Student','ACTIVE','Dr',0,0,0,0,'Dr','YES','N','NO',?,?,?,?,?)", cn)
             Else
                 cmd = New OleDbCommand("update ledgername set lname=?,scode=?,[add]=?,add1=?,add2=?,city=?,mobile=?,email=?,ordno=?,ordnoid=?,[group]=?,cmby=?,cmdt=? where id=?", cn)
@@ -317,11 +316,6 @@ Partial Class newadmissionform
     Private Sub txtFname_TextChanged(sender As Object, e As EventArgs) Handles txtFname.TextChanged, txtMname.TextChanged
         txtFname1.Text = txtFname.Text
         txtMName1.Text = txtMname.Text
-    End Sub
-
-    ''' <summary>Closes the form and gives the focus back to the screen that opened it.</summary>
-    Private Sub CloseMe()
-        Me.Close()
     End Sub
 
     Private Sub newadmissionform_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
