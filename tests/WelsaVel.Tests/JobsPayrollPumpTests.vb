@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' The payroll, bricks, petrol pump and timber modules (W8, W9, W11, W18 of the jobs list), run from
+' The payroll, bricks and petrol pump modules (W8, W9, W11 of the jobs list; timber, W18, is JobsTimberTests), run from
 ' mainform's menus behind the licence check, in a company of the module's type.
 <Collection("program")>
 Public Class JobsPayrollPumpTests
