@@ -21,7 +21,7 @@ Partial Public Class LoanListForm
             js = sr1
             jsonString = js.Serialize(data)
 
-            Dim sobj As appLoginSer1 = New appLoginSer1
+            Dim sobj As appLoginSer.appLoginSer1 = New appLoginSer.appLoginSer1
             Dim returnMsg As String = String.Empty
             unid = sobj.WOTPVerifyPermission(jsonString)
             ' Only the exact reply "NO" counts as refusal; an empty reply still opens the dialog.

@@ -455,7 +455,7 @@ Public Class ProcessForm
         otp = CStr(1 + BitConverter.ToUInt32(otpBytes, 0) Mod 998UI)
         Dim js = New JavaScriptSerializer()
         Try
-            Dim a As New appLoginSer1
+            Dim a As New appLoginSer.appLoginSer1
             Dim myJson = String.Empty
             ' Company name, city and short name are cut to 35, 5 and 5 characters in the message.
             Dim sendmsg As String = otp & " for " & Mid(compname, 1, 35) & "," & Mid(compcity, 1, 5) & "," &
@@ -499,7 +499,7 @@ Public Class ProcessForm
             Dim js2 As JavaScriptSerializer = New JavaScriptSerializer
             js2 = New JavaScriptSerializer
             myJson = js2.Serialize(FromConfig)
-            Dim a1 As New appLoginSer1
+            Dim a1 As New appLoginSer.appLoginSer1
             Dim myguid = String.Empty
             unid = a1.WOTPVerifyDevice(myJson)
             ' Any reply other than "NO", including an empty one, opens the OTP dialog. An
@@ -938,14 +938,14 @@ Public Class ProcessForm
     Public Async Function GetWelsaVel_Import() As Task(Of DataSet)
         Dim GetTable As New DataSet
         Try
-            Dim myResponse As appLoginSer1
+            Dim myResponse As appLoginSer.appLoginSer1
             ' Dates are sent as dd-MMM-yyyy. dType is ONLINE when DataFromCloud is set, otherwise
             ' OFFLINE.
             Dim toSend = New With {.eKyc = New With {.userMobile = "", .shopCode = setupmodule.Setting.ShopCode, .dateFrom = Format(Convert.ToDateTime(financialyearfrom), "dd-MMM-yyyy"),
                                                      .dateTo = Format(Convert.ToDateTime(financialyearto), "dd-MMM-yyyy"), .A = EcServerPath, .B = EcServerDataBase,
                                                      .C = EcServerUserId, .D = EcServerUserPass, .E = CuInfo.licNo, .F = compid, .pending = "pending", .dType = IIf(DataFromCloud, "ONLINE", "OFFLINE")}}
             Dim js As JavaScriptSerializer = New JavaScriptSerializer
-            myResponse = New appLoginSer1()
+            myResponse = New appLoginSer.appLoginSer1()
             Dim jsonNEW As String = js.Serialize(toSend)
             Dim importTask As New Task(Of DataSet)(Function() myResponse.GetPurchaseFrom_WelsaVel(jsonNEW))
             importTask.Start()

@@ -424,7 +424,7 @@ Partial Public Class StockStatusForm
 
                     Dim obj = New With {.eKyc = New With {.userMobile = "", .shopCode = Setting.ShopCode}}
                     Dim js = New JavaScriptSerializer()
-                    Dim vds As New appLoginSer1
+                    Dim vds As New appLoginSer.appLoginSer1
                     EvsanoDs = New DataSet
                     Dim str As String = js.Serialize(obj)
                     EvsanoDs = vds.GetPriceListFrom_EVSANO(str)

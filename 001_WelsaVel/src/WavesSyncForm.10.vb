@@ -26,7 +26,7 @@ Partial Public Class WavesSyncForm
             Catch ex As Exception
                 Return
             End Try
-            Dim serlog As New appLoginSer1
+            Dim serlog As New appLoginSer.appLoginSer1
             Dim cnt As Integer = 0
             Dim recur As Boolean = False
             Dim su As New StringBuilder

@@ -196,7 +196,7 @@ Partial Public Class WavesSyncForm
         End Try
 
         'mdoctbl
-        Dim cserv As New appLoginSer1
+        Dim cserv As New appLoginSer.appLoginSer1
 
         Dim cnt As Integer = 0
         Dim errChk As Boolean = False

@@ -44,7 +44,7 @@ Public Class WineStoreMrpUpdateForm
 Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .D = EcServerUserPass, Key .E = CuInfo.licNo, Key .F = compid, Key .dType = IIf(DataFromCloud, "ONLINE", "OFFLINE")}}
         Dim json As New JavaScriptSerializer
 
-        Dim obj As New appLoginSer1
+        Dim obj As New appLoginSer.appLoginSer1
         Dim smr As String = String.Empty
         Dim userrequestjson As String = json.Serialize(userrequest)
         smr = obj.GetNewMrpListFrom_EVSANO(userrequestjson)

@@ -314,7 +314,7 @@ Partial Friend Class modifyTransactionform
                         .pending = "all",
                         .dType = IIf(DataFromCloud, "ONLINE", "OFFLINE")}}
                 Dim js As New JavaScriptSerializer()
-                Dim webService As New appLoginSer1()
+                Dim webService As New appLoginSer.appLoginSer1()
                 Dim myReq = js.Serialize(myRequest)
                 Try
                     myDt.Columns.Add("notUploaded", GetType(Boolean))

@@ -22,8 +22,8 @@ Public Class AppLoginSerTests
         Directory.Delete(dataDir, True)
     End Sub
 
-    Private Function Service() As appLoginSer1
-        Dim ws As New appLoginSer1()
+    Private Function Service() As appLoginSer.appLoginSer1
+        Dim ws As New appLoginSer.appLoginSer1()
         ws.Url = url
         Return ws
     End Function

@@ -259,4 +259,242 @@ namespace AppLoginSer1 {
             this.CreateTransactionPineLabsResult = CreateTransactionPineLabsResult;
         }
     }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="GetTransactionStatusPineLabs", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class GetTransactionStatusPineLabsRequest {
+        
+        [System.ServiceModel.MessageHeaderAttribute(Namespace="https://erp-service.example/")]
+        public AppLoginSer1.User1 User1;
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string myjson;
+        
+        public GetTransactionStatusPineLabsRequest() {
+        }
+        
+        public GetTransactionStatusPineLabsRequest(AppLoginSer1.User1 User1, string myjson) {
+            this.User1 = User1;
+            this.myjson = myjson;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="GetTransactionStatusPineLabsResponse", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class GetTransactionStatusPineLabsResponse {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string GetTransactionStatusPineLabsResult;
+        
+        public GetTransactionStatusPineLabsResponse() {
+        }
+        
+        public GetTransactionStatusPineLabsResponse(string GetTransactionStatusPineLabsResult) {
+            this.GetTransactionStatusPineLabsResult = GetTransactionStatusPineLabsResult;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="CancleTransactionPineLabs", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class CancleTransactionPineLabsRequest {
+        
+        [System.ServiceModel.MessageHeaderAttribute(Namespace="https://erp-service.example/")]
+        public AppLoginSer1.User1 User1;
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string myjson;
+        
+        public CancleTransactionPineLabsRequest() {
+        }
+        
+        public CancleTransactionPineLabsRequest(AppLoginSer1.User1 User1, string myjson) {
+            this.User1 = User1;
+            this.myjson = myjson;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="CancleTransactionPineLabsResponse", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class CancleTransactionPineLabsResponse {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string CancleTransactionPineLabsResult;
+        
+        public CancleTransactionPineLabsResponse() {
+        }
+        
+        public CancleTransactionPineLabsResponse(string CancleTransactionPineLabsResult) {
+            this.CancleTransactionPineLabsResult = CancleTransactionPineLabsResult;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="Setgogopaympin", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class SetgogopaympinRequest {
+        
+        [System.ServiceModel.MessageHeaderAttribute(Namespace="https://erp-service.example/")]
+        public AppLoginSer1.User1 User1;
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string myjson;
+        
+        public SetgogopaympinRequest() {
+        }
+        
+        public SetgogopaympinRequest(AppLoginSer1.User1 User1, string myjson) {
+            this.User1 = User1;
+            this.myjson = myjson;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="SetgogopaympinResponse", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class SetgogopaympinResponse {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string SetgogopaympinResult;
+        
+        public SetgogopaympinResponse() {
+        }
+        
+        public SetgogopaympinResponse(string SetgogopaympinResult) {
+            this.SetgogopaympinResult = SetgogopaympinResult;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="SetgogopayCardStatus", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class SetgogopayCardStatusRequest {
+        
+        [System.ServiceModel.MessageHeaderAttribute(Namespace="https://erp-service.example/")]
+        public AppLoginSer1.User1 User1;
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string myjson;
+        
+        public SetgogopayCardStatusRequest() {
+        }
+        
+        public SetgogopayCardStatusRequest(AppLoginSer1.User1 User1, string myjson) {
+            this.User1 = User1;
+            this.myjson = myjson;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="SetgogopayCardStatusResponse", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class SetgogopayCardStatusResponse {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string SetgogopayCardStatusResult;
+        
+        public SetgogopayCardStatusResponse() {
+        }
+        
+        public SetgogopayCardStatusResponse(string SetgogopayCardStatusResult) {
+            this.SetgogopayCardStatusResult = SetgogopayCardStatusResult;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="MyPrintSetups", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class MyPrintSetupsRequest {
+        
+        [System.ServiceModel.MessageHeaderAttribute(Namespace="https://erp-service.example/")]
+        public AppLoginSer1.User1 User1;
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string myjson;
+        
+        public MyPrintSetupsRequest() {
+        }
+        
+        public MyPrintSetupsRequest(AppLoginSer1.User1 User1, string myjson) {
+            this.User1 = User1;
+            this.myjson = myjson;
+        }
+    }
+    
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    [System.Diagnostics.DebuggerStepThroughAttribute()]
+    [System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)]
+    [System.ServiceModel.MessageContractAttribute(WrapperName="MyPrintSetupsResponse", WrapperNamespace="https://erp-service.example/", IsWrapped=true)]
+    internal partial class MyPrintSetupsResponse {
+        
+        [System.ServiceModel.MessageBodyMemberAttribute(Namespace="https://erp-service.example/", Order=0)]
+        public string MyPrintSetupsResult;
+        
+        public MyPrintSetupsResponse() {
+        }
+        
+        public MyPrintSetupsResponse(string MyPrintSetupsResult) {
+            this.MyPrintSetupsResult = MyPrintSetupsResult;
+        }
+    }
+    
+    /// <summary>
+    /// An answer that carries a DataSet: its child elements (the xs:schema, then the diffgr:diffgram
+    /// with the rows) stand in Nodes as they came, for DataSet.ReadXml to read.
+    /// </summary>
+    [System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.Tools.ServiceModel.Svcutil", "8.0.0")]
+    public partial class ArrayOfXElement : object, System.Xml.Serialization.IXmlSerializable {
+        
+        private System.Collections.Generic.List<System.Xml.Linq.XElement> nodesList = new System.Collections.Generic.List<System.Xml.Linq.XElement>();
+        
+        public ArrayOfXElement() {
+        }
+        
+        public virtual System.Collections.Generic.List<System.Xml.Linq.XElement> Nodes {
+            get {
+                return this.nodesList;
+            }
+        }
+        
+        public virtual System.Xml.Schema.XmlSchema GetSchema() {
+            return null;
+        }
+        
+        // The serializer has written the wrapper element; the nodes are its content.
+        public virtual void WriteXml(System.Xml.XmlWriter writer) {
+            foreach (System.Xml.Linq.XElement node in this.nodesList) {
+                node.WriteTo(writer);
+            }
+        }
+        
+        // The reader stands on the wrapper element, which is read whole: each child element becomes a node.
+        public virtual void ReadXml(System.Xml.XmlReader reader) {
+            if (reader.IsEmptyElement) {
+                reader.Skip();
+                return;
+            }
+            reader.ReadStartElement();
+            while (reader.MoveToContent() != System.Xml.XmlNodeType.EndElement && !reader.EOF) {
+                if (reader.NodeType == System.Xml.XmlNodeType.Element) {
+                    this.nodesList.Add((System.Xml.Linq.XElement)System.Xml.Linq.XNode.ReadFrom(reader));
+                }
+                else {
+                    reader.Skip();
+                }
+            }
+            reader.ReadEndElement();
+        }
+    }
 }
