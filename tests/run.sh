@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Builds the whole solution (with the NotYetBuilt lists) and runs every test project under Mono and Xvfb.
+# Builds the whole solution and runs every test project under Mono and Xvfb.
 # usage (from the repository root): bash tests/run.sh
 set -euo pipefail
 cd "$(dirname "$0")/.."
