@@ -1,11 +1,16 @@
 // Stand-in for the Azure Form Recognizer (Document Intelligence) service that 002's
 // InvoiceParserService calls through DocumentAnalysisClient: the analyze request
-// (POST formrecognizer/documentModels/{model}:analyze) and the polling of its result. It runs no
-// recognition: the answer describes the page of the image it is sent (its size in pixels) and
-// holds no documents, tables or text, i.e. nothing was recognised. Content that is no image is
-// refused as the service refuses it. Start: mono FormRecognizerStandIn.exe [http://localhost:5080/]
+// (POST formrecognizer/documentModels/{model}:analyze) and the polling of its result. It reads the
+// picture with Debian's tesseract-ocr (`tesseract FILE stdout tsv`: the words with their boxes) and
+// answers what the prebuilt invoice model gives and the parser reads (Bill.cs): the page's text as
+// content, the page (its size in pixels), the fields of the labelled lines (VendorName, InvoiceId,
+// InvoiceDate, InvoiceTotal, TotalTax), the table under a header row and Items from its rows.
+// Content that is no image is refused as the service refuses it.
+// Start: mono FormRecognizerStandIn.exe [http://localhost:5080/]
 using System;
 using System.Collections.Concurrent;
+using System.Collections.Generic;
+using System.Diagnostics;
 using System.Drawing;
 using System.IO;
 using System.Net;
@@ -68,7 +73,7 @@ namespace FormRecognizerStandIn
                     return;
                 }
                 string resultId = Guid.NewGuid().ToString();
-                Results[resultId] = Succeeded(modelId, page);
+                Results[resultId] = Succeeded(modelId, page, new Bill(Ocr(body)));
                 context.Response.AddHeader("Operation-Location",
                     prefix.TrimEnd('/') + models + modelId + "/analyzeResults/" + resultId + "?api-version=" + ApiVersion);
                 context.Response.AddHeader("apim-request-id", resultId);
@@ -89,8 +94,8 @@ namespace FormRecognizerStandIn
         }
 
         /// <summary>
-        /// The page of the image sent, as the service reports it: number, size and unit, with no
-        /// words or lines found. Null when the content is no image.
+        /// The page of the image sent, as the service reports it: number, size and unit (the words
+        /// are in the answer's content and fields). Null when the content is no image.
         /// </summary>
         private static JObject DescribePage(byte[] content)
         {
@@ -107,8 +112,7 @@ namespace FormRecognizerStandIn
                         ["height"] = image.Height,
                         ["unit"] = "pixel",
                         ["words"] = new JArray(),
-                        ["lines"] = new JArray(),
-                        ["spans"] = new JArray()
+                        ["lines"] = new JArray()
                     };
                 }
             }
@@ -118,9 +122,47 @@ namespace FormRecognizerStandIn
             }
         }
 
-        private static JObject Succeeded(string modelId, JObject page)
+        /// <summary>The words tesseract finds in the picture: its TSV rows of level 5 (word), whose
+        /// columns 7-10 are left, top, width, height and 12 the text.</summary>
+        private static string[][] Ocr(byte[] picture)
+        {
+            string file = Path.GetTempFileName();
+            try
+            {
+                File.WriteAllBytes(file, picture);
+                var psi = new ProcessStartInfo("tesseract", "\"" + file + "\" stdout -l eng tsv")
+                {
+                    UseShellExecute = false,
+                    RedirectStandardOutput = true,
+                    RedirectStandardError = true
+                };
+                using (Process tesseract = Process.Start(psi))
+                {
+                    tesseract.ErrorDataReceived += (s, e) => { };
+                    tesseract.BeginErrorReadLine();
+                    string tsv = tesseract.StandardOutput.ReadToEnd();
+                    tesseract.WaitForExit();
+                    if (tesseract.ExitCode != 0) throw new InvalidOperationException("tesseract failed on the picture");
+                    var words = new List<string[]>();
+                    foreach (string row in tsv.Split('\n'))
+                    {
+                        string[] cols = row.TrimEnd('\r').Split('\t');
+                        if (cols.Length >= 12 && cols[0] == "5" && cols[11].Trim().Length > 0) words.Add(cols);
+                    }
+                    return words.ToArray();
+                }
+            }
+            finally
+            {
+                File.Delete(file);
+            }
+        }
+
+        private static JObject Succeeded(string modelId, JObject page, Bill bill)
         {
             string now = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ssZ");
+            JArray whole = Bill.Spans(0, bill.Content.Length);
+            page["spans"] = whole;
             return new JObject
             {
                 ["status"] = "succeeded",
@@ -131,14 +173,19 @@ namespace FormRecognizerStandIn
                     ["apiVersion"] = ApiVersion,
                     ["modelId"] = modelId,
                     ["stringIndexType"] = "utf16CodeUnit",
-                    ["content"] = "",
+                    ["content"] = bill.Content,
                     ["pages"] = new JArray(page),
                     ["paragraphs"] = new JArray(),
-                    ["tables"] = new JArray(),
+                    ["tables"] = bill.Tables,
                     ["keyValuePairs"] = new JArray(),
                     ["styles"] = new JArray(),
                     ["languages"] = new JArray(),
-                    ["documents"] = new JArray()
+                    ["documents"] = new JArray(new JObject
+                    {
+                        ["docType"] = "invoice",
+                        ["fields"] = bill.Fields,
+                        ["spans"] = whole.DeepClone()
+                    })
                 }
             };
         }

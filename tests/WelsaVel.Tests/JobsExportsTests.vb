@@ -7,8 +7,8 @@ Imports WelsaVel
 
 ' Exports and outside services, each from its menu: a report to Excel and PDF (the Excel stand-in),
 ' the GST template unpacked from GST_NEW.ZIP (the Shell.Application stand-in), an e-way bill
-' generated against the local portal (the TaxProEWB stand-in) and Upload Data to Server up to its
-' add-on check (the appLoginSer stand-in refuses it). The bills are those of the reports' tests
+' generated against the local portal (the TaxProEWB stand-in), a bill picture scanned (the Form Recognizer
+' stand-in) and Upload Data to Server up to its add-on check (the appLoginSer stand-in refuses it). The bills are those of the reports' tests
 ' (JobsReportsTests.MakeData: purchase JP1, credit sale JS1 to J RAM TRADERS), written through
 ' the program's own writers.
 <Collection("program")>
@@ -391,6 +391,46 @@ Public Class JobsExportsTests
             Assert.Equal(1, Text.RegularExpressions.Regex.Matches(sent, """M OIL""").Count)
             b.btnQuit.PerformClick()
         End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J4_GstNewForms_ScansTheBillPicture()
+        ' The bill picture, drawn by ImageMagick, where the menu reads i:\BILLPIC3.jpeg: under MONO_IOMAP the folder
+        ' "i:" of the current folder. The Form Recognizer stand-in (built with the tests) reads it with tesseract.
+        Dim drive = Path.Combine(Directory.GetCurrentDirectory(), "i:"), picture = Path.Combine(Folder, "BILLPIC3.jpeg")
+        Dim lines = {"60,80 'Supplier: SHARMA WINE DISTRIBUTORS'", "60,140 'Bill No: SW-4521'", "800,140 'Date: 12/03/2024'",
+                     "60,260 'BRAND'", "560,260 'SIZE'", "760,260 'QTY CASES'", "1000,260 'MRP'", "1200,260 'AMOUNT'",
+                     "60,320 'ROYAL STAG WHISKY'", "560,320 '750 ML'", "760,320 '5'", "1000,320 '850'", "1200,320 '51000'",
+                     "60,380 'OLD MONK RUM'", "560,380 '180 ML'", "760,380 '10'", "1000,380 '160'", "1200,380 '28800'",
+                     "60,500 'Total: 79800'"}
+        Using convert = Process.Start("convert", "-size 1400x600 xc:white -font DejaVu-Sans -pointsize 28 -fill black " &
+                                      String.Join(" ", lines.Select(Function(l) """-draw"" ""text " & l & """")) & " """ & picture & """")
+            convert.WaitForExit()
+        End Using
+        Directory.CreateDirectory(drive)
+        File.Copy(picture, Path.Combine(drive, "BILLPIC3.jpeg"), True)
+        Dim dir As New DirectoryInfo(Folder)
+        Do Until Directory.Exists(Path.Combine(dir.FullName, "stubs", "FormRecognizer"))
+            dir = dir.Parent
+        Loop
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(dir.FullName, "stubs", "FormRecognizer", "bin", "Debug", "net48", "FormRecognizerStandIn.exe") & """")
+        psi.UseShellExecute = False : psi.RedirectStandardOutput = True : psi.RedirectStandardError = True
+        Dim standIn = Process.Start(psi)
+        Try
+            standIn.StandardOutput.ReadLine()
+            ProgramHost.RunDayFirst(Sub()
+                                        Dim seen = ProgramHost.Dialogs.Count
+                                        ProgramHost.ClickMenu("menuGSTnewForms")
+                                        ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(seen).Any(Function(d) d.StartsWith("पार्टी का नाम")), "the scan's result")
+                                        Dim result = ProgramHost.Dialogs.Skip(seen).Single(Function(d) d.StartsWith("पार्टी का नाम"))
+                                        Assert.Equal({"पार्टी का नाम: SHARMA WINE DISTRIBUTORS", "बिल नंबर: SW-4521", "तारीख: " & New Date(2024, 3, 12).ToString(), "कुल राशि: 79800"},
+                                                     result.Split({vbCrLf}, StringSplitOptions.None).Take(4))
+                                        Assert.Contains("आइटम्स की संख्या: 2" & vbCrLf & "Product Name: ROYAL STAG WHISKY" & vbCrLf, result)
+                                    End Sub)
+        Finally
+            standIn.Kill()
+            Directory.Delete(drive, True)
+        End Try
     End Sub
 
     <Fact>
