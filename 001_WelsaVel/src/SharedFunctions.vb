@@ -135,8 +135,22 @@ Public Class SharedFunctions
             ' New rows are at least as tall as the font: Mono draws no text in a row lower than its
             ' font, where .NET draws it cut off.
             If .DefaultCellStyle.Font IsNot Nothing Then .RowTemplate.Height = Math.Max(.RowTemplate.Height, .DefaultCellStyle.Font.Height + 2)
+            ' Mono's grid begins an edit itself on a key or a click (.NET never does in this mode). A
+            ' grid formatted again (a list's refresh) keeps one handler.
+            RemoveHandler .CellBeginEdit, AddressOf CancelEditNotBegunByCode
+            AddHandler .CellBeginEdit, AddressOf CancelEditNotBegunByCode
 
         End With
+    End Sub
+
+    ' Cancels an edit of a grid in EditProgrammatically that the grid's own code began (Mono calls
+    ' BeginEdit from ProcessKeyEventArgs, and on a click from SetCurrentCellAddressCore or a check box's
+    ' OnContentClick); a BeginEdit that the program calls still edits.
+    Private Shared Sub CancelEditNotBegunByCode(sender As Object, e As DataGridViewCellCancelEventArgs)
+        Dim frames = New StackTrace().GetFrames()
+        Dim i = Array.FindIndex(frames, Function(f) f.GetMethod().Name = "BeginEdit")
+        If DirectCast(sender, DataGridView).EditMode = DataGridViewEditMode.EditProgrammatically AndAlso i >= 0 AndAlso i + 1 < frames.Length _
+            AndAlso frames(i + 1).GetMethod()?.DeclaringType?.Assembly Is GetType(DataGridView).Assembly Then e.Cancel = True
     End Sub
 
     Public Shared Sub AddColToDGV(dgv As DataGridView, strName As String, strText As String, IsFill As Boolean, Alightment As Align _
