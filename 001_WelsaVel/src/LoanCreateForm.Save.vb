@@ -86,6 +86,7 @@ Partial Public Class LoanCreateForm
             Next
             cmd.ExecuteNonQuery()
         Next
+        SaveDocuments(con)
         con.Close()
         createEMI_pendings = False
         panelSave.Visible = False

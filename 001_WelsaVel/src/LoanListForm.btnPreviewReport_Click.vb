@@ -1,11 +1,24 @@
 Partial Public Class LoanListForm
     Inherits System.Windows.Forms.Form
 
+    Private Sub btnPreviewReport_Click(sender As Object, e As EventArgs) Handles btnPreviewReport.Click
+        StartReport("view")
+    End Sub
+
+    Private Sub btnPrintReport_Click(sender As Object, e As EventArgs) Handles btnPrintReport.Click
+        StartReport("print")
+    End Sub
+
+    Private Sub btnExportReport_Click(sender As Object, e As EventArgs) Handles btnExportReport.Click
+        StartReport("excel")
+    End Sub
+
     ''' <summary>
     ''' Takes the report panel's choices into the rep fields and runs the report of the chosen
-    ''' format for the screen, then puts the party, city, area, route and MR filters back to All.
+    ''' format ("view" on the screen, "print" to the printer, else its export), then puts the
+    ''' party, city, area, route and MR filters back to All.
     ''' </summary>
-    Private Sub btnPreviewReport_Click(sender As Object, e As EventArgs) Handles btnPreviewReport.Click
+    Private Sub StartReport(pp As String)
         panelControlReport.Visible = False
         panelShadow.Visible = False
         Me.Refresh()
@@ -29,13 +42,13 @@ Partial Public Class LoanListForm
         repTotal = txtTotalReport.Text
         repFormat = txtFormatReport.Text
         If repFormat = "Dispatch Summary" Then
-            Report_Dispatch("view")
+            Report_Dispatch(pp)
         ElseIf repFormat = "Party Summary" Or repFormat = "Party Register" Then
-            Report_PartySummery("view")
+            Report_PartySummery(pp)
         ElseIf repFormat = "Summary with QTY" Then
-            Report_SummaryWithQty("view")
+            Report_SummaryWithQty(pp)
         Else
-            Report("view")
+            Report(pp)
         End If
 
         txtPartyReport.Text = "All" : myPartyCodeListReport = ""

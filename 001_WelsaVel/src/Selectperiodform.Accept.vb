@@ -218,6 +218,7 @@ Partial Public Class Selectperiodform
             Case "parcha"
                 WineReportsForm.myDateFrom = DateFrom
                 WineReportsForm.myDateTo = DateTo
+                WineReportsForm.Load_Report()
                 Close_Period()
                 WineReportsForm.Enabled = True
                 WineReportsForm.Activate()

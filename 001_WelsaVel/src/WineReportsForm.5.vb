@@ -343,6 +343,7 @@ Partial Public Class WineReportsForm
 
                 ' Saved before opening so the external program reads the complete file.
                 fails.Save()
+                ExcelFilename = newFile.FullName
 
                 FileNamesModule.TryOpenFile(newFile.FullName)
             End Using

@@ -10,6 +10,17 @@ Partial Public Class WineReportsForm
     ''' columns print, their grid widths scaled to the page.
     ''' </summary>
     Public Sub report_SummaryPrint(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        Dim groups As New Dictionary(Of String, String) From {{"opq", lblOpening.Text}, {"rpq", lblReceipt.Text}, {"tpq", lblTotal.Text},
+            {"cpq", lblClosing.Text}, {"spq", lblSale.Text}, {"rtpq", lblRateH.Text}, {"apq", lblAmountH.Text}, {"amount", Label8.Text}}
+        PrintParchaPage(e, DGV, lblTitle.Text & "  " & Format(myDateFrom, "dd-MM-yyyy") & " To " & Format(myDateTo, "dd-MM-yyyy"), groups, curRow, curPage, rowPerPage)
+    End Sub
+
+    ''' <summary>
+    ''' One page of a parcha grid (the report's, or the parcha's own, whose columns are the same):
+    ''' the title, the group captions over their first size column, the captions row, then the
+    ''' rows from curRow; curRow and curPage are the caller's.
+    ''' </summary>
+    Friend Shared Sub PrintParchaPage(e As PrintPageEventArgs, DGV As DataGridView, title As String, groups As Dictionary(Of String, String), ByRef curRow As Double, ByRef curPage As Integer, rowPerPage As Integer)
         Dim g As Graphics = e.Graphics
         Dim left As Single = e.MarginBounds.Left - 60, width As Single = e.MarginBounds.Width + 120
         Dim y As Single = e.MarginBounds.Top - 60
@@ -33,12 +44,10 @@ Partial Public Class WineReportsForm
 
         g.DrawString(compname, fHead, Brushes.Black, left, y)
         y += fHead.GetHeight(g) + 2
-        g.DrawString(lblTitle.Text & "  " & Format(myDateFrom, "dd-MM-yyyy") & " To " & Format(myDateTo, "dd-MM-yyyy") & "   Page " & curPage & " of " & totalPage, fBold, Brushes.Black, left, y)
+        g.DrawString(title & "   Page " & curPage & " of " & totalPage, fBold, Brushes.Black, left, y)
         y += lineH + 4
 
         ' Group captions over their first size column.
-        Dim groups As New Dictionary(Of String, String) From {{"opq", lblOpening.Text}, {"rpq", lblReceipt.Text}, {"tpq", lblTotal.Text},
-            {"cpq", lblClosing.Text}, {"spq", lblSale.Text}, {"rtpq", lblRateH.Text}, {"apq", lblAmountH.Text}, {"amount", Label8.Text}}
         For i As Integer = 0 To cols.Count - 1
             Dim key As String = cols(i).Name.ToLower
             If groups.ContainsKey(key) Then g.DrawString(groups(key), fBold, Brushes.Black, x(i) + 2, y)
@@ -69,7 +78,7 @@ Partial Public Class WineReportsForm
         End If
     End Sub
 
-    Private Sub PrintGridRow(g As Graphics, row As DataGridViewRow, cols As List(Of DataGridViewColumn), x() As Single, y As Single, f As Font)
+    Private Shared Sub PrintGridRow(g As Graphics, row As DataGridViewRow, cols As List(Of DataGridViewColumn), x() As Single, y As Single, f As Font)
         For i As Integer = 0 To cols.Count - 1
             Dim s As String = row.Cells(cols(i).Index).Value & String.Empty
             If s.Length = 0 Then Continue For

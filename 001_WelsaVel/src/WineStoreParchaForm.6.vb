@@ -98,6 +98,11 @@ Partial Public Class WineStoreParchaForm
             If meLoadAs = "rate" Then btnOrderQuit.PerformClick() Else txtDateFrom.Focus()
         ElseIf e.KeyCode = Keys.F9 Then
             LblGroup_Click(LblGroup, New EventArgs)
+        ElseIf e.Control And e.KeyCode = Keys.P And meLoadAs <> "rate" Then
+            panelPrint.Visible = True
+            panelShadow.Visible = True
+            panelPrint.BringToFront()
+            btnPreviewReport.Focus()
         End If
     End Sub
 
@@ -186,6 +191,43 @@ Partial Public Class WineStoreParchaForm
             loadframe()
             mainform.Buttons.Button0.Focus()
         End If
+    End Sub
+
+    Private Sub btnPreviewReport_Click(sender As Object, e As EventArgs) Handles btnPreviewReport.Click
+        PrintParcha("view")
+    End Sub
+
+    Private Sub btnPrintReport_Click(sender As Object, e As EventArgs) Handles btnPrintReport.Click
+        PrintParcha("print")
+    End Sub
+
+    ''' <summary>The day's parcha on legal paper, landscape, in the parcha report's page layout.</summary>
+    Private Sub PrintParcha(pp As String)
+        btnCancelReort.PerformClick()
+        Dim doc As New Printing.PrintDocument With {.DocumentName = "WAVES-Parcha"}
+        doc.DefaultPageSettings.Landscape = True
+        doc.DefaultPageSettings.PaperSize = New Printing.PaperSize("Legal", 850, 1400)
+        AddHandler doc.PrintPage, AddressOf Parcha_PrintPage
+        rowPerPage = 30
+        totalPage = Math.Ceiling((DGV.Rows.Count - 1) / rowPerPage)
+        curRow = 2
+        curPage = 1
+        If pp = "view" Then
+            Me.Enabled = False
+            PrintPriviewForm.totalPage = totalPage
+            PrintPriviewForm.Show()
+            PrintPriviewForm.FromForm = Me
+            PrintPriviewForm.FromFormFocus = DGV
+            PrintPriviewForm.PrintPreviewControl1.Document = doc
+        Else
+            doc.Print()
+        End If
+    End Sub
+
+    Private Sub Parcha_PrintPage(sender As Object, e As Printing.PrintPageEventArgs)
+        Dim groups As New Dictionary(Of String, String) From {{"opq", lblOpening.Text}, {"rpq", lblReceipt.Text}, {"tpq", lblTotal.Text},
+            {"cpq", lblClosing.Text}, {"spq", lblSale.Text}, {"rtpq", lblRateH.Text}, {"apq", lblAmountH.Text}, {"amount", lblAmountTotalH.Text}}
+        WineReportsForm.PrintParchaPage(e, DGV, lblTitle.Text & "  " & txtDateFrom.Text & "  Entry No. " & lblEntryNo.Text, groups, curRow, curPage, rowPerPage)
     End Sub
 
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
