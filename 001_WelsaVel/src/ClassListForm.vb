@@ -76,6 +76,8 @@ Partial Friend Class ClassListForm
                 ReturnSelection()
             ElseIf meLoadAs = "FacultyPayrolForm" Then
                 ReturnToFacultyPayrol()
+            ElseIf meLoadAs = "newadmissionform" Then
+                ReturnToAdmission()
             ElseIf meLoadAs = "edit" Then
                 OpenClassAddForm("edit")
             End If
@@ -191,6 +193,8 @@ Partial Friend Class ClassListForm
                 SchoolOutStandingEmiForm.Enabled = True
                 SchoolOutStandingEmiForm.myClassesCodeList = ids
                 SchoolOutStandingEmiForm.txtCourse.Focus()
+            Case "FacultySalaryReportForm"
+                FacultySalaryReportForm.Courses_Selected(ids)
         End Select
     End Sub
 
@@ -201,6 +205,19 @@ Partial Friend Class ClassListForm
             .Enabled = True
             .myClassId = Val(drv("id") & "")
             .txtCourse.Text = drv("classname") & ""
+            .txtSection.Focus()
+        End With
+    End Sub
+
+    ''' <summary>The admission's course line takes the class as its course, with its fees.</summary>
+    Private Sub ReturnToAdmission()
+        Dim drv As DataRowView = CType(DGV.CurrentRow.DataBoundItem, DataRowView)
+        CloseMe()
+        With newStudAdmForm(stdIndex)
+            .Enabled = True
+            .myCourseId = Val(drv("id") & "")
+            .txtCourseName.Text = drv("classname") & ""
+            .txtFees.Text = Format(Val(drv("fees") & ""), "0.00")
             .txtSection.Focus()
         End With
     End Sub
@@ -223,6 +240,12 @@ Partial Friend Class ClassListForm
             Case "FacultyPayrolForm"
                 newFacultySalaryEntryForm(fsIndex).Enabled = True
                 newFacultySalaryEntryForm(fsIndex).txtCourse.Focus()
+            Case "FacultySalaryReportForm"
+                FacultySalaryReportForm.Enabled = True
+                FacultySalaryReportForm.txtCourse.Focus()
+            Case "newadmissionform"
+                newStudAdmForm(stdIndex).Enabled = True
+                newStudAdmForm(stdIndex).txtCourseName.Focus()
         End Select
     End Sub
 

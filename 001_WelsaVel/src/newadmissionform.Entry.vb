@@ -35,6 +35,8 @@ Partial Class newadmissionform
         txtAcGroup.Text = CStr(AdmissionScalar("select parnam from acgroup where ordno=?", myAcGroup) & "")
         myScholar = CStr(Val(AdmissionScalar("select top 1 enrol from students order by val(enrol) desc") & "") + 1)
         txtScholar.Text = myScholar
+        Course_Columns()
+        lblTotalAmount.Text = "0.00"
     End Sub
 
     Private Function AdmissionScalar(sql As String, ParamArray values As Object()) As Object
@@ -52,7 +54,8 @@ Partial Class newadmissionform
         txtPadd1.Enter, txtPadd2.Enter, txtCity.Enter, txtState.Enter, txtCountry.Enter, txtMobile.Enter, txtLadd.Enter,
         txtReligion.Enter, txtCategary.Enter, txtAdmitDate.Enter, txtDOB.Enter, txtEmail.Enter, txtRemark.Enter,
         txtAcGroup.Enter, txtClassName.Enter, btnSaveYes.Enter, btnSaveNo.Enter, btnSaveQuit.Enter,
-        btnPrint.Enter, btnView.Enter, btnExport.Enter, btnPrintQuit.Enter, txtFormatName.Enter
+        btnPrint.Enter, btnView.Enter, btnExport.Enter, btnPrintQuit.Enter, txtFormatName.Enter, txtMPhone.Enter,
+        txtCourseName.Enter, txtSection.Enter, txtFees.Enter, txtDisA.Enter, txtNetFees.Enter
         sender.BackColor = Color.Blue
         sender.ForeColor = Color.White
     End Sub
@@ -61,15 +64,22 @@ Partial Class newadmissionform
         txtPadd1.Leave, txtPadd2.Leave, txtCity.Leave, txtState.Leave, txtCountry.Leave, txtMobile.Leave, txtLadd.Leave,
         txtReligion.Leave, txtCategary.Leave, txtAdmitDate.Leave, txtDOB.Leave, txtEmail.Leave, txtRemark.Leave,
         txtAcGroup.Leave, txtClassName.Leave, btnSaveYes.Leave, btnSaveNo.Leave, btnPrint.Leave, btnView.Leave,
-        btnExport.Leave, btnPrintQuit.Leave, txtFormatName.Leave
+        btnExport.Leave, btnPrintQuit.Leave, txtFormatName.Leave, txtFDOB.Leave, txtFatherAnnDATE.Leave, txtFOccu.Leave,
+        txtFIncome.Leave, txtFmobile.Leave, txtFPhone.Leave, txtMDOB.Leave, txtMoccu.Leave, txtMIncome.Leave, txtMPhone.Leave,
+        txtCourseName.Leave, txtSection.Leave, txtFees.Leave, txtDisA.Leave, txtNetFees.Leave
         sender.BackColor = IIf(TypeOf sender Is Button, Color.White, Color.WhiteSmoke)
         sender.ForeColor = Color.Blue
     End Sub
 
-    ''' <summary>Names and addresses are kept in capitals; M/F takes only M or F.</summary>
+    ''' <summary>Names and addresses are kept in capitals (the e-mail in small letters); M/F takes only M or F.</summary>
     Private Sub txt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtSName.KeyPress, txtMF.KeyPress, txtFname.KeyPress,
         txtMname.KeyPress, txtPadd1.KeyPress, txtPadd2.KeyPress, txtCity.KeyPress, txtState.KeyPress, txtCountry.KeyPress,
-        txtLadd.KeyPress, txtReligion.KeyPress, txtRemark.KeyPress, txtClassName.KeyPress, txtFOccu.KeyPress, txtMoccu.KeyPress
+        txtLadd.KeyPress, txtReligion.KeyPress, txtRemark.KeyPress, txtClassName.KeyPress, txtFOccu.KeyPress, txtMoccu.KeyPress,
+        txtAcGroup.KeyPress, txtCategary.KeyPress, txtEmail.KeyPress
+        If sender Is txtEmail Then
+            e.KeyChar = Char.ToLower(e.KeyChar)
+            Exit Sub
+        End If
         If e.KeyChar = " "c AndAlso (sender Is txtState Or sender Is txtCountry Or sender Is txtRemark) AndAlso sender.Text.Trim.Length = 0 Then
             e.Handled = True
             OpenList(sender, IIf(sender Is txtState, "paradd", IIf(sender Is txtCountry, "paradd1", "remark")), IIf(sender Is txtState, "SELECT STATE", IIf(sender Is txtCountry, "SELECT COUNTRY", "SELECT REMARK")))
@@ -102,7 +112,8 @@ Partial Class newadmissionform
     End Sub
 
     Private Sub txtNumber_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMobile.KeyPress, txtFmobile.KeyPress,
-        txtFPhone.KeyPress, txtMPhone.KeyPress, txtFIncome.KeyPress, txtMIncome.KeyPress
+        txtFPhone.KeyPress, txtMPhone.KeyPress, txtFIncome.KeyPress, txtMIncome.KeyPress, txtAdmitDate.KeyPress, txtDOB.KeyPress,
+        txtFDOB.KeyPress, txtMDOB.KeyPress, txtFatherAnnDATE.KeyPress
         If Not Char.IsControl(e.KeyChar) AndAlso Not Char.IsDigit(e.KeyChar) AndAlso Not (e.KeyChar = "."c And (sender Is txtFIncome Or sender Is txtMIncome)) Then e.Handled = True
     End Sub
 
@@ -119,6 +130,11 @@ Partial Class newadmissionform
         If e.KeyCode = Keys.Escape Then
             e.SuppressKeyPress = True
             Me.Close()
+            Exit Sub
+        End If
+        If e.Control And e.KeyCode = Keys.P Then
+            e.SuppressKeyPress = True
+            ShowPrint()
             Exit Sub
         End If
         If sender Is txtCategary And e.KeyCode = Keys.Space Then
@@ -152,7 +168,7 @@ Partial Class newadmissionform
             End If
             myClassId = Val(cls.Rows(0).Item("id") & "")
             myFees = Val(cls.Rows(0).Item("fees") & "")
-            lblTotalAmount.Text = Format(myFees, "0.00")
+            Course_Total()
             ShowSave()
             Exit Sub
         End If
@@ -309,6 +325,7 @@ Partial Class newadmissionform
                 .AddWithValue("@sid", myStudId)
             End With
             cmd.ExecuteNonQuery()
+            Save_Courses(cn)
         End Using
     End Sub
 

@@ -6,7 +6,7 @@ Partial Class newadmissionform
     ''' this.
     ''' </summary>
     Public Sub Fill_Form_ForModify()
-        Dim led As New DataTable, std As New DataTable
+        Dim led As New DataTable, std As New DataTable, crs As New DataTable
         Using cn As New OleDb.OleDbConnection(connectionString)
             cn.Open()
             Dim cmd As New OleDb.OleDbCommand("select * from ledgername where id=?", cn)
@@ -17,7 +17,20 @@ Partial Class newadmissionform
             cmd.Parameters.AddWithValue("@sid", myStudId & "")
             da = New OleDb.OleDbDataAdapter(cmd)
             da.Fill(std)
+            cmd = New OleDb.OleDbCommand("select * from courses where sid=? order by sno", cn)
+            cmd.Parameters.AddWithValue("@sid", myStudId & "")
+            da = New OleDb.OleDbDataAdapter(cmd)
+            da.Fill(crs)
         End Using
+        ' The course lines over the grid's blank row, which stays last.
+        For Each c As DataRow In crs.Rows
+            With DGV_Course.Rows(DGV_Course.Rows.Count - 1)
+                For Each col As String In {"course", "sect", "fees", "disa", "netfees", "cid"}
+                    If crs.Columns.Contains(col) Then .Cells(col).Value = c(col)
+                Next
+            End With
+            DGV_Course.Rows.Add()
+        Next
         If led.Rows.Count > 0 Then
             With led.Rows(0)
                 txtSName.Text = .Item("lname") & ""
