@@ -173,10 +173,10 @@ Partial Class newadmissionform
         Next
     End Sub
 
-    ''' <summary>Each new qualification row is numbered.</summary>
+    ''' <summary>The qualification rows are numbered as rows come (the grid's blank new row is not).</summary>
     Private Sub DGV_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DGV.RowsAdded
-        For i As Integer = e.RowIndex To e.RowIndex + e.RowCount - 1
-            DGV.Rows(i).Cells("sn").Value = i + 1
+        For Each r As DataGridViewRow In DGV.Rows
+            If Not r.IsNewRow Then r.Cells("sn").Value = r.Index + 1
         Next
     End Sub
 

@@ -71,6 +71,57 @@ Public Class JobsSchoolHospitalTests
                 End Sub)
         End Sub)
     End Sub
+    ' W1: an admission with its course fees: two course lines keyed over the course grid (the class list gives each
+    ' course and its fees), one dropped again with Delete; the total follows; the print panel shows and exports the
+    ' admission; the student is saved with the one course's fees.
+    <Fact>
+    Public Sub School_AdmissionWithCourseFees()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    JetTestDb.Run(connectionString, "insert into classes(id,classname,fees) values(?,?,?)", 9101.0, "X1C COMPUTER", 3000.0)
+                    JetTestDb.Run(connectionString, "insert into classes(id,classname,fees) values(?,?,?)", 9102.0, "X1C MUSIC", 800.0)
+                    JetTestDb.Run(connectionString, "insert into classes(id,classname,fees) values(?,?,?)", 9103.0, "X1C CLASS", 0.0)
+                    ProgramHost.ClickMenu("menuStudentNewAddmission")
+                    Dim f = newStudAdmForm(stdIndex)
+                    f.txtSName.Text = "X1C ASHA PATIL" : f.txtFname.Text = "X1C RAVI PATIL"
+                    For Each course In {"X1C COMPUTER", "X1C MUSIC"}
+                        f.DGV_Course.CurrentCell = f.DGV_Course.Rows(f.DGV_Course.Rows.Count - 1).Cells("course")
+                        ProgramHost.PressKey(f.DGV_Course, Keys.Enter)
+                        ProgramHost.PressKey(f.txtCourseName, Keys.C)          ' a key in the course box: the class list
+                        Dim cl = newClassListForm(clsIdx)
+                        JobsMastersTests.SeekRow(cl.DGV, "classname", course)
+                        ProgramHost.PressKey(cl.DGV, Keys.Enter)
+                        ProgramHost.PressKey(f.txtSection, Keys.Enter)
+                        ProgramHost.PressKey(f.txtFees, Keys.Enter)
+                        f.txtDisA.Text = "500"
+                        ProgramHost.PressKey(f.txtDisA, Keys.Enter)
+                        ProgramHost.PressKey(f.txtNetFees, Keys.Enter)
+                    Next
+                    Assert.Equal("2800.00", f.lblTotalAmount.Text)               ' 3000 - 500 + 800 - 500
+                    JobsMastersTests.SeekRow(f.DGV_Course, "course", "X1C MUSIC")
+                    ProgramHost.PressKey(f.DGV_Course, Keys.Delete)
+                    Assert.Equal("2500.00", f.lblTotalAmount.Text)
+                    ' Ctrl+P: the print panel; View shows the admission, Export writes its workbook.
+                    ProgramHost.PressKey(f.txtSName, Keys.Control Or Keys.P)
+                    Assert.True(f.panelPrint.Visible)
+                    f.btnView.PerformClick()
+                    Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible)
+                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                    f.btnExport.PerformClick()
+                    Assert.NotEmpty(IO.Directory.GetFiles(My.Application.Info.DirectoryPath, "Admission_" & f.txtScholar.Text & "_*.xlsx", IO.SearchOption.AllDirectories))
+                    f.btnPrintQuit.PerformClick()
+                    f.txtClassName.Text = "X1C CLASS"
+                    ProgramHost.PressKey(f.txtClassName, Keys.Enter)
+                    f.btnSaveYes.PerformClick()
+                    Dim sid = CStr(Scalar("select sid from students where sname=?", "X1C ASHA PATIL"))
+                    Assert.Equal("X1C COMPUTER|3000|500|2500", String.Join("|", {"course", "fees", "disa", "netfees"}.Select(Function(c) CStr(Scalar("select " & c & " from courses where sid=?", sid)))))
+                    Assert.Equal(1, CInt(Scalar("select count(*) from courses where sid=?", sid)))
+                    ProgramHost.PressKey(f.txtSName, Keys.Escape)
+                End Sub)
+        End Sub)
+    End Sub
+
     ' W2: an O.P.D. patient registered, admitted in I.P.D., and shown in the O.P.D. register.
     <Fact>
     Public Sub Hospital_OpdPatientIsRegisteredAndShown()
