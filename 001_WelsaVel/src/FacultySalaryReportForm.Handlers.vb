@@ -214,9 +214,9 @@ Partial Public Class FacultySalaryReportForm
         If pp = "email" Then Email_send()
     End Sub
 
-    ''' <summary>repDt in a workbook under reports (ExcelFilename), then opened.</summary>
+    ''' <summary>repDt in a workbook under Reports (ExcelFilename), then opened.</summary>
     Private Sub ReportExport()
-        Dim folder As String = Path.Combine(My.Application.Info.DirectoryPath, "reports")
+        Dim folder As String = Path.Combine(My.Application.Info.DirectoryPath, "Reports")
         Directory.CreateDirectory(folder)
         Dim file As New FileInfo(Path.Combine(folder, String.Format("{0}_{1:yyyyMMdd_HHmmss}.xlsx", myReportType, Now)))
         Using pkg As New ExcelPackage(file)

@@ -11,7 +11,7 @@ Imports OfficeOpenXml
 ''' the row (the blank last row adds one). Delete drops a line; the total is the class fees and the
 ''' lines' net fees. The save writes the lines to courses under the student. The qualifications grid
 ''' numbers its rows and keeps its text in capitals. Ctrl+P opens the print panel: View and Print draw
-''' the admission, Export writes it to a workbook under reports.
+''' the admission, Export writes it to a workbook under Reports.
 ''' </summary>
 Partial Class newadmissionform
 
@@ -297,9 +297,9 @@ Partial Class newadmissionform
         End If
     End Sub
 
-    ''' <summary>The admission in a workbook under reports, then opened.</summary>
+    ''' <summary>The admission in a workbook under Reports, then opened.</summary>
     Private Sub btnExport_Click(sender As Object, e As EventArgs) Handles btnExport.Click
-        Dim folder As String = Path.Combine(My.Application.Info.DirectoryPath, "reports")
+        Dim folder As String = Path.Combine(My.Application.Info.DirectoryPath, "Reports")
         Directory.CreateDirectory(folder)
         Dim file As New FileInfo(Path.Combine(folder, String.Format("Admission_{0}_{1:yyyyMMdd_HHmmss}.xlsx", txtScholar.Text.Trim, Now)))
         Using pkg As New ExcelPackage(file)

@@ -4,6 +4,13 @@ Imports WelsaVel
 ' W1-W3: school, hospital O.P.D. and diagnostics lab, each from its menu in a company of that type.
 <Collection("program")>
 Public Class JobsSchoolHospitalTests
+    Implements IClassFixture(Of JobsPrintCommTests.Gateway)
+
+    Private ReadOnly gw As JobsPrintCommTests.Gateway
+
+    Public Sub New(gateway As JobsPrintCommTests.Gateway)
+        gw = gateway
+    End Sub
 
     Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
         Return JetTestDb.Scalar(connectionString, sql, values)
@@ -121,6 +128,84 @@ Public Class JobsSchoolHospitalTests
                 End Sub)
         End Sub)
     End Sub
+
+    ' W1 faculty salary: a faculty's two salary lines of one course (2.30 and 1.45 hours at 120), the course summary for
+    ' the day with the course ticked in the class list: shown, exported (4.15 hours, 510) and e-mailed to the mail stand-in.
+    <Fact>
+    Public Sub School_FacultySalaryReportIsShownExportedAndMailed()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    JobsMastersTests.AddLedger("X1S FACULTY ONE", "SUNDRY CREDITORS")
+                    Dim lid = CStr(Scalar("select id from ledgername where lname=?", "X1S FACULTY ONE"))
+                    JetTestDb.Run(connectionString, "insert into classes(id,classname,fees) values(?,?,?)", 9201.0, "X1S PHYSICS", 0.0)
+                    For Each l In {({2.3, 300.0}), ({1.45, 210.0})}
+                        JetTestDb.Run(connectionString, "insert into facSalaryDis(voucher,sno,sn,edate,lid,cid,sect,qty,rate,amount) values(?,?,?,?,?,?,?,?,?,?)", -9201.0, 1.0, l(0), Today, lid, 9201.0, "A", l(0), 120.0, l(1))
+                    Next
+                    ProgramHost.ClickMenu("menuCourseSalarySummary")
+                    Dim f = ProgramHost.Forms.FacultySalaryReportForm
+                    For Each box As Control In {f.txtDateFrom, f.txtDateTo, f.txtFaculty}
+                        ProgramHost.PressKey(box, Keys.Enter)
+                    Next
+                    ProgramHost.PressKey(f.txtCourse, Keys.F2)
+                    Dim cl = newClassListForm(clsIdx)
+                    JobsMastersTests.SeekRow(cl.DGV, "classname", "X1S PHYSICS")
+                    ProgramHost.PressKey(cl.DGV, Keys.Space)
+                    ProgramHost.PressKey(cl.DGV, Keys.Enter)
+                    Assert.Equal("SELECTED", f.txtCourse.Text)
+                    f.btnPreviewReport.PerformClick()
+                    Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                    f.btnEmail.PerformClick()
+                    Dim attached = CStr(ProgramHost.Forms.WavesMailerForm.DGV.Rows(0).Cells("note").Value)
+                    Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(attached))
+                        Dim cells = pkg.Workbook.Worksheets(1).Cells.Where(Function(c) c.Value IsNot Nothing).Select(Function(c) CStr(c.Value)).ToList()
+                        Assert.Contains("X1S PHYSICS", cells) : Assert.Contains("X1S FACULTY ONE", cells)
+                        Assert.Equal({"4.15", "510"}, cells.Skip(cells.IndexOf("Totals :") + 1).ToArray())
+                    End Using
+                    Dim m = SendMail(gw, "x1s.office@localhost")
+                    Assert.Equal("COURSE SALARY SUMMARY from " & Format(Today, "dd-MMM-yyyy") & " To " & Format(Today, "dd-MMM-yyyy"), CStr(m("subject")))
+                    Assert.Contains(IO.Path.GetFileName(attached), m("attachments").ToString())
+                    f.btnCancelReort.PerformClick()
+                End Sub)
+        End Sub)
+    End Sub
+
+    ''' <summary>The open mailer sent from a new sender account on the mail stand-in's SMTP port, whose certificate
+    ''' alone is trusted (as JobsCommTests.Bill_IsSentByEmail); the mail as the stand-in kept it.</summary>
+    Friend Shared Function SendMail(gw As JobsPrintCommTests.Gateway, toAddress As String) As Newtonsoft.Json.Linq.JObject
+        Dim w = ProgramHost.Forms.WavesMailerForm
+        Assert.True(w.Visible, String.Join(" | ", ProgramHost.Dialogs))
+        w.txtTo.Text = toAddress
+        ProgramHost.PressKey(w, Keys.F2)
+        If Not ProgramHost.Forms.EmailCreateForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.EmailListForm.DGV, Keys.F2)
+        Dim a = ProgramHost.Forms.EmailCreateForm
+        a.txtEmail.Text = "x.sender@localhost" : a.txtSmtpName.Text = "127.0.0.1" : a.txtSmtpPort.Text = "2525"
+        a.txtPassword.Text = "X MAILPASS" : a.txtReType.Text = "X MAILPASS"
+        a.btnSaveEmail.PerformClick()
+        a.btnQuit.PerformClick()
+        Dim list = ProgramHost.Forms.EmailListForm.DGV
+        list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("email").Value) = "x.sender@localhost").Cells("email")
+        ProgramHost.PressKey(list, Keys.Enter)
+        ' The company's logo, which every mail carries: reports\complogo.jpg, the user's file (see JobsCommTests).
+        Dim logo = IO.Path.Combine(My.Application.Info.DirectoryPath, "reports", "complogo.jpg")
+        If Not IO.File.Exists(logo) Then
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(logo))
+            Using b As New Drawing.Bitmap(8, 8) : b.Save(logo, Drawing.Imaging.ImageFormat.Jpeg) : End Using
+        End If
+        Dim trust = Net.ServicePointManager.ServerCertificateValidationCallback
+        Dim pem = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(gw.Received), "smtp.pem"))
+        Dim own As New Security.Cryptography.X509Certificates.X509Certificate2(Convert.FromBase64String(pem.Split({"-----BEGIN CERTIFICATE-----", "-----END CERTIFICATE-----"}, StringSplitOptions.None)(1)))
+        Net.ServicePointManager.ServerCertificateValidationCallback = Function(sender, cert, chain, errors) cert IsNot Nothing AndAlso New Security.Cryptography.X509Certificates.X509Certificate2(cert).Thumbprint = own.Thumbprint
+        Try
+            w.btnSend.PerformClick()
+        Finally
+            Net.ServicePointManager.ServerCertificateValidationCallback = trust
+            JetTestDb.Run(connectionString, "delete from emailid where email=?", "x.sender@localhost")
+        End Try
+        Assert.True(ProgramHost.Dialogs.Contains("Send Success"), String.Join(" | ", ProgramHost.Dialogs))
+        Return Newtonsoft.Json.Linq.JObject.Parse(gw.Arrived().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(x) x.Contains("""SMTP""") AndAlso x.Contains(toAddress)))
+    End Function
 
     ' W2: an O.P.D. patient registered, admitted in I.P.D., and shown in the O.P.D. register.
     <Fact>
