@@ -20,8 +20,9 @@ Partial Public Class WineReportsForm
 
         DGV.Columns.Add("lname", "Product")
         ' Fills the space between the 40-wide S.No. column and the left edge of the Opening label.
-        ' For example, lblOpening.Left = 300 gives a Product width of 260.
-        DGV.Columns("lname").Width = (lblOpening.Left - 40)
+        ' For example, lblOpening.Left = 300 gives a Product width of 260; on a screen too narrow for the
+        ' groups it is the column's minimum (Mono throws below it).
+        DGV.Columns("lname").Width = Math.Max(lblOpening.Left - 40, DGV.Columns("lname").MinimumWidth)
         DGV.Columns("lname").ReadOnly = True
 
         ' Columns appear in the order they are added: Opening, Receipt, Total, Closing, Sale,

@@ -5,6 +5,13 @@ Imports WelsaVel
 ' menu in a company of that type (JobsTradeModulesTests.AsCompanyType), on data named "Z12 ..".."Z15 ..".
 <Collection("program")>
 Public Class JobsRestaurantWineTests
+    Implements IClassFixture(Of JobsPrintCommTests.Gateway)
+
+    Private ReadOnly gw As JobsPrintCommTests.Gateway
+
+    Public Sub New(gateway As JobsPrintCommTests.Gateway)
+        gw = gateway
+    End Sub
 
     Private Shared Function Scalar(sql As String, ParamArray values As Object()) As Object
         Return JetTestDb.Scalar(connectionString, sql, values)
@@ -245,6 +252,72 @@ Public Class JobsRestaurantWineTests
                                                 End If
                                             Next
                                             f.btnOrderQuit.PerformClick()
+                                        End Sub)
+                                End Sub)
+    End Sub
+
+    ' W14 parcha report: two days' parchas of the quart (opening 12, receipts 6, closing 10, sales 3 and 5 at 520), the
+    ' parcha screen's View and Print of the day, then the report for the two days from its menu: one line of the
+    ' period at the sale rate (4160), at the M.R.P. with its radio button (4800); viewed, printed, exported, e-mailed.
+    <Fact>
+    Public Sub Wine_ParchaReportListsThePeriod()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsTradeModulesTests.AsCompanyType("WINE STORE",
+                                        Sub()
+                                            CreateItem("Z14R RUM", "Z14R RUM", 600, 520, 400, "T", 0, "Z14R RUM", "2208")
+                                            Dim code = CDbl(Scalar("select code from items where billname=?", "Z14R RUM"))
+                                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,prate,mrp,ratea) values(?,?,?,?,?)", code, "Q", 400.0, 600.0, 520.0)
+                                            For Each d In {({-1.0, 12.0, 0.0, 9.0, 3.0}), ({0.0, 9.0, 6.0, 10.0, 5.0})}
+                                                JetTestDb.Run(connectionString, "insert into parcha(voucher,vchno,code,edate,opq,rpq,tpq,cpq,spq,rtpq,apq) values(?,?,?,?,?,?,?,?,?,?,?)",
+                                                              -140.0 + d(0), 1.0, code, Today.AddDays(d(0)), d(1), d(2), d(1) + d(2), d(3), d(4), 520.0, d(4) * 520)
+                                            Next
+                                            ' The parcha of the day: Ctrl+P, View and Print.
+                                            ProgramHost.ClickMenu("menuWineStoreParcha")
+                                            Dim p = ProgramHost.Forms.WineStoreParchaForm
+                                            p.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+                                            ProgramHost.PressKey(p.txtDateFrom, Keys.Enter)
+                                            For Each b In {p.btnPreviewReport, p.btnPrintReport}
+                                                ProgramHost.PressKey(p.DGV, Keys.Control Or Keys.P)
+                                                Assert.True(p.panelPrint.Visible)
+                                                b.PerformClick()
+                                            Next
+                                            Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                            ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                            p.btnOrderQuit.PerformClick()
+
+                                            Dim keep = UserPower.ReportsMenu.ParchaTotalReport
+                                            UserPower.ReportsMenu.ParchaTotalReport = "Y"
+                                            Try
+                                                ProgramHost.ClickMenu("menuParchaReport")
+                                            Finally
+                                                UserPower.ReportsMenu.ParchaTotalReport = keep
+                                            End Try
+                                            Dim sp = newSelectPeriodForm(spIndex)
+                                            sp.txtDateFrom.Text = Format(Today.AddDays(-1), "dd-MM-yyyy") : sp.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
+                                            sp.btnAccept.PerformClick()
+                                            Dim r = ProgramHost.Forms.WineReportsForm
+                                            Dim Line = Function() r.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "Z14R RUM")
+                                            Assert.Equal("12|6|10|8|520|4160.00", String.Join("|", {"opq", "Rpq", "Cpq", "Spq", "RTpq", "amount"}.Select(Function(c) CStr(Line().Cells(c).Value))))
+                                            r.RadioButton2.PerformClick()
+                                            Assert.Equal("600|4800.00", CStr(Line().Cells("RTpq").Value) & "|" & CStr(Line().Cells("amount").Value))
+                                            For Each b In {r.btnPreviewReport, r.btnPrintReport, r.btnEmail}
+                                                ProgramHost.PressKey(r.DGV, Keys.Control Or Keys.P)
+                                                b.PerformClick()
+                                                If b Is r.btnPreviewReport Then
+                                                    Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible)
+                                                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                                End If
+                                            Next
+                                            ' E-Mail exports the report first (Export's workbook), then the mailer takes it.
+                                            ProgramHost.WaitFor(Function() ProgramHost.Forms.WavesMailerForm.Visible, "the mailer")
+                                            Dim attached = CStr(ProgramHost.Forms.WavesMailerForm.DGV.Rows(0).Cells("note").Value)
+                                            Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(attached))
+                                                Assert.Equal(4800.0, CDbl(pkg.Workbook.Worksheets(1).Cells.Single(Function(c) CStr(c.Value) = "Z14R RUM").Offset(0, 36).Value))
+                                            End Using
+                                            Dim m = JobsSchoolHospitalTests.SendMail(gw, "z14.owner@localhost")
+                                            Assert.StartsWith("Parcha from ", CStr(m("subject")))
+                                            Assert.Contains(IO.Path.GetFileName(attached), m("attachments").ToString())
+                                            ProgramHost.PressKey(r.DGV, Keys.Escape)
                                         End Sub)
                                 End Sub)
     End Sub
