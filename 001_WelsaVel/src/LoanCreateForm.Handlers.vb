@@ -91,9 +91,13 @@ Partial Public Class LoanCreateForm
         Label18.Text = If(txtPeriodType.Text.Length > 0, ("Loan " & txtPeriodType.Text & "s").PadRight(14) & ":", "Loan Period   :")
     End Sub
 
+    ''' <summary>Closes the screen; the loan list that opened it (Enter on a loan) takes the focus back, else the main window.</summary>
     Private Sub QuitLoan()
         Me.Close()
-        If meLoadFrom = "mainform" Then
+        If Application.OpenForms.OfType(Of LoanListForm).Any() Then
+            LoanListForm.Enabled = True
+            LoanListForm.DGV.Focus()
+        ElseIf meLoadFrom = "mainform" Then
             loadframe()
             mainform.Enabled = True
             mainform.Activate()
@@ -147,10 +151,10 @@ Partial Public Class LoanCreateForm
         End If
     End Sub
 
-    ''' <summary>The document's picture through the photo form, under a new name in the Photo folder (as the doctor form does).</summary>
+    ''' <summary>The document's picture through the photo form, under a new name in the PHOTO folder the login makes (as the doctor form does).</summary>
     Private Sub btnBrowse_Click(sender As Object, e As EventArgs) Handles btnBrowse.Click
         Dim R As New Random
-        MyImagePath = My.Application.Info.DirectoryPath + "\Photo\" + R.Next.ToString + ".jpg"
+        MyImagePath = IO.Path.Combine(My.Application.Info.DirectoryPath, "PHOTO", R.Next.ToString + ".jpg")
         WaitShadow.Close()
         WaitShadow.Show()
         WavesPhotoForm.myImagePath = MyImagePath

@@ -298,8 +298,10 @@ Public Class JobsTradeModulesTests
     End Sub
 
 
-    ' W7: in a finance company, a loan for a debtor picked from the loan-create ledger list: 100000 at 12% reducing
-    ' for a year gives 12 EMIs of 8885, saved with its schedule and listed; its delete stays behind the refused OTP
+    ' W7: in a finance company, a loan for a debtor picked from the loan-create ledger list, keyed box by box: 100000
+    ' at 12% reducing (Space steps the interest and period types) for a year gives 12 EMIs of 8885; a document
+    ' attached (browsed), another added, the first renamed, the second deleted; Enter on the schedule saves it. The
+    ' list opens it again (Detail), views, prints and exports its report; its delete stays behind the refused OTP
     ' permission; then it is foreclosed and on the foreclosure list.
     <Fact>
     Public Sub Loan_IsCreatedListedAndForeclosed()
@@ -311,14 +313,45 @@ Public Class JobsTradeModulesTests
                                          ProgramHost.PressKey(list.DGV, Keys.Enter)
                                          Dim f = ProgramHost.Forms.LoanCreateForm
                                          Assert.Equal("W7 LOAN PARTY", f.myLedgerName)
-                                         f.txtLoanAmount.Text = "100000" : f.txtIntRate.Text = "12" : f.txtYear.Text = "1"
-                                         f.txtEMIperYear.Text = "12" : f.txtPeriodType.Text = "Year" : f.txtIntType.Text = "Reducing"
-                                         f.txtFromDate.Text = "01-04-2026"
+                                         For Each k In {(f.txtLoanAmount, "100000"), (f.txtIntRate, "12"), (f.txtIntType, " "), (f.txtPeriodType, " "), (f.txtYear, "1"),
+                                                        (f.txtEMIperYear, "12"), (f.txtFromDate, "01-04-2026")}
+                                             Assert.Same(k.Item1, f.ActiveControl)
+                                             If k.Item2 = " " Then ProgramHost.PressKey(k.Item1, Keys.Space) Else k.Item1.Text = k.Item2
+                                             ProgramHost.PressKey(k.Item1, Keys.Enter)
+                                         Next
+                                         Assert.Equal("Reducing|Year", f.txtIntType.Text & "|" & f.txtPeriodType.Text)
                                          f.btnCalculate.PerformClick()
                                          Assert.Equal("8885", f.txtEmiAmount.Text)
                                          Assert.Equal(12, f.DGV.Rows.Count)
                                          f.txtLoanNumber.Text = "W7001" : f.txtEntryDate.Text = "01-04-2026"
+                                         ' Attachments: Browse opens the photo form, whose file dialog (modal here) is taken as having picked
+                                         ' a picture; Select brings it back.
+                                         f.TabControl1.SelectedTab = f.TabPage3
+                                         Dim picture = IO.Path.Combine(IO.Path.GetTempPath(), "w7-doc.jpg")
+                                         Using b As New Drawing.Bitmap(8, 8) : b.Save(picture, Drawing.Imaging.ImageFormat.Jpeg) : End Using
+                                         For Each docName In {"W7 AADHAAR", "W7 RC BOOK"}
+                                             f.txtDocumentName.Text = docName
+                                             If docName = "W7 AADHAAR" Then
+                                                 f.btnBrowse.PerformClick()
+                                                 Dim ph = ProgramHost.Forms.WavesPhotoForm
+                                                 GetType(WavesPhotoForm).GetField("tmpFile", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(ph, picture)
+                                                 ph.btnSelectFile.PerformClick()
+                                                 Assert.NotNull(f.PictureBox1.Image)
+                                             End If
+                                             f.btnDocumentAddUpdate.PerformClick()
+                                         Next
+                                         f.DGV_Doc.CurrentCell = f.DGV_Doc.Rows(0).Cells("docName")
+                                         f.EditToolStripMenuItem.PerformClick()
+                                         f.txtDocumentName.Text = "W7 AADHAAR CARD"
+                                         f.btnDocumentAddUpdate.PerformClick()
+                                         f.DGV_Doc.CurrentCell = f.DGV_Doc.Rows(1).Cells("docName")
+                                         f.DeleteToolStripMenuItem.PerformClick()
+                                         f.TabControl1.SelectedTab = f.TabPage1
+                                         ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                         Assert.True(f.panelSave.Visible)
                                          f.btnSaveYes.PerformClick()
+                                         Dim v = Scalar("select voucher from mloan where vcn=?", "W7001")
+                                         Assert.Equal("W7 AADHAAR CARD|1", CStr(Scalar("select docname from imgLoan where voucher=?", v)) & "|" & CStr(Scalar("select count(*) from imgLoan where voucher=?", v)))
                                          Assert.Equal(100000.0, CDbl(Scalar("select loanamount from mloan where vcn=?", "W7001")))
                                          Assert.Equal(12, CInt(Scalar("select count(*) from dloan where vcn=?", "W7001")))
                                          Assert.Equal(8885.0, CDbl(Scalar("select balance from pendings where vcn=? and invtype='I' and ddate=?", "W7001", New Date(2026, 5, 1))))
@@ -332,6 +365,22 @@ Public Class JobsTradeModulesTests
                                          ProgramHost.PressKey(l.DGV, Keys.F7)
                                          ProgramHost.PressKey(l.DGV, Keys.F7)
                                          JobsMastersTests.SeekRow(l.DGV, "vcn", "W7001")
+                                         ' Detail: the loan again, its schedule read back; Esc gives the list back.
+                                         ProgramHost.Raise(l.pbDetail, "OnClick", EventArgs.Empty)
+                                         f = ProgramHost.Forms.LoanCreateForm
+                                         Assert.Equal("W7001|12", f.txtLoanNumber.Text & "|" & f.DGV.Rows.Count)
+                                         ProgramHost.PressKey(f.txtLoanAmount, Keys.Escape)
+                                         Assert.True(l.Enabled)
+                                         ' Report (its period keyed), then View, Print and Export; the list's report reads the bills of
+                                         ' the transaction list it was copied from (mdis), which hold no loan.
+                                         For Each b In {l.btnPreviewReport, l.btnPrintReport, l.btnExportReport}
+                                             ProgramHost.Raise(l.pbReport, "OnClick", EventArgs.Empty)
+                                             Assert.True(l.panelControlReport.Visible)
+                                             l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                                             ProgramHost.Dialogs.Clear()
+                                             b.PerformClick()
+                                             Assert.Equal({"No record found"}, ProgramHost.Dialogs)
+                                         Next
                                          ProgramHost.PressKey(l.DGV, Keys.Delete)
                                          Assert.Equal(1, CInt(Scalar("select count(*) from mloan where vcn=?", "W7001")))
                                          ' Mono's form close validates every box, the report panel's date boxes too (unset
