@@ -8,8 +8,8 @@ Partial Public Class LoanCreateForm
     ''' loan import (DataTransferAll) writes: the mloan row, one dloan row per schedule line and,
     ''' for each EMI, its due in pendings and pend (invoice type "I", svoucher numbering the EMI);
     ''' then the disbursal in vouchers as the import writes it: the party debited the loan amount,
-    ''' cash (2001, C2) credited the amount less the file charges and 186 (J3) the file charges. An edit first removes what
-    ''' the loan's voucher held.
+    ''' cash (2001, C2) credited the amount less the file charges and 186 (J3) the file charges; and the attachments
+    ''' in imgLoan (SaveDocuments). An edit first removes what the loan's voucher held.
     ''' </summary>
     Private Sub btnSaveYes_Click(sender As Object, e As EventArgs) Handles btnSaveYes.Click
         If meLoadAs = "edit" Then

@@ -173,10 +173,10 @@ Partial Class newadmissionform
         Next
     End Sub
 
-    ''' <summary>The qualification rows are numbered as rows come (the grid's blank new row is not).</summary>
+    ''' <summary>The qualification rows are numbered as rows come (the grid's blank last row, where a new one is keyed, is not).</summary>
     Private Sub DGV_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DGV.RowsAdded
         For Each r As DataGridViewRow In DGV.Rows
-            If Not r.IsNewRow Then r.Cells("sn").Value = r.Index + 1
+            If Not (DGV.AllowUserToAddRows AndAlso r.Index = DGV.Rows.Count - 1) Then r.Cells("sn").Value = r.Index + 1
         Next
     End Sub
 

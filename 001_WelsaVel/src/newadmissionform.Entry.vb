@@ -2,8 +2,8 @@ Imports System.Data.OleDb
 ''' <summary>
 ''' The admission entry: the student's and parents' fields, Enter moves on, the class is looked up
 ''' by name, and Enter on the class asks to save. A save writes the student's ledger (type
-''' "Student", group myAcGroup, scholar number in scode) and the students row keyed by the ledger
-''' id; an edit (myStudId set) rewrites both.
+''' "Student", group myAcGroup, scholar number in scode), the students row keyed by the ledger
+''' id and its course lines (Save_Courses); an edit (myStudId set) rewrites them.
 ''' </summary>
 Partial Class newadmissionform
 
