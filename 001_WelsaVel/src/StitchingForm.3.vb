@@ -149,6 +149,14 @@ Partial Public Class StitchingForm
                         DGV_Payment.Item("remark", DGV_Payment.Rows.Count - 1).Value = drv("remark1")
                     Next
                 End If
+                ' The net and the advance follow the lines and payments read; an entry from the modify
+                ' list first offers what to do with it.
+                Calculate_Net()
+                If meLoadAs = "modify" Then
+                    Enable_Disable_All(False)
+                    Call Shadow("modify")
+                    btnModifyModify.Focus()
+                End If
             Else
                 ' Close the connection before leaving, since the final Close below is skipped.
                 MsgBox("Entry not found, Please try Again")

@@ -10,6 +10,7 @@ Partial Public Class StitchingForm
         Me.Left = 0 : Me.Top = 0 : Me.Width = mainwidth : Me.Height = mainheight
         SetUp_Grids(DGV, DGV_Payment, New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"dress", "Dress"}, New String() {"tailor", "Tailor"}, New String() {"dsm", "dsm"},
                 New String() {"qty", "Qty"}, New String() {"trialDate", "Trial Date"}, New String() {"delDate", "Delivery Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}, "Given")
+        Clear_Entry()
         If meLoadAs = "new" Then
             myVoucherNo = GetVoucherNo()
             txtEntryDate.Text = Format(Now, "dd/MM/yyyy HH:mm")

@@ -154,6 +154,14 @@ Partial Public Class rentForm
                         DGV_Payment.Item("remark", DGV_Payment.Rows.Count - 1).Value = row("remark1")
                     Next
                 End If
+                ' The net and the advance follow the lines and payments read; an entry from the modify
+                ' list first offers what to do with it.
+                Calculate_Net()
+                If meLoadAs = "modify" Then
+                    Enable_Disable_All(False)
+                    Call Shadow("modify")
+                    btnModifyModify.Focus()
+                End If
             Else
                 MsgBox("Entry not found, Please try Again")
 

@@ -26,6 +26,7 @@ Partial Public Class rentForm
         Me.Left = 0 : Me.Top = 0 : Me.Width = mainwidth : Me.Height = mainheight
         StitchingForm.SetUp_Grids(DGV, DGV_Payment, New String()() {New String() {"sno", "S.No."}, New String() {"code", "Code"}, New String() {"barcode", "Barcode"}, New String() {"name", "Item"}, New String() {"size", "Size"},
                 New String() {"qty", "Qty"}, New String() {"delDate", "Delivery Date"}, New String() {"recDate", "Return Date"}, New String() {"amount", "Amount"}, New String() {"mes", "Measurement"}}, "Issued")
+        Clear_Entry()
         If meLoadAs = "new" Then
             myVoucherNo = GetVoucherNo()
             txtEntryDate.Text = Format(Now, "dd/MM/yyyy HH:mm")
@@ -180,15 +181,22 @@ Partial Public Class rentForm
     End Sub
 
     ''' <summary>
-    ''' Shows the pop-up panel the caller names with the shadow panel set 15 pixels below and right
-    ''' of it, as the other forms' Shadow does.
+    ''' Shows the pop-up panel the caller names (print, save, modify, delete or cancel) with the shadow
+    ''' panel set 15 pixels below and right of it, as the other forms' Shadow does; the other pop-ups close.
     ''' </summary>
     Sub Shadow(ByVal pnl As String)
         Dim target As Panel = Nothing
-        If pnl = "print" Then
-            target = panelPrint
-        End If
+        Select Case pnl
+            Case "print" : target = panelPrint
+            Case "save" : target = panelSave
+            Case "modify" : target = panelModify
+            Case "delete" : target = panelDelete
+            Case "cancel" : target = panelCancel
+        End Select
         If target Is Nothing Then Exit Sub
+        For Each p As Panel In {panelPrint, panelSave, panelModify, panelDelete, panelCancel}
+            If p IsNot target Then p.Visible = False
+        Next
         target.Visible = True
         panelShadow.Left = target.Left + 15
         panelShadow.Top = target.Top + 15

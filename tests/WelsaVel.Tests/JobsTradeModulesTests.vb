@@ -139,72 +139,146 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' W5: a stitching booking saved as a type T entry, then changed from the modify list: its one header row
-    ' carries the new advance and remark. A receipt with an amount and no cash is refused.
+    ' W5: a stitching booking keyed from its menu: the party from the ledger list, a dress from the dress items with
+    ' its trial and delivery dates, its tailor from the ledger list and its measurement, 500 less 50 discount (net
+    ' 450), 200 advance from the payment panel; saved as a type T entry. The modify list reopens it with its net and
+    ' advance and saves a remark. A receipt with an amount and no cash is refused.
     <Fact>
     Public Sub Stitching_BookingIsSavedAndModified()
         ProgramHost.RunDayFirst(Sub()
                                     JobsMastersTests.AddLedger("W5 STITCH PARTY", "SUNDRY DEBTORS")
+                                    JobsMastersTests.AddLedger("W5 TAILOR", "SUNDRY CREDITORS")
+                                    ' A dress item: its group, and the DRESS category the dress list shows; the items read again, as an item's save does.
+                                    JetTestDb.Run(connectionString, "insert into supportall(code,parnam,sgcode,sname) values(?,?,?,?)", "W5G", "", "GROUP", "W5 GARMENTS")
+                                    JetTestDb.Run(connectionString, "insert into supportall(code,parnam,sgcode,sname) values(?,?,?,?)", "W5D", "DRESS", "CATEG", "DRESS")
+                                    JetTestDb.Run(connectionString, "insert into items(code,name,billname,gcode,gcode2,ratea,balance,b_d,o_d) values(?,?,?,?,?,?,0,0,0)", 9405.0, "W5 KURTA", "W5 KURTA", "W5G", "W5D", 500.0)
+                                    item_module.DataTable_Items(0, "")
                                     ProgramHost.ClickMenu("menuStitchingNew")
                                     Dim f = ProgramHost.Forms.StitchingForm
-                                    ' No file picks the entry's party (its box is read only): a debtor made here.
-                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname=?", "W5 STITCH PARTY"))
+                                    ProgramHost.PressKey(f.txtTask, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtEntryDate, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtPartyName, Keys.F2)
+                                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W5 STITCH PARTY")
+                                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
                                     f.txtPatName.Text = "W5 STITCH CUSTOMER" : f.txtMobile.Text = "9800000173"
-                                    f.txtNetAmount.Text = "500" : f.txtAdvance.Text = "200"
+                                    For Each box As Control In {f.txtMR, f.txtPatName, f.txtMobile, f.txtAddPat}
+                                        ProgramHost.PressKey(box, Keys.Enter)
+                                    Next
+                                    ProgramHost.PressKey(f.txtDress, Keys.F2)
+                                    JobsMastersTests.SeekRow(ProgramHost.Forms.itemform.DGV, "billname", "W5 KURTA")
+                                    ProgramHost.PressKey(ProgramHost.Forms.itemform.DGV, Keys.Enter)
+                                    f.txtTrialDate.Text = f.txtEntryDate.Text : f.txtDelDate.Text = f.txtEntryDate.Text
+                                    ProgramHost.PressKey(f.txtTrialDate, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtDelDate, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtTailor, Keys.Enter)
+                                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W5 TAILOR")
+                                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                                    f.txtItemAmount.Text = "500"
+                                    ProgramHost.PressKey(f.txtItemAmount, Keys.Enter)
+                                    f.txtM1.Text = "38"
+                                    ProgramHost.PressKey(f.txtM1, Keys.PageDown)
+                                    Assert.Equal("W5 KURTA|W5 TAILOR|500.00", f.DGV.Rows(0).Cells("dress").Value & "|" & f.DGV.Rows(0).Cells("tailor").Value & "|" & f.txtSubTotal.Text)
+                                    f.txtDisAmo.Text = "50"
+                                    ProgramHost.Raise(f.txtDisAmo, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                                    ProgramHost.PressKey(f.txtAdvance, Keys.Space)
+                                    f.txtPayAmount.Text = "200"
+                                    f.btnPaySave.PerformClick()
+                                    Assert.Equal("10.00|450.00|200.00", f.txtDisPer.Text & "|" & f.txtNetAmount.Text & "|" & f.txtAdvance.Text)
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
                                     f.btnSave.PerformClick()
                                     Dim no = f.txtEntryNo.Text
-                                    Assert.Equal(200.0, CDbl(Scalar("select cash from mdis where type='T' and challan=?", no)))
-                                    f.Close()
+                                    Assert.Equal("450.0|200.0", CStr(Scalar("select final||'|'||cash from mdis where type='T' and challan=?", no)))
+                                    f.btnPrintQuit.PerformClick()
 
                                     ProgramHost.ClickMenu("menuStitchingModify")
                                     Dim m = ProgramHost.Forms.StitchingModifyForm
                                     m.txtSearch.Text = no
                                     ProgramHost.PressKey(m.DGV, Keys.Enter)
                                     f = ProgramHost.Forms.StitchingForm
-                                    Assert.Equal("9800000173", f.txtMobile.Text)
-                                    f.txtAdvance.Text = "300" : f.txtRemark.Text = "W5 ALTERED"
+                                    Assert.Equal("9800000173|450.00|200.00", f.txtMobile.Text & "|" & f.txtNetAmount.Text & "|" & f.txtAdvance.Text)
+                                    f.btnModifyModify.PerformClick()
+                                    f.txtRemark.Text = "W5 ALTERED"
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
                                     f.btnSave.PerformClick()
-                                    Assert.Equal("300.0|W5 ALTERED|1", CStr(Scalar("select max(cash)||'|'||max(remark2)||'|'||count(*) from mdis where type='T' and challan=?", no)))
-                                    f.Close()
+                                    Assert.Equal("450.0|200.0|W5 ALTERED|1", CStr(Scalar("select max(final)||'|'||max(cash)||'|'||max(remark2)||'|'||count(*) from mdis where type='T' and challan=?", no)))
+                                    f.btnPrintQuit.PerformClick()
                                     ProgramHost.PressKey(m.DGV, Keys.Escape)
 
                                     ProgramHost.ClickMenu("menuStitchingNew")
                                     f = ProgramHost.Forms.StitchingForm
-                                    f.txtTask.Text = "Receive" : f.txtNetAmount.Text = "500"
+                                    ProgramHost.PressKey(f.txtTask, Keys.Space)
+                                    ProgramHost.PressKey(f.txtTask, Keys.Space)
+                                    Assert.Equal("Receive", f.txtTask.Text)
+                                    f.txtSecurity.Text = "500"
+                                    ProgramHost.Raise(f.txtSecurity, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                                    f.txtSecurity.Text = "0"
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
                                     f.btnSave.PerformClick()
                                     Assert.Contains("Please deposite cash Rs.500", ProgramHost.Dialogs)
                                     f.Close()
                                 End Sub)
     End Sub
 
-    ' W4: a rent booking saved from its menu, changed from the modify list and found by the booking report
-    ' (previewed); a period with no bookings is refused.
+    ' W4: a rent booking keyed from its menu: the party from the ledger list, an item by its barcode with its
+    ' measurement, 10% discount and 500 security (net 1400), 600 advance from the payment panel; saved and previewed.
+    ' The modify list reopens it with its net and advance and saves a remark; the booking report finds it (a period
+    ' with none is refused); the cancel panel's No and the delete panel's Yes take it away.
     <Fact>
     Public Sub Rent_BookingIsSavedModifiedAndReported()
         ProgramHost.RunDayFirst(Sub()
                                     JobsMastersTests.AddLedger("W4 RENT PARTY", "SUNDRY DEBTORS")
+                                    JetTestDb.Run(connectionString, "insert into items(code,name,billname,ratea) values(?,?,?,?)", 9404.0, "W4 SHERWANI", "W4 SHERWANI", 1000.0)
+                                    JetTestDb.Run(connectionString, "insert into probat(code,batchno,barcode) values(?,?,?)", 9404.0, "40", "W4001")
                                     ProgramHost.ClickMenu("menuRentIssueNew")
                                     Dim f = ProgramHost.Forms.rentForm
-                                    f.myPartyCode = CStr(Scalar("select id from ledgername where lname=?", "W4 RENT PARTY"))
+                                    ProgramHost.PressKey(f.txtTask, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtEntryDate, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtStatus, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtPartyName, Keys.F2)
+                                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W4 RENT PARTY")
+                                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                                    Assert.Equal("W4 RENT PARTY", f.txtPartyName.Text)
+                                    ProgramHost.PressKey(f.txtMR, Keys.Enter)
                                     f.txtPatName.Text = "W4 RENT CUSTOMER" : f.txtMobile.Text = "9800000174"
-                                    f.txtNetAmount.Text = "1500" : f.txtAdvance.Text = "500"
+                                    f.txtItemBarcode.Text = "W4001"
+                                    For Each box As Control In {f.txtPatName, f.txtMobile, f.txtAddPat, f.txtItemBarcode, f.txtDelDate, f.txtRecDate, f.txtItemAmount}
+                                        ProgramHost.PressKey(box, Keys.Enter)
+                                    Next
+                                    f.txtM1.Text = "40"
+                                    ProgramHost.PressKey(f.txtM1, Keys.PageDown)
+                                    Assert.Equal("W4 SHERWANI|40|1000.00", f.DGV.Rows(0).Cells("name").Value & "|" & f.DGV.Rows(0).Cells("mes").Value & "|" & f.txtSubTotal.Text)
+                                    ProgramHost.PressKey(f.txtItemBarcode, Keys.Enter)
+                                    f.txtDisPer.Text = "10"
+                                    ProgramHost.Raise(f.txtDisPer, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                                    f.txtSecurity.Text = "500"
+                                    ProgramHost.Raise(f.txtSecurity, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                                    ProgramHost.PressKey(f.txtAdvance, Keys.F2)
+                                    f.txtPayAmount.Text = "600"
+                                    f.btnPaySave.PerformClick()
+                                    Assert.Equal("100.00|1400.00|600.00", f.txtDisAmo.Text & "|" & f.txtNetAmount.Text & "|" & f.txtAdvance.Text)
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
                                     f.btnSave.PerformClick()
                                     Dim no = f.txtEntryNo.Text
-                                    Assert.Equal(1500.0, CDbl(Scalar("select final from mdis where type='M' and challan=?", no)))
-                                    f.Close()
+                                    Assert.Equal("1400.0|600.0", CStr(Scalar("select final||'|'||cash from mdis where type='M' and challan=?", no)))
+                                    f.btnView.PerformClick()
+                                    Assert.Equal(1, ProgramHost.Forms.PrintPriviewForm.totalPage)
+                                    ProgramHost.Forms.PrintPriviewForm.btnClose.PerformClick()
+                                    f.btnPrintQuit.PerformClick()
 
                                     ProgramHost.ClickMenu("menuRentIssueModify")
                                     Dim m = ProgramHost.Forms.rentModifyForm
                                     m.txtSearch.Text = no
                                     ProgramHost.PressKey(m.DGV, Keys.Enter)
                                     f = ProgramHost.Forms.rentForm
-                                    Assert.Equal("W4 RENT CUSTOMER", f.txtPatName.Text)
+                                    Assert.Equal("1400.00|600.00", f.txtNetAmount.Text & "|" & f.txtAdvance.Text)
+                                    f.btnModifyModify.PerformClick()
                                     f.txtRemark.Text = "W4 RETURN BY SUNDAY"
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
                                     f.btnSave.PerformClick()
-                                    Assert.Equal("W4 RETURN BY SUNDAY|1", CStr(Scalar("select max(remark2)||'|'||count(*) from mdis where type='M' and challan=?", no)))
+                                    Assert.Equal("1400.0|600.0|W4 RETURN BY SUNDAY|1", CStr(Scalar("select max(final)||'|'||max(cash)||'|'||max(remark2)||'|'||count(*) from mdis where type='M' and challan=?", no)))
                                     ' The advance's cash line is written again with it, once.
-                                    Assert.Equal(500.0, CDbl(Scalar("select sum(credit) from vouchers where type='M' and pcode='2001' and vchno=?", no)))
-                                    f.Close()
+                                    Assert.Equal(600.0, CDbl(Scalar("select sum(credit) from vouchers where type='M' and pcode='2001' and vchno=?", no)))
+                                    f.btnPrintQuit.PerformClick()
                                     ProgramHost.PressKey(m.DGV, Keys.Escape)
 
                                     ProgramHost.ClickMenu("menuRentReports")
@@ -220,6 +294,18 @@ Public Class JobsTradeModulesTests
                                     Assert.Equal(1, pv.totalPage)
                                     pv.btnClose.PerformClick()
                                     r.btnCancelReort.PerformClick()
+
+                                    ProgramHost.ClickMenu("menuRentIssueModify")
+                                    m = ProgramHost.Forms.rentModifyForm
+                                    m.txtSearch.Text = no
+                                    ProgramHost.PressKey(m.DGV, Keys.Enter)
+                                    f = ProgramHost.Forms.rentForm
+                                    f.btnModifyCancel.PerformClick()
+                                    f.btnCancelNo.PerformClick()
+                                    f.btnModifyDelete.PerformClick()
+                                    f.btnDeleteYes.PerformClick()
+                                    Assert.Equal(0, CInt(Scalar("select count(*) from mdis where type='M' and challan=?", no)))
+                                    ProgramHost.PressKey(m.DGV, Keys.Escape)
                                 End Sub)
     End Sub
 

@@ -1,0 +1,520 @@
+Imports System.ComponentModel
+Imports System.Data.OleDb
+
+' The boxes, buttons and pop-up panels of the rent entry: Enter walks the boxes in the screen's order, F2 or
+' Space opens the list a box takes its value from (the ledger list for the party, the salesmen for M.R., the
+' choices for task and status), an item is read by its barcode and its line added after its measurement, and
+' the footer's net follows the lines, the discount and the security (Calculate_Net). StitchingForm has the
+' same screen with its own boxes.
+Partial Public Class rentForm
+    Inherits System.Windows.Forms.Form
+
+    ' The colours a box had before it took the focus, given back when it leaves.
+    Dim myLeaveBack As Color
+    Dim myLeaveFore As Color
+
+    ''' <summary>
+    ''' A new entry starts with its boxes empty and the pop-up panels closed; they open over the
+    ''' centre of the screen.
+    ''' </summary>
+    Private Sub Clear_Entry()
+        For Each p As Panel In {panelShadow, panelPrint, panelSave, panelModify, panelDelete, panelCancel, panelMes, panelPay}
+            p.Visible = False
+            If p IsNot panelPay AndAlso p IsNot panelModify Then p.Left = (Me.Width - p.Width) / 2 : p.Top = (Me.Height - p.Height) / 2
+        Next
+        If meLoadAs <> "new" Then Exit Sub
+        For Each t As TextBox In {txtEntryNo, txtPartyName, txtMR, txtPatName, txtMobile, txtAddPat, txtRemark, txtItemBarcode, txtItemName, txtItemSize, txtItemAmount}
+            t.Text = ""
+        Next
+        Clear_Mes()
+    End Sub
+
+    Private Sub Clear_Mes()
+        For Each t As TextBox In {txtM1, txtM2, txtM3, txtM4, txtM5, txtM6, txtM7, txtM8, txtM9, txtM10, txtM11, txtM12, txtM13, txtM14}
+            t.Text = ""
+        Next
+    End Sub
+
+    Private Sub Box_Enter(sender As Object, e As EventArgs) Handles txtTask.Enter, txtEntryNo.Enter, txtEntryDate.Enter, txtStatus.Enter, txtPartyName.Enter, txtMR.Enter, txtPatName.Enter, txtMobile.Enter, txtAddPat.Enter,
+        txtItemBarcode.Enter, txtItemName.Enter, txtItemSize.Enter, txtDelDate.Enter, txtRecDate.Enter, txtItemAmount.Enter, txtSubTotal.Enter, txtDisPer.Enter, txtDisAmo.Enter, txtSecurity.Enter, txtAdvance.Enter, txtNetAmount.Enter, txtRemark.Enter,
+        txtM1.Enter, txtM2.Enter, txtM3.Enter, txtM4.Enter, txtM5.Enter, txtM6.Enter, txtM7.Enter, txtM8.Enter, txtM9.Enter, txtM10.Enter, txtM11.Enter, txtM12.Enter, txtM13.Enter, txtM14.Enter,
+        txtPayTask.Enter, txtPayDate.Enter, txtPayAmount.Enter, txtPayRemark.Enter, btnSave.Enter, btnQuit.Enter, btnPrint.Enter, btnView.Enter, btnPrintQuit.Enter,
+        btnModifyNext.Enter, btnModifyModify.Enter, btnModifyPrint.Enter, btnModifyDelete.Enter, btnModifyCancel.Enter, btnModifyView.Enter, btnModifyExit.Enter,
+        btnDeleteYes.Enter, btnDeleteNo.Enter, btnCancelYes.Enter, btnCancelNo.Enter, btnPaySave.Enter, btnPayQuit.Enter, btnPaymentAdd.Enter, btnPaymentEdit.Enter, btnPaymentDelete.Enter
+        myLeaveBack = sender.BackColor : myLeaveFore = sender.ForeColor
+        sender.BackColor = Color.DarkGreen
+        sender.ForeColor = Color.White
+    End Sub
+
+    Private Sub Box_Leave(sender As Object, e As EventArgs) Handles txtTask.Leave, txtEntryNo.Leave, txtEntryDate.Leave, txtStatus.Leave, txtPartyName.Leave, txtMR.Leave, txtPatName.Leave, txtMobile.Leave, txtAddPat.Leave,
+        txtItemBarcode.Leave, txtItemName.Leave, txtItemSize.Leave, txtDelDate.Leave, txtRecDate.Leave, txtItemAmount.Leave, txtSubTotal.Leave, txtDisPer.Leave, txtDisAmo.Leave, txtSecurity.Leave, txtAdvance.Leave, txtNetAmount.Leave, txtRemark.Leave,
+        txtM1.Leave, txtM2.Leave, txtM3.Leave, txtM4.Leave, txtM5.Leave, txtM6.Leave, txtM7.Leave, txtM8.Leave, txtM9.Leave, txtM10.Leave, txtM11.Leave, txtM12.Leave, txtM13.Leave, txtM14.Leave,
+        txtPayTask.Leave, txtPayDate.Leave, txtPayAmount.Leave, txtPayRemark.Leave, btnSave.Leave, btnQuit.Leave, btnPrint.Leave, btnView.Leave, btnPrintQuit.Leave,
+        btnModifyNext.Leave, btnModifyModify.Leave, btnModifyPrint.Leave, btnModifyDelete.Leave, btnModifyCancel.Leave, btnModifyView.Leave, btnModifyExit.Leave,
+        btnDeleteYes.Leave, btnDeleteNo.Leave, btnCancelYes.Leave, btnCancelNo.Leave, btnPaySave.Leave, btnPayQuit.Leave, btnPaymentAdd.Leave, btnPaymentEdit.Leave, btnPaymentDelete.Leave
+        If myLeaveBack.IsEmpty Then Exit Sub
+        sender.BackColor = myLeaveBack
+        sender.ForeColor = myLeaveFore
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes each box on to the next one (the item's measurement, the lists and the date checks on the
+    ''' way), Up goes back one box, Escape leaves the entry from its header and steps back elsewhere.
+    ''' </summary>
+    Private Sub Box_KeyDown(sender As Object, e As KeyEventArgs) Handles txtTask.KeyDown, txtEntryNo.KeyDown, txtEntryDate.KeyDown, txtStatus.KeyDown, txtPartyName.KeyDown, txtMR.KeyDown, txtPatName.KeyDown, txtMobile.KeyDown, txtAddPat.KeyDown,
+        txtItemBarcode.KeyDown, txtDelDate.KeyDown, txtRecDate.KeyDown, txtItemAmount.KeyDown, txtSubTotal.KeyDown, txtDisPer.KeyDown, txtDisAmo.KeyDown, txtSecurity.KeyDown, txtAdvance.KeyDown, txtNetAmount.KeyDown, txtRemark.KeyDown,
+        txtM1.KeyDown, txtM2.KeyDown, txtM3.KeyDown, txtM4.KeyDown, txtM5.KeyDown, txtM6.KeyDown, txtM7.KeyDown, txtM8.KeyDown, txtM9.KeyDown, txtM10.KeyDown, txtM11.KeyDown, txtM12.KeyDown, txtM13.KeyDown, txtM14.KeyDown,
+        txtPayTask.KeyDown, txtPayDate.KeyDown, txtPayAmount.KeyDown, txtPayRemark.KeyDown
+        Dim box As Control = sender
+        Dim picks As Boolean = e.KeyCode = Keys.F2 Or e.KeyCode = Keys.Space
+        If box.Parent Is panelMes Then
+            If e.KeyCode = Keys.Escape Then
+                panelMes.Visible = False : txtItemAmount.Focus()
+            ElseIf e.KeyCode = Keys.Enter And box Is txtM14 Or e.KeyCode = Keys.PageDown Then
+                Add_Line()
+            ElseIf e.KeyCode = Keys.Enter Then
+                panelMes.SelectNextControl(box, True, True, False, True)
+            End If
+            Exit Sub
+        End If
+        If box.Parent Is panelPay Then
+            If e.KeyCode = Keys.Escape Then
+                btnPayQuit.PerformClick()
+            ElseIf box Is txtPayTask And e.KeyCode = Keys.Space Then
+                ChangeTextForAll(Me, 32, txtPayTask, "Receipt,Payment")
+            ElseIf e.KeyCode = Keys.Enter Then
+                If box Is txtPayDate AndAlso Not IsDate(txtPayDate.Text) Then MsgBox("PLEASE FEED A VALID DATE") : Exit Sub
+                If box Is txtPayTask Then txtPayDate.Focus() Else If box Is txtPayDate Then txtPayAmount.Focus() Else btnPaySave.Focus()
+            End If
+            Exit Sub
+        End If
+        If e.KeyCode = Keys.Up Then
+            box.Parent.SelectNextControl(box, False, True, False, True)
+            Exit Sub
+        End If
+        If e.KeyCode = Keys.Escape Then
+            If box.Parent Is panelHeader Then Me.Close() Else txtItemBarcode.Focus()
+            Exit Sub
+        End If
+
+        If box Is txtTask Then
+            If e.KeyCode = Keys.Space Then ChangeTextForAll(Me, 32, txtTask, "Booking,Issue,Receive")
+            If e.KeyCode = Keys.Enter Then If txtTask.Text = "Booking" And meLoadAs = "new" Then txtEntryDate.Focus() Else txtEntryNo.Focus()
+        ElseIf box Is txtEntryNo Then
+            ' An issue or a return is keyed against its booking, read by its number.
+            If e.KeyCode = Keys.Enter Then
+                If txtTask.Text <> "Booking" And meLoadAs = "new" Then Load_AllDetail(txtEntryNo.Text) : Calculate_Net() Else txtEntryDate.Focus()
+            End If
+        ElseIf box Is txtEntryDate Then
+            If e.KeyCode = Keys.Enter Then
+                If Not IsDate(txtEntryDate.Text) Then MsgBox("PLEASE FEED A VALID DATE") : Exit Sub
+                txtStatus.Focus()
+            End If
+        ElseIf box Is txtStatus Then
+            If e.KeyCode = Keys.Space Then ChangeTextForAll(Me, 32, txtStatus, "CASH,CREDIT,SPLIT")
+            If e.KeyCode = Keys.Enter Then txtPartyName.Focus()
+        ElseIf box Is txtPartyName Then
+            If picks Or e.KeyCode = Keys.Enter And txtPartyName.Text.Trim.Length = 0 Then
+                ' The ledger list hands the party back (ledgerform, meLoadAs rentForm) and moves on to M.R.
+                Me.Enabled = False
+                ShadowForm.Close()
+                ShadowForm.Show()
+                ledIndex = ledIndex + 1
+                newLedgerForm(ledIndex) = New ledgerform
+                newLedgerForm(ledIndex).meLoadAs = Me.Name
+                ShadowForm.ShadoAlign(newLedgerForm(ledIndex))
+                newLedgerForm(ledIndex).saveformload("C6")
+                newLedgerForm(ledIndex).DGV.Focus()
+                e.Handled = True
+            ElseIf e.KeyCode = Keys.Enter Then
+                txtMR.Focus()
+            End If
+        ElseIf box Is txtMR Then
+            If picks Then
+                ' The salesmen list hands the M.R. back (SalesManForm, meLoadAs rentForm) and moves on to the customer.
+                Me.Enabled = False
+                ShadowForm3.Close()
+                ShadowForm3.Show()
+                SalesManForm.meLoadAs = Me.Name
+                ShadowForm3.ShadoAlign(SalesManForm)
+                SalesManForm.DGV.Focus()
+                e.Handled = True
+            ElseIf e.KeyCode = Keys.Enter Then
+                txtPatName.Focus()
+            End If
+        ElseIf box Is txtAdvance And picks Then
+            ' The advance is what the payments hold: F2 or Space opens the payment panel.
+            btnPaymentAdd.PerformClick()
+            e.Handled = True
+        ElseIf e.KeyCode <> Keys.Enter Then
+            Exit Sub
+        ElseIf box Is txtPatName Then
+            txtMobile.Focus()
+        ElseIf box Is txtMobile Then
+            txtAddPat.Focus()
+        ElseIf box Is txtAddPat Then
+            txtItemBarcode.Focus()
+        ElseIf box Is txtItemBarcode Then
+            If txtItemBarcode.Text.Trim.Length = 0 Then
+                If checked.Checked Then txtSubTotal.Focus() Else txtDisPer.Focus()
+            ElseIf Load_Barcode() Then
+                txtDelDate.Focus()
+            End If
+        ElseIf box Is txtDelDate Then
+            If Not IsDate(txtDelDate.Text) Then MsgBox("PLEASE FEED A VALID DATE") : Exit Sub
+            txtRecDate.Focus()
+        ElseIf box Is txtRecDate Then
+            If Not IsDate(txtRecDate.Text) Then MsgBox("PLEASE FEED A VALID DATE") : Exit Sub
+            If CDate(txtRecDate.Text) < CDate(txtDelDate.Text) Then MsgBox("RETURN DATE MUST GREATER THEN OR EQUAL TO DELIVERY DATE") : Exit Sub
+            txtItemAmount.Focus()
+        ElseIf box Is txtItemAmount Then
+            ' The line's measurement is asked before it is added.
+            panelMes.Visible = True
+            panelMes.BringToFront()
+            txtM1.Focus()
+        ElseIf box Is txtSubTotal Then
+            txtDisPer.Focus()
+        ElseIf box Is txtDisPer Then
+            txtDisAmo.Focus()
+        ElseIf box Is txtDisAmo Then
+            txtSecurity.Focus()
+        ElseIf box Is txtSecurity Then
+            txtAdvance.Focus()
+        ElseIf box Is txtAdvance Then
+            txtNetAmount.Focus()
+        ElseIf box Is txtNetAmount Then
+            txtRemark.Focus()
+        ElseIf box Is txtRemark Then
+            Call Shadow("save")
+            btnSave.Focus()
+        End If
+        If e.KeyCode = Keys.Enter Then e.SuppressKeyPress = True
+    End Sub
+
+    ''' <summary>
+    ''' Reads the item of the barcode typed (its stock batch in probat, as Load_AllDetail joins them) into the
+    ''' item boxes, with its rent (rate A) as the amount; the dates offered are the entry's.
+    ''' </summary>
+    Private Function Load_Barcode() As Boolean
+        Dim dt As New DataTable
+        Using cn As New OleDbConnection(connectionString)
+            cn.Open()
+            Dim cmd As New OleDbCommand("select b.code,b.batchno,i.billname,i.ratea from probat as b,items as i where b.barcode=? and i.code=b.code", cn)
+            cmd.Parameters.AddWithValue("@barcode", txtItemBarcode.Text.Trim)
+            Dim da As New OleDbDataAdapter(cmd)
+            da.Fill(dt)
+        End Using
+        If dt.Rows.Count = 0 Then
+            MsgBox("Item not found")
+            Return False
+        End If
+        MyItemCode = Val(dt.Rows(0)("code") & String.Empty)
+        MyBatch = dt.Rows(0)("batchno") & String.Empty
+        txtItemName.Text = dt.Rows(0)("billname") & String.Empty
+        txtItemSize.Text = MyBatch
+        txtItemAmount.Text = Format(Val(dt.Rows(0)("ratea") & String.Empty), "0.00")
+        If Not IsDate(txtDelDate.Text) Then txtDelDate.Text = txtEntryDate.Text
+        If Not IsDate(txtRecDate.Text) Then txtRecDate.Text = txtDelDate.Text
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Adds the item in the boxes as a line with its measurement (the boxes' values joined), then clears the
+    ''' item and measurement boxes for the next one.
+    ''' </summary>
+    Private Sub Add_Line()
+        Dim mes As New List(Of String)
+        For Each t As TextBox In {txtM1, txtM2, txtM3, txtM4, txtM5, txtM6, txtM7, txtM8, txtM9, txtM10, txtM11, txtM12, txtM13, txtM14}
+            If t.Text.Trim.Length > 0 Then mes.Add(t.Text.Trim)
+        Next
+        DGV.Rows.Add()
+        Dim r As DataGridViewRow = DGV.Rows(DGV.Rows.Count - 1)
+        r.Cells("sno").Value = DGV.Rows.Count
+        r.Cells("code").Value = MyItemCode
+        r.Cells("barcode").Value = txtItemBarcode.Text.Trim
+        r.Cells("name").Value = txtItemName.Text
+        r.Cells("size").Value = txtItemSize.Text
+        r.Cells("qty").Value = 1
+        r.Cells("delDate").Value = txtDelDate.Text
+        r.Cells("recDate").Value = txtRecDate.Text
+        r.Cells("amount").Value = Format(Val(txtItemAmount.Text), "0.00")
+        r.Cells("mes").Value = String.Join(",", mes)
+        r.Cells("chkIssue").Value = txtTask.Text = "Issue"
+        r.Cells("chkRec").Value = False
+        panelMes.Visible = False
+        Clear_Mes()
+        txtItemBarcode.Text = "" : txtItemName.Text = "" : txtItemSize.Text = "" : txtItemAmount.Text = ""
+        Calculate_Net()
+        txtItemBarcode.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The footer follows the lines: the sub total is their amounts (unless ticked to be keyed), the net the sub
+    ''' total less the discount with the security added, and the advance what the payment lines received less
+    ''' what they paid.
+    ''' </summary>
+    Private Sub Calculate_Net()
+        Dim total As Double = 0
+        For Each r As DataGridViewRow In DGV.Rows
+            total += Val(r.Cells("amount").Value & String.Empty)
+        Next
+        lblTotal.Text = Format(total, "0.00")
+        If Not checked.Checked Then txtSubTotal.Text = Format(total, "0.00")
+        Dim advance As Double = 0
+        For Each r As DataGridViewRow In DGV_Payment.Rows
+            advance += Val(r.Cells("debit").Value & String.Empty) - Val(r.Cells("credit").Value & String.Empty)
+        Next
+        txtAdvance.Text = Format(advance, "0.00")
+        txtNetAmount.Text = Format(Val(txtSubTotal.Text) - Val(txtDisAmo.Text) + Val(txtSecurity.Text), "0.00")
+    End Sub
+
+    Private Sub txtDisPer_Validating(sender As Object, e As CancelEventArgs) Handles txtDisPer.Validating
+        txtDisAmo.Text = Format(Val(txtSubTotal.Text) * Val(txtDisPer.Text) / 100, "0.00")
+        Calculate_Net()
+    End Sub
+
+    Private Sub txtDisAmo_Validating(sender As Object, e As CancelEventArgs) Handles txtDisAmo.Validating
+        txtDisPer.Text = Format(IIf(Val(txtSubTotal.Text) = 0, 0, Val(txtDisAmo.Text) * 100 / Val(txtSubTotal.Text)), "0.00")
+        Calculate_Net()
+    End Sub
+
+    Private Sub txtSecurity_Validating(sender As Object, e As CancelEventArgs) Handles txtSecurity.Validating
+        txtSecurity.Text = Format(Val(txtSecurity.Text), "0.00")
+        Calculate_Net()
+    End Sub
+
+    ''' <summary>
+    ''' Ticked, the sub total is keyed (a package price, saved with otheffect1 Y and read back so); unticked it
+    ''' is the lines' total.
+    ''' </summary>
+    Private Sub checked_CheckedChanged(sender As Object, e As EventArgs) Handles checked.CheckedChanged
+        txtSubTotal.ReadOnly = Not checked.Checked
+        Calculate_Net()
+    End Sub
+
+    Private Sub DGV_Enter(sender As Object, e As EventArgs) Handles DGV.Enter
+        DGV.DefaultCellStyle.SelectionBackColor = Color.Blue
+        DGV.DefaultCellStyle.SelectionForeColor = Color.White
+    End Sub
+
+    Private Sub DGV_Leave(sender As Object, e As EventArgs) Handles DGV.Leave
+        DGV.DefaultCellStyle.SelectionBackColor = Color.White
+        DGV.DefaultCellStyle.SelectionForeColor = Color.Blue
+    End Sub
+
+    ''' <summary>
+    ''' In the lines: Space ticks the line issued (Issue) or received (Receive), Delete drops a line of a
+    ''' booking, Escape goes back to the barcode.
+    ''' </summary>
+    Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
+        If DGV.CurrentRow Is Nothing Then
+            If e.KeyCode = Keys.Escape Then txtItemBarcode.Focus()
+            Exit Sub
+        End If
+        Dim i As Integer = DGV.CurrentRow.Index
+        If e.KeyCode = Keys.Space Then
+            If txtTask.Text = "Issue" Then DGV.Item("chkIssue", i).Value = Not CBool(DGV.Item("chkIssue", i).Value)
+            If txtTask.Text = "Receive" And CBool(DGV.Item("chkIssue", i).Value) Then DGV.Item("chkRec", i).Value = Not CBool(DGV.Item("chkRec", i).Value)
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Delete And txtTask.Text = "Booking" Then
+            DGV.Rows.RemoveAt(i)
+            For Each r As DataGridViewRow In DGV.Rows
+                r.Cells("sno").Value = r.Index + 1
+            Next
+            Calculate_Net()
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            txtItemBarcode.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A click on a tick box of the lines is kept at once, as Space keeps it.
+    ''' </summary>
+    Private Sub DGV_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV.CellContentClick
+        If e.RowIndex < 0 Then Exit Sub
+        If DGV.Columns(e.ColumnIndex).Name = "chkIssue" Or DGV.Columns(e.ColumnIndex).Name = "chkRec" Then DGV.CommitEdit(DataGridViewDataErrorContexts.Commit)
+    End Sub
+
+    ''' <summary>
+    ''' Shows how many of the entry's lines are booked, issued and received (Load_AllDetail counts them).
+    ''' </summary>
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        lblDetail.Text = "Booked : " & bk & "   Issued : " & isu & "   Received : " & rec
+    End Sub
+
+    Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
+        PictureBox1.Visible = False
+    End Sub
+
+#Region "Payments"
+    Private Sub btnPaymentAdd_Click(sender As Object, e As EventArgs) Handles btnPaymentAdd.Click
+        payEdit = False
+        txtPayTask.Text = "Receipt"
+        txtPayDate.Text = Format(Today, "dd/MM/yyyy")
+        txtPayAmount.Text = Format(Math.Max(Val(txtNetAmount.Text) - Val(txtAdvance.Text), 0), "0.00")
+        panelPay.Visible = True
+        panelPay.BringToFront()
+        txtPayAmount.Focus()
+    End Sub
+
+    Private Sub btnPaymentEdit_Click(sender As Object, e As EventArgs) Handles btnPaymentEdit.Click
+        If DGV_Payment.CurrentRow Is Nothing Then Exit Sub
+        Dim r As DataGridViewRow = DGV_Payment.CurrentRow
+        payEdit = True
+        txtPayTask.Text = IIf(Val(r.Cells("credit").Value & String.Empty) > 0, "Payment", "Receipt")
+        txtPayDate.Text = Format(Convert.ToDateTime(r.Cells("pdate").Value), "dd/MM/yyyy")
+        txtPayAmount.Text = Format(Val(r.Cells("debit").Value & String.Empty) + Val(r.Cells("credit").Value & String.Empty), "0.00")
+        txtPayRemark.Text = r.Cells("remark").Value & String.Empty
+        panelPay.Visible = True
+        panelPay.BringToFront()
+        txtPayAmount.Focus()
+    End Sub
+
+    Private Sub btnPaymentDelete_Click(sender As Object, e As EventArgs) Handles btnPaymentDelete.Click
+        If DGV_Payment.CurrentRow Is Nothing Then Exit Sub
+        DGV_Payment.Rows.RemoveAt(DGV_Payment.CurrentRow.Index)
+        Calculate_Net()
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the payment keyed as a line of the payment grid (a receipt under Received, a payment under Paid),
+    ''' which Save_Voucher writes; the advance follows.
+    ''' </summary>
+    Private Sub btnPaySave_Click(sender As Object, e As EventArgs) Handles btnPaySave.Click
+        If Not IsDate(txtPayDate.Text) Then MsgBox("PLEASE FEED A VALID DATE") : txtPayDate.Focus() : Exit Sub
+        If Val(txtPayAmount.Text) <= 0 Then txtPayAmount.Focus() : Exit Sub
+        If Not payEdit Or DGV_Payment.CurrentRow Is Nothing Then DGV_Payment.Rows.Add()
+        Dim r As DataGridViewRow = IIf(payEdit And DGV_Payment.CurrentRow IsNot Nothing, DGV_Payment.CurrentRow, DGV_Payment.Rows(DGV_Payment.Rows.Count - 1))
+        r.Cells("pdate").Value = Format(CDate(txtPayDate.Text), "dd-MMM-yyyy")
+        r.Cells("debit").Value = IIf(txtPayTask.Text = "Payment", Nothing, Format(Val(txtPayAmount.Text), "0.00"))
+        r.Cells("credit").Value = IIf(txtPayTask.Text = "Payment", Format(Val(txtPayAmount.Text), "0.00"), Nothing)
+        r.Cells("remark").Value = txtPayRemark.Text
+        panelPay.Visible = False
+        Calculate_Net()
+        txtNetAmount.Focus()
+    End Sub
+
+    Private Sub btnPayQuit_Click(sender As Object, e As EventArgs) Handles btnPayQuit.Click
+        panelPay.Visible = False
+        txtAdvance.Focus()
+    End Sub
+
+    Private Sub DGV_Payment_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV_Payment.KeyDown
+        If e.KeyCode = Keys.Insert Or e.KeyCode = Keys.F2 Then
+            btnPaymentAdd.PerformClick()
+        ElseIf e.KeyCode = Keys.Enter Then
+            btnPaymentEdit.PerformClick()
+        ElseIf e.KeyCode = Keys.Delete Then
+            btnPaymentDelete.PerformClick()
+        ElseIf e.KeyCode = Keys.Escape Then
+            txtAdvance.Focus()
+        Else
+            Exit Sub
+        End If
+        e.Handled = True
+    End Sub
+#End Region
+
+#Region "Save, print, modify"
+    Private Sub btnQuit_Click(sender As Object, e As EventArgs) Handles btnQuit.Click
+        panelSave.Visible = False
+        panelShadow.Visible = False
+        txtRemark.Focus()
+    End Sub
+
+    Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click, btnModifyPrint.Click
+        Print_Entry("print", sender)
+    End Sub
+
+    Private Sub btnView_Click(sender As Object, e As EventArgs) Handles btnView.Click, btnModifyView.Click
+        Print_Entry("view", sender)
+    End Sub
+
+    Private Sub Print_Entry(pp As String, focusTo As Control)
+        StitchingForm.Print_Slip(Me, focusTo, DGV, pp, txtTask.Text & " No. " & txtEntryNo.Text & "   Date " & txtEntryDate.Text,
+            {"Party : " & txtPartyName.Text, "Customer : " & txtPatName.Text & "  " & txtMobile.Text, txtAddPat.Text},
+            {"name", "size", "delDate", "recDate", "amount"},
+            {"Sub Total : " & txtSubTotal.Text, "Discount : " & txtDisAmo.Text, "Security : " & txtSecurity.Text, "Net Amount : " & txtNetAmount.Text, "Advance : " & txtAdvance.Text})
+    End Sub
+
+    Private Sub btnPrintQuit_Click(sender As Object, e As EventArgs) Handles btnPrintQuit.Click, btnModifyExit.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Escape on a button of a pop-up steps back as its No or Quit does.
+    ''' </summary>
+    Private Sub Buttons_KeyDown(sender As Object, e As KeyEventArgs) Handles btnPrint.KeyDown, btnView.KeyDown, btnPrintQuit.KeyDown,
+        btnModifyNext.KeyDown, btnModifyModify.KeyDown, btnModifyPrint.KeyDown, btnModifyDelete.KeyDown, btnModifyCancel.KeyDown, btnModifyView.KeyDown, btnModifyExit.KeyDown,
+        btnDeleteYes.KeyDown, btnDeleteNo.KeyDown, btnCancelYes.KeyDown, btnCancelNo.KeyDown
+        If e.KeyCode <> Keys.Escape Then Exit Sub
+        If sender.Parent Is panelDelete Then
+            btnDeleteNo.PerformClick()
+        ElseIf sender.Parent Is panelCancel Then
+            btnCancelNo.PerformClick()
+        Else
+            Me.Close()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' An entry opened from the modify list first offers what to do with it; Modify opens its boxes.
+    ''' </summary>
+    Private Sub btnModifyModify_Click(sender As Object, e As EventArgs) Handles btnModifyModify.Click
+        panelModify.Visible = False
+        panelShadow.Visible = False
+        Enable_Disable_All(True)
+        txtItemBarcode.Focus()
+    End Sub
+
+    Private Sub btnModifyDelete_Click(sender As Object, e As EventArgs) Handles btnModifyDelete.Click
+        Call Shadow("delete")
+        btnDeleteNo.Focus()
+    End Sub
+
+    Private Sub btnModifyCancel_Click(sender As Object, e As EventArgs) Handles btnModifyCancel.Click
+        Call Shadow("cancel")
+        btnCancelNo.Focus()
+    End Sub
+
+    Private Sub btnDeleteNo_Click(sender As Object, e As EventArgs) Handles btnDeleteNo.Click, btnCancelNo.Click
+        Call Shadow("modify")
+        btnModifyModify.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the entry as a modify's save first does (its stock taken back, header, lines and payments gone).
+    ''' </summary>
+    Private Sub btnDeleteYes_Click(sender As Object, e As EventArgs) Handles btnDeleteYes.Click
+        Call Delete_Old(1)
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Marks the entry cancelled (mdis canc, written N by the save).
+    ''' </summary>
+    Private Sub btnCancelYes_Click(sender As Object, e As EventArgs) Handles btnCancelYes.Click
+        Using cn As New OleDbConnection(connectionString)
+            cn.Open()
+            Dim cmd As New OleDbCommand("update mdis set canc='Y' where voucher=?", cn)
+            cmd.Parameters.AddWithValue("@voucher", myVoucherNo)
+            cmd.ExecuteNonQuery()
+        End Using
+        meCanceled = True
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The next entry of the modify list (the one below this) opens in its place.
+    ''' </summary>
+    Private Sub btnModifyNext_Click(sender As Object, e As EventArgs) Handles btnModifyNext.Click
+        Dim list As DataGridView = rentModifyForm.DGV
+        If list.CurrentRow Is Nothing OrElse list.CurrentRow.Index >= list.Rows.Count - 1 Then Exit Sub
+        list.CurrentCell = list.Rows(list.CurrentRow.Index + 1).Cells("challan")
+        txtEntryNo.Text = list.CurrentRow.Cells("challan").Value & String.Empty
+        Load_AllDetail(txtEntryNo.Text)
+    End Sub
+#End Region
+
+End Class
