@@ -102,7 +102,7 @@ Partial Public Class StitchingForm
         ElseIf box Is txtEntryNo Then
             ' An issue or a return is keyed against its booking, read by its number.
             If e.KeyCode = Keys.Enter Then
-                If txtTask.Text <> "Booking" And meLoadAs = "new" Then Load_AllDetail(txtEntryNo.Text) : Calculate_Net() Else txtEntryDate.Focus()
+                If txtTask.Text <> "Booking" And meLoadAs = "new" Then Load_AllDetail(txtEntryNo.Text) Else txtEntryDate.Focus()
             End If
         ElseIf box Is txtEntryDate Then
             If e.KeyCode = Keys.Enter Then
@@ -533,6 +533,7 @@ Partial Public Class StitchingForm
     ''' The next entry of the modify list (the one below this) opens in its place.
     ''' </summary>
     Private Sub btnModifyNext_Click(sender As Object, e As EventArgs) Handles btnModifyNext.Click
+        If meLoadFrom <> StitchingModifyForm.Name Then Exit Sub
         Dim list As DataGridView = StitchingModifyForm.DGV
         If list.CurrentRow Is Nothing OrElse list.CurrentRow.Index >= list.Rows.Count - 1 Then Exit Sub
         list.CurrentCell = list.Rows(list.CurrentRow.Index + 1).Cells("challan")

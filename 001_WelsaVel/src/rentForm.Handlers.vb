@@ -103,7 +103,7 @@ Partial Public Class rentForm
         ElseIf box Is txtEntryNo Then
             ' An issue or a return is keyed against its booking, read by its number.
             If e.KeyCode = Keys.Enter Then
-                If txtTask.Text <> "Booking" And meLoadAs = "new" Then Load_AllDetail(txtEntryNo.Text) : Calculate_Net() Else txtEntryDate.Focus()
+                If txtTask.Text <> "Booking" And meLoadAs = "new" Then Load_AllDetail(txtEntryNo.Text) Else txtEntryDate.Focus()
             End If
         ElseIf box Is txtEntryDate Then
             If e.KeyCode = Keys.Enter Then
@@ -509,6 +509,7 @@ Partial Public Class rentForm
     ''' The next entry of the modify list (the one below this) opens in its place.
     ''' </summary>
     Private Sub btnModifyNext_Click(sender As Object, e As EventArgs) Handles btnModifyNext.Click
+        If meLoadFrom <> rentModifyForm.Name Then Exit Sub
         Dim list As DataGridView = rentModifyForm.DGV
         If list.CurrentRow Is Nothing OrElse list.CurrentRow.Index >= list.Rows.Count - 1 Then Exit Sub
         list.CurrentCell = list.Rows(list.CurrentRow.Index + 1).Cells("challan")

@@ -105,11 +105,52 @@ Public Class JobsPrintCommTests
                         End Sub)
     End Sub
 
+    ' O5: two members saved and listed; the list's search finds one as its code is typed; the filter panel (F10)
+    ' keeps the ACTIVE members (Space in its status box) and is reset after, Cancel leaves it; each report
+    ' button of the print menu names its report, and the address book is previewed.
     <Fact>
-    Public Sub DirectoryMember_IsSaved()
+    Public Sub DirectoryMembers_AreListedFilteredAndReported()
         ProgramHost.Run(Sub()
                             NewMember("M RAVI KUMAR", "9811100001")
+                            NewMember("M ASHA RANI", "9811100003")
                             Assert.Equal("9811100001", CStr(Scalar("select mobile from members where cname=?", "M RAVI KUMAR")))
+                            ProgramHost.ClickMenu("menuMembers")
+                            Dim f = ProgramHost.Forms.PersonalDirectoryListForm
+                            Dim names = Function() f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("cname").Value)).ToList()
+                            Assert.Contains("M RAVI KUMAR", names()) : Assert.Contains("M ASHA RANI", names())
+                            ' Typed in the list, the member's code finds it (the search field is a user setting other lists share).
+                            For Each c As Char In CStr(Scalar("select code from members where cname=?", "M ASHA RANI"))
+                                ProgramHost.TypeKey(f.DGV, c)
+                            Next
+                            Assert.Equal("M ASHA RANI", CStr(f.DGV.CurrentRow.Cells("cname").Value))
+
+                            ProgramHost.PressKey(f.DGV, Keys.F10)
+                            ProgramHost.TypeKey(f.txtStatus, " "c)
+                            Assert.Equal("ACTIVE", f.txtStatus.Text)
+                            ProgramHost.TypeKey(f.txtStatus, ChrW(13))
+                            f.btnFilterOk.PerformClick()
+                            Assert.Contains("M ASHA RANI", names())
+                            Assert.Equal(CStr(Scalar("select count(*) from members where status='ACTIVE'")), f.lblCount.Text)
+                            Assert.Equal("BOTH", f.txtStatus.Text)
+                            ProgramHost.PressKey(f.DGV, Keys.F10)
+                            f.btnFilterCancel.PerformClick()
+                            Assert.False(f.panelFilters.Visible)
+
+                            Dim titles As New List(Of String)
+                            For Each b In {f.btnRptTelephoneBook, f.btnRptAddressBook, f.btnRptBirthday, f.btnRptAnniversary}
+                                ProgramHost.Raise(f.pbPrint, "OnClick", EventArgs.Empty)
+                                b.PerformClick()
+                                titles.Add(f.Label17.Text)
+                                ProgramHost.PressKey(f.btnRptView, Keys.Escape)
+                            Next
+                            Assert.Equal({"TELEPHONE BOOK", "ADDRESS BOOK", "BIRTHDAYS", "ANNIVERSARIES"}, titles)
+                            ProgramHost.Raise(f.pbPrint, "OnClick", EventArgs.Empty)
+                            f.btnRptAddressBook.PerformClick()
+                            f.btnRptView.PerformClick()
+                            Dim pv = ProgramHost.Forms.PrintPriviewForm
+                            Assert.True(pv.Visible)
+                            pv.btnClose.PerformClick()
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
                         End Sub)
     End Sub
 
