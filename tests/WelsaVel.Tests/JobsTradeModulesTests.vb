@@ -142,7 +142,8 @@ Public Class JobsTradeModulesTests
     ' W5: a stitching booking keyed from its menu: the party from the ledger list, a dress from the dress items with
     ' its trial and delivery dates, its tailor from the ledger list and its measurement, 500 less 50 discount (net
     ' 450), 200 advance from the payment panel; saved as a type T entry. The modify list reopens it with its net and
-    ' advance and saves a remark. A receipt with an amount and no cash is refused.
+    ' advance and saves a remark; opened again it is previewed and cancelled. A receipt with an amount and no cash
+    ' is refused.
     <Fact>
     Public Sub Stitching_BookingIsSavedAndModified()
         ProgramHost.RunDayFirst(Sub()
@@ -202,6 +203,16 @@ Public Class JobsTradeModulesTests
                                     f.btnSave.PerformClick()
                                     Assert.Equal("450.0|200.0|W5 ALTERED|1", CStr(Scalar("select max(final)||'|'||max(cash)||'|'||max(remark2)||'|'||count(*) from mdis where type='T' and challan=?", no)))
                                     f.btnPrintQuit.PerformClick()
+                                    ' Opened again: previewed from the modify panel, then cancelled.
+                                    JobsMastersTests.SeekRow(m.DGV, "challan", no)
+                                    ProgramHost.PressKey(m.DGV, Keys.Enter)
+                                    f = ProgramHost.Forms.StitchingForm
+                                    f.btnModifyView.PerformClick()
+                                    Assert.Equal(1, ProgramHost.Forms.PrintPriviewForm.totalPage)
+                                    ProgramHost.Forms.PrintPriviewForm.btnClose.PerformClick()
+                                    f.btnModifyCancel.PerformClick()
+                                    f.btnCancelYes.PerformClick()
+                                    Assert.Equal("Y", CStr(Scalar("select canc from mdis where type='T' and challan=?", no)))
                                     ProgramHost.PressKey(m.DGV, Keys.Escape)
 
                                     ProgramHost.ClickMenu("menuStitchingNew")
