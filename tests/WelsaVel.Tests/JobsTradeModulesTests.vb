@@ -220,9 +220,11 @@ Public Class JobsTradeModulesTests
                                     ProgramHost.PressKey(f.txtTask, Keys.Space)
                                     ProgramHost.PressKey(f.txtTask, Keys.Space)
                                     Assert.Equal("Receive", f.txtTask.Text)
-                                    f.txtSecurity.Text = "500"
-                                    ProgramHost.Raise(f.txtSecurity, "OnValidating", New System.ComponentModel.CancelEventArgs)
-                                    f.txtSecurity.Text = "0"
+                                    ' The sub total ticked to be keyed: 500, and the net follows as the discount box is left.
+                                    ProgramHost.Raise(f.checked, "OnClick", EventArgs.Empty)
+                                    f.txtSubTotal.Text = "500"
+                                    ProgramHost.Raise(f.txtDisPer, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                                    Assert.Equal("500.00", f.txtNetAmount.Text)
                                     ProgramHost.PressKey(f.txtRemark, Keys.Enter)
                                     f.btnSave.PerformClick()
                                     Assert.Contains("Please deposite cash Rs.500", ProgramHost.Dialogs)
