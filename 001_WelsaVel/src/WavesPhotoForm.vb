@@ -59,7 +59,7 @@ Public Class WavesPhotoForm
       addledgerform.Enabled = True
       If System.IO.File.Exists(myImagePath) = True Then
 
-        addledgerform.imgLedger.Image = Image.FromFile(addledgerform.MyImagePath)
+        addledgerform.imgLedger.Image = Image.FromFile(myImagePath)
       Else
         ' With no file at the target path, the caller's path is cleared and the placeholder icon
         ' is shown.
