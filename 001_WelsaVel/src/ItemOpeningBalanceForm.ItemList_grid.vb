@@ -55,6 +55,7 @@ Partial Public Class ItemOpeningBalanceForm
                 .Cells("prate").Value = r("prate") & String.Empty
                 .Cells("grpName").Value = r("grpName") & String.Empty
                 .Cells("barcode").Value = r("barcode") & String.Empty
+                .Cells("images").Value = r("images") & String.Empty
             End With
         Next
         If DGV.Rows.Count > 0 Then

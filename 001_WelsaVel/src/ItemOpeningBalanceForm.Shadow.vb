@@ -8,6 +8,12 @@ Partial Class ItemOpeningBalanceForm
         Dim target As Panel = Nothing
         If pnl = "barcode" Then
             target = PanelBarcode
+        ElseIf pnl = "choice" Then
+            target = panelChoice
+        ElseIf pnl = "select" Then
+            target = panelSelectPeriod
+        ElseIf pnl = "print" Then
+            target = panelPrint
         End If
         If target Is Nothing Then Exit Sub
         target.Visible = True
