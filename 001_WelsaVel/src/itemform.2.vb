@@ -10,6 +10,12 @@ Partial Friend Class itemform
     Private Sub itemform_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         PreVentFlicker()
         alignMe()
+        ' Items not read yet (the start-up loader still busy) are read by BKG, which then fills the list.
+        If itemDtFind Is Nothing Then
+            Shadow("wait")
+            BKG.RunWorkerAsync()
+            Exit Sub
+        End If
         ItemList_grid()
         SeleChange = True
     End Sub
