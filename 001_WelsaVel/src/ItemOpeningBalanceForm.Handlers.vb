@@ -90,8 +90,8 @@ Partial Public Class ItemOpeningBalanceForm
         End Try
     End Sub
 
+    ''' <summary>The picture large in PhotoViewerForm, a dialog over the list (which it hands back; the list stays enabled).</summary>
     Private Sub Image1_Click(sender As Object, e As EventArgs) Handles Image1.Click
-        Me.Enabled = False
         PhotoViewerForm.meCallTo = Me
         PhotoViewerForm.MeFocusTo = DGV
         PhotoViewerForm.Photo.Image = Image1.Image

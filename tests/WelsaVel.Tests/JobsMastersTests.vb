@@ -93,6 +93,64 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ''' <summary>A label or picture clicked as the user clicks it.</summary>
+    Private Shared Sub Click(c As Control)
+        ProgramHost.Raise(c, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>A picture clicked whose large view (PhotoViewerForm, a dialog) the user closes with Escape; True when it showed the picture.</summary>
+    Private Shared Function ViewPicture(picture As PictureBox) As Boolean
+        Dim shown As Boolean
+        picture.BeginInvoke(Sub()
+                                Dim v = ProgramHost.Forms.PhotoViewerForm
+                                shown = v.Visible AndAlso v.Photo.Image Is picture.Image
+                                ProgramHost.PressKey(v, Keys.Escape)
+                            End Sub)
+        Click(picture)
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub C1_LedgerList_TypingFindsALedgerAndItsCommandsRunTheirKeys()
+        ProgramHost.Run(Sub()
+                            ' The ledger master's picture opens the photo form on a new file of the photo folder.
+                            ProgramHost.ClickMenu("ledadd")
+                            Dim a = ProgramHost.Forms.addledgerform
+                            a.txtLName.Text = "C1 PHOTO TRADERS"
+                            Click(a.imgLedger)
+                            Dim p = ProgramHost.Forms.WavesPhotoForm
+                            Assert.True(p.Visible)
+                            Assert.Equal(MyPhotoReducedFolder & a.MyImagePath, p.myImagePath)
+                            p.btnSelectFile.PerformClick()
+                            Assert.True(a.Enabled)
+                            ProgramHost.TypeKey(a.txtLName, ChrW(27))
+                            AddLedger("C1 LIST TRADERS", "SUNDRY DEBTORS", Sub(f) f.txtCity.Text = "PUNE")
+                            ProgramHost.ClickMenu("lededit")
+                            Dim list = newLedgerForm(ledIndex)
+                            For Each c In "C1 LI"
+                                ProgramHost.TypeKey(list.DGV, c)
+                            Next
+                            Assert.Equal("C1 LIST TRADERS", CStr(list.DGV.CurrentRow.Cells("lname").Value))
+                            Assert.Equal("PUNE", list.lblAddress.Text)
+                            Assert.True(ViewPicture(list.Image1))
+                            ' Bal.Only (F10) lists the ledgers with a balance only, a second click all again.
+                            Click(list.LblBalOnlyCmd)
+                            Assert.DoesNotContain(list.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("lname").Value) = "C1 LIST TRADERS")
+                            Click(list.LblBalOnlyCmd)
+                            Assert.Contains(list.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("lname").Value) = "C1 LIST TRADERS")
+                            ' City (F8) offers City, Area, Rout and Clear All Filter over the list; Escape goes back.
+                            Click(list.LblCityCmd)
+                            Dim menu = list.Controls.OfType(Of Panel).SelectMany(Function(x) x.Controls.OfType(Of DataGridView)).Single(Function(g) g IsNot list.DGV AndAlso g.Visible)
+                            Assert.Equal("City", CStr(menu.Rows(0).Cells("desc").Value))
+                            Assert.False(list.DGV.Enabled)
+                            ProgramHost.PressKey(menu, Keys.Escape)
+                            Assert.True(list.DGV.Enabled)
+                            ' The close label is Escape: the list closes.
+                            Click(list.LblClose)
+                            Assert.False(list.Visible)
+                        End Sub)
+    End Sub
+
     ''' <summary>Opening Balances > Ledger: Enter on the ledger, the amount, Enter, Dr or Cr, Enter.</summary>
     Private Shared Sub GiveOpening(f As ledgeropeningbalanceform, name As String, amount As String, type As String)
         SeekRow(f.DGV, "lname", name)
