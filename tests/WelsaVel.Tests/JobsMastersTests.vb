@@ -238,6 +238,36 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
+    Public Sub D1_ItemList_LoadsInTheBackgroundAndFindsAndFiltersItems()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D1 LIST GROUP")
+                            AddItem("D1 LIST TEA", "D1 LIST GROUP", "50")
+                            AddItem("D1 LIST COFFEE", "D1 LIST GROUP", "80")
+                            ' Items not read yet (as while the start-up loader runs): the list reads them on its worker.
+                            item_module.itemDtFind = Nothing
+                            ProgramHost.ClickMenu("itemedit")
+                            Dim list = newItemListForm(ifIndex)
+                            ProgramHost.WaitFor(Function() list.DGV.Rows.Count > 0, "the item list's background load")
+                            For Each c In "D1 LIST C"
+                                ProgramHost.TypeKey(list.DGV, c)
+                            Next
+                            Assert.Equal("D1 LIST COFFEE", CStr(list.DGV.CurrentRow.Cells("billname").Value))
+                            ' Filter (F7): the name anywhere, packing and M.R.P. not required, Enter on each.
+                            Click(list.LblFilterCmd)
+                            Assert.True(list.txtNameType.Visible)
+                            ProgramHost.PressKey(list.txtNameType, Keys.Enter)
+                            list.txtName.Text = "LIST TEA"
+                            For Each box In {list.txtName, list.txtPackType, list.txtMRPType}
+                                ProgramHost.PressKey(box, Keys.Enter)
+                            Next
+                            Assert.Equal({"D1 LIST TEA"}, list.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("billname").Value)))
+                            Assert.True(list.DGV.Enabled)
+                            Click(list.LblClose)
+                            Assert.False(list.Visible)
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub E1_PriceList_IsShownAndExported()
         ProgramHost.RunDayFirst(Sub()
                                     AddItemGroup("E1 BEVERAGES")
