@@ -50,7 +50,10 @@ Partial Friend Class ledgeropeningbalanceform
         End If
     End Sub
 
-    ''' <summary>Shows the line's boxes (buttons and bills wait) or hides them (the buttons take over).</summary>
+    ''' <summary>
+    ''' Shows the line's boxes (buttons and bills wait) or hides them: the buttons, which the
+    ''' designer put on the opening panel, take over with that panel shown over the bills.
+    ''' </summary>
     Private Sub OutLine_Show(ByVal edit As Boolean)
         For Each c As Control In {txtInvNo, txtDate, txtInvAMt, txtInvType, txtDays, txtBalance, txtBalType, txtRemark}
             c.Visible = edit
@@ -61,7 +64,13 @@ Partial Friend Class ledgeropeningbalanceform
         btnOclear.Enabled = Not edit
         btnOSave.Enabled = Not edit
         btnOQuit.Enabled = Not edit
-        If edit Then txtInvNo.Focus() Else btnOSave.Focus()
+        panelOpening.Visible = Not edit
+        If edit Then
+            txtInvNo.Focus()
+        Else
+            panelOpening.BringToFront()
+            btnOSave.Focus()
+        End If
     End Sub
 
     ''' <summary>A new line for what is still pending (none left: the buttons).</summary>
@@ -160,6 +169,7 @@ Partial Friend Class ledgeropeningbalanceform
     End Sub
 
     Private Sub btnOQuit_Click(sender As Object, e As EventArgs) Handles btnOQuit.Click
+        panelOpening.Visible = False
         panelOutStanding.Visible = False
         panelShadow.Visible = False
         DGV.Enabled = True

@@ -164,11 +164,32 @@ Public Class JobsMastersTests
     <Fact>
     Public Sub C4_LedgerOpenings_AreSavedAndListed()
         ProgramHost.Run(Sub()
-                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtGstin.Text = "27AAACO1234A1Z5")
-                            AddLedger("C4 OPENING STORES", "SUNDRY CREDITORS")
+                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS", Sub(a)
+                                                                                  a.txtGstin.Text = "27AAACO1234A1Z5"
+                                                                                  a.txtMethod.Text = "Bill By Bill"
+                                                                              End Sub)
+                            AddLedger("C4 OPENING STORES", "SUNDRY CREDITORS", Sub(a) a.txtMethod.Text = "On Account")
                             ProgramHost.ClickMenu("menuLedgerOpening")
                             Dim f = ProgramHost.Forms.ledgeropeningbalanceform
                             GiveOpening(f, "C4 OPENING TRADERS", "1500", "Dr")
+                            ' A bill-by-bill ledger's opening is keyed as its bills: number, date, amount, type,
+                            ' due days, what is pending and a remark, Enter on each; the line takes all, Save keeps it.
+                            Assert.True(f.txtInvNo.Visible)
+                            Dim billDate = financialyearfrom.AddDays(-20)
+                            f.txtInvNo.Text = "C4/17"
+                            f.txtDate.Text = Format(billDate, "dd/MM/yyyy")
+                            f.txtInvAMt.Text = "1500"
+                            f.txtDays.Text = "30"
+                            f.txtRemark.Text = "C4 OLD BILL"
+                            For Each box As Control In {f.txtInvNo, f.txtDate, f.txtInvAMt, f.txtInvType, f.txtDays, f.txtBalance, f.txtBalType, f.txtRemark}
+                                ProgramHost.PressKey(box, Keys.Enter)
+                            Next
+                            Assert.Equal("0.00", f.lblPending.Text)
+                            f.btnOSave.PerformClick()
+                            Dim id = Scalar("select id from ledgername where lname=?", "C4 OPENING TRADERS")
+                            Assert.Equal("C4/17", Scalar("select vcn from pendings where ord=? and invtype='O'", id))
+                            Assert.Equal(1500.0, CDbl(Scalar("select balance from pendings where ord=? and invtype='O'", id)))
+                            Assert.Equal(billDate.AddDays(30), CDate(Scalar("select duedate from pendings where ord=? and invtype='O'", id)))
                             GiveOpening(f, "C4 OPENING STORES", "400", "Cr")
                             Assert.Equal(1500.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING TRADERS")))
                             Assert.Equal("Dr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
