@@ -295,7 +295,6 @@ Partial Public Class ItemOpeningBalanceForm
             loadframe()
         ElseIf e.KeyCode = Keys.F4 AndAlso DGV.CurrentRow IsNot Nothing Then
             ' F4 offers the item's register (its ledger for a period) or its batches, as the item list's F4.
-            MyItem = GetItemDetailsAsClass(Val(DGV("code", DGV.CurrentRow.Index).Value))
             DGV.Enabled = False
             Shadow("choice")
             btnRegister.Focus()

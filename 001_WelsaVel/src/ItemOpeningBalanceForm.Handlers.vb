@@ -160,9 +160,9 @@ Partial Public Class ItemOpeningBalanceForm
             .myToDate = DateTime.ParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing)
             .myStore = myStore
             .myStoreName = myStoreName
-            .myItemCode = MyItem.Code
-            .myItemName = MyItem.Billname
-            .myItemPack = DGV("pack", DGV.CurrentRow.Index).Value
+            .myItemCode = Val(DGV("code", DGV.CurrentRow.Index).Value)
+            .myItemName = DGV("billname", DGV.CurrentRow.Index).Value & String.Empty
+            .myItemPack = Val(DGV("pack", DGV.CurrentRow.Index).Value & String.Empty)
             .myBatchSearch = ""
             .myBatch = ""
             .meLoadFrom = Me.Name

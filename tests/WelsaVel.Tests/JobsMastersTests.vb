@@ -341,7 +341,24 @@ Public Class JobsMastersTests
                             AddItem("D4 OIL 1L", "D4 OILS", "150")
                             AddItem("D4 OIL 5L", "D4 OILS", "700")
                             StockOpening("N", Sub(f)
-                                                  SeekRow(f.DGV, "billname", "D4 OIL 1L")
+                                                  For Each c In "D4 OIL 1"
+                                                      ProgramHost.TypeKey(f.DGV, c)
+                                                  Next
+                                                  Assert.Equal("D4 OIL 1L", CStr(f.DGV.CurrentRow.Cells("billname").Value))
+                                                  ' F4: Register asks the period, whose Accept opens the item's ledger; Batch Detail lists its batches.
+                                                  ProgramHost.PressKey(f.DGV, Keys.F4)
+                                                  f.btnRegister.PerformClick()
+                                                  f.btnAccept.PerformClick()
+                                                  Dim led = newSingleItemLedgerForm(silIndex)
+                                                  Assert.True(led.Visible)
+                                                  Assert.Equal("D4 OIL 1L", led.myItemName)
+                                                  led.Close()
+                                                  f.Enabled = True
+                                                  ProgramHost.PressKey(f.DGV, Keys.F4)
+                                                  f.btnBatchDetail.PerformClick()
+                                                  Assert.True(ProgramHost.Forms.Batchform.Visible)
+                                                  ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Escape)
+                                                  Assert.True(f.Enabled)
                                                   ProgramHost.PressKey(f.DGV, Keys.Enter)
                                                   ProgramHost.WaitFor(Function() CStr(f.DGV.CurrentRow.Cells("billname").Value) = "D4 OIL 1L", "the row Enter was pressed on")
                                                   f.txtStock.Text = "25"
