@@ -41,6 +41,10 @@ Partial Class RateListform
                 ' This form stays disabled while the item list is open.
                 Me.Enabled = False
             ElseIf DGV.Item("code", DGV.CurrentRow.Index).Value <> 0 Then
+                ' Mono's grid still moves to the next row after an Enter marked handled (.NET stays), and
+                ' SelectionChanged then takes that row's item for the save: the row is put back once it has moved.
+                Dim row As Integer = DGV.CurrentRow.Index
+                BeginInvoke(Sub() DGV.CurrentCell = DGV("billname", row))
                 myWork = "update"
                 DgvSrno = DGV.CurrentRow.Index
                 SrNo = DGV.Item("srno", DGV.CurrentRow.Index).Value

@@ -316,6 +316,51 @@ Public Class JobsMastersTests
                                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub E1_PriceList_RatesOfTwoItemsAreSaved()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("E1 RATES GROUP")
+                            AddItem("E1 RATE SOAP", "E1 RATES GROUP", "30")
+                            AddItem("E1 RATE OIL", "E1 RATES GROUP", "90")
+                            Grant(10)
+                            ProgramHost.ClickMenu("menuPriceListAllItem")
+                            Dim f = ProgramHost.Forms.RateListform
+                            ' Enter on the item opens its rates; the new rate A, PageDown saves.
+                            For Each item In {({"E1 RATE SOAP", "28"}), ({"E1 RATE OIL", "85"})}
+                                SeekRow(f.DGV, "billname", item(0))
+                                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                ProgramHost.WaitFor(Function() CStr(f.DGV.CurrentRow.Cells("billname").Value) = item(0), "the row Enter was pressed on")
+                                f.txtArate.Text = item(1)
+                                ProgramHost.PressKey(f.txtArate, Keys.PageDown)
+                            Next
+                            Assert.Equal(28.0, CDbl(Scalar("select ratea from items where billname=?", "E1 RATE SOAP")))
+                            Assert.Equal(85.0, CDbl(Scalar("select ratea from items where billname=?", "E1 RATE OIL")))
+                            ' Stock kept in batches: F4 offers the item's register (the period, Accept: its ledger) and its batches.
+                            Dim was = setupmodule.Setting.Askbatch
+                            setupmodule.Setting.Askbatch = "Y"
+                            Try
+                                ProgramHost.PressKey(f.DGV, Keys.F4)
+                                f.btnRegister.PerformClick()
+                                f.btnAccept.PerformClick()
+                                Dim led = newSingleItemLedgerForm(silIndex)
+                                Assert.Equal("E1 RATE OIL", led.myItemName)
+                                led.Close()
+                                f.Enabled = True
+                                ProgramHost.PressKey(f.DGV, Keys.F4)
+                                f.btnBatchDetail.PerformClick()
+                                Assert.True(ProgramHost.Forms.Batchform.Visible)
+                                ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Escape)
+                                Assert.True(f.Enabled)
+                            Finally
+                                setupmodule.Setting.Askbatch = was
+                            End Try
+                            ' The close label leaves the list as Escape does.
+                            Click(f.LblClose)
+                            Assert.False(f.Visible)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
     ''' <summary>Opening Balances > Stock Opening with one store (Setups > GENERAL "Store" 01: no store list) and
     ''' stock kept in batches or not (Setups > BATCH "Askbatch"); both settings are put back after. The user's powers
     ''' are read again as the next login reads them: the first login of a new install reads them before the structure
