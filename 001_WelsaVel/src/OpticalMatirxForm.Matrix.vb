@@ -170,7 +170,7 @@ Partial Public Class OpticalMatirxForm
         vertS = powers("sph").Min : vertE = powers("sph").Max
         horizS = powers("cyl").Min : horizE = powers("cyl").Max
         addS = powers("addd").Min : addE = powers("addd").Max
-        matrixEyeList = src.AsEnumerable().Select(Function(r) r!batchno & "").Distinct().DefaultIfEmpty("").ToArray()
+        matrixEyeList = src.AsEnumerable().Select(Function(r) CStr(r!batchno & "")).Distinct().DefaultIfEmpty("").ToArray()
         If InStr(typeStr, "SINGLE VISION") > 0 Then
             myReportStyle = "SINGLE VISION"
             Matrix_SingleVision()

@@ -361,6 +361,62 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub K1_OpticalMatrix_ShowsTheStockOfTwoPowers()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("K1 LENSES")
+                            AddItem("K1 LENS SV", "K1 LENSES", "500")
+                            ' A single-vision lens in stock in two batches (the eyes), each of its power, as the optical batch entry saves them.
+                            Dim code = Scalar("select code from items where billname=?", "K1 LENS SV")
+                            JetTestDb.Run(connectionString, "update items set secondtype='SINGLE VISION',opening=5,balance=5 where code=?", code)
+                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'R','-1.00','-0.50','','',3,0,0)", code)
+                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'L','-1.25','0','','',2,0,0)", code)
+                            ' The item list's Refresh reads the items again.
+                            ProgramHost.ClickMenu("itemedit")
+                            Dim list = newItemListForm(ifIndex)
+                            Click(list.LblRefreshCmd)
+                            Click(list.LblClose)
+                            ' An optical company (its type) with the power matrix (SetUps); stock kept in batches, in one store.
+                            Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store, setupmodule.Setting.OpticalPowerMatrix, comptype}
+                            setupmodule.Setting.Askbatch = "Y" : setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01"
+                            setupmodule.Setting.OpticalPowerMatrix = "Y" : comptype = comptype & " OPTICAL"
+                            Try
+                                ' Inventories > Whole Total Stock, F4 on the lens, Matrix.
+                                ProgramHost.ClickMenu("WholeTotalStockMenu")
+                                Dim s = ProgramHost.Forms.StockStatusForm
+                                SeekRow(s.DGV, "billname", "K1 LENS SV")
+                                ProgramHost.PressKey(s.DGV, Keys.F4)
+                                s.btnMatrix.PerformClick()
+                                Dim m = ProgramHost.Forms.OpticalMatirxForm
+                                Assert.True(m.Visible)
+                                Dim cell = Function(sph As String, eye As String, cyl As String)
+                                               Dim col = m.DGV.Columns.Cast(Of DataGridViewColumn).Single(Function(c) CStr(m.DGV.Rows(0).Cells(c.Index).Value) = cyl).Index
+                                               Return m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sph").Value) = sph AndAlso CStr(r.Cells("eye").Value) = eye).Cells(col).Value
+                                           End Function
+                                Assert.Equal(3.0, CDbl(cell("-1.00", "R", "-0.50")))
+                                Assert.Equal(2.0, CDbl(cell("-1.25", "L", "+0.00")))
+                                ' Range: the sphere from -1.50, the right eye only (Space on the eye box), Enter on each box, Yes.
+                                Click(m.BtnRange)
+                                Assert.Equal("-1.25", m.txtSphFrom.Text)
+                                m.txtSphFrom.Text = "-1.50"
+                                ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
+                                ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
+                                Assert.Equal("RIGHT ONLY", m.TxtEyeBoth.Text)
+                                ProgramHost.PressKey(m.TxtEyeBoth, Keys.PageDown)
+                                m.btnPowerSaveYes.PerformClick()
+                                Assert.Equal({"-1.50", "-1.25", "-1.00"}, m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3).Select(Function(r) CStr(r.Cells("sph").Value)))
+                                Assert.All(m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3), Sub(r) Assert.Equal("R", CStr(r.Cells("eye").Value)))
+                                ProgramHost.PressKey(m.DGV, Keys.Escape)
+                                Assert.False(m.Visible)
+                                Assert.True(s.Enabled)
+                                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                            Finally
+                                setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
+                                setupmodule.Setting.OpticalPowerMatrix = was(3) : comptype = was(4)
+                            End Try
+                        End Sub)
+    End Sub
+
     ''' <summary>Opening Balances > Stock Opening with one store (Setups > GENERAL "Store" 01: no store list) and
     ''' stock kept in batches or not (Setups > BATCH "Askbatch"); both settings are put back after. The user's powers
     ''' are read again as the next login reads them: the first login of a new install reads them before the structure
