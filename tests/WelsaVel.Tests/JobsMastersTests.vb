@@ -417,6 +417,40 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub M5_OrderForm_TicksTheLensesInTheRanges()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("M5 LENSES")
+                            AddItem("M5 LENS SV", "M5 LENSES", "400")
+                            ' The lens in three batches of their powers, as the batch entry saves them.
+                            Dim code = Scalar("select code from items where billname=?", "M5 LENS SV")
+                            For Each p In {({"R1", "-1.00", "-0.50"}), ({"L1", "-1.25", "0"}), ({"R2", "-3.00", "-2.00"})}
+                                JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,mrp,balance) values(?,?,?,?,'','',400,1)", code, p(0), p(1), p(2))
+                            Next
+                            ' Rates kept in batches: the list shows each batch with its powers.
+                            Dim was = setupmodule.Setting.RatesFrom
+                            setupmodule.Setting.RatesFrom = "B"
+                            Try
+                                ' Inventories > Order Form: the Sph and Cyl ranges (start, end), Enter on each box, Order.
+                                ProgramHost.ClickMenu("menuOrderForm")
+                                Dim b = ProgramHost.Forms.BarcodePrintForm
+                                b.txtSphStart.Text = "-1.25" : b.txtSph.Text = "-1.00"
+                                b.txtCylStart.Text = "-0.50" : b.txtCyl.Text = "0"
+                                For Each box In {b.txtSphStart, b.txtSph, b.txtCylStart, b.txtCyl}
+                                    ProgramHost.PressKey(box, Keys.Enter)
+                                Next
+                                b.btnOrderGrid.PerformClick()
+                                Assert.Equal({"L1", "R1"}, b.DGV.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("check").Value = True).Select(Function(r) CStr(r.Cells("batch").Value)).OrderBy(Function(x) x))
+                                Assert.Equal("2", b.lblSelQty.Text)
+                                Assert.False(b.panelOrder.Visible)
+                                ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                setupmodule.Setting.RatesFrom = was
+                            End Try
+                        End Sub)
+    End Sub
+
     ''' <summary>Opening Balances > Stock Opening with one store (Setups > GENERAL "Store" 01: no store list) and
     ''' stock kept in batches or not (Setups > BATCH "Askbatch"); both settings are put back after. The user's powers
     ''' are read again as the next login reads them: the first login of a new install reads them before the structure
