@@ -69,7 +69,7 @@ Partial Friend Class itemform
         panelDetail1.Visible = show
         panelDetail2.Visible = show
         panelDetail3.Visible = show
-        panelSearch.Top = IIf(show, panelDetail1.Top, panelFooter.Top + 1) - panelSearch.Height + IIf(show, 1, 0)
+        panelSearch.Top = IIf(show, panelDetail1.Top, panelFooter.Top) - panelSearch.Height + 1
         PbMinMax.Image = IIf(show, My.Resources.downarrow1, My.Resources.uparrow1)
         DGV_SelectionChanged(DGV, EventArgs.Empty)
         DGV.Focus()
