@@ -93,6 +93,64 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ''' <summary>A label or picture clicked as the user clicks it.</summary>
+    Private Shared Sub Click(c As Control)
+        ProgramHost.Raise(c, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>A picture clicked whose large view (PhotoViewerForm, a dialog) the user closes with Escape; True when it showed the picture.</summary>
+    Private Shared Function ViewPicture(picture As PictureBox) As Boolean
+        Dim shown As Boolean
+        picture.BeginInvoke(Sub()
+                                Dim v = ProgramHost.Forms.PhotoViewerForm
+                                shown = v.Visible AndAlso v.Photo.Image Is picture.Image
+                                ProgramHost.PressKey(v, Keys.Escape)
+                            End Sub)
+        Click(picture)
+        Return shown
+    End Function
+
+    <Fact>
+    Public Sub C1_LedgerList_TypingFindsALedgerAndItsCommandsRunTheirKeys()
+        ProgramHost.Run(Sub()
+                            ' The ledger master's picture opens the photo form on a new file of the photo folder.
+                            ProgramHost.ClickMenu("ledadd")
+                            Dim a = ProgramHost.Forms.addledgerform
+                            a.txtLName.Text = "C1 PHOTO TRADERS"
+                            Click(a.imgLedger)
+                            Dim p = ProgramHost.Forms.WavesPhotoForm
+                            Assert.True(p.Visible)
+                            Assert.Equal(MyPhotoReducedFolder & a.MyImagePath, p.myImagePath)
+                            p.btnSelectFile.PerformClick()
+                            Assert.True(a.Enabled)
+                            ProgramHost.TypeKey(a.txtLName, ChrW(27))
+                            AddLedger("C1 LIST TRADERS", "SUNDRY DEBTORS", Sub(f) f.txtCity.Text = "PUNE")
+                            ProgramHost.ClickMenu("lededit")
+                            Dim list = newLedgerForm(ledIndex)
+                            For Each c In "C1 LI"
+                                ProgramHost.TypeKey(list.DGV, c)
+                            Next
+                            Assert.Equal("C1 LIST TRADERS", CStr(list.DGV.CurrentRow.Cells("lname").Value))
+                            Assert.Equal("PUNE", list.lblAddress.Text)
+                            Assert.True(ViewPicture(list.Image1))
+                            ' Bal.Only (F10) lists the ledgers with a balance only, a second click all again.
+                            Click(list.LblBalOnlyCmd)
+                            Assert.DoesNotContain(list.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("lname").Value) = "C1 LIST TRADERS")
+                            Click(list.LblBalOnlyCmd)
+                            Assert.Contains(list.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("lname").Value) = "C1 LIST TRADERS")
+                            ' City (F8) offers City, Area, Rout and Clear All Filter over the list; Escape goes back.
+                            Click(list.LblCityCmd)
+                            Dim menu = list.Controls.OfType(Of Panel).SelectMany(Function(x) x.Controls.OfType(Of DataGridView)).Single(Function(g) g IsNot list.DGV AndAlso g.Visible)
+                            Assert.Equal("City", CStr(menu.Rows(0).Cells("desc").Value))
+                            Assert.False(list.DGV.Enabled)
+                            ProgramHost.PressKey(menu, Keys.Escape)
+                            Assert.True(list.DGV.Enabled)
+                            ' The close label is Escape: the list closes.
+                            Click(list.LblClose)
+                            Assert.False(list.Visible)
+                        End Sub)
+    End Sub
+
     ''' <summary>Opening Balances > Ledger: Enter on the ledger, the amount, Enter, Dr or Cr, Enter.</summary>
     Private Shared Sub GiveOpening(f As ledgeropeningbalanceform, name As String, amount As String, type As String)
         SeekRow(f.DGV, "lname", name)
@@ -106,11 +164,32 @@ Public Class JobsMastersTests
     <Fact>
     Public Sub C4_LedgerOpenings_AreSavedAndListed()
         ProgramHost.Run(Sub()
-                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtGstin.Text = "27AAACO1234A1Z5")
-                            AddLedger("C4 OPENING STORES", "SUNDRY CREDITORS")
+                            AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS", Sub(a)
+                                                                                  a.txtGstin.Text = "27AAACO1234A1Z5"
+                                                                                  a.txtMethod.Text = "Bill By Bill"
+                                                                              End Sub)
+                            AddLedger("C4 OPENING STORES", "SUNDRY CREDITORS", Sub(a) a.txtMethod.Text = "On Account")
                             ProgramHost.ClickMenu("menuLedgerOpening")
                             Dim f = ProgramHost.Forms.ledgeropeningbalanceform
                             GiveOpening(f, "C4 OPENING TRADERS", "1500", "Dr")
+                            ' A bill-by-bill ledger's opening is keyed as its bills: number, date, amount, type,
+                            ' due days, what is pending and a remark, Enter on each; the line takes all, Save keeps it.
+                            Assert.True(f.txtInvNo.Visible)
+                            Dim billDate = financialyearfrom.AddDays(-20)
+                            f.txtInvNo.Text = "C4/17"
+                            f.txtDate.Text = Format(billDate, "dd/MM/yyyy")
+                            f.txtInvAMt.Text = "1500"
+                            f.txtDays.Text = "30"
+                            f.txtRemark.Text = "C4 OLD BILL"
+                            For Each box As Control In {f.txtInvNo, f.txtDate, f.txtInvAMt, f.txtInvType, f.txtDays, f.txtBalance, f.txtBalType, f.txtRemark}
+                                ProgramHost.PressKey(box, Keys.Enter)
+                            Next
+                            Assert.Equal("0.00", f.lblPending.Text)
+                            f.btnOSave.PerformClick()
+                            Dim id = Scalar("select id from ledgername where lname=?", "C4 OPENING TRADERS")
+                            Assert.Equal("C4/17", Scalar("select vcn from pendings where ord=? and invtype='O'", id))
+                            Assert.Equal(1500.0, CDbl(Scalar("select balance from pendings where ord=? and invtype='O'", id)))
+                            Assert.Equal(billDate.AddDays(30), CDate(Scalar("select duedate from pendings where ord=? and invtype='O'", id)))
                             GiveOpening(f, "C4 OPENING STORES", "400", "Cr")
                             Assert.Equal(1500.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING TRADERS")))
                             Assert.Equal("Dr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
@@ -180,6 +259,36 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
+    Public Sub D1_ItemList_LoadsInTheBackgroundAndFindsAndFiltersItems()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D1 LIST GROUP")
+                            AddItem("D1 LIST TEA", "D1 LIST GROUP", "50")
+                            AddItem("D1 LIST COFFEE", "D1 LIST GROUP", "80")
+                            ' Items not read yet (as while the start-up loader runs): the list reads them on its worker.
+                            item_module.itemDtFind = Nothing
+                            ProgramHost.ClickMenu("itemedit")
+                            Dim list = newItemListForm(ifIndex)
+                            ProgramHost.WaitFor(Function() list.DGV.Rows.Count > 0, "the item list's background load")
+                            For Each c In "D1 LIST C"
+                                ProgramHost.TypeKey(list.DGV, c)
+                            Next
+                            Assert.Equal("D1 LIST COFFEE", CStr(list.DGV.CurrentRow.Cells("billname").Value))
+                            ' Filter (F7): the name anywhere, packing and M.R.P. not required, Enter on each.
+                            Click(list.LblFilterCmd)
+                            Assert.True(list.txtNameType.Visible)
+                            ProgramHost.PressKey(list.txtNameType, Keys.Enter)
+                            list.txtName.Text = "LIST TEA"
+                            For Each box In {list.txtName, list.txtPackType, list.txtMRPType}
+                                ProgramHost.PressKey(box, Keys.Enter)
+                            Next
+                            Assert.Equal({"D1 LIST TEA"}, list.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("billname").Value)))
+                            Assert.True(list.DGV.Enabled)
+                            Click(list.LblClose)
+                            Assert.False(list.Visible)
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub E1_PriceList_IsShownAndExported()
         ProgramHost.RunDayFirst(Sub()
                                     AddItemGroup("E1 BEVERAGES")
@@ -207,6 +316,163 @@ Public Class JobsMastersTests
                                 End Sub)
     End Sub
 
+    <Fact>
+    Public Sub E1_PriceList_RatesOfTwoItemsAreSaved()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("E1 RATES GROUP")
+                            AddItem("E1 RATE SOAP", "E1 RATES GROUP", "30")
+                            AddItem("E1 RATE OIL", "E1 RATES GROUP", "90")
+                            Grant(10)
+                            ProgramHost.ClickMenu("menuPriceListAllItem")
+                            Dim f = ProgramHost.Forms.RateListform
+                            ' Enter on the item opens its rates; the new rate A, PageDown saves.
+                            For Each item In {({"E1 RATE SOAP", "28"}), ({"E1 RATE OIL", "85"})}
+                                SeekRow(f.DGV, "billname", item(0))
+                                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                ProgramHost.WaitFor(Function() CStr(f.DGV.CurrentRow.Cells("billname").Value) = item(0), "the row Enter was pressed on")
+                                f.txtArate.Text = item(1)
+                                ProgramHost.PressKey(f.txtArate, Keys.PageDown)
+                            Next
+                            Assert.Equal(28.0, CDbl(Scalar("select ratea from items where billname=?", "E1 RATE SOAP")))
+                            Assert.Equal(85.0, CDbl(Scalar("select ratea from items where billname=?", "E1 RATE OIL")))
+                            ' Stock kept in batches: F4 offers the item's register (the period, Accept: its ledger) and its batches.
+                            Dim was = setupmodule.Setting.Askbatch
+                            setupmodule.Setting.Askbatch = "Y"
+                            Try
+                                ProgramHost.PressKey(f.DGV, Keys.F4)
+                                f.btnRegister.PerformClick()
+                                f.btnAccept.PerformClick()
+                                Dim led = newSingleItemLedgerForm(silIndex)
+                                Assert.Equal("E1 RATE OIL", led.myItemName)
+                                led.Close()
+                                f.Enabled = True
+                                ProgramHost.PressKey(f.DGV, Keys.F4)
+                                f.btnBatchDetail.PerformClick()
+                                Assert.True(ProgramHost.Forms.Batchform.Visible)
+                                ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Escape)
+                                Assert.True(f.Enabled)
+                            Finally
+                                setupmodule.Setting.Askbatch = was
+                            End Try
+                            ' The close label leaves the list as Escape does.
+                            Click(f.LblClose)
+                            Assert.False(f.Visible)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub K1_OpticalMatrix_ShowsTheStockOfTwoPowers()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("K1 LENSES")
+                            AddItem("K1 LENS SV", "K1 LENSES", "500")
+                            ' A single-vision lens in stock in two batches (the eyes), each of its power, as the optical batch entry saves them.
+                            Dim code = Scalar("select code from items where billname=?", "K1 LENS SV")
+                            JetTestDb.Run(connectionString, "update items set secondtype='SINGLE VISION',opening=5,balance=5 where code=?", code)
+                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'R','-1.00','-0.50','','',3,0,0)", code)
+                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'L','-1.25','0','','',2,0,0)", code)
+                            ' The item list's Refresh reads the items again.
+                            ProgramHost.ClickMenu("itemedit")
+                            Dim list = newItemListForm(ifIndex)
+                            Click(list.LblRefreshCmd)
+                            Click(list.LblClose)
+                            ' An optical company (its type) with the power matrix (SetUps); stock kept in batches, in one store.
+                            Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store, setupmodule.Setting.OpticalPowerMatrix, comptype}
+                            setupmodule.Setting.Askbatch = "Y" : setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01"
+                            setupmodule.Setting.OpticalPowerMatrix = "Y" : comptype = comptype & " OPTICAL"
+                            Try
+                                ' Inventories > Whole Total Stock, F4 on the lens, Matrix.
+                                ProgramHost.ClickMenu("WholeTotalStockMenu")
+                                Dim s = ProgramHost.Forms.StockStatusForm
+                                SeekRow(s.DGV, "billname", "K1 LENS SV")
+                                ProgramHost.PressKey(s.DGV, Keys.F4)
+                                s.btnMatrix.PerformClick()
+                                Dim m = ProgramHost.Forms.OpticalMatirxForm
+                                Assert.True(m.Visible)
+                                Dim cell = Function(sph As String, eye As String, cyl As String)
+                                               Dim col = m.DGV.Columns.Cast(Of DataGridViewColumn).Single(Function(c) CStr(m.DGV.Rows(0).Cells(c.Index).Value) = cyl).Index
+                                               Return m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sph").Value) = sph AndAlso CStr(r.Cells("eye").Value) = eye).Cells(col).Value
+                                           End Function
+                                Assert.Equal(3.0, CDbl(cell("-1.00", "R", "-0.50")))
+                                Assert.Equal(2.0, CDbl(cell("-1.25", "L", "+0.00")))
+                                ' Range: the sphere from -1.50, the right eye only (Space on the eye box), Enter on each box, Yes.
+                                Click(m.BtnRange)
+                                Assert.Equal("-1.25", m.txtSphFrom.Text)
+                                m.txtSphFrom.Text = "-1.50"
+                                ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
+                                ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
+                                Assert.Equal("RIGHT ONLY", m.TxtEyeBoth.Text)
+                                ProgramHost.PressKey(m.TxtEyeBoth, Keys.PageDown)
+                                m.btnPowerSaveYes.PerformClick()
+                                Assert.Equal({"-1.50", "-1.25", "-1.00"}, m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3).Select(Function(r) CStr(r.Cells("sph").Value)))
+                                Assert.All(m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3), Sub(r) Assert.Equal("R", CStr(r.Cells("eye").Value)))
+                                ProgramHost.PressKey(m.DGV, Keys.Escape)
+                                Assert.False(m.Visible)
+                                Assert.True(s.Enabled)
+                                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                            Finally
+                                setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
+                                setupmodule.Setting.OpticalPowerMatrix = was(3) : comptype = was(4)
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M5_OrderForm_LabelsOfTheLensesInTheRangesArePrinted()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("M5 LENSES")
+                            AddItem("M5 LENS SV", "M5 LENSES", "400")
+                            ' The lens in three batches of their powers, as the batch entry saves them.
+                            Dim code = Scalar("select code from items where billname=?", "M5 LENS SV")
+                            For Each p In {({"R1", "-1.00", "-0.50"}), ({"L1", "-1.25", "0"}), ({"R2", "-3.00", "-2.00"})}
+                                JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,mrp,balance) values(?,?,?,?,'','',400,1)", code, p(0), p(1), p(2))
+                            Next
+                            ' The item list's Refresh reads the items again; the label printer (port 11) and a
+                            ' printer-command label format, as in JobsExportsTests.M5.
+                            ProgramHost.ClickMenu("itemedit")
+                            Click(newItemListForm(ifIndex).LblRefreshCmd)
+                            Click(newItemListForm(ifIndex).LblClose)
+                            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
+                            JetTestDb.Run(connectionString, "delete from prnSetup where id=11 and cmp=?", cmp)
+                            JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "M5 TSC", "DMP", "spool", "", 11, currentuserID, cmp)
+                            DataTable_PrnSetup()
+                            Dim c = JobsExportsTests.NewFormat(Keys.E, "M5 LENS LABEL")
+                            JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String) From {{9, "P"}, {11, "11"}})
+                            Dim ed = JobsExportsTests.PartLines(c, "B", {"TEXT 10,10,""3"",0,1,1,""[BI_PROD.20]""", "PRINT 1"})
+                            ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+                            JobsExportsTests.CloseFormats(c)
+                            ' Rates kept in batches: the list shows each batch with its powers.
+                            Dim was = setupmodule.Setting.RatesFrom
+                            setupmodule.Setting.RatesFrom = "B"
+                            Try
+                                ' Inventories > Order Form: the Sph and Cyl ranges (start, end), Enter on each box, Order.
+                                ProgramHost.ClickMenu("menuOrderForm")
+                                Dim b = ProgramHost.Forms.BarcodePrintForm
+                                b.txtSphStart.Text = "-1.25" : b.txtSph.Text = "-1.00"
+                                b.txtCylStart.Text = "-0.50" : b.txtCyl.Text = "0"
+                                For Each box In {b.txtSphStart, b.txtSph, b.txtCylStart, b.txtCyl}
+                                    ProgramHost.PressKey(box, Keys.Enter)
+                                Next
+                                b.btnOrderGrid.PerformClick()
+                                Assert.Equal({"L1", "R1"}, b.DGV.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells("check").Value = True).Select(Function(r) CStr(r.Cells("batch").Value)).OrderBy(Function(x) x))
+                                Assert.Equal("2", b.lblSelQty.Text)
+                                Assert.False(b.panelOrder.Visible)
+                                ' Ctrl+P, the format, from label 1, Print: one label of each lens to the printer.
+                                ProgramHost.TypeKey(b.DGV, ChrW(16))
+                                b.txtFormat.Text = "M5 LENS LABEL" : b.txtLabelNo.Text = "1"
+                                Dim since = Date.UtcNow.AddSeconds(-1)
+                                b.btnPrint.PerformClick()
+                                Dim spool = Path.Combine(Directory.GetCurrentDirectory(), "spool")
+                                Dim sent = File.ReadAllText(Directory.GetFiles(spool, "M5_TSC-*.prn").Single(Function(f) File.GetLastWriteTimeUtc(f) >= since))
+                                Assert.Equal(2, Text.RegularExpressions.Regex.Matches(sent, """M5 LENS SV""").Count)
+                                b.btnQuit.PerformClick()
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                setupmodule.Setting.RatesFrom = was
+                            End Try
+                        End Sub)
+    End Sub
+
     ''' <summary>Opening Balances > Stock Opening with one store (Setups > GENERAL "Store" 01: no store list) and
     ''' stock kept in batches or not (Setups > BATCH "Askbatch"); both settings are put back after. The user's powers
     ''' are read again as the next login reads them: the first login of a new install reads them before the structure
@@ -232,7 +498,24 @@ Public Class JobsMastersTests
                             AddItem("D4 OIL 1L", "D4 OILS", "150")
                             AddItem("D4 OIL 5L", "D4 OILS", "700")
                             StockOpening("N", Sub(f)
-                                                  SeekRow(f.DGV, "billname", "D4 OIL 1L")
+                                                  For Each c In "D4 OIL 1"
+                                                      ProgramHost.TypeKey(f.DGV, c)
+                                                  Next
+                                                  Assert.Equal("D4 OIL 1L", CStr(f.DGV.CurrentRow.Cells("billname").Value))
+                                                  ' F4: Register asks the period, whose Accept opens the item's ledger; Batch Detail lists its batches.
+                                                  ProgramHost.PressKey(f.DGV, Keys.F4)
+                                                  f.btnRegister.PerformClick()
+                                                  f.btnAccept.PerformClick()
+                                                  Dim led = newSingleItemLedgerForm(silIndex)
+                                                  Assert.True(led.Visible)
+                                                  Assert.Equal("D4 OIL 1L", led.myItemName)
+                                                  led.Close()
+                                                  f.Enabled = True
+                                                  ProgramHost.PressKey(f.DGV, Keys.F4)
+                                                  f.btnBatchDetail.PerformClick()
+                                                  Assert.True(ProgramHost.Forms.Batchform.Visible)
+                                                  ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Escape)
+                                                  Assert.True(f.Enabled)
                                                   ProgramHost.PressKey(f.DGV, Keys.Enter)
                                                   ProgramHost.WaitFor(Function() CStr(f.DGV.CurrentRow.Cells("billname").Value) = "D4 OIL 1L", "the row Enter was pressed on")
                                                   f.txtStock.Text = "25"
