@@ -138,19 +138,29 @@ Partial Class transaction_OtherDetailform
                 If sender Is txtDueDate Then txtDueDays.Text = DateDiff(DateInterval.Day, myDate, d)
             End If
             If sender Is txtDueDays Then DueDate_FromDays()
-            If at = walkBoxes.Length - 1 OrElse walkBoxes(at + 1).Parent IsNot CType(sender, Control).Parent Then
+            Dim nextBox As Control = WalkFrom(at, 1)
+            If nextBox Is Nothing Then
                 panelButton.Visible = True
                 panelButton.Enabled = True
                 btnModify.Focus()
             Else
-                walkBoxes(at + 1).Focus()
+                nextBox.Focus()
             End If
-        ElseIf e.KeyCode = Keys.Up AndAlso at > 0 AndAlso walkBoxes(at - 1).Parent Is CType(sender, Control).Parent Then
-            walkBoxes(at - 1).Focus()
+        ElseIf e.KeyCode = Keys.Up AndAlso WalkFrom(at, -1) IsNot Nothing Then
+            WalkFrom(at, -1).Focus()
         ElseIf e.KeyCode = Keys.Escape Then
             btnExit_Click(btnExit, e)
         End If
     End Sub
+    ''' <summary>The next (step 1) or previous (-1) open box of the same tab as walkBoxes(at); Nothing past its ends.</summary>
+    Private Function WalkFrom(at As Integer, stepBy As Integer) As Control
+        Dim j As Integer = at + stepBy
+        Do While j >= 0 AndAlso j < walkBoxes.Length AndAlso walkBoxes(j).Parent Is walkBoxes(at).Parent
+            If walkBoxes(j).Enabled AndAlso walkBoxes(j).Visible Then Return walkBoxes(j)
+            j += stepBy
+        Loop
+        Return Nothing
+    End Function
     ''' <summary>The due days and the cases take digits; Enter and Esc, taken by KeyDown, type nothing.</summary>
     Private Sub Boxes_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtCases.KeyPress, txtDispTime.KeyPress, txtDueDate.KeyPress, txtDueDays.KeyPress, txtForm.KeyPress, _
         txtFormNo.KeyPress, txtGrDate.KeyPress, txtGrNo.KeyPress, txtIssueTime.KeyPress, txtOrderBookBy.KeyPress, _

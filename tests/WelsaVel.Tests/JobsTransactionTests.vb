@@ -141,6 +141,7 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F1 RAM STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F5 GOPAL STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F3 HARI STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F6 DEV STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F9 MOHAN STORES", "SUNDRY DEBTORS", Sub(l)
                                                                             l.txtCity.Text = "PUNE" : l.txtStatus.Text = "CREDIT"
                                                                         End Sub)
@@ -268,17 +269,11 @@ Public Class JobsTransactionTests
                                     Dim before = Bill("S", "F3 HARI STORES")
                                     Assert.Equal({"315"}, Lines(before.DefaultView.ToTable(False, "final")))
                                     ' SetUps > Transaction: the number column's width, as the setup screen leaves it.
-                                    Setting.WidthNumberModifyTran = "256"
                                     ' Users > Powers: sale bills may be modified and their lines edited (a new login's day
                                     ' limit is empty, read as 0 days).
                                     Dim oldDays = UserPower.SaleBillModifyUptoDays, oldEdit = UserPower.EditItemAfterEntry
                                     UserPower.SaleBillModifyUptoDays = "999" : UserPower.EditItemAfterEntry = "Y"
-                                    ProgramHost.ClickMenu("modifysalesmenu")
-                                    Dim l = modTranForm(mTFind)
-                                    l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
-                                    l.btnAccept.PerformClick()
-                                    ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
-                                    JobsMastersTests.SeekRow(l.DGV, "vcn", before.Rows(0)("vcn").ToString())
+                                    Dim l = SaleBillsList(before.Rows(0)("vcn").ToString())
                                     ProgramHost.PressKey(l.DGV, Keys.Enter)
                                     Dim f = newTranForm(TFindex)
                                     Assert.Equal("F3 HARI STORES", f.txtBillToName.Text)
@@ -297,10 +292,77 @@ Public Class JobsTransactionTests
                                     ' The postings rewritten once: party Dr 472.5, sales Cr 450, tax Cr 22.5.
                                     Assert.Equal({"Dr 472.5", "Cr 450", "Cr 22.5"}, Lines(Rows("select cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
                                     If Not f.IsDisposed Then QuitEntry(f)
-                                    ' Mono validates every box of a closing form, the list's empty report dates too.
-                                    l.AutoValidate = AutoValidate.Disable
-                                    l.btnCancel.PerformClick()
+                                    CloseList(l)
                                     UserPower.SaleBillModifyUptoDays = oldDays : UserPower.EditItemAfterEntry = oldEdit
+                                End Sub)
+    End Sub
+
+    ''' <summary>Modify Sale Bills on today's bills, the bill found by typing its number in the list (it finds by number first).</summary>
+    Private Shared Function SaleBillsList(vcn As String) As modifyTransactionform
+        ' SetUps > Transaction: the number column's width, as the setup screen leaves it.
+        Setting.WidthNumberModifyTran = "256"
+        ProgramHost.ClickMenu("modifysalesmenu")
+        Dim l = modTranForm(mTFind)
+        l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
+        l.btnAccept.PerformClick()
+        ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
+        For Each c In vcn
+            ProgramHost.TypeKey(l.DGV, c)
+        Next
+        Assert.Equal(vcn, l.DGV.CurrentRow.Cells("vcn").Value & "")
+        Return l
+    End Function
+
+    Private Shared Sub CloseList(l As modifyTransactionform)
+        ' Mono validates every box of a closing form, the list's empty report dates too.
+        l.AutoValidate = AutoValidate.Disable
+        l.btnCancel.PerformClick()
+    End Sub
+
+    ' A sale bill's other details: Ctrl+T on the bill in Modify Sale Bills shows them locked; Modify
+    ' opens the boxes, Enter walks them (due days, transport, G.R. no. and date, order no., dispatch
+    ' time keyed), past the last one Modify saves them with the bill. Reopened they show again; Exit
+    ' leaves without saving.
+    <Fact>
+    Public Sub F3_SaleBill_OtherDetailsSavedAndShownAgain()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F6 DEV STORES", "", "1", "F1 SOAP"))
+                                    Dim vcn = Bill("S", "F6 DEV STORES").Rows(0)("vcn").ToString()
+                                    Dim saved = "15 F6 ROADWAYS GR77 ORD9 10:30"
+                                    Dim details = "select duedays, transport, lrno, orn, remodate from mdis where type='S' and vcn=?"
+                                    Dim gr = Format(Today.AddDays(-1), "dd-MM-yyyy"), due = Format(Today.AddDays(15), "dd-MM-yyyy")
+                                    Dim l = SaleBillsList(vcn)
+                                    Try
+                                        ProgramHost.TypeKey(l.DGV, ChrW(20))
+                                        Dim d = ProgramHost.Forms.transaction_OtherDetailform
+                                        Assert.False(d.panelMain.Enabled)
+                                        d.btnModify.PerformClick()
+                                        Dim keyed As New Dictionary(Of Control, String) From {{d.txtDueDays, "15"}, {d.txtTransport, "F6 ROADWAYS"}, {d.txtGrNo, "GR77"}, {d.txtGrDate, gr}, {d.txtOrderNo, "ORD9"}, {d.txtDispTime, "10:30"}}
+                                        For i = 1 To 30
+                                            Dim c = Focused()
+                                            If c Is Nothing OrElse c Is d.btnModify Then Exit For
+                                            If keyed.ContainsKey(c) Then c.Text = keyed(c)
+                                            ProgramHost.PressKey(c, Keys.Enter)
+                                        Next
+                                        Assert.Same(d.btnModify, Focused())
+                                        Assert.Equal(due, d.txtDueDate.Text)
+                                        d.btnModify.PerformClick()
+                                        Assert.True(d.IsDisposed AndAlso l.Enabled, String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.Equal({saved}, Lines(Rows(details, vcn)))
+                                        Assert.Equal(gr, Format(Rows("select lrda from mdis where type='S' and vcn=?", vcn).Rows(0)(0), "dd-MM-yyyy"))
+                                        ' Reopened: shown again; a change left with Exit is not saved.
+                                        ProgramHost.TypeKey(l.DGV, ChrW(20))
+                                        d = ProgramHost.Forms.transaction_OtherDetailform
+                                        Assert.Equal({"F6 ROADWAYS", "GR77", gr, due}, {d.txtTransport.Text, d.txtGrNo.Text, d.txtGrDate.Text, d.txtDueDate.Text})
+                                        d.btnModify.PerformClick()
+                                        d.txtTransport.Text = "F6 OTHER"
+                                        d.btnExit.PerformClick()
+                                        Assert.True(l.Enabled)
+                                        Assert.Equal({saved}, Lines(Rows(details, vcn)))
+                                    Finally
+                                        CloseList(l)
+                                    End Try
                                 End Sub)
     End Sub
 
