@@ -493,7 +493,7 @@ Partial Friend Class modifyTransactionform
                     newSelectPeriodForm(spIndex).meFocusTo = DGV
                     newSelectPeriodForm(spIndex).myLedgerId = Single_ledgerid
                     newSelectPeriodForm(spIndex).myLedgerName = DGV.Item("lname", DGV.CurrentRow.Index).Value
-                    newSelectPeriodForm(spIndex).myLedgerCity = DGV.Item("lCity", DGV.CurrentRow.Index).Value
+                    newSelectPeriodForm(spIndex).myLedgerCity = DGV.Item("Lcity", DGV.CurrentRow.Index).Value
                     newSelectPeriodForm(spIndex).myLedgerLoadAs = Me.Name
                     IndexShadow = IndexShadow + 1
                     newShadowForm(IndexShadow) = New ShadowForm

@@ -319,6 +319,42 @@ Public Class JobsTransactionTests
         l.btnCancel.PerformClick()
     End Sub
 
+    ' Modify Sale Bills' command bar: each label clicked opens what its key opens, and that screen's
+    ' Esc (or Cancel, Exit) gives the list back.
+    <Fact>
+    Public Sub F3_SaleBillsList_CommandLabelsRunTheirKeys()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    If Bill("S", "F6 DEV STORES").Rows.Count = 0 Then QuitEntry(KeyBill("newsalesmenu", "S", "F6 DEV STORES", "", "1", "F1 SOAP"))
+                                    Dim l = SaleBillsList(Bill("S", "F6 DEV STORES").Rows(0)("vcn").ToString())
+                                    Dim click = Sub(label As Label, opened As Func(Of Boolean), back As Action)
+                                                    ProgramHost.Raise(label, "OnClick", EventArgs.Empty)
+                                                    Assert.True(opened(), label.Text & ": " & String.Join(" | ", ProgramHost.Dialogs))
+                                                    back()
+                                                    Assert.True(l.Enabled AndAlso l.DGV.Enabled, label.Text & " gave the list back")
+                                                End Sub
+                                    Try
+                                        click(l.LblFilterCmd, Function() l.panelFilter.Visible, Sub() ProgramHost.PressKey(l.txtFiltDateFrom, Keys.Escape))
+                                        click(l.LblRportCmd, Function() l.panelControlReport.Visible, Sub() l.btnCancelReort.PerformClick())
+                                        click(l.LblPrintCmd, Function() l.panelMultiPrint.Visible, Sub() ProgramHost.PressKey(l.txtMultiPrint, Keys.Escape))
+                                        click(l.LblExportCmd, Function() l.panelMenu.Visible, Sub() ProgramHost.PressKey(l.btnPrintLabel, Keys.Escape))
+                                        click(l.LblLedgerCmd, Function() newSelectPeriodForm(spIndex).Visible AndAlso newSelectPeriodForm(spIndex).myLedgerName = "F6 DEV STORES",
+                                              Sub() newSelectPeriodForm(spIndex).btnCancel.PerformClick())
+                                        Dim outs = OutIndex
+                                        click(l.LblOutstandingCmd, Function() OutIndex = outs + 1 AndAlso newOutStandingForm(OutIndex).Visible,
+                                              Sub() ProgramHost.PressKey(newOutStandingForm(OutIndex).DGV, Keys.Escape))
+                                        click(l.LblModifyPartyCmd, Function() ProgramHost.Forms.addledgerform.txtLName.Text = "F6 DEV STORES",
+                                              Sub() ProgramHost.TypeKey(ProgramHost.Forms.addledgerform.txtLName, ChrW(27)))
+                                        click(l.LblTransportCmd, Function() ProgramHost.Forms.transaction_OtherDetailform.Visible,
+                                              Sub() ProgramHost.Forms.transaction_OtherDetailform.btnExit.PerformClick())
+                                        click(l.LblModifyCmd, Function() newTranForm(TFindex).Visible AndAlso newTranForm(TFindex).txtBillToName.Text = "F6 DEV STORES",
+                                              Sub() ProgramHost.TypeKey(newTranForm(TFindex).btnModifyExitTransaction, ChrW(27)))
+                                    Finally
+                                        CloseList(l)
+                                    End Try
+                                End Sub)
+    End Sub
+
     ' A sale bill's other details: Ctrl+T on the bill in Modify Sale Bills shows them locked; Modify
     ' opens the boxes, Enter walks them (due days, transport, G.R. no. and date, order no., dispatch
     ' time keyed), past the last one Modify saves them with the bill. Reopened they show again; Exit
