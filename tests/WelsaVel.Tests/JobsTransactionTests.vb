@@ -142,6 +142,7 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F5 GOPAL STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F3 HARI STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F6 DEV STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F7 NAVIN STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F9 MOHAN STORES", "SUNDRY DEBTORS", Sub(l)
                                                                             l.txtCity.Text = "PUNE" : l.txtStatus.Text = "CREDIT"
                                                                         End Sub)
@@ -349,6 +350,59 @@ Public Class JobsTransactionTests
                                               Sub() ProgramHost.Forms.transaction_OtherDetailform.btnExit.PerformClick())
                                         click(l.LblModifyCmd, Function() newTranForm(TFindex).Visible AndAlso newTranForm(TFindex).txtBillToName.Text = "F6 DEV STORES",
                                               Sub() ProgramHost.TypeKey(newTranForm(TFindex).btnModifyExitTransaction, ChrW(27)))
+                                    Finally
+                                        CloseList(l)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F3: on a new sale bill "*" on the grid opens the line's sale/return list, Esc gives the grid back;
+    ' on its print panel F opens the format list, Enter takes it to PRINT. Reopened from Modify Sale
+    ' Bills, the modify bar changes one field each: status (space, Enter), number, date, party (the
+    ' ledger list), each confirmed and saved.
+    <Fact>
+    Public Sub F3_SaleBill_ModifyBarChangesOneFieldEach()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim f = KeyParty("newsalesmenu", "S", "F7 NAVIN STORES", "")
+                                    EnterToGrid(f, "")
+                                    ProgramHost.TypeKey(f.DGV, "*"c)
+                                    Assert.True(f.cmbReturn.Visible)
+                                    ProgramHost.PressKey(f.cmbReturn, Keys.Escape)
+                                    Assert.False(f.cmbReturn.Visible)
+                                    Assert.Same(f.DGV, Focused())
+                                    KeyLines(f, "1", "F1 SOAP")
+                                    ProgramHost.TypeKey(f.But_Print, "F"c)
+                                    Assert.Same(f.cmbFormat, Focused())
+                                    ProgramHost.PressKey(f.cmbFormat, Keys.Enter)
+                                    Assert.Same(f.But_Print, Focused())
+                                    QuitEntry(f)
+                                    Dim bill = Rows("select m.vcn, m.voucher from mdis m, ledgername l where l.id=m.codep and m.type='S' and l.lname=?", "F7 NAVIN STORES").Rows(0)
+                                    Dim v = bill("voucher"), no = "9" & bill("vcn").ToString()
+                                    Dim l = SaleBillsList(bill("vcn").ToString())
+                                    Try
+                                        ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                        f = newTranForm(TFindex)
+                                        f.btnModifyStatusTransaction.PerformClick()
+                                        ProgramHost.TypeKey(f.txtStatus, " "c)
+                                        ProgramHost.TypeKey(f.txtStatus, ChrW(13))
+                                        ProgramHost.WaitFor(Function() Rows("select status from mdis where voucher=?", v).Rows(0)(0).ToString() = "CASH", "the status")
+                                        f.btnModifyBillNoTransaction.PerformClick()
+                                        f.txtBillNo.Text = no
+                                        ProgramHost.TypeKey(f.txtBillNo, ChrW(13))
+                                        f.btnModifyDateTransaction.PerformClick()
+                                        f.txtBillDate.Text = Format(Today.AddDays(-1), "dd-MM-yyyy")
+                                        ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                        f.btnModifyPartyTransaction.PerformClick()
+                                        ProgramHost.TypeKey(f.txtBillToName, "F"c)
+                                        Dim p = newLedgerForm(ledIndex)
+                                        p.lblSearch.Text = "F1 RAM STORES" : p.DirectSerch()
+                                        ProgramHost.PressKey(p.DGV, Keys.Enter)
+                                        ProgramHost.TypeKey(f.txtBillToName, ChrW(13))
+                                        ProgramHost.WaitFor(Function() Rows("select l.lname from mdis m, ledgername l where l.id=m.codep and m.voucher=?", v).Rows(0)(0).ToString() = "F1 RAM STORES", "the party")
+                                        Assert.Equal({"CASH " & no & " " & Format(Today.AddDays(-1), "dd-MM-yyyy")}, Rows("select status, vcn, [date] from mdis where voucher=?", v).Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & Format(r(2), "dd-MM-yyyy")).ToArray())
+                                        Assert.True(f.panelModify.Enabled, String.Join(" | ", ProgramHost.Dialogs))
+                                        ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
                                     Finally
                                         CloseList(l)
                                     End Try
