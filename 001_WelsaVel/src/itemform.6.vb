@@ -281,7 +281,7 @@ Partial Friend Class itemform
                 MapItemForm.Enabled = True
                 MapItemForm.myItemCode = MyItem.Code
                 MapItemForm.DGV.Item("code", MapItemForm.DGV.CurrentRow.Index).Value = MyItem.Code
-                MapItemForm.DGV.Item("mylist", MapItemForm.DGV.CurrentRow.Index).Value = MyItem.Billname
+                MapItemForm.DGV.Item("myList", MapItemForm.DGV.CurrentRow.Index).Value = MyItem.Billname
                 MapItemForm.DGV.Item("mylistCode", MapItemForm.DGV.CurrentRow.Index).Value = MyItem.SecondName & ""
                 ' Moves to the next row's myList cell only when the current row is not the last
                 ' one.

@@ -249,7 +249,7 @@ Public Class JobsExportsTests
     ''' <summary>
     ''' Answers the next InputBox (a plain modal form with a text box and OK) with a text, as the user types it.
     ''' </summary>
-    Private Shared Sub AnswerInputBox(title As String, text As String)
+    Friend Shared Sub AnswerInputBox(title As String, text As String)
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()

@@ -143,6 +143,7 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F3 HARI STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F6 DEV STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F7 NAVIN STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F8 ASHOK STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F9 MOHAN STORES", "SUNDRY DEBTORS", Sub(l)
                                                                             l.txtCity.Text = "PUNE" : l.txtStatus.Text = "CREDIT"
                                                                         End Sub)
@@ -405,6 +406,66 @@ Public Class JobsTransactionTests
                                         ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
                                     Finally
                                         CloseList(l)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F3: the import/export panel (Ctrl+C on the grid): a sale bill reopened and exported to its file
+    ' (Export, the file's name), then a new bill of the party takes it (Import, the file, Enter on the
+    ' match-by and show boxes, its item mapped): saved, its lines are the exported bill's.
+    <Fact>
+    Public Sub F3_SaleBill_ExportedAndImportedIntoANewBill()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F8 ASHOK STORES", "", "3", "F1 OIL"))
+                                    Dim first = Bill("S", "F8 ASHOK STORES").Rows(0)
+                                    Dim oldDays = UserPower.SaleBillModifyUptoDays
+                                    UserPower.SaleBillModifyUptoDays = "999"
+                                    Dim l = SaleBillsList(first("vcn").ToString())
+                                    Dim file = IO.Path.Combine(My.Application.Info.DirectoryPath, "Exports", "F8BILL.wvs")
+                                    Try
+                                        ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                        Dim f = newTranForm(TFindex)
+                                        f.btnModifyTransaction.PerformClick()
+                                        ProgramHost.TypeKey(f.DGV, ChrW(3))
+                                        Assert.Same(f.btnExportTran, Focused())
+                                        JobsExportsTests.AnswerInputBox("File Name", "F8BILL")
+                                        f.btnExportTran.PerformClick()
+                                        Assert.True(IO.File.Exists(file), String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.Same(f.DGV, Focused())
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                        If Not f.IsDisposed Then QuitEntry(f)
+                                    Finally
+                                        CloseList(l)
+                                        UserPower.SaleBillModifyUptoDays = oldDays
+                                    End Try
+                                    Dim n = KeyParty("newsalesmenu", "S", "F8 ASHOK STORES", "")
+                                    Try
+                                        EnterToGrid(n, "")
+                                        ProgramHost.TypeKey(n.DGV, ChrW(3))
+                                        Assert.Same(n.btnImportTran, Focused())
+                                        JobsYearTests.AnswerFileDialog(file)
+                                        n.btnImportTran.PerformClick()
+                                        Assert.Same(n.txtImportBase, Focused())
+                                        ProgramHost.PressKey(n.txtImportBase, Keys.Enter)
+                                        ProgramHost.PressKey(n.txtImportShow, Keys.Enter)
+                                        ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                                        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "F1 OIL")
+                                        ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                                        ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                                        ProgramHost.WaitFor(Function() n.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the import")
+                                        ProgramHost.TypeKey(n.DGV, ChrW(19))
+                                        Assert.True(n.panelSave.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                        n.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() n.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the save")
+                                        Dim bills = Bill("S", "F8 ASHOK STORES")
+                                        Assert.Equal(2, bills.Rows.Count)
+                                        Dim v = bills.Rows.Cast(Of DataRow).Single(Function(r) Not r("voucher").Equals(first("voucher")))("voucher")
+                                        Assert.Equal({"F1 OIL 3 283.5"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=?", v)))
+                                    Finally
+                                        QuitEntry(n)
                                     End Try
                                 End Sub)
     End Sub
