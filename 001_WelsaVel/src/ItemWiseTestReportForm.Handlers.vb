@@ -20,7 +20,7 @@ Partial Public Class ItemWiseTestReportForm
             Dim k As Integer = ReportNo()
             If k > 0 Then
                 For j As Integer = 1 To ReportLines(k - 1)
-                    Dim box As Object = ReportBox("txtRep" & k & "Info" & j)
+                    Dim box As Control = ReportBox("txtRep" & k & "Info" & j)
                     If box IsNot Nothing Then box.Text = r.Item("info" & j) & String.Empty
                 Next
             End If
@@ -41,12 +41,8 @@ Partial Public Class ItemWiseTestReportForm
         Return k
     End Function
     ''' <summary>A box of this form by its name; Nothing when the form has none of that name.</summary>
-    Private Function ReportBox(name As String) As Object
-        Try
-            Return CallByName(Me, name, CallType.Get)
-        Catch ex As MissingMemberException
-            Return Nothing
-        End Try
+    Private Function ReportBox(name As String) As Control
+        Return Me.Controls.Find(name, True).FirstOrDefault()
     End Function
     ''' <summary>The boxes Enter walks, for the report chosen now.</summary>
     Private Function BoxOrder() As List(Of String)
@@ -54,8 +50,8 @@ Partial Public Class ItemWiseTestReportForm
         Dim k As Integer = ReportNo()
         If k > 0 Then
             For j As Integer = 1 To ReportLines(k - 1)
-                Dim box As Object = ReportBox("txtRep" & k & "Info" & j)
-                If box IsNot Nothing AndAlso box.Visible Then order.Add(box.Name)
+                Dim box As Control = ReportBox("txtRep" & k & "Info" & j)
+                If box IsNot Nothing Then order.Add(box.Name)
             Next
         End If
         order.AddRange(DispatchBoxes)

@@ -91,7 +91,7 @@ Partial Class transactionform
                             newTestReportWiseForm(ITRindex).myVoucherNo = MyVoucherNo
                             newTestReportWiseForm(ITRindex).myPartyCode = MyPartyCode
                             newTestReportWiseForm(ITRindex).myItemCode = MyItemCode
-                            newTestReportWiseForm(ITRindex).myItemSrno = RowIndex
+                            newTestReportWiseForm(ITRindex).myItemSrno = RowIndex + 1
                             newTestReportWiseForm(ITRindex).myItemName = myItemName
                             newTestReportWiseForm(ITRindex).myItemCodeName = myItemCodeName
                             newTestReportWiseForm(ITRindex).myItemBatch = myItemBatch

@@ -44,7 +44,7 @@ Partial Friend Class transactionform
                     newTestReportWiseForm(ITRindex).myVoucherNo = MyVoucherNo
                     newTestReportWiseForm(ITRindex).myPartyCode = MyPartyCode
                     newTestReportWiseForm(ITRindex).myItemCode = MyItemCode
-                    newTestReportWiseForm(ITRindex).myItemSrno = RowIndex
+                    newTestReportWiseForm(ITRindex).myItemSrno = RowIndex + 1
                     newTestReportWiseForm(ITRindex).myItemName = myItemName
                     newTestReportWiseForm(ITRindex).myItemCodeName = myItemCodeName
                     newTestReportWiseForm(ITRindex).myItemBatch = myItemBatch
@@ -150,7 +150,7 @@ Partial Friend Class transactionform
                     newTestReportWiseForm(ITRindex).myVoucherNo = MyVoucherNo
                     newTestReportWiseForm(ITRindex).myPartyCode = MyPartyCode
                     newTestReportWiseForm(ITRindex).myItemCode = MyItemCode
-                    newTestReportWiseForm(ITRindex).myItemSrno = RowIndex
+                    newTestReportWiseForm(ITRindex).myItemSrno = RowIndex + 1
                     newTestReportWiseForm(ITRindex).myItemName = myItemName
                     newTestReportWiseForm(ITRindex).myItemCodeName = myItemCodeName
                     newTestReportWiseForm(ITRindex).myItemBatch = myItemBatch
@@ -193,7 +193,7 @@ Partial Friend Class transactionform
                     newTestReportWiseForm(ITRindex).myVoucherNo = MyVoucherNo
                     newTestReportWiseForm(ITRindex).myPartyCode = MyPartyCode
                     newTestReportWiseForm(ITRindex).myItemCode = MyItemCode
-                    newTestReportWiseForm(ITRindex).myItemSrno = RowIndex
+                    newTestReportWiseForm(ITRindex).myItemSrno = RowIndex + 1
                     newTestReportWiseForm(ITRindex).myItemName = myItemName
                     newTestReportWiseForm(ITRindex).myItemCodeName = myItemCodeName
                     newTestReportWiseForm(ITRindex).myItemBatch = myItemBatch
@@ -243,7 +243,7 @@ Partial Friend Class transactionform
                 newTestReportWiseForm(ITRindex).myVoucherNo = MyVoucherNo
                 newTestReportWiseForm(ITRindex).myPartyCode = MyPartyCode
                 newTestReportWiseForm(ITRindex).myItemCode = MyItemCode
-                newTestReportWiseForm(ITRindex).myItemSrno = RowIndex
+                newTestReportWiseForm(ITRindex).myItemSrno = RowIndex + 1
                 newTestReportWiseForm(ITRindex).myItemName = myItemName
                 newTestReportWiseForm(ITRindex).myItemCodeName = myItemCodeName
                 newTestReportWiseForm(ITRindex).myItemBatch = myItemBatch

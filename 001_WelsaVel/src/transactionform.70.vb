@@ -115,7 +115,7 @@ Partial Friend Class transactionform
                 newTestReportWiseForm(ITRindex).myItemCode = MyItemCode
                 ' The serial passed here is RowIndex as it stands. The extra-detail dialogs use
                 ' RowIndex + 1.
-                newTestReportWiseForm(ITRindex).myItemSrno = RowIndex
+                newTestReportWiseForm(ITRindex).myItemSrno = RowIndex + 1
                 newTestReportWiseForm(ITRindex).myItemName = Me.myItemName
                 newTestReportWiseForm(ITRindex).myItemCodeName = Me.myItemCodeName
                 newTestReportWiseForm(ITRindex).myItemBatch = Me.myItemBatch

@@ -144,6 +144,7 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F6 DEV STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F7 NAVIN STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F8 ASHOK STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F10 KIRAN STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F9 MOHAN STORES", "SUNDRY DEBTORS", Sub(l)
                                                                             l.txtCity.Text = "PUNE" : l.txtStatus.Text = "CREDIT"
                                                                         End Sub)
@@ -466,6 +467,80 @@ Public Class JobsTransactionTests
                                         Assert.Equal({"F1 OIL 3 283.5"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=?", v)))
                                     Finally
                                         QuitEntry(n)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F1 with SetUps' item-wise test report on (TestReportItemWise "A"): each line of a two-line sale
+    ' bill opens its report as the rate's Enter is pressed; its boxes are keyed and walked with Enter,
+    ' the last one saves it with the line, and the bill's save writes both. Reopened from Modify Sale
+    ' Bills, Ctrl+E on a line shows its report again.
+    <Fact>
+    Public Sub F1_SaleBill_ItemWiseTestReportPerLine()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    ' SetUps: the rate is asked after the quantity, no item or volume discount (the rate's
+                                    ' Enter opens the report), no automatic remark (the report's close saves the line).
+                                    Dim old = {Setting.TestReportItemWise, Setting.WaitAfterQty, Setting.ItemDisc, Setting.VolumeDisAsk, Setting.AutoRemark, UserPower.SaleBillModifyUptoDays}
+                                    Setting.TestReportItemWise = "A" : Setting.WaitAfterQty = "A" : Setting.ItemDisc = "N" : Setting.VolumeDisAsk = "N" : Setting.AutoRemark = "N"
+                                    UserPower.SaleBillModifyUptoDays = "999"
+                                    Try
+                                        Dim f = KeyParty("newsalesmenu", "S", "F10 KIRAN STORES", "")
+                                        EnterToGrid(f, "")
+                                        For n = 1 To 2
+                                            ProgramHost.PressKey(f.DGV, Keys.Space)
+                                            JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", If(n = 1, "F1 SOAP", "F1 OIL"))
+                                            ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                                            f.txtItemQty.Text = "1"
+                                            Dim reports = ITRindex
+                                            Dim seen As New List(Of String)
+                                            For i = 1 To 8
+                                                Dim c = Focused()
+                                                seen.Add(c?.Name)
+                                                If c Is Nothing OrElse ITRindex > reports Then Exit For
+                                                ProgramHost.PressKey(c, Keys.Enter)
+                                                If Focused() Is c AndAlso ITRindex = reports Then ProgramHost.TypeKey(c, ChrW(13))
+                                            Next
+                                            Assert.True(ITRindex > reports, "no report: " & String.Join(",", seen) & " " & String.Join(" | ", ProgramHost.Dialogs))
+                                            Dim r = newTestReportWiseForm(ITRindex)
+                                            Dim keyed As New Dictionary(Of String, String) From {{"txtRep1Info1", "PH 7." & n}, {"txtTpt", "F10 ROADWAYS"}, {"txtGRno", "GR" & n},
+                                                {"txtGrDate", Format(Today, "dd-MM-yyyy")}, {"txtLori", "MH12"}, {"txtCases", CStr(n)}, {"txtPack", "BOX"}, {"txtMarka", "M" & n}}
+                                            For i = 1 To 40
+                                                Dim c = r.ActiveControl
+                                                Do While TypeOf c Is ContainerControl
+                                                    c = CType(c, ContainerControl).ActiveControl
+                                                Loop
+                                                If r.IsDisposed OrElse c Is Nothing Then Exit For
+                                                If keyed.ContainsKey(c.Name) Then c.Text = keyed(c.Name)
+                                                ProgramHost.PressKey(c, Keys.Enter)
+                                            Next
+                                            Assert.True(r.IsDisposed, "line " & n & ": " & String.Join(" | ", ProgramHost.Dialogs))
+                                            EnterToGrid(f, "")
+                                        Next
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the save")
+                                        QuitEntry(f)
+                                        Dim b = Bill("S", "F10 KIRAN STORES").Rows(0)
+                                        Assert.Equal({"1 PH 7.1 F10 ROADWAYS GR1 MH12 1 BOX M1", "2 PH 7.2 F10 ROADWAYS GR2 MH12 2 BOX M2"},
+                                                     Lines(Rows("select srno, info1, tpt, grno, lori, cases, packing, marka from suptDis where voucher=? order by srno", b("voucher"))))
+                                        Dim l = SaleBillsList(b("vcn").ToString())
+                                        Try
+                                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                            f = newTranForm(TFindex)
+                                            f.btnModifyTransaction.PerformClick()
+                                            JobsMastersTests.SeekRow(f.DGV, "billname", "F1 OIL")
+                                            ProgramHost.TypeKey(f.DGV, ChrW(5))
+                                            Dim r = newTestReportWiseForm(ITRindex)
+                                            Assert.Equal({"1 Report", "PH 7.2", "GR2", "M2"}, {r.txtReportType.Text, r.txtRep1Info1.Text, r.txtGRno.Text, r.txtMarka.Text})
+                                            ProgramHost.PressKey(r.txtReportType, Keys.Escape)
+                                            Assert.True(r.IsDisposed)
+                                            ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
+                                        Finally
+                                            CloseList(l)
+                                        End Try
+                                    Finally
+                                        Setting.TestReportItemWise = old(0) : Setting.WaitAfterQty = old(1) : Setting.ItemDisc = old(2) : Setting.VolumeDisAsk = old(3) : Setting.AutoRemark = old(4) : UserPower.SaleBillModifyUptoDays = old(5)
                                     End Try
                                 End Sub)
     End Sub
