@@ -602,8 +602,9 @@ Public Class OutstandingAdjustForm
     End Sub
 
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
-        ' Mono's grid also raises this while the closing form leaves the MDI client, with no current row.
-        If DGV.CurrentRow Is Nothing Then Exit Sub
+        ' Mono's grid also raises this while the closing form leaves the MDI client, with no current row,
+        ' and while Create_Column clears the columns, with a current row that has no cells left.
+        If DGV.CurrentRow Is Nothing OrElse Not DGV.Columns.Contains("no") OrElse DGV.Columns("no").Index >= DGV.CurrentRow.Cells.Count Then Exit Sub
         lblInvoiceNoDispl.Text = DGV("no", DGV.CurrentRow.Index).Value & String.Empty
     End Sub
 

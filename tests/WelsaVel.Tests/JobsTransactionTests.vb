@@ -316,10 +316,11 @@ Public Class JobsTransactionTests
         Return l
     End Function
 
+    ''' <summary>Esc on the list: it closes and gives the desktop back (its period panel's Cancel is hidden by then).</summary>
     Private Shared Sub CloseList(l As modifyTransactionform)
         ' Mono validates every box of a closing form, the list's empty report dates too.
         l.AutoValidate = AutoValidate.Disable
-        l.btnCancel.PerformClick()
+        ProgramHost.PressKey(l.DGV, Keys.Escape)
     End Sub
 
     ' Modify Sale Bills' command bar: each label clicked opens what its key opens, and that screen's
@@ -335,6 +336,7 @@ Public Class JobsTransactionTests
                                                     Assert.True(opened(), label.Text & ": " & String.Join(" | ", ProgramHost.Dialogs))
                                                     back()
                                                     Assert.True(l.Enabled AndAlso l.DGV.Enabled, label.Text & " gave the list back")
+                                                    Assert.False(ProgramHost.Forms.pleasewaitform.Visible, label.Text & " left its wait notice")
                                                 End Sub
                                     Try
                                         click(l.LblFilterCmd, Function() l.panelFilter.Visible, Sub() ProgramHost.PressKey(l.txtFiltDateFrom, Keys.Escape))
@@ -345,7 +347,11 @@ Public Class JobsTransactionTests
                                               Sub() newSelectPeriodForm(spIndex).btnCancel.PerformClick())
                                         Dim outs = OutIndex
                                         click(l.LblOutstandingCmd, Function() OutIndex = outs + 1 AndAlso newOutStandingForm(OutIndex).Visible,
-                                              Sub() ProgramHost.PressKey(newOutStandingForm(OutIndex).DGV, Keys.Escape))
+                                              Sub()
+                                                  ' The list fills on a worker: Esc once it is filled.
+                                                  ProgramHost.WaitFor(Function() newOutStandingForm(OutIndex).Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the party's open bills")
+                                                  ProgramHost.PressKey(newOutStandingForm(OutIndex).DGV, Keys.Escape)
+                                              End Sub)
                                         click(l.LblModifyPartyCmd, Function() ProgramHost.Forms.addledgerform.txtLName.Text = "F6 DEV STORES",
                                               Sub() ProgramHost.TypeKey(ProgramHost.Forms.addledgerform.txtLName, ChrW(27)))
                                         click(l.LblTransportCmd, Function() ProgramHost.Forms.transaction_OtherDetailform.Visible,
@@ -418,7 +424,7 @@ Public Class JobsTransactionTests
     Public Sub F3_SaleBill_ExportedAndImportedIntoANewBill()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
-                                    QuitEntry(KeyBill("newsalesmenu", "S", "F8 ASHOK STORES", "", "3", "F1 OIL"))
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F8 ASHOK STORES", "", "3", "F1 SOAP"))
                                     Dim first = Bill("S", "F8 ASHOK STORES").Rows(0)
                                     Dim oldDays = UserPower.SaleBillModifyUptoDays
                                     UserPower.SaleBillModifyUptoDays = "999"
@@ -453,7 +459,7 @@ Public Class JobsTransactionTests
                                         ProgramHost.PressKey(n.txtImportBase, Keys.Enter)
                                         ProgramHost.PressKey(n.txtImportShow, Keys.Enter)
                                         ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
-                                        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "F1 OIL")
+                                        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "F1 SOAP")
                                         ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
                                         ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
                                         ProgramHost.WaitFor(Function() n.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the import")
@@ -464,7 +470,7 @@ Public Class JobsTransactionTests
                                         Dim bills = Bill("S", "F8 ASHOK STORES")
                                         Assert.Equal(2, bills.Rows.Count)
                                         Dim v = bills.Rows.Cast(Of DataRow).Single(Function(r) Not r("voucher").Equals(first("voucher")))("voucher")
-                                        Assert.Equal({"F1 OIL 3 283.5"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=?", v)))
+                                        Assert.Equal({"F1 SOAP 3 472.5"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=?", v)))
                                     Finally
                                         QuitEntry(n)
                                     End Try
@@ -670,7 +676,7 @@ Public Class JobsTransactionTests
 
     ' F5: a sales return (credit note) against a sale bill: after the party the entry lists the
     ' party's bills; the bill picked loads its lines (2 F1 SOAP, 2 F1 OIL), Delete drops the soap
-    ' and the oil is returned.
+    ' and the oil is returned; saved, the return is adjusted against the bill on the outstanding list.
     <Fact>
     Public Sub F5_SalesReturn_IsSavedAsACreditNote()
         ProgramHost.RunDayFirst(Sub()
@@ -689,11 +695,17 @@ Public Class JobsTransactionTests
                                         ProgramHost.PressKey(f.DGV, Keys.Delete)
                                         ProgramHost.TypeKey(f.DGV, ChrW(19))
                                         f.btnSaveBill.PerformClick()
-                                        ' The party's open bill is offered for adjustment (OutstandingAdjustForm): Escape leaves it unadjusted.
+                                        ' The party's open bill is offered for adjustment (OutstandingAdjustForm): + on it adjusts
+                                        ' the return's 189 against it, which leaves nothing pending and saves the adjustment.
                                         Dim a = ProgramHost.Forms.OutstandingAdjustForm
                                         ProgramHost.WaitFor(Function() a.Visible, "the bills to adjust")
                                         Assert.Equal(sale.Rows(0)("vcn"), a.DGV.Rows(0).Cells("no").Value)
-                                        ProgramHost.PressKey(a.DGV, Keys.Escape)
+                                        a.DGV.CurrentCell = a.DGV.Rows(0).Cells("no")
+                                        ProgramHost.PressKey(a.DGV, Keys.Add)
+                                        Assert.True(a.IsDisposed, String.Join(" | ", ProgramHost.Dialogs))
+                                        ' The bill's entries: its own 504 and the return's adjustment of 189 against it (315 left).
+                                        ProgramHost.WaitFor(Function() Rows("select final from pend where adjvoucher=?", sale.Rows(0)("voucher")).Rows.Count = 2, "the adjustment")
+                                        Assert.Equal({"N 504", "A -189"}, Lines(Rows("select type, final from pend where adjvoucher=? order by final desc", sale.Rows(0)("voucher"))))
                                         ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
                                         Dim m = Bill("R", "F5 GOPAL STORES")
                                         Assert.Equal({"189"}, Lines(m.DefaultView.ToTable(False, "final")))
