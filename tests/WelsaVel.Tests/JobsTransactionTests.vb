@@ -579,8 +579,9 @@ Public Class JobsTransactionTests
                                         Next
                                         Assert.Same(d.btnModify, Focused())
                                         Assert.Equal(due, d.txtDueDate.Text)
+                                        ProgramHost.Dialogs.Clear()
                                         d.btnModify.PerformClick()
-                                        Assert.True(d.IsDisposed AndAlso l.Enabled, String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.True(d.IsDisposed AndAlso l.Enabled AndAlso ProgramHost.Dialogs.Count = 0, String.Join(" | ", ProgramHost.Dialogs))
                                         Assert.Equal({saved}, Lines(Rows(details, vcn)))
                                         Assert.Equal(gr, Format(Rows("select lrda from mdis where type='S' and vcn=?", vcn).Rows(0)(0), "dd-MM-yyyy"))
                                         ' Reopened: shown again; a change left with Exit is not saved.
