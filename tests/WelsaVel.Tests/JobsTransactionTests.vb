@@ -141,6 +141,10 @@ Public Class JobsTransactionTests
         JobsMastersTests.AddLedger("F1 RAM STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F5 GOPAL STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F3 HARI STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F6 DEV STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F7 NAVIN STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F8 ASHOK STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+        JobsMastersTests.AddLedger("F10 KIRAN STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
         JobsMastersTests.AddLedger("F9 MOHAN STORES", "SUNDRY DEBTORS", Sub(l)
                                                                             l.txtCity.Text = "PUNE" : l.txtStatus.Text = "CREDIT"
                                                                         End Sub)
@@ -268,17 +272,11 @@ Public Class JobsTransactionTests
                                     Dim before = Bill("S", "F3 HARI STORES")
                                     Assert.Equal({"315"}, Lines(before.DefaultView.ToTable(False, "final")))
                                     ' SetUps > Transaction: the number column's width, as the setup screen leaves it.
-                                    Setting.WidthNumberModifyTran = "256"
                                     ' Users > Powers: sale bills may be modified and their lines edited (a new login's day
                                     ' limit is empty, read as 0 days).
                                     Dim oldDays = UserPower.SaleBillModifyUptoDays, oldEdit = UserPower.EditItemAfterEntry
                                     UserPower.SaleBillModifyUptoDays = "999" : UserPower.EditItemAfterEntry = "Y"
-                                    ProgramHost.ClickMenu("modifysalesmenu")
-                                    Dim l = modTranForm(mTFind)
-                                    l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
-                                    l.btnAccept.PerformClick()
-                                    ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
-                                    JobsMastersTests.SeekRow(l.DGV, "vcn", before.Rows(0)("vcn").ToString())
+                                    Dim l = SaleBillsList(before.Rows(0)("vcn").ToString())
                                     ProgramHost.PressKey(l.DGV, Keys.Enter)
                                     Dim f = newTranForm(TFindex)
                                     Assert.Equal("F3 HARI STORES", f.txtBillToName.Text)
@@ -297,10 +295,307 @@ Public Class JobsTransactionTests
                                     ' The postings rewritten once: party Dr 472.5, sales Cr 450, tax Cr 22.5.
                                     Assert.Equal({"Dr 472.5", "Cr 450", "Cr 22.5"}, Lines(Rows("select cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
                                     If Not f.IsDisposed Then QuitEntry(f)
-                                    ' Mono validates every box of a closing form, the list's empty report dates too.
-                                    l.AutoValidate = AutoValidate.Disable
-                                    l.btnCancel.PerformClick()
+                                    CloseList(l)
                                     UserPower.SaleBillModifyUptoDays = oldDays : UserPower.EditItemAfterEntry = oldEdit
+                                End Sub)
+    End Sub
+
+    ''' <summary>Modify Sale Bills on today's bills, the bill found by typing its number in the list (it finds by number first).</summary>
+    Private Shared Function SaleBillsList(vcn As String) As modifyTransactionform
+        ' SetUps > Transaction: the number column's width, as the setup screen leaves it.
+        Setting.WidthNumberModifyTran = "256"
+        ProgramHost.ClickMenu("modifysalesmenu")
+        Dim l = modTranForm(mTFind)
+        l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
+        l.btnAccept.PerformClick()
+        ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
+        For Each c In vcn
+            ProgramHost.TypeKey(l.DGV, c)
+        Next
+        Assert.Equal(vcn, l.DGV.CurrentRow.Cells("vcn").Value & "")
+        Return l
+    End Function
+
+    ''' <summary>Esc on the list: it closes and gives the desktop back (its period panel's Cancel is hidden by then).</summary>
+    Private Shared Sub CloseList(l As modifyTransactionform)
+        ' Mono validates every box of a closing form, the list's empty report dates too.
+        l.AutoValidate = AutoValidate.Disable
+        ProgramHost.PressKey(l.DGV, Keys.Escape)
+    End Sub
+
+    ' Modify Sale Bills' command bar: each label clicked opens what its key opens, and that screen's
+    ' Esc (or Cancel, Exit) gives the list back.
+    <Fact>
+    Public Sub F3_SaleBillsList_CommandLabelsRunTheirKeys()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    If Bill("S", "F6 DEV STORES").Rows.Count = 0 Then QuitEntry(KeyBill("newsalesmenu", "S", "F6 DEV STORES", "", "1", "F1 SOAP"))
+                                    Dim l = SaleBillsList(Bill("S", "F6 DEV STORES").Rows(0)("vcn").ToString())
+                                    Dim click = Sub(label As Label, opened As Func(Of Boolean), back As Action)
+                                                    ProgramHost.Raise(label, "OnClick", EventArgs.Empty)
+                                                    Assert.True(opened(), label.Text & ": " & String.Join(" | ", ProgramHost.Dialogs))
+                                                    back()
+                                                    Assert.True(l.Enabled AndAlso l.DGV.Enabled, label.Text & " gave the list back")
+                                                    Assert.False(ProgramHost.Forms.pleasewaitform.Visible, label.Text & " left its wait notice")
+                                                End Sub
+                                    Try
+                                        click(l.LblFilterCmd, Function() l.panelFilter.Visible, Sub() ProgramHost.PressKey(l.txtFiltDateFrom, Keys.Escape))
+                                        click(l.LblRportCmd, Function() l.panelControlReport.Visible, Sub() l.btnCancelReort.PerformClick())
+                                        click(l.LblPrintCmd, Function() l.panelMultiPrint.Visible, Sub() ProgramHost.PressKey(l.txtMultiPrint, Keys.Escape))
+                                        click(l.LblExportCmd, Function() l.panelMenu.Visible, Sub() ProgramHost.PressKey(l.btnPrintLabel, Keys.Escape))
+                                        click(l.LblLedgerCmd, Function() newSelectPeriodForm(spIndex).Visible AndAlso newSelectPeriodForm(spIndex).myLedgerName = "F6 DEV STORES",
+                                              Sub() newSelectPeriodForm(spIndex).btnCancel.PerformClick())
+                                        Dim outs = OutIndex
+                                        click(l.LblOutstandingCmd, Function() OutIndex = outs + 1 AndAlso newOutStandingForm(OutIndex).Visible,
+                                              Sub()
+                                                  ' The list fills on a worker: Esc once it is filled.
+                                                  ProgramHost.WaitFor(Function() newOutStandingForm(OutIndex).Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the party's open bills")
+                                                  ProgramHost.PressKey(newOutStandingForm(OutIndex).DGV, Keys.Escape)
+                                              End Sub)
+                                        click(l.LblModifyPartyCmd, Function() ProgramHost.Forms.addledgerform.txtLName.Text = "F6 DEV STORES",
+                                              Sub() ProgramHost.TypeKey(ProgramHost.Forms.addledgerform.txtLName, ChrW(27)))
+                                        click(l.LblTransportCmd, Function() ProgramHost.Forms.transaction_OtherDetailform.Visible,
+                                              Sub() ProgramHost.Forms.transaction_OtherDetailform.btnExit.PerformClick())
+                                        click(l.LblModifyCmd, Function() newTranForm(TFindex).Visible AndAlso newTranForm(TFindex).txtBillToName.Text = "F6 DEV STORES",
+                                              Sub() ProgramHost.TypeKey(newTranForm(TFindex).btnModifyExitTransaction, ChrW(27)))
+                                    Finally
+                                        CloseList(l)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F3: on a new sale bill "*" on the grid opens the line's sale/return list, Esc gives the grid back;
+    ' on its print panel F opens the format list, Enter takes it to PRINT. Reopened from Modify Sale
+    ' Bills, the modify bar changes one field each: status (space, Enter), number, date, party (the
+    ' ledger list), each confirmed and saved.
+    <Fact>
+    Public Sub F3_SaleBill_ModifyBarChangesOneFieldEach()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim f = KeyParty("newsalesmenu", "S", "F7 NAVIN STORES", "")
+                                    EnterToGrid(f, "")
+                                    ProgramHost.TypeKey(f.DGV, "*"c)
+                                    Assert.True(f.cmbReturn.Visible)
+                                    ProgramHost.PressKey(f.cmbReturn, Keys.Escape)
+                                    Assert.False(f.cmbReturn.Visible)
+                                    Assert.Same(f.DGV, Focused())
+                                    KeyLines(f, "1", "F1 SOAP")
+                                    ProgramHost.TypeKey(f.But_Print, "F"c)
+                                    Assert.Same(f.cmbFormat, Focused())
+                                    ProgramHost.PressKey(f.cmbFormat, Keys.Enter)
+                                    Assert.Same(f.But_Print, Focused())
+                                    QuitEntry(f)
+                                    Dim bill = Rows("select m.vcn, m.voucher from mdis m, ledgername l where l.id=m.codep and m.type='S' and l.lname=?", "F7 NAVIN STORES").Rows(0)
+                                    Dim v = bill("voucher"), no = "9" & bill("vcn").ToString()
+                                    Dim l = SaleBillsList(bill("vcn").ToString())
+                                    Try
+                                        ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                        f = newTranForm(TFindex)
+                                        f.btnModifyStatusTransaction.PerformClick()
+                                        ProgramHost.TypeKey(f.txtStatus, " "c)
+                                        ProgramHost.TypeKey(f.txtStatus, ChrW(13))
+                                        ProgramHost.WaitFor(Function() Rows("select status from mdis where voucher=?", v).Rows(0)(0).ToString() = "CASH", "the status")
+                                        f.btnModifyBillNoTransaction.PerformClick()
+                                        f.txtBillNo.Text = no
+                                        ProgramHost.TypeKey(f.txtBillNo, ChrW(13))
+                                        f.btnModifyDateTransaction.PerformClick()
+                                        f.txtBillDate.Text = Format(Today.AddDays(-1), "dd-MM-yyyy")
+                                        ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                        f.btnModifyPartyTransaction.PerformClick()
+                                        ProgramHost.TypeKey(f.txtBillToName, "F"c)
+                                        Dim p = newLedgerForm(ledIndex)
+                                        p.lblSearch.Text = "F1 RAM STORES" : p.DirectSerch()
+                                        ProgramHost.PressKey(p.DGV, Keys.Enter)
+                                        ProgramHost.TypeKey(f.txtBillToName, ChrW(13))
+                                        ProgramHost.WaitFor(Function() Rows("select l.lname from mdis m, ledgername l where l.id=m.codep and m.voucher=?", v).Rows(0)(0).ToString() = "F1 RAM STORES", "the party")
+                                        Assert.Equal({"CASH " & no & " " & Format(Today.AddDays(-1), "dd-MM-yyyy")}, Rows("select status, vcn, [date] from mdis where voucher=?", v).Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1) & " " & Format(r(2), "dd-MM-yyyy")).ToArray())
+                                        Assert.True(f.panelModify.Enabled, String.Join(" | ", ProgramHost.Dialogs))
+                                        ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
+                                    Finally
+                                        CloseList(l)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F3: the import/export panel (Ctrl+C on the grid): a sale bill reopened and exported to its file
+    ' (Export, the file's name), then a new bill of the party takes it (Import, the file, Enter on the
+    ' match-by and show boxes, its item mapped): saved, its lines are the exported bill's.
+    <Fact>
+    Public Sub F3_SaleBill_ExportedAndImportedIntoANewBill()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F8 ASHOK STORES", "", "3", "F1 SOAP"))
+                                    Dim first = Bill("S", "F8 ASHOK STORES").Rows(0)
+                                    Dim oldDays = UserPower.SaleBillModifyUptoDays
+                                    UserPower.SaleBillModifyUptoDays = "999"
+                                    Dim l = SaleBillsList(first("vcn").ToString())
+                                    Dim file = IO.Path.Combine(My.Application.Info.DirectoryPath, "Exports", "F8BILL.wvs")
+                                    Try
+                                        ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                        Dim f = newTranForm(TFindex)
+                                        f.btnModifyTransaction.PerformClick()
+                                        ProgramHost.TypeKey(f.DGV, ChrW(3))
+                                        Assert.Same(f.btnExportTran, Focused())
+                                        JobsExportsTests.AnswerInputBox("File Name", "F8BILL")
+                                        f.btnExportTran.PerformClick()
+                                        Assert.True(IO.File.Exists(file), String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.Same(f.DGV, Focused())
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                        If Not f.IsDisposed Then QuitEntry(f)
+                                    Finally
+                                        CloseList(l)
+                                        UserPower.SaleBillModifyUptoDays = oldDays
+                                    End Try
+                                    Dim n = KeyParty("newsalesmenu", "S", "F8 ASHOK STORES", "")
+                                    Try
+                                        EnterToGrid(n, "")
+                                        ProgramHost.TypeKey(n.DGV, ChrW(3))
+                                        Assert.Same(n.btnImportTran, Focused())
+                                        JobsYearTests.AnswerFileDialog(file)
+                                        n.btnImportTran.PerformClick()
+                                        Assert.Same(n.txtImportBase, Focused())
+                                        ProgramHost.PressKey(n.txtImportBase, Keys.Enter)
+                                        ProgramHost.PressKey(n.txtImportShow, Keys.Enter)
+                                        ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                                        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "F1 SOAP")
+                                        ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                                        ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                                        ProgramHost.WaitFor(Function() n.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the import")
+                                        ProgramHost.TypeKey(n.DGV, ChrW(19))
+                                        Assert.True(n.panelSave.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                        n.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() n.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the save")
+                                        Dim bills = Bill("S", "F8 ASHOK STORES")
+                                        Assert.Equal(2, bills.Rows.Count)
+                                        Dim v = bills.Rows.Cast(Of DataRow).Single(Function(r) Not r("voucher").Equals(first("voucher")))("voucher")
+                                        Assert.Equal({"F1 SOAP 3 472.5"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=?", v)))
+                                    Finally
+                                        QuitEntry(n)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F1 with SetUps' item-wise test report on (TestReportItemWise "A"): each line of a two-line sale
+    ' bill opens its report as the rate's Enter is pressed; its boxes are keyed and walked with Enter,
+    ' the last one saves it with the line, and the bill's save writes both. Reopened from Modify Sale
+    ' Bills, Ctrl+E on a line shows its report again.
+    <Fact>
+    Public Sub F1_SaleBill_ItemWiseTestReportPerLine()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    ' SetUps: the rate is asked after the quantity, no item or volume discount (the rate's
+                                    ' Enter opens the report), no automatic remark (the report's close saves the line).
+                                    Dim old = {Setting.TestReportItemWise, Setting.WaitAfterQty, Setting.ItemDisc, Setting.VolumeDisAsk, Setting.AutoRemark, UserPower.SaleBillModifyUptoDays}
+                                    Setting.TestReportItemWise = "A" : Setting.WaitAfterQty = "A" : Setting.ItemDisc = "N" : Setting.VolumeDisAsk = "N" : Setting.AutoRemark = "N"
+                                    UserPower.SaleBillModifyUptoDays = "999"
+                                    Try
+                                        Dim f = KeyParty("newsalesmenu", "S", "F10 KIRAN STORES", "")
+                                        EnterToGrid(f, "")
+                                        For n = 1 To 2
+                                            ProgramHost.PressKey(f.DGV, Keys.Space)
+                                            JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", If(n = 1, "F1 SOAP", "F1 OIL"))
+                                            ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                                            f.txtItemQty.Text = "1"
+                                            Dim reports = ITRindex
+                                            Dim seen As New List(Of String)
+                                            For i = 1 To 8
+                                                Dim c = Focused()
+                                                seen.Add(c?.Name)
+                                                If c Is Nothing OrElse ITRindex > reports Then Exit For
+                                                ProgramHost.PressKey(c, Keys.Enter)
+                                                If Focused() Is c AndAlso ITRindex = reports Then ProgramHost.TypeKey(c, ChrW(13))
+                                            Next
+                                            Assert.True(ITRindex > reports, "no report: " & String.Join(",", seen) & " " & String.Join(" | ", ProgramHost.Dialogs))
+                                            Dim r = newTestReportWiseForm(ITRindex)
+                                            Dim keyed As New Dictionary(Of String, String) From {{"txtRep1Info1", "PH 7." & n}, {"txtTpt", "F10 ROADWAYS"}, {"txtGRno", "GR" & n},
+                                                {"txtGrDate", Format(Today, "dd-MM-yyyy")}, {"txtLori", "MH12"}, {"txtCases", CStr(n)}, {"txtPack", "BOX"}, {"txtMarka", "M" & n}}
+                                            For i = 1 To 40
+                                                Dim c = r.ActiveControl
+                                                Do While TypeOf c Is ContainerControl
+                                                    c = CType(c, ContainerControl).ActiveControl
+                                                Loop
+                                                If r.IsDisposed OrElse c Is Nothing Then Exit For
+                                                If keyed.ContainsKey(c.Name) Then c.Text = keyed(c.Name)
+                                                ProgramHost.PressKey(c, Keys.Enter)
+                                            Next
+                                            Assert.True(r.IsDisposed, "line " & n & ": " & String.Join(" | ", ProgramHost.Dialogs))
+                                            EnterToGrid(f, "")
+                                        Next
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the save")
+                                        QuitEntry(f)
+                                        Dim b = Bill("S", "F10 KIRAN STORES").Rows(0)
+                                        Assert.Equal({"1 PH 7.1 F10 ROADWAYS GR1 MH12 1 BOX M1", "2 PH 7.2 F10 ROADWAYS GR2 MH12 2 BOX M2"},
+                                                     Lines(Rows("select srno, info1, tpt, grno, lori, cases, packing, marka from suptDis where voucher=? order by srno", b("voucher"))))
+                                        Dim l = SaleBillsList(b("vcn").ToString())
+                                        Try
+                                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                            f = newTranForm(TFindex)
+                                            f.btnModifyTransaction.PerformClick()
+                                            JobsMastersTests.SeekRow(f.DGV, "billname", "F1 OIL")
+                                            ProgramHost.TypeKey(f.DGV, ChrW(5))
+                                            Dim r = newTestReportWiseForm(ITRindex)
+                                            Assert.Equal({"1 Report", "PH 7.2", "GR2", "M2"}, {r.txtReportType.Text, r.txtRep1Info1.Text, r.txtGRno.Text, r.txtMarka.Text})
+                                            ProgramHost.PressKey(r.txtReportType, Keys.Escape)
+                                            Assert.True(r.IsDisposed)
+                                            ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
+                                        Finally
+                                            CloseList(l)
+                                        End Try
+                                    Finally
+                                        Setting.TestReportItemWise = old(0) : Setting.WaitAfterQty = old(1) : Setting.ItemDisc = old(2) : Setting.VolumeDisAsk = old(3) : Setting.AutoRemark = old(4) : UserPower.SaleBillModifyUptoDays = old(5)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' A sale bill's other details: Ctrl+T on the bill in Modify Sale Bills shows them locked; Modify
+    ' opens the boxes, Enter walks them (due days, transport, G.R. no. and date, order no., dispatch
+    ' time keyed), past the last one Modify saves them with the bill. Reopened they show again; Exit
+    ' leaves without saving.
+    <Fact>
+    Public Sub F3_SaleBill_OtherDetailsSavedAndShownAgain()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F6 DEV STORES", "", "1", "F1 SOAP"))
+                                    Dim vcn = Bill("S", "F6 DEV STORES").Rows(0)("vcn").ToString()
+                                    Dim saved = "15 F6 ROADWAYS GR77 ORD9 10:30"
+                                    Dim details = "select duedays, transport, lrno, orn, remodate from mdis where type='S' and vcn=?"
+                                    Dim gr = Format(Today.AddDays(-1), "dd-MM-yyyy"), due = Format(Today.AddDays(15), "dd-MM-yyyy")
+                                    Dim l = SaleBillsList(vcn)
+                                    Try
+                                        ProgramHost.TypeKey(l.DGV, ChrW(20))
+                                        Dim d = ProgramHost.Forms.transaction_OtherDetailform
+                                        Assert.False(d.panelMain.Enabled)
+                                        d.btnModify.PerformClick()
+                                        Dim keyed As New Dictionary(Of Control, String) From {{d.txtDueDays, "15"}, {d.txtTransport, "F6 ROADWAYS"}, {d.txtGrNo, "GR77"}, {d.txtGrDate, gr}, {d.txtOrderNo, "ORD9"}, {d.txtDispTime, "10:30"}}
+                                        For i = 1 To 30
+                                            Dim c = Focused()
+                                            If c Is Nothing OrElse c Is d.btnModify Then Exit For
+                                            If keyed.ContainsKey(c) Then c.Text = keyed(c)
+                                            ProgramHost.PressKey(c, Keys.Enter)
+                                        Next
+                                        Assert.Same(d.btnModify, Focused())
+                                        Assert.Equal(due, d.txtDueDate.Text)
+                                        ProgramHost.Dialogs.Clear()
+                                        d.btnModify.PerformClick()
+                                        Assert.True(d.IsDisposed AndAlso l.Enabled AndAlso ProgramHost.Dialogs.Count = 0, String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.Equal({saved}, Lines(Rows(details, vcn)))
+                                        Assert.Equal(gr, Format(Rows("select lrda from mdis where type='S' and vcn=?", vcn).Rows(0)(0), "dd-MM-yyyy"))
+                                        ' Reopened: shown again; a change left with Exit is not saved.
+                                        ProgramHost.TypeKey(l.DGV, ChrW(20))
+                                        d = ProgramHost.Forms.transaction_OtherDetailform
+                                        Assert.Equal({"F6 ROADWAYS", "GR77", gr, due}, {d.txtTransport.Text, d.txtGrNo.Text, d.txtGrDate.Text, d.txtDueDate.Text})
+                                        d.btnModify.PerformClick()
+                                        d.txtTransport.Text = "F6 OTHER"
+                                        d.btnExit.PerformClick()
+                                        Assert.True(l.Enabled)
+                                        Assert.Equal({saved}, Lines(Rows(details, vcn)))
+                                    Finally
+                                        CloseList(l)
+                                    End Try
                                 End Sub)
     End Sub
 
@@ -382,7 +677,7 @@ Public Class JobsTransactionTests
 
     ' F5: a sales return (credit note) against a sale bill: after the party the entry lists the
     ' party's bills; the bill picked loads its lines (2 F1 SOAP, 2 F1 OIL), Delete drops the soap
-    ' and the oil is returned.
+    ' and the oil is returned; saved, the return is adjusted against the bill on the outstanding list.
     <Fact>
     Public Sub F5_SalesReturn_IsSavedAsACreditNote()
         ProgramHost.RunDayFirst(Sub()
@@ -401,11 +696,17 @@ Public Class JobsTransactionTests
                                         ProgramHost.PressKey(f.DGV, Keys.Delete)
                                         ProgramHost.TypeKey(f.DGV, ChrW(19))
                                         f.btnSaveBill.PerformClick()
-                                        ' The party's open bill is offered for adjustment (OutstandingAdjustForm): Escape leaves it unadjusted.
+                                        ' The party's open bill is offered for adjustment (OutstandingAdjustForm): + on it adjusts
+                                        ' the return's 189 against it, which leaves nothing pending and saves the adjustment.
                                         Dim a = ProgramHost.Forms.OutstandingAdjustForm
                                         ProgramHost.WaitFor(Function() a.Visible, "the bills to adjust")
                                         Assert.Equal(sale.Rows(0)("vcn"), a.DGV.Rows(0).Cells("no").Value)
-                                        ProgramHost.PressKey(a.DGV, Keys.Escape)
+                                        a.DGV.CurrentCell = a.DGV.Rows(0).Cells("no")
+                                        ProgramHost.PressKey(a.DGV, Keys.Add)
+                                        Assert.True(a.IsDisposed, String.Join(" | ", ProgramHost.Dialogs))
+                                        ' The bill's entries: its own 504 and the return's adjustment of 189 against it (315 left).
+                                        ProgramHost.WaitFor(Function() Rows("select final from pend where adjvoucher=?", sale.Rows(0)("voucher")).Rows.Count = 2, "the adjustment")
+                                        Assert.Equal({"N 504", "A -189"}, Lines(Rows("select type, final from pend where adjvoucher=? order by final desc", sale.Rows(0)("voucher"))))
                                         ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
                                         Dim m = Bill("R", "F5 GOPAL STORES")
                                         Assert.Equal({"189"}, Lines(m.DefaultView.ToTable(False, "final")))
