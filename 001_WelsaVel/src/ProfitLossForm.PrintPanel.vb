@@ -2,10 +2,10 @@ Partial Friend Class ProfitLossForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Ctrl+P on either side of the account opens the print panel (as on the balance sheet's
+    ''' Ctrl+P on any of the account's grids opens the print panel (as on the balance sheet's
     ''' grids); its View, Print and Excel buttons run Report_DateWise in that mode, Cancel closes it.
     ''' </summary>
-    Private Sub DGV_GP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV_GP.KeyPress, DGV_GL.KeyPress
+    Private Sub DGV_GP_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV_GP.KeyPress, DGV_GL.KeyPress, DGV_EX.KeyPress, DGV_IN.KeyPress
         If Asc(e.KeyChar) = 16 Then
             sender.Enabled = False
             panelShadow.Width = panelPrintControl.Width : panelShadow.Height = panelPrintControl.Height
@@ -24,7 +24,7 @@ Partial Friend Class ProfitLossForm
         pleasewaitform.lblMsg1.Text = "Generating Report" : pleasewaitform.Refresh()
         Report_DateWise(pp)
         pleasewaitform.Close() : WaitShadow.Close()
-        DGV_GP.Enabled = True : DGV_GL.Enabled = True : DGV_GP.Focus()
+        DGV_GP.Enabled = True : DGV_GL.Enabled = True : DGV_EX.Enabled = True : DGV_IN.Enabled = True : DGV_GP.Focus()
     End Sub
 
     Private Sub btnView_Click(sender As Object, e As EventArgs) Handles btnView.Click
@@ -41,6 +41,6 @@ Partial Friend Class ProfitLossForm
 
     Private Sub btnCancelPrint_Click(sender As Object, e As EventArgs) Handles btnCancelPrint.Click
         panelPrintControl.Visible = False : panelShadow.Visible = False
-        DGV_GP.Enabled = True : DGV_GL.Enabled = True : DGV_GP.Focus()
+        DGV_GP.Enabled = True : DGV_GL.Enabled = True : DGV_EX.Enabled = True : DGV_IN.Enabled = True : DGV_GP.Focus()
     End Sub
 End Class

@@ -86,6 +86,13 @@ Partial Public Class Selectperiodform
         If Period_Valid() Then Accept_Period("items")
     End Sub
 
+    ''' <summary>
+    ''' The picker offers no shortcut keys of its own, so the status bar's hint is cleared.
+    ''' </summary>
+    Private Sub Selectperiodform_Enter(sender As Object, e As EventArgs) Handles Me.Enter
+        MainMdi.ssCommand.Text = ""
+    End Sub
+
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         Cancel_Period()
     End Sub

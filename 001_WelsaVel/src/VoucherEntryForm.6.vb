@@ -332,7 +332,7 @@ Partial Friend Class VoucherEntryForm
 
     End Sub
 
-    Private Sub txt_Leave(ByVal Sender As Object, ByVal eventArgs As System.EventArgs) Handles txtVchNo.Leave, txtParty.Leave, txtDebit.Leave, txtCredit.Leave, txtCD.Leave, txtVchType.Leave, txtRemark1.Leave, txtRemark2.Leave
+    Private Sub txt_Leave(ByVal Sender As Object, ByVal eventArgs As System.EventArgs) Handles txtVchNo.Leave, txtParty.Leave, txtDebit.Leave, txtCredit.Leave, txtCD.Leave, txtVchType.Leave, txtRemark1.Leave, txtRemark2.Leave, txtCheque.Leave, txtBankName.Leave, txtBankBranch.Leave
 
         Sender.BackColor = ColorMybaseBack
         Sender.ForeColor = ColorMybaseFore

@@ -380,6 +380,13 @@ Partial Class VoucherEntryForm
         End If
 
     End Sub
+    ''' <summary>
+    ''' Runs as Enter in the cheque box moves to the bank name: the narration takes the number only
+    ''' when it differs from the one the line held (OldChq).
+    ''' </summary>
+    Private Sub txtCheque_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCheque.Validating
+        chqValid = (Trim(txtCheque.Text) <> Trim(OldChq & String.Empty))
+    End Sub
     Private Sub txtBankName_KeyDown(sender As Object, e As KeyEventArgs) Handles txtBankName.KeyDown
         If e.KeyCode = Keys.Return Then
             txtBankBranch.Focus()
