@@ -237,7 +237,7 @@ Partial Public Class AccountSingleEntryForm
     End Sub
 
     ''' <summary>
-    ''' Yes writes the lines of the temporary table as the voucher (over the old lines when it is
+    ''' Yes writes the lines of the temporary table as vouchers (over the old lines when it is
     ''' modified), posts the ledgers' balances (Update_Bill_Ledger) and starts a new entry.
     ''' </summary>
     Private Sub btnSaveYes_Click(sender As Object, e As EventArgs) Handles btnSaveYes.Click
@@ -256,12 +256,21 @@ Partial Public Class AccountSingleEntryForm
                 Dim lines As New DataTable
                 Dim da As New OleDbDataAdapter("select * from " & tempVoucherFileName & " order by e_no,eno", cn)
                 da.Fill(lines)
+                ' Each entry (e_no) is a receipt or payment of its own: the first keeps the form's
+                ' voucher number, the others take the next ones.
+                Dim entryVoucher As New Dictionary(Of String, Double)
                 For Each r As DataRow In lines.Rows
-                    Dim cmd As New OleDbCommand("insert into vouchers(e_date,vchno,voucher,pcode,pcode1,book,type,cd,remark,remark1,eno,e_no,ceby,debit,credit,pdc) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", cn)
+                    Dim entry As String = r("e_no") & String.Empty
+                    If Not entryVoucher.ContainsKey(entry) Then entryVoucher(entry) = If(entryVoucher.Count = 0, myVoucherNo, GetVoucherNo())
+                    Dim cmd As New OleDbCommand("insert into vouchers(e_date,vchno,voucher,pcode,pcode1,book,type,cd,remark,remark1,eno,e_no,ceby,debit,credit,pdc,cdt,syncs,no5) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", cn)
                     For Each c As String In {"e_date", "vchno", "voucher", "pcode", "pcode1", "book", "type", "cd", "remark", "remark1", "eno", "e_no", "ceby", "debit", "credit"}
-                        cmd.Parameters.AddWithValue("@" & c, r(c))
+                        cmd.Parameters.AddWithValue("@" & c, If(c = "voucher", CObj(entryVoucher(entry)), r(c)))
                     Next
                     cmd.Parameters.AddWithValue("@pdc", If(meAsPDC = "REC" Or meAsPDC = "PAY", "Y", "N"))
+                    ' As the voucher entry writes them: the entry time, not yet synced, an own-books line (no5 0).
+                    cmd.Parameters.AddWithValue("@cdt", EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
+                    cmd.Parameters.AddWithValue("@syncs", "N")
+                    cmd.Parameters.AddWithValue("@no5", 0)
                     cmd.ExecuteNonQuery()
                     If Not codes.Contains(r("pcode") & String.Empty) Then codes.Add(r("pcode") & String.Empty)
                 Next

@@ -236,6 +236,67 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' G2: Accounts > Single Entry on CASH; two receipts and a payment keyed line by line (side, party, date, amount,
+    ''' remarks) and saved; each is a voucher of its own against CASH, and the cash book lists them.
+    ''' </summary>
+    <Fact>
+    Public Sub G2_SingleEntryCashBook_SavesReceiptsAndPayment()
+        ProgramHost.RunDayFirst(Sub()
+                      ' SetUps > Accounts: single entry asks the date and the remarks on each line.
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Try
+                          ProgramHost.ClickMenu("singleaccountsentry")
+                          PickLedger("CASH", "C2", "CASH IN HAND")
+                          Dim f = newAcSEForm(SEindex)
+                          Dim first = f.myVoucherNo
+                          For Each l In {("C", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "300", "G2 FIRST"), ("C", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "200", "G2 SECOND"),
+                                         ("D", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "150", "G2 RENT")}
+                              ProgramHost.PressKey(f.txtCD, If(l.Item1 = "C", Keys.C, Keys.D))
+                              ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                              PickLedger(l.Item2, l.Item3, l.Item4)
+                              Assert.Equal(l.Item2, f.txtParty.Text)
+                              ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                              Dim box = If(l.Item1 = "C", f.txtDebit, f.txtCredit)
+                              box.Text = l.Item5
+                              ProgramHost.TypeKey(box, ChrW(13))
+                              f.txtRemark1.Text = l.Item6
+                              ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                              ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          Next
+                          ' Each line and its cash line: 300 + 200 + 150 on either side.
+                          Assert.Equal({"650.00", "650.00"}, {f.lblTotalDr.Text, f.lblTotalCr.Text})
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          Assert.True(f.panelSave.Visible)
+                          f.btnSaveYes.PerformClick()
+                          Dim saved = Query("select v.voucher, l.lname, v.book, v.cd, v.debit, v.credit, v.remark from vouchers v, ledgername l where l.id=v.pcode and v.voucher>=? and v.remark like 'G2 %' order by v.voucher, v.eno", first)
+                          Assert.Equal({first & "|G RAM TRADERS|R|Cr|0|300|G2 FIRST", first & "|CASH|R|Dr|300|0|G2 FIRST"},
+                                       saved.Rows.Cast(Of DataRow).Take(2).Select(Function(x) String.Join("|", x.ItemArray)).ToArray())
+                          Assert.Equal({"G RAM TRADERS|R|Cr|0|200", "CASH|R|Dr|200|0", "G SHYAM SUPPLIERS|P|Dr|150|0", "CASH|P|Cr|0|150"},
+                                       saved.Rows.Cast(Of DataRow).Skip(2).Select(Function(x) String.Join("|", x.ItemArray.Skip(1).Take(5))).ToArray())
+                          Assert.Equal(3, saved.Rows.Cast(Of DataRow).Select(Function(x) x("voucher")).Distinct().Count())
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          Assert.False(f.Visible)
+                          ' The cash book: CASH, Enter, the period accepted; the three vouchers' lines.
+                          ProgramHost.ClickMenu("menucashbankbook")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          Dim shown = ledger.DGV.Rows.Cast(Of DataGridViewRow).Where(Function(x) Val(CStr(x.Cells("colVoucher").Value)) >= first).Select(Function(x) CStr(x.Cells("colPname1").Value) & "|" & CStr(x.Cells("colDebit").Value) & "|" & CStr(x.Cells("colCredit").Value)).ToArray()
+                          Assert.Equal({"G RAM TRADERS|300.00|-", "G RAM TRADERS|200.00|-", "G SHYAM SUPPLIERS|-|150.00"}, shown)
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub LaserInvoiceFormat_PreviewsTheSaleBill()
         ProgramHost.RunDayFirst(Sub()
