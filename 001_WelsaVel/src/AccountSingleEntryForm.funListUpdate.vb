@@ -15,7 +15,10 @@ Partial Public Class AccountSingleEntryForm
         Dim isReceipt As Boolean = (Trim(txtCD.Text) = "Cr")
         Dim amount As Double = IIf(isReceipt, Val(txtDebit.Text), Val(txtCredit.Text))
         Dim cashCode As String = IIf(isReceipt, myDShCode, myCShCode)
-        If amount <= 0 OrElse Trim(myPartyCode & String.Empty).Length = 0 OrElse Trim(cashCode & String.Empty).Length = 0 Then Exit Sub
+        ' A post-dated cheque received (meAsPDC "REC") has no bank yet: the bank takes it when the
+        ' cheque is deposited (PDCpostForm), so only the party's line is kept.
+        Dim noCash As Boolean = (meAsPDC = "REC" AndAlso Trim(cashCode & String.Empty).Length = 0)
+        If amount <= 0 OrElse Trim(myPartyCode & String.Empty).Length = 0 OrElse (Trim(cashCode & String.Empty).Length = 0 AndAlso Not noCash) Then Exit Sub
 
         Try
             If Trim(tempVoucherFileName & String.Empty).Length = 0 Then
@@ -35,6 +38,7 @@ Partial Public Class AccountSingleEntryForm
                 Dim lines As Object()() = {New Object() {myPartyCode, txtParty.Text, cashCode, IIf(isReceipt, "Cr", "Dr"), 1},
                                            New Object() {cashCode, IIf(isReceipt, txtShortRec.Text, txtShortPay.Text), myPartyCode, IIf(isReceipt, "Dr", "Cr"), 2}}
                 For Each line As Object() In lines
+                    If noCash AndAlso line(4) = 2 Then Exit For
                     Dim cmd As New OleDbCommand("insert into " & tempVoucherFileName & "(e_date,vchno,voucher,pcode,pname,pcode1,book,type,cd,remark,remark1,eno,e_no,ceby,debit,credit) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)", cn)
                     cmd.Parameters.AddWithValue("@e_date", entryDate)
                     cmd.Parameters.AddWithValue("@vchno", Trim(txtVchNo.Text))

@@ -155,18 +155,18 @@ Public Class PDCpostForm
                 DGV.Columns("city").Visible = False
             End If
             i = i + 1
-            DGV.Columns("bankN").Visible = True
+            DGV.Columns("bankn").Visible = True
             ' Column widths copy the header label widths set in align, so align must run first for
             ' the grid to line up under panelHeader.
-            DGV.Columns("bankN").Width = lblBank.Width
-            DGV.Columns("bankN").DisplayIndex = i
-            DGV.Columns("bankN").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("bankn").Width = lblBank.Width
+            DGV.Columns("bankn").DisplayIndex = i
+            DGV.Columns("bankn").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
             i = i + 1
-            DGV.Columns("bankB").Visible = True
-            DGV.Columns("bankB").Width = lblBranch.Width
-            DGV.Columns("bankB").DisplayIndex = i
-            DGV.Columns("bankB").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+            DGV.Columns("bankb").Visible = True
+            DGV.Columns("bankb").Width = lblBranch.Width
+            DGV.Columns("bankb").DisplayIndex = i
+            DGV.Columns("bankb").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
             i = i + 1
             DGV.Columns("chqno").Visible = True
@@ -1003,8 +1003,8 @@ Public Class PDCpostForm
                 DGV.Item("remark3", DGV.Rows.Count - 1).Value = row.Item("remark3")
 
                 DGV.Item("chqno", DGV.Rows.Count - 1).Value = row.Item("chqno")
-                DGV.Item("bankN", DGV.Rows.Count - 1).Value = row.Item("bankN")
-                DGV.Item("bankB", DGV.Rows.Count - 1).Value = row.Item("bankB")
+                DGV.Item("bankn", DGV.Rows.Count - 1).Value = row.Item("bankN")
+                DGV.Item("bankb", DGV.Rows.Count - 1).Value = row.Item("bankB")
 
                 ' Both sides are added, so each row counts whichever side carries its amount.
                 ctot = ctot + Val(row.Item("credit"))

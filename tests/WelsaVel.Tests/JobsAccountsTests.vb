@@ -297,6 +297,50 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' G3: Accounts > P.D.Cheque Receipt through the single entry: a cheque from the party keyed with its date and saved as a
+    ''' post-dated line (no bank yet); Cheque Receipt Deposit Slip on a bank lists it up to today.
+    ''' </summary>
+    <Fact>
+    Public Sub G3_PostDatedChequeReceipt_IsListedOnTheDepositSlip()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Try
+                          ProgramHost.ClickMenu("menuPDCReceipt")
+                          Dim f = newAcSEForm(SEindex)
+                          ProgramHost.PressKey(f.txtCD, Keys.C)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G RAM TRADERS", "C6", "SUNDRY DEBTORS")
+                          f.txtDate.Text = Format(Today, "dd-MM-yyyy")
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtDebit.Text = "750"
+                          ProgramHost.TypeKey(f.txtDebit, ChrW(13))
+                          f.txtRemark1.Text = "G3 CHQ 123456"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          Assert.Equal({"G RAM TRADERS|R|Cr|0|750|Y|" & Format(Today, "dd-MM-yyyy")},
+                                       Query("select l.lname, v.book, v.cd, v.debit, v.credit, v.pdc, v.e_date from vouchers v, ledgername l where l.id=v.pcode and v.remark='G3 CHQ 123456'").Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray.Take(6)) & "|" & Format(x(6), "dd-MM-yyyy")).ToArray())
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          ' The deposit slip: the bank, then Enter on the deposit and up-to dates (today).
+                          Dim before = ProgramHost.Dialogs.Count
+                          ProgramHost.ClickMenu("menuChequeReceiptDepositeSlip")
+                          PickLedger("G BANK", "C1", "BANK ACCOUNTS")
+                          Dim slip = newPDCpostForm(pdcIndexPost)
+                          ProgramHost.PressKey(slip.txtDateUpto, Keys.Enter)
+                          Assert.Contains(slip.DGV.Rows.Cast(Of DataGridViewRow), Function(x) CStr(x.Cells("pname").Value) = "G RAM TRADERS" AndAlso CStr(x.Cells("debit").Value) = "750.00" AndAlso CStr(x.Cells("e_date").Value) = Format(Today, "dd-MM-yyyy"))
+                          Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                          slip.Close()
+                          pdcIndexPost -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub LaserInvoiceFormat_PreviewsTheSaleBill()
         ProgramHost.RunDayFirst(Sub()
