@@ -341,6 +341,40 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A bank payment: the bank's line opens the cheque box with the next cheque number; Enter takes it into the
+    ''' narration as the cheque box is left (its Validating), the bank name and branch follow, and the voucher saves the cheque.
+    ''' </summary>
+    <Fact>
+    Public Sub BankPayment_TakesTheChequeIntoTheNarration()
+        ProgramHost.RunDayFirst(Sub()
+                      ProgramHost.ClickMenu("menupayment")
+                      Dim f = newVchForm(VFindex)
+                      ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                      ProgramHost.TypeKey(f.txtVchNo, ChrW(13))
+                      EnterLine(f, "Dr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "400")
+                      EnterLine(f, "Cr", "G BANK", "C1", "BANK ACCOUNTS", "400")
+                      Assert.True(f.panelChq.Visible)
+                      ' A new bank with no cheque book offers no number: the cheque's is typed.
+                      Assert.Empty(f.txtCheque.Text)
+                      Dim chq = "000123"
+                      f.txtCheque.Text = chq
+                      ProgramHost.PressKey(f.txtCheque, Keys.Enter)
+                      Assert.StartsWith("Cheque No.:" & chq, f.txtRemark1.Text)
+                      f.txtBankName.Text = "G STATE BANK"
+                      ProgramHost.PressKey(f.txtBankName, Keys.Enter)
+                      ProgramHost.PressKey(f.txtBankBranch, Keys.Enter)
+                      Assert.False(f.panelChq.Visible)
+                      ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
+                      ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                      f.btnSaveYes.PerformClick()
+                      ProgramHost.WaitFor(Function() Query("select chqno from vouchers v, ledgername l where l.id=v.pcode and l.lname='G BANK' and v.chqno=?", chq).Rows.Count = 1, "the saved cheque", 30)
+                      If f.panelPrint.Visible Then ProgramHost.PressKey(f.btnPrintNo, Keys.Escape)
+                      ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub LaserInvoiceFormat_PreviewsTheSaleBill()
         ProgramHost.RunDayFirst(Sub()
