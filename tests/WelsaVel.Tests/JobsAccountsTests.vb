@@ -482,6 +482,32 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
+    Public Sub I2_ProfitAndLoss_ShorterPeriod_GivesTheSmallerSales()
+        ProgramHost.RunDayFirst(Sub()
+                      SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
+                      ProgramHost.ClickMenu("menuPandL")
+                      Dim pl = newProfitLossForm(plInd)
+                      Dim whole = CDbl(pl.DGV_GL.Rows(0).Cells("amt").Value)
+                      ' F2 on the account: the year up to the day before today's journal.
+                      ProgramHost.PressKey(pl.DGV_GP, Keys.F2)
+                      Assert.True(pl.panelValue.Visible)
+                      pl.txtDateFrom.Text = Format(financialyearfrom, "dd-MM-yyyy")
+                      ProgramHost.PressKey(pl.txtDateFrom, Keys.Enter)
+                      pl.txtDateTo.Text = Format(Today.AddDays(-1), "dd-MM-yyyy")
+                      For Each box In {pl.txtDateTo, pl.txtValueOn, pl.txtOpening, pl.txtMonth}
+                          ProgramHost.PressKey(box, Keys.Enter)
+                      Next
+                      Assert.False(pl.panelValue.Visible)
+                      Dim shorter = Val(CStr(pl.DGV_GL.Rows(0).Cells("amt").Value))
+                      ' Before today the sales account shows none ("-").
+                      Assert.True(shorter <= whole - 500, shorter & " of " & whole)
+                      ProgramHost.PressKey(pl.DGV_GP, Keys.Escape)
+                      Assert.False(pl.Visible)
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BalanceSheet_ShowsItsGroups_AndBalances()
         ProgramHost.RunDayFirst(Sub()
                       SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
