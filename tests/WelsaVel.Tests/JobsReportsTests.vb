@@ -292,6 +292,44 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
     <Fact>
+    Public Sub L1_ProductSummary_ReportForFiltersTheRows()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuProductSalesSummary")
+            Dim f = ProgramHost.Forms.DailyGroupReportForm
+            ' Space steps the report-for choices: SALE - S/R, SALE, SALE RETURN, then S/R SCRAPE WASTE, which has no bill.
+            For i = 1 To 4
+                ProgramHost.PressKey(f.txtReportFor, Keys.Space)
+            Next
+            Assert.Equal("S/R SCRAPE WASTE", f.txtReportFor.Text)
+            ProgramHost.PressKey(f.txtReportFor, Keys.PageDown)
+            Assert.DoesNotContain(f.DGV.Rows.Cast(Of DataGridViewRow), Function(r) Convert.ToString(r.Cells("sname").Value).Trim = "J SOAP")
+            ProgramHost.PressKey(f.txtReportFor, Keys.Space)
+            ProgramHost.PressKey(f.txtReportFor, Keys.Space)
+            Assert.Equal("SALE - S/R - S/W", f.txtReportFor.Text)
+            ProgramHost.PressKey(f.txtReportFor, Keys.PageDown)
+            Assert.Equal("630.00", RowOf(f.DGV, "sname", "J SOAP").Cells("creditA").Value)
+            ProgramHost.PressKey(f.txtReportFor, Keys.Escape)
+            Assert.False(f.Visible)
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L4_SecondarySales_PreviewsTheSale()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuSeconderySales")
+            Dim f = ProgramHost.Forms.SecondarySalesReportForm
+            Dim before = ProgramHost.Dialogs.Count
+            ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+            Assert.Empty(ProgramHost.Dialogs.Skip(before))
+            Assert.Equal("630.00", ReportTable(f).Select("lname='J RAM TRADERS'").Single()("final"))
+            Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible)
+            ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+            f.btnCancelReort.PerformClick()
+            Assert.False(f.Visible)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J2_Gstr3B_ShowsOutwardTaxAndInputCredit()
         Job(Sub()
             ProgramHost.ClickMenu("menuGSTform")
