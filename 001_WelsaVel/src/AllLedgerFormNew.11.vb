@@ -370,7 +370,7 @@ Partial Public Class AllLedgerFormNew
                 PointF1 = New Point(leftMargin + (25 - tr.Width), yPos)
                 e.Graphics.DrawString(strToPrint, myFont, brush1, PointF1)
 
-                strToPrint = Trim(DGV.Item("LName", i).Value) & " " & Trim(DGV.Item("City", i).Value & String.Empty)
+                strToPrint = Trim(DGV.Item("lname", i).Value) & " " & Trim(DGV.Item("city", i).Value & String.Empty)
                 Dim myNFont As Font
                 ' The name shrinks only when both optional groups are shown. The name column then
                 ' has just 220 units, from 30 to 250. For example, a 35-character name and city
@@ -396,11 +396,11 @@ Partial Public Class AllLedgerFormNew
                 If txtOpening.Text = "Yes" And txtTransaction.Text = "Yes" Then
                     ' Optype "Dr" puts the opening amount in the debit column. Any other value,
                     ' blank included, puts it under credit.
-                    If Trim(DGV.Item("Optype", i).Value & String.Empty) = "Dr" Then
+                    If Trim(DGV.Item("optype", i).Value & String.Empty) = "Dr" Then
                         ' Zero, negative and non-numeric amounts print as "-". A negative opening
                         ' is therefore never shown.
-                        If Val(DGV.Item("Opening", i).Value) > 0 Then
-                            strToPrint = Format(DGV.Item("Opening", i).Value, currencyFormat)
+                        If Val(DGV.Item("opening", i).Value) > 0 Then
+                            strToPrint = Format(DGV.Item("opening", i).Value, currencyFormat)
                         Else
                             strToPrint = "-"
                         End If
@@ -420,8 +420,8 @@ Partial Public Class AllLedgerFormNew
                         brush1 = New SolidBrush(Color.Black)
                         PointF1 = New Point(leftMargin + 250 + (80 - tr.Width), yPos)
                         e.Graphics.DrawString(strToPrint, myFont, brush1, PointF1)
-                        If Val(DGV.Item("Opening", i).Value) > 0 Then
-                            strToPrint = Format(DGV.Item("Opening", i).Value, currencyFormat)
+                        If Val(DGV.Item("opening", i).Value) > 0 Then
+                            strToPrint = Format(DGV.Item("opening", i).Value, currencyFormat)
                         Else
                             strToPrint = "-"
                         End If
@@ -452,9 +452,9 @@ Partial Public Class AllLedgerFormNew
 
                 ElseIf txtOpening.Text = "Yes" And txtTransaction.Text = "No" Then
 
-                    If Trim(DGV.Item("Optype", i).Value & String.Empty) = "Dr" Then
-                        If Val(DGV.Item("Opening", i).Value) > 0 Then
-                            strToPrint = Format(DGV.Item("Opening", i).Value, currencyFormat)
+                    If Trim(DGV.Item("optype", i).Value & String.Empty) = "Dr" Then
+                        If Val(DGV.Item("opening", i).Value) > 0 Then
+                            strToPrint = Format(DGV.Item("opening", i).Value, currencyFormat)
                         Else
                             strToPrint = "-"
                         End If
@@ -474,8 +474,8 @@ Partial Public Class AllLedgerFormNew
                         brush1 = New SolidBrush(Color.Black)
                         PointF1 = New Point(leftMargin + 410 + (80 - tr.Width), yPos)
                         e.Graphics.DrawString(strToPrint, myFont, brush1, PointF1)
-                        If Val(DGV.Item("Opening", i).Value) > 0 Then
-                            strToPrint = Format(DGV.Item("Opening", i).Value, currencyFormat)
+                        If Val(DGV.Item("opening", i).Value) > 0 Then
+                            strToPrint = Format(DGV.Item("opening", i).Value, currencyFormat)
                         Else
                             strToPrint = "-"
                         End If
@@ -550,7 +550,7 @@ Partial Public Class AllLedgerFormNew
                     If txtAddCont.Text = "Address" Then
                         lCount += 1
                         yPos += 15
-                        strToPrint = Trim(DGV.Item("Add", i).Value & " " & DGV.Item("Add1", i).Value & " " & DGV.Item("city", i).Value)
+                        strToPrint = Trim(DGV.Item("add", i).Value & " " & DGV.Item("add1", i).Value & " " & DGV.Item("city", i).Value)
                         tr = e.Graphics.MeasureString(strToPrint, myFont)
                         brush1 = New SolidBrush(Color.Black)
                         PointF1 = New Point(leftMargin + 10, yPos)
@@ -558,7 +558,7 @@ Partial Public Class AllLedgerFormNew
                     End If
                     lCount += 1
                     yPos += 15
-                    strToPrint = Trim(DGV.Item("confir", i).Value & " " & Trim(DGV.Item("mobile", i).Value & " " & DGV.Item("Phone", i).Value & " " & DGV.Item("office", i).Value & " " & DGV.Item("office1", i).Value))
+                    strToPrint = Trim(DGV.Item("confir", i).Value & " " & Trim(DGV.Item("mobile", i).Value & " " & DGV.Item("phone", i).Value & " " & DGV.Item("office", i).Value & " " & DGV.Item("office1", i).Value))
                     tr = e.Graphics.MeasureString(strToPrint, myFont)
                     brush1 = New SolidBrush(Color.Black)
                     PointF1 = New Point(leftMargin + 10, yPos)
@@ -568,15 +568,15 @@ Partial Public Class AllLedgerFormNew
                 ' Totals include only printed rows, so they match the filtered listing. Unlike the
                 ' display test, OpType is compared untrimmed here, and any value other than "Dr"
                 ' adds to the credit side.
-                If DGV.Item("OpType", i).Value = "Dr" Then
-                    opDebit = opDebit + Val(DGV.Item("Opening", i).Value)
+                If DGV.Item("optype", i).Value = "Dr" Then
+                    opDebit = opDebit + Val(DGV.Item("opening", i).Value)
                 Else
-                    opCredit = opCredit + Val(DGV.Item("Opening", i).Value)
+                    opCredit = opCredit + Val(DGV.Item("opening", i).Value)
                 End If
 
                 dbt = dbt + Val(DGV.Item("debit", i).Value)
                 cdt = cdt + Val(DGV.Item("credit", i).Value)
-                If DGV.Item("BalType", i).Value = "Dr" Then
+                If DGV.Item("baltype", i).Value = "Dr" Then
                     carrDebit = carrDebit + Val(DGV.Item("balance", i).Value)
                 Else
                     carrCredit = carrCredit + Val(DGV.Item("balance", i).Value)

@@ -562,6 +562,44 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
+    Public Sub H1_DebtorsLedgers_PrintPanel_PreviewsTheList()
+        ProgramHost.RunDayFirst(Sub()
+                      SaveJournal("100")
+                      ProgramHost.ClickMenu("menuDebtorsLedgers")
+                      Dim al = newAllLedgerForm(alIndex)
+                      ' Ctrl+P: the print panel; opening and transactions Yes, the address, A4, margin 60, only ledgers with a balance.
+                      ProgramHost.TypeKey(al.DGV, ChrW(16))
+                      Assert.True(al.panelPrintControl.Visible)
+                      ProgramHost.TypeKey(al.txtOpening, " "c)
+                      ProgramHost.TypeKey(al.txtOpening, ChrW(13))
+                      ProgramHost.TypeKey(al.txtTransaction, " "c)
+                      ProgramHost.TypeKey(al.txtTransaction, ChrW(13))
+                      ProgramHost.TypeKey(al.txtAddCont, " "c)
+                      ProgramHost.TypeKey(al.txtAddCont, ChrW(13))
+                      ProgramHost.TypeKey(al.txtPageSize, ChrW(13))
+                      al.txtLeftMrg.Text = "60"
+                      ProgramHost.TypeKey(al.txtLeftMrg, ChrW(13))
+                      ProgramHost.TypeKey(al.txtBalance, " "c)
+                      ProgramHost.TypeKey(al.txtBalance, ChrW(13))
+                      Assert.Equal({"Yes", "Yes", "Address", "A4", "Only"}, {al.txtOpening.Text, al.txtTransaction.Text, al.txtAddCont.Text, al.txtPageSize.Text, al.txtBalance.Text})
+                      Dim before = ProgramHost.Dialogs.Count
+                      al.btnView.PerformClick()
+                      Dim pv = ProgramHost.Forms.PrintPriviewForm
+                      Assert.True(pv.Visible)
+                      Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
+                      AddHandler doc.PrintPage, Sub(s, e) pages += 1
+                      AddHandler doc.EndPrint, Sub(s, e) ended = True
+                      ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Assert.Equal(1, pages)
+                      pv.btnClose.PerformClick()
+                      al.Close()
+                      alIndex -= 1
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TrialBalance_EnterOnAGroup_ListsItsSubgroups()
         ProgramHost.RunDayFirst(Sub()
                       SaveJournal("100")
