@@ -176,6 +176,41 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
+    Public Sub J1_SalesRegister_DoubleClickOpensTheLedgerThroughItsPeriod()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuSaleRegister")
+            Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+            ' The month of the sale, then a double click down to its ledger row.
+            f.DGV.CurrentCell = f.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(CStr(r.Cells("mth").Value)) = Today.Month).Cells("mth")
+            Dim dbl = Sub(typ As String)
+                          f.DGV.CurrentCell = f.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("typ").Value) = typ).Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                          ProgramHost.Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                      End Sub
+            ProgramHost.Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+            dbl("group")
+            dbl("ledger")
+            Assert.True(f.panelSelectPeriod.Visible)
+            Assert.Equal(Format(DateSerial(Today.Year, Today.Month, 1), "dd-MM-yyyy"), f.txtDateFromLed.Text)
+            f.btnCancel.PerformClick()
+            Assert.False(f.panelSelectPeriod.Visible)
+            dbl("ledger")
+            Dim ledgerId = CStr(f.DGV.CurrentRow.Cells("ORDNO").Value).Trim
+            f.btnLedger.PerformClick()
+            Dim led = newSingleLedgerDisplayForm(slIndex)
+            Assert.True(led.Visible)
+            ' The book of the row's ledger for the panel's month.
+            Assert.Equal(ledgerId, CStr(led.MyPartyCode))
+            Assert.Equal(DateSerial(Today.Year, Today.Month, 1), led.myFromDate)
+            ProgramHost.PressKey(led.DGV, Keys.Escape)
+            ' The graph tab and back: the register's grid takes the keys again.
+            f.TabControl1.SelectedIndex = 1
+            f.TabControl1.SelectedIndex = 0
+            f.Close()
+            ProgramHost.Forms.mainform.Enabled = True
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J2_Gstr1_ExportsExcelAndJson()
         Job(Sub()
             GstFormFor("GST-R1")
