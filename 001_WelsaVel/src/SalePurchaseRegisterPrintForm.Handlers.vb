@@ -24,7 +24,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Handles txtDateFrom.KeyDown, txtDateTo.KeyDown, txtNumberFrom.KeyDown, txtNumberTo.KeyDown, txtType.KeyDown, txtTinNo.KeyDown,
                 txtLedger.KeyDown, txtVoucher.KeyDown, txtSeries.KeyDown, txtPartyReport.KeyDown, txtCityReport.KeyDown,
                 txtAreaRerpot.KeyDown, txtRoutReport.KeyDown, txtMrReport.KeyDown, txtStatus.KeyDown
-        Dim box As TextBox = CType(sender, TextBox)
+        Dim box As Control = CType(sender, Control)
         Dim keyascii As Integer = e.KeyCode
         If e.KeyCode = Keys.Escape Then
             btnCancelReort_Click(btnCancelReort, New System.EventArgs())
@@ -50,7 +50,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         ElseIf box Is txtLedger Or box Is txtSeries Or box Is txtPartyReport Or box Is txtCityReport Or box Is txtAreaRerpot Or box Is txtRoutReport Or box Is txtMrReport Then
             choices = "ALL,SELECTED"
         End If
-        If choices.Length > 0 Then ChangeTextForAll(Me, keyascii, box, choices)
+        If choices.Length > 0 Then ChangeTextForAll(Me, keyascii, DirectCast(box, TextBox), choices)
         If keyascii <> Keys.Enter Then Exit Sub
 
         If box.Text = "SELECTED" Then
