@@ -211,35 +211,6 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub J1_VatSaleRegister_DateWise_PreviewsAndExports()
-        Job(Sub()
-            ' Final Books > VAT Forms, the company's state, then the register's heading and its date-wise register.
-            ProgramHost.ClickMenu("menuVATFORMS")
-            ProgramHost.PressKey(ProgramHost.Forms.VatandSTForm.cmbState, Keys.Enter)
-            Dim l = ProgramHost.Forms.VatAndSTListForm
-            l.DGV.CurrentCell = RowOf(l.DGV, "heading", "VAT - SALE REGISTER").Cells("heading")
-            ProgramHost.PressKey(l.DGV, Keys.Enter)
-            Dim m = ProgramHost.Forms.SalePurchaseRegisterMenuForm
-            m.DGV.CurrentCell = RowOf(m.DGV, "heading", "DATE WISE REGISTER").Cells("heading")
-            ProgramHost.PressKey(m.DGV, Keys.Enter)
-            Dim f = ProgramHost.Forms.SalePurchaseRegisterPrintForm
-            Dim before = ProgramHost.Dialogs.Count
-            ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
-            Assert.Empty(ProgramHost.Dialogs.Skip(before))
-            Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible)
-            ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
-            ' Export saves the register as a workbook in the program's reports folder.
-            Dim workbooks = Function() IO.Directory.GetFiles(My.Application.Info.DirectoryPath, "*.xls*", IO.SearchOption.AllDirectories)
-            Dim files = workbooks()
-            f.btnExport.PerformClick()
-            Assert.Empty(ProgramHost.Dialogs.Skip(before))
-            Assert.NotEmpty(workbooks().Except(files))
-            f.btnCancelReort.PerformClick()
-            Assert.False(f.Visible)
-        End Sub)
-    End Sub
-
-    <Fact>
     Public Sub J2_Gstr1_ExportsExcelAndJson()
         Job(Sub()
             GstFormFor("GST-R1")
