@@ -236,6 +236,145 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' G2: Accounts > Single Entry on CASH; two receipts and a payment keyed line by line (side, party, date, amount,
+    ''' remarks) and saved; each is a voucher of its own against CASH, and the cash book lists them.
+    ''' </summary>
+    <Fact>
+    Public Sub G2_SingleEntryCashBook_SavesReceiptsAndPayment()
+        ProgramHost.RunDayFirst(Sub()
+                      ' SetUps > Accounts: single entry asks the date and the remarks on each line.
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Try
+                          ProgramHost.ClickMenu("singleaccountsentry")
+                          PickLedger("CASH", "C2", "CASH IN HAND")
+                          Dim f = newAcSEForm(SEindex)
+                          Dim first = f.myVoucherNo
+                          For Each l In {("C", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "300", "G2 FIRST"), ("C", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "200", "G2 SECOND"),
+                                         ("D", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "150", "G2 RENT")}
+                              ProgramHost.PressKey(f.txtCD, If(l.Item1 = "C", Keys.C, Keys.D))
+                              ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                              PickLedger(l.Item2, l.Item3, l.Item4)
+                              Assert.Equal(l.Item2, f.txtParty.Text)
+                              ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                              Dim box = If(l.Item1 = "C", f.txtDebit, f.txtCredit)
+                              box.Text = l.Item5
+                              ProgramHost.TypeKey(box, ChrW(13))
+                              f.txtRemark1.Text = l.Item6
+                              ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                              ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          Next
+                          ' Each line and its cash line: 300 + 200 + 150 on either side.
+                          Assert.Equal({"650.00", "650.00"}, {f.lblTotalDr.Text, f.lblTotalCr.Text})
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          Assert.True(f.panelSave.Visible)
+                          f.btnSaveYes.PerformClick()
+                          Dim saved = Query("select v.voucher, l.lname, v.book, v.cd, v.debit, v.credit, v.remark from vouchers v, ledgername l where l.id=v.pcode and v.voucher>=? and v.remark like 'G2 %' order by v.voucher, v.eno", first)
+                          Assert.Equal({first & "|G RAM TRADERS|R|Cr|0|300|G2 FIRST", first & "|CASH|R|Dr|300|0|G2 FIRST"},
+                                       saved.Rows.Cast(Of DataRow).Take(2).Select(Function(x) String.Join("|", x.ItemArray)).ToArray())
+                          Assert.Equal({"G RAM TRADERS|R|Cr|0|200", "CASH|R|Dr|200|0", "G SHYAM SUPPLIERS|P|Dr|150|0", "CASH|P|Cr|0|150"},
+                                       saved.Rows.Cast(Of DataRow).Skip(2).Select(Function(x) String.Join("|", x.ItemArray.Skip(1).Take(5))).ToArray())
+                          Assert.Equal(3, saved.Rows.Cast(Of DataRow).Select(Function(x) x("voucher")).Distinct().Count())
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          Assert.False(f.Visible)
+                          ' The cash book: CASH, Enter, the period accepted; the three vouchers' lines.
+                          ProgramHost.ClickMenu("menucashbankbook")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          Dim shown = ledger.DGV.Rows.Cast(Of DataGridViewRow).Where(Function(x) Val(CStr(x.Cells("colVoucher").Value)) >= first).Select(Function(x) CStr(x.Cells("colPname1").Value) & "|" & CStr(x.Cells("colDebit").Value) & "|" & CStr(x.Cells("colCredit").Value)).ToArray()
+                          Assert.Equal({"G RAM TRADERS|300.00|-", "G RAM TRADERS|200.00|-", "G SHYAM SUPPLIERS|-|150.00"}, shown)
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' G3: Accounts > P.D.Cheque Receipt through the single entry: a cheque from the party keyed with its date and saved as a
+    ''' post-dated line (no bank yet); Cheque Receipt Deposit Slip on a bank lists it up to today.
+    ''' </summary>
+    <Fact>
+    Public Sub G3_PostDatedChequeReceipt_IsListedOnTheDepositSlip()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Try
+                          ProgramHost.ClickMenu("menuPDCReceipt")
+                          Dim f = newAcSEForm(SEindex)
+                          ProgramHost.PressKey(f.txtCD, Keys.C)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G RAM TRADERS", "C6", "SUNDRY DEBTORS")
+                          f.txtDate.Text = Format(Today, "dd-MM-yyyy")
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtDebit.Text = "750"
+                          ProgramHost.TypeKey(f.txtDebit, ChrW(13))
+                          f.txtRemark1.Text = "G3 CHQ 123456"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          Assert.Equal({"G RAM TRADERS|R|Cr|0|750|Y|" & Format(Today, "dd-MM-yyyy")},
+                                       Query("select l.lname, v.book, v.cd, v.debit, v.credit, v.pdc, v.e_date from vouchers v, ledgername l where l.id=v.pcode and v.remark='G3 CHQ 123456'").Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray.Take(6)) & "|" & Format(x(6), "dd-MM-yyyy")).ToArray())
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          ' The deposit slip: the bank, then Enter on the deposit and up-to dates (today).
+                          Dim before = ProgramHost.Dialogs.Count
+                          ProgramHost.ClickMenu("menuChequeReceiptDepositeSlip")
+                          PickLedger("G BANK", "C1", "BANK ACCOUNTS")
+                          Dim slip = newPDCpostForm(pdcIndexPost)
+                          ProgramHost.PressKey(slip.txtDateUpto, Keys.Enter)
+                          Assert.Contains(slip.DGV.Rows.Cast(Of DataGridViewRow), Function(x) CStr(x.Cells("pname").Value) = "G RAM TRADERS" AndAlso CStr(x.Cells("debit").Value) = "750.00" AndAlso CStr(x.Cells("e_date").Value) = Format(Today, "dd-MM-yyyy"))
+                          Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                          slip.Close()
+                          pdcIndexPost -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A bank payment: the bank's line opens the cheque box with the next cheque number; Enter takes it into the
+    ''' narration as the cheque box is left (its Validating), the bank name and branch follow, and the voucher saves the cheque.
+    ''' </summary>
+    <Fact>
+    Public Sub BankPayment_TakesTheChequeIntoTheNarration()
+        ProgramHost.RunDayFirst(Sub()
+                      ProgramHost.ClickMenu("menupayment")
+                      Dim f = newVchForm(VFindex)
+                      ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                      ProgramHost.TypeKey(f.txtVchNo, ChrW(13))
+                      EnterLine(f, "Dr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "400")
+                      EnterLine(f, "Cr", "G BANK", "C1", "BANK ACCOUNTS", "400")
+                      Assert.True(f.panelChq.Visible)
+                      ' A new bank with no cheque book offers no number: the cheque's is typed.
+                      Assert.Empty(f.txtCheque.Text)
+                      Dim chq = "000123"
+                      f.txtCheque.Text = chq
+                      ProgramHost.PressKey(f.txtCheque, Keys.Enter)
+                      Assert.StartsWith("Cheque No.:" & chq, f.txtRemark1.Text)
+                      f.txtBankName.Text = "G STATE BANK"
+                      ProgramHost.PressKey(f.txtBankName, Keys.Enter)
+                      ProgramHost.PressKey(f.txtBankBranch, Keys.Enter)
+                      Assert.False(f.panelChq.Visible)
+                      ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
+                      ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                      f.btnSaveYes.PerformClick()
+                      ProgramHost.WaitFor(Function() Query("select chqno from vouchers v, ledgername l where l.id=v.pcode and l.lname='G BANK' and v.chqno=?", chq).Rows.Count = 1, "the saved cheque", 30)
+                      If f.panelPrint.Visible Then ProgramHost.PressKey(f.btnPrintNo, Keys.Escape)
+                      ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub LaserInvoiceFormat_PreviewsTheSaleBill()
         ProgramHost.RunDayFirst(Sub()
@@ -343,6 +482,32 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
+    Public Sub I2_ProfitAndLoss_ShorterPeriod_GivesTheSmallerSales()
+        ProgramHost.RunDayFirst(Sub()
+                      SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
+                      ProgramHost.ClickMenu("menuPandL")
+                      Dim pl = newProfitLossForm(plInd)
+                      Dim whole = CDbl(pl.DGV_GL.Rows(0).Cells("amt").Value)
+                      ' F2 on the account: the year up to the day before today's journal.
+                      ProgramHost.PressKey(pl.DGV_GP, Keys.F2)
+                      Assert.True(pl.panelValue.Visible)
+                      pl.txtDateFrom.Text = Format(financialyearfrom, "dd-MM-yyyy")
+                      ProgramHost.PressKey(pl.txtDateFrom, Keys.Enter)
+                      pl.txtDateTo.Text = Format(Today.AddDays(-1), "dd-MM-yyyy")
+                      For Each box In {pl.txtDateTo, pl.txtValueOn, pl.txtOpening, pl.txtMonth}
+                          ProgramHost.PressKey(box, Keys.Enter)
+                      Next
+                      Assert.False(pl.panelValue.Visible)
+                      Dim shorter = Val(CStr(pl.DGV_GL.Rows(0).Cells("amt").Value))
+                      ' Before today the sales account shows none ("-").
+                      Assert.True(shorter <= whole - 500, shorter & " of " & whole)
+                      ProgramHost.PressKey(pl.DGV_GP, Keys.Escape)
+                      Assert.False(pl.Visible)
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BalanceSheet_ShowsItsGroups_AndBalances()
         ProgramHost.RunDayFirst(Sub()
                       SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
@@ -390,6 +555,44 @@ Public Class JobsAccountsTests
                       Assert.Contains(lines, Function(r) CStr(r.Cells("colVchNo").Value) = no AndAlso CStr(r.Cells("colDebit").Value) = "100.00" AndAlso CStr(r.Cells("colPname1").Value) = "G SHYAM SUPPLIERS")
                       Assert.Contains(lines, Function(r) CStr(r.Cells("colbaltype").Value) = Format(CDbl(led("balance")), currencyFormat) & " Dr")
                       ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                      al.Close()
+                      alIndex -= 1
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub H1_DebtorsLedgers_PrintPanel_PreviewsTheList()
+        ProgramHost.RunDayFirst(Sub()
+                      SaveJournal("100")
+                      ProgramHost.ClickMenu("menuDebtorsLedgers")
+                      Dim al = newAllLedgerForm(alIndex)
+                      ' Ctrl+P: the print panel; opening and transactions Yes, the address, A4, margin 60, only ledgers with a balance.
+                      ProgramHost.TypeKey(al.DGV, ChrW(16))
+                      Assert.True(al.panelPrintControl.Visible)
+                      ProgramHost.TypeKey(al.txtOpening, " "c)
+                      ProgramHost.TypeKey(al.txtOpening, ChrW(13))
+                      ProgramHost.TypeKey(al.txtTransaction, " "c)
+                      ProgramHost.TypeKey(al.txtTransaction, ChrW(13))
+                      ProgramHost.TypeKey(al.txtAddCont, " "c)
+                      ProgramHost.TypeKey(al.txtAddCont, ChrW(13))
+                      ProgramHost.TypeKey(al.txtPageSize, ChrW(13))
+                      al.txtLeftMrg.Text = "60"
+                      ProgramHost.TypeKey(al.txtLeftMrg, ChrW(13))
+                      ProgramHost.TypeKey(al.txtBalance, " "c)
+                      ProgramHost.TypeKey(al.txtBalance, ChrW(13))
+                      Assert.Equal({"Yes", "Yes", "Address", "A4", "Only"}, {al.txtOpening.Text, al.txtTransaction.Text, al.txtAddCont.Text, al.txtPageSize.Text, al.txtBalance.Text})
+                      Dim before = ProgramHost.Dialogs.Count
+                      al.btnView.PerformClick()
+                      Dim pv = ProgramHost.Forms.PrintPriviewForm
+                      Assert.True(pv.Visible)
+                      Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
+                      AddHandler doc.PrintPage, Sub(s, e) pages += 1
+                      AddHandler doc.EndPrint, Sub(s, e) ended = True
+                      ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Assert.Equal(1, pages)
+                      pv.btnClose.PerformClick()
                       al.Close()
                       alIndex -= 1
                       ProgramHost.Forms.mainform.Enabled = True
