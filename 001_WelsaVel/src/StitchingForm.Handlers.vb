@@ -550,20 +550,22 @@ Partial Public Class StitchingForm
     Friend Shared Sub Print_Slip(owner As Form, focusTo As Control, grid As DataGridView, pp As String, title As String, head As String(), cols As String(), foot As String())
         Dim pd As New Printing.PrintDocument
         AddHandler pd.PrintPage, Sub(s As Object, ev As Printing.PrintPageEventArgs)
-                                     Dim f As New Font("Courier New", 10), y As Single = 30
-                                     ev.Graphics.DrawString(compname, New Font("Times New Roman", 18, FontStyle.Bold), Brushes.Black, 50, y)
-                                     y += 40
-                                     For Each l As String In New String() {title}.Concat(head)
-                                         ev.Graphics.DrawString(l, f, Brushes.Black, 50, y) : y += 18
-                                     Next
-                                     y += 10
-                                     For Each r As DataGridViewRow In grid.Rows
-                                         ev.Graphics.DrawString(String.Join("  ", cols.Select(Function(c) r.Cells(c).Value & String.Empty)), f, Brushes.Black, 50, y) : y += 18
-                                     Next
-                                     y += 10
-                                     For Each l As String In foot
-                                         ev.Graphics.DrawString(l, f, Brushes.Black, 450, y) : y += 18
-                                     Next
+                                     Dim y As Single = 30
+                                     Using f As New Font("Courier New", 10), fHead As New Font("Times New Roman", 18, FontStyle.Bold)
+                                         ev.Graphics.DrawString(compname, fHead, Brushes.Black, 50, y)
+                                         y += 40
+                                         For Each l As String In New String() {title}.Concat(head)
+                                             ev.Graphics.DrawString(l, f, Brushes.Black, 50, y) : y += 18
+                                         Next
+                                         y += 10
+                                         For Each r As DataGridViewRow In grid.Rows
+                                             ev.Graphics.DrawString(String.Join("  ", cols.Select(Function(c) r.Cells(c).Value & String.Empty)), f, Brushes.Black, 50, y) : y += 18
+                                         Next
+                                         y += 10
+                                         For Each l As String In foot
+                                             ev.Graphics.DrawString(l, f, Brushes.Black, 450, y) : y += 18
+                                         Next
+                                     End Using
                                  End Sub
         If pp = "view" Then
             owner.Enabled = False
