@@ -18,6 +18,7 @@ Partial Public Class AccountSingleEntryForm
         ' A post-dated cheque received (meAsPDC "REC") has no bank yet: the bank takes it when the
         ' cheque is deposited (PDCpostForm), so only the party's line is kept.
         Dim noCash As Boolean = (meAsPDC = "REC" AndAlso Trim(cashCode & String.Empty).Length = 0)
+        If noCash Then cashCode = String.Empty
         If amount <= 0 OrElse Trim(myPartyCode & String.Empty).Length = 0 OrElse (Trim(cashCode & String.Empty).Length = 0 AndAlso Not noCash) Then Exit Sub
 
         Try
