@@ -322,6 +322,29 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
+    ' V4: SetUps > Printer Setups > For Printing: Enter on port 11, the print dialog's OK on the default printer (PDF).
+    <Fact>
+    Public Sub PrinterSetup_APrinterChosenForAPortIsSavedAndListed()
+        ProgramHost.Run(Sub()
+                            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
+                            JetTestDb.Run(connectionString, "delete from prnSetup where id='11' and cmp=?", cmp)
+                            ProgramHost.ClickMenu("menuPrintSetupsforPrinting")
+                            Dim f = ProgramHost.Forms.WavesPrinterSetupForm
+                            f.DGV.CurrentCell = f.DGV("printer", 0)
+                            JobsYearTests.AnswerFileDialog()
+                            Try
+                                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                Assert.Equal("PDF", f.DGV("printer", 0).Value)
+                                Assert.Equal("LASER", f.DGV("type", 0).Value)
+                                Assert.Equal("PDF", JetTestDb.Scalar(connectionString, "select nameprn from prnSetup where id='11' and cmp=?", cmp))
+                                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from prnSetup where id='11' and cmp=?", cmp)
+                            End Try
+                        End Sub)
+    End Sub
+
     ' ---- helpers
 
     Private Shared Function VisibleForms() As List(Of Form)
