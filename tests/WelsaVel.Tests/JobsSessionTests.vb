@@ -345,6 +345,31 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
+    ' V3: SetUps > Themes, RED clicked and applied; it holds after the year is opened again. HotKeys > Desktop then
+    ' brings the main window forward for a user with the desktop right.
+    <Fact>
+    Public Sub Themes_AThemeAppliedHoldsAfterTheYearIsOpenedAgain()
+        ProgramHost.Run(Sub()
+                            Try
+                                ProgramHost.ClickMenu("ThemesMenu")
+                                Dim f = ProgramHost.Forms.WavesThemeForm
+                                Assert.True(f.Visible)
+                                f.DGV.CurrentCell = f.DGV("theme", 2)
+                                ProgramHost.Raise(f.DGV, "OnClick", EventArgs.Empty)
+                                Assert.True(CBool(f.DGV("checked", 2).Value))
+                                f.btnApply.PerformClick()
+                                f.btnCancel.PerformClick()
+                                ReopenA01()
+                                Assert.Equal("03", Setting.Theme)
+                                ProgramHost.ClickMenu("menuChangeDesktop")
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                JetTestDb.Run(connectionString, "update slipno set mf12='01'")
+                                Setting.Theme = "01"
+                            End Try
+                        End Sub)
+    End Sub
+
     ' ---- helpers
 
     Private Shared Function VisibleForms() As List(Of Form)
