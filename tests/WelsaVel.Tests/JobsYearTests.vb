@@ -104,6 +104,44 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ' U4: Utilities > Re-Update > Batch makes the batches of the bills' lines (J SOAP's purchase and sale), then
+    ' Item Rates from Batch (SURE, Enter) writes the batch's rates into its item. The items' rates and the batches are put back.
+    <Fact>
+    Public Sub ReUpdate_ABatchsRatesReachItsItem()
+        Job(Sub()
+                JobsReportsTests.MakeData()
+                Dim code = JobsReportsTests.ItemCode
+                Dim rates = JetTestDb.Table(connectionString, "select code,ratea,prate,lprate,mrp,rateb,ratec from items")
+                Dim batched = JetTestDb.Table(connectionString, "select distinct code from probat").Rows.Cast(Of DataRow).Select(Function(r) r(0)).ToList()
+                Dim askBatch = Setting.Askbatch
+                Try
+                    Setting.Askbatch = "Y"
+                    ProgramHost.ClickMenu("menuReUpdateBatch")
+                    Dim batch = JetTestDb.Table(connectionString, "select ratea,prate,mrp from probat where code=?", code)
+                    Assert.Equal(1, batch.Rows.Count)
+                    Assert.NotEqual(200.0, CDbl(batch.Rows(0)("mrp")))
+                    ProgramHost.ClickMenu("menuRepostItemMasterRate")
+                    Dim sure = ProgramHost.Forms.WavesSureForm
+                    Assert.Equal("ITEMS RATE UPDATE", sure.lblTitle.Text)
+                    sure.txtSure.Text = "SURE"
+                    ProgramHost.PressKey(sure.txtSure, Keys.Enter)
+                    Dim item = JetTestDb.Table(connectionString, "select ratea,prate,mrp from items where code=?", code).Rows(0)
+                    For Each c In {"ratea", "prate", "mrp"}
+                        Assert.Equal(CDbl(batch.Rows(0)(c)), CDbl(item(c)))
+                    Next
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                Finally
+                    Setting.Askbatch = askBatch
+                    For Each r As DataRow In rates.Rows
+                        JetTestDb.Run(connectionString, "update items set ratea=?,prate=?,lprate=?,mrp=?,rateb=?,ratec=? where code=?", r("ratea"), r("prate"), r("lprate"), r("mrp"), r("rateb"), r("ratec"), r("code"))
+                    Next
+                    For Each c In JetTestDb.Table(connectionString, "select distinct code from probat").Rows.Cast(Of DataRow).Select(Function(r) r(0)).Except(batched)
+                        JetTestDb.Run(connectionString, "delete from probat where code=?", c)
+                    Next
+                End Try
+            End Sub)
+    End Sub
+
     ' ---- helpers
 
     ''' <summary>
