@@ -142,6 +142,37 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ' U5: Utilities > Wrong Data Entries, each list run and closed; a ledger saved twice under one name through the
+    ' ledger master is the entry the duplicate ledgers' list shows.
+    <Fact>
+    Public Sub WrongDataEntries_EachListRuns_AndTheDuplicateLedgerIsListed()
+        Job(Sub()
+                JobsReportsTests.MakeData()
+                Try
+                    JobsMastersTests.AddLedger("U5 TWICE TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                    JobsMastersTests.AddLedger("U5 TWICE TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "NASIK")
+                    Assert.Equal(2, CInt(JetTestDb.Scalar(connectionString, "select count(*) from ledgername where lname='U5 TWICE TRADERS'")))
+                    ProgramHost.Dialogs.Clear()
+                    For Each menu In {"menuWrongDateAccounts", "menuWrongDateInventoryBills", "menuWrongDateInventory", "menuBillNotSaveProperItems", "MenuDuplicateLedgers"}
+                        Dim before = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList()
+                        ProgramHost.ClickMenu(menu)
+                        If menu = "MenuDuplicateLedgers" Then
+                            Dim names = newLedgerForm(ledIndex).DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) Trim(CStr(r.Cells("lname").Value & ""))).ToList()
+                            Assert.Equal(2, names.Where(Function(n) n = "U5 TWICE TRADERS").Count())
+                        End If
+                        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).Except(before).Reverse().ToList()
+                            f.Close()
+                        Next
+                        ProgramHost.Forms.mainform.Enabled = True
+                    Next
+                    Assert.DoesNotContain(ProgramHost.Dialogs, Function(d) d.StartsWith("Exception"))
+                Finally
+                    JetTestDb.Run(connectionString, "delete from ledgername where lname='U5 TWICE TRADERS'")
+                    LorbeVik.LedgerModule.DataTable_Ledgers()
+                End Try
+            End Sub)
+    End Sub
+
     ' ---- helpers
 
     ''' <summary>
