@@ -1051,7 +1051,7 @@ Public Class WavesOnlineCustomersForm
         cust.Custbranch = compid
         cust.UserId = DGV("id", DGV.CurrentRow.Index).Value
         cust.UserMobile = DGV("mobile", DGV.CurrentRow.Index).Value
-        cust.Lname = DGV("Lname", DGV.CurrentRow.Index).Value
+        cust.Lname = DGV("lname", DGV.CurrentRow.Index).Value
         cust.Lcity = DGV("city", DGV.CurrentRow.Index).Value
         cust.Stock = txtStock.Text
         cust.Mf1 = txtMsg.Text
@@ -1096,7 +1096,7 @@ Public Class WavesOnlineCustomersForm
         cust.Custbranch = compid
         cust.UserId = DGV("id", DGV.CurrentRow.Index).Value
         cust.UserMobile = DGV("mobile", DGV.CurrentRow.Index).Value
-        cust.Lname = DGV("Lname", DGV.CurrentRow.Index).Value
+        cust.Lname = DGV("lname", DGV.CurrentRow.Index).Value
         cust.Lcity = DGV("city", DGV.CurrentRow.Index).Value
         ' Stock and message fields are taken from whatever the edit panel last held.
         cust.Stock = txtStock.Text

@@ -272,4 +272,48 @@ Public Class JobsSyncTests
         End Try
     End Sub
 
+    ' T2: Utilities > Online Customer Setup, just behind its add-on check (refused: the syncApp add-on is not bought),
+    ' the list opened as the pass branch opens it: Enter on a customer, Activate makes the app login on the service,
+    ' which the list shows Live when opened again, and Utilities > Customer Log Book lists.
+    <Fact>
+    Public Sub T2_ACustomersAppLoginIsMadeAndListed()
+        ProgramHost.RunDayFirst(
+            Sub()
+                CreateLedger("T2 APP SHOP", "4 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000072")
+                ProgramHost.Dialogs.Clear()
+                ProgramHost.ClickMenu("menuOnlineCustomerSetup")
+                Assert.Contains("Purchase Required for this AddOn", ProgramHost.Dialogs.FirstOrDefault())
+                Dim f = ProgramHost.Forms.WavesOnlineCustomersForm
+                Dim open = Sub()
+                               ProgramHost.Forms.mainform.Enabled = False
+                               unloadframe()
+                               f.meLoadFrom = ProgramHost.Forms.mainform : f.meLoadFor = "customer" : f.myCustCount = 5
+                               f.getCustomers()
+                               f.Show()
+                               f.DGV.Focus()
+                           End Sub
+                open()
+                JobsMastersTests.SeekRow(f.DGV, "lname", "T2 APP SHOP")
+                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                ' Mono's grid moves to the next row after the Enter its KeyDown handled (README, still open); .NET stays.
+                JobsMastersTests.SeekRow(f.DGV, "lname", "T2 APP SHOP")
+                f.BtnActivate.PerformClick()
+                ' Live goes first in the list (sorted by status).
+                Assert.Equal("T2 APP SHOP", f.DGV("lname", 0).Value)
+                Assert.Equal("Live", f.DGV("sts", 0).Value)
+                f.btnSaveQuit.PerformClick()
+                open()
+                Assert.Equal("T2 APP SHOP", f.DGV("lname", 0).Value)
+                Assert.Equal("Live", f.DGV("sts", 0).Value)
+                f.btnSaveQuit.PerformClick()
+                ProgramHost.ClickMenu("menuCustomerLoginDetails")
+                Dim log = ProgramHost.Forms.CustomerOnlineLogBookForm
+                Dim values = log.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("value").Value & "")).ToList()
+                Assert.Contains("T2 APP SHOP", values)
+                Assert.Contains("9800000072", values)
+                ProgramHost.PressKey(log.DGV, Keys.Escape)
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
 End Class
