@@ -370,6 +370,39 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
+    ' O2: SetUps > WhatsApp Templates, Enter on the first setup, F2 in the template list, a new template saved,
+    ' listed and chosen (Enter) for the setup; then Bulk WhatsApp > Api Balance (the service sells no credits: 0).
+    <Fact>
+    Public Sub WhatsAppTemplates_ANewTemplateIsSavedListedAndChosen_AndTheBalanceAnswers()
+        ProgramHost.Run(Sub()
+                            Try
+                                ProgramHost.ClickMenu("MenuWhatsAppTemplates")
+                                Dim s = ProgramHost.Forms.WhatsAppSetupsForm
+                                s.DGV.CurrentCell = s.DGV("question", 0)
+                                ProgramHost.PressKey(s.DGV, Keys.Enter)
+                                Dim l = ProgramHost.Forms.WhatsAppTemplateListForm
+                                ProgramHost.PressKey(l.DGV, Keys.F2)
+                                Dim n = ProgramHost.Forms.WhatsAppTemplateNewForm
+                                n.TxtName.Texts = "o2_bill_alert" : n.TxtUsedFor.Texts = "SALE BILL" : n.TxtTemplate.Texts = "Dear {{1}}, your bill is ready"
+                                n.BtnSave.PerformClick()
+                                JobsMastersTests.SeekRow(l.DGV, "smsId", "o2_bill_alert")
+                                Assert.Equal("SALE BILL", l.DGV("usedfor", l.DGV.CurrentRow.Index).Value)
+                                ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                Assert.Equal("o2_bill_alert", s.DGV("answer", 0).Value)
+                                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                                ProgramHost.Dialogs.Clear()
+                                ProgramHost.ClickMenu("MenuWhatsAppBalance")
+                                ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Count > 0, "the balance")
+                                Assert.Equal("WhatsApp Api Balance is 0", ProgramHost.Dialogs(0))
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from WABASetups where templateid in (select id from WABATemplate where smsid='o2_bill_alert')")
+                                JetTestDb.Run(connectionString, "delete from WABATemplate where smsid='o2_bill_alert'")
+                                DataTable_WABAs()
+                            End Try
+                        End Sub)
+    End Sub
+
     ' ---- helpers
 
     Private Shared Function VisibleForms() As List(Of Form)
