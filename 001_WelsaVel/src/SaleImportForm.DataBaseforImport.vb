@@ -43,6 +43,8 @@ Partial Public Class SaleImportForm
     ''' wide as its header label.
     ''' </summary>
     Public Sub Create_DGV_column()
+        ' Rows first: Mono drops the rows of cleared columns, and the selection's change then reads cells that are gone.
+        DGV.Rows.Clear()
         DGV.Columns.Clear()
         For Each c As String In {"ono", "orderdate", "orderno", "lname", "add", "city", "amount", "ADV_amount", "duedays", "mrname", "remark4", "remark3", "invtype", "cashcredit", "voucher", "unid"}
             DGV.Columns.Add(c, "")

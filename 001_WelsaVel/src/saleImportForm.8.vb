@@ -581,7 +581,7 @@ Partial Public Class SaleImportForm
                                     Dim mad As Double = Math.Round(iRow.Item("gross amount") / iRow.Item("quantity"), 3)
                                     newTranForm(TFindex).txtItemRate.Text = Format(mad, "0." & StrDup(IIf(meLoadAs = "purchase", Setting.DecimalPurchase, Setting.DecimalSales), "0"))
                                 ElseIf meLoadFor = "Evsano" Then
-                                    newTranForm(TFindex).txtItemRate.Text = Format(Val(iRow.Item("mrp")), "0." & StrDup(IIf(meLoadAs = "purchase", Setting.DecimalPurchase, Setting.DecimalSales), "0"))
+                                    newTranForm(TFindex).txtItemRate.Text = Format(Val(iRow.Item("mrp")), "0." & StrDup(CInt(IIf(meLoadAs = "purchase", Setting.DecimalPurchase, Setting.DecimalSales)), "0"))
                                 ElseIf meLoadFor = "WelsaVel_Import" Then
                                     newTranForm(TFindex).txtItemRate.Text = Format(Val(iRow.Item("rate")), "0." & StrDup(IIf(meLoadAs = "purchase", Setting.DecimalPurchase, Setting.DecimalSales), "0"))
                                     newTranForm(TFindex).txtItemDis1.Text = Format(Val(iRow.Item("itemdisc")), "0." & StrDup(IIf(meLoadAs = "purchase", Setting.DecimalPurchase, Setting.DecimalSales), "0"))

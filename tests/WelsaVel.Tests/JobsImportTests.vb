@@ -13,7 +13,7 @@ Public Class JobsImportTests
     End Function
 
     ''' <summary>Puts a document into a web-service stand-in's store (as the service's own side keeps it).</summary>
-    Private Shared Sub PutDoc(dataDir As String, kind As String, k As String, data As String)
+    Friend Shared Sub PutDoc(dataDir As String, kind As String, k As String, data As String)
         Directory.CreateDirectory(dataDir)
         Using con As New SqliteConnection("Data Source=" & Path.Combine(dataDir, "store.sqlite") & ";Pooling=False")
             con.Open()

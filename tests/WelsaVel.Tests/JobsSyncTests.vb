@@ -316,4 +316,82 @@ Public Class JobsSyncTests
             End Sub)
     End Sub
 
+    ' S4: Wine Reports > Import Purchase: IEMS. The excise system's bill for this shop (its "evsano_purchase" list, which
+    ' nothing in the programs fills; its supplier is the depot, named as the import maps it) is listed for its day, marked and downloaded: the supplier and the brand mapped
+    ' (ledger and item lists, Enter; the salesman left unmapped), and the purchase bill is written. The shop code is typed into the menu's input box.
+    <Fact>
+    Public Sub S4_AnIemsPurchaseIsImportedWithItsItemMapped()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s4-appLoginSer")
+        Dim service As Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    JobsMastersTests.AddLedger("S4 EXCISE DEPOT", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                    CreateItem("S4 RUM 750", "S4 RUM 750", 600, 550, 500, "", 0, "S4 GROUP")
+                    DataTable_Items(0, "")
+                    ' Off today and the year's first day (the report jobs' tests total those days).
+                    Dim billDay = CDate(financialyearfrom).AddDays(If(Today = CDate(financialyearfrom).AddDays(1), 2, 1))
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    JobsImportTests.PutDoc(dataDir, "evsano_purchase", "S4SHOP", "{""Invoice_No"":""S4IEMS1"",""Invoice_Date"":""" & Format(billDay, "yyyy-MM-dd") &
+                        """,""Invoice_Amount"":""6000"",""brand_code"":""S4B750"",""brand_Name"":""S4 IEMS RUM"",""partyName"":""EVSANO (DEFAULT)"",""partycity"":"""",""partyBranch"":"""",""status"":""no"",""batch"":""750"",""qty_in_btl"":""12"",""mrp"":""500""}")
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    AnswerInputBox("S4SHOP")
+                    ProgramHost.ClickMenu("menuImportPurchaseEVSANO")
+                    Assert.Equal("S4SHOP", Setting.ShopCode)
+                    Dim f = ProgramHost.Forms.SaleImportForm
+                    f.txtDateFrom.Text = Format(billDay, "dd-MM-yyyy")
+                    f.btnAccept.PerformClick()
+                    JobsMastersTests.SeekRow(f.DGV, "orderno", "S4IEMS1")
+                    f.DGV.CurrentCell = f.DGV.Rows(f.DGV.CurrentRow.Index).Cells("check")
+                    ProgramHost.TypeKey(f.DGV, "+"c)
+                    f.btnDownloadOrder.PerformClick()
+                    ProgramHost.PressKey(ProgramHost.Forms.MapPartyForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "S4 EXCISE DEPOT")
+                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapPartyForm.btnSave.PerformClick()
+                    ProgramHost.Forms.MapMrForm.btnSave.PerformClick()
+                    ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "S4 RUM 750")
+                    ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                    ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the purchase's import", 120)
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+
+                    Assert.Equal("S4B750", JetTestDb.Scalar(connectionString, "select mapitemcname from mapitem where mapitemname=?", "S4 IEMS RUM"))
+                    Dim line = JetTestDb.Table(connectionString, "select l.lname, i.billname, d.qty from mdis m, dis d, ledgername l, items i where d.unid=m.unid and l.id=m.codep and i.code=d.code and m.type='P' and m.vcn=?", "S4IEMS1")
+                    Assert.Equal(1, line.Rows.Count)
+                    Assert.Equal("S4 EXCISE DEPOT", line.Rows(0)("lname"))
+                    Assert.Equal("S4 RUM 750", line.Rows(0)("billname"))
+                    Assert.Equal(12.0, CDbl(line.Rows(0)("qty")))
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ProgramHost.Run(Sub()
+                                JetTestDb.Run(connectionString, "update slipno set footi1='' where srno=2")
+                                Setting.ShopCode = ""
+                            End Sub)
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
+    ''' <summary>Answers the next input box (a modal form with a text box) as the user does: types the text, then OK.</summary>
+    Private Shared Sub AnswerInputBox(text As String)
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso x.Controls.OfType(Of TextBox)().Any())
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               t.Dispose()
+                               f.Controls.OfType(Of TextBox)().First().Text = text
+                               f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
 End Class
