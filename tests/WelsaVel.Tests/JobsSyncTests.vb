@@ -369,6 +369,18 @@ Public Class JobsSyncTests
                     Assert.Equal("S4 EXCISE DEPOT", line.Rows(0)("lname"))
                     Assert.Equal("S4 RUM 750", line.Rows(0)("billname"))
                     Assert.Equal(12.0, CDbl(line.Rows(0)("qty")))
+
+                    ' Wine Reports > Update MRP: the excise system's new MRP of the brand (its "evsano_mrp" list) is listed.
+                    JobsImportTests.PutDoc(dataDir, "evsano_mrp", "S4SHOP", "{""Code"":" & JetTestDb.Scalar(connectionString, "select code from items where billname=?", "S4 RUM 750").ToString() &
+                        ",""Billname"":""S4 RUM 750"",""Batchno"":""750"",""Mrp"":650,""Mrpold"":600,""Rate"":500,""Groupname"":""S4 GROUP""}")
+                    ProgramHost.ClickMenu("MenuUpdateMRPfromEVSANO")
+                    Dim u = ProgramHost.Forms.WineStoreMrpUpdateForm
+                    ProgramHost.WaitFor(Function() u.DGV.Rows.Count > 0 OrElse ProgramHost.Dialogs.Count > 0, "the new MRP list")
+                    Assert.Equal("S4 RUM 750", u.DGV("Billname", 0).Value)
+                    Assert.Equal(650.0, CDbl(u.DGV("Mrp", 0).Value))
+                    Assert.Equal(600.0, CDbl(u.DGV("Mrpold", 0).Value))
+                    ProgramHost.PressKey(u.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
                 End Sub)
         Finally
             WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
