@@ -310,9 +310,9 @@ Public Class ImportOrderForm
         colCheck.Name = "check"
         DGV_Accounts.Columns.Add(colCheck)
 
-        DGV_Accounts.Columns("Check").Visible = True
-        DGV_Accounts.Columns("Check").Width = 30
-        DGV_Accounts.Columns("Check").DisplayIndex = I_Index
+        DGV_Accounts.Columns("check").Visible = True
+        DGV_Accounts.Columns("check").Width = 30
+        DGV_Accounts.Columns("check").DisplayIndex = I_Index
         I_Index = I_Index + 1
 
         DGV_Accounts.Columns("msgdate").Width = lblMsgDate.Width
@@ -898,6 +898,8 @@ Public Class ImportOrderForm
             newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("pcode") = myPartyCode_Voucher
             newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("ordno") = myPartyOrdno_Voucher
             newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("pname") = myPartyName_Voucher
+            ' The save reads the first line's city (the ledger's, as the screen's own lines carry it).
+            newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("city") = dtLedger.Select("id='" & myPartyCode_Voucher.Replace("'", "''") & "'").Select(Function(l) l("city") & String.Empty).FirstOrDefault() & String.Empty
             newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("e_date") = newVchForm(VFindex).txtDate.Text
             newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("debit") = 0
             newVchForm(VFindex).dtVoucher.Rows(newVchForm(VFindex).dtVoucher.Rows.Count - 1)("credit") = Val(txtAmount.Text)

@@ -40,7 +40,7 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>One voucher line: the side in the Dr/Cr box, Enter (the picker), the ledger, the amount and Enter.</summary>
-    Private Shared Sub EnterLine(f As VoucherEntryForm, side As String, name As String, ordno As String, groupName As String, amount As String)
+    Friend Shared Sub EnterLine(f As VoucherEntryForm, side As String, name As String, ordno As String, groupName As String, amount As String)
         f.txtCD.Text = side
         ProgramHost.PressKey(f.txtCD, Keys.Enter)
         PickLedger(name, ordno, groupName)

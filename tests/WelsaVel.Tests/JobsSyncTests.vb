@@ -406,4 +406,59 @@ Public Class JobsSyncTests
         t.Start()
     End Sub
 
+    ' G5: Sales Order > General Accounts (ImportOrderForm) on the app's database that COMPDATAORDER.TXT names (a SQL Server
+    ' catalog of the OleDb stand-in, where the app keeps its customers' payments): the payment's line, F2, its amount
+    ' and Enter, the customer mapped (ledger list, Enter), and the receipt voucher the screen opens is saved with its cash line.
+    <Fact>
+    Public Sub G5_AnAppPaymentIsSavedAsAReceiptVoucher()
+        Dim setting = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATAORDER.TXT")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    JobsMastersTests.AddLedger("G5 APP CUSTOMER", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                    Dim app = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=G5APP;uid=g5;password=g5"
+                    Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer"))
+                    File.Delete(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer", "G5APP.db"))
+                    JetTestDb.Run(app.Replace("G5APP", "master"), "create database G5APP")
+                    For Each q In {"create table general_accounts (gaid int, entry_date datetime, cust_name varchar(50), cust_add varchar(50), cust_city varchar(50), advance_amt float, mode varchar(20), bank_details varchar(50), status varchar(1))",
+                                   "create table general_accounts_sub (gaid int, entry_date datetime, gtype varchar(20), gno varchar(20), advance_amt float, mode varchar(20), remarks varchar(50))",
+                                   "insert into general_accounts values (1, '" & Format(Today, "yyyy-MM-dd") & "', 'G5 APP SHOP', '', 'PUNE', 500, 'CASH', '', 'N')",
+                                   "insert into general_accounts_sub values (1, '" & Format(Today, "yyyy-MM-dd") & "', 'PAYMENT', 'G5P1', 500, 'CASH', 'FROM APP')"}
+                        JetTestDb.Run(app, q)
+                    Next
+                    File.WriteAllLines(setting, {"127.0.0.1", "G5APP", "g5", "g5", "APP"})
+                    ImportDataSetting()
+                    ProgramHost.Dialogs.Clear()
+
+                    ProgramHost.ClickMenu("menuGeneralAccounts")
+                    Dim f = ProgramHost.Forms.ImportOrderForm
+                    f.DGV_Accounts.CurrentCell = f.DGV_Accounts("lname", 1)
+                    ProgramHost.PressKey(f.DGV_Accounts, Keys.F2)
+                    Assert.Equal("500.00", f.txtAmount.Text)
+                    ProgramHost.PressKey(f.txtAmount, Keys.Enter)
+                    ProgramHost.PressKey(ProgramHost.Forms.MapPartyForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "G5 APP CUSTOMER")
+                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapPartyForm.btnSave.PerformClick()
+                    Dim v = newVchForm(VFindex)
+                    Assert.Equal("RECEIPT", v.meVoucherBook)
+                    JobsAccountsTests.EnterLine(v, "Dr", "CASH", "C2", "CASH IN HAND", "500")
+                    ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                    ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                    v.btnSaveYes.PerformClick()
+                    Dim party = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "G5 APP CUSTOMER")
+                    ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where book='R' and pcode=?", party)) > 0, "the receipt", 30)
+                    Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select sum(credit) from vouchers where book='R' and pcode=?", party)))
+                    Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select sum(v.debit) from vouchers v, ledgername l where l.id=v.pcode and l.lname='CASH' and v.voucher in (select voucher from vouchers where book='R' and pcode=?)", party)))
+                    If v.Visible Then v.Close()
+                    ProgramHost.PressKey(f.DGV_Accounts, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+        Finally
+            File.Delete(setting)
+            ProgramHost.Run(AddressOf ImportDataSetting)
+        End Try
+    End Sub
+
 End Class
