@@ -272,4 +272,193 @@ Public Class JobsSyncTests
         End Try
     End Sub
 
+    ' T2: Utilities > Online Customer Setup, just behind its add-on check (refused: the syncApp add-on is not bought),
+    ' the list opened as the pass branch opens it: Enter on a customer, Activate makes the app login on the service,
+    ' which the list shows Live when opened again, and Utilities > Customer Log Book lists.
+    <Fact>
+    Public Sub T2_ACustomersAppLoginIsMadeAndListed()
+        ProgramHost.RunDayFirst(
+            Sub()
+                CreateLedger("T2 APP SHOP", "4 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000072")
+                ProgramHost.Dialogs.Clear()
+                ProgramHost.ClickMenu("menuOnlineCustomerSetup")
+                Assert.Contains("Purchase Required for this AddOn", ProgramHost.Dialogs.FirstOrDefault())
+                Dim f = ProgramHost.Forms.WavesOnlineCustomersForm
+                Dim open = Sub()
+                               ProgramHost.Forms.mainform.Enabled = False
+                               unloadframe()
+                               f.meLoadFrom = ProgramHost.Forms.mainform : f.meLoadFor = "customer" : f.myCustCount = 5
+                               f.getCustomers()
+                               f.Show()
+                               f.DGV.Focus()
+                           End Sub
+                open()
+                JobsMastersTests.SeekRow(f.DGV, "lname", "T2 APP SHOP")
+                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                ' Mono's grid moves to the next row after the Enter its KeyDown handled (README, still open); .NET stays.
+                JobsMastersTests.SeekRow(f.DGV, "lname", "T2 APP SHOP")
+                f.BtnActivate.PerformClick()
+                ' Live goes first in the list (sorted by status).
+                Assert.Equal("T2 APP SHOP", f.DGV("lname", 0).Value)
+                Assert.Equal("Live", f.DGV("sts", 0).Value)
+                f.btnSaveQuit.PerformClick()
+                open()
+                Assert.Equal("T2 APP SHOP", f.DGV("lname", 0).Value)
+                Assert.Equal("Live", f.DGV("sts", 0).Value)
+                f.btnSaveQuit.PerformClick()
+                ProgramHost.ClickMenu("menuCustomerLoginDetails")
+                Dim log = ProgramHost.Forms.CustomerOnlineLogBookForm
+                Dim values = log.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("value").Value & "")).ToList()
+                Assert.Contains("T2 APP SHOP", values)
+                Assert.Contains("9800000072", values)
+                ProgramHost.PressKey(log.DGV, Keys.Escape)
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
+    ' S4: Wine Reports > Import Purchase: IEMS. The excise system's bill for this shop (its "evsano_purchase" list, which
+    ' nothing in the programs fills; its supplier is the depot, named as the import maps it) is listed for its day, marked and downloaded: the supplier and the brand mapped
+    ' (ledger and item lists, Enter; the salesman left unmapped), and the purchase bill is written. The shop code is typed into the menu's input box.
+    <Fact>
+    Public Sub S4_AnIemsPurchaseIsImportedWithItsItemMapped()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s4-appLoginSer")
+        Dim service As Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    JobsMastersTests.AddLedger("S4 EXCISE DEPOT", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                    CreateItem("S4 RUM 750", "S4 RUM 750", 600, 550, 500, "", 0, "S4 GROUP")
+                    DataTable_Items(0, "")
+                    ' Off today and the year's first day (the report jobs' tests total those days).
+                    Dim billDay = CDate(financialyearfrom).AddDays(If(Today = CDate(financialyearfrom).AddDays(1), 2, 1))
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    JobsImportTests.PutDoc(dataDir, "evsano_purchase", "S4SHOP", "{""Invoice_No"":""S4IEMS1"",""Invoice_Date"":""" & Format(billDay, "yyyy-MM-dd") &
+                        """,""Invoice_Amount"":""6000"",""brand_code"":""S4B750"",""brand_Name"":""S4 IEMS RUM"",""partyName"":""EVSANO (DEFAULT)"",""partycity"":"""",""partyBranch"":"""",""status"":""no"",""batch"":""750"",""qty_in_btl"":""12"",""mrp"":""500""}")
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    AnswerInputBox("S4SHOP")
+                    ProgramHost.ClickMenu("menuImportPurchaseEVSANO")
+                    Assert.Equal("S4SHOP", Setting.ShopCode)
+                    Dim f = ProgramHost.Forms.SaleImportForm
+                    f.txtDateFrom.Text = Format(billDay, "dd-MM-yyyy")
+                    f.btnAccept.PerformClick()
+                    JobsMastersTests.SeekRow(f.DGV, "orderno", "S4IEMS1")
+                    f.DGV.CurrentCell = f.DGV.Rows(f.DGV.CurrentRow.Index).Cells("check")
+                    ProgramHost.TypeKey(f.DGV, "+"c)
+                    f.btnDownloadOrder.PerformClick()
+                    ProgramHost.PressKey(ProgramHost.Forms.MapPartyForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "S4 EXCISE DEPOT")
+                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapPartyForm.btnSave.PerformClick()
+                    ProgramHost.Forms.MapMrForm.btnSave.PerformClick()
+                    ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "S4 RUM 750")
+                    ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                    ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the purchase's import", 120)
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+
+                    Assert.Equal("S4B750", JetTestDb.Scalar(connectionString, "select mapitemcname from mapitem where mapitemname=?", "S4 IEMS RUM"))
+                    Dim line = JetTestDb.Table(connectionString, "select l.lname, i.billname, d.qty from mdis m, dis d, ledgername l, items i where d.unid=m.unid and l.id=m.codep and i.code=d.code and m.type='P' and m.vcn=?", "S4IEMS1")
+                    Assert.Equal(1, line.Rows.Count)
+                    Assert.Equal("S4 EXCISE DEPOT", line.Rows(0)("lname"))
+                    Assert.Equal("S4 RUM 750", line.Rows(0)("billname"))
+                    Assert.Equal(12.0, CDbl(line.Rows(0)("qty")))
+
+                    ' Wine Reports > Update MRP: the excise system's new MRP of the brand (its "evsano_mrp" list) is listed.
+                    JobsImportTests.PutDoc(dataDir, "evsano_mrp", "S4SHOP", "{""Code"":" & JetTestDb.Scalar(connectionString, "select code from items where billname=?", "S4 RUM 750").ToString() &
+                        ",""Billname"":""S4 RUM 750"",""Batchno"":""750"",""Mrp"":650,""Mrpold"":600,""Rate"":500,""Groupname"":""S4 GROUP""}")
+                    ProgramHost.ClickMenu("MenuUpdateMRPfromEVSANO")
+                    Dim u = ProgramHost.Forms.WineStoreMrpUpdateForm
+                    ProgramHost.WaitFor(Function() u.DGV.Rows.Count > 0 OrElse ProgramHost.Dialogs.Count > 0, "the new MRP list")
+                    Assert.Equal("S4 RUM 750", u.DGV("Billname", 0).Value)
+                    Assert.Equal(650.0, CDbl(u.DGV("Mrp", 0).Value))
+                    Assert.Equal(600.0, CDbl(u.DGV("Mrpold", 0).Value))
+                    ProgramHost.PressKey(u.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ProgramHost.Run(Sub()
+                                JetTestDb.Run(connectionString, "update slipno set footi1='' where srno=2")
+                                Setting.ShopCode = ""
+                            End Sub)
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
+    ''' <summary>Answers the next input box (a modal form with a text box) as the user does: types the text, then OK.</summary>
+    Private Shared Sub AnswerInputBox(text As String)
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso x.Controls.OfType(Of TextBox)().Any())
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               t.Dispose()
+                               f.Controls.OfType(Of TextBox)().First().Text = text
+                               f.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ' G5: Sales Order > General Accounts (ImportOrderForm) on the app's database that COMPDATAORDER.TXT names (a SQL Server
+    ' catalog of the OleDb stand-in, where the app keeps its customers' payments): the payment's line, F2, its amount
+    ' and Enter, the customer mapped (ledger list, Enter), and the receipt voucher the screen opens is saved with its cash line.
+    <Fact>
+    Public Sub G5_AnAppPaymentIsSavedAsAReceiptVoucher()
+        Dim setting = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATAORDER.TXT")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    JobsMastersTests.AddLedger("G5 APP CUSTOMER", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                    Dim app = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=G5APP;uid=g5;password=g5"
+                    Directory.CreateDirectory(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer"))
+                    File.Delete(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer", "G5APP.db"))
+                    JetTestDb.Run(app.Replace("G5APP", "master"), "create database G5APP")
+                    For Each q In {"create table general_accounts (gaid int, entry_date datetime, cust_name varchar(50), cust_add varchar(50), cust_city varchar(50), advance_amt float, mode varchar(20), bank_details varchar(50), status varchar(1))",
+                                   "create table general_accounts_sub (gaid int, entry_date datetime, gtype varchar(20), gno varchar(20), advance_amt float, mode varchar(20), remarks varchar(50))",
+                                   "insert into general_accounts values (1, '" & Format(Today, "yyyy-MM-dd") & "', 'G5 APP SHOP', '', 'PUNE', 500, 'CASH', '', 'N')",
+                                   "insert into general_accounts_sub values (1, '" & Format(Today, "yyyy-MM-dd") & "', 'PAYMENT', 'G5P1', 500, 'CASH', 'FROM APP')"}
+                        JetTestDb.Run(app, q)
+                    Next
+                    File.WriteAllLines(setting, {"127.0.0.1", "G5APP", "g5", "g5", "APP"})
+                    ImportDataSetting()
+                    ProgramHost.Dialogs.Clear()
+
+                    ProgramHost.ClickMenu("menuGeneralAccounts")
+                    Dim f = ProgramHost.Forms.ImportOrderForm
+                    f.DGV_Accounts.CurrentCell = f.DGV_Accounts("lname", 1)
+                    ProgramHost.PressKey(f.DGV_Accounts, Keys.F2)
+                    Assert.Equal("500.00", f.txtAmount.Text)
+                    ProgramHost.PressKey(f.txtAmount, Keys.Enter)
+                    ProgramHost.PressKey(ProgramHost.Forms.MapPartyForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "G5 APP CUSTOMER")
+                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapPartyForm.btnSave.PerformClick()
+                    Dim v = newVchForm(VFindex)
+                    Assert.Equal("RECEIPT", v.meVoucherBook)
+                    JobsAccountsTests.EnterLine(v, "Dr", "CASH", "C2", "CASH IN HAND", "500")
+                    ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                    ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                    v.btnSaveYes.PerformClick()
+                    Dim party = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "G5 APP CUSTOMER")
+                    ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where book='R' and pcode=?", party)) > 0, "the receipt", 30)
+                    Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select sum(credit) from vouchers where book='R' and pcode=?", party)))
+                    Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select sum(v.debit) from vouchers v, ledgername l where l.id=v.pcode and l.lname='CASH' and v.voucher in (select voucher from vouchers where book='R' and pcode=?)", party)))
+                    If v.Visible Then v.Close()
+                    ProgramHost.PressKey(f.DGV_Accounts, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+        Finally
+            File.Delete(setting)
+            ProgramHost.Run(AddressOf ImportDataSetting)
+        End Try
+    End Sub
+
 End Class
