@@ -46,7 +46,7 @@ Public Class JobsReportsTests
     ''' ledgers, InsertTransactionMdis writes header, line and vouchers in one transaction, and
     ''' update_StockDis_CodeWise restates the item's stock (as MainMdi.backgroundStock_DoWork does).
     ''' </summary>
-    Private Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date)
+    Friend Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date)
         Dim taxable = qty * rate, half = Math.Round(taxable * 0.025, 2), total = taxable + 2 * half
         Dim voucherNo = GetVoucherNo()
         Dim unid = New UniqueRandomString().Generate()

@@ -319,4 +319,75 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ''' <summary>A party (the ledger master) with a credit sale bill of qty at 150 of the item (JobsReportsTests' writer); its id.</summary>
+    Private Shared Function PartyWithBill(name As String, billNo As String, item As Double, qty As Double) As String
+        If JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows.Count = 0 Then JobsMastersTests.AddLedger(name, "SUNDRY DEBTORS")
+        Dim id = JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows(0)(0).ToString()
+        Dim old = JobsReportsTests.ItemCode
+        JobsReportsTests.ItemCode = item
+        Try
+            JobsReportsTests.SaveBill("S", id, billNo, qty, 150, Today)
+        Finally
+            JobsReportsTests.ItemCode = old
+        End Try
+        Return id
+    End Function
+
+    ''' <summary>A merge screen from its menu: Space on each box, the row sought in the picker (pick: its grid on the row) and Enter, then Merge &amp; Delete.</summary>
+    Private Shared Sub Merge(menu As String, from As String, into As String, pick As Func(Of String, DataGridView))
+        ProgramHost.ClickMenu(menu)
+        Dim f = ProgramHost.Forms.WavesMergeForm
+        For Each side In {Tuple.Create(f.txtFrom, from), Tuple.Create(f.txtTo, into)}
+            ProgramHost.PressKey(side.Item1, Keys.Space)
+            ProgramHost.PressKey(pick(side.Item2), Keys.Enter)
+            Assert.Equal(side.Item2, side.Item1.Text)
+        Next
+        f.btnMergeDelete.PerformClick()
+        f.btnCancel.PerformClick()
+        Assert.True(ProgramHost.Forms.mainform.Enabled)
+    End Sub
+
+    ' C6: Merge Account Master > Ledger: two parties with a bill each; the first merged into the
+    ' second and deleted: both bills are now the second's.
+    <Fact>
+    Public Sub C6_MergeLedger_MovesTheBillsAndDropsTheOther()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    Dim a = PartyWithBill("C6 MERGE FROM", "C6S1", JobsReportsTests.ItemCode, 1)
+                                    Dim b = PartyWithBill("C6 MERGE INTO", "C6S2", JobsReportsTests.ItemCode, 1)
+                                    Merge("menuMergeAccountsLedger", "C6 MERGE FROM", "C6 MERGE INTO", Function(n)
+                                                                                                               newLedgerForm(ledIndex).lblSearch.Text = n : newLedgerForm(ledIndex).DirectSerch()
+                                                                                                               JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", n)
+                                                                                                               Return newLedgerForm(ledIndex).DGV
+                                                                                                           End Function)
+                                    Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from ledgername where id=" & a)))
+                                    Assert.Equal("C6S1,C6S2", String.Join(",", JetTestDb.Table(connectionString, "select vcn from mdis where codep=? order by vcn", b).Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+                                    Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from vouchers where pcode='" & a & "'")))
+                                End Sub)
+    End Sub
+
+    ' D7: Merge Inventory Master > Item: two items sold (2 and 3); the first merged into the second
+    ' and deleted: the sale lines and the stock follow (-5).
+    <Fact>
+    Public Sub D7_MergeItem_MovesTheLinesAndTheStock()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    For Each n In {"D7 MERGE FROM", "D7 MERGE INTO"}
+                                        CreateItem(n, n, 200, 150, 100, "T", 5, "D7 GROUP", "3401")
+                                    Next
+                                    Dim code = Function(n As String) CDbl(JetTestDb.Table(connectionString, "select code from items where billname=?", n).Rows(0)(0))
+                                    Dim a = code("D7 MERGE FROM"), b = code("D7 MERGE INTO")
+                                    PartyWithBill("D7 PARTY", "D7S1", a, 2)
+                                    PartyWithBill("D7 PARTY", "D7S2", b, 3)
+                                    DataTable_Items(0, "")
+                                    Merge("menuMergeInventoryItem", "D7 MERGE FROM", "D7 MERGE INTO", Function(n)
+                                                                                                             JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", n)
+                                                                                                             Return newItemListForm(ifIndex).DGV
+                                                                                                         End Function)
+                                    Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from items where code=" & a)))
+                                    Assert.Equal(2, CInt(Scalar(connectionString, "select count(*) from dis where code=" & b)))
+                                    Assert.Equal(-5.0, CDbl(Scalar(connectionString, "select balance from items where code=" & b)))
+                                End Sub)
+    End Sub
+
 End Class
