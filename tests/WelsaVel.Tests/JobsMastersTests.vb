@@ -131,7 +131,7 @@ Public Class JobsMastersTests
     End Sub
 
     ''' <summary>Item group add: the name, the HSN/SAC code, Enter and the "Save Group" question (Yes).</summary>
-    Private Shared Sub AddItemGroup(name As String)
+    Friend Shared Sub AddItemGroup(name As String)
         ProgramHost.ClickMenu("groupaddmenu")
         Dim g = ProgramHost.Forms.newgroupform
         g.txtGroupName.Text = name

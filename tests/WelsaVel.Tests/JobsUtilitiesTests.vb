@@ -390,4 +390,29 @@ Public Class JobsUtilitiesTests
                                 End Sub)
     End Sub
 
+    ' D8: Multi Editing > Item Wise Company: two items ticked (Space), Insert, a company picked:
+    ' both items are saved under it.
+    <Fact>
+    Public Sub D8_ItemWiseCompany_TwoTickedItemsTakeThePickedCompany()
+        ProgramHost.Run(Sub()
+                            CreateItem("D8 ONE", "D8 ONE", 200, 150, 100, "T", 5, "D8 OLD CO", "3401")
+                            CreateItem("D8 TWO", "D8 TWO", 200, 150, 100, "T", 5, "D8 OLD CO", "3401")
+                            JobsMastersTests.AddItemGroup("D8 NEW CO")
+                            ProgramHost.ClickMenu("menuMultiEditing_ItemWiseCompany")
+                            Dim f = ProgramHost.Forms.ItemWiseCompanyForm
+                            For Each n In {"D8 ONE", "D8 TWO"}
+                                JobsMastersTests.SeekRow(f.DGV, "billname", n)
+                                ProgramHost.TypeKey(f.DGV, " "c)
+                            Next
+                            ProgramHost.PressKey(f.DGV, Keys.Insert)
+                            Dim g = ProgramHost.Forms.ItemGroupListForm
+                            JobsMastersTests.SeekRow(g.DGV, "sname", "D8 NEW CO")
+                            ProgramHost.PressKey(g.DGV, Keys.Enter)
+                            Dim t = JetTestDb.Table(connectionString, "select i.billname, s.sname from items i, supportall s where s.code=i.gcode and s.sgcode='GROUP' and i.billname like 'D8 %' order by i.billname")
+                            Assert.Equal("D8 ONE D8 NEW CO|D8 TWO D8 NEW CO", String.Join("|", t.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1))))
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
 End Class
