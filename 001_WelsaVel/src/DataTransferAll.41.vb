@@ -142,6 +142,8 @@ Partial Module DataTransferAll
                                 addledgerform.Refresh()
                                 addledgerform.ledadd()
                                 ShortCode = addledgerform.MyLedgerId
+                                ' LoadLedger_Detail reads the new ledger from dtLedger.
+                                DataTable_Ledgers()
                                 addledgerform.NameKey = 27
                                 addledgerform.Close()
                                 ShadowForm1.Close()
@@ -196,6 +198,8 @@ Partial Module DataTransferAll
                                 addledgerform.Refresh()
                                 addledgerform.ledadd()
                                 ShortCode = addledgerform.MyLedgerId
+                                ' LoadLedger_Detail reads the new ledger from dtLedger.
+                                DataTable_Ledgers()
                                 addledgerform.NameKey = 27
                                 addledgerform.Close()
                                 ShadowForm1.Close()

@@ -133,6 +133,8 @@ Partial Module DataTransferAll
                                 addledgerform.Refresh()
                                 addledgerform.ledadd()
                                 txtPartyCode = addledgerform.MyLedgerId
+                                ' LoadLedger_Detail reads the new ledger from dtLedger.
+                                DataTable_Ledgers()
                                 addledgerform.NameKey = 27
                                 addledgerform.Close()
                                 ShadowForm1.Close()
@@ -182,6 +184,8 @@ Partial Module DataTransferAll
                                 addledgerform.Refresh()
                                 addledgerform.ledadd()
                                 txtPartyCode = addledgerform.MyLedgerId
+                                ' LoadLedger_Detail reads the new ledger from dtLedger.
+                                DataTable_Ledgers()
                                 addledgerform.NameKey = 27
                                 addledgerform.Close()
                                 ShadowForm1.Close()

@@ -126,6 +126,8 @@ Partial Module DataTransferAll
                                 addledgerform.Refresh()
                                 addledgerform.ledadd()
                                 ledid = addledgerform.MyLedgerId
+                                ' LoadLedger_Detail reads the new ledger from dtLedger.
+                                DataTable_Ledgers()
                                 addledgerform.NameKey = 27
                                 addledgerform.Close()
                                 ShadowForm1.Close()
@@ -181,6 +183,8 @@ Partial Module DataTransferAll
                                 addledgerform.Refresh()
                                 addledgerform.ledadd()
                                 ledid = addledgerform.MyLedgerId
+                                ' LoadLedger_Detail reads the new ledger from dtLedger.
+                                DataTable_Ledgers()
                                 addledgerform.NameKey = 27
                                 addledgerform.Close()
                                 ShadowForm1.Close()

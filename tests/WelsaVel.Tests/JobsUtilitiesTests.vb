@@ -9,10 +9,10 @@ Imports WelsaVel
 Public Class JobsUtilitiesTests
 
     ''' <summary>The file the next file/folder dialog is answered with (OK); Nothing answers Cancel.</summary>
-    Private Shared nextFile As String
+    Friend Shared nextFile As String
 
     ''' <summary>Answers the program's Open/Folder dialogs (Mono's DialogForm) while work runs.</summary>
-    Private Shared Sub WithDialogs(work As Action)
+    Friend Shared Sub WithDialogs(work As Action)
         Dim timer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    Dim formType = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
