@@ -72,4 +72,30 @@ Public Class JobsChartFormsTests
                 f.btnCancel.PerformClick()
             End Sub)
     End Sub
+
+    ' H5: a credit bill saved without its open-bill rows; Dues/Outstanding > Edit O/s Debtors (the
+    ' re-adjust screen, "UPDATE OUTSTANDING") makes them, and Debtors > Whole Party then lists the
+    ' unpaid bill with its balance.
+    <Fact>
+    Public Sub H5_ReAdjustedOutstanding_ListsTheUnpaidCreditBill()
+        Job(Sub()
+                Dim party = JobsUtilitiesTests.PartyWithBill("H5 DEBTOR", "H5S1", JobsReportsTests.ItemCode, 2)
+                Assert.Equal(0, JetTestDb.Table(connectionString, "select * from pendings where ord=?", party).Rows.Count)
+                ProgramHost.ClickMenu("menuEOSundryDebtors")
+                Dim ed = ProgramHost.Forms.OutStandingEditForm
+                ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                ed.txtAns.Text = "UPDATE OUTSTANDING"
+                ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                Dim f = newOutStandingForm(OutIndex)
+                ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S1")
+                Assert.Equal("H5 DEBTOR", CStr(row.Cells("Name").Value).Trim())
+                Assert.Equal(315.0, Val(row.Cells("Balance").Value))
+                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
 End Class

@@ -320,7 +320,7 @@ Public Class JobsUtilitiesTests
     End Sub
 
     ''' <summary>A party (the ledger master) with a credit sale bill of qty at 150 of the item (JobsReportsTests' writer); its id.</summary>
-    Private Shared Function PartyWithBill(name As String, billNo As String, item As Double, qty As Double) As String
+    Friend Shared Function PartyWithBill(name As String, billNo As String, item As Double, qty As Double) As String
         If JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows.Count = 0 Then JobsMastersTests.AddLedger(name, "SUNDRY DEBTORS")
         Dim id = JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows(0)(0).ToString()
         Dim old = JobsReportsTests.ItemCode
