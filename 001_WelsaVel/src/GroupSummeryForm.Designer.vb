@@ -267,7 +267,6 @@ Partial Class GroupSummeryForm
         Me.DGV_Trial.ColumnHeadersVisible = False
         Me.DGV_Trial.RowHeadersVisible = False
         Me.DGV_Trial.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.DGV_Trial.Visible = False
         '
         'Label1
         '
@@ -695,7 +694,6 @@ Partial Class GroupSummeryForm
         '
         'panelBack
         '
-        Me.panelBack.Dock = System.Windows.Forms.DockStyle.Top
         Me.panelBack.Name = "panelBack"
         Me.panelBack.Size = New System.Drawing.Size(300, 70)
         Me.panelBack.Controls.Add(Me.lblUpto)

@@ -98,4 +98,24 @@ Public Class JobsChartFormsTests
                 Assert.True(ProgramHost.Forms.mainform.Enabled)
             End Sub)
     End Sub
+
+    ' I4: Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
+    ' a party's credit bill shows as its debit balance.
+    <Fact>
+    Public Sub I4_GroupSummary_OpensSundryDebtorsWithTheParty()
+        Job(Sub()
+                JobsUtilitiesTests.PartyWithBill("I4 DEBTOR", "I4S1", JobsReportsTests.ItemCode, 2)
+                ProgramHost.ClickMenu("menuGroupSummary")
+                Dim f = newGroupSummeryForm(gsInd)
+                Assert.Contains("SUNDRY DEBTORS", Texts(f.DGV_Trial, "glname"))
+                f.DGV_Trial.CurrentCell = f.DGV_Trial.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("glname").Value) = "SUNDRY DEBTORS").Cells("glname")
+                ProgramHost.PressKey(f.DGV_Trial, Keys.Enter)
+                Assert.True(f.DGV.Visible)
+                Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("glname").Value).Trim() = "I4 DEBTOR")
+                Assert.Equal("315.00", row.Cells("debit").Value)
+                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                ProgramHost.PressKey(f.DGV_Trial, Keys.Escape)
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
 End Class

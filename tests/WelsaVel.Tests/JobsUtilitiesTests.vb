@@ -319,7 +319,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ''' <summary>A party (the ledger master) with a credit sale bill of qty at 150 of the item (JobsReportsTests' writer); its id.</summary>
+    ''' <summary>A party (the ledger master) with a credit sale bill of qty at 150 of the item (JobsReportsTests' writer) in its balance; its id.</summary>
     Friend Shared Function PartyWithBill(name As String, billNo As String, item As Double, qty As Double) As String
         If JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows.Count = 0 Then JobsMastersTests.AddLedger(name, "SUNDRY DEBTORS")
         Dim id = JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows(0)(0).ToString()
@@ -330,6 +330,8 @@ Public Class JobsUtilitiesTests
         Finally
             JobsReportsTests.ItemCode = old
         End Try
+        ' The party's balance restated from its vouchers, as after a keyed bill.
+        Update_Bill_Ledger(CStr(id), "")
         Return id
     End Function
 
