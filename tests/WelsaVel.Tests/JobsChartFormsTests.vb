@@ -79,23 +79,25 @@ Public Class JobsChartFormsTests
     <Fact>
     Public Sub H5_ReAdjustedOutstanding_ListsTheUnpaidCreditBill()
         Job(Sub()
-                Dim party = JobsUtilitiesTests.PartyWithBill("H5 DEBTOR", "H5S1", JobsReportsTests.ItemCode, 2)
-                Assert.Equal(0, JetTestDb.Table(connectionString, "select * from pendings where ord=?", party).Rows.Count)
-                ProgramHost.ClickMenu("menuEOSundryDebtors")
-                Dim ed = ProgramHost.Forms.OutStandingEditForm
-                ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
-                ed.txtAns.Text = "UPDATE OUTSTANDING"
-                ProgramHost.PressKey(ed.txtAns, Keys.Enter)
-                ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
-                ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
-                Dim f = newOutStandingForm(OutIndex)
-                ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
-                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
-                Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S1")
-                Assert.Equal("H5 DEBTOR", CStr(row.Cells("Name").Value).Trim())
-                Assert.Equal(315.0, Val(row.Cells("Balance").Value))
-                ProgramHost.PressKey(f.DGV, Keys.Escape)
-                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                JobsUtilitiesTests.OnCopy("H5-outstanding", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 DEBTOR", "H5S1", JobsReportsTests.ItemCode, 2)
+                    Assert.Equal(0, JetTestDb.Table(connectionString, "select * from pendings where ord=?", party).Rows.Count)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S1")
+                    Assert.Equal("H5 DEBTOR", CStr(row.Cells("Name").Value).Trim())
+                    Assert.Equal(315.0, Val(row.Cells("Balance").Value))
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
             End Sub)
     End Sub
 
@@ -104,18 +106,46 @@ Public Class JobsChartFormsTests
     <Fact>
     Public Sub I4_GroupSummary_OpensSundryDebtorsWithTheParty()
         Job(Sub()
-                JobsUtilitiesTests.PartyWithBill("I4 DEBTOR", "I4S1", JobsReportsTests.ItemCode, 2)
-                ProgramHost.ClickMenu("menuGroupSummary")
-                Dim f = newGroupSummeryForm(gsInd)
-                Assert.Contains("SUNDRY DEBTORS", Texts(f.DGV_Trial, "glname"))
-                f.DGV_Trial.CurrentCell = f.DGV_Trial.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("glname").Value) = "SUNDRY DEBTORS").Cells("glname")
-                ProgramHost.PressKey(f.DGV_Trial, Keys.Enter)
-                Assert.True(f.DGV.Visible)
-                Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("glname").Value).Trim() = "I4 DEBTOR")
-                Assert.Equal("315.00", row.Cells("debit").Value)
-                ProgramHost.PressKey(f.DGV, Keys.Escape)
-                ProgramHost.PressKey(f.DGV_Trial, Keys.Escape)
-                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                JobsUtilitiesTests.OnCopy("I4-groups", Sub()
+                    JobsUtilitiesTests.PartyWithBill("I4 DEBTOR", "I4S1", JobsReportsTests.ItemCode, 2)
+                    ProgramHost.ClickMenu("menuGroupSummary")
+                    Dim f = newGroupSummeryForm(gsInd)
+                    Assert.Contains("SUNDRY DEBTORS", Texts(f.DGV_Trial, "glname"))
+                    f.DGV_Trial.CurrentCell = f.DGV_Trial.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("glname").Value) = "SUNDRY DEBTORS").Cells("glname")
+                    ProgramHost.PressKey(f.DGV_Trial, Keys.Enter)
+                    Assert.True(f.DGV.Visible)
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("glname").Value).Trim() = "I4 DEBTOR")
+                    Assert.Equal("315.00", row.Cells("debit").Value)
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    ProgramHost.PressKey(f.DGV_Trial, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' J5: SetUps > Misc. Reports > Missing Bills: sale bills J5001 to J5003 saved and J5002 deleted;
+    ' the preview's list holds J5002 (on a copy of the company whose only sale bills these are).
+    <Fact>
+    Public Sub J5_MissingBills_ListsTheDeletedBillsNumber()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J5-missing", Sub()
+                    JetTestDb.Run(connectionString, "delete from mdis where type='S'")
+                    For Each no In {"J5001", "J5002", "J5003"}
+                        JobsReportsTests.SaveBill("S", JobsReportsTests.PartyCode, no, 1, 150, Today)
+                    Next
+                    JetTestDb.Run(connectionString, "delete from mdis where vcn='J5002'")
+                    ProgramHost.ClickMenu("menuMissingBillReport")
+                    Dim f = ProgramHost.Forms.CancledBillReportsForm
+                    f.btnPreviewReport.PerformClick()
+                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                    Assert.True(pv.Visible)
+                    ' The list the preview's pages draw.
+                    Dim listed = CType(GetType(CancledBillReportsForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                    Assert.Equal({"J5002"}, listed.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("challan"))).ToArray())
+                    ProgramHost.PressKey(pv, Keys.Escape)
+                    f.btnCancelReort.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
             End Sub)
     End Sub
 End Class

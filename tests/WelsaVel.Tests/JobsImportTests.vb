@@ -182,24 +182,26 @@ Public Class JobsImportTests
     End Function
 
     ' G4: Utilities > Import Accounts > Receipts, Payments and Journals from workbooks in their
-    ' column layout: each row becomes a voucher (new parties made under their groups).
+    ' column layout: each row becomes a voucher (new parties made under their groups), on a copy of the company.
     <Fact>
     Public Sub G4_ReceiptsPaymentsAndJournalsFromWorkbooksBecomeVouchers()
         ProgramHost.RunDayFirst(
             Sub()
-                Dim day = Format(Today, "dd-MM-yyyy")
-                Dim cheque = {"date", "party", "cheque amount", "bank name", "PARTY BANK NAME", "cheque number", "naration"}
-                For Each job In {({"MenuImportReceiptsExcel", "G4 DEBTOR", "700"}), ({"MenuImportPaymentsExcel", "G4 CREDITOR", "300"})}
-                    JobsUtilitiesTests.nextFile = Workbook(job(0), cheque, {day, job(1), job(2), "G4 BANK", "SBI", "G4" & job(2), "G4 " & job(0)})
-                    JobsUtilitiesTests.WithDialogs(Sub() ProgramHost.ClickMenu(job(0)))
-                Next
-                JobsUtilitiesTests.nextFile = Workbook("G4 journals", {"date", "dr party", "cr party", "amount", "naration"}, {day, "G4 CREDITOR", "G4 BANK", "50", "G4 JOURNAL"})
-                JobsUtilitiesTests.WithDialogs(Sub() ProgramHost.ClickMenu("MenuImportJournalsExcel"))
-                Assert.Equal(3, ProgramHost.Dialogs.Where(Function(d) d = "The import is complete!").Count)
-                Dim t = Rows("select l.lname, l.ordno, v.book, v.cd, v.debit + v.credit from vouchers v, ledgername l where l.id=v.pcode and l.lname like 'G4 %' order by v.book, l.lname")
-                Assert.Equal({"G4 BANK C1 J Cr 50", "G4 CREDITOR D31 J Dr 50", "G4 BANK C1 P Cr 300", "G4 CREDITOR D31 P Dr 300", "G4 BANK C1 R Dr 700", "G4 DEBTOR C6 R Cr 700"},
-                             t.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
-                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                JobsUtilitiesTests.OnCopy("G4-import", Sub()
+                    Dim day = Format(Today, "dd-MM-yyyy")
+                    Dim cheque = {"date", "party", "cheque amount", "bank name", "PARTY BANK NAME", "cheque number", "naration"}
+                    For Each job In {({"MenuImportReceiptsExcel", "G4 DEBTOR", "700"}), ({"MenuImportPaymentsExcel", "G4 CREDITOR", "300"})}
+                        JobsUtilitiesTests.nextFile = Workbook(job(0), cheque, {day, job(1), job(2), "G4 BANK", "SBI", "G4" & job(2), "G4 " & job(0)})
+                        JobsUtilitiesTests.WithDialogs(Sub() ProgramHost.ClickMenu(job(0)))
+                    Next
+                    JobsUtilitiesTests.nextFile = Workbook("G4 journals", {"date", "dr party", "cr party", "amount", "naration"}, {day, "G4 CREDITOR", "G4 BANK", "50", "G4 JOURNAL"})
+                    JobsUtilitiesTests.WithDialogs(Sub() ProgramHost.ClickMenu("MenuImportJournalsExcel"))
+                    Assert.Equal(3, ProgramHost.Dialogs.Where(Function(d) d = "The import is complete!").Count)
+                    Dim t = Rows("select l.lname, l.ordno, v.book, v.cd, v.debit + v.credit from vouchers v, ledgername l where l.id=v.pcode and l.lname like 'G4 %' order by v.book, l.lname")
+                    Assert.Equal({"G4 BANK C1 J Cr 50", "G4 CREDITOR D31 J Dr 50", "G4 BANK C1 P Cr 300", "G4 CREDITOR D31 P Dr 300", "G4 BANK C1 R Dr 700", "G4 DEBTOR C6 R Cr 700"},
+                                 t.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
             End Sub)
     End Sub
 

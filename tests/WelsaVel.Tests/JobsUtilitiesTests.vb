@@ -319,6 +319,24 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ''' <summary>Runs work on a copy of the company (DATA\name.MDB), so that its bills stay out of the other tests' reports; then the company and its ledger and item lists are put back.</summary>
+    Friend Shared Sub OnCopy(name As String, work As Action)
+        Dim a01 = connectionString
+        File.Copy(Path.Combine(My.Application.Info.DirectoryPath, "DATA", "hms-A01.MDB"), Path.Combine(My.Application.Info.DirectoryPath, "DATA", name & ".MDB"), True)
+        connectionString = connectionString.Replace("hms-A01.MDB", name & ".MDB").Replace("hms-A01.mdb", name & ".MDB")
+        ' The POS modules' copy, as CompanyModule.Compdata sets it.
+        LorbeVik.MainModule.connectionString = connectionString
+        Try
+            Assert.Contains(name, connectionString)
+            work()
+        Finally
+            connectionString = a01
+            LorbeVik.MainModule.connectionString = a01
+            LorbeVik.LedgerModule.DataTable_Ledgers()
+            DataTable_Items(0, "")
+        End Try
+    End Sub
+
     ''' <summary>A party (the ledger master) with a credit sale bill of qty at 150 of the item (JobsReportsTests' writer) in its balance; its id.</summary>
     Friend Shared Function PartyWithBill(name As String, billNo As String, item As Double, qty As Double) As String
         If JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows.Count = 0 Then JobsMastersTests.AddLedger(name, "SUNDRY DEBTORS")
@@ -355,16 +373,18 @@ Public Class JobsUtilitiesTests
     Public Sub C6_MergeLedger_MovesTheBillsAndDropsTheOther()
         ProgramHost.RunDayFirst(Sub()
                                     JobsReportsTests.MakeData()
-                                    Dim a = PartyWithBill("C6 MERGE FROM", "C6S1", JobsReportsTests.ItemCode, 1)
-                                    Dim b = PartyWithBill("C6 MERGE INTO", "C6S2", JobsReportsTests.ItemCode, 1)
-                                    Merge("menuMergeAccountsLedger", "C6 MERGE FROM", "C6 MERGE INTO", Function(n)
-                                                                                                               newLedgerForm(ledIndex).lblSearch.Text = n : newLedgerForm(ledIndex).DirectSerch()
-                                                                                                               JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", n)
-                                                                                                               Return newLedgerForm(ledIndex).DGV
-                                                                                                           End Function)
-                                    Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from ledgername where id=" & a)))
-                                    Assert.Equal("C6S1,C6S2", String.Join(",", JetTestDb.Table(connectionString, "select vcn from mdis where codep=? order by vcn", b).Rows.Cast(Of DataRow).Select(Function(r) r(0))))
-                                    Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from vouchers where pcode='" & a & "'")))
+                                    OnCopy("C6-merge", Sub()
+                                        Dim a = PartyWithBill("C6 MERGE FROM", "C6S1", JobsReportsTests.ItemCode, 1)
+                                        Dim b = PartyWithBill("C6 MERGE INTO", "C6S2", JobsReportsTests.ItemCode, 1)
+                                        Merge("menuMergeAccountsLedger", "C6 MERGE FROM", "C6 MERGE INTO", Function(n)
+                                                                                                                   newLedgerForm(ledIndex).lblSearch.Text = n : newLedgerForm(ledIndex).DirectSerch()
+                                                                                                                   JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", n)
+                                                                                                                   Return newLedgerForm(ledIndex).DGV
+                                                                                                               End Function)
+                                        Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from ledgername where id=" & a)))
+                                        Assert.Equal("C6S1,C6S2", String.Join(",", JetTestDb.Table(connectionString, "select vcn from mdis where codep=? order by vcn", b).Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+                                        Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from vouchers where pcode='" & a & "'")))
+                                    End Sub)
                                 End Sub)
     End Sub
 
@@ -374,21 +394,23 @@ Public Class JobsUtilitiesTests
     Public Sub D7_MergeItem_MovesTheLinesAndTheStock()
         ProgramHost.RunDayFirst(Sub()
                                     JobsReportsTests.MakeData()
-                                    For Each n In {"D7 MERGE FROM", "D7 MERGE INTO"}
-                                        CreateItem(n, n, 200, 150, 100, "T", 5, "D7 GROUP", "3401")
-                                    Next
-                                    Dim code = Function(n As String) CDbl(JetTestDb.Table(connectionString, "select code from items where billname=?", n).Rows(0)(0))
-                                    Dim a = code("D7 MERGE FROM"), b = code("D7 MERGE INTO")
-                                    PartyWithBill("D7 PARTY", "D7S1", a, 2)
-                                    PartyWithBill("D7 PARTY", "D7S2", b, 3)
-                                    DataTable_Items(0, "")
-                                    Merge("menuMergeInventoryItem", "D7 MERGE FROM", "D7 MERGE INTO", Function(n)
-                                                                                                             JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", n)
-                                                                                                             Return newItemListForm(ifIndex).DGV
-                                                                                                         End Function)
-                                    Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from items where code=" & a)))
-                                    Assert.Equal(2, CInt(Scalar(connectionString, "select count(*) from dis where code=" & b)))
-                                    Assert.Equal(-5.0, CDbl(Scalar(connectionString, "select balance from items where code=" & b)))
+                                    OnCopy("D7-merge", Sub()
+                                        For Each n In {"D7 MERGE FROM", "D7 MERGE INTO"}
+                                            CreateItem(n, n, 200, 150, 100, "T", 5, "D7 GROUP", "3401")
+                                        Next
+                                        Dim code = Function(n As String) CDbl(JetTestDb.Table(connectionString, "select code from items where billname=?", n).Rows(0)(0))
+                                        Dim a = code("D7 MERGE FROM"), b = code("D7 MERGE INTO")
+                                        PartyWithBill("D7 PARTY", "D7S1", a, 2)
+                                        PartyWithBill("D7 PARTY", "D7S2", b, 3)
+                                        DataTable_Items(0, "")
+                                        Merge("menuMergeInventoryItem", "D7 MERGE FROM", "D7 MERGE INTO", Function(n)
+                                                                                                                 JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", n)
+                                                                                                                 Return newItemListForm(ifIndex).DGV
+                                                                                                             End Function)
+                                        Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from items where code=" & a)))
+                                        Assert.Equal(2, CInt(Scalar(connectionString, "select count(*) from dis where code=" & b)))
+                                        Assert.Equal(-5.0, CDbl(Scalar(connectionString, "select balance from items where code=" & b)))
+                                    End Sub)
                                 End Sub)
     End Sub
 
