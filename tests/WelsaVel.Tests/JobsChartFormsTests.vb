@@ -148,4 +148,29 @@ Public Class JobsChartFormsTests
                 End Sub)
             End Sub)
     End Sub
+
+    ' L5: Reports > Other > Ledger List: "+" on the list type offers the types, PHONE BOOK is
+    ' picked, and the preview's list holds the company's ledgers with their group.
+    <Fact>
+    Public Sub L5_LedgerList_PhoneBookPreviewListsTheLedgers()
+        Job(Sub()
+                ProgramHost.ClickMenu("menuOtherLedgerListReport")
+                Dim f = ProgramHost.Forms.DailyListReportForm
+                ProgramHost.PressKey(f.txtReportType, Keys.Add)
+                Dim p = ProgramHost.Forms.PopUpForm
+                JobsMastersTests.SeekRow(p.DGV, "disp", "PHONE BOOK")
+                ProgramHost.PressKey(p.DGV, Keys.Enter)
+                Assert.Equal("PHONE BOOK", f.txtReportType.Text)
+                f.btnPreviewReport.PerformClick()
+                Dim pv = ProgramHost.Forms.PrintPriviewForm
+                Assert.True(pv.Visible)
+                ' The list the preview's pages draw.
+                Dim listed = CType(GetType(DailyListReportForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                Dim row = listed.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("lname")) = "J RAM TRADERS")
+                Assert.Equal("SUNDRY DEBTORS", CStr(row("parnam")))
+                ProgramHost.PressKey(pv, Keys.Escape)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
 End Class
