@@ -173,4 +173,24 @@ Public Class JobsChartFormsTests
                 Assert.True(ProgramHost.Forms.mainform.Enabled)
             End Sub)
     End Sub
+
+    ' K3/L4: Daily Analysis > Today's Purchase-Sale (the stock and sales analysis on the last bill's
+    ' day): the item's purchase of 10, sale of 4 and closing 6 in the preview's list (all stores: Z).
+    <Fact>
+    Public Sub K3_TodaysPurchaseSale_ShowsTheDaysReceiptAndIssue()
+        Job(Sub()
+                ProgramHost.ClickMenu("menuTodayPurSaleStock")
+                Dim f = ProgramHost.Forms.StockSalesAnalysisForm
+                Assert.Equal(Format(Today, "dd-MM-yyyy"), f.txtDateFrom.Text)
+                f.btnView.PerformClick()
+                ProgramHost.WaitFor(Function() ProgramHost.Forms.PrintPriviewForm.Visible, "the preview")
+                ' The list the preview's pages draw.
+                Dim listed = CType(GetType(StockSalesAnalysisForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                Dim row = listed.Rows.Cast(Of DataRow).First(Function(r) CStr(r("billname")).Trim() = "J SOAP")
+                Assert.Equal({10.0, 4.0, 6.0}, {Val(row("recQ_Z") & ""), Val(row("isuQ_Z") & ""), Val(row("clsQ_Z") & "")})
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
 End Class
