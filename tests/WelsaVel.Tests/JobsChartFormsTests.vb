@@ -193,4 +193,30 @@ Public Class JobsChartFormsTests
                 Assert.True(ProgramHost.Forms.mainform.Enabled)
             End Sub)
     End Sub
+
+    ' K3: Daily Analysis > Narcotics/Schedule report, NARCOTICS picked with "+": the day's sale of
+    ' an item marked narcotic (as the item master marks it; on a copy of the company) is listed.
+    <Fact>
+    Public Sub K3_NarcoticsReport_ListsTheMarkedItemsSale()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("K3-narcotics", Sub()
+                    JetTestDb.Run(connectionString, "update items set narco='Yes' where billname=?", "J SOAP")
+                    ProgramHost.ClickMenu("menuNarcoSchhReport")
+                    Dim f = ProgramHost.Forms.NarcoticsReportForm
+                    ProgramHost.PressKey(f.txtReportType, Keys.Add)
+                    JobsMastersTests.SeekRow(ProgramHost.Forms.PopUpForm.DGV, "disp", "NARCOTICS")
+                    ProgramHost.PressKey(ProgramHost.Forms.PopUpForm.DGV, Keys.Enter)
+                    Assert.Equal("NARCOTICS", f.txtReportType.Text)
+                    f.btnView.PerformClick()
+                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                    Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                    ' The list the preview's pages draw.
+                    Dim listed = CType(GetType(NarcoticsReportForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                    Assert.Equal({"JS1 J SOAP 4"}, listed.Rows.Cast(Of DataRow).Select(Function(r) r("vcn") & " " & r("billname") & " " & r("qty")).ToArray())
+                    ProgramHost.PressKey(pv, Keys.Escape)
+                    f.btnCancel.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
 End Class
