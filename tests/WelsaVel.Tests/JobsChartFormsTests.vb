@@ -219,4 +219,41 @@ Public Class JobsChartFormsTests
                 End Sub)
             End Sub)
     End Sub
+
+    ' K3: a batch of the item given in Stock Opening with an expiry next month (on a copy of the
+    ' company); Daily Analysis > Near Expiry, on its default three months, lists it with its stock.
+    <Fact>
+    Public Sub K3_NearExpiry_ListsTheBatchExpiringInThePeriod()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("K3-expiry", Sub()
+                    Dim expiry = Format(Today.AddMonths(1), "dd-MM-yyyy")
+                    ' SetUps > Batch: the expiry is asked.
+                    Dim askExp = Setting.AskExp
+                    Setting.AskExp = "Y"
+                    JobsMastersTests.StockOpening("Y", Sub(o)
+                                                           JobsMastersTests.SeekRow(o.DGV, "billname", "J SOAP")
+                                                           ProgramHost.PressKey(o.DGV, Keys.Enter)
+                                                           Dim b = ProgramHost.Forms.Batchform
+                                                           ProgramHost.PressKey(b.DGV, Keys.Enter)
+                                                           Dim a = ProgramHost.Forms.batchaddform
+                                                           a.txtBatch.Text = "K3 B001" : a.txtExp.Text = expiry : a.txtStock.Text = "7"
+                                                           ProgramHost.PressKey(a.txtStock, Keys.Enter)
+                                                           JobsMastersTests.SeekRow(b.DGV, "batchno", "K3 B001")
+                                                           ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                                           ProgramHost.PressKey(o.DGV, Keys.Escape)
+                                                           ' The opening leaves the batch's balance to the next restatement of the item's stock (a bill's save, Re-Update).
+                                                           update_StockDis_CodeWise(JobsReportsTests.ItemCode)
+                                                       End Sub)
+                    Setting.AskExp = askExp
+                    ProgramHost.ClickMenu("menuExpiryStockReport")
+                    Dim f = ProgramHost.Forms.NearExpiryStockReportForm
+                    f.btnPreviewReport.PerformClick()
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("batchno").Value) = "K3 B001")
+                    Assert.Equal({"J SOAP", expiry, "7.00"}, {CStr(row.Cells("billname").Value), CStr(row.Cells("exp").Value), CStr(row.Cells("balance").Value)})
+                    ProgramHost.PressKey(f, Keys.Escape)
+                    ProgramHost.PressKey(f, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
 End Class

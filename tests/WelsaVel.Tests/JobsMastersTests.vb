@@ -211,7 +211,7 @@ Public Class JobsMastersTests
     ''' stock kept in batches or not (Setups > BATCH "Askbatch"); both settings are put back after. The user's powers
     ''' are read again as the next login reads them: the first login of a new install reads them before the structure
     ''' update writes their defaults, and a new batch is then refused (no Item Add right).</summary>
-    Private Shared Sub StockOpening(askBatch As String, work As Action(Of ItemOpeningBalanceForm))
+    Friend Shared Sub StockOpening(askBatch As String, work As Action(Of ItemOpeningBalanceForm))
         UserPowerModule.power()
         Dim was = {setupmodule.Setting.Store, setupmodule.Setting.Askbatch}
         setupmodule.Setting.Store = "01"
