@@ -480,12 +480,12 @@ Public Class WavesMergeForm
             cmd2.Parameters.AddWithValue("@b", meMergeFrom)
             cmd2.ExecuteNonQuery()
 
-            ' Limited to sgcode 'ROUT', for the same reason as the area delete.
+            ' Limited to sgcode 'ROUTE' (as RouteListForm keeps routes), for the same reason as the area delete.
             If del = "yes" Then
                 'update delete supportall table
                 cmd2 = New OleDbCommand With {
                     .Connection = cn,
-                    .CommandText = "delete from supportall where code=? and sgcode='ROUT'"
+                    .CommandText = "delete from supportall where code=? and sgcode='ROUTE'"
                 }
                 cmd2.Parameters.AddWithValue("@a", meMergeFrom)
                 cmd2.ExecuteNonQuery()

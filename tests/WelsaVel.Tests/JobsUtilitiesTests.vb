@@ -439,4 +439,32 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' C5: the ledger master's area and route pickers (Space): F2 makes a new area and a new route
+    ' there, Enter picks each, and the ledger is saved with both.
+    <Fact>
+    Public Sub C5_AreaAndRouteMadeInThePickers_AreSavedWithTheLedger()
+        ProgramHost.Run(Sub()
+                            JobsMastersTests.AddLedger("C5 AREA PARTY", "SUNDRY DEBTORS",
+                                Sub(l)
+                                    ProgramHost.TypeKey(l.txtArea, " "c)
+                                    Dim a = ProgramHost.Forms.AreaListForm
+                                    ProgramHost.PressKey(a.DGV, Keys.F2)
+                                    a.txtArea.Text = "C5 AREA"
+                                    ProgramHost.PressKey(a.txtArea, Keys.Enter)
+                                    JobsMastersTests.SeekRow(a.DGV, "sname", "C5 AREA")
+                                    ProgramHost.PressKey(a.DGV, Keys.Enter)
+                                    ProgramHost.TypeKey(l.txtRout, " "c)
+                                    Dim r = ProgramHost.Forms.RouteListForm
+                                    ProgramHost.PressKey(r.DGV, Keys.F2)
+                                    r.txtRout.Text = "C5 ROUTE"
+                                    ProgramHost.PressKey(r.txtRout, Keys.Enter)
+                                    JobsMastersTests.SeekRow(r.DGV, "sname", "C5 ROUTE")
+                                    ProgramHost.PressKey(r.DGV, Keys.Enter)
+                                    Assert.Equal({"C5 AREA", "C5 ROUTE"}, {l.txtArea.Text, l.txtRout.Text})
+                                End Sub)
+                            Dim saved = JetTestDb.Table(connectionString, "select a.sname, r.sname from ledgername l, supportall a, supportall r where a.code=l.area and a.sgcode='AREA' and r.code=l.rout and r.sgcode='ROUTE' and l.lname=?", "C5 AREA PARTY")
+                            Assert.Equal({"C5 AREA", "C5 ROUTE"}, saved.Rows(0).ItemArray.Select(Function(v) CStr(v)).ToArray())
+                        End Sub)
+    End Sub
+
 End Class
