@@ -72,4 +72,188 @@ Public Class JobsChartFormsTests
                 f.btnCancel.PerformClick()
             End Sub)
     End Sub
+
+    ' H5: a credit bill saved without its open-bill rows; Dues/Outstanding > Edit O/s Debtors (the
+    ' re-adjust screen, "UPDATE OUTSTANDING") makes them, and Debtors > Whole Party then lists the
+    ' unpaid bill with its balance.
+    <Fact>
+    Public Sub H5_ReAdjustedOutstanding_ListsTheUnpaidCreditBill()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-outstanding", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 DEBTOR", "H5S1", JobsReportsTests.ItemCode, 2)
+                    Assert.Equal(0, JetTestDb.Table(connectionString, "select * from pendings where ord=?", party).Rows.Count)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S1")
+                    Assert.Equal("H5 DEBTOR", CStr(row.Cells("Name").Value).Trim())
+                    Assert.Equal(315.0, Val(row.Cells("Balance").Value))
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' I4: Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
+    ' a party's credit bill shows as its debit balance.
+    <Fact>
+    Public Sub I4_GroupSummary_OpensSundryDebtorsWithTheParty()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("I4-groups", Sub()
+                    JobsUtilitiesTests.PartyWithBill("I4 DEBTOR", "I4S1", JobsReportsTests.ItemCode, 2)
+                    ProgramHost.ClickMenu("menuGroupSummary")
+                    Dim f = newGroupSummeryForm(gsInd)
+                    Assert.Contains("SUNDRY DEBTORS", Texts(f.DGV_Trial, "glname"))
+                    f.DGV_Trial.CurrentCell = f.DGV_Trial.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("glname").Value) = "SUNDRY DEBTORS").Cells("glname")
+                    ProgramHost.PressKey(f.DGV_Trial, Keys.Enter)
+                    Assert.True(f.DGV.Visible)
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("glname").Value).Trim() = "I4 DEBTOR")
+                    Assert.Equal("315.00", row.Cells("debit").Value)
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    ProgramHost.PressKey(f.DGV_Trial, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' J5: SetUps > Misc. Reports > Missing Bills: sale bills J5001 to J5003 saved and J5002 deleted;
+    ' the preview's list holds J5002 (on a copy of the company whose only sale bills these are).
+    <Fact>
+    Public Sub J5_MissingBills_ListsTheDeletedBillsNumber()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J5-missing", Sub()
+                    JetTestDb.Run(connectionString, "delete from mdis where type='S'")
+                    For Each no In {"J5001", "J5002", "J5003"}
+                        JobsReportsTests.SaveBill("S", JobsReportsTests.PartyCode, no, 1, 150, Today)
+                    Next
+                    JetTestDb.Run(connectionString, "delete from mdis where vcn='J5002'")
+                    ProgramHost.ClickMenu("menuMissingBillReport")
+                    Dim f = ProgramHost.Forms.CancledBillReportsForm
+                    f.btnPreviewReport.PerformClick()
+                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                    Assert.True(pv.Visible)
+                    ' The list the preview's pages draw.
+                    Dim listed = CType(GetType(CancledBillReportsForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                    Assert.Equal({"J5002"}, listed.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("challan"))).ToArray())
+                    ProgramHost.PressKey(pv, Keys.Escape)
+                    f.btnCancelReort.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' L5: Reports > Other > Ledger List: "+" on the list type offers the types, PHONE BOOK is
+    ' picked, and the preview's list holds the company's ledgers with their group.
+    <Fact>
+    Public Sub L5_LedgerList_PhoneBookPreviewListsTheLedgers()
+        Job(Sub()
+                ProgramHost.ClickMenu("menuOtherLedgerListReport")
+                Dim f = ProgramHost.Forms.DailyListReportForm
+                ProgramHost.PressKey(f.txtReportType, Keys.Add)
+                Dim p = ProgramHost.Forms.PopUpForm
+                JobsMastersTests.SeekRow(p.DGV, "disp", "PHONE BOOK")
+                ProgramHost.PressKey(p.DGV, Keys.Enter)
+                Assert.Equal("PHONE BOOK", f.txtReportType.Text)
+                f.btnPreviewReport.PerformClick()
+                Dim pv = ProgramHost.Forms.PrintPriviewForm
+                Assert.True(pv.Visible)
+                ' The list the preview's pages draw.
+                Dim listed = CType(GetType(DailyListReportForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                Dim row = listed.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("lname")) = "J RAM TRADERS")
+                Assert.Equal("SUNDRY DEBTORS", CStr(row("parnam")))
+                ProgramHost.PressKey(pv, Keys.Escape)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
+    ' K3/L4: Daily Analysis > Today's Purchase-Sale (the stock and sales analysis on the last bill's
+    ' day): the item's purchase of 10, sale of 4 and closing 6 in the preview's list (all stores: Z).
+    <Fact>
+    Public Sub K3_TodaysPurchaseSale_ShowsTheDaysReceiptAndIssue()
+        Job(Sub()
+                ProgramHost.ClickMenu("menuTodayPurSaleStock")
+                Dim f = ProgramHost.Forms.StockSalesAnalysisForm
+                Assert.Equal(Format(Today, "dd-MM-yyyy"), f.txtDateFrom.Text)
+                f.btnView.PerformClick()
+                ProgramHost.WaitFor(Function() ProgramHost.Forms.PrintPriviewForm.Visible, "the preview")
+                ' The list the preview's pages draw.
+                Dim listed = CType(GetType(StockSalesAnalysisForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                Dim row = listed.Rows.Cast(Of DataRow).First(Function(r) CStr(r("billname")).Trim() = "J SOAP")
+                Assert.Equal({10.0, 4.0, 6.0}, {Val(row("recQ_Z") & ""), Val(row("isuQ_Z") & ""), Val(row("clsQ_Z") & "")})
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
+    ' K3: Daily Analysis > Narcotics/Schedule report, NARCOTICS picked with "+": the day's sale of
+    ' an item marked narcotic (as the item master marks it; on a copy of the company) is listed.
+    <Fact>
+    Public Sub K3_NarcoticsReport_ListsTheMarkedItemsSale()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("K3-narcotics", Sub()
+                    JetTestDb.Run(connectionString, "update items set narco='Yes' where billname=?", "J SOAP")
+                    ProgramHost.ClickMenu("menuNarcoSchhReport")
+                    Dim f = ProgramHost.Forms.NarcoticsReportForm
+                    ProgramHost.PressKey(f.txtReportType, Keys.Add)
+                    JobsMastersTests.SeekRow(ProgramHost.Forms.PopUpForm.DGV, "disp", "NARCOTICS")
+                    ProgramHost.PressKey(ProgramHost.Forms.PopUpForm.DGV, Keys.Enter)
+                    Assert.Equal("NARCOTICS", f.txtReportType.Text)
+                    f.btnView.PerformClick()
+                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                    Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                    ' The list the preview's pages draw.
+                    Dim listed = CType(GetType(NarcoticsReportForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                    Assert.Equal({"JS1 J SOAP 4"}, listed.Rows.Cast(Of DataRow).Select(Function(r) r("vcn") & " " & r("billname") & " " & r("qty")).ToArray())
+                    ProgramHost.PressKey(pv, Keys.Escape)
+                    f.btnCancel.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' K3: a batch of the item given in Stock Opening with an expiry next month (on a copy of the
+    ' company); Daily Analysis > Near Expiry, on its default three months, lists it with its stock.
+    <Fact>
+    Public Sub K3_NearExpiry_ListsTheBatchExpiringInThePeriod()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("K3-expiry", Sub()
+                    Dim expiry = Format(Today.AddMonths(1), "dd-MM-yyyy")
+                    ' SetUps > Batch: the expiry is asked.
+                    Dim askExp = Setting.AskExp
+                    Setting.AskExp = "Y"
+                    JobsMastersTests.StockOpening("Y", Sub(o)
+                                                           JobsMastersTests.SeekRow(o.DGV, "billname", "J SOAP")
+                                                           ProgramHost.PressKey(o.DGV, Keys.Enter)
+                                                           Dim b = ProgramHost.Forms.Batchform
+                                                           ProgramHost.PressKey(b.DGV, Keys.Enter)
+                                                           Dim a = ProgramHost.Forms.batchaddform
+                                                           a.txtBatch.Text = "K3 B001" : a.txtExp.Text = expiry : a.txtStock.Text = "7"
+                                                           ProgramHost.PressKey(a.txtStock, Keys.Enter)
+                                                           JobsMastersTests.SeekRow(b.DGV, "batchno", "K3 B001")
+                                                           ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                                           ProgramHost.PressKey(o.DGV, Keys.Escape)
+                                                           ' The opening leaves the batch's balance to the next restatement of the item's stock (a bill's save, Re-Update).
+                                                           update_StockDis_CodeWise(JobsReportsTests.ItemCode)
+                                                       End Sub)
+                    Setting.AskExp = askExp
+                    ProgramHost.ClickMenu("menuExpiryStockReport")
+                    Dim f = ProgramHost.Forms.NearExpiryStockReportForm
+                    f.btnPreviewReport.PerformClick()
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("batchno").Value) = "K3 B001")
+                    Assert.Equal({"J SOAP", expiry, "7.00"}, {CStr(row.Cells("billname").Value), CStr(row.Cells("exp").Value), CStr(row.Cells("balance").Value)})
+                    ProgramHost.PressKey(f, Keys.Escape)
+                    ProgramHost.PressKey(f, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
 End Class

@@ -9,10 +9,10 @@ Imports WelsaVel
 Public Class JobsUtilitiesTests
 
     ''' <summary>The file the next file/folder dialog is answered with (OK); Nothing answers Cancel.</summary>
-    Private Shared nextFile As String
+    Friend Shared nextFile As String
 
     ''' <summary>Answers the program's Open/Folder dialogs (Mono's DialogForm) while work runs.</summary>
-    Private Shared Sub WithDialogs(work As Action)
+    Friend Shared Sub WithDialogs(work As Action)
         Dim timer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    Dim formType = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
@@ -316,6 +316,154 @@ Public Class JobsUtilitiesTests
                             BehindTheLicenceCheck()
                             Assert.DoesNotContain(ProgramHost.Dialogs, Function(d) d IsNot Nothing AndAlso d <> "M Error Found")
                             Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
+                        End Sub)
+    End Sub
+
+    ''' <summary>Runs work on a copy of the company (DATA\name.MDB), so that its bills stay out of the other tests' reports; then the company and its ledger and item lists are put back.</summary>
+    Friend Shared Sub OnCopy(name As String, work As Action)
+        Dim a01 = connectionString
+        File.Copy(Path.Combine(My.Application.Info.DirectoryPath, "DATA", "hms-A01.MDB"), Path.Combine(My.Application.Info.DirectoryPath, "DATA", name & ".MDB"), True)
+        connectionString = connectionString.Replace("hms-A01.MDB", name & ".MDB").Replace("hms-A01.mdb", name & ".MDB")
+        ' The POS modules' copy, as CompanyModule.Compdata sets it.
+        LorbeVik.MainModule.connectionString = connectionString
+        Try
+            Assert.Contains(name, connectionString)
+            work()
+        Finally
+            connectionString = a01
+            LorbeVik.MainModule.connectionString = a01
+            LorbeVik.LedgerModule.DataTable_Ledgers()
+            DataTable_Items(0, "")
+        End Try
+    End Sub
+
+    ''' <summary>A party (the ledger master) with a credit sale bill of qty at 150 of the item (JobsReportsTests' writer) in its balance; its id.</summary>
+    Friend Shared Function PartyWithBill(name As String, billNo As String, item As Double, qty As Double) As String
+        If JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows.Count = 0 Then JobsMastersTests.AddLedger(name, "SUNDRY DEBTORS")
+        Dim id = JetTestDb.Table(connectionString, "select id from ledgername where lname=?", name).Rows(0)(0).ToString()
+        Dim old = JobsReportsTests.ItemCode
+        JobsReportsTests.ItemCode = item
+        Try
+            JobsReportsTests.SaveBill("S", id, billNo, qty, 150, Today)
+        Finally
+            JobsReportsTests.ItemCode = old
+        End Try
+        ' The party's balance restated from its vouchers, as after a keyed bill.
+        Update_Bill_Ledger(CStr(id), "")
+        Return id
+    End Function
+
+    ''' <summary>A merge screen from its menu: Space on each box, the row sought in the picker (pick: its grid on the row) and Enter, then Merge &amp; Delete.</summary>
+    Private Shared Sub Merge(menu As String, from As String, into As String, pick As Func(Of String, DataGridView))
+        ProgramHost.ClickMenu(menu)
+        Dim f = ProgramHost.Forms.WavesMergeForm
+        For Each side In {Tuple.Create(f.txtFrom, from), Tuple.Create(f.txtTo, into)}
+            ProgramHost.PressKey(side.Item1, Keys.Space)
+            ProgramHost.PressKey(pick(side.Item2), Keys.Enter)
+            Assert.Equal(side.Item2, side.Item1.Text)
+        Next
+        f.btnMergeDelete.PerformClick()
+        f.btnCancel.PerformClick()
+        Assert.True(ProgramHost.Forms.mainform.Enabled)
+    End Sub
+
+    ' C6: Merge Account Master > Ledger: two parties with a bill each; the first merged into the
+    ' second and deleted: both bills are now the second's.
+    <Fact>
+    Public Sub C6_MergeLedger_MovesTheBillsAndDropsTheOther()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    OnCopy("C6-merge", Sub()
+                                        Dim a = PartyWithBill("C6 MERGE FROM", "C6S1", JobsReportsTests.ItemCode, 1)
+                                        Dim b = PartyWithBill("C6 MERGE INTO", "C6S2", JobsReportsTests.ItemCode, 1)
+                                        Merge("menuMergeAccountsLedger", "C6 MERGE FROM", "C6 MERGE INTO", Function(n)
+                                                                                                                   newLedgerForm(ledIndex).lblSearch.Text = n : newLedgerForm(ledIndex).DirectSerch()
+                                                                                                                   JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", n)
+                                                                                                                   Return newLedgerForm(ledIndex).DGV
+                                                                                                               End Function)
+                                        Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from ledgername where id=" & a)))
+                                        Assert.Equal("C6S1,C6S2", String.Join(",", JetTestDb.Table(connectionString, "select vcn from mdis where codep=? order by vcn", b).Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+                                        Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from vouchers where pcode='" & a & "'")))
+                                    End Sub)
+                                End Sub)
+    End Sub
+
+    ' D7: Merge Inventory Master > Item: two items sold (2 and 3); the first merged into the second
+    ' and deleted: the sale lines and the stock follow (-5).
+    <Fact>
+    Public Sub D7_MergeItem_MovesTheLinesAndTheStock()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    OnCopy("D7-merge", Sub()
+                                        For Each n In {"D7 MERGE FROM", "D7 MERGE INTO"}
+                                            CreateItem(n, n, 200, 150, 100, "T", 5, "D7 GROUP", "3401")
+                                        Next
+                                        Dim code = Function(n As String) CDbl(JetTestDb.Table(connectionString, "select code from items where billname=?", n).Rows(0)(0))
+                                        Dim a = code("D7 MERGE FROM"), b = code("D7 MERGE INTO")
+                                        PartyWithBill("D7 PARTY", "D7S1", a, 2)
+                                        PartyWithBill("D7 PARTY", "D7S2", b, 3)
+                                        DataTable_Items(0, "")
+                                        Merge("menuMergeInventoryItem", "D7 MERGE FROM", "D7 MERGE INTO", Function(n)
+                                                                                                                 JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", n)
+                                                                                                                 Return newItemListForm(ifIndex).DGV
+                                                                                                             End Function)
+                                        Assert.Equal(0, CInt(Scalar(connectionString, "select count(*) from items where code=" & a)))
+                                        Assert.Equal(2, CInt(Scalar(connectionString, "select count(*) from dis where code=" & b)))
+                                        Assert.Equal(-5.0, CDbl(Scalar(connectionString, "select balance from items where code=" & b)))
+                                    End Sub)
+                                End Sub)
+    End Sub
+
+    ' D8: Multi Editing > Item Wise Company: two items ticked (Space), Insert, a company picked:
+    ' both items are saved under it.
+    <Fact>
+    Public Sub D8_ItemWiseCompany_TwoTickedItemsTakeThePickedCompany()
+        ProgramHost.Run(Sub()
+                            CreateItem("D8 ONE", "D8 ONE", 200, 150, 100, "T", 5, "D8 OLD CO", "3401")
+                            CreateItem("D8 TWO", "D8 TWO", 200, 150, 100, "T", 5, "D8 OLD CO", "3401")
+                            JobsMastersTests.AddItemGroup("D8 NEW CO")
+                            ProgramHost.ClickMenu("menuMultiEditing_ItemWiseCompany")
+                            Dim f = ProgramHost.Forms.ItemWiseCompanyForm
+                            For Each n In {"D8 ONE", "D8 TWO"}
+                                JobsMastersTests.SeekRow(f.DGV, "billname", n)
+                                ProgramHost.TypeKey(f.DGV, " "c)
+                            Next
+                            ProgramHost.PressKey(f.DGV, Keys.Insert)
+                            Dim g = ProgramHost.Forms.ItemGroupListForm
+                            JobsMastersTests.SeekRow(g.DGV, "sname", "D8 NEW CO")
+                            ProgramHost.PressKey(g.DGV, Keys.Enter)
+                            Dim t = JetTestDb.Table(connectionString, "select i.billname, s.sname from items i, supportall s where s.code=i.gcode and s.sgcode='GROUP' and i.billname like 'D8 %' order by i.billname")
+                            Assert.Equal("D8 ONE D8 NEW CO|D8 TWO D8 NEW CO", String.Join("|", t.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1))))
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+    ' C5: the ledger master's area and route pickers (Space): F2 makes a new area and a new route
+    ' there, Enter picks each, and the ledger is saved with both.
+    <Fact>
+    Public Sub C5_AreaAndRouteMadeInThePickers_AreSavedWithTheLedger()
+        ProgramHost.Run(Sub()
+                            JobsMastersTests.AddLedger("C5 AREA PARTY", "SUNDRY DEBTORS",
+                                Sub(l)
+                                    ProgramHost.TypeKey(l.txtArea, " "c)
+                                    Dim a = ProgramHost.Forms.AreaListForm
+                                    ProgramHost.PressKey(a.DGV, Keys.F2)
+                                    a.txtArea.Text = "C5 AREA"
+                                    ProgramHost.PressKey(a.txtArea, Keys.Enter)
+                                    JobsMastersTests.SeekRow(a.DGV, "sname", "C5 AREA")
+                                    ProgramHost.PressKey(a.DGV, Keys.Enter)
+                                    ProgramHost.TypeKey(l.txtRout, " "c)
+                                    Dim r = ProgramHost.Forms.RouteListForm
+                                    ProgramHost.PressKey(r.DGV, Keys.F2)
+                                    r.txtRout.Text = "C5 ROUTE"
+                                    ProgramHost.PressKey(r.txtRout, Keys.Enter)
+                                    JobsMastersTests.SeekRow(r.DGV, "sname", "C5 ROUTE")
+                                    ProgramHost.PressKey(r.DGV, Keys.Enter)
+                                    Assert.Equal({"C5 AREA", "C5 ROUTE"}, {l.txtArea.Text, l.txtRout.Text})
+                                End Sub)
+                            Dim saved = JetTestDb.Table(connectionString, "select a.sname, r.sname from ledgername l, supportall a, supportall r where a.code=l.area and a.sgcode='AREA' and r.code=l.rout and r.sgcode='ROUTE' and l.lname=?", "C5 AREA PARTY")
+                            Assert.Equal({"C5 AREA", "C5 ROUTE"}, saved.Rows(0).ItemArray.Select(Function(v) CStr(v)).ToArray())
                         End Sub)
     End Sub
 
