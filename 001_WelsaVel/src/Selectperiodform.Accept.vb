@@ -170,7 +170,7 @@ Partial Public Class Selectperiodform
     ''' </summary>
     Private Sub Accept_Period(ByVal date_month As String)
         Select Case myWork
-            Case "entrybook", "billnotsaveininventory"
+            Case "entrybook"
                 If meLoadAs = "single" AndAlso _Check_Account_Series_Allowed(TypeOfBook, TypeofCD) Then
                     ' The series picker sets mySeries and calls _Call_EntryBook back.
                     Me.Enabled = False
@@ -253,6 +253,12 @@ Partial Public Class Selectperiodform
                 IPDRegisterForm.DGV.Focus()
             Case "cformisu", "VatAndSTListForm", "SalePurchaseRegisterForm"
                 Call_GstReport()
+            Case "billnotsaveininventory"
+                BillsNotSaveReportForm.RepFormat = "BillsNotSaveInInventory"
+                BillsNotSaveReportForm.RepDateFrom = DateFrom
+                BillsNotSaveReportForm.RepDateTo = DateTo
+                Close_Period()
+                BillsNotSaveReportForm.Report_BillWise("view")
         End Select
     End Sub
 

@@ -173,6 +173,19 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ''' <summary>S7 Utilities > Bills Not Save In Inventory: the period's report asks the web service (the stand-in has no such list) and says so.</summary>
+    <Fact>
+    Public Sub BillsNotSaveInInventory_ThePeriodGoesToItsReport()
+        Job(Sub()
+                ProgramHost.Dialogs.Clear()
+                ProgramHost.ClickMenu("MenuBillNotSaveInventory")
+                newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("No record found"), "the report")
+                Assert.Contains(ProgramHost.Dialogs, Function(d) d.Contains("GetBillsNotSaveInInventoryJson"))
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
     ' ---- helpers
 
     ''' <summary>
