@@ -109,6 +109,7 @@ Partial Public Class Selectperiodform
             newSingleLedgerDisplayForm(slIndex).myToDate = Convert.ToDateTime(Me.txtDateTo.Text)
             newSingleLedgerDisplayForm(slIndex).MyPartyCode = myLedgerId
             newSingleLedgerDisplayForm(slIndex).MyPartyUnder = ""
+            newSingleLedgerDisplayForm(slIndex).meLoadAsReco = TypeOf meCallFrom Is AllLedgerFormNew AndAlso DirectCast(meCallFrom, AllLedgerFormNew).myRecord = "Bank"
             If date_month = "datewise" Then
                 newSingleLedgerDisplayForm(slIndex).loadVoucherOf_Single_ledger()
             Else

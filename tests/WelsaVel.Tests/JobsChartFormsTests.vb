@@ -256,4 +256,62 @@ Public Class JobsChartFormsTests
                 End Sub)
             End Sub)
     End Sub
+
+    ' H4: Account Books > Bank Reconciliation: a bank with two cheque payments; Enter on the bank, Accept on the
+    ' period, Enter on one cheque's row and its clearing date confirmed with Enter save the date and add the
+    ' cheque to the reconciled figures; the other cheque stays unreconciled.
+    <Fact>
+    Public Sub H4_BankReconciliation_SavesTheClearingDateOfOneCheque()
+        ProgramHost.RunDayFirst(Sub()
+                JobsMastersTests.AddLedger("H4 BANK", "BANK ACCOUNTS")
+                Dim pay = Function(chq As String, amount As String) As String
+                              ProgramHost.ClickMenu("menupayment")
+                              Dim v = newVchForm(VFindex)
+                              ProgramHost.PressKey(v.txtDate, Keys.Enter)
+                              ProgramHost.TypeKey(v.txtVchNo, ChrW(13))
+                              Dim no = v.txtVchNo.Text
+                              JobsAccountsTests.EnterLine(v, "Dr", "G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)", amount)
+                              JobsAccountsTests.EnterLine(v, "Cr", "H4 BANK", "C1", "BANK ACCOUNTS", amount)
+                              v.txtCheque.Text = chq
+                              ProgramHost.PressKey(v.txtCheque, Keys.Enter)
+                              ProgramHost.PressKey(v.txtBankName, Keys.Enter)
+                              ProgramHost.PressKey(v.txtBankBranch, Keys.Enter)
+                              ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                              ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                              v.btnSaveYes.PerformClick()
+                              ProgramHost.WaitFor(Function() JetTestDb.Table(connectionString, "select chqno from vouchers v, ledgername l where l.id=v.pcode and l.lname='H4 BANK' and v.chqno=?", chq).Rows.Count = 1, "the saved cheque", 30)
+                              If v.panelPrint.Visible Then ProgramHost.PressKey(v.btnPrintNo, Keys.Escape)
+                              ProgramHost.PressKey(v.txtDate, Keys.Escape)
+                              Return no
+                          End Function
+                Dim first = pay("400001", "300"), second = pay("400002", "700")
+                Dim before = ProgramHost.Dialogs.Count
+                ProgramHost.ClickMenu("menuBankReconciliation")
+                Dim al = newAllLedgerForm(alIndex)
+                JobsMastersTests.SeekRow(al.DGV, "lname", "H4 BANK")
+                ProgramHost.PressKey(al.DGV, Keys.Enter)
+                newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                Dim f = newSingleLedgerDisplayForm(slIndex)
+                Assert.Equal("Reconcile Date", f.lblHedBalance.Text)
+                Dim cheque = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("colVchNo").Value) = first).Cells("colDate")
+                f.DGV.CurrentCell = cheque
+                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                ' Mono's grid moves to the next row after the Enter (README, still open): back to the cheque's row.
+                f.DGV.CurrentCell = cheque
+                Assert.True(f.TxtRecDate.Visible)
+                Dim cleared = Format(Today, "dd-MM-yyyy")
+                f.TxtRecDate.Text = cleared
+                ProgramHost.PressKey(f.TxtRecDate, Keys.Enter)
+                Dim saved = JetTestDb.Table(connectionString, "select v.vchno, v.rdate from vouchers v, ledgername l where l.id=v.pcode and l.lname='H4 BANK' order by v.vchno").Rows.Cast(Of DataRow).ToDictionary(Function(r) CStr(r("vchno")), Function(r) r("rdate"))
+                Assert.Equal(Today, CDate(saved(first)))
+                Assert.True(IsDBNull(saved(second)))
+                Assert.Equal({"300.00", "1", "-300.00 Cr"}, {f.LblRecCredit.Text.Trim(), f.LblRecCreditCount.Text, f.LblRecBalance.Text})
+                Assert.Equal("", CStr(f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("colVchNo").Value) = second).Cells("rdate").Value))
+                Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                al.Close()
+                alIndex -= 1
+                ProgramHost.Forms.mainform.Enabled = True
+            End Sub)
+    End Sub
 End Class
