@@ -16,7 +16,7 @@ passed=0; failed=0; status=0
 # reporter. The runner gets 60 s after its "Finished:" line, or 5 s after a native crash report, before it is killed.
 run_class() {
   local log; log=$(mktemp)
-  setsid timeout 1200 mono "$runner" "$1" -noshadow -verbose -class "$2" > "$log" 2>&1 &
+  setsid timeout -k 10 300 mono "$runner" "$1" -noshadow -verbose -class "$2" > "$log" 2>&1 &
   local pid=$! waited=0
   while kill -0 "$pid" 2>/dev/null; do
     if grep -q "^  Finished: " "$log"; then waited=$((waited + 1)); [ "$waited" -le 60 ] || kill -9 -- -"$pid" 2>/dev/null || true
@@ -46,11 +46,11 @@ for proj in tests/*.Tests; do
   name=$(basename "$proj")
   dll="$proj/bin/Debug/net48/$name.dll"
   for class in $(grep -l "<Fact>" "$proj"/*.vb | xargs grep -ho "^Public Class [A-Za-z0-9_]*" | awk '{print $3}' | sort -u); do
-    # A class whose run Mono aborted in libgdiplus before it finished runs once more.
+    # A class that did not finish (Mono aborted in libgdiplus, or the run hung for 5 minutes) runs once more.
     for try in 1 2; do
       run_class "$dll" "$name.$class"
-      [ "$outcome" = crashed ] || break
-      echo "(Mono aborted in a native library during $class: run again)"
+      [ "$outcome" != done ] || break
+      echo "($class did not finish ($outcome): run again)"
     done
     if [ "$outcome" = done ]; then
       passed=$((passed + total - fails - skipped)); failed=$((failed + fails))
