@@ -173,13 +173,10 @@ Public Class JobsAccountsTests
     <Fact>
     Public Sub ReceiptPaymentJournal_AreSavedAndPreviewed_CashBookRunsThem()
         ProgramHost.RunDayFirst(Sub()
-                      ' "Voucher Print" on (Software Controls) offers the print after the save; the printer setup's rows for
-                      ' this machine's ports name the installed printer (its print dialog's pick).
+                      ' "Voucher Print" on (Software Controls) offers the print after the save; the formats' port 11 names the
+                      ' installed printer (SetUps > Printer Setups, its print dialog's pick).
                       Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name), print = setupmodule.Setting.VoucherPrint
-                      Dim printer = New System.Drawing.Printing.PrinterSettings().PrinterName
-                      For port = 11 To 20
-                          JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", printer, "LASER", "G PRINTER", "A4", CStr(port), currentuserID, cmp)
-                      Next
+                      JobsSessionTests.SetUpPrinter(11)
                       ' A laser receipt format (I) and voucher format (H), made on the format screens: the page settings as
                       ' offered, one line of text in the header.
                       For Each fmt In {(Keys.I, "G RECEIPT LASER"), (Keys.H, "G VOUCHER LASER")}
@@ -189,7 +186,6 @@ Public Class JobsAccountsTests
                           ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
                           JobsExportsTests.CloseFormats(c)
                       Next
-                      DataTable_PrnSetup()
                       setupmodule.Setting.VoucherPrint = "Y"
                       Try
                           Dim r = SaveCashVoucher("menureceipt", "Cr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "200")
@@ -229,7 +225,7 @@ Public Class JobsAccountsTests
                           alIndex -= 1
                       Finally
                           setupmodule.Setting.VoucherPrint = print
-                          JetTestDb.Run(connectionString, "delete from prnSetup where portprn='G PRINTER'")
+                          JetTestDb.Run(connectionString, "delete from prnSetup where id=11 and cmp=?", cmp)
                           DataTable_PrnSetup()
                           ProgramHost.Forms.mainform.Enabled = True
                       End Try
@@ -379,12 +375,8 @@ Public Class JobsAccountsTests
     Public Sub LaserInvoiceFormat_PreviewsTheSaleBill()
         ProgramHost.RunDayFirst(Sub()
                       JobsReportsTests.MakeData()
-                      ' The printer setup's rows for this machine's ports name the installed printer (else its print dialog asks).
-                      Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name), printer = New System.Drawing.Printing.PrinterSettings().PrinterName
-                      For port = 11 To 20
-                          JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", printer, "LASER", "G LASER", "A4", CStr(port), currentuserID, cmp)
-                      Next
-                      DataTable_PrnSetup()
+                      ' The format's port 11 names the installed printer, set up on SetUps > Printer Setups (else the print dialog asks).
+                      Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name), printer = JobsSessionTests.SetUpPrinter(11)
                       ' SetUps > Formats, A (INVOICE), F2: "G LASER BILL", its page settings as offered (laser), a line of
                       ' text in its header; F2 in the layout editor asks for the invoice number (JS1) and previews the bill.
                       Dim c = JobsExportsTests.NewFormat(Keys.A, "G LASER BILL")
@@ -403,7 +395,7 @@ Public Class JobsAccountsTests
                       ProgramHost.PressKey(ed.RichTextBox1, Keys.F2)
                       Dim pv = ProgramHost.Forms.PrintPriviewForm
                       Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
-                      JetTestDb.Run(connectionString, "delete from prnSetup where portprn='G LASER'")
+                      JetTestDb.Run(connectionString, "delete from prnSetup where id=11 and cmp=?", cmp)
                       DataTable_PrnSetup()
                       Assert.Equal(printer, doc.PrinterSettings.PrinterName)
                       AddHandler doc.PrintPage, Sub(s, e) pages += 1

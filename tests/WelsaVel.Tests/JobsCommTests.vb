@@ -78,12 +78,8 @@ Public Class JobsCommTests
                 Directory.CreateDirectory(Path.GetDirectoryName(logo))
                 Using b As New Drawing.Bitmap(8, 8) : b.Save(logo, Drawing.Imaging.ImageFormat.Jpeg) : End Using
             End If
-            ' Port 12's printer, the CUPS printer "PDF", as SetUps > Printer Setups saves it once it is picked in the
-            ' system's print dialog (a modal dialog here), then reloaded.
-            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
-            JetTestDb.Run(connectionString, "delete from prnSetup where id=12 and cmp=?", cmp)
-            JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "PDF", "LASER", "PDF", "A4", 12, currentuserID, cmp)
-            DataTable_PrnSetup()
+            ' Port 12's printer, the CUPS printer "PDF", picked in the print dialog of SetUps > Printer Setups.
+            Assert.Equal("PDF", JobsSessionTests.SetUpPrinter(12))
             ' SetUps > Formats, A (INVOICE), F2: the laser format "Q LASER BILL" on port 12 (page setting 20), the
             ' party's name in its header; then O (DEFAULT SETUPS): the sale bill's default format.
             Dim c = JobsExportsTests.NewFormat(Keys.A, "Q LASER BILL")

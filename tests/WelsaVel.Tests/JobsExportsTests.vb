@@ -358,12 +358,8 @@ Public Class JobsExportsTests
             If CInt(JetTestDb.Scalar(connectionString, "select count(*) from items where billname=?", "M OIL")) = 0 Then
                 CreateItem("M OIL", "M OIL", 120, 100, 80, "T", 5, "J GROUP")
             End If
-            ' The label printer is a device: port 11 as SetUps > Printer Setups saves it once the
-            ' printer is picked in the system's print dialog (Mono has none to offer), then reloaded.
-            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
-            JetTestDb.Run(connectionString, "delete from prnSetup where id=11 and cmp=?", cmp)
-            JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "M TSC", "DMP", "spool", "", 11, currentuserID, cmp)
-            DataTable_PrnSetup()
+            ' The label printer on port 11, chosen on SetUps > Printer Setups (the printer the print dialog offers).
+            Dim printer = JobsSessionTests.SetUpPrinter(11)
             ' Format type E (LABEL FOR ITEMS): printed as printer commands (P) on port 11, one label's commands.
             Dim c = NewFormat(Keys.E, "M TSC LABEL")
             PageSettings(c, New Dictionary(Of Integer, String) From {{9, "P"}, {11, "11"}})
@@ -386,7 +382,7 @@ Public Class JobsExportsTests
             b.btnPrint.PerformClick()
             ' What the printer gets: the winspool stand-in's file, named after the printer and the job.
             Dim spool = Path.Combine(Directory.GetCurrentDirectory(), "spool")
-            Dim sent = File.ReadAllText(Directory.GetFiles(spool, "M_TSC-*.prn").Single(Function(f) File.GetLastWriteTimeUtc(f) >= since))
+            Dim sent = File.ReadAllText(Directory.GetFiles(spool, printer & "-*.prn").Single(Function(f) File.GetLastWriteTimeUtc(f) >= since))
             Assert.Equal(2, Text.RegularExpressions.Regex.Matches(sent, """J SOAP""").Count)
             Assert.Equal(1, Text.RegularExpressions.Regex.Matches(sent, """M OIL""").Count)
             b.btnQuit.PerformClick()

@@ -427,15 +427,12 @@ Public Class JobsMastersTests
                             For Each p In {({"R1", "-1.00", "-0.50"}), ({"L1", "-1.25", "0"}), ({"R2", "-3.00", "-2.00"})}
                                 JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,mrp,balance) values(?,?,?,?,'','',400,1)", code, p(0), p(1), p(2))
                             Next
-                            ' The item list's Refresh reads the items again; the label printer (port 11) and a
+                            ' The item list's Refresh reads the items again; the label printer (port 11, set up on SetUps > Printer Setups) and a
                             ' printer-command label format, as in JobsExportsTests.M5.
                             ProgramHost.ClickMenu("itemedit")
                             Click(newItemListForm(ifIndex).LblRefreshCmd)
                             Click(newItemListForm(ifIndex).LblClose)
-                            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
-                            JetTestDb.Run(connectionString, "delete from prnSetup where id=11 and cmp=?", cmp)
-                            JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "M5 TSC", "DMP", "spool", "", 11, currentuserID, cmp)
-                            DataTable_PrnSetup()
+                            Dim printer = JobsSessionTests.SetUpPrinter(11)
                             Dim c = JobsExportsTests.NewFormat(Keys.E, "M5 LENS LABEL")
                             JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String) From {{9, "P"}, {11, "11"}})
                             Dim ed = JobsExportsTests.PartLines(c, "B", {"TEXT 10,10,""3"",0,1,1,""[BI_PROD.20]""", "PRINT 1"})
@@ -463,7 +460,7 @@ Public Class JobsMastersTests
                                 Dim since = Date.UtcNow.AddSeconds(-1)
                                 b.btnPrint.PerformClick()
                                 Dim spool = Path.Combine(Directory.GetCurrentDirectory(), "spool")
-                                Dim sent = File.ReadAllText(Directory.GetFiles(spool, "M5_TSC-*.prn").Single(Function(f) File.GetLastWriteTimeUtc(f) >= since))
+                                Dim sent = File.ReadAllText(Directory.GetFiles(spool, printer & "-*.prn").Single(Function(f) File.GetLastWriteTimeUtc(f) >= since))
                                 Assert.Equal(2, Text.RegularExpressions.Regex.Matches(sent, """M5 LENS SV""").Count)
                                 b.btnQuit.PerformClick()
                                 Assert.True(ProgramHost.Forms.mainform.Enabled)

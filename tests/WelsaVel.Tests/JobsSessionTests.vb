@@ -345,6 +345,23 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A port's printer as the user sets it: SetUps > Printer Setups > For Printing, Enter on the port's row, the print
+    ''' dialog's OK on the printer it offers (Mono's lists the CUPS printers: PDF), Esc. The screen saves the row and
+    ''' reloads the rows the printing reads. Returns the printer's name. The screen clears no port: a test that
+    ''' must leave none deletes the port's rows itself.
+    ''' </summary>
+    Friend Shared Function SetUpPrinter(port As Integer) As String
+        ProgramHost.ClickMenu("menuPrintSetupsforPrinting")
+        Dim f = ProgramHost.Forms.WavesPrinterSetupForm
+        f.DGV.CurrentCell = f.DGV("printer", port - 11)
+        JobsYearTests.AnswerFileDialog()
+        ProgramHost.PressKey(f.DGV, Keys.Enter)
+        Dim printer = CStr(f.DGV("printer", port - 11).Value)
+        ProgramHost.PressKey(f.DGV, Keys.Escape)
+        Return printer
+    End Function
+
     ' V3: SetUps > Themes, RED clicked and applied; it holds after the year is opened again. HotKeys > Desktop then
     ' brings the main window forward for a user with the desktop right.
     <Fact>
