@@ -595,6 +595,16 @@ Public Class RouteListForm
             DailyPartyReportForm.myRoutCodeList = myLedId
             If Not picked Then DailyPartyReportForm.txtRout.Text = "ALL"
             DailyPartyReportForm.txtOperator.Focus()
+        ElseIf meLoadFrom = "DailyGroupReportForm" Then
+            DailyGroupReportForm.Enabled = True
+            DailyGroupReportForm.myRoutCodeList = myLedId
+            If Not picked Then DailyGroupReportForm.txtRout.Text = "ALL"
+            DailyGroupReportForm.txtStatus.Focus()
+        ElseIf meLoadFrom = "DailyMrReportForm" Then
+            DailyMrReportForm.Enabled = True
+            DailyMrReportForm.myRoutCodeList = myLedId
+            If Not picked Then DailyMrReportForm.txtRout.Text = "ALL"
+            DailyMrReportForm.txtOperator.Focus()
         ElseIf meLoadFrom = "DailySupplierReportForm" Then
             DailySupplierReportForm.Enabled = True
             DailySupplierReportForm.myRoutCodeList = myLedId

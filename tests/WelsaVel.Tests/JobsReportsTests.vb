@@ -46,7 +46,8 @@ Public Class JobsReportsTests
     ''' ledgers, InsertTransactionMdis writes header, line and vouchers in one transaction, and
     ''' update_StockDis_CodeWise restates the item's stock (as MainMdi.backgroundStock_DoWork does).
     ''' </summary>
-    Friend Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date)
+    Friend Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date, Optional item As Double = 0)
+        If item = 0 Then item = ItemCode
         Dim taxable = qty * rate, half = Math.Round(taxable * 0.025, 2), total = taxable + 2 * half
         Dim voucherNo = GetVoucherNo()
         Dim unid = New UniqueRandomString().Generate()
@@ -57,7 +58,7 @@ Public Class JobsReportsTests
         m("amountt") = taxable : m("taxamo") = 2 * half : m("sgstt") = half : m("cgstt") = half : m("account") = "Y" : m("canc") = "N"
         Dim disDt = Table("select * from dis where 1=0")
         Dim d = BlankRow(disDt, billDate)
-        d("flg") = If(type = "S", "G", "P") : d("flag") = If(type = "S", "9", "5") : d("code") = ItemCode : d("qty") = qty : d("rate") = rate
+        d("flg") = If(type = "S", "G", "P") : d("flag") = If(type = "S", "9", "5") : d("code") = item : d("qty") = qty : d("rate") = rate
         d("tax") = "TES" : d("sgstp") = 2.5 : d("cgstp") = 2.5 : d("sgstt") = half : d("cgstt") = half
         d("amount") = total : d("ammmount") = taxable : d("rate_qty_dis") = taxable : d("voucher") = voucherNo : d("vcn") = billNo : d("codep") = partyCode
         DataTable_Mdis()
@@ -71,7 +72,7 @@ Public Class JobsReportsTests
             .Salun = "LOCAL" : .Amountt = taxable : .Taxamo = 2 * half : .Sgstt = half : .Cgstt = half
         End With
         Dim line As New DisTransactionClass With {.Unid = unid, .Flg = d("flg"), .Flag = d("flag"), .Vcn = billNo, .Date = mdis.Date, .Voucher = voucherNo,
-            .Codep = partyCode, .Code = ItemCode, .Rate = rate, .Amount = total, .Ammmount = taxable, .Rate_qty_dis = taxable, .Rate_qty = taxable, .Misc1 = "1", .Uncheck = "N"}
+            .Codep = partyCode, .Code = item, .Rate = rate, .Amount = total, .Ammmount = taxable, .Rate_qty_dis = taxable, .Rate_qty = taxable, .Misc1 = "1", .Uncheck = "N"}
         line.Quantity.Qty = qty
         With line.Taxes
             .Tax = "TES" : .Sgstp = 2.5 : .Cgstp = 2.5 : .Sgstt = half : .Cgstt = half
@@ -79,7 +80,7 @@ Public Class JobsReportsTests
         If Not InsertTransactionMdis("new", mdis, New List(Of DisTransactionClass) From {line}, posting.Result, New List(Of PayModesClass)) Then
             Throw New Exception("bill " & billNo & " not saved")
         End If
-        update_StockDis_CodeWise(ItemCode)
+        update_StockDis_CodeWise(item)
         ' As Update_mainbillfile moves them on a bill's save.
         If myLastTransactionDateInventoryBills < billDate Then myLastTransactionDateInventoryBills = billDate
         If myLastTransactionDateAccounts < billDate Then myLastTransactionDateAccounts = billDate
@@ -392,6 +393,75 @@ Public Class JobsReportsTests
             f.btnPreviewReport.PerformClick()
             Dim row = ReportTable(f).Rows.Cast(Of DataRow).Single(Function(r) r(1).ToString = "J SHYAM SUPPLIERS")
             Assert.Equal("1050.00", row(4).ToString)
+            If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+        End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Routes J ROUTE A and J ROUTE B, a party on each and a sale to each of an item of their own, on
+    ''' the last day of the year before (outside every other test's period); the day, once.
+    ''' </summary>
+    Private Shared Function RouteSales() As Date
+        Dim day = financialyearfrom.AddDays(-1)
+        If Table("select * from supportall where sgcode='ROUTE' and sname=?", "J ROUTE A").Rows.Count > 0 Then Return day
+        Exec("insert into supportall(code,sname,parnam,sgcode,syncs) values(?,?,?,?,?)", "901", "J ROUTE A", "J ROUTE A", "ROUTE", "N")
+        Exec("insert into supportall(code,sname,parnam,sgcode,syncs) values(?,?,?,?,?)", "902", "J ROUTE B", "J ROUTE B", "ROUTE", "N")
+        CreateItem("J ROUTE OIL", "J ROUTE OIL", 200, 100, 80, "T", 5, "J ROUTE GROUP")
+        Dim item = CDbl(Table("select code from items where billname=?", "J ROUTE OIL").Rows(0)(0))
+        For Each p In {"A", "B"}
+            CreateLedger("J ROUTE PARTY " & p, "", "", If(p = "A", "901", "902"), "C6", "AcName", "PUNE")
+            SaveBill("S", Table("select id from ledgername where lname=?", "J ROUTE PARTY " & p).Rows(0)(0).ToString, "JR" & p, If(p = "A", 1, 2), 100, day, item)
+        Next
+        LorbeVik.LedgerModule.DataTable_Ledgers()
+        Return day
+    End Function
+
+    ''' <summary>The report's route box: Space to SELECTED, Enter opens the routes, Enter on route A hands it back.</summary>
+    Private Shared Sub PickRouteA(box As TextBox)
+        ProgramHost.PressKey(box, Keys.Space)
+        ProgramHost.PressKey(box, Keys.Enter)
+        Dim r = ProgramHost.Forms.RouteListForm
+        r.DGV.CurrentCell = RowOf(r.DGV, "sname", "J ROUTE A").Cells("sname")
+        ProgramHost.PressKey(r.DGV, Keys.Enter)
+    End Sub
+
+    <Fact>
+    Public Sub L1_GroupPartySummary_RouteListsOnlyItsParty()
+        Job(Sub()
+            Dim day = Format(RouteSales(), "dd-MM-yyyy")
+            ProgramHost.ClickMenu("menuGroupPartySalesSummary")
+            Dim f = ProgramHost.Forms.DailyGroupReportForm
+            f.txtDateFrom.Text = day : f.txtDateTo.Text = day
+            PickRouteA(f.txtRout)
+            Assert.True(f.Enabled)
+            Assert.Equal("SELECTED", f.txtRout.Text)
+            ProgramHost.PressKey(f.txtRout, Keys.PageDown)
+            Dim parties = ReportTable(f).Select("tp='party'")
+            Assert.Equal({"J ROUTE PARTY A"}, parties.Select(Function(r) CStr(r("lname"))))
+            Assert.Equal("105.00", parties(0)("total"))
+            ' The choice is cleared after the run: the next run lists both parties.
+            f.btnPreviewReport.PerformClick()
+            Assert.Equal(2, ReportTable(f).Select("tp='party'").Length)
+            f.btnCancelReort.PerformClick()
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub L2_MrSummary_RouteTotalsOnlyItsParty()
+        Job(Sub()
+            Dim day = Format(RouteSales(), "dd-MM-yyyy")
+            ProgramHost.ClickMenu("menuMrSalesSummary")
+            Dim f = ProgramHost.Forms.DailyMrReportForm
+            f.txtDateFrom.Text = day : f.txtDateTo.Text = day
+            PickRouteA(f.txtRout)
+            Assert.True(f.Enabled)
+            ' The bills have no salesman: one row, the route's bill of 105 (100 and 5% GST) alone.
+            Dim final = Function() Val(ReportTable(f).Select("lname='SUSPANCE A/C'").Single()("final"))
+            ProgramHost.PressKey(f.txtRout, Keys.PageDown)
+            Assert.Equal(105.0, final())
+            If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+            ProgramHost.PressKey(f.txtRout, Keys.PageDown)
+            Assert.Equal(315.0, final())
             If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
         End Sub)
     End Sub
