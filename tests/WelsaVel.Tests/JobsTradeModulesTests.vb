@@ -521,4 +521,90 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
+    ''' <summary>The ids of the jobs CUPS lists as completed.</summary>
+    Private Shared Function PrintedJobs() As String()
+        Dim psi As New Diagnostics.ProcessStartInfo("lpstat", "-W completed -o") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p = Diagnostics.Process.Start(psi)
+            Dim jobs = p.StandardOutput.ReadToEnd().Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(l) l.Split(" "c)(0)).ToArray()
+            p.WaitForExit()
+            Return jobs
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' A booking keyed and saved by save (which gives back its form's Print button) with the message-gateway stand-in
+    ''' up: the customer's SMS reaches it on the save; then Print sends the slip to the default printer (CUPS' PDF
+    ''' printer), where a new job completes.
+    ''' </summary>
+    Private Shared Sub SentAndPrinted(mobile As String, customer As String, save As Func(Of Button))
+        Using gw As New JobsPrintCommTests.Gateway()
+            ProgramHost.RunDayFirst(Sub()
+                                        JobsPrintCommTests.PointSmsAtGateway()
+                                        Dim print = save()
+                                        ProgramHost.WaitFor(Function() gw.Arrived().Contains("/messageapi.asp"), "the booking's SMS")
+                                        Assert.Contains("""mobile"": """ & mobile & """, ""message"": ""Dear " & customer & ", Booking No. ", gw.Arrived())
+                                        Dim before = PrintedJobs()
+                                        print.PerformClick()
+                                        ProgramHost.WaitFor(Function() PrintedJobs().Except(before).Any(), "the slip's print job")
+                                        print.FindForm().Close()
+                                    End Sub)
+        End Using
+    End Sub
+
+    ' W4: a rent booking's save sends the customer's SMS; its Print button prints the slip.
+    <Fact>
+    Public Sub Rent_SaveSendsTheSms_PrintReachesThePrinter()
+        SentAndPrinted("9800000184", "W4 PRINT CUSTOMER",
+                       Function()
+                           JobsMastersTests.AddLedger("W4 PRINT PARTY", "SUNDRY DEBTORS")
+                           JetTestDb.Run(connectionString, "insert into items(code,name,billname,ratea) values(?,?,?,?)", 9414.0, "W4 PRINT COAT", "W4 PRINT COAT", 800.0)
+                           JetTestDb.Run(connectionString, "insert into probat(code,batchno,barcode) values(?,?,?)", 9414.0, "42", "W4P01")
+                           ProgramHost.ClickMenu("menuRentIssueNew")
+                           Dim f = ProgramHost.Forms.rentForm
+                           For Each box As Control In {f.txtTask, f.txtEntryDate, f.txtStatus}
+                               ProgramHost.PressKey(box, Keys.Enter)
+                           Next
+                           ProgramHost.PressKey(f.txtPartyName, Keys.F2)
+                           JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W4 PRINT PARTY")
+                           ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                           f.txtPatName.Text = "W4 PRINT CUSTOMER" : f.txtMobile.Text = "9800000184" : f.txtItemBarcode.Text = "W4P01"
+                           For Each box As Control In {f.txtMR, f.txtPatName, f.txtMobile, f.txtAddPat, f.txtItemBarcode, f.txtDelDate, f.txtRecDate, f.txtItemAmount}
+                               ProgramHost.PressKey(box, Keys.Enter)
+                           Next
+                           ProgramHost.PressKey(f.txtM1, Keys.PageDown)
+                           ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                           f.btnSave.PerformClick()
+                           Assert.Equal(800.0, CDbl(Scalar("select final from mdis where type='M' and challan=?", f.txtEntryNo.Text)))
+                           Return f.btnPrint
+                       End Function)
+    End Sub
+
+    ' W5: a stitching booking (its sub total keyed) sends the customer's SMS on its save; Print prints the slip.
+    <Fact>
+    Public Sub Stitching_SaveSendsTheSms_PrintReachesThePrinter()
+        SentAndPrinted("9800000185", "W5 PRINT CUSTOMER",
+                       Function()
+                           JobsMastersTests.AddLedger("W5 PRINT PARTY", "SUNDRY DEBTORS")
+                           ProgramHost.ClickMenu("menuStitchingNew")
+                           Dim f = ProgramHost.Forms.StitchingForm
+                           For Each box As Control In {f.txtTask, f.txtEntryDate, f.txtStatus}
+                               ProgramHost.PressKey(box, Keys.Enter)
+                           Next
+                           ProgramHost.PressKey(f.txtPartyName, Keys.F2)
+                           JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W5 PRINT PARTY")
+                           ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                           f.txtPatName.Text = "W5 PRINT CUSTOMER" : f.txtMobile.Text = "9800000185"
+                           ProgramHost.Raise(f.checked, "OnClick", EventArgs.Empty)
+                           For Each box As Control In {f.txtMR, f.txtPatName, f.txtMobile, f.txtAddPat, f.txtDress}
+                               ProgramHost.PressKey(box, Keys.Enter)
+                           Next
+                           f.txtSubTotal.Text = "300"
+                           ProgramHost.Raise(f.txtDisPer, "OnValidating", New System.ComponentModel.CancelEventArgs)
+                           ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                           f.btnSave.PerformClick()
+                           Assert.Equal(300.0, CDbl(Scalar("select final from mdis where type='T' and challan=?", f.txtEntryNo.Text)))
+                           Return f.btnPrint
+                       End Function)
+    End Sub
+
 End Class
