@@ -173,6 +173,23 @@ Partial Class newadmissionform
         Next
     End Sub
 
+    ''' <summary>The student's qualification rows in degrees (which the admission print reads by sid), as the course lines are saved.</summary>
+    Private Sub Save_Degrees(cn As OleDbConnection)
+        Dim cmd As New OleDbCommand("delete from degrees where sid=?", cn)
+        cmd.Parameters.AddWithValue("@sid", myStudId)
+        cmd.ExecuteNonQuery()
+        For Each r As DataGridViewRow In DGV.Rows
+            If r.IsNewRow OrElse (r.Cells("Degree").Value & "").Length = 0 Then Continue For
+            cmd = New OleDbCommand("insert into degrees(sno,sid,degree,university,pyear,subjects,grad) values(?,?,?,?,?,?,?)", cn)
+            cmd.Parameters.AddWithValue("@sno", r.Index + 1)
+            cmd.Parameters.AddWithValue("@sid", myStudId)
+            For Each col As String In {"Degree", "University", "PYear", "Subjects", "Result"}
+                cmd.Parameters.AddWithValue("@" & col, r.Cells(col).Value & "")
+            Next
+            cmd.ExecuteNonQuery()
+        Next
+    End Sub
+
     ''' <summary>The qualification rows are numbered as rows come (the grid's blank last row, where a new one is keyed, is not).</summary>
     Private Sub DGV_RowsAdded(sender As Object, e As DataGridViewRowsAddedEventArgs) Handles DGV.RowsAdded
         For Each r As DataGridViewRow In DGV.Rows

@@ -3,7 +3,8 @@ Imports System.Data.OleDb
 ''' The admission entry: the student's and parents' fields, Enter moves on, the class is looked up
 ''' by name, and Enter on the class asks to save. A save writes the student's ledger (type
 ''' "Student", group myAcGroup, scholar number in scode), the students row keyed by the ledger
-''' id and its course lines (Save_Courses); an edit (myStudId set) rewrites them.
+''' id, its course lines (Save_Courses) and its qualification rows (Save_Degrees); an edit (myStudId set)
+''' rewrites them.
 ''' </summary>
 Partial Class newadmissionform
 
@@ -36,6 +37,7 @@ Partial Class newadmissionform
         myScholar = CStr(Val(AdmissionScalar("select top 1 enrol from students order by val(enrol) desc") & "") + 1)
         txtScholar.Text = myScholar
         Course_Columns()
+        DGV.Rows.Clear()
         lblTotalAmount.Text = "0.00"
     End Sub
 
@@ -231,6 +233,8 @@ Partial Class newadmissionform
         anychangeindata = "yes"
         HideSave()
         If meLoadAs = "new" Then
+            ' The next admission is a new student (SaveStudent updates the one myStudId names).
+            myStudId = ""
             ClearForm()
             tabControl.SelectedTab = tabGeneral
             txtSName.Focus()
@@ -326,6 +330,7 @@ Partial Class newadmissionform
             End With
             cmd.ExecuteNonQuery()
             Save_Courses(cn)
+            Save_Degrees(cn)
         End Using
     End Sub
 

@@ -2,11 +2,11 @@ Partial Class newadmissionform
     ''' <summary>
     ''' Fills the form for editing the student myStudId: the ledger row (name, scholar code,
     ''' addresses, city, mobile, e-mail, group code and name) and the students row (parents' names, gender, religion, category, remark, dates, class, state, country,
-    ''' parents' details and photos). The callers set myStudId and myScholar, then Show, then call
+    ''' parents' details and photos), its course lines and qualification rows. The callers set myStudId and myScholar, then Show, then call
     ''' this.
     ''' </summary>
     Public Sub Fill_Form_ForModify()
-        Dim led As New DataTable, std As New DataTable, crs As New DataTable
+        Dim led As New DataTable, std As New DataTable, crs As New DataTable, deg As New DataTable
         Using cn As New OleDb.OleDbConnection(connectionString)
             cn.Open()
             Dim cmd As New OleDb.OleDbCommand("select * from ledgername where id=?", cn)
@@ -21,7 +21,15 @@ Partial Class newadmissionform
             cmd.Parameters.AddWithValue("@sid", myStudId & "")
             da = New OleDb.OleDbDataAdapter(cmd)
             da.Fill(crs)
+            cmd = New OleDb.OleDbCommand("select * from degrees where sid=? order by sno", cn)
+            cmd.Parameters.AddWithValue("@sid", myStudId & "")
+            da = New OleDb.OleDbDataAdapter(cmd)
+            da.Fill(deg)
         End Using
+        ' The qualification rows over the grid's blank row.
+        For Each d As DataRow In deg.Rows
+            DGV.Rows.Add(d("sno"), d("degree"), d("university"), d("pyear"), d("subjects"), d("grad"))
+        Next
         ' The course lines over the grid's blank row, which stays last.
         For Each c As DataRow In crs.Rows
             With DGV_Course.Rows(DGV_Course.Rows.Count - 1)

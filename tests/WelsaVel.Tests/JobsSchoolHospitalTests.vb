@@ -277,4 +277,48 @@ Public Class JobsSchoolHospitalTests
         p.DGV.CurrentCell = p.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells(p.myFieldName).Value) = name).Cells(p.myFieldName)
         ProgramHost.PressKey(p.DGV, Keys.Enter)
     End Sub
+
+    ' W1: a qualification keyed over its grid (each cell picked, F2, the text, Enter) is saved with the admission and
+    ' shown again by its modify; the cleared form then takes the next student as a new one.
+    <Fact>
+    Public Sub School_AdmissionWithAQualification()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    JetTestDb.Run(connectionString, "insert into classes(id,classname,fees) values(?,?,?)", 9111.0, "X1Q CLASS", 0.0)
+                    ProgramHost.ClickMenu("menuStudentNewAddmission")
+                    Dim f = newStudAdmForm(stdIndex), g = f.DGV
+                    Dim qualification = {"B.SC", "PUNE UNIVERSITY", "2020", "PHYSICS", "FIRST"}
+                    For Each c In {"Degree", "University", "PYear", "Subjects", "Result"}.Select(Function(n, i) New With {n, i})
+                        g.CurrentCell = g.Rows(0).Cells(c.n)
+                        ProgramHost.PressKey(g, Keys.F2)
+                        g.EditingControl.Text = qualification(c.i)
+                        ProgramHost.PressKey(g, Keys.Enter)
+                    Next
+                    Dim saved = Function(name As String) CStr(Scalar("select d.degree||'|'||d.university||'|'||d.pyear||'|'||d.subjects||'|'||d.grad||'|'||count(*) from degrees d, students s where d.sid=s.sid and s.sname=?", name))
+                    Dim admit = Sub(form As newadmissionform, name As String)
+                                    form.txtSName.Text = name : form.txtClassName.Text = "X1Q CLASS"
+                                    ProgramHost.PressKey(form.txtClassName, Keys.Enter)
+                                    form.btnSaveYes.PerformClick()
+                                End Sub
+                    admit(f, "X1Q MEERA JOSHI")
+                    Assert.Equal(String.Join("|", qualification) & "|1", saved("X1Q MEERA JOSHI"))
+                    Assert.Equal(1, g.Rows.Count)                                   ' cleared: the blank row alone
+                    admit(f, "X1Q NEHA JOSHI")
+                    Assert.Equal(2, CInt(Scalar("select count(*) from students where sname like 'X1Q %'")))
+                    ProgramHost.PressKey(f.txtSName, Keys.Escape)
+
+                    ProgramHost.ClickMenu("menuStudentAddmissionList")
+                    Dim l = newStudentListForm(stdlIndex)
+                    JobsMastersTests.SeekRow(l.DGV, "sname", "X1Q MEERA JOSHI")
+                    ProgramHost.PressKey(l.DGV, Keys.F3)
+                    Dim m = newStudAdmForm(stdIndex)
+                    Assert.Equal(qualification, {"Degree", "University", "PYear", "Subjects", "Result"}.Select(Function(c) CStr(m.DGV.Rows(0).Cells(c).Value)))
+                    ProgramHost.PressKey(m.txtClassName, Keys.Enter)
+                    m.btnSaveYes.PerformClick()
+                    Assert.Equal(String.Join("|", qualification) & "|1", saved("X1Q MEERA JOSHI"))
+                    ProgramHost.PressKey(l.DGV, Keys.Escape)
+                End Sub)
+        End Sub)
+    End Sub
 End Class
