@@ -173,7 +173,7 @@ Partial Class newadmissionform
         Next
     End Sub
 
-    ''' <summary>The student's qualification rows in degrees (which the admission print reads by sid), as the course lines are saved.</summary>
+    ''' <summary>The student's qualification rows in degrees (SchoolModule's admission format print reads them by sid), as the course lines are saved.</summary>
     Private Sub Save_Degrees(cn As OleDbConnection)
         Dim cmd As New OleDbCommand("delete from degrees where sid=?", cn)
         cmd.Parameters.AddWithValue("@sid", myStudId)
