@@ -224,8 +224,9 @@ Partial Public Class OpticalMatirxForm
     End Sub
 
     ''' <summary>
-    ''' The sheet's quantities go into the matrix cells whose powers match its first column(s) and
-    ''' its headings (a point in a heading comes back from Jet as "#").
+    ''' The sheet is laid out as the matrix (its lead columns sph, cyl where shown and eye, then the
+    ''' powers across): its quantities go into the cells whose row matches its lead columns and whose
+    ''' power matches its heading (a point in a heading comes back from Jet as "#").
     ''' </summary>
     Private Sub btnImpSheet_Click(sender As Object, e As EventArgs) Handles btnImpSheet.Click
         If txtSheet.Text.Trim.Length = 0 Then Exit Sub
@@ -233,14 +234,15 @@ Partial Public Class OpticalMatirxForm
             Dim dt As New DataTable
             Dim adp As New OleDbDataAdapter("SELECT * FROM [" & txtSheet.Text & "] ", exCon)
             adp.Fill(dt)
-            Dim lead As Integer = IIf(DGV.Columns.Contains("cyl"), 2, 1)
+            Dim lead As Integer = IIf(DGV.Columns.Contains("cyl"), 3, 2)
             For Each r As DataRow In dt.Rows
                 If IsDBNull(r(0)) Then Continue For
                 For j As Integer = lead To dt.Columns.Count - 1
                     For k As Integer = lead To DGV.Columns.Count - 2
                         For k1 As Integer = 1 To DGV.Rows.Count - 2
-                            If Replace(dt.Columns(j).ColumnName, "#", ".") = DGV.Rows(0).Cells(k).Value & String.Empty AndAlso r(0) & String.Empty = DGV.Rows(k1).Cells(0).Value & String.Empty _
-                               AndAlso (lead = 1 OrElse r(1) & String.Empty = DGV.Rows(k1).Cells(1).Value & String.Empty) Then
+                            Dim row As DataGridViewRow = DGV.Rows(k1)
+                            If Replace(dt.Columns(j).ColumnName, "#", ".") = DGV.Rows(0).Cells(k).Value & String.Empty _
+                               AndAlso Enumerable.Range(0, lead).All(Function(c) r(c) & String.Empty = row.Cells(c).Value & String.Empty) Then
                                 DGV.Rows(k1).Cells(k).Value = r(j)
                             End If
                         Next

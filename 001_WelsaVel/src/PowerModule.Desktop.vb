@@ -8,8 +8,8 @@ Imports System.Data.OleDb
 ''' </summary>
 Partial Module PowerModule
 
-    ''' <summary>The PHOTO folder LoginForm.DirCheck makes, ending with a separator.</summary>
-    Public MyPhotoReducedFolder As String = My.Application.Info.DirectoryPath & "\PHOTO\"
+    ''' <summary>The PHOTO folder LoginForm.DirCheck makes, ending with a separator (the system's: Image.FromFile takes no other).</summary>
+    Public MyPhotoReducedFolder As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "PHOTO") & IO.Path.DirectorySeparatorChar
 
     ''' <summary>True once the logo is on the desktop, so it is neither read nor fetched again.</summary>
     Public MyCustLogoLoded As Boolean

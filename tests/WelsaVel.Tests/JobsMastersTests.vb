@@ -113,17 +113,6 @@ Public Class JobsMastersTests
     <Fact>
     Public Sub C1_LedgerList_TypingFindsALedgerAndItsCommandsRunTheirKeys()
         ProgramHost.Run(Sub()
-                            ' The ledger master's picture opens the photo form on a new file of the photo folder.
-                            ProgramHost.ClickMenu("ledadd")
-                            Dim a = ProgramHost.Forms.addledgerform
-                            a.txtLName.Text = "C1 PHOTO TRADERS"
-                            Click(a.imgLedger)
-                            Dim p = ProgramHost.Forms.WavesPhotoForm
-                            Assert.True(p.Visible)
-                            Assert.Equal(MyPhotoReducedFolder & a.MyImagePath, p.myImagePath)
-                            p.btnSelectFile.PerformClick()
-                            Assert.True(a.Enabled)
-                            ProgramHost.TypeKey(a.txtLName, ChrW(27))
                             AddLedger("C1 LIST TRADERS", "SUNDRY DEBTORS", Sub(f) f.txtCity.Text = "PUNE")
                             ProgramHost.ClickMenu("lededit")
                             Dim list = newLedgerForm(ledIndex)
@@ -148,6 +137,38 @@ Public Class JobsMastersTests
                             ' The close label is Escape: the list closes.
                             Click(list.LblClose)
                             Assert.False(list.Visible)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub C1_LedgerPicture_ChosenInItsFileDialogIsSavedAndShownOnTheList()
+        ProgramHost.Run(Sub()
+                            ' A 40 x 30 picture on the user's disk.
+                            Dim picture = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "C1PHOTO.png")
+                            Using b As New System.Drawing.Bitmap(40, 30)
+                                b.Save(picture, System.Drawing.Imaging.ImageFormat.Png)
+                            End Using
+                            AddLedger("C1 PHOTO TRADERS", "SUNDRY DEBTORS", Sub(a)
+                                                                                ' The picture opens the photo form on a new file of the photo folder;
+                                                                                ' From File, the file in its dialog, Select.
+                                                                                Click(a.imgLedger)
+                                                                                Dim p = ProgramHost.Forms.WavesPhotoForm
+                                                                                Assert.True(p.Visible)
+                                                                                Assert.Equal(MyPhotoReducedFolder & a.MyImagePath, p.myImagePath)
+                                                                                JobsYearTests.AnswerFileDialog(picture)
+                                                                                p.btnFromFile.PerformClick()
+                                                                                p.btnSelectFile.PerformClick()
+                                                                                Assert.True(a.Enabled)
+                                                                                Assert.Equal(New System.Drawing.Size(40, 30), a.imgLedger.Image.Size)
+                                                                            End Sub)
+                            Dim saved = CStr(Scalar("select image from ledgername where lname=?", "C1 PHOTO TRADERS"))
+                            Assert.True(File.Exists(MyPhotoReducedFolder & saved), saved)
+                            ' The ledger list shows it with the ledger.
+                            ProgramHost.ClickMenu("lededit")
+                            Dim list = newLedgerForm(ledIndex)
+                            SeekRow(list.DGV, "lname", "C1 PHOTO TRADERS")
+                            Assert.Equal(New System.Drawing.Size(40, 30), list.Image1.Image.Size)
+                            ProgramHost.PressKey(list.DGV, Keys.Escape)
                         End Sub)
     End Sub
 
@@ -206,6 +227,40 @@ Public Class JobsMastersTests
                             Assert.Equal(400.0, CDbl(list.DGV.CurrentRow.Cells("balance1").Value))
                             Assert.Equal("Cr", list.DGV.CurrentRow.Cells("baltype1").Value & "")
                             ProgramHost.PressKey(list.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub C4_LedgerOpening_AFinanceCompanysBillTakesTheInterestAndDateBoxes()
+        ProgramHost.Run(Sub()
+                            JobsTradeModulesTests.AsCompanyType("FINANCE COMPANY",
+                                Sub()
+                                    AddLedger("C4 INTEREST TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtMethod.Text = "Bill By Bill")
+                                    ProgramHost.ClickMenu("menuLedgerOpening")
+                                    Dim f = ProgramHost.Forms.ledgeropeningbalanceform
+                                    GiveOpening(f, "C4 INTEREST TRADERS", "2000", "Dr")
+                                    ' The bill's line has the interest box after its type; Enter walks through it to the due days.
+                                    Assert.True(f.TxtInterest.Visible)
+                                    f.txtInvNo.Text = "C4/I1"
+                                    f.txtDate.Text = "05/" & Format(financialyearfrom.AddMonths(-1), "MM/yyyy")
+                                    f.txtInvAMt.Text = "2000"
+                                    f.TxtInterest.Text = "18"
+                                    f.txtDays.Text = "45"
+                                    For Each box As Control In {f.txtInvNo, f.txtDate, f.txtInvAMt, f.txtInvType}
+                                        ProgramHost.PressKey(box, Keys.Enter)
+                                    Next
+                                    Assert.Same(f.TxtInterest, f.ActiveControl)
+                                    For Each box As Control In {f.TxtInterest, f.txtDays, f.txtBalance, f.txtBalType, f.txtRemark}
+                                        ProgramHost.PressKey(box, Keys.Enter)
+                                    Next
+                                    f.btnOSave.PerformClick()
+                                    Dim billDate = New Date(financialyearfrom.AddMonths(-1).Year, financialyearfrom.AddMonths(-1).Month, 5)
+                                    Dim id = Scalar("select id from ledgername where lname=?", "C4 INTEREST TRADERS")
+                                    Assert.Equal(billDate, CDate(Scalar("select ddate from pendings where ord=? and vcn='C4/I1'", id)))
+                                    Assert.Equal(billDate.AddDays(45), CDate(Scalar("select duedate from pendings where ord=? and vcn='C4/I1'", id)))
+                                    Assert.Equal(2000.0, CDbl(Scalar("select balance from pendings where ord=? and vcn='C4/I1'", id)))
+                                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                End Sub)
                         End Sub)
     End Sub
 
@@ -361,59 +416,96 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A single-vision lens in stock in two batches (the eyes), R at Sph -1.00 Cyl -0.50 (3) and L at Sph -1.25 Cyl 0 (2), as
+    ''' the optical batch entry saves them, in its matrix: an optical company (its type) with the power matrix (SetUps), stock
+    ''' kept in batches, in one store; Inventories > Whole Total Stock, F4 on the lens, Matrix; Escape back after the work.
+    ''' </summary>
+    Private Shared Sub OpticalMatrix(prefix As String, work As Action(Of OpticalMatirxForm))
+        AddItemGroup(prefix & " LENSES")
+        AddItem(prefix & " LENS SV", prefix & " LENSES", "500")
+        Dim code = Scalar("select code from items where billname=?", prefix & " LENS SV")
+        JetTestDb.Run(connectionString, "update items set secondtype='SINGLE VISION',opening=5,balance=5 where code=?", code)
+        JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'R','-1.00','-0.50','','',3,0,0)", code)
+        JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'L','-1.25','0','','',2,0,0)", code)
+        ' The item list's Refresh reads the items again.
+        ProgramHost.ClickMenu("itemedit")
+        Dim list = newItemListForm(ifIndex)
+        Click(list.LblRefreshCmd)
+        Click(list.LblClose)
+        Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store, setupmodule.Setting.OpticalPowerMatrix, comptype}
+        setupmodule.Setting.Askbatch = "Y" : setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01"
+        setupmodule.Setting.OpticalPowerMatrix = "Y" : comptype = comptype & " OPTICAL"
+        Try
+            ProgramHost.ClickMenu("WholeTotalStockMenu")
+            Dim s = ProgramHost.Forms.StockStatusForm
+            SeekRow(s.DGV, "billname", prefix & " LENS SV")
+            ProgramHost.PressKey(s.DGV, Keys.F4)
+            s.btnMatrix.PerformClick()
+            Dim m = ProgramHost.Forms.OpticalMatirxForm
+            Assert.True(m.Visible)
+            work(m)
+            ProgramHost.PressKey(m.DGV, Keys.Escape)
+            Assert.False(m.Visible)
+            Assert.True(s.Enabled)
+            ProgramHost.PressKey(s.DGV, Keys.Escape)
+        Finally
+            setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
+            setupmodule.Setting.OpticalPowerMatrix = was(3) : comptype = was(4)
+            ' The batches go, so that the order form's ranges (M5) meet only their own lenses.
+            JetTestDb.Run(connectionString, "delete from probat where code=?", code)
+        End Try
+    End Sub
+
+    ''' <summary>The matrix's cell of a sphere and eye (a row) under a cylinder (the power heading row).</summary>
+    Private Shared Function MatrixCell(m As OpticalMatirxForm, sph As String, eye As String, cyl As String) As Object
+        Dim col = m.DGV.Columns.Cast(Of DataGridViewColumn).Single(Function(c) CStr(m.DGV.Rows(0).Cells(c.Index).Value) = cyl).Index
+        Return m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sph").Value) = sph AndAlso CStr(r.Cells("eye").Value) = eye).Cells(col).Value
+    End Function
+
     <Fact>
     Public Sub K1_OpticalMatrix_ShowsTheStockOfTwoPowers()
         ProgramHost.Run(Sub()
-                            AddItemGroup("K1 LENSES")
-                            AddItem("K1 LENS SV", "K1 LENSES", "500")
-                            ' A single-vision lens in stock in two batches (the eyes), each of its power, as the optical batch entry saves them.
-                            Dim code = Scalar("select code from items where billname=?", "K1 LENS SV")
-                            JetTestDb.Run(connectionString, "update items set secondtype='SINGLE VISION',opening=5,balance=5 where code=?", code)
-                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'R','-1.00','-0.50','','',3,0,0)", code)
-                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,balance,b_d,o_d) values(?,'L','-1.25','0','','',2,0,0)", code)
-                            ' The item list's Refresh reads the items again.
-                            ProgramHost.ClickMenu("itemedit")
-                            Dim list = newItemListForm(ifIndex)
-                            Click(list.LblRefreshCmd)
-                            Click(list.LblClose)
-                            ' An optical company (its type) with the power matrix (SetUps); stock kept in batches, in one store.
-                            Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store, setupmodule.Setting.OpticalPowerMatrix, comptype}
-                            setupmodule.Setting.Askbatch = "Y" : setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01"
-                            setupmodule.Setting.OpticalPowerMatrix = "Y" : comptype = comptype & " OPTICAL"
-                            Try
-                                ' Inventories > Whole Total Stock, F4 on the lens, Matrix.
-                                ProgramHost.ClickMenu("WholeTotalStockMenu")
-                                Dim s = ProgramHost.Forms.StockStatusForm
-                                SeekRow(s.DGV, "billname", "K1 LENS SV")
-                                ProgramHost.PressKey(s.DGV, Keys.F4)
-                                s.btnMatrix.PerformClick()
-                                Dim m = ProgramHost.Forms.OpticalMatirxForm
-                                Assert.True(m.Visible)
-                                Dim cell = Function(sph As String, eye As String, cyl As String)
-                                               Dim col = m.DGV.Columns.Cast(Of DataGridViewColumn).Single(Function(c) CStr(m.DGV.Rows(0).Cells(c.Index).Value) = cyl).Index
-                                               Return m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("sph").Value) = sph AndAlso CStr(r.Cells("eye").Value) = eye).Cells(col).Value
-                                           End Function
-                                Assert.Equal(3.0, CDbl(cell("-1.00", "R", "-0.50")))
-                                Assert.Equal(2.0, CDbl(cell("-1.25", "L", "+0.00")))
-                                ' Range: the sphere from -1.50, the right eye only (Space on the eye box), Enter on each box, Yes.
-                                Click(m.BtnRange)
-                                Assert.Equal("-1.25", m.txtSphFrom.Text)
-                                m.txtSphFrom.Text = "-1.50"
-                                ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
-                                ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
-                                Assert.Equal("RIGHT ONLY", m.TxtEyeBoth.Text)
-                                ProgramHost.PressKey(m.TxtEyeBoth, Keys.PageDown)
-                                m.btnPowerSaveYes.PerformClick()
-                                Assert.Equal({"-1.50", "-1.25", "-1.00"}, m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3).Select(Function(r) CStr(r.Cells("sph").Value)))
-                                Assert.All(m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3), Sub(r) Assert.Equal("R", CStr(r.Cells("eye").Value)))
-                                ProgramHost.PressKey(m.DGV, Keys.Escape)
-                                Assert.False(m.Visible)
-                                Assert.True(s.Enabled)
-                                ProgramHost.PressKey(s.DGV, Keys.Escape)
-                            Finally
-                                setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
-                                setupmodule.Setting.OpticalPowerMatrix = was(3) : comptype = was(4)
-                            End Try
+                            OpticalMatrix("K1", Sub(m)
+                                                    Assert.Equal(3.0, CDbl(MatrixCell(m, "-1.00", "R", "-0.50")))
+                                                    Assert.Equal(2.0, CDbl(MatrixCell(m, "-1.25", "L", "+0.00")))
+                                                    ' Range: the sphere from -1.50, the right eye only (Space on the eye box), Enter on each box, Yes.
+                                                    Click(m.BtnRange)
+                                                    Assert.Equal("-1.25", m.txtSphFrom.Text)
+                                                    m.txtSphFrom.Text = "-1.50"
+                                                    ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
+                                                    ProgramHost.TypeKey(m.TxtEyeBoth, " "c)
+                                                    Assert.Equal("RIGHT ONLY", m.TxtEyeBoth.Text)
+                                                    ProgramHost.PressKey(m.TxtEyeBoth, Keys.PageDown)
+                                                    m.btnPowerSaveYes.PerformClick()
+                                                    Assert.Equal({"-1.50", "-1.25", "-1.00"}, m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3).Select(Function(r) CStr(r.Cells("sph").Value)))
+                                                    Assert.All(m.DGV.Rows.Cast(Of DataGridViewRow).Skip(1).Take(3), Sub(r) Assert.Equal("R", CStr(r.Cells("eye").Value)))
+                                                End Sub)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub K1_OpticalMatrix_ImportsTheQuantitiesOfAWorkbook()
+        ProgramHost.Run(Sub()
+                            ' A workbook laid out as the matrix: sph, eye, then the cylinders across, one row an eye.
+                            Dim book = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "K1MATRIX.xls")
+                            Using pkg As New ExcelPackage()
+                                pkg.Workbook.Worksheets.Add("POWERS").Cells("A1").LoadFromArrays({New Object() {"sph", "eye", "-0.50", "+0.00"}, New Object() {"-1.00", "R", 4, 0}, New Object() {"-1.00", "L", 1, 6}})
+                                pkg.SaveAs(New FileInfo(book))
+                            End Using
+                            OpticalMatrix("K1 IMP", Sub(m)
+                                                        ' Import: the workbook in its file dialog, its sheet offered, Import.
+                                                        JobsYearTests.AnswerFileDialog(book)
+                                                        m.btnImport.PerformClick()
+                                                        Assert.True(m.panelImport.Visible)
+                                                        Assert.Equal("POWERS$", m.txtSheet.Text)
+                                                        m.btnImpSheet.PerformClick()
+                                                        Assert.False(m.panelImport.Visible)
+                                                        Assert.Equal(4.0, CDbl(MatrixCell(m, "-1.00", "R", "-0.50")))
+                                                        Assert.Equal(1.0, CDbl(MatrixCell(m, "-1.00", "L", "-0.50")))
+                                                        Assert.Equal(6.0, CDbl(MatrixCell(m, "-1.00", "L", "+0.00")))
+                                                        Assert.Equal(2.0, CDbl(MatrixCell(m, "-1.25", "L", "+0.00")))
+                                                    End Sub)
                         End Sub)
     End Sub
 
