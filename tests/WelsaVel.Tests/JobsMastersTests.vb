@@ -242,7 +242,8 @@ Public Class JobsMastersTests
                                     ' The bill's line has the interest box after its type; Enter walks through it to the due days.
                                     Assert.True(f.TxtInterest.Visible)
                                     f.txtInvNo.Text = "C4/I1"
-                                    f.txtDate.Text = "05/" & Format(financialyearfrom.AddMonths(-1), "MM/yyyy")
+                                    Dim billDate = financialyearfrom.AddDays(-25)
+                                    f.txtDate.Text = Format(billDate, "dd/MM/yyyy")
                                     f.txtInvAMt.Text = "2000"
                                     f.TxtInterest.Text = "18"
                                     f.txtDays.Text = "45"
@@ -253,8 +254,8 @@ Public Class JobsMastersTests
                                     For Each box As Control In {f.TxtInterest, f.txtDays, f.txtBalance, f.txtBalType, f.txtRemark}
                                         ProgramHost.PressKey(box, Keys.Enter)
                                     Next
+                                    ' Save writes the bill into pendings, which has no column for the interest: nothing keeps the box's rate.
                                     f.btnOSave.PerformClick()
-                                    Dim billDate = New Date(financialyearfrom.AddMonths(-1).Year, financialyearfrom.AddMonths(-1).Month, 5)
                                     Dim id = Scalar("select id from ledgername where lname=?", "C4 INTEREST TRADERS")
                                     Assert.Equal(billDate, CDate(Scalar("select ddate from pendings where ord=? and vcn='C4/I1'", id)))
                                     Assert.Equal(billDate.AddDays(45), CDate(Scalar("select duedate from pendings where ord=? and vcn='C4/I1'", id)))
