@@ -263,22 +263,22 @@ Public Class SupplierUploadedItemsForm
                     .Columns("colImage").DisplayIndex = ColIdx
                     ColIdx += 1
 
-                    .Columns("iName").Width = lblNoHed.Width
-                    .Columns("iName").Visible = True
-                    .Columns("iName").DisplayIndex = ColIdx
-                    .Columns("iName").DefaultCellStyle.WrapMode = DataGridViewTriState.True
-                    .Columns("iName").DefaultCellStyle.Format = "dd-MM-yy"
+                    .Columns("iname").Width = lblNoHed.Width
+                    .Columns("iname").Visible = True
+                    .Columns("iname").DisplayIndex = ColIdx
+                    .Columns("iname").DefaultCellStyle.WrapMode = DataGridViewTriState.True
+                    .Columns("iname").DefaultCellStyle.Format = "dd-MM-yy"
                     ColIdx += 1
 
                     .Columns("billname").Visible = True
                     .Columns("billname").Width = lblDateHed.Width
                     .Columns("billname").DisplayIndex = ColIdx
-                    .Columns("billName").DefaultCellStyle.WrapMode = DataGridViewTriState.True
+                    .Columns("billname").DefaultCellStyle.WrapMode = DataGridViewTriState.True
                     ColIdx += 1
 
-                    .Columns("Lname").Visible = True
-                    .Columns("Lname").Width = lblNameHed.Width
-                    .Columns("Lname").DisplayIndex = ColIdx
+                    .Columns("lname").Visible = True
+                    .Columns("lname").Width = lblNameHed.Width
+                    .Columns("lname").DisplayIndex = ColIdx
                     ColIdx += 2
 
                     .Columns("city").Visible = True
@@ -309,7 +309,7 @@ Public Class SupplierUploadedItemsForm
                             .Cells("eno").Value = dr.Item("eno")
                             .Cells("id").Value = dr.Item("id")
                             .Cells("code").Value = dr.Item("code")
-                            .Cells("filename").Value = dr.Item("filename")
+                            .Cells("fileName").Value = dr.Item("filename")
                             .Cells("suppCode").Value = dr.Item("suppcode")
                             .Cells("categCode").Value = dr.Item("categCode")
                             .Cells("eDate").Value = dr.Item("eDate")
@@ -755,7 +755,7 @@ Public Class SupplierUploadedItemsForm
 
         Me.Enabled = False
         For Each dgvRow As DataGridViewRow In DGV.Rows
-            If dgvRow.Cells("colcheck").Value = True Then
+            If dgvRow.Cells("colCheck").Value = True Then
 
                 ShadowForm.Close()
                 ShadowForm.Show()
@@ -780,13 +780,13 @@ Public Class SupplierUploadedItemsForm
                 itemeditform.txtRemark1.Text = dgvRow.Cells("offer").Value & String.Empty
                 itemeditform.txtRemark2.Text = dgvRow.Cells("remark").Value & String.Empty
 
-                itemeditform.MyImageServerPath = dgvRow.Cells("filename").Value & String.Empty
+                itemeditform.MyImageServerPath = dgvRow.Cells("fileName").Value & String.Empty
 
-                Dim getImagePath As String = My.Application.Info.DirectoryPath & "/PHOTO/" & dgvRow.Cells("filename").Value & String.Empty
+                Dim getImagePath As String = My.Application.Info.DirectoryPath & "/PHOTO/" & dgvRow.Cells("fileName").Value & String.Empty
 
                 If System.IO.File.Exists(getImagePath) Then System.IO.File.Delete(getImagePath)
 
-                My.Computer.Network.DownloadFile("http://" & ftpHost & "/" & ImgDown & "/" & dgvRow.Cells("filename").Value & String.Empty, getImagePath)
+                My.Computer.Network.DownloadFile("http://" & ftpHost & "/" & ImgDown & "/" & dgvRow.Cells("fileName").Value & String.Empty, getImagePath)
 
                 itemeditform.myImagePath = getImagePath
                 itemeditform.Image1.Image = Image.FromFile(itemeditform.myImagePath)

@@ -205,4 +205,65 @@ Public Class JobsImportTests
             End Sub)
     End Sub
 
+    ' D6: Item Master > Import Product (SupplierUploadedItemsForm). A supplier (a ledger of the shop) put two items, with
+    ' their pictures, on the licence's server: its rows in the server database's suppItems table (a SQL Server catalog of
+    ' the OleDb stand-in, laid out as WavesSelfDoctor makes suppItems) and the pictures in the image host's folder (the
+    ' web-service stand-in's images/). Nothing in the programs puts them there. Both are listed, marked (*) and imported.
+    <Fact>
+    Public Sub D6_ASuppliersTwoItemsAreImportedAsItems()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "d6-appLoginSer")
+        Dim service As Diagnostics.Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    CreateLedger("D6 SUPPLIER", "4 MG ROAD", "", "", "C5", "AcName", "PUNE", "9800000061")
+                    LorbeVik.LedgerModule.DataTable_Ledgers()
+                    Dim supplier = Rows("select id from ledgername where lname=?", "D6 SUPPLIER").Rows(0)(0).ToString()
+                    Dim db = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=D6SUPP;uid=d6;password=d6"
+                    Dim folder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer")
+                    Directory.CreateDirectory(folder)
+                    File.Delete(Path.Combine(folder, "D6SUPP.db"))
+                    JetTestDb.Run(db.Replace("D6SUPP", "master"), "create database D6SUPP")
+                    Dim items = "l" & CuInfo.licNo & "_" & compid & "_suppItems"
+                    JetTestDb.Run(db, "create table " & items & " (eno int, id float, code float, iname varchar(50), billname varchar(50), rate float, offer varchar(50), remark varchar(50), folderName varchar(50), fileName varchar(50), suppCode varchar(50), categCode varchar(50), eDate datetime, sizes varchar(50), setpcs varchar(50))")
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    Directory.CreateDirectory(Path.Combine(dataDir, "images", "D6SUPP"))
+                    For n = 1 To 2
+                        JetTestDb.Run(db, "insert into " & items & " values (?, ?, 0, ?, ?, ?, 'FREE 1', 'NEW', 'D6SUPP', ?, ?, '', ?, 'M', '6')",
+                                      n, n, "D6-" & n, "D6 SHIRT " & n, 400 + n, "d6-" & n & ".png", supplier, Today)
+                        Using picture As New Drawing.Bitmap(8, 8)
+                            picture.Save(Path.Combine(dataDir, "images", "D6SUPP", "d6-" & n & ".png"), Drawing.Imaging.ImageFormat.Png)
+                        End Using
+                    Next
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    PutDoc(dataDir, "server", "1", "{""ip"":""" & EncryptData("127.0.0.1") & """,""db"":""" & EncryptData("D6SUPP") & """,""us"":""" & EncryptData("d6") &
+                           """,""ps"":""" & EncryptData("d6") & """,""ftpHost"":""" & New Uri(url).Authority & """,""ftpUser"":"""",""ftpPass"":"""",""ftpPort"":"""",""imgUpload"":"""",""imgDown"":""images/D6SUPP"",""dType"":""OFFLINE""}")
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    ProgramHost.ClickMenu("menuImportProductFromServer")
+                    Dim f = ProgramHost.Forms.SupplierUploadedItemsForm
+                    Assert.Empty(ProgramHost.Dialogs)
+                    Assert.Equal({"D6 SHIRT 1 D6 SUPPLIER", "D6 SHIRT 2 D6 SUPPLIER"}, f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("billname").Value & " " & r.Cells("lname").Value).ToArray())
+                    ProgramHost.TypeKey(f.DGV, "*"c)
+                    f.btnImport.PerformClick()
+                    Assert.Empty(ProgramHost.Dialogs)
+                    Assert.Equal(0, f.DGV.Rows.Count)
+                    f.btnExit.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+
+                    Dim made = Rows("select i.name, i.billname, i.ratea, g.sname from items i, supportall g where g.code=i.gcode and g.sgcode='GROUP' and i.billname like 'D6 SHIRT %' order by i.billname")
+                    Assert.Equal({"D6-1 D6 SHIRT 1 401 D6 SUPPLIER", "D6-2 D6 SHIRT 2 402 D6 SUPPLIER"}, made.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
+                    Assert.Equal(0, CInt(JetTestDb.Scalar(db, "select count(*) from " & items & " where code=0")))
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ServInfo = New ServInfoClass
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
 End Class
