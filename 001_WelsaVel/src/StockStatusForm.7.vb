@@ -79,6 +79,8 @@ Partial Public Class StockStatusForm
             dt.Columns.Add("amount", GetType(Double))
             dt.Columns.Add("balance1")
             dt.Columns.Add("diff")
+            ' The batch query has no maximum column: the IEMS comparison keeps the closing stock of IEMS in one.
+            If myLoadList = "Evsano" AndAlso Not dt.Columns.Contains("maximum") Then dt.Columns.Add("maximum", GetType(Double))
             ' Item rows sort by the chosen index column, group rows by sname.
             Dim dr() As DataRow = dt.Select(filt, IIf(meAt = "item", myIndexOn, "sname"))
             For Each row As DataRow In dr

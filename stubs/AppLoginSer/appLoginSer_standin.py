@@ -548,8 +548,10 @@ def op_GetPurchaseFrom_EVSANO(p):
 
 
 def op_GetPriceListFrom_EVSANO(p):
-    rows = [d for _, _, _, d in get_docs("evsano_price")]
-    return DataSetResult([table("Table", rows, ["item_name", "batch"])])
+    """The excise system's price list for this shop (its brands, sizes and closing stock), as table "pricelist"."""
+    k = ekyc(p.get("strs"))
+    rows = [d for _, _, _, d in get_docs("evsano_price", "and k=?", (str(k.get("shopCode", "")),))]
+    return DataSetResult([table("pricelist", rows, ["brand_code", "brand_Name", "batch", "closing"])])
 
 
 def op_GetNewMrpListFrom_EVSANO(p):

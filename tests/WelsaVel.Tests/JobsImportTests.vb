@@ -266,4 +266,72 @@ Public Class JobsImportTests
         End Try
     End Sub
 
+    ' K4: Stock Comparison: IEMS (StockStatusForm "Evsano"). The excise system's price list for this shop (its "evsano_price"
+    ' list on the web service, which nothing in the programs fills: brand, size and the closing stock IEMS holds) is first
+    ' taken through Wine Reports > Import Price List: IEMS, where the shop code is typed and the brand mapped to the shop's
+    ' item; the item's stock is its batch opening. The comparison of the item's group lists both figures and the difference.
+    <Fact>
+    Public Sub K4_StockComparisonIems_ListsTheStockBesideTheIemsClosing()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "k4-appLoginSer")
+        Dim askBatch = setupmodule.Setting.Askbatch
+        Dim service As Diagnostics.Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    ' SetUps > Inventory: stock kept in batches (a wine store's sizes).
+                    setupmodule.Setting.Askbatch = "Y"
+                    JobsMastersTests.AddItemGroup("K4 GROUP")
+                    CreateItem("K4 WHISKY 750", "K4 WHISKY 750", 900, 850, 800, "", 0, "K4 GROUP")
+                    DataTable_Items(0, "")
+                    JobsMastersTests.StockOpening("Y", Sub(f)
+                                                           JobsMastersTests.SeekRow(f.DGV, "billname", "K4 WHISKY 750")
+                                                           ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                           ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Enter)
+                                                           ProgramHost.Forms.batchaddform.txtBatch.Text = "750"
+                                                           ProgramHost.Forms.batchaddform.txtStock.Text = "12"
+                                                           ProgramHost.PressKey(ProgramHost.Forms.batchaddform.txtStock, Keys.Enter)
+                                                           ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Escape)
+                                                           ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                                       End Sub)
+                    ' The balances restated as after an entry (MainMdi.backgroundStock_DoWork).
+                    update_StockDis_CodeWise(CDbl(Rows("select code from items where billname=?", "K4 WHISKY 750").Rows(0)(0)))
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    PutDoc(dataDir, "evsano_price", "K4SHOP", "{""brand_code"":""K4B750"",""brand_Name"":""K4 IEMS WHISKY"",""batch"":""750"",""closing"":10}")
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    JobsSyncTests.AnswerInputBox("K4SHOP")
+                    ProgramHost.ClickMenu("menuImportPriceListEVSANO")
+                    ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "K4 WHISKY 750")
+                    ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+
+                    ProgramHost.ClickMenu("menuStockComparisonEVSANO")
+                    JobsMastersTests.SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "K4 GROUP")
+                    ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                    Dim s = ProgramHost.Forms.StockStatusForm
+                    Dim row = s.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("billname").Value) = "K4 WHISKY 750")
+                    Assert.Equal({"750", "12.00", "10", "2"}, {row.Cells("batchno").Value, row.Cells("balance1").Value, row.Cells("maximum").Value, row.Cells("diff").Value}.Select(Function(v) CStr(v)).ToArray())
+                    Assert.Equal("IEMS Stock", s.lblRate.Text)
+                    Assert.Empty(ProgramHost.Dialogs)
+                    ProgramHost.PressKey(s.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ProgramHost.Run(Sub()
+                                JetTestDb.Run(connectionString, "update slipno set footi1='' where srno=2")
+                                Setting.ShopCode = ""
+                                setupmodule.Setting.Askbatch = askBatch
+                            End Sub)
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
 End Class

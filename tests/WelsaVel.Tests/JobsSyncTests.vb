@@ -393,7 +393,7 @@ Public Class JobsSyncTests
     End Sub
 
     ''' <summary>Answers the next input box (a modal form with a text box) as the user does: types the text, then OK.</summary>
-    Private Shared Sub AnswerInputBox(text As String)
+    Friend Shared Sub AnswerInputBox(text As String)
         Dim t As New Windows.Forms.Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Modal AndAlso x.Controls.OfType(Of TextBox)().Any())
