@@ -205,4 +205,133 @@ Public Class JobsImportTests
             End Sub)
     End Sub
 
+    ' D6: Item Master > Import Product (SupplierUploadedItemsForm). A supplier (a ledger of the shop) put two items, with
+    ' their pictures, on the licence's server: its rows in the server database's suppItems table (a SQL Server catalog of
+    ' the OleDb stand-in, laid out as WavesSelfDoctor makes suppItems) and the pictures in the image host's folder (the
+    ' web-service stand-in's images/). Nothing in the programs puts them there. Both are listed, marked (*) and imported.
+    <Fact>
+    Public Sub D6_ASuppliersTwoItemsAreImportedAsItems()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "d6-appLoginSer")
+        Dim service As Diagnostics.Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    CreateLedger("D6 SUPPLIER", "4 MG ROAD", "", "", "C5", "AcName", "PUNE", "9800000061")
+                    LorbeVik.LedgerModule.DataTable_Ledgers()
+                    Dim supplier = Rows("select id from ledgername where lname=?", "D6 SUPPLIER").Rows(0)(0).ToString()
+                    Dim db = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=D6SUPP;uid=d6;password=d6"
+                    Dim folder = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer")
+                    Directory.CreateDirectory(folder)
+                    File.Delete(Path.Combine(folder, "D6SUPP.db"))
+                    JetTestDb.Run(db.Replace("D6SUPP", "master"), "create database D6SUPP")
+                    Dim items = "l" & CuInfo.licNo & "_" & compid & "_suppItems"
+                    JetTestDb.Run(db, "create table " & items & " (eno int, id float, code float, iname varchar(50), billname varchar(50), rate float, offer varchar(50), remark varchar(50), folderName varchar(50), fileName varchar(50), suppCode varchar(50), categCode varchar(50), eDate datetime, sizes varchar(50), setpcs varchar(50))")
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    Directory.CreateDirectory(Path.Combine(dataDir, "images", "D6SUPP"))
+                    For n = 1 To 2
+                        JetTestDb.Run(db, "insert into " & items & " values (?, ?, 0, ?, ?, ?, 'FREE 1', 'NEW', 'D6SUPP', ?, ?, '', ?, 'M', '6')",
+                                      n, n, "D6-" & n, "D6 SHIRT " & n, 400 + n, "d6-" & n & ".png", supplier, Today)
+                        Using picture As New Drawing.Bitmap(8, 8)
+                            picture.Save(Path.Combine(dataDir, "images", "D6SUPP", "d6-" & n & ".png"), Drawing.Imaging.ImageFormat.Png)
+                        End Using
+                    Next
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    PutDoc(dataDir, "server", "1", "{""ip"":""" & EncryptData("127.0.0.1") & """,""db"":""" & EncryptData("D6SUPP") & """,""us"":""" & EncryptData("d6") &
+                           """,""ps"":""" & EncryptData("d6") & """,""ftpHost"":""" & New Uri(url).Authority & """,""ftpUser"":"""",""ftpPass"":"""",""ftpPort"":"""",""imgUpload"":"""",""imgDown"":""images/D6SUPP"",""dType"":""OFFLINE""}")
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    ProgramHost.ClickMenu("menuImportProductFromServer")
+                    Dim f = ProgramHost.Forms.SupplierUploadedItemsForm
+                    Assert.Empty(ProgramHost.Dialogs)
+                    Assert.Equal({"D6 SHIRT 1 D6 SUPPLIER", "D6 SHIRT 2 D6 SUPPLIER"}, f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("billname").Value & " " & r.Cells("lname").Value).ToArray())
+                    ProgramHost.TypeKey(f.DGV, "*"c)
+                    f.btnImport.PerformClick()
+                    Assert.Empty(ProgramHost.Dialogs)
+                    Assert.Equal(0, f.DGV.Rows.Count)
+                    f.btnExit.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+
+                    Dim made = Rows("select i.name, i.billname, i.ratea, g.sname from items i, supportall g where g.code=i.gcode and g.sgcode='GROUP' and i.billname like 'D6 SHIRT %' order by i.billname")
+                    Assert.Equal({"D6-1 D6 SHIRT 1 401 D6 SUPPLIER", "D6-2 D6 SHIRT 2 402 D6 SUPPLIER"}, made.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
+                    Assert.Equal(0, CInt(JetTestDb.Scalar(db, "select count(*) from " & items & " where code=0")))
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ServInfo = New ServInfoClass
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
+    ' K4: Stock Comparison: IEMS (StockStatusForm "Evsano"). The excise system's price list for this shop (its "evsano_price"
+    ' list on the web service, which nothing in the programs fills: brand, size and the closing stock IEMS holds) is first
+    ' taken through Wine Reports > Import Price List: IEMS, where the shop code is typed and the brand mapped to the shop's
+    ' item; the item's stock is its batch opening. The comparison of the item's group lists both figures and the difference.
+    <Fact>
+    Public Sub K4_StockComparisonIems_ListsTheStockBesideTheIemsClosing()
+        Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "k4-appLoginSer")
+        Dim askBatch = setupmodule.Setting.Askbatch
+        Dim service As Diagnostics.Process = Nothing
+        Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    ' SetUps > Inventory: stock kept in batches (a wine store's sizes).
+                    setupmodule.Setting.Askbatch = "Y"
+                    JobsMastersTests.AddItemGroup("K4 GROUP")
+                    CreateItem("K4 WHISKY 750", "K4 WHISKY 750", 900, 850, 800, "", 0, "K4 GROUP")
+                    DataTable_Items(0, "")
+                    JobsMastersTests.StockOpening("Y", Sub(f)
+                                                           JobsMastersTests.SeekRow(f.DGV, "billname", "K4 WHISKY 750")
+                                                           ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                           ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Enter)
+                                                           ProgramHost.Forms.batchaddform.txtBatch.Text = "750"
+                                                           ProgramHost.Forms.batchaddform.txtStock.Text = "12"
+                                                           ProgramHost.PressKey(ProgramHost.Forms.batchaddform.txtStock, Keys.Enter)
+                                                           ProgramHost.PressKey(ProgramHost.Forms.Batchform.DGV, Keys.Escape)
+                                                           ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                                       End Sub)
+                    ' The balances restated as after an entry (MainMdi.backgroundStock_DoWork).
+                    update_StockDis_CodeWise(CDbl(Rows("select code from items where billname=?", "K4 WHISKY 750").Rows(0)(0)))
+                    If Directory.Exists(dataDir) Then Directory.Delete(dataDir, True)
+                    PutDoc(dataDir, "evsano_price", "K4SHOP", "{""brand_code"":""K4B750"",""brand_Name"":""K4 IEMS WHISKY"",""batch"":""750"",""closing"":10}")
+                    Dim url As String = Nothing
+                    service = ProgramHost.StartWebStandIn(dataDir, url)
+                    WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = url
+                    ProgramHost.Dialogs.Clear()
+
+                    JobsSyncTests.AnswerInputBox("K4SHOP")
+                    ProgramHost.ClickMenu("menuImportPriceListEVSANO")
+                    ProgramHost.PressKey(ProgramHost.Forms.MapItemForm.DGV, Keys.Enter)
+                    JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "K4 WHISKY 750")
+                    ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                    ProgramHost.Forms.MapItemForm.btnSave.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+
+                    ProgramHost.ClickMenu("menuStockComparisonEVSANO")
+                    JobsMastersTests.SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "K4 GROUP")
+                    ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                    Dim s = ProgramHost.Forms.StockStatusForm
+                    Dim row = s.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("billname").Value) = "K4 WHISKY 750")
+                    Assert.Equal({"750", "12.00", "10", "2"}, {row.Cells("batchno").Value, row.Cells("balance1").Value, row.Cells("maximum").Value, row.Cells("diff").Value}.Select(Function(v) CStr(v)).ToArray())
+                    Assert.Equal("IEMS Stock", s.lblRate.Text)
+                    Assert.Empty(ProgramHost.Dialogs)
+                    ProgramHost.PressKey(s.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+        Finally
+            WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1") = oldUrl
+            ProgramHost.Run(Sub()
+                                JetTestDb.Run(connectionString, "update slipno set footi1='' where srno=2")
+                                Setting.ShopCode = ""
+                                setupmodule.Setting.Askbatch = askBatch
+                            End Sub)
+            If service IsNot Nothing Then service.Kill() : service.WaitForExit()
+        End Try
+    End Sub
+
 End Class
