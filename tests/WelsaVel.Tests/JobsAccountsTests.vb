@@ -622,4 +622,77 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' G2's modify: a receipt saved through Single Entry on CASH; in the cash book Enter on its line opens it in the
+    ''' voucher entry (VoucherModify), Modify, the party's amount changed (the cash line follows) and saved: the same
+    ''' voucher holds the new amount, no second one is made.
+    ''' </summary>
+    <Fact>
+    Public Sub G2_SingleEntryReceipt_ReopenedFromTheCashBook_IsModified()
+        ProgramHost.RunDayFirst(Sub()
+                      ' Receipts may be modified up to 999 days back (the user's receipt days, as the powers give them; a new
+                      ' user's are blank, and Modify then says "You Dont have permission").
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry, days = UserPower.AccountsMenu.ReceiptDays
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y" : UserPower.AccountsMenu.ReceiptDays = "999"
+                      Try
+                          ProgramHost.ClickMenu("singleaccountsentry")
+                          PickLedger("CASH", "C2", "CASH IN HAND")
+                          Dim f = newAcSEForm(SEindex)
+                          Dim vch = f.myVoucherNo
+                          ProgramHost.PressKey(f.txtCD, Keys.C)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G RAM TRADERS", "C6", "SUNDRY DEBTORS")
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtDebit.Text = "400"
+                          ProgramHost.TypeKey(f.txtDebit, ChrW(13))
+                          f.txtRemark1.Text = "G2 MODIFY"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          Dim lines = Function() Query("select l.lname, v.cd, v.debit, v.credit, v.remark from vouchers v, ledgername l where l.id=v.pcode and v.voucher=? order by v.eno", vch).Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray)).ToArray()
+                          Assert.Equal({"G RAM TRADERS|Cr|0|400|G2 MODIFY", "CASH|Dr|400|0|G2 MODIFY"}, lines())
+                          Dim count = Query("select count(*) from vouchers").Rows(0)(0)
+                          ' The cash book: CASH, Enter, the period accepted; Enter on the receipt's line, then Modify.
+                          ProgramHost.ClickMenu("menucashbankbook")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ledger.DGV.CurrentCell = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) Val(CStr(x.Cells("colVoucher").Value)) = vch).Cells("colDate")
+                          ProgramHost.PressKey(ledger.DGV, Keys.Enter)
+                          Dim v = newVchForm(VFindex)
+                          Assert.Equal({"RECEIPT", "400.00"}, {v.txtVchType.Text, v.lblTotalCr.Text})
+                          v.btnModify.PerformClick()
+                          ProgramHost.PressKey(v.txtDate, Keys.Enter)
+                          ProgramHost.PressKey(v.txtVchType, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtVchNo, ChrW(13))
+                          ' The party's line: Enter, Enter on the party, the new amount.
+                          ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                          v.txtCredit.Text = "450"
+                          ProgramHost.TypeKey(v.txtCredit, ChrW(13))
+                          ' The cash line took the same amount; it is passed with Enter.
+                          ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                          Assert.Equal("450.00", v.txtDebit.Text)
+                          ProgramHost.TypeKey(v.txtDebit, ChrW(13))
+                          ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                          ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                          Assert.True(v.panelSave.Visible)
+                          v.btnSaveYes.PerformClick()
+                          ProgramHost.WaitFor(Function() lines()(0).Contains("450"), "the modified voucher", 30)
+                          Assert.Equal({"G RAM TRADERS|Cr|0|450|G2 MODIFY", "CASH|Dr|450|0|G2 MODIFY"}, lines())
+                          Assert.Equal(count, Query("select count(*) from vouchers").Rows(0)(0))
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks : UserPower.AccountsMenu.ReceiptDays = days
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
 End Class
