@@ -695,4 +695,58 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' J1 register print form: Final Books > Vat Forms, the company's state, VAT - SALE REGISTER, DATE WISE REGISTER on the
+    ''' day of JobsReportsTests' sale (JS1, 630): PageDown previews it, Export writes its workbook, e-Mail mails that
+    ''' workbook to the mail stand-in.
+    ''' </summary>
+    <Fact>
+    Public Sub J1_VatSaleRegister_PrintForm_PreviewsExportsAndMails()
+        ProgramHost.RunDayFirst(Sub()
+                      JobsReportsTests.MakeData()
+                      ' A GST forms list an earlier job left open is left as its user leaves it (Escape): the menu then loads its own list.
+                      For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
+                          ProgramHost.PressKey(open.DGV, Keys.Escape)
+                      Next
+                      Using gw As New JobsPrintCommTests.Gateway()
+                          ProgramHost.ClickMenu("menuVATFORMS")
+                          ProgramHost.PressKey(ProgramHost.Forms.VatandSTForm.cmbState, Keys.Enter)
+                          Dim l = ProgramHost.Forms.VatAndSTListForm
+                          l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "VAT - SALE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(l.DGV, Keys.Enter)
+                          Dim m = ProgramHost.Forms.SalePurchaseRegisterMenuForm
+                          m.DGV.CurrentCell = m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "DATE WISE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(m.DGV, Keys.Enter)
+                          Dim f = ProgramHost.Forms.SalePurchaseRegisterPrintForm
+                          Assert.Equal({"DATE WISE REGISTER", Format(Today, "dd-MM-yyyy")}, {f.lblTitle.Text, f.txtDateFrom.Text})
+                          Dim before = ProgramHost.Dialogs.Count
+                          ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                          Dim pv = ProgramHost.Forms.PrintPriviewForm
+                          Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                          ProgramHost.PressKey(pv, Keys.Escape)
+                          f.btnExport.PerformClick()
+                          Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                          Dim book = CStr(f.GetType().GetField("ExcelFilename", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                          Using pkg As New ExcelPackage(New FileInfo(book))
+                              Dim ws = pkg.Workbook.Worksheets(1)
+                              Dim cells = Function(r As Integer) String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value)))
+                              ' The company's lines, the register's title, its headings, then the sale: 630 = 600 + 15 + 15.
+                              Assert.Equal("|DATE WISE SALE REGISTER From " & Format(Today, "dd-MM-yyyy") & " To " & Format(Today, "dd-MM-yyyy") & "||||||", cells(4))
+                              Assert.Equal("Date|Number|Party Name|Station|TIN No.|Bill Value|LS GST 5.00 %|", cells(5))
+                              Assert.Equal(Format(Today, "dd-MM-yy") & "|JS1|J RAM TRADERS|PUNE||630|600|15", cells(7))
+                          End Using
+                          f.btnEmail.PerformClick()
+                          Dim attached = CStr(ProgramHost.Forms.WavesMailerForm.DGV.Rows(0).Cells("note").Value)
+                          Dim mail = JobsSchoolHospitalTests.SendMail(gw, "j1.auditor@localhost")
+                          Assert.Equal("DATE WISE REGISTER from " & Format(Today, "dd-MMM-yyyy") & " To " & Format(Today, "dd-MMM-yyyy"), CStr(mail("subject")))
+                          Assert.Contains(Path.GetFileName(attached), mail("attachments").ToString())
+                          f.btnCancelReort.PerformClick()
+                          Assert.False(f.Visible)
+                          ProgramHost.PressKey(m.DGV, Keys.Escape)
+                          ProgramHost.PressKey(l.DGV, Keys.Escape)
+                          Assert.True(ProgramHost.Forms.mainform.Enabled)
+                      End Using
+                  End Sub)
+    End Sub
+
 End Class
