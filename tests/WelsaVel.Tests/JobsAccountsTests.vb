@@ -749,4 +749,47 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' H3: Multi Printing > Multi Ledger Printing lists the ledgers (AllLedgerFormNew, "multiprint"); + ticks the debtor and
+    ''' the supplier of a journal, Ctrl+P opens the multi-print panel, Enter through its boxes, View: both ledgers previewed.
+    ''' </summary>
+    <Fact>
+    Public Sub H3_MultiLedgerPrinting_PreviewsTwoTickedLedgers()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim no = SaveJournal("70")
+                      ProgramHost.ClickMenu("menuMultiPrintingLedger")
+                      Dim al = newAllLedgerForm(alIndex)
+                      For Each name In {"G RAM TRADERS", "G SHYAM SUPPLIERS"}
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = name).Cells("lname")
+                          ProgramHost.TypeKey(al.DGV, "+"c)
+                      Next
+                      Assert.Equal(2, al.DGV.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells("check").Value IsNot DBNull.Value AndAlso CBool(r.Cells("check").Value)))
+                      ProgramHost.TypeKey(al.DGV, ChrW(16))
+                      Assert.True(al.panelMultiPrint.Visible)
+                      For Each box In {al.txtPage, al.txtStyle, al.txtPVch, al.txtMultiContinue, al.txtLeftMargin}
+                          ProgramHost.TypeKey(box, ChrW(13))
+                      Next
+                      Dim before = ProgramHost.Dialogs.Count
+                      al.btnViw.PerformClick()
+                      Dim pv = ProgramHost.Forms.PrintPriviewForm
+                      Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                      Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
+                      AddHandler doc.PrintPage, Sub(s, e) pages += 1
+                      AddHandler doc.EndPrint, Sub(s, e) ended = True
+                      ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Dim rep = CType(al.GetType().GetField("repDt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(al), DataTable)
+                      ' Each ticked ledger's statement (its name, address, lines, total), the journal's line in each.
+                      Dim rows = rep.Rows.Cast(Of DataRow).ToList()
+                      Assert.Equal({"G RAM TRADERS", "G SHYAM SUPPLIERS"}, rows.Where(Function(r) Convert.ToString(r("tp")) = "name").Select(Function(r) Convert.ToString(r("colName"))).ToArray())
+                      Dim lineOf = Function(ledger As String) rows.Skip(rows.FindIndex(Function(r) Convert.ToString(r("colName")) = ledger)).TakeWhile(Function(r) Convert.ToString(r("tp")) <> "total").
+                                          Where(Function(r) Convert.ToString(r("tp")) = "item" AndAlso Convert.ToString(r("colName")) = no).Select(Function(r) r("colDebit") & "|" & r("colCredit")).Single()
+                      Assert.Equal({"70.00|-", "-|70.00"}, {lineOf("G RAM TRADERS"), lineOf("G SHYAM SUPPLIERS")})
+                      Assert.True(pages >= 1)
+                      pv.btnClose.PerformClick()
+                      ProgramHost.PressKey(al.DGV, Keys.Escape)
+                      Assert.True(ProgramHost.Forms.mainform.Enabled)
+                  End Sub)
+    End Sub
+
 End Class
