@@ -614,4 +614,174 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' G2's modify: a receipt saved through Single Entry on CASH; in the cash book Enter on its line opens it in the
+    ''' voucher entry (VoucherModify), Modify, the party's amount changed (the cash line follows) and saved: the same
+    ''' voucher holds the new amount, no second one is made.
+    ''' </summary>
+    <Fact>
+    Public Sub G2_SingleEntryReceipt_ReopenedFromTheCashBook_IsModified()
+        ProgramHost.RunDayFirst(Sub()
+                      ' Receipts may be modified up to 999 days back (the user's receipt days, as the powers give them; a new
+                      ' user's are blank, and Modify then says "You Dont have permission").
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry, days = UserPower.AccountsMenu.ReceiptDays
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y" : UserPower.AccountsMenu.ReceiptDays = "999"
+                      Try
+                          ProgramHost.ClickMenu("singleaccountsentry")
+                          PickLedger("CASH", "C2", "CASH IN HAND")
+                          Dim f = newAcSEForm(SEindex)
+                          Dim vch = f.myVoucherNo
+                          ProgramHost.PressKey(f.txtCD, Keys.C)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G RAM TRADERS", "C6", "SUNDRY DEBTORS")
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtDebit.Text = "400"
+                          ProgramHost.TypeKey(f.txtDebit, ChrW(13))
+                          f.txtRemark1.Text = "G2 MODIFY"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          Dim lines = Function() Query("select l.lname, v.cd, v.debit, v.credit, v.remark from vouchers v, ledgername l where l.id=v.pcode and v.voucher=? order by v.eno", vch).Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray)).ToArray()
+                          Assert.Equal({"G RAM TRADERS|Cr|0|400|G2 MODIFY", "CASH|Dr|400|0|G2 MODIFY"}, lines())
+                          Dim count = Query("select count(*) from vouchers").Rows(0)(0)
+                          ' The cash book: CASH, Enter, the period accepted; Enter on the receipt's line, then Modify.
+                          ProgramHost.ClickMenu("menucashbankbook")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ledger.DGV.CurrentCell = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) Val(CStr(x.Cells("colVoucher").Value)) = vch).Cells("colDate")
+                          ProgramHost.PressKey(ledger.DGV, Keys.Enter)
+                          Dim v = newVchForm(VFindex)
+                          Assert.Equal({"RECEIPT", "400.00"}, {v.txtVchType.Text, v.lblTotalCr.Text})
+                          v.btnModify.PerformClick()
+                          ProgramHost.PressKey(v.txtDate, Keys.Enter)
+                          ProgramHost.PressKey(v.txtVchType, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtVchNo, ChrW(13))
+                          ' The party's line: Enter, Enter on the party, the new amount.
+                          ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                          v.txtCredit.Text = "450"
+                          ProgramHost.TypeKey(v.txtCredit, ChrW(13))
+                          ' The cash line took the same amount; it is passed with Enter.
+                          ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                          Assert.Equal("450.00", v.txtDebit.Text)
+                          ProgramHost.TypeKey(v.txtDebit, ChrW(13))
+                          ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                          ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                          Assert.True(v.panelSave.Visible)
+                          v.btnSaveYes.PerformClick()
+                          ProgramHost.WaitFor(Function() lines()(0).Contains("450"), "the modified voucher", 30)
+                          Assert.Equal({"G RAM TRADERS|Cr|0|450|G2 MODIFY", "CASH|Dr|450|0|G2 MODIFY"}, lines())
+                          Assert.Equal(count, Query("select count(*) from vouchers").Rows(0)(0))
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks : UserPower.AccountsMenu.ReceiptDays = days
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' J1 register print form: Final Books > Vat Forms, the company's state, VAT - SALE REGISTER, DATE WISE REGISTER on the
+    ''' day of JobsReportsTests' sale (JS1, 630): PageDown previews it, Export writes its workbook, e-Mail mails that
+    ''' workbook to the mail stand-in.
+    ''' </summary>
+    <Fact>
+    Public Sub J1_VatSaleRegister_PrintForm_PreviewsExportsAndMails()
+        ProgramHost.RunDayFirst(Sub()
+                      JobsReportsTests.MakeData()
+                      ' A GST forms list an earlier job left open is left as its user leaves it (Escape): the menu then loads its own list.
+                      For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
+                          ProgramHost.PressKey(open.DGV, Keys.Escape)
+                      Next
+                      Using gw As New JobsPrintCommTests.Gateway()
+                          ProgramHost.ClickMenu("menuVATFORMS")
+                          ProgramHost.PressKey(ProgramHost.Forms.VatandSTForm.cmbState, Keys.Enter)
+                          Dim l = ProgramHost.Forms.VatAndSTListForm
+                          l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "VAT - SALE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(l.DGV, Keys.Enter)
+                          Dim m = ProgramHost.Forms.SalePurchaseRegisterMenuForm
+                          m.DGV.CurrentCell = m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "DATE WISE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(m.DGV, Keys.Enter)
+                          Dim f = ProgramHost.Forms.SalePurchaseRegisterPrintForm
+                          Assert.Equal({"DATE WISE REGISTER", Format(Today, "dd-MM-yyyy")}, {f.lblTitle.Text, f.txtDateFrom.Text})
+                          Dim before = ProgramHost.Dialogs.Count
+                          ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                          Dim pv = ProgramHost.Forms.PrintPriviewForm
+                          Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                          ProgramHost.PressKey(pv, Keys.Escape)
+                          f.btnExport.PerformClick()
+                          Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                          Dim book = CStr(f.GetType().GetField("ExcelFilename", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                          Using pkg As New ExcelPackage(New FileInfo(book))
+                              Dim ws = pkg.Workbook.Worksheets(1)
+                              Dim cells = Function(r As Integer) String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value)))
+                              ' The company's lines, the register's title, its headings, then the sale: 630 = 600 + 15 + 15.
+                              Assert.Equal("|DATE WISE SALE REGISTER From " & Format(Today, "dd-MM-yyyy") & " To " & Format(Today, "dd-MM-yyyy") & "||||||", cells(4))
+                              Assert.Equal("Date|Number|Party Name|Station|TIN No.|Bill Value|LS GST 5.00 %|", cells(5))
+                              Assert.Equal(Format(Today, "dd-MM-yy") & "|JS1|J RAM TRADERS|PUNE||630|600|15", cells(7))
+                          End Using
+                          f.btnEmail.PerformClick()
+                          Dim attached = CStr(ProgramHost.Forms.WavesMailerForm.DGV.Rows(0).Cells("note").Value)
+                          Dim mail = JobsSchoolHospitalTests.SendMail(gw, "j1.auditor@localhost")
+                          Assert.Equal("DATE WISE REGISTER from " & Format(Today, "dd-MMM-yyyy") & " To " & Format(Today, "dd-MMM-yyyy"), CStr(mail("subject")))
+                          Assert.Contains(Path.GetFileName(attached), mail("attachments").ToString())
+                          f.btnCancelReort.PerformClick()
+                          Assert.False(f.Visible)
+                          ProgramHost.PressKey(m.DGV, Keys.Escape)
+                          ProgramHost.PressKey(l.DGV, Keys.Escape)
+                          Assert.True(ProgramHost.Forms.mainform.Enabled)
+                      End Using
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' H3: Multi Printing > Multi Ledger Printing lists the ledgers (AllLedgerFormNew, "multiprint"); + ticks the debtor and
+    ''' the supplier of a journal, Ctrl+P opens the multi-print panel, Enter through its boxes, View: both ledgers previewed.
+    ''' </summary>
+    <Fact>
+    Public Sub H3_MultiLedgerPrinting_PreviewsTwoTickedLedgers()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim no = SaveJournal("70")
+                      ProgramHost.ClickMenu("menuMultiPrintingLedger")
+                      Dim al = newAllLedgerForm(alIndex)
+                      For Each name In {"G RAM TRADERS", "G SHYAM SUPPLIERS"}
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = name).Cells("lname")
+                          ProgramHost.TypeKey(al.DGV, "+"c)
+                      Next
+                      Assert.Equal(2, al.DGV.Rows.Cast(Of DataGridViewRow).Count(Function(r) r.Cells("check").Value IsNot DBNull.Value AndAlso CBool(r.Cells("check").Value)))
+                      ProgramHost.TypeKey(al.DGV, ChrW(16))
+                      Assert.True(al.panelMultiPrint.Visible)
+                      For Each box In {al.txtPage, al.txtStyle, al.txtPVch, al.txtMultiContinue, al.txtLeftMargin}
+                          ProgramHost.TypeKey(box, ChrW(13))
+                      Next
+                      Dim before = ProgramHost.Dialogs.Count
+                      al.btnViw.PerformClick()
+                      Dim pv = ProgramHost.Forms.PrintPriviewForm
+                      Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                      Dim doc = pv.PrintPreviewControl1.Document, pages = 0, ended = False
+                      AddHandler doc.PrintPage, Sub(s, e) pages += 1
+                      AddHandler doc.EndPrint, Sub(s, e) ended = True
+                      ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+                      Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                      Dim rep = CType(al.GetType().GetField("repDt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(al), DataTable)
+                      ' Each ticked ledger's statement (its name, address, lines, total), the journal's line in each.
+                      Dim rows = rep.Rows.Cast(Of DataRow).ToList()
+                      Assert.Equal({"G RAM TRADERS", "G SHYAM SUPPLIERS"}, rows.Where(Function(r) Convert.ToString(r("tp")) = "name").Select(Function(r) Convert.ToString(r("colName"))).ToArray())
+                      Dim lineOf = Function(ledger As String) rows.Skip(rows.FindIndex(Function(r) Convert.ToString(r("colName")) = ledger)).TakeWhile(Function(r) Convert.ToString(r("tp")) <> "total").
+                                          Where(Function(r) Convert.ToString(r("tp")) = "item" AndAlso Convert.ToString(r("colName")) = no).Select(Function(r) r("colDebit") & "|" & r("colCredit")).Single()
+                      Assert.Equal({"70.00|-", "-|70.00"}, {lineOf("G RAM TRADERS"), lineOf("G SHYAM SUPPLIERS")})
+                      Assert.True(pages >= 1)
+                      pv.btnClose.PerformClick()
+                      ProgramHost.PressKey(al.DGV, Keys.Escape)
+                      Assert.True(ProgramHost.Forms.mainform.Enabled)
+                  End Sub)
+    End Sub
+
 End Class
