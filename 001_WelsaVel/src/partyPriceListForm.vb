@@ -588,7 +588,12 @@ Public Class partyPriceListForm
                 End If
             End If
 
-            If KeyCode = Keys.Return Then myTAsk = "item" : change_Rates()
+            If KeyCode = Keys.Return Then
+                ' Mono's grid still moves to the next row after an Enter marked handled (.NET stays), and the
+                ' rate keyed then lands on that row's item: the row is put back once it has moved.
+                BeginInvoke(Sub() DGV.CurrentCell = DGV("billname", curRow))
+                myTAsk = "item" : change_Rates()
+            End If
             If KeyCode = Keys.End Then
                 DGV.Rows(DGV.Rows.Count - 1).Selected = True : DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("billname")
             End If

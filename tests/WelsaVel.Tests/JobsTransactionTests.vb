@@ -134,7 +134,7 @@ Public Class JobsTransactionTests
     ''' import's writer, and the setups these bills rest on, as the setup screens leave them:
     ''' Software Controls' Save Accounts Y, stock kept in one store.
     ''' </summary>
-    Private Shared Sub MakeData()
+    Friend Shared Sub MakeData()
         If dataMade Then Return
         dataMade = True
         Setting.SaveAccounts = "Y" : Setting.MaintainStockItems = "Y" : Setting.Store = "01"
@@ -186,7 +186,7 @@ Public Class JobsTransactionTests
     ''' blank), the party picked, the header, then per item Space (the item list), the item, its
     ''' quantity and Enter, then Ctrl+S and Save. Returns the entry, left open on its print panel.
     ''' </summary>
-    Private Shared Function KeyBill(menu As String, type As String, party As String, billNo As String, qty As String, ParamArray items() As String) As transactionform
+    Friend Shared Function KeyBill(menu As String, type As String, party As String, billNo As String, qty As String, ParamArray items() As String) As transactionform
         Dim f = KeyParty(menu, type, party, billNo)
         EnterToGrid(f, billNo)
         Return KeyLines(f, qty, items)
@@ -790,5 +790,64 @@ Public Class JobsTransactionTests
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
         Return JetTestDb.Table(connectionString, sql, values)
     End Function
+
+    ' E2: Masters > Party Wise Price List: the party picked, Enter on F1 OIL, its rate 80 keyed
+    ' (no discounts), Ctrl+S and Save; the party's next sale bill takes 80 for the oil.
+    <Fact>
+    Public Sub E2_PartyPriceList_RateTakenByThePartysNextBill()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("E2 LAXMI STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    ' Users > Powers: the party price list allowed, as the powers screen gives it.
+                                    Dim keep = UserPower.MasterMenu.PartyWisePrice
+                                    UserPower.MasterMenu.PartyWisePrice = "Y"
+                                    Try
+                                        ProgramHost.ClickMenu("PartyWisePriceListMenu")
+                                    Finally
+                                        UserPower.MasterMenu.PartyWisePrice = keep
+                                    End Try
+                                    Dim l = newLedgerForm(ledIndex)
+                                    l.lblSearch.Text = "E2 LAXMI STORES" : l.DirectSerch()
+                                    ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                    Dim p = ProgramHost.Forms.partyPriceListForm
+                                    JobsMastersTests.SeekRow(p.DGV, "billname", "F1 OIL")
+                                    ProgramHost.PressKey(p.DGV, Keys.Enter)
+                                    ' The next key comes through the window loop, which first runs what the Enter queued.
+                                    Application.DoEvents()
+                                    p.txtRate.Text = "80"
+                                    ProgramHost.PressKey(p.txtRate, Keys.Enter)
+                                    ProgramHost.PressKey(p.txtDis, Keys.Enter)
+                                    ProgramHost.PressKey(p.txtDis1, Keys.Enter)
+                                    ProgramHost.TypeKey(p.DGV, ChrW(19))
+                                    p.btnSaveBill.PerformClick()
+                                    Assert.Equal({"F1 OIL 80 0 0"}, Lines(Rows("select i.billname, r.ratea, r.disc1, r.disc2 from rate r, items i, ledgername l where i.code=r.code and l.id=r.pcode and l.lname=?", "E2 LAXMI STORES")))
+                                    Dim f = KeyBill("newsalesmenu", "S", "E2 LAXMI STORES", "", "1", "F1 OIL")
+                                    Try
+                                        Assert.Equal({"80 84"}, Lines(Rows("select d.rate, d.amount from dis d where d.voucher=?", Bill("S", "E2 LAXMI STORES").Rows(0)("voucher"))))
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F6: Other Issue: a challan of 3 F6 BALM to a party, saved; the item's stock goes down by 3.
+    <Fact>
+    Public Sub F6_OtherIssue_ChallanSavedAndStockDown()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    CreateItem("F6 BALM", "F6 BALM", 60, 50, 40, "T", 5, "F1 GROUP", "3004")
+                                    JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname=?", "F6 BALM")
+                                    DataTable_Items(0, "")
+                                    Dim f = KeyBill("newIssueMenu", "L", "F6 DEV STORES", "", "3", "F6 BALM")
+                                    Try
+                                        Dim m = Rows("select m.voucher, m.account from mdis m, ledgername l where l.id=m.codep and m.type='L' and l.lname=?", "F6 DEV STORES")
+                                        Assert.Equal(1, m.Rows.Count)
+                                        Assert.Equal({"F6 BALM 3"}, Lines(Rows("select i.billname, d.qty from dis d, items i where i.code=d.code and d.voucher=?", m.Rows(0)("voucher"))))
+                                        ProgramHost.WaitFor(Function() Rows("select balance from items where billname='F6 BALM'").Rows(0)(0).ToString() = "-3", "the stock worker")
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
 
 End Class
