@@ -106,7 +106,7 @@ Public Class DoctorCreateForm
                 If meLoadFrom.Name = transactionform.Name Then
                     ' When the form was opened as "new" from the transaction form, the saved id,
                     ' name and city are passed back to the current transaction before closing.
-                    newTranForm(TFindex).myCustCode = myId
+                    newTranForm(TFindex).myDoctCode = myId
                     newTranForm(TFindex).txtGeneral4.Text = txtName.Text
                     newTranForm(TFindex).txtGeneral6.Text = txtCity.Text
                     Call btnQuit_Click(btnQuit, New System.EventArgs())

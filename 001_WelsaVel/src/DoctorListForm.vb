@@ -331,17 +331,17 @@ Public Class DoctorListForm
         ' Fills the detail panel and photo from the hidden columns of the current row.
         mrow = DGV.CurrentRow.Index
         lblName.Text = DGV.Item("dname", mrow).Value
-        lblAddress.Text = Trim(DGV.Item("Add1", mrow).Value & " " & DGV.Item("Add2", mrow).Value)
+        lblAddress.Text = Trim(DGV.Item("add1", mrow).Value & " " & DGV.Item("add2", mrow).Value)
         lblCity.Text = Trim(DGV.Item("city", mrow).Value & " " & DGV.Item("pincode", mrow).Value & " ")
         lblMobile.Text = DGV.Item("mobile", mrow).Value & " "
         lblPhClin.Text = DGV.Item("phclin", mrow).Value & " "
         lblPhRes.Text = DGV.Item("phres", mrow).Value & " "
         ' Images holds a file path. DBNull or an empty value shows the placeholder picture.
-        If IsDBNull(DGV.Item("Images", mrow).Value) = False Then
-            If DGV.Item("Images", mrow).Value = Nothing Then
+        If IsDBNull(DGV.Item("images", mrow).Value) = False Then
+            If DGV.Item("images", mrow).Value = Nothing Then
                 Image1.Image = My.Resources.nophotoicon
             Else
-                Image1.Image = System.Drawing.Bitmap.FromFile(DGV.Item("Images", mrow).Value)
+                Image1.Image = System.Drawing.Bitmap.FromFile(DGV.Item("images", mrow).Value)
 
             End If
         Else

@@ -850,4 +850,82 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' L3: 10 L3 TONIC bought at 100, then 4 sold at 150 (both keyed); Reports > G.P. Company on the
+    ' whole year (the period's Accept): the tonic's group shows sales 600, cost 400, gross profit 200.
+    <Fact>
+    Public Sub L3_GrossProfitCompanyWise_SaleLessItsPurchaseCost()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    CreateItem("L3 TONIC", "L3 TONIC", 200, 150, 100, "T", 5, "L3 GROUP", "3004")
+                                    JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname=?", "L3 TONIC")
+                                    DataTable_Items(0, "")
+                                    JobsMastersTests.AddLedger("L3 VIJAY STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    JobsMastersTests.AddLedger("L3 SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    QuitEntry(KeyBill("newPurchaseMenu", "P", "L3 SUPPLIERS", "L3P1", "10", "L3 TONIC"))
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "L3 VIJAY STORES", "", "4", "L3 TONIC"))
+                                    ProgramHost.ClickMenu("menuGpAnalysisCompany")
+                                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                                    Dim g = ProgramHost.Forms.GPreportForm
+                                    Try
+                                        Dim row = g.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("month").Value) = "L3 GROUP")
+                                        Assert.Equal({"600.00", "400.00", "200.00"}, {"amount", "cost", "gp"}.Select(Function(c) CStr(row.Cells(c).Value)).ToArray())
+                                    Finally
+                                        ProgramHost.PressKey(g.DGV, Keys.Escape)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' W16: a sale bill with a doctor: Enter past the patient's box to the doctor's, F2 there makes
+    ' the doctor (name, city, Save), 2 F1 SOAP are billed; Reports > Doctor Sales Summary, the doctor ticked (Space, Enter):
+    ' the bill's 315 is listed under him.
+    <Fact>
+    Public Sub W16_DoctorSalesSummary_ListsTheBillUnderItsDoctor()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("W16 ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    ' SetUps > Transaction: the patient and the doctor asked on a sale bill (the doctor's box
+                                    ' comes after the patient's).
+                                    Dim old = {Setting.AskPatient, Setting.AskDoctor}
+                                    Setting.AskPatient = "Y" : Setting.AskDoctor = "Y"
+                                    Try
+                                        Dim f = KeyParty("newsalesmenu", "S", "W16 ANAND STORES", "")
+                                        Dim seen As New List(Of String)
+                                        Do Until Focused() Is f.txtGeneral4 OrElse seen.Count > 8
+                                            Dim c = Focused()
+                                            seen.Add(c?.Name)
+                                            If c Is f.txtStatus Then c.Text = "CREDIT"
+                                            ProgramHost.PressKey(c, Keys.Enter)
+                                            If Focused() Is c Then ProgramHost.TypeKey(c, ChrW(13))
+                                        Loop
+                                        Assert.True(Focused() Is f.txtGeneral4, String.Join(",", seen))
+                                        ProgramHost.PressKey(f.txtGeneral4, Keys.F2)
+                                        Dim d = ProgramHost.Forms.DoctorCreateForm
+                                        d.txtName.Text = "W16 DR MEHTA" : d.txtCity.Text = "PUNE"
+                                        d.btnSaveEmail.PerformClick()
+                                        Assert.Equal("W16 DR MEHTA", f.txtGeneral4.Text)
+                                        EnterToGrid(f, "")
+                                        QuitEntry(KeyLines(f, "2", "F1 SOAP"))
+                                    Finally
+                                        Setting.AskPatient = old(0) : Setting.AskDoctor = old(1)
+                                    End Try
+                                    ' The bill names its doctor, by name and by the doctor's id.
+                                    Assert.Equal({"W16 DR MEHTA PUNE"}, Lines(Rows("select m.gene4, m.gene6 from mdis m, ledgername l, dname d where l.id=m.codep and d.id=m.dcode and l.lname=?", "W16 ANAND STORES")))
+                                    ProgramHost.ClickMenu("DailyAnalysisDoctorSalesSummaryMenu")
+                                    Dim r = ProgramHost.Forms.DoctorReportForm
+                                    r.btnPreviewReport.PerformClick()
+                                    Dim dl = ProgramHost.Forms.DoctorListForm
+                                    JobsMastersTests.SeekRow(dl.DGV, "dname", "W16 DR MEHTA")
+                                    ProgramHost.PressKey(dl.DGV, Keys.Space)
+                                    ProgramHost.PressKey(dl.DGV, Keys.Enter)
+                                    Try
+                                        Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                        Dim listed = CType(GetType(DoctorReportForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(r), DataTable)
+                                        Assert.Equal({"W16 DR MEHTA PUNE 315.00"}, Lines(listed.DefaultView.ToTable(False, "lname", "city", "total")))
+                                    Finally
+                                        If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                        ProgramHost.PressKey(r.txtDateFrom, Keys.Escape)
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
