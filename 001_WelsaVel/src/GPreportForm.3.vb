@@ -69,8 +69,9 @@ skip:
                 Dim result
 
                 RData = myDTM.AsEnumerable()
-                ' Field(Of T) does not convert types, so the month and year type must match what
-                ' each data source returns. A mismatch throws an InvalidCastException.
+                ' Field(Of T) does not convert types, so the server's month and year are read as the
+                ' Integer it returns. The file database's come as Int16 from Jet and wider from the
+                ' SQLite stand-in, so they are converted (CShort), which takes either.
                 If DataFrom = "server" Then
                     result = From p In RData
                Group By mth = p.Field(Of Integer)("mth"), yr = p.Field(Of Integer)("YR"), flg = p.Field(Of String)("flg") Into Group
@@ -80,7 +81,7 @@ skip:
                     cost = Group.Sum(Function(p) p.Field(Of Double)("cost"))
                 Else
                     result = From p In RData
-               Group By mth = p.Field(Of Int16)("mth"), yr = p.Field(Of Int16)("YR"), flg = p.Field(Of String)("flg") Into Group
+               Group By mth = CShort(p("mth")), yr = CShort(p("YR")), flg = p.Field(Of String)("flg") Into Group
                Order By yr, mth
                Select mth, yr, flg,
                    amount = Group.Sum(Function(p) p.Field(Of Double)("amount")),

@@ -850,10 +850,48 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' L3: 10 L3 TONIC bought at 100, then 4 sold at 150 (both keyed); Reports > G.P. Company on the
-    ' whole year (the period's Accept): the tonic's group shows sales 600, cost 400, gross profit 200.
+    ''' <summary>
+    ''' A sale bill with a doctor, SetUps asking the patient and the doctor on it: Enter past the
+    ''' patient's box to the doctor's, F2 there makes the doctor (name, city, Save), then the lines.
+    ''' </summary>
+    Private Shared Sub KeyDoctorBill(party As String, doctor As String, qty As String, item As String)
+        Dim old = {Setting.AskPatient, Setting.AskDoctor}
+        Setting.AskPatient = "Y" : Setting.AskDoctor = "Y"
+        Try
+            Dim f = KeyParty("newsalesmenu", "S", party, "")
+            Dim seen As New List(Of String)
+            Do Until Focused() Is f.txtGeneral4 OrElse seen.Count > 8
+                Dim c = Focused()
+                seen.Add(c?.Name)
+                If c Is f.txtStatus Then c.Text = "CREDIT"
+                ProgramHost.PressKey(c, Keys.Enter)
+                If Focused() Is c Then ProgramHost.TypeKey(c, ChrW(13))
+            Loop
+            Assert.True(Focused() Is f.txtGeneral4, String.Join(",", seen))
+            ProgramHost.PressKey(f.txtGeneral4, Keys.F2)
+            Dim d = ProgramHost.Forms.DoctorCreateForm
+            d.txtName.Text = doctor : d.txtCity.Text = "PUNE"
+            d.btnSaveEmail.PerformClick()
+            Assert.Equal(doctor, f.txtGeneral4.Text)
+            EnterToGrid(f, "")
+            QuitEntry(KeyLines(f, qty, item))
+        Finally
+            Setting.AskPatient = old(0) : Setting.AskDoctor = old(1)
+        End Try
+    End Sub
+
+    ''' <summary>The G.P. report's row whose column reads value, made current: its sales, cost and gross profit.</summary>
+    Private Shared Function GpFigures(g As GPreportForm, column As String, value As String) As String
+        JobsMastersTests.SeekRow(g.DGV, column, value)
+        Return String.Join(" ", {"amount", "cost", "gp"}.Select(Function(c) CStr(g.DGV.CurrentRow.Cells(c).Value)))
+    End Function
+
+    ' L3: 10 L3 TONIC bought at 100, then 4 sold at 150 on a bill with a doctor (both keyed). Gross
+    ' Profit Analysis: Enter on this month, Enter on today: the bill's sales 600, cost 400, gross
+    ' profit 200; G.P. Company (the whole year's Accept): the same under the tonic's group; Doctor
+    ' GP: the same under the doctor.
     <Fact>
-    Public Sub L3_GrossProfitCompanyWise_SaleLessItsPurchaseCost()
+    Public Sub L3_GrossProfit_MonthCompanyAndDoctor_SaleLessItsPurchaseCost()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     CreateItem("L3 TONIC", "L3 TONIC", 200, 150, 100, "T", 5, "L3 GROUP", "3004")
@@ -862,52 +900,41 @@ Public Class JobsTransactionTests
                                     JobsMastersTests.AddLedger("L3 VIJAY STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
                                     JobsMastersTests.AddLedger("L3 SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
                                     QuitEntry(KeyBill("newPurchaseMenu", "P", "L3 SUPPLIERS", "L3P1", "10", "L3 TONIC"))
-                                    QuitEntry(KeyBill("newsalesmenu", "S", "L3 VIJAY STORES", "", "4", "L3 TONIC"))
-                                    ProgramHost.ClickMenu("menuGpAnalysisCompany")
-                                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
-                                    Dim g = ProgramHost.Forms.GPreportForm
-                                    Try
-                                        Dim row = g.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("month").Value) = "L3 GROUP")
-                                        Assert.Equal({"600.00", "400.00", "200.00"}, {"amount", "cost", "gp"}.Select(Function(c) CStr(row.Cells(c).Value)).ToArray())
-                                    Finally
-                                        ProgramHost.PressKey(g.DGV, Keys.Escape)
-                                    End Try
+                                    KeyDoctorBill("L3 VIJAY STORES", "L3 DR JOSHI", "4", "L3 TONIC")
+                                    Dim vcn = Bill("S", "L3 VIJAY STORES").Rows(0)("vcn").ToString()
+                                    For Each menu In {"menuGpAnalysis", "menuGpAnalysisCompany", "DailyAnalysisDoctorGPreportMenu"}
+                                        ProgramHost.ClickMenu(menu)
+                                        Dim g = ProgramHost.Forms.GPreportForm
+                                        Try
+                                            If menu = "menuGpAnalysis" Then
+                                                GpFigures(g, "month", Mid(MonthName(Today.Month), 1, 3) & "., " & Today.Year)
+                                                ProgramHost.PressKey(g.DGV, Keys.Enter)
+                                                GpFigures(g, "month", Format(Today, "dd-MMM-yyyy"))
+                                                ProgramHost.PressKey(g.DGV, Keys.Enter)
+                                                Assert.Equal("600.00 400.00 200.00", GpFigures(g, "no", vcn))
+                                            Else
+                                                newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                                                Assert.Equal("600.00 400.00 200.00", GpFigures(g, "month", If(menu = "menuGpAnalysisCompany", "L3 GROUP", "L3 DR JOSHI")))
+                                            End If
+                                        Finally
+                                            ' Esc steps back a level at a time, and closes the report from its first.
+                                            For i = 1 To 3
+                                                If Not g.IsDisposed Then ProgramHost.PressKey(g.DGV, Keys.Escape)
+                                            Next
+                                        End Try
+                                        Assert.True(g.IsDisposed, menu)
+                                    Next
                                 End Sub)
     End Sub
 
-    ' W16: a sale bill with a doctor: Enter past the patient's box to the doctor's, F2 there makes
-    ' the doctor (name, city, Save), 2 F1 SOAP are billed; Reports > Doctor Sales Summary, the doctor ticked (Space, Enter):
-    ' the bill's 315 is listed under him.
+    ' W16: a sale bill of 2 F1 SOAP with a doctor made on it; Reports > Doctor Sales Summary, the
+    ' doctor ticked (Space, Enter): the bill's 315 is listed under him.
     <Fact>
     Public Sub W16_DoctorSalesSummary_ListsTheBillUnderItsDoctor()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("W16 ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
-                                    ' SetUps > Transaction: the patient and the doctor asked on a sale bill (the doctor's box
-                                    ' comes after the patient's).
-                                    Dim old = {Setting.AskPatient, Setting.AskDoctor}
-                                    Setting.AskPatient = "Y" : Setting.AskDoctor = "Y"
-                                    Try
-                                        Dim f = KeyParty("newsalesmenu", "S", "W16 ANAND STORES", "")
-                                        Dim seen As New List(Of String)
-                                        Do Until Focused() Is f.txtGeneral4 OrElse seen.Count > 8
-                                            Dim c = Focused()
-                                            seen.Add(c?.Name)
-                                            If c Is f.txtStatus Then c.Text = "CREDIT"
-                                            ProgramHost.PressKey(c, Keys.Enter)
-                                            If Focused() Is c Then ProgramHost.TypeKey(c, ChrW(13))
-                                        Loop
-                                        Assert.True(Focused() Is f.txtGeneral4, String.Join(",", seen))
-                                        ProgramHost.PressKey(f.txtGeneral4, Keys.F2)
-                                        Dim d = ProgramHost.Forms.DoctorCreateForm
-                                        d.txtName.Text = "W16 DR MEHTA" : d.txtCity.Text = "PUNE"
-                                        d.btnSaveEmail.PerformClick()
-                                        Assert.Equal("W16 DR MEHTA", f.txtGeneral4.Text)
-                                        EnterToGrid(f, "")
-                                        QuitEntry(KeyLines(f, "2", "F1 SOAP"))
-                                    Finally
-                                        Setting.AskPatient = old(0) : Setting.AskDoctor = old(1)
-                                    End Try
+                                    KeyDoctorBill("W16 ANAND STORES", "W16 DR MEHTA", "2", "F1 SOAP")
                                     ' The bill names its doctor, by name and by the doctor's id.
                                     Assert.Equal({"W16 DR MEHTA PUNE"}, Lines(Rows("select m.gene4, m.gene6 from mdis m, ledgername l, dname d where l.id=m.codep and d.id=m.dcode and l.lname=?", "W16 ANAND STORES")))
                                     ProgramHost.ClickMenu("DailyAnalysisDoctorSalesSummaryMenu")
