@@ -887,9 +887,9 @@ Public Class JobsTransactionTests
     End Function
 
     ' L3: 10 L3 TONIC bought at 100, then 4 sold at 150 on a bill with a doctor (both keyed). Gross
-    ' Profit Analysis: Enter on this month, Enter on today: the bill's sales 600, cost 400, gross
-    ' profit 200; G.P. Company (the whole year's Accept): the same under the tonic's group; Doctor
-    ' GP: the same under the doctor.
+    ' Profit Analysis: Enter on this month, Enter on today: the bill's sales 600, cost 400 (the
+    ' item's last purchase rate), gross profit 200; G.P. Company (the whole year's Accept): the same
+    ' under the tonic's group; Doctor GP: the same under the doctor.
     <Fact>
     Public Sub L3_GrossProfit_MonthCompanyAndDoctor_SaleLessItsPurchaseCost()
         ProgramHost.RunDayFirst(Sub()
