@@ -134,7 +134,7 @@ Public Class JobsTransactionTests
     ''' import's writer, and the setups these bills rest on, as the setup screens leave them:
     ''' Software Controls' Save Accounts Y, stock kept in one store.
     ''' </summary>
-    Private Shared Sub MakeData()
+    Friend Shared Sub MakeData()
         If dataMade Then Return
         dataMade = True
         Setting.SaveAccounts = "Y" : Setting.MaintainStockItems = "Y" : Setting.Store = "01"
@@ -186,7 +186,7 @@ Public Class JobsTransactionTests
     ''' blank), the party picked, the header, then per item Space (the item list), the item, its
     ''' quantity and Enter, then Ctrl+S and Save. Returns the entry, left open on its print panel.
     ''' </summary>
-    Private Shared Function KeyBill(menu As String, type As String, party As String, billNo As String, qty As String, ParamArray items() As String) As transactionform
+    Friend Shared Function KeyBill(menu As String, type As String, party As String, billNo As String, qty As String, ParamArray items() As String) As transactionform
         Dim f = KeyParty(menu, type, party, billNo)
         EnterToGrid(f, billNo)
         Return KeyLines(f, qty, items)
@@ -790,5 +790,169 @@ Public Class JobsTransactionTests
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As DataTable
         Return JetTestDb.Table(connectionString, sql, values)
     End Function
+
+    ' E2: Masters > Party Wise Price List: the party picked, Enter on F1 OIL, its rate 80 keyed
+    ' (no discounts), Ctrl+S and Save; the party's next sale bill takes 80 for the oil.
+    <Fact>
+    Public Sub E2_PartyPriceList_RateTakenByThePartysNextBill()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("E2 LAXMI STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    ' Users > Powers: the party price list allowed, as the powers screen gives it.
+                                    Dim keep = UserPower.MasterMenu.PartyWisePrice
+                                    UserPower.MasterMenu.PartyWisePrice = "Y"
+                                    Try
+                                        ProgramHost.ClickMenu("PartyWisePriceListMenu")
+                                    Finally
+                                        UserPower.MasterMenu.PartyWisePrice = keep
+                                    End Try
+                                    Dim l = newLedgerForm(ledIndex)
+                                    l.lblSearch.Text = "E2 LAXMI STORES" : l.DirectSerch()
+                                    ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                    Dim p = ProgramHost.Forms.partyPriceListForm
+                                    JobsMastersTests.SeekRow(p.DGV, "billname", "F1 OIL")
+                                    ProgramHost.PressKey(p.DGV, Keys.Enter)
+                                    ' The next key comes through the window loop, which first runs what the Enter queued.
+                                    Application.DoEvents()
+                                    p.txtRate.Text = "80"
+                                    ProgramHost.PressKey(p.txtRate, Keys.Enter)
+                                    ProgramHost.PressKey(p.txtDis, Keys.Enter)
+                                    ProgramHost.PressKey(p.txtDis1, Keys.Enter)
+                                    ProgramHost.TypeKey(p.DGV, ChrW(19))
+                                    p.btnSaveBill.PerformClick()
+                                    Assert.Equal({"F1 OIL 80 0 0"}, Lines(Rows("select i.billname, r.ratea, r.disc1, r.disc2 from rate r, items i, ledgername l where i.code=r.code and l.id=r.pcode and l.lname=?", "E2 LAXMI STORES")))
+                                    Dim f = KeyBill("newsalesmenu", "S", "E2 LAXMI STORES", "", "1", "F1 OIL")
+                                    Try
+                                        Assert.Equal({"80 84"}, Lines(Rows("select d.rate, d.amount from dis d where d.voucher=?", Bill("S", "E2 LAXMI STORES").Rows(0)("voucher"))))
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' F6: Other Issue: a challan of 3 F6 BALM to a party, saved; the item's stock goes down by 3.
+    <Fact>
+    Public Sub F6_OtherIssue_ChallanSavedAndStockDown()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    CreateItem("F6 BALM", "F6 BALM", 60, 50, 40, "T", 5, "F1 GROUP", "3004")
+                                    JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname=?", "F6 BALM")
+                                    DataTable_Items(0, "")
+                                    Dim f = KeyBill("newIssueMenu", "L", "F6 DEV STORES", "", "3", "F6 BALM")
+                                    Try
+                                        Dim m = Rows("select m.voucher, m.account from mdis m, ledgername l where l.id=m.codep and m.type='L' and l.lname=?", "F6 DEV STORES")
+                                        Assert.Equal(1, m.Rows.Count)
+                                        Assert.Equal({"F6 BALM 3"}, Lines(Rows("select i.billname, d.qty from dis d, items i where i.code=d.code and d.voucher=?", m.Rows(0)("voucher"))))
+                                        ProgramHost.WaitFor(Function() Rows("select balance from items where billname='F6 BALM'").Rows(0)(0).ToString() = "-3", "the stock worker")
+                                    Finally
+                                        QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A sale bill with a doctor, SetUps asking the patient and the doctor on it: Enter past the
+    ''' patient's box to the doctor's, F2 there makes the doctor (name, city, Save), then the lines.
+    ''' </summary>
+    Private Shared Sub KeyDoctorBill(party As String, doctor As String, qty As String, item As String)
+        Dim old = {Setting.AskPatient, Setting.AskDoctor}
+        Setting.AskPatient = "Y" : Setting.AskDoctor = "Y"
+        Try
+            Dim f = KeyParty("newsalesmenu", "S", party, "")
+            Dim seen As New List(Of String)
+            Do Until Focused() Is f.txtGeneral4 OrElse seen.Count > 8
+                Dim c = Focused()
+                seen.Add(c?.Name)
+                If c Is f.txtStatus Then c.Text = "CREDIT"
+                ProgramHost.PressKey(c, Keys.Enter)
+                If Focused() Is c Then ProgramHost.TypeKey(c, ChrW(13))
+            Loop
+            Assert.True(Focused() Is f.txtGeneral4, String.Join(",", seen))
+            ProgramHost.PressKey(f.txtGeneral4, Keys.F2)
+            Dim d = ProgramHost.Forms.DoctorCreateForm
+            d.txtName.Text = doctor : d.txtCity.Text = "PUNE"
+            d.btnSaveEmail.PerformClick()
+            Assert.Equal(doctor, f.txtGeneral4.Text)
+            EnterToGrid(f, "")
+            QuitEntry(KeyLines(f, qty, item))
+        Finally
+            Setting.AskPatient = old(0) : Setting.AskDoctor = old(1)
+        End Try
+    End Sub
+
+    ''' <summary>The G.P. report's row whose column reads value, made current: its sales, cost and gross profit.</summary>
+    Private Shared Function GpFigures(g As GPreportForm, column As String, value As String) As String
+        JobsMastersTests.SeekRow(g.DGV, column, value)
+        Return String.Join(" ", {"amount", "cost", "gp"}.Select(Function(c) CStr(g.DGV.CurrentRow.Cells(c).Value)))
+    End Function
+
+    ' L3: 10 L3 TONIC bought at 100, then 4 sold at 150 on a bill with a doctor (both keyed). Gross
+    ' Profit Analysis: Enter on this month, Enter on today: the bill's sales 600, cost 400 (the
+    ' item's last purchase rate), gross profit 200; G.P. Company (the whole year's Accept): the same
+    ' under the tonic's group; Doctor GP: the same under the doctor.
+    <Fact>
+    Public Sub L3_GrossProfit_MonthCompanyAndDoctor_SaleLessItsPurchaseCost()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    CreateItem("L3 TONIC", "L3 TONIC", 200, 150, 100, "T", 5, "L3 GROUP", "3004")
+                                    JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname=?", "L3 TONIC")
+                                    DataTable_Items(0, "")
+                                    JobsMastersTests.AddLedger("L3 VIJAY STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    JobsMastersTests.AddLedger("L3 SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    QuitEntry(KeyBill("newPurchaseMenu", "P", "L3 SUPPLIERS", "L3P1", "10", "L3 TONIC"))
+                                    KeyDoctorBill("L3 VIJAY STORES", "L3 DR JOSHI", "4", "L3 TONIC")
+                                    Dim vcn = Bill("S", "L3 VIJAY STORES").Rows(0)("vcn").ToString()
+                                    For Each menu In {"menuGpAnalysis", "menuGpAnalysisCompany", "DailyAnalysisDoctorGPreportMenu"}
+                                        ProgramHost.ClickMenu(menu)
+                                        Dim g = ProgramHost.Forms.GPreportForm
+                                        Try
+                                            If menu = "menuGpAnalysis" Then
+                                                GpFigures(g, "month", Mid(MonthName(Today.Month), 1, 3) & "., " & Today.Year)
+                                                ProgramHost.PressKey(g.DGV, Keys.Enter)
+                                                GpFigures(g, "month", Format(Today, "dd-MMM-yyyy"))
+                                                ProgramHost.PressKey(g.DGV, Keys.Enter)
+                                                Assert.Equal("600.00 400.00 200.00", GpFigures(g, "no", vcn))
+                                            Else
+                                                newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                                                Assert.Equal("600.00 400.00 200.00", GpFigures(g, "month", If(menu = "menuGpAnalysisCompany", "L3 GROUP", "L3 DR JOSHI")))
+                                            End If
+                                        Finally
+                                            ' Esc steps back a level at a time, and closes the report from its first.
+                                            For i = 1 To 3
+                                                If Not g.IsDisposed Then ProgramHost.PressKey(g.DGV, Keys.Escape)
+                                            Next
+                                        End Try
+                                        Assert.True(g.IsDisposed, menu)
+                                    Next
+                                End Sub)
+    End Sub
+
+    ' W16: a sale bill of 2 F1 SOAP with a doctor made on it; Reports > Doctor Sales Summary, the
+    ' doctor ticked (Space, Enter): the bill's 315 is listed under him.
+    <Fact>
+    Public Sub W16_DoctorSalesSummary_ListsTheBillUnderItsDoctor()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("W16 ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    KeyDoctorBill("W16 ANAND STORES", "W16 DR MEHTA", "2", "F1 SOAP")
+                                    ' The bill names its doctor, by name and by the doctor's id.
+                                    Assert.Equal({"W16 DR MEHTA PUNE"}, Lines(Rows("select m.gene4, m.gene6 from mdis m, ledgername l, dname d where l.id=m.codep and d.id=m.dcode and l.lname=?", "W16 ANAND STORES")))
+                                    ProgramHost.ClickMenu("DailyAnalysisDoctorSalesSummaryMenu")
+                                    Dim r = ProgramHost.Forms.DoctorReportForm
+                                    r.btnPreviewReport.PerformClick()
+                                    Dim dl = ProgramHost.Forms.DoctorListForm
+                                    JobsMastersTests.SeekRow(dl.DGV, "dname", "W16 DR MEHTA")
+                                    ProgramHost.PressKey(dl.DGV, Keys.Space)
+                                    ProgramHost.PressKey(dl.DGV, Keys.Enter)
+                                    Try
+                                        Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                        Dim listed = CType(GetType(DoctorReportForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(r), DataTable)
+                                        Assert.Equal({"W16 DR MEHTA PUNE 315.00"}, Lines(listed.DefaultView.ToTable(False, "lname", "city", "total")))
+                                    Finally
+                                        If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                        ProgramHost.PressKey(r.txtDateFrom, Keys.Escape)
+                                    End Try
+                                End Sub)
+    End Sub
 
 End Class
