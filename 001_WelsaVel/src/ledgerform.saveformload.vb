@@ -39,12 +39,11 @@ Partial Friend Class ledgerform
         If Trim(LedgerCode_DontShow & String.Empty).Length > 0 Then SQL &= " and id<>'" & Trim(LedgerCode_DontShow).Replace("'", "''") & "' "
 
         myDt = dtLedger.Copy()
-        If Not myDt.Columns.Contains("check") Then
-            myDt.Columns.Add("check", GetType(Boolean))
-            For Each r As DataRow In myDt.Rows
-                r("check") = False
-            Next
-        End If
+        ' The ledger tables carry the tick column already, empty (LedgerModule.AddLedgerDisplayColumns): every row starts unticked.
+        If Not myDt.Columns.Contains("check") Then myDt.Columns.Add("check", GetType(Boolean))
+        For Each r As DataRow In myDt.Rows
+            r("check") = False
+        Next
         DGV.DataSource = New DataView(myDt, SQL, sqlOrder, DataViewRowState.CurrentRows)
         Create_DGV_column()
         If DGV.Rows.Count > 0 Then DGV.CurrentCell = DGV.Rows(0).Cells("lname")

@@ -71,8 +71,8 @@ Partial Friend Class ledgerform
             Case "OutStandingForm"
                 newOutStandingForm(OutIndex).myPartyCodeList = idList
                 newOutStandingForm(OutIndex).Enabled = True
-                newOutStandingForm(OutIndex).Shadow("control")
-                focusTo = newOutStandingForm(OutIndex).txtDateFrom
+                newOutStandingForm(OutIndex).Fill()
+                focusTo = newOutStandingForm(OutIndex).DGV
             Case OpticalJobListForm.Name
                 OpticalJobListForm.myRepPartyCodeList = idList
                 focusTo = OpticalJobListForm.txtPartyReport

@@ -314,4 +314,33 @@ Public Class JobsChartFormsTests
                 ProgramHost.Forms.mainform.Enabled = True
             End Sub)
     End Sub
+
+    ' H5: Dues/Outstanding > Debtors > Single Party: PageDown on the filter opens the debtors' list, Enter on the
+    ' party lists its unpaid credit bill (its open-bill rows made by the re-adjust screen, as in the whole-party run).
+    <Fact>
+    Public Sub H5_SingleParty_ListsThePartysUnpaidCreditBill()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-single", Sub()
+                    JobsUtilitiesTests.PartyWithBill("H5 SINGLE DEBTOR", "H5S2", JobsReportsTests.ItemCode, 2)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebSingleParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    Dim l = newLedgerForm(ledIndex)
+                    JobsMastersTests.SeekRow(l.DGV, "lname", "H5 SINGLE DEBTOR")
+                    ProgramHost.PressKey(l.DGV, Keys.Enter)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S2")
+                    Assert.Equal({"H5 SINGLE DEBTOR", "315"}, {CStr(row.Cells("Name").Value).Trim(), CStr(Val(row.Cells("Balance").Value))})
+                    Assert.Equal(1, f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value).Trim()).Distinct().Count())
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
 End Class
