@@ -343,4 +343,55 @@ Public Class JobsChartFormsTests
                 End Sub)
             End Sub)
     End Sub
+
+    ' J3: Final Books > Vat Forms, Enter on the company's state (Maharashtra): C (VAT - SALE REGISTER), A (DATE WISE
+    ' REGISTER) previewed on the day lists the sale JS1; back on the VAT list, H (L.B.T. Detail) previewed on the day
+    ' (PURCHASE) lists the purchase JP1.
+    <Fact>
+    Public Sub J3_VatForms_SaleRegisterAndLbtDetailListTheDaysBills()
+        Job(Sub()
+                Dim listed = Function(f As Form) CType(f.GetType().GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).Select(Function(x) x("vcn") & "").ToList()
+                ProgramHost.ClickMenu("menuVATFORMS")
+                Dim v = ProgramHost.Forms.VatandSTForm
+                Assert.Equal("Maharashtra", v.cmbState.Text)
+                ProgramHost.PressKey(v.cmbState, Keys.Enter)
+                Dim l = ProgramHost.Forms.VatAndSTListForm
+                ProgramHost.PressKey(l.DGV, Keys.C)
+                ProgramHost.PressKey(ProgramHost.Forms.SalePurchaseRegisterMenuForm.DGV, Keys.Enter)
+                Dim r = ProgramHost.Forms.SalePurchaseRegisterPrintForm
+                r.btnPreviewReport.PerformClick()
+                Assert.Contains("JS1", listed(r))
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                r.btnCancelReort.PerformClick()
+                ProgramHost.PressKey(ProgramHost.Forms.SalePurchaseRegisterMenuForm.DGV, Keys.Escape)
+                ProgramHost.PressKey(l.DGV, Keys.H)
+                Dim t = ProgramHost.Forms.LBTReturnForm
+                Assert.Equal("PURCHASE", t.txtReportFor.Text)
+                ProgramHost.PressKey(t.txtDateFrom, Keys.PageDown)
+                Assert.Equal({"JP1", ""}, listed(t))
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                t.btnCancelReort.PerformClick()
+                ProgramHost.PressKey(l.DGV, Keys.Escape)
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
+    ' J3: Final Books > Form Issuable/Receivable: the purchase JP1 given form C number C77 (as its other details, Ctrl+T,
+    ' save them; on a copy of the company), Accept on the year: the list holds the purchase with its form.
+    <Fact>
+    Public Sub J3_FormIssuable_ListsThePurchaseWithItsForm()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J3-cform", Sub()
+                    JetTestDb.Run(connectionString, "update mdis set form='C', formno='C77' where type='P' and vcn='JP1'")
+                    ProgramHost.ClickMenu("menuFormIssRec")
+                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                    Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+                    ProgramHost.WaitFor(Function() f.Enabled, "the form list", 30)
+                    Dim row = f.DGVN.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("invno").Value) = "JP1")
+                    Assert.Equal({"J SHYAM SUPPLIERS", "1,050.00", "C", "C77"}, {"NAME", "amount", "sgst", "cgst"}.Select(Function(c) CStr(row.Cells(c).Value)))
+                    ProgramHost.PressKey(f.DGVN, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
 End Class
