@@ -863,7 +863,6 @@ Public Class OperatorLogBookForm
         AddHandler pd.PrintPage, AddressOf report_LogBook_Log_Print
         If myOperatorList = Nothing Then myOperatorList = ""
         If txtCompCode.Text <> "ALL" Then myCompCodeList = "'" & EncryptDecrypt.EncryptData(txtCompCode.Text) & "'"
-        If txtWorkType.Text = "LOG-BOOK" Then myWorkList = "'" & EncryptDecrypt.EncryptData("") & "'"
         RowPerPage = 45
         str = "select * from userlog where sno>0 "
         If Not myOperatorList Is Nothing Then

@@ -186,6 +186,34 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' L6 Management > Operator Log Book on the day (ALL): the day's entries are listed, ADMIN's sign-in of this run among
+    ''' them; Space on the work type (LOG-BOOK) lists the sign-ins and report views.
+    ''' </summary>
+    <Fact>
+    Public Sub L6_OperatorLogBook_ListsTheDaysEntries()
+        Job(Sub()
+                ProgramHost.ClickMenu("menuOperatorLogBook")
+                Dim f = ProgramHost.Forms.OperatorLogBookForm
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                Assert.Equal("ALL", f.txtWorkType.Text)
+                ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                Dim listed = CType(GetType(OperatorLogBookForm).GetField("repDt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).ToList()
+                Assert.Contains(listed, Function(r) CStr(r("type")) = "Log-In" AndAlso CStr(r("usr")) = "ADMIN" AndAlso CDate(r("edatet")).Date = Today)
+                Assert.All(listed, Sub(r) Assert.Equal(Today, CDate(r("edatet")).Date))
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                ProgramHost.PressKey(f.txtWorkType, Keys.Space)
+                Assert.Equal("LOG-BOOK", f.txtWorkType.Text)
+                ProgramHost.PressKey(f.txtWorkType, Keys.PageDown)
+                listed = CType(GetType(OperatorLogBookForm).GetField("repDt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).ToList()
+                Assert.Contains(listed, Function(r) CStr(r("type")) = "Log-In" AndAlso CStr(r("usr")) = "ADMIN")
+                Assert.All(listed, Sub(r) Assert.StartsWith("Log", CStr(r("type"))))
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
     ' ---- helpers
 
     ''' <summary>
