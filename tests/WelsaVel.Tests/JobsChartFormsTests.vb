@@ -394,4 +394,34 @@ Public Class JobsChartFormsTests
                 End Sub)
             End Sub)
     End Sub
+
+    ' L5: Reports > Other > Ledger List, PHONE BOOK picked with "+", Print (the lists have no export: Preview and Print
+    ' only): the default printer, CUPS's PDF printer, writes the list into ~/PDF (under the document's name, written over
+    ' each time), and the file holds the ledgers' rows.
+    <Fact>
+    Public Sub L5_LedgerList_PrintedPhoneBookFileHoldsTheLedgers()
+        Job(Sub()
+                Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+                Dim start = Now.AddSeconds(-1)
+                Dim text = ""
+                ProgramHost.ClickMenu("menuOtherLedgerListReport")
+                Dim f = ProgramHost.Forms.DailyListReportForm
+                ProgramHost.PressKey(f.txtReportType, Keys.Add)
+                JobsMastersTests.SeekRow(ProgramHost.Forms.PopUpForm.DGV, "disp", "PHONE BOOK")
+                ProgramHost.PressKey(ProgramHost.Forms.PopUpForm.DGV, Keys.Enter)
+                f.btnPrintReport.PerformClick()
+                ProgramHost.WaitFor(Function()
+                                        For Each pdf In If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {})
+                                            If IO.File.GetLastWriteTime(pdf) < start Then Continue For
+                                            Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                            text = p.StandardOutput.ReadToEnd()
+                                            If text.Contains("PHONEBOOK OF LEDGER") Then Return True
+                                        Next
+                                        Return False
+                                    End Function, "the printed list", 60)
+                Assert.Matches("\d+ +J RAM TRADERS \(PUNE\) +9800000001", text)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
 End Class
