@@ -314,4 +314,114 @@ Public Class JobsChartFormsTests
                 ProgramHost.Forms.mainform.Enabled = True
             End Sub)
     End Sub
+
+    ' H5: Dues/Outstanding > Debtors > Single Party: PageDown on the filter opens the debtors' list, Enter on the
+    ' party lists its unpaid credit bill (its open-bill rows made by the re-adjust screen, as in the whole-party run).
+    <Fact>
+    Public Sub H5_SingleParty_ListsThePartysUnpaidCreditBill()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-single", Sub()
+                    JobsUtilitiesTests.PartyWithBill("H5 SINGLE DEBTOR", "H5S2", JobsReportsTests.ItemCode, 2)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebSingleParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    Dim l = newLedgerForm(ledIndex)
+                    JobsMastersTests.SeekRow(l.DGV, "lname", "H5 SINGLE DEBTOR")
+                    ProgramHost.PressKey(l.DGV, Keys.Enter)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S2")
+                    Assert.Equal({"H5 SINGLE DEBTOR", "315"}, {CStr(row.Cells("Name").Value).Trim(), CStr(Val(row.Cells("Balance").Value))})
+                    Assert.Equal(1, f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value).Trim()).Distinct().Count())
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' J3: Final Books > Vat Forms, Enter on the company's state (Maharashtra): C (VAT - SALE REGISTER), A (DATE WISE
+    ' REGISTER) previewed on the day lists the sale JS1; back on the VAT list, H (L.B.T. Detail) previewed on the day
+    ' (PURCHASE) lists the purchase JP1.
+    <Fact>
+    Public Sub J3_VatForms_SaleRegisterAndLbtDetailListTheDaysBills()
+        Job(Sub()
+                Dim listed = Function(f As Form) CType(f.GetType().GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).Select(Function(x) x("vcn") & "").ToList()
+                ProgramHost.ClickMenu("menuVATFORMS")
+                Dim v = ProgramHost.Forms.VatandSTForm
+                Assert.Equal("Maharashtra", v.cmbState.Text)
+                ProgramHost.PressKey(v.cmbState, Keys.Enter)
+                Dim l = ProgramHost.Forms.VatAndSTListForm
+                ProgramHost.PressKey(l.DGV, Keys.C)
+                ProgramHost.PressKey(ProgramHost.Forms.SalePurchaseRegisterMenuForm.DGV, Keys.Enter)
+                Dim r = ProgramHost.Forms.SalePurchaseRegisterPrintForm
+                r.btnPreviewReport.PerformClick()
+                Assert.Contains("JS1", listed(r))
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                r.btnCancelReort.PerformClick()
+                ProgramHost.PressKey(ProgramHost.Forms.SalePurchaseRegisterMenuForm.DGV, Keys.Escape)
+                ProgramHost.PressKey(l.DGV, Keys.H)
+                Dim t = ProgramHost.Forms.LBTReturnForm
+                Assert.Equal("PURCHASE", t.txtReportFor.Text)
+                ProgramHost.PressKey(t.txtDateFrom, Keys.PageDown)
+                Assert.Equal({"JP1", ""}, listed(t))
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                t.btnCancelReort.PerformClick()
+                ProgramHost.PressKey(l.DGV, Keys.Escape)
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
+    ' J3: Final Books > Form Issuable/Receivable: the purchase JP1 given form C number C77 (as its other details, Ctrl+T,
+    ' save them; on a copy of the company), Accept on the year: the list holds the purchase with its form.
+    <Fact>
+    Public Sub J3_FormIssuable_ListsThePurchaseWithItsForm()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J3-cform", Sub()
+                    JetTestDb.Run(connectionString, "update mdis set form='C', formno='C77' where type='P' and vcn='JP1'")
+                    ProgramHost.ClickMenu("menuFormIssRec")
+                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                    Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+                    ProgramHost.WaitFor(Function() f.Enabled, "the form list", 30)
+                    Dim row = f.DGVN.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("invno").Value) = "JP1")
+                    Assert.Equal({"J SHYAM SUPPLIERS", "1,050.00", "C", "C77"}, {"NAME", "amount", "sgst", "cgst"}.Select(Function(c) CStr(row.Cells(c).Value)))
+                    ProgramHost.PressKey(f.DGVN, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' L5: Reports > Other > Ledger List, PHONE BOOK picked with "+", Print (the lists have no export: Preview and Print
+    ' only): the default printer, CUPS's PDF printer, writes the list into ~/PDF (under the document's name, written over
+    ' each time), and the file holds the ledgers' rows.
+    <Fact>
+    Public Sub L5_LedgerList_PrintedPhoneBookFileHoldsTheLedgers()
+        Job(Sub()
+                Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
+                Dim start = Now.AddSeconds(-1)
+                Dim text = ""
+                ProgramHost.ClickMenu("menuOtherLedgerListReport")
+                Dim f = ProgramHost.Forms.DailyListReportForm
+                ProgramHost.PressKey(f.txtReportType, Keys.Add)
+                JobsMastersTests.SeekRow(ProgramHost.Forms.PopUpForm.DGV, "disp", "PHONE BOOK")
+                ProgramHost.PressKey(ProgramHost.Forms.PopUpForm.DGV, Keys.Enter)
+                f.btnPrintReport.PerformClick()
+                ProgramHost.WaitFor(Function()
+                                        For Each pdf In If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.pdf"), {})
+                                            If IO.File.GetLastWriteTime(pdf) < start Then Continue For
+                                            Dim p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                                            text = p.StandardOutput.ReadToEnd()
+                                            If text.Contains("PHONEBOOK OF LEDGER") Then Return True
+                                        Next
+                                        Return False
+                                    End Function, "the printed list", 60)
+                Assert.Matches("\d+ +J RAM TRADERS \(PUNE\) +9800000001", text)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
 End Class
