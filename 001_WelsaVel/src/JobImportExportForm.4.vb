@@ -424,7 +424,7 @@ Partial Public Class JobImportExportForm
             My.Forms.WaitShadow.Refresh()
             My.Forms.pleasewaitform.Refresh()
 
-            Await Import()
+            Await CloseChallan()
 
             My.Forms.mainform.Refresh()
             My.Forms.MainMdi.Refresh()

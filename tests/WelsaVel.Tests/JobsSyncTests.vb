@@ -461,4 +461,37 @@ Public Class JobsSyncTests
         End Try
     End Sub
 
+
+    ''' <summary>What the app does on the service: runs its statements (joined by ;;del;;) on the licence's server database.</summary>
+    Private Shared Sub AppSends(query As String)
+        Assert.Equal("Submited Succesfuly!", New appLoginSer.appLoginSer1().UploadDataToServer_QueryExecution("127.0.0.1", Catalog, "w30", "w30", CuInfo.licNo, compid, query))
+    End Sub
+
+    ' G5: Accounts > Import RECEIPT from App (JobImportExportForm). A receipt the app put on the licence's server database
+    ' (its ordervouchers, which the sync made) is listed, marked with +, and Import saves it as a receipt voucher.
+    <Fact>
+    Public Sub G5_AnAppReceiptIsImportedAsAReceiptVoucher()
+        Sync(Sub(f) f.txtInventory.Focus(),
+             Sub()
+                 LorbeVik.LedgerModule.DataTable_Ledgers()
+                 Dim party = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "W30 SYNC PARTY").ToString()
+                 Dim cash = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "CASH").ToString()
+                 Dim line = "insert into " & Pre() & "ordervouchers (voucher, eno, book, e_date, vchno, pcode, cd, debit, credit, syncs, remark, remark1) values (9501, {0}, 'R', '" & Format(Today, "yyyy-MM-dd") & " 00:00:00', '', '{1}', '{2}', {3}, {4}, 'N', 'G5 FROM APP', '')"
+                 AppSends(String.Format(line, 1, party, "Cr", 0, 500) & ";;del;;" & String.Format(line, 2, cash, "Dr", 500, 0))
+                 ProgramHost.ClickMenu("menuImportReceiptFromApp")
+                 Dim f = ProgramHost.Forms.JobImportExportForm
+                 Assert.Equal(1, f.DGV.Rows.Count)
+                 Assert.Equal("W30 SYNC PARTY", f.DGV("lname", 0).Value)
+                 ProgramHost.TypeKey(f.DGV, "+"c)
+                 f.btnImport.PerformClick()
+                 ProgramHost.WaitFor(Function() f.Enabled AndAlso f.DGV.Rows.Count = 0, "the receipt's import", 120)
+                 Dim v = JetTestDb.Scalar(connectionString, "select voucher from vouchers where book='R' and pcode=? and remark=?", party, "G5 FROM APP")
+                 Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select credit from vouchers where voucher=? and pcode=?", v, party)))
+                 Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select debit from vouchers where voucher=? and pcode=?", v, cash)))
+                 Assert.Equal("Y", JetTestDb.Scalar(Server, "select syncs from " & Pre() & "ordervouchers where voucher=9501 and eno=1"))
+                 f.btnExit.PerformClick()
+                 Assert.True(ProgramHost.Forms.mainform.Enabled)
+             End Sub)
+    End Sub
+
 End Class
