@@ -463,12 +463,17 @@ Public Class JobsSyncTests
 
 
     ''' <summary>What the app does on the service: runs its statements (joined by ;;del;;) on the licence's server database.</summary>
+    Private Shared Function AppDay() As Date
+        Return CDate(financialyearfrom).AddDays(If(Today = CDate(financialyearfrom).AddDays(1), 2, 1))
+    End Function
+
     Private Shared Sub AppSends(query As String)
         Assert.Equal("Submited Succesfuly!", New appLoginSer.appLoginSer1().UploadDataToServer_QueryExecution("127.0.0.1", Catalog, "w30", "w30", CuInfo.licNo, compid, query))
     End Sub
 
     ' G5: Accounts > Import RECEIPT from App (JobImportExportForm). A receipt the app put on the licence's server database
     ' (its ordervouchers, which the sync made) is listed, marked with +, and Import saves it as a receipt voucher.
+    ' The app's entries are dated off today (the branch sync sends today's bills) and off the year's first day.
     <Fact>
     Public Sub G5_AnAppReceiptIsImportedAsAReceiptVoucher()
         Sync(Sub(f) f.txtInventory.Focus(),
@@ -476,7 +481,7 @@ Public Class JobsSyncTests
                  LorbeVik.LedgerModule.DataTable_Ledgers()
                  Dim party = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "W30 SYNC PARTY").ToString()
                  Dim cash = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "CASH").ToString()
-                 Dim line = "insert into " & Pre() & "ordervouchers (voucher, eno, book, e_date, vchno, pcode, cd, debit, credit, syncs, remark, remark1) values (9501, {0}, 'R', '" & Format(Today, "yyyy-MM-dd") & " 00:00:00', '', '{1}', '{2}', {3}, {4}, 'N', 'G5 FROM APP', '')"
+                 Dim line = "insert into " & Pre() & "ordervouchers (voucher, eno, book, e_date, vchno, pcode, cd, debit, credit, syncs, remark, remark1) values (9501, {0}, 'R', '" & Format(AppDay(), "yyyy-MM-dd") & " 00:00:00', '', '{1}', '{2}', {3}, {4}, 'N', 'G5 FROM APP', '')"
                  AppSends(String.Format(line, 1, party, "Cr", 0, 500) & ";;del;;" & String.Format(line, 2, cash, "Dr", 500, 0))
                  ProgramHost.ClickMenu("menuImportReceiptFromApp")
                  Dim f = ProgramHost.Forms.JobImportExportForm
@@ -488,9 +493,50 @@ Public Class JobsSyncTests
                  Dim v = JetTestDb.Scalar(connectionString, "select voucher from vouchers where book='R' and pcode=? and remark=?", party, "G5 FROM APP")
                  Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select credit from vouchers where voucher=? and pcode=?", v, party)))
                  Assert.Equal(500.0, CDbl(JetTestDb.Scalar(connectionString, "select debit from vouchers where voucher=? and pcode=?", v, cash)))
+                 Assert.Equal(AppDay(), CDate(JetTestDb.Scalar(connectionString, "select e_date from vouchers where voucher=? and pcode=?", v, party)))
                  Assert.Equal("Y", JetTestDb.Scalar(Server, "select syncs from " & Pre() & "ordervouchers where voucher=9501 and eno=1"))
                  f.btnExit.PerformClick()
                  Assert.True(ProgramHost.Forms.mainform.Enabled)
+             End Sub)
+    End Sub
+
+    ' S2: the app's challans and bills on the licence's server database (its ordermdis and orderdis, which the sync made),
+    ' one of each kind, imported from their menu items through JobImportExportForm (the row marked with +, Import): Sale >
+    ' Import Challan or Bills, Purchase > Import Purchase: APP, Import Sales Return: APP, Wine > Import and Upload, Jobs > Job
+    ' Import (a job card, whose lens line has misc1 1).
+    <Fact>
+    Public Sub S2_TheAppsChallansAndBillsAreImportedOneOfEachKind()
+        Sync(Sub(f) f.txtInventory.Focus(),
+             Sub()
+                 LorbeVik.LedgerModule.DataTable_Ledgers()
+                 DataTable_Items(0, "")
+                 Dim party = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "W30 SYNC PARTY").ToString()
+                 Dim kinds = {({"menuImportChallanOrBills", "S", "S2SALE1"}), ({"menuImportPurchaseApp", "P", "S2PUR1"}), ({"menuImportSalesReturnApp", "R", "S2RET1"}), ({"menuImportUploadWineStore", "S", "S2WINE1"}), ({"menuImportJob", "J", "S2JOB1"})}
+                 Dim sends As New List(Of String)
+                 For k = 0 To kinds.Length - 1
+                     sends.Add(String.Format("insert into {0}ordermdis (voucher, type, challan, chdate, codep, account, uncheck, final, cash, gene1, gene2, gene3, godwon, mr, orn, remark1, remark2, remark3, remark4, odate, status, isuedate) values ({1}, '{2}', '{3}', '{4} 00:00:00', '{5}', 'N', 'N', 0, 0, '', '', '', '', '', '', '', '', '', '', '{4} 00:00:00', 'PENDING', '')",
+                                           Pre(), 9601 + k, kinds(k)(1), kinds(k)(2), Format(AppDay(), "yyyy-MM-dd"), party))
+                     sends.Add(String.Format("insert into {0}orderdis (voucher, code, qty, free, rate, batch, rem1, disc1, vcn, misc1, sph, cyl, axis, addd, dia, pack, mrp, ssta, tax) values ({1}, {2}, {3}, 0, 50, '', '', 0, '{4}', '1', '-1.00', '', '', '', '', 1, 150, 5, 'T')", Pre(), 9601 + k, JobsReportsTests.ItemCode, k + 2, kinds(k)(2)))
+                 Next
+                 AppSends(String.Join(";;del;;", sends))
+                 For k = 0 To kinds.Length - 1
+                     ProgramHost.ClickMenu(kinds(k)(0))
+                     Dim f = ProgramHost.Forms.JobImportExportForm
+                     JobsMastersTests.SeekRow(f.DGV, "challan", kinds(k)(2))
+                     ProgramHost.TypeKey(f.DGV, "+"c)
+                     f.btnImport.PerformClick()
+                     ProgramHost.WaitFor(Function() f.Enabled, "the import of " & kinds(k)(2), 120)
+                     Dim bill = JetTestDb.Table(connectionString, "select m.type, m.[date], m.chdate, d.code, d.qty from mdis m, dis d where d.voucher=m.voucher and d.qty>0 and (m.vcn=? or m.challan=?)", kinds(k)(2), kinds(k)(2))
+                     Assert.True(1 = bill.Rows.Count, kinds(k)(2) & " saved: " & bill.Rows.Count & "; " & String.Join(" | ", ProgramHost.Dialogs))
+                     Assert.Equal(kinds(k)(1), bill.Rows(0)("type"))
+                     Assert.Equal(JobsReportsTests.ItemCode, CDbl(bill.Rows(0)("code")))
+                     Assert.Equal(CDbl(k + 2), CDbl(bill.Rows(0)("qty")))
+                     ' A challan's date is its chdate, a bill's its date.
+                     Assert.Equal(AppDay(), CDate(If(IsDBNull(bill.Rows(0)("date")), bill.Rows(0)("chdate"), bill.Rows(0)("date"))))
+                     Assert.Equal(If(k = 4, "Y", "D"), JetTestDb.Scalar(Server, "select uncheck from " & Pre() & "ordermdis where voucher=?", 9601 + k))
+                     f.btnExit.PerformClick()
+                     Assert.True(ProgramHost.Forms.mainform.Enabled)
+                 Next
              End Sub)
     End Sub
 
