@@ -518,6 +518,8 @@ Public Class JobsSyncTests
                                            Pre(), 9601 + k, kinds(k)(1), kinds(k)(2), Format(AppDay(), "yyyy-MM-dd"), party))
                      sends.Add(String.Format("insert into {0}orderdis (voucher, code, qty, free, rate, batch, rem1, disc1, vcn, misc1, sph, cyl, axis, addd, dia, pack, mrp, ssta, tax) values ({1}, {2}, {3}, 0, 50, '', '', 0, '{4}', '1', '-1.00', '', '', '', '', 1, 150, 5, 'T')", Pre(), 9601 + k, JobsReportsTests.ItemCode, k + 2, kinds(k)(2)))
                  Next
+                 ' The app's bill of the party's challans: its row has account Y, challan "-" and voucher 0.
+                 sends.Add(String.Format("insert into {0}ordermdis (voucher, type, challan, chdate, codep, account, uncheck, final, cash) values (0, 'S', '-', '{1} 00:00:00', '{2}', 'Y', 'N', 0, 0)", Pre(), Format(AppDay(), "yyyy-MM-dd"), party))
                  AppSends(String.Join(";;del;;", sends))
                  For k = 0 To kinds.Length - 1
                      ProgramHost.ClickMenu(kinds(k)(0))
@@ -534,6 +536,25 @@ Public Class JobsSyncTests
                      ' A challan's date is its chdate, a bill's its date.
                      Assert.Equal(AppDay(), CDate(If(IsDBNull(bill.Rows(0)("date")), bill.Rows(0)("chdate"), bill.Rows(0)("date"))))
                      Assert.Equal(If(k = 4, "Y", "D"), JetTestDb.Scalar(Server, "select uncheck from " & Pre() & "ordermdis where voucher=?", 9601 + k))
+                     If k = 0 Then
+                         ' Then the app's bill of the party's challans, with challans loaded into a new bill (Setting.LoadChallan
+                         ' A): the challan's line is billed, the challan marked C on the server and the bill's row removed.
+                         Dim old = Setting.LoadChallan
+                         Setting.LoadChallan = "A"
+                         Try
+                             JobsMastersTests.SeekRow(f.DGV, "challan", "-")
+                             ProgramHost.TypeKey(f.DGV, "+"c)
+                             f.btnImport.PerformClick()
+                             ProgramHost.WaitFor(Function() f.Enabled, "the app's bill", 120)
+                         Finally
+                             Setting.LoadChallan = old
+                         End Try
+                         Dim billed = JetTestDb.Table(connectionString, "select m.vcn, d.qty from mdis m, dis d where d.voucher=m.voucher and m.type='S' and m.codep=? and m.vcn is not null", party)
+                         Assert.True(1 = billed.Rows.Count, "bills: " & billed.Rows.Count & "; " & String.Join(" | ", ProgramHost.Dialogs))
+                         Assert.Equal(2.0, CDbl(billed.Rows(0)("qty")))
+                         Assert.Equal("C", JetTestDb.Scalar(Server, "select account from " & Pre() & "ordermdis where voucher=9601"))
+                         Assert.Equal(0, CInt(JetTestDb.Scalar(Server, "select count(*) from " & Pre() & "ordermdis where challan='-'")))
+                     End If
                      f.btnExit.PerformClick()
                      Assert.True(ProgramHost.Forms.mainform.Enabled)
                  Next
