@@ -955,4 +955,35 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' F9: Transaction > Vehicle Details, Add: a trip keyed box by box with Enter (1000 to 1250 km,
+    ' 1500 of fuel for 12.5 litres), Save: the row keeps 250 km at 20.00 a litre; the vehicle's card
+    ' and the list show it.
+    <Fact>
+    Public Sub F9_VehicleDetails_TripSavedAndListed()
+        ProgramHost.RunDayFirst(Sub()
+                                    ProgramHost.ClickMenu("MenuVehicleDetails")
+                                    Dim f = ProgramHost.Forms.VehicleManagementForm
+                                    Try
+                                        Dim list = CType(f.panelList.Controls(0), VehicleDetailsListUC)
+                                        ProgramHost.Raise(list.PbAdd, "OnClick", EventArgs.Empty)
+                                        Assert.Equal(Format(Today, "dd-MM-yyyy"), list.TxtDate.Text)
+                                        For Each value In {"F9 MH12 AB 1234", "1000", "1250", "", "F9 HP PUMP", "1500", "12.5", "", "F9 RAMESH"}
+                                            Dim box = list.ActiveControl
+                                            If value <> "" Then box.Text = value
+                                            ProgramHost.PressKey(box, Keys.Enter)
+                                        Next
+                                        ProgramHost.Raise(list.PbSave, "OnClick", EventArgs.Empty)
+                                        Dim saved = Rows("select vehicleNumber, startKm, closingKm, TotalKm, pumpName, fuelAmount, fuelQty, averageKm, driverName, edate from VehicleDetails where vehicleNumber=?", "F9 MH12 AB 1234")
+                                        Assert.Equal({"F9 MH12 AB 1234 1000 1250 250 F9 HP PUMP 1500 12.5 20 F9 RAMESH"}, Lines(saved.DefaultView.ToTable(False, "vehicleNumber", "startKm", "closingKm", "TotalKm", "pumpName", "fuelAmount", "fuelQty", "averageKm", "driverName")))
+                                        Assert.Equal(Today, CDate(saved.Rows(0)("edate")).Date)
+                                        Dim card = f.flowSummary.Controls.Cast(Of VehicleDetailsNumberSummaryUC).Single(Function(c) c.LblVehicleNumber.Text = "F9 MH12 AB 1234")
+                                        Assert.Equal("1 250 20.00", card.Lblcount.Text & " " & card.LblTotalKm.Text & " " & card.LblAverage.Text)
+                                        list = CType(f.panelList.Controls(0), VehicleDetailsListUC)
+                                        Assert.Contains(list.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("vehicleNumber").Value) = "F9 MH12 AB 1234")
+                                    Finally
+                                        ProgramHost.PressKey(f, Keys.Escape)
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
