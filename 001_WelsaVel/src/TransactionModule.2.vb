@@ -99,13 +99,12 @@ Partial Module transactionmodule
                                 billNo = series & wordPart & b.ToString(New String("0"c, b3))
                             Else
                                 b = 1
-                                Dim a1 As String = Trim(mdistype(TFindex))
+                                Dim a1 As String = Trim(typ)
                                 Dim a As String = ""
                                 Dim n1 As Integer = 5
 
-                                ' The first-number prefix comes from mdistype and CheckChallan at
-                                ' TFindex, not from typ. Both arrays must be filled and TFindex
-                                ' must be in range before this runs.
+                                ' The first-number prefix comes from typ and CheckChallan at
+                                ' TFindex, which must be in range before this runs.
                                 If CheckChallan(TFindex) = True Then
                                     Select Case Trim(a1)
                                         ' Challan types with two-part prefixes use 4 digits, so

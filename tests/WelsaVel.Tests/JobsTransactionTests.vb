@@ -63,6 +63,20 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    ' The first number of a type follows that type, not the entry window TFindex last pointed at: with a purchase bill's
+    ' slot there (a purchase's first number has no digits), every rent booking was saved with an empty number.
+    <Fact>
+    Public Sub NewBillNo_TheFirstOfATypeFollowsItsOwnType_NotTheOpenEntrysType()
+        ProgramHost.Run(Sub()
+                            Dim f = OpenEntry("newPurchaseMenu", "P")
+                            Try
+                                Assert.Equal("00001", GetNewBillNo("M", True, "no", ""))
+                            Finally
+                                CloseEntry(f)
+                            End Try
+                        End Sub)
+    End Sub
+
     ' F5: Sales Return (credit note) opens its own entry on today's date.
     <Fact>
     Public Sub NewSalesReturn_OpensAsACreditNote()
