@@ -63,14 +63,16 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
-    ' The first number of a type follows that type, not the entry window TFindex last pointed at: with a purchase bill's
-    ' slot there (a purchase's first number has no digits), every rent booking was saved with an empty number.
+    ' A rent booking's number is the same whatever entry window TFindex points at: the first number of a type followed the
+    ' window's type, and with a purchase bill's there (a purchase's first number has no digits) every booking had none.
     <Fact>
     Public Sub NewBillNo_TheFirstOfATypeFollowsItsOwnType_NotTheOpenEntrysType()
         ProgramHost.Run(Sub()
+                            Dim number = GetNewBillNo("M", True, "no", "")
+                            Assert.NotEqual("", number)
                             Dim f = OpenEntry("newPurchaseMenu", "P")
                             Try
-                                Assert.Equal("00001", GetNewBillNo("M", True, "no", ""))
+                                Assert.Equal(number, GetNewBillNo("M", True, "no", ""))
                             Finally
                                 CloseEntry(f)
                             End Try
