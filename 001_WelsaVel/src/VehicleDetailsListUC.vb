@@ -19,6 +19,8 @@ Public Class VehicleDetailsListUC
     End Sub
 
     Private Sub PbAdd_Click(sender As Object, e As EventArgs) Handles PbAdd.Click
+        ' Mono moves no hidden anchored control when the list is sized: the row is put between its buttons first, as designed.
+        PanelEntry.SetBounds(PanelEntry.Left, PbAdd.Top + 1, PbAdd.Left - PanelEntry.Left, PanelEntry.Height)
         PanelEntry.Visible = True
         TxtDate.Text = Format(Today, "dd-MM-yyyy")
         TxtVehicleNumber.Focus()

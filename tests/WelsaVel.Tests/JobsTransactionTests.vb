@@ -982,6 +982,7 @@ Public Class JobsTransactionTests
                                     Try
                                         Dim list = CType(f.panelList.Controls(0), VehicleDetailsListUC)
                                         ProgramHost.Raise(list.PbAdd, "OnClick", EventArgs.Empty)
+                                        Assert.True(list.ClientRectangle.Contains(list.PanelEntry.Bounds), "the entry row lies on the list")
                                         Assert.Equal(Format(Today, "dd-MM-yyyy"), list.TxtDate.Text)
                                         For Each value In {"F9 MH12 AB 1234", "1000", "1250", "", "F9 HP PUMP", "1500", "12.5", "", "F9 RAMESH"}
                                             Dim box = list.ActiveControl
