@@ -300,17 +300,7 @@ Partial Public Class ItemOpeningBalanceForm
             btnRegister.Focus()
         ElseIf e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing AndAlso setupmodule.Setting.Askbatch = "Y" Then
             e.Handled = True
-            Enabled = False
-            ShadowForm1.Close()
-            ShadowForm1.Show()
-            Batchform.myItemCode = DGV("code", DGV.CurrentRow.Index).Value
-            Batchform.myItemCodeName = DGV("name", DGV.CurrentRow.Index).Value & String.Empty
-            Batchform.myItemName = DGV("billname", DGV.CurrentRow.Index).Value & String.Empty
-            Batchform.myStore = myStore
-            Batchform.myStoreName = myStoreName
-            Batchform.meLoadFrom = Name
-            ShadowForm1.ShadoAlign(Batchform)
-            Batchform.DGV.Focus()
+            ShowBatches()
         ElseIf e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
             e.Handled = True
             ' Mono's grid still moves to the next row after an Enter marked handled (.NET stays), and

@@ -126,10 +126,14 @@ Partial Public Class ItemOpeningBalanceForm
         txtDateFrom.Focus()
     End Sub
 
-    ''' <summary>The item's batches in Batchform, where Enter on a batch (or the blank last row) asks its opening.</summary>
     Private Sub btnBatchDetail_Click(sender As Object, e As EventArgs) Handles btnBatchDetail.Click
         panelChoice.Visible = False
         panelShadow.Visible = False
+        ShowBatches()
+    End Sub
+
+    ''' <summary>The current item's batches in Batchform, where Enter on a batch (or the blank last row) asks its opening.</summary>
+    Private Sub ShowBatches()
         Enabled = False
         ShadowForm1.Close()
         ShadowForm1.Show()
