@@ -76,20 +76,10 @@ Public Class JobsExportsTests
     <Fact>
     Public Sub J2_Gstr3bTemplate_UnpacksGstNewZip()
         Job(Sub()
-            ' GST_NEW.ZIP is a product file: a small one holding the GSTR-3B template LSKJgt.DLL (a workbook with Sheet1).
-            Dim template = Path.Combine(Folder, "LSKJgt.DLL"), zip = Path.Combine(Folder, "GST_NEW.ZIP")
-            File.Delete(template) : File.Delete(zip)
-            Dim made = Path.Combine(Path.GetTempPath(), "LSKJgt.DLL")
-            Using pkg As New ExcelPackage()
-                pkg.Workbook.Worksheets.Add("Sheet1").Cells(1, 1).Value = "GSTR-3B"
-                pkg.SaveAs(New FileInfo(made))
-            End Using
-            Using z As New Ionic.Zip.ZipFile()
-                z.AddFile(made, "")
-                z.Save(zip)
-            End Using
+            ' The template LSKJgt.DLL is unpacked from the GST_NEW.ZIP that ships beside the program.
+            Dim template = Path.Combine(Folder, "LSKJgt.DLL")
+            File.Delete(template)
             Dim exports = Path.Combine(Folder, "Exports")
-            Directory.CreateDirectory(exports)
             Dim before = Directory.GetFiles(exports)
             ' GSTR-3B's template export (Ctrl+T on GST-R3-B runs it on a worker, which then leaves the
             ' screen behind its wait window): its unpack of GST_NEW.ZIP and the workbook it fills.
