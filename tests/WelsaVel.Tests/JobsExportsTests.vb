@@ -433,4 +433,32 @@ Public Class JobsExportsTests
                         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub J2_Gstr1Template_FillsTheShippedWorkbook()
+        Job(Sub()
+            ' The template LSKJgtrV2-8.DLL is unpacked from the GST_NEW.ZIP that ships beside the program.
+            File.Delete(Path.Combine(Folder, "LSKJgtrV2-8.DLL"))
+            Dim exports = Path.Combine(Folder, "Exports")
+            Dim before = Directory.GetFiles(exports)
+            ' Final Books > GST Forms, Enter on GST-R1, Accept on its period (the financial year).
+            ProgramHost.ClickMenu("menuGSTform")
+            Dim l = ProgramHost.Forms.VatAndSTListForm
+            l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("heading").Value) = "GST-R1").Cells("heading")
+            ProgramHost.PressKey(l.DGV, Keys.Enter)
+            newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+            ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
+            ' Ctrl+T (Create Template): the workbook filled on a worker, the wait window closed at its end.
+            Dim g = ProgramHost.Forms.GstR1R2Form
+            ProgramHost.TypeKey(g.DGV, ChrW(20))
+            ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's template", 60)
+            Using pkg As New ExcelPackage(New FileInfo(NewFiles(exports, "GSTR1_*.xlsx", before).Single()))
+                ' The sale JS1 on b2b's first row: its invoice number, value and taxable value.
+                Dim b2b = pkg.Workbook.Worksheets("b2b")
+                Assert.Equal("JS1", CStr(b2b.Cells(5, 3).Value))
+                Assert.Equal({630.0, 600.0}, {5, 12}.Select(Function(c) CDbl(b2b.Cells(5, c).Value)))
+            End Using
+            ProgramHost.PressKey(g.DGV, Keys.Escape)
+        End Sub)
+    End Sub
+
 End Class
