@@ -433,4 +433,47 @@ Public Class JobsExportsTests
                         End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Raj VAT's return: Final Books > Vat Forms, Rajasthan, a form by its letter on the VAT list, TIN "BOTH" (space
+    ''' twice), Generate for the day, Export. The workbook is filled from the template that VAT_NEW.ZIP ships (its
+    ''' unpacked copy removed first); the rows of one of its sheets from row 4 on, each row's cells joined by "|".
+    ''' </summary>
+    Private Shared Function RajVatExport(letter As Keys, template As String, sheet As String) As String()
+        File.Delete(Path.Combine(Folder, template))
+        Dim exports = Path.Combine(Folder, "Exports")
+        Dim before = Directory.GetFiles(exports)
+        ProgramHost.ClickMenu("menuVATFORMS")
+        ProgramHost.Forms.VatandSTForm.cmbState.Text = "Rajasthan"
+        ProgramHost.PressKey(ProgramHost.Forms.VatandSTForm.cmbState, Keys.Enter)
+        Dim l = ProgramHost.Forms.VatAndSTListForm
+        ProgramHost.PressKey(l.DGV, letter)
+        Dim f = ProgramHost.Forms.RajVatPeriodForm
+        ProgramHost.PressKey(f.txtTin, Keys.Space)
+        ProgramHost.PressKey(f.txtTin, Keys.Space)
+        f.btnGenerate.PerformClick()
+        f.btnExport.PerformClick()
+        f.btnCancelReort.PerformClick()
+        ProgramHost.PressKey(l.DGV, Keys.Escape)
+        Using pkg As New ExcelPackage(New FileInfo(NewFiles(exports, "Vat_*_NEW_from_*.xls", before).Single()))
+            Dim ws = pkg.Workbook.Worksheets(sheet)
+            Return Enumerable.Range(4, ws.Dimension.End.Row - 3).Select(Function(r) String.Join("|", Enumerable.Range(1, ws.Dimension.End.Column).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub J3_RajVat_FormsExportTheDaysSaleAndPurchase()
+        Job(Sub()
+            ' A GST forms list an earlier job left open is left as its user leaves it (Escape): the menu then loads its own list.
+            For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
+                ProgramHost.PressKey(open.DGV, Keys.Escape)
+            Next
+            ' J, VAT Form 08 A NEW (LSKJT.DLL): the sale JS1 to J RAM TRADERS, who has no TIN (PART-II): 600 and the S-GST
+            ' 15 (the one tax ledger that the sale ledger's support line names).
+            Assert.Equal({"J RAM TRADERS|600|15"}, RajVatExport(Keys.J, "LSKJT.DLL", "PART-II"))
+            ' I, VAT Form 07 A NEW (LSHJT.DLL): the purchase JP1 from J SHYAM SUPPLIERS, name, no TIN, 1000 and 25.
+            Assert.Equal({"J SHYAM SUPPLIERS||1000|25"}, RajVatExport(Keys.I, "LSHJT.DLL", "PART-II"))
+            Assert.True(ProgramHost.Forms.mainform.Enabled)
+        End Sub)
+    End Sub
+
 End Class
