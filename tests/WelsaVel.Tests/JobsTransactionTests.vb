@@ -208,9 +208,10 @@ Public Class JobsTransactionTests
         Return KeyLines(f, qty, items)
     End Function
 
-    ''' <summary>The entry opened from the menu, Enter on the date and the party picked from the ledger list.</summary>
-    Private Shared Function KeyParty(menu As String, type As String, party As String, billNo As String) As transactionform
+    ''' <summary>The entry opened from the menu, the date typed (when given), Enter on it and the party picked from the ledger list.</summary>
+    Private Shared Function KeyParty(menu As String, type As String, party As String, billNo As String, Optional billDate As String = "") As transactionform
         Dim f = OpenEntry(menu, type)
+        If billDate <> "" Then f.txtBillDate.Text = billDate
         ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
         Dim l = newLedgerForm(ledIndex)
         l.lblSearch.Text = party : l.DirectSerch()
@@ -733,6 +734,37 @@ Public Class JobsTransactionTests
                                         ' The entry closes itself after the save (as after a modified bill's).
                                         If Not f.IsDisposed Then QuitEntry(f)
                                     End Try
+                                End Sub)
+    End Sub
+
+    ' H5: a credit sale of 2 F1 SOAP dated on a day above 12, then Edit O/s Debtors (Multi Editing > Edit OutStanding >
+    ' Re-Adjust O/S of : Sundry Debtors), Enter and UPDATE OUTSTANDING: the debtors' bill-wise rows (pend) are made
+    ' again, the bill's among them, unadjusted (N) with its number, date and amount, and no error is shown.
+    <Fact>
+    Public Sub H5_EditOsDebtors_UpdateOutstanding_WritesTheBillsPendRow()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("H5 SURESH STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    ' A day above 12 in the company's year: today's, else the 20th of last month (the 13th in April's first days).
+                                    Dim billDate = If(Today.Day > 12, Today, If(Today.Month = 4, DateSerial(Today.Year, 4, 13), DateSerial(Today.Year, Today.Month - 1, 20)))
+                                    Dim f = KeyParty("newsalesmenu", "S", "H5 SURESH STORES", "", Format(billDate, "dd-MM-yyyy"))
+                                    EnterToGrid(f, "")
+                                    QuitEntry(KeyLines(f, "2", "F1 SOAP"))
+                                    Dim sale = Bill("S", "H5 SURESH STORES")
+                                    Assert.Equal({"315"}, Lines(sale.DefaultView.ToTable(False, "final")))
+                                    ProgramHost.Dialogs.Clear()
+                                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                                    Dim o = ProgramHost.Forms.OutStandingEditForm
+                                    Assert.True(o.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                    ProgramHost.PressKey(o.txtMethod, Keys.Enter)
+                                    o.txtAns.Text = "UPDATE OUTSTANDING"
+                                    ProgramHost.PressKey(o.txtAns, Keys.Enter)
+                                    ' The worker's completion closes the wait form and the dialog.
+                                    ProgramHost.WaitFor(Function() o.IsDisposed AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the re-adjustment")
+                                    Assert.DoesNotContain("KIRAN 1", ProgramHost.Dialogs)
+                                    ' The bill's row: its number, date and amount, unadjusted.
+                                    Assert.Equal({sale.Rows(0)("vcn") & " " & Format(billDate, "dd-MM-yyyy") & " 315 N"},
+                                                 Rows("select p.vcn, p.ddate, p.final, p.type from pend p, ledgername l where l.id=p.ord and l.lname=?", "H5 SURESH STORES").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & Format(r(1), "dd-MM-yyyy") & " " & r(2) & " " & r(3)).ToArray())
                                 End Sub)
     End Sub
 

@@ -1075,7 +1075,6 @@ create table pendings (
     [select] text(255),
     svoucher double,
     syncs text(255),
-    [type] text(255),
     unid text(255),
     vch text(255),
     vcn text(255),
