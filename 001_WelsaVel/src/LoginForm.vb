@@ -126,6 +126,8 @@ Partial Friend Class LoginForm
         End If
     End Sub
 
+    ''' <summary>libc's symlink(2): makes linkpath a link to target (a name beside it); nonzero where linkpath exists.</summary>
+    Private Declare Function symlink Lib "libc" (ByVal target As String, ByVal linkpath As String) As Integer
     ''' <summary>
     ''' A missing HMSLOGIN.MDB is made by copying gnx.dll, and PasswordCreation marks that the
     ''' default accounts still need creating. Every branch calls Nsdc exactly once. Any exception
@@ -192,6 +194,17 @@ Partial Friend Class LoginForm
             End If
             If Not IO.Directory.Exists(My.Application.Info.DirectoryPath + "\WhatsAppDoc") Then
                 MkDir(My.Application.Info.DirectoryPath + "\WhatsAppDoc")
+            End If
+            ' Windows finds a folder under any case of its name, and the code spells these folders in more than one way
+            ' (\reports\ and \REPORTS\, \temp\ and \TEMP\, \data\, \Data\, \EXPORTs\, \Photo\, \photo\, \sound\). Where
+            ' the file system keeps letter case (Mono on Linux) each other spelling is a link to the folder made above;
+            ' a name already taken, by a real folder or an earlier link, is left as it is.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                For Each names In {"Reports reports REPORTS", "Temp temp TEMP", "DATA data Data", "Exports EXPORTs", "PHOTO Photo photo", "Sound sound"}
+                    For Each spelling In names.Split(" "c).Skip(1)
+                        symlink(names.Split(" "c)(0), IO.Path.Combine(My.Application.Info.DirectoryPath, spelling))
+                    Next
+                Next
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)

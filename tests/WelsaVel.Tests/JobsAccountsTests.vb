@@ -233,6 +233,54 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
+    ''' A cash receipt keyed and saved; the cash book (CASH) exported from its print panel (Ctrl+P, Export): the code
+    ''' writes under \reports\ while the login makes Reports, and the workbook lands in Reports with the receipt's figure.
+    ''' </summary>
+    <Fact>
+    Public Sub CashBook_PrintPanelExport_WritesTheWorkbookInReports()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim cash = Signed("CASH"), party = Signed("G RAM TRADERS")
+                      ProgramHost.ClickMenu("menureceipt")
+                      Dim f = newVchForm(VFindex)
+                      ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                      ProgramHost.TypeKey(f.txtVchNo, ChrW(13))
+                      Dim no = f.txtVchNo.Text
+                      EnterLine(f, "Cr", "G RAM TRADERS", "C6", "SUNDRY DEBTORS", "275")
+                      EnterLine(f, "Dr", "CASH", "C2", "CASH IN HAND", "275")
+                      ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
+                      ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                      f.btnSaveYes.PerformClick()
+                      WaitPosted("CASH", cash + 275, "G RAM TRADERS", party - 275)
+                      ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                      ' No real lower-case "reports" folder (another job's own CreateDirectory) may take the workbook.
+                      Dim reports = Path.Combine(My.Application.Info.DirectoryPath, "reports")
+                      If Directory.Exists(reports) AndAlso (File.GetAttributes(reports) And FileAttributes.ReparsePoint) = 0 Then Directory.Delete(reports, True)
+                      ProgramHost.ClickMenu("menucashbankbook")
+                      Dim al = newAllLedgerForm(alIndex)
+                      al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                      ProgramHost.PressKey(al.DGV, Keys.Enter)
+                      newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                      Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                      Dim folder = Path.Combine(My.Application.Info.DirectoryPath, "Reports")
+                      Dim before = Directory.GetFiles(folder, "Ledger_CASH_*")
+                      ProgramHost.TypeKey(ledger.DGV, ChrW(16))
+                      Assert.True(ledger.panelPrintControl.Visible)
+                      ledger.BtnExport.PerformClick()
+                      ProgramHost.WaitFor(Function() Directory.GetFiles(folder, "Ledger_CASH_*").Except(before).Any(), "the cash book's workbook", 30)
+                      Using pkg As New ExcelPackage(New FileInfo(Directory.GetFiles(folder, "Ledger_CASH_*").Except(before).Single()))
+                          Dim cells = pkg.Workbook.Worksheets(1).Cells.Where(Function(c) c.Value IsNot Nothing).Select(Function(c) CStr(c.Value).Trim()).ToList()
+                          ' The receipt's line (Rcpt, its number, 275 debit, no credit) and the closing balance, the ledger's.
+                          Assert.Equal({"Rcpt", no, "275", "-"}, cells.Skip(cells.IndexOf(no) - 1).Take(4).ToArray())
+                          Assert.Equal(Signed("CASH"), Val(cells.Last().Replace(",", "")) * If(cells.Last().EndsWith("Cr"), -1, 1))
+                      End Using
+                      ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                      al.Close()
+                      alIndex -= 1
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' G2: Accounts > Single Entry on CASH; two receipts and a payment keyed line by line (side, party, date, amount,
     ''' remarks) and saved; each is a voucher of its own against CASH, and the cash book lists them.
     ''' </summary>

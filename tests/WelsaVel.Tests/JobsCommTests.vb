@@ -71,11 +71,9 @@ Public Class JobsCommTests
             JetTestDb.Run(connectionString, "update ledgername set email=? where lname=?", "q.ram@localhost", "J RAM TRADERS")
             LorbeVik.LedgerModule.DataTable_Ledgers()
             ' The company's logo, which the mail carries: reports\complogo.jpg, put there by the user (no code of the
-            ' program writes it; the desktop shows it as REPORTS\COMPLOGO.JPG); under the sender's own spelling, as
-            ' Mono's paths keep letter case.
-            Dim logo = Path.Combine(My.Application.Info.DirectoryPath, "reports", "complogo.jpg")
+            ' program writes it; the desktop shows it as REPORTS\COMPLOGO.JPG) into the Reports folder the login made.
+            Dim logo = Path.Combine(My.Application.Info.DirectoryPath, "Reports", "complogo.jpg")
             If Not File.Exists(logo) Then
-                Directory.CreateDirectory(Path.GetDirectoryName(logo))
                 Using b As New Drawing.Bitmap(8, 8) : b.Save(logo, Drawing.Imaging.ImageFormat.Jpeg) : End Using
             End If
             ' Port 12's printer, the CUPS printer "PDF", picked in the print dialog of SetUps > Printer Setups.

@@ -187,10 +187,9 @@ Public Class JobsSchoolHospitalTests
         Dim list = ProgramHost.Forms.EmailListForm.DGV
         list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("email").Value) = "x.sender@localhost").Cells("email")
         ProgramHost.PressKey(list, Keys.Enter)
-        ' The company's logo, which every mail carries: reports\complogo.jpg, the user's file (see JobsCommTests).
-        Dim logo = IO.Path.Combine(My.Application.Info.DirectoryPath, "reports", "complogo.jpg")
+        ' The company's logo, which every mail carries: reports\complogo.jpg, the user's file in the login's Reports (see JobsCommTests).
+        Dim logo = IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports", "complogo.jpg")
         If Not IO.File.Exists(logo) Then
-            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(logo))
             Using b As New Drawing.Bitmap(8, 8) : b.Save(logo, Drawing.Imaging.ImageFormat.Jpeg) : End Using
         End If
         Dim trust = Net.ServicePointManager.ServerCertificateValidationCallback

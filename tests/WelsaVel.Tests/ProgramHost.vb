@@ -97,7 +97,9 @@ Public Class ProgramHost
 
     Private Shared Sub StartProgram()
         Dim folder = My.Application.Info.DirectoryPath
-        For Each d In {"DATA", "Temp", "Exports"}
+        ' "reports" too: a real folder of that name, left by an earlier run, would stand where the login links the
+        ' spelling to its Reports folder.
+        For Each d In {"DATA", "Temp", "Exports", "reports"}
             If Directory.Exists(Path.Combine(folder, d)) Then Directory.Delete(Path.Combine(folder, d), True)
         Next
         ' Mono's file dialogs keep the user's recent files and last folder: ~/.recently-used, rewritten without
