@@ -22,11 +22,11 @@ Partial Class BalanceSheetForm
 
         ' ExcelFilename is not declared in this method, so the chosen path stays set after the
         ' call returns.
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & REPORT_NAME & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & REPORT_NAME & ".xls"
 
         ' This uses the same base name as the .xls but with no extension; this bare path is what
         ' the PDF export receives.
-        Dim FileNamePDF As String = My.Application.Info.DirectoryPath & "\Reports\" & REPORT_NAME
+        Dim FileNamePDF As String = My.Application.Info.DirectoryPath & "\reports\" & REPORT_NAME
 
         Dim ExcelFileDirectory As String = String.Empty
         Try

@@ -25,8 +25,8 @@ Partial Public Class DailyPartyReportForm
         ' The file name carries the date and the time to the second, so exports run at different
         ' times do not overwrite each other.
         Dim myFn As String = "PartySummary_" & Microsoft.VisualBasic.Now.Date & "_" & Microsoft.VisualBasic.Now.Hour & "_" & Microsoft.VisualBasic.Now.Minute & "_" & Microsoft.VisualBasic.Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & myFn & ".xls"
-        Dim myPdf As String = My.Application.Info.DirectoryPath & "\Reports\" & myFn
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & myFn & ".xls"
+        Dim myPdf As String = My.Application.Info.DirectoryPath & "\reports\" & myFn
         Dim datacol As String = String.Empty
         Dim myRow() As DataRow
 

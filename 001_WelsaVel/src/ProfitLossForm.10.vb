@@ -17,10 +17,10 @@ Partial Friend Class ProfitLossForm
         ' The name comes from the current date and time without zero padding, so 14:05:09 ends in
         ' "_14_5_9". Two exports in the same second produce the same name.
         Dim reportname As String = "ProfitLoss_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & reportname & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & reportname & ".xls"
         ' This path has no extension and is used only for the PDF export. ExcelFilename keeps
         ' ".xls" for SaveAs.
-        Dim filename As String = My.Application.Info.DirectoryPath & "\Reports\" & reportname
+        Dim filename As String = My.Application.Info.DirectoryPath & "\reports\" & reportname
         Dim msg As String = String.Empty
         Dim foreclr As System.Drawing.Color
         Dim backclr As System.Drawing.Color

@@ -22,10 +22,10 @@ Partial Friend Class RateListform
         ' The name only changes from one second to the next. Hour, minute and second are not
         ' zero-padded, so 9:07:03 becomes "9_7_3".
         Dim latestTime As String = "PriceList_" & Now.Date.ToString("dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & latestTime & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\Ledger_" & latestTime & ".xls"
         ' Uses the same stem as the .xls name but has no extension, because it is passed straight
         ' to the PDF export.
-        Dim ExcelFilename_PDF As String = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & latestTime
+        Dim ExcelFilename_PDF As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & latestTime
         Dim ExportData As String = String.Empty
 
         Try

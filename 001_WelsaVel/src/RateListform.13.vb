@@ -28,9 +28,9 @@ Partial Class RateListform
         ' The name changes only once per second, so two exports in the same second get the same
         ' file name.
         Dim filePath As String = "PriceList_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & filePath & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filePath & ".xls"
         ' Same base name without ".xls", used as the PDF target.
-        XFilne = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & filePath
+        XFilne = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filePath
         Dim cols As String = String.Empty
         Try
             Me.Cursor = Cursors.WaitCursor

@@ -30,9 +30,9 @@ Partial Class RateListform
 
         ' ExcelFilename is not declared here, so the saved path stays on the form after this call
         ' returns.
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & filename & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filename & ".xls"
         ' Same path without an extension, used as the PDF target.
-        Dim ExcelFile As String = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & filename
+        Dim ExcelFile As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filename
         Dim pdfFile As String = String.Empty
         Try
             Me.Cursor = Cursors.WaitCursor

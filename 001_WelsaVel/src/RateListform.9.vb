@@ -21,9 +21,9 @@ Partial Friend Class RateListform
         ' The timestamp down to the second keeps exports from the same day from sharing a file
         ' name.
         Dim FileName As String = "PriceList" & "_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & FileName & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\Ledger_" & FileName & ".xls"
         ' The same path without the extension, used as the target for the PDF export.
-        Dim filenameP As String = My.Application.Info.DirectoryPath & "\Reports\Ledger_" & FileName
+        Dim filenameP As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & FileName
         Dim strErr As String = String.Empty
 
         Try

@@ -14,8 +14,8 @@ Partial Public Class SalePurchaseRegisterPrintForm
         ' The time to the second makes the name differ between runs.
         Dim FileName As String = "MONTH WISE " & UCase(myType) & " SUMMERY From_" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
         ' ExcelFilename is kept on the form, so it still holds this path after the method returns.
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & FileName & ".xls"
-        Dim JJPDFFilename As String = My.Application.Info.DirectoryPath & "\Reports\" & FileName
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & FileName & ".xls"
+        Dim JJPDFFilename As String = My.Application.Info.DirectoryPath & "\reports\" & FileName
         Dim xlfilepath As String = String.Empty
         Dim amount As String = String.Empty
         Dim tempamt As String = String.Empty

@@ -11,10 +11,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
         ' The hour, minute and second parts make each export name differ from one taken a second
         ' earlier.
         Dim FName = "PARTY WISE " & UCase(myType) & " REGISTER From_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports" & "\" & FName & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports" & "\" & FName & ".xls"
 
         ' No extension here, because ExportAsFixedFormat adds it.
-        Dim ExcelFilenamePdf As String = My.Application.Info.DirectoryPath & "\Reports" & "\" & FName 'extension auto attached
+        Dim ExcelFilenamePdf As String = My.Application.Info.DirectoryPath & "\reports" & "\" & FName 'extension auto attached
         Dim tLine As String = String.Empty
 
         Try

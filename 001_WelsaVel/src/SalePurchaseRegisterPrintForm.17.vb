@@ -12,8 +12,8 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         Dim filename As String = "PARTY WISE " + UCase(myType) + " SUMMERY From_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
 
-        ExcelFilename = My.Application.Info.DirectoryPath + "\Reports\" & filename & ".xls"
-        Dim pdfPATH As String = My.Application.Info.DirectoryPath + "\Reports\" & filename
+        ExcelFilename = My.Application.Info.DirectoryPath + "\reports\" & filename & ".xls"
+        Dim pdfPATH As String = My.Application.Info.DirectoryPath + "\reports\" & filename
         Dim wsname As String = String.Empty
         Dim value As String = String.Empty
         Try

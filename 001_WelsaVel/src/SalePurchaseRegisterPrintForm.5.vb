@@ -24,8 +24,8 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim row As Integer = 1
 
         Dim filename3 As String = "DATE WISE " & UCase(myType) & " REGISTER from_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & filename3 & ".xls"
-        Dim pdfopenfile As String = My.Application.Info.DirectoryPath & "\Reports\" & filename3
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & filename3 & ".xls"
+        Dim pdfopenfile As String = My.Application.Info.DirectoryPath & "\reports\" & filename3
         Dim oldid As String = String.Empty
         Dim statusStr As String = String.Empty
         Try

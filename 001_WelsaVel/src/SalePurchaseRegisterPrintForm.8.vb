@@ -24,9 +24,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
         ' separate files.
         Dim fn = "DATE WISE " & UCase(myType) & " SUMMERY from_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
 
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & fn & ".xls"
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & fn & ".xls"
 
-        Dim PDFFilename = My.Application.Info.DirectoryPath & "\Reports\" & fn
+        Dim PDFFilename = My.Application.Info.DirectoryPath & "\reports\" & fn
 
         Try
             ' Counts the columns that depend on sdt. A taxed rate takes two columns (Amount and

@@ -20,8 +20,8 @@ Partial Public Class TrialBalanceForm
 
         ' The reports folder under the application directory is not created here, so it must
         ' already exist for SaveAs or the PDF export to succeed.
-        ExcelFilename = My.Application.Info.DirectoryPath & "\Reports\" & filename & ".xls"
-        Dim Pdffilename As String = My.Application.Info.DirectoryPath & "\Reports\" & filename
+        ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & filename & ".xls"
+        Dim Pdffilename As String = My.Application.Info.DirectoryPath & "\reports\" & filename
         Dim ExcelPassword As String = String.Empty
 
         Try

@@ -16,7 +16,7 @@ Partial Public Class WineReportsForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Writes the DGV grid to a new timestamped workbook under the Reports folder (the one the login makes; Mono keeps letter case) beside the
+    ''' Writes the DGV grid to a new timestamped workbook under a "reports" folder beside the
     ''' executable, then opens it. Returns True only when everything up to opening the file
     ''' completes. Any exception is shown to the user and gives False.
     ''' </summary>
@@ -26,7 +26,7 @@ Partial Public Class WineReportsForm
             Cursor = Cursors.WaitCursor
             TemplateGenerating = False
 
-            Dim OutputFolder As String = Path.Combine(My.Application.Info.DirectoryPath, "Reports")
+            Dim OutputFolder As String = Path.Combine(My.Application.Info.DirectoryPath, "reports")
             ' CreateDirectory does nothing when the folder already exists, so repeat exports reuse
             ' it.
             Directory.CreateDirectory(OutputFolder)

@@ -131,7 +131,7 @@ Partial Friend Class mainform
         ' Each pass picks a new random temp name. The loop ends only once DownloadFile returns
         ' without throwing; a failed download retries with no limit.
         Do
-            filenm = My.Application.Info.DirectoryPath & "\Temp\waves" & x.Next() & ".wvs.gz"
+            filenm = My.Application.Info.DirectoryPath & "\temp\waves" & x.Next() & ".wvs.gz"
             Try
                 If System.IO.File.Exists(filenm) Then
                     System.IO.File.Delete(filenm)
