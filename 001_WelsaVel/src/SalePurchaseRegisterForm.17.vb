@@ -319,8 +319,9 @@ Partial Class SalePurchaseRegisterForm
         DGVN.Columns.Add("NAME", "NAME")
         DGVN.Columns("NAME").DisplayIndex = colIndex
         ' Each visible column takes its width from the header label above it, and the DisplayIndex
-        ' values follow the same left-to-right order, so cells line up under their headers.
-        DGVN.Columns("NAME").Width = lblParticularsHed.Width
+        ' values follow the same left-to-right order, so cells line up under their headers. On a screen too narrow for
+        ' the labels the Name column is its minimum width (Mono throws below it).
+        DGVN.Columns("NAME").Width = Math.Max(lblParticularsHed.Width, DGVN.Columns("NAME").MinimumWidth)
         DGVN.Columns("NAME").Visible = True
         DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         colIndex += 1

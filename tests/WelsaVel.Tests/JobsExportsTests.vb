@@ -433,4 +433,85 @@ Public Class JobsExportsTests
                         End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Final Books > GST Forms, Enter on a return's heading, Accept on its period (the financial year), then Enter on
+    ''' a section's row (its number): the register of that section, filled.
+    ''' </summary>
+    Private Shared Function GstSection(heading As String, sno As String) As SalePurchaseRegisterForm
+        ProgramHost.ClickMenu("menuGSTform")
+        Dim l = ProgramHost.Forms.VatAndSTListForm
+        l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("heading").Value) = heading).Cells("heading")
+        ProgramHost.PressKey(l.DGV, Keys.Enter)
+        newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+        ' GST-R1's rows are made on the window thread after its data is read (no wait after), GST-R2's at once.
+        Dim g = ProgramHost.Forms.GstR1R2Form.DGV
+        Dim row As Func(Of DataGridViewRow) = Function() g.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("sno").Value) = sno)
+        ProgramHost.WaitFor(Function() row() IsNot Nothing, heading & "'s sections", 30)
+        g.CurrentCell = row().Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+        ProgramHost.PressKey(g, Keys.Enter)
+        Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+        ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the section's register", 30)
+        Return f
+    End Function
+
+    ''' <summary>Ctrl+P on the register and its section's export ("... Only"): the lines of the CSV it wrote under Exports.</summary>
+    Private Shared Function ExportOnly(f As SalePurchaseRegisterForm, pattern As String) As String()
+        Dim exports = Path.Combine(Folder, "Exports")
+        Dim before = Directory.GetFiles(exports)
+        ProgramHost.TypeKey(f.DGVN, ChrW(16))
+        f.btnExpotOnly.PerformClick()
+        Dim lines = File.ReadAllLines(NewFiles(exports, pattern, before).Single())
+        ' Escape leaves the register, and then the return's screen.
+        ProgramHost.PressKey(f.DGVN, Keys.Escape)
+        ProgramHost.PressKey(ProgramHost.Forms.GstR1R2Form.DGV, Keys.Escape)
+        Return lines
+    End Function
+
+    <Fact>
+    Public Sub J2_Gstr2B2bCsv_WritesThePurchaseUnderTheShippedHeader()
+        Job(Sub()
+            ' The template GSTR1CSV\b2b.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
+            File.Delete(Path.Combine(Folder, "GSTR1CSV", "b2b.csv"))
+            ' The supplier of JP1 with its GSTIN, as its master holds it (b2b lists registered suppliers only).
+            Dim was = JetTestDb.Table(connectionString, "select gstno, paradd from ledgername where lname=?", "J SHYAM SUPPLIERS").Rows(0)
+            JetTestDb.Run(connectionString, "update ledgername set gstno=?, paradd=? where lname=?", "27AAAPS1234C1Z2", "27-MAHARASHTRA", "J SHYAM SUPPLIERS")
+            Try
+                ' GST-R2, Enter on its B2B row (1), Ctrl+P, "GSTR2 B2B Only".
+                Dim f = GstSection("GST-R2", "1")
+                Assert.Equal("GSTR2 B2B Only", f.btnExpotOnly.Text)
+                Dim lines = ExportOnly(f, "GSTR2_b2b_*.csv")
+                Assert.StartsWith("GSTIN/UIN of Recipient,Invoice Number,Invoice date,Invoice Value,", lines(0))
+                ' The purchase JP1: the supplier's GSTIN, the bill's number, date and value (10 at 100 and 5% GST).
+                Assert.Equal("27AAAPS1234C1Z2,JP1," & Format(Today, "dd-MMM-yyyy") & ",1050.00,27-MAHARASHTRA,N,Regular,,5.00,1000.00,0,", lines(1))
+            Finally
+                JetTestDb.Run(connectionString, "update ledgername set gstno=?, paradd=? where lname=?", was("gstno"), was("paradd"), "J SHYAM SUPPLIERS")
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J2_Gstr1CdnrCsv_WritesTheCreditNoteUnderTheShippedHeader()
+        Job(Sub()
+            ' The template GSTR1CSV\cdnr.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
+            File.Delete(Path.Combine(Folder, "GSTR1CSV", "cdnr.csv"))
+            ' A registered party through the ledger master and its credit note: Transaction > Sale Return of one
+            ' J SOAP, keyed and saved (at its sale rate of 150 and 5% GST).
+            JobsMastersTests.AddLedger("J NOTE TRADERS", "SUNDRY DEBTORS", Sub(l)
+                                                                               l.txtCity.Text = "PUNE" : l.txtState.Text = "27-MAHARASHTRA"
+                                                                               l.txtGstin.Text = "27AAACN1234A1Z5"
+                                                                           End Sub)
+            Dim entry = JobsTransactionTests.KeyBill("newSalesReturnMenu", "R", "J NOTE TRADERS", "", "1", "J SOAP")
+            JobsTransactionTests.QuitEntry(entry)
+            Dim note = CStr(JetTestDb.Scalar(connectionString, "select m.vcn from mdis m, ledgername l where l.id=m.codep and m.type='R' and l.lname=?", "J NOTE TRADERS"))
+            ' GST-R1, Enter on its CDNR row (4), Ctrl+P, "CDNR Only".
+            Dim f = GstSection("GST-R1", "4")
+            Assert.Equal("CDNR Only", f.btnExpotOnly.Text)
+            Dim lines = ExportOnly(f, "GSTR1_cdnr_*.csv")
+            Assert.StartsWith("GSTIN/UIN of Recipient,Invoice/Advance Receipt Number,Invoice/Advance Receipt date,Note/Refund Voucher Number,", lines(0))
+            ' The note: the party's GSTIN, its number, date, kind (C), value, rate and taxable value.
+            Dim row = lines.Single(Function(x) x.StartsWith("27AAACN1234A1Z5,"))
+            Assert.Equal({note, Format(Today, "dd-MMM-yyyy"), "C", "157.50", "5.00", "150.00"}, row.Split(","c).Skip(3).Take(3).Concat(row.Split(","c).Skip(8).Take(3)))
+        End Sub)
+    End Sub
+
 End Class

@@ -241,7 +241,7 @@ Public Class JobsTransactionTests
     End Function
 
     ''' <summary>Quit on the print panel (the entry is cleared for the next bill, its kept lines too), then the entry is closed.</summary>
-    Private Shared Sub QuitEntry(f As transactionform)
+    Friend Shared Sub QuitEntry(f As transactionform)
         If f.panelPrint.Visible Then f.But_Quit.PerformClick()
         CloseEntry(f)
     End Sub
