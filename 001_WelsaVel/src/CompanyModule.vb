@@ -57,7 +57,7 @@ Module CompanyModule
         Try
 
             If IO.File.Exists(My.Application.Info.DirectoryPath & "\COMPDATA_PATHFINDER.TXT") Then
-                Dim pathFinderDataFileName As String = UCase(My.Application.Info.DirectoryPath & "\COMPDATA_PATHFINDER.TXT")
+                Dim pathFinderDataFileName As String = My.Application.Info.DirectoryPath & "\COMPDATA_PATHFINDER.TXT"
                 ' Uses fixed file number 16. The file must hold at least three lines (path, table,
                 ' password), or LineInput throws and the outer handler ends the program.
                 FileOpen(16, pathFinderDataFileName, OpenMode.Input)

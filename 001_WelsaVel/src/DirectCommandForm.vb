@@ -339,7 +339,7 @@ Public Class DirectCommandForm
 
         Try
             If File.Exists(My.Application.Info.DirectoryPath + "\" + meloadfor + ".TXT") = True Then
-                FileOpen(16, UCase((My.Application.Info.DirectoryPath & "\" & meloadfor & ".TXT")), OpenMode.Input)
+                FileOpen(16, (My.Application.Info.DirectoryPath & "\" & meloadfor & ".TXT"), OpenMode.Input)
                 myServerPath = LineInput(16)
                 myServerDataBase = LineInput(16)
                 myServerUserId = LineInput(16)

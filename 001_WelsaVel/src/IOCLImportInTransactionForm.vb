@@ -97,7 +97,7 @@ Public Class IOCLImportInTransactionForm
         Try
             ' The settings file has four lines in this order: server, database, user id, password.
             ' File number 41 must not be open elsewhere.
-            FileOpen(41, UCase(My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT"), OpenMode.Input)
+            FileOpen(41, My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT", OpenMode.Input)
             ServerPath = LineInput(41)
             ServerDataBase = LineInput(41)
             ServerUserId = LineInput(41)

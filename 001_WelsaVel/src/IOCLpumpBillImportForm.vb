@@ -80,7 +80,7 @@ Public Class IOCLpumpBillImportForm
         Dim sales As New DataTable
         Try
             ' The settings file has four lines in this order: server, database, user id, password.
-            FileOpen(41, UCase(My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT"), OpenMode.Input)
+            FileOpen(41, My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT", OpenMode.Input)
             ServerPath = LineInput(41)
             ServerDataBase = LineInput(41)
             ServerUserId = LineInput(41)

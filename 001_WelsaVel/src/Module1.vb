@@ -211,7 +211,7 @@ Module Module1
                 ' Only the first line is used. A missing or unreadable file leaves the string
                 ' empty.
                 If File.Exists(My.Application.Info.DirectoryPath & "\MyQrCode.TXT") Then
-                    FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\MyQrCode.TXT"), OpenMode.Input)
+                    FileOpen(16, My.Application.Info.DirectoryPath & "\MyQrCode.TXT", OpenMode.Input)
                     MyQrCodeString = LineInput(16)
                     FileClose(16)
                 End If
@@ -232,7 +232,7 @@ Module Module1
 
             If DataFrom = "server" Then
                 If DataFromCloud Then
-                    FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\LCLOUD.TXT"), OpenMode.Input)
+                    FileOpen(16, My.Application.Info.DirectoryPath & "\LCLOUD.TXT", OpenMode.Input)
                     ' The first line of LCLOUD.TXT is sent as the prefix, together with the
                     ' licence number and the version code.
                     Dim inputObj = New With {.eKyc = New With {.loginid = CuInfo.licNo, .prefix = LineInput(16), .versioncode = MyVersionCode}}
@@ -265,7 +265,7 @@ Module Module1
                 Else
                     ' COMPDATA.TXT line order: server path, database, user id, password, then an
                     ' optional data type line.
-                    FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\COMPDATA.TXT"), OpenMode.Input)
+                    FileOpen(16, My.Application.Info.DirectoryPath & "\COMPDATA.TXT", OpenMode.Input)
                     ServerPath = LineInput(16)
                     ServerDataBase = LineInput(16)
                     ServerUserId = LineInput(16)
@@ -397,7 +397,7 @@ CONNLOGIN1:
     ''' </summary>
     Private Sub CreateCloud()
         Dim FileStr As String = String.Empty
-        FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\COMPDATA.TXT"), OpenMode.Input)
+        FileOpen(16, My.Application.Info.DirectoryPath & "\COMPDATA.TXT", OpenMode.Input)
         LineInput(16)
         FileStr = LineInput(16)
         FileClose(16)

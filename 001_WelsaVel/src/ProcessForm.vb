@@ -200,7 +200,7 @@ Public Class ProcessForm
                 AutoImportSaleAutomation = "yes"
                 ' The file must hold four lines in this order: server, database, user id,
                 ' password.
-                FileOpen(41, UCase(My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT"), OpenMode.Input)
+                FileOpen(41, My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT", OpenMode.Input)
                 ServerPath = LineInput(41)
                 ServerDataBase = LineInput(41)
                 ServerUserId = LineInput(41)

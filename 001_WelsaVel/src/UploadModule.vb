@@ -29,7 +29,7 @@ Module UploadModule
             ' The file must hold four lines in this order: server, database name, user id,
             ' password. LineInput throws if the file ends before the fourth line. Handle 16 must
             ' not already be open elsewhere.
-            FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\UPLOADDATA.TXT"), OpenMode.Input)
+            FileOpen(16, My.Application.Info.DirectoryPath & "\UPLOADDATA.TXT", OpenMode.Input)
             Dim MyServerName As String = LineInput(16)
             Dim MyDatabaseName As String = LineInput(16)
             Dim Myuid As String = LineInput(16)

@@ -167,7 +167,7 @@ Module MainModule
 
             Try
                 If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\SETTING.TXT") = True Then
-                    FileSystem.FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\SETTING.TXT"), OpenMode.Input)
+                    FileSystem.FileOpen(16, My.Application.Info.DirectoryPath & "\SETTING.TXT", OpenMode.Input)
                     Dim tstr As String = LineInput(16)
                     If tstr.Length > 0 Then
                         Dim Ser As New Web.Script.Serialization.JavaScriptSerializer
@@ -183,7 +183,7 @@ Module MainModule
             'USER AND SERVER
             If DataFrom = "server" Then
                 If DataFromCloud Then
-                    FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\LCLOUD.TXT"), OpenMode.Input)
+                    FileOpen(16, My.Application.Info.DirectoryPath & "\LCLOUD.TXT", OpenMode.Input)
                     Dim loginData = New With {.eKyc = New With {.loginid = CuInfo.licNo, .prefix = LineInput(16), .versioncode = MyVersionCode}}
                     FileClose(16)
                     Dim ser As New JavaScriptSerializer()
@@ -208,7 +208,7 @@ Module MainModule
                     End Try
 
                 Else
-                    FileOpen(16, UCase(MyPath & "\COMPDATA.TXT"), OpenMode.Input)
+                    FileOpen(16, MyPath & "\COMPDATA.TXT", OpenMode.Input)
                     ServerPath = LineInput(16)
                     ServerDataBase = LineInput(16)
                     ServerUserId = LineInput(16)
@@ -347,7 +347,7 @@ Module MainModule
         Try
             If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\COMPDATA_PATHFINDER.TXT") = True Then
 
-                FileOpen(16, UCase(My.Application.Info.DirectoryPath & "\COMPDATA_PATHFINDER.TXT"), OpenMode.Input)
+                FileOpen(16, My.Application.Info.DirectoryPath & "\COMPDATA_PATHFINDER.TXT", OpenMode.Input)
                 pathFinderPath = LineInput(16)
                 pathFinderTable = LineInput(16)
                 pathFinderPass = LineInput(16)

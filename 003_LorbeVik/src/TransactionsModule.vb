@@ -100,7 +100,7 @@ Partial Module TransactionsModule
         If File.Exists(MyPath & "\" & "SMSAPI" & CompId & ".TXT") = True Then
 
             ' File number 27 must not be open elsewhere while this runs.
-            FileOpen(27, UCase(MyPath & "\" & "SMSAPI" & CompId & ".TXT"), OpenMode.Input)
+            FileOpen(27, MyPath & "\" & "SMSAPI" & CompId & ".TXT", OpenMode.Input)
             Try
                 mySmsApi = LineInput(27)
                 ' The flag is set only when the file exists and its first line is read.
