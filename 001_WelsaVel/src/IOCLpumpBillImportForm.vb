@@ -133,10 +133,11 @@ Public Class IOCLpumpBillImportForm
                 Return
             End If
             Dim lastIndex As Integer = TFindex
-            Me.Close()
             mainform.newsalesmenu_Click(mainform.newsalesmenu, New EventArgs())
             ' The line goes in only when the new bill is up and not held by the series picker.
             If TFindex > lastIndex AndAlso newTranForm(TFindex).Enabled Then Add_FuelLine(newTranForm(TFindex), row)
+            ' Closed once the line is read from its row: closing empties the list's grid.
+            Me.Close()
         End If
     End Sub
 

@@ -1,7 +1,8 @@
+Imports System.IO
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' The payroll, bricks and petrol pump modules (W8, W9, W11 of the jobs list; timber, W18, is JobsTimberTests), run from
+' The payroll, bricks and petrol pump modules (W8, W9, W11 and S6 of the jobs list; timber, W18, is JobsTimberTests), run from
 ' mainform's menus behind the licence check, in a company of the module's type.
 <Collection("program")>
 Public Class JobsPayrollPumpTests
@@ -168,5 +169,82 @@ Public Class JobsPayrollPumpTests
         Return f
     End Function
 
+    ' S6: Import Sale From Automation in a petrol pump: the pump automation's dispensing records of today
+    ' (transactionS of the SQL Server catalog that COMPDATA_AUTOMATION.TXT names) are listed PENDING, the one
+    ' of quantity 0 left out; Enter on the first opens a sale bill with its fuel line, and once the bill is
+    ' saved the record shows its number, which Enter on the record then names.
+    <Fact>
+    Public Sub S6_AnAutomationRecordIsBilledOnce()
+        Dim automationFile = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATA_AUTOMATION.TXT")
+        Dim catalog = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer", "S6PUMP.db")
+        Dim keepStatus = Setting.Status
+        Try
+            ProgramHost.RunDayFirst(Sub()
+                                        JobsTradeModulesTests.AsCompanyType("PETROL PUMP",
+                                            Sub()
+                                                CreateItem("S6 PETROL", "101", 101.5, 101.5, 95, "E", 0, "S6 FUEL", "2710")
+                                                DataTable_Items(0, "")
+                                                ' The pump automation's server, as its own software fills it.
+                                                Dim pump = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=S6PUMP;uid=s6;password=s6"
+                                                Directory.CreateDirectory(Path.GetDirectoryName(catalog))
+                                                File.Delete(catalog)
+                                                JetTestDb.Run(pump.Replace("S6PUMP", "master"), "create database S6PUMP")
+                                                JetTestDb.Run(pump, "create table transactionS (timestamp datetime, pump int, nozzle int, product_name varchar(50), base_price float, quantity float, sale float, id int)")
+                                                JetTestDb.Run(pump, "insert into transactionS values (?, 1, 1, 'PETROL', 101.5, 12, 1218, 601)", Today.AddHours(9))
+                                                JetTestDb.Run(pump, "insert into transactionS values (?, 2, 1, 'DIESEL', 90, 30, 2700, 602)", Today.AddHours(10))
+                                                JetTestDb.Run(pump, "insert into transactionS values (?, 1, 2, 'PETROL', 101.5, 0, 0, 603)", Today.AddHours(11))
+                                                File.WriteAllLines(automationFile, {"127.0.0.1", "S6PUMP", "s6", "s6"})
+                                                ' Sale bills are cash by default (SPLIT, which the unset setting gives, opens the payment
+                                                ' advisor, a panel without code of its own in the first commit).
+                                                Setting.Status = "C"
+                                                ProgramHost.Dialogs.Clear()
+
+                                                Dim f = OpenAutomationImport()
+                                                Assert.Equal({"601 PENDING", "602 PENDING"}, Listed(f))
+                                                f.DGV.CurrentCell = f.DGV("product_name", 0)
+                                                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                Dim b = newTranForm(TFindex)
+                                                Try
+                                                    ProgramHost.TypeKey(b.DGV, ChrW(19))
+                                                    Assert.True(b.panelSave.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                                    b.btnSaveBill.PerformClick()
+                                                    ProgramHost.WaitFor(Function() b.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the save")
+                                                Finally
+                                                    If b.panelPrint.Visible Then b.But_Quit.PerformClick()
+                                                    b.Close() : TFindex -= 1
+                                                    ProgramHost.Forms.mainform.Enabled = True
+                                                End Try
+                                                Dim line = JetTestDb.Table(connectionString, "select i.name, d.qty, d.rate, d.vcn from dis d, items i where i.code=d.code and d.rem4=?", "601")
+                                                Assert.Equal("101 12 101.5", String.Join(" ", line.Rows(0)("name"), line.Rows(0)("qty"), line.Rows(0)("rate")))
+                                                Dim billNo = CStr(line.Rows(0)("vcn"))
+
+                                                f = OpenAutomationImport()
+                                                Assert.Equal({"601 " & billNo, "602 PENDING"}, Listed(f))
+                                                f.DGV.CurrentCell = f.DGV("product_name", 0)
+                                                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                Assert.Contains("Allready added in Bill No." & billNo, ProgramHost.Dialogs)
+                                                ProgramHost.PressKey(f.txtDateFrom, Keys.Escape)
+                                            End Sub)
+                                    End Sub)
+        Finally
+            File.Delete(automationFile)
+            File.Delete(catalog)
+            Setting.Status = keepStatus
+        End Try
+    End Sub
+
+    ''' <summary>Transaction > Import Sale From Automation, Enter on both dates (today).</summary>
+    Private Shared Function OpenAutomationImport() As IOCLpumpBillImportForm
+        ProgramHost.ClickMenu("menuImportSaleAutoMation")
+        Dim f = ProgramHost.Forms.IOCLpumpBillImportForm
+        ProgramHost.PressKey(f.txtDateFrom, Keys.Enter)
+        ProgramHost.PressKey(f.txtDateTo, Keys.Enter)
+        Return f
+    End Function
+
+    ''' <summary>Each listed record as its id and bill number.</summary>
+    Private Shared Function Listed(f As IOCLpumpBillImportForm) As String()
+        Return f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("id").Value & " " & r.Cells("billno").Value)).ToArray()
+    End Function
 
 End Class
