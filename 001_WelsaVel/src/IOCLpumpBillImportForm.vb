@@ -80,7 +80,7 @@ Public Class IOCLpumpBillImportForm
         Dim sales As New DataTable
         Try
             ' The settings file has four lines in this order: server, database, user id, password.
-            FileOpen(41, UCase(My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT"), OpenMode.Input)
+            FileOpen(41, My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT", OpenMode.Input)
             ServerPath = LineInput(41)
             ServerDataBase = LineInput(41)
             ServerUserId = LineInput(41)
@@ -133,10 +133,11 @@ Public Class IOCLpumpBillImportForm
                 Return
             End If
             Dim lastIndex As Integer = TFindex
-            Me.Close()
             mainform.newsalesmenu_Click(mainform.newsalesmenu, New EventArgs())
             ' The line goes in only when the new bill is up and not held by the series picker.
             If TFindex > lastIndex AndAlso newTranForm(TFindex).Enabled Then Add_FuelLine(newTranForm(TFindex), row)
+            ' Closed once the line is read from its row: closing empties the list's grid.
+            Me.Close()
         End If
     End Sub
 
