@@ -24,6 +24,8 @@ run_class() {
     sleep 1
   done
   wait "$pid" || true
+  # The stand-ins a test started (the message gateway holds fixed ports) go with the class, also when Mono aborted.
+  kill -9 -- -"$pid" 2>/dev/null || true
   grep -v -E "\[(STARTING|FINISHED)\]" "$log" || true
   local sum; sum=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" "$log" | tail -n 1 || true)
   outcome=done
