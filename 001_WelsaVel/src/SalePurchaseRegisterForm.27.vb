@@ -305,10 +305,11 @@ Partial Friend Class SalePurchaseRegisterForm
 
 
         ' Display order and widths follow the header labels from left to right, so each column
-        ' lines up under its heading.
+        ' lines up under its heading. On a screen too narrow for the labels the Name column is its
+        ' minimum width (Mono throws below it).
         DGVN.Columns.Add("NAME", "NAME")
         DGVN.Columns("NAME").DisplayIndex = k
-        DGVN.Columns("NAME").Width = lblParticularsHed.Width
+        DGVN.Columns("NAME").Width = Math.Max(lblParticularsHed.Width, DGVN.Columns("NAME").MinimumWidth)
         DGVN.Columns("NAME").Visible = True
         DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         k = k + 1

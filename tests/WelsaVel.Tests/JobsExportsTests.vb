@@ -585,4 +585,27 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
+    <Fact>
+    Public Sub J2_Gstr2CdnrCsv_WritesTheDebitNoteUnderTheShippedHeader()
+        Job(Sub()
+            ' The template GSTR1CSV\cdnr.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
+            File.Delete(Path.Combine(Folder, "GSTR1CSV", "cdnr.csv"))
+            ' A registered supplier through the ledger master and its debit note: Transaction > Purchase Return of one
+            ' J SOAP, numbered JDN1, keyed and saved (at its purchase rate of 100 and 5% GST).
+            JobsMastersTests.AddLedger("J NOTE SUPPLIERS", "SUNDRY CREDITORS", Sub(l)
+                                                                                   l.txtCity.Text = "PUNE" : l.txtState.Text = "27-MAHARASHTRA"
+                                                                                   l.txtGstin.Text = "27AAACS1234A1Z5"
+                                                                               End Sub)
+            JobsTransactionTests.QuitEntry(JobsTransactionTests.KeyBill("newPurchReturnMenu", "B", "J NOTE SUPPLIERS", "JDN1", "1", "J SOAP"))
+            ' GST-R2, Enter on its CDNR row (2), Ctrl+P, "CDNR Only".
+            Dim f = GstSection("GST-R2", "2")
+            Assert.Equal("CDNR Only", f.btnExpotOnly.Text)
+            Dim lines = ExportOnly(f, "GSTR2_cdnr_*.csv")
+            Assert.StartsWith("GSTIN/UIN of Recipient,Invoice/Advance Receipt Number,Invoice/Advance Receipt date,Note/Refund Voucher Number,", lines(0))
+            ' The note: the supplier's GSTIN, its number, date, kind (D), value (100 and 5% GST) and rate.
+            Dim row = lines.Single(Function(x) x.StartsWith("27AAACS1234A1Z5,")).Split(","c)
+            Assert.Equal({"JDN1", Format(Today, "dd-MMM-yyyy"), "D", "105.00", "5.00"}, row.Skip(3).Take(3).Concat(row.Skip(8).Take(2)))
+        End Sub)
+    End Sub
+
 End Class
