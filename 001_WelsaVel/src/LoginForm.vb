@@ -201,8 +201,9 @@ Partial Friend Class LoginForm
             ' a name already taken, by a real folder or an earlier link, is left as it is.
             If Environment.OSVersion.Platform = PlatformID.Unix Then
                 For Each names In {"Reports reports REPORTS", "Temp temp TEMP", "DATA data Data", "Exports EXPORTs", "PHOTO Photo photo", "Sound sound"}
-                    For Each spelling In names.Split(" "c).Skip(1)
-                        symlink(names.Split(" "c)(0), IO.Path.Combine(My.Application.Info.DirectoryPath, spelling))
+                    Dim spellings = names.Split(" "c)
+                    For Each spelling In spellings.Skip(1)
+                        symlink(spellings(0), IO.Path.Combine(My.Application.Info.DirectoryPath, spelling))
                     Next
                 Next
             End If

@@ -440,12 +440,7 @@ Public Class JobsExportsTests
             File.Delete(Path.Combine(Folder, "LSKJgtrV2-8.DLL"))
             Dim exports = Path.Combine(Folder, "Exports")
             Dim before = Directory.GetFiles(exports)
-            ' Final Books > GST Forms, Enter on GST-R1, Accept on its period (the financial year).
-            ProgramHost.ClickMenu("menuGSTform")
-            Dim l = ProgramHost.Forms.VatAndSTListForm
-            l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("heading").Value) = "GST-R1").Cells("heading")
-            ProgramHost.PressKey(l.DGV, Keys.Enter)
-            newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+            OpenGstReturn("GST-R1")
             ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
             ' Ctrl+T (Create Template): the workbook filled on a worker, the wait window closed at its end.
             Dim g = ProgramHost.Forms.GstR1R2Form
@@ -504,16 +499,18 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
-    ''' <summary>
-    ''' Final Books > GST Forms, Enter on a return's heading, Accept on its period (the financial year), then Enter on
-    ''' a section's row (its number): the register of that section, filled.
-    ''' </summary>
-    Private Shared Function GstSection(heading As String, sno As String) As SalePurchaseRegisterForm
+    ''' <summary>Final Books > GST Forms, Enter on a return's heading, Accept on its period (the financial year).</summary>
+    Private Shared Sub OpenGstReturn(heading As String)
         ProgramHost.ClickMenu("menuGSTform")
         Dim l = ProgramHost.Forms.VatAndSTListForm
         l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("heading").Value) = heading).Cells("heading")
         ProgramHost.PressKey(l.DGV, Keys.Enter)
         newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+    End Sub
+
+    ''' <summary>A return opened (OpenGstReturn), then Enter on a section's row (its number): the register of that section, filled.</summary>
+    Private Shared Function GstSection(heading As String, sno As String) As SalePurchaseRegisterForm
+        OpenGstReturn(heading)
         ' GST-R1's rows are made on the window thread after its data is read (no wait after), GST-R2's at once.
         Dim g = ProgramHost.Forms.GstR1R2Form.DGV
         Dim row As Func(Of DataGridViewRow) = Function() g.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("sno").Value) = sno)
