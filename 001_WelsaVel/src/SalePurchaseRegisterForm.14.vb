@@ -158,6 +158,7 @@ Partial Class SalePurchaseRegisterForm
         DGVN.Columns.Add("typ", "typ") : DGVN.Columns("typ").Visible = False
         DGVN.Columns.Add("mth", "mth") : DGVN.Columns("mth").Visible = False
         DGVN.Columns.Add("yr", "yr") : DGVN.Columns("yr").Visible = False
+        DGVN.Columns.Add("egstin", "egstin") : DGVN.Columns("egstin").Visible = False
 
     End Sub
 

@@ -46,7 +46,7 @@ Partial Class SalePurchaseRegisterForm
             Dim k As Double = 0
             For Each Row As DataGridViewRow In DGVN.Rows
                 ' A row whose typ cell is Nothing compares unequal and is skipped.
-                If Row.Cells("typ").Value = "b2b" Then
+                If Row.Cells("typ").Value = "b2cl" Then
                     With Row
 
                         ' Appending String.Empty turns a Nothing cell into "".

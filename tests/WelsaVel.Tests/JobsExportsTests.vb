@@ -583,6 +583,34 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
+    Public Sub J2_Gstr1B2clCsv_WritesTheLargeInterStateSaleUnderTheShippedHeader()
+        Job(Sub()
+            ' The template GSTR1CSV\b2cl.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
+            File.Delete(Path.Combine(Folder, "GSTR1CSV", "b2cl.csv"))
+            ' An unregistered party of another state through the ledger master, and a sale to him above the B2CL limit:
+            ' 2000 J SOAP at 150 and 5% GST, keyed with SetUps > VAT > Ask Vat Type Y (the type taken from his state).
+            JobsMastersTests.AddLedger("J FAR BUYER", "SUNDRY DEBTORS", Sub(l)
+                                                                            l.txtCity.Text = "JAIPUR" : l.txtState.Text = "08-RAJASTHAN"
+                                                                        End Sub)
+            Dim askVatType = Setting.AskVatType
+            Setting.AskVatType = "Y"
+            Try
+                JobsTransactionTests.QuitEntry(JobsTransactionTests.KeyBill("newsalesmenu", "S", "J FAR BUYER", "", "2000", "J SOAP"))
+            Finally
+                Setting.AskVatType = askVatType
+            End Try
+            Dim bill = CStr(JetTestDb.Scalar(connectionString, "select m.vcn from mdis m, ledgername l where l.id=m.codep and m.type='S' and l.lname=?", "J FAR BUYER"))
+            ' GST-R1, Enter on its B2C Large row (2), Ctrl+P, "B2CL Only".
+            Dim f = GstSection("GST-R1", "2")
+            Assert.Equal("B2CL Only", f.btnExpotOnly.Text)
+            Dim lines = ExportOnly(f, "GSTR1_b2cl_*.csv")
+            Assert.StartsWith("Invoice Number,Invoice date,Invoice Value,Place Of Supply,", lines(0))
+            ' The bill: its number, date, value, the party's state, rate, taxable value, no cess and no e-commerce GSTIN.
+            Assert.Equal({bill & "," & Format(Today, "dd-MMM-yyyy") & ",315000.00,08-RAJASTHAN,5.00,300000.00,0.00,,"}, lines.Skip(1))
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J2_Gstr2CdnrCsv_WritesTheDebitNoteUnderTheShippedHeader()
         Job(Sub()
             ' The template GSTR1CSV\cdnr.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
