@@ -570,7 +570,7 @@ Public Class JobsExportsTests
                                                                            End Sub)
             Dim entry = JobsTransactionTests.KeyBill("newSalesReturnMenu", "R", "J NOTE TRADERS", "", "1", "J SOAP")
             JobsTransactionTests.QuitEntry(entry)
-            Dim note = CStr(JetTestDb.Scalar(connectionString, "select m.vcn from mdis m, ledgername l where l.id=m.codep and m.type='R' and l.lname=?", "J NOTE TRADERS"))
+            Dim note = JobsTransactionTests.Bill("R", "J NOTE TRADERS").Rows(0)("vcn").ToString()
             ' GST-R1, Enter on its CDNR row (4), Ctrl+P, "CDNR Only".
             Dim f = GstSection("GST-R1", "4")
             Assert.Equal("CDNR Only", f.btnExpotOnly.Text)
@@ -599,7 +599,7 @@ Public Class JobsExportsTests
             Finally
                 Setting.AskVatType = askVatType
             End Try
-            Dim bill = CStr(JetTestDb.Scalar(connectionString, "select m.vcn from mdis m, ledgername l where l.id=m.codep and m.type='S' and l.lname=?", "J FAR BUYER"))
+            Dim bill = JobsTransactionTests.Bill("S", "J FAR BUYER").Rows(0)("vcn").ToString()
             ' GST-R1, Enter on its B2C Large row (2), Ctrl+P, "B2CL Only".
             Dim f = GstSection("GST-R1", "2")
             Assert.Equal("B2CL Only", f.btnExpotOnly.Text)

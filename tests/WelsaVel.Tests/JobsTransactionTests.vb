@@ -247,7 +247,7 @@ Public Class JobsTransactionTests
         CloseEntry(f)
     End Sub
 
-    Private Shared Function Bill(type As String, party As String) As DataTable
+    Friend Shared Function Bill(type As String, party As String) As DataTable
         Return Rows("select m.vcn, m.voucher, m.status, m.final, m.amountt from mdis m, ledgername l where l.id=m.codep and m.type=? and l.lname=?", type, party)
     End Function
 
