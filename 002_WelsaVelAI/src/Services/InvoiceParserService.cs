@@ -219,8 +219,8 @@ namespace WelsaVel.AI.Services
                                     {
                                         string upper = cell.Content.ToUpper();
                                         if (upper.Contains("PRODUCT") || upper.Contains("BRAND") || upper.Contains("DESCRIPTION")) nameCol = cell.ColumnIndex;
-                                        if (upper.Contains("QTY") || upper.Contains("CASES")) casesCol = cell.ColumnIndex;
-                                        if (upper.Contains("AMOUNT")) amtCol = cell.ColumnIndex;
+                                        if ((upper.Contains("QTY") || upper.Contains("CASES")) && !upper.Contains("BOTTLE")) casesCol = cell.ColumnIndex;
+                                        if (upper.Contains("AMOUNT") && !upper.Contains("GST")) amtCol = cell.ColumnIndex;
                                     }
                                 }
 
