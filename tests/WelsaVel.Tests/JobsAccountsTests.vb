@@ -281,7 +281,7 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
-    ''' G2: Accounts > Single Entry on CASH; two receipts and a payment keyed line by line (side, party, date, amount,
+    ''' Accounts > Single Entry on CASH; two receipts and a payment keyed line by line (side, party, date, amount,
     ''' remarks) and saved; each is a voucher of its own against CASH, and the cash book lists them.
     ''' </summary>
     <Fact>
@@ -342,7 +342,7 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
-    ''' G3: Accounts > P.D.Cheque Receipt through the single entry: a cheque from the party keyed with its date and saved as a
+    ''' Accounts > P.D.Cheque Receipt through the single entry: a cheque from the party keyed with its date and saved as a
     ''' post-dated line (no bank yet); Cheque Receipt Deposit Slip on a bank lists it up to today.
     ''' </summary>
     <Fact>
@@ -663,7 +663,7 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
-    ''' G2's modify: a receipt saved through Single Entry on CASH; in the cash book Enter on its line opens it in the
+    ''' A receipt saved through Single Entry on CASH; in the cash book Enter on its line opens it in the
     ''' voucher entry (VoucherModify), Modify, the party's amount changed (the cash line follows) and saved: the same
     ''' voucher holds the new amount, no second one is made.
     ''' </summary>
@@ -736,7 +736,7 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
-    ''' J1 register print form: Final Books > Vat Forms, the company's state, VAT - SALE REGISTER, DATE WISE REGISTER on the
+    ''' The register print form: Final Books > Vat Forms, the company's state, VAT - SALE REGISTER, DATE WISE REGISTER on the
     ''' day of JobsReportsTests' sale (JS1, 630): PageDown previews it, Export writes its workbook, e-Mail mails that
     ''' workbook to the mail stand-in.
     ''' </summary>
@@ -790,7 +790,7 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
-    ''' H3: Multi Printing > Multi Ledger Printing lists the ledgers (AllLedgerFormNew, "multiprint"); + ticks the debtor and
+    ''' Multi Printing > Multi Ledger Printing lists the ledgers (AllLedgerFormNew, "multiprint"); + ticks the debtor and
     ''' the supplier of a journal, Ctrl+P opens the multi-print panel, Enter through its boxes, View: both ledgers previewed.
     ''' </summary>
     <Fact>

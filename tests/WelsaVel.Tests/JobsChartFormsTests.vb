@@ -73,7 +73,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' H5: a credit bill saved without its open-bill rows; Dues/Outstanding > Edit O/s Debtors (the
+    ' A credit bill saved without its open-bill rows; Dues/Outstanding > Edit O/s Debtors (the
     ' re-adjust screen, "UPDATE OUTSTANDING") makes them, and Debtors > Whole Party then lists the
     ' unpaid bill with its balance.
     <Fact>
@@ -101,7 +101,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' I4: Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
+    ' Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
     ' a party's credit bill shows as its debit balance.
     <Fact>
     Public Sub I4_GroupSummary_OpensSundryDebtorsWithTheParty()
@@ -123,7 +123,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' J5: SetUps > Misc. Reports > Missing Bills: sale bills J5001 to J5003 saved and J5002 deleted;
+    ' SetUps > Misc. Reports > Missing Bills: sale bills J5001 to J5003 saved and J5002 deleted;
     ' the preview's list holds J5002 (on a copy of the company whose only sale bills these are).
     <Fact>
     Public Sub J5_MissingBills_ListsTheDeletedBillsNumber()
@@ -149,7 +149,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' L5: Reports > Other > Ledger List: "+" on the list type offers the types, PHONE BOOK is
+    ' Reports > Other > Ledger List: "+" on the list type offers the types, PHONE BOOK is
     ' picked, and the preview's list holds the company's ledgers with their group.
     <Fact>
     Public Sub L5_LedgerList_PhoneBookPreviewListsTheLedgers()
@@ -174,7 +174,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' K3/L4: Daily Analysis > Today's Purchase-Sale (the stock and sales analysis on the last bill's
+    ' Daily Analysis > Today's Purchase-Sale (the stock and sales analysis on the last bill's
     ' day): the item's purchase of 10, sale of 4 and closing 6 in the preview's list (all stores: Z).
     <Fact>
     Public Sub K3_TodaysPurchaseSale_ShowsTheDaysReceiptAndIssue()
@@ -194,7 +194,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' K3: Daily Analysis > Narcotics/Schedule report, NARCOTICS picked with "+": the day's sale of
+    ' Daily Analysis > Narcotics/Schedule report, NARCOTICS picked with "+": the day's sale of
     ' an item marked narcotic (as the item master marks it; on a copy of the company) is listed.
     <Fact>
     Public Sub K3_NarcoticsReport_ListsTheMarkedItemsSale()
@@ -220,7 +220,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' K3: a batch of the item given in Stock Opening with an expiry next month (on a copy of the
+    ' A batch of the item given in Stock Opening with an expiry next month (on a copy of the
     ' company); Daily Analysis > Near Expiry, on its default three months, lists it with its stock.
     <Fact>
     Public Sub K3_NearExpiry_ListsTheBatchExpiringInThePeriod()
@@ -257,7 +257,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' H4: Account Books > Bank Reconciliation: a bank with two cheque payments; Enter on the bank, Accept on the
+    ' Account Books > Bank Reconciliation: a bank with two cheque payments; Enter on the bank, Accept on the
     ' period, Enter on one cheque's row and its clearing date confirmed with Enter save the date and add the
     ' cheque to the reconciled figures; the other cheque stays unreconciled.
     <Fact>
@@ -315,7 +315,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' H5: Dues/Outstanding > Debtors > Single Party: PageDown on the filter opens the debtors' list, Enter on the
+    ' Dues/Outstanding > Debtors > Single Party: PageDown on the filter opens the debtors' list, Enter on the
     ' party lists its unpaid credit bill (its open-bill rows made by the re-adjust screen, as in the whole-party run).
     <Fact>
     Public Sub H5_SingleParty_ListsThePartysUnpaidCreditBill()
@@ -344,7 +344,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' J3: Final Books > Vat Forms, Enter on the company's state (Maharashtra): C (VAT - SALE REGISTER), A (DATE WISE
+    ' Final Books > Vat Forms, Enter on the company's state (Maharashtra): C (VAT - SALE REGISTER), A (DATE WISE
     ' REGISTER) previewed on the day lists the sale JS1; back on the VAT list, H (L.B.T. Detail) previewed on the day
     ' (PURCHASE) lists the purchase JP1.
     <Fact>
@@ -376,7 +376,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' J3: Final Books > Form Issuable/Receivable: the purchase JP1 given form C number C77 (as its other details, Ctrl+T,
+    ' Final Books > Form Issuable/Receivable: the purchase JP1 given form C number C77 (as its other details, Ctrl+T,
     ' save them; on a copy of the company), Accept on the year: the list holds the purchase with its form.
     <Fact>
     Public Sub J3_FormIssuable_ListsThePurchaseWithItsForm()
@@ -395,7 +395,7 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
-    ' L5: Reports > Other > Ledger List, PHONE BOOK picked with "+", Print (the lists have no export: Preview and Print
+    ' Reports > Other > Ledger List, PHONE BOOK picked with "+", Print (the lists have no export: Preview and Print
     ' only): the default printer, CUPS's PDF printer, writes the list into ~/PDF (under the document's name, written over
     ' each time), and the file holds the ledgers' rows.
     <Fact>

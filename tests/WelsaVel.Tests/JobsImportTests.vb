@@ -29,7 +29,7 @@ Public Class JobsImportTests
         End Using
     End Sub
 
-    ' S1: Sales Order > Import Sale Order. An order the app placed (the service's "CART" list, whose
+    ' Sales Order > Import Sale Order. An order the app placed (the service's "CART" list, whose
     ' "city" field carries the order date as the form reads it) is listed, marked, and Enter saves it as a sale order.
     <Fact>
     Public Sub S1_AnAppOrderIsImportedAsASaleOrder()
@@ -78,7 +78,7 @@ Public Class JobsImportTests
         End Try
     End Sub
 
-    ' S3: Utilities > Import Sale > AMUL (SaleImportForm) from the distributor's database that COMPDATAORDER.TXT
+    ' Utilities > Import Sale > AMUL (SaleImportForm) from the distributor's database that COMPDATAORDER.TXT
     ' names (a SQL Server catalog of the OleDb stand-in): the period's invoice is listed, marked, its party and
     ' item mapped (ledger and item lists, Enter), the salesman left unmapped, and the sale bill is written.
     <Fact>
@@ -146,7 +146,7 @@ Public Class JobsImportTests
         End Try
     End Sub
 
-    ' S5: SetUps > Data Transfer (ImportDataForm), CSV entries from a folder whose slipno.csv is empty: the
+    ' SetUps > Data Transfer (ImportDataForm), CSV entries from a folder whose slipno.csv is empty: the
     ' routine's read of its first row fails and it says "Data on selected path, not found".
     <Fact>
     Public Sub S5_AnEmptyFileIsReportedAsNoDataOnThePath()
@@ -181,7 +181,7 @@ Public Class JobsImportTests
         Return file
     End Function
 
-    ' G4: Utilities > Import Accounts > Receipts, Payments and Journals from workbooks in their
+    ' Utilities > Import Accounts > Receipts, Payments and Journals from workbooks in their
     ' column layout: each row becomes a voucher (new parties made under their groups), on a copy of the company.
     <Fact>
     Public Sub G4_ReceiptsPaymentsAndJournalsFromWorkbooksBecomeVouchers()
@@ -205,7 +205,7 @@ Public Class JobsImportTests
             End Sub)
     End Sub
 
-    ' D6: Item Master > Import Product (SupplierUploadedItemsForm). A supplier (a ledger of the shop) put two items, with
+    ' Item Master > Import Product (SupplierUploadedItemsForm). A supplier (a ledger of the shop) put two items, with
     ' their pictures, on the licence's server: its rows in the server database's suppItems table (a SQL Server catalog of
     ' the OleDb stand-in, laid out as WavesSelfDoctor makes suppItems) and the pictures in the image host's folder (the
     ' web-service stand-in's images/). Nothing in the programs puts them there. Both are listed, marked (*) and imported.
@@ -266,7 +266,7 @@ Public Class JobsImportTests
         End Try
     End Sub
 
-    ' K4: Stock Comparison: IEMS (StockStatusForm "Evsano"). The excise system's price list for this shop (its "evsano_price"
+    ' Stock Comparison: IEMS (StockStatusForm "Evsano"). The excise system's price list for this shop (its "evsano_price"
     ' list on the web service, which nothing in the programs fills: brand, size and the closing stock IEMS holds) is first
     ' taken through Wine Reports > Import Price List: IEMS, where the shop code is typed and the brand mapped to the shop's
     ' item; the item's stock is its batch opening. The comparison of the item's group lists both figures and the difference.

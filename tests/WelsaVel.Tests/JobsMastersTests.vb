@@ -453,7 +453,7 @@ Public Class JobsMastersTests
         Finally
             setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
             setupmodule.Setting.OpticalPowerMatrix = was(3) : comptype = was(4)
-            ' The batches go, so that the order form's ranges (M5) meet only their own lenses.
+            ' The batches go, so that the order form's ranges meet only their own lenses.
             JetTestDb.Run(connectionString, "delete from probat where code=?", code)
         End Try
     End Sub
@@ -521,7 +521,7 @@ Public Class JobsMastersTests
                                 JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,mrp,balance) values(?,?,?,?,'','',400,1)", code, p(0), p(1), p(2))
                             Next
                             ' The item list's Refresh reads the items again; the label printer (port 11, set up on SetUps > Printer Setups) and a
-                            ' printer-command label format, as in JobsExportsTests.M5.
+                            ' printer-command label format, as in JobsExportsTests.M5_NewLabelFormat_PrintsLabelsOfTwoItems.
                             ProgramHost.ClickMenu("itemedit")
                             Click(newItemListForm(ifIndex).LblRefreshCmd)
                             Click(newItemListForm(ifIndex).LblClose)

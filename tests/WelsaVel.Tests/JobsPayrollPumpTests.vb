@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' The payroll, bricks and petrol pump modules (W8, W9, W11 and S6 of the jobs list; timber, W18, is JobsTimberTests), run from
+' The payroll, bricks and petrol pump modules (timber is JobsTimberTests), run from
 ' mainform's menus behind the licence check, in a company of the module's type.
 <Collection("program")>
 Public Class JobsPayrollPumpTests
@@ -17,7 +17,7 @@ Public Class JobsPayrollPumpTests
         Return row
     End Function
 
-    ' W8: an employee given a basic of 15000 in the employee master, two days of the month marked
+    ' An employee given a basic of 15000 in the employee master, two days of the month marked
     ' (shift "A") on the attendance sheet, and the month's salary sheet computed from them: the basic
     ' paid for the paid days. A month not chosen is refused.
     <Fact>
@@ -64,7 +64,7 @@ Public Class JobsPayrollPumpTests
                                 End Sub)
     End Sub
 
-    ' W11: in a petrol pump, a metre for a product read for the day (150 dispensed, 5 testing), the
+    ' In a petrol pump, a metre for a product read for the day (150 dispensed, 5 testing), the
     ' readings saved and billed; the day book then shows the day with the bill's cash, and the
     ' day-wise rates the product's 145 at its rate.
     <Fact>
@@ -119,7 +119,7 @@ Public Class JobsPayrollPumpTests
                                 End Sub)
     End Sub
 
-    ' W9: in a bricks company, a day's bricks entry for an item with its day's rates: one filling
+    ' In a bricks company, a day's bricks entry for an item with its day's rates: one filling
     ' stack of 10 x 8 x 5 less 12 broken gives 400 made (800 to the maker at 2) and 388 carried (582 at
     ' 1.5); it is saved and listed in Bricks Detail Modify. A second entry for the item that day is refused.
     <Fact>
@@ -169,7 +169,7 @@ Public Class JobsPayrollPumpTests
         Return f
     End Function
 
-    ' S6: Import Sale From Automation in a petrol pump: the pump automation's dispensing records of today
+    ' Import Sale From Automation in a petrol pump: the pump automation's dispensing records of today
     ' (transactionS of the SQL Server catalog that COMPDATA_AUTOMATION.TXT names) are listed PENDING, the one
     ' of quantity 0 left out; Enter on the first opens a sale bill with its fuel line, and once the bill is
     ' saved the record shows its number, which Enter on the record then names.

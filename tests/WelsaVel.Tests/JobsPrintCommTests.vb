@@ -105,7 +105,7 @@ Public Class JobsPrintCommTests
                         End Sub)
     End Sub
 
-    ' O5: two members saved and listed; the list's search finds one as its code is typed; the filter panel (F10)
+    ' Two members saved and listed; the list's search finds one as its code is typed; the filter panel (F10)
     ' keeps the ACTIVE members (Space in its status box) and is reset after, Cancel leaves it; each report
     ' button of the print menu names its report, and the address book is previewed.
     <Fact>

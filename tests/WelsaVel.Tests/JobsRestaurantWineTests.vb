@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' W12-W15 of the jobs list (ISP auto billing, restaurant KOTs, wine store, water works), each run from its
+' ISP auto billing, restaurant KOTs, wine store and water works, each run from its
 ' menu in a company of that type (JobsTradeModulesTests.AsCompanyType), on data named "Z12 ..".."Z15 ..".
 <Collection("program")>
 Public Class JobsRestaurantWineTests
@@ -47,7 +47,7 @@ Public Class JobsRestaurantWineTests
         ProgramHost.Forms.mainform.Enabled = True
     End Sub
 
-    ' W12: a customer's plan (Ctrl+Y in the ledger list) monthly from today is due on Auto Billing; Enter bills it
+    ' A customer's plan (Ctrl+Y in the ledger list) monthly from today is due on Auto Billing; Enter bills it
     ' (a sale bill for the party), after which the customer is billed up to a month on.
     <Fact>
     Public Sub Isp_PlanIsBilledForTheMonth()
@@ -97,7 +97,7 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
-    ' W13: a K.O.T. (the sale challan of a restaurant) saved from its menu shows on both kitchen displays.
+    ' A K.O.T. (the sale challan of a restaurant) saved from its menu shows on both kitchen displays.
     <Fact>
     Public Sub Restaurant_KotShowsOnTheKitchenDisplays()
         ProgramHost.RunDayFirst(Sub()
@@ -130,7 +130,7 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
-    ' W15: a customer made on the customer screen (a blank name refused), billed by the bill generator
+    ' A customer made on the customer screen (a blank name refused), billed by the bill generator
     ' (fixed 100 + rate 50 + rent 10 - rebate 5 = 155), a cash receipt of 155 entered and submitted, MR-4 previewed.
     <Fact>
     Public Sub WaterWorks_BillAndReceipt()
@@ -207,7 +207,7 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
-    ' W14: the quart's sale rate set to 520 on the rate list; a wine parcha: the last parcha's closing of 12 quarts opens
+    ' The quart's sale rate set to 520 on the rate list; a wine parcha: the last parcha's closing of 12 quarts opens
     ' the day; a closing of 9 sells 3 at 520 (1560), saved under the entry number and read back.
     <Fact>
     Public Sub Wine_ParchaSellsTheDaysStock()
@@ -256,7 +256,7 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
-    ' W14 parcha report: two days' parchas of the quart (opening 12, receipts 6, closing 10, sales 3 and 5 at 520), the
+    ' The parcha report: two days' parchas of the quart (opening 12, receipts 6, closing 10, sales 3 and 5 at 520), the
     ' parcha screen's View and Print of the day, then the report for the two days from its menu: one line of the
     ' period at the sale rate (4160), at the M.R.P. with its radio button (4800); viewed, printed, exported, e-mailed.
     <Fact>

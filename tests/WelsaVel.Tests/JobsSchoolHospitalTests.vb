@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' W1-W3: school, hospital O.P.D. and diagnostics lab, each from its menu in a company of that type.
+' School, hospital O.P.D. and diagnostics lab, each from its menu in a company of that type.
 <Collection("program")>
 Public Class JobsSchoolHospitalTests
     Implements IClassFixture(Of JobsPrintCommTests.Gateway)
@@ -16,7 +16,7 @@ Public Class JobsSchoolHospitalTests
         Return JetTestDb.Scalar(connectionString, sql, values)
     End Function
 
-    ' W1: a class and a batch made, a student admitted into the class, listed, edited and deleted.
+    ' A class and a batch made, a student admitted into the class, listed, edited and deleted.
     <Fact>
     Public Sub School_StudentIsAdmittedAndListed()
         ProgramHost.RunDayFirst(Sub()
@@ -78,7 +78,7 @@ Public Class JobsSchoolHospitalTests
                 End Sub)
         End Sub)
     End Sub
-    ' W1: an admission with its course fees: two course lines keyed over the course grid (the class list gives each
+    ' An admission with its course fees: two course lines keyed over the course grid (the class list gives each
     ' course and its fees), one dropped again with Delete; the total follows; the print panel shows and exports the
     ' admission; the student is saved with the one course's fees.
     <Fact>
@@ -129,7 +129,7 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
-    ' W1 faculty salary: a faculty's two salary lines of one course (2.30 and 1.45 hours at 120), the course summary for
+    ' Faculty salary: a faculty's two salary lines of one course (2.30 and 1.45 hours at 120), the course summary for
     ' the day with the course ticked in the class list: shown, exported (4.15 hours, 510) and e-mailed to the mail stand-in.
     <Fact>
     Public Sub School_FacultySalaryReportIsShownExportedAndMailed()
@@ -206,7 +206,7 @@ Public Class JobsSchoolHospitalTests
         Return Newtonsoft.Json.Linq.JObject.Parse(gw.Arrived().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(x) x.Contains("""SMTP""") AndAlso x.Contains(toAddress)))
     End Function
 
-    ' W2: an O.P.D. patient registered, admitted in I.P.D., and shown in the O.P.D. register.
+    ' An O.P.D. patient registered, admitted in I.P.D., and shown in the O.P.D. register.
     <Fact>
     Public Sub Hospital_OpdPatientIsRegisteredAndShown()
         ProgramHost.RunDayFirst(Sub()
@@ -239,7 +239,7 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
-    ' W3: a lab and a test master made, then a lab registration of the test.
+    ' A lab and a test master made, then a lab registration of the test.
     <Fact>
     Public Sub Lab_RegistrationIsSaved()
         ProgramHost.Run(Sub()
@@ -277,7 +277,7 @@ Public Class JobsSchoolHospitalTests
         ProgramHost.PressKey(p.DGV, Keys.Enter)
     End Sub
 
-    ' W1: a qualification keyed over its grid (each cell picked, F2, the text, Enter) is saved with the admission and
+    ' A qualification keyed over its grid (each cell picked, F2, the text, Enter) is saved with the admission and
     ' shown again by its modify; the cleared form then takes the next student as a new one.
     <Fact>
     Public Sub School_AdmissionWithAQualification()

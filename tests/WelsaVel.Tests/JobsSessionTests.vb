@@ -132,7 +132,7 @@ Public Class JobsSessionTests
                             Dim l = ProgramHost.Forms.last
                             Assert.True(l.Visible)
                             Assert.Equal("about", l.meLoadFrom)
-                            ' B6: the support picture sends the support number a message through the WhatsApp helper.
+                            ' The support picture sends the support number a message through the WhatsApp helper.
                             Dim using3Party = Setting.WhatsAppUsing3PartyApp
                             Setting.WhatsAppUsing3PartyApp = "P"
                             ProgramHost.Raise(l.PicSupport, "OnClick", EventArgs.Empty)
@@ -322,7 +322,7 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
-    ' V4: SetUps > Printer Setups > For Printing: Enter on port 11, the print dialog's OK on the default printer (PDF).
+    ' SetUps > Printer Setups > For Printing: Enter on port 11, the print dialog's OK on the default printer (PDF).
     <Fact>
     Public Sub PrinterSetup_APrinterChosenForAPortIsSavedAndListed()
         ProgramHost.Run(Sub()
@@ -362,7 +362,7 @@ Public Class JobsSessionTests
         Return printer
     End Function
 
-    ' V3: SetUps > Themes, RED clicked and applied; it holds after the year is opened again. HotKeys > Desktop then
+    ' SetUps > Themes, RED clicked and applied; it holds after the year is opened again. HotKeys > Desktop then
     ' brings the main window forward for a user with the desktop right.
     <Fact>
     Public Sub Themes_AThemeAppliedHoldsAfterTheYearIsOpenedAgain()
@@ -387,7 +387,7 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
-    ' O2: SetUps > WhatsApp Templates, Enter on the first setup, F2 in the template list, a new template saved,
+    ' SetUps > WhatsApp Templates, Enter on the first setup, F2 in the template list, a new template saved,
     ' listed and chosen (Enter) for the setup; then Bulk WhatsApp > Api Balance (the service sells no credits: 0).
     <Fact>
     Public Sub WhatsAppTemplates_ANewTemplateIsSavedListedAndChosen_AndTheBalanceAnswers()

@@ -272,7 +272,7 @@ Public Class JobsSyncTests
         End Try
     End Sub
 
-    ' T2: Utilities > Online Customer Setup, just behind its add-on check (refused: the syncApp add-on is not bought),
+    ' Utilities > Online Customer Setup, just behind its add-on check (refused: the syncApp add-on is not bought),
     ' the list opened as the pass branch opens it: Enter on a customer, Activate makes the app login on the service,
     ' which the list shows Live when opened again, and Utilities > Customer Log Book lists.
     <Fact>
@@ -316,7 +316,7 @@ Public Class JobsSyncTests
             End Sub)
     End Sub
 
-    ' S4: Wine Reports > Import Purchase: IEMS. The excise system's bill for this shop (its "evsano_purchase" list, which
+    ' Wine Reports > Import Purchase: IEMS. The excise system's bill for this shop (its "evsano_purchase" list, which
     ' nothing in the programs fills; its supplier is the depot, named as the import maps it) is listed for its day, marked and downloaded: the supplier and the brand mapped
     ' (ledger and item lists, Enter; the salesman left unmapped), and the purchase bill is written. The shop code is typed into the menu's input box.
     <Fact>
@@ -406,7 +406,7 @@ Public Class JobsSyncTests
         t.Start()
     End Sub
 
-    ' G5: Sales Order > General Accounts (ImportOrderForm) on the app's database that COMPDATAORDER.TXT names (a SQL Server
+    ' Sales Order > General Accounts (ImportOrderForm) on the app's database that COMPDATAORDER.TXT names (a SQL Server
     ' catalog of the OleDb stand-in, where the app keeps its customers' payments): the payment's line, F2, its amount
     ' and Enter, the customer mapped (ledger list, Enter), and the receipt voucher the screen opens is saved with its cash line.
     <Fact>
@@ -471,7 +471,7 @@ Public Class JobsSyncTests
         Assert.Equal("Submited Succesfuly!", New appLoginSer.appLoginSer1().UploadDataToServer_QueryExecution("127.0.0.1", Catalog, "w30", "w30", CuInfo.licNo, compid, query))
     End Sub
 
-    ' G5: Accounts > Import RECEIPT from App (JobImportExportForm). A receipt the app put on the licence's server database
+    ' Accounts > Import RECEIPT from App (JobImportExportForm). A receipt the app put on the licence's server database
     ' (its ordervouchers, which the sync made) is listed, marked with +, and Import saves it as a receipt voucher.
     ' The app's entries are dated off today (the branch sync sends today's bills) and off the year's first day.
     <Fact>
@@ -500,7 +500,7 @@ Public Class JobsSyncTests
              End Sub)
     End Sub
 
-    ' S2: the app's challans and bills on the licence's server database (its ordermdis and orderdis, which the sync made),
+    ' The app's challans and bills on the licence's server database (its ordermdis and orderdis, which the sync made),
     ' one of each kind, imported from their menu items through JobImportExportForm (the row marked with +, Import): Sale >
     ' Import Challan or Bills, Purchase > Import Purchase: APP, Import Sales Return: APP, Wine > Import and Upload, Jobs > Job
     ' Import (a job card, whose lens line has misc1 1).

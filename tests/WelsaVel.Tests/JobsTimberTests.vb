@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' W18 of the jobs list: a sale bill in a timber merchant's company, its line keyed by size.
+' A sale bill in a timber merchant's company, its line keyed by size.
 <Collection("program")>
 Public Class JobsTimberTests
 

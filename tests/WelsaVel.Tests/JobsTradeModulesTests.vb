@@ -2,7 +2,7 @@ Imports System.Data.Common
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' The trade modules (W1-W20 of the jobs list) run from mainform's menus behind the licence check.
+' The trade modules run from mainform's menus behind the licence check.
 <Collection("program")>
 Public Class JobsTradeModulesTests
 
@@ -40,7 +40,7 @@ Public Class JobsTradeModulesTests
         ProgramHost.Forms.mainform.Enabled = True
     End Sub
 
-    ' W10: a diesel PUC certificate saved under the next number of its series, with its detail rows, in a PUC company.
+    ' A diesel PUC certificate saved under the next number of its series, with its detail rows, in a PUC company.
     <Fact>
     Public Sub PucDiesel_IsSavedWithItsNumber()
         ProgramHost.Run(Sub() AsCompanyType("PUC", Sub()
@@ -58,7 +58,7 @@ Public Class JobsTradeModulesTests
                         End Sub))
     End Sub
 
-    ' W17: a complaint entered from the complaint list (F2) and saved.
+    ' A complaint entered from the complaint list (F2) and saved.
     <Fact>
     Public Sub Complaint_IsSavedFromTheList()
         ProgramHost.Run(Sub()
@@ -79,7 +79,7 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' W11: a pump's metre (nozzle) added on the metre-reading screen, listed for the day, and its reading saved.
+    ' A pump's metre (nozzle) added on the metre-reading screen, listed for the day, and its reading saved.
     <Fact>
     Public Sub MetreReading_NewMetreIsListedForTheDay()
         ProgramHost.Run(Sub()
@@ -111,7 +111,7 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' W2/W3: in a hospital company, a consultant and a diagnosis test master saved; a blank name is refused.
+    ' In a hospital company, a consultant and a diagnosis test master saved; a blank name is refused.
     <Fact>
     Public Sub Hospital_ConsultantAndTestMasterAreSaved()
         ProgramHost.Run(Sub()
@@ -139,7 +139,7 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' W5: a stitching booking keyed from its menu: the party from the ledger list, a dress from the dress items with
+    ' A stitching booking keyed from its menu: the party from the ledger list, a dress from the dress items with
     ' its trial and delivery dates, its tailor from the ledger list and its measurement, 500 less 50 discount (net
     ' 450), 200 advance from the payment panel; saved as a type T entry. The modify list reopens it with its net and
     ' advance and saves a remark; opened again it is previewed and cancelled. A receipt with an amount and no cash
@@ -232,7 +232,7 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
-    ' W4: a rent booking keyed from its menu: the party from the ledger list, an item by its barcode with its
+    ' A rent booking keyed from its menu: the party from the ledger list, an item by its barcode with its
     ' measurement, 10% discount and 500 security (net 1400), 600 advance from the payment panel; saved and previewed.
     ' The modify list reopens it with its net and advance and saves a remark; the booking report finds it (a period
     ' with none is refused); the cancel panel's No and the delete panel's Yes take it away.
@@ -322,7 +322,7 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
-    ' W6: an optical job with the right eye's power saved as a job (J) line; no customer chosen is refused.
+    ' An optical job with the right eye's power saved as a job (J) line; no customer chosen is refused.
     <Fact>
     Public Sub OpticalJob_IsSavedWithItsPower()
         ProgramHost.RunDayFirst(Sub()
@@ -350,7 +350,7 @@ Public Class JobsTradeModulesTests
                                      End Sub)
     End Sub
 
-    ' W8: an employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
+    ' An employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
         ProgramHost.Run(Sub()
@@ -397,7 +397,7 @@ Public Class JobsTradeModulesTests
     End Sub
 
 
-    ' W7: in a finance company, a loan for a debtor picked from the loan-create ledger list, keyed box by box: 100000
+    ' In a finance company, a loan for a debtor picked from the loan-create ledger list, keyed box by box: 100000
     ' at 12% reducing (Space steps the interest and period types) for a year gives 12 EMIs of 8885; a document
     ' attached (browsed), another added, the first renamed, the second deleted; Enter on the schedule saves it. The
     ' list opens it again (Detail), views, prints and exports its report; its delete stays behind the refused OTP
@@ -551,7 +551,7 @@ Public Class JobsTradeModulesTests
         End Using
     End Sub
 
-    ' W4: a rent booking's save sends the customer's SMS; its Print button prints the slip.
+    ' A rent booking's save sends the customer's SMS; its Print button prints the slip.
     <Fact>
     Public Sub Rent_SaveSendsTheSms_PrintReachesThePrinter()
         SentAndPrinted("9800000184", "W4 PRINT CUSTOMER",
@@ -579,7 +579,7 @@ Public Class JobsTradeModulesTests
                        End Function)
     End Sub
 
-    ' W5: a stitching booking (its sub total keyed) sends the customer's SMS on its save; Print prints the slip.
+    ' A stitching booking (its sub total keyed) sends the customer's SMS on its save; Print prints the slip.
     <Fact>
     Public Sub Stitching_SaveSendsTheSms_PrintReachesThePrinter()
         SentAndPrinted("9800000185", "W5 PRINT CUSTOMER",

@@ -6,7 +6,7 @@ Imports WelsaVel
 <Collection("program")>
 Public Class JobsTransactionTests
 
-    ' F1: Transaction > Sale > New Bill opens the entry on today's date with the next bill number.
+    ' Transaction > Sale > New Bill opens the entry on today's date with the next bill number.
     ' Closes an entry the test opened and gives the desktop back, as Escape on its date does but
     ' without reloading the desktop (mainform.loginload), which the host has loaded once.
     Private Shared Sub CloseEntry(f As transactionform)
@@ -48,7 +48,7 @@ Public Class JobsTransactionTests
         Return f
     End Function
 
-    ' F4: Purchase > New Bill opens a purchase invoice whose number the user types.
+    ' Purchase > New Bill opens a purchase invoice whose number the user types.
     <Fact>
     Public Sub NewPurchaseBill_OpensWithAnEditableBillNumber()
         ProgramHost.Run(Sub()
@@ -79,7 +79,7 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
-    ' F5: Sales Return (credit note) opens its own entry on today's date.
+    ' Sales Return (credit note) opens its own entry on today's date.
     <Fact>
     Public Sub NewSalesReturn_OpensAsACreditNote()
         ProgramHost.Run(Sub()
@@ -255,7 +255,7 @@ Public Class JobsTransactionTests
         Return t.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray()
     End Function
 
-    ' F1: a credit sale of 2 F1 SOAP at 150 and 2 F1 OIL at 90, 5% GST, keyed from the menu.
+    ' A credit sale of 2 F1 SOAP at 150 and 2 F1 OIL at 90, 5% GST, keyed from the menu.
     <Fact>
     Public Sub F1_SaleBill_TwoItems_WritesBillStockVouchersAndPending()
         ProgramHost.RunDayFirst(Sub()
@@ -279,7 +279,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F3: Modify Sales lists the bill; Enter reopens it, Modify, Space on its line, quantity 3,
+    ' Modify Sales lists the bill; Enter reopens it, Modify, Space on its line, quantity 3,
     ' Ctrl+S and Save write it again under the same voucher.
     <Fact>
     Public Sub F3_SaleBill_ReopenedAndModified()
@@ -381,7 +381,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F3: on a new sale bill "*" on the grid opens the line's sale/return list, Esc gives the grid back;
+    ' On a new sale bill "*" on the grid opens the line's sale/return list, Esc gives the grid back;
     ' on its print panel F opens the format list, Enter takes it to PRINT. Reopened from Modify Sale
     ' Bills, the modify bar changes one field each: status (space, Enter), number, date, party (the
     ' ledger list), each confirmed and saved.
@@ -434,7 +434,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F3: the import/export panel (Ctrl+C on the grid): a sale bill reopened and exported to its file
+    ' The import/export panel (Ctrl+C on the grid): a sale bill reopened and exported to its file
     ' (Export, the file's name), then a new bill of the party takes it (Import, the file, Enter on the
     ' match-by and show boxes, its item mapped): saved, its lines are the exported bill's.
     <Fact>
@@ -646,7 +646,7 @@ Public Class JobsTransactionTests
         Return old
     End Function
 
-    ' F1: the saved bill printed to preview from its own print panel (View), in a D.M.P. format
+    ' The saved bill printed to preview from its own print panel (View), in a D.M.P. format
     ' made for it: the preview's text lines carry the items.
     <Fact>
     Public Sub F2_SaleBill_PrintedToPreview()
@@ -676,7 +676,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F4: a purchase bill: the supplier's own number, 10 F1 SOAP at the purchase rate 100.
+    ' A purchase bill: the supplier's own number, 10 F1 SOAP at the purchase rate 100.
     <Fact>
     Public Sub F4_PurchaseBill_IsSavedUnderTheSuppliersNumber()
         ProgramHost.RunDayFirst(Sub()
@@ -692,7 +692,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F5: a sales return (credit note) against a sale bill: after the party the entry lists the
+    ' A sales return (credit note) against a sale bill: after the party the entry lists the
     ' party's bills; the bill picked loads its lines (2 F1 SOAP, 2 F1 OIL), Delete drops the soap
     ' and the oil is returned; saved, the return is adjusted against the bill on the outstanding list.
     <Fact>
@@ -737,7 +737,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' H5: a credit sale of 2 F1 SOAP dated on a day above 12, then Edit O/s Debtors (Multi Editing > Edit OutStanding >
+    ' A credit sale of 2 F1 SOAP dated on a day above 12, then Edit O/s Debtors (Multi Editing > Edit OutStanding >
     ' Re-Adjust O/S of : Sundry Debtors), Enter and UPDATE OUTSTANDING: the debtors' bill-wise rows (pend) are made
     ' again, the bill's among them, unadjusted (N) with its number, date and amount, and no error is shown.
     <Fact>
@@ -768,7 +768,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F9: a sale challan of 2 F1 SOAP, then Challan To Bill: F2 on the party makes a bill, which
+    ' A sale challan of 2 F1 SOAP, then Challan To Bill: F2 on the party makes a bill, which
     ' loads the party's pending challan (SetUps > Transaction: Load Challan "A", automatic).
     <Fact>
     Public Sub F9_ChallanTurnedIntoABill()
@@ -839,7 +839,7 @@ Public Class JobsTransactionTests
         Return JetTestDb.Table(connectionString, sql, values)
     End Function
 
-    ' E2: Masters > Party Wise Price List: the party picked, Enter on F1 OIL, its rate 80 keyed
+    ' Masters > Party Wise Price List: the party picked, Enter on F1 OIL, its rate 80 keyed
     ' (no discounts), Ctrl+S and Save; the party's next sale bill takes 80 for the oil.
     <Fact>
     Public Sub E2_PartyPriceList_RateTakenByThePartysNextBill()
@@ -878,7 +878,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F6: Other Issue: a challan of 3 F6 BALM to a party, saved; the item's stock goes down by 3.
+    ' Other Issue: a challan of 3 F6 BALM to a party, saved; the item's stock goes down by 3.
     <Fact>
     Public Sub F6_OtherIssue_ChallanSavedAndStockDown()
         ProgramHost.RunDayFirst(Sub()
@@ -934,7 +934,7 @@ Public Class JobsTransactionTests
         Return String.Join(" ", {"amount", "cost", "gp"}.Select(Function(c) CStr(g.DGV.CurrentRow.Cells(c).Value)))
     End Function
 
-    ' L3: 10 L3 TONIC bought at 100, then 4 sold at 150 on a bill with a doctor (both keyed). Gross
+    ' 10 L3 TONIC bought at 100, then 4 sold at 150 on a bill with a doctor (both keyed). Gross
     ' Profit Analysis: Enter on this month, Enter on today: the bill's sales 600, cost 400 (the
     ' item's last purchase rate), gross profit 200; G.P. Company (the whole year's Accept): the same
     ' under the tonic's group; Doctor GP: the same under the doctor.
@@ -975,7 +975,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' W16: a sale bill of 2 F1 SOAP with a doctor made on it; Reports > Doctor Sales Summary, the
+    ' A sale bill of 2 F1 SOAP with a doctor made on it; Reports > Doctor Sales Summary, the
     ' doctor ticked (Space, Enter): the bill's 315 is listed under him.
     <Fact>
     Public Sub W16_DoctorSalesSummary_ListsTheBillUnderItsDoctor()
@@ -1003,7 +1003,7 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ' F9: Transaction > Vehicle Details, Add: a trip keyed box by box with Enter (1000 to 1250 km,
+    ' Transaction > Vehicle Details, Add: a trip keyed box by box with Enter (1000 to 1250 km,
     ' 1500 of fuel for 12.5 litres), Save: the row keeps 250 km at 20.00 a litre; the vehicle's card
     ' and the list show it.
     <Fact>

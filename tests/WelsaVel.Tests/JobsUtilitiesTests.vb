@@ -43,7 +43,7 @@ Public Class JobsUtilitiesTests
         JetTestDb.Run(cs, sql, values)
     End Sub
 
-    ' U7: Direct Command runs the typed SQL on the company and lists a SELECT's rows.
+    ' Direct Command runs the typed SQL on the company and lists a SELECT's rows.
     <Fact>
     Public Sub DirectCommand_RunsTheTypedSqlOnTheCompany()
         ProgramHost.Run(Sub()
@@ -60,7 +60,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' V5: the calculator opened with F12 from a bill's field works out the typed expression and puts
+    ' The calculator opened with F12 from a bill's field works out the typed expression and puts
     ' the result into that field on Enter.
     <Fact>
     Public Sub Calculator_PutsTheExpressionsValueIntoTheBillField()
@@ -87,7 +87,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' U6: the QR code selector decodes the chosen picture into MyQrCode.txt.
+    ' The QR code selector decodes the chosen picture into MyQrCode.txt.
     <Fact>
     Public Sub QrCodeSelector_DecodesTheChosenPicture()
         ProgramHost.Run(Sub()
@@ -105,7 +105,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' U3: after a bill is deleted, Re-Arrange numbers the sale bills again without the gap
+    ' After a bill is deleted, Re-Arrange numbers the sale bills again without the gap
     ' (on a copy of the company, since it renumbers every sale bill).
     <Fact>
     Public Sub ReArrangeBillNo_NumbersTheBillsAgainAfterADeletion()
@@ -134,7 +134,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' U2: Backup writes the year into a .wvs file; the gateway's C (restore) puts that file back as the
+    ' Backup writes the year into a .wvs file; the gateway's C (restore) puts that file back as the
     ' year's database in the company's data folder, here a fresh one, with the same ledgers.
     <Fact>
     Public Sub BackupYear_IsRestoredIntoAFreshFolderWithTheSameLedgers()
@@ -181,7 +181,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' V1: a setting changed in Software Controls (Caption Rate I on the Calculations page) is saved by
+    ' A setting changed in Software Controls (Caption Rate I on the Calculations page) is saved by
     ' the screen's Save and holds after the year is opened again, as a restart opens it.
     <Fact>
     Public Sub SoftwareControls_ASettingHoldsAfterARestart()
@@ -208,7 +208,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' V2: a new group with Purchase Bill New refused, made in Operators with its powers, and a new
+    ' A new group with Purchase Bill New refused, made in Operators with its powers, and a new
     ' user in it: the user logs in, and the purchase bill and Software Controls stay closed to him.
     <Fact>
     Public Sub NewOperatorWithFewerPowers_LogsInAndADeniedMenuStaysClosed()
@@ -285,7 +285,7 @@ Public Class JobsUtilitiesTests
         ProgramHost.Forms.mainform.Enabled = True
     End Sub
 
-    ' T4: Import from BO of a file that holds no branch data stops with the import's own message
+    ' Import from BO of a file that holds no branch data stops with the import's own message
     ' (the error text) and leaves the screen usable.
     <Fact>
     Public Sub ImportFromBO_OfAnEmptyFileSaysSo()
@@ -305,7 +305,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' U1: Updation of Accounts recalculates and runs ProcessForm's loaders again, which end in the
+    ' Updation of Accounts recalculates and runs ProcessForm's loaders again, which end in the
     ' device-licence check: it refuses ("M Error Found") and the program goes to the gateway. The
     ' test then goes behind the check as ProgramHost does.
     <Fact>
@@ -367,7 +367,7 @@ Public Class JobsUtilitiesTests
         Assert.True(ProgramHost.Forms.mainform.Enabled)
     End Sub
 
-    ' C6: Merge Account Master > Ledger: two parties with a bill each; the first merged into the
+    ' Merge Account Master > Ledger: two parties with a bill each; the first merged into the
     ' second and deleted: both bills are now the second's.
     <Fact>
     Public Sub C6_MergeLedger_MovesTheBillsAndDropsTheOther()
@@ -388,7 +388,7 @@ Public Class JobsUtilitiesTests
                                 End Sub)
     End Sub
 
-    ' D7: Merge Inventory Master > Item: two items sold (2 and 3); the first merged into the second
+    ' Merge Inventory Master > Item: two items sold (2 and 3); the first merged into the second
     ' and deleted: the sale lines and the stock follow (-5).
     <Fact>
     Public Sub D7_MergeItem_MovesTheLinesAndTheStock()
@@ -414,7 +414,7 @@ Public Class JobsUtilitiesTests
                                 End Sub)
     End Sub
 
-    ' D8: Multi Editing > Item Wise Company: two items ticked (Space), Insert, a company picked:
+    ' Multi Editing > Item Wise Company: two items ticked (Space), Insert, a company picked:
     ' both items are saved under it.
     <Fact>
     Public Sub D8_ItemWiseCompany_TwoTickedItemsTakeThePickedCompany()
@@ -439,7 +439,7 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
-    ' C5: the ledger master's area and route pickers (Space): F2 makes a new area and a new route
+    ' The ledger master's area and route pickers (Space): F2 makes a new area and a new route
     ' there, Enter picks each, and the ledger is saved with both.
     <Fact>
     Public Sub C5_AreaAndRouteMadeInThePickers_AreSavedWithTheLedger()

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports WelsaVel
 
-' Job A4 (new financial year, carry balances, delete year), each from the gateway or the menu
+' New financial year, carry balances and delete year, each from the gateway or the menu
 ' behind the licence check (ProgramHost). Each test leaves the program on A01, as it found it, and
 ' takes away the year it made.
 <Collection("program")>
@@ -104,7 +104,7 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
-    ' U4: Utilities > Re-Update > Batch makes the batches of the bills' lines (J SOAP's purchase and sale), then
+    ' Utilities > Re-Update > Batch makes the batches of the bills' lines (J SOAP's purchase and sale), then
     ' Item Rates from Batch (SURE, Enter) writes the batch's rates into its item. The items' rates and the batches are put back.
     <Fact>
     Public Sub ReUpdate_ABatchsRatesReachItsItem()
@@ -142,7 +142,7 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
-    ' U5: Utilities > Wrong Data Entries, each list run and closed; a ledger saved twice under one name through the
+    ' Utilities > Wrong Data Entries, each list run and closed; a ledger saved twice under one name through the
     ' ledger master is the entry the duplicate ledgers' list shows.
     <Fact>
     Public Sub WrongDataEntries_EachListRuns_AndTheDuplicateLedgerIsListed()
@@ -173,7 +173,7 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
-    ''' <summary>S7 Utilities > Bills Not Save In Inventory: the period's report asks the web service (the stand-in has no such list) and says so.</summary>
+    ''' <summary>Utilities > Bills Not Save In Inventory: the period's report asks the web service (the stand-in has no such list) and says so.</summary>
     <Fact>
     Public Sub BillsNotSaveInInventory_ThePeriodGoesToItsReport()
         Job(Sub()
@@ -187,7 +187,7 @@ Public Class JobsYearTests
     End Sub
 
     ''' <summary>
-    ''' L6 Management > Operator Log Book on the day (ALL): the day's entries are listed, ADMIN's sign-in of this run among
+    ''' Management > Operator Log Book on the day (ALL): the day's entries are listed, ADMIN's sign-in of this run among
     ''' them; Space on the work type (LOG-BOOK) lists the sign-ins and report views.
     ''' </summary>
     <Fact>
