@@ -1,6 +1,6 @@
 ' Stand-in for the SQL dialects of the Microsoft Jet 4.0 engine and of SQL Server (SQLOLEDB), as the
-' program sends them through System.Data.OleDb: rewrites each command text into SQLite's dialect
-' (analysis/db-standin.md, section 4). Part of stubs/OleDb.
+' program sends them through System.Data.OleDb: rewrites each command text into SQLite's dialect.
+' Part of stubs/OleDb.
 Imports System.Globalization
 Imports System.Text
 
