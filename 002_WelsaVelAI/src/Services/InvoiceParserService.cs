@@ -12,7 +12,6 @@ namespace WelsaVel.AI.Services
 {
     public class InvoiceParserService
     {
-        // ⚠️ अपना Endpoint URL नीचे पेस्ट करें
         // The program's appSettings key FormRecognizerEndpoint names the service; without it the
         // local stand-in (stubs/FormRecognizer) on this machine is used.
         private readonly string _endpoint = ConfigurationManager.AppSettings["FormRecognizerEndpoint"] ?? "http://localhost:5080/";
@@ -66,7 +65,7 @@ namespace WelsaVel.AI.Services
                 {
                     foreach (var table in result.Tables)
                     {
-                        int nameCol = -1, sizeCol = -1, casesCol = -1, bottlesCol = -1, priceCol = -1, amountCol = -1;
+                        int nameCol = -1, sizeCol = -1, casesCol = -1, bottlesCol = -1, mrpCol = -1, amountCol = -1;
 
                         foreach (var cell in table.Cells)
                         {
@@ -77,7 +76,7 @@ namespace WelsaVel.AI.Services
                                 if (upper.Contains("SIZE")) sizeCol = cell.ColumnIndex;
                                 if (upper.Contains("QTY CASES") || upper.Contains("CASES")) casesCol = cell.ColumnIndex;
                                 if (upper.Contains("QTY BOTTLE") || upper.Contains("BOTTLE")) bottlesCol = cell.ColumnIndex;
-                                if (upper.Contains("MRP")) priceCol = cell.ColumnIndex;
+                                if (upper.Contains("MRP")) mrpCol = cell.ColumnIndex;
                                 if (upper.Contains("AMOUNT") && !upper.Contains("GST")) amountCol = cell.ColumnIndex;
                             }
                         }
@@ -102,7 +101,7 @@ namespace WelsaVel.AI.Services
                                         else if (cell.ColumnIndex == sizeCol) item.Size = cleanText;
                                         else if (cell.ColumnIndex == casesCol && double.TryParse(numText, out double c)) item.QtyCases = c;
                                         else if (cell.ColumnIndex == bottlesCol && double.TryParse(numText, out double b)) item.QtyBottles = b;
-                                        else if (cell.ColumnIndex == priceCol && double.TryParse(numText, out double p)) item.MRP = p;
+                                        else if (cell.ColumnIndex == mrpCol && double.TryParse(numText, out double p)) item.MRP = p;
                                         else if (cell.ColumnIndex == amountCol && double.TryParse(numText, out double amt)) item.Amount = amt;
                                     }
                                 }
@@ -165,8 +164,8 @@ namespace WelsaVel.AI.Services
                         var doc = result.Documents[0];
 
                         // हेडर फ़ील्ड्स: अगर फ़ाइनल बिल्स में खाली हैं और मिल गए तो भर दें
-                        if (string.IsNullOrEmpty(finalBillData.VendorName) && doc.Fields.TryGetValue("VendorName", out var v1) && v1.FieldType == DocumentFieldType.String)
-                            finalBillData.VendorName = v1.Value.AsString();
+                        if (string.IsNullOrEmpty(finalBillData.VendorName) && doc.Fields.TryGetValue("VendorName", out var vendorNameField) && vendorNameField.FieldType == DocumentFieldType.String)
+                            finalBillData.VendorName = vendorNameField.Value.AsString();
 
                         if (string.IsNullOrEmpty(finalBillData.InvoiceNumber) && doc.Fields.TryGetValue("InvoiceId", out var inv) && inv.FieldType == DocumentFieldType.String)
                             finalBillData.InvoiceNumber = inv.Value.AsString();
