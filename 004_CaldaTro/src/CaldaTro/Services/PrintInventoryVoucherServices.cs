@@ -92,11 +92,8 @@ namespace CaldaTro.Services
                 // Load the SOAP string into an XML document
                 XDocument doc = XDocument.Parse(soapResponse);
 
-                // Get all elements recursively (this skips the Namespace prefix issue)
-                var allElements = doc.Descendants();
-
-                // Find all <mdoc> blocks
-                var mdocElements = allElements.Where(x => x.Name.LocalName == "mdoc");
+                // Find all <mdoc> blocks at any depth, by local name (this skips the Namespace prefix issue)
+                var mdocElements = doc.Descendants().Where(x => x.Name.LocalName == "mdoc");
 
                 // Rows are kept in document order. A row is skipped when fld is empty, missing or
                 // "-", or when fldhead is "End".
