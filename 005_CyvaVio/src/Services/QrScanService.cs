@@ -57,10 +57,8 @@ namespace CyvaVio.Services
                 // The HTTP status is not checked here, so an error body is parsed as if it were a
                 // normal reply; a body that does not match the wrapper can give null or a result
                 // with default fields.
-                var result = Newtonsoft.Json.JsonConvert
+                return Newtonsoft.Json.JsonConvert
                     .DeserializeObject<QRApiResponse<QRResponse>>(responseString);
-
-                return result;
             }
             catch (Exception ex)
             {
