@@ -81,14 +81,14 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
             Dim slotWidth = area.Width / slots
             For si = 0 To Series.Count - 1
                 Dim s = Series(si)
-                Dim width As Double = 0.8
-                Double.TryParse(s("PointWidth"), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, width)
-                Dim barWidth = slotWidth * width / Series.Count
+                Dim pointWidth As Double = 0.8
+                Double.TryParse(s("PointWidth"), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, pointWidth)
+                Dim barWidth = slotWidth * pointWidth / Series.Count
                 For pi = 0 To s.Points.Count - 1
                     Dim p = s.Points(pi)
                     If p.YValues.Length = 0 OrElse p.YValues(0) <= 0 Then Continue For
                     Dim h = CSng(area.Height * Math.Min(p.YValues(0), top) / top)
-                    Dim x = CSng(area.X + pi * slotWidth + slotWidth * (1 - width) / 2 + si * barWidth)
+                    Dim x = CSng(area.X + pi * slotWidth + slotWidth * (1 - pointWidth) / 2 + si * barWidth)
                     Using b As New SolidBrush(If(p.Color.IsEmpty, SeriesColor(si), p.Color))
                         g.FillRectangle(b, x, area.Bottom - h, CSng(Math.Max(1, barWidth)), h)
                     End Using

@@ -80,10 +80,10 @@ namespace FormRecognizerStandIn
                 Reply(context.Response, 202, null);
                 return;
             }
-            int results = rest.IndexOf("/analyzeResults/", StringComparison.OrdinalIgnoreCase);
-            if (request.HttpMethod == "GET" && results > 0)
+            int resultsAt = rest.IndexOf("/analyzeResults/", StringComparison.OrdinalIgnoreCase);
+            if (request.HttpMethod == "GET" && resultsAt > 0)
             {
-                string resultId = rest.Substring(results + "/analyzeResults/".Length);
+                string resultId = rest.Substring(resultsAt + "/analyzeResults/".Length);
                 if (Results.TryGetValue(resultId, out JObject result))
                 {
                     Reply(context.Response, 200, result);

@@ -552,11 +552,11 @@ Namespace Global.System.Data.OleDb
                 If toks(i).IsP(")") Then depth -= 1
                 If depth = 0 AndAlso toks(i).IsWord("from") Then Exit For
                 If depth = 0 AndAlso toks(i).IsWord("into") Then
-                    Dim t = NextIdx(toks, i)
-                    Dim target As String = Unquote(toks(t).Text)
-                    Dim endAt = t
+                    Dim targetAt = NextIdx(toks, i)
+                    Dim target As String = Unquote(toks(targetAt).Text)
+                    Dim endAt = targetAt
                     Dim file As String = Nothing
-                    Dim k = NextIdx(toks, t)
+                    Dim k = NextIdx(toks, targetAt)
                     If k < toks.Count AndAlso toks(k).IsWord("in") Then
                         Dim f = NextIdx(toks, k)
                         file = Unquote(toks(f).Text)
@@ -778,8 +778,8 @@ Namespace Global.System.Data.OleDb
                 End If
                 i += 1
             End While
-            Dim rest As String = Nothing
-            If pending.TryGetValue(0, rest) Then toks.Add(New JetTok(JetTokKind.Space, " LIMIT " & rest))
+            Dim outerLimit As String = Nothing
+            If pending.TryGetValue(0, outerLimit) Then toks.Add(New JetTok(JetTokKind.Space, " LIMIT " & outerLimit))
         End Sub
 
         ''' <summary>Index of the END that closes the CASE at index i, or -1.</summary>

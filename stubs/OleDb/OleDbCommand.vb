@@ -136,8 +136,7 @@ Namespace Global.System.Data.OleDb
             Next
             Dim last = all(all.Count - 1)
             If last.Kind <> JetStepKind.Sql Then
-                Dim n = Run(last)
-                Return New OleDbDataReader(n, behavior, _connection)
+                Return New OleDbDataReader(Run(last), behavior, _connection)
             End If
             Try
                 Using cmd = SqliteCommand(last.Sql, last)
@@ -220,8 +219,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Private Shared Function Wrap(ex As SqliteException) As OleDbException
-            Dim m = Text.RegularExpressions.Regex.Replace(ex.Message, "^SQLite Error \d+: '(.*)'\.?$", "$1", Text.RegularExpressions.RegexOptions.Singleline)
-            Return JetFiles.Fail(m, ex.SqliteErrorCode, ex)
+            Dim message = Text.RegularExpressions.Regex.Replace(ex.Message, "^SQLite Error \d+: '(.*)'\.?$", "$1", Text.RegularExpressions.RegexOptions.Singleline)
+            Return JetFiles.Fail(message, ex.SqliteErrorCode, ex)
         End Function
 
         Private Function Run(st As JetStep) As Integer
@@ -266,9 +265,9 @@ Namespace Global.System.Data.OleDb
             If st.B IsNot Nothing Then
                 Dim path = JetFiles.MapPath(st.B)
                 If Not IO.File.Exists(path) Then Throw JetFiles.Fail("Could not find file '" & st.B & "'.", -1811939326)
-                Using a = SqliteCommand("ATTACH DATABASE @file AS jetin")
-                    a.Parameters.AddWithValue("@file", path)
-                    a.ExecuteNonQuery()
+                Using attach = SqliteCommand("ATTACH DATABASE @file AS jetin")
+                    attach.Parameters.AddWithValue("@file", path)
+                    attach.ExecuteNonQuery()
                 End Using
                 target = "jetin.[" & st.A & "]"
             End If
@@ -296,8 +295,8 @@ Namespace Global.System.Data.OleDb
                 End Using
             Finally
                 If st.B IsNot Nothing Then
-                    Using d = SqliteCommand("DETACH DATABASE jetin")
-                        d.ExecuteNonQuery()
+                    Using detach = SqliteCommand("DETACH DATABASE jetin")
+                        detach.ExecuteNonQuery()
                     End Using
                 End If
             End Try

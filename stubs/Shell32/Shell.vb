@@ -86,9 +86,9 @@ Namespace Global.Shell32
                 File.Copy(src, target, True)
             ElseIf Directory.Exists(src) Then
                 Directory.CreateDirectory(target)
-                Dim sub1 = New Folder(target)
+                Dim subfolder = New Folder(target)
                 For Each entry In Directory.EnumerateFileSystemEntries(src)
-                    sub1.CopyPath(entry)
+                    subfolder.CopyPath(entry)
                 Next
             Else
                 Throw New FileNotFoundException("Nothing to copy at " & src, src)

@@ -35,7 +35,7 @@ Namespace Global.System.Speech.Synthesis
     Public Class SpeechSynthesizer
         Private _rate As Integer
         Private _volume As Integer = 100
-        Private variant1 As String = "m3"
+        Private voiceVariant As String = "m3"
         Private pitch As Integer = 50
         Private waveFile As String
 
@@ -63,7 +63,7 @@ Namespace Global.System.Speech.Synthesis
 
         ''' <summary>Picks a female or male voice variant, and a higher pitch for younger voices, lower for older.</summary>
         Public Sub SelectVoiceByHints(gender As VoiceGender, Optional age As VoiceAge = VoiceAge.NotSet)
-            variant1 = If(gender = VoiceGender.Female, "f3", "m3")
+            voiceVariant = If(gender = VoiceGender.Female, "f3", "m3")
             Select Case age
                 Case VoiceAge.Child : pitch = 80
                 Case VoiceAge.Teen : pitch = 65
@@ -82,8 +82,8 @@ Namespace Global.System.Speech.Synthesis
 
         ''' <summary>Starts speaking and returns at once.</summary>
         Public Function SpeakAsync(textToSpeak As String) As Prompt
-            Dim words = CInt(Math.Round(175 * Math.Pow(3, _rate / 10.0)))
-            Dim args = "-v en+" & variant1 & " -p " & pitch & " -s " & words & " -a " & _volume
+            Dim wordsPerMinute = CInt(Math.Round(175 * Math.Pow(3, _rate / 10.0)))
+            Dim args = "-v en+" & voiceVariant & " -p " & pitch & " -s " & wordsPerMinute & " -a " & _volume
             If waveFile IsNot Nothing Then args &= " -w """ & waveFile & """"
             Dim psi As New Diagnostics.ProcessStartInfo("espeak-ng", args & " --stdin") With {
                 .UseShellExecute = False, .RedirectStandardInput = True, .CreateNoWindow = True}

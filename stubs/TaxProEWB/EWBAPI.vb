@@ -104,62 +104,62 @@ Namespace Global.TaxProEWB.API
 
         ''' <summary>Checks a request as the portal does; the list of errors is empty when it may be generated.</summary>
         Friend Shared Function CheckRequest(session As EWBSession, r As ReqGenEwbPl) As List(Of String)
-            Dim e As New List(Of String)
-            If r.supplyType <> "O" AndAlso r.supplyType <> "I" Then e.Add("Invalid supply type '" & r.supplyType & "' (O or I)")
-            Dim sub1 As Integer
-            If Not Integer.TryParse(r.subSupplyType, sub1) OrElse sub1 < 1 OrElse sub1 > 12 Then e.Add("Invalid sub-supply type '" & r.subSupplyType & "'")
-            If Not {"INV", "BIL", "BOE", "CHL", "CNT", "OTH"}.Contains(r.docType) Then e.Add("Invalid document type '" & r.docType & "'")
-            If r.docNo Is Nothing OrElse Not Regex.IsMatch(r.docNo, "^[A-Za-z0-9/-]{1,16}$") Then e.Add("Invalid document number '" & r.docNo & "' (1 to 16 letters, digits, / or -)")
+            Dim errors As New List(Of String)
+            If r.supplyType <> "O" AndAlso r.supplyType <> "I" Then errors.Add("Invalid supply type '" & r.supplyType & "' (O or I)")
+            Dim subSupplyCode As Integer
+            If Not Integer.TryParse(r.subSupplyType, subSupplyCode) OrElse subSupplyCode < 1 OrElse subSupplyCode > 12 Then errors.Add("Invalid sub-supply type '" & r.subSupplyType & "'")
+            If Not {"INV", "BIL", "BOE", "CHL", "CNT", "OTH"}.Contains(r.docType) Then errors.Add("Invalid document type '" & r.docType & "'")
+            If r.docNo Is Nothing OrElse Not Regex.IsMatch(r.docNo, "^[A-Za-z0-9/-]{1,16}$") Then errors.Add("Invalid document number '" & r.docNo & "' (1 to 16 letters, digits, / or -)")
             Dim docDate As Date
             If Not Date.TryParseExact(r.docDate, "dd/MM/yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, docDate) Then
-                e.Add("Invalid document date '" & r.docDate & "' (dd/MM/yyyy)")
+                errors.Add("Invalid document date '" & r.docDate & "' (dd/MM/yyyy)")
             ElseIf docDate > Today Then
-                e.Add("The document date " & r.docDate & " is after today")
+                errors.Add("The document date " & r.docDate & " is after today")
             End If
-            If r.transactionType < 1 OrElse r.transactionType > 4 Then e.Add("Invalid transaction type " & r.transactionType)
-            If r.fromGstin <> session.EwbApiLoginDetails.EwbGstin Then e.Add("The supplier GSTIN '" & r.fromGstin & "' is not the logged-in GSTIN")
-            If Not ValidGstin(r.fromGstin) Then e.Add("Invalid supplier GSTIN '" & r.fromGstin & "'")
-            If r.toGstin <> "URP" AndAlso Not ValidGstin(r.toGstin) Then e.Add("Invalid recipient GSTIN '" & r.toGstin & "' (a GSTIN or URP)")
-            If r.fromPincode < 100000 OrElse r.fromPincode > 999999 Then e.Add("Invalid dispatch pincode " & r.fromPincode)
-            If r.toPincode < 100000 OrElse r.toPincode > 999999 Then e.Add("Invalid delivery pincode " & r.toPincode)
+            If r.transactionType < 1 OrElse r.transactionType > 4 Then errors.Add("Invalid transaction type " & r.transactionType)
+            If r.fromGstin <> session.EwbApiLoginDetails.EwbGstin Then errors.Add("The supplier GSTIN '" & r.fromGstin & "' is not the logged-in GSTIN")
+            If Not ValidGstin(r.fromGstin) Then errors.Add("Invalid supplier GSTIN '" & r.fromGstin & "'")
+            If r.toGstin <> "URP" AndAlso Not ValidGstin(r.toGstin) Then errors.Add("Invalid recipient GSTIN '" & r.toGstin & "' (a GSTIN or URP)")
+            If r.fromPincode < 100000 OrElse r.fromPincode > 999999 Then errors.Add("Invalid dispatch pincode " & r.fromPincode)
+            If r.toPincode < 100000 OrElse r.toPincode > 999999 Then errors.Add("Invalid delivery pincode " & r.toPincode)
             For Each s In {r.fromStateCode, r.actFromStateCode, r.toStateCode, r.actToStateCode}
-                If Not ValidState(s) Then e.Add("Invalid state code " & s)
+                If Not ValidState(s) Then errors.Add("Invalid state code " & s)
             Next
-            If ValidGstin(r.fromGstin) AndAlso CInt(r.fromGstin.Substring(0, 2)) <> r.fromStateCode Then e.Add("The supplier's state code " & r.fromStateCode & " is not that of its GSTIN")
-            If ValidGstin(r.toGstin) AndAlso CInt(r.toGstin.Substring(0, 2)) <> r.toStateCode AndAlso r.toStateCode <> 96 Then e.Add("The recipient's state code " & r.toStateCode & " is not that of its GSTIN")
-            If Not String.IsNullOrEmpty(r.shipToGSTIN) AndAlso r.shipToGSTIN <> "URP" AndAlso Not ValidGstin(r.shipToGSTIN) Then e.Add("Invalid ship-to GSTIN '" & r.shipToGSTIN & "'")
+            If ValidGstin(r.fromGstin) AndAlso CInt(r.fromGstin.Substring(0, 2)) <> r.fromStateCode Then errors.Add("The supplier's state code " & r.fromStateCode & " is not that of its GSTIN")
+            If ValidGstin(r.toGstin) AndAlso CInt(r.toGstin.Substring(0, 2)) <> r.toStateCode AndAlso r.toStateCode <> 96 Then errors.Add("The recipient's state code " & r.toStateCode & " is not that of its GSTIN")
+            If Not String.IsNullOrEmpty(r.shipToGSTIN) AndAlso r.shipToGSTIN <> "URP" AndAlso Not ValidGstin(r.shipToGSTIN) Then errors.Add("Invalid ship-to GSTIN '" & r.shipToGSTIN & "'")
             If r.fromStateCode = r.toStateCode Then
-                If r.igstValue <> 0 Then e.Add("IGST can't be charged on a supply within the state")
+                If r.igstValue <> 0 Then errors.Add("IGST can't be charged on a supply within the state")
             ElseIf r.cgstValue <> 0 OrElse r.sgstValue <> 0 Then
-                e.Add("CGST/SGST can't be charged on a supply between states")
+                errors.Add("CGST/SGST can't be charged on a supply between states")
             End If
             If r.itemList Is Nothing OrElse r.itemList.Count = 0 Then
-                e.Add("The bill has no items")
+                errors.Add("The bill has no items")
             Else
                 For Each it In r.itemList
-                    If it.hsnCode < 100 OrElse it.hsnCode > 99999999 Then e.Add("Invalid HSN code " & it.hsnCode & " for '" & it.productName & "'")
-                    If it.taxableAmount < 0 OrElse it.quantity < 0 Then e.Add("Negative quantity or value for '" & it.productName & "'")
+                    If it.hsnCode < 100 OrElse it.hsnCode > 99999999 Then errors.Add("Invalid HSN code " & it.hsnCode & " for '" & it.productName & "'")
+                    If it.taxableAmount < 0 OrElse it.quantity < 0 Then errors.Add("Negative quantity or value for '" & it.productName & "'")
                 Next
             End If
-            If r.totInvValue <= 0 Then e.Add("The total invoice value must be more than 0")
+            If r.totInvValue <= 0 Then errors.Add("The total invoice value must be more than 0")
             If r.totInvValue + 2 < r.totalValue + r.cgstValue + r.sgstValue + r.igstValue + r.cessValue Then
-                e.Add("The total invoice value " & r.totInvValue & " is less than the taxable value and taxes")
+                errors.Add("The total invoice value " & r.totInvValue & " is less than the taxable value and taxes")
             End If
             Dim dist As Integer
             If Not Integer.TryParse(If(r.transDistance, "").Trim(), dist) OrElse dist < 1 OrElse dist > 4000 Then
-                e.Add("Invalid distance '" & r.transDistance & "' (1 to 4000 km)")
+                errors.Add("Invalid distance '" & r.transDistance & "' (1 to 4000 km)")
             End If
             If Not String.IsNullOrEmpty(r.transporterId) AndAlso Not ValidGstin(r.transporterId) AndAlso Not Regex.IsMatch(r.transporterId, "^[0-9]{2}[A-Z0-9]{13}$") Then
-                e.Add("Invalid transporter id '" & r.transporterId & "'")
+                errors.Add("Invalid transporter id '" & r.transporterId & "'")
             End If
             If Not String.IsNullOrEmpty(r.transMode) Then
-                If Not {"1", "2", "3", "4"}.Contains(r.transMode) Then e.Add("Invalid mode of transport '" & r.transMode & "' (1 road, 2 rail, 3 air, 4 ship)")
+                If Not {"1", "2", "3", "4"}.Contains(r.transMode) Then errors.Add("Invalid mode of transport '" & r.transMode & "' (1 road, 2 rail, 3 air, 4 ship)")
                 If r.transMode = "1" AndAlso (r.vehicleNo Is Nothing OrElse Not Regex.IsMatch(r.vehicleNo.Replace(" ", ""), "^([A-Z]{2}[0-9]{1,2}[A-Z]{0,3}[0-9]{4}|TMP[A-Z0-9]{6,12}|[0-9]{2}BH[0-9]{4}[A-Z]{1,2})$")) Then
-                    e.Add("Invalid vehicle number '" & r.vehicleNo & "'")
+                    errors.Add("Invalid vehicle number '" & r.vehicleNo & "'")
                 End If
-                If r.vehicleType <> "R" AndAlso r.vehicleType <> "O" Then e.Add("Invalid vehicle type '" & r.vehicleType & "' (R or O)")
+                If r.vehicleType <> "R" AndAlso r.vehicleType <> "O" Then errors.Add("Invalid vehicle type '" & r.vehicleType & "' (R or O)")
             End If
-            Return e
+            Return errors
         End Function
 
         ''' <summary>The 12-digit bill number: the dispatch state's digit then 11 digits from a hash of supplier, document type, number and date.</summary>
