@@ -681,290 +681,290 @@ Namespace Global.WavesControlsLib
 
     ''' <summary>The colour table of AppearanceControl.Renderer: every colour it overrides is read from the appearance.</summary>
     Friend Class AppearanceColorTable : Inherits ProfessionalColorTable
-        Private ReadOnly _a As AppearanceProperties
+        Private ReadOnly _appearance As AppearanceProperties
 
         Public Sub New(appearance As AppearanceProperties)
-            _a = appearance
+            _appearance = appearance
         End Sub
 
         Public Overrides ReadOnly Property CheckBackground As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.Background
+                Return _appearance.ButtonAppearance.CheckedAppearance.Background
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonCheckedHighlightBorder As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.BorderHighlight
+                Return _appearance.ButtonAppearance.CheckedAppearance.BorderHighlight
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonCheckedGradientBegin As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.GradientBegin
+                Return _appearance.ButtonAppearance.CheckedAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonCheckedGradientEnd As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.GradientEnd
+                Return _appearance.ButtonAppearance.CheckedAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonCheckedGradientMiddle As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.GradientMiddle
+                Return _appearance.ButtonAppearance.CheckedAppearance.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonCheckedHighlight As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.Highlight
+                Return _appearance.ButtonAppearance.CheckedAppearance.Highlight
             End Get
         End Property
         Public Overrides ReadOnly Property CheckPressedBackground As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.PressedBackground
+                Return _appearance.ButtonAppearance.CheckedAppearance.PressedBackground
             End Get
         End Property
         Public Overrides ReadOnly Property CheckSelectedBackground As Color
             Get
-                Return _a.ButtonAppearance.CheckedAppearance.SelectedBackground
+                Return _appearance.ButtonAppearance.CheckedAppearance.SelectedBackground
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonPressedBorder As Color
             Get
-                Return _a.ButtonAppearance.PressedAppearance.Border
+                Return _appearance.ButtonAppearance.PressedAppearance.Border
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonPressedHighlightBorder As Color
             Get
-                Return _a.ButtonAppearance.PressedAppearance.BorderHighlight
+                Return _appearance.ButtonAppearance.PressedAppearance.BorderHighlight
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonPressedGradientBegin As Color
             Get
-                Return _a.ButtonAppearance.PressedAppearance.GradientBegin
+                Return _appearance.ButtonAppearance.PressedAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonPressedGradientEnd As Color
             Get
-                Return _a.ButtonAppearance.PressedAppearance.GradientEnd
+                Return _appearance.ButtonAppearance.PressedAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonPressedGradientMiddle As Color
             Get
-                Return _a.ButtonAppearance.PressedAppearance.GradientMiddle
+                Return _appearance.ButtonAppearance.PressedAppearance.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonPressedHighlight As Color
             Get
-                Return _a.ButtonAppearance.PressedAppearance.Highlight
+                Return _appearance.ButtonAppearance.PressedAppearance.Highlight
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonSelectedBorder As Color
             Get
-                Return _a.ButtonAppearance.SelectedAppearance.Border
+                Return _appearance.ButtonAppearance.SelectedAppearance.Border
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonSelectedHighlightBorder As Color
             Get
-                Return _a.ButtonAppearance.SelectedAppearance.BorderHighlight
+                Return _appearance.ButtonAppearance.SelectedAppearance.BorderHighlight
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonSelectedGradientBegin As Color
             Get
-                Return _a.ButtonAppearance.SelectedAppearance.GradientBegin
+                Return _appearance.ButtonAppearance.SelectedAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonSelectedGradientEnd As Color
             Get
-                Return _a.ButtonAppearance.SelectedAppearance.GradientEnd
+                Return _appearance.ButtonAppearance.SelectedAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonSelectedGradientMiddle As Color
             Get
-                Return _a.ButtonAppearance.SelectedAppearance.GradientMiddle
+                Return _appearance.ButtonAppearance.SelectedAppearance.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property ButtonSelectedHighlight As Color
             Get
-                Return _a.ButtonAppearance.SelectedAppearance.Highlight
+                Return _appearance.ButtonAppearance.SelectedAppearance.Highlight
             End Get
         End Property
         Public Overrides ReadOnly Property GripDark As Color
             Get
-                Return _a.GripAppearance.Dark
+                Return _appearance.GripAppearance.Dark
             End Get
         End Property
         Public Overrides ReadOnly Property GripLight As Color
             Get
-                Return _a.GripAppearance.Light
+                Return _appearance.GripAppearance.Light
             End Get
         End Property
         Public Overrides ReadOnly Property ImageMarginGradientBegin As Color
             Get
-                Return _a.ImageMarginAppearance.Normal.GradientBegin
+                Return _appearance.ImageMarginAppearance.Normal.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ImageMarginGradientEnd As Color
             Get
-                Return _a.ImageMarginAppearance.Normal.GradientEnd
+                Return _appearance.ImageMarginAppearance.Normal.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ImageMarginGradientMiddle As Color
             Get
-                Return _a.ImageMarginAppearance.Normal.GradientMiddle
+                Return _appearance.ImageMarginAppearance.Normal.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property ImageMarginRevealedGradientBegin As Color
             Get
-                Return _a.ImageMarginAppearance.Revealed.GradientBegin
+                Return _appearance.ImageMarginAppearance.Revealed.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ImageMarginRevealedGradientEnd As Color
             Get
-                Return _a.ImageMarginAppearance.Revealed.GradientEnd
+                Return _appearance.ImageMarginAppearance.Revealed.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ImageMarginRevealedGradientMiddle As Color
             Get
-                Return _a.ImageMarginAppearance.Revealed.GradientMiddle
+                Return _appearance.ImageMarginAppearance.Revealed.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemBorder As Color
             Get
-                Return _a.MenuItemAppearance.Border
+                Return _appearance.MenuItemAppearance.Border
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemPressedGradientBegin As Color
             Get
-                Return _a.MenuItemAppearance.PressedGradientBegin
+                Return _appearance.MenuItemAppearance.PressedGradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemPressedGradientEnd As Color
             Get
-                Return _a.MenuItemAppearance.PressedGradientEnd
+                Return _appearance.MenuItemAppearance.PressedGradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemPressedGradientMiddle As Color
             Get
-                Return _a.MenuItemAppearance.PressedGradientMiddle
+                Return _appearance.MenuItemAppearance.PressedGradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemSelected As Color
             Get
-                Return _a.MenuItemAppearance.Selected
+                Return _appearance.MenuItemAppearance.Selected
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemSelectedGradientBegin As Color
             Get
-                Return _a.MenuItemAppearance.SelectedGradientBegin
+                Return _appearance.MenuItemAppearance.SelectedGradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property MenuItemSelectedGradientEnd As Color
             Get
-                Return _a.MenuItemAppearance.SelectedGradientEnd
+                Return _appearance.MenuItemAppearance.SelectedGradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property MenuBorder As Color
             Get
-                Return _a.MenuStripAppearance.Border
+                Return _appearance.MenuStripAppearance.Border
             End Get
         End Property
         Public Overrides ReadOnly Property MenuStripGradientBegin As Color
             Get
-                Return _a.MenuStripAppearance.GradientBegin
+                Return _appearance.MenuStripAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property MenuStripGradientEnd As Color
             Get
-                Return _a.MenuStripAppearance.GradientEnd
+                Return _appearance.MenuStripAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property OverflowButtonGradientBegin As Color
             Get
-                Return _a.OverflowButtonAppearance.GradientBegin
+                Return _appearance.OverflowButtonAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property OverflowButtonGradientEnd As Color
             Get
-                Return _a.OverflowButtonAppearance.GradientEnd
+                Return _appearance.OverflowButtonAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property OverflowButtonGradientMiddle As Color
             Get
-                Return _a.OverflowButtonAppearance.GradientMiddle
+                Return _appearance.OverflowButtonAppearance.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property RaftingContainerGradientBegin As Color
             Get
-                Return _a.RaftingContainerAppearance.GradientBegin
+                Return _appearance.RaftingContainerAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property RaftingContainerGradientEnd As Color
             Get
-                Return _a.RaftingContainerAppearance.GradientEnd
+                Return _appearance.RaftingContainerAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property SeparatorDark As Color
             Get
-                Return _a.SeparatorAppearance.Dark
+                Return _appearance.SeparatorAppearance.Dark
             End Get
         End Property
         Public Overrides ReadOnly Property SeparatorLight As Color
             Get
-                Return _a.SeparatorAppearance.Light
+                Return _appearance.SeparatorAppearance.Light
             End Get
         End Property
         Public Overrides ReadOnly Property StatusStripGradientBegin As Color
             Get
-                Return _a.StatusStripAppearance.GradientBegin
+                Return _appearance.StatusStripAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property StatusStripGradientEnd As Color
             Get
-                Return _a.StatusStripAppearance.GradientEnd
+                Return _appearance.StatusStripAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripBorder As Color
             Get
-                Return _a.ToolStripAppearance.Border
+                Return _appearance.ToolStripAppearance.Border
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripContentPanelGradientBegin As Color
             Get
-                Return _a.ToolStripAppearance.ContentPanelGradientBegin
+                Return _appearance.ToolStripAppearance.ContentPanelGradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripContentPanelGradientEnd As Color
             Get
-                Return _a.ToolStripAppearance.ContentPanelGradientEnd
+                Return _appearance.ToolStripAppearance.ContentPanelGradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripDropDownBackground As Color
             Get
-                Return _a.ToolStripAppearance.DropDownBackground
+                Return _appearance.ToolStripAppearance.DropDownBackground
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripGradientBegin As Color
             Get
-                Return _a.ToolStripAppearance.GradientBegin
+                Return _appearance.ToolStripAppearance.GradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripGradientEnd As Color
             Get
-                Return _a.ToolStripAppearance.GradientEnd
+                Return _appearance.ToolStripAppearance.GradientEnd
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripGradientMiddle As Color
             Get
-                Return _a.ToolStripAppearance.GradientMiddle
+                Return _appearance.ToolStripAppearance.GradientMiddle
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripPanelGradientBegin As Color
             Get
-                Return _a.ToolStripAppearance.PanelGradientBegin
+                Return _appearance.ToolStripAppearance.PanelGradientBegin
             End Get
         End Property
         Public Overrides ReadOnly Property ToolStripPanelGradientEnd As Color
             Get
-                Return _a.ToolStripAppearance.PanelGradientEnd
+                Return _appearance.ToolStripAppearance.PanelGradientEnd
             End Get
         End Property
     End Class
