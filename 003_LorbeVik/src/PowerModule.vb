@@ -249,27 +249,27 @@ Module PowerModule
     ''' set beforehand.
     ''' </summary>
     Public Sub PowerLoad()
-        Dim consise As OleDbConnection
+        Dim loginConnection As OleDbConnection
         Dim dbdataadapter As OleDbDataAdapter
         Dim powerds As DataSet
 
         Dim commandSQL As String
         Dim uniquePR As DataRow
         Try
-            consise = New OleDbConnection
-            consise.ConnectionString = connectionStringLogin
-            consise.Open()
+            loginConnection = New OleDbConnection
+            loginConnection.ConnectionString = connectionStringLogin
+            loginConnection.Open()
             ' OleDb binds ? placeholders by position, so the parameter name given below is
             ' ignored. Only the order in which parameters are added matters.
             commandSQL = "Select * from powers where userid=?"
-            dbdataadapter = New OleDbDataAdapter(commandSQL, consise)
+            dbdataadapter = New OleDbDataAdapter(commandSQL, loginConnection)
             dbdataadapter.SelectCommand.Parameters.AddWithValue("@userid", currentuserId)
 
             powerds = New DataSet
             dbdataadapter.Fill(powerds, "power")
             ' The connection was opened explicitly, so Fill leaves it open and it has to be closed
             ' here.
-            consise.Close()
+            loginConnection.Close()
             ' With no matching row nothing is assigned and earlier values stay. With several rows
             ' the last one wins.
             For Each uniquePR In powerds.Tables("power").Rows

@@ -275,20 +275,20 @@ Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, 
 #End Region
 
     Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click
-        Dim printTest As New PrintDialog
-        printTest.AllowSomePages = True
-        printTest.PrinterSettings.MinimumPage = 1
+        Dim printerDialog As New PrintDialog
+        printerDialog.AllowSomePages = True
+        printerDialog.PrinterSettings.MinimumPage = 1
         ' A totalPage of 0 is treated as 1, so the range stays 1 to 1 and MaximumPage never falls
         ' below MinimumPage.
-        printTest.PrinterSettings.MaximumPage = IIf(totalPage = 0, 1, totalPage)
-        printTest.PrinterSettings.FromPage = 1
-        printTest.PrinterSettings.ToPage = IIf(totalPage = 0, 1, totalPage)
+        printerDialog.PrinterSettings.MaximumPage = IIf(totalPage = 0, 1, totalPage)
+        printerDialog.PrinterSettings.FromPage = 1
+        printerDialog.PrinterSettings.ToPage = IIf(totalPage = 0, 1, totalPage)
         ' The printer dialog starts with the same orientation as the previewed document.
-        printTest.PrinterSettings.DefaultPageSettings.Landscape = PrintPreviewControl1.Document.DefaultPageSettings.Landscape
-        If printTest.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+        printerDialog.PrinterSettings.DefaultPageSettings.Landscape = PrintPreviewControl1.Document.DefaultPageSettings.Landscape
+        If printerDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ' The whole dialog result, page range included, replaces the document's printer
             ' settings.
-            PrintPreviewControl1.Document.PrinterSettings = printTest.PrinterSettings
+            PrintPreviewControl1.Document.PrinterSettings = printerDialog.PrinterSettings
             PrintPreviewControl1.Document.Print()
         End If
     End Sub

@@ -18,7 +18,7 @@ Partial Module PrintingModule
 
             ' The bill row is chosen by the module-level rowno, not by the parameters.
             Dim dr As DataRow = disDs.Rows(rowno)
-            Dim Finound As Boolean
+            Dim itemFound As Boolean
             Dim NewItemRow As DataRow
             Dim vRows() As DataRow
             Dim I As Integer
@@ -26,7 +26,7 @@ Partial Module PrintingModule
             ' called and the lookup runs again. Exceptions inside a pass are swallowed, and the
             ' only way out is Exit Do, so the loop keeps going until dr!code is present in itemDt.
             Do
-                Finound = False
+                itemFound = False
                 Try
                     ' Set before the search so NewItemRow is assigned even before any match. The
                     ' first match found replaces it.
@@ -36,10 +36,10 @@ Partial Module PrintingModule
                     vRows = itemDt.Select("code=" & dr!code)
                     For I = 0 To vRows.Length - 1
                         NewItemRow = vRows(I)
-                        Finound = True
+                        itemFound = True
                         Exit Do
                     Next
-                    If Finound = False Then
+                    If itemFound = False Then
                         Call DataTable_Items()
                     End If
                 Catch ex As Exception

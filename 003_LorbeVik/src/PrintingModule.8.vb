@@ -37,8 +37,8 @@ Partial Module PrintingModule
 
         Try
 
-            Dim strMfgName As String = String.Empty
-            Dim strBillingName As String = String.Empty
+            Dim ownFlag As String = String.Empty
+            Dim returnFlag As String = String.Empty
 
             ' When printDtMdis is empty, the bill header comes from the first row of mdisDs. If
             ' both are empty, the call fails and the Catch reports it.
@@ -97,38 +97,38 @@ Partial Module PrintingModule
             totTaxamoRet = 0
             totBedamoRet = 0
             TOTQTYINVERSE = 0
-            strMfgName = String.Empty
-            strBillingName = String.Empty
+            ownFlag = String.Empty
+            returnFlag = String.Empty
 
-            ' strMfgName holds the flag of the rows totalled as the bill's own lines.
-            ' strBillingName holds the flag of the rows subtracted as the other side. For the
+            ' ownFlag holds the flag of the rows totalled as the bill's own lines.
+            ' returnFlag holds the flag of the rows subtracted as the other side. For the
             ' listed tranTypes own lines are flag "5"; for every other type they are flag "9".
             If tranType = "P" Or tranType = "R" Or tranType = "W" Or tranType = "C" Or tranType = "D" Or tranType = "V" Or tranType = "X" Then
-                strMfgName = "5"
-                strBillingName = "9"
+                ownFlag = "5"
+                returnFlag = "9"
             Else
-                strMfgName = "9"
-                strBillingName = "5"
+                ownFlag = "9"
+                returnFlag = "5"
             End If
 
             ' DataTable.Compute returns DBNull when no row matches the filter, so the IIf falls
             ' back to 0. IIf evaluates both branches, so each sum is computed twice.
-            TotBilamo = IIf(IsDBNull(disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'")) = False, disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'"), 0)
-            totAssaabl = IIf(IsDBNull(disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'")) = False, disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'"), 0)
-            totadddisItem = IIf(IsDBNull(disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'")) = False, disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'"), 0)
-            totbddisItem = IIf(IsDBNull(disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'")) = False, disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'"), 0)
-            totTaxamo = IIf(IsDBNull(disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'")) = False, disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'"), 0)
-            totBedamo = IIf(IsDBNull(disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strMfgName & "'")) = False, disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' and flag='" & strMfgName & "'"), 0)
+            TotBilamo = IIf(IsDBNull(disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'")) = False, disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'"), 0)
+            totAssaabl = IIf(IsDBNull(disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'")) = False, disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'"), 0)
+            totadddisItem = IIf(IsDBNull(disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'")) = False, disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'"), 0)
+            totbddisItem = IIf(IsDBNull(disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'")) = False, disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'"), 0)
+            totTaxamo = IIf(IsDBNull(disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'")) = False, disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'"), 0)
+            totBedamo = IIf(IsDBNull(disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & ownFlag & "'")) = False, disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' and flag='" & ownFlag & "'"), 0)
 
-            ' Return totals use the strBillingName flag and are worked out only when have_Returns
+            ' Return totals use returnFlag and are worked out only when have_Returns
             ' is True. Otherwise they stay 0.
             If have_Returns = True Then
-                totBilamoRet = IIf(IsDBNull(disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'")) = False, disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'"), 0)
-                totAssaablRet = IIf(IsDBNull(disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'")) = False, disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'"), 0)
-                totadddisItemRet = IIf(IsDBNull(disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'")) = False, disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'"), 0)
-                totbddisItemRet = IIf(IsDBNull(disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'")) = False, disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'"), 0)
-                totTaxamoRet = IIf(IsDBNull(disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'")) = False, disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'"), 0)
-                totBedamoRet = IIf(IsDBNull(disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & strBillingName & "'")) = False, disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' and flag='" & strBillingName & "'"), 0)
+                totBilamoRet = IIf(IsDBNull(disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'")) = False, disDs.Compute("sum(rate_qty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'"), 0)
+                totAssaablRet = IIf(IsDBNull(disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'")) = False, disDs.Compute("sum(ammmount)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'"), 0)
+                totadddisItemRet = IIf(IsDBNull(disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'")) = False, disDs.Compute("sum(sfrateqty)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'"), 0)
+                totbddisItemRet = IIf(IsDBNull(disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'")) = False, disDs.Compute("sum(discamo1)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'"), 0)
+                totTaxamoRet = IIf(IsDBNull(disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'")) = False, disDs.Compute("sum(discamo2)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'"), 0)
+                totBedamoRet = IIf(IsDBNull(disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' AND flag='" & returnFlag & "'")) = False, disDs.Compute("sum(sstaamo)", "mfritem<>'DELETE' and mfritem<>'CANCEL' and flag='" & returnFlag & "'"), 0)
             End If
 
 
@@ -224,7 +224,7 @@ Partial Module PrintingModule
                 ' this If, so they take in every row of disDs, DELETE and CANCEL rows included.
                 If OLDROW < DmpPrintingModule.rowno + 1 And Mid(dRow("billname"), 1, 3) <> "$$$" Then
                     ' This picks the rows on the opposite side of the bill. For S and L,
-                    ' strMfgName is "9", so flag "5" rows are returns. For P and D, strMfgName is
+                    ' ownFlag is "9", so flag "5" rows are returns. For P and D, ownFlag is
                     ' "5", so flag "9" rows are returns. For any other tranType every row counts
                     ' on the sale side.
                     If (tranType = "S" And dRow("flag") = "5") Or (tranType = "L" And dRow("flag") = "5") Or (tranType = "P" And dRow("flag") = "9") Or (tranType = "D" And dRow("flag") = "9") Then
@@ -945,7 +945,7 @@ Partial Module PrintingModule
                 Else
                     taxAmount = Val(r("sstaamo"))
                 End If
-                If r("flag") = strMfgName Then
+                If r("flag") = ownFlag Then
                     subTotalInc += Val(r("rate_qty")) - taxAmount
                     If rowLeg0("ltype") = "P" Then
                         If Mid(r("tax"), 2, 2) = "IS" Then
@@ -958,7 +958,7 @@ Partial Module PrintingModule
                     ElseIf rowLeg0("ltype") = "E" Then
                         grossTotal += Val(r("rate_qty"))
                     End If
-                ElseIf r("flag") = strBillingName Then
+                ElseIf r("flag") = returnFlag Then
                     ' Return-side rows always take out sstaamo here, not the GST taxAmount worked
                     ' out above, while grossTotal uses taxAmount.
                     subTotalInc -= Val(r("rate_qty")) - Val(r("sstaamo"))

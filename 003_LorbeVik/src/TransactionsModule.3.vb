@@ -16,11 +16,11 @@ Partial Module TransactionsModule
             Dim us As String = ""
             Dim vehno As String = ""
             Dim drv As String = ""
-            ' odom numbers the entries within this call, starting at 1. It goes up before each
+            ' entryCounter numbers the entries within this call, starting at 1. It goes up before each
             ' insert, and e_no and eno always get the same value. CASH with a party other than
             ' 2001 gives entries 1 to 3, CASH with party 2001 gives 1 and 2, SPLIT gives 1 to 3,
             ' and any other status gives 1 and 2.
-            Dim odom As Double = 0
+            Dim entryCounter As Double = 0
             Dim debdd As New DataSet
             Dim coddd As New DataSet
             Dim cod As New DataSet
@@ -63,9 +63,9 @@ Partial Module TransactionsModule
                         myCmd.Parameters.AddWithValue("@cdt", drMdis("cedt"))
                         myCmd.Parameters.AddWithValue("@cmby", drMdis("cmby"))
                         myCmd.Parameters.AddWithValue("@mdt", drMdis("cmdt"))
-                        odom += 1
-                        myCmd.Parameters.AddWithValue("@e_no", odom)
-                        myCmd.Parameters.AddWithValue("@eno", odom)
+                        entryCounter += 1
+                        myCmd.Parameters.AddWithValue("@e_no", entryCounter)
+                        myCmd.Parameters.AddWithValue("@eno", entryCounter)
                         myCmd.Parameters.AddWithValue("@book", st)
                         myCmd.Parameters.AddWithValue("@type", tpe)
                         myCmd.Parameters.AddWithValue("@remark", drMdis("challan"))
@@ -118,9 +118,9 @@ Partial Module TransactionsModule
                     myCmd.Parameters.AddWithValue("@cdt", drMdis("cedt"))
                     myCmd.Parameters.AddWithValue("@cmby", drMdis("cmby"))
                     myCmd.Parameters.AddWithValue("@mdt", drMdis("cmdt"))
-                    odom += 1
-                    myCmd.Parameters.AddWithValue("@e_no", odom)
-                    myCmd.Parameters.AddWithValue("@eno", odom)
+                    entryCounter += 1
+                    myCmd.Parameters.AddWithValue("@e_no", entryCounter)
+                    myCmd.Parameters.AddWithValue("@eno", entryCounter)
                     myCmd.Parameters.AddWithValue("@book", st)
                     myCmd.Parameters.AddWithValue("@type", tpe)
                     myCmd.Parameters.AddWithValue("@remark", drMdis("challan"))
@@ -164,9 +164,9 @@ Partial Module TransactionsModule
                     myCmd.Parameters.AddWithValue("@cdt", drMdis("cedt"))
                     myCmd.Parameters.AddWithValue("@cmby", drMdis("cmby"))
                     myCmd.Parameters.AddWithValue("@mdt", drMdis("cmdt"))
-                    odom += 1
-                    myCmd.Parameters.AddWithValue("@e_no", odom)
-                    myCmd.Parameters.AddWithValue("@eno", odom)
+                    entryCounter += 1
+                    myCmd.Parameters.AddWithValue("@e_no", entryCounter)
+                    myCmd.Parameters.AddWithValue("@eno", entryCounter)
                     myCmd.Parameters.AddWithValue("@book", st)
                     myCmd.Parameters.AddWithValue("@type", tpe)
                     myCmd.Parameters.AddWithValue("@remark", drMdis("challan"))
@@ -202,9 +202,9 @@ Partial Module TransactionsModule
                     myCmd.Parameters.AddWithValue("@cdt", drMdis("cedt"))
                     myCmd.Parameters.AddWithValue("@cmby", drMdis("cmby"))
                     myCmd.Parameters.AddWithValue("@mdt", drMdis("cmdt"))
-                    odom += 1
-                    myCmd.Parameters.AddWithValue("@e_no", odom)
-                    myCmd.Parameters.AddWithValue("@eno", odom)
+                    entryCounter += 1
+                    myCmd.Parameters.AddWithValue("@e_no", entryCounter)
+                    myCmd.Parameters.AddWithValue("@eno", entryCounter)
                     myCmd.Parameters.AddWithValue("@book", st)
                     myCmd.Parameters.AddWithValue("@type", tpe)
                     myCmd.Parameters.AddWithValue("@remark", drMdis("challan"))
@@ -245,9 +245,9 @@ Partial Module TransactionsModule
                     myCmd.Parameters.AddWithValue("@cdt", drMdis("cedt"))
                     myCmd.Parameters.AddWithValue("@cmby", drMdis("cmby"))
                     myCmd.Parameters.AddWithValue("@mdt", drMdis("cmdt"))
-                    odom += 1
-                    myCmd.Parameters.AddWithValue("@e_no", odom)
-                    myCmd.Parameters.AddWithValue("@eno", odom)
+                    entryCounter += 1
+                    myCmd.Parameters.AddWithValue("@e_no", entryCounter)
+                    myCmd.Parameters.AddWithValue("@eno", entryCounter)
                     myCmd.Parameters.AddWithValue("@book", st)
                     myCmd.Parameters.AddWithValue("@type", tpe)
                     myCmd.Parameters.AddWithValue("@remark", drMdis("challan"))
@@ -295,9 +295,9 @@ Partial Module TransactionsModule
                 myCmd.Parameters.AddWithValue("@cdt", drMdis("cedt"))
                 myCmd.Parameters.AddWithValue("@cmby", drMdis("cmby"))
                 myCmd.Parameters.AddWithValue("@mdt", drMdis("cmdt"))
-                odom += 1
-                myCmd.Parameters.AddWithValue("@e_no", odom)
-                myCmd.Parameters.AddWithValue("@eno", odom)
+                entryCounter += 1
+                myCmd.Parameters.AddWithValue("@e_no", entryCounter)
+                myCmd.Parameters.AddWithValue("@eno", entryCounter)
                 myCmd.Parameters.AddWithValue("@book", st)
                 myCmd.Parameters.AddWithValue("@type", tpe)
                 myCmd.Parameters.AddWithValue("@remark", drMdis("challan"))

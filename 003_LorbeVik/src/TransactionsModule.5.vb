@@ -22,8 +22,8 @@ Partial Module TransactionsModule
                 Dim gcn1 As New OleDbConnection
                 gcn1.ConnectionString = connectionString
                 gcn1.Open()
-                Dim good As String
-                Dim foo As String
+                Dim qtyColumn As String
+                Dim freeColumn As String
                 Dim cmd As OleDbCommand
                 ' With batches, both probat and items are updated. Without batches, only items is
                 ' updated.
@@ -33,8 +33,8 @@ Partial Module TransactionsModule
                         ' This loop tests only flag, not flg, so a "Q" or "W" row still has its
                         ' store-wise batch columns moved here when its flag is "9" or "5".
                         For Each r As DataRow In dtDis.Select("mfritem<>'DELETE' and mfritem<>'CANCEL' and (substring(name,1,3)<>'$$$' and substring(name,1,3)<>'@@@' and substring(name,1,3)<>'###') and flg<>'V' and flg<>'X' and flg<>'J'")
-                            good = StockColumn("STQ_", r.Item("godwon"))
-                            foo = StockColumn("STF_", r.Item("godwon"))
+                            qtyColumn = StockColumn("STQ_", r.Item("godwon"))
+                            freeColumn = StockColumn("STF_", r.Item("godwon"))
                             ' Flag "9" lowers the store-wise stock and flag "5" raises it. The
                             ' quantity column gets qty + free and the free column gets free alone.
                             ' For example, qty 10 and free 2 move STQ by 12 and STF by 2.
@@ -48,7 +48,7 @@ Partial Module TransactionsModule
                                     ' holds for every command below, including the optional mrp
                                     ' parameter, which is always added last because " and mrp=?"
                                     ' is appended at the end.
-                                    cmd.CommandText = "UPDATE probat SET " & good & "=" & good & "-?, " & foo & "=" & foo & "-?  where sph=? and cyl=? and axis=? and  addd=? And code=?"
+                                    cmd.CommandText = "UPDATE probat SET " & qtyColumn & "=" & qtyColumn & "-?, " & freeColumn & "=" & freeColumn & "-?  where sph=? and cyl=? and axis=? and  addd=? And code=?"
                                     cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                     cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                     cmd.Parameters.AddWithValue("@sph", r.Item("sph").ToString())
@@ -57,7 +57,7 @@ Partial Module TransactionsModule
                                     cmd.Parameters.AddWithValue("@addd", r.Item("addd").ToString())
                                     cmd.Parameters.AddWithValue("@code", r.Item("code"))
                                 Else
-                                    cmd.CommandText = "UPDATE probat SET " & good & "=" & good & "-?, " & foo & "=" & foo & "-? where batchno=? And code=?"
+                                    cmd.CommandText = "UPDATE probat SET " & qtyColumn & "=" & qtyColumn & "-?, " & freeColumn & "=" & freeColumn & "-? where batchno=? And code=?"
                                     cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                     cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                     cmd.Parameters.AddWithValue("@bat", r.Item("batch"))
@@ -74,7 +74,7 @@ Partial Module TransactionsModule
                                 cmd = New OleDbCommand
                                 cmd.Connection = gcn1
                                 If InStr(comptype, "OPTICALS") > 0 And stp_OpticalPower = "Y" Then
-                                    cmd.CommandText = "UPDATE probat SET " & good & "=" & good & "+?, " & foo & "=" & foo & "+?  where sph=? and cyl=? and axis=? and  addd=? And code=?"
+                                    cmd.CommandText = "UPDATE probat SET " & qtyColumn & "=" & qtyColumn & "+?, " & freeColumn & "=" & freeColumn & "+?  where sph=? and cyl=? and axis=? and  addd=? And code=?"
                                     cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                     cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                     cmd.Parameters.AddWithValue("@sph", r.Item("sph").ToString())
@@ -83,7 +83,7 @@ Partial Module TransactionsModule
                                     cmd.Parameters.AddWithValue("@addd", r.Item("addd").ToString())
                                     cmd.Parameters.AddWithValue("@code", r.Item("code"))
                                 Else
-                                    cmd.CommandText = "UPDATE probat SET " & good & "=" & good & "+?, " & foo & "=" & foo & "+? where batchno=? And code=?"
+                                    cmd.CommandText = "UPDATE probat SET " & qtyColumn & "=" & qtyColumn & "+?, " & freeColumn & "=" & freeColumn & "+? where batchno=? And code=?"
                                     cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                     cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                     cmd.Parameters.AddWithValue("@bat", r.Item("batch"))
@@ -283,8 +283,8 @@ Partial Module TransactionsModule
                     ' and "W" rows are routed to stq_y and stf_y first.
                     If stp_Store <> "01" Then
                         For Each r As DataRow In dtDis.Select("mfritem<>'DELETE' and mfritem<>'CANCEL' and (substring(name,1,3)<>'$$$' and substring(name,1,3)<>'@@@' and substring(name,1,3)<>'###') and flg<>'V' and flg<>'X' and flg<>'J'")
-                            good = StockColumn("STQ_", r.Item("godwon"))
-                            foo = StockColumn("STF_", r.Item("godwon"))
+                            qtyColumn = StockColumn("STQ_", r.Item("godwon"))
+                            freeColumn = StockColumn("STF_", r.Item("godwon"))
                             If r.Item("flg") = "Q" Then
                                 cmd = New OleDbCommand
                                 cmd.Connection = gcn1
@@ -306,7 +306,7 @@ Partial Module TransactionsModule
                                 cmd.Connection = gcn1
                                 ' Every items update sets syncs to 'N', including the balance
                                 ' recomputation.
-                                cmd.CommandText = "UPDATE items SET " & good & "=" & good & "-?, " & foo & "=" & foo & "-?,syncs='N' where code=?"
+                                cmd.CommandText = "UPDATE items SET " & qtyColumn & "=" & qtyColumn & "-?, " & freeColumn & "=" & freeColumn & "-?,syncs='N' where code=?"
                                 cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                 cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                 cmd.Parameters.AddWithValue("@code", r.Item("code"))
@@ -314,7 +314,7 @@ Partial Module TransactionsModule
                             ElseIf r.Item("flag") = "5" Then
                                 cmd = New OleDbCommand
                                 cmd.Connection = gcn1
-                                cmd.CommandText = "UPDATE items SET " & good & "=" & good & "+?, " & foo & "=" & foo & "+?,syncs='N' where code=?"
+                                cmd.CommandText = "UPDATE items SET " & qtyColumn & "=" & qtyColumn & "+?, " & freeColumn & "=" & freeColumn & "+?,syncs='N' where code=?"
                                 cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                 cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                 cmd.Parameters.AddWithValue("@code", r.Item("code"))
@@ -409,8 +409,8 @@ Partial Module TransactionsModule
                     ' probat statements in this branch.
                     If stp_Store <> "01" Then
                         For Each r As DataRow In dtDis.Select("mfritem<>'DELETE' and mfritem<>'CANCEL' and (substring(name,1,3)<>'$$$' and substring(name,1,3)<>'@@@' and substring(name,1,3)<>'###') and flg<>'V' and flg<>'X' and flg<>'J'")
-                            good = StockColumn("STQ_", r.Item("godwon"))
-                            foo = StockColumn("STF_", r.Item("godwon"))
+                            qtyColumn = StockColumn("STQ_", r.Item("godwon"))
+                            freeColumn = StockColumn("STF_", r.Item("godwon"))
                             If r.Item("flg") = "Q" Then
                                 cmd = New OleDbCommand
                                 cmd.Connection = gcn1
@@ -430,7 +430,7 @@ Partial Module TransactionsModule
                             ElseIf r.Item("flag") = "9" Then
                                 cmd = New OleDbCommand
                                 cmd.Connection = gcn1
-                                cmd.CommandText = "UPDATE items SET " & good & "=" & good & "-?, " & foo & "=" & foo & "-?,syncs='N' where code=?"
+                                cmd.CommandText = "UPDATE items SET " & qtyColumn & "=" & qtyColumn & "-?, " & freeColumn & "=" & freeColumn & "-?,syncs='N' where code=?"
                                 cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                 cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                 cmd.Parameters.AddWithValue("@code", r.Item("code"))
@@ -438,7 +438,7 @@ Partial Module TransactionsModule
                             ElseIf r.Item("flag") = "5" Then
                                 cmd = New OleDbCommand
                                 cmd.Connection = gcn1
-                                cmd.CommandText = "UPDATE items SET " & good & "=" & good & "+?, " & foo & "=" & foo & "+?,syncs='N' where code=?"
+                                cmd.CommandText = "UPDATE items SET " & qtyColumn & "=" & qtyColumn & "+?, " & freeColumn & "=" & freeColumn & "+?,syncs='N' where code=?"
                                 cmd.Parameters.AddWithValue("@STQ_q", r.Item("qty") + r.Item("free"))
                                 cmd.Parameters.AddWithValue("@STF_f", r.Item("free"))
                                 cmd.Parameters.AddWithValue("@code", r.Item("code"))
