@@ -84,7 +84,7 @@ Public Class BranchViewUserControl
     ''' export read from it.
     ''' </summary>
     Dim MyLifting As New List(Of LiftingModel.WineStoreLiftingCategaryReport)
-    Dim jssd As New System.Web.Script.Serialization.JavaScriptSerializer()
+    Dim serializer As New System.Web.Script.Serialization.JavaScriptSerializer()
     Public Property ListData() As String
         Get
             Return _listData
@@ -94,7 +94,7 @@ Public Class BranchViewUserControl
             ' Load_Manuf is called only from the Load event. ListData must therefore be set before
             ' the control loads. Setting it later replaces MyLifting but builds no new rows,
             ' because Invalidate only repaints.
-            MyLifting = jssd.Deserialize(Of List(Of LiftingModel.WineStoreLiftingCategaryReport))(value)
+            MyLifting = serializer.Deserialize(Of List(Of LiftingModel.WineStoreLiftingCategaryReport))(value)
             Invalidate()
         End Set
     End Property

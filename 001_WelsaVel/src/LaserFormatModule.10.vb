@@ -6,7 +6,7 @@ Partial Module LaserFormatModule
     Public Sub get_Variables_value_SUBTOTAL_LASER(ByVal RWNO As Integer, ByRef vchno As Double)
         Try
             Dim TotPiecs As Double = 0
-            Dim Cratuniy2 As Double = 0
+            Dim loosePieces As Double = 0
             Dim TotQty As Double = 0
             Dim QtyFree As Double = 0
             Dim NetAmt As Double = 0
@@ -23,7 +23,7 @@ Partial Module LaserFormatModule
                 TotPiecs = TotPiecs + r("qty")
                 ' Loose pieces left after whole packs, e.g. qty 25 with pack 12 gives Int(25/12)=2
                 ' packs and 25-24=1 piece.
-                Cratuniy2 = Cratuniy2 + (r("qty") - (Int(r("qty") / r("pack")) * r("pack")))
+                loosePieces = loosePieces + (r("qty") - (Int(r("qty") / r("pack")) * r("pack")))
                 TotQty = TotQty + Int(r("qty") / r("pack"))
                 QtyFree = QtyFree + r("free")
                 NetAmt = NetAmt + r("rate_qty")
@@ -77,7 +77,7 @@ Partial Module LaserFormatModule
                     ' Vari_Deci sets the decimal places, e.g. 2 gives the pattern "0.00".
                     Print_Text = Format(TotPiecs, "0." & New String("0", Vari_Deci))
                 Case "BS_QTYUNIT1"
-                    Print_Text = Format(Cratuniy2, "0." & New String("0", Vari_Deci))
+                    Print_Text = Format(loosePieces, "0." & New String("0", Vari_Deci))
                 Case "BS_QTYUNIT2"
                     Print_Text = Format(TotQty, "0." & New String("0", Vari_Deci))
                 Case "BS_FQTY"

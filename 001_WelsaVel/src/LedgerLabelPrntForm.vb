@@ -1579,13 +1579,13 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
         End If
         Dim lenOftext2 As Integer = Len(Trim(lblSearch.Text))
         Dim rowInd As Integer = 0
-        Dim sumbilnty As String = String.Empty
+        Dim nameFilter As String = String.Empty
         Dim mfound As Integer
 
-        sumbilnty = "SUBSTRING(lname,1,"
-        sumbilnty = sumbilnty & IIf(lenOftext2 > 0, lenOftext2, 1) & ")='" & IIf(lenOftext2 > 0, lblSearch.Text, " ") & "' "
+        nameFilter = "SUBSTRING(lname,1,"
+        nameFilter = nameFilter & IIf(lenOftext2 > 0, lenOftext2, 1) & ")='" & IIf(lenOftext2 > 0, lblSearch.Text, " ") & "' "
 
-        Dim selectQuery As String = sumbilnty
+        Dim selectQuery As String = nameFilter
         Dim foundRows() As DataRow = myDt.Select(selectQuery)
         For Each sqr As DataRow In foundRows
             If mfound = 0 Then

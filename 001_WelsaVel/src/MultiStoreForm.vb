@@ -146,10 +146,10 @@ Public Class MultiStoreForm
 
             End If
 
-            Dim srotmy As String = "parnam"
+            Dim sortBy As String = "parnam"
             Dim viw As DataView = New DataView()
             ' Sorted by parnam. CurrentRows leaves out rows deleted in dtSupportAll.
-            viw = New DataView(dtSupportAll, srt, srotmy, DataViewRowState.CurrentRows)
+            viw = New DataView(dtSupportAll, srt, sortBy, DataViewRowState.CurrentRows)
 
             ' With no matching rows, the grid is neither formatted nor bound, and cnt keeps its
             ' previous value.
@@ -191,7 +191,7 @@ Public Class MultiStoreForm
                 End If
                 ' Recounted on every load because the F2 limit reads it.
                 cnt = 0
-                For Each DRW As DataRow In viw.Table.Select(srt, srotmy)
+                For Each DRW As DataRow In viw.Table.Select(srt, sortBy)
                     If DRW.Item("scode") <> "Z" Or DRW.Item("scode") <> "Y" Then
                         cnt += 1
                     End If

@@ -83,7 +83,7 @@ Partial Public Class OutStandingForm
         e.Graphics.DrawLine(p1, pt1, pt2)
 
         ' Top of the centre divider drawn after the rows.
-        Dim hbdrg As Double = currHgt
+        Dim titleRuleY As Double = currHgt
         currHgt += 10
         oFont1 = New Font("Arial Narrow", 8, FontStyle.Bold)
         str = "DATE"
@@ -618,9 +618,9 @@ Partial Public Class OutStandingForm
         pt2 = New Point(800, currHgt)
         e.Graphics.DrawLine(p1, pt1, pt2)
 
-        ' Vertical divider between the halves, from the rule under the title (hbdrg) down to the
+        ' Vertical divider between the halves, from the rule under the title (titleRuleY) down to the
         ' closing rule.
-        pt1 = New Point(425, hbdrg)
+        pt1 = New Point(425, titleRuleY)
         pt2 = New Point(425, footerHGT)
         e.Graphics.DrawLine(p1, pt1, pt2)
 

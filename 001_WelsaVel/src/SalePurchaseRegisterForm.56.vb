@@ -11,8 +11,8 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim xlApp As Excel.Application = New Excel.Application
         Dim xlWorkBook As Excel.Workbook = Nothing
         Dim xlWorkSheet As Excel.Worksheet = Nothing
-        Dim XTGX As Integer = 0
-        Dim XTGY As Integer = 1
+        Dim xlCol As Integer = 0
+        Dim xlRow As Integer = 1
         Dim kha As New Random()
         If File.Exists(My.Application.Info.DirectoryPath & "\reports\" & Me.meLoadAs & "register_" & kha.NextDouble() & ".xls") Then
             System.IO.File.Delete(My.Application.Info.DirectoryPath & "\reports\" & Me.meLoadAs & "register_" & kha.NextDouble() & ".xls")
@@ -28,110 +28,110 @@ Partial Friend Class SalePurchaseRegisterForm
             ' Sheet names are limited in length, so only the first 30 characters of meLoadAs are
             ' used.
             xlWorkSheet.Name = Strings.Left(meLoadAs, 30)
-            XTGX = 1
-            XTGY = 1
-            xlWorkSheet.Cells(XTGY, 7).MergeCells = True
-            xlWorkSheet.Cells(XTGY, 2).Value = CompanyModule.compname
-            FormatRow(XTGY, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 8)
-            XTGY += 1
-            xlWorkSheet.Cells(XTGY, 7).MergeCells = True
-            xlWorkSheet.Cells(XTGY, 2).Value = CompanyModule.companyadd
-            FormatRow(XTGY, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
-            XTGY += 1
-            xlWorkSheet.Cells(XTGY, 7).MergeCells = True
-            xlWorkSheet.Cells(XTGY, 2).Value = CompanyModule.companyAdd1 & " " & CompanyModule.companyAdd2
-            FormatRow(XTGY, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
-            XTGY += 1
-            xlWorkSheet.Cells(XTGY, 7).MergeCells = True
-            xlWorkSheet.Cells(XTGY, 2).Value = StrConv(meLoadAs, VbStrConv.ProperCase) & " " & lblTitle.Text
-            FormatRow(XTGY, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
-            XTGY += 1
-            xlWorkSheet.Cells(XTGY, 7).MergeCells = True
-            xlWorkSheet.Cells(XTGY, 2).Value = ""
-            FormatRow(XTGY, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
-            ' XTGX is still 1 here, so only column A is autofitted, before the headings are
+            xlCol = 1
+            xlRow = 1
+            xlWorkSheet.Cells(xlRow, 7).MergeCells = True
+            xlWorkSheet.Cells(xlRow, 2).Value = CompanyModule.compname
+            FormatRow(xlRow, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 8)
+            xlRow += 1
+            xlWorkSheet.Cells(xlRow, 7).MergeCells = True
+            xlWorkSheet.Cells(xlRow, 2).Value = CompanyModule.companyadd
+            FormatRow(xlRow, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            xlRow += 1
+            xlWorkSheet.Cells(xlRow, 7).MergeCells = True
+            xlWorkSheet.Cells(xlRow, 2).Value = CompanyModule.companyAdd1 & " " & CompanyModule.companyAdd2
+            FormatRow(xlRow, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            xlRow += 1
+            xlWorkSheet.Cells(xlRow, 7).MergeCells = True
+            xlWorkSheet.Cells(xlRow, 2).Value = StrConv(meLoadAs, VbStrConv.ProperCase) & " " & lblTitle.Text
+            FormatRow(xlRow, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            xlRow += 1
+            xlWorkSheet.Cells(xlRow, 7).MergeCells = True
+            xlWorkSheet.Cells(xlRow, 2).Value = ""
+            FormatRow(xlRow, 7, xlWorkSheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            ' xlCol is still 1 here, so only column A is autofitted, before the headings are
             ' written.
-            xlWorkSheet.Range(xlWorkSheet.Cells(XTGY, XTGX), xlWorkSheet.Cells(XTGY, 1)).EntireColumn.AutoFit()
+            xlWorkSheet.Range(xlWorkSheet.Cells(xlRow, xlCol), xlWorkSheet.Cells(xlRow, 1)).EntireColumn.AutoFit()
             ' The heading row uses seven columns in this order: particulars, assessable, tax, R
             ' assessable, R tax, N value, N tax. Each data row must write its grid columns in the
             ' same order.
-            XTGX = 0
-            XTGY += 1
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblParticularsHed.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblAssVal.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblTaxVal.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblRAssVal.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblRTaxVal.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblNVal.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, XTGX).Value = lblNTaxVal.Text
-            FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            xlCol = 0
+            xlRow += 1
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblParticularsHed.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblAssVal.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblTaxVal.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblRAssVal.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblRTaxVal.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblNVal.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, xlCol).Value = lblNTaxVal.Text
+            FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             ' One sheet row per grid row, under the heading row. With an empty grid, only the
             ' header and the footer are written.
             For rowGrid As Integer = 0 To DGVN.Rows.Count - 1
-                XTGY += 1
-                XTGX = 0
-                XTGX += 1
+                xlRow += 1
+                xlCol = 0
+                xlCol += 1
                 ' The text format stops Excel from turning numeric-looking names into numbers and
                 ' dropping their leading zeros.
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "@"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = DGVN.Item("NAME", rowGrid).Value
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "@"
+                xlWorkSheet.Cells(xlRow, xlCol).Value = DGVN.Item("NAME", rowGrid).Value
                 ' The grid cell's ForeColor is passed along, so highlighted rows keep their colour
                 ' in the sheet.
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, DGVN.Item("NAME", rowGrid).Style.ForeColor, Color.White, 0)
-                XTGX += 1
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, DGVN.Item("NAME", rowGrid).Style.ForeColor, Color.White, 0)
+                xlCol += 1
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
                 ' The grid shows amounts with thousands separators. Removing them lets Excel read
                 ' "1,234.50" as 1234.50 instead of storing text.
-                xlWorkSheet.Cells(XTGY, XTGX).Value = Replace(DGVN.Item("amount", rowGrid).Value, ",", "")
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("amount", rowGrid).Style.ForeColor, Color.White, 0)
-                XTGX += 1
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = Replace(DGVN.Item("tax", rowGrid).Value, ",", "")
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("tax", rowGrid).Style.ForeColor, Color.White, 0)
-                XTGX += 1
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = Replace(DGVN.Item("ramount", rowGrid).Value, ",", "")
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("ramount", rowGrid).Style.ForeColor, Color.White, 0)
-                XTGX += 1
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = Replace(DGVN.Item("rtax", rowGrid).Value, ",", "")
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("rtax", rowGrid).Style.ForeColor, Color.White, 0)
-                XTGX += 1
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = Replace(DGVN.Item("namount", rowGrid).Value, ",", "")
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("namount", rowGrid).Style.ForeColor, Color.White, 0)
-                XTGX += 1
-                xlWorkSheet.Cells(XTGY, XTGX).style.numberformat = "#.00"
-                xlWorkSheet.Cells(XTGY, XTGX).Value = Replace(DGVN.Item("ntax", rowGrid).Value, ",", "")
-                FormatRow(XTGY, XTGX, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("ntax", rowGrid).Style.ForeColor, Color.White, 0)
+                xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("amount", rowGrid).Value, ",", "")
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("amount", rowGrid).Style.ForeColor, Color.White, 0)
+                xlCol += 1
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("tax", rowGrid).Value, ",", "")
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("tax", rowGrid).Style.ForeColor, Color.White, 0)
+                xlCol += 1
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("ramount", rowGrid).Value, ",", "")
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("ramount", rowGrid).Style.ForeColor, Color.White, 0)
+                xlCol += 1
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("rtax", rowGrid).Value, ",", "")
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("rtax", rowGrid).Style.ForeColor, Color.White, 0)
+                xlCol += 1
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("namount", rowGrid).Value, ",", "")
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("namount", rowGrid).Style.ForeColor, Color.White, 0)
+                xlCol += 1
+                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("ntax", rowGrid).Value, ",", "")
+                FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("ntax", rowGrid).Style.ForeColor, Color.White, 0)
             Next
-            XTGX = 0
-            XTGY += 1
-            XTGX += 1
+            xlCol = 0
+            xlRow += 1
+            xlCol += 1
             ' Autofit runs after every row is written, so the widths take the data into account.
             xlWorkSheet.Columns.AutoFit()
             ' The footer sits four rows below the last data row. For example, with 10 grid rows
             ' the headings are on row 6, the data on rows 7 to 16, and the footer on row 20.
-            XTGY += 3
-            XTGX = 0
-            XTGX += 1
-            xlWorkSheet.Cells(XTGY, 6).MergeCells = True
-            xlWorkSheet.Cells(XTGY, 6).FONT.Name = "Courier New"
-            xlWorkSheet.Cells(XTGY, 6).Value = "Our software: Waves 05550100100"
-            FormatRow_Merge(XTGY, 1, xlWorkSheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 6)
+            xlRow += 3
+            xlCol = 0
+            xlCol += 1
+            xlWorkSheet.Cells(xlRow, 6).MergeCells = True
+            xlWorkSheet.Cells(xlRow, 6).FONT.Name = "Courier New"
+            xlWorkSheet.Cells(xlRow, 6).Value = "Our software: Waves 05550100100"
+            FormatRow_Merge(xlRow, 1, xlWorkSheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 6)
             ' Open picks the output: "excel" saves to pathf and shows the Excel window, and "pdf"
             ' publishes to pdffile. Any other value writes no file.
             If Open = "excel" Then
@@ -163,8 +163,8 @@ Partial Friend Class SalePurchaseRegisterForm
             xlApp = Nothing
             xlWorkBook = Nothing
             xlWorkSheet = Nothing
-            XTGX = Nothing
-            XTGY = Nothing
+            xlCol = Nothing
+            xlRow = Nothing
         End Try
     End Sub
     '=========================================================================================================================

@@ -155,14 +155,14 @@ Partial Public Class SingleItemLedgerForm
                 If setting.StockInUnit <> "S" Then
 
                     If Pack > 0 And setting.StockInUnit <> "S" Then
-                        ' Example with kap = 25, Pack = 10 and DeciStock = 2: kapq = 2.5. "B"
+                        ' Example with kap = 25, Pack = 10 and DeciStock = 2: packsQty = 2.5. "B"
                         ' shows "2.5 : 25", while other modes show "2 : 5" (25 - 2 × 10).
-                        Dim kapq As Double = Math.Round((kap / Pack), setting.DeciStock)
+                        Dim packsQty As Double = Math.Round((kap / Pack), setting.DeciStock)
 
                         If setting.StockInUnit = "B" Then
-                            row("colDebit") = IIf(Val(kap) = 0, "-", Val(kapq) & " : " & Val(kap) & "")
+                            row("colDebit") = IIf(Val(kap) = 0, "-", Val(packsQty) & " : " & Val(kap) & "")
                         Else
-                            row("colDebit") = IIf(Val(kap) = 0, "-", Int(Val(kapq)) & " : " & Val(kap) - Int(Int(kapq) * Pack) & "")
+                            row("colDebit") = IIf(Val(kap) = 0, "-", Int(Val(packsQty)) & " : " & Val(kap) - Int(Int(packsQty) * Pack) & "")
                         End If
                     Else
                         row("colDebit") = IIf(Val(kap) = 0, "-", Format(kap, "0." & New String("0", setting.DeciStock)))
@@ -179,12 +179,12 @@ Partial Public Class SingleItemLedgerForm
 
                 If setting.StockInUnit <> "S" Then
                     If Pack > 0 And setting.StockInUnit <> "S" Then
-                        Dim kapq As Double = Math.Round((kap / Pack), setting.DeciStock)
+                        Dim packsQty As Double = Math.Round((kap / Pack), setting.DeciStock)
 
                         If setting.StockInUnit = "B" Then
-                            row("colCredit") = IIf(Val(kap) = 0, "-", Val(kapq) & " : " & Val(kap) & "")
+                            row("colCredit") = IIf(Val(kap) = 0, "-", Val(packsQty) & " : " & Val(kap) & "")
                         Else
-                            row("colCredit") = IIf(Val(kap) = 0, "-", Int(Val(kapq)) & " : " & Val(kap) - Int(Int(kapq) * Pack) & "")
+                            row("colCredit") = IIf(Val(kap) = 0, "-", Int(Val(packsQty)) & " : " & Val(kap) - Int(Int(packsQty) * Pack) & "")
                         End If
                     Else
                         row("colCredit") = IIf(Val(kap) = 0, "-", Format(kap, "0." & New String("0", setting.DeciStock)))

@@ -12,7 +12,7 @@ Partial Public Class StockSalesAnalysisForm
 
         Dim w As Double = 0
         Dim y As Double
-        Dim rpnhspc As Double = 0
+        Dim columnX As Double = 0
         Dim ln1 As String = String.Empty
 
         Dim br1 As SolidBrush
@@ -111,75 +111,75 @@ Partial Public Class StockSalesAnalysisForm
         ' Quantity cells are 80 wide, starting at 370, 450, 530 and 610, and right aligned by
         ' start + 80 - width. For example, width 30 at 370 draws at 420 and ends at 450. The value
         ' cell at 690 is 90 wide.
-        rpnhspc = 370
+        columnX = 370
         ln1 = "Opening"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 450
+        columnX = 450
         ln1 = "Receive"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 530
+        columnX = 530
         ln1 = "Closing"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 610
+        columnX = 610
         ln1 = "Sale"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 690
+        columnX = 690
         ln1 = "Sale"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (90 - fntS.Width), y)
+        pt1 = New Point(columnX + (90 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
         y += 15
-        rpnhspc = 370
+        columnX = 370
         ln1 = "Qty"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 450
+        columnX = 450
         ln1 = "Qty"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 530
+        columnX = 530
         ln1 = "Qty"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 610
+        columnX = 610
         ln1 = "Qty"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+        pt1 = New Point(columnX + (80 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-        rpnhspc = 690
+        columnX = 690
         ln1 = "Value"
         fntS = e.Graphics.MeasureString(ln1, fnt)
         br1 = New SolidBrush(Color.Black)
-        pt1 = New Point(rpnhspc + (90 - fntS.Width), y)
+        pt1 = New Point(columnX + (90 - fntS.Width), y)
         e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
         y += 25
@@ -257,7 +257,7 @@ Partial Public Class StockSalesAnalysisForm
                 End If
 
                 'qty value of stored data
-                rpnhspc = 370
+                columnX = 370
                 ' Every row of dt names a store, and repDr must hold opeQ_, recQ_, clsQ_, isuQ_,
                 ' opeV_, recV_, clsV_ and isuV_ columns suffixed with that store value. Every
                 ' store draws at the same x positions.
@@ -279,10 +279,10 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-                    rpnhspc = 450
+                    columnX = 450
                     If Val(repDr("recQ_" & store("store")) & "") <> 0 Then
                         ' Received and sale quantities split by packt; opening and closing split
                         ' by pack.
@@ -296,10 +296,10 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-                    rpnhspc = 530
+                    columnX = 530
                     If Val(repDr("clsQ_" & store("store")) & "") <> 0 Then
                         If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
                             ln1 = Int(Val(repDr("clsQ_" & store("store")) & "") / repDr("pack")) & " : " & Format(Val(repDr("clsQ_" & store("store")) & "") - Int(Val(repDr("clsQ_" & store("store")) & "") / repDr("pack")) * repDr("pack"), "0.000")
@@ -311,10 +311,10 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-                    rpnhspc = 610
+                    columnX = 610
                     If Val(repDr("isuQ_" & store("store")) & "") <> 0 Then
                         If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
                             ln1 = Int(Val(repDr("isuQ_" & store("store")) & "") / repDr("packt")) & " : " & Format(Val(repDr("isuQ_" & store("store")) & "") - Int(Val(repDr("isuQ_" & store("store")) & "") / repDr("packt")) * repDr("packt"), "0.000")
@@ -326,12 +326,12 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
                     'isu value
                     If txtReportType.Text = "Qty & Sale Value" Then
-                        rpnhspc = 690
+                        columnX = 690
                         If Val(repDr("isuV_" & store("store")) & "") <> 0 Then
                             ln1 = Format(Val(repDr("isuV_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
                         Else
@@ -339,7 +339,7 @@ Partial Public Class StockSalesAnalysisForm
                         End If
                         fntS = e.Graphics.MeasureString(ln1, fnt)
                         br1 = New SolidBrush(Color.Black)
-                        pt1 = New Point(rpnhspc + (90 - fntS.Width), y)
+                        pt1 = New Point(columnX + (90 - fntS.Width), y)
                         e.Graphics.DrawString(ln1, fnt, br1, pt1)
                     End If
                     ' Totals grow only from item rows; total rows print their stored figures
@@ -411,9 +411,9 @@ Partial Public Class StockSalesAnalysisForm
                 e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
                 'qty value of stored data
-                rpnhspc = 320
+                columnX = 320
                 For Each store As DataRow In dt.Rows
-                    rpnhspc = 370
+                    columnX = 370
                     If Val(repDr("opeQ_" & store("store")) & "") <> 0 Then
                         ln1 = Format(Val(repDr("opeQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
                     Else
@@ -421,10 +421,10 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-                    rpnhspc = 450
+                    columnX = 450
                     If Val(repDr("recQ_" & store("store")) & "") <> 0 Then
                         ln1 = Format(Val(repDr("recQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
                     Else
@@ -432,10 +432,10 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-                    rpnhspc = 530
+                    columnX = 530
                     If Val(repDr("clsQ_" & store("store")) & "") <> 0 Then
                         ln1 = Format(Val(repDr("clsQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
                     Else
@@ -443,10 +443,10 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-                    rpnhspc = 610
+                    columnX = 610
                     If Val(repDr("isuQ_" & store("store")) & "") <> 0 Then
                         ln1 = Format(Val(repDr("isuQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
                     Else
@@ -454,12 +454,12 @@ Partial Public Class StockSalesAnalysisForm
                     End If
                     fntS = e.Graphics.MeasureString(ln1, fnt)
                     br1 = New SolidBrush(Color.Black)
-                    pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+                    pt1 = New Point(columnX + (80 - fntS.Width), y)
                     e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
                     'isu value
                     If txtReportType.Text = "Qty & Sale Value" Then
-                        rpnhspc = 690
+                        columnX = 690
                         If Val(repDr("isuV_" & store("store")) & "") <> 0 Then
                             ln1 = Format(Val(repDr("isuV_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
                         Else
@@ -467,7 +467,7 @@ Partial Public Class StockSalesAnalysisForm
                         End If
                         fntS = e.Graphics.MeasureString(ln1, fnt)
                         br1 = New SolidBrush(Color.Black)
-                        pt1 = New Point(rpnhspc + (90 - fntS.Width), y)
+                        pt1 = New Point(columnX + (90 - fntS.Width), y)
                         e.Graphics.DrawString(ln1, fnt, br1, pt1)
                     End If
 
@@ -501,7 +501,7 @@ Partial Public Class StockSalesAnalysisForm
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
             'qty value of stored data
-            rpnhspc = 370
+            columnX = 370
             ' With MultiUnitBill "Y", the footer always shows packs : remainder, even when no item
             ' was split, in which case the remainder is 0.000.
             If Val(opeQtot) <> 0 Then
@@ -515,10 +515,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 450
+            columnX = 450
             If Val(recQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(recQtot1) + " : " + Format(recQtot2, "0.000")
@@ -530,10 +530,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 530
+            columnX = 530
             If Val(balQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(balQtot1) + " : " + Format(balQtot2, "0.000")
@@ -545,10 +545,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 610
+            columnX = 610
             If Val(isuQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(isuQtot1) + " : " + Format(isuQtot2, "0.000")
@@ -560,10 +560,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 690
+            columnX = 690
             If Val(isuVtot) <> 0 Then
                 ln1 = Format(Val(isuVtot), "0." & New String("0"c, Setting.DeciStock))
             Else
@@ -571,7 +571,7 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (90 - fntS.Width), y)
+            pt1 = New Point(columnX + (90 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
             ' HasMorePages is set before curPage steps on, so "Continue on Page" shows the number
@@ -608,7 +608,7 @@ Partial Public Class StockSalesAnalysisForm
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
             'qty value of stored data
-            rpnhspc = 370
+            columnX = 370
             If Val(opeQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(opeQtot1) + " : " + Format(opeQtot2, "0.000")
@@ -620,10 +620,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 450
+            columnX = 450
             If Val(recQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(recQtot1) + " : " + Format(recQtot2, "0.000")
@@ -635,10 +635,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 530
+            columnX = 530
             If Val(balQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(balQtot1) + " : " + Format(balQtot2, "0.000")
@@ -650,10 +650,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 610
+            columnX = 610
             If Val(isuQtot) <> 0 Then
                 If Setting.MultiUnitBill = "Y" Then
                     ln1 = CStr(isuQtot1) + " : " + Format(isuQtot2, "0.000")
@@ -665,10 +665,10 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (80 - fntS.Width), y)
+            pt1 = New Point(columnX + (80 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
-            rpnhspc = 690
+            columnX = 690
             If Val(isuVtot) <> 0 Then
                 ln1 = Format(Val(isuVtot), "0." & New String("0"c, Setting.DeciStock))
             Else
@@ -676,7 +676,7 @@ Partial Public Class StockSalesAnalysisForm
             End If
             fntS = e.Graphics.MeasureString(ln1, fnt)
             br1 = New SolidBrush(Color.Black)
-            pt1 = New Point(rpnhspc + (90 - fntS.Width), y)
+            pt1 = New Point(columnX + (90 - fntS.Width), y)
             e.Graphics.DrawString(ln1, fnt, br1, pt1)
 
             y += 20

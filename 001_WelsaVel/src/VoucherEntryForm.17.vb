@@ -457,8 +457,8 @@ Partial Class VoucherEntryForm
                 Dim ordExists As Boolean = False
                 ' Collects each party ord once, so Ledger_Outstanding_Update runs once per party
                 ' even when several rows share it.
-                For Each eleol As OrdnoClass In olist
-                    If eleol.Ordno = ROW("ord") Then
+                For Each ordItem As OrdnoClass In olist
+                    If ordItem.Ordno = ROW("ord") Then
                         ordExists = True
                     End If
                 Next

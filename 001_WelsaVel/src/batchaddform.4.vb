@@ -132,8 +132,8 @@ Partial Class batchaddform
                 Next
             ElseIf comptype = "SIZE WISE" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "D") And (setting.ProductKeyGenerate = "Y" Or setting.ProductKeyGenerate = "A") Then
                 For t = 1 To Val(newTranForm(TFindex).txtItemQty.Text) + Val(newTranForm(TFindex).txtItemQtyFree.Text)
-                    ' In this branch each unit's batch comes from akjsd() instead of base-barcode.
-                    txtBatch.Text = akjsd()
+                    ' In this branch each unit's batch comes from NewUniqueBatchNo() instead of base-barcode.
+                    txtBatch.Text = NewUniqueBatchNo()
                     newTranForm(TFindex).AutoBatchTable.Rows.Add()
                     newTranForm(TFindex).AutoBatchTable.Rows(t - 1)("batch") = CType(txtBatch.Text, String)
                     newTranForm(TFindex).AutoBatchTable.Rows(t - 1)("code") = myItemCode

@@ -235,9 +235,9 @@ Partial Class batchaddform
     ''' "00421-93017-00008-55210-71234". Each group is 00000 to 99998, because the upper bound of
     ''' Next is exclusive. It keeps drawing until no probat row has that batchno.
     ''' </summary>
-    Private Function akjsd() As String
+    Private Function NewUniqueBatchNo() As String
         Dim r As Random
-        akjsd = String.Empty
+        NewUniqueBatchNo = String.Empty
         Dim dt As DataTable = Nothing
         Do
             r = New Random
@@ -245,12 +245,12 @@ Partial Class batchaddform
             Dim con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
-            akjsd = Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000")
+            NewUniqueBatchNo = Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000") & "-" & Format(r.Next(0, 99999), "00000")
 
             Dim cmd As New OleDbCommand
             cmd.Connection = con
             cmd.CommandText = "select batchno from probat where batchno=? "
-            cmd.Parameters.AddWithValue("@batchno", akjsd)
+            cmd.Parameters.AddWithValue("@batchno", NewUniqueBatchNo)
 
             Dim da As New OleDbDataAdapter(cmd)
             dt = New DataTable

@@ -308,23 +308,23 @@ Friend Class calenderform
             Dim sqlStmt As String
 
 
-            Dim cnnaptl As New OleDbConnection
-            cnnaptl.ConnectionString = connectionStringLogin
-            cnnaptl.Open()
+            Dim loginConnection As New OleDbConnection
+            loginConnection.ConnectionString = connectionStringLogin
+            loginConnection.Open()
             sqlStmt = String.Empty
             confirmuserpass = 0
             sqlStmt = "select * from CALENDER  WHERE [user]=? and misc1='todo'  order by APdate "
-            Dim da1 As New OleDbDataAdapter(sqlStmt, cnnaptl)
+            Dim da1 As New OleDbDataAdapter(sqlStmt, loginConnection)
             da1.SelectCommand.Parameters.AddWithValue("@us", Trim$(currentuserID))
             Dim ds As New DataSet
 
             da1.Fill(ds, "apt")
 
             sqlStmt = "select * from CALENDER  WHERE misc1='hldy'  order by APdate "
-            Dim da As New OleDbDataAdapter(sqlStmt, cnnaptl)
+            Dim da As New OleDbDataAdapter(sqlStmt, loginConnection)
             da.Fill(ds, "hld")
 
-            cnnaptl.Close()
+            loginConnection.Close()
 
             ' The day count comes from the fields yr and monthno, not from the mm and yy
             ' arguments, so callers must update those fields before calling.
@@ -613,12 +613,12 @@ Friend Class calenderform
     ''' </summary>
     Private Sub getAppointments(ByRef KeyCode As Short)
         Try
-            Dim cnnaptl As New OleDbConnection
-            cnnaptl.ConnectionString = connectionStringLogin
-            cnnaptl.Open()
+            Dim loginConnection As New OleDbConnection
+            loginConnection.ConnectionString = connectionStringLogin
+            loginConnection.Open()
             Dim sqlStmt1 As String
             sqlStmt1 = "select * from CALENDER where apdate=? and misc1='hldy' order by serial "
-            Dim cmd1 As New OleDbCommand(sqlStmt1, cnnaptl)
+            Dim cmd1 As New OleDbCommand(sqlStmt1, loginConnection)
             cmd1.Parameters.AddWithValue("@dt", curDate)
             pow = cmd1.ExecuteReader
             txtDayRemark.Text = ""
@@ -627,7 +627,7 @@ Friend Class calenderform
                 ' Moves the caret to the end of the loaded text.
                 SendKeys.Send("{END}")
             End While
-            cnnaptl.Close()
+            loginConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -639,19 +639,19 @@ Friend Class calenderform
     ''' </summary>
     Private Sub getToDo()
         Try
-            Dim cnnaptl As New OleDbConnection
-            cnnaptl.ConnectionString = connectionStringLogin
-            cnnaptl.Open()
+            Dim loginConnection As New OleDbConnection
+            loginConnection.ConnectionString = connectionStringLogin
+            loginConnection.Open()
             Dim sqlStmt1 As String
             sqlStmt1 = "select * from CALENDER where apdate=? and misc1='todo' order by serial "
-            Dim cmd1 As New OleDbCommand(sqlStmt1, cnnaptl)
+            Dim cmd1 As New OleDbCommand(sqlStmt1, loginConnection)
             cmd1.Parameters.AddWithValue("@dt", curDate)
             pow = cmd1.ExecuteReader
             txtTodo.Text = ""
             While pow.Read
                 txtTodo.Text = txtTodo.Text & Trim$(pow("REMARK").ToString) & ControlChars.CrLf
             End While
-            cnnaptl.Close()
+            loginConnection.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try

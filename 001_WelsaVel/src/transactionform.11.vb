@@ -24,9 +24,9 @@ Partial Friend Class transactionform
                 (MyPartyOrdno <> "C1" And MyPartyOrdno <> "C2") Then  'TRUE MEANS : Use New Algo For OTP
                 ' Commas are stripped so Val reads the full amount. The discount sent is the item
                 ' discount plus the bill discount amount.
-                Dim chkvka As String = SmsModule.CreditBillOtp_Send(myPartyMobileNo, Val(Replace(lblNetAmount.Text, ",", "")), Val(Replace(lblTotalItemDiscount.Text, ",", "")) + Val(Replace(txtBillDis1Amount.Text, ",", "")), mdistype(TFindex) & " " & MyCheckTransaction, MyPartyName, MyTransTitle)
+                Dim otpResult As String = SmsModule.CreditBillOtp_Send(myPartyMobileNo, Val(Replace(lblNetAmount.Text, ",", "")), Val(Replace(lblTotalItemDiscount.Text, ",", "")) + Val(Replace(txtBillDis1Amount.Text, ",", "")), mdistype(TFindex) & " " & MyCheckTransaction, MyPartyName, MyTransTitle)
                 ' When sending returns "NO", no code is asked for and the method goes on.
-                If chkvka <> "NO" Then
+                If otpResult <> "NO" Then
                     Dim opt As String
                     Dim otp_I As Integer = 1
                     ' Four entries are allowed. otp_I starts at 1 and is checked only after a
@@ -35,7 +35,7 @@ Partial Friend Class transactionform
                     Do
                         opt = InputBox("OTP Sended to " & myPartyMobileNo & vbNewLine & vbNewLine & vbNewLine & vbNewLine & "Type OTP", "Verify OTP")
                         If opt.Length > 0 Then
-                            If SmsModule.CreditBillOtp_Varify(myPartyMobileNo, Val(lblNetAmount.Text), MyCheckTransaction, chkvka, opt) = "Yes" Then
+                            If SmsModule.CreditBillOtp_Varify(myPartyMobileNo, Val(lblNetAmount.Text), MyCheckTransaction, otpResult, opt) = "Yes" Then
                                 OtpStatus = True
                                 Exit Do
                             Else
@@ -256,10 +256,10 @@ BackFromNotification:
                         End If
                     End If
 
-                    Dim chkvka As String
+                    Dim otpResult As String
                     ' This code goes to the customer's mobile, not the party's.
-                    chkvka = SmsModule.CreditBillOtp_Send(txtGeneral2.Text, Val(Replace(lblNetAmount.Text, ",", "")), Val(Replace(lblTotalItemDiscount.Text, ",", "")) + Val(Replace(txtBillDis1Amount.Text, ",", "")), mdistype(TFindex) & " " & MyCheckTransaction, MyPartyName, MyTransTitle)
-                    If chkvka <> "NO" Then
+                    otpResult = SmsModule.CreditBillOtp_Send(txtGeneral2.Text, Val(Replace(lblNetAmount.Text, ",", "")), Val(Replace(lblTotalItemDiscount.Text, ",", "")) + Val(Replace(txtBillDis1Amount.Text, ",", "")), mdistype(TFindex) & " " & MyCheckTransaction, MyPartyName, MyTransTitle)
+                    If otpResult <> "NO" Then
                         OtpSentStatus = True
                         Dim opt As String
                         Dim otp_I As Integer = 1
@@ -269,7 +269,7 @@ BackFromNotification:
                             opt = WavesMessageBox.Input("OTP Sended to " & txtGeneral2.Text & vbNewLine & vbNewLine & vbNewLine & vbNewLine & "Type OTP", "Verify OTP", MessageBoxButtons.OKCancel)
 
                             If opt.Length > 0 Then
-                                If SmsModule.CreditBillOtp_Varify(txtGeneral2.Text, Val(lblNetAmount.Text), MyCheckTransaction, chkvka, opt) = "Yes" Then
+                                If SmsModule.CreditBillOtp_Varify(txtGeneral2.Text, Val(lblNetAmount.Text), MyCheckTransaction, otpResult, opt) = "Yes" Then
                                     OtpStatus = True
                                     Exit Do
                                 Else

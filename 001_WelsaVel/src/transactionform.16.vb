@@ -43,11 +43,11 @@ Partial Friend Class transactionform
                         If InStr(dr("othexp"), ";") > 0 Then
                             Dim i As Integer = 0
                             Dim exp(3) As String
-                            Dim sHaaysatk As String = Trim(dr("othexp") & String.Empty)
-                            For j = 0 To sHaaysatk.Length
-                                If InStr(sHaaysatk, ";") > 0 Then
-                                    exp(i) = Split(sHaaysatk, ";")(0)
-                                    sHaaysatk = Replace(sHaaysatk, exp(i) & ";", "")
+                            Dim othExpText As String = Trim(dr("othexp") & String.Empty)
+                            For j = 0 To othExpText.Length
+                                If InStr(othExpText, ";") > 0 Then
+                                    exp(i) = Split(othExpText, ";")(0)
+                                    othExpText = Replace(othExpText, exp(i) & ";", "")
                                     i = i + 1
                                 End If
                             Next

@@ -2177,42 +2177,42 @@ Partial Module transactionmodule
                     ' number of the total. A nonzero total with no ";;" part throws when the pairs
                     ' are split and is reported as error 14. For example, "150;;501:100::502:50"
                     ' posts Cr 100 on 501 and Cr 50 on 502.
-                    Dim cnamhh As String = Trim(dr("misc4") & String.Empty)
-                    Dim camouu As Double = 0
-                    If cnamhh.Length > 0 Then
-                        camouu = Val(Split(cnamhh, ";;")(0))
+                    Dim misc4Text As String = Trim(dr("misc4") & String.Empty)
+                    Dim misc4Amount As Double = 0
+                    If misc4Text.Length > 0 Then
+                        misc4Amount = Val(Split(misc4Text, ";;")(0))
                     Else
-                        cnamhh = String.Empty
-                        camouu = 0
+                        misc4Text = String.Empty
+                        misc4Amount = 0
                     End If
 
-                    If camouu <> 0 Then
-                        Dim nmh() As String = Split(Split(cnamhh, ";;")(1), "::")
+                    If misc4Amount <> 0 Then
+                        Dim nmh() As String = Split(Split(misc4Text, ";;")(1), "::")
                         For ijk As Integer = 0 To nmh.Count - 1
                             Try
-                                Dim gpdsok As String = String.Empty
-                                Dim gpdsamt As Double = 0
-                                gpdsok = Split(nmh(ijk), ":")(0)
-                                gpdsamt = CDbl(Split(nmh(ijk), ":")(1))
+                                Dim partyCode As String = String.Empty
+                                Dim partyAmount As Double = 0
+                                partyCode = Split(nmh(ijk), ":")(0)
+                                partyAmount = CDbl(Split(nmh(ijk), ":")(1))
                                 Dim vh1a As OleDb.OleDbCommand
                                 vh1a = New OleDb.OleDbCommand
                                 vh1a.Connection = cons
                                 vh1a.CommandText = "Insert into vouchers(unid,voucher,pcode,e_date,cd,debit,credit,pcode1,ceby,cdt,cmby,mdt,e_no,eno,book,[type],remark,remark1,syncs,no5) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                                 vh1a.Parameters.AddWithValue("@unid", dr("unid") & String.Empty)
                                 vh1a.Parameters.AddWithValue("@voucher", dr("voucher"))
-                                vh1a.Parameters.AddWithValue("@pcode", gpdsok)
+                                vh1a.Parameters.AddWithValue("@pcode", partyCode)
                                 vh1a.Parameters.AddWithValue("@e_date", Convert.ToDateTime(dr("Date")))
                                 ' The side follows only the sign of each amount, not mcd. A pair
                                 ' that fails to split or convert is skipped silently by the empty
                                 ' catch, and the remaining pairs still post.
-                                If gpdsamt < 0 Then
+                                If partyAmount < 0 Then
                                     vh1a.Parameters.AddWithValue("@cd", "Dr")
-                                    vh1a.Parameters.AddWithValue("@debit", Math.Abs(Math.Round(gpdsamt, setupmodule.Setting.Deci)))
+                                    vh1a.Parameters.AddWithValue("@debit", Math.Abs(Math.Round(partyAmount, setupmodule.Setting.Deci)))
                                     vh1a.Parameters.AddWithValue("@credit", 0)
                                 Else
                                     vh1a.Parameters.AddWithValue("@cd", "Cr")
                                     vh1a.Parameters.AddWithValue("@debit", 0)
-                                    vh1a.Parameters.AddWithValue("@credit", Math.Abs(Math.Round(gpdsamt, setupmodule.Setting.Deci)))
+                                    vh1a.Parameters.AddWithValue("@credit", Math.Abs(Math.Round(partyAmount, setupmodule.Setting.Deci)))
                                 End If
                                 vh1a.Parameters.AddWithValue("@pcode1", dr("codep").ToString)
                                 vh1a.Parameters.AddWithValue("@ceby", dr("ceby"))
@@ -2250,11 +2250,11 @@ Partial Module transactionmodule
                 ' unid or book. If no sales or margin line was written, otherstringname is empty
                 ' and the blanks stay blank.
                 lmcd = "update vouchers set pcode1=? where voucher=? and pcode1=''"
-                Dim lcmdww As OleDb.OleDbCommand = New OleDb.OleDbCommand(lmcd, cons)
-                lcmdww.Parameters.AddWithValue("@pcode1", otherstringname)
-                lcmdww.Parameters.AddWithValue("@voucher", dr("voucher"))
+                Dim ledgerCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand(lmcd, cons)
+                ledgerCmd.Parameters.AddWithValue("@pcode1", otherstringname)
+                ledgerCmd.Parameters.AddWithValue("@voucher", dr("voucher"))
                 cons.Open()
-                lcmdww.ExecuteNonQuery()
+                ledgerCmd.ExecuteNonQuery()
                 cons.Close()
             End If
 
