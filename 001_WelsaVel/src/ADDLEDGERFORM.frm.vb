@@ -155,6 +155,10 @@ Partial Friend Class addledgerform
 
     Private Sub txtCity_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtCity.KeyPress
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
+        ' Enter is handled in txtAll_KeyDown, which also fills the pin code; Ctrl+X moves on here.
+        If KeyAscii = 24 Then
+            txtPinCode.Focus()
+        End If
         ' Space opens the city list only when the field is blank; once it holds text, Space types
         ' normally.
         If KeyAscii = 32 And txtCity.Text.Trim.Length = 0 Then
@@ -437,9 +441,10 @@ Partial Friend Class addledgerform
         ' hint shows just while the name field is active.
         MainMdi.ssCommand.Text = ""
         ' A new AutoCompUC is built each time txtState gets focus, placed just under txtState at
-        ' its left edge and fed from dtStates. The previous one is hidden first.
+        ' its left edge and fed from dtStates. The previous one is hidden and disposed first.
         If Sender.Name = txtState.Name Then
             ListControl.Visible = False
+            ListControl.Dispose()
             ListControl = New AutoCompUC
             ListControl.MyNew(TabContol1.SelectedTab, txtState, txtCountry, dtStates, 200, txtState.Top + txtState.Height, txtState.Left)
             ListControl.Visible = True
