@@ -2,6 +2,7 @@ Imports System.Data.OleDb
 Partial Friend Class AcGroupListSimpleForm
     Inherits System.Windows.Forms.Form
     Dim myDt As DataTable
+    Dim myTicked As New System.Collections.Generic.HashSet(Of String)
     ''' <summary>
     ''' meLoadAs picks the query, the size and position, and what Enter and Escape do.
     ''' </summary>
@@ -70,8 +71,9 @@ Partial Friend Class AcGroupListSimpleForm
                 DGV.Columns(myDt.Columns(icol).ColumnName).Visible = False
             Next
             If meLoadAs = "multiselect" Then
-                ' The check column is unbound, so ticks live only in the grid cells. Rebinding
-                ' DataSource while searching rebuilds the rows without them.
+                ' The check column is unbound, so ticks live in the grid cells. Rebinding
+                ' DataSource while searching rebuilds the rows without them, so SaveTicks and
+                ' RestoreTicks carry them across in myTicked.
                 Dim chkCol As DataGridViewColumn = New DataGridViewCheckBoxColumn()
                 chkCol.Name = "check"
                 DGV.Columns.Add(chkCol)
@@ -168,7 +170,9 @@ Partial Friend Class AcGroupListSimpleForm
         End Try
         ' An empty mySql gives an unfiltered view.
         Dim mydv As New DataView(myDt, mySql, "parnam", DataViewRowState.CurrentRows)
+        SaveTicks()
         DGV.DataSource = mydv
+        RestoreTicks()
         ' Label4 shows the closing bracket followed by the number of matching rows.
         Label4.Text = "] " & DGV.Rows.Count
         ' Unlike typing, a direct search clears the search text after applying it.
@@ -286,7 +290,7 @@ Partial Friend Class AcGroupListSimpleForm
                     addledgerform.txtVatHead.Text = "PAN"
                     addledgerform.txtLstHed.Text = "PASSPORT"
                     addledgerform.txtRegHed.Text = "AADHAR"
-                ElseIf Mid(DGV.Item("ordno", DGV.CurrentRow.Index).Value & String.Empty, 1, 3) = "C1" Then
+                ElseIf Mid(DGV.Item("ordno", DGV.CurrentRow.Index).Value & String.Empty, 1, 2) = "C1" Then
                     addledgerform.txtVatHead.Text = "A/C NO."
                     addledgerform.txtLstHed.Text = "IFS CODE"
                     addledgerform.txtRegHed.Text = "MICR CODE"
@@ -404,19 +408,19 @@ Partial Friend Class AcGroupListSimpleForm
         KeyAscii = Asc(e.KeyChar)
         ' In multiselect, + - * / and a space typed with an empty search are kept for ticking rows
         ' and do not reach the search text. Enter and Escape never reach it.
-        If Not (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or (KeyAscii = 43 And meLoadAs = "multiselect") Or (KeyAscii = 45 And meLoadAs = "multiselect") Or (KeyAscii = 42 And meLoadAs = "multiselect") Or (KeyAscii = 47 And meLoadAs = "multiselect") Or KeyAscii = 32 And meLoadAs = "multiselect" And lblSearch.Text.Length = 0) AndAlso Not KeyAscii = 13 And Not KeyAscii = 27 And Not KeyAscii = 113 And Not KeyAscii = 114 Then
+        If Not ((KeyAscii = 43 And meLoadAs = "multiselect") Or (KeyAscii = 45 And meLoadAs = "multiselect") Or (KeyAscii = 42 And meLoadAs = "multiselect") Or (KeyAscii = 47 And meLoadAs = "multiselect") Or KeyAscii = 32 And meLoadAs = "multiselect" And lblSearch.Text.Length = 0) AndAlso Not KeyAscii = 13 And Not KeyAscii = 27 Then
 
             If KeyAscii = 8 Then            'backspace
                 last = Len(lblSearch.Text)
                 If last > 0 Then
                     lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, last - 1)
                 End If
-            ElseIf KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
+            ElseIf KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
                 ' Search text is always kept in upper case.
                 lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
             End If
 
-            If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
+            If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
                 Dim mydv As DataView
                 Dim mySql As String = String.Empty
                 Try
@@ -457,11 +461,15 @@ Partial Friend Class AcGroupListSimpleForm
                     mySql = " (parnam like '%" & UCase(Replace(Replace(lblSearch.Text, "'", "''"), "*", "[*]")) & "%') "
                 End Try
                 mydv = New DataView(myDt, mySql, "parnam", DataViewRowState.CurrentRows)
-                DGV.DataSource = mydv
+                If mydv.Count > 0 Then
+                    SaveTicks()
+                    DGV.DataSource = mydv
+                    RestoreTicks()
+                End If
                 Label4.Text = "] " & DGV.Rows.Count
                 ' When nothing matches, the message is shown and the last character typed is
                 ' dropped, so the next key extends text that matched.
-                If DGV.Rows.Count = 0 Then
+                If mydv.Count = 0 Then
                     MessageForm.meLoadFrom = Me
                     MessageForm.meFocusTo = DGV
                     MessageForm.msg1 = "Sorry !"
@@ -523,12 +531,30 @@ Partial Friend Class AcGroupListSimpleForm
         Label5.Text = DGV.FirstDisplayedScrollingRowIndex
         Label6.Text = DGV.Rows.Count - (DGV.FirstDisplayedScrollingRowIndex + DGV.DisplayedRowCount(True))
     End Sub
+    Private Sub SaveTicks()
+        If meLoadAs <> "multiselect" Then Exit Sub
+        For I As Integer = 0 To DGV.Rows.Count - 1
+            If DGV.Item("check", I).Value = True Then
+                myTicked.Add(DGV.Item("ordno", I).Value & String.Empty)
+            Else
+                myTicked.Remove(DGV.Item("ordno", I).Value & String.Empty)
+            End If
+        Next
+    End Sub
+    Private Sub RestoreTicks()
+        If meLoadAs <> "multiselect" Then Exit Sub
+        For I As Integer = 0 To DGV.Rows.Count - 1
+            If myTicked.Contains(DGV.Item("ordno", I).Value & String.Empty) Then DGV.Item("check", I).Value = True
+        Next
+    End Sub
     Sub SelectGroup()
         Dim str As String
         str = String.Empty
-        ' Ticked codes are joined as quoted, comma-separated text, for example 'A1','B2',.
-        For I As Integer = 0 To DGV.Rows.Count - 1
-            If DGV.Item("check", I).Value = True Then str = str & "'" & DGV.Item("ordno", I).Value & "',"
+        SaveTicks()
+        ' Ticked codes, including those ticked before a search, are joined as quoted,
+        ' comma-separated text, for example 'A1','B2',.
+        For Each code As String In myTicked
+            str = str & "'" & code & "',"
         Next
         If str.Length > 0 Then
             ' This drops the trailing comma.
