@@ -474,6 +474,10 @@ Public Event AeroColorOrGlassChanged As AeroColorOrGlassChangedEventHandler
     ''' </summary>
     Private WithEvents WindowListener As New HookWindow()
 
+    Private Sub AeroForm_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        WindowListener.DestroyHandle()
+    End Sub
+
     Private Sub WindowListener_ColorChanged() Handles WindowListener.ColorChanged
         Dim CC As Color = Color.FromArgb(Convert.ToInt32(CStr(CLng(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\Windows\DWM", "ColorizationColor", "00000000").ToString())), 10))
         Dim AeroGlass As Boolean
