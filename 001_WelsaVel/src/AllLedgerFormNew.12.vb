@@ -246,16 +246,16 @@ Partial Public Class AllLedgerFormNew
 
 
             If txtOpening.Text = "Yes" And txtTransaction.Text = "Yes" Then
-                ' With both opening and transactions shown, the opening total is the sum of debit
-                ' and credit openings, not their difference. The tag reads Cr as soon as any
-                ' credit opening has been added.
-                Str = Format(Val(opDebit + opCredit), "0." + New String("0", Setting.Deci))
+                ' With both opening and transactions shown, the opening total is the net of debit
+                ' and credit openings, shown unsigned. The tag comes from the sign, and zero
+                ' reads Cr.
+                Str = Format(Math.Abs(Val(opDebit - opCredit)), "0." + New String("0", Setting.Deci))
                 reportHeaderSize = e.Graphics.MeasureString(Str, myFont)
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(ShiftRight + 200 + (60 - reportHeaderSize.Width), curY)
                 e.Graphics.DrawString(Str, myFont, myBrush, myPoint)
 
-                Str = IIf(Val(opCredit) > 0.0#, "Cr", "Dr")
+                Str = IIf(Val(opDebit - opCredit) > 0.0#, "Dr", "Cr")
                 reportHeaderSize = e.Graphics.MeasureString(Str, myFont)
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(ShiftRight + 265, curY)
@@ -345,7 +345,7 @@ Partial Public Class AllLedgerFormNew
                     myPoint = New Point(ShiftRight + 30, curY)
                     e.Graphics.DrawString(Str, myFont, myBrush, myPoint)
                 End If
-                oldAreaName = DGV.Item("areaname", k).Value & String.Empty
+                oldAreaName = Trim(DGV.Item("areaname", k).Value & String.Empty)
             End If
             ' Filter: "Only" keeps rows with a positive balance, "All" keeps every row, and
             ' "TRANSACTION" keeps rows with any positive opening, debit, credit or balance.
@@ -586,13 +586,13 @@ Partial Public Class AllLedgerFormNew
             If txtOpening.Text = "Yes" And txtTransaction.Text = "Yes" Then
 
 
-                Str = Format(Val(opDebit + opCredit), "0." + New String("0", Setting.Deci))
+                Str = Format(Math.Abs(Val(opDebit - opCredit)), "0." + New String("0", Setting.Deci))
                 reportHeaderSize = e.Graphics.MeasureString(Str, myFont)
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(ShiftRight + 200 + (60 - reportHeaderSize.Width), curY)
                 e.Graphics.DrawString(Str, myFont, myBrush, myPoint)
 
-                Str = IIf(Val(opCredit) > 0.0#, "Cr", "Dr")
+                Str = IIf(Val(opDebit - opCredit) > 0.0#, "Dr", "Cr")
                 reportHeaderSize = e.Graphics.MeasureString(Str, myFont)
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(ShiftRight + 265, curY)
@@ -723,13 +723,13 @@ Partial Public Class AllLedgerFormNew
         If txtOpening.Text = "Yes" And txtTransaction.Text = "Yes" Then
 
 
-            Str = Format(Val(opDebit + opCredit), "0." + New String("0", Setting.Deci))
+            Str = Format(Math.Abs(Val(opDebit - opCredit)), "0." + New String("0", Setting.Deci))
             reportHeaderSize = e.Graphics.MeasureString(Str, myFont)
             myBrush = New SolidBrush(Color.Black)
             myPoint = New Point(ShiftRight + 200 + (60 - reportHeaderSize.Width), curY)
             e.Graphics.DrawString(Str, myFont, myBrush, myPoint)
 
-            Str = IIf(Val(opCredit) > 0.0#, "Cr", "Dr")
+            Str = IIf(Val(opDebit - opCredit) > 0.0#, "Dr", "Cr")
             reportHeaderSize = e.Graphics.MeasureString(Str, myFont)
             myBrush = New SolidBrush(Color.Black)
             myPoint = New Point(ShiftRight + 265, curY)
