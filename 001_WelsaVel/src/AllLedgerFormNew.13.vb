@@ -122,6 +122,7 @@ Partial Public Class AllLedgerFormNew
         ' Escape hides the options panel and gives focus back to the grid.
         If e.KeyCode = Keys.Escape Then
             panelMultiPrint.Visible = False
+            panelShadow.Visible = False
             PanelFooter.Enabled = True
             panelSearch.Enabled = True
             DGV.Enabled = True
