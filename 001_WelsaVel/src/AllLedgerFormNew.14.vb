@@ -108,6 +108,7 @@ Partial Public Class AllLedgerFormNew
 
                 ' An account with no vouchers in the range adds no rows at all, not even a header.
                 If dt1.Rows.Count > 0 Then
+                    Dim startRow As Integer = repDt.Rows.Count
                     repDt.Rows.Add()
                     Dim rowMaster As DataRow = repDt.Rows(repDt.Rows.Count - 1)
                     rowMaster.Item("colName") = DR.Cells("lname").Value
@@ -149,7 +150,7 @@ Partial Public Class AllLedgerFormNew
                         With repDt.Rows(repDt.Rows.Count - 1)
                             .Item("colPcode1") = "opening"
 
-                            .Item("colDate") = Format(PDTFrom, "dd-MM-yy")
+                            .Item("colDate") = PDTFrom.Date
                             .Item("colType") = "Opng"
                             .Item("colGene1") = ""
                             .Item("colName") = "OPENING BALANCE"
@@ -174,6 +175,8 @@ Partial Public Class AllLedgerFormNew
                     Dim a8 As String = String.Empty
                     Dim colDebit As Double = 0
                     Dim colCredit As Double = 0
+                    Dim firstKept As Boolean = True
+                    Dim openType As String = Old_Opntype
                     For Each DR1 As DataRow In dt1.Rows
                         ' With ZeroBill "N", "S" book entries that have both debit and credit zero
                         ' are skipped. i still advances for them at the end of the loop.
@@ -183,9 +186,9 @@ Partial Public Class AllLedgerFormNew
                             ' BAL holds the size of the running balance and Old_Opntype its side.
                             ' With an opening of 500 Dr and a credit of 800, BAL = 500 + 0 - 800 =
                             ' -300, so the side flips to Cr and the row shows "300.00 Cr". The
-                            ' first entry (i = 1) starts from Old_Opening. Any side other than
+                            ' first kept entry starts from Old_Opening. Any side other than
                             ' "Dr" is handled as Cr.
-                            If Old_Opntype = "Dr" And i = 1 Then
+                            If Old_Opntype = "Dr" And firstKept Then
                                 BAL = Val(Old_Opening) + Val(DR1("debit").ToString) - Val(DR1("credit").ToString)
 
                                 If BAL < 0 Then
@@ -193,7 +196,7 @@ Partial Public Class AllLedgerFormNew
                                 Else
                                     Old_Opntype = "Dr"
                                 End If
-                            ElseIf Old_Opntype = "Cr" And i = 1 Then
+                            ElseIf Old_Opntype = "Cr" And firstKept Then
                                 BAL = Val(Old_Opening) + Val(DR1("credit").ToString) - Val(DR1("debit").ToString)
 
                                 If BAL < 0 Then
@@ -228,6 +231,7 @@ Partial Public Class AllLedgerFormNew
                             myCredit = myCredit + DR1("credit")
                             myBalance = Math.Abs(BAL)
                             myBalType = Old_Opntype
+                            firstKept = False
 
                             ' Type codes must match exactly, including the leading space in values
                             ' like " C". An unmatched book and type pair gets an empty label.
@@ -304,7 +308,7 @@ Partial Public Class AllLedgerFormNew
                             rowMaster = repDt.Rows(repDt.Rows.Count - 1)
                             rowMaster.Item("tp") = "item"
                             rowMaster.Item("colPcode1") = DR1("pcode1")
-                            rowMaster.Item("colDate") = Format(Convert.ToDateTime(DR1("E_Date")), "dd-MM-yy")
+                            rowMaster.Item("colDate") = Convert.ToDateTime(DR1("E_Date")).Date
                             rowMaster.Item("colType") = string_listitem
                             rowMaster.Item("colGene1") = DR1("gene1") & String.Empty
                             ' For a PETROL PUMP company type and an ordno starting with "C6",
@@ -395,10 +399,13 @@ Partial Public Class AllLedgerFormNew
 
                     Next
 
-                    ' An account whose fetched entries total zero on both sides is dropped. The
-                    ' three removals take off the name, address and date rows, and this relies on
-                    ' those still being the last three rows.
+                    ' An account whose fetched entries total zero on both sides is dropped. Rows
+                    ' added after the name, address and date rows are removed first, and the
+                    ' three removals then take off those header rows.
                     If colDebit = 0 And colCredit = 0 Then
+                        Do While repDt.Rows.Count > startRow + 3
+                            repDt.Rows.RemoveAt(repDt.Rows.Count - 1)
+                        Loop
                         repDt.Rows.RemoveAt(repDt.Rows.Count - 1)
                         repDt.Rows.RemoveAt(repDt.Rows.Count - 1)
                         repDt.Rows.RemoveAt(repDt.Rows.Count - 1)
@@ -412,7 +419,7 @@ Partial Public Class AllLedgerFormNew
                         With repDt.Rows(repDt.Rows.Count - 1)
                             ' The total row holds the period's debit and credit totals, with the
                             ' last running balance in colbaltype.
-                            .Item("colBillNo") = IIf(Old_Opening = 0, "-", Format(Old_Opening, "0." & New String("0", Setting.Deci))) & " " & Old_Opntype
+                            .Item("colBillNo") = IIf(Old_Opening = 0, "-", Format(Old_Opening, "0." & New String("0", Setting.Deci))) & " " & openType
                             .Item("colDebit") = IIf(colDebit = 0, "-", Format(colDebit, "0." & New String("0", Setting.Deci)))
                             .Item("colCredit") = IIf(colCredit = 0, "-", Format(colCredit, "0." & New String("0", Setting.Deci)))
 
