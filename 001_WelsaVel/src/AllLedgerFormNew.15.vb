@@ -199,6 +199,7 @@ Partial Public Class AllLedgerFormNew
             e.Graphics.DrawString(H, printFont, newBrush1, myPoint1)
         End If
         Dim dr As DataRow
+        Dim narrowFont As New Font("Arial Narrow", 8, FontStyle.Regular)
         ' Each page resumes at the row where the previous page stopped.
         For i As Integer = curRow To repDt.Rows.Count - 1
             dr = repDt.Rows(i)
@@ -276,13 +277,13 @@ Partial Public Class AllLedgerFormNew
                     ' switches to Arial Narrow 8 so it fits the 120-wide column.
                     H = Mid(dr("colGene1") & String.Empty, 1, 25)
                     If H.Length > 17 Then
-                        objSize1 = New SizeF(e.Graphics.MeasureString(H, New Font("Arial Narrow", 8, FontStyle.Regular)))
-                        newBrush1 = New System.Drawing.SolidBrush(Color.Black)
+                        objSize1 = New SizeF(e.Graphics.MeasureString(H, narrowFont))
+                        newBrush1.Color = Color.Black
                         myPoint1 = New System.Drawing.Point(xPoint1, ypoint)
-                        e.Graphics.DrawString(H, New Font("Arial Narrow", 8, FontStyle.Regular), newBrush1, myPoint1)
+                        e.Graphics.DrawString(H, narrowFont, newBrush1, myPoint1)
                     Else
                         objSize1 = New SizeF(e.Graphics.MeasureString(H, printFont))
-                        newBrush1 = New System.Drawing.SolidBrush(Color.Black)
+                        newBrush1.Color = Color.Black
                         myPoint1 = New System.Drawing.Point(xPoint1, ypoint)
                         e.Graphics.DrawString(H, printFont, newBrush1, myPoint1)
                     End If
@@ -297,20 +298,20 @@ Partial Public Class AllLedgerFormNew
                         Else
                             H = Mid(dr("colPName1"), 1, 45)
                         End If
-                        objSize1 = New SizeF(e.Graphics.MeasureString(H, New Font("Arial Narrow", 8, FontStyle.Regular)))
-                        newBrush1 = New System.Drawing.SolidBrush(Color.Black)
+                        objSize1 = New SizeF(e.Graphics.MeasureString(H, narrowFont))
+                        newBrush1.Color = Color.Black
                         myPoint1 = New System.Drawing.Point(xPoint1, ypoint)
-                        e.Graphics.DrawString(H, New Font("Arial Narrow", 8, FontStyle.Regular), newBrush1, myPoint1)
+                        e.Graphics.DrawString(H, narrowFont, newBrush1, myPoint1)
                     Else
                         If xPoint1 > 280 Then
                             H = Mid(dr("colName"), 1, 35)
                         Else
                             H = Mid(dr("colName"), 1, 45)
                         End If
-                        objSize1 = New SizeF(e.Graphics.MeasureString(H, New Font("Arial Narrow", 8, FontStyle.Regular)))
-                        newBrush1 = New System.Drawing.SolidBrush(Color.Black)
+                        objSize1 = New SizeF(e.Graphics.MeasureString(H, narrowFont))
+                        newBrush1.Color = Color.Black
                         myPoint1 = New System.Drawing.Point(xPoint1, ypoint)
-                        e.Graphics.DrawString(H, New Font("Arial Narrow", 8, FontStyle.Regular), newBrush1, myPoint1)
+                        e.Graphics.DrawString(H, narrowFont, newBrush1, myPoint1)
                     End If
                 Else
                     If txtStyle.Text = "Head + Narration" Then
@@ -319,10 +320,10 @@ Partial Public Class AllLedgerFormNew
                         Else
                             H = Mid(dr("colPName1") & String.Empty, 1, 55)
                         End If
-                        objSize1 = New SizeF(e.Graphics.MeasureString(H, New Font("Arial Narrow", 8, FontStyle.Regular)))
-                        newBrush1 = New System.Drawing.SolidBrush(Color.Black)
+                        objSize1 = New SizeF(e.Graphics.MeasureString(H, narrowFont))
+                        newBrush1.Color = Color.Black
                         myPoint1 = New System.Drawing.Point(xPoint1, ypoint)
-                        e.Graphics.DrawString(H, New Font("Arial Narrow", 8, FontStyle.Regular), newBrush1, myPoint1)
+                        e.Graphics.DrawString(H, narrowFont, newBrush1, myPoint1)
                     Else
                         ' With margin 50, the narration starts at 185, or 265 when vouchers print,
                         ' so 55 characters are kept. It drops to 45 only when the margin exceeds
@@ -332,10 +333,10 @@ Partial Public Class AllLedgerFormNew
                         Else
                             H = Mid(dr("colName"), 1, 55)
                         End If
-                        objSize1 = New SizeF(e.Graphics.MeasureString(H, New Font("Arial Narrow", 8, FontStyle.Regular)))
-                        newBrush1 = New System.Drawing.SolidBrush(Color.Black)
+                        objSize1 = New SizeF(e.Graphics.MeasureString(H, narrowFont))
+                        newBrush1.Color = Color.Black
                         myPoint1 = New System.Drawing.Point(xPoint1, ypoint)
-                        e.Graphics.DrawString(H, New Font("Arial Narrow", 8, FontStyle.Regular), newBrush1, myPoint1)
+                        e.Graphics.DrawString(H, narrowFont, newBrush1, myPoint1)
                     End If
                 End If
 
@@ -376,7 +377,7 @@ Partial Public Class AllLedgerFormNew
                 rNo += 1
                 ypoint += 18
                 H = dr("colName")
-                objSize1 = New SizeF(e.Graphics.MeasureString(H, New Font("Arial Narrow", 8, FontStyle.Regular)))
+                objSize1 = New SizeF(e.Graphics.MeasureString(H, narrowFont))
                 newBrush1 = New System.Drawing.SolidBrush(Color.Black)
                 ' The remark lines up under the narration column: 135 without vouchers, or 135 +
                 ' 80 when vouchers print.
@@ -385,7 +386,7 @@ Partial Public Class AllLedgerFormNew
                 Else
                     myPoint1 = New System.Drawing.Point(setLeftMargin + 135, ypoint)
                 End If
-                e.Graphics.DrawString(H, New Font("Arial Narrow", 8, FontStyle.Regular), newBrush1, myPoint1)
+                e.Graphics.DrawString(H, narrowFont, newBrush1, myPoint1)
             ElseIf dr("tp") = "line" Then
                 rNo += 1
                 ypoint += 18
@@ -559,5 +560,6 @@ Partial Public Class AllLedgerFormNew
 
             e.HasMorePages = False
         End If
+        narrowFont.Dispose()
     End Sub
 End Class
