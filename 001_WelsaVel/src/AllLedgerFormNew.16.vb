@@ -237,11 +237,11 @@ Partial Public Class AllLedgerFormNew
                         STp = drRemk("colDebit")
                         currentRow = currentRow + 1
                         ExcelWorkSheet.Cells(ss, currentRow).Value = STp
-                        ExcelWorkSheet.Cells(ss, currentRow).style.numberformat = "#.00"
+                        ExcelWorkSheet.Cells(ss, currentRow).NumberFormat = "#.00"
                         STp = drRemk("colCredit")
                         currentRow = currentRow + 1
                         ExcelWorkSheet.Cells(ss, currentRow).Value = STp
-                        ExcelWorkSheet.Cells(ss, currentRow).style.numberformat = "#.00"
+                        ExcelWorkSheet.Cells(ss, currentRow).NumberFormat = "#.00"
                     Else
                         currentRow = currentRow + 2
                     End If
@@ -257,7 +257,7 @@ Partial Public Class AllLedgerFormNew
 
                     currentRow = currentRow + 1
                     ExcelWorkSheet.Cells(ss, currentRow).Value = STp
-                    ExcelWorkSheet.Cells(ss, currentRow).style.numberformat = "#.00"
+                    ExcelWorkSheet.Cells(ss, currentRow).NumberFormat = "#.00"
                     ExcelWorkSheet.Cells(ss, currentRow).HorizontalAlignment = Microsoft.Office.Interop.Excel.XlHAlign.xlHAlignRight
 
                     Try
@@ -292,11 +292,11 @@ Partial Public Class AllLedgerFormNew
                     ' line up under that account's DEBIT, CREDIT and BALANCE headings.
                     currentRow = rBalAdd
                     ExcelWorkSheet.Cells(ss, currentRow).Value = STp
-                    ExcelWorkSheet.Cells(ss, currentRow).style.numberformat = "#.00"
+                    ExcelWorkSheet.Cells(ss, currentRow).NumberFormat = "#.00"
                     STp = drRemk("colCredit")
                     currentRow = currentRow + 1
                     ExcelWorkSheet.Cells(ss, currentRow).Value = STp
-                    ExcelWorkSheet.Cells(ss, currentRow).style.numberformat = "#.00"
+                    ExcelWorkSheet.Cells(ss, currentRow).NumberFormat = "#.00"
                     Try
                         STp = Split(drRemk("colBaltype"), " ")(0)
                     Catch ex As Exception
@@ -304,7 +304,7 @@ Partial Public Class AllLedgerFormNew
                     End Try
                     currentRow = currentRow + 1
                     ExcelWorkSheet.Cells(ss, currentRow).Value = STp
-                    ExcelWorkSheet.Cells(ss, currentRow).style.numberformat = "#.00"
+                    ExcelWorkSheet.Cells(ss, currentRow).NumberFormat = "#.00"
                     ExcelWorkSheet.Cells(ss, currentRow).HorizontalAlignment = Microsoft.Office.Interop.Excel.XlHAlign.xlHAlignRight
 
                     Try
