@@ -41,6 +41,7 @@ Partial Public Class AllLedgerFormNew
 
         Old_Opening = myOpening
         Old_Opntype = myOpType
+        myBalance = Val(Old_Opening)
 
         ' Running balance kept as a magnitude plus its side in Old_Opntype. Example: opening 100
         ' Dr, then credit 150 gives -50, so the side flips to Cr; a later credit 20 gives 50 + 20
@@ -126,6 +127,7 @@ Partial Public Class AllLedgerFormNew
             ' Appending String.Empty turns a DBNull id into an empty string instead of throwing.
             comm.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value & String.Empty)
             comm.ExecuteNonQuery()
+            conn.Close()
             ' Only the number is cleared; the head text stays for the next entry.
             txtGstin.Text = ""
             panelShadow.Visible = False
@@ -160,7 +162,7 @@ Partial Public Class AllLedgerFormNew
             Args._voucherno = 0
             Args._entry_type_for_title = "Call"
             ' RunWorkerAsync throws if the worker is still busy with an earlier notification.
-            MainMdi.bgwNotification.RunWorkerAsync(Args)
+            If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(Args)
         End If
     End Sub
     Private Sub lblWhatsApp_Click(sender As Object, e As EventArgs) Handles lblWhatsApp.Click, PbCallWhatsApp.Click
@@ -172,7 +174,7 @@ Partial Public Class AllLedgerFormNew
             Args._notify_type = "Call"
             Args._voucherno = 0
             Args._entry_type_for_title = "Call"
-            MainMdi.bgwNotification.RunWorkerAsync(Args)
+            If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(Args)
         End If
     End Sub
     Private Sub PictureBox1_Click_1(sender As Object, e As EventArgs) Handles PictureBox1.Click
@@ -231,6 +233,7 @@ Partial Public Class AllLedgerFormNew
     End Sub
     Public Sub design_EwayPanel()
         'add panel control
+        If ePanel IsNot Nothing Then ePanel.Dispose()
         ePanel = New Panel
         ePanel.Parent = Me
         ePanel.Width = 350
