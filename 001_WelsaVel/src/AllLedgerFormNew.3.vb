@@ -244,8 +244,8 @@ Partial Public Class AllLedgerFormNew
             Dim dv As New DataView(tempDt, sql, myOrderField, DataViewRowState.CurrentRows)
             If Setting.AskLedgerCode <> "N" Then
                 ' The column order here is the bound table's column order. Every name must exist
-                ' in tempDt, or ToTable throws and the empty Catch leaves the grid and totals as
-                ' they were, with no message.
+                ' in tempDt, or ToTable throws and the Catch leaves the grid and totals as
+                ' they were and shows the error message.
                 FieldList = {"check", "scode", "lname", "city", "debitv", "creditv", "id", "ordno", "baltype", "add", "add1", "paradd2", "phone", "mobile", "office", "office1", "confir", "gsthead", "gstno", "stno", "area", "rout", "image", "opening", "optype", "debit", "credit", "DateFrom", "dateto", "balance", "type"}
             Else
                 FieldList = {"check", "lname", "city", "debitv", "creditv", "id", "ordno", "baltype", "add", "add1", "paradd2", "phone", "mobile", "office", "office1", "confir", "gsthead", "gstno", "stno", "area", "rout", "image", "opening", "optype", "debit", "credit", "DateFrom", "dateto", "balance", "type"}
@@ -271,7 +271,7 @@ Partial Public Class AllLedgerFormNew
             lblCount.Text = DGV.Rows.Count
 
         Catch ex As Exception
-
+            MsgBox(ex.Message.ToString())
         End Try
     End Sub
 
@@ -307,11 +307,11 @@ Partial Public Class AllLedgerFormNew
             If LedgerIdSearch.Length > 0 Then
                 Dim rowIndex As Integer = 0
                 Dim record_found As Boolean = False
-                ' rowIndex counts rows in lname order, so it matches the grid row only while the
-                ' grid uses the same filter and is sorted by name alone.
-                For Each dr As DataRow In dtLedgerFind.Select(sql, "lname")
+                ' rowIndex counts rows in the grid's own order, so it matches the grid row
+                ' whatever the filter and sort.
+                For Each gr As DataGridViewRow In DGV.Rows
 
-                    If dr("id") = LedgerIdSearch Then
+                    If gr.Cells("id").Value = LedgerIdSearch Then
                         DGV.Rows(rowIndex).Selected = True
                         DGV.CurrentCell = DGV.Rows(rowIndex).Cells("lname")
                         record_found = True
