@@ -218,7 +218,7 @@ Partial Public Class AllLedgerFormNew
                 btnFiltCancel_Click(btnFiltCancel, New System.EventArgs())
                 pleasewaitform.Close() : WaitShadow.Close()
             End If
-        Catch ex As Exception : MsgBox(ex.ToString)
+        Catch ex As Exception : pleasewaitform.Close() : WaitShadow.Close() : MsgBox(ex.ToString)
         End Try
         ' These lines run after success or after a caught error, so the form is always re-enabled
         ' and the detail labels follow the current row.
