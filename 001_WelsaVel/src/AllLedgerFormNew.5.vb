@@ -54,7 +54,10 @@ Partial Public Class AllLedgerFormNew
                 txtFiltFrom.Focus()
                 Exit Sub
             End If
-            Date.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1)
+            If Not Date.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1) Then
+                txtFiltFrom.Text = Format(CDate(txtFiltFrom.Text), "dd-MM-yyyy")
+                Date.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1)
+            End If
             ' Mid(…, 1, 5) keeps the "dd-MM-" part and only the year is swapped. A date before the
             ' year start gets the end year, and one after the year end gets the start year. The
             ' loop repeats until the parsed date falls between financialyearfrom and
@@ -84,7 +87,11 @@ Partial Public Class AllLedgerFormNew
             txtFiltTo.Focus()
             Exit Sub
         End If
-        Date.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1)
+        If Not Date.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1) Then
+            Date.TryParse(txtFiltTo.Text, DateCulture, Globalization.DateTimeStyles.None, MyDate1)
+            txtFiltTo.Text = Format(MyDate1, "dd-MM-yyyy")
+            Date.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1)
+        End If
         Do While Not ((MyDate1 >= financialyearfrom) And (MyDate1 <= financialyearto))
             If MyDate1 < financialyearfrom Then
                 txtFiltTo.Text = Mid(txtFiltTo.Text, 1, 5) & Year(financialyearto)
@@ -181,7 +188,7 @@ Partial Public Class AllLedgerFormNew
 
     Public Sub Balance_Upto()
         Dim mynewbalance As Double
-        Dim mycn As OleDbConnection
+        Dim mycn As OleDbConnection = Nothing
         Dim cmd As OleDbCommand
 
         Try
@@ -273,6 +280,8 @@ Partial Public Class AllLedgerFormNew
                 Next
             Next
         Catch ex As Exception
+            If mycn IsNot Nothing Then mycn.Close()
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
     End Sub
