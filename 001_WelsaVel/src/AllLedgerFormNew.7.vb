@@ -293,8 +293,10 @@ Partial Public Class AllLedgerFormNew
         End Try
         ' The current cell is moved to the top visible row so the selection follows the scroll.
         ' The selection handler is then raised by hand.
-        DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("lname")
-        DGV.Focus()
-        DGV_SelectionChanged(DGV, New System.EventArgs)
+        If DGV.Rows.Count > 0 Then
+            DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("lname")
+            DGV.Focus()
+            DGV_SelectionChanged(DGV, New System.EventArgs)
+        End If
     End Sub
 End Class
