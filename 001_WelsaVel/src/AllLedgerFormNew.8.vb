@@ -102,15 +102,18 @@ Partial Public Class AllLedgerFormNew
                             conn = New OleDbConnection
                             conn.ConnectionString = connectionString
                             conn.Open()
-                            Dim myComm As String = String.Empty
-                            myComm = "select opening,optype,debit,credit,balance,baltype from ledgername where id=? "
-                            oleDbAdapter = New OleDbDataAdapter(myComm, conn)
-                            ' OLE DB binds "?" placeholders by position, so the "@id" name does
-                            ' not matter; only the order of parameters does.
-                            oleDbAdapter.SelectCommand.Parameters.AddWithValue("@id", DGV.Item("id", i).Value & "")
-                            oleDbDataSet = New DataSet()
-                            oleDbAdapter.Fill(oleDbDataSet, "item")
-                            conn.Close()
+                            Try
+                                Dim myComm As String = String.Empty
+                                myComm = "select opening,optype,debit,credit,balance,baltype from ledgername where id=? "
+                                oleDbAdapter = New OleDbDataAdapter(myComm, conn)
+                                ' OLE DB binds "?" placeholders by position, so the "@id" name does
+                                ' not matter; only the order of parameters does.
+                                oleDbAdapter.SelectCommand.Parameters.AddWithValue("@id", DGV.Item("id", i).Value & "")
+                                oleDbDataSet = New DataSet()
+                                oleDbAdapter.Fill(oleDbDataSet, "item")
+                            Finally
+                                conn.Close()
+                            End Try
                             If oleDbDataSet.Tables("item").Rows.Count > 0 Then
                                 Dim balRow As DataRow = oleDbDataSet.Tables("item").Rows(0)
                                 ' The live balances are written back into the current row before
@@ -164,12 +167,14 @@ Partial Public Class AllLedgerFormNew
         Dim param As Images = e.Argument
         If param.myImageLocal.Length = 0 Then
             If (Image1.Image.ToString() <> My.Resources.nophotoicon.ToString()) Then
-                Image1.Image = My.Resources.nophotoicon
+                SetImage1(My.Resources.nophotoicon)
             Else
-                Image1.Image = My.Resources.nophotoicon
+                SetImage1(My.Resources.nophotoicon)
             End If
         ElseIf File.Exists(MyPhotoReducedFolder & param.myImageLocal) Then
-            Image1.Image = Bitmap.FromFile(MyPhotoReducedFolder & param.myImageLocal)
+            Using fileImage As System.Drawing.Image = Bitmap.FromFile(MyPhotoReducedFolder & param.myImageLocal)
+                SetImage1(New Bitmap(fileImage))
+            End Using
         Else
 
             If setupmodule.Setting.ImageCategarytoServer = "Y" Then
@@ -182,15 +187,26 @@ Partial Public Class AllLedgerFormNew
                            System.Net.NetworkCredential(ServInfo.ftpUser, ServInfo.ftpPass)
                         Dim dlfilep As String = "ftp://" & ServInfo.ftpHost & "/" & ServInfo.imgUpload & "/" & param.myImageLocal
                         Dim fileData As Byte() = request.DownloadData(dlfilep)
-                        Dim filell As FileStream = File.Create(MyPhotoReducedFolder & param.myImageLocal)
-                        filell.Write(fileData, 0, fileData.Length)
-                        filell.Close()
+                        Using filell As FileStream = File.Create(MyPhotoReducedFolder & param.myImageLocal)
+                            filell.Write(fileData, 0, fileData.Length)
+                        End Using
                     End If
 
                 Catch ex As Exception
                 End Try
             End If
         End If
+    End Sub
+    Private Sub SetImage1(img As System.Drawing.Image)
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of System.Drawing.Image)(AddressOf SetImage1), img)
+            Return
+        End If
+        Dim oldImage As System.Drawing.Image = Image1.Image
+        Image1.Image = img
+        ' While the photo viewer is open (the form is disabled) it may show the old image, so it is
+        ' then left to the garbage collector.
+        If oldImage IsNot Nothing AndAlso oldImage IsNot img AndAlso Me.Enabled Then oldImage.Dispose()
     End Sub
     ''' <summary>
     ''' Highlights the first case-insensitive match of lblSearch inside data cells of the lname and
