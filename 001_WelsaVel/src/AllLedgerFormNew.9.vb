@@ -56,21 +56,21 @@ Partial Public Class AllLedgerFormNew
                             cntCol += 1
                             ' The text format is set before the value so Excel keeps the account
                             ' number as typed, with leading zeros and no exponent form.
-                            oSheet.Cells(cntRow, cntCol).style.numberformat = "@"
+                            oSheet.Cells(cntRow, cntCol).NumberFormat = "@"
                             oSheet.Cells(cntRow, cntCol).Value = CompBank1Acno
                             cntCol += 1
                             oSheet.Cells(cntRow, cntCol).Value = compname
                             cntCol += 1
                             oSheet.Cells(cntRow, cntCol).Value = "Salary"
                             cntCol += 1
-                            oSheet.Cells(cntRow, cntCol).style.numberformat = "#"
+                            oSheet.Cells(cntRow, cntCol).NumberFormat = "#"
                             oSheet.Cells(cntRow, cntCol).Value = 0
                             cntCol += 1
                             oSheet.Cells(cntRow, cntCol).Value = line("lname")
                             cntCol += 1
                             ' Text format for the same reason as the company account, so the payee
                             ' account digits survive.
-                            oSheet.Cells(cntRow, cntCol).style.numberformat = "@"
+                            oSheet.Cells(cntRow, cntCol).NumberFormat = "@"
                             oSheet.Cells(cntRow, cntCol).Value = line("bankacc")
                             cntCol += 1
                             oSheet.Cells(cntRow, cntCol).Value = line("bankifsc")
@@ -95,6 +95,11 @@ Partial Public Class AllLedgerFormNew
             releaseObject(oBook)
             releaseObject(oSheet)
         Catch ex As Exception
+            If oBook IsNot Nothing Then oBook.Close(False)
+            oExcel.Quit()
+            releaseObject(oSheet)
+            releaseObject(oBook)
+            releaseObject(oExcel)
             MsgBox(ex.ToString)
         Finally
             oExcel = Nothing
@@ -131,56 +136,66 @@ Partial Public Class AllLedgerFormNew
     End Sub
     Private Sub pbWhatsApp_Click(sender As Object, e As EventArgs) Handles pbWhatsApp.Click
         Me.Enabled = False
-        WaitShadow.Show()
-        WaitShadow.ShadoAlign(pleasewaitform)
-        pleasewaitform.lblMsg1.Text = "Please Relaxe"
-        pleasewaitform.lblMsg2.Text = "Sending"
-        Dim myMsg1 As String = "Dear Sir," & vbCrLf & "Your closing balance is *" & DGV.Item("balance", DGV.CurrentRow.Index).Value & " " & DGV.Item("baltype", DGV.CurrentRow.Index).Value & "*" & vbCrLf & "Thanks" & vbCrLf & "_from_" & vbCrLf & GetWhatsAppCompanyInfo()
-        Dim templeText As String = Get_SmsTemplate(30)
-        If templeText.Length > 0 Then
-            ' Each bracketed placeholder is wrapped in asterisks so WhatsApp shows the filled-in
-            ' value in bold.
-            templeText = Replace(templeText, "[", "*[", , , CompareMethod.Binary)
-            templeText = Replace(templeText, "]", "]*", , , CompareMethod.Binary)
-            myMsg1 = Design_Template(templeText)
-        End If
-        ' The phone column is used first, and mobile only when phone is blank.
-        Dim myMob As String = Me.DGV.Item("phone", Me.DGV.CurrentRow.Index).Value & String.Empty
-        If myMob.Trim.Length = 0 Then
-            myMob = Me.DGV.Item("mobile", Me.DGV.CurrentRow.Index).Value & String.Empty
-        End If
-        ' Encoding comes after the template step, so placeholders are filled in before encoding.
-        myMsg1 = System.Web.HttpUtility.UrlEncode(myMsg1)
-        SendWhatsAppMessage(myMob, myMsg1, "", "", "", "")
-        pleasewaitform.Close()
-        WaitShadow.Close()
-        Me.Enabled = True
+        Try
+            WaitShadow.Show()
+            WaitShadow.ShadoAlign(pleasewaitform)
+            pleasewaitform.lblMsg1.Text = "Please Relaxe"
+            pleasewaitform.lblMsg2.Text = "Sending"
+            Dim myMsg1 As String = "Dear Sir," & vbCrLf & "Your closing balance is *" & DGV.Item("balance", DGV.CurrentRow.Index).Value & " " & DGV.Item("baltype", DGV.CurrentRow.Index).Value & "*" & vbCrLf & "Thanks" & vbCrLf & "_from_" & vbCrLf & GetWhatsAppCompanyInfo()
+            Dim templeText As String = Get_SmsTemplate(30)
+            If templeText.Length > 0 Then
+                ' Each bracketed placeholder is wrapped in asterisks so WhatsApp shows the filled-in
+                ' value in bold.
+                templeText = Replace(templeText, "[", "*[", , , CompareMethod.Binary)
+                templeText = Replace(templeText, "]", "]*", , , CompareMethod.Binary)
+                myMsg1 = Design_Template(templeText)
+            End If
+            ' The phone column is used first, and mobile only when phone is blank.
+            Dim myMob As String = Me.DGV.Item("phone", Me.DGV.CurrentRow.Index).Value & String.Empty
+            If myMob.Trim.Length = 0 Then
+                myMob = Me.DGV.Item("mobile", Me.DGV.CurrentRow.Index).Value & String.Empty
+            End If
+            ' Encoding comes after the template step, so placeholders are filled in before encoding.
+            myMsg1 = System.Web.HttpUtility.UrlEncode(myMsg1)
+            SendWhatsAppMessage(myMob, myMsg1, "", "", "", "")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+        End Try
     End Sub
     Private Sub PbShare_Click(sender As Object, e As EventArgs) Handles PbShare.Click
         Me.Enabled = False
-        WaitShadow.Show()
-        WaitShadow.ShadoAlign(pleasewaitform)
-        pleasewaitform.lblMsg1.Text = "Please Relaxe"
-        pleasewaitform.lblMsg2.Text = "Sending"
+        Try
+            WaitShadow.Show()
+            WaitShadow.ShadoAlign(pleasewaitform)
+            pleasewaitform.lblMsg1.Text = "Please Relaxe"
+            pleasewaitform.lblMsg2.Text = "Sending"
 
-        Dim ser As New System.Web.Script.Serialization.JavaScriptSerializer
-        ' This serializes to an object with a single eKyc member, whose appname is always
-        ' WhatsApp.
-        Dim objm = New With {.eKyc = New With {.compname = compname, .city = compcity, .loginid = CuInfo.licNo, .branch = compid, .appname = "WhatsApp"}}
-        Dim jsonStr As String = ser.Serialize(objm)
+            Dim ser As New System.Web.Script.Serialization.JavaScriptSerializer
+            ' This serializes to an object with a single eKyc member, whose appname is always
+            ' WhatsApp.
+            Dim objm = New With {.eKyc = New With {.compname = compname, .city = compcity, .loginid = CuInfo.licNo, .branch = compid, .appname = "WhatsApp"}}
+            Dim jsonStr As String = ser.Serialize(objm)
 
-        Dim ws As New appLoginSer.appLoginSer1
-        Dim myMsg1 As String = ws.GetAppShareMessage(jsonStr)
+            Dim ws As New appLoginSer.appLoginSer1
+            Dim myMsg1 As String = ws.GetAppShareMessage(jsonStr)
 
-        myMsg1 = System.Web.HttpUtility.UrlEncode(myMsg1)
+            myMsg1 = System.Web.HttpUtility.UrlEncode(myMsg1)
 
-        Dim myMob As String = Me.DGV.Item("phone", Me.DGV.CurrentRow.Index).Value & String.Empty
-        If myMob.Trim.Length = 0 Then
-            myMob = Me.DGV.Item("mobile", Me.DGV.CurrentRow.Index).Value & String.Empty
-        End If
-        SendWhatsAppMessage(myMob, myMsg1, "", "", "", "")
-        pleasewaitform.Close()
-        WaitShadow.Close()
-        Me.Enabled = True
+            Dim myMob As String = Me.DGV.Item("phone", Me.DGV.CurrentRow.Index).Value & String.Empty
+            If myMob.Trim.Length = 0 Then
+                myMob = Me.DGV.Item("mobile", Me.DGV.CurrentRow.Index).Value & String.Empty
+            End If
+            SendWhatsAppMessage(myMob, myMsg1, "", "", "", "")
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+        End Try
     End Sub
 End Class
