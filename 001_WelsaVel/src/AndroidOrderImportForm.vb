@@ -33,6 +33,7 @@ Public Class AndroidOrderImportForm
     ''' </summary>
     Public Sub DataBaseforImport()
         Try
+            ImportCon.Dispose()
             ImportCon = New OleDbConnection
             If ImportDataFrom = "server" Then
                 ImportCon.ConnectionString = "Provider=SQLOLEDB;Data Source=" & ImportServerPath & ";Initial Catalog=" & ImportServerDataBase & ";uid=" & ImportServerUserId & ";password=" & ImportServerUserPass
@@ -132,10 +133,9 @@ Public Class AndroidOrderImportForm
             If reply = vbYes Then
                 ' The grid is disabled so key presses cannot change marks during the import.
                 DGV.Enabled = False
-                ' Download_Order returns here at its first Await, so the next lines run while
-                ' orders are still being imported.
+                ' Download_Order returns here at its first Await and re-enables the grid itself
+                ' once the import has ended.
                 Download_Order()
-                DGV.Enabled = True
             End If
             DGV.Focus()
         End If
@@ -358,7 +358,9 @@ Public Class AndroidOrderImportForm
                 End If
             Else
                 Try
+                    Dim oldImage As Drawing.Image = Image1.Image
                     Image1.Image = Drawing.Image.FromFile(DGV.Item("img", DGV.CurrentRow.Index).Value)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
 
                 Catch ex As Exception
                     Image1.Image = My.Resources.nophotoicon
@@ -505,6 +507,7 @@ Public Class AndroidOrderImportForm
         Dim impcon As New OleDbConnection
         impcon.ConnectionString = connectionString
         impcon.Open()
+        Try
 
         ' The loop's own counter: Module1's Public i (an Object) is also set by the transaction form while it loads.
         For I As Integer = 0 To DGV.Rows.Count - 1
@@ -569,13 +572,16 @@ Public Class AndroidOrderImportForm
 
             End If
         Next
-        impcon.Close()
+        Finally
+            impcon.Close()
+        End Try
         pleasewaitform.Close()
         WaitShadow.Close()
 
         ' The reload rebuilds the grid from the service and clears all marks.
         Load_DGV_Order()
         Me.Enabled = True
+        DGV.Enabled = True
         DGV.Focus()
     End Sub
 #End Region
