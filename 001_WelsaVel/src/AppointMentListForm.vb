@@ -162,7 +162,7 @@ Public Class AppointMentListForm
                         .Cells("type").Value = row.Item("atype")
                         .Cells("status").Value = row.Item("status")
                         .Cells("duration").Value = row.Item("duration")
-                        .Cells("start").Value = Format(row.Item("starttime"), "dd-MM-yyy hh:mm")
+                        .Cells("start").Value = Format(row.Item("starttime"), "dd-MM-yyyy HH:mm")
                         .Cells("remind").Value = row.Item("reminder")
                         .Cells("srno").Value = row.Item("serial")
                     End With
@@ -176,6 +176,8 @@ Public Class AppointMentListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            mycon.Close()
         End Try
 
     End Sub
@@ -204,7 +206,7 @@ Public Class AppointMentListForm
             ' These are the defaults for a new appointment, with the start set to the viewed day
             ' and the current time.
             txtDuration.Text = "05:00"
-            txtStart.Text = Format(myCurrDate, "dd-MM-yyyy") & Format(TimeOfDay, "HH:mm")
+            txtStart.Text = Format(myCurrDate, "dd-MM-yyyy") & " " & Format(TimeOfDay, "HH:mm")
             txtReminder.Text = "15"
             txtTopic.Focus()
             Exit Sub
@@ -239,7 +241,7 @@ Public Class AppointMentListForm
                 Dim com5 As New OleDbCommand
                 com5 = New OleDbCommand
                 com5.Connection = adocon
-                mysql5 = "delete from CALENDER where serial=?"
+                mysql5 = "delete from CALENDER where serial=? and misc1='aptm'"
                 com5.CommandText = mysql5
                 com5.Parameters.AddWithValue("@sr", mySrno)
                 com5.ExecuteNonQuery()
@@ -312,6 +314,7 @@ Public Class AppointMentListForm
         Dim adocon As New OleDbConnection
         adocon.ConnectionString = connectionStringLogin
         adocon.Open()
+        Try
         If meAs = "new" Then
             ' When the start text is not a valid date, nothing is inserted and no message is
             ' shown. The refresh below still runs.
@@ -358,7 +361,7 @@ Public Class AppointMentListForm
                 Dim mysql As String
                 ' Parameters bind by position, so @sr has to be added last to match the trailing
                 ' "where serial=?".
-                mysql = "update CALENDER set apointment=?,dsc=?,atype=?,status=?,duration=?,starttime=?,apdate=?,reminder=?,[user]=?,misc1=?,misc2=? where serial=?"
+                mysql = "update CALENDER set apointment=?,dsc=?,atype=?,status=?,duration=?,starttime=?,apdate=?,reminder=?,[user]=?,misc1=?,misc2=? where serial=? and misc1='aptm'"
                 cmd = New OleDbCommand
                 cmd.Connection = adocon
                 cmd.CommandText = mysql
@@ -377,6 +380,9 @@ Public Class AppointMentListForm
                 cmd.ExecuteNonQuery()
             End If
         End If
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
         Try
             Dim cdm2 As New OleDbCommand
             cdm2 = New OleDbCommand
