@@ -45,7 +45,7 @@ Public Class AutoCompUC
            Or i = 1 Or i = 22 Or i = 5 Or i = 20 Or i = 24 _
            Or i = 4 Or i = 6 Or i = 43 Or i = 7 Or i = 18) Then
 
-            If Not i = Keys.Enter And Not i = Keys.Escape And Not i = 113 And (Not i = 114 Or e.KeyChar = "r") Then
+            If Not i = Keys.Enter And Not i = Keys.Escape And (Not i = 113 Or e.KeyChar = "q") And (Not i = 114 Or e.KeyChar = "r") Then
                 If i = Keys.Back Then
                     ' Backspace drops the last character and is skipped when the box is empty.
                     If Len(MyObjectFrom.Text) > 0 Then MyObjectFrom.Text = Mid(MyObjectFrom.Text, 1, Len(MyObjectFrom.Text) - 1)
