@@ -18,6 +18,8 @@ Partial Public Class AutoUploadDataToServerForm
             conn.ConnectionString = conString
             conn.Open()
         Catch ex As Exception
+            MsgBox("Could not connect to the server. Data was not uploaded." & vbCrLf & ex.Message)
+            Exit Sub
         End Try
 
         cmd = New OleDbCommand
@@ -26,7 +28,12 @@ Partial Public Class AutoUploadDataToServerForm
 
         Dim mylocal As New OleDbConnection
         mylocal.ConnectionString = CompanyModule.connectionString
-        mylocal.Open()
+        Try
+            mylocal.Open()
+        Catch ex As Exception
+            conn.Close()
+            Throw
+        End Try
         Dim SyncServx As New appLoginSer.appLoginSer1
 
 
@@ -229,7 +236,7 @@ Partial Public Class AutoUploadDataToServerForm
 
 
         Catch ex As Exception
-
+            MsgBox("Ledger upload did not complete." & vbCrLf & ex.Message)
         End Try
 
         cmd = New OleDbCommand
@@ -577,7 +584,7 @@ Partial Public Class AutoUploadDataToServerForm
                             cmd = New OleDbCommand
                             cmd.Connection = mylocal
                             cmd.CommandText = "update customer set syncs='U' where cid=? "
-                            cmd.Parameters.AddWithValue("@cid", drw.Item("id"))
+                            cmd.Parameters.AddWithValue("@cid", drw.Item("cid"))
                             cmd.ExecuteNonQuery()
                         Catch ex As Exception
 
