@@ -100,6 +100,8 @@ Partial Public Class AutoUploadDataToServerForm
             Dim delcommandtext As String = String.Empty
             Dim detcmdtext As String = String.Empty
             Dim detdelcmdtext As String = String.Empty
+            Dim pendingUpdates As New System.Collections.Generic.List(Of OleDbCommand)
+            Dim uploadFailed As Boolean = False
             For Each RowM As DataRow In LOCAL_MDIS.Rows
                 checkupdate = False
 
@@ -155,16 +157,16 @@ Partial Public Class AutoUploadDataToServerForm
                             cmdLocal.CommandText += " and challan=? "
                             cmdLocal.Parameters.AddWithValue("@challan", RowM.Item("challan"))
                         End If
-                        cmdLocal.ExecuteNonQuery()
+                        pendingUpdates.Add(cmdLocal)
                     Catch ex As Exception
                         MsgBox(RowM.Item("vcn") & RowM.Item("challan") & " is Not Updated to Server")
                     End Try
                     Dim delseelct As String = "voucher=" & RowM.Item("voucher") & "  "
                     ' select related items 
                     If RowM.Item("account") = "Y" Then
-                        delseelct += " and vcn='" & RowM.Item("vcn") & "' "
+                        delseelct += " and vcn='" & RowM.Item("vcn").ToString().Replace("'", "''") & "' "
                     ElseIf RowM.Item("account") = "N" Or RowM.Item("account") = "C" Then
-                        delseelct += " and vcn='" & RowM.Item("challan") & "' "
+                        delseelct += " and vcn='" & RowM.Item("challan").ToString().Replace("'", "''") & "' "
                     End If
 
 
@@ -220,6 +222,7 @@ Partial Public Class AutoUploadDataToServerForm
                     app.UploadDataToServer_QueryExecution(SP, SDB, SUI, SUP, CuInfo.licNo, compid, commandtext)
                     Dim resultmsg As String = app.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_mdis(" & strText & ") Values(" & strvalues & ")", strTypes, delcommandtext)
                     If Trim(resultmsg) <> "Submited Succesfuly!" Then
+                        uploadFailed = True
                         MsgBox(resultmsg)
                     End If
                     commandtext = String.Empty
@@ -233,6 +236,7 @@ Partial Public Class AutoUploadDataToServerForm
                     app.UploadDataToServer_QueryExecution(SP, SDB, SUI, SUP, CuInfo.licNo, compid, detcmdtext)
                     Dim resultmsg As String = app.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_dis(" & detstrText & ") Values(" & detstrvalues & ")", detstrTypes, detdelcmdtext)
                     If Trim(resultmsg) <> "Submited Succesfuly!" Then
+                        uploadFailed = True
                         MsgBox(resultmsg)
                     End If
                     detcmdtext = String.Empty
@@ -252,6 +256,7 @@ Partial Public Class AutoUploadDataToServerForm
                 app.UploadDataToServer_QueryExecution(SP, SDB, SUI, SUP, CuInfo.licNo, compid, commandtext)
                 Dim resultmsg As String = app.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_mdis(" & strText & ") Values(" & strvalues & ")", strTypes, delcommandtext)
                 If Trim(resultmsg) <> "Submited Succesfuly!" Then
+                    uploadFailed = True
                     MsgBox(resultmsg)
                 End If
                 commandtext = String.Empty
@@ -265,6 +270,7 @@ Partial Public Class AutoUploadDataToServerForm
                 app.UploadDataToServer_QueryExecution(SP, SDB, SUI, SUP, CuInfo.licNo, compid, detcmdtext)
                 Dim resultmsg As String = app.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_dis(" & detstrText & ") Values(" & detstrvalues & ")", detstrTypes, detdelcmdtext)
                 If Trim(resultmsg) <> "Submited Succesfuly!" Then
+                    uploadFailed = True
                     MsgBox(resultmsg)
                 End If
                 detcmdtext = String.Empty
@@ -273,6 +279,12 @@ Partial Public Class AutoUploadDataToServerForm
 
                 checkupdatedetail = True
             End If
+            If uploadFailed = False Then
+                For Each cmdUpd As OleDbCommand In pendingUpdates
+                    cmdUpd.ExecuteNonQuery()
+                Next
+            End If
+            pendingUpdates.Clear()
             commandtext = String.Empty
             delcommandtext = String.Empty
             detcmdtext = String.Empty
@@ -317,9 +329,9 @@ Partial Public Class AutoUploadDataToServerForm
 
                     Dim delseelct As String = "voucher=" & RowM.Item("voucher") & "  "
                     If RowM.Item("account") = "Y" Then
-                        delseelct += " and vcn='" & RowM.Item("vcn") & "' "
+                        delseelct += " and vcn='" & RowM.Item("vcn").ToString().Replace("'", "''") & "' "
                     ElseIf RowM.Item("account") = "N" Or RowM.Item("account") = "C" Then
-                        delseelct += " and vcn='" & RowM.Item("challan") & "' "
+                        delseelct += " and vcn='" & RowM.Item("challan").ToString().Replace("'", "''") & "' "
                     End If
                     Dim rows() As DataRow = tbldetailOffline.Select(delseelct)
                     For Each Rowdd As DataRow In rows
@@ -360,10 +372,10 @@ Partial Public Class AutoUploadDataToServerForm
                     checkupdate = True
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
         cnLocal.Close()
         Try
