@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Collections.Generic
 Partial Public Class AutoUploadDataToServerForm
     Inherits Form
 
@@ -46,6 +47,7 @@ Partial Public Class AutoUploadDataToServerForm
 
             Dim isTableExist As Boolean = sync_CheckDataTables(dt, "vouchers", "voucher", cnFrom)
             sync_CheckDataTables(dt, "ordervouchers", "voucher", cnFrom)
+            Dim syncedVouchers As New List(Of Object())
 
             Dim icc As Integer = 0
             Dim SQLcolNMS As String = String.Empty
@@ -99,11 +101,7 @@ Partial Public Class AutoUploadDataToServerForm
                         n = 0
                         queryString1 += ";;mdrow;;"
 
-                        cmd = New OleDbCommand
-                        cmd.Connection = cn
-                        cmd.CommandText = "update vouchers set syncs='U' WHERE voucher=?"
-                        cmd.Parameters.AddWithValue("@voucher", dr.Item("voucher"))
-                        cmd.ExecuteNonQuery()
+                        syncedVouchers.Add(New Object() {dr.Item("voucher")})
                     Catch ex As Exception
                         MsgBox(dr.Item("vchno") & " is Not Updated to Server")
                     End Try
@@ -113,7 +111,10 @@ Partial Public Class AutoUploadDataToServerForm
                     Dim str23 As String = loginSer.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_vouchers(" & SQLcolNMS & ") Values(" & SQLcolNMSVAL & ")", dataTypeStr, queryString1)
                     If Trim(str23) <> "Submited Succesfuly!" Then
                         MsgBox(str23)
+                    Else
+                        markRowsSynced(cn, "update vouchers set syncs='U' WHERE voucher=?", syncedVouchers)
                     End If
+                    syncedVouchers.Clear()
                     queryString = String.Empty
                     queryString1 = String.Empty
                     rc = 0
@@ -128,7 +129,10 @@ Partial Public Class AutoUploadDataToServerForm
                 Dim str22 As String = loginSer.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_vouchers(" & SQLcolNMS & ") Values(" & SQLcolNMSVAL & ")", dataTypeStr, queryString1)
                 If Trim(str22) <> "Submited Succesfuly!" Then
                     MsgBox(str22)
+                Else
+                    markRowsSynced(cn, "update vouchers set syncs='U' WHERE voucher=?", syncedVouchers)
                 End If
+                syncedVouchers.Clear()
                 queryString = String.Empty
                 queryString1 = String.Empty
                 rc = 0
@@ -171,10 +175,10 @@ Partial Public Class AutoUploadDataToServerForm
                 End If
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         'sync pending
@@ -188,6 +192,7 @@ Partial Public Class AutoUploadDataToServerForm
 
 
             Dim isTableExist As Boolean = sync_CheckDataTables(dt, "pendings", "voucher", cnFrom)
+            Dim syncedPendings As New List(Of Object())
 
             Dim icc As Integer = 0
             Dim SQLcolNMS As String = String.Empty
@@ -238,12 +243,7 @@ Partial Public Class AutoUploadDataToServerForm
                         t = 0
                         queryString_Send += ";;mdrow;;"
 
-                        cmd = New OleDbCommand
-                        cmd.Connection = cn
-                        cmd.CommandText = "update pendings set syncs='U' where voucher=? and svoucher=?  "
-                        cmd.Parameters.AddWithValue("@voucher", dr.Item("voucher"))
-                        cmd.Parameters.AddWithValue("@svoucher", dr.Item("svoucher"))
-                        cmd.ExecuteNonQuery()
+                        syncedPendings.Add(New Object() {dr.Item("voucher"), dr.Item("svoucher")})
                     Catch ex As Exception
                         MsgBox("Outstanding is Not Updated to Server")
                     End Try
@@ -253,7 +253,10 @@ Partial Public Class AutoUploadDataToServerForm
                     Dim str23 As String = loginSer.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pendings(" & SQLcolNMS & ") Values(" & SQLcolNMSVAL & ")", dataTypeStr, queryString_Send)
                     If Trim(str23) <> "Submited Succesfuly!" Then
                         MsgBox(str23)
+                    Else
+                        markRowsSynced(cn, "update pendings set syncs='U' where voucher=? and svoucher=?  ", syncedPendings)
                     End If
+                    syncedPendings.Clear()
                     queryString2 = String.Empty
                     queryString_Send = String.Empty
                     rc = 0
@@ -268,7 +271,10 @@ Partial Public Class AutoUploadDataToServerForm
                 Dim str23 As String = loginSer.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pendings(" & SQLcolNMS & ") Values(" & SQLcolNMSVAL & ")", dataTypeStr, queryString_Send)
                 If Trim(str23) <> "Submited Succesfuly!" Then
                     MsgBox(str23)
+                Else
+                    markRowsSynced(cn, "update pendings set syncs='U' where voucher=? and svoucher=?  ", syncedPendings)
                 End If
+                syncedPendings.Clear()
                 queryString2 = String.Empty
                 rc = 0
                 insertedSmall = True
@@ -310,10 +316,10 @@ Partial Public Class AutoUploadDataToServerForm
                 End If
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
         'sync pend
@@ -327,6 +333,7 @@ Partial Public Class AutoUploadDataToServerForm
 
 
             Dim isTableExist As Boolean = sync_CheckDataTables(dt, "pend", "voucher", cnFrom)
+            Dim syncedPend As New List(Of Object())
 
             Dim icc As Integer = 0
             Dim SQLcolNMS As String = String.Empty
@@ -372,12 +379,7 @@ Partial Public Class AutoUploadDataToServerForm
                     t = 0
                     queryString2_Send += ";;mdrow;;"
 
-                    cmd = New OleDbCommand
-                    cmd.Connection = cn
-                    cmd.CommandText = "update pend set syncs='U' where voucher=? and svoucher=?  "
-                    cmd.Parameters.AddWithValue("@voucher", dr.Item("voucher"))
-                    cmd.Parameters.AddWithValue("@svoucher", dr.Item("svoucher"))
-                    cmd.ExecuteNonQuery()
+                    syncedPend.Add(New Object() {dr.Item("voucher"), dr.Item("svoucher")})
 
                 End If
                 If rc Mod 100 = 0 And (queryString1_Send.Length > 0 Or queryString2_Send.Length > 0) Then
@@ -385,7 +387,10 @@ Partial Public Class AutoUploadDataToServerForm
                     Dim str23 As String = loginSer.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pend(" & SQLcolNMS & ") Values(" & SQLcolNMSVAL & ")", dataTypeStr, queryString2_Send)
                     If Trim(str23) <> "Submited Succesfuly!" Then
                         MsgBox(str23)
+                    Else
+                        markRowsSynced(cn, "update pend set syncs='U' where voucher=? and svoucher=?  ", syncedPend)
                     End If
+                    syncedPend.Clear()
                     queryString1_Send = String.Empty
                     queryString2_Send = String.Empty
                     rc = 0
@@ -400,7 +405,10 @@ Partial Public Class AutoUploadDataToServerForm
                 Dim str23 As String = loginSer.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pend(" & SQLcolNMS & ") Values(" & SQLcolNMSVAL & ")", dataTypeStr, queryString2_Send)
                 If Trim(str23) <> "Submited Succesfuly!" Then
                     MsgBox(str23)
+                Else
+                    markRowsSynced(cn, "update pend set syncs='U' where voucher=? and svoucher=?  ", syncedPend)
                 End If
+                syncedPend.Clear()
                 queryString1_Send = String.Empty
                 queryString2_Send = String.Empty
                 rc = 0
@@ -445,10 +453,10 @@ Partial Public Class AutoUploadDataToServerForm
                 End If
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
@@ -460,6 +468,16 @@ Partial Public Class AutoUploadDataToServerForm
         End Try
 
 
+    End Sub
+
+    Private Sub markRowsSynced(ByVal cn As OleDbConnection, ByVal sql As String, ByVal rows As List(Of Object()))
+        For Each keys As Object() In rows
+            Dim upd As New OleDbCommand(sql, cn)
+            For i As Integer = 0 To keys.Length - 1
+                upd.Parameters.AddWithValue("@p" & i, keys(i))
+            Next
+            upd.ExecuteNonQuery()
+        Next
     End Sub
 
 End Class
