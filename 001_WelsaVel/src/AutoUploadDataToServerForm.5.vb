@@ -24,9 +24,19 @@ Partial Public Class AutoUploadDataToServerForm
             Dim da = New OleDb.OleDbDataAdapter(cmdSql)
             da.Fill(dtSql)
         Catch ex As Exception
-            ' A failed read, such as when the table does not exist yet, leads to creating it
-            ' below.
-            dtDate = "YES"
+            ' A failed read leads to creating the table below only when it does not exist yet;
+            ' otherwise its column layout is read without the filter.
+            Dim tblsSql = conSql.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, "l" & CuInfo.licNo & "_" & compid & "_" & tName, "TABLE"})
+            If tblsSql Is Nothing OrElse tblsSql.Rows.Count = 0 Then
+                dtDate = "YES"
+            Else
+                cmdSql = New OleDbCommand
+                cmdSql.Connection = conSql
+                cmdSql.CommandText = "select * from l" & CuInfo.licNo & "_" & compid & "_" & tName & " where 1=0"
+                dtSql = New Data.DataTable
+                Dim daLayout = New OleDb.OleDbDataAdapter(cmdSql)
+                daLayout.Fill(dtSql)
+            End If
         End Try
         ' Only the number of columns is compared, so a renamed or retyped column with the same
         ' count keeps the old server table.
@@ -293,9 +303,11 @@ Partial Public Class AutoUploadDataToServerForm
     Dim oldComplete As Boolean
     Private Sub Timer1_Tick(sender As Object, e As EventArgs)
         ' Times are minutes since midnight. If the form loaded at 10:15 (615), the first run can
-        ' start at 10:17 (617 > 616). oldTime is not updated afterwards, so every later tick can
-        ' start a run once the worker is idle. After midnight the count starts again from 0, so
-        ' nothing starts until it passes oldTime + 1 again.
+        ' start at 10:17 (617 > 616). oldTime is only shifted back one day after midnight, so every
+        ' later tick can start a run once the worker is idle, even after the count restarts from 0.
+        If (Now.Hour * 60) + Now.TimeOfDay.Minutes < Val(oldTime) Then
+            oldTime = Val(oldTime) - 1440
+        End If
         If Val(oldTime) + Val(1) < (Now.Hour * 60) + Now.TimeOfDay.Minutes And oldComplete = False And BackgroundWorker1.IsBusy() = False Then
             BackgroundWorker1.RunWorkerAsync()
         End If
