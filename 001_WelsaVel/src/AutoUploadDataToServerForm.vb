@@ -27,7 +27,12 @@ Partial Public Class AutoUploadDataToServerForm
         Dim appls As New appLoginSer.appLoginSer1
         Dim localCon As New System.Data.OleDb.OleDbConnection
         localCon.ConnectionString = CompanyModule.connectionString
-        localCon.Open()
+        Try
+            localCon.Open()
+        Catch ex As Exception
+            CN.Close()
+            Throw
+        End Try
         Dim LoopCount As Integer = 0
         Dim returnstr As String
         Dim flag As Boolean = 0
@@ -133,7 +138,7 @@ Partial Public Class AutoUploadDataToServerForm
                             Dim counterc As Integer = 0
                             For Each frmcol As DataColumn In dts.Columns
                                 strFieldm = strFieldm & "[" & frmcol.ColumnName & "],"
-                                typeParamm = typeParamm & frmcol.DataType.ToString & ";c" & counter & ";"
+                                typeParamm = typeParamm & frmcol.DataType.ToString & ";c" & counterc & ";"
                                 valFieldm = valFieldm & "@a" & counterc & ","
                                 counterc = counterc + 1
                             Next
@@ -201,7 +206,7 @@ Partial Public Class AutoUploadDataToServerForm
                             End If
 
                         Catch ex As Exception
-
+                            MsgBox(it("billname") & " Batch Not Updated to Server")
                         End Try
 
                     End If
@@ -297,7 +302,7 @@ Partial Public Class AutoUploadDataToServerForm
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
 
@@ -516,7 +521,7 @@ Partial Public Class AutoUploadDataToServerForm
                         cmd.ExecuteNonQuery()
 
                     Catch ex As Exception
-
+                        MsgBox(it("details") & " is Not Updated to Server")
                     End Try
 
                 End If
