@@ -12,7 +12,9 @@ Public Class BackDropPanel
     End Property
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         ' Alpha must stay within 0–255; the default 150 gives about 59% black.
-        e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(Transparancy, 0, 0, 0)), ClientRectangle)
+        Using brush As New SolidBrush(Color.FromArgb(Transparancy, 0, 0, 0))
+            e.Graphics.FillRectangle(brush, ClientRectangle)
+        End Using
 
     End Sub
 
