@@ -32,7 +32,7 @@ Public Class BackupYearForm
         End If
         If UserPowerModule.UserPower.UserForSingleCompanyYear <> "00" Then
             If compid.Length = 5 Then
-                extracondi &= " and substring(id,2,3)='" & UserPowerModule.UserPower.UserForSingleCompanyYear & "' "
+                extracondi &= " and substring(id,4,2)='" & UserPowerModule.UserPower.UserForSingleCompanyYear & "' "
             Else
                 extracondi &= " and substring(id,2,2)='" & UserPowerModule.UserPower.UserForSingleCompanyYear & "' "
             End If
@@ -161,7 +161,7 @@ Public Class BackupYearForm
                 positionatcurrent = True
             End If
         Next
-        If Not positionatcurrent Then DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
+        If Not positionatcurrent AndAlso DGV.Rows.Count > 0 Then DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
         DGV.Refresh()
         DGV.Focus()
     End Sub
@@ -228,6 +228,8 @@ Public Class BackupYearForm
                 System.IO.File.Delete(ary(i))
             Next
         Catch ex As Exception
+            WaitShadow.Close() : pleasewaitform.Close() : MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         WaitShadow.Close() : pleasewaitform.Close() : MsgBox("Backup Complete")
@@ -343,13 +345,13 @@ Public Class BackupYearForm
         End If
     End Sub
     Private Sub DGV_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV.KeyPress
-        ' 43, 45, 42 and 47 are the codes for '+', '-', '*' and '/'. Each of these keys writes
-        ' usercompany for ForUser at once, in every mode except direct.
+        ' 43, 45, 42 and 47 are the codes for '+', '-', '*' and '/'. Each of these keys sets the
+        ' check cells in every mode that has them, and in user mode writes usercompany for ForUser at once.
         Dim KeyAscii As Integer = Asc(e.KeyChar)
-        If meLoadAs <> "direct" Then
+        If Not (meLoadAs = "direct" Or meLoadAs = "CopyRatesFromOtherBranch") Then
             If KeyAscii = 43 Then
                 DGV("check", DGV.CurrentRow.Index).Value = True
-                UpdateUserCompany(ForUser, DGV("id", DGV.CurrentRow.Index).Value, True)
+                If meLoadAs = "user" Then UpdateUserCompany(ForUser, DGV("id", DGV.CurrentRow.Index).Value, True)
                 If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("check")
                     DGV.Focus()
@@ -358,7 +360,7 @@ Public Class BackupYearForm
             If KeyAscii = 45 Then
                 DGV("check", DGV.CurrentRow.Index).Value = False
 
-                UpdateUserCompany(ForUser, DGV("id", DGV.CurrentRow.Index).Value, False)
+                If meLoadAs = "user" Then UpdateUserCompany(ForUser, DGV("id", DGV.CurrentRow.Index).Value, False)
                 If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("check")
                     DGV.Focus()
@@ -370,13 +372,13 @@ Public Class BackupYearForm
                     ' Only the first change fires CheckBox1_CheckedChanged, which re-checks every
                     ' row. The loop still runs so that every id is written.
                     CheckBox1.Checked = True
-                    UpdateUserCompany(ForUser, DGV("id", i).Value, True)
+                    If meLoadAs = "user" Then UpdateUserCompany(ForUser, DGV("id", i).Value, True)
                 Next
             ElseIf KeyAscii = 47 Then
                 For i = 0 To DGV.Rows.Count - 1
                     DGV.Rows(i).Cells("check").Value = False
                     CheckBox1.Checked = False
-                    UpdateUserCompany(ForUser, DGV("id", i).Value, False)
+                    If meLoadAs = "user" Then UpdateUserCompany(ForUser, DGV("id", i).Value, False)
                 Next
             End If
         End If
@@ -448,6 +450,7 @@ Public Class BackupYearForm
             End Using
             YN = True
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Return YN
     End Function
