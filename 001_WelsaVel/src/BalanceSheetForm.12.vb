@@ -207,11 +207,12 @@ Partial Friend Class BalanceSheetForm
                     If Trim(dr("credit") & String.Empty).Length > 0 Then
                         lblLoc = New Point(685 + (100 - lblSize.Width), SetCurHeight + 16)
                         curLoc = New Point(685 + (100 - lblSize.Width) + lblSize.Width, SetCurHeight + 16)
+                        e.Graphics.DrawLine(myPen, lblLoc, curLoc)
                     ElseIf Trim(dr("debit") & String.Empty).Length > 0 Then
                         lblLoc = New Point(535 + (100 - lblSize.Width), SetCurHeight + 16)
                         curLoc = New Point(535 + (100 - lblSize.Width) + lblSize.Width, SetCurHeight + 16)
+                        e.Graphics.DrawLine(myPen, lblLoc, curLoc)
                     End If
-                    e.Graphics.DrawLine(myPen, lblLoc, curLoc)
                 End If
 
             ElseIf dr("tp") = "led" Then
