@@ -231,14 +231,7 @@ Partial Friend Class BalanceSheetForm
                 oBooks.SaveAs(ExcelFilename)
 
 
-                For Each p As Process In Process.GetProcesses
-
-                    If p.ProcessName = "EXCEL" Then
-
-                        p.Kill()
-                    End If
-
-                Next
+                oExcel.Quit()
 
 
             End If
@@ -251,6 +244,11 @@ Partial Friend Class BalanceSheetForm
             ' Errors are shown to the user and not rethrown. The Finally block still restores the
             ' cursor.
             MsgBox(ex.ToString)
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
+            releaseObject(oExcel)
+            If oBooks IsNot Nothing Then releaseObject(oBooks)
+            If oSheet IsNot Nothing Then releaseObject(oSheet)
 
         Finally
             oExcel = Nothing
