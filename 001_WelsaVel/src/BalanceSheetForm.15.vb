@@ -340,8 +340,11 @@ Partial Friend Class BalanceSheetForm
                 Dim nla As Integer = 0
 
                 prnFont1 = New Font("Arial Narrow", 9, FontStyle.Bold)
-                printCounter = printCounter + 1
-                topMargin = topMargin + 18
+                If ledCount = 0 Then
+                    printCounter = printCounter + 1
+                    topMargin = topMargin + 18
+                    ledCount = 1
+                End If
 
                 TextToPrint = Mid((row("desc_gl") & String.Empty), 1, 50)
                 prnSize1 = New SizeF(e.Graphics.MeasureString(TextToPrint, prnFont1))
