@@ -482,6 +482,13 @@ Partial Class BalanceSheetForm
             ' Any failure is shown to the user with the full exception text and is not rethrown to
             ' the caller.
             MsgBox(ex.ToString)
+            Try
+                If ApExcel IsNot Nothing AndAlso Not ApExcel.Visible Then
+                    If ApWorkBooK IsNot Nothing Then ApWorkBooK.Close(False)
+                    ApExcel.Quit()
+                End If
+            Catch
+            End Try
         Finally
             ApExcel = Nothing
             ApWorkBooK = Nothing
