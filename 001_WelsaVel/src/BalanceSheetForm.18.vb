@@ -8,8 +8,8 @@ Partial Friend Class BalanceSheetForm
 
     ''' <summary>
     ''' Builds the group summary sheet from prnDt, then acts on Open: "excel" saves and shows the
-    ''' workbook, "pdf" exports the sheet, and any other value saves it and ends every process named
-    ''' EXCEL. Throughout, col holds the sheet row and row holds the sheet column, because Cells
+    ''' workbook, "pdf" exports the sheet, and any other value saves it and quits the Excel started
+    ''' here. Throughout, col holds the sheet row and row holds the sheet column, because Cells
     ''' takes the row index first.
     ''' </summary>
     Sub export_Ledgers(ByVal Open As String)
@@ -207,13 +207,7 @@ Partial Friend Class BalanceSheetForm
                 xlWorkSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, ExcelfilenamePDF, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
-                ' This ends every process named EXCEL on the machine, not only the one started
-                ' here, so unsaved work in other Excel windows is lost.
-                For Each proc As Process In System.Diagnostics.Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
 
             releaseObject(xlApp)
@@ -221,8 +215,13 @@ Partial Friend Class BalanceSheetForm
             releaseObject(xlWorkSheet)
 
         Catch ex As Exception
-            ' On failure the releaseObject calls above are skipped. Finally only clears the local
-            ' references.
+            ' On failure the workbook is closed and Excel quit, but the releaseObject calls above
+            ' are skipped. Finally only clears the local references.
+            Try
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+            Catch
+            End Try
             MsgBox(ex.ToString)
         Finally
             xlApp = Nothing
