@@ -4,11 +4,13 @@ Imports System.ComponentModel
 Partial Class BalanceSheetForm
     Inherits System.Windows.Forms.Form
 
+    Private lastFiltOpe As String
+
     Private Sub btnFiltOk_Click(sender As System.Object, e As System.EventArgs) Handles btnFiltOk.Click
         Try
-            ' Balances are recomputed only when the upto date changed since the last run or the
-            ' from date is not the financial year start; the report views are rebuilt every time.
-            If myDateUpTo <> Convert.ToDateTime(txtFiltTo.Text) Or Convert.ToDateTime(txtFiltFrom.Text) <> financialyearfrom Then
+            ' Balances are recomputed only when the upto date or the opening option changed since the
+            ' last run or the from date is not the financial year start; the report views are rebuilt every time.
+            If myDateUpTo <> Convert.ToDateTime(txtFiltTo.Text) Or Convert.ToDateTime(txtFiltFrom.Text) <> financialyearfrom Or txtFiltOpe.Text <> lastFiltOpe Then
                 trialUptoDate = Convert.ToDateTime(txtFiltTo.Text)
                 lblUpto.Text = Format((trialUptoDate), "dd-MMM-yyyy")
                 txtDateFrom.Text = Format(Convert.ToDateTime(txtFiltFrom.Text), "dd-MM-yyyy")
@@ -134,9 +136,9 @@ Partial Class BalanceSheetForm
 
     Private Sub btnFilt_KeyDown(sender As Object, e As KeyEventArgs) Handles btnFiltOk.KeyDown, btnFiltCancel.KeyDown
         If e.KeyCode = Keys.Escape Then
-            ' Escape on the buttons re-enables DGV, not the vertical or horizontal grid that the
-            ' cancel button returns to.
-            panelFilter.Visible = False : panelShadow.Visible = False : DGV.Enabled = True : DGV.Focus()
+            ' Escape on the buttons returns to the vertical or horizontal grid, as the cancel
+            ' button does.
+            btnFiltCancel_Click(btnFiltCancel, New System.EventArgs)
         End If
     End Sub
 
@@ -158,6 +160,7 @@ Partial Class BalanceSheetForm
             If IsDate(txtFiltFrom.Text) = False Then
                 MsgBox("PLEASE FEED A VALID DATE") : e.Cancel = True : txtFiltFrom.Focus()
             Else
+                txtFiltFrom.Text = Format(CDate(txtFiltFrom.Text), "dd-MM-yyyy")
                 Dim dt As Date
                 Date.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
                 Do
@@ -186,6 +189,7 @@ Partial Class BalanceSheetForm
         If Date.TryParse(txtFiltTo.Text, DateCulture, System.Globalization.DateTimeStyles.None, enteredDate) = False Then
             MsgBox("PLEASE FEED A VALID DATE") : e.Cancel = True : txtFiltTo.Focus()
         Else
+            txtFiltTo.Text = Format(enteredDate, "dd-MM-yyyy")
             Dim dt As Date
             Date.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
             Do
@@ -269,6 +273,7 @@ Partial Class BalanceSheetForm
     Public Sub Balance_Upto()
         Try
             myDateUpTo = Convert.ToDateTime(txtFiltTo.Text)
+            lastFiltOpe = txtFiltOpe.Text
             txtDateFrom.Text = txtFiltFrom.Text : txtDateTo.Text = txtFiltTo.Text
 
             ' Every ledger except id 101 is zeroed first, so a ledger missing from the query
@@ -319,6 +324,7 @@ Partial Class BalanceSheetForm
                 Next
             Next
         Catch ex As Exception
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
