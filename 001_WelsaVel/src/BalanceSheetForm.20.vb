@@ -139,8 +139,8 @@ Partial Class BalanceSheetForm
 
 
             ' Folds the C5 opening into the C balance. The same side adds and the opposite side
-            ' subtracts. For example, C at Dr 500 with a C5 opening of Cr 200 gives 300. baltype
-            ' is not changed here.
+            ' subtracts. For example, C at Dr 500 with a C5 opening of Cr 200 gives 300. A result
+            ' below zero is stored unsigned and baltype switches to the other side.
             If txtFiltOpe.Text = "YES" Then
                 For Each dr As DataRow In dtGroup.Select("ordno='C'")
                     For Each opr As DataRow In dtGroup.Select("ordno='C5'")
@@ -156,6 +156,10 @@ Partial Class BalanceSheetForm
                             Else
                                 dr("balance") = Val(dr("balance")) + Val(opr("opning"))
                             End If
+                        End If
+                        If Val(dr("balance")) < 0 Then
+                            dr("balance") = Math.Abs(Val(dr("balance")))
+                            dr("baltype") = IIf(dr("baltype") = "Dr", "Cr", "Dr")
                         End If
                     Next
 
@@ -175,6 +179,7 @@ Partial Class BalanceSheetForm
         Dim conn1 As New OleDbConnection() : conn1.ConnectionString = Replace(connectionString, compid, "B01")
 
         conn1.Open()
+        Try
         Dim scmd As New OleDbCommand
         scmd.Connection = conn1
         scmd.CommandText = "select * from acGroup "
@@ -187,7 +192,9 @@ Partial Class BalanceSheetForm
         scmd.CommandText = "select * from ledgername"
         Dim inv1 As New OleDbDataAdapter(scmd)
         dt2 = New DataTable() : inv1.Fill(dt2)
-        conn1.Close()
+        Finally
+            conn1.Close()
+        End Try
 
         ' Remove throws for a missing column, which ends this block. The empty Catch lets the
         ' first call, when none of these columns exist, go on to add them.
@@ -238,7 +245,7 @@ Partial Class BalanceSheetForm
             For Each drD As DataRow In dt1.Rows
                 ' Rows are matched by parnam, the name text, not by ordno. Every dtGroup row with
                 ' that name receives the other company's balance.
-                For Each dr As DataRow In dtGroup.Select("parnam='" & drD("parnam") & "'")
+                For Each dr As DataRow In dtGroup.Select("parnam='" & (drD("parnam") & String.Empty).Replace("'", "''") & "'")
                     dr("balanceX") = Val(drD("balance"))
                     dr("baltypeX") = drD("baltype") & String.Empty
                     dr("totalbalX") = Val(drD("balance")) + Val(dr("balance"))
