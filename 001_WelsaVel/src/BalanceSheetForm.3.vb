@@ -266,6 +266,7 @@ Partial Class BalanceSheetForm
         DGV_GP.Columns("dsign").Visible = False
         DGV_GP.Columns("ordno").Visible = False
         DGV_GP.Columns("ind").Visible = False
+        DGV_GP.Columns("typ").Visible = False
 
 
         FormatDataGridView(DGV_GP, SharedFunctions.StyleGrid.Regular, myColor.colorMybaseBack, "Calibri", myColor.colorMybaseTextFore, myColor.colorMybaseBack, myColor.colorMybaseTextFore, 0)
@@ -341,6 +342,7 @@ Partial Class BalanceSheetForm
         DGV_GL.Columns("csign").Visible = False
         DGV_GL.Columns("ordno").Visible = False
         DGV_GL.Columns("ind").Visible = False
+        DGV_GL.Columns("typ").Visible = False
 
         FormatDataGridView(DGV_GL, SharedFunctions.StyleGrid.Regular, myColor.colorMybaseBack, "Calibri", myColor.colorMybaseTextFore, myColor.colorMybaseBack, myColor.colorMybaseTextFore, 0)
         DGV_GL.AlternatingRowsDefaultCellStyle.BackColor = System.Drawing.ColorTranslator.FromOle(RGB(myColor.colorMybaseBack.R - 10, myColor.colorMybaseBack.G - 10, myColor.colorMybaseBack.B - 10))
