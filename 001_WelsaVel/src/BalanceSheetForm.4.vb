@@ -5,6 +5,7 @@ Partial Class BalanceSheetForm
     Inherits System.Windows.Forms.Form
 
     Public Sub load_accountGroupList()
+        Dim con As New OleDbConnection
         Try
             Dim cmd As String
             ' The label totals come from these locals, which start at zero on each call.
@@ -15,7 +16,6 @@ Partial Class BalanceSheetForm
             Call DGV_Design()
 
             cmd = String.Empty
-            Dim con As New OleDbConnection
             con.ConnectionString = CompanyModule.connectionString
 
             con.Open()
@@ -103,10 +103,15 @@ Partial Class BalanceSheetForm
                 adapter.Fill(dtGlmonth)
                 If dtGlmonth.Rows.Count > 0 Then
                     rowGlmonth = dtGlmonth.Rows(0)
-                    ' Debit and credit are added, not netted, and the result is always Dr.
-                    ' Example: debit 400 and credit 100 give 500 Dr.
-                    rowDetail("balance") = Val(rowGlmonth("debit")) + Val(rowGlmonth("credit"))
-                    rowDetail("baltype") = "Dr"
+                    ' Debit and credit are netted, and the sign gives Dr or Cr.
+                    ' Example: debit 400 and credit 100 give 300 Dr.
+                    rowDetail("balance") = Val(rowGlmonth("debit")) - Val(rowGlmonth("credit"))
+                    If Val(rowDetail("balance")) < 0 Then
+                        rowDetail("baltype") = "Cr"
+                    Else
+                        rowDetail("baltype") = "Dr"
+                    End If
+                    rowDetail("balance") = Math.Abs(rowDetail.Item("balance"))
 
                 End If
             Next
@@ -184,6 +189,7 @@ Partial Class BalanceSheetForm
         Catch ex As Exception
             ' On any error the labels keep their previous totals.
             MsgBox(ex.ToString)
+            con.Close()
         End Try
 
     End Sub
