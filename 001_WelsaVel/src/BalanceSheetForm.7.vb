@@ -23,7 +23,7 @@ Partial Class BalanceSheetForm
         ' Any other selection limits the report to one group of dtAcGroup. For "balancesheet" the
         ' filter stays empty, and Select with an empty filter returns every row of dtGroupDetail.
         If (ordnoArrayBS(arrnoBS) <> "balancesheet") Then
-            sqlWhere = "[group]='" & ordnoArrayTB(arrnoTB) & "' "
+            sqlWhere = "[group]='" & ordnoArrayBS(arrnoBS) & "' "
             dtGroupDetail = dtAcGroup
         End If
 
