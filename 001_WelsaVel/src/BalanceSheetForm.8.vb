@@ -39,6 +39,7 @@ Partial Friend Class BalanceSheetForm
             .ConnectionString = connectionString
         }
         conn.Open()
+        Try
 
         dtGroupDetail = New DataTable
         dtGroupDetail = dtGroup.Clone
@@ -537,8 +538,9 @@ Partial Friend Class BalanceSheetForm
                 End If
             End If
         Next
-
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
     End Sub
 
 
