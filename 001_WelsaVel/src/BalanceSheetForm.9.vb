@@ -69,7 +69,7 @@ Partial Friend Class BalanceSheetForm
             End If
         End If
 
-        If k = Keys.Enter Then
+        If k = Keys.Enter AndAlso sender.CurrentRow IsNot Nothing Then
             If sender.Name = "DGV_VERT" Then
                 If DGV_VERT.Item("typ", DGV_VERT.CurrentRow.Index).Value = "maingroups" Or
                     DGV_VERT.Item("typ", DGV_VERT.CurrentRow.Index).Value = "groups" Then
@@ -156,7 +156,7 @@ Partial Friend Class BalanceSheetForm
             ' F4 cycles the detail level 0 -> 1 -> 2 -> 0; any value other than 0 or 1 goes to 0.
             ' Each step saves the new level as setting 21 and updates uset_BalanceSheetExpandLavel
             ' to match.
-            If CDbl(uset_BalanceSheetExpandLavel) = 0 Then
+            If ALTkey = 0 Then
                 ALTkey = 1
                 BalanceSheet_WithDetail_Level2(ALTkey)
                 HORIZONTAL_BALANCESHEET()
@@ -164,7 +164,7 @@ Partial Friend Class BalanceSheetForm
                 UpdateUserSetting(usid, "mf1", 21, 1, "1")
                 uset_BalanceSheetExpandLavel = 1
 
-            ElseIf CDbl(uset_BalanceSheetExpandLavel) = 1 Then
+            ElseIf ALTkey = 1 Then
                 ALTkey = 2
                 BalanceSheet_WithDetail_Level2(ALTkey)
                 HORIZONTAL_BALANCESHEET()
@@ -346,7 +346,7 @@ EndOfTheProgram:
 
         ElseIf k = Keys.Return Then
 
-            If DGV.Item("typ", DGV.CurrentRow.Index).Value = "groups" Then ' for Group
+            If DGV.CurrentRow IsNot Nothing AndAlso DGV.Item("typ", DGV.CurrentRow.Index).Value = "groups" Then ' for Group
                 arrnoBS = arrnoBS + 1
                 ordnoArrayBS(arrnoBS) = DGV.Item("ordno", DGV.CurrentRow.Index).Value
                 myGroupName = DGV.Item("glname", DGV.CurrentRow.Index).Value
