@@ -120,16 +120,17 @@ Public Class BankImportForm
         ' Needs the ACE OLE DB 12.0 provider; the same connection string is used for .xls and
         ' .xlsx.
         Dim connectionString As String = $"Provider=Microsoft.ACE.OLEDB.12.0;Data Source={path};Extended Properties=Excel 12.0;"
-        Dim connection As New OleDb.OleDbConnection(connectionString)
-        connection.Open()
-        Dim dtExcelSchema As New DataTable
-        dtExcelSchema = connection.GetSchema("Tables")
-        ' Reads the first sheet reported by GetSchema, and the PRT column is a constant 'NO'.
-        ' Cells are read by the names f3, f6, f13 and f18, so the sheet must keep that layout.
-        connectionString = $"SELECT 'NO' AS PRT,* FROM [{dtExcelSchema.Rows(0)("TABLE_NAME").ToString()}] "
-        Dim da As New OleDbDataAdapter(connectionString, connection)
         Dim dt As New DataTable
-        da.Fill(dt)
+        Using connection As New OleDb.OleDbConnection(connectionString)
+            connection.Open()
+            Dim dtExcelSchema As New DataTable
+            dtExcelSchema = connection.GetSchema("Tables")
+            ' Reads the first sheet reported by GetSchema, and the PRT column is a constant 'NO'.
+            ' Cells are read by the names f3, f6, f13 and f18, so the sheet must keep that layout.
+            connectionString = $"SELECT 'NO' AS PRT,* FROM [{dtExcelSchema.Rows(0)("TABLE_NAME").ToString()}] "
+            Dim da As New OleDbDataAdapter(connectionString, connection)
+            da.Fill(dt)
+        End Using
         Dim tresult As New List(Of TransClass)
         If dt.Rows.Count > 0 Then
             Dim i As Integer = 0
@@ -217,6 +218,7 @@ Public Class BankImportForm
         }
         If dialog.ShowDialog() = DialogResult.OK Then
             list = New List(Of TransClass)
+            DGV.Rows.Clear()
             ' The new list replaces the old one, and SetLedger indexes into whichever list was
             ' loaded last.
             list = Await GetListData_BOB(dialog.FileName, 1)
@@ -241,6 +243,7 @@ Public Class BankImportForm
         }
         If dialog.ShowDialog() = DialogResult.OK Then
             list = New List(Of TransClass)
+            DGV.Rows.Clear()
             list = Await GetListData_HDFC(dialog.FileName, 1)
             If list.Count > 0 Then
                 For Each dtr As TransClass In list
@@ -254,14 +257,16 @@ Public Class BankImportForm
     End Sub
     Public Async Function GetListData_HDFC(ByVal path As String, ByVal sheet As Integer) As Task(Of List(Of TransClass))
         Dim connectionString As String = $"Provider=Microsoft.ACE.OLEDB.12.0;Data Source={path};Extended Properties=Excel 12.0;"
-        Dim connection As New OleDb.OleDbConnection(connectionString)
-        connection.Open()
-        Dim dtExcelSchema As New DataTable
-        dtExcelSchema = connection.GetSchema("Tables")
-        connectionString = $"SELECT 'NO' AS PRT,* FROM [{dtExcelSchema.Rows(0)("TABLE_NAME").ToString()}] "
-        Dim da As New OleDbDataAdapter(connectionString, connection)
         Dim dt As New DataTable
-        da.Fill(dt)
+        Using connection As New OleDb.OleDbConnection(connectionString)
+            connection.Open()
+            Dim dtExcelSchema As New DataTable
+            dtExcelSchema = connection.GetSchema("Tables")
+            connectionString = $"SELECT 'NO' AS PRT,* FROM [{dtExcelSchema.Rows(0)("TABLE_NAME").ToString()}] "
+            Using da As New OleDbDataAdapter(connectionString, connection)
+                da.Fill(dt)
+            End Using
+        End Using
         Dim tresult As New List(Of TransClass)
         If dt.Rows.Count > 0 Then
             Dim i As Integer = 0
