@@ -224,8 +224,6 @@ Public Class BankReconciliationMainForm
                 Exit Sub
             End If
 
-            dgv.Rows(index).Cells(4).Value = TxtReconciliationdate.Text
-
             con.Open()
             Using CMD As OleDbCommand = New OleDbCommand("Update vouchers set [date]=? where voucher=" & voucher_id & "", con)
                 ' The single ? takes the parsed date. Convert.ToDateTime uses the current culture,
@@ -235,6 +233,7 @@ Public Class BankReconciliationMainForm
                 CMD.ExecuteNonQuery()
             End Using
             con.Close()
+            dgv.Rows(index).Cells(4).Value = TxtReconciliationdate.Text
             MessageBox.Show("Reconciliation Date Update Successfully..")
         Catch ex As Exception
             MessageBox.Show(ex.Message)
