@@ -70,16 +70,19 @@ Public Class BarStockDisplayForm
         DGV.Columns("rate").DefaultCellStyle.BackColor = Color.Green
 
 
-        Dim OleConn As New OleDbConnection
-        OleConn.ConnectionString = connectionString
-        OleConn.Open()
-        Dim OleCmd As New OleDbCommand
-        OleCmd.Connection = OleConn
-        OleCmd.CommandText = "select * from items order by billname"
         Dim T As New DataTable
-        Dim da As New OleDbDataAdapter(OleCmd)
-        da.Fill(T)
-        OleConn.Close()
+        Using OleConn As New OleDbConnection
+            OleConn.ConnectionString = connectionString
+            OleConn.Open()
+            Using OleCmd As New OleDbCommand
+                OleCmd.Connection = OleConn
+                OleCmd.CommandText = "select * from items order by billname"
+                Using da As New OleDbDataAdapter(OleCmd)
+                    da.Fill(T)
+                End Using
+            End Using
+            OleConn.Close()
+        End Using
 
 
         ' Counting starts at 1, so the 2nd, 4th and later even rows get shaded.
