@@ -1,6 +1,8 @@
 Partial Public Class BarcodePrintForm
     Inherits System.Windows.Forms.Form
 
+    Private mySettingLoaded As Boolean
+
     Private Sub BarcodePrintForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         If uset_ItemIndex = "B" Then
             GetUserSetting(currentuserID)
@@ -60,8 +62,8 @@ Partial Public Class BarcodePrintForm
     Private Sub txtFormat_KeyPress(ByVal sender As Object, e As KeyPressEventArgs) Handles txtFormat.KeyPress
         If myFormatName <> "Not Found" Then ChangeTextForAll(Me, Asc(e.KeyChar), txtFormat, myFormatName)
         ' Character code 6 is Ctrl+F. It reloads the layout's first SETTING row and then opens it
-        ' for editing. If no row matches, FormatName and the other globals keep their earlier
-        ' values.
+        ' for editing. If no row matches, nothing is opened and FormatName and the other globals
+        ' keep their earlier values.
         If Asc(e.KeyChar) = 6 Then
             Dim MycnBARCODE As New OleDb.OleDbConnection
             MycnBARCODE.ConnectionString = connectionString
@@ -78,6 +80,8 @@ Partial Public Class BarcodePrintForm
                 FormatName = fName
                 formatTyp = fType
                 FormatDetail = mydtFormatDescription.Tables("mdoc").Rows(0).Item("details").ToString
+            Else
+                Exit Sub
             End If
 
             ' The layout editor is offered only when currentuserNAMEformatPASS equals the user
@@ -188,6 +192,10 @@ Partial Public Class BarcodePrintForm
         ' Take setting for format
         Label = myLabel
         format_LabelGetSetting()
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
         Dim QTsum As Integer
         QTsum = 0
         ' Only ticked rows add their qty to the total, so unticked items never affect the page
@@ -283,6 +291,10 @@ Partial Public Class BarcodePrintForm
         fdt = New DataTable
         mySqlFormatDescriptionitems.Fill(fdt)
         MycnBARCODE.Close()
+
+        mySettingLoaded = False
+        mySettingLoaded = (mydtFormatDescription.Tables("mdoc1_table").Rows.Count >= 11)
+        If Not mySettingLoaded Then Exit Sub
 
 
         ftp_vert = mydtFormatDescription.Tables("mdoc1_table").Rows(0).Item("misc").ToString
