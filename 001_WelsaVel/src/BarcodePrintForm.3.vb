@@ -18,7 +18,7 @@ Partial Public Class BarcodePrintForm
         ' only the item row is read, and batch-only fields such as batchno, exp, mfd and usrd have
         ' no column to read.
         If Setting.Barcode = "B" Or Setting.RatesFrom = "B" Then
-            cmd1.CommandText = "select i.billname,i.name,i.packing,i.unit,i.unit2,i.rackno,i.smscode,i.pack,p.batchno,p.exp,p.mfd,p.packing as usrd"
+            cmd1.CommandText = "select i.billname,i.name,i.packing,i.unit,i.unit2,i.rackno,i.smscode,i.pack,i.gcode,p.batchno,p.exp,p.mfd,p.packing as usrd"
             If Setting.Barcode = "B" Then
                 cmd1.CommandText = cmd1.CommandText & " ,p.barcode,p.barcode2 "
             Else
@@ -203,6 +203,7 @@ Partial Public Class BarcodePrintForm
 
             ' The field length picks the date format, in the same way as for BI_EXP.
             Case "BI_MFG"
+                If IsDBNull(r("mfd")) = False Then
                 If IsDBNull(r("mfd")) Then
                     If modBillFormating.Vari_Length = 15 Then
                         modBillFormating.Print_Text = Format(Convert.ToDateTime(r("mfd").ToString()), "dd-MM-yyyy HH:mm")
@@ -231,6 +232,9 @@ Partial Public Class BarcodePrintForm
                     ElseIf modBillFormating.Vari_Length = 5 Then
                         modBillFormating.Print_Text = Format(Convert.ToDateTime(r("mfd").ToString()), "MM-yy")
                     End If
+                End If
+                Else
+                    modBillFormating.Print_Text = ""
                 End If
             Case "BI_QTY" : modBillFormating.Print_Text = Val(r("qty"))
             Case "BI_FQTY" : modBillFormating.Print_Text = Val(r("free"))
@@ -278,15 +282,15 @@ Partial Public Class BarcodePrintForm
             Case "BI_REM4" : modBillFormating.Print_Text = Trim(r1("rem4"))
             Case "BI_REM5" : modBillFormating.Print_Text = Trim(r1("rem5"))
             Case "MY_REM1"
-                modBillFormating.Print_Text = DGV.Rows(itemcode).Cells("rem1").Value
+                modBillFormating.Print_Text = DGV.Rows(rown).Cells("rem1").Value
             Case "MY_REM2"
-                modBillFormating.Print_Text = DGV.Rows(itemcode).Cells("rem2").Value
+                modBillFormating.Print_Text = DGV.Rows(rown).Cells("rem2").Value
             Case "MY_REM3"
-                modBillFormating.Print_Text = DGV.Rows(itemcode).Cells("rem3").Value
+                modBillFormating.Print_Text = DGV.Rows(rown).Cells("rem3").Value
             Case "MY_REM4"
-                modBillFormating.Print_Text = DGV.Rows(itemcode).Cells("rem4").Value
+                modBillFormating.Print_Text = DGV.Rows(rown).Cells("rem4").Value
             Case "MY_REM5"
-                modBillFormating.Print_Text = DGV.Rows(itemcode).Cells("rem5").Value
+                modBillFormating.Print_Text = DGV.Rows(rown).Cells("rem5").Value
             ' An unknown field name prints nothing.
             Case Else
                 modBillFormating.Print_Text = ""
