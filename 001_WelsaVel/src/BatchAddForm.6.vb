@@ -15,6 +15,7 @@ Partial Friend Class batchaddform
         Dim Cn As New OleDbConnection
         Cn.ConnectionString = connectionString
         Cn.Open()
+        Try
         ' Warehouses are the supportall rows in group GODWON, except scode Z. Each scode maps to
         ' four column sets, STO_, STOF_, STQ_ and STF_, in both probat and items.
         Dim str As String = "select * from supportall where sgcode='GODWON' and scode<>'Z' ORDER by scode,pcode"
@@ -89,7 +90,9 @@ Partial Friend Class batchaddform
             mCMD.ExecuteNonQuery()
 
         Next
-        Cn.Close()
+        Finally
+            Cn.Close()
+        End Try
     End Sub
 
     Sub getBatct_UpdateForm(ByVal code As Double, Optional ByVal dt As DataTable = Nothing)
@@ -99,6 +102,7 @@ Partial Friend Class batchaddform
         Dim mCN As New OleDb.OleDbConnection
         mCN.ConnectionString = connectionString
         mCN.Open()
+        Try
         ' A caller that already holds the batch rows passes them in dt, and the lookup is skipped.
         If dt Is Nothing Then
             Dim mCMD As New OleDbCommand
@@ -121,7 +125,9 @@ Partial Friend Class batchaddform
             da.Fill(dt)
         End If
         ' The DataTable is disconnected, so the connection can close before the rows are read.
-        mCN.Close()
+        Finally
+            mCN.Close()
+        End Try
         If dt.Rows.Count > 0 Then
 
             Try
@@ -238,8 +244,8 @@ Partial Friend Class batchaddform
                     Label9.Visible = False
                 End If
                 txtPacking.Text = dr("packing") & String.Empty
-                txtConv.Text = dr("pack")
-                txtUnit.Text = dr("unit")
+                txtConv.Text = dr("pack") & String.Empty
+                txtUnit.Text = dr("unit") & String.Empty
 
                 txtUnit2.Text = dr("unit2") & String.Empty
                 ' A stored value of one character or less, including empty, defaults to "Yes".
@@ -248,10 +254,10 @@ Partial Friend Class batchaddform
                 Else
                     txtDecimal.Text = "Yes"
                 End If
-                txtSmsCode.Text = dr("smscode")
-                txtMin.Text = dr("mini")
-                txtMax.Text = dr("maxi")
-                txtRack.Text = dr("rackno")
+                txtSmsCode.Text = dr("smscode") & String.Empty
+                txtMin.Text = dr("mini") & String.Empty
+                txtMax.Text = dr("maxi") & String.Empty
+                txtRack.Text = dr("rackno") & String.Empty
 
                 If Not IsDBNull(dr("taxl")) Then
                     txtSalType.Text = dr("taxl")
