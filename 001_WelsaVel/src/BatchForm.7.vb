@@ -75,7 +75,7 @@ Partial Class Batchform
                     End Try
 
                 Else
-                    mysch = " (" + bth + " like '%" & Replace(lblSearch.Text, "'", "''") & "%') "
+                    mysch = " (" + bth + " like '%" & Replace(Replace(lblSearch.Text, "*", "[*]"), "'", "''") & "%') "
                 End If
 
                 Dim v As DataView
@@ -380,9 +380,11 @@ Partial Class Batchform
                 Dim balDa As New OleDb.OleDbDataAdapter(balCmmd)
 
                 Dim balDs As New DataSet
-                balDa.Fill(balDs, "batch")
-
-                balCn.Close()
+                Try
+                    balDa.Fill(balDs, "batch")
+                Finally
+                    balCn.Close()
+                End Try
 
 
                 If balDs.Tables("batch").Rows.Count > 0 Then
