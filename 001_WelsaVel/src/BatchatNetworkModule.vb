@@ -20,19 +20,19 @@ Module CustomersModule
             If d.Tables(0).Rows.Count > 0 Then
                 Dim rti As DataRow = d.Tables(0).Rows(0)
                 'fill every column one by one
-                BCustomer.Cname = rti("cname")
-                BCustomer.Cadd = rti("cadd")
-                BCustomer.Cmobile = rti("cmobile")
-                BCustomer.Cemail = rti("cemail")
-                ' These two columns are converted to Double on assignment.
-                BCustomer.Cdis = rti("cdis")
-                BCustomer.DisScotch = rti("disScotch")
+                BCustomer.Cname = rti("cname") & ""
+                BCustomer.Cadd = rti("cadd") & ""
+                BCustomer.Cmobile = rti("cmobile") & ""
+                BCustomer.Cemail = rti("cemail") & ""
+                ' These two columns are converted to Double on assignment; a null gives 0.
+                BCustomer.Cdis = IIf(IsDBNull(rti("cdis")), 0, rti("cdis"))
+                BCustomer.DisScotch = IIf(IsDBNull(rti("disScotch")), 0, rti("disScotch"))
                 ' The stored picture value is only a file name. It is appended to the fixed image
                 ' address to form a full link.
                 BCustomer.Cimage = "https://api.images.example/v1/PICS/PRODUCTIMAGES/" & rti("cimage")
             End If
         Catch ex As Exception
-
+            Throw
         End Try
         'to JSON your customer server, which mean convert my customer class to one line string
         infoServer = js.Serialize(BCustomer)
