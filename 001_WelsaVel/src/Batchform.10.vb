@@ -33,6 +33,8 @@ Partial Friend Class Batchform
             ' x = 800.
             myPoint = New Point((50 + (750 - size.Width)), 10)
             e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+            myFont.Dispose()
+            myBrush.Dispose()
         End If
 
         border = 30
@@ -43,6 +45,8 @@ Partial Friend Class Batchform
         ' This centres the text between x = 50 and x = 800.
         myPoint = New Point(50 + (750 - size.Width) / 2, border)
         e.Graphics.DrawString(compname, myFont, myBrush, myPoint)
+        myFont.Dispose()
+        myBrush.Dispose()
 
         'Produce company address
         myFont = New Font("Arial", 10, FontStyle.Regular)
@@ -51,18 +55,22 @@ Partial Friend Class Batchform
         myBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - size.Width) / 2, border)
         e.Graphics.DrawString(companyadd, myFont, myBrush, myPoint)
+        myBrush.Dispose()
         ''''''''''''''''''''''''''''''''''''''''''''''
         border = border + 20
         size = e.Graphics.MeasureString(companyAdd1, myFont)
         myBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - size.Width) / 2, border)
         e.Graphics.DrawString(companyAdd1, myFont, myBrush, myPoint)
+        myBrush.Dispose()
         ''''''''''''''''''''''''''''''''''''''''''''''''''
         border = border + 20
         size = e.Graphics.MeasureString(compphon, myFont)
         myBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - size.Width) / 2, border)
         e.Graphics.DrawString(compphon, myFont, myBrush, myPoint)
+        myFont.Dispose()
+        myBrush.Dispose()
         'Produce Report Title
         border = border + 30
         prnstring = CStr(lblTitle.Text)
@@ -71,6 +79,8 @@ Partial Friend Class Batchform
         myBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - size.Width) / 2, border)
         e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+        myFont.Dispose()
+        myBrush.Dispose()
 
         'Draw Horizontal Line
         pen = New Pen(Color.Black, 1)
@@ -87,6 +97,7 @@ Partial Friend Class Batchform
         myBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50, border)
         e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+        myBrush.Dispose()
         Dim hpos As Integer = 0
         xPos = 120.0
         Dim printWidth As Double = 70.0
@@ -107,6 +118,7 @@ Partial Friend Class Batchform
                 End If
                 myPoint = New Point(hpos, border)
                 e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+                myBrush.Dispose()
             End If
         Next
 
@@ -117,6 +129,7 @@ Partial Friend Class Batchform
         e.Graphics.DrawLine(pen, myPoint, myPoint1)
         ' Stepping back 10 and then adding 18 per row puts the first row 8 units below the line.
         border = border - 10
+        myFont.Dispose()
         myFont = New Font("Verdana", 10, FontStyle.Regular)
 
         Dim count As Integer = 0
@@ -130,6 +143,7 @@ Partial Friend Class Batchform
             myBrush = New SolidBrush(Color.Black)
             myPoint = New Point(50, border)
             e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+            myBrush.Dispose()
             count += 1
 
             Dim row As DataGridViewRow = DGV.Rows(i - 1)
@@ -153,6 +167,7 @@ Partial Friend Class Batchform
                         End If
                         myPoint = New Point(hpos, border)
                         e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+                        myBrush.Dispose()
                     End If
                 Next
             Next
@@ -174,22 +189,27 @@ Partial Friend Class Batchform
             ''''Print to Next Line
             border = border + 10
             ''''Produce Message
+            myFont.Dispose()
             myFont = New Font("Arial", 10, FontStyle.Regular)
             prnstring = "Continue on Page " & curPage
             size = e.Graphics.MeasureString(prnstring, myFont)
             myBrush = New SolidBrush(Color.Black)
             myPoint = New Point((50 + (750 - size.Width)), border)
             e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+            myBrush.Dispose()
+            myFont.Dispose()
         Else
             ''''Produce Bottom Total Summary
             border = border + 10
             ''''Produce Total Record Count
+            myFont.Dispose()
             myFont = New Font("Arial", 10, FontStyle.Bold)
             prnstring = "Total Record = " & DGV.Rows.Count
             size = e.Graphics.MeasureString(prnstring, myFont)
             myBrush = New SolidBrush(Color.Black)
             myPoint = New Point(50, border)
             e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+            myBrush.Dispose()
             totCash = 0
             totCr = 0
             border = border + 19
@@ -197,12 +217,14 @@ Partial Friend Class Batchform
             myPoint1 = New Point(800, border)
             e.Graphics.DrawLine(pen, myPoint, myPoint1)
             border = border + 1
+            myFont.Dispose()
             myFont = New Font("Arial", 7, FontStyle.Regular)
             prnstring = "**** End of document ****"
             size = e.Graphics.MeasureString(prnstring, myFont)
             myBrush = New SolidBrush(Color.Black)
             myPoint = New Point((50 + (750 - size.Width)), border)
             e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+            myBrush.Dispose()
             If Setting.PrintReportDateTime <> "N" Then
                 If Setting.PrintReportDateTime = "D" Then
                     prnstring = "Print On : " & Format(Today.Date, "dd-MMM-yyyy")
@@ -214,7 +236,9 @@ Partial Friend Class Batchform
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, border)
                 e.Graphics.DrawString(prnstring, myFont, myBrush, myPoint)
+                myBrush.Dispose()
             End If
+            myFont.Dispose()
             totCash = 0
             totCr = 0
             ' Resetting here means the next print job starts again at row 1, page 1.
@@ -222,6 +246,7 @@ Partial Friend Class Batchform
             curPage = 1
             e.HasMorePages = False
         End If
+        pen.Dispose()
     End Sub
 
 
@@ -253,9 +278,17 @@ Partial Friend Class Batchform
     Private Sub LblBalOnlyCmd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles LblBalOnlyCmd.Click
         SendKeys.Send("{F10}")
     End Sub
+
+    Private Function CurrentRowValues() As Dictionary(Of String, Object)
+        Dim vals As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        For Each col As DataGridViewColumn In DGV.Columns
+            vals(col.Name) = DGV.CurrentRow.Cells(col.Index).Value
+        Next
+        Return vals
+    End Function
     ''' <summary>
     ''' Runs on the background worker. It fills mySuppDt only when uset_TabItemForm is "O", and any
-    ''' exception is swallowed, so mySuppDt can be left unset or holding an earlier table.
+    ''' exception is passed on to RunWorkerCompleted through e.Error.
     ''' </summary>
     Public Sub BgwSupplierDetails_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
@@ -264,6 +297,7 @@ Partial Friend Class Batchform
                 myConn.ConnectionString = connectionString
                 Dim mycomm As New OleDbCommand
                 Dim alreadyConsidered As Boolean = False
+                Dim rowVals As Dictionary(Of String, Object) = DirectCast(DGV.Invoke(New Func(Of Dictionary(Of String, Object))(AddressOf CurrentRowValues)), Dictionary(Of String, Object))
                 ' This makes at most two passes: the current company's books first, then the
                 ' previous year's books once, and only if the first pass returned no rows.
                 Do
@@ -276,35 +310,40 @@ Partial Friend Class Batchform
                     & " from dis as d left join ledgername as l on l.id=d.codep where d.code=? AND flg='P' and flag='5' "
                     ' OleDb binds "?" placeholders by position and ignores the names, so each
                     ' AddWithValue must follow the order its placeholder appears in CommandText.
-                    mycomm.Parameters.AddWithValue("@code", DGV.Item("code", DGV.CurrentRow.Index).Value)
+                    mycomm.Parameters.AddWithValue("@code", rowVals("code"))
                     'FOR OPTICALS POWER AND BATCH CHECK
                     If InStr(comptype, "OPTICALS") > 0 And Setting.OpticalPower = "Y" Then
                         mycomm.CommandText &= " AND d.sph=? and d.cyl=? and d.axis=? and d.addd=? "
-                        mycomm.Parameters.AddWithValue("@sph", DGV.Item("sph", DGV.CurrentRow.Index).Value & "")
-                        mycomm.Parameters.AddWithValue("@cyl", DGV.Item("cyl", DGV.CurrentRow.Index).Value & "")
-                        mycomm.Parameters.AddWithValue("@axis", DGV.Item("axis", DGV.CurrentRow.Index).Value & "")
-                        mycomm.Parameters.AddWithValue("@addd", DGV.Item("addd", DGV.CurrentRow.Index).Value & "")
+                        mycomm.Parameters.AddWithValue("@sph", rowVals("sph") & "")
+                        mycomm.Parameters.AddWithValue("@cyl", rowVals("cyl") & "")
+                        mycomm.Parameters.AddWithValue("@axis", rowVals("axis") & "")
+                        mycomm.Parameters.AddWithValue("@addd", rowVals("addd") & "")
                         If Setting.OpticalPowerMatrix = "Y" Then
                             mycomm.CommandText &= " and d.batch=? "
-                            mycomm.Parameters.AddWithValue("@batch", DGV.Item("batchno", DGV.CurrentRow.Index).Value)
+                            mycomm.Parameters.AddWithValue("@batch", rowVals("batchno"))
                         End If
                         'IF TIMBER MERCHANT
                     ElseIf comptype = "TIMBER MERCHANT" Then
                         ' Timber items are matched on the wtQty and htQty dimensions instead of
                         ' batch.
                         mycomm.CommandText &= "and  d.wtQty=? and d.htQty=? "
-                        mycomm.Parameters.AddWithValue("@wtQty", DGV.Item("wtQty", DGV.CurrentRow.Index).Value)
-                        mycomm.Parameters.AddWithValue("@htQty", DGV.Item("htQty", DGV.CurrentRow.Index).Value)
+                        mycomm.Parameters.AddWithValue("@wtQty", rowVals("wtQty"))
+                        mycomm.Parameters.AddWithValue("@htQty", rowVals("htQty"))
                     Else
                         mycomm.CommandText &= "and d.batch=? "
-                        mycomm.Parameters.AddWithValue("@batch", DGV.Item("batchno", DGV.CurrentRow.Index).Value)
+                        mycomm.Parameters.AddWithValue("@batch", rowVals("batchno"))
                     End If
                     mycomm.CommandText &= " order by D.date desc"
                     Dim mycomm2 As New OleDbDataAdapter(mycomm)
                     mySuppDt = New DataTable
-                    myConn.Open()
-                    mycomm2.Fill(mySuppDt)
-                    myConn.Close()
+                    Try
+                        myConn.Open()
+                        mycomm2.Fill(mySuppDt)
+                    Catch When alreadyConsidered
+                        ' The previous year's books may not exist: no rows, as before.
+                    Finally
+                        myConn.Close()
+                    End Try
                     ' Only an empty first pass leads to the fallback. A second empty result goes
                     ' through the Else branch and ends the loop.
                     If mySuppDt.Rows.Count = 0 And alreadyConsidered = False Then
@@ -332,7 +371,7 @@ Partial Friend Class Batchform
 
             End If
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -340,6 +379,10 @@ Partial Friend Class Batchform
     ''' fill and leaves the rows added before it.
     ''' </summary>
     Public Sub BgwSupplierDetails_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message, MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Try
             For Each rowSD As DataRow In mySuppDt.Rows
                 DGV_LASTPURCH.Rows.Add()
