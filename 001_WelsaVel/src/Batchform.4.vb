@@ -348,8 +348,11 @@ SearchAgain:
             ' "?" marks appear: item codes, barcode, party code.
             myAdap.SelectCommand.Parameters.AddRange(myParams.ToArray())
             myDt = New DataTable
-            myAdap.Fill(myDt)
-            myConnection.Close()
+            Try
+                myAdap.Fill(myDt)
+            Finally
+                myConnection.Close()
+            End Try
             If meBalanceOnly = "yes" And myDt.Rows.Count = 0 Then
                 meBalanceOnly = "no"
                 ' With the balance filter on and no rows found, the query reruns once without it
