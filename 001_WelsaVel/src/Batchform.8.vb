@@ -347,8 +347,8 @@ Partial Friend Class Batchform
                 getfieldnames = "opening=?-B_Y+O_Y,balance=?"
             ElseIf myStore.Length > 0 Then
                 ' In a store, STQ_ is set to the entered quantity and STO_ absorbs the difference.
-                ' Example: STO_=4, STQ_=10, entry 7 gives STO_=4+(10-7)=7 and STQ_=7.
-                getfieldnames = "STO_" & myStore & "=STO_" & myStore & "+(STQ_" & myStore & "-?),STQ_" & myStore & "=?"
+                ' Example: STO_=4, STQ_=10, entry 7 gives STO_=4+(7-10)=1 and STQ_=7.
+                getfieldnames = "STO_" & myStore & "=STO_" & myStore & "+(?-STQ_" & myStore & "),STQ_" & myStore & "=?"
             Else
                 getfieldnames = "opening=?-B_Y+O_Y,balance=?"
             End If
