@@ -9,7 +9,7 @@ Partial Friend Class Batchform
     Public Sub updateRateList()
         panelRates.Visible = False
         panelShadow.Visible = False
-        Dim mcon As OleDbConnection = New OleDbConnection
+        Using mcon As OleDbConnection = New OleDbConnection
 
         mcon.ConnectionString = connectionString
         mcon.Open()
@@ -45,6 +45,7 @@ Partial Friend Class Batchform
         End If
         cmd.ExecuteNonQuery()
         mcon.Close()
+        End Using
         Modify_rates_InDGV()
     End Sub
     ''' <summary>
