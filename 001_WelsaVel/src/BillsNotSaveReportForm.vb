@@ -77,7 +77,7 @@ Public Class BillsNotSaveReportForm
                     Dim found As Boolean = False
                     ' An accounts row counts as matched by voucher plus unid when it has a unid,
                     ' and by voucher plus remark when unid is empty.
-                    For Each dr1 As DataRow In RepInv.Select("voucher=" & dr("voucher") & IIf(dr("unid") = "", "and remark='" & dr("remark") & "'", "and unid='" & dr("unid") & "'"), "")
+                    For Each dr1 As DataRow In RepInv.Select("voucher=" & dr("voucher") & IIf(dr("unid") & String.Empty = "", "and remark='" & dr("remark") & "'", "and unid='" & dr("unid") & "'"), "")
                         found = True
                         Exit For
                     Next
@@ -300,7 +300,7 @@ Public Class BillsNotSaveReportForm
                 pointToPrint = New Point(LineLeft + 90, LineTop)
                 e.Graphics.DrawString(StringToPrint, fontToPrint, brush, pointToPrint)
 
-                StringToPrint = Mid(dr("lname"), 1, 30)
+                StringToPrint = Mid(dr("lname") & String.Empty, 1, 30)
                 SizeOfString = e.Graphics.MeasureString(StringToPrint, fontToPrint)
                 brush = New SolidBrush(Color.Black)
                 pointToPrint = New Point(LineLeft + 160, LineTop)
@@ -378,7 +378,7 @@ Public Class BillsNotSaveReportForm
                 pointToPrint = New Point(LineLeft + 90, LineTop)
                 e.Graphics.DrawString(StringToPrint, fontToPrint, brush, pointToPrint)
 
-                StringToPrint = Mid(dr("lname"), 1, 30)
+                StringToPrint = Mid(dr("lname") & String.Empty, 1, 30)
                 SizeOfString = e.Graphics.MeasureString(StringToPrint, fontToPrint)
                 brush = New SolidBrush(Color.Black)
                 pointToPrint = New Point(LineLeft + 160, LineTop)
@@ -432,8 +432,8 @@ Public Class BillsNotSaveReportForm
             pointToPrint = New Point(LineLeft + ((750 - SizeOfString.Width)), LineTop)
             e.Graphics.DrawString(StringToPrint, fontToPrint, brush, pointToPrint)
         Else
-            ' The closing total shows InvTotalAmount only. The "acc" total appears only above the
-            ' first "inv" row.
+            ' The closing total shows InvTotalAmount, plus any "acc" total that was not already
+            ' printed above a first "inv" row.
             LineTop += 10
             StringToPrint = "Grand Totals : "
             SizeOfString = e.Graphics.MeasureString(StringToPrint, fontTotalsAT)
@@ -441,7 +441,7 @@ Public Class BillsNotSaveReportForm
             pointToPrint = New Point(LineLeft + 400, LineTop)
             e.Graphics.DrawString(StringToPrint, fontTotalsAT, brush, pointToPrint)
 
-            StringToPrint = Format(InvTotalAmount, "0.00")
+            StringToPrint = Format(InvTotalAmount + AccTotalAmount, "0.00")
             SizeOfString = e.Graphics.MeasureString(StringToPrint, fontTotalsAT)
             brush = New SolidBrush(Color.Black)
             pointToPrint = New Point(LineLeft + 555 + (190 - SizeOfString.Width), LineTop)
@@ -476,10 +476,12 @@ Public Class BillsNotSaveReportForm
             End If
 
 
-            ' Totals are cleared at the end of the document so another pass over the same
-            ' PrintDocument starts from zero.
+            ' Totals and paging are cleared at the end of the document so another pass over the
+            ' same PrintDocument starts from the beginning.
             AccTotalAmount = 0
             InvTotalAmount = 0
+            curRow = 1
+            curPage = 1
 
             e.HasMorePages = False
         End If
