@@ -163,8 +163,10 @@ Public Class BranchViewUserControl
 
 
     Private Sub Load_Groups(manufName As String)
-        ' A new overlay is built on every click and added to Me.Controls. BringToFront puts it
-        ' above any earlier ones.
+        ' A new overlay is built on every click and added to Me.Controls in place of the
+        ' previous one, which is removed and disposed first.
+        Me.Controls.Remove(GroupsView)
+        GroupsView.Dispose()
         GroupsView = New BranchItemViewUserControl
         AddHandler GroupsView.TitleBar1.BtnClose.Click, AddressOf GroupViewClose_Click
         For Each r1 In MyLifting
@@ -398,8 +400,8 @@ Public Class BranchViewUserControl
 
     Private Sub GroupViewClose_Click(sender As Object, e As EventArgs)
         GroupsView.Visible = False
-        ' The groups overlay is only hidden, not removed. The next manufacturer click builds a new
-        ' one on top.
+        ' The groups overlay is only hidden here. The next manufacturer click removes it and builds
+        ' a new one.
         Me.Enabled = True
 
     End Sub
@@ -528,7 +530,7 @@ Public Class BranchViewUserControl
         Dim bResult As Boolean = False
 
         Try
-            Me.Cursor = Cursors.WaitCursor
+            Me.Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.WaitCursor))
 
             Dim reportFolder As String = Path.Combine(My.Application.Info.DirectoryPath, "reports")
             ' CreateDirectory does nothing if the folder already exists, so every export can call
@@ -614,7 +616,7 @@ Public Class BranchViewUserControl
                         storeRange.Style.Fill.PatternType = OfficeOpenXml.Style.ExcelFillStyle.Solid
                         ' The fill shifts with the last column written. For the first store block
                         ' colIndex is 16, which gives RGB(38, 76, 134).
-                        storeRange.Style.Fill.BackgroundColor.SetColor(Color.FromArgb(22 + colIndex, 60 + colIndex, 134))
+                        storeRange.Style.Fill.BackgroundColor.SetColor(Color.FromArgb(Math.Min(255, 22 + colIndex), Math.Min(255, 60 + colIndex), 134))
                         storeRange.Style.Font.Color.SetColor(Color.White)
                         storeRange.Style.HorizontalAlignment = OfficeOpenXml.Style.ExcelHorizontalAlignment.Center
                     End Using
@@ -632,33 +634,27 @@ Public Class BranchViewUserControl
                             ws.Cells(rowIndex, col).Value = r3.ItemName
                             ws.Cells(rowIndex, col).Style.Font.Bold = True
                             col += 1
-                            ' Sizes go to the next free column in the order SizeWiseQty lists
-                            ' them, not to a fixed column. They match the Q..Total headings only
-                            ' when all six sizes arrive in that order. A missing or unknown size
-                            ' shifts the later values left.
+                            ' Each size goes to its own fixed column under its Q..Total heading,
+                            ' whatever order SizeWiseQty lists them in. A missing or unknown size
+                            ' leaves its cell empty and moves no other value.
                             For Each r4 In r3.SizeWiseQty
                                 Dim ss As String = r4.Size
                                 Select Case ss
                                     Case "Q"
                                         ws.Cells(rowIndex, col).Value = r4.Qty
-                                        col += 1
                                     Case "P"
-                                        ws.Cells(rowIndex, col).Value = r4.Qty
-                                        col += 1
+                                        ws.Cells(rowIndex, col + 1).Value = r4.Qty
                                     Case "N"
-                                        ws.Cells(rowIndex, col).Value = r4.Qty
-                                        col += 1
+                                        ws.Cells(rowIndex, col + 2).Value = r4.Qty
                                     Case "M"
-                                        ws.Cells(rowIndex, col).Value = r4.Qty
-                                        col += 1
+                                        ws.Cells(rowIndex, col + 3).Value = r4.Qty
                                     Case "CAN"
-                                        ws.Cells(rowIndex, col).Value = r4.Qty
-                                        col += 1
+                                        ws.Cells(rowIndex, col + 4).Value = r4.Qty
                                     Case "Total"
-                                        ws.Cells(rowIndex, col).Value = r4.Qty
-                                        col += 1
+                                        ws.Cells(rowIndex, col + 5).Value = r4.Qty
                                 End Select
                             Next
+                            col += 6
                             For Each r5 In r3.StoreDetails
                                 ws.Cells(rowIndex, col).Value = r5.StoreName
                                 ws.Cells(rowIndex, col).Style.Indent = 1
@@ -670,24 +666,19 @@ Public Class BranchViewUserControl
                                     Select Case ss
                                         Case "Q"
                                             ws.Cells(rowIndex, col).Value = r4.Qty
-                                            col += 1
                                         Case "P"
-                                            ws.Cells(rowIndex, col).Value = r4.Qty
-                                            col += 1
+                                            ws.Cells(rowIndex, col + 1).Value = r4.Qty
                                         Case "N"
-                                            ws.Cells(rowIndex, col).Value = r4.Qty
-                                            col += 1
+                                            ws.Cells(rowIndex, col + 2).Value = r4.Qty
                                         Case "M"
-                                            ws.Cells(rowIndex, col).Value = r4.Qty
-                                            col += 1
+                                            ws.Cells(rowIndex, col + 3).Value = r4.Qty
                                         Case "CAN"
-                                            ws.Cells(rowIndex, col).Value = r4.Qty
-                                            col += 1
+                                            ws.Cells(rowIndex, col + 4).Value = r4.Qty
                                         Case "Total"
-                                            ws.Cells(rowIndex, col).Value = r4.Qty
-                                            col += 1
+                                            ws.Cells(rowIndex, col + 5).Value = r4.Qty
                                     End Select
                                 Next
+                                col += 6
                             Next
                             rowIndex += 1
                         Next
@@ -706,10 +697,10 @@ Public Class BranchViewUserControl
         Catch ex As Exception
             ' Any failure is shown to the user and reported as False. The Finally block restores
             ' the cursor on both paths.
-            MsgBox(ex.ToString)
+            Me.Invoke(New MethodInvoker(Sub() MsgBox(ex.ToString)))
             Return False
         Finally
-            Me.Cursor = Cursors.Default
+            Me.Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.Default))
         End Try
 
     End Function
