@@ -20,7 +20,7 @@ Partial Friend Class bricksdetailform
                 ' and the code from its trailing characters.
                 dR("mname") = Microsoft.VisualBasic.Left(cmbFillManufName.Text, 20) & ""
 
-                dR("mcode") = Val(Microsoft.VisualBasic.Right(cmbFillManufName.Text, 10)) & ""
+                dR("mcode") = Val(Microsoft.VisualBasic.Right(cmbFillManufName.Text, 20)) & ""
 
                 dR("TNAME") = Microsoft.VisualBasic.Left(cmbFillTransName.Text, 20) & ""
 
@@ -146,7 +146,7 @@ Partial Friend Class bricksdetailform
         bsno = DGV2("colID", e.RowIndex).Value
         ' DGV2 lists filling rows, so the row is loaded as type 1.
         update_textbox(bsno, 1)
-        cmbOutTransName.Focus()
+        cmbFillManufName.Focus()
     End Sub
 
     Private Sub DGV2_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV2.KeyDown
@@ -304,7 +304,7 @@ Partial Friend Class bricksdetailform
 
 
         ' The carrier grid is filled only when Setting.BricksTransport is Y. Otherwise it stays
-        ' empty and bsno is not recounted.
+        ' empty and bsno is recounted by the maker list refresh.
         If Setting.BricksTransport = "Y" Then
             Dim rw As Integer = 0
             Dim totnettotal As Double = 0
@@ -377,6 +377,7 @@ Partial Friend Class bricksdetailform
         Next
 
         lblTotManu.Text = totnettotal
+        bsno = Me.dtD.Select("vtype=1").Length
 
     End Sub
 
