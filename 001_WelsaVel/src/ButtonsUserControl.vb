@@ -76,7 +76,7 @@ Public Class ButtonsUserControl
 
     Private Sub button_Click(ByVal Sender As System.Object, ByVal eventArgs As System.EventArgs) Handles Button0.Click,
         Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click,
-        Button11.Click, Button12.Click, Button13.Click, Button14.Click, Button15.Click, Button16.Click, Button17.Click
+        Button11.Click, Button12.Click, Button13.Click, Button14.Click, Button15.Click, Button16.Click
         If shortClick = 1 Then
             ' TabIndex doubles as the slot index into path, so the designer TabIndex values 0 to
             ' 17 must stay equal to the button numbers.
@@ -155,8 +155,7 @@ Public Class ButtonsUserControl
                 ElseIf KeyAscii = 81 Or KeyAscii = 113 Then 'Q
                     button_Click(Button16, New System.EventArgs())
                 ElseIf KeyAscii = 82 Or KeyAscii = 114 Then 'R
-                    ' The R key calls only button17_Click, while a mouse click on Button17 also
-                    ' runs button_Click, since both handle Button17.Click.
+                    ' The R key, like a mouse click on Button17, runs only button17_Click.
                     button17_Click(Button17, New System.EventArgs())
                 End If
         End Select
