@@ -743,7 +743,7 @@ Public Class CancledBillReportsForm
         End If
         curRow = 1
         curPage = 1
-        ' Only "view" and "print" are handled for this list.
+        ' "view", "print" and "excel" are handled for this list.
         If pp = "view" Then
             Me.Enabled = False
             PrintPriviewForm.totalPage = TotalPage
@@ -754,6 +754,8 @@ Public Class CancledBillReportsForm
         ElseIf pp = "print" Then
             RptDocument.DocumentName = "WAVES-BillWiseStatement"
             RptDocument.Print()
+        ElseIf pp = "excel" Then
+            Call export_MissingBillSummery()
         End If
     End Sub
 
@@ -1217,6 +1219,8 @@ Public Class CancledBillReportsForm
         ElseIf pp = "print" Then
             RptDocument.DocumentName = "WAVES-BillWiseStatement"
             RptDocument.Print()
+        ElseIf pp = "excel" Then
+            Call export_DateMissMatchBillSummery()
         End If
     End Sub
 
@@ -1514,7 +1518,7 @@ Public Class CancledBillReportsForm
         ' voucher list.
         SqlQuary = "select V.e_date,v.vchno,v.voucher,l.lname,l.city from vouchers as v,ledgername as l where (v.e_date>=? AND v.e_Date<=?) and v.vchno<>'' and v.e_no=1" +
         " and l.id=v.pcode group by v.e_date,v.voucher,V.vchno,l.lname,l.city "
-        SqlQuary = SqlQuary + " ORDER BY v.voucher,v.vchno"
+        SqlQuary = SqlQuary + " ORDER BY v.vchno,v.voucher"
 
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
@@ -1563,7 +1567,7 @@ Public Class CancledBillReportsForm
         For i As Integer = 0 To MyDS.Tables("mdis").Rows.Count - 1
             Dr1 = MyDS.Tables("mdis").Rows(i)
             ' Only neighbouring rows are compared. A number is reported when it sits next to a row
-            ' with the same vchno and a different voucher in the ORDER BY v.voucher, v.vchno
+            ' with the same vchno and a different voucher in the ORDER BY v.vchno, v.voucher
             ' sequence. AndAlso keeps Rows(i + 1) from being read on the last row. Each pair adds
             ' two printed rows and one to totalNumber. Example: three adjacent rows with one vchno
             ' and vouchers A, B, C give pairs A-B and B-C. That is four printed rows, with B shown
@@ -1603,6 +1607,8 @@ Public Class CancledBillReportsForm
         ElseIf pp = "print" Then
             RptDocument.DocumentName = "WAVES-BillWiseStatement"
             RptDocument.Print()
+        ElseIf pp = "excel" Then
+            Call export_DuplicatevoucherSummery()
         End If
     End Sub
 
@@ -1900,7 +1906,7 @@ Public Class CancledBillReportsForm
                 End If
             End If
         End If
-        SqlQuary = SqlQuary + " ORDER BY year(m.date),month(m.date),day(m.date),m.vcn"
+        SqlQuary = SqlQuary + " ORDER BY m.vcn,year(m.date),month(m.date),day(m.date)"
 
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
@@ -1950,8 +1956,8 @@ Public Class CancledBillReportsForm
         totalNumber = 0
         For i As Integer = 0 To MyDS.Tables("mdis").Rows.Count - 1
             Dr1 = MyDS.Tables("mdis").Rows(i)
-            ' Same pairing as the voucher list, on vcn and voucher, over rows sorted by day and
-            ' then number. Each pair adds two printed rows and one to totalNumber. A number on
+            ' Same pairing as the voucher list, on vcn and voucher, over rows sorted by number and
+            ' then day. Each pair adds two printed rows and one to totalNumber. A number on
             ' three adjacent rows with different vouchers prints four rows and counts 2.
             If i < MyDS.Tables("mdis").Rows.Count - 1 AndAlso (Dr1.Item("vcn") = MyDS.Tables("mdis").Rows(i + 1).Item("vcn") And Dr1.Item("voucher") <> MyDS.Tables("mdis").Rows(i + 1).Item("voucher")) Then
                 repDt.Rows.Add()
@@ -1985,6 +1991,8 @@ Public Class CancledBillReportsForm
         ElseIf pp = "print" Then
             RptDocument.DocumentName = "WAVES-BillWiseStatement"
             RptDocument.Print()
+        ElseIf pp = "excel" Then
+            Call export_DuplicateBillSummery()
         End If
     End Sub
 
