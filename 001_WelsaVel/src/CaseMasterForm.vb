@@ -47,9 +47,11 @@ Public Class CaseMasterForm
     End Sub
 
     Private Sub btnDelete_Click(sender As System.Object, e As System.EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim MyCon As New OleDbConnection
         MyCon.ConnectionString = CompanyModule.connectionString
         MyCon.Open()
+        Try
         Dim Str As String = String.Empty
         Str = "select pname from opd WHERE gcase=?"
         Dim adp As New OleDbDataAdapter(Str, MyCon)
@@ -72,7 +74,9 @@ Public Class CaseMasterForm
             MsgBox(DGV.Item("name", DGV.CurrentRow.Index).Value & " is Used in OPD/IPD")
             DGV.Focus()
         End If
-        MyCon.Close()
+        Finally
+            MyCon.Close()
+        End Try
     End Sub
 
     Private Sub btnSave_Click(sender As System.Object, e As System.EventArgs) Handles btnSave.Click
@@ -298,6 +302,7 @@ Public Class CaseMasterForm
         Dim MyCon As New OleDbConnection
         MyCon.ConnectionString = CompanyModule.connectionString
         MyCon.Open()
+        Try
 
         Str = "select id from department where dname=? "
         Dim dadCompany As New OleDbDataAdapter(Str, MyCon)
@@ -339,7 +344,7 @@ Public Class CaseMasterForm
             cmdPat.Parameters.AddWithValue("@depaCode", myDepaCode)
             cmdPat.ExecuteNonQuery()
 
-        Else
+        ElseIf DGV.CurrentRow IsNot Nothing Then
             Str = "update gcase set cname=? ,depaCode=?  where id=?"
             Dim cmdPat As OleDbCommand
             cmdPat = New OleDbCommand
@@ -354,7 +359,9 @@ Public Class CaseMasterForm
             cmdPat.Parameters.AddWithValue("@id", DGV.Item("code", DGV.CurrentRow.Index).Value)
             cmdPat.ExecuteNonQuery()
         End If
-        MyCon.Close()
+        Finally
+            MyCon.Close()
+        End Try
     End Sub
 
 End Class
