@@ -79,7 +79,7 @@ Public Class CashBankGraphUserControl
                 mth = mth + 1
             Next
 
-            Dim cnt As New OleDbConnection
+            Using cnt As New OleDbConnection
             cnt.ConnectionString = connectionString
             cnt.Open()
             Dim cmd As New OleDbCommand
@@ -155,14 +155,14 @@ Public Class CashBankGraphUserControl
                         ' 150000 gives -30000, now Cr. The next month then starts from 30000 on
                         ' the credit side.
                         If optype = "Dr" And cnt1 = 1 Then
-                            clbalanc = Val(CStr(opening)) + Val(row("debit").ToString) - Val(row("credit").ToString)
+                            clbalanc = Math.Abs(opening) + Val(row("debit").ToString) - Val(row("credit").ToString)
                             If clbalanc < 0 Then
                                 optype = "Cr"
                             Else
                                 optype = "Dr"
                             End If
                         ElseIf optype = "Cr" And cnt1 = 1 Then
-                            clbalanc = Val(CStr(opening)) + Val(row("credit").ToString) - Val(row("debit").ToString)
+                            clbalanc = Math.Abs(opening) + Val(row("credit").ToString) - Val(row("debit").ToString)
                             If clbalanc < 0 Then
                                 optype = "Dr"
                             Else
@@ -257,14 +257,14 @@ Public Class CashBankGraphUserControl
                     Dim cnt1 As Integer = 1
                     For Each row As DataRow In dt.Rows
                         If optype = "Dr" And cnt1 = 1 Then
-                            clbalanc = Val(CStr(opening)) + Val(row("debit").ToString) - Val(row("credit").ToString)
+                            clbalanc = Math.Abs(opening) + Val(row("debit").ToString) - Val(row("credit").ToString)
                             If clbalanc < 0 Then
                                 optype = "Cr"
                             Else
                                 optype = "Dr"
                             End If
                         ElseIf optype = "Cr" And cnt1 = 1 Then
-                            clbalanc = Val(CStr(opening)) + Val(row("credit").ToString) - Val(row("debit").ToString)
+                            clbalanc = Math.Abs(opening) + Val(row("credit").ToString) - Val(row("debit").ToString)
                             If clbalanc < 0 Then
                                 optype = "Dr"
                             Else
@@ -359,6 +359,7 @@ Public Class CashBankGraphUserControl
             End If
 
             cnt.Close()
+            End Using
         Catch ex As Exception
 
         End Try
