@@ -26,6 +26,7 @@ Module CompanyModule
     Public rptCon As New OleDbConnection
     Public actCon As New OleDbConnection
     Dim rptConFileName As String
+    Dim actConFileName As String
     Public dbPass As String = "YOUR_DB_PASSWORD"
 
 
@@ -145,8 +146,8 @@ Module CompanyModule
                 Catch ex As Exception
 
                 End Try
-                ' Loops until the normal connection string opens. On each failure the \DATA\ file
-                ' is opened exclusively with the older password and switched to the current one,
+                ' Loops until the normal connection string opens. On each failure the company's data
+                ' file is opened exclusively with the older password and switched to the current one,
                 ' then the open is retried. If that older-password open also fails, the exception
                 ' leaves the loop and reaches the outer handler, which ends the program.
                 Do
@@ -158,8 +159,7 @@ Module CompanyModule
                         Exit Do
                     Catch ex As Exception
                         Dim TESTCON As New OleDbConnection
-                        TESTCON.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & My.Application.Info.DirectoryPath + "\DATA\" & "hms-" & compid & ".MDB;" &
-                                                   "Jet OLEDB:Database Password=YOUR_OLD_DB_PASSWORD;" & "Mode=Share Deny Read|Share Deny Write;"
+                        TESTCON.ConnectionString = TempconnectionString & "Jet OLEDB:Database Password=YOUR_OLD_DB_PASSWORD;"
                         TESTCON.Open()
                         Dim COM As New OleDbCommand
                         COM.Connection = TESTCON
@@ -220,6 +220,7 @@ Module CompanyModule
     ''' </summary>
     Public Sub __TempConnection_For_Reports()
         Dim d As New Random()
+        CloseTempConnection(rptCon, rptConFileName)
         rptConFileName = My.Application.Info.DirectoryPath + "\Temp\" & d.Next & ".mdb"
         Dim v1 As String = String.Empty
        
@@ -237,21 +238,22 @@ Module CompanyModule
         End Try
     End Sub
     ''' <summary>
-    ''' Same as the reports version, but opens actCon. Both versions store their file name in
-    ''' rptConFileName, so __TempConnection_Delete removes the file of whichever one ran last.
+    ''' Same as the reports version, but opens actCon and stores its file name in
+    ''' actConFileName, so __TempConnection_Delete removes the files of both.
     ''' </summary>
     Public Sub __TempConnection_For_Accounts()
         Dim d As New Random()
-        rptConFileName = My.Application.Info.DirectoryPath + "\Temp\" & d.Next & ".mdb"
+        CloseTempConnection(actCon, actConFileName)
+        actConFileName = My.Application.Info.DirectoryPath + "\Temp\" & d.Next & ".mdb"
         Dim v1 As String = String.Empty
 
         Try
 
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
-            FileSystemObject.copyfile(My.Application.Info.DirectoryPath + "\blk.dll", rptConFileName)
+            FileSystemObject.copyfile(My.Application.Info.DirectoryPath + "\blk.dll", actConFileName)
 
             actCon = New OleDbConnection
-            actCon.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & rptConFileName & ";" &
+            actCon.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & actConFileName & ";" &
                                       "Persist Security Info=False;"
             actCon.Open()
 
@@ -275,7 +277,23 @@ Module CompanyModule
                 FileSystemObject = CreateObject("Scripting.FileSystemObject")
                 FileSystemObject.deletefile(rptConFileName, True)
             End If
+            If IO.File.Exists(actConFileName) Then
+                FileSystemObject = CreateObject("Scripting.FileSystemObject")
+                FileSystemObject.deletefile(actConFileName, True)
+            End If
 
+        Catch ex As Exception
+        End Try
+    End Sub
+    Private Sub CloseTempConnection(ByVal tempCon As OleDbConnection, ByVal tempFileName As String)
+        Try
+            If tempCon.State = ConnectionState.Open Then
+                tempCon.Close()
+            End If
+            If IO.File.Exists(tempFileName) Then
+                FileSystemObject = CreateObject("Scripting.FileSystemObject")
+                FileSystemObject.deletefile(tempFileName, True)
+            End If
         Catch ex As Exception
         End Try
     End Sub
@@ -344,12 +362,14 @@ Module CompanyModule
                     companydlno = dr("compdl").ToString
                 Else
                     compdlno = ""
+                    companydlno = ""
                 End If
                 If Len((dr("compmdl").ToString) & "") > 0 Then
                     compmdlno = "M.D.L.No. : " & dr("compmdl").ToString
                     companyMdlno = dr("compmdl").ToString
                 Else
                     compmdlno = ""
+                    companyMdlno = ""
                 End If
                 If Len((dr("compphone").ToString) & "") > 0 Then
                     compphon = "Phone : " & dr("compphone").ToString
@@ -480,11 +500,11 @@ Module CompanyModule
 
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
             FileSystemObject.deletefile(filename, True)
+
+            MsgBox("Company Deleted Succesfuly")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
-
-        MsgBox("Company Deleted Succesfuly")
 
     End Sub
     ''' <summary>
@@ -586,6 +606,7 @@ Module CompanyModule
     ''' Works on local data only and shows its own completion or error message.
     ''' </summary>
     Public Sub backupOfFinancialYear()
+        Dim CON As New OleDbConnection
         Try
             If DataFrom = "server" Then Exit Sub
             ' The file is named after the weekday, for example "Monday-A01.mdb" for compid "A01",
@@ -596,7 +617,6 @@ Module CompanyModule
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
             FileSystemObject.copyfile(My.Application.Info.DirectoryPath + "\DATA\" & "hms-" & compid & ".mdb", filename)
 
-            Dim CON As New OleDbConnection
             CON.ConnectionString = connectionStringLogin
             CON.Open()
             Dim STR As String = "select * from company where trim(type) = 'ZZZZZYYYY' and trim(id)=? order by id"
@@ -606,9 +626,10 @@ Module CompanyModule
             Do While comp.Read
 
 
-                Dim STR2 As String = "UPDATE COMPANY  SET backdate = '" & Trim(Today()) & "',backpath = ?"
+                Dim STR2 As String = "UPDATE COMPANY  SET backdate = '" & Trim(Today()) & "',backpath = ? where trim(type) = 'ZZZZZYYYY' and trim(id)=?"
                 Dim COM As New OleDbCommand(STR2, CON)
                 COM.Parameters.AddWithValue("@backpath", Trim(pathforbackup))
+                COM.Parameters.AddWithValue("@id", Trim(compid))
                 COM.ExecuteNonQuery()
 
             Loop
@@ -617,6 +638,11 @@ Module CompanyModule
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If CON.State = ConnectionState.Open Then
+                If comp IsNot Nothing Then comp.Close()
+                CON.Close()
+            End If
         End Try
     End Sub
     ''' <summary>
@@ -713,7 +739,7 @@ Module CompanyModule
                 ' company replace the filter. The last one by compid is the one used.
                 If CompUserDT.Rows.Count > 0 Then
                     If CompUserDT.Select("userid=" & currentuserID, "compid").Count > 0 Then
-                        str = String.Empty
+                        str = "1=0"
                         Dim WaitCompCount As Integer = 1
                         For Each dr As DataRow In CompUserDT.Select("userid=" & currentuserID & " and substring(compid,1,2)='" & Mid(compid, 1, 2) & "' and len(compid)=5 ", "compid")
                             str = "type='ZZZZZYYYY' and id='" & dr("compid") & "'"
@@ -729,7 +755,7 @@ Module CompanyModule
 
                 If CompUserDT.Rows.Count > 0 Then
                     If CompUserDT.Select("userid=" & currentuserID, "compid").Count > 0 Then
-                        str = String.Empty
+                        str = "1=0"
                         Dim WaitCompCount As Integer = 1
                         For Each dr As DataRow In CompUserDT.Select("userid=" & currentuserID & " and substring(compid,1,1)='" & Mid(compid, 1, 1) & "' and len(compid)=3 ", "compid")
                             str = "type='ZZZZZYYYY' and id='" & dr("compid") & "'"
@@ -807,7 +833,7 @@ Module CompanyModule
     Public Sub SHCopyFile(ByVal from_file As String,
         ByVal to_file As String)
         Dim shfo As New SHFILEOPSTRUCT
-        shfo.hWnd = 0
+        shfo.hWnd = IntPtr.Zero
         shfo.wFunc = FO_COPY
         ' SHFileOperation reads pFrom and pTo as lists ended by two null characters, which is why
         ' the NullChar is doubled.
@@ -816,13 +842,14 @@ Module CompanyModule
         shfo.fFlags = FOF_ALLOWUNDO
         SHFileOperation(shfo)
     End Sub
+    <StructLayout(LayoutKind.Sequential)>
     Public Class SHFILEOPSTRUCT
-        Public hWnd As Long
-        Public wFunc As Long
+        Public hWnd As IntPtr
+        Public wFunc As Integer
         Public pFrom, pTo As String
-        Public fFlags As Integer
+        Public fFlags As Short
         Public fAnyOperationsAborted As Boolean
-        Public hNameMappings As Long
+        Public hNameMappings As IntPtr
         Public lpszProgressTitle As String
     End Class
     ''' <summary>
