@@ -15,6 +15,7 @@ Partial Public Class ComplainForm
     ''' Set to "yes" after an insert, so that closing the form reloads ComplainListForm.
     ''' </summary>
     Dim meAddNew As String = String.Empty
+    Dim saveOk As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -319,7 +320,7 @@ Partial Public Class ComplainForm
     End Sub
 
     Private Sub txtRemark_KeyDown(sender As Object, e As KeyEventArgs) Handles txtRemark.KeyDown
-        If e.KeyCode = Keys.Space And txtQuery1.Text.Trim.Length = 0 Then
+        If e.KeyCode = Keys.Space And txtRemark.Text.Trim.Length = 0 Then
             Me.Enabled = False
             sltIndex = sltIndex + 1
             newSelectionListForm(sltIndex) = New SelectionListTemproryForm
@@ -359,6 +360,7 @@ Partial Public Class ComplainForm
     ''' Inserts a fresh ticket and sets meAddNew so that Escape reloads the list.
     ''' </summary>
     Private Sub Add_Customer()
+        saveOk = False
 
         Try
 
@@ -396,6 +398,7 @@ Partial Public Class ComplainForm
             anychangeindata = "yes"
 
             meAddNew = "yes"
+            saveOk = True
 
         Catch ex As Exception
             ' Any failure is shown in a message box and not rethrown, so btnSaveYes_Click carries
@@ -407,6 +410,7 @@ Partial Public Class ComplainForm
     End Sub
 
     Private Sub Update_Customer()
+        saveOk = False
 
         Try
 
@@ -437,6 +441,7 @@ Partial Public Class ComplainForm
 
             cmd.ExecuteNonQuery()
             conn.Close()
+            saveOk = True
 
             anychangeindata = "yes"
 
@@ -453,6 +458,7 @@ Partial Public Class ComplainForm
     ''' Used in "asign" mode. myVoucher must hold the sno of the complaint being assigned.
     ''' </summary>
     Private Sub Asign_Customer()
+        saveOk = False
 
         Try
 
@@ -502,6 +508,7 @@ Partial Public Class ComplainForm
             anychangeindata = "yes"
 
             meAddNew = "yes"
+            saveOk = True
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -582,7 +589,7 @@ Partial Public Class ComplainForm
             panelAsignTo.Enabled = True
             txtCname.Focus()
             Me.Refresh()
-            AlignMe()
+            If saveOk Then AlignMe()
 
         ElseIf meLoadAs = "modify" Then
 
@@ -594,6 +601,7 @@ Partial Public Class ComplainForm
             Shadow("msg")
 
             Call Update_Customer()
+            If Not saveOk Then RestoreAfterFailedSave() : Exit Sub
             Me.Close()
             ShadowForm1.Close()
             ComplainListForm.Enabled = True
@@ -610,6 +618,7 @@ Partial Public Class ComplainForm
             Shadow("msg")
 
             Call Asign_Customer()
+            If Not saveOk Then RestoreAfterFailedSave() : Exit Sub
             Me.Close()
             ShadowForm1.Close()
             ComplainListForm.Enabled = True
@@ -619,6 +628,14 @@ Partial Public Class ComplainForm
 
         End If
 
+    End Sub
+
+    Private Sub RestoreAfterFailedSave()
+        panelShadow.Visible = False
+        panelMessage.Visible = False
+        panelMain.Enabled = True
+        panelAsignTo.Enabled = True
+        txtCname.Focus()
     End Sub
 
     Private Sub btnSaveNo_Click(sender As Object, e As EventArgs) Handles btnSaveNo.Click
