@@ -144,7 +144,7 @@ Partial Friend Class BalanceSheetForm
                     col = col + 2
                     ' The text format is set before the value so the leading dashes stay literal
                     ' text.
-                    oSheet.Cells(row, col).style.numberformat = "@"
+                    oSheet.Cells(row, col).NumberFormat = "@"
                     ' The dash count is the nesting level, e.g. lavel 3 with "Cash" gives "---
                     ' Cash"; names are cut to 50 characters.
                     oSheet.Cells(row, col).Value = New String("-", Val(dr("lavel"))) & " " & Mid(dr("lname"), 1, 50)
@@ -164,7 +164,7 @@ Partial Friend Class BalanceSheetForm
                         oSheet.Cells(row, col).Value = Format(Val(Replace(dr("balance"), ",", "")), "0." & New String("0", Setting.Deci))
                     End If
                     col = col + 1
-                    oSheet.Cells(row, col).style.numberformat = "@"
+                    oSheet.Cells(row, col).NumberFormat = "@"
                     oSheet.Cells(row, col).Font.Name = "Arial Narrow"
                     oSheet.Cells(row, col).Font.Size = 8
                     oSheet.Cells(row, col).Font.Bold = True
@@ -175,7 +175,7 @@ Partial Friend Class BalanceSheetForm
                     col = 0
                     col = col + 2
 
-                    oSheet.Cells(row, col).style.numberformat = "@"
+                    oSheet.Cells(row, col).NumberFormat = "@"
                     oSheet.Cells(row, col).Value = New String("-", Val(dr("lavel"))) & " " & Mid(dr("lname"), 1, 50)
                     oSheet.Cells(row, col).Font.Name = "Arial"
                     oSheet.Cells(row, col).Font.Size = 8
@@ -198,7 +198,7 @@ Partial Friend Class BalanceSheetForm
                     End If
 
                     col = col + 1
-                    oSheet.Cells(row, col).style.numberformat = "@"
+                    oSheet.Cells(row, col).NumberFormat = "@"
                     oSheet.Cells(row, col).Font.Name = "Arial Narrow"
                     oSheet.Cells(row, col).Font.Size = 8
                     oSheet.Cells(row, col).Font.Bold = False

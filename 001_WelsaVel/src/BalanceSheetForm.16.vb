@@ -168,7 +168,7 @@ Partial Class BalanceSheetForm
                         SNO = SNO + 1
                     End If
                     cunt = 2
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
 
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
@@ -205,7 +205,7 @@ Partial Class BalanceSheetForm
                     CompanyName = r.Item("sign_gp")
                     cunt = 6
 
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -216,7 +216,7 @@ Partial Class BalanceSheetForm
                     SNO = SNO + 1
                     CompanyName = r.Item("desc_gp") & String.Empty
                     cunt = 2
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -240,7 +240,7 @@ Partial Class BalanceSheetForm
                     End If
                     CompanyName = r.Item("sign_gp")
                     cunt = 4
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -251,7 +251,7 @@ Partial Class BalanceSheetForm
                     SNO = SNO + 1
                     CompanyName = r.Item("desc_gp") & String.Empty
                     cunt = 2
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -280,7 +280,7 @@ Partial Class BalanceSheetForm
                     If lineprinted = False Then SNO = SNO + 1
                     cunt = 7
                     CompanyName = r.Item("desc_gl")
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -304,7 +304,7 @@ Partial Class BalanceSheetForm
                     End If
                     CompanyName = r.Item("sign_gl")
                     cunt = 11
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -314,7 +314,7 @@ Partial Class BalanceSheetForm
                     If lineprinted = False Then SNO = SNO + 1
                     CompanyName = r.Item("desc_gl") & String.Empty
                     cunt = 7
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -330,7 +330,7 @@ Partial Class BalanceSheetForm
 
                         CompanyName = Format(GNETAMOUNT, "0." & New String("0", Setting.Deci))
                         cunt = 8
-                        ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "0.00"
+                        ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "0.00"
                         ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                         ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                         ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -340,7 +340,7 @@ Partial Class BalanceSheetForm
                     End If
                     CompanyName = r.Item("sign_gl")
                     cunt = 9
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 10
@@ -351,7 +351,7 @@ Partial Class BalanceSheetForm
                     CompanyName = r.Item("desc_gl") & String.Empty
                     cunt = 7
 
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -367,7 +367,7 @@ Partial Class BalanceSheetForm
                     End If
 
                     CompanyName = Format(GNETAMOUNT, "0." & New String("0", Setting.Deci))
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "0.00"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "0.00"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -383,7 +383,7 @@ Partial Class BalanceSheetForm
                     SNO = SNO + 3
                     CompanyName = r.Item("desc_gp") & String.Empty
                     cunt = 2
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -397,7 +397,7 @@ Partial Class BalanceSheetForm
                     End If
 
                     CompanyName = Format(GNETAMOUNT, "0." & New String("0", Setting.Deci))
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "0.00"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "0.00"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -406,7 +406,7 @@ Partial Class BalanceSheetForm
 
                     cunt = 7
                     CompanyName = r.Item("desc_gl") & String.Empty
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "@"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "@"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12
@@ -420,7 +420,7 @@ Partial Class BalanceSheetForm
                     End If
 
                     CompanyName = Format(GNETAMOUNT, "0." & New String("0", Setting.Deci))
-                    ApWorkBooKSheet.Cells(SNO, cunt).style.numberformat = "0.00"
+                    ApWorkBooKSheet.Cells(SNO, cunt).NumberFormat = "0.00"
                     ApWorkBooKSheet.Cells(SNO, cunt).Value = CompanyName
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Name = "Arial"
                     ApWorkBooKSheet.Cells(SNO, cunt).Font.Size = 12

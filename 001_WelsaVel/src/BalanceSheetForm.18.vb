@@ -134,7 +134,7 @@ Partial Friend Class BalanceSheetForm
                     row = row + 2
                     ' The cell is set to text before the value is written, so names that look like
                     ' numbers stay as typed.
-                    xlWorkSheet.Cells(col, row).style.numberformat = "@"
+                    xlWorkSheet.Cells(col, row).NumberFormat = "@"
                     xlWorkSheet.Cells(col, row).Value = Mid(Dr("lname"), 1, 50)
                     xlWorkSheet.Cells(col, row).Font.Name = "Arial"
                     xlWorkSheet.Cells(col, row).Font.Size = 10
@@ -160,7 +160,7 @@ Partial Friend Class BalanceSheetForm
                     col = col + 1
                     row = 0
                     row = row + 2
-                    xlWorkSheet.Cells(col, row).style.numberformat = "@"
+                    xlWorkSheet.Cells(col, row).NumberFormat = "@"
                     ' One dash is added for each unit of lavel, and the name is cut to 50
                     ' characters. For example, lavel 3 gives "--- Cash".
                     xlWorkSheet.Cells(col, row).Value = New String("-"c, CInt(Val(Dr("lavel")))) & " " & Mid(Dr("lname"), 1, 50)

@@ -165,7 +165,7 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("qty")), "0." & New String("0"c, Setting.DeciStock))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).style.numberformat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     st = row1("unit") & String.Empty
                     Colm += 1
@@ -174,7 +174,7 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("total")), "0." & New String("0"c, Setting.Deci))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).style.numberformat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                 ElseIf row1("tp") = "line" Then
@@ -191,19 +191,19 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("qty")), "0." & New String("0"c, Setting.DeciStock))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).style.numberformat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
 
                     ' Blank UNIT cell, so the amount subtotal lines up under AMOUNT.
                     st = String.Empty
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).style.numberformat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
                     st = Format(Val(row1("total")), "0." & New String("0"c, Setting.Deci))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).style.numberformat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
                 End If
 

@@ -146,7 +146,7 @@ Partial Public Class DailyGroupReportForm
                     amt = Format(Val(drw("qty")), "0." & New String("0", Setting.DeciStock))
                     column += 1
                     xlWorkSheet.Cells(Rowct, column).Value = amt
-                    xlWorkSheet.Cells(Rowct, column).style.numberformat = "0"
+                    xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
                     FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.White, 2)
                     amt = drw("rate") & String.Empty
                     column += 1
@@ -156,7 +156,7 @@ Partial Public Class DailyGroupReportForm
                     amt = Format(Val(drw("total")), "0." & New String("0", Setting.Deci))
                     column += 1
                     xlWorkSheet.Cells(Rowct, column).Value = amt
-                    xlWorkSheet.Cells(Rowct, column).style.numberformat = "0"
+                    xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
                     FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.White, 2)
                 ElseIf drw("tp") <> "line" Then
                     If drw("tp") = "total" Then
@@ -167,17 +167,17 @@ Partial Public Class DailyGroupReportForm
                         amt = Format(Val(drw("qty")), "0." & New String("0", Setting.DeciStock))
                         column += 1
                         xlWorkSheet.Cells(Rowct, column).Value = amt
-                        xlWorkSheet.Cells(Rowct, column).style.numberformat = "0"
+                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
                         FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.WhiteSmoke, 3)
                         amt = String.Empty
                         column += 1
                         xlWorkSheet.Cells(Rowct, column).Value = amt
-                        xlWorkSheet.Cells(Rowct, column).style.numberformat = "0"
+                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
                         FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.WhiteSmoke, 3)
                         amt = Format(Val(drw("total")), "0." & New String("0", Setting.Deci))
                         column += 1
                         xlWorkSheet.Cells(Rowct, column).Value = amt
-                        xlWorkSheet.Cells(Rowct, column).style.numberformat = "0"
+                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
                         FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.WhiteSmoke, 3)
                     End If
                 End If

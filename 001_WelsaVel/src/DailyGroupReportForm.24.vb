@@ -133,7 +133,7 @@ Partial Public Class DailyGroupReportForm
 
                     xlCol = xlCol + 1
                     xlWorkSheet.Cells(xlRow, xlCol).Value = data
-                    xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "0"
+                    xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "0"
                     FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, fcolor, Color.White, 2)
 
                     ' Only "main" rows add to the running totals. "smain" and "imain" rows are
@@ -151,7 +151,7 @@ Partial Public Class DailyGroupReportForm
 
                     xlCol = xlCol + 1
                     xlWorkSheet.Cells(xlRow, xlCol).Value = data
-                    xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "0"
+                    xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "0"
                     FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, fcolor, Color.White, 2)
 
                     If row.Item("tp") = "main" Then
@@ -180,7 +180,7 @@ Partial Public Class DailyGroupReportForm
 
                     xlCol = xlCol + 1
                     xlWorkSheet.Cells(xlRow, xlCol).Value = data
-                    xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "0"
+                    xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "0"
                     FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, fcolor, Color.White, 2)
 
 
@@ -190,7 +190,7 @@ Partial Public Class DailyGroupReportForm
 
                     xlCol = xlCol + 1
                     xlWorkSheet.Cells(xlRow, xlCol).Value = data
-                    xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "0"
+                    xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "0"
                     FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, fcolor, Color.White, 2)
                 End If
             Next

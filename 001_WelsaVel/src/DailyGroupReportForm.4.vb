@@ -133,7 +133,7 @@ Partial Public Class DailyGroupReportForm
                     chk = Format(Val(rw("qty")), "0." & New String("0", Setting.DeciStock))
                     cols = cols + 1
                     xlWs.Cells(rws, cols).value = chk
-                    xlWs.Cells(rws, cols).style.numberformat = "0"
+                    xlWs.Cells(rws, cols).NumberFormat = "0"
                     FormatRow(rws, cols, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     totqty += Val(rw("qty"))
 
@@ -145,7 +145,7 @@ Partial Public Class DailyGroupReportForm
                     End If
                     cols = cols + 1
                     xlWs.Cells(rws, cols).value = chk
-                    xlWs.Cells(rws, cols).style.numberformat = "0"
+                    xlWs.Cells(rws, cols).NumberFormat = "0"
                     FormatRow(rws, cols, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     ' Cash is added before the cancel check, so cancelled rows still count toward
                     ' the cash total.
@@ -168,7 +168,7 @@ Partial Public Class DailyGroupReportForm
 
                     cols = cols + 1
                     xlWs.Cells(rws, cols).value = chk
-                    xlWs.Cells(rws, cols).style.numberformat = "0"
+                    xlWs.Cells(rws, cols).NumberFormat = "0"
                     FormatRow(rws, cols, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
 
@@ -177,7 +177,7 @@ Partial Public Class DailyGroupReportForm
                     chk = Format(Val(rw("cash")) + Val(rw("final")), "0." & New String("0", Setting.Deci))
                     cols = cols + 1
                     xlWs.Cells(rws, cols).value = chk
-                    xlWs.Cells(rws, cols).style.numberformat = "0"
+                    xlWs.Cells(rws, cols).NumberFormat = "0"
                     FormatRow(rws, cols, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                 End If

@@ -140,7 +140,7 @@ Partial Public Class DailyGroupReportForm
                     query = rx("qty") & String.Empty
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                     ' Amounts are written as text with Setting.Deci decimal places. For example,
@@ -148,19 +148,19 @@ Partial Public Class DailyGroupReportForm
                     query = Format(Val(rx("cash")), "0." & New String("0"c, Setting.Deci))
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                     query = Format(Val(rx("final")), "0." & New String("0"c, Setting.Deci))
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                     query = Format(Val(rx("total")), "0." & New String("0"c, Setting.Deci))
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                 ElseIf rx("tp") = "line" Then
 
@@ -172,14 +172,14 @@ Partial Public Class DailyGroupReportForm
                     query = rx("qty") & String.Empty
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
                     grandqty = grandqty + Val(rx("qty") & String.Empty)
 
                     query = Format(Val(rx("cash")), "0." & New String("0"c, Setting.Deci))
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
                     ' The "cash" total is placed under the SALE/PURCHASE heading, so grandret
                     ' holds sales or purchases despite its name.
@@ -188,7 +188,7 @@ Partial Public Class DailyGroupReportForm
                     query = Format(Val(rx("final")), "0." & New String("0"c, Setting.Deci))
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
                     ' The "final" total is placed under RETURN, so grandamt holds returns.
                     grandamt = grandamt + Val(rx("final"))
@@ -196,7 +196,7 @@ Partial Public Class DailyGroupReportForm
                     query = Format(Val(rx("total")), "0." & New String("0"c, Setting.Deci))
                     i += 1
                     sheet.Cells(j, i).Value = query
-                    sheet.Cells(j, i).style.numberformat = "0"
+                    sheet.Cells(j, i).NumberFormat = "0"
                     FormatRow(j, i, sheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
 
                 End If

@@ -230,7 +230,7 @@ Partial Public Class DailyPartyReportForm
                     ExportStr = repDr("challan")
                     xlColPos += 1
                     ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ExportStr
-                    ExcelWorksheet.Cells(xlRowPos, xlColPos).style.numberformat = "@"
+                    ExcelWorksheet.Cells(xlRowPos, xlColPos).NumberFormat = "@"
                     SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.White)
 
                     ExportStr = Format((Convert.ToDateTime(repDr("date"))), "dd-MM-yyyy")

@@ -191,7 +191,7 @@ Partial Public Class DailyPartyReportForm
                     subvno = rowdt("challan")
                     c += 1
                     appWorksheet.Cells(r, c).Value = subvno
-                    appWorksheet.Cells(r, c).style.numberformat = "@"
+                    appWorksheet.Cells(r, c).NumberFormat = "@"
                     FormatRow(r, c, appWorksheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
 
 

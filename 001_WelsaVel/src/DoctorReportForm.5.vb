@@ -201,7 +201,7 @@ Partial Public Class DoctorReportForm
                     strRow = DR("challan")
                     colIndex += 1
                     xlWs.Cells(rowIndex, colIndex).Value = strRow
-                    xlWs.Cells(rowIndex, colIndex).style.numberformat = "@"
+                    xlWs.Cells(rowIndex, colIndex).NumberFormat = "@"
 
                     FormatRow(rowIndex, colIndex, xlWs, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Blue, System.Drawing.Color.White, 2)
                     strRow = Format(Convert.ToDateTime(DR("date")), "dd-MM-yyyy")

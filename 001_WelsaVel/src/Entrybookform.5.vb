@@ -329,7 +329,7 @@ Partial Friend Class Entrybookform
                             aCol = aCol + 1
                             ' The text format keeps leading zeros of the account number, which
                             ' Excel would otherwise drop as a number.
-                            objWorkSheet.Cells(aRow, aCol).style.numberformat = "@"
+                            objWorkSheet.Cells(aRow, aCol).NumberFormat = "@"
                             objWorkSheet.Cells(aRow, aCol).Value = CompBank1Acno
 
                             aCol = aCol + 1
@@ -340,7 +340,7 @@ Partial Friend Class Entrybookform
 
                             aCol = aCol + 1
                             ' The "#" format shows the amount as a whole number with no decimals.
-                            objWorkSheet.Cells(aRow, aCol).style.numberformat = "#"
+                            objWorkSheet.Cells(aRow, aCol).NumberFormat = "#"
                             ' Commas are stripped because Val stops at the first character it
                             ' cannot read, so "1,500" would come out as 1.
                             objWorkSheet.Cells(aRow, aCol).Value = Val(Replace(objrow.Cells("colDebit").Value, ",", "") + Replace(objrow.Cells("colCredit").Value, ",", ""))
@@ -349,7 +349,7 @@ Partial Friend Class Entrybookform
                             objWorkSheet.Cells(aRow, aCol).Value = rowLeg.Item("lname")
 
                             aCol = aCol + 1
-                            objWorkSheet.Cells(aRow, aCol).style.numberformat = "@"
+                            objWorkSheet.Cells(aRow, aCol).NumberFormat = "@"
                             objWorkSheet.Cells(aRow, aCol).Value = rowLeg.Item("bankacc")
 
                             aCol = aCol + 1

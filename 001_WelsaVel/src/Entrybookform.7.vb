@@ -98,30 +98,30 @@ Partial Class Entrybookform
                 cl = cl + 1
                 ' The text format is set before the value so the grid text stays as shown. Setting
                 ' it after would leave values Excel had already converted.
-                exSheet.Cells(rw, cl).style.numberformat = "@"
+                exSheet.Cells(rw, cl).NumberFormat = "@"
                 exSheet.Cells(rw, cl).Value = DGV("colDate", k).Value
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White)
                 cl = cl + 1
-                exSheet.Cells(rw, cl).style.numberformat = "@"
+                exSheet.Cells(rw, cl).NumberFormat = "@"
                 exSheet.Cells(rw, cl).Value = DGV("colType", k).Value
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Drawing.Color.Black, Drawing.Color.White)
                 cl = cl + 1
-                exSheet.Cells(rw, cl).style.numberformat = "@"
+                exSheet.Cells(rw, cl).NumberFormat = "@"
                 ' The party name is cut to 20 characters and the city to 10, joined by a space.
                 ' That gives at most 31 characters.
                 exSheet.Cells(rw, cl).Value = Microsoft.VisualBasic.Left(DGV("colName", k).Value, 20) + " " + Microsoft.VisualBasic.Left(DGV("City", k).Value, 10)
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White)
                 cl = cl + 1
-                exSheet.Cells(rw, cl).style.numberformat = "@"
+                exSheet.Cells(rw, cl).NumberFormat = "@"
                 exSheet.Cells(rw, cl).Value = DGV("colRemark1", k).Value
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White)
                 cl = cl + 1
                 ' Shows two decimals, e.g. 1250.5 as 1250.50.
-                exSheet.Cells(rw, cl).style.numberformat = "#.00"
+                exSheet.Cells(rw, cl).NumberFormat = "#.00"
                 exSheet.Cells(rw, cl).Value = DGV("colDebit", k).Value
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.White)
                 cl = cl + 1
-                exSheet.Cells(rw, cl).style.numberformat = "#.00"
+                exSheet.Cells(rw, cl).NumberFormat = "#.00"
                 exSheet.Cells(rw, cl).Value = DGV("colCredit", k).Value
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.White)
 
@@ -144,7 +144,7 @@ Partial Class Entrybookform
             ' negative total prints "-" instead of a number.
             If Val(Debit_Total) > 0 Then
                 exSheet.Cells(rw, cl).Value = Debit_Total
-                exSheet.Cells(rw, cl).style.numberformat = "#.00"
+                exSheet.Cells(rw, cl).NumberFormat = "#.00"
             Else
                 exSheet.Cells(rw, cl).Value = "-"
             End If
@@ -153,7 +153,7 @@ Partial Class Entrybookform
             cl = cl + 1
             If Val(Credit_Total) > 0 Then
                 exSheet.Cells(rw, cl).Value = Credit_Total
-                exSheet.Cells(rw, cl).style.numberformat = "#.00"
+                exSheet.Cells(rw, cl).NumberFormat = "#.00"
             Else
                 exSheet.Cells(rw, cl).Value = "-"
             End If

@@ -102,13 +102,13 @@ Partial Public Class FacultyPayrolListForm
                     col += 1
                     ' Text format is set before the value so Excel keeps the number as written,
                     ' including leading zeros, and does not convert it.
-                    excelSheet.Cells(row, col).style.numberformat = "@"
+                    excelSheet.Cells(row, col).NumberFormat = "@"
                     excelSheet.Cells(row, col).Value = ro("challan")
                     SharedExport.FormatRow(row, col, excelSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     col += 1
                     ' Kept as text so the date shows as it comes from repDt instead of in Excel's
                     ' own date format.
-                    excelSheet.Cells(row, col).style.numberformat = "@"
+                    excelSheet.Cells(row, col).NumberFormat = "@"
                     excelSheet.Cells(row, col).Value = ro("date")
                     SharedExport.FormatRow(row, col, excelSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                     col += 1

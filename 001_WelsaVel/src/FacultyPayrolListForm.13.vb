@@ -156,12 +156,12 @@ Partial Public Class FacultyPayrolListForm
                     i = i + 1
                     ' The "@" text format keeps the bill number and date as typed, so Excel does
                     ' not turn them into numbers or dates.
-                    xlWorksheet.Cells(j, i).style.numberformat = "@"
+                    xlWorksheet.Cells(j, i).NumberFormat = "@"
                     xlWorksheet.Cells(j, i).Value = rsRep!challan
                     SharedExport.FormatRow(j, i, xlWorksheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     i = i + 1
-                    xlWorksheet.Cells(j, i).style.numberformat = "@"
+                    xlWorksheet.Cells(j, i).NumberFormat = "@"
                     xlWorksheet.Cells(j, i).Value = rsRep![date]
                     SharedExport.FormatRow(j, i, xlWorksheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
 

@@ -138,12 +138,12 @@ Partial Public Class FacultyPayrolListForm
                     c += 1
                     ' The text format is applied before the value is written so Excel does not
                     ' convert the number into a numeric or date value.
-                    xlWs.Cells(r, c).style.numberformat = "@"
+                    xlWs.Cells(r, c).NumberFormat = "@"
                     xlWs.Cells(r, c).Value = repDr("challan")
                     FormatRow(r, c, xlWs, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     c += 1
-                    xlWs.Cells(r, c).style.numberformat = "@"
+                    xlWs.Cells(r, c).NumberFormat = "@"
                     xlWs.Cells(r, c).Value = repDr("date")
                     FormatRow(r, c, xlWs, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
 

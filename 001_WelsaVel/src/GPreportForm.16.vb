@@ -102,7 +102,7 @@ Partial Public Class GPreportForm
                 With ExcelSheet.Cells(introw, intcolumn)
                     ' The text format keeps the month exactly as shown in the grid, so Excel does
                     ' not turn it into a date.
-                    .style.numberformat = "@"
+                    .NumberFormat = "@"
                     .Value = DGV.Item("month", r).Value
                 End With
                 Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
@@ -111,13 +111,13 @@ Partial Public Class GPreportForm
                 With ExcelSheet.Cells(introw, intcolumn)
                     ' Shows two decimals. A zero value appears as ".00" because there is no
                     ' leading digit placeholder.
-                    .style.numberformat = "#.00"
+                    .NumberFormat = "#.00"
                     .Value = DGV.Item("debit", r).Value
                 End With
                 Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 intcolumn += 1 '3
                 With ExcelSheet.Cells(introw, intcolumn)
-                    .style.numberformat = "#.00"
+                    .NumberFormat = "#.00"
                     .Value = DGV.Item("credit", r).Value
                 End With
                 Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
@@ -125,13 +125,13 @@ Partial Public Class GPreportForm
                 With ExcelSheet.Cells(introw, intcolumn)
                     ' Monthly and balance are written as text, so Excel will not total or
                     ' recalculate them.
-                    .style.numberformat = "@"
+                    .NumberFormat = "@"
                     .Value = DGV.Item("monthly", r).Value
                 End With
                 Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 intcolumn += 1 '5
                 With ExcelSheet.Cells(introw, intcolumn)
-                    .style.numberformat = "@"
+                    .NumberFormat = "@"
                     .Value = DGV.Item("balance", r).Value
                 End With
                 Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
@@ -147,15 +147,15 @@ Partial Public Class GPreportForm
             ' Totals are copied from the label text, not summed on the sheet. Debit gets
             ' lblTotAmount, credit gets lblTotCOST and monthly gets lblTotGP.
             ExcelSheet.Cells(introw, intcolumn).Value = lblTotAmount.Text
-            ExcelSheet.Cells(introw, intcolumn).style.numberformat = "#.00"
+            ExcelSheet.Cells(introw, intcolumn).NumberFormat = "#.00"
             Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             intcolumn += 1 '3
             ExcelSheet.Cells(introw, intcolumn).Value = lblTotCOST.Text
-            ExcelSheet.Cells(introw, intcolumn).style.numberformat = "#.00"
+            ExcelSheet.Cells(introw, intcolumn).NumberFormat = "#.00"
             Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             intcolumn += 1 '4
             ExcelSheet.Cells(introw, intcolumn).Value = lblTotGP.Text
-            ExcelSheet.Cells(introw, intcolumn).style.numberformat = "#.00"
+            ExcelSheet.Cells(introw, intcolumn).NumberFormat = "#.00"
             Call FormatRow(introw, intcolumn, ExcelSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             intcolumn += 1 '5
             ExcelSheet.Cells(introw, intcolumn).Value = "-"

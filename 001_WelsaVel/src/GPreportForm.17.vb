@@ -86,24 +86,24 @@ Partial Public Class GPreportForm
                 col = col + 1
                 ' The text format is set before the value so the date is kept exactly as the grid
                 ' shows it.
-                objSheet.Cells(row, col).style.numberformat = "@"
+                objSheet.Cells(row, col).NumberFormat = "@"
                 objSheet.Cells(row, col).Value = DGV("month", k).Value
                 SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                 col = col + 1
-                objSheet.Cells(row, col).style.numberformat = "#.00"
+                objSheet.Cells(row, col).NumberFormat = "#.00"
                 objSheet.Cells(row, col).Value = DGV("debit", k).Value
                 SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 col = col + 1
-                objSheet.Cells(row, col).style.numberformat = "#.00"
+                objSheet.Cells(row, col).NumberFormat = "#.00"
                 objSheet.Cells(row, col).Value = DGV("credit", k).Value
                 SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 col = col + 1
                 ' Daily and Balance are stored as text, not numbers.
-                objSheet.Cells(row, col).style.numberformat = "@"
+                objSheet.Cells(row, col).NumberFormat = "@"
                 objSheet.Cells(row, col).Value = DGV("monthly", k).Value
                 SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 col = col + 1
-                objSheet.Cells(row, col).style.numberformat = "@"
+                objSheet.Cells(row, col).NumberFormat = "@"
                 objSheet.Cells(row, col).Value = DGV("balance", k).Value
                 SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
             Next
@@ -119,16 +119,16 @@ Partial Public Class GPreportForm
             col = col + 1
             ' Totals are copied from the label texts, not summed from the sheet.
             objSheet.Cells(row, col).Value = lblTotAmount.Text
-            objSheet.Cells(row, col).style.numberformat = "#.00"
+            objSheet.Cells(row, col).NumberFormat = "#.00"
             SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             col = col + 1
             objSheet.Cells(row, col).Value = lblTotCOST.Text
-            objSheet.Cells(row, col).style.numberformat = "#.00"
+            objSheet.Cells(row, col).NumberFormat = "#.00"
             SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             col = col + 1
             objSheet.Cells(row, col).Value = lblTotGP.Text
-            objSheet.Cells(row, col).style.numberformat = "#.00"
+            objSheet.Cells(row, col).NumberFormat = "#.00"
             SharedExport.FormatRow(row, col, objSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             col = col + 1
             objSheet.Cells(row, col).Value = "-"

@@ -71,24 +71,24 @@ Partial Public Class GPreportForm
                 nCol = 0
                 nCol = nCol + 1
                 ' Text format keeps names that look like numbers or dates as written.
-                xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
+                xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "@"
                 xlsWorkSheet.Cells(nRow, nCol).Value = DGV.Item("name", i).Value
                 SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 nCol = nCol + 1
-                xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "#.00"
+                xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "#.00"
                 xlsWorkSheet.Cells(nRow, nCol).Value = DGV.Item("debit", i).Value
                 SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 nCol = nCol + 1
-                xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "#.00"
+                xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "#.00"
                 xlsWorkSheet.Cells(nRow, nCol).Value = DGV.Item("credit", i).Value
                 SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 nCol = nCol + 1
                 ' The balance is stored as text, exactly as the grid holds it, unlike debit and
                 ' credit.
-                xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
+                xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "@"
                 xlsWorkSheet.Cells(nRow, nCol).Value = DGV.Item("balance", i).Value
                 SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
             Next
@@ -102,17 +102,17 @@ Partial Public Class GPreportForm
             ' Debit, cost under Credit and GP under Balance, so this order must match the
             ' headings.
             xlsWorkSheet.Cells(nRow, nCol).Value = lblTotAmount.Text
-            xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "#.00"
+            xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "#.00"
             SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             nCol = nCol + 1
             xlsWorkSheet.Cells(nRow, nCol).Value = lblTotCOST.Text
-            xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "#.00"
+            xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "#.00"
             SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             nCol = nCol + 1
             xlsWorkSheet.Cells(nRow, nCol).Value = lblTotGP.Text
-            xlsWorkSheet.Cells(nRow, nCol).style.numberformat = "#.00"
+            xlsWorkSheet.Cells(nRow, nCol).NumberFormat = "#.00"
             SharedExport.FormatRow(nRow, nCol, xlsWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             ' Runs before the footer is written, so the footer text does not widen the columns.

@@ -82,22 +82,22 @@ Partial Public Class GPreportForm
                 Col = 0
                 Col += 1
                 ' Text format keeps the particular exactly as shown in the grid.
-                ws.Cells(row, Col).style.numberformat = "@"
+                ws.Cells(row, Col).NumberFormat = "@"
                 ws.Cells(row, Col).Value = Me.DGV.Item("name", i).Value
                 FormatRow(row, Col, ws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 Col += 1
-                ws.Cells(row, Col).style.numberformat = "#.00"
+                ws.Cells(row, Col).NumberFormat = "#.00"
                 ws.Cells(row, Col).Value = DGV.Item("debit", i).Value
                 FormatRow(row, Col, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 Col += 1
-                ws.Cells(row, Col).style.numberformat = "#.00"
+                ws.Cells(row, Col).NumberFormat = "#.00"
                 ws.Cells(row, Col).Value = DGV.Item("credit", i).Value
                 FormatRow(row, Col, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 Col += 1
                 ' Balance is written as text, unlike debit and credit, which use "#.00".
-                ws.Cells(row, Col).style.numberformat = "@"
+                ws.Cells(row, Col).NumberFormat = "@"
                 ws.Cells(row, Col).Value = DGV.Item("balance", i).Value
                 FormatRow(row, Col, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
             Next
@@ -111,15 +111,15 @@ Partial Public Class GPreportForm
             ' Totals are copied from the label text. Amount goes under Debit, cost under Credit
             ' and gross profit under Balance.
             ws.Cells(row, Col).Value = lblTotAmount.Text
-            ws.Cells(row, Col).style.numberformat = "#.00"
+            ws.Cells(row, Col).NumberFormat = "#.00"
             FormatRow(row, Col, ws, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             Col += 1
             ws.Cells(row, Col).Value = lblTotCOST.Text
-            ws.Cells(row, Col).style.numberformat = "#.00"
+            ws.Cells(row, Col).NumberFormat = "#.00"
             FormatRow(row, Col, ws, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             Col += 1
             ws.Cells(row, Col).Value = lblTotGP.Text
-            ws.Cells(row, Col).style.numberformat = "#.00"
+            ws.Cells(row, Col).NumberFormat = "#.00"
             FormatRow(row, Col, ws, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             ws.Columns.AutoFit()

@@ -64,7 +64,7 @@ Partial Public Class GroupSummeryForm
                 ElseIf tp = "groupmain" Or tp = "group" Or tp = "led" Then
                     j += 1
                     i = 1
-                    ExcelWkSht.Cells(j, i).style.numberformat = "@"
+                    ExcelWkSht.Cells(j, i).NumberFormat = "@"
                     ExcelWkSht.Cells(j, i).Value = StrDup(CInt(Val(row("lavel") & String.Empty)), "-") & " " & Mid(row("lname") & String.Empty, 1, 50)
                     ExcelWkSht.Cells(j, i).Font.Bold = (tp <> "led")
                     ' Each pair takes two columns whatever its values, so the amounts stay under
@@ -147,7 +147,7 @@ Partial Public Class GroupSummeryForm
     ''' </summary>
     Private Sub GroupSummary_WriteAmount(ByVal sheet As Excel.Worksheet, ByVal rowNo As Integer, ByVal colNo As Integer, ByVal amount As Double, ByVal fmt As String)
         If amount <> 0 Then
-            sheet.Cells(rowNo, colNo).style.numberformat = "#.00"
+            sheet.Cells(rowNo, colNo).NumberFormat = "#.00"
             sheet.Cells(rowNo, colNo).Value = Format(amount, fmt)
             sheet.Cells(rowNo, colNo).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
         End If

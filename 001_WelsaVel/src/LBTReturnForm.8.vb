@@ -105,23 +105,23 @@ Partial Public Class LBTReturnForm
                     esheet.Cells(rowNo, colNo).Value = "L"
                     ' Text format stops Excel from turning names, dates or bill numbers into
                     ' numbers or dates.
-                    esheet.Cells(rowNo, colNo).style.numberformat = "@"
+                    esheet.Cells(rowNo, colNo).NumberFormat = "@"
 
                     colNo = colNo + 1
                     esheet.Cells(rowNo, colNo).Value = ""
-                    esheet.Cells(rowNo, colNo).style.numberformat = "@"
+                    esheet.Cells(rowNo, colNo).NumberFormat = "@"
 
                     colNo = colNo + 1
                     esheet.Cells(rowNo, colNo).Value = row.Item("lname")
-                    esheet.Cells(rowNo, colNo).style.numberformat = "@"
+                    esheet.Cells(rowNo, colNo).NumberFormat = "@"
 
                     colNo = colNo + 1
                     esheet.Cells(rowNo, colNo).Value = row.Item("date")
-                    esheet.Cells(rowNo, colNo).style.numberformat = "@"
+                    esheet.Cells(rowNo, colNo).NumberFormat = "@"
 
                     colNo = colNo + 1
                     esheet.Cells(rowNo, colNo).Value = row.Item("vcn")
-                    esheet.Cells(rowNo, colNo).style.numberformat = "@"
+                    esheet.Cells(rowNo, colNo).NumberFormat = "@"
                     For Each trow As DataRow In sdt.Rows
                         colNo = colNo + 1
                         ' repDt has two columns per rate, named from the rate's text: the rate
@@ -131,14 +131,14 @@ Partial Public Class LBTReturnForm
                         esheet.Cells(rowNo, colNo).Value = Format(Val(row.Item(trow.Item("lbtp") & "On") & String.Empty), "0." & New String("0", Setting.Deci))
                         ' With Setting.Deci = 2 both patterns give two decimals, so 12.5 shows
                         ' as 12.50.
-                        esheet.Cells(rowNo, colNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        esheet.Cells(rowNo, colNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                         colNo = colNo + 1
                         esheet.Cells(rowNo, colNo).Value = Format(Val(row.Item(trow.Item("lbtp").ToString) & String.Empty), "0." & New String("0", Setting.Deci))
-                        esheet.Cells(rowNo, colNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        esheet.Cells(rowNo, colNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                     Next
                     colNo = colNo + 1
                     esheet.Cells(rowNo, colNo).Value = row.Item("total")
-                    esheet.Cells(rowNo, colNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    esheet.Cells(rowNo, colNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                     FormatRow(rowNo, colNo, esheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ElseIf row.Item("tp") = "total" Then
                     rowNo = rowNo + 1
@@ -151,16 +151,16 @@ Partial Public Class LBTReturnForm
                     For Each trow As DataRow In sdt.Rows
                         colNo = colNo + 1
                         esheet.Cells(rowNo, colNo).Value = Format(Val(row.Item(trow.Item("lbtp") & "On") & String.Empty), "0." & New String("0", Setting.Deci))
-                        esheet.Cells(rowNo, colNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        esheet.Cells(rowNo, colNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                         FormatRow(rowNo, colNo, esheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         colNo = colNo + 1
                         esheet.Cells(rowNo, colNo).Value = Format(Val(row.Item(trow.Item("lbtp").ToString) & String.Empty), "0." & New String("0", Setting.Deci))
-                        esheet.Cells(rowNo, colNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        esheet.Cells(rowNo, colNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                         FormatRow(rowNo, colNo, esheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     Next
                     colNo = colNo + 1
                     esheet.Cells(rowNo, colNo).Value = row.Item("total")
-                    esheet.Cells(rowNo, colNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    esheet.Cells(rowNo, colNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                     FormatRow(rowNo, colNo, esheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 End If
             Next

@@ -116,7 +116,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     ordinal += 1
                     ' Text format "@" makes Excel keep the value exactly as written instead of
                     ' reading it as a number or date.
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
 
                 ElseIf dr("row") = "rec" Then
@@ -124,54 +124,54 @@ Partial Public Class LoanDueEmiSummaryForm
                     row += 1
                     ordinal = 0
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     addresses = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     ' Only the first 15 characters of vcn are kept.
                     addresses = Mid(dr("vcn"), 1, 15)
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     ' Setting.Deci sets the number of decimals. With 2, the format is "0.00" and
                     ' 1234.5 is written as "1234.50".
                     addresses = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     ' Days overdue are counted to today, not to the report date in the header. Due
                     ' 1 March and viewed on 31 March gives 30. A future due date gives a negative
                     ' number.
                     addresses = DateDiff(DateInterval.Day, CDate(dr("duedate")), Today.Date)
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                 ElseIf dr("row") = "sub" Then
                     addresses = dr("lname") & " (" & dr("city") & ")"
                     row += 1
                     ordinal = 0
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     If txtAddress.Text = "CITY-AREA-ROUTE" Then
                         addresses = dr("city")
                         ordinal += 1
-                        xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                        xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                         xlWorkSheet.Cells(row, ordinal).Value = addresses
                         addresses = dr("area")
                         ordinal += 1
-                        xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                        xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                         xlWorkSheet.Cells(row, ordinal).Value = addresses
                         addresses = dr("route")
                         ordinal += 1
-                        xlWorkSheet.Cells(row, ordinal).style.numberformat = "@"
+                        xlWorkSheet.Cells(row, ordinal).NumberFormat = "@"
                         xlWorkSheet.Cells(row, ordinal).Value = addresses
                     End If
                     addresses = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
 
                     ' A null bucket writes an empty string, so the cell is blank rather than 0.
@@ -183,7 +183,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                     End If
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     If Not IsDBNull(dr("day2")) Then
                         addresses = Format(Val(dr("day2")), "0." & New String("0", Setting.Deci))
@@ -192,7 +192,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                     End If
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                     If Not IsDBNull(dr("day3")) Then
                         addresses = Format(Val(dr("day3")), "0." & New String("0", Setting.Deci))
@@ -201,7 +201,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                     End If
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
 
                     If Not IsDBNull(dr("day4")) Then
@@ -211,7 +211,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                     End If
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
 
 
@@ -222,7 +222,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                     End If
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
 
                 ElseIf dr("row") = "line" Then
@@ -232,7 +232,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     row += 1
                     ordinal = 0
                     ordinal += 1
-                    xlWorkSheet.Cells(row, ordinal).style.numberformat = "#." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(row, ordinal).NumberFormat = "#." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(row, ordinal).Value = addresses
                 End If
             Next

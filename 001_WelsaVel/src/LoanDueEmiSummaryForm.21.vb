@@ -111,7 +111,7 @@ Partial Public Class LoanDueEmiSummaryForm
                         mycolumn += 1
                         ' The text format is set before the value so Excel keeps "05-03-24" as
                         ' typed instead of turning it back into a date.
-                        ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                        ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                         ExcelWorkSheet.Cells(myrow, mycolumn).Value = Format(Convert.ToDateTime(drw("ddate")), "dd-MM-yy")
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                         mycolumn += 1
@@ -120,28 +120,28 @@ Partial Public Class LoanDueEmiSummaryForm
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                         mycolumn += 1
                         ' For example, Setting.Deci = 2 gives "#.00", so 1234.5 shows as 1234.50.
-                        ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "#." & New String("0", Setting.Deci)
+                        ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "#." & New String("0", Setting.Deci)
                         ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("final")
 
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         mycolumn += 1
-                        ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "#." & New String("0", Setting.Deci)
+                        ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "#." & New String("0", Setting.Deci)
                         ' Received is derived as final minus balance. For example, final 5000 and
                         ' balance 1800 give 3200. Both fields must hold numbers.
                         ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("final") - drw("balance")
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         mycolumn += 1
-                        ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "#." & New String("0", Setting.Deci)
+                        ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "#." & New String("0", Setting.Deci)
                         ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("balance")
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         mycolumn += 1
                         ' The due date and overdue days are stored as text so Excel shows them
                         ' exactly as they come from dt.
-                        ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                        ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                         ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("duedate")
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         mycolumn += 1
-                        ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                        ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                         ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("duedays")
                         SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
@@ -154,7 +154,7 @@ Partial Public Class LoanDueEmiSummaryForm
                             myrow += 1
                             mycolumn = 0
                             mycolumn += 1
-                            ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                            ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = Format(Convert.ToDateTime(drw("ddate")), "dd-MM-yy")
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                             mycolumn += 1
@@ -162,24 +162,24 @@ Partial Public Class LoanDueEmiSummaryForm
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("vcn")
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                             mycolumn += 1
-                            ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                            ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = "-"
 
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             mycolumn += 1
-                            ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "#." & New String("0", Setting.Deci)
+                            ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "#." & New String("0", Setting.Deci)
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("final")
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             mycolumn += 1
-                            ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                            ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = "-"
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             mycolumn += 1
-                            ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                            ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("duedate")
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             mycolumn += 1
-                            ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "@"
+                            ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "@"
                             ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("duedays")
                             SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
@@ -191,7 +191,7 @@ Partial Public Class LoanDueEmiSummaryForm
                                 ' A total row fills only column 5, BALANCE, with the borrower's
                                 ' balance. The other columns stay empty.
                                 mycolumn = 5
-                                ExcelWorkSheet.Cells(myrow, mycolumn).style.numberformat = "#." & New String("0", Setting.Deci)
+                                ExcelWorkSheet.Cells(myrow, mycolumn).NumberFormat = "#." & New String("0", Setting.Deci)
                                 ExcelWorkSheet.Cells(myrow, mycolumn).Value = drw("balance")
                                 SharedExport.FormatRow(myrow, mycolumn, ExcelWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 3)
                             End If

@@ -123,11 +123,11 @@ Partial Public Class LoanListForm
                     col += 1
                     ' Text format keeps the challan number and date exactly as stored, so Excel
                     ' does not strip leading zeros or reinterpret the date.
-                    worksheet.Cells(row, col).style.numberformat = "@"
+                    worksheet.Cells(row, col).NumberFormat = "@"
                     worksheet.Cells(row, col).Value = dr("challan")
                     SharedExport.FormatRow(row, col, worksheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     col += 1
-                    worksheet.Cells(row, col).style.numberformat = "@"
+                    worksheet.Cells(row, col).NumberFormat = "@"
                     worksheet.Cells(row, col).Value = dr("date")
                     SharedExport.FormatRow(row, col, worksheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                     col += 1
@@ -204,11 +204,11 @@ Partial Public Class LoanListForm
             row = row + 1
             col = 0
             col += 1
-            worksheet.Cells(row, col).style.numberformat = "@"
+            worksheet.Cells(row, col).NumberFormat = "@"
             worksheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, worksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
             col += 1
-            worksheet.Cells(row, col).style.numberformat = "@"
+            worksheet.Cells(row, col).NumberFormat = "@"
             worksheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, worksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
             col += 1

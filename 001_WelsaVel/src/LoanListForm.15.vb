@@ -159,14 +159,14 @@ Partial Public Class LoanListForm
                     icol = icol + 1
                     ' The cell is formatted as text before the value is set, so Excel keeps the
                     ' number exactly as stored, including leading zeros.
-                    ws.Cells(irow, icol).style.numberformat = "@"
+                    ws.Cells(irow, icol).NumberFormat = "@"
                     ws.Cells(irow, icol).Value = rw("challan")
                     FormatRow(irow, icol, ws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     icol = icol + 1
                     ' The date is kept as text so Excel does not reinterpret it by the machine's
                     ' date settings.
-                    ws.Cells(irow, icol).style.numberformat = "@"
+                    ws.Cells(irow, icol).NumberFormat = "@"
                     ws.Cells(irow, icol).Value = rw("date")
                     FormatRow(irow, icol, ws, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
 

@@ -137,14 +137,14 @@ Partial Public Class LoanListForm
                     s += 1
                     ' The text format is set before the value so Excel keeps the challan number as
                     ' typed, including leading zeros, and does not turn it into a number or date.
-                    xlWorkSheet.Cells(t, s).style.numberformat = "@"
+                    xlWorkSheet.Cells(t, s).NumberFormat = "@"
                     xlWorkSheet.Cells(t, s).Value = dr.Item("challan")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
                     s += 1
                     ' Same reason as the challan cell: the date is stored as text so Excel does
                     ' not reparse it by locale.
-                    xlWorkSheet.Cells(t, s).style.numberformat = "@"
+                    xlWorkSheet.Cells(t, s).NumberFormat = "@"
                     xlWorkSheet.Cells(t, s).Value = dr.Item("date")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.Ledger, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 

@@ -163,10 +163,10 @@ Partial Public Class MetreReadingModifyForm
                     rowno = rowno + 1
                     ' The text format is set before the value is written, so Excel keeps the bill
                     ' number and date as typed instead of converting them to numbers or dates.
-                    exsheet.Cells(colno, rowno).style.numberformat = "@"
+                    exsheet.Cells(colno, rowno).NumberFormat = "@"
                     exsheet.Cells(colno, rowno).Value = dr("challan")
                     rowno = rowno + 1
-                    exsheet.Cells(colno, rowno).style.numberformat = "@"
+                    exsheet.Cells(colno, rowno).NumberFormat = "@"
                     exsheet.Cells(colno, rowno).Value = dr("date")
                     rowno = rowno + 1
                     exsheet.Cells(colno, rowno).Value = dr("lname")

@@ -127,11 +127,11 @@ Partial Public Class MetreReadingModifyForm
                     col = col + 1
                     ' The text format is set before the value so Excel keeps the number as written
                     ' rather than converting it.
-                    oSheet.Cells(row, col).style.numberformat = "@"
+                    oSheet.Cells(row, col).NumberFormat = "@"
                     oSheet.Cells(row, col).Value = drv("challan")
                     SharedExport.FormatRow(row, col, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     col = col + 1
-                    oSheet.Cells(row, col).style.numberformat = "@"
+                    oSheet.Cells(row, col).NumberFormat = "@"
                     oSheet.Cells(row, col).Value = drv("date")
                     SharedExport.FormatRow(row, col, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                     col = col + 1
@@ -212,11 +212,11 @@ Partial Public Class MetreReadingModifyForm
             row = row + 1
             col = 0
             col = col + 1
-            oSheet.Cells(row, col).style.numberformat = "@"
+            oSheet.Cells(row, col).NumberFormat = "@"
             oSheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
             col = col + 1
-            oSheet.Cells(row, col).style.numberformat = "@"
+            oSheet.Cells(row, col).NumberFormat = "@"
             oSheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
             col = col + 1

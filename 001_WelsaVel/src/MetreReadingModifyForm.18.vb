@@ -151,12 +151,12 @@ Partial Public Class MetreReadingModifyForm
                     c = c + 1
                     ' Text format keeps the challan and date exactly as stored, so Excel does not
                     ' turn them into numbers or dates.
-                    worksheet.Cells(r, c).style.numberformat = "@"
+                    worksheet.Cells(r, c).NumberFormat = "@"
                     worksheet.Cells(r, c).Value = dr("challan")
                     SharedExport.FormatRow(r, c, worksheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     c = c + 1
-                    worksheet.Cells(r, c).style.numberformat = "@"
+                    worksheet.Cells(r, c).NumberFormat = "@"
                     worksheet.Cells(r, c).Value = dr("date")
                     SharedExport.FormatRow(r, c, worksheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
 

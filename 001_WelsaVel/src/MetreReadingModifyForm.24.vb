@@ -146,12 +146,12 @@ Partial Public Class MetreReadingModifyForm
                     col = col + 1
                     ' The text format is applied before the value is written, so Excel keeps the
                     ' number as typed instead of converting it to a number or date.
-                    xlsheet.Cells(row, col).style.numberformat = "@"
+                    xlsheet.Cells(row, col).NumberFormat = "@"
                     xlsheet.Cells(row, col).Value = r.Item("challan")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
-                    xlsheet.Cells(row, col).style.numberformat = "@"
+                    xlsheet.Cells(row, col).NumberFormat = "@"
                     xlsheet.Cells(row, col).Value = r.Item("date")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
 

@@ -792,7 +792,7 @@ Public Class NarcoticsReportForm
                     cc = cc + 1
                     ' The text format keeps batch numbers that look numeric, such as leading-zero
                     ' codes, from being turned into numbers.
-                    .Cells(rc, cc).style.numberformat = "@"
+                    .Cells(rc, cc).NumberFormat = "@"
                     .Cells(rc, cc).Value = repDr("batch") & " "
                     FormatRow(rc, cc, xlworksheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 

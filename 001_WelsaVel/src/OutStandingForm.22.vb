@@ -124,32 +124,32 @@ Partial Public Class OutStandingForm
                     Row += 1
                     Col = 0
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "@"
+                    objSheet.Cells(Row, Col).NumberFormat = "@"
                     objSheet.Cells(Row, Col).value = str
                 ElseIf dtrow("row") = "rec" Then
                     str = dtrow("city") & String.Empty
                     Row += 1
                     Col = 0
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "@"
+                    objSheet.Cells(Row, Col).NumberFormat = "@"
                     objSheet.Cells(Row, Col).value = str
 
                     str = Format(Convert.ToDateTime(dtrow("ddate")), "dd-MM-yyyy")
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "@"
+                    objSheet.Cells(Row, Col).NumberFormat = "@"
                     objSheet.Cells(Row, Col).value = str
 
                     ' Only the first 15 characters of the voucher number are kept.
                     str = Mid(dtrow("vcn"), 1, 15)
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "@"
+                    objSheet.Cells(Row, Col).NumberFormat = "@"
                     objSheet.Cells(Row, Col).value = str
 
                     ' The balance is written as text with Setting.Deci decimals. With Deci = 2,
                     ' 1234.5 becomes "1234.50" under the cell format "#.00".
                     str = Format(Val(dtrow("balance")), "0." & New String("0", Setting.Deci))
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
 
                     ' Overdue days count from the due date to today, so a bill not yet due gives a
@@ -157,7 +157,7 @@ Partial Public Class OutStandingForm
                     ' the two can differ.
                     str = DateDiff(DateInterval.Day, CDate(dtrow("duedate")), Today.Date)
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "@"
+                    objSheet.Cells(Row, Col).NumberFormat = "@"
                     objSheet.Cells(Row, Col).value = str
 
                 ElseIf dtrow("row") = "sub" Then
@@ -165,27 +165,27 @@ Partial Public Class OutStandingForm
                     Row += 1
                     Col = 0
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "@"
+                    objSheet.Cells(Row, Col).NumberFormat = "@"
                     objSheet.Cells(Row, Col).value = str
 
                     If txtAddress.Text = "CITY-AREA-ROUTE" Then
                         str = dtrow("city")
                         Col += 1
-                        objSheet.Cells(Row, Col).style.numberformat = "@"
+                        objSheet.Cells(Row, Col).NumberFormat = "@"
                         objSheet.Cells(Row, Col).value = str
                         str = dtrow("area")
                         Col += 1
-                        objSheet.Cells(Row, Col).style.numberformat = "@"
+                        objSheet.Cells(Row, Col).NumberFormat = "@"
                         objSheet.Cells(Row, Col).value = str
                         str = dtrow("route")
                         Col += 1
-                        objSheet.Cells(Row, Col).style.numberformat = "@"
+                        objSheet.Cells(Row, Col).NumberFormat = "@"
                         objSheet.Cells(Row, Col).value = str
                     End If
 
                     str = Format(Val(dtrow("balance")), "0." & New String("0", Setting.Deci))
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
 
                     ' A null bucket is written as an empty string, so the cell stays blank rather
@@ -196,7 +196,7 @@ Partial Public Class OutStandingForm
                         str = ""
                     End If
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
 
                     If Not IsDBNull(dtrow("day2")) Then
@@ -205,7 +205,7 @@ Partial Public Class OutStandingForm
                         str = ""
                     End If
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
 
                     If Not IsDBNull(dtrow("day3")) Then
@@ -214,7 +214,7 @@ Partial Public Class OutStandingForm
                         str = ""
                     End If
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
 
                     If Not IsDBNull(dtrow("day4")) Then
@@ -223,7 +223,7 @@ Partial Public Class OutStandingForm
                         str = ""
                     End If
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
 
                     If Not IsDBNull(dtrow("day5")) Then
@@ -232,7 +232,7 @@ Partial Public Class OutStandingForm
                         str = ""
                     End If
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
                 ElseIf dtrow("row") = "line" Then
                     Row += 1
@@ -241,7 +241,7 @@ Partial Public Class OutStandingForm
                     Row += 1
                     Col = 0
                     Col += 1
-                    objSheet.Cells(Row, Col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    objSheet.Cells(Row, Col).NumberFormat = "#." & New String("0", Setting.Deci)
                     objSheet.Cells(Row, Col).value = str
                 End If
             Next

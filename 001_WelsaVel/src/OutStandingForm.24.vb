@@ -95,7 +95,7 @@ Partial Class OutStandingForm
                     col = col + 1
                     ' The text format is set before the value so Excel keeps the "dd-MM-yy" string
                     ' as typed instead of re-reading it as a date.
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ' A ddate that cannot be converted throws, which ends the export in the Catch
                     ' block.
                     ws.Cells(TRow, col).Value = Format(Convert.ToDateTime(rw("ddate")), "dd-MM-yy")
@@ -106,31 +106,31 @@ Partial Class OutStandingForm
                     col = col + 1
                     ' With Setting.Deci = 2 the format is "#.00", so 1234.5 shows as 1234.50; the
                     ' same pattern is used for every money cell.
-                    ws.Cells(TRow, col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    ws.Cells(TRow, col).NumberFormat = "#." & New String("0", Setting.Deci)
                     ws.Cells(TRow, col).Value = rw("final")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    ws.Cells(TRow, col).NumberFormat = "#." & New String("0", Setting.Deci)
                     ' Received is derived, not stored: final 1000 with balance 250 shows 750.
                     ws.Cells(TRow, col).Value = rw("final") - rw("balance") 'received
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    ws.Cells(TRow, col).NumberFormat = "#." & New String("0", Setting.Deci)
                     ws.Cells(TRow, col).Value = rw("balance")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col += 1
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = rw("duedate")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = rw("duedays")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ElseIf rw("row") = "subi" Then
                     TRow += 1
                     col = 0
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = Format(Convert.ToDateTime(rw("ddate")), "dd-MM-yy")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                     col = col + 1
@@ -139,24 +139,24 @@ Partial Class OutStandingForm
                     col = col + 1
                     ' A "subi" row puts its final value under RECEIVED and dashes under AMOUNT and
                     ' BALANCE, so it is never counted as an invoice amount.
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = "-"
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    ws.Cells(TRow, col).NumberFormat = "#." & New String("0", Setting.Deci)
                     ws.Cells(TRow, col).Value = rw("final")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = "-"
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col += 1
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = rw("duedate")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     col = col + 1
-                    ws.Cells(TRow, col).style.numberformat = "@"
+                    ws.Cells(TRow, col).NumberFormat = "@"
                     ws.Cells(TRow, col).Value = rw("duedays")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
@@ -164,7 +164,7 @@ Partial Class OutStandingForm
                     TRow += 1
                     ' The total goes in column 5 only, under the BALANCE heading.
                     col = 5
-                    ws.Cells(TRow, col).style.numberformat = "#." & New String("0", Setting.Deci)
+                    ws.Cells(TRow, col).NumberFormat = "#." & New String("0", Setting.Deci)
                     ws.Cells(TRow, col).Value = rw("balance")
                     SharedExport.FormatRow(TRow, col, ws, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 3)
                 End If

@@ -117,7 +117,7 @@ Partial Friend Class ProfitLossForm
                     MyString = Mid(dr("desc_gp") & String.Empty, 1, 50)
                     colno = colno + 1
                     ' The "@" text format keeps descriptions from being read as numbers or dates.
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                     FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.Transparent, FontStype.Bold, 1, 1)
                     If Not IsDBNull(dr("amt_gp")) Then
@@ -127,7 +127,7 @@ Partial Friend Class ProfitLossForm
                         colno = colno + 1
                         ' Group and gross amounts use "#.00", so zero shows as ".00". Ledger
                         ' amounts use "#0.00" and show "0.00".
-                        exsheet.Cells(rowno, colno).style.numberformat = "#.00"
+                        exsheet.Cells(rowno, colno).NumberFormat = "#.00"
                         exsheet.Cells(rowno, colno).Value = MyString
                         FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.Transparent, FontStype.Bold, 1, 1)
                     Else
@@ -137,12 +137,12 @@ Partial Friend Class ProfitLossForm
                     End If
                     MyString = Mid(dr("sign_gp") & String.Empty, 1, 3)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
 
                     MyString = Mid(dr("desc_gl") & String.Empty, 1, 50)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                     FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.Transparent, FontStype.Bold, 1, 1)
                     If Not IsDBNull(dr("amt_gl")) Then
@@ -150,7 +150,7 @@ Partial Friend Class ProfitLossForm
                         colno = colno + 1
                         colno = colno + 1
                         colno = colno + 1
-                        exsheet.Cells(rowno, colno).style.numberformat = "#.00"
+                        exsheet.Cells(rowno, colno).NumberFormat = "#.00"
                         exsheet.Cells(rowno, colno).Value = MyString
                         FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.Transparent, FontStype.Bold, 1, 1)
                     Else
@@ -160,20 +160,20 @@ Partial Friend Class ProfitLossForm
                     End If
                     MyString = Mid(dr("sign_gl") & String.Empty, 1, 3)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                 ElseIf dr("tp_gp") = "led" Or dr("tp_gl") = "led" Then
                     rowno = rowno + 1
                     JobLogoModule.rowno = JobLogoModule.rowno + 1
                     MyString = Mid(dr("desc_gp") & String.Empty, 1, 25)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                     FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.Transparent, FontStype.Italic, 0, 1)
                     If Not IsDBNull(dr("amt_gp")) Then
                         MyString = dr("amt_gp")
                         colno = colno + 1
-                        exsheet.Cells(rowno, colno).style.numberformat = "#0.00"
+                        exsheet.Cells(rowno, colno).NumberFormat = "#0.00"
                         exsheet.Cells(rowno, colno).Value = MyString
                         FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.Transparent, FontStype.Italic, 0, 1)
                     Else
@@ -181,20 +181,20 @@ Partial Friend Class ProfitLossForm
                     End If
                     MyString = Mid(dr("sign_gp") & String.Empty, 1, 3)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
 
                     colno = colno + 1
                     colno = colno + 1
                     MyString = Mid(dr("desc_gl") & String.Empty, 1, 25)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                     FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.Transparent, FontStype.Italic, 0, 1)
                     If Not IsDBNull(dr("amt_gl")) Then
                         colno = colno + 1
                         MyString = dr("amt_gl")
-                        exsheet.Cells(rowno, colno).style.numberformat = "#0.00"
+                        exsheet.Cells(rowno, colno).NumberFormat = "#0.00"
                         exsheet.Cells(rowno, colno).Value = MyString
                         FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.Transparent, FontStype.Italic, 0, 1)
                     Else
@@ -202,7 +202,7 @@ Partial Friend Class ProfitLossForm
                     End If
                     MyString = Mid(dr("sign_gl") & String.Empty, 1, 3)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
 
                 ElseIf dr("tp_gp") = "gross" Or dr("tp_gl") = "gross" Then
@@ -223,7 +223,7 @@ Partial Friend Class ProfitLossForm
 
                     MyString = Mid(dr("desc_gp") & String.Empty, 1, 40)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                     FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.Merge, StyleExcel.SubHeading, backclr, foreclr, FontStype.Bold, 1, 2)
                     If Not IsDBNull(dr("amt_gp")) Then
@@ -231,7 +231,7 @@ Partial Friend Class ProfitLossForm
                         colno = colno + 1
                         colno = colno + 1
                         colno = colno + 1
-                        exsheet.Cells(rowno, colno).style.numberformat = "#.00"
+                        exsheet.Cells(rowno, colno).NumberFormat = "#.00"
                         exsheet.Cells(rowno, colno).Value = MyString
                         FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, backclr, foreclr, FontStype.Bold, 1, 1)
                     Else
@@ -245,7 +245,7 @@ Partial Friend Class ProfitLossForm
                     colno = colno + 1
                     MyString = Mid(dr("desc_gl") & String.Empty, 1, 40)
                     colno = colno + 1
-                    exsheet.Cells(rowno, colno).style.numberformat = "@"
+                    exsheet.Cells(rowno, colno).NumberFormat = "@"
                     exsheet.Cells(rowno, colno).Value = MyString
                     FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.Merge, StyleExcel.SubHeading, backclr, foreclr, FontStype.Bold, 1, 2)
                     If Not IsDBNull(dr("amt_gl")) Then
@@ -253,7 +253,7 @@ Partial Friend Class ProfitLossForm
                         colno = colno + 1
                         colno = colno + 1
                         colno = colno + 1
-                        exsheet.Cells(rowno, colno).style.numberformat = "#.00"
+                        exsheet.Cells(rowno, colno).NumberFormat = "#.00"
                         exsheet.Cells(rowno, colno).Value = MyString
                         FormatRow_Merge_PL(rowno, colno, exsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, backclr, foreclr, FontStype.Bold, 1, 1)
                     Else

@@ -115,38 +115,38 @@ Partial Friend Class RateListform
                 columncount = columncount + 1
                 ' The text format is set before the value is written, so Excel stores the entry as
                 ' typed and does not convert it to a number.
-                xlWorkSheet.Cells(row, columncount).style.numberformat = "@"
+                xlWorkSheet.Cells(row, columncount).NumberFormat = "@"
                 xlWorkSheet.Cells(row, columncount).Value = dr("sno")
                 FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                 If Setting.Itmcode = "A" Then
                     columncount = columncount + 1
-                    xlWorkSheet.Cells(row, columncount).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, columncount).NumberFormat = "@"
                     ' Concatenating String.Empty turns a DBNull code or description into an empty
                     ' cell.
                     xlWorkSheet.Cells(row, columncount).Value = dr("name") & String.Empty
                     FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     columncount = columncount + 1
-                    xlWorkSheet.Cells(row, columncount).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, columncount).NumberFormat = "@"
                     xlWorkSheet.Cells(row, columncount).Value = dr("iname") & String.Empty
                     FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                 Else
                     columncount = columncount + 1
-                    xlWorkSheet.Cells(row, columncount).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, columncount).NumberFormat = "@"
                     xlWorkSheet.Cells(row, columncount).Value = dr("iname") & String.Empty
                     FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                 End If
                 columncount = columncount + 1
-                xlWorkSheet.Cells(row, columncount).style.numberformat = "@"
+                xlWorkSheet.Cells(row, columncount).NumberFormat = "@"
                 xlWorkSheet.Cells(row, columncount).Value = dr("packing")
                 FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                 columncount = columncount + 1
                 ' "#.00" always shows two decimals but no leading zero, so 0.5 displays as ".50"
                 ' and 12 as "12.00".
-                xlWorkSheet.Cells(row, columncount).style.numberformat = "#.00"
+                xlWorkSheet.Cells(row, columncount).NumberFormat = "#.00"
                 xlWorkSheet.Cells(row, columncount).Value = dr("mrp")
                 FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                 columncount = columncount + 1
-                xlWorkSheet.Cells(row, columncount).style.numberformat = "#.00"
+                xlWorkSheet.Cells(row, columncount).NumberFormat = "#.00"
                 xlWorkSheet.Cells(row, columncount).Value = dr("ratea")
                 FormatRow(row, columncount, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
             Next

@@ -125,7 +125,7 @@ Partial Class RateListform
 
                     ' Text format "@" keeps values as typed, so a value like "007" is not turned
                     ' into 7.
-                    excelsheet.Cells(xRow, xTab).style.numberformat = "@"
+                    excelsheet.Cells(xRow, xTab).NumberFormat = "@"
                     excelsheet.Cells(xRow, xTab).Value = dr("Cname")
                     FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                 ElseIf dr("tp") = "item" Then
@@ -133,42 +133,42 @@ Partial Class RateListform
                     xTab = 0
 
                     xTab = xTab + 1
-                    excelsheet.Cells(xRow, xTab).style.numberformat = "@"
+                    excelsheet.Cells(xRow, xTab).NumberFormat = "@"
                     excelsheet.Cells(xRow, xTab).Value = dr("sno")
                     FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     If Setting.Itmcode = "A" Then
                         xTab = xTab + 1
-                        excelsheet.Cells(xRow, xTab).style.numberformat = "@"
+                        excelsheet.Cells(xRow, xTab).NumberFormat = "@"
                         ' Joining with String.Empty writes an empty cell for a DBNull field.
                         excelsheet.Cells(xRow, xTab).Value = dr("name") & String.Empty
                         FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                         xTab = xTab + 1
-                        excelsheet.Cells(xRow, xTab).style.numberformat = "@"
+                        excelsheet.Cells(xRow, xTab).NumberFormat = "@"
                         excelsheet.Cells(xRow, xTab).Value = dr("iname") & String.Empty
                         FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     Else
                         xTab = xTab + 1
-                        excelsheet.Cells(xRow, xTab).style.numberformat = "@"
+                        excelsheet.Cells(xRow, xTab).NumberFormat = "@"
                         excelsheet.Cells(xRow, xTab).Value = dr("iname") & String.Empty
                         FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     End If
 
                     xTab = xTab + 1
-                    excelsheet.Cells(xRow, xTab).style.numberformat = "@"
+                    excelsheet.Cells(xRow, xTab).NumberFormat = "@"
                     excelsheet.Cells(xRow, xTab).Value = dr("packing")
                     FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     xTab = xTab + 1
                     ' "#.00" always shows two decimals and no leading zero: 12.5 shows as 12.50
                     ' and 0.5 as .50.
-                    excelsheet.Cells(xRow, xTab).style.numberformat = "#.00"
+                    excelsheet.Cells(xRow, xTab).NumberFormat = "#.00"
                     excelsheet.Cells(xRow, xTab).Value = dr("mrp")
                     FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     xTab = xTab + 1
-                    excelsheet.Cells(xRow, xTab).style.numberformat = "#.00"
+                    excelsheet.Cells(xRow, xTab).NumberFormat = "#.00"
                     excelsheet.Cells(xRow, xTab).Value = dr("ratea")
                     FormatRow(xRow, xTab, excelsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 End If

@@ -193,7 +193,7 @@ Partial Class RateListform
                         End If
                         ' Text format "@" stops Excel from turning names, serial numbers or
                         ' packing that look like numbers or dates into values.
-                        .Cells(ro, L).style.numberformat = "@"
+                        .Cells(ro, L).NumberFormat = "@"
                         .Cells(ro, L).Value = Dr("Cname")
                         FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
@@ -201,32 +201,32 @@ Partial Class RateListform
                         ro = ro + 1
                         L = 0
                         L = L + 1
-                        .Cells(ro, L).style.numberformat = "@"
+                        .Cells(ro, L).NumberFormat = "@"
                         .Cells(ro, L).Value = Dr("sno")
                         FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         If Setting.Itmcode = "A" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "@"
+                            .Cells(ro, L).NumberFormat = "@"
                             ' Concatenating String.Empty turns a DBNull field into an empty string
                             ' before it reaches the cell.
                             .Cells(ro, L).Value = Dr("name") & String.Empty
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "@"
+                            .Cells(ro, L).NumberFormat = "@"
                             .Cells(ro, L).Value = Dr("iname") & String.Empty
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                         Else
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "@"
+                            .Cells(ro, L).NumberFormat = "@"
                             .Cells(ro, L).Value = Dr("iname") & String.Empty
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                         End If
 
                         L = L + 1
-                        .Cells(ro, L).style.numberformat = "@"
+                        .Cells(ro, L).NumberFormat = "@"
                         ' Packing is written without that conversion, unlike name and iname.
                         .Cells(ro, L).Value = Dr("packing")
                         FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
@@ -236,84 +236,84 @@ Partial Class RateListform
                         ' shows as 12.50 and 0.5 shows as .50.
                         If txtPrintMrp.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("mrp")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintPurRate.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("prate")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintCost.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("lprate")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateA.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("ratea")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateB.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("rateb")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateC.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("ratec")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateD.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("rated")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateE.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("ratee")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateF.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("ratef")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateG.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("rateg")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateH.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("rateh")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         End If
                         If txtPrintRateI.Text = "YES" Then
                             L = L + 1
-                            .Cells(ro, L).style.numberformat = "#.00"
+                            .Cells(ro, L).NumberFormat = "#.00"
                             .Cells(ro, L).Value = Dr("ratei")
                             FormatRow(ro, L, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 

@@ -130,7 +130,7 @@ Partial Friend Class RateListform
                     End If
                     ' The text format is applied before the value is written, so Excel stores the
                     ' value as typed instead of converting it to a number.
-                    xlws.Cells(colCount, rowCount).style.numberformat = "@"
+                    xlws.Cells(colCount, rowCount).NumberFormat = "@"
                     xlws.Cells(colCount, rowCount).Value = dr!Cname
                     FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
@@ -139,38 +139,38 @@ Partial Friend Class RateListform
                     ' Each item starts again from column 1 on a new row.
                     rowCount = 0
                     rowCount += 1
-                    xlws.Cells(colCount, rowCount).style.numberformat = "@"
+                    xlws.Cells(colCount, rowCount).NumberFormat = "@"
                     xlws.Cells(colCount, rowCount).Value = dr!sno
                     FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     If Setting.Itmcode = "A" Then
                         rowCount = rowCount + 1
-                        xlws.Cells(colCount, rowCount).style.numberformat = "@"
+                        xlws.Cells(colCount, rowCount).NumberFormat = "@"
                         xlws.Cells(colCount, rowCount).Value = dr!name & String.Empty
                         FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                         rowCount = rowCount + 1
-                        xlws.Cells(colCount, rowCount).style.numberformat = "@"
+                        xlws.Cells(colCount, rowCount).NumberFormat = "@"
                         xlws.Cells(colCount, rowCount).Value = dr!iname & String.Empty
                         FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     Else
                         rowCount = rowCount + 1
-                        xlws.Cells(colCount, rowCount).style.numberformat = "@"
+                        xlws.Cells(colCount, rowCount).NumberFormat = "@"
                         xlws.Cells(colCount, rowCount).Value = dr!iname & String.Empty
                         FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     End If
                     rowCount = rowCount + 1
-                    xlws.Cells(colCount, rowCount).style.numberformat = "@"
+                    xlws.Cells(colCount, rowCount).NumberFormat = "@"
                     xlws.Cells(colCount, rowCount).Value = dr!packing
                     FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     rowCount = rowCount + 1
                     ' "#.00" always shows two decimals but drops a leading zero, so 5 shows as
                     ' 5.00 and 0.5 as .50.
-                    xlws.Cells(colCount, rowCount).style.numberformat = "#.00"
+                    xlws.Cells(colCount, rowCount).NumberFormat = "#.00"
                     xlws.Cells(colCount, rowCount).Value = dr!mrp
                     FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     rowCount = rowCount + 1
-                    xlws.Cells(colCount, rowCount).style.numberformat = "#.00"
+                    xlws.Cells(colCount, rowCount).NumberFormat = "#.00"
                     xlws.Cells(colCount, rowCount).Value = dr!ratea
                     FormatRow(colCount, rowCount, xlws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 

@@ -97,28 +97,28 @@ Partial Friend Class SalePurchaseRegisterForm
 
             ColumnCnt = ColumnCnt + 1
             ' Text format keeps Excel from converting the month value into a date or number.
-            ws.Cells(rowCntr, ColumnCnt).style.numberformat = "@" ' formate as text;
+            ws.Cells(rowCntr, ColumnCnt).NumberFormat = "@" ' formate as text;
             ws.Cells(rowCntr, ColumnCnt).Value = DGV.Item("month", i).Value
             FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White)
 
             ColumnCnt = ColumnCnt + 1
             ' Amounts are shown with two decimals.
-            ws.Cells(rowCntr, ColumnCnt).style.numberformat = "#.00"
+            ws.Cells(rowCntr, ColumnCnt).NumberFormat = "#.00"
             ws.Cells(rowCntr, ColumnCnt).Value = DGV.Item("debit", i).Value
             FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
 
             ColumnCnt = ColumnCnt + 1
-            ws.Cells(rowCntr, ColumnCnt).style.numberformat = "#.00"
+            ws.Cells(rowCntr, ColumnCnt).NumberFormat = "#.00"
             ws.Cells(rowCntr, ColumnCnt).Value = DGV.Item("credit", i).Value
             FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
 
             ColumnCnt = ColumnCnt + 1
-            ws.Cells(rowCntr, ColumnCnt).style.numberformat = "@" ' formate as text;
+            ws.Cells(rowCntr, ColumnCnt).NumberFormat = "@" ' formate as text;
             ws.Cells(rowCntr, ColumnCnt).Value = DGV.Item("monthly", i).Value
             FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White,)
 
             ColumnCnt = ColumnCnt + 1
-            ws.Cells(rowCntr, ColumnCnt).style.numberformat = "@" ' formate as text;
+            ws.Cells(rowCntr, ColumnCnt).NumberFormat = "@" ' formate as text;
             ws.Cells(rowCntr, ColumnCnt).Value = DGV.Item("balance", i).Value
             FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White,)
 
@@ -134,17 +134,17 @@ Partial Friend Class SalePurchaseRegisterForm
         ColumnCnt = ColumnCnt + 1
         ' The totals come from the label text, not from a sum of the cells above.
         ws.Cells(rowCntr, ColumnCnt).Value = lblTotDebit.Text
-        ws.Cells(rowCntr, ColumnCnt).style.numberformat = "#.00"
+        ws.Cells(rowCntr, ColumnCnt).NumberFormat = "#.00"
         FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
         ColumnCnt = ColumnCnt + 1
         ws.Cells(rowCntr, ColumnCnt).Value = lblTotCredit.Text
-        ws.Cells(rowCntr, ColumnCnt).style.numberformat = "#.00"
+        ws.Cells(rowCntr, ColumnCnt).NumberFormat = "#.00"
         FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
         ColumnCnt = ColumnCnt + 1
         ws.Cells(rowCntr, ColumnCnt).Value = lblTotMonth.Text
-        ws.Cells(rowCntr, ColumnCnt).style.numberformat = "#.00"
+        ws.Cells(rowCntr, ColumnCnt).NumberFormat = "#.00"
         FormatRow(rowCntr, ColumnCnt, ws, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
         ColumnCnt = ColumnCnt + 1

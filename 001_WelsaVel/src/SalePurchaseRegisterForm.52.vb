@@ -117,29 +117,29 @@ Partial Friend Class SalePurchaseRegisterForm
                 Row = Row + 1
                 ' Text format is set before the value so Excel keeps the grid's date text as
                 ' written.
-                Ws.Cells(RowS, Row).style.numberformat = "@"
+                Ws.Cells(RowS, Row).NumberFormat = "@"
                 Ws.Cells(RowS, Row).Value = DGV.Item("month", X).Value
                 SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
 
                 Row = Row + 1
                 ' "#.00" shows two decimals, so 1234.5 appears as 1234.50 and zero as .00.
-                Ws.Cells(RowS, Row).style.numberformat = "#.00"
+                Ws.Cells(RowS, Row).NumberFormat = "#.00"
                 Ws.Cells(RowS, Row).Value = DGV.Item("debit", X).Value
                 SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 Row = Row + 1
-                Ws.Cells(RowS, Row).style.numberformat = "#.00"
+                Ws.Cells(RowS, Row).NumberFormat = "#.00"
                 Ws.Cells(RowS, Row).Value = DGV.Item("credit", X).Value
                 SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 Row = Row + 1
                 ' Daily and Balance are written as text, unlike Debit and Credit.
-                Ws.Cells(RowS, Row).style.numberformat = "@"
+                Ws.Cells(RowS, Row).NumberFormat = "@"
                 Ws.Cells(RowS, Row).Value = DGV.Item("monthly", X).Value
                 SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 Row = Row + 1
-                Ws.Cells(RowS, Row).style.numberformat = "@"
+                Ws.Cells(RowS, Row).NumberFormat = "@"
                 Ws.Cells(RowS, Row).Value = DGV.Item("balance", X).Value
                 SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
             Next
@@ -156,17 +156,17 @@ Partial Friend Class SalePurchaseRegisterForm
             ' Totals come from the form's labels, not from the grid rows, so they match whatever
             ' the screen shows.
             Ws.Cells(RowS, Row).Value = lblTotDebit.Text
-            Ws.Cells(RowS, Row).style.numberformat = "#.00"
+            Ws.Cells(RowS, Row).NumberFormat = "#.00"
             SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             Row = Row + 1
             Ws.Cells(RowS, Row).Value = lblTotCredit.Text
-            Ws.Cells(RowS, Row).style.numberformat = "#.00"
+            Ws.Cells(RowS, Row).NumberFormat = "#.00"
             SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             Row = Row + 1
             Ws.Cells(RowS, Row).Value = lblTotMonth.Text
-            Ws.Cells(RowS, Row).style.numberformat = "#.00"
+            Ws.Cells(RowS, Row).NumberFormat = "#.00"
             SharedExport.FormatRow(RowS, Row, Ws, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             Row = Row + 1

@@ -102,24 +102,24 @@ Partial Friend Class SalePurchaseRegisterForm
                 INT = INT + 1
                 ' The "@" text format keeps Excel from converting the account name into a number
                 ' or a date.
-                xlWorkSheet.Cells(J, INT).style.numberformat = "@"
+                xlWorkSheet.Cells(J, INT).NumberFormat = "@"
                 xlWorkSheet.Cells(J, INT).Value() = DGV.Item("NAME", i).Value
                 Call FormatRow(J, INT, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 INT = INT + 1 '1
-                xlWorkSheet.Cells(J, INT).style.numberformat = "#.00"
+                xlWorkSheet.Cells(J, INT).NumberFormat = "#.00"
                 xlWorkSheet.Cells(J, INT).Value() = DGV.Item("debit", i).Value
                 Call FormatRow(J, INT, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 INT = INT + 1 '2
-                xlWorkSheet.Cells(J, INT).style.numberformat = "#.00"
+                xlWorkSheet.Cells(J, INT).NumberFormat = "#.00"
                 xlWorkSheet.Cells(J, INT).Value() = DGV.Item("credit", i).Value
                 Call FormatRow(J, INT, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 INT = INT + 1 '3
                 ' Balance is written as text, unlike debit and credit, which use the "#.00" number
                 ' format.
-                xlWorkSheet.Cells(J, INT).style.numberformat = "@"
+                xlWorkSheet.Cells(J, INT).NumberFormat = "@"
                 xlWorkSheet.Cells(J, INT).Value() = DGV.Item("balance", i).Value
                 Call FormatRow(J, INT, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
@@ -136,17 +136,17 @@ Partial Friend Class SalePurchaseRegisterForm
 
             INT = INT + 1 '1
             xlWorkSheet.Cells(J, INT).Value() = lblTotDebit.Text
-            xlWorkSheet.Cells(J, INT).style.numberformat = "#.00"
+            xlWorkSheet.Cells(J, INT).NumberFormat = "#.00"
             Call FormatRow(J, INT, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             INT = INT + 1 '2
             xlWorkSheet.Cells(J, INT).Value() = lblTotCredit.Text
-            xlWorkSheet.Cells(J, INT).style.numberformat = "#.00"
+            xlWorkSheet.Cells(J, INT).NumberFormat = "#.00"
             Call FormatRow(J, INT, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             INT = INT + 1 '3
             xlWorkSheet.Cells(J, INT).Value() = lblTotMonth.Text
-            xlWorkSheet.Cells(J, INT).style.numberformat = "#.00"
+            xlWorkSheet.Cells(J, INT).NumberFormat = "#.00"
             Call FormatRow(J, INT, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             xlWorkSheet.Columns.AutoFit()

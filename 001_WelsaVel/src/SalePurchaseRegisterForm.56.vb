@@ -86,35 +86,35 @@ Partial Friend Class SalePurchaseRegisterForm
                 xlCol += 1
                 ' The text format stops Excel from turning numeric-looking names into numbers and
                 ' dropping their leading zeros.
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "@"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "@"
                 xlWorkSheet.Cells(xlRow, xlCol).Value = DGVN.Item("NAME", rowGrid).Value
                 ' The grid cell's ForeColor is passed along, so highlighted rows keep their colour
                 ' in the sheet.
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, DGVN.Item("NAME", rowGrid).Style.ForeColor, Color.White, 0)
                 xlCol += 1
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "#.00"
                 ' The grid shows amounts with thousands separators. Removing them lets Excel read
                 ' "1,234.50" as 1234.50 instead of storing text.
                 xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("amount", rowGrid).Value, ",", "")
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("amount", rowGrid).Style.ForeColor, Color.White, 0)
                 xlCol += 1
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "#.00"
                 xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("tax", rowGrid).Value, ",", "")
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("tax", rowGrid).Style.ForeColor, Color.White, 0)
                 xlCol += 1
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "#.00"
                 xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("ramount", rowGrid).Value, ",", "")
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("ramount", rowGrid).Style.ForeColor, Color.White, 0)
                 xlCol += 1
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "#.00"
                 xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("rtax", rowGrid).Value, ",", "")
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("rtax", rowGrid).Style.ForeColor, Color.White, 0)
                 xlCol += 1
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "#.00"
                 xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("namount", rowGrid).Value, ",", "")
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("namount", rowGrid).Style.ForeColor, Color.White, 0)
                 xlCol += 1
-                xlWorkSheet.Cells(xlRow, xlCol).style.numberformat = "#.00"
+                xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "#.00"
                 xlWorkSheet.Cells(xlRow, xlCol).Value = Replace(DGVN.Item("ntax", rowGrid).Value, ",", "")
                 FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, DGVN.Item("ntax", rowGrid).Style.ForeColor, Color.White, 0)
             Next

@@ -146,7 +146,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     acol = 0
                     acol = acol + 1
                     xlWorkSheet.Cells(arow, acol).Value = row("status")
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "@"
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "@"
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
                 ElseIf row("tp") = "line" Then
                     arow = arow + 1
@@ -154,21 +154,21 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     acol = acol + 1
                     ' The text format is set before the value so Excel keeps dates and voucher
                     ' numbers as typed instead of converting them.
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "@"
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "@"
                     xlWorkSheet.Cells(arow, acol).Value = row("date")
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     acol = acol + 1
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "@"
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "@"
                     xlWorkSheet.Cells(arow, acol).Value = row("vcn")
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     acol = acol + 1
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "@"
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "@"
                     xlWorkSheet.Cells(arow, acol).Value = row("lname")
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     acol = acol + 1
                     ' The number format has Setting.Deci zeros after the point. For example, Deci
                     ' = 2 gives "#0.00" and Deci = 0 gives "#0.".
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "#0." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(arow, acol).Value = row("total")
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     ' Party amounts in repDt start at column ordinal 6 and follow the order of
@@ -191,7 +191,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             amount = "-"
                         End If
                         acol = acol + 1
-                        xlWorkSheet.Cells(arow, acol).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        xlWorkSheet.Cells(arow, acol).NumberFormat = "#0." & New String("0", Setting.Deci)
                         xlWorkSheet.Cells(arow, acol).Value = amount
                         FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         amount = String.Empty
@@ -208,7 +208,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                                 amount = "-"
                             End If
                             acol = acol + 1
-                            xlWorkSheet.Cells(arow, acol).style.numberformat = "#0." & New String("0", Setting.Deci)
+                            xlWorkSheet.Cells(arow, acol).NumberFormat = "#0." & New String("0", Setting.Deci)
                             xlWorkSheet.Cells(arow, acol).Value = amount
                             FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             amount = String.Empty
@@ -219,12 +219,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     Next
 
                     acol = acol + 1
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "#0." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(arow, acol).Value = row("others")
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     acol = acol + 1
-                    xlWorkSheet.Cells(arow, acol).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(arow, acol).NumberFormat = "#0." & New String("0", Setting.Deci)
                     xlWorkSheet.Cells(arow, acol).Value = row("roff")
                     FormatRow(arow, acol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 

@@ -132,7 +132,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     col = 0
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("status")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "@"
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "@"
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
 
                 ElseIf row1("tp") = "head1" Then
@@ -142,18 +142,18 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("lname")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "@"
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "@"
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
 
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("city")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "@"
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "@"
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
 
 
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("tin")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "@"
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "@"
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
 
                 ElseIf row1("tp") = "line" Then
@@ -163,20 +163,20 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     col += 1
                     ' The text format is set before the value so Excel keeps the date as written
                     ' instead of converting it to a date serial.
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "@"
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "@"
                     xlWorkSheet.Cells(Row, col).Value = row1("date")
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("vcn")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "@"
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "@"
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
 
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("total")
                     ' "#0." followed by Setting.Deci zeros. Example: Deci = 2 gives "#0.00", so 5
                     ' shows as 5.00.
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "#0." & New String("0", Setting.Deci)
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     ' Columns of repDt from index 6 on hold the amounts per account, in the same
@@ -199,7 +199,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
                         col += 1
                         xlWorkSheet.Cells(Row, col).Value = tLine
-                        xlWorkSheet.Cells(Row, col).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        xlWorkSheet.Cells(Row, col).NumberFormat = "#0." & New String("0", Setting.Deci)
                         FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         tLine = String.Empty
@@ -217,7 +217,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             End If
                             col += 1
                             xlWorkSheet.Cells(Row, col).Value = tLine
-                            xlWorkSheet.Cells(Row, col).style.numberformat = "#0." & New String("0", Setting.Deci)
+                            xlWorkSheet.Cells(Row, col).NumberFormat = "#0." & New String("0", Setting.Deci)
                             FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             tLine = String.Empty
                             lastColh += 1
@@ -225,12 +225,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     Next
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("others")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "#0." & New String("0", Setting.Deci)
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col += 1
                     xlWorkSheet.Cells(Row, col).Value = row1("roff")
-                    xlWorkSheet.Cells(Row, col).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWorkSheet.Cells(Row, col).NumberFormat = "#0." & New String("0", Setting.Deci)
                     FormatRow(Row, col, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 ElseIf row1("tp") = "headtotal1" Then

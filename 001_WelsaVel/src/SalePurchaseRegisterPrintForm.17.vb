@@ -149,7 +149,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     ColumnNo = ColumnNo + 1
 
                     xlWs.Cells(RowNo, ColumnNo).Value = dr("status")
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "@"
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "@"
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
 
 
@@ -161,28 +161,28 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     xlWs.Cells(RowNo, ColumnNo).Value = spno
                     spno = spno + 1
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "@"
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "@"
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     ColumnNo = ColumnNo + 1
                     xlWs.Cells(RowNo, ColumnNo).Value = dr("lname")
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "@"
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "@"
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     ColumnNo = ColumnNo + 1
                     xlWs.Cells(RowNo, ColumnNo).Value = dr("city")
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "@"
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "@"
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     If txtTinNo.Text <> "WITHOUT TIN ONLY" Then
                         ColumnNo = ColumnNo + 1
                         xlWs.Cells(RowNo, ColumnNo).Value = dr("tin")
-                        xlWs.Cells(RowNo, ColumnNo).style.numberformat = "@"
+                        xlWs.Cells(RowNo, ColumnNo).NumberFormat = "@"
                         SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     End If
                     ColumnNo = ColumnNo + 1
                     xlWs.Cells(RowNo, ColumnNo).Value = dr("total")
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     ' Per-class values in repDt start at field index 6 and are read in sdt row
@@ -207,7 +207,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         ColumnNo = ColumnNo + 1
                         xlWs.Cells(RowNo, ColumnNo).Value = value
                         ' With Setting.Deci = 2 this format is "#0.00", so 5 shows as 5.00.
-                        xlWs.Cells(RowNo, ColumnNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                        xlWs.Cells(RowNo, ColumnNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                         SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                         value = String.Empty
                         j = j + 1
@@ -225,7 +225,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                             ColumnNo = ColumnNo + 1
                             xlWs.Cells(RowNo, ColumnNo).Value = value
-                            xlWs.Cells(RowNo, ColumnNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                            xlWs.Cells(RowNo, ColumnNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                             SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             value = String.Empty
                             j = j + 1
@@ -235,12 +235,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     ColumnNo = ColumnNo + 1
                     xlWs.Cells(RowNo, ColumnNo).Value = dr("others")
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     ColumnNo = ColumnNo + 1
                     xlWs.Cells(RowNo, ColumnNo).Value = dr("roff")
-                    xlWs.Cells(RowNo, ColumnNo).style.numberformat = "#0." & New String("0", Setting.Deci)
+                    xlWs.Cells(RowNo, ColumnNo).NumberFormat = "#0." & New String("0", Setting.Deci)
                     SharedExport.FormatRow(RowNo, ColumnNo, xlWs, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 ElseIf dr("tp") = "headtotal" Then

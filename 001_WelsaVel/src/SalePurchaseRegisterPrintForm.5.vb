@@ -152,7 +152,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     eWorkSheet.Cells(row, col).Value = r("status")
                     ' The text format keeps Excel from converting the group caption to a number or
                     ' a date.
-                    eWorkSheet.Cells(row, col).style.numberformat = "@"
+                    eWorkSheet.Cells(row, col).NumberFormat = "@"
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 2)
                 ElseIf r("tp") = "line" Then
                     row = row + 1
@@ -160,28 +160,28 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     col = col + 1
                     ' The format is set before the value so that the date is stored as written and
                     ' not reinterpreted by Excel's locale.
-                    eWorkSheet.Cells(row, col).style.numberformat = "@"
+                    eWorkSheet.Cells(row, col).NumberFormat = "@"
                     eWorkSheet.Cells(row, col).Value = r("date")
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White)
                     col = col + 1
-                    eWorkSheet.Cells(row, col).style.numberformat = "@"
+                    eWorkSheet.Cells(row, col).NumberFormat = "@"
                     eWorkSheet.Cells(row, col).Value = r("vcn")
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White)
 
                     col = col + 1
                     eWorkSheet.Cells(row, col).Value = r("lname")
-                    eWorkSheet.Cells(row, col).style.numberformat = "@"
+                    eWorkSheet.Cells(row, col).NumberFormat = "@"
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White)
                     col = col + 1
 
                     eWorkSheet.Cells(row, col).Value = r("city")
-                    eWorkSheet.Cells(row, col).style.numberformat = "@"
+                    eWorkSheet.Cells(row, col).NumberFormat = "@"
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White)
                     If txtTinNo.Text <> "WITHOUT TIN ONLY" Then
                         col = col + 1
 
                         eWorkSheet.Cells(row, col).Value = r("tin")
-                        eWorkSheet.Cells(row, col).style.numberformat = "@"
+                        eWorkSheet.Cells(row, col).NumberFormat = "@"
                         SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
                     End If
                     col = col + 1
@@ -189,7 +189,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     eWorkSheet.Cells(row, col).Value = r("total")
                     ' Deci sets the number of decimal places. For example, a Deci of 2 gives the
                     ' format "#0.00".
-                    eWorkSheet.Cells(row, col).style.numberformat = "#0." & New String("0", setupmodule.Setting.Deci)
+                    eWorkSheet.Cells(row, col).NumberFormat = "#0." & New String("0", setupmodule.Setting.Deci)
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                     ' Index 6 is the first per-party column of repDt. Each sdt row takes one
@@ -210,7 +210,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
                         col = col + 1
                         eWorkSheet.Cells(row, col).Value = statusStr
-                        eWorkSheet.Cells(row, col).style.numberformat = "#0." & New String("0", setupmodule.Setting.Deci)
+                        eWorkSheet.Cells(row, col).NumberFormat = "#0." & New String("0", setupmodule.Setting.Deci)
                         SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
                         statusStr = String.Empty
                         rcol = rcol + 1
@@ -229,7 +229,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             End If
                             col = col + 1
                             eWorkSheet.Cells(row, col).Value = statusStr
-                            eWorkSheet.Cells(row, col).style.numberformat = "#0." & New String("0", setupmodule.Setting.Deci)
+                            eWorkSheet.Cells(row, col).NumberFormat = "#0." & New String("0", setupmodule.Setting.Deci)
                             SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
                             statusStr = String.Empty
                             rcol = rcol + 1
@@ -237,11 +237,11 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     Next
                     col = col + 1
                     eWorkSheet.Cells(row, col).Value = r("others")
-                    eWorkSheet.Cells(row, col).style.numberformat = "#0." & New String("0", setupmodule.Setting.Deci)
+                    eWorkSheet.Cells(row, col).NumberFormat = "#0." & New String("0", setupmodule.Setting.Deci)
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
                     col = col + 1
                     eWorkSheet.Cells(row, col).Value = r("roff")
-                    eWorkSheet.Cells(row, col).style.numberformat = "#0." & New String("0", setupmodule.Setting.Deci)
+                    eWorkSheet.Cells(row, col).NumberFormat = "#0." & New String("0", setupmodule.Setting.Deci)
                     SharedExport.FormatRow(row, col, eWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 ElseIf r("tp") = "headtotal" Then

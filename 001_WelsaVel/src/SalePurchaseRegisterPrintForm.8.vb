@@ -150,7 +150,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     index = 0
                     index = index + 1
                     xlWorkSheet.Cells(row, index).Value = dr("status")
-                    xlWorkSheet.Cells(row, index).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, index).NumberFormat = "@"
                     FormatRow(row, index, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Black, Color.White, 2)
                 ElseIf dr("tp") = "line" Then
                     row = row + 1
@@ -158,25 +158,25 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     index = index + 1
                     ' The text format is set before the value, so Excel keeps the date string as
                     ' written and does not turn it into a date serial.
-                    xlWorkSheet.Cells(row, index).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, index).NumberFormat = "@"
                     xlWorkSheet.Cells(row, index).Value = dr("date").ToString()
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     index = index + 1
                     xlWorkSheet.Cells(row, index).Value = dr("vcn")
-                    xlWorkSheet.Cells(row, index).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, index).NumberFormat = "@"
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     index = index + 1
                     xlWorkSheet.Cells(row, index).Value = dr("lname")
-                    xlWorkSheet.Cells(row, index).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, index).NumberFormat = "@"
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     index = index + 1
                     xlWorkSheet.Cells(row, index).Value = dr("city")
-                    xlWorkSheet.Cells(row, index).style.numberformat = "@"
+                    xlWorkSheet.Cells(row, index).NumberFormat = "@"
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     If txtTinNo.Text <> "WITHOUT TIN ONLY" Then
                         index = index + 1
                         xlWorkSheet.Cells(row, index).Value = dr("tin")
-                        xlWorkSheet.Cells(row, index).style.numberformat = "@"
+                        xlWorkSheet.Cells(row, index).NumberFormat = "@"
                         FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     End If
@@ -184,7 +184,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     xlWorkSheet.Cells(row, index).Value = dr("total")
 
                     ' The decimal places come from setting.Deci. For example, 2 gives "#0.00".
-                    xlWorkSheet.Cells(row, index).style.numberformat = "#0." + New String("0", setting.Deci)
+                    xlWorkSheet.Cells(row, index).NumberFormat = "#0." + New String("0", setting.Deci)
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
 
@@ -205,7 +205,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
                         index = index + 1
                         xlWorkSheet.Cells(row, index).Value = pr
-                        xlWorkSheet.Cells(row, index).style.numberformat = "#0." + New String("0", setting.Deci)
+                        xlWorkSheet.Cells(row, index).NumberFormat = "#0." + New String("0", setting.Deci)
                         FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         pr = String.Empty
@@ -223,7 +223,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             End If
                             index = index + 1
                             xlWorkSheet.Cells(row, index).Value = pr
-                            xlWorkSheet.Cells(row, index).style.numberformat = "#0." + New String("0", setting.Deci)
+                            xlWorkSheet.Cells(row, index).NumberFormat = "#0." + New String("0", setting.Deci)
                             FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                             pr = String.Empty
 
@@ -233,12 +233,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     index = index + 1
                     xlWorkSheet.Cells(row, index).Value = dr("others")
-                    xlWorkSheet.Cells(row, index).style.numberformat = "#0." + New String("0", setting.Deci)
+                    xlWorkSheet.Cells(row, index).NumberFormat = "#0." + New String("0", setting.Deci)
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     index = index + 1
                     xlWorkSheet.Cells(row, index).Value = dr("roff")
-                    xlWorkSheet.Cells(row, index).style.numberformat = "#0." + New String("0", setting.Deci)
+                    xlWorkSheet.Cells(row, index).NumberFormat = "#0." + New String("0", setting.Deci)
                     FormatRow(row, index, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ElseIf dr("tp") = "headtotal" Then
                     row = row + 1

@@ -128,7 +128,7 @@ Partial Public Class SchoolOutStandingEmiForm
                     cnt = cnt + 1
                     ' The text format is set before the value is assigned, so the serial number is
                     ' stored as text. Assigning the value first would leave it stored as a number.
-                    shXL.Cells(cntrow, cnt).style.numberformat = "@"
+                    shXL.Cells(cntrow, cnt).NumberFormat = "@"
                     shXL.Cells(cntrow, cnt).Value = Int(dr.Item("sno"))
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
@@ -141,7 +141,7 @@ Partial Public Class SchoolOutStandingEmiForm
                     cnt = cnt + 1
                     ' Text format keeps mobile numbers as written, so leading zeros are kept and
                     ' long digit strings do not switch to scientific notation.
-                    shXL.Cells(cntrow, cnt).style.numberformat = "@"
+                    shXL.Cells(cntrow, cnt).NumberFormat = "@"
                     shXL.Cells(cntrow, cnt).Value = dr.Item("mobile")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
@@ -151,23 +151,23 @@ Partial Public Class SchoolOutStandingEmiForm
                     ' The decimal count comes from settings. With Deci = 2 the format is "#.00",
                     ' so 1234.5 shows as 1234.50 and 0.5 shows as .50, because # prints no leading
                     ' zero.
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("opening")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("fees")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("rec")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("sfees")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("due")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ElseIf dr.Item("row") = "sub" Then
@@ -177,31 +177,31 @@ Partial Public Class SchoolOutStandingEmiForm
                     ' MOBILE, vcn under REMARK, final under OLD DUES, the paid amount under FEES
                     ' and the balance under TOTAL REC.
                     cnt = cnt + 4
-                    shXL.Cells(cntrow, cnt).style.numberformat = "@"
+                    shXL.Cells(cntrow, cnt).NumberFormat = "@"
                     shXL.Cells(cntrow, cnt).Value = Format(Convert.ToDateTime(dr.Item("ddate")), "dd-MM-yy")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
                     cnt = cnt + 1
                     shXL.Cells(cntrow, cnt).Value = dr.Item("vcn")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("final")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     ' Paid amount is final minus balance. For example, final 5000 and balance 1500
                     ' give 3500.
                     shXL.Cells(cntrow, cnt).Value = dr.Item("final") - dr.Item("balance")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     cnt = cnt + 1
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("balance")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 0)
                 ElseIf dr.Item("row") = "total" Then
                     cntrow = cntrow + 1
                     ' A total row fills only column E, under the REMARK heading.
                     cnt = 5
-                    shXL.Cells(cntrow, cnt).style.numberformat = "#." & New String("0"c, setupmodule.Setting.Deci)
+                    shXL.Cells(cntrow, cnt).NumberFormat = "#." & New String("0"c, setupmodule.Setting.Deci)
                     shXL.Cells(cntrow, cnt).Value = dr.Item("balance")
                     SharedExport.FormatRow(cntrow, cnt, shXL, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White, 3)
                 End If

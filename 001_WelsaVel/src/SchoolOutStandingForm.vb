@@ -798,7 +798,7 @@ Public Class SchoolOutStandingForm
                     row1 = row1 + 1
                     ' Text format is set before the value so Excel keeps the date string as
                     ' written instead of converting it.
-                    oSheet.Cells(row, row1).style.numberformat = "@"
+                    oSheet.Cells(row, row1).NumberFormat = "@"
                     oSheet.Cells(row, row1).Value = Format(Convert.ToDateTime(ro1("ddate")), "dd-MM-yy")
                     FormatRow(row, row1, oSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     row1 = row1 + 1
@@ -808,29 +808,29 @@ Public Class SchoolOutStandingForm
                     row1 = row1 + 1
                     ' With "#." plus Setting.Deci zeros, "#" drops a leading zero: at 2 decimals,
                     ' 0.5 shows as ".50".
-                    oSheet.Cells(row, row1).style.numberformat = "#." & New String("0", Setting.Deci)
+                    oSheet.Cells(row, row1).NumberFormat = "#." & New String("0", Setting.Deci)
                     oSheet.Cells(row, row1).Value = ro1("final")
                     FormatRow(row, row1, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     row1 = row1 + 1
-                    oSheet.Cells(row, row1).style.numberformat = "#." & New String("0", Setting.Deci)
+                    oSheet.Cells(row, row1).NumberFormat = "#." & New String("0", Setting.Deci)
                     ' dt holds strings, so VB converts final and balance to numbers for this
                     ' subtraction.
                     oSheet.Cells(row, row1).Value = ro1("final") - ro1("balance")
                     FormatRow(row, row1, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     row1 = row1 + 1
-                    oSheet.Cells(row, row1).style.numberformat = "#." & New String("0", Setting.Deci)
+                    oSheet.Cells(row, row1).NumberFormat = "#." & New String("0", Setting.Deci)
                     oSheet.Cells(row, row1).Value = ro1("balance")
                     FormatRow(row, row1, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     row1 = row1 + 1
-                    oSheet.Cells(row, row1).style.numberformat = "@"
+                    oSheet.Cells(row, row1).NumberFormat = "@"
                     oSheet.Cells(row, row1).Value = Format(Convert.ToDateTime(ro1("duedate")), "dd-MM-yyyy")
                     FormatRow(row, row1, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     row1 = row1 + 1
-                    oSheet.Cells(row, row1).style.numberformat = "@"
+                    oSheet.Cells(row, row1).NumberFormat = "@"
                     oSheet.Cells(row, row1).Value = DateDiff(DateInterval.Day, CDate(ro1("duedate")), Today.Date)
                     FormatRow(row, row1, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
@@ -838,7 +838,7 @@ Public Class SchoolOutStandingForm
                     row = row + 1
                     ' The account total goes in column 5, under BALANCE.
                     row1 = 5
-                    oSheet.Cells(row, row1).style.numberformat = "#." & New String("0", Setting.Deci)
+                    oSheet.Cells(row, row1).NumberFormat = "#." & New String("0", Setting.Deci)
                     oSheet.Cells(row, row1).Value = ro1("balance")
                     FormatRow(row, row1, oSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Black, Color.White, 3)
 

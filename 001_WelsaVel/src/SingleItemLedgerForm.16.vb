@@ -140,51 +140,51 @@ Partial Public Class SingleItemLedgerForm
                     ' The text format is set before the value so Excel keeps voucher numbers,
                     ' dates and names exactly as given. Without it, Excel would convert them to
                     ' numbers or dates.
-                    .Cells(Rown, Coln).style.numberformat = "@"
+                    .Cells(Rown, Coln).NumberFormat = "@"
                     .Cells(Rown, Coln).Value = dr("vcn")
 
                     Coln = Coln + 1
-                    .Cells(Rown, Coln).style.numberformat = "@"
+                    .Cells(Rown, Coln).NumberFormat = "@"
                     .Cells(Rown, Coln).Value = dr("date")
 
                     Coln = Coln + 1
-                    .Cells(Rown, Coln).style.numberformat = "@"
+                    .Cells(Rown, Coln).NumberFormat = "@"
                     ' Concatenating String.Empty turns a DBNull cell into "" before Trim, so empty
                     ' names do not raise an error.
                     .Cells(Rown, Coln).Value = Trim(dr("lname") & String.Empty)
 
                     Coln = Coln + 1
-                    .Cells(Rown, Coln).style.numberformat = "@"
+                    .Cells(Rown, Coln).NumberFormat = "@"
                     .Cells(Rown, Coln).Value = dr("city") & String.Empty
 
                     Coln = Coln + 1
-                    .Cells(Rown, Coln).style.numberformat = "@"
+                    .Cells(Rown, Coln).NumberFormat = "@"
                     .Cells(Rown, Coln).Value = dr("type")
 
                     Coln = Coln + 1
                     ' The two-decimal format is applied only when MultiUnitBill is "N". Otherwise
                     ' the quantity cells keep Excel's default format.
                     If Setting.MultiUnitBill = "N" Then
-                        .Cells(Rown, Coln).style.numberformat = "#.00"
+                        .Cells(Rown, Coln).NumberFormat = "#.00"
                     End If
                     .Cells(Rown, Coln).Value = dr("debit")
 
                     Coln = Coln + 1
                     If Setting.MultiUnitBill = "N" Then
-                        .Cells(Rown, Coln).style.numberformat = "#.00"
+                        .Cells(Rown, Coln).NumberFormat = "#.00"
                     End If
 
                     .Cells(Rown, Coln).Value = dr("credit")
 
                     Coln = Coln + 1
                     If Setting.MultiUnitBill = "N" Then
-                        .Cells(Rown, Coln).style.numberformat = "#.00"
+                        .Cells(Rown, Coln).NumberFormat = "#.00"
                     End If
                     .Cells(Rown, Coln).Value = dr("bal")
 
                     If txtPrintBatch.Text = "YES" Then
                         Coln = Coln + 1
-                        .Cells(Rown, Coln).style.numberformat = "@"
+                        .Cells(Rown, Coln).NumberFormat = "@"
                         .Cells(Rown, Coln).Value = dr("batch")
                     End If
 

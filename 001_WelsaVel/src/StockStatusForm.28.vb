@@ -219,25 +219,25 @@ Partial Public Class StockStatusForm
                 xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
                 ' Text format stops Excel from reading descriptions and packing values as numbers
                 ' or dates.
-                xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
+                xlsheet.Cells(rowindx, colindx).NumberFormat = "@"
 
                 colindx = colindx + 1
                 xlsheet.Cells(rowindx, colindx).Value = dr("packing")
                 xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
+                xlsheet.Cells(rowindx, colindx).NumberFormat = "@"
 
                 If Strings.Right(myLoadList, 5) = "batch" Then
                     If setupmodule.Setting.AskExp = "Y" Then
                         colindx = colindx + 1
                         xlsheet.Cells(rowindx, colindx).Value = dr("exp")
                         xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                        xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
+                        xlsheet.Cells(rowindx, colindx).NumberFormat = "@"
                     End If
 
                     colindx = colindx + 1
                     xlsheet.Cells(rowindx, colindx).Value = dr("batchno")
                     xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                    xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
+                    xlsheet.Cells(rowindx, colindx).NumberFormat = "@"
                 End If
 
 
@@ -246,11 +246,11 @@ Partial Public Class StockStatusForm
                 ' balance is treated as a number and added to the total.
                 If InStr(dr("balance1"), ":") > 0 Then
                     salt = dr("balance1")
-                    xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
+                    xlsheet.Cells(rowindx, colindx).NumberFormat = "@"
 
                 Else
                     salt = Format(Val(dr("balance1") & String.Empty), "0." + New String("0", setupmodule.Setting.DeciStock))
-                    xlsheet.Cells(rowindx, colindx).style.numberformat = "#.00"
+                    xlsheet.Cells(rowindx, colindx).NumberFormat = "#.00"
                     ' Appending String.Empty turns DBNull into "", and Val of that is 0, so a
                     ' blank balance adds nothing.
                     Totstock = Totstock + Val(dr("balance1") & String.Empty)
@@ -266,7 +266,7 @@ Partial Public Class StockStatusForm
                 ' "DOZ". A null unit gives an empty cell.
                 xlsheet.Cells(rowindx, colindx).Value = Mid(dr("unit") & String.Empty, 1, 3)
                 xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                xlsheet.Cells(rowindx, colindx).style.numberformat = "@"
+                xlsheet.Cells(rowindx, colindx).NumberFormat = "@"
 
                 If Strings.Left(myLoadList, 5) = "value" Then
                     colindx = colindx + 1
@@ -274,12 +274,12 @@ Partial Public Class StockStatusForm
                     ' name.
                     xlsheet.Cells(rowindx, colindx).Value = dr(Rate)
                     xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                    xlsheet.Cells(rowindx, colindx).style.numberformat = "#.00"
+                    xlsheet.Cells(rowindx, colindx).NumberFormat = "#.00"
 
                     colindx = colindx + 1
                     xlsheet.Cells(rowindx, colindx).Value = dr("amount")
                     xlsheet.Cells(rowindx, colindx).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                    xlsheet.Cells(rowindx, colindx).style.numberformat = "#.00"
+                    xlsheet.Cells(rowindx, colindx).NumberFormat = "#.00"
                 End If
 
             Next

@@ -132,7 +132,7 @@ Partial Public Class TrialBalanceForm
                         ' Text format keeps the leading dashes from being read as a minus sign or
                         ' formula. The dash count equals Val(lavel), and the name is cut to 50
                         ' characters.
-                        .Cells(j, i).style.numberformat = "@"
+                        .Cells(j, i).NumberFormat = "@"
                         .Cells(j, i).Value = New String("-"c, Val(ROW.Item("lavel"))) & " " & Mid(ROW.Item("lname"), 1, 50)
                         If ROW.Item("lavel") = "0" Then
                             .Cells(j, i).Font.Bold = True
@@ -152,7 +152,7 @@ Partial Public Class TrialBalanceForm
                                 i = i + 1
                                 If Val(ROW.Item("opening")) <> 0 Then
                                     With ExcelWkSht
-                                        .Cells(j, i).style.numberformat = "#.00"
+                                        .Cells(j, i).NumberFormat = "#.00"
                                         ' The amount is written as text with Setting.Deci
                                         ' decimals. For example, with Deci = 2, an opening of
                                         ' 1234.5 becomes "1234.50".
@@ -174,7 +174,7 @@ Partial Public Class TrialBalanceForm
                                 i = i + 2
                                 If Val(ROW.Item("opening")) <> 0 Then
                                     With ExcelWkSht
-                                        .Cells(j, i).style.numberformat = "#.00"
+                                        .Cells(j, i).NumberFormat = "#.00"
                                         .Cells(j, i).Value = Format(Val(ROW.Item("opening")), "0." & New String("0"c, Setting.Deci))
                                         .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                         If ROW.Item("lavel") = "0" Then
@@ -201,7 +201,7 @@ Partial Public Class TrialBalanceForm
                         If Val(ROW.Item("debit")) <> 0 Then
                             With ExcelWkSht
 
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("debit")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 If ROW.Item("lavel") = "0" Then
@@ -216,7 +216,7 @@ Partial Public Class TrialBalanceForm
                         If Val(ROW.Item("credit")) <> 0 Then
                             With ExcelWkSht
 
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("credit")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 If ROW.Item("lavel") = "0" Then
@@ -238,7 +238,7 @@ Partial Public Class TrialBalanceForm
                         If Val(ROW.Item("balance")) <> 0 Then
                             With ExcelWkSht
 
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("balance")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 If ROW.Item("lavel") = "0" Then
@@ -254,7 +254,7 @@ Partial Public Class TrialBalanceForm
                         If Val(ROW.Item("balance")) <> 0 Then
                             With ExcelWkSht
 
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("balance")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 If ROW.Item("lavel") = "0" Then
@@ -292,7 +292,7 @@ Partial Public Class TrialBalanceForm
                     j += 1
                     i = i + 1
                     With ExcelWkSht
-                        .Cells(j, i).style.numberformat = "@"
+                        .Cells(j, i).NumberFormat = "@"
                         .Cells(j, i).Value = New String("-"c, Val(ROW.Item("lavel"))) & " " & Mid(ROW.Item("lname"), 1, 50)
 
                         ' Uses the same column-advance rules as the group rows above, so ledger
@@ -303,7 +303,7 @@ Partial Public Class TrialBalanceForm
                                     i = i + 1
 
                                     If Val(ROW.Item("opening")) <> 0 Then
-                                        .Cells(j, i).style.numberformat = "#.00"
+                                        .Cells(j, i).NumberFormat = "#.00"
                                         .Cells(j, i).Value = Format(Val(ROW.Item("opening")), "0." & New String("0"c, Setting.Deci))
                                         .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                         .Cells(j, i).Font.Italic = True
@@ -314,7 +314,7 @@ Partial Public Class TrialBalanceForm
                                 Else
                                     i = i + 2
                                     If Val(ROW.Item("opening")) <> 0 Then
-                                        .Cells(j, i).style.numberformat = "#.00"
+                                        .Cells(j, i).NumberFormat = "#.00"
                                         .Cells(j, i).Value = Format(Val(ROW.Item("opening")), "0." & New String("0"c, Setting.Deci))
                                         .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                         .Cells(j, i).Font.Italic = True
@@ -329,7 +329,7 @@ Partial Public Class TrialBalanceForm
                         If txtPrintTrans.Text = "YES" Then
                             i = i + 1
                             If Val(ROW.Item("debit")) <> 0 Then
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("debit")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 .Cells(j, i).Font.Italic = True
@@ -337,7 +337,7 @@ Partial Public Class TrialBalanceForm
                             End If
                             i = i + 1
                             If Val(ROW.Item("credit")) <> 0 Then
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("credit")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 .Cells(j, i).Font.Italic = True
@@ -348,7 +348,7 @@ Partial Public Class TrialBalanceForm
                         If ROW.Item("baltype") = "Dr" Then
                             i = i + 1
                             If Val(ROW.Item("balance")) <> 0 Then
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("balance")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 .Cells(j, i).Font.Italic = True
@@ -357,7 +357,7 @@ Partial Public Class TrialBalanceForm
                         Else
                             i = i + 2
                             If Val(ROW.Item("balance")) <> 0 Then
-                                .Cells(j, i).style.numberformat = "#.00"
+                                .Cells(j, i).NumberFormat = "#.00"
                                 .Cells(j, i).Value = Format(Val(ROW.Item("balance")), "0." & New String("0"c, Setting.Deci))
                                 .Cells(j, i).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                                 .Cells(j, i).Font.Italic = True
@@ -383,7 +383,7 @@ Partial Public Class TrialBalanceForm
             j = j + 2
             i = i + 1
             With ExcelWkSht
-                .Cells(j, i).style.numberformat = "@"
+                .Cells(j, i).NumberFormat = "@"
                 .Cells(j, i).Value = "Totals : "
             End With
             FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -394,7 +394,7 @@ Partial Public Class TrialBalanceForm
                 i = i + 1
                 If opDb <> 0 Then
                     With ExcelWkSht
-                        .Cells(j, i).style.numberformat = "#.00"
+                        .Cells(j, i).NumberFormat = "#.00"
                         .Cells(j, i).Value = Format(opDb, "0." & New String("0"c, Setting.Deci))
                     End With
                     FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -402,7 +402,7 @@ Partial Public Class TrialBalanceForm
                 i = i + 1
                 If opCr <> 0 Then
                     With ExcelWkSht
-                        .Cells(j, i).style.numberformat = "#.00"
+                        .Cells(j, i).NumberFormat = "#.00"
                         .Cells(j, i).Value = Format(opCr, "0." & New String("0"c, Setting.Deci))
                     End With
                     FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -412,7 +412,7 @@ Partial Public Class TrialBalanceForm
                 i = i + 1
                 If debit <> 0 Then
                     With ExcelWkSht
-                        .Cells(j, i).style.numberformat = "#.00"
+                        .Cells(j, i).NumberFormat = "#.00"
                         .Cells(j, i).Value = Format(debit, "0." & New String("0"c, Setting.Deci))
                     End With
                     FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -420,7 +420,7 @@ Partial Public Class TrialBalanceForm
                 i = i + 1
                 If credit <> 0 Then
                     With ExcelWkSht
-                        .Cells(j, i).style.numberformat = "#.00"
+                        .Cells(j, i).NumberFormat = "#.00"
                         .Cells(j, i).Value = Format(credit, "0." & New String("0"c, Setting.Deci))
                     End With
                     FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -429,7 +429,7 @@ Partial Public Class TrialBalanceForm
             i = i + 1
             If balDb <> 0 Then
                 With ExcelWkSht
-                    .Cells(j, i).style.numberformat = "#.00"
+                    .Cells(j, i).NumberFormat = "#.00"
                     .Cells(j, i).Value = Format(balDb, "0." & New String("0"c, Setting.Deci))
                 End With
                 FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -437,7 +437,7 @@ Partial Public Class TrialBalanceForm
             i = i + 1
             If balCr <> 0 Then
                 With ExcelWkSht
-                    .Cells(j, i).style.numberformat = "#.00"
+                    .Cells(j, i).NumberFormat = "#.00"
                     .Cells(j, i).Value = Format(balCr, "0." & New String("0"c, Setting.Deci))
                 End With
                 FormatRow(j, i, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)

@@ -191,65 +191,65 @@ Partial Public Class WineStoreParchaForm
                     Forapp = IIf(Val(rowitem.Cells("Cpq").Value) > 0, Val(rowitem.Cells("Cpq").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("Cpp").Value) > 0, Val(rowitem.Cells("Cpp").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("Cpn").Value) > 0, Val(rowitem.Cells("Cpn").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("Cpm").Value) > 0, Val(rowitem.Cells("Cpm").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("Spq").Value) > 0, Val(rowitem.Cells("Spq").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
                     ' M.R.P. figures are shown in IndianRed to set them apart from the purchase
                     ' and sale rates.
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
                     Forapp = IIf(Val(rowitem.Cells("Spp").Value) > 0, Val(rowitem.Cells("Spp").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
                     Forapp = IIf(Val(rowitem.Cells("Spn").Value) > 0, Val(rowitem.Cells("Spn").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
                     Forapp = IIf(Val(rowitem.Cells("Spm").Value) > 0, Val(rowitem.Cells("Spm").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0" : ExcelWrksht.Cells(exRow, exCol).Font.Color = Drawing.Color.IndianRed
 
                     'rt
                     Forapp = IIf(Val(rowitem.Cells("RTpq").Value) > 0, Val(rowitem.Cells("RTpq").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("RTpp").Value) > 0, Val(rowitem.Cells("RTpp").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("RTpn").Value) > 0, Val(rowitem.Cells("RTpn").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                     Forapp = IIf(Val(rowitem.Cells("RTpm").Value) > 0, Val(rowitem.Cells("RTpm").Value), "")
                     exCol += 1
                     ExcelWrksht.Cells(exRow, exCol).Value = Forapp
-                    ExcelWrksht.Cells(exRow, exCol).style.numberformat = "0"
+                    ExcelWrksht.Cells(exRow, exCol).NumberFormat = "0"
 
                 End If
 

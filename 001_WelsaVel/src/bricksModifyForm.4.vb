@@ -136,59 +136,59 @@ Partial Public Class bricksModifyForm
                 collcnt = collcnt + 1
                 ' The "@" text format keeps the date, number and name as shown in the grid instead
                 ' of letting Excel convert them.
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "@"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "@"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("entrydate", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "@"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "@"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("entryno", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "@"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "@"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("billname", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
                 ' The "#" format shows whole numbers with no decimals, and a zero value displays
                 ' as an empty cell.
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("bricks_bharai_x1", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("pcs_bharai_x", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("pcs_bharai_y", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("bricks_nikasi_x1", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("pcs_nikasi", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("bricks_bharai_bk", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("bricks_nikasi_bk", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
                 collcnt = collcnt + 1
-                oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+                oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
                 oSheet.Cells(rowcnt, collcnt).Value = DGV.Item("khanjar", Ctr).Value
                 SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
@@ -200,47 +200,47 @@ Partial Public Class bricksModifyForm
             ' collcnt becomes 0 + 1 + 2 = 3, so "Totals" sits under Name (column C) and the eight
             ' totals start under Filling (column D).
             collcnt = collcnt + 2
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "@"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "@"
             oSheet.Cells(rowcnt, collcnt).Value = "Totals"
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White)
 
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             ' Totals are copied from the form's total labels rather than summed on the sheet. They
             ' match the rows only if the labels were computed from the same grid contents.
             oSheet.Cells(rowcnt, collcnt).Value = lblTotFill.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotF1.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotF2.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotOut.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotPcs.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotBkFill.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotBkOut.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
 
             collcnt = collcnt + 1
-            oSheet.Cells(rowcnt, collcnt).style.numberformat = "#"
+            oSheet.Cells(rowcnt, collcnt).NumberFormat = "#"
             oSheet.Cells(rowcnt, collcnt).Value = lblTotKhanjar.Text
             SharedExport.FormatRow(rowcnt, collcnt, oSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.White)
             ' Runs after the totals row so the fitted widths cover every value written, including

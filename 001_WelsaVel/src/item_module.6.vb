@@ -167,7 +167,7 @@ Partial Module item_module
                 mycnt = mycnt + 1
                 ' The serial number is given text format so Excel keeps it as written.
                 myWorkSheet.Cells(r, c).Value = mycnt.ToString
-                myWorkSheet.Cells(r, c).style.numberformat = "@"
+                myWorkSheet.Cells(r, c).NumberFormat = "@"
                 myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                 If Setting.Itmcode = "A" Then
                     c = c + 1
@@ -177,35 +177,35 @@ Partial Module item_module
                 c = c + 1
                 myWorkSheet.Cells(r, c).Value = r1.Item("billname")
                 myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                myWorkSheet.Cells(r, c).style.numberformat = "@"
+                myWorkSheet.Cells(r, c).NumberFormat = "@"
                 c = c + 1
                 myWorkSheet.Cells(r, c).Value = r1.Item("packing")
                 myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                myWorkSheet.Cells(r, c).style.numberformat = "@"
+                myWorkSheet.Cells(r, c).NumberFormat = "@"
                 If Right(a._reportType, 5) = "batch" Then
                     If Setting.AskExp = "Y" Then
                         c = c + 1
                         myWorkSheet.Cells(r, c).Value = r1.Item("exp")
                         myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                        myWorkSheet.Cells(r, c).style.numberformat = "@"
+                        myWorkSheet.Cells(r, c).NumberFormat = "@"
                     End If
                     c = c + 1
                     myWorkSheet.Cells(r, c).Value = r1.Item("batchno")
                     myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                    myWorkSheet.Cells(r, c).style.numberformat = "@"
+                    myWorkSheet.Cells(r, c).NumberFormat = "@"
                 End If
                 c = c + 1
                 ' A balance containing ":" is kept as text and left out of the stock total. Every
                 ' other balance is added through Val, so an empty or non-numeric value adds 0.
                 If InStr(r1.Item("balance1"), ":") > 0 Then
                     Dim item_balance1 As String = r1.Item("balance1")
-                    myWorkSheet.Cells(r, c).style.numberformat = "@"
+                    myWorkSheet.Cells(r, c).NumberFormat = "@"
                 Else
                     Dim myt As String = Format(Val(r1.Item("balance1") & String.Empty), "0." & New String("0", CInt(Setting.DeciStock)))
                     ' "#.00" always shows two decimals, whatever the stock decimal setting is. For
                     ' example, 12.5 shows as 12.50 and 0.5 as .50, because "#" drops the leading
                     ' zero.
-                    myWorkSheet.Cells(r, c).style.numberformat = "#.00"
+                    myWorkSheet.Cells(r, c).NumberFormat = "#.00"
                     myTotal1 = myTotal1 + Val(r1.Item("balance1") & String.Empty)
                 End If
                 ' The raw balance is written after its number format has been chosen above,
@@ -217,18 +217,18 @@ Partial Module item_module
                 ' string through the concatenation.
                 myWorkSheet.Cells(r, c).Value = Mid((r1.Item("unit") & String.Empty), 1, 3)
                 myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
-                myWorkSheet.Cells(r, c).style.numberformat = "@"
+                myWorkSheet.Cells(r, c).NumberFormat = "@"
                 If Left(a._reportType, 5) = "value" Then
                     c = c + 1
                     ' The rate column is looked up by the name the caller passes, so which rate
                     ' field appears depends on the caller.
                     myWorkSheet.Cells(r, c).Value = r1.Item(a._ratename)
                     myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                    myWorkSheet.Cells(r, c).style.numberformat = "#.00"
+                    myWorkSheet.Cells(r, c).NumberFormat = "#.00"
                     c = c + 1
                     myWorkSheet.Cells(r, c).Value = r1.Item("amount")
                     myWorkSheet.Cells(r, c).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                    myWorkSheet.Cells(r, c).style.numberformat = "#.00"
+                    myWorkSheet.Cells(r, c).NumberFormat = "#.00"
                 End If
             Next
             c = 0

@@ -108,7 +108,7 @@ Partial Module item_module
                     curCol += 1
                     ' The text format is set before the value, so a group name that looks numeric
                     ' is kept as text and not converted to a number.
-                    excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                    excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                     excelWkSht.Cells(curRow, curCol).Value = ro("grpname")
                     FormatRow(curRow, curCol, excelWkSht, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Red, Color.Yellow, 2)
                 ElseIf ro("type") = "item" Then
@@ -120,29 +120,29 @@ Partial Module item_module
                     If setupmodule.Setting.Itmcode = "A" Then
                         curCol += 1
                         excelWkSht.Cells(curRow, curCol).Value = ro("name") & ""
-                        excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                        excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                         FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
                         curCol += 1
                         ' & "" turns a null into an empty string. Mid then keeps at most the first
                         ' 30 characters, so a 45-character name shows its first 30.
                         excelWkSht.Cells(curRow, curCol).Value = Mid(ro("itemname") & "", 1, 30)
-                        excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                        excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                         FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
 
                         curCol += 1
                         ' Packing is cut to its first 8 characters.
                         excelWkSht.Cells(curRow, curCol).Value = Mid(ro("packing") & "", 1, 8)
-                        excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                        excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                         FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
                     Else
                         curCol += 1
                         excelWkSht.Cells(curRow, curCol).Value = Mid(ro("itemname") & "", 1, 30)
-                        excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                        excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                         FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
 
                         curCol += 1
                         excelWkSht.Cells(curRow, curCol).Value = Mid(ro("packing") & "", 1, 8)
-                        excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                        excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                         FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
                     End If
 
@@ -150,12 +150,12 @@ Partial Module item_module
                     ' Val reads the leading number from the text: "12.5 kg" gives 12.5, and an
                     ' empty value gives 0.
                     excelWkSht.Cells(curRow, curCol).Value = Val(ro("balance") & "")
-                    excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                    excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                     FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                     curCol += 1
                     excelWkSht.Cells(curRow, curCol).Value = ro("unit") & ""
-                    excelWkSht.Cells(curRow, curCol).style.numberformat = "@"
+                    excelWkSht.Cells(curRow, curCol).NumberFormat = "@"
                     FormatRow(curRow, curCol, excelWkSht, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
 
                     ' The total adds "avbalance", not the "balance" value written to the OPENING

@@ -147,12 +147,12 @@ Partial Friend Class modifyTransactionform
                     m_Col = m_Col + 1
                     ' The text format is set before Value is assigned so that Excel keeps the
                     ' challan number as typed instead of turning it into a number.
-                    shWorkSheet.Cells(m_Row, m_Col).style.numberformat = "@"
+                    shWorkSheet.Cells(m_Row, m_Col).NumberFormat = "@"
                     shWorkSheet.Cells(m_Row, m_Col).Value = dr("challan")
                     m_Col = m_Col + 1
                     ' The text format is set before Value for the same reason, so that Excel does
                     ' not reinterpret the date string.
-                    shWorkSheet.Cells(m_Row, m_Col).style.numberformat = "@"
+                    shWorkSheet.Cells(m_Row, m_Col).NumberFormat = "@"
                     shWorkSheet.Cells(m_Row, m_Col).Value = dr("date")
                     m_Col = m_Col + 1
                     shWorkSheet.Cells(m_Row, m_Col).Value = dr("lname")

@@ -139,12 +139,12 @@ Partial Friend Class modifyTransactionform
                     nCol = nCol + 1
                     ' Text format keeps the challan number exactly as stored, so Excel does not
                     ' turn it into a number.
-                    xlWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
+                    xlWorkSheet.Cells(nRow, nCol).NumberFormat = "@"
                     xlWorkSheet.Cells(nRow, nCol).Value = row("challan")
                     nCol = nCol + 1
                     ' Text format keeps the date as given, so Excel does not reparse it into a
                     ' date value.
-                    xlWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
+                    xlWorkSheet.Cells(nRow, nCol).NumberFormat = "@"
                     xlWorkSheet.Cells(nRow, nCol).Value = row("date")
                     nCol = nCol + 1
                     xlWorkSheet.Cells(nRow, nCol).Value = row("lname")
@@ -230,11 +230,11 @@ Partial Friend Class modifyTransactionform
             nRow = nRow + 1
             nCol = 0
             nCol = nCol + 1
-            xlWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
+            xlWorkSheet.Cells(nRow, nCol).NumberFormat = "@"
             xlWorkSheet.Cells(nRow, nCol).Value = ""
             SharedExport.FormatRow(nRow, nCol, xlWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
             nCol = nCol + 1
-            xlWorkSheet.Cells(nRow, nCol).style.numberformat = "@"
+            xlWorkSheet.Cells(nRow, nCol).NumberFormat = "@"
             xlWorkSheet.Cells(nRow, nCol).Value = ""
             SharedExport.FormatRow(nRow, nCol, xlWorkSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
             nCol = nCol + 1

@@ -162,11 +162,11 @@ Partial Class modifyTransactionform
                     colindex = colindex + 1
                     ' The text format keeps the challan number and date exactly as stored, so
                     ' Excel does not reinterpret them as numbers or dates.
-                    oSheet.Cells(rowindex, colindex).style.numberformat = "@"
+                    oSheet.Cells(rowindex, colindex).NumberFormat = "@"
                     oSheet.Cells(rowindex, colindex).Value = dr("challan")
 
                     colindex = colindex + 1
-                    oSheet.Cells(rowindex, colindex).style.numberformat = "@"
+                    oSheet.Cells(rowindex, colindex).NumberFormat = "@"
                     oSheet.Cells(rowindex, colindex).Value = dr("date")
 
                     colindex = colindex + 1

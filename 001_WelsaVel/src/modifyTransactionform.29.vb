@@ -196,11 +196,11 @@ Partial Friend Class modifyTransactionform
             rowint = rowint + 1
             colint = 0
             colint = colint + 1
-            XlSheet.Cells(rowint, colint).style.numberformat = "@"
+            XlSheet.Cells(rowint, colint).NumberFormat = "@"
             XlSheet.Cells(rowint, colint).Value = ""
             SharedExport.FormatRow(rowint, colint, XlSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
             colint = colint + 1
-            XlSheet.Cells(rowint, colint).style.numberformat = "@"
+            XlSheet.Cells(rowint, colint).NumberFormat = "@"
             XlSheet.Cells(rowint, colint).Value = ""
             SharedExport.FormatRow(rowint, colint, XlSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.Ledger, Color.Black, Color.White, 0)
             colint = colint + 1

@@ -93,9 +93,9 @@ Partial Class modifyTransactionform
                     RCount = 0 : RCount = RCount + 1
                     ' The text format "@" is set before the value is written, so Excel keeps the
                     ' value as text instead of converting it to a number or date.
-                    xlSheet.Cells(CCount, RCount).style.numberformat = "@"
+                    xlSheet.Cells(CCount, RCount).NumberFormat = "@"
                     xlSheet.Cells(CCount, RCount).Value = dr.Item("challan") : RCount = RCount + 1
-                    xlSheet.Cells(CCount, RCount).style.numberformat = "@"
+                    xlSheet.Cells(CCount, RCount).NumberFormat = "@"
                     xlSheet.Cells(CCount, RCount).Value = dr.Item("date") : RCount = RCount + 1
                     xlSheet.Cells(CCount, RCount).Value = dr.Item("lname") : RCount = RCount + 1
                     xlSheet.Cells(CCount, RCount).Value = dr.Item("city") : RCount = RCount + 1

@@ -200,31 +200,31 @@ Partial Friend Class singleledgerform
                     i = i + 1
                     ' The "@" text format keeps Excel from reinterpreting date and type strings as
                     ' dates or numbers.
-                    oSheet.Cells(r, i).style.numberformat = "@"
+                    oSheet.Cells(r, i).NumberFormat = "@"
                     oSheet.Cells(r, i).Value = DGV.Item("colDate", x).Value
                     FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.Ledger, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     i = i + 1
-                    oSheet.Cells(r, i).style.numberformat = "@"
+                    oSheet.Cells(r, i).NumberFormat = "@"
                     oSheet.Cells(r, i).Value = DGV.Item("colType", x).Value
                     FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.Ledger, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     If InStr(CompType, "PETROL PUMP") > 0 Then
                         i = i + 1
-                        oSheet.Cells(r, i).style.numberformat = "@"
+                        oSheet.Cells(r, i).NumberFormat = "@"
                         oSheet.Cells(r, i).Value = DGV.Item("colGene1", x).Value
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     End If
                     If myStyle = "new" Then
                         i = i + 1
-                        oSheet.Cells(r, i).style.numberformat = "@"
+                        oSheet.Cells(r, i).NumberFormat = "@"
                         oSheet.Cells(r, i).Value = DGV.Item("colPname1", x).Value
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         i = i + 1
-                        oSheet.Cells(r, i).style.numberformat = "@"
+                        oSheet.Cells(r, i).NumberFormat = "@"
                         oSheet.Cells(r, i).Value = DGV.Item("colName", x).Value
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     Else
                         i = i + 1
-                        oSheet.Cells(r, i).style.numberformat = "@"
+                        oSheet.Cells(r, i).NumberFormat = "@"
                         oSheet.Cells(r, i).Value = DGV.Item("colName", x).Value
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     End If
@@ -233,13 +233,13 @@ Partial Friend Class singleledgerform
                     ' Balance stays in the same column as on other rows.
                     If DGV.Item("colType", x).Value <> "Opng" Then
                         i = i + 1
-                        oSheet.Cells(r, i).style.numberformat = "#.00"
+                        oSheet.Cells(r, i).NumberFormat = "#.00"
                         ' Numbers are written as text after separator removal, with the "#.00"
                         ' format applied to the cell first.
                         oSheet.Cells(r, i).Value = Replace(DGV.Item("colDebit", x).Value, ", ", "")
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         i = i + 1
-                        oSheet.Cells(r, i).style.numberformat = "#.00"
+                        oSheet.Cells(r, i).NumberFormat = "#.00"
                         oSheet.Cells(r, i).Value = Replace(DGV.Item("colCredit", x).Value, ", ", "")
                         FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     Else
@@ -247,7 +247,7 @@ Partial Friend Class singleledgerform
                     End If
 
                     i = i + 1
-                    oSheet.Cells(r, i).style.numberformat = "@"
+                    oSheet.Cells(r, i).NumberFormat = "@"
                     oSheet.Cells(r, i).Value = Replace(DGV.Item("colbaltype", x).Value, ",", "")
                     FormatRow(r, i, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     ' Only movements count toward the totals. Opening rows and "-" placeholders
@@ -295,7 +295,7 @@ Partial Friend Class singleledgerform
             ' A total of zero or less shows "-", matching how empty amounts appear in the grid.
             If Val(OpTot) > 0 Then
                 oSheet.Cells(r, i).Value = OpTot
-                oSheet.Cells(r, i).style.numberformat = "#.00"
+                oSheet.Cells(r, i).NumberFormat = "#.00"
             Else
                 oSheet.Cells(r, i).Value = "-"
             End If
@@ -303,7 +303,7 @@ Partial Friend Class singleledgerform
             i = i + 1
             If Val(ClTot) > 0 Then
                 oSheet.Cells(r, i).Value = ClTot
-                oSheet.Cells(r, i).style.numberformat = "#.00"
+                oSheet.Cells(r, i).NumberFormat = "#.00"
             Else
                 oSheet.Cells(r, i).Value = "-"
             End If

@@ -204,33 +204,33 @@ Partial Class singleledgerform
                     Col = Col + 1
                     ' The text format stops Excel from turning the grid's date strings into its
                     ' own date values.
-                    xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                    xlsSheet.Cells(Row, Col).NumberFormat = "@"
                     xlsSheet.Cells(Row, Col).Value = DGV.Item("colDate", Counter).Value
                     FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
 
                     Col = Col + 1
-                    xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                    xlsSheet.Cells(Row, Col).NumberFormat = "@"
                     xlsSheet.Cells(Row, Col).Value = DGV.Item("colType", Counter).Value
                     FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     If InStr(comptype, "PETROL PUMP") > 0 And meDate_Month <> "monthly" And meDate_Month <> "daily" Then
                         Col = Col + 1
-                        xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                        xlsSheet.Cells(Row, Col).NumberFormat = "@"
                         xlsSheet.Cells(Row, Col).Value = DGV.Item("colGene1", Counter).Value
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     End If
                     If myStyle = "new" Then
                         Col = Col + 1
-                        xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                        xlsSheet.Cells(Row, Col).NumberFormat = "@"
                         xlsSheet.Cells(Row, Col).Value = DGV.Item("colPname1", Counter).Value
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                         Col = Col + 1
-                        xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                        xlsSheet.Cells(Row, Col).NumberFormat = "@"
                         xlsSheet.Cells(Row, Col).Value = DGV.Item("colName", Counter).Value
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     Else
                         Col = Col + 1
-                        xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                        xlsSheet.Cells(Row, Col).NumberFormat = "@"
                         xlsSheet.Cells(Row, Col).Value = DGV.Item("colName", Counter).Value
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                     End If
@@ -239,21 +239,21 @@ Partial Class singleledgerform
                     ' Balance in its own column.
                     If DGV.Item("colType", Counter).Value <> "Opng" Then
                         Col = Col + 1
-                        xlsSheet.Cells(Row, Col).style.numberformat = "#.00"
+                        xlsSheet.Cells(Row, Col).NumberFormat = "#.00"
                         ' Commas are removed so Excel reads thousands-separated amounts as
                         ' numbers, e.g. "1,250.00" becomes 1250.00.
                         xlsSheet.Cells(Row, Col).Value = Replace(DGV.Item("colDebit", Counter).Value, ",", "")
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         Col = Col + 1
-                        xlsSheet.Cells(Row, Col).style.numberformat = "#.00"
+                        xlsSheet.Cells(Row, Col).NumberFormat = "#.00"
                         xlsSheet.Cells(Row, Col).Value = Replace(DGV.Item("colCredit", Counter).Value, ",", "")
                         FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
                     Else
                         Col = Col + 2
                     End If
                     Col = Col + 1
-                    xlsSheet.Cells(Row, Col).style.numberformat = "@"
+                    xlsSheet.Cells(Row, Col).NumberFormat = "@"
                     xlsSheet.Cells(Row, Col).Value = Replace(DGV.Item("colbaltype", Counter).Value, ",", "")
                     FormatRow(Row, Col, xlsSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
@@ -299,7 +299,7 @@ Partial Class singleledgerform
             ' A total of zero is shown as "-" rather than 0.00.
             If Val(tdebit) > 0 Then
                 xlsSheet.Cells(Row, Col).Value = (tdebit)
-                xlsSheet.Cells(Row, Col).style.numberformat = "#.00"
+                xlsSheet.Cells(Row, Col).NumberFormat = "#.00"
             Else
                 xlsSheet.Cells(Row, Col).Value = "-"
             End If
@@ -307,7 +307,7 @@ Partial Class singleledgerform
             Col = Col + 1
             If Val(tcredit) > 0 Then
                 xlsSheet.Cells(Row, Col).Value = (tcredit)
-                xlsSheet.Cells(Row, Col).style.numberformat = "#.00"
+                xlsSheet.Cells(Row, Col).NumberFormat = "#.00"
             Else
                 xlsSheet.Cells(Row, Col).Value = "-"
             End If

@@ -248,34 +248,34 @@ Partial Friend Class singleledgerform
 
                     xCol = 0
                     xCol = xCol + 1
-                    xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                    xlWS.Cells(xRow, xCol).NumberFormat = "@"
                     xlWS.Cells(xRow, xCol).Value() = DGV("colDate", i).Value
                     FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.Ledger, Drawing.Color.Black, Drawing.Color.White, 0)
 
                     xCol = xCol + 1
-                    xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                    xlWS.Cells(xRow, xCol).NumberFormat = "@"
                     xlWS.Cells(xRow, xCol).Value() = DGV("colType", i).Value
                     FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.Ledger, Drawing.Color.Black, Drawing.Color.White, 0)
 
                     If InStr(CompanyModule.comptype, "PETROL PUMP") > 0 And meDate_Month <> "monthly" And meDate_Month <> "daily" Then
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "@"
                         xlWS.Cells(xRow, xCol).Value() = DGV("colGene1", i).Value
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White, 0)
                     End If
 
                     If myStyle = "new" Then
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "@"
                         xlWS.Cells(xRow, xCol).Value() = DGV("colPname1", i).Value
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White, 0)
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "@"
                         xlWS.Cells(xRow, xCol).Value() = DGV("colName", i).Value
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White, 0)
                     Else
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "@"
                         xlWS.Cells(xRow, xCol).Value() = DGV("colName", i).Value
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White, 0)
                     End If
@@ -283,7 +283,7 @@ Partial Friend Class singleledgerform
                     ' Balance in the last column.
                     If (DGV("colType", i).Value <> "Opng") Then
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "#.00"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "#.00"
                         ' Thousands separators are removed so Excel can read the text as a number,
                         ' for example "1,250.50" becomes 1250.50.
                         xlWS.Cells(xRow, xCol).Value() = Replace(DGV("colDebit", i).Value, ",", "")
@@ -291,12 +291,12 @@ Partial Friend Class singleledgerform
 
 
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "#.00"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "#.00"
                         xlWS.Cells(xRow, xCol).Value() = Replace(DGV("colCredit", i).Value, ",", "")
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.White, 0)
 
                         xCol = xCol + 1
-                        xlWS.Cells(xRow, xCol).style.numberformat = "#.00"
+                        xlWS.Cells(xRow, xCol).NumberFormat = "#.00"
                         xlWS.Cells(xRow, xCol).Value() = Replace(DGV("colMonthly", i).Value, ",", "")
                         FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.White, 0)
 
@@ -305,7 +305,7 @@ Partial Friend Class singleledgerform
                         xCol = xCol + 3
                     End If
                     xCol = xCol + 1
-                    xlWS.Cells(xRow, xCol).style.numberformat = "@"
+                    xlWS.Cells(xRow, xCol).NumberFormat = "@"
                     xlWS.Cells(xRow, xCol).Value() = Replace(DGV("colbaltype", i).Value, ",", "")
                     FormatRow(xRow, xCol, xlWS, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.White, 0)
 
@@ -352,7 +352,7 @@ Partial Friend Class singleledgerform
             ' A total of zero or less is shown as "-" and gets no number format.
             If Val(xTotalDebit) > 0 Then
                 xlWS.Cells(xRow, xCol).Value() = xTotalDebit
-                xlWS.Cells(xRow, xCol).style.numberformat = "#.00"
+                xlWS.Cells(xRow, xCol).NumberFormat = "#.00"
             Else
                 xlWS.Cells(xRow, xCol).Value() = "-"
             End If
@@ -361,7 +361,7 @@ Partial Friend Class singleledgerform
             xCol = xCol + 1
             If Val(xTotalCredit) > 0 Then
                 xlWS.Cells(xRow, xCol).Value() = xTotalCredit
-                xlWS.Cells(xRow, xCol).style.numberformat = "#.00"
+                xlWS.Cells(xRow, xCol).NumberFormat = "#.00"
             Else
                 xlWS.Cells(xRow, xCol).Value() = "-"
             End If

@@ -230,15 +230,15 @@ Partial Friend Class singleledgerform
                     cellValue = Format(Convert.ToDateTime(dr("date")), "dd-MMM-yy")
                     ' Setting the text format before writing keeps Excel from reading the date
                     ' string back as a date.
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     cellValue = dr("vcn")
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                     WSheet.Cells(ROW, COL).Value = cellValue
 
                     If InStr(comptype, "PETROL PUMP") > 0 Then
                         cellValue = dr("gene1")
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                     End If
 
@@ -246,14 +246,14 @@ Partial Friend Class singleledgerform
                         ' Slip numbers are cut to 12 characters and bill names to 20. Joining with
                         ' String.Empty turns a DBNull field into an empty string.
                         cellValue = Mid(dr("gene2") & String.Empty, 1, 12)
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                         cellValue = Mid(dr("billname") & String.Empty, 1, 20)
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                     Else
                         cellValue = Mid(dr("billname") & String.Empty, 1, 20)
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                     End If
 
@@ -269,11 +269,11 @@ Partial Friend Class singleledgerform
                         tqty = tqty + Val(dr("qty"))
                         cellValue = Format(dr("qty"), "0." & New String("0"c, setting.Deci))
                     End If
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
 
                     cellValue = Format(dr("rate"), "0." & New String("0"c, setting.Deci))
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
 
                     If Trim(dr("flg") & String.Empty) = "R" Or Trim(dr("flg") & String.Empty) = "B" Then
@@ -283,7 +283,7 @@ Partial Friend Class singleledgerform
                         tgross = tgross + Val(dr("rate_qty"))
                         cellValue = Format(dr("rate_qty"), "0." & New String("0"c, setting.Deci))
                     End If
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
 
                     ' With GST applied, tax is the sum of the IGST, SGST and CGST parts. Otherwise
@@ -305,13 +305,13 @@ Partial Friend Class singleledgerform
                             cellValue = Format((dr("ssta")), "0." & New String("0"c, setting.Deci))
                         End If
                     End If
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     ' Other charges are written as stored, with no sign change for "R" or "B"
                     ' rows. They have no running total of their own and appear in the totals only
                     ' through the amount.
                     cellValue = Format(dr("otheramount"), "0." & New String("0"c, setting.Deci))
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
 
                     ' The amount starts from rate_qty_dis, not the gross rate_qty. It need not
@@ -336,7 +336,7 @@ Partial Friend Class singleledgerform
                     End If
 
 
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
 
                 End If
@@ -373,22 +373,22 @@ Partial Friend Class singleledgerform
             WSheet.Cells(ROW, COL).Value = ""
             COL = COL + 1
             WSheet.Cells(ROW, COL).Value = tqty
-            WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+            WSheet.Cells(ROW, COL).NumberFormat = "#.00"
             FormatRow(ROW, COL, WSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 2)
 
             COL = COL + 1
             WSheet.Cells(ROW, COL).Value = ""
-            WSheet.Cells(ROW, COL).style.numberformat = "@"
+            WSheet.Cells(ROW, COL).NumberFormat = "@"
             FormatRow(ROW, COL, WSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 2)
 
             COL = COL + 1
             WSheet.Cells(ROW, COL).Value = tgross
-            WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+            WSheet.Cells(ROW, COL).NumberFormat = "#.00"
             FormatRow(ROW, COL, WSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 2)
 
             COL = COL + 1
             WSheet.Cells(ROW, COL).Value = ttax
-            WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+            WSheet.Cells(ROW, COL).NumberFormat = "#.00"
             FormatRow(ROW, COL, WSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 2)
 
             COL = COL + 1
@@ -415,34 +415,34 @@ Partial Friend Class singleledgerform
                 If dr("typ") = "total" Then
                     ROW = ROW + 1 : COL = 0
                     cellValue = ""
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     ' Summary rows leave the date, number and vehicle cells empty and show only
                     ' the bill name, quantity and rate_qty.
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     cellValue = ""
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     If InStr(comptype, "PETROL PUMP") > 0 Then
                         cellValue = ""
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                         FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     End If
 
                     If TxtSlipNo.Text = "Yes" Then
                         cellValue = ""
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                         FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                         cellValue = Mid(dr("billname") & String.Empty, 1, 20)
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                         FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     Else
                         cellValue = Mid(dr("billname") & String.Empty, 1, 20)
-                        COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "@"
+                        COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "@"
                         WSheet.Cells(ROW, COL).Value = cellValue
                         FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)
                     End If
@@ -452,28 +452,28 @@ Partial Friend Class singleledgerform
                     ' the variable, not any cell.
                     tqty = tqty + Val(dr("qty"))
                     cellValue = Format(dr("qty"), "0." & New String("0"c, setting.Deci))
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     cellValue = ""
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     cellValue = ""
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     cellValue = ""
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     ' The summary gross is shown as stored, with no sign change by flg.
                     cellValue = Format(dr("rate_qty"), "0." & New String("0"c, setting.Deci))
-                    COL = COL + 1 : WSheet.Cells(ROW, COL).style.numberformat = "#.00"
+                    COL = COL + 1 : WSheet.Cells(ROW, COL).NumberFormat = "#.00"
                     WSheet.Cells(ROW, COL).Value = cellValue
                     FormatRow(ROW, COL, WSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 

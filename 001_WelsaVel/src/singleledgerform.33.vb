@@ -240,18 +240,18 @@ Partial Class singleledgerform
                     columncount += 1
                     ' Text format "@" keeps dates and types exactly as the grid shows them instead
                     ' of letting Excel reinterpret them.
-                    osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                    osheet.Cells(rowcount, columncount).NumberFormat = "@"
                     osheet.Cells(rowcount, columncount).Value = DGV("colDate", iRow).Value
                     FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)            'SubHeading
                     columncount += 1
-                    osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                    osheet.Cells(rowcount, columncount).NumberFormat = "@"
                     osheet.Cells(rowcount, columncount).Value = DGV("colType", iRow).Value
                     FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.Ledger, Color.Black, Color.White, 0)            'SubHeading
                     ' The vehicle number column appears only for petrol pumps, matching the header
                     ' layout.
                     If InStr(comptype, "PETROL PUMP") > 0 Then
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "@"
                         osheet.Cells(rowcount, columncount).Value = DGV("colGene1", iRow).Value
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0) 'SubHeading
                     End If
@@ -260,16 +260,16 @@ Partial Class singleledgerform
                     ' writes the narration alone.
                     If myStyle = "new" Then
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "@"
                         osheet.Cells(rowcount, columncount).Value = DGV("colPname1", iRow).Value
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)            'SubHeading
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "@"
                         osheet.Cells(rowcount, columncount).Value = DGV("colName", iRow).Value
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)            'SubHeading
                     Else
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "@"
                         osheet.Cells(rowcount, columncount).Value = DGV("colName", iRow).Value
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)            'SubHeading
                     End If
@@ -278,19 +278,19 @@ Partial Class singleledgerform
                         columncount += 1
                         ' Amounts use two decimals. Commas are stripped so the cell receives a
                         ' plain numeric string.
-                        osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
                         osheet.Cells(rowcount, columncount).Value = Replace(DGV("colDebitLess", iRow).Value, ",", "")
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)            'SubHeading
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
                         osheet.Cells(rowcount, columncount).Value = Replace(DGV("colCreditLess", iRow).Value, ",", "")
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)            'SubHeading
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
                         osheet.Cells(rowcount, columncount).Value = Replace(DGV("colDebit", iRow).Value, ",", "")
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)            'SubHeading
                         columncount += 1
-                        osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                        osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
                         osheet.Cells(rowcount, columncount).Value = Replace(DGV("colCredit", iRow).Value, ",", "")
                         FormatRow(rowcount, columncount, osheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)            'SubHeading
                     Else
@@ -299,7 +299,7 @@ Partial Class singleledgerform
                         columncount += 4
                     End If
                     columncount += 1
-                    osheet.Cells(rowcount, columncount).style.numberformat = "@"
+                    osheet.Cells(rowcount, columncount).NumberFormat = "@"
                     ' The balance is written as text because the grid value can carry a suffix
                     ' beside the number.
                     osheet.Cells(rowcount, columncount).Value = Replace(DGV("colbaltype", iRow).Value, ",", "")
@@ -355,7 +355,7 @@ Partial Class singleledgerform
             ' A total of zero or below is shown as "-" rather than a number.
             If Val(TotalDebitber) > 0 Then
                 osheet.Cells(rowcount, columncount).Value = TotalDebitber
-                osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
             Else
                 osheet.Cells(rowcount, columncount).Value = "-"
             End If
@@ -364,7 +364,7 @@ Partial Class singleledgerform
             columncount += 1
             If Val(TotalCreditber) > 0 Then
                 osheet.Cells(rowcount, columncount).Value = TotalCreditber
-                osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
             Else
                 osheet.Cells(rowcount, columncount).Value = "-"
             End If
@@ -372,7 +372,7 @@ Partial Class singleledgerform
             columncount += 1
             If Val(TotalDebit) > 0 Then
                 osheet.Cells(rowcount, columncount).Value = TotalDebit
-                osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
             Else
                 osheet.Cells(rowcount, columncount).Value = "-"
             End If
@@ -380,7 +380,7 @@ Partial Class singleledgerform
             columncount += 1
             If Val(TotalCredit) > 0 Then
                 osheet.Cells(rowcount, columncount).Value = TotalCredit
-                osheet.Cells(rowcount, columncount).style.numberformat = "#.00"
+                osheet.Cells(rowcount, columncount).NumberFormat = "#.00"
             Else
                 osheet.Cells(rowcount, columncount).Value = "-"
             End If

@@ -1222,19 +1222,19 @@ Friend Class userlistform
                 colincrease = colincrease + 1
                 rowincrease = 0
                 rowincrease = rowincrease + 1
-                oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                 oSheet.Cells(colincrease, rowincrease).Value = i + 1
                 FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                 'increase to next column
                 rowincrease = rowincrease + 1
-                oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                 oSheet.Cells(colincrease, rowincrease).Value = DGV.Item("username", i).Value
                 FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                 'increase to next column
                 rowincrease = rowincrease + 1
-                oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                 oSheet.Cells(colincrease, rowincrease).Value = DGV.Item("userType", i).Value
                 FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
             Next
@@ -1364,29 +1364,29 @@ Friend Class userlistform
                     rowincrease = 0
                     rowincrease = rowincrease + 2
 
-                    oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                    oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                     oSheet.Cells(colincrease, rowincrease).Value = dr("main")
                     FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Red, Color.White, 5)
                 Else
                     colincrease = colincrease + 1
                     rowincrease = 0
                     rowincrease = rowincrease + 1
-                    oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                    oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                     oSheet.Cells(colincrease, rowincrease).Value = dr("srno")
                     FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     rowincrease = rowincrease + 1
-                    oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                    oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                     oSheet.Cells(colincrease, rowincrease).Value = dr("sub")
                     FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     rowincrease = rowincrease + 1
-                    oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                    oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                     oSheet.Cells(colincrease, rowincrease).Value = dr("opt")
                     FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
                     rowincrease = rowincrease + 1
-                    oSheet.Cells(colincrease, rowincrease).style.numberformat = "@"
+                    oSheet.Cells(colincrease, rowincrease).NumberFormat = "@"
                     oSheet.Cells(colincrease, rowincrease).Value = dr("choice")
                     FormatRow(colincrease, rowincrease, oSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White, 0)
                 End If

@@ -48,7 +48,7 @@ Partial Public Class waves_payroll
                 col = col + 1
                 ' The cell is formatted as text before the value is written, so the account number
                 ' keeps its leading zeros and does not turn into a rounded number.
-                ws.Cells(row, col).style.numberformat = "@"
+                ws.Cells(row, col).NumberFormat = "@"
                 ws.Cells(row, col).Value = CompBank1Acno
 
                 col = col + 1
@@ -58,7 +58,7 @@ Partial Public Class waves_payroll
                 ws.Cells(row, col).Value = "Salary"
 
                 col = col + 1
-                ws.Cells(row, col).style.numberformat = "#"
+                ws.Cells(row, col).NumberFormat = "#"
                 ws.Cells(row, col).Value = 0
 
                 col = col + 1
@@ -66,7 +66,7 @@ Partial Public Class waves_payroll
 
                 col = col + 1
                 ' Same text format for the employee account number.
-                ws.Cells(row, col).style.numberformat = "@"
+                ws.Cells(row, col).NumberFormat = "@"
                 ws.Cells(row, col).Value = dr("bankacc")
 
                 col = col + 1
