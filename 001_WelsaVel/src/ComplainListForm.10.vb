@@ -366,10 +366,7 @@ Partial Public Class ComplainListForm
                 XcelWrkSht.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, pd, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 XcelWrkBk.SaveAs(ExcelFilename)
-                Dim p() As Process = Process.GetProcesses()
-                For Each prs As Process In p
-                    If prs.ProcessName = "EXCEL" Then prs.Kill()
-                Next
+                XcelApp.Quit()
             End If
 
             releaseObject(XcelApp)

@@ -144,11 +144,7 @@ Partial Public Class ComplainListForm
                 ' Any mode other than "excel" or "pdf" saves the workbook without showing it.
                 ExcelBook.SaveAs(ExcelFilename)
 
-                For Each foundProcess As Process In Process.GetProcesses()
-                    If foundProcess.ProcessName = "EXCEL" Then
-                        foundProcess.Kill()
-                    End If
-                Next
+                ExcelApp.Quit()
             End If
 
             releaseObject(ExcelApp)

@@ -167,9 +167,7 @@ Partial Class ComplainListForm
             Else
                 ExcelWb.SaveAs(ExcelFilename, missing, missing, missing, missing, missing, Microsoft.Office.Interop.Excel.XlSaveAsAccessMode.xlNoChange, missing, missing, missing, missing, missing)
 
-                For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                    If p.ProcessName = "EXCEL" Then p.Kill()
-                Next
+                ExcelApp.Quit()
             End If
 
             releaseObject(ExcelApp)

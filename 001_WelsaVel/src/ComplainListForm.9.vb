@@ -163,13 +163,7 @@ Partial Public Class ComplainListForm
             Else
                 oWB.SaveAs(ExcelFilename)
 
-                ' This ends every process named EXCEL, not only the instance held in oXL,
-                ' including workbooks the user opened separately.
-                For Each pro As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                    If pro.ProcessName = "EXCEL" Then
-                        pro.Kill()
-                    End If
-                Next
+                oXL.Quit()
 
             End If
 

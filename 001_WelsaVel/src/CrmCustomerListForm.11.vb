@@ -138,13 +138,7 @@ Partial Public Class CrmCustomerListForm
                 ws.ExportAsFixedFormat(Type:=Excel.XlFixedFormatType.xlTypePDF, Filename:=mFullFilename, Quality:=Excel.XlFixedFormatQuality.xlQualityMinimum, IncludeDocProperties:=True, IgnorePrintAreas:=True, From:=1, To:=10, OpenAfterPublish:=True)
             Else
                 wb.SaveAs(ExcelFilename)
-                ' Every process named EXCEL is ended here, not only the instance this method
-                ' started.
-                For Each instance As Process In Process.GetProcesses()
-                    If instance.ProcessName = "EXCEL" Then
-                        instance.Kill()
-                    End If
-                Next
+                appexcel.Quit()
             End If
             releaseObject(appexcel)
             releaseObject(wb)

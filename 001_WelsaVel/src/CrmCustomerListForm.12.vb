@@ -232,8 +232,7 @@ Partial Public Class CrmCustomerListForm
     End Sub
     ''' <summary>
     ''' Open = "excel" saves the workbook and shows Excel. "pdf" exports the sheet without saving an
-    ''' .xls. Any other value saves the .xls and then ends every process named EXCEL, including ones
-    ''' this method did not start.
+    ''' .xls. Any other value saves the .xls and then quits the Excel this method started.
     ''' </summary>
     Public Sub Export_BIRTHDAYS(ByVal Open As String)
 
@@ -377,14 +376,7 @@ Partial Public Class CrmCustomerListForm
                 xlsheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, PDFfile, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlbook.SaveAs(ExcelFilename)
-                Dim Proc() As Process
-                Proc = Process.GetProcesses()
-                Dim P As Process
-                For Each p In Proc
-                    If p.ProcessName = "EXCEL" Then
-                        p.Kill()
-                    End If
-                Next
+                xlapp.Quit()
             End If
 
             releaseObject(xlapp)

@@ -142,14 +142,10 @@ Partial Public Class CrmCustomerListForm
                      (Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, pdffilename, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum,
                        True, True, 1, 10, True)
             Else
-                ' Any value other than "excel" or "pdf" saves the workbook and then ends every
-                ' process named EXCEL.
+                ' Any value other than "excel" or "pdf" saves the workbook and then quits this
+                ' Excel.
                 xlWorkBk.SaveAs(ExcelFilename)
-                For Each PROC In Process.GetProcesses
-                    If PROC.ProcessName = "EXCEL" Then
-                        PROC.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
             releaseObject(xlApp)
             releaseObject(xlWorkBk)

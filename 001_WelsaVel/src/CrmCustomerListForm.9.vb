@@ -136,7 +136,7 @@ Partial Public Class CrmCustomerListForm
             Call FormatRow_Merge(rowX, 1, XcelWs, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 3)
 
             ' "excel" saves the workbook and shows Excel, and "pdf" publishes the sheet and opens
-            ' it. Any other value saves only, then ends every running process named EXCEL.
+            ' it. Any other value saves only, then quits this Excel.
             If Open = "excel" Then
                 XcelBk.SaveAs(ExcelFilename)
                 XcelApp.Visible = True
@@ -146,14 +146,7 @@ Partial Public Class CrmCustomerListForm
             Else
                 XcelBk.SaveAs(ExcelFilename)
 
-                Dim Proc() As System.Diagnostics.Process
-                Proc = System.Diagnostics.Process.GetProcesses
-                Dim Prs As System.Diagnostics.Process
-                For Each Prs In Proc
-                    If Prs.ProcessName = "EXCEL" Then
-                        Prs.Kill()
-                    End If
-                Next
+                XcelApp.Quit()
             End If
             releaseObject(XcelApp)
             releaseObject(XcelBk)

@@ -556,14 +556,9 @@ Partial Public Class DailyDiscountStatementForm
                 wSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, tStr, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 wBook.SaveAs(ExcelFilename)
-                ' Any Open value other than "excel" or "pdf" saves the workbook and then kills
-                ' every running process named EXCEL, including instances this method did not
-                ' start.
-                For Each theprocess As Process In Process.GetProcesses
-                    If theprocess.ProcessName = "EXCEL" Then
-                        theprocess.Kill()
-                    End If
-                Next
+                ' Any Open value other than "excel" or "pdf" saves the workbook and then quits
+                ' the Excel this method started.
+                excel.Quit()
             End If
 
             releaseObject(excel)

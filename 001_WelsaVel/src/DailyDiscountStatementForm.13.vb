@@ -508,12 +508,7 @@ Partial Public Class DailyDiscountStatementForm
                 xlsht.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, ExcelFilename1, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 wbook.SaveAs(ExcelFilename)
-                Dim excelProcess As Process() = Process.GetProcesses()
-                For Each p As Process In excelProcess
-                    If p.ProcessName = "EXCEL" Then
-                        p.Kill()
-                    End If
-                Next
+                xlapp.Quit()
             End If
 
             '==================step 4 for releasing resources============================

@@ -371,12 +371,7 @@ Partial Public Class DailyDiscountStatementForm
 
             Else
                 xlworkbooks.SaveAs(ExcelFilename)
-                Dim xlhnd As Process() = Process.GetProcesses
-                For Each xlp As Process In xlhnd
-                    If xlp.ProcessName = "EXCEL" Then
-                        xlp.Kill()
-                    End If
-                Next
+                xlappl.Quit()
             End If
 
             releaseObject(xlappl)

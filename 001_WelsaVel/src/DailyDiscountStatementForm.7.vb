@@ -4,8 +4,8 @@ Partial Public Class DailyDiscountStatementForm
 
     ''' <summary>
     ''' Writes the discount statement held in repDt to a new Excel workbook. Open "excel" saves it
-    ''' and shows Excel, "pdf" exports the sheet to PDF, and any other value saves it and then ends
-    ''' the Excel processes.
+    ''' and shows Excel, "pdf" exports the sheet to PDF, and any other value saves it and then quits
+    ''' the Excel started here.
     ''' </summary>
     Sub ReportExport_ItemSummary(ByVal Open As String)
 
@@ -274,13 +274,7 @@ Partial Public Class DailyDiscountStatementForm
                 shXL.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, v_rfld, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 wbXl.SaveAs(ExcelFilename)
-                ' Ends every running process named EXCEL, not only the instance created in this
-                ' method.
-                For Each p As Process In Process.GetProcesses
-                    If p.ProcessName = "EXCEL" Then
-                        p.Kill()
-                    End If
-                Next
+                appXL.Quit()
             End If
 
             releaseObject(appXL)

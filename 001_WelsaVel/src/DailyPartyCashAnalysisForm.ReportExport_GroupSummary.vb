@@ -265,12 +265,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 worksheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, ExcelFilename1, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 workbook.SaveAs(ExcelFilename)
-                Dim Proc As Process
-                For Each Proc In Process.GetProcesses
-                    If Proc.ProcessName = "EXCEL" Then
-                        Proc.Kill()
-                    End If
-                Next
+                excelApplication.Quit()
             End If
             ' Releasing the COM references lets the Excel instance be freed once it is no longer
             ' visible or needed.

@@ -167,11 +167,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 xlsheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, mypath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlBook.SaveAs(ExcelFilename)
-                For Each P As Process In System.Diagnostics.Process.GetProcesses()
-                    If P.ProcessName = "EXCEL" Then
-                        P.Kill()
-                    End If
-                Next
+                XLapp.Quit()
             End If
 
             releaseObject(XLapp)

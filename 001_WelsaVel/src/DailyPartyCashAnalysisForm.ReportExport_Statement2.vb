@@ -423,11 +423,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 appWorksheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, pdfFilename, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 appWorkbook.SaveAs(ExcelFilename)
-                For Each myProcess As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses()
-                    If myProcess.ProcessName = "EXCEL" Then
-                        myProcess.Kill()
-                    End If
-                Next
+                appExcel.Quit()
             End If
 
             releaseObject(appExcel)

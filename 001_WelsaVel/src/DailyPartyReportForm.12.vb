@@ -215,11 +215,7 @@ Partial Public Class DailyPartyReportForm
 
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
-                For Each killPrc As Process In Process.GetProcesses
-                    If killPrc.ProcessName = "EXCEL" Then
-                        killPrc.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
 
             releaseObject(xlApp)

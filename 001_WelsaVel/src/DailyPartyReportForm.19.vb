@@ -295,12 +295,7 @@ Partial Public Class DailyPartyReportForm
                 xlsheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, mypath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlBook.SaveAs(ExcelFilename)
-                Dim AllProcs As Process() = System.Diagnostics.Process.GetProcesses()
-                For Each P As Process In AllProcs
-                    If P.ProcessName = "EXCEL" Then
-                        P.Kill()
-                    End If
-                Next
+                XLapp.Quit()
             End If
 
             releaseObject(XLapp)

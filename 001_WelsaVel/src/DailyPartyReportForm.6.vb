@@ -462,12 +462,7 @@ Partial Public Class DailyPartyReportForm
             Else
                 ExcelWorkbook.SaveAs(ExcelFilename)
 
-                Dim P As Process
-                For Each P In Process.GetProcesses
-                    If P.ProcessName = "EXCEL" Then
-                        P.Kill()
-                    End If
-                Next
+                ExcelApp.Quit()
 
             End If
             releaseObject(ExcelApp)

@@ -287,14 +287,7 @@ Partial Public Class DoctorReportForm
                 ExcelWkSht.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, PDFFILENAME, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 ExcelWkBk.SaveAs(ExcelFilename)
-                Dim p As System.Diagnostics.Process
-                ' This ends every process named EXCEL on the machine, not only the instance
-                ' created here, so other open workbooks close too.
-                For Each p In System.Diagnostics.Process.GetProcesses
-                    If p.ProcessName = "EXCEL" Then
-                        p.Kill()
-                    End If
-                Next
+                ExcelApp.Quit()
             End If
             releaseObject(ExcelApp)
             releaseObject(ExcelWkBk)

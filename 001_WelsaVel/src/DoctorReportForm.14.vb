@@ -390,14 +390,7 @@ Partial Public Class DoctorReportForm
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
 
-                Dim oProcess() As Process = Process.GetProcesses
-                Dim oProcessstart As Process
-
-                For Each oProcessstart In oProcess
-                    If (oProcessstart.ProcessName = "EXCEL") Then
-                        oProcessstart.Kill()
-                    End If
-                Next oProcessstart
+                xlApp.Quit()
             End If
 
 

@@ -415,13 +415,7 @@ Partial Public Class DoctorReportForm
 
             Else
                 xlWb.SaveAs(ExcelFilename)
-                Dim excel = System.Diagnostics.Process.GetProcesses()
-
-                For Each process In excel
-                    If process.ProcessName = "EXCEL" Then
-                        process.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
             releaseObject(xlApp)
             releaseObject(xlWb)

@@ -221,11 +221,7 @@ Partial Public Class DoctorReportForm
                 exsheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, ExcelFilePath, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 exbook.SaveAs(ExcelFilename)
-                For Each proc As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                exapp.Quit()
             End If
 
             releaseObject(exapp)

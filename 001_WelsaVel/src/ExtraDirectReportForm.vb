@@ -605,8 +605,7 @@ Public Class ExtraDirectReportForm
 
 
             ' "excel" saves the file and shows Excel, "pdf" writes a PDF to filen, and any other
-            ' value (e-mail) saves the file. In that last case it then ends every process named
-            ' EXCEL, not only the one started here.
+            ' value (e-mail) saves the file and quits the Excel started here.
             If Open = "excel" Then
                 xlWorkBook.SaveAs(ExcelFilename)
                 xlApp.Visible = True
@@ -614,9 +613,7 @@ Public Class ExtraDirectReportForm
                 xlWorkSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, filen, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
-                For Each proc In Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then proc.Kill()
-                Next
+                xlApp.Quit()
             End If
 
             releaseObject(xlApp)

@@ -895,15 +895,6 @@ Partial Public Class GstR1R2Form
 
 
                     MsgBox("File Save at " & mypath)
-                    Try
-                        For Each p As Process In Process.GetProcesses
-                            If p.ProcessName = "EXCEL" Then
-                                p.Kill()
-                            End If
-                        Next
-                    Catch ex As Exception
-
-                    End Try
                     ' Process.Start with a file path opens it in the application registered for
                     ' .xlsx, because .NET Framework uses the shell by default.
                     System.Diagnostics.Process.Start(mypath)

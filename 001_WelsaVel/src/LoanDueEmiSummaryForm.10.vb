@@ -278,15 +278,9 @@ Partial Public Class LoanDueEmiSummaryForm
             ' The columns are autofitted after all the data is written, so the widths fit the data
             ' and not only the headings.
             ExcelSheet.Columns.AutoFit()
-            ' The save must come before the process loop below. That loop ends every process named
-            ' EXCEL, not only the instance created here, and anything unsaved in those processes
-            ' is lost.
+            ' The save must come before Excel is quit below.
             ExcelBook.SaveAs(ExcelFilename)
-            For Each PROC As Process In Process.GetProcesses
-                If PROC.ProcessName = "EXCEL" Then
-                    PROC.Kill()
-                End If
-            Next
+            ExcelApp.Quit()
             releaseObject(ExcelApp)
             releaseObject(ExcelBook)
             releaseObject(ExcelSheet)

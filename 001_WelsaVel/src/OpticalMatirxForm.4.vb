@@ -288,7 +288,6 @@ Partial Public Class OpticalMatirxForm
 
         Dim random As Random
         Dim r As Integer
-        Dim pr As System.Diagnostics.Process()
         Dim rowCount As Integer
         oExcel = CreateObject("Excel.Application")
 
@@ -437,13 +436,7 @@ Partial Public Class OpticalMatirxForm
             If Open = "yes" Then
                 oExcel.Visible = True
             Else
-
-                pr = System.Diagnostics.Process.GetProcesses
-                For Each item As System.Diagnostics.Process In pr
-                    If item.ProcessName = "EXCEL" Then
-                        item.Kill()
-                    End If
-                Next
+                oExcel.Quit()
             End If
 
             releaseObject(oExcel)

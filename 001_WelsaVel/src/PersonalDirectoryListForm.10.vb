@@ -361,13 +361,7 @@ Partial Public Class PersonalDirectoryListForm
                 xlsSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, pdfFile, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlsBook.SaveAs(ExcelFilename)
-                ' This ends every running process named EXCEL, not only the instance created
-                ' above.
-                For Each clsProcess As Process In Process.GetProcesses()
-                    If clsProcess.ProcessName = "EXCEL" Then
-                        clsProcess.Kill()
-                    End If
-                Next
+                xlsApp.Quit()
             End If
 
         Catch ex As Exception

@@ -15,8 +15,7 @@ Partial Public Class PersonalDirectoryListForm
 
     ''' <summary>
     ''' Open selects the output: "excel" saves the .xls and shows Excel, "pdf" publishes a PDF and
-    ''' opens it, and any other value saves the .xls and then ends every process named EXCEL, not
-    ''' only the instance created here.
+    ''' opens it, and any other value saves the .xls and then quits the Excel started here.
     ''' </summary>
     Sub Export_ANNIVERSARIES(ByVal Open As String)
 
@@ -157,13 +156,7 @@ Partial Public Class PersonalDirectoryListForm
                     worksheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, PDFFilename, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, IncludeDocProperties:=True, IgnorePrintAreas:=True, From:=1, [To]:=10, OpenAfterPublish:=True)
                 Else
                     workbook.SaveAs(ExcelFilename)
-
-                    For Each pro As Process In System.Diagnostics.Process.GetProcesses
-
-                        If pro.ProcessName = "EXCEL" Then
-                            pro.Kill()
-                        End If
-                    Next
+                    excel.Quit()
                 End If
             End If
 

@@ -8,7 +8,7 @@ Partial Public Class PersonalDirectoryListForm
 
     ''' <summary>
     ''' Open selects the output: "excel" saves the .xls and shows Excel, "pdf" writes a PDF from the
-    ''' sheet, and any other value saves the .xls and then ends processes named EXCEL.
+    ''' sheet, and any other value saves the .xls and then quits the Excel started here.
     ''' </summary>
     Sub Export_PHONEBOOK(ByVal Open As String)
         Dim str As String = String.Empty
@@ -146,13 +146,7 @@ Partial Public Class PersonalDirectoryListForm
                 ExcelWorkSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, fpath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlsWorkbook.SaveAs(ExcelFilename)
-
-                Dim proc As Process
-                For Each proc In System.Diagnostics.Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                xlsApp.Quit()
 
             End If
             releaseObject(xlsApp)

@@ -155,9 +155,7 @@ Partial Public Class PersonalDirectoryListForm
                 WS.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, pdffile, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 WB.SaveAs(ExcelFilename)
-                For Each P In Process.GetProcesses
-                    If P.ProcessName = "EXCEL" Then P.Kill()
-                Next
+                eXcel.Quit()
             End If
             releaseObject(eXcel)
             releaseObject(WB)

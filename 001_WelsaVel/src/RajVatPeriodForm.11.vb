@@ -138,12 +138,7 @@ Partial Public Class RajVatPeriodForm
                 xlWs.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, Filepath, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlWB.SaveAs(ExcelFileName)
-                ' This ends every process named EXCEL, including ones the user opened separately.
-                For Each P As Process In Process.GetProcesses
-                    If P.ProcessName = "EXCEL" Then
-                        P.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
 
             releaseObject(xlApp)

@@ -129,12 +129,7 @@ EXPORT_8A_II:
             Else
 
                 Wb.SaveAs(ExcelFileName)
-                For Each proc As Process In Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
-
-                        proc.Kill()
-                    End If
-                Next
+                ExcelApp.Quit()
 
             End If
 

@@ -551,17 +551,6 @@ Partial Friend Class SalePurchaseRegisterForm
             releaseObject(wb)
             releaseObject(ws)
             MsgBox("File Save at " & ExcelFileName)
-            ' Killing processes can fail, for example when access is denied. That is ignored, so
-            ' the saved file is still opened.
-            Try
-                Dim objProcess As Process
-                For Each objProcess In Process.GetProcesses()
-                    If objProcess.ProcessName = "EXCEL" Then
-                        objProcess.Kill()
-                    End If
-                Next
-            Catch ex As Exception
-            End Try
             ' Opens the saved file with whatever program Windows associates with .xlsx.
             Process.Start(ExcelFileName)
         Catch ex As Exception

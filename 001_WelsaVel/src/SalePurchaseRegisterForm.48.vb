@@ -234,16 +234,6 @@ Partial Friend Class SalePurchaseRegisterForm
             releaseObject(wb)
             releaseObject(xlWorkSheet1)
             MsgBox("File Save at " & ExcelFileName)
-            Try
-                Dim MyProcesses As System.Diagnostics.Process()
-                MyProcesses = System.Diagnostics.Process.GetProcesses()
-                For Each MyProcess As System.Diagnostics.Process In MyProcesses
-                    If MyProcess.ProcessName = "EXCEL" Then
-                        MyProcess.Kill()
-                    End If
-                Next
-            Catch ex As Exception
-            End Try
             ' Opens the saved file with whatever program Windows associates with .xlsm.
             Process.Start(ExcelFileName)
 

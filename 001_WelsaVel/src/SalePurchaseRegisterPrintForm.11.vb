@@ -367,11 +367,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
 
-                For Each proc As Process In Process.GetProcesses()
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                xlApp.Quit()
 
             End If
             releaseObject(xlApp)

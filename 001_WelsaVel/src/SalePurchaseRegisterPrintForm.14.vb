@@ -381,13 +381,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
 
-                ' In this mode every process named EXCEL is ended, not only xlApp, so any other
-                ' Excel windows open at that time close too.
-                For Each proc As Process In Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
             ' Release the Excel objects
             releaseObject(xlApp)

@@ -401,15 +401,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 xlWs.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, pdfPATH, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
 
-                ' Any other value of open saves the .xls and then ends every running process named
-                ' EXCEL, not only the one started by this method.
+                ' Any other value of open saves the .xls and then quits the Excel started here.
                 xlWb.SaveAs(ExcelFilename)
-                For Each pp As Process In Process.GetProcesses
-                    If pp.ProcessName = "EXCEL" Then
-                        pp.Kill()
-
-                    End If
-                Next
+                xlApp.Quit()
             End If
 
 

@@ -392,11 +392,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 eWorkSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, pdfopenfile, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 eWorkBook.SaveAs(ExcelFilename)
-                For Each prs As Process In Process.GetProcesses()
-                    If prs.ProcessName = "EXCEL" Then
-                        prs.Kill()
-                    End If
-                Next
+                ex1.Quit()
             End If
 
             releaseObject(ex1)

@@ -385,13 +385,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 xlWorkSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, PDFFilename, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
-                ' This ends every running process named EXCEL, including Excel windows that this
-                ' method did not open.
-                For Each proc As Process In Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
             ' The COM objects are released here only on the success path.
             releaseObject(xlApp)

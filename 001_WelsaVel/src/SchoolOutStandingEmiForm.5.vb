@@ -251,13 +251,8 @@ Partial Public Class SchoolOutStandingEmiForm
                 ' the tenth are not written.
                 shXL.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, PDFFilename, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
-                ' This branch discards the export by ending every process named EXCEL, not only
-                ' the instance started above, so any other open Excel window closes as well.
-                For Each proc As Process In Process.GetProcesses()
-                    If proc.ProcessName = "EXCEL" Then
-                        proc.Kill()
-                    End If
-                Next
+                ' This branch discards the export by quitting the Excel started above.
+                appXL.Quit()
             End If
 
             transactionmodule.releaseObject(appXL)

@@ -880,14 +880,9 @@ Public Class SchoolOutStandingForm
                 ' file after publishing.
                 oSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, excelpath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
-                ' Any Open value other than "excel" or "pdf", including "email", ends every
-                ' running process named EXCEL. That includes workbooks the user opened outside
-                ' this report.
-                For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                    If p.ProcessName = "EXCEL" Then
-                        p.Kill()
-                    End If
-                Next
+                ' Any Open value other than "excel" or "pdf", including "email", quits the
+                ' Excel started here.
+                oExcel.Quit()
             End If
 
             releaseObject(oExcel)

@@ -413,12 +413,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
             If Open = "yes" Then
                 xlApp.Visible = True
             Else
-                Dim MyProc As Process
-                For Each MyProc In System.Diagnostics.Process.GetProcesses()
-                    If MyProc.ProcessName = "EXCEL" Then
-                        MyProc.Kill()
-                    End If
-                Next
+                xlApp.Quit()
             End If
 
             releaseObject(xlApp)

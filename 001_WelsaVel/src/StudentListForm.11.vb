@@ -278,13 +278,7 @@ Partial Friend Class StudentListForm
                 CType(oSheet, Microsoft.Office.Interop.Excel._Worksheet).ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, Pathx, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 oBook.SaveAs(ExcelFilename)
-                Dim Proc() As Process
-                Proc = System.Diagnostics.Process.GetProcesses
-                For Each hProc As Process In Proc
-                    If hProc.ProcessName = "EXCEL" Then
-                        hProc.Kill()
-                    End If
-                Next
+                oExcel.Quit()
             End If
 
             releaseObject(oExcel)

@@ -353,7 +353,6 @@ Partial Friend Class StudentListForm
             oSheet.Cells(CRow, 1).Value = "Our software: Sample Soft 00000 00000"
             SharedExport.FormatRow_Merge(CRow, 1, oSheet, SharedExport.StyleExcel.Merge, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.White, 0, 3)
 
-            Dim theProcess As System.Diagnostics.Process
             If Open = "excel" Then
                 oBook.SaveAs(ExcelFilename)
                 oExcel.Visible = True
@@ -366,12 +365,7 @@ Partial Friend Class StudentListForm
             Else
                 oBook.SaveAs(ExcelFilename)
 
-                ' Ends every process named EXCEL, not only the instance started above.
-                Dim ThisProcess() As System.Diagnostics.Process
-                ThisProcess = System.Diagnostics.Process.GetProcesses()
-                For Each theProcess In ThisProcess
-                    If theProcess.ProcessName = "EXCEL" Then theProcess.Kill()
-                Next
+                oExcel.Quit()
             End If
             releaseObject(oExcel)
             releaseObject(oBook)

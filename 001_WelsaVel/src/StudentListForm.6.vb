@@ -113,15 +113,9 @@ Partial Friend Class StudentListForm
                                                   Excel.XlFixedFormatQuality.xlQualityMinimum,
                                                   True, True, 1, 10, True)
             Else
-                ' Any other value of Open saves the workbook, then ends every running process
-                ' named EXCEL, not just the one started here.
+                ' Any other value of Open saves the workbook, then quits the Excel started here.
                 ExcelBook.SaveAs(ExcelFilename)
-                Dim proc() As Process = Process.GetProcesses()
-                For Each res As Process In proc
-                    If res.ProcessName = "EXCEL" Then
-                        res.Kill()
-                    End If
-                Next
+                ExcelApp.Quit()
             End If
 
             ' Releases the Excel COM objects after the save or export.

@@ -354,12 +354,7 @@ Partial Class StudentListForm
                 wS.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, oldfile, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 wB.SaveAs(ExcelFilename)
-                Dim excelProcess As System.Diagnostics.Process
-                For Each excelProcess In System.Diagnostics.Process.GetProcesses
-                    If excelProcess.ProcessName = "EXCEL" Then
-                        excelProcess.Kill()
-                    End If
-                Next
+                excelApp.Quit()
             End If
             releaseObject(excelApp) : releaseObject(wB) : releaseObject(wS)
         Catch ex As Exception

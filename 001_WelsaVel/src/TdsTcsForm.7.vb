@@ -900,17 +900,6 @@ Partial Public Class TdsTcsForm
                 releaseObject(workBk)
                 releaseObject(workSht)
                 MsgBox("File Save at " & w)
-                Try
-                    ' Every process named EXCEL is ended, not only the instance opened above.
-                    ' Errors from this are ignored.
-                    For Each P As Process In Process.GetProcesses
-                        If P.ProcessName = "EXCEL" Then
-                            P.Kill()
-                        End If
-                    Next
-                Catch ex As Exception
-
-                End Try
 
                 ' Opens the saved file with its associated application.
                 Process.Start(w)
