@@ -266,12 +266,11 @@ Public Class FormatListForm
         Dim IsFind As Integer
 
 
-        ' These codes pass through without touching the search text; in multiselect mode five more
-        ' codes do too.
-        If KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or (meLoadAs = "multiselect" And KeyAscii = 32) Or (meLoadAs = "multiselect" And KeyAscii = 42) Or (meLoadAs = "multiselect" And KeyAscii = 45) Or (meLoadAs = "multiselect" And KeyAscii = 43) Or (meLoadAs = "multiselect" And KeyAscii = 47) Then
+        ' In multiselect mode these five codes pass through without touching the search text.
+        If (meLoadAs = "multiselect" And KeyAscii = 32) Or (meLoadAs = "multiselect" And KeyAscii = 42) Or (meLoadAs = "multiselect" And KeyAscii = 45) Or (meLoadAs = "multiselect" And KeyAscii = 43) Or (meLoadAs = "multiselect" And KeyAscii = 47) Then
 
         Else
-            If KeyAscii <> 13 And KeyAscii <> 27 And KeyAscii <> 113 And KeyAscii <> 114 Then
+            If KeyAscii <> 13 And KeyAscii <> 27 Then
                 ' Backspace (8) removes the last search character.
                 If KeyAscii = 8 Then
                     afterBs = Len(lblSearch.Text)
@@ -280,7 +279,7 @@ Public Class FormatListForm
                     End If
 
                 Else
-                    If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+                    If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
                         ' The search text is kept in upper case and compared with the start of
                         ' each name in the fldName column.
                         lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
@@ -294,7 +293,7 @@ Public Class FormatListForm
                         DGV.Rows(I).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
                     End If
                 Next
-                If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+                If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
                     X = Len(Trim(lblSearch.Text))
                     For I = 0 To DGV.Rows.Count - 1
 

@@ -386,12 +386,9 @@ Public Class HsnSacListForm
 
         Dim KeyAscii As Integer = Asc(e.KeyChar)
 
-        If (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 _
-         Or (loadFor = "selectgroup" And KeyAscii = 32) Or KeyAscii = 42 Or KeyAscii = 45 Or KeyAscii = 43 Or KeyAscii = 47) Then Exit Sub
+        If ((loadFor = "selectgroup" And KeyAscii = 32) Or KeyAscii = 42 Or KeyAscii = 45 Or KeyAscii = 43 Or KeyAscii = 47) Then Exit Sub
         If KeyAscii = 13 Then Exit Sub
         If KeyAscii = 27 Then Exit Sub
-        If KeyAscii = 113 Then Exit Sub
-        If KeyAscii = 114 Then Exit Sub
 
 
         Dim x As Integer
@@ -401,16 +398,16 @@ Public Class HsnSacListForm
             If x > 0 Then
                 lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, x - 1)
             End If
-        ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or
-        KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+        ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or
+        KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
         Else
             lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
 
         End If
 
         'Searching
-        If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or
-        KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+        If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or
+        KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
         Else
             Dim str As String = String.Empty
             Dim itmView As DataView

@@ -24,6 +24,7 @@ Public Class ImportOrderForm
     ''' </summary>
     Public Sub DataBaseforImport()
         Try
+            ImportCon.Dispose()
             ImportCon = New OleDbConnection
             If ImportDataFrom = "server" Then
                 ImportCon.ConnectionString = "Provider=SQLOLEDB;Data Source=" & ImportServerPath & ";Initial Catalog=" & ImportServerDataBase & ";uid=" & ImportServerUserId & ";password=" & ImportServerUserPass

@@ -1101,16 +1101,16 @@ Partial Friend Class ItemGroupListForm
             lblSearch.Text = ""
         End If
 
-        If Not (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or (loadFor = "selectgroup" And KeyAscii = 32) Or KeyAscii = 42 Or KeyAscii = 45 Or KeyAscii = 43 Or KeyAscii = 47 Or KeyAscii = 9) AndAlso (Not KeyAscii = 13 And Not KeyAscii = 27 And Not KeyAscii = 113 And Not KeyAscii = 114) Then
+        If Not ((loadFor = "selectgroup" And KeyAscii = 32) Or KeyAscii = 42 Or KeyAscii = 45 Or KeyAscii = 43 Or KeyAscii = 47 Or KeyAscii = 9) AndAlso (Not KeyAscii = 13 And Not KeyAscii = 27) Then
             Dim x As Integer
             If KeyAscii = 8 Then
                 x = Len(lblSearch.Text) : If x > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, x - 1)
-            ElseIf Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 38 And Not KeyAscii = 40 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 46 And Not KeyAscii = 33 And Not KeyAscii = 34 And Not KeyAscii = 18 Then
+            ElseIf Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 18 Then
                 If Not (KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
                     lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
                 End If
             End If
-            If Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 38 And Not KeyAscii = 40 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 46 And Not KeyAscii = 33 And Not KeyAscii = 34 And Not KeyAscii = 18 And Not KeyAscii = 92 And Not KeyAscii = 91 And Not KeyAscii = 35 And Not KeyAscii = 36 Then
+            If Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 18 And Not KeyAscii = 92 And Not KeyAscii = 91 And Not KeyAscii = 35 And Not KeyAscii = 36 Then
                 Dim SearchStr As String = String.Empty
                 Try
                     If uset_GroupIndex = "I" Then

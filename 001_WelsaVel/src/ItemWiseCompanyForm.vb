@@ -329,14 +329,14 @@ Public Class ItemWiseCompanyForm
         Dim KeyAscii As Integer = Asc(e.KeyChar)
         JetLoad_KeyPress(KeyAscii, sender, Me)
         ' These keys skip the search code and fall through to the tick handling below.
-        If KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or (lblSearch.Text.Trim.Length = 0 And KeyAscii = 32) Or KeyAscii = 42 Or KeyAscii = 45 Or KeyAscii = 43 Or KeyAscii = 47 Or KeyAscii = 16 Then
-        ElseIf KeyAscii = 13 Or KeyAscii = 27 Or KeyAscii = 113 Or KeyAscii = 114 Then
+        If (lblSearch.Text.Trim.Length = 0 And KeyAscii = 32) Or KeyAscii = 42 Or KeyAscii = 45 Or KeyAscii = 43 Or KeyAscii = 47 Or KeyAscii = 16 Then
+        ElseIf KeyAscii = 13 Or KeyAscii = 27 Then
             KeyAscii = 0
         Else
             If KeyAscii = 8 Then
                 Dim lent As Integer = Len(lblSearch.Text)
                 If lent > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, lent - 1)
-            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
             Else
                 lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
             End If
@@ -346,7 +346,7 @@ Public Class ItemWiseCompanyForm
                 If Not (Strings.Left(DGV.Item(myIndexOn, k).Value, X) = Trim(lblSearch.Text) And X > 0) Then DGV.Rows(k).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
             Next
 
-            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
             Else
 
 

@@ -95,8 +95,8 @@ Public Class RouteListForm
             panelMain.Width = Me.Width : panelMain.Height = Me.Height - panelMain.Top
             DGV.Left = 5 : DGV.Top = 5
             ' On the 350 by 380 form with a 36-pixel title, panelMain starts at 35 and is 345
-            ' tall, which leaves the grid 305 pixels.
-            DGV.Width = Me.Width - 10 : DGV.Height = (Int(panelMain.Height - 40) / 28 * 28)
+            ' tall, which leaves the grid 280 pixels.
+            DGV.Width = Me.Width - 10 : DGV.Height = Int((panelMain.Height - 40) / 28) * 28
             panelCreateRout.Left = (Me.Width - panelCreateRout.Width) / 2
             panelCreateRout.Top = (Me.Height - panelCreateRout.Height) / 2
             ' The create/edit panel stays hidden until F2 or F3.
@@ -157,9 +157,11 @@ Public Class RouteListForm
                 DGV.Columns("sname").Visible = True
                 DGV.Columns("sname").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ' Focus starts on the first row. This block runs only when at least one route
-                ' exists; otherwise the grid keeps its previous source.
+                ' exists; otherwise the grid is emptied.
                 DGV.CurrentCell = DGV.Rows(0).Cells("sname")
                 DGV.Focus()
+            Else
+                DGV.DataSource = Nothing
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -171,7 +173,7 @@ Public Class RouteListForm
     ''' Delete add, rename and remove routes.
     ''' </summary>
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
             If Me.meLoadAs = "multiselect" Then
                 selectRout()
             ElseIf Me.meLoadAs = "led_add_edit" Then
@@ -230,7 +232,7 @@ Public Class RouteListForm
             panelCreateRout.Visible = True
             txtRout.Focus()
         End If
-        If e.KeyCode = Keys.F3 Then
+        If e.KeyCode = Keys.F3 AndAlso DGV.CurrentRow IsNot Nothing Then
             meAs = "edit"
             DGV.Enabled = False
             panelCreateRout.Visible = True
@@ -238,7 +240,7 @@ Public Class RouteListForm
             txtRout.Text = DGV.Item("sname", DGV.CurrentRow.Index).Value
             txtRout.Focus()
         End If
-        If e.KeyCode = Keys.Delete Then
+        If e.KeyCode = Keys.Delete AndAlso DGV.CurrentRow IsNot Nothing Then
             myRoutCode = DGV.Item("code", DGV.CurrentRow.Index).Value
             ' A route still set on a ledger is not deleted.
             If CheckOldRecord("ledgername", "rout", myRoutCode, 1) = False Then
@@ -261,10 +263,10 @@ Public Class RouteListForm
         Dim myKey As Integer
         myKey = Asc(e.KeyChar)
         ' The listed codes never reach the search text. +, -, * and / are kept out only in
-        ' multiselect mode.
-        If myKey <> 38 And myKey <> 40 And myKey <> 34 And myKey <> 33 And Not (myKey = 43 And Me.meLoadAs = "multiselect") And Not (myKey = 45 And Me.meLoadAs = "multiselect") And Not (myKey = 42 And Me.meLoadAs = "multiselect") And Not (myKey = 47 And Me.meLoadAs = "multiselect") Then
+        ' multiselect mode, and space there too while the search text is empty.
+        If Not (myKey = 43 And Me.meLoadAs = "multiselect") And Not (myKey = 45 And Me.meLoadAs = "multiselect") And Not (myKey = 42 And Me.meLoadAs = "multiselect") And Not (myKey = 47 And Me.meLoadAs = "multiselect") And Not (myKey = 32 And Me.meLoadAs = "multiselect" And Me.lblSearch.Text.Trim.Length = 0) Then
             ' 13 and 27 (Enter, Escape) are handled in KeyDown, not typed.
-            If myKey <> 13 And myKey <> 27 And myKey <> 113 And myKey <> 114 Then
+            If myKey <> 13 And myKey <> 27 Then
                 Dim X As Short
                 ' Backspace (8) removes the last search character. On empty text nothing changes.
                 If myKey = 8 Then
@@ -273,11 +275,11 @@ Public Class RouteListForm
                         lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, X - 1)
                     End If
                 Else
-                    If (myKey <> 27 And myKey <> 13 And myKey <> 38 And myKey <> 40 And myKey <> 37 And myKey <> 39 And myKey <> 46 And myKey <> 33 And myKey <> 34 And myKey <> 18 And myKey <> 92 And myKey <> 91 And myKey <> 35 And myKey <> 36) Then
+                    If (myKey <> 27 And myKey <> 13 And myKey <> 37 And myKey <> 39 And myKey <> 18 And myKey <> 92 And myKey <> 91 And myKey <> 35 And myKey <> 36) Then
                         lblSearch.Text = UCase((lblSearch.Text + Chr(myKey)))
                     End If
                 End If
-                If (myKey <> 27 And myKey <> 13 And myKey <> 38 And myKey <> 40 And myKey <> 37 And myKey <> 39 And myKey <> 46 And myKey <> 33 And myKey <> 34 And myKey <> 18 And myKey <> 92 And myKey <> 91 And myKey <> 35 And myKey <> 36) Then
+                If (myKey <> 27 And myKey <> 13 And myKey <> 37 And myKey <> 39 And myKey <> 18 And myKey <> 92 And myKey <> 91 And myKey <> 35 And myKey <> 36) Then
                     Dim myStr As String = String.Empty
                     ' With a space in the text, every word must match. The first may appear
                     ' anywhere in sname; later ones only at a word start after a space. "NEW CITY"
@@ -515,7 +517,7 @@ Public Class RouteListForm
         For Each ro As DataRow In ds.Tables("id").Rows
             myLedId = myLedId + "'" & ro.Item("id") & "',"
         Next
-        If myLedId.Length > 0 Then myLedId = Mid(myLedId, 1, Len(myLedId) - 1)
+        If myLedId.Length > 0 Then myLedId = Mid(myLedId, 1, Len(myLedId) - 1) Else myLedId = "''"
         ReturnRout(myRoutCodeList, myLedId)
     End Sub
 

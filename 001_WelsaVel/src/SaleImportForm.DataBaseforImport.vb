@@ -20,6 +20,7 @@ Partial Public Class SaleImportForm
                 exCon = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & xlsFileName & ";Extended Properties=Excel 8.0;")
                 exConKwa = New OleDbConnection(exCon.ConnectionString)
             ElseIf meLoadFor <> "Evsano" And meLoadFor <> "WelsaVel_Import" Then
+                ImportCon.Dispose()
                 ImportCon = New OleDbConnection
                 If ImportDataFrom = "server" Then
                     myServerPath = ImportServerPath

@@ -44,7 +44,7 @@ Partial Public Class SingleItemLedgerForm
 
         ' And binds tighter than Or here, so in monthly mode no key reaches the filter block,
         ' while daily mode skips it only for character code 100.
-        If Not (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or Asc(e.KeyChar) = 16 Or KeyAscii = 6 Or meLoadForParty = "monthly" Or meLoadForParty = "daily" And KeyAscii = 100) Then
+        If Not (Asc(e.KeyChar) = 16 Or KeyAscii = 6 Or meLoadForParty = "monthly" Or meLoadForParty = "daily" And KeyAscii = 100) Then
             If KeyAscii <> 13 And KeyAscii <> 27 And KeyAscii <> 6 Then
                 ' Backspace removes the last character. Empty text is left as it is.
                 If KeyAscii = 8 Then
@@ -53,13 +53,13 @@ Partial Public Class SingleItemLedgerForm
                     If Lenth > 0 Then
                         lblSearch.Text = VB.Left(lblSearch.Text, Lenth - 1)
                     End If
-                ElseIf KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
+                ElseIf KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
                     lblSearch.Text = UCase(lblSearch.Text + Chr(KeyAscii))
                 End If
 
                 ' This uses the same exclusion list as the append step above, so a backspace also
                 ' refilters.
-                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
+                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
                     Dim DV As DataView
 
                     Dim filt4 As String = String.Empty

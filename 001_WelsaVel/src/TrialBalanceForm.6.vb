@@ -247,17 +247,17 @@ Partial Public Class TrialBalanceForm
             pbPrint_Click(Me.pbPrint, New System.EventArgs())
         End If
         ' Characters with these codes never change the search text.
-        If KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or KeyAscii = 16 Then
-        ElseIf KeyAscii = 13 Or KeyAscii = 27 Or KeyAscii = 113 Or KeyAscii = 114 Then
+        If KeyAscii = 16 Then
+        ElseIf KeyAscii = 13 Or KeyAscii = 27 Then
         Else
             If KeyAscii = 8 Then
                 txtLen = Len(lblSearch.Text)
                 If txtLen > 0 Then
                     lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, txtLen - 1)
                 End If
-            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or _
-                   KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or _
-                   KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or _
+            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or _
+                   KeyAscii = 37 Or KeyAscii = 39 Or _
+                   KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or _
                    KeyAscii = 35 Or KeyAscii = 36 Then
                 ' Do Nothing
             Else
@@ -277,9 +277,9 @@ Partial Public Class TrialBalanceForm
                     End If
                 End With
             Next
-            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or _
-                   KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or _
-                   KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or _
+            If KeyAscii = 27 Or KeyAscii = 13 Or _
+                   KeyAscii = 37 Or KeyAscii = 39 Or _
+                   KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or _
                    KeyAscii = 35 Or KeyAscii = 36 Then Exit Sub
 
             sLen = Len(Trim(lblSearch.Text))

@@ -688,13 +688,13 @@ Public Class WavesOnlineCustomersForm
         Dim KeyAscii = Asc(e.KeyChar)
         JetLoadModule.JetLoad_KeyPress(KeyAscii, sender, Me)
         ' These codes return before any search or marking is done.
-        If (KeyAscii = 13 Or KeyAscii = 27 Or KeyAscii = 113 Or KeyAscii = 114) Then
+        If (KeyAscii = 13 Or KeyAscii = 27) Then
             Return
         End If
         ' '+', '-', '*' and '/' are command keys handled further down, so they never reach the
         ' search text. Space is a command only while the search is empty; otherwise it is typed
         ' into the search.
-        If Not (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or KeyAscii = 43 Or KeyAscii = 45 Or KeyAscii = 42 Or KeyAscii = 47 Or (KeyAscii = 32 And lblSearch.Text.Trim.Length = 0) Or KeyAscii = 19 Or KeyAscii = 1 Or KeyAscii = 22 Or KeyAscii = 5) Then
+        If Not (KeyAscii = 43 Or KeyAscii = 45 Or KeyAscii = 42 Or KeyAscii = 47 Or (KeyAscii = 32 And lblSearch.Text.Trim.Length = 0) Or KeyAscii = 19 Or KeyAscii = 1 Or KeyAscii = 22 Or KeyAscii = 5) Then
             Dim k As Short
             ' for BACK SPACE
             If KeyAscii = 8 Then
@@ -703,11 +703,11 @@ Public Class WavesOnlineCustomersForm
                     Me.lblSearch.Text = Mid(Me.lblSearch.Text, 1, k - 1)
                 End If
 
-            ElseIf Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+            ElseIf Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
                 Me.lblSearch.Text = Me.lblSearch.Text + Chr(KeyAscii)
             End If
 
-            If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+            If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
                 ' The search text is upper-cased, '*' is wrapped in brackets and quotes are
                 ' doubled, so the RowFilter LIKE reads them literally. Example: O'NEIL* becomes
                 ' O''NEIL[*].

@@ -254,59 +254,57 @@ Friend Class accountgrouplistform
         Dim KeyAscii As Integer = Asc(e.KeyChar)
         Dim Flag As Object = 0
         Call JetLoad_KeyDown(KeyAscii, sender, Me)
-        ' Characters in these lists never reach the search text. Every character outside the first
-        ' list is swallowed by the grid, including Enter, Esc and Tab.
-        If KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 34 And KeyAscii <> 33 Then
-            If KeyAscii <> 13 And KeyAscii <> 27 And KeyAscii <> 9 Then
-                Dim z As Object
-                Dim X As Short
-                If KeyAscii = 8 Then
+        ' Characters in these lists never reach the search text. Every character is swallowed by
+        ' the grid, including Enter, Esc and Tab.
+        If KeyAscii <> 13 And KeyAscii <> 27 And KeyAscii <> 9 Then
+            Dim z As Object
+            Dim X As Short
+            If KeyAscii = 8 Then
+                X = Len(lblSearch.Text)
+                If X > 0 Then
+                    lblSearch.Text = Strings.Left(lblSearch.Text, X - 1)
+                End If
+            ElseIf KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
+                ' Search text is kept in upper case and matched as a prefix of colName.
+                lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
+            End If
+            For rowIndex As Integer = 0 To DGV.Rows.Count - 1
+                z = Len(Trim(lblSearch.Text))
+                ' Rows that no longer match go back to the normal text colour.
+                If Not ((Strings.Left(DGV.Item("colName", rowIndex).Value, z) = Trim(lblSearch.Text)) And z > 0) Then
+                    DGV.Rows(rowIndex).DefaultCellStyle.ForeColor = colorMybaseTextFore
+                End If
+            Next
+            If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
+                z = Len(Trim(lblSearch.Text))
+                For rowIndex As Integer = 0 To DGV.Rows.Count - 1
+                    ' Flag makes only the first matching row become current.
+                    If (Strings.Left(DGV.Item("colName", rowIndex).Value, z) = Trim(lblSearch.Text)) And Flag = 0 Then
+                        DGV.Rows(rowIndex).Selected = True
+                        DGV.CurrentCell = DGV.Rows(rowIndex).Cells(1)
+                        ' Up to seven rows are kept above the match. With rowIndex 20, the
+                        ' first displayed row is 13.
+                        DGV.FirstDisplayedScrollingRowIndex = IIf(rowIndex > 7, rowIndex - 7, 0)
+                        DGV.Rows(rowIndex).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
+                        Call DGV_SelectionChanged(DGV, New System.EventArgs())
+                        Flag = 1
+                    End If
+                    If (Strings.Left(DGV.Item("colName", rowIndex).Value, z) = Trim(lblSearch.Text)) And z > 0 Then
+                        DGV.Rows(rowIndex).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
+                    End If
+                Next
+                ' When nothing matches, the last character is removed, so the search text
+                ' always matches some row or is empty.
+                If Flag <> 1 And z > 0 Then
+                    MsgBox("Eh ! " & Trim(lblSearch.Text) & " Not found", MsgBoxStyle.Critical, "Not Found")
                     X = Len(lblSearch.Text)
                     If X > 0 Then
                         lblSearch.Text = Strings.Left(lblSearch.Text, X - 1)
                     End If
-                ElseIf KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
-                    ' Search text is kept in upper case and matched as a prefix of colName.
-                    lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
-                End If
-                For rowIndex As Integer = 0 To DGV.Rows.Count - 1
-                    z = Len(Trim(lblSearch.Text))
-                    ' Rows that no longer match go back to the normal text colour.
-                    If Not ((Strings.Left(DGV.Item("colName", rowIndex).Value, z) = Trim(lblSearch.Text)) And z > 0) Then
-                        DGV.Rows(rowIndex).DefaultCellStyle.ForeColor = colorMybaseTextFore
-                    End If
-                Next
-                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
-                    z = Len(Trim(lblSearch.Text))
-                    For rowIndex As Integer = 0 To DGV.Rows.Count - 1
-                        ' Flag makes only the first matching row become current.
-                        If (Strings.Left(DGV.Item("colName", rowIndex).Value, z) = Trim(lblSearch.Text)) And Flag = 0 Then
-                            DGV.Rows(rowIndex).Selected = True
-                            DGV.CurrentCell = DGV.Rows(rowIndex).Cells(1)
-                            ' Up to seven rows are kept above the match. With rowIndex 20, the
-                            ' first displayed row is 13.
-                            DGV.FirstDisplayedScrollingRowIndex = IIf(rowIndex > 7, rowIndex - 7, 0)
-                            DGV.Rows(rowIndex).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
-                            Call DGV_SelectionChanged(DGV, New System.EventArgs())
-                            Flag = 1
-                        End If
-                        If (Strings.Left(DGV.Item("colName", rowIndex).Value, z) = Trim(lblSearch.Text)) And z > 0 Then
-                            DGV.Rows(rowIndex).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
-                        End If
-                    Next
-                    ' When nothing matches, the last character is removed, so the search text
-                    ' always matches some row or is empty.
-                    If Flag <> 1 And z > 0 Then
-                        MsgBox("Eh ! " & Trim(lblSearch.Text) & " Not found", MsgBoxStyle.Critical, "Not Found")
-                        X = Len(lblSearch.Text)
-                        If X > 0 Then
-                            lblSearch.Text = Strings.Left(lblSearch.Text, X - 1)
-                        End If
-                    End If
                 End If
             End If
-            KeyAscii = 0
         End If
+        KeyAscii = 0
         If KeyAscii = 0 Then
             e.Handled = True
         End If

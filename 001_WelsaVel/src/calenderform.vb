@@ -943,7 +943,7 @@ Friend Class calenderform
             txtTopic.Text = ""
             txtDes.Text = ""
             txtDuration.Text = "05:00"
-            txtStart.Text = Format(Today, "dd-MM-yyyy") & Format(TimeOfDay, "HH:mm")
+            txtStart.Text = Format(Today, "dd-MM-yyyy") & " " & Format(TimeOfDay, "HH:mm")
             txtDuration.Text = ""
             txtTopic.Focus()
         End If

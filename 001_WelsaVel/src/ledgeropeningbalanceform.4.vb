@@ -217,12 +217,11 @@ Partial Friend Class ledgeropeningbalanceform
         ' These codes never reach the search text. Ctrl+P, Ctrl+S, Ctrl+A, Ctrl+V and Ctrl+E drive
         ' the print and save chords. The characters * + - / tick or untick rows. A space is only
         ' searchable once the search text is non-empty; before that it toggles the tick.
-        If Not (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 Or KeyAscii = 16 Or KeyAscii = 19 Or KeyAscii = 1 Or KeyAscii = 22 _
+        If Not (KeyAscii = 16 Or KeyAscii = 19 Or KeyAscii = 1 Or KeyAscii = 22 _
             Or KeyAscii = 5 Or KeyAscii = 42 Or KeyAscii = 43 Or KeyAscii = 45 Or KeyAscii = 47 _
             Or (KeyAscii = Keys.Space And lblSearch.Text.Trim.Length = 0)) Then
 
-            If KeyAscii <> 13 And KeyAscii <> 27 And KeyAscii <> Keys.F2 _
-               And KeyAscii <> Keys.F3 Then
+            If KeyAscii <> 13 And KeyAscii <> 27 Then
                 Dim temp1 As Short
 
                 If KeyAscii = Keys.Back Then
@@ -233,8 +232,8 @@ Partial Friend Class ledgeropeningbalanceform
                         lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, temp1 - 1)
                     End If
                 Else
-                    If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And
-                       KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.Home And KeyAscii <> Keys.End Then
+                    If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And
+                       KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.Home And KeyAscii <> Keys.End Then
                         ' The search text is kept in upper case, and it is compared against lname
                         ' exactly as stored.
                         lblSearch.Text = UCase(lblSearch.Text + Chr(KeyAscii))
@@ -250,8 +249,8 @@ Partial Friend Class ledgeropeningbalanceform
                     End If
                 Next
 
-                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And
-                       KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And KeyAscii <> 34 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.Home And KeyAscii <> Keys.End Then
+                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And
+                       KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.Home And KeyAscii <> Keys.End Then
                     temp = Len(Trim(lblSearch.Text))
                     For index = 0 To DGV.Rows.Count - 1 Step 1
                         ' Only the first matching row becomes current. It is scrolled so that up

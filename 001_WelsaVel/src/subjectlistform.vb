@@ -251,8 +251,7 @@ Friend Class subjectlistform
         Dim KeyAscii As Integer = Asc(e.KeyChar)
         Call JetLoadModule.JetLoad_KeyPress(KeyAscii, sender, Me)
 
-        If KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 34 Or KeyAscii = 33 _
-        Or (meLoadAs = "multiselect" And KeyAscii = 32) _
+        If (meLoadAs = "multiselect" And KeyAscii = 32) _
         Or (meLoadAs = "multiselect" And KeyAscii = 42) _
         Or (meLoadAs = "multiselect" And KeyAscii = 45) _
         Or (meLoadAs = "multiselect" And KeyAscii = 43) _
@@ -260,8 +259,7 @@ Friend Class subjectlistform
         Or KeyAscii = 19 Or KeyAscii = 1 Or KeyAscii = 22 Or KeyAscii = 5 _
         Or KeyAscii = 20 Or KeyAscii = 24 Or KeyAscii = 4 Or KeyAscii = 9 Then
         Else
-            ' And binds tighter than Or, so the check on "r" applies only to code 114.
-            If KeyAscii = 13 Or KeyAscii = 27 Or KeyAscii = 113 Or KeyAscii = 114 And e.KeyChar <> "r" Then
+            If KeyAscii = 13 Or KeyAscii = 27 Then
             Else
                 ' Code 8 removes the last character of the search text. On empty text it does
                 ' nothing.
@@ -271,16 +269,16 @@ Friend Class subjectlistform
                     If length > 0 Then
                         lblSearch.Text = Strings.Left(lblSearch.Text, length - 1)
                     End If
-                ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 _
-                                                    Or KeyAscii = 39 Or KeyAscii = 33 Or KeyAscii = 34 _
+                ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 _
+                                                    Or KeyAscii = 39 _
                                                     Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 _
                                                     Or KeyAscii = 35 Or KeyAscii = 36 Then
                 Else
                     lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
                 End If
 
-                If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 _
-                                                    Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34 _
+                If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 _
+                                                    Or KeyAscii = 39 _
                                                     Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 _
                                                     Or KeyAscii = 35 Or KeyAscii = 36 Then
                 Else

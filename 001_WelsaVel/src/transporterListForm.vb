@@ -207,14 +207,11 @@ Public Class TransporterListForm
         Dim F As Integer
         ' In multiselect, '+', '-', '*', '/' and space are kept out of the search text because
         ' they act as check commands further down.
-        If KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 34 And
-            KeyAscii <> 33 And Not (KeyAscii = 43 And meLoadAs = "multiselect") And
+        If Not (KeyAscii = 43 And meLoadAs = "multiselect") And
              Not (KeyAscii = 45 And meLoadAs = "multiselect") And Not (KeyAscii = 42 And meLoadAs = "multiselect") And
               Not (KeyAscii = 47 And meLoadAs = "multiselect") And Not (KeyAscii = 32 And meLoadAs = "multiselect") Then
             If Not KeyAscii = 13 And
-                Not KeyAscii = 27 And
-                Not KeyAscii = 113 And
-                Not KeyAscii = 114 Then
+                Not KeyAscii = 27 Then
                 Dim StrLen As Integer
                 Dim X1 As Short
                 ' Backspace removes the last search character.
@@ -226,9 +223,9 @@ Public Class TransporterListForm
                 Else
                     If KeyAscii <> 27 And
                         KeyAscii <> 13 And
-                         KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And
-                         KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And
-                         KeyAscii <> 34 And KeyAscii <> &H12 And KeyAscii <> 92 Then
+                         KeyAscii <> 37 And
+                         KeyAscii <> 39 And
+                         KeyAscii <> &H12 And KeyAscii <> 92 Then
                         If KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
                             ' Typed characters are upper-cased before being added, and names are
                             ' matched against this upper-case prefix.
@@ -245,9 +242,9 @@ Public Class TransporterListForm
                     End If
                 Next
                 If KeyAscii <> 13 And KeyAscii <> 27 And
-                    KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 37 And
-                     KeyAscii <> 39 And KeyAscii <> 46 And KeyAscii <> 33 And
-                     KeyAscii <> 34 And KeyAscii <> &H12 And KeyAscii <> 92 Then
+                    KeyAscii <> 37 And
+                     KeyAscii <> 39 And
+                     KeyAscii <> &H12 And KeyAscii <> 92 Then
                     If KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then
                         StrLen = Len(Trim(lblSearch.Text))
                         For k = 0 To DGV.Rows.Count - 1

@@ -333,22 +333,22 @@ Friend Class userlistform
         End Select
         Dim xLen As Short
         Dim Xfound As Short = 0
-        ' Character codes 113, 38, 40, 34 and 33 never reach the search. In multiselect mode +, -,
-        ' *, / and space are also kept out, because they tick rows below.
-        If KeyAscii <> 113 And KeyAscii <> 38 And KeyAscii <> 40 And KeyAscii <> 34 And KeyAscii <> 33 And (KeyAscii <> 43 Or meLoadAs <> "multiselect") And (KeyAscii <> 45 Or meLoadAs <> "multiselect") And (KeyAscii <> 42 Or meLoadAs <> "multiselect") And (KeyAscii <> 47 Or meLoadAs <> "multiselect") And (KeyAscii <> 32 Or meLoadAs <> "multiselect") Then
+        ' In multiselect mode +, -, *, / and space are kept out of the search, because they tick
+        ' rows below.
+        If (KeyAscii <> 43 Or meLoadAs <> "multiselect") And (KeyAscii <> 45 Or meLoadAs <> "multiselect") And (KeyAscii <> 42 Or meLoadAs <> "multiselect") And (KeyAscii <> 47 Or meLoadAs <> "multiselect") And (KeyAscii <> 32 Or meLoadAs <> "multiselect") Then
             If Not KeyAscii = 13 And Not KeyAscii = 27 Then
                 If KeyAscii = 8 Then
                     xLen = Len(lblSearch.Text)
                     If xLen > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, xLen - 1)
                 Else
-                    If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34) And (KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36) Then
+                    If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39) And (KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36) Then
                         ' Search text is kept in upper case and compared to the start of each
                         ' username as stored.
                         lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
                     End If
                 End If
 
-                If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or KeyAscii = 33 Or KeyAscii = 34) And (KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36) Then
+                If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39) And (KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36) Then
                     X = Len(Trim(lblSearch.Text))
                     For xProno As Integer = 0 To DGV.Rows.Count - 1
                         ' Only the first matching row is selected. The grid scrolls so the match
