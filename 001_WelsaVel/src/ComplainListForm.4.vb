@@ -168,6 +168,7 @@ Partial Public Class ComplainListForm
     ''' visible row.
     ''' </summary>
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim intCount As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim intScrollSize As Integer = SystemInformation.MouseWheelScrollLines
         If e.Delta = -120 Then 'Downwards

@@ -228,7 +228,7 @@ L4:
                 arg._notify_type = "Call"
                 arg._voucherno = 0
                 arg._entry_type_for_title = "Call"
-                MainMdi.bgwNotification.RunWorkerAsync(arg)
+                If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(arg)
             End If
         End If
     End Sub
@@ -348,6 +348,7 @@ L4:
     ''' displayed row then becomes current so the details follow the scroll.
     ''' </summary>
     Private Sub DGV_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim offset As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim scrollLines As Integer = SystemInformation.MouseWheelScrollLines
         Select Case e.Delta

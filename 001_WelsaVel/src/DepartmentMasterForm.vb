@@ -56,6 +56,7 @@ Public Class DepartmentMasterForm
 
     End Sub
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim query As String = String.Empty
         ' A delete goes ahead only if no consultant row carries this code in depaCode or specCode.
         If meLoadAs = "department" Then

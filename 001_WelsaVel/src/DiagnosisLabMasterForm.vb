@@ -38,6 +38,7 @@ Public Class DiagnosisLabMasterForm
         txtLabName.Focus()
     End Sub
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim myGetStr As String = String.Empty
         Dim myCon As New OleDbConnection
         myCon.ConnectionString = connectionString

@@ -51,6 +51,7 @@ Public Class DiagnosisSubLabMasterForm
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()

@@ -61,6 +61,7 @@ Public Class DiagnosisTestMasterForm
         txtTestName.Focus()
     End Sub
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim consDt As DataTable
         Dim sql As String = String.Empty
         Dim con1 As New OleDbConnection

@@ -270,6 +270,7 @@ Partial Friend Class Entrybookform
     End Sub
 
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim currentIndex As Integer = Me.DGV.FirstDisplayedScrollingRowIndex
         Dim scrollLines As Integer = SystemInformation.MouseWheelScrollLines
 

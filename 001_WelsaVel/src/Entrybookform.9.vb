@@ -460,7 +460,7 @@ Partial Friend Class Entrybookform
             obj._notify_type = "Call"
             obj._voucherno = CStr(0)
             obj._entry_type_for_title = "Call"
-            MainMdi.bgwNotification.RunWorkerAsync(obj)
+            If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(obj)
         End If
     End Sub
 
@@ -473,7 +473,7 @@ Partial Friend Class Entrybookform
             obj._notify_type = "Call"
             obj._voucherno = CStr(0)
             obj._entry_type_for_title = "Call"
-            MainMdi.bgwNotification.RunWorkerAsync(obj)
+            If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(obj)
         End If
     End Sub
 

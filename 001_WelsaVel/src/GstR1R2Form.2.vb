@@ -101,6 +101,7 @@ Partial Public Class GstR1R2Form
         SendKeys.Send("{Enter}")
     End Sub
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim disr As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim gridScroll As Integer = SystemInformation.MouseWheelScrollLines
         ' Scrolling past the last row throws, and the exception is swallowed so the grid stays

@@ -48,6 +48,7 @@ Public Class HospitalChargesGroupMasterForm
         txtPatientName.Focus()
     End Sub
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim consd As New OleDbConnection
         consd.ConnectionString = connectionString
         consd.Open()

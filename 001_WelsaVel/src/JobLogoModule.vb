@@ -25,6 +25,7 @@ Module JobLogoModule
     Public noOfPage As Long
     Private ftp_LabelColumn() As Short
     Private ftp_LabelRow() As Short
+    Private mySettingLoaded As Boolean
     Dim lqry As String
     Dim lda As OleDbDataAdapter
     Dim lds, mds As DataSet
@@ -44,6 +45,10 @@ Module JobLogoModule
 
         Label = myLabel
         format_LabelGetSetting(frmname)
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
         lcon = New OleDbConnection
         lcon.ConnectionString = connectionString
         lcon.Open()
@@ -161,8 +166,8 @@ Module JobLogoModule
         Dim ftp_LabelColumnNo As Short
         Dim ftp_LabelRowNo As Short
 
-        ' Any failing step, such as a format with fewer SETTING rows than are read below, is
-        ' skipped and leaves the earlier value in place.
+        ' A format with fewer SETTING rows than are read below leaves mySettingLoaded False and
+        ' the earlier values in place; any other failing step is skipped.
         On Error Resume Next
         LineString = ""
         fType = "LABEL FOR ITEMS"
@@ -182,6 +187,9 @@ Module JobLogoModule
         Dim ds As DataSet = New DataSet
         da.Fill(ds, "mdoc1_table")
         lcon.Close()
+        mySettingLoaded = False
+        mySettingLoaded = (ds.Tables("mdoc1_table").Rows.Count >= 11)
+        If Not mySettingLoaded Then Exit Sub
         '--------------------------------------
         ftp_vert = ds.Tables("mdoc1_table").Rows(0)("misc").ToString
         ftp_LabelColumnNo = 0

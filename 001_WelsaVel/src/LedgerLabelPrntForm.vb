@@ -10,6 +10,7 @@ Public Class LedgerLabelPrntForm
     Public myGroupCodeList As String
 
     Private colorMybaseBack As System.Drawing.Color
+    Private mySettingLoaded As Boolean
     Private colorMybaseLabelFore As System.Drawing.Color
     Private colorMybaseTextFore As System.Drawing.Color
     Private colorMybaseSelectedBack As System.Drawing.Color
@@ -468,6 +469,10 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
         Label = myLabel
 
         format_LabelGetSetting()
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
 
         Dim i As Integer = 0
         For Vcnt As Integer = 0 To DGV.Rows.Count - 1
@@ -531,9 +536,9 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
     ''' <summary>
     ''' Reads the layout's SETTING rows strictly by position in sno order. Row 0 gives ftp_vert and
     ''' the column offsets, row 1 gives ftp_horz and the row offsets. Rows 2 to 9 give line, total,
-    ''' left margin, margin width, top margin, margin height, the driver flag and orientation. With
-    ''' On Error Resume Next, a missing layout or fewer rows skips the failing lines and leaves the
-    ''' earlier values in these shared fields.
+    ''' left margin, margin width, top margin, margin height, the driver flag and orientation. A
+    ''' missing layout or fewer than 10 rows leaves mySettingLoaded False and these shared fields
+    ''' unchanged.
     ''' </summary>
     Private Sub format_LabelGetSetting()
         Dim LabelColumn(7) As Int16
@@ -563,6 +568,10 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
         SdaLABLE1.Fill(fdt)
 
         ocnnLABLE.Close()
+
+        mySettingLoaded = False
+        mySettingLoaded = (dsLABLE.Tables("mdoc1_table").Rows.Count >= 10)
+        If Not mySettingLoaded Then Exit Sub
 
         ftp_vert = dsLABLE.Tables("mdoc1_table").Rows(0)("misc").ToString
 

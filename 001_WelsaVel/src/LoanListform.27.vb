@@ -2,6 +2,8 @@ Imports WelsaVel.transactionmodule
 Partial Public Class LoanListForm
     Inherits System.Windows.Forms.Form
 
+    Private mySettingLoaded As Boolean
+
     Private Sub btnEmailCSV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmailCSV.Click
 
         Me.Enabled = False
@@ -136,6 +138,8 @@ Partial Public Class LoanListForm
                 FormatName = fName
                 formatTyp = fType
                 FormatDetail = mydataset2.Tables("mdoc").Rows(0)("details").ToString
+            Else
+                Exit Sub
             End If
             ShadowForm.Close()
             ShadowForm.Show()
@@ -269,6 +273,10 @@ Partial Public Class LoanListForm
         Dim pdl As New System.Drawing.Printing.PrintDocument
         Label = myLabel
         format_LabelGetSetting()
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
         Dim c As Integer = 0
         For n As Integer = 0 To DGV.Rows.Count - 1 Step 1
             If txtPrint.Text = "ALL" Or txtPrint.Text = "SELECTED" And DGV.Item("check", n).Value = True Then
@@ -323,6 +331,9 @@ Partial Public Class LoanListForm
         fdt = New DataTable()
         mydapter5.Fill(fdt)
         mycn.Close()
+        mySettingLoaded = False
+        mySettingLoaded = (mydataset4.Tables("mdoc1_table").Rows.Count >= 10)
+        If Not mySettingLoaded Then Exit Sub
         ftp_vert = mydataset4.Tables("mdoc1_table").Rows(0)("misc").ToString
         Dim H As Short = 0
         For n As Integer = 1 To Len(mydataset4.Tables("mdoc1_table").Rows(0)("misc1").ToString)

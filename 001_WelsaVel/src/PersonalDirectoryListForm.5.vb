@@ -240,6 +240,7 @@ Partial Public Class PersonalDirectoryListForm
     ''' current cell moves to the first displayed row, so the selection and details follow the view.
     ''' </summary>
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
 
         ' Get the first displayed row index
         Dim firstDisplayedRowIndex As Integer = DGV.FirstDisplayedScrollingRowIndex

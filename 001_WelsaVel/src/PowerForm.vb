@@ -353,6 +353,7 @@ Public Class PowerForm
     End Sub
 
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim CurrentFirstDisplayedScrollingRowIndex As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim MouseWheelScrollLines As Integer = SystemInformation.MouseWheelScrollLines
 

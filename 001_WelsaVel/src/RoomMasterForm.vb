@@ -43,6 +43,7 @@ Public Class RoomMasterForm
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim myPickconnection As New OleDbConnection
         Dim myPickDataAdapter As OleDbDataAdapter
         Dim mypickDataSet As DataSet

@@ -787,7 +787,7 @@ Public Class SelectionListTemproryForm
                 ' The search is a DataView row filter. Single quotes are doubled so typed text
                 ' cannot end the literal. myFieldName is used without brackets, so it must be a
                 ' plain column name.
-                Dim dv As New DataView(dt, "(" & myFieldName & " like '%" & Replace(UCase(lblSearch.Text), "'", "''") & "%')", myFieldName, DataViewRowState.CurrentRows)
+                Dim dv As New DataView(dt, "(" & myFieldName & " like '%" & Replace(Replace(UCase(lblSearch.Text), "*", "[*]"), "'", "''") & "%')", myFieldName, DataViewRowState.CurrentRows)
                 DGV.DataSource = dv
                 ' On no match a message is shown that returns focus to the grid. The last
                 ' character is dropped, and the next key refilters from the shortened text.
@@ -887,7 +887,7 @@ Public Class SelectionListTemproryForm
     ''' </summary>
     Sub DirectSerch()
         X = Len(Trim(lblSearch.Text))
-        Dim dv As New DataView(dt, "(" & myFieldName & " like '%" & Replace(UCase(lblSearch.Text), "'", "''") & "%')", myFieldName, DataViewRowState.CurrentRows)
+        Dim dv As New DataView(dt, "(" & myFieldName & " like '%" & Replace(Replace(UCase(lblSearch.Text), "*", "[*]"), "'", "''") & "%')", myFieldName, DataViewRowState.CurrentRows)
         DGV.DataSource = dv
     End Sub
     ''' <summary>

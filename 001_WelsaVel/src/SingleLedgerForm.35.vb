@@ -240,8 +240,8 @@ Partial Friend Class singleledgerform
             argPara._notify_type = "Call"
             argPara._voucherno = 0
             argPara._entry_type_for_title = "Call"
-            ' RunWorkerAsync needs the shared worker to be idle when this runs.
-            MainMdi.bgwNotification.RunWorkerAsync(argPara)
+            ' RunWorkerAsync is skipped while the shared worker is still busy.
+            If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(argPara)
         End If
     End Sub
 #End Region

@@ -42,6 +42,7 @@ Partial Public Class StockStatusForm
         End If
     End Sub
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim index As Integer, lines As Integer
         index = DGV.FirstDisplayedScrollingRowIndex
         lines = SystemInformation.MouseWheelScrollLines

@@ -106,6 +106,7 @@ Partial Public Class TdsTcsForm
     ''' the top visible row.
     ''' </summary>
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim firstDisplayedRowIndex As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim scrollLines As Integer = SystemInformation.MouseWheelScrollLines
 

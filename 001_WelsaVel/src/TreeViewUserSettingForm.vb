@@ -218,6 +218,7 @@ Public Class TreeViewUserSettingForm
 
     End Sub
     Private Sub DGV_MouseWheel(sender As Object, e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim currentScrollPosition As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim scrollLines As Integer = SystemInformation.MouseWheelScrollLines
         Select Case e.Delta

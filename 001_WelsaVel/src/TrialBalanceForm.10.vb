@@ -117,6 +117,7 @@ Partial Public Class TrialBalanceForm
                 r("balance") = Math.Abs(groupBal)
                 r("baltype") = balType
             Next
+            lastFiltOpe = txtFiltOpe.Text
             ' When this is "YES", C5's opening is applied to group C's closing balance. It is
             ' added when both are on the same side and subtracted when they are on opposite sides.
             If txtFiltOpe.Text = "YES" Then

@@ -5,6 +5,8 @@ Imports System.Management
 Partial Public Class TrialBalanceForm
     Inherits System.Windows.Forms.Form
 
+    Private lastFiltOpe As String
+
     Private Sub txtDateTo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDateTo.Validating
         If Not IsDate(txtDateTo.Text) Then
             MsgBox("PLEASE FEED A VALID DATE")
@@ -64,9 +66,9 @@ Partial Public Class TrialBalanceForm
         Try
             ' VB's Or evaluates both sides, so both filter dates are always converted. Text that
             ' cannot be converted throws and ends up in the message box below. The recalculation
-            ' runs only when the Upto date differs from the last run or the From date is not the
-            ' start of the financial year.
-            If myDateUpTo <> Convert.ToDateTime(txtFiltTo.Text) Or Convert.ToDateTime(txtFiltFrom.Text) <> financialyearfrom Then
+            ' runs only when the Upto date or the opening option differs from the last run or the
+            ' From date is not the start of the financial year.
+            If myDateUpTo <> Convert.ToDateTime(txtFiltTo.Text) Or Convert.ToDateTime(txtFiltFrom.Text) <> financialyearfrom Or txtFiltOpe.Text <> lastFiltOpe Then
                 trialUptoDate = Convert.ToDateTime(txtFiltTo.Text)
                 lblCompPhone.Text = "From : " & Format(Convert.ToDateTime(txtFiltFrom.Text), "dd-MMM-yyyy") & "   To : " & Format(trialUptoDate, "dd-MMM-yyyy")
                 lblUpto.Text = Format(trialUptoDate, "dd-MMM-yyyy")
@@ -213,7 +215,7 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFiltBal.KeyPress
                 txtFiltFrom.Focus()
                 Exit Sub
             Else
-
+                txtFiltFrom.Text = Format(CDate(txtFiltFrom.Text), "dd-MM-yyyy")
                 System.DateTime.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
                 ' This repeats until the date lies inside the financial year, keeping the day and
                 ' month. A date before the year gets the year of financialyearto, and a date after
@@ -240,7 +242,7 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFiltBal.KeyPress
             e.Cancel = True
             txtFiltTo.Focus()
         Else
-
+            txtFiltTo.Text = Format(Convert.ToDateTime(txtFiltTo.Text, DateCulture), "dd-MM-yyyy")
             Dim myDate As Date
             System.DateTime.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
             ' This applies the same year adjustment as the From date until the Upto date falls

@@ -275,9 +275,9 @@ Partial Public Class WavesSyncForm
 
                     Dim fil As String = "voucher=" & row("voucher") & "  "
                     If row("account") = "Y" Then
-                        fil &= " and vcn='" & row("vcn") & "' "
+                        fil &= " and vcn='" & row("vcn").ToString().Replace("'", "''") & "' "
                     ElseIf row("account") = "N" Or row("account") = "C" Then
-                        fil &= " and vcn='" & row("challan") & "' "
+                        fil &= " and vcn='" & row("challan").ToString().Replace("'", "''") & "' "
                     End If
 
                     Dim drp As DataRow() = tbd.Select(fil)
@@ -537,9 +537,9 @@ Partial Public Class WavesSyncForm
 
                     Dim cfil As String = "voucher=" & row("voucher") & "  "
                     If row("account") = "Y" Then
-                        cfil &= " and vcn='" & row("vcn") & "' "
+                        cfil &= " and vcn='" & row("vcn").ToString().Replace("'", "''") & "' "
                     ElseIf row("account") = "N" Or row("account") = "C" Then
-                        cfil &= " and vcn='" & row("challan") & "' "
+                        cfil &= " and vcn='" & row("challan").ToString().Replace("'", "''") & "' "
                     End If
 
                     Dim drp As DataRow() = tb3.Select(cfil)

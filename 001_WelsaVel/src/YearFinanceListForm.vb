@@ -308,7 +308,11 @@ Friend Class YearFinanceListForm
                 G_Str += " and substring(id,1,1)='" & UserPower.UserForSingleCompany & "' "
             End If
             If UserPower.UserForSingleCompanyYear <> "00" Then
-                G_Str += " and substring(id,2,2)='" & UserPower.UserForSingleCompanyYear & "' "
+                If compid.Length = 5 Then
+                    G_Str += " and substring(id,4,2)='" & UserPower.UserForSingleCompanyYear & "' "
+                Else
+                    G_Str += " and substring(id,2,2)='" & UserPower.UserForSingleCompanyYear & "' "
+                End If
             End If
             ' Rows are sorted by id, so the last grid row holds the highest id.
             Dim foundrows() As DataRow = CompDT.Select(G_Str, "id")

@@ -439,6 +439,7 @@ Friend Class formatPageSettingFORM
     ''' follows the first displayed row, so the editor offset stays valid.
     ''' </summary>
     Private Sub DGV_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim a As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim r As Integer = SystemInformation.MouseWheelScrollLines
         Select Case e.Delta

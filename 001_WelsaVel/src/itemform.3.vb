@@ -143,7 +143,7 @@ Partial Friend Class itemform
                     wher = " (billname like '" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%') "
                 End If
             ElseIf uset_ItemIndex = "C" Then
-                wher = " (name like '" & UCase(lblSearch.Text) & "%') "
+                wher = " (name like '" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%') "
             Else
                 If InStr(lblSearch.Text, " ") > 0 Then
                     Try

@@ -92,7 +92,7 @@ Partial Class itemform
                             End If
                         ElseIf uset_ItemIndex = "C" Then
                             ' Code search is a prefix match on the name column only.
-                            NewFilter = " (name like '" & UCase(searchText) & "%') "
+                            NewFilter = " (name like '" & UCase(Replace(searchText, "*", "[*]")) & "%') "
                         Else
                             If InStr(lblSearch.Text, " ") > 0 Then
                                 Try
@@ -242,6 +242,7 @@ Partial Class itemform
 
 
     Private Sub DGV_MouseWheel(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
 
         Dim Index As Integer = DGV.FirstDisplayedScrollingRowIndex
         ' MouseWheelScrollLines is the user's setting for rows per wheel notch.

@@ -193,7 +193,7 @@ Partial Friend Class ledgerform
         Args._notify_type = "Call"
         Args._voucherno = 0
         Args._entry_type_for_title = "Call"
-        MainMdi.bgwNotification.RunWorkerAsync(Args)
+        If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(Args)
     End Sub
 
     ''' <summary>The party's closing balance sent on WhatsApp to its phone (its mobile when it has none).</summary>

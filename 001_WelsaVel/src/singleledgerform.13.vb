@@ -179,6 +179,7 @@ Partial Class singleledgerform
         getdetail()
     End Sub
     Private Sub DGV_MouseWheel(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim firstRowIndex As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim scrollLines As Integer = System.Windows.Forms.SystemInformation.MouseWheelScrollLines
 

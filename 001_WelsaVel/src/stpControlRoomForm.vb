@@ -103,11 +103,11 @@ Public Class stpControlRoomForm
                 Dim i As Integer = Len(txtSearch.Text.Trim)
                 If txtSearch.Text.Trim.Length > 0 Then
                     ' Quotes are doubled so the search text stays inside the RowFilter literal.
-                    str = str & " and question like '" & Replace(txtSearch.Text.Trim, "'", "''") & "%' "
+                    str = str & " and question like '" & Replace(Replace(txtSearch.Text.Trim, "*", "[*]"), "'", "''") & "%' "
                 End If
             ElseIf txtWhere.Text = "Anywhere" Then
                 If txtSearch.Text.Trim.Length > 0 Then
-                    str = str & " and question Like '%" & Replace(txtSearch.Text.Trim, "'", "''") & "%' "
+                    str = str & " and question Like '%" & Replace(Replace(txtSearch.Text.Trim, "*", "[*]"), "'", "''") & "%' "
                 End If
             End If
         End If
@@ -383,6 +383,7 @@ Public Class stpControlRoomForm
         End If
     End Sub
     Private Sub DGV_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseWheel
+        If DGV.Rows.Count = 0 Then Exit Sub
         Dim r1 As Integer = DGV.FirstDisplayedScrollingRowIndex
         Dim i As Integer = SystemInformation.MouseWheelScrollLines
 
