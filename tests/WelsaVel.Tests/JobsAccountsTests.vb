@@ -567,6 +567,29 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
+    Public Sub BalanceSheet_StockInHandLedger_ShowsDebitLessCredit()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim code = CStr(Query("select id from ledgername where ordno='C5'").Rows(0)("id"))
+                      JetTestDb.Run(connectionString, "insert into glmonth (code, rough1, debit, credit) values (?, 999999, 400, 100)", code)
+                      ProgramHost.ClickMenu("menuBalanceSheet")
+                      Dim bs = newBalanceSheetForm(bsInd)
+                      Try
+                          ' Enter on Current Assets, then on its Stock in Hand group: the group's ledgers.
+                          bs.DGV_GL.CurrentCell = bs.DGV_GL.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("name").Value) = "Current Assets").Cells("name")
+                          ProgramHost.PressKey(bs.DGV_GL, Keys.Enter)
+                          bs.DGV.CurrentCell = bs.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ordno").Value) = "C5").Cells("glname")
+                          ProgramHost.PressKey(bs.DGV, Keys.Enter)
+                          Dim row = bs.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("typ").Value) = "ledger" AndAlso CStr(r.Cells("ordno").Value) = code)
+                          Assert.Equal("300.00", CStr(row.Cells("debit").Value))
+                      Finally
+                          bs.Close()
+                          ProgramHost.Forms.mainform.Enabled = True
+                          JetTestDb.Run(connectionString, "delete from glmonth where code=? and rough1=999999", code)
+                      End Try
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub DebtorsLedgers_ListTheDebtor_AndEnterOpensItsLedger()
         ProgramHost.RunDayFirst(Sub()
                       Dim no = SaveJournal("100")

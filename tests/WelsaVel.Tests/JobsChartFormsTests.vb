@@ -149,6 +149,30 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' SetUps > Misc. Reports > Duplicate Bills: sale bills J6001 and J6002 saved on the year's first day and J6001
+    ' again on the next; the preview's list holds the two J6001 (on a copy of the company whose only sale bills these are).
+    <Fact>
+    Public Sub J6_DuplicateBills_ListsANumberReusedOnAnotherDay()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J6-duplicate", Sub()
+                    JetTestDb.Run(connectionString, "delete from mdis where type='S'")
+                    JobsReportsTests.SaveBill("S", JobsReportsTests.PartyCode, "J6001", 1, 150, financialYearFrom)
+                    JobsReportsTests.SaveBill("S", JobsReportsTests.PartyCode, "J6002", 1, 150, financialYearFrom)
+                    JobsReportsTests.SaveBill("S", JobsReportsTests.PartyCode, "J6001", 1, 150, financialYearFrom.AddDays(1))
+                    ProgramHost.ClickMenu("menuDuplicateBillReport")
+                    Dim f = ProgramHost.Forms.CancledBillReportsForm
+                    f.btnPreviewReport.PerformClick()
+                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                    Assert.True(pv.Visible)
+                    Dim listed = CType(GetType(CancledBillReportsForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                    Assert.Equal({"J6001", "J6001"}, listed.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("challan"))).ToArray())
+                    ProgramHost.PressKey(pv, Keys.Escape)
+                    f.btnCancelReort.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Reports > Other > Ledger List: "+" on the list type offers the types, PHONE BOOK is
     ' picked, and the preview's list holds the company's ledgers with their group.
     <Fact>

@@ -76,6 +76,24 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
+    Public Sub C1_LedgerAdd_GroupListFindsAGroupTypedInLowerCase()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("ledadd")
+                            Dim f = ProgramHost.Forms.addledgerform
+                            f.txtLName.Text = "C1 LOWER CASE"
+                            ProgramHost.TypeKey(f.txtLName, ChrW(13))
+                            Dim g = ProgramHost.Forms.AcGroupListSimpleForm
+                            For Each c In "sundry cr"
+                                ProgramHost.TypeKey(g.DGV, c)
+                            Next
+                            Assert.Equal("SUNDRY CR", g.lblSearch.Text)
+                            Assert.Equal("SUNDRY CREDITORS", CStr(g.DGV.CurrentRow.Cells("parnam").Value))
+                            ProgramHost.PressKey(g.DGV, Keys.Escape)
+                            ProgramHost.TypeKey(f.txtLName, ChrW(27))
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub C1_LedgerEdit_SavesTheChangedCity()
         ProgramHost.Run(Sub()
                             AddLedger("C1 EDIT TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -636,6 +654,31 @@ Public Class JobsMastersTests
                                                   Assert.Equal(12.0, CDbl(Scalar("select opening from probat where batchno=?", "D5 B001")))
                                                   Assert.Equal(12.0, CDbl(Scalar("select opening from items where billname=?", "D5 SYRUP 100ML")))
                                                   SeekRow(b.DGV, "batchno", "D5 B001")
+                                                  ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                                  ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                              End Sub)
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub D5_BatchList_AStarTypedIsSearchedAsItself()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D5 STAR MEDICINES")
+                            AddItem("D5 STAR SYRUP", "D5 STAR MEDICINES", "90")
+                            StockOpening("Y", Sub(f)
+                                                  SeekRow(f.DGV, "billname", "D5 STAR SYRUP")
+                                                  ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                  Dim b = ProgramHost.Forms.Batchform
+                                                  ProgramHost.PressKey(b.DGV, Keys.Enter)
+                                                  Dim a = ProgramHost.Forms.batchaddform
+                                                  a.txtBatch.Text = "D5 S001"
+                                                  a.txtStock.Text = "1"
+                                                  ProgramHost.PressKey(a.txtStock, Keys.Enter)
+                                                  ' No batch holds a "*": the notice says so and the search drops it.
+                                                  ProgramHost.TypeKey(b.DGV, "*"c)
+                                                  Assert.Equal("Not found", ProgramHost.Forms.MessageForm.msg3)
+                                                  Assert.Equal("", b.lblSearch.Text)
+                                                  ProgramHost.PressKey(ProgramHost.Forms.MessageForm, Keys.Escape)
                                                   ProgramHost.PressKey(b.DGV, Keys.Escape)
                                                   ProgramHost.PressKey(f.DGV, Keys.Escape)
                                               End Sub)

@@ -232,6 +232,41 @@ Public Class JobsPrintCommTests
     End Sub
 
     <Fact>
+    Public Sub BankStatement_ASecondHdfcImportReplacesTheRows()
+        ' Two statements: two rows, then one.
+        Dim books = {2, 1}.Select(Function(n)
+                                      Dim book = Path.Combine(Path.GetTempPath(), "m-hdfc-" & Guid.NewGuid().ToString("N") & ".xlsx")
+                                      Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(book))
+                                          Dim ws = pkg.Workbook.Worksheets.Add("Statement")
+                                          For r = 1 To 24
+                                              ws.Cells(r, 1).Value = "M heading " & r
+                                          Next
+                                          For r = 25 To 24 + n
+                                              ws.Cells(r, 2).Value = "NEFT-N" & r & "-M ACME TRADERS-PUNE" : ws.Cells(r, 3).Value = "N" & r : ws.Cells(r, 4).Value = New Date(2026, 4, 5) : ws.Cells(r, 6).Value = 100
+                                          Next
+                                          ws.Cells("D25:D26").Style.Numberformat.Format = "dd-mm-yyyy"
+                                          pkg.Save()
+                                      End Using
+                                      Return book
+                                  End Function).ToArray()
+        ProgramHost.Run(Sub()
+                            Dim f As New BankImportForm With {.MeLoadFrom = ProgramHost.Forms.mainform}
+                            f.Show()
+                            Try
+                                For Each book In books
+                                    JobsUtilitiesTests.nextFile = book
+                                    JobsUtilitiesTests.WithDialogs(Sub() f.BtnHDFC.PerformClick())
+                                    ProgramHost.WaitFor(Function() f.BtnBoB.Enabled, "the import")
+                                Next
+                                Assert.Equal(1, f.DGV.Rows.Count)
+                            Finally
+                                JobsUtilitiesTests.nextFile = Nothing
+                                f.BtnClose.PerformClick()
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub EwbLoginSetup_IsSavedForItsKind()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuEWBloginSetup")

@@ -46,6 +46,21 @@ Public Class JobsSessionTests
     End Sub
 
     <Fact>
+    Public Sub CopyRatesFromOtherBranch_PlusOnTheBranchListTicksNothing()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("MenuCopyRatesFromOtherBranch")
+                            Dim f = ProgramHost.Forms.BackupYearForm
+                            Assert.True(f.Visible)
+                            Dim before = ProgramHost.Dialogs.Count
+                            ProgramHost.TypeKey(f.DGV, "+"c)
+                            Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            Assert.False(f.Visible)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Logout_ClearsTheRememberedLoginAndShowsTheClosingScreen()
         ProgramHost.Run(Sub()
                             JetTestDb.Run(connectionStringLogin, "update login set remark='W10' where id=1")
@@ -292,6 +307,30 @@ Public Class JobsSessionTests
                                         Assert.True(ProgramHost.Forms.mainform.Enabled)
                                     Finally
                                         JetTestDb.Run(connectionStringLogin, "delete from calender where apointment='W31 MEET RAM TRADERS'")
+                                    End Try
+                                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Calendar_AnAfternoonReminderEditedKeepsItsTime()
+        ProgramHost.RunDayFirst(Sub()
+                                    ProgramHost.ClickMenu("CalenderMenu")
+                                    Dim f = ProgramHost.Forms.calenderform
+                                    ProgramHost.Raise(f.LblRemindersCmd, "OnClick", EventArgs.Empty)
+                                    Dim a = ProgramHost.Forms.AppointMentListForm
+                                    ProgramHost.PressKey(a.DGV, Keys.F2)
+                                    a.txtTopic.Text = "W56 MEET RAM TRADERS"
+                                    a.txtStart.Text = Format(a.myCurrDate, "dd-MM-yyyy") & " 15:30"
+                                    ProgramHost.PressKey(a.txtReminder, Keys.Enter)
+                                    Try
+                                        a.DGV.CurrentCell = a.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("topic").Value) = "W56 MEET RAM TRADERS").Cells("topic")
+                                        ProgramHost.PressKey(a.DGV, Keys.F3)
+                                        ProgramHost.PressKey(a.txtReminder, Keys.Enter)
+                                        Assert.Equal(#3:30:00 PM#.TimeOfDay, CDate(JetTestDb.Scalar(connectionStringLogin, "select starttime from calender where apointment='W56 MEET RAM TRADERS'")).TimeOfDay)
+                                    Finally
+                                        ProgramHost.PressKey(a.DGV, Keys.Escape)
+                                        f.btnClose.PerformClick()
+                                        JetTestDb.Run(connectionStringLogin, "delete from calender where apointment='W56 MEET RAM TRADERS'")
                                     End Try
                                 End Sub)
     End Sub
