@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports System.Collections.Generic
 Partial Public Class AutoUploadDataToServerForm
     Inherits Form
 

@@ -74,14 +74,11 @@ Public Class BarStockDisplayForm
         Using OleConn As New OleDbConnection
             OleConn.ConnectionString = connectionString
             OleConn.Open()
-            Using OleCmd As New OleDbCommand
-                OleCmd.Connection = OleConn
-                OleCmd.CommandText = "select * from items order by billname"
-                Using da As New OleDbDataAdapter(OleCmd)
-                    da.Fill(T)
-                End Using
-            End Using
-            OleConn.Close()
+            Dim OleCmd As New OleDbCommand
+            OleCmd.Connection = OleConn
+            OleCmd.CommandText = "select * from items order by billname"
+            Dim da As New OleDbDataAdapter(OleCmd)
+            da.Fill(T)
         End Using
 
 

@@ -261,29 +261,12 @@ Module CompanyModule
         End Try
     End Sub
     ''' <summary>
-    ''' Both connections are closed first because Jet keeps the file locked while it is open.
-    ''' DeleteFile's True argument also removes read-only files.
+    ''' Each connection is closed before its file is deleted, because Jet keeps the file locked
+    ''' while it is open. DeleteFile's True argument also removes read-only files.
     ''' </summary>
     Public Sub __TempConnection_Delete()
-
-        Try
-            If actCon.State = ConnectionState.Open Then
-                actCon.Close()
-            End If
-            If rptCon.State = ConnectionState.Open Then
-                rptCon.Close()
-            End If
-            If IO.File.Exists(rptConFileName) Then
-                FileSystemObject = CreateObject("Scripting.FileSystemObject")
-                FileSystemObject.deletefile(rptConFileName, True)
-            End If
-            If IO.File.Exists(actConFileName) Then
-                FileSystemObject = CreateObject("Scripting.FileSystemObject")
-                FileSystemObject.deletefile(actConFileName, True)
-            End If
-
-        Catch ex As Exception
-        End Try
+        CloseTempConnection(actCon, actConFileName)
+        CloseTempConnection(rptCon, rptConFileName)
     End Sub
     Private Sub CloseTempConnection(ByVal tempCon As OleDbConnection, ByVal tempFileName As String)
         Try
