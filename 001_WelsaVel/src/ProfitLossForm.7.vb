@@ -85,7 +85,7 @@ Partial Friend Class ProfitLossForm
 
                 ' OLE DB parameters are positional, so each ? takes the parameter added in the
                 ' same order. The command text and the AddWithValue calls must stay aligned.
-                command.CommandText = command.CommandText & " and d.date<? "
+                command.CommandText = command.CommandText & " and d.date<? AND d.flg<>'X' AND d.flg<>'V' and d.flg<>'W' and d.flg<>'Q' and d.mfritem<>'DELETE' and d.mfritem<>'CANCEL' "
                 command.Parameters.AddWithValue("@date", Convert.ToDateTime(txtDateFrom.Text))
 
                 command.CommandText = command.CommandText & " group by d.flag,year(d.date),month(d.date),d.pack,i." & rsalo & " order by year(d.date),month(d.date)"
@@ -170,8 +170,8 @@ Partial Friend Class ProfitLossForm
                         End If
                     End If
                     accamo = Math.Abs(accamo)
-                    ' From here qty holds only the magnitude, while the side stays in accheck.
-                    qty = accamo
+                    ' From here qty holds the magnitude, negative when the side in accheck is Cr.
+                    qty = If(accheck = "Cr", -accamo, accamo)
                     countpFrom = countpFrom + 1
                 Next
             End If
@@ -388,7 +388,7 @@ Partial Friend Class ProfitLossForm
                     Dim dr As DataRow = myDTGlMonth.Rows(myDTGlMonth.Rows.Count - 1)
                     dr("code") = "101"
                     dr("date") = txtDateTo.Text
-                    If IIf(rate < 0, "Cr", "Dr") = "Dr" Then
+                    If check = "Dr" Then
                         dr("debit") = Math.Abs(amo)
                         dr("credit") = 0
                     Else
@@ -443,7 +443,9 @@ Partial Friend Class ProfitLossForm
             pleasewaitform.Close()
             WaitShadow.Close()
         Catch ex As Exception
-
+            If connection IsNot Nothing Then connection.Close()
+            pleasewaitform.Close()
+            WaitShadow.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
