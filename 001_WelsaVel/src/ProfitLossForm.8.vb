@@ -99,9 +99,9 @@ Partial Class ProfitLossForm
                     ' C5 is left out of every parent's sum except when the parent is C5 itself.
                     For Each rows2 In myDtGroup.Select("[group]='" & ord & "' " & IIf(ord = "C5", "", " and ordno<>'C5'"))
                         If rows2.Item("optype") = "Dr" Then
-                            myOpening = myOpening + rows2.Item("opening")
+                            myOpening = myOpening + rows2.Item("opning")
                         Else
-                            myOpening = myOpening - rows2.Item("opening")
+                            myOpening = myOpening - rows2.Item("opning")
                         End If
                         myDebit = myDebit + rows2.Item("debit")
                         myCredit = myCredit + rows2.Item("credit")
@@ -229,7 +229,7 @@ Partial Class ProfitLossForm
             Dim myDtTrialLedger As DataTable
 
             ' A date text that cannot be converted throws here, before any ledger row is reset,
-            ' and the Catch below shows nothing.
+            ' and the Catch below shows the error.
             myDateUpto = Convert.ToDateTime(txtDateTo.Text)
             ' Ledger 101 is left out of both the reset and the query, so it keeps whatever values
             ' it already held.
@@ -312,7 +312,7 @@ Partial Class ProfitLossForm
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
