@@ -31,6 +31,7 @@ Partial Class ProfitLossForm
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = CompanyModule.connectionString
         con.Open()
+        Try
 
         Dim sno As Integer = 0
         ' The left column is built first, one new row per group or ledger. sno numbers the main
@@ -146,8 +147,10 @@ Partial Class ProfitLossForm
             If txtExp.Text = "GROUP + LEDGER" And dgvr.Cells("ordno").Value = "J11" Then
                 For Each dr1 As DataRow In myDtLedger.Select("substring(ordno,1," & Len(dgvr.Cells("ordno").Value) & ") ='" & dgvr.Cells("ordno").Value & "'" & IIf(TxtPrintBalanceOnly.Text = "YES", " and balance<>0 ", ""), "lname")
                     sno += 1
-                    prnDt.Rows.Add()
-                    With prnDt.Rows(prnDt.Rows.Count - 1)
+                    If sno >= prnDt.Rows.Count Then
+                        prnDt.Rows.Add()
+                    End If
+                    With prnDt.Rows(sno)
                         If IsDBNull(.Item("tp_gp")) Then
                             .Item("tp_gp") = ""
                         End If
@@ -212,14 +215,14 @@ Partial Class ProfitLossForm
         With prnDt.Rows(prnDt.Rows.Count - 1)
             .Item("sno") = 0
             .Item("desc_gl") = ""
-            .Item("amt_gl") = lblGPtotal.Text
+            .Item("amt_gl") = lblGLtotal.Text
             .Item("sign_gl") = ""
             .Item("lavel_gl") = 4
             .Item("tp_gp") = "gross"
             .Item("tp_gl") = "gross"
             .Item("sno") = 0
             .Item("desc_gp") = ""
-            .Item("amt_gp") = lblGLtotal.Text
+            .Item("amt_gp") = lblGPtotal.Text
             .Item("sign_gp") = ""
             .Item("lavel_gp") = 4
             .Item("tp_gp") = "gross"
@@ -346,7 +349,7 @@ Partial Class ProfitLossForm
             End If
             sno += 1
         Next
-        If sno > prnDt.Rows.Count Then
+        If sno >= prnDt.Rows.Count Then
             prnDt.Rows.Add()
         End If
         With prnDt.Rows(prnDt.Rows.Count - 1)
@@ -452,7 +455,9 @@ Partial Class ProfitLossForm
         Else
             MsgBox("No record found")
         End If
-        con.Close()
+        Finally
+            con.Close()
+        End Try
     End Sub
 
 
