@@ -20,7 +20,9 @@ Public Class QrCodeUC
     End Sub
 
     Public Sub ShowQr()
+        Dim oldImage As System.Drawing.Image = WavesPicBoxRC1.Image
         WavesPicBoxRC1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         WavesPicBoxRC1.Image = QrCode_Generator(Intent)
     End Sub
 End Class
