@@ -511,6 +511,8 @@ Partial Public Class RajVatPeriodForm
                 ' preview, starts again at row 1 and page 1.
                 curRow = 1
                 curPage = 1
+                totA = 0
+                totT = 0
                 e.HasMorePages = False
             Else
                 e.HasMorePages = True
