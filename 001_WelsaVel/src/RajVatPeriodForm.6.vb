@@ -37,6 +37,7 @@ Partial Public Class RajVatPeriodForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
@@ -218,7 +219,9 @@ Partial Public Class RajVatPeriodForm
                 Next
             End If
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         repDt_I = New DataTable
         repDt_I = repDt.Clone
