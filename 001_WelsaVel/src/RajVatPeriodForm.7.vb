@@ -130,6 +130,7 @@ Partial Public Class RajVatPeriodForm
         Dim conn As New OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
 
         Dim cmd As New OleDbCommand
         cmd.Connection = conn
@@ -379,7 +380,7 @@ Partial Public Class RajVatPeriodForm
                                         End If
 
                                         'assign amount
-                                        If InStr("," & str & ",", ",'" & rc("pcode") & "',") > 0 Then
+                                        If InStr("," & strAmt & "," & strTax & ",", ",'" & rc("pcode") & "',") > 0 Then
 
                                             Dim r2 As DataRow = repDt.Rows(repDt.Rows.Count - 1)
 
@@ -439,7 +440,9 @@ Partial Public Class RajVatPeriodForm
 
         End If
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
     End Sub
 
