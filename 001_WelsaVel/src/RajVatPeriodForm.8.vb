@@ -850,8 +850,8 @@ Partial Class RajVatPeriodForm
                     End If
 
 
-                    totA = totA + Val(dr!amount)
-                    objElement = dr!amount
+                    totA = totA + Val(dr!amount & String.Empty)
+                    objElement = dr!amount & String.Empty
                     objSizeF = e.Graphics.MeasureString(objElement, objFont)
                     objBrush2 = New SolidBrush(Color.Black)
                     objPont1 = New Point(510 + ((130 - objSizeF.Width)), g)
