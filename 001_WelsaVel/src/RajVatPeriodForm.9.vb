@@ -935,8 +935,10 @@ Partial Public Class RajVatPeriodForm
                 fPoint = New Point(650 + (140 - foots.Width), yloc)
                 e.Graphics.DrawString(printText, fnt, fBrush, fPoint)
 
-                totA = 0
-                totT = 0
+                If totalLine < 25 Then
+                    totA = 0
+                    totT = 0
+                End If
                 '=================================
                 yloc += 19
                 p1 = New Point(50, yloc)
@@ -1049,8 +1051,8 @@ Partial Public Class RajVatPeriodForm
                     curPage = 1
                     e.HasMorePages = False
                 Else
-                    ' Requests another page without changing part, curRow, curPage or the cleared
-                    ' totals.
+                    ' Requests another page without changing part, curRow or curPage. The totals
+                    ' are kept for the grand totals that page prints again.
                     e.HasMorePages = True
                 End If
             End If
