@@ -162,9 +162,9 @@ Partial Class RateListform
             Exit Sub
         End If
 
-        ' Key codes 48 to 57 are the top-row digits 0 to 9. Numpad digits fall outside this range.
-        If (e.KeyCode < 48 Or e.KeyCode > 57) And e.KeyCode <> Keys.Delete And e.KeyCode <> Keys.Back Then
-            e.Handled = True
+        ' Key codes 48 to 57 are the top-row digits 0 to 9; numpad digits are let through as well.
+        If (e.KeyCode < 48 Or e.KeyCode > 57) And (e.KeyCode < Keys.NumPad0 Or e.KeyCode > Keys.NumPad9) And e.KeyCode <> Keys.Delete And e.KeyCode <> Keys.Back Then
+            e.SuppressKeyPress = True
         End If
 
     End Sub
@@ -345,6 +345,7 @@ Partial Class RateListform
         panelMenu.Visible = False
         panelShadow.Visible = False
 
+        Try
         If mySelectedMenu = "COMPANY WISE LIST" Then
             PrintPriceList_Format1("print")
         ElseIf mySelectedMenu = "NAME WISE LIST" Then
@@ -355,6 +356,7 @@ Partial Class RateListform
             PrintPriceList_Format4("print")
         End If
 
+        Finally
         pleasewaitform.Close()
         WaitShadow.Close()
 
@@ -366,6 +368,7 @@ Partial Class RateListform
         DGV.Focus()
 
         panelFooter.Enabled = True
+        End Try
 
     End Sub
 
@@ -405,7 +408,7 @@ Partial Class RateListform
         WaitShadow.Close()
 
 
-        Enabled = True
+        If Not PrintPriviewForm.Visible Then Enabled = True
         DGV.Enabled = True
 
         panelFooter.Enabled = True
