@@ -159,7 +159,7 @@ Partial Class RateListform
 
         Top = Top + 30
         f1 = New Font("Courier New", 14, FontStyle.Bold)
-        sz1 = New SizeF(e.Graphics.MeasureString("P R I C E   L I S T", f1))
+        sz1 = New SizeF(e.Graphics.MeasureString("P R I C E  L I S T", f1))
         b1 = New SolidBrush(Color.Black)
         p1 = New Point(CInt(50 + (800 - sz1.Width) / 2), CInt(Top))
         e.Graphics.DrawString("P R I C E  L I S T", f1, b1, p1)
@@ -237,10 +237,12 @@ Partial Class RateListform
                     p2 = New Point(800, CInt(Top))
                     e.Graphics.DrawLine(ln, p1, p2)
                 End If
+                f1.Dispose()
                 f1 = New Font("Arial", 12, FontStyle.Regular)
                 Top = Top + 18
                 Buffer = Mid(dr1("Cname") & "", 1, 40)
                 sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                b1.Dispose()
                 b1 = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(50), CInt(Top))
                 e.Graphics.DrawString(Buffer, f1, b1, p1)
@@ -248,10 +250,12 @@ Partial Class RateListform
             Else
                 If dr1("tp") = "item" Then
 
+                    f1.Dispose()
                     f1 = New Font("Arial", 10, FontStyle.Regular)
                     Top = Top + 18
                     Buffer = dr1("sno")
                     sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                    b1.Dispose()
                     b1 = New SolidBrush(Color.Black)
                     ' Serial numbers are right-aligned to end at x = 100.
                     p1 = New Point(CInt(50 + (50 - sz1.Width)), CInt(Top))
@@ -261,18 +265,21 @@ Partial Class RateListform
                     If setupmodule.Setting.Itmcode = "A" Then
                         Buffer = dr1("name")
                         sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                        b1.Dispose()
                         b1 = New SolidBrush(Color.Black)
                         p1 = New Point(CInt(120), CInt(Top))
                         e.Graphics.DrawString(Buffer, f1, b1, p1)
 
                         Buffer = Mid(dr1("Iname") & "", 1, 25)
                         sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                        b1.Dispose()
                         b1 = New SolidBrush(Color.Black)
                         p1 = New Point(CInt(230), CInt(Top))
                         e.Graphics.DrawString(Buffer, f1, b1, p1)
                     Else
                         Buffer = Mid(dr1("Iname") & "", 1, 40)
                         sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                        b1.Dispose()
                         b1 = New SolidBrush(Color.Black)
                         p1 = New Point(CInt(120), CInt(Top))
                         e.Graphics.DrawString(Buffer, f1, b1, p1)
@@ -280,6 +287,7 @@ Partial Class RateListform
 
                     Buffer = Mid(dr1("packing") & "", 1, 20)
                     sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                    b1.Dispose()
                     b1 = New SolidBrush(Color.Black)
                     p1 = New Point(CInt(500), CInt(Top))
                     e.Graphics.DrawString(Buffer, f1, b1, p1)
@@ -288,12 +296,14 @@ Partial Class RateListform
                     ' and 12.5 prints as "12.50".
                     Buffer = Format(Val(dr1("mrp") & String.Empty), "0." & (New String("0"c, setupmodule.Setting.Deci)))
                     sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                    b1.Dispose()
                     b1 = New SolidBrush(Color.Black)
                     p1 = New Point(CInt(595 + (90 - sz1.Width)), CInt(Top))
                     e.Graphics.DrawString(Buffer, f1, b1, p1)
 
                     Buffer = Format(Val(dr1("ratea")), "0." & (New String("0"c, setupmodule.Setting.Deci)))
                     sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
+                    b1.Dispose()
                     b1 = New SolidBrush(Color.Black)
                     p1 = New Point(CInt(695 + (90 - sz1.Width)), CInt(Top))
                     e.Graphics.DrawString(Buffer, f1, b1, p1)
@@ -351,5 +361,8 @@ Partial Class RateListform
             curPage = 1
             e.HasMorePages = False
         End If
+        f1.Dispose()
+        b1.Dispose()
+        ln.Dispose()
     End Sub
 End Class
