@@ -167,11 +167,11 @@ Partial Friend Class RateListform
         Dim f As String = String.Empty
         ' An index value that matches none of these leaves f empty, so rows keep their table
         ' order.
-        If txtPrintIndex.Text = "NAME WISE" Then
+        If txtPrintIndex.Text = "NAME" Then
             f = "billname"
-        ElseIf txtPrintIndex.Text = "COMPANY WISE" Then
+        ElseIf txtPrintIndex.Text = "COMPANY" Then
             f = "sname,billname"
-        ElseIf txtPrintIndex.Text = "TAX WISE" Then
+        ElseIf txtPrintIndex.Text = "TAX" Then
             f = "saltax,taxl,salinex,billname"
         End If
 
