@@ -20,6 +20,8 @@ Partial Friend Class RateListform
             ' Right-aligns the text so it ends at the right rule, x = 50 + cwidth.
             Dim p2 As New Point(50 + (cwidth - PnameSize.Width), 10)
             e.Graphics.DrawString(PName, Pnamefont, brush2, p2)
+            Pnamefont.Dispose()
+            brush2.Dispose()
         End If
         Ypoint = 30
         Dim Companyfont As New Font("Times New Roman", 24, FontStyle.Bold)
@@ -29,37 +31,40 @@ Partial Friend Class RateListform
         ' name starts at 300.
         Dim p As New Point(50 + (cwidth + 50 - compnameW.Width) / 2, Ypoint)
         e.Graphics.DrawString(compname, Companyfont, brush, p)
+        Companyfont.Dispose()
 
         '----------------------  company Address  -------------------% 
         Companyfont = New Font("Arial", 10, FontStyle.Regular)
         Ypoint += 40
         compnameW = New SizeF(e.Graphics.MeasureString(companyadd, Companyfont))
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         p = New Point(50 + (cwidth + 50 - compnameW.Width) / 2, Ypoint)
         e.Graphics.DrawString(companyadd, Companyfont, brush, p)
 
         Ypoint += 20
         compnameW = New SizeF(e.Graphics.MeasureString(companyAdd1, Companyfont))
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         p = New Point(50 + (cwidth + 50 - compnameW.Width) / 2, Ypoint)
         e.Graphics.DrawString(companyAdd1, Companyfont, brush, p)
 
         Ypoint += 20
         compnameW = New SizeF(e.Graphics.MeasureString(compphon, Companyfont))
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         p = New Point(50 + (cwidth + 50 - compnameW.Width) / 2, Ypoint)
         e.Graphics.DrawString(compphon, Companyfont, brush, p)
+        Companyfont.Dispose()
         '----------------------  END  -------------------% 
 
         Ypoint += 30
 
         '----------------------  Report Name  -------------------% 
-        Dim ReportName As String = "P R I C E   L I S T"
+        Dim ReportName As String = "P R I C E  L I S T"
         Companyfont = New Font("Courier New", 14, FontStyle.Bold)
         compnameW = New SizeF(e.Graphics.MeasureString(ReportName, Companyfont))
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         p = New Point(50 + (cwidth + 50 - compnameW.Width) / 2, Ypoint)
-        e.Graphics.DrawString("P R I C E  L I S T", Companyfont, brush, p)
+        e.Graphics.DrawString(ReportName, Companyfont, brush, p)
+        Companyfont.Dispose()
         '----------------------  END  -------------------% 
 
         Dim pen As New Pen(Color.Black, 1)
@@ -113,7 +118,7 @@ Partial Friend Class RateListform
         End If
         txt = header
         compnameW = New SizeF(e.Graphics.MeasureString(txt, Companyfont))
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         p = New Point(50, Ypoint)
         e.Graphics.DrawString(txt, Companyfont, brush, p)
 
@@ -143,10 +148,12 @@ Partial Friend Class RateListform
                 ' The group name is cut to 40 characters and drawn in proportional Arial, so it
                 ' does not follow the header's character grid.
                 txt = Mid(dr("Cname") & "", 1, 40)
-                compnameW = New SizeF(e.Graphics.MeasureString(txt, New Font("Arial", 10, FontStyle.Regular)))
-                brush = New SolidBrush(Color.Black)
-                p = New Point(50, Ypoint)
-                e.Graphics.DrawString(txt, New Font("Arial", 10, FontStyle.Regular), brush, p)
+                Using groupfont As New Font("Arial", 10, FontStyle.Regular)
+                    compnameW = New SizeF(e.Graphics.MeasureString(txt, groupfont))
+                    brush.Color = Color.Black
+                    p = New Point(50, Ypoint)
+                    e.Graphics.DrawString(txt, groupfont, brush, p)
+                End Using
 
             ElseIf dr("tp") = "item" Then
                 Ypoint += 18
@@ -220,7 +227,7 @@ Partial Friend Class RateListform
                 ' their own Arial font inline so that Companyfont is left alone. Because the font
                 ' is monospaced, each item character sits under the same header character.
                 compnameW = New SizeF(e.Graphics.MeasureString(txt, Companyfont))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 p = New Point(50, Ypoint)
                 e.Graphics.DrawString(txt, Companyfont, brush, p)
 
@@ -246,10 +253,11 @@ Partial Friend Class RateListform
             e.HasMorePages = True
             curPage += 1
             Ypoint = Ypoint + 10
+            Companyfont.Dispose()
             Companyfont = New Font("Arial", 10, FontStyle.Regular)
             txt = "Continue on Page " & curPage
             compnameW = New SizeF(e.Graphics.MeasureString(txt, Companyfont))
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             p = New Point(50 + (cwidth - compnameW.Width), Ypoint)
             e.Graphics.DrawString(txt, Companyfont, brush, p)
         Else
@@ -269,7 +277,7 @@ Partial Friend Class RateListform
                     mystr = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 mystrSize = New SizeF(e.Graphics.MeasureString(mystr, endfont))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 p = New Point(50, Ypoint)
                 e.Graphics.DrawString(mystr, endfont, brush, p)
             End If
@@ -278,8 +286,13 @@ Partial Friend Class RateListform
             curRow = 1
             curPage = 1
             e.HasMorePages = False
+            endfont.Dispose()
+            mybrush.Dispose()
 
         End If
+        pen.Dispose()
+        Companyfont.Dispose()
+        brush.Dispose()
     End Sub
 
 
