@@ -148,10 +148,13 @@ Partial Class RateListform
         Dim connection As OleDb.OleDbConnection = New OleDb.OleDbConnection()
         connection.ConnectionString = connectionString
         connection.Open()
-        da = New OleDb.OleDbDataAdapter(selq, connection)
-        myDt = New DataTable
-        da.Fill(myDt)
-        connection.Close()
+        Try
+            da = New OleDb.OleDbDataAdapter(selq, connection)
+            myDt = New DataTable
+            da.Fill(myDt)
+        Finally
+            connection.Close()
+        End Try
         Dim j As Integer = 0
         ' Replaces the placeholder 0 from the query with a 0-based position in fetch order, so
         ' each row carries its original index.
