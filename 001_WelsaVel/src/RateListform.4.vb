@@ -389,11 +389,12 @@ Partial Friend Class RateListform
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         If meLoadAs = "datewise" Then
 
             If myWork = "insert" Then
-                Dim cmd7 As New OleDbCommand()
+                Using cmd7 As New OleDbCommand()
                 cmd7.Connection = cn
                 ' The sixteen placeholders follow the column list in order, so a column added to
                 ' the list needs its value added at the matching position below.
@@ -420,8 +421,9 @@ Partial Friend Class RateListform
                 cmd7.Parameters.AddWithValue("@srno", SrNo)
                 cmd7.Parameters.AddWithValue("@syncs", "N")
                 cmd7.ExecuteNonQuery()
+                End Using
             Else
-                Dim cmd8 As New OleDbCommand()
+                Using cmd8 As New OleDbCommand()
                 cmd8.Connection = cn
                 ' OleDb binds the ? placeholders by position and ignores the parameter names, so
                 ' the values must be added in the order the placeholders appear. syncs is set as a
@@ -443,6 +445,7 @@ Partial Friend Class RateListform
                 cmd8.Parameters.AddWithValue("@code", myItemCode)
                 cmd8.Parameters.AddWithValue("@srno", SrNo)
                 cmd8.ExecuteNonQuery()
+                End Using
             End If
 
         ElseIf meLoadAs = "all" Then
@@ -454,7 +457,7 @@ Partial Friend Class RateListform
                     ' Rows whose check cell was never set compare as not True and are skipped.
                     If row.Cells("check").Value = True Then
 
-                        Dim cmd9 As New OleDbCommand()
+                        Using cmd9 As New OleDbCommand()
                         cmd9.Connection = cn
                         ' Every write path sets syncs to 'N' along with the new values.
                         cmd9.CommandText = "Update items Set syncs='N',ratea=?,rateb=?,ratec=?,rated=?,ratee=?,ratef=?,rateg=?,rateh=?,ratei=?,mrp=?,prate=?,lprate=? WHERE code= ?"
@@ -472,12 +475,13 @@ Partial Friend Class RateListform
                         cmd9.Parameters.AddWithValue("@lprate", Val(txtCost.Text))
                         cmd9.Parameters.AddWithValue("@code", Val(row.Cells("code").Value))
                         cmd9.ExecuteNonQuery()
+                        End Using
                     End If
 
                 Next
             Else
 
-                Dim cmd9 As New OleDbCommand()
+                Using cmd9 As New OleDbCommand()
                 cmd9.Connection = cn
                 cmd9.CommandText = "Update items Set syncs='N',ratea=?,rateb=?,ratec=?,rated=?,ratee=?,ratef=?,rateg=?,rateh=?,ratei=?,mrp=?,prate=?,lprate=? WHERE code=  ?"
                 cmd9.Parameters.AddWithValue("@ratea", Val(txtArate.Text))
@@ -494,10 +498,14 @@ Partial Friend Class RateListform
                 cmd9.Parameters.AddWithValue("@lprate", Val(txtCost.Text))
                 cmd9.Parameters.AddWithValue("@code", myItemCode)
                 cmd9.ExecuteNonQuery()
+                End Using
 
             End If
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+            cn.Dispose()
+        End Try
 
         ' The grid is refreshed only after the connection is closed, so it shows the values just
         ' written.
