@@ -94,8 +94,11 @@ Partial Class RateListform
         cmd = New OleDbCommand(sqlstr, con1)
         cmd.Parameters.AddWithValue("@code", myItemCode)
         cmd.Parameters.AddWithValue("@srno", SrNo)
-        cmd.ExecuteNonQuery()
-        con1.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            con1.Close()
+        End Try
         DGV.Rows.RemoveAt(DgvSrno)
     End Sub
 
@@ -159,8 +162,11 @@ Partial Class RateListform
                     Dim da1 As New OleDbDataAdapter(Qrystring, cn1)
                     da1.SelectCommand.Parameters.AddWithValue("@code", myItemCode)
                     Dim DsBatch As New DataSet
-                    da1.Fill(DsBatch, "batch")
-                    cn1.Close()
+                    Try
+                        da1.Fill(DsBatch, "batch")
+                    Finally
+                        cn1.Close()
+                    End Try
 
                     ' If any batch qualifies, editing goes to Batchform instead of the rate
                     ' editor. meLoadFrom records this form and mode as the caller.
