@@ -40,7 +40,7 @@ Partial Friend Class RateListform
         e.Graphics.DrawString(compphon, f, textBrush, pA)
         y += 30
         f = New Font("Courier New", 14, FontStyle.Bold)
-        textSize = CType(e.Graphics.MeasureString("P R I C E   L I S T", f), SizeF)
+        textSize = CType(e.Graphics.MeasureString("P R I C E  L I S T", f), SizeF)
         textBrush = New SolidBrush(Color.Black)
         pA = New Point(50 + (800 - textSize.Width) / 2, y)
         e.Graphics.DrawString("P R I C E  L I S T", f, textBrush, pA)
@@ -167,7 +167,7 @@ Partial Friend Class RateListform
                 pA = New Point(595 + (90 - textSize.Width), y)
                 e.Graphics.DrawString(s, f, textBrush, pA)
 
-                s = Format(Val(drr("ratea")), "0." & New String("0", Setting.Deci))
+                s = Format(Val(drr("ratea") & String.Empty), "0." & New String("0", Setting.Deci))
                 textSize = CType(e.Graphics.MeasureString(s, f), SizeF)
                 textBrush = New SolidBrush(Color.Black)
                 pA = New Point(695 + (90 - textSize.Width), y)
