@@ -100,8 +100,11 @@ Public Class ReArrangeBillNoForm
         Else
             If txtTask.Text = "RE-ARRANGE" And txtType.Text = "UPDATE MY BILL NUMBER" Then
                 Enabled = False
-                Call _Do()
-                Enabled = True
+                Try
+                    Call _Do()
+                Finally
+                    Enabled = True
+                End Try
                 txtTask.Focus()
                 Exit Sub
             End If
@@ -138,6 +141,8 @@ Public Class ReArrangeBillNoForm
         pleasewaitform.Refresh()
         Dim mainConnection As New OleDb.OleDbConnection
         mainConnection.ConnectionString = connectionString
+        Dim mainTrans As OleDb.OleDbTransaction = Nothing
+        Try
         mainConnection.Open()
         Dim mainCommamd As OleDb.OleDbCommand
         mainCommamd = New OleDb.OleDbCommand
@@ -147,11 +152,13 @@ Public Class ReArrangeBillNoForm
             ' within the same day. Changing it reorders every bill.
             mainCommamd.CommandText = "select vcn,date,voucher from mdis where type='S' and account='Y' order by year(date),month(date),day(date),VCN "
         ElseIf txtDoFor.Text = "JOB" Then
-            mainCommamd.CommandText = "select challan,chdate,voucher from mdis where type='J' and account='N' order by year(chdate),month(chdate),day(chdate),challan "
+            ' A job keeps its number in challan (vcn is empty), as in transactionform's challan renumbering.
+            mainCommamd.CommandText = "select challan AS vcn,challan,chdate,voucher from mdis where type='J' and account='N' order by year(chdate),month(chdate),day(chdate),challan "
         End If
         Dim mainDA As New OleDb.OleDbDataAdapter(mainCommamd)
         Dim mainDT As DataTable = New DataTable
         mainDA.Fill(mainDT)
+        mainTrans = mainConnection.BeginTransaction()
         Dim NewVcn As String = String.Empty
         Dim SerialNo As Double = 1
         For Each _DTROW As DataRow In mainDT.Rows
@@ -169,13 +176,16 @@ Public Class ReArrangeBillNoForm
             ' The old vcn is part of the match, so only the row still holding the number read
             ' above is renamed.
             mainCommamd.CommandText = "UPDATE mdis SET transfer='',vcn=? where voucher=" & _DTROW("voucher") & " and vcn=?"
+            If txtDoFor.Text = "JOB" Then mainCommamd.CommandText = "UPDATE mdis SET transfer='',challan=? where voucher=" & _DTROW("voucher") & " and challan=?"
             mainCommamd.Parameters.AddWithValue("@newvcn", NewVcn)
             mainCommamd.Parameters.AddWithValue("@vcn", _DTROW("vcn"))
             mainCommamd.Connection = mainConnection
+            mainCommamd.Transaction = mainTrans
             mainCommamd.ExecuteNonQuery()
 
             mainCommamd = New OleDb.OleDbCommand
             mainCommamd.Connection = mainConnection
+            mainCommamd.Transaction = mainTrans
             mainCommamd.CommandText = "UPDATE dis SET vcn=? where voucher=" & _DTROW("voucher") & " and vcn=?"
             mainCommamd.Parameters.AddWithValue("@newvcn", NewVcn)
             mainCommamd.Parameters.AddWithValue("@vcn", _DTROW("vcn"))
@@ -183,6 +193,7 @@ Public Class ReArrangeBillNoForm
 
             mainCommamd = New OleDb.OleDbCommand
             mainCommamd.Connection = mainConnection
+            mainCommamd.Transaction = mainTrans
             ' The linked voucher, pending and adjustment rows follow the bill by voucher id, so
             ' they take the new number whatever they held before.
             mainCommamd.CommandText = "UPDATE vouchers SET ordno1='',remark = ? where voucher=" & _DTROW("voucher")
@@ -191,12 +202,14 @@ Public Class ReArrangeBillNoForm
 
             mainCommamd = New OleDb.OleDbCommand
             mainCommamd.Connection = mainConnection
+            mainCommamd.Transaction = mainTrans
             mainCommamd.CommandText = "update pendings set vcn=? where voucher=" & _DTROW("voucher")
             mainCommamd.Parameters.AddWithValue("@vcn", NewVcn)
             mainCommamd.ExecuteNonQuery()
 
             mainCommamd = New OleDb.OleDbCommand
             mainCommamd.Connection = mainConnection
+            mainCommamd.Transaction = mainTrans
             ' Pend rows are renamed both where this bill is the voucher and where it is the
             ' adjusting voucher.
             mainCommamd.CommandText = "update pend set vcn=? where voucher=" & _DTROW("voucher") & " or adjvoucher=" & _DTROW("voucher")
@@ -204,10 +217,17 @@ Public Class ReArrangeBillNoForm
             mainCommamd.ExecuteNonQuery()
             SerialNo = SerialNo + 1
         Next
+        mainTrans.Commit()
+        mainTrans = Nothing
+        Catch
+        If mainTrans IsNot Nothing Then mainTrans.Rollback()
+        Throw
+        Finally
         mainConnection.Close()
 
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Changes or adds a prefix on sale bill numbers and carries the new number into every linked
@@ -240,7 +260,7 @@ Public Class ReArrangeBillNoForm
         For Each _DTROW As DataRow In mainDT.Rows
             If txtSearies.Text.Trim.Length > 0 Then
                 ' For example, series "AB" and new text "XY" turn "AB0001" into "XY0001".
-                NewVcn = Replace(_DTROW("vcn"), txtSearies.Text, txtAddChange.Text, 1, Len(txtSearies.Text))
+                NewVcn = txtAddChange.Text & Mid(_DTROW("vcn"), Len(txtSearies.Text) + 1)
             Else
                 ' With no series, the new text is put in front of the old number, so "S/" turns
                 ' "000123" into "S/000123".
@@ -362,8 +382,8 @@ Public Class ReArrangeBillNoForm
     End Sub
 
     ''' <summary>
-    ''' Changes or adds a prefix on the numbers of the chosen voucher book. Only the six voucher
-    ''' books have a query here.
+    ''' Changes or adds a prefix on the numbers of the chosen voucher book or of the output tax
+    ''' entries.
     ''' </summary>
     Private Sub _Do_uPDATE_Voucher()
         pleasewaitform.lblMsg1.Text = txtTask.Text
@@ -391,6 +411,8 @@ Public Class ReArrangeBillNoForm
             mainCommamd.CommandText = "select vchno,e_date,voucher from vouchers where book='D' order by year(e_date),month(e_date),day(e_date),vchno "
         ElseIf txtDoFor.Text = "CREDIT NOTE" Then
             mainCommamd.CommandText = "select vchno,e_date,voucher from vouchers where book='E' order by year(e_date),month(e_date),day(e_date),vchno "
+        ElseIf txtDoFor.Text = "OUTPUT GST ENTRY NO" Then
+            mainCommamd.CommandText = "select vcn AS vchno,pdate AS e_date,voucher from gstdetail where mybook='O' order by year(pdate),month(pdate),day(pdate),vcn "
         End If
 
         Dim mainDA As New OleDb.OleDbDataAdapter(mainCommamd)
@@ -400,10 +422,25 @@ Public Class ReArrangeBillNoForm
         Dim SerialNo As Double = 1
         For Each _DTROW As DataRow In mainDT.Rows
             If txtSearies.Text.Trim.Length > 0 Then
-                NewVcn = Replace(_DTROW("vchno"), txtSearies.Text, txtAddChange.Text, 1, Len(txtSearies.Text))
+                If Not CStr(_DTROW("vchno")).StartsWith(txtSearies.Text, StringComparison.Ordinal) Then Continue For
+                NewVcn = txtAddChange.Text & Mid(_DTROW("vchno"), Len(txtSearies.Text) + 1)
             Else
                 NewVcn = txtAddChange.Text & _DTROW("vchno")
             End If
+            If txtDoFor.Text = "OUTPUT GST ENTRY NO" Then
+                mainCommamd = New OleDb.OleDbCommand
+                mainCommamd.CommandText = "UPDATE GSTDETAIL SET vcn=? where voucher=" & _DTROW("voucher") & " and vcn=?"
+                mainCommamd.Parameters.AddWithValue("@newvcn", NewVcn)
+                mainCommamd.Parameters.AddWithValue("@vcn", _DTROW("vchno"))
+                mainCommamd.Connection = mainConnection
+                mainCommamd.ExecuteNonQuery()
+
+                mainCommamd = New OleDb.OleDbCommand
+                mainCommamd.CommandText = "UPDATE vouchers SET vchno=? where voucher=" & _DTROW("voucher") & " "
+                mainCommamd.Parameters.AddWithValue("@vchno", NewVcn)
+                mainCommamd.Connection = mainConnection
+                mainCommamd.ExecuteNonQuery()
+            Else
             mainCommamd = New OleDb.OleDbCommand
             ' A voucher with several lines appears once per line here. The first pass renames all
             ' its lines through the old-number match, so later rows for the same voucher match
@@ -413,6 +450,7 @@ Public Class ReArrangeBillNoForm
             mainCommamd.Parameters.AddWithValue("@vchno", _DTROW("vchno"))
             mainCommamd.Connection = mainConnection
             mainCommamd.ExecuteNonQuery()
+            End If
             SerialNo = SerialNo + 1
         Next
         mainConnection.Close()
