@@ -115,12 +115,14 @@ Partial Public Class RentReportsForm
                 ' Right-aligns the serial in a 30-wide column that ends at x = 80.
                 sp = New Point(50 + ((30 - sl.Width)), Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
 
                 desti = repDr("challan")
                 sl = New SizeF(e.Graphics.MeasureString(desti, newFont))
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(120, Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
 
                 ' Entry dates print with a two-digit year and payment dates with a four-digit
                 ' year.
@@ -129,6 +131,7 @@ Partial Public Class RentReportsForm
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(250, Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
 
 
                 desti = repDr("lname") & "  (" & repDr("mobile") & ")"
@@ -136,6 +139,8 @@ Partial Public Class RentReportsForm
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(400, Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
+                newFont.Dispose()
 
             ElseIf repDr("tp") = "sub" Then
                 newFont = New Font("Arial", 10, FontStyle.Italic)
@@ -147,12 +152,14 @@ Partial Public Class RentReportsForm
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(50 + ((50 - sl.Width)), Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
 
                 desti = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yyyy")
                 sl = New SizeF(e.Graphics.MeasureString(desti, newFont))
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(150, Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
 
                 ' With Deci = 2 the pattern is "0.00", so 1234.5 prints as 1234.50.
                 desti = Format(Val(repDr("amountp")), "0." & New String("0"c, Setting.Deci))
@@ -160,12 +167,15 @@ Partial Public Class RentReportsForm
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(300 + ((100 - sl.Width)), Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
 
                 desti = repDr("lname")
                 sl = New SizeF(e.Graphics.MeasureString(desti, newFont))
                 sb = New SolidBrush(Color.Black)
                 sp = New Point(700 + ((100 - sl.Width)), Y)
                 e.Graphics.DrawString(desti, newFont, sb, sp)
+                sb.Dispose()
+                newFont.Dispose()
                 ' Only payment rows feed the total, and the sum carries over from earlier pages.
                 amt += Val(repDr("amountp"))
 
