@@ -127,6 +127,7 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(50 + (30 - stringSize.Width), curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
 
                 stringToPrint = repDr("challan")
                 stringSize = New SizeF()
@@ -134,6 +135,7 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(120, curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
 
                 stringToPrint = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yy")
                 stringSize = New SizeF()
@@ -141,6 +143,7 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(250, curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
 
                 stringToPrint = repDr("lname") & "  (" & repDr("mobile") & ")"
                 stringSize = New SizeF()
@@ -148,6 +151,8 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(400, curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
+                stringFont.Dispose()
 
 
             ElseIf repDr("tp") = "sub" Then
@@ -161,6 +166,7 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(50 + (50 - stringSize.Width), curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
 
                 stringToPrint = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yyyy")
                 stringSize = New SizeF()
@@ -168,6 +174,7 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(150, curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
 
                 stringToPrint = Format(Val(repDr("amountp")), "0." & New String("0", Setting.Deci))
                 stringSize = New SizeF()
@@ -175,6 +182,7 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(300 + (100 - stringSize.Width), curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
 
 
                 stringToPrint = repDr("lname")
@@ -183,6 +191,8 @@ Partial Public Class RentReportsForm
                 stringFormat = New SolidBrush(Color.Black)
                 stringPosition = New Point(700 + (100 - stringSize.Width), curY)
                 e.Graphics.DrawString(stringToPrint, stringFont, stringFormat, stringPosition)
+                stringFormat.Dispose()
+                stringFont.Dispose()
 
                 amt = amt + Val(repDr("amountp"))
 
