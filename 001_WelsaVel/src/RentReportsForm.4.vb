@@ -117,47 +117,48 @@ Partial Public Class RentReportsForm
         For I As Integer = curRow To repDt.Rows.Count
             repDr = repDt.Rows(I - 1)
 
+            MyFont.Dispose()
             MyFont = New Font("Arial", 10, FontStyle.Regular)
             cnt = cnt + 1
             CurrentY = CurrentY + 18
 
             MyValue = repDr("sno")
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(50, CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
 
             MyValue = repDr("challan")
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(120, CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
 
             MyValue = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yy")
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(250, CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
 
             MyValue = Format(Val(repDr("amountp")), "0." & New String("0"c, Setting.Deci))
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(400 + (100 - MySize.Width), CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
             MyValue = Format(Val(repDr("othamt1")), "0." & New String("0"c, Setting.Deci))
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(500 + (100 - MySize.Width), CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
 
             MyValue = Format(Val(repDr("cash")), "0." & New String("0"c, Setting.Deci))
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(600 + (100 - MySize.Width), CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
             MyValue = Format(Val(repDr("final")), "0." & New String("0"c, Setting.Deci))
             MySize = New SizeF(e.Graphics.MeasureString(MyValue, MyFont))
-            MyBrush = New SolidBrush(Color.Black)
+            MyBrush = DirectCast(Brushes.Black, SolidBrush)
             MyPoint = New Point(700 + (100 - MySize.Width), CurrentY)
             e.Graphics.DrawString(MyValue, MyFont, MyBrush, MyPoint)
 
@@ -171,6 +172,7 @@ Partial Public Class RentReportsForm
                 Exit For
             End If
         Next
+        MyFont.Dispose()
         CurrentY = CurrentY + 25
         MyPoint = New Point(50, CurrentY)
         ToPoint = New Point(800, CurrentY)
@@ -284,6 +286,7 @@ Partial Public Class RentReportsForm
         Dim MyConnection As New OleDbConnection
         MyConnection.ConnectionString = connectionString
         MyConnection.Open()
+        Try
         Dim MyCommand As New OleDbCommand()
         MyCommand.Connection = MyConnection
         MyCommand.CommandText = q
@@ -348,7 +351,9 @@ Partial Public Class RentReportsForm
                 End With
             End If
         Next
+        Finally
         MyConnection.Close()
+        End Try
         totalPage = repDt.Rows.Count / rowPerPage
         If (totalPage * rowPerPage) < repDt.Rows.Count Then totalPage = totalPage + 1
         amt = 0
