@@ -136,25 +136,25 @@ Partial Public Class RentReportsForm
             ' the totals. "main" is a customer heading, "sub" an item with its delivery and return
             ' times, and "line" a separator.
             If repDr("tp") = "amo" Then
-                fnt = New Font("Arial", 11, FontStyle.Bold)
+                fnt.Dispose() : fnt = New Font("Arial", 11, FontStyle.Bold)
                 item += 1
                 current_Y += 18
 
                 str = repDr("sno")
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(50 + (30 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
                 str = repDr("challan")
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(120, current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
                 str = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yy")
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(250, current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
@@ -162,25 +162,25 @@ Partial Public Class RentReportsForm
                 ' "0.00", so 12.5 prints as "12.50".
                 str = Format(Val(repDr("amountp")), "0." + New String("0", Setting.Deci))
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(400 + (100 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
                 str = Format(Val(repDr("othamt1")), "0." + New String("0", Setting.Deci))
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(500 + (100 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
                 str = Format(Val(repDr("cash")), "0." + New String("0", Setting.Deci))
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(600 + (100 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
                 str = Format(Val(repDr("final")), "0." + New String("0", Setting.Deci))
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(700 + (100 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
@@ -190,43 +190,45 @@ Partial Public Class RentReportsForm
                 due = due + Val(repDr("final"))
 
             ElseIf repDr("tp") = "main" Then
-                fnt = New Font("Arial", 11, FontStyle.Bold)
+                fnt.Dispose() : fnt = New Font("Arial", 11, FontStyle.Bold)
                 item += 1
                 current_Y += 18
                 str = repDr("lname") & "  (" & repDr("mobile") & ")"
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(120, current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
             ElseIf repDr("tp") = "sub" Then
-                fnt = New Font("Arial", 10, FontStyle.Italic)
+                fnt.Dispose() : fnt = New Font("Arial", 10, FontStyle.Italic)
                 item += 1
                 current_Y += 18
 
                 str = repDr("sno")
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(50 + (50 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
 
                 str = repDr("billname") & "  (" & repDr("batch") & ")"
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(120, current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
                 str = Format(Convert.ToDateTime(repDr("deldate")), "dd-MM-yy  hh:mm tt")
                 ' Measured with the same bold font it is drawn with, so the right edge lands at
                 ' 650.
-                sze = e.Graphics.MeasureString(str, New Font("Arial", 11, FontStyle.Bold))
-                brs = New SolidBrush(Color.Black)
+                Using boldFnt As New Font("Arial", 11, FontStyle.Bold)
+                sze = e.Graphics.MeasureString(str, boldFnt)
+                brs.Color = Color.Black
                 pnt = New Point(550 + (100 - sze.Width), current_Y)
-                e.Graphics.DrawString(str, New Font("Arial", 11, FontStyle.Bold), brs, pnt)
+                e.Graphics.DrawString(str, boldFnt, brs, pnt)
+                End Using
 
                 str = Format(Convert.ToDateTime(repDr("recdate")), "dd-MM-yy  hh:mm tt")
                 sze = e.Graphics.MeasureString(str, fnt)
-                brs = New SolidBrush(Color.Black)
+                brs.Color = Color.Black
                 pnt = New Point(700 + (100 - sze.Width), current_Y)
                 e.Graphics.DrawString(str, fnt, brs, pnt)
 
@@ -266,6 +268,7 @@ Partial Public Class RentReportsForm
             pnt = New Point(50 + (750 - sze.Width), current_Y)
             e.Graphics.DrawString(str, fnt, brs, pnt)
             ' Leaving here keeps the totals and the footer off every page except the last.
+            fnt.Dispose() : brs.Dispose() : p.Dispose()
             Exit Sub
         End If
 
@@ -334,6 +337,7 @@ Partial Public Class RentReportsForm
         End If
 
         ' Ends the print job after the totals page.
+        fnt.Dispose() : brs.Dispose() : p.Dispose()
         e.HasMorePages = False
     End Sub
 End Class
