@@ -67,6 +67,7 @@ Partial Public Class RentReportsForm
 
         mconn.ConnectionString = connectionString
         mconn.Open()
+        Try
 
         mcmd = New OleDbCommand
         mcmd.Connection = mconn
@@ -149,7 +150,9 @@ Partial Public Class RentReportsForm
 
             End If
         Next
-        mconn.Close()
+        Finally
+            mconn.Close()
+        End Try
 
         ' Rounds up. For example, 100 rows at 45 per page gives 3 pages.
         totalPage = repDt.Rows.Count / rowPerPage
