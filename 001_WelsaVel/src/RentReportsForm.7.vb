@@ -336,7 +336,9 @@ Partial Public Class RentReportsForm
         Dim mcm As OleDbCommand
         mcn.ConnectionString = connectionString
 
+        Dim dtable As New DataTable
         mcn.Open()
+        Try
         mcm = New OleDbCommand
         mcm.Connection = mcn
         mcm.CommandText = qr
@@ -349,6 +351,8 @@ Partial Public Class RentReportsForm
         Next
         If vch.Length > 0 Then
             vch = Mid(vch, 1, Len(vch) - 1)
+        Else
+            vch = "NULL"
         End If
         qr = "select sum(d.qty)as qty,i.billname from dis as d,items as i where i.code=d.code and d.voucher in(" & vch & ") and d.clmqty='1' and d.mfd>=? and d.mfd<=? group by d.code,i.billname"
         mcm = New OleDbCommand()
@@ -357,9 +361,10 @@ Partial Public Class RentReportsForm
         mcm.Parameters.AddWithValue("@df", Convert.ToDateTime(Format(repDateFrom, "dd-MM-yyyy") & " 00:00"))
         mcm.Parameters.AddWithValue("@dt", Convert.ToDateTime(Format(repDateTo, "dd-MM-yyyy") & " 23:59"))
         Dim da As New OleDbDataAdapter(mcm)
-        Dim dtable As New DataTable
         da.Fill(dtable)
+        Finally
         mcn.Close()
+        End Try
         Dim sno As Double = 0
         Dim pckrem As String = String.Empty
         For Each dr As DataRow In dtable.Rows
