@@ -208,15 +208,11 @@ Public Class ReporSearchFormatForm
     End Sub
 
     Private Sub txtDateFrom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtDateFrom.KeyDown
-        ' This runs on every key, not only Enter, and rewrites the box from dtpFrom each time, so
-        ' after any key press the box holds the picker's date.
-        txtDateFrom.Text = Format(dtpFrom.Value, "dd-MM-yyyy")
+        ' The typed date stays in the box; dtpFrom only fills it when a date is picked there.
         If e.KeyCode = Keys.Enter Then txtDateTo.Focus()
     End Sub
 
     Private Sub txtDateTo_KeyDown(sender As Object, e As KeyEventArgs) Handles txtDateTo.KeyDown
-        ' As with the From box, every key press rewrites this box from dtpTo.
-        txtDateTo.Text = Format(dtpTo.Value, "dd-MM-yyyy")
         If e.KeyCode = Keys.Enter Then txtReportDetail.Focus()
     End Sub
 End Class
