@@ -52,6 +52,7 @@ Public Class RoomMasterForm
 
         myPickconnection.ConnectionString = connectionString
         myPickconnection.Open()
+        Try
 
         ' Checks the ipd table for any admission holding this room's id.
         myPickQuery = "select id from ipd WHERE roomid=?"
@@ -77,7 +78,9 @@ Public Class RoomMasterForm
             DGV.Focus()
         End If
 
-        myPickconnection.Close()
+        Finally
+            myPickconnection.Close()
+        End Try
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -322,6 +325,7 @@ Public Class RoomMasterForm
                 btnDelete.Enabled = True
                 DGV.Enabled = True
                 DGV.Focus()
+                btnSave.Enabled = False
             Else
                 MsgBox("Name Blank Not Allowed")
                 panelDetail.Enabled = False
@@ -345,7 +349,9 @@ Public Class RoomMasterForm
         strQuery = String.Empty
 
         myConnection.ConnectionString = connectionString
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Return
         myConnection.Open()
+        Try
         strQuery = "select id from roomtype where rtname=? "
         myDataAdapter = New OleDbDataAdapter(strQuery, myConnection)
         myDataAdapter.SelectCommand.Parameters.AddWithValue("@rtname", cmbRoomType.Text)
@@ -419,7 +425,9 @@ Public Class RoomMasterForm
                 .ExecuteNonQuery()
             End With
         End If
-        myConnection.Close()
+        Finally
+            myConnection.Close()
+        End Try
     End Sub
 
 End Class
