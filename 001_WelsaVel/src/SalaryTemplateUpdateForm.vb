@@ -103,7 +103,7 @@ Public Class SalaryTemplateUpdateForm
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         Try
-            Dim conn As New OleDb.OleDbConnection
+            Using conn As New OleDb.OleDbConnection
             conn.ConnectionString = connectionString
             conn.Open()
             Dim comm As New OleDb.OleDbCommand
@@ -114,16 +114,18 @@ Public Class SalaryTemplateUpdateForm
                 ' row updates every table row sharing those four values. OleDb binds "?" by
                 ' position: the AddWithValue calls must stay in this order, and their names are
                 ' ignored.
-                comm.CommandText = "update salTemplate set eHead=?,eFormula=? where eno=? and etype=? and eHead=? and eFormula=? "
+                comm.CommandText = "update salTemplate set eHead=?,eFormula=? where eno=? and etype=? and eHead=? and (eFormula=? or (eFormula is null and ?='')) "
                 comm.Parameters.AddWithValue("@a", DRow.Cells("colHead").Value)
                 comm.Parameters.AddWithValue("@b", DRow.Cells("colFormula").Value & String.Empty)
                 comm.Parameters.AddWithValue("@c", DRow.Cells("colSno").Value)
                 comm.Parameters.AddWithValue("@d", DRow.Cells("colType").Value)
                 comm.Parameters.AddWithValue("@e", DRow.Cells("ehead").Value)
                 comm.Parameters.AddWithValue("@f", DRow.Cells("eFormula").Value)
+                comm.Parameters.AddWithValue("@g", DRow.Cells("eFormula").Value)
                 comm.ExecuteNonQuery()
             Next
             conn.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show("Please enter proper Value", "Value  Required", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
