@@ -54,7 +54,7 @@ Partial Public Class SaleImportForm
                 OrderSelectFromImportDatabase.CommandText = "select s.invoicedt as invdate,s.invoicenumber as invno,s.invoicenumber as voucher,s.totNetAmt as netamt,r.customername as lname,'' as ladd,m.salesmanname as mrname from InvoiceHeader as s,customer as r,salesman as m WHERE s.invoiceDt>=? and s.invoiceDt<=? and r.customercode=s.customercode and m.salesmancode=s.salesmancode"
             ElseIf meLoadAs = "sale" Then
                 ' remark4 and remark3 are selected only when ImportSaleAmul_ImportKeySale is "Y".
-                ' The grid loop reads them under the same test, so the two conditions must change
+                ' The grid loop reads them under the same test when the loaded table has them, so the two conditions must change
                 ' together.
                 OrderSelectFromImportDatabase.CommandText = "select s.salinvdate as invdate,s.salinvno as invno,s.salid as voucher,s.salnetamt as netamt,r.rtrname as lname,r.rtradd1 as ladd,m.smname as mrname" & IIf(meLoadAs = "sale" And Setting.ImportSaleAmul_ImportKeySale = "Y", ",s.salinvKey as remark4,s.salinvref as remark3", "") & " from salesInvoice as s,retailer as r,salesman as m WHERE s.salInvDate>=? and s.salInvDate<=? and r.rtrid=s.rtrid and m.smid=s.smid"
             ElseIf meLoadAs = "purchase" Then
@@ -303,7 +303,7 @@ Partial Public Class SaleImportForm
                         DGV.Rows(DGV.Rows.Count - 1).Cells("duedays").Value = 0
                         DGV.Rows(DGV.Rows.Count - 1).Cells("mrname").Value = Rdr("mrname")
                         DGV.Rows(DGV.Rows.Count - 1).Cells("ono").Value = Replace(Rdr("voucher"), "'", "")
-                        If meLoadAs = "sale" And Setting.ImportSaleAmul_ImportKeySale = "Y" Then
+                        If meLoadAs = "sale" And Setting.ImportSaleAmul_ImportKeySale = "Y" AndAlso ds.Tables("order").Columns.Contains("remark4") AndAlso ds.Tables("order").Columns.Contains("remark3") Then
                             DGV.Rows(DGV.Rows.Count - 1).Cells("remark4").Value = Rdr("remark4")
                             DGV.Rows(DGV.Rows.Count - 1).Cells("remark3").Value = Rdr("remark3")
                         End If
