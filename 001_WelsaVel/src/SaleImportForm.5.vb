@@ -277,7 +277,7 @@ Partial Public Class SaleImportForm
             mainform.Enabled = True
             mainform.Activate()
             mainform.Buttons.Button0.Focus()
-        ElseIf e.KeyCode = Keys.Enter Then
+        ElseIf e.KeyCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
             lblTitleItem.Text = "Number: " & DGV("orderno", DGV.CurrentRow.Index).Value & "     Date: " & DGV("orderdate", DGV.CurrentRow.Index).Value
             ' The order grid stays disabled while the item panel is open. Escape in the item grid
             ' enables it again.
@@ -287,7 +287,7 @@ Partial Public Class SaleImportForm
             DGV_ITEM_SelectionChanged(DGV_ITEM, New EventArgs)
             ' Marked as handled so the grid does not also act on the Enter.
             e.Handled = True
-        ElseIf e.KeyCode = Keys.F2 Then
+        ElseIf e.KeyCode = Keys.F2 AndAlso DGV.CurrentRow IsNot Nothing Then
             DGV.Enabled = False
             panelFooter.Enabled = False
             Shadow("amount")
