@@ -5,6 +5,7 @@ Partial Public Class SaleImportForm
 
     Private Sub btnDownloadOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadOrder.Click
         Me.Enabled = False
+        Try
         Shadow("message")
         Dim invno As String
         If meLoadFor = "Pidilite" Or meLoadFor = "Kwality" Or meLoadFor = "BRITANIA" Or meLoadFor = "HeeraDms" Or meLoadFor = "Perfetti" Or meLoadFor = "PEPSICO" Then
@@ -282,6 +283,12 @@ Partial Public Class SaleImportForm
 
         panelMessage.Visible = False
         panelShadow.Visible = False
+        Catch
+            Me.Enabled = True
+            panelMessage.Visible = False
+            panelShadow.Visible = False
+            Throw
+        End Try
     End Sub
 
     Private Sub btnClearMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearMessage.Click
