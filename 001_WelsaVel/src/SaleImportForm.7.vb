@@ -52,14 +52,22 @@ Partial Public Class SaleImportForm
         Dim ConMapParty As New OleDbConnection
         ConMapParty.ConnectionString = connectionString
 
-        ConMapParty.Open()
-        daMapParty = New OleDb.OleDbDataAdapter(SQL, ConMapParty)
-        daMapParty.SelectCommand.Parameters.AddWithValue("@mappartyname", mapName)
-        daMapParty.SelectCommand.Parameters.AddWithValue("@mappartyadd", mapAdd)
-        daMapParty.SelectCommand.Parameters.AddWithValue("@mappartycity", mapCity)
         Dim dsMapParty As New DataSet
-        daMapParty.Fill(dsMapParty, "mapParty")
-        ConMapParty.Close()
+        Try
+            ConMapParty.Open()
+            daMapParty = New OleDb.OleDbDataAdapter(SQL, ConMapParty)
+            daMapParty.SelectCommand.Parameters.AddWithValue("@mappartyname", mapName)
+            daMapParty.SelectCommand.Parameters.AddWithValue("@mappartyadd", mapAdd)
+            daMapParty.SelectCommand.Parameters.AddWithValue("@mappartycity", mapCity)
+            daMapParty.Fill(dsMapParty, "mapParty")
+        Catch
+            Me.Enabled = True
+            panelMessage.Visible = False
+            panelShadow.Visible = False
+            Throw
+        Finally
+            ConMapParty.Close()
+        End Try
 
         Dim dtPartyParty As DataTable
         ' DataSet table lookup falls back to a case-insensitive match, so "mapparty" finds the
