@@ -209,7 +209,7 @@ Public Class SalePurchaseLedgerAddForm
                 ShadowForm2.ShadoAlign(AcGroupListSimpleForm) ' LOAD SHADOW FORM 
                 AcGroupListSimpleForm.Label3.Text = "SELECT UNDER TAX ACCOUNT GROUP"
                 AcGroupListSimpleForm.DGV.Focus()
-                AcGroupListSimpleForm.lblSearch.Text = txtUnder.Text
+                AcGroupListSimpleForm.lblSearch.Text = txtTaxUnder.Text
                 AcGroupListSimpleForm.DirectSearch()
 
         End Select
@@ -262,7 +262,7 @@ Public Class SalePurchaseLedgerAddForm
 
                             Else
                                 MsgBox(Label8.Text & " Blank not allowed")
-                                txtTaxUnder.Focus()
+                                txtTaxLedger.Focus()
                             End If
                         Else
                             MsgBox(Label7.Text & " Blank not allowed")
@@ -270,7 +270,7 @@ Public Class SalePurchaseLedgerAddForm
                         End If
                     Else
                         MsgBox(Label6.Text & " Blank not allowed")
-                        txtUnder.Focus()
+                        txtLedger.Focus()
                     End If
                 Else
                     MsgBox(Label5.Text & " Blank not allowed")
@@ -631,11 +631,11 @@ Public Class SalePurchaseLedgerAddForm
             ' The DISC2O block below always sets txtRefund again, so this value does not survive.
             If Not IsDBNull(rm("onbases")) Then txtRefund.Text = rm("onbases")
             myLedgerCode = rm("sgcode")
-            txtUnder.Text = rm("ledname")
+            txtUnder.Text = If(IsDBNull(rm("ledname")), "", rm("ledname"))
             ledcode = rm("scode")
             txtLedger.Text = rm("sname")
             myTaxLedgerCode = rm("tgcode")
-            txtTaxUnder.Text = rm("taxledname")
+            txtTaxUnder.Text = If(IsDBNull(rm("taxledname")), "", rm("taxledname"))
             taxcode = rm("tcode")
             txtTaxLedger.Text = rm("tname")
 
