@@ -197,10 +197,12 @@ Public Class SalePurchaseLedgerListForm
                 End If
 
 
-                ' Reached only when at least one row was loaded. With no rows, the grid keeps its
-                ' earlier contents.
+                ' Reached only when at least one row was loaded. With no rows, the grid is unbound
+                ' below so rows from an earlier load (e.g. a type just deleted) do not stay.
                 DGV.CurrentCell = DGV.Rows(0).Cells("sname")
                 DGV.Focus()
+            Else
+                DGV.DataSource = Nothing
             End If
 
         Catch ex As Exception
@@ -391,7 +393,7 @@ Public Class SalePurchaseLedgerListForm
         ' Codes 4, 5, 12 and 20 are left out so the keys of that chord never reach the search
         ' text. In multiselect mode +, -, *, / and space are left out too, because the block
         ' further down uses them to tick rows.
-        If KeyAscii <> Keys.Up And KeyAscii <> Keys.Down And KeyAscii <> Keys.PageDown And KeyAscii <> Keys.PageUp And (Not (KeyAscii = 43) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 45) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 42) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 47) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 32) Or Not (meLoadAs = "multiselect")) And KeyAscii <> 4 And KeyAscii <> 5 And KeyAscii <> 12 And KeyAscii <> 20 AndAlso Not (KeyAscii = 13) And Not (KeyAscii = 27) And Not (KeyAscii = 113) And Not (KeyAscii = 114) Then
+        If KeyAscii <> Keys.Up And KeyAscii <> Keys.Down And KeyAscii <> Keys.PageDown And KeyAscii <> Keys.PageUp And (Not (KeyAscii = 43) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 45) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 42) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 47) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 32) Or Not (meLoadAs = "multiselect")) And KeyAscii <> 4 And KeyAscii <> 5 And KeyAscii <> 12 And KeyAscii <> 20 AndAlso Not (KeyAscii = 13) And Not (KeyAscii = 27) Then
             Dim i As Integer
             Dim LastIndex As Integer
             Dim LastPerson As Short
@@ -412,7 +414,7 @@ Public Class SalePurchaseLedgerListForm
             For i = 0 To DGV.Rows.Count - 1
                 LastIndex = Len(Trim(lblSearch.Text))
                 ' Rows that no longer match the prefix return to the normal text colour.
-                If Strings.Left(DGV("sname", i).Value, LastIndex) = Trim(lblSearch.Text) And LastIndex > 0 Then
+                If Strings.Left(DGV("sname", i).Value & String.Empty, LastIndex) = Trim(lblSearch.Text) And LastIndex > 0 Then
                 Else
                     DGV.Rows(i).DefaultCellStyle.ForeColor = colorMybaseFore
                 End If
@@ -422,7 +424,7 @@ Public Class SalePurchaseLedgerListForm
                 Dim flag As Integer
                 LastIndex = Len(Trim(lblSearch.Text))
                 For i = 0 To DGV.Rows.Count - 1
-                    If Strings.Left(DGV("sname", i).Value, LastIndex) = Trim(lblSearch.Text) And flag = 0 Then
+                    If Strings.Left(DGV("sname", i).Value & String.Empty, LastIndex) = Trim(lblSearch.Text) And flag = 0 Then
                         DGV.Rows(i).Selected = True
                         DGV.CurrentCell = DGV.Rows(i).Cells("sname")
                         ' Scrolls so the first match sits 7 rows below the top. For example, a
@@ -432,7 +434,7 @@ Public Class SalePurchaseLedgerListForm
                         DGV.Rows(i).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
                         flag = 1
                     End If
-                    If Strings.Left(DGV("sname", i).Value, LastIndex) = Trim(lblSearch.Text) And LastIndex > 0 Then
+                    If Strings.Left(DGV("sname", i).Value & String.Empty, LastIndex) = Trim(lblSearch.Text) And LastIndex > 0 Then
                         DGV.Rows(i).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
                     End If
                 Next
@@ -525,7 +527,8 @@ Public Class SalePurchaseLedgerListForm
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
         ' LOCAL, CENTRAL and rows with no short name have no ledgers of their own, so the footer
         ' says tax comes from the items.
-        If Not IsDBNull(DGV("sname", DGV.CurrentRow.Index).Value) And DGV("sname", DGV.CurrentRow.Index).Value <> "LOCAL" And DGV("sname", DGV.CurrentRow.Index).Value <> "CENTRAL" Then
+        If DGV.CurrentRow Is Nothing Then Exit Sub
+        If Not IsDBNull(DGV("sname", DGV.CurrentRow.Index).Value) AndAlso DGV("sname", DGV.CurrentRow.Index).Value <> "LOCAL" AndAlso DGV("sname", DGV.CurrentRow.Index).Value <> "CENTRAL" Then
             If Not IsDBNull(DGV("form", DGV.CurrentRow.Index).Value) Then
                 If DGV("form", DGV.CurrentRow.Index).Value <> "" Then
                     ' The tax is shown with two decimals, so 5 becomes "5.00 %". The form text is
@@ -567,7 +570,7 @@ Public Class SalePurchaseLedgerListForm
         Str = String.Empty
         Str = "select voucher from vouchers where pcode=? or pcode=?"
         If MyLinkLedgerCode.Length > 0 Then
-            Str = Str & " AND pcode=?"
+            Str = Str & " OR pcode=?"
         End If
         sda = New OleDbDataAdapter(Str, cnn)
         sda.SelectCommand.Parameters.AddWithValue("?", DGV("scode", DGV.CurrentRow.Index).Value & String.Empty)
