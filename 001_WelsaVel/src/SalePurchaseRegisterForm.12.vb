@@ -221,6 +221,7 @@ Partial Class SalePurchaseRegisterForm
 
         Dim cnLedg As New OleDb.OleDbConnection
         cnLedg.ConnectionString = connectionString
+        Try
         cnLedg.Open()
         If DataFrom = "server" Then
             theWhereClause = "select 'NO' AS prt,vcn,canc from mdis l where date>=? and date<=? AND [type]='S' and account='Y' order by vcn"
@@ -403,11 +404,13 @@ Partial Class SalePurchaseRegisterForm
             End With
 
         End If
+        Finally
         cnLedg.Close()
         Me.Enabled = True
 
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
     ''' <summary>
@@ -446,6 +449,10 @@ Partial Class SalePurchaseRegisterForm
         panelRvalue.Visible = True
         panelAssValue.Visible = True
         panelTaxValue.Visible = True
+        panelNValue.Visible = True
+        panelRTax.Visible = True
+        lblNVal.Visible = True
+        lblNTaxVal.Visible = True
 
         lblMonth.Top = lblParticularsHed.Top
 
