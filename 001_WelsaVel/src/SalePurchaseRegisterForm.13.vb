@@ -24,6 +24,7 @@ Partial Class SalePurchaseRegisterForm
         lrs = String.Empty : lsql2 = String.Empty : lstr = String.Empty
         Dim mycon As New OleDb.OleDbConnection
         mycon.ConnectionString = connectionString
+        Try
         mycon.Open()
         ' The two queries differ only in how the type column is bracketed for each back end. Keep
         ' both in step when changing columns or filters.
@@ -134,7 +135,7 @@ Partial Class SalePurchaseRegisterForm
                         ' Without this, "1,250.00" would read back as 1 and the merged taxable
                         ' amount would be wrong.
                         .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + Val(rr5!taxable), currencyFormat)
-                        .Cells("ntax").Value = IIf((Val(rr5!cess + rr5!adcess) > 0), Format(Val(rr5!cess + rr5!adcess), currencyFormat), "- ")
+                        .Cells("ntax").Value = IIf((Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(rr5!cess + rr5!adcess) > 0), Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(rr5!cess + rr5!adcess), currencyFormat), "- ")
 
                         ' Odd-numbered invoices are shown in purple so adjacent invoices can be
                         ' told apart.
@@ -169,7 +170,7 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("rtax").Value = IIf(rr5!igstp > 0, Format(Val(rr5!igstp), "0.00"), Format(Val(rr5!cgstp + rr5!sgstp), "0.00"))
                         .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) - Val(rr5!taxable), currencyFormat)
                         tmp -= Val(rr5!taxable)
-                        .Cells("ntax").Value = Format(Val(.Cells("ntax").Value & String.Empty) - Val(rr5!cess + rr5!adcess), currencyFormat)
+                        .Cells("ntax").Value = Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) - Val(rr5!cess + rr5!adcess), currencyFormat)
                         tmp2 -= Val(rr5!cess + rr5!adcess)
                         If iC Mod 2 <> 0 Then : .DefaultCellStyle.ForeColor = Color.Purple
                         End If
@@ -275,9 +276,11 @@ Partial Class SalePurchaseRegisterForm
             .Cells("ntax").Value = Format(tmp2, currencyFormat)
         End With
         DGVN.Rows(0).Frozen = True
+        Finally
         mycon.Close()
 
         Me.Enabled = True
+        End Try
 
         pleasewaitform.Close() : WaitShadow.Close() : DGVN.Focus()
     End Sub
