@@ -132,11 +132,11 @@ Partial Class SalePurchaseRegisterForm
                         ' Commas are stripped because Val stops at the first comma. With them left
                         ' in, "1,234.00" would read as 1.
                         .Cells("taxable").Value = Format(Val(Replace(.Cells("taxable").Value & "", ",", "")) + Val(dr("taxable")), currencyFormat)
-                        .Cells("igst").Value = Format(Val(.Cells("igst").Value & "") + Val(dr("igstamo") & ""), currencyFormat)
-                        .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & "") + Val(dr("sgstamo") & ""), currencyFormat)
-                        .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & "") + Val(dr("cgstamo") & ""), currencyFormat)
+                        .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & "", ",", "")) + Val(dr("igstamo") & ""), currencyFormat)
+                        .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & "", ",", "")) + Val(dr("sgstamo") & ""), currencyFormat)
+                        .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & "", ",", "")) + Val(dr("cgstamo") & ""), currencyFormat)
                         .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & "", ",", "")) + (Val(dr("igstamo")) + Val(dr("sgstamo")) + Val(dr("cgstamo"))), currencyFormat)
-                        .Cells("ntax").Value = IIf(Val(dr("cess") + dr("adcess")) > 0, Format(Val(dr("cess") + dr("adcess")), currencyFormat), "- ")
+                        .Cells("ntax").Value = IIf(Val(Replace(.Cells("ntax").Value & "", ",", "")) + Val(dr("cess") + dr("adcess")) > 0, Format(Val(Replace(.Cells("ntax").Value & "", ",", "")) + Val(dr("cess") + dr("adcess")), currencyFormat), "- ")
                         dr("prt") = "YES"
                         .Cells("typ").Value = "gstr1ss"
                         totTaxable += Val(dr("taxable"))
