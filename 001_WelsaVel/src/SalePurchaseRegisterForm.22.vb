@@ -126,15 +126,15 @@ Partial Friend Class SalePurchaseRegisterForm
                     ' The current cell text is stripped of commas and re-read, then added to. For
                     ' example, "1,200.00" plus 300 gives 1500.00. Quantity uses <> 0, so a
                     ' negative sum is still added; the money columns below use > 0.
-                    .Cells("tqty").Value = IIf(row1("qty") <> 0, Format((Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(row1("qty"))), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(row1("qty") <> 0, Format((Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(row1("qty"))), "0.00"), IIf(.Cells("tqty").Value & String.Empty = String.Empty, "- ", .Cells("tqty").Value))
                     ' The line amount is taxable plus IGST, CGST and SGST; cess is not included
                     ' here.
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(row1("taxable")) + Val(row1("igstamo")) + Val(row1("cgstamo")) + Val(row1("sgstamo"))), setupmodule.currencyFormat)
-                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(row1("taxable")), setupmodule.currencyFormat), "- ")
-                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(row1("igstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(row1("cgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(row1("sgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) + Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), "- ")
+                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(row1("taxable")), setupmodule.currencyFormat), IIf(.Cells("taxable").Value & String.Empty = String.Empty, "- ", .Cells("taxable").Value))
+                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(row1("igstamo")), setupmodule.currencyFormat), IIf(.Cells("igst").Value & String.Empty = String.Empty, "- ", .Cells("igst").Value))
+                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(row1("cgstamo")), setupmodule.currencyFormat), IIf(.Cells("cgst").Value & String.Empty = String.Empty, "- ", .Cells("cgst").Value))
+                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(row1("sgstamo")), setupmodule.currencyFormat), IIf(.Cells("sgst").Value & String.Empty = String.Empty, "- ", .Cells("sgst").Value))
+                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) + Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), IIf(.Cells("cess").Value & String.Empty = String.Empty, "- ", .Cells("cess").Value))
 
                     ' cnt1 counts only flag 9 rows, so lines alternate colour by sale line.
                     If cnt1 Mod 2 <> 0 Then
@@ -162,13 +162,13 @@ Partial Friend Class SalePurchaseRegisterForm
                     .Cells("yr").Value = myDateTo
                     ' Same parse as the add path but subtracting. For example, "1,200.00" less a
                     ' 200 return gives 1000.00.
-                    .Cells("tqty").Value = IIf(row1("qty") > 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(row1("qty")), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(row1("qty") > 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(row1("qty")), "0.00"), IIf(.Cells("tqty").Value & String.Empty = String.Empty, "- ", .Cells("tqty").Value))
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(row1("taxable")) + Val(row1("igstamo")) + Val(row1("cgstamo")) + Val(row1("sgstamo"))), setupmodule.currencyFormat)
-                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(row1("taxable")), setupmodule.currencyFormat), "- ")
-                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(row1("igstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) - Val(row1("cgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(row1("sgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) - Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), "- ")
+                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(row1("taxable")), setupmodule.currencyFormat), IIf(.Cells("taxable").Value & String.Empty = String.Empty, "- ", .Cells("taxable").Value))
+                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(row1("igstamo")), setupmodule.currencyFormat), IIf(.Cells("igst").Value & String.Empty = String.Empty, "- ", .Cells("igst").Value))
+                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) - Val(row1("cgstamo")), setupmodule.currencyFormat), IIf(.Cells("cgst").Value & String.Empty = String.Empty, "- ", .Cells("cgst").Value))
+                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(row1("sgstamo")), setupmodule.currencyFormat), IIf(.Cells("sgst").Value & String.Empty = String.Empty, "- ", .Cells("sgst").Value))
+                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) - Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), IIf(.Cells("cess").Value & String.Empty = String.Empty, "- ", .Cells("cess").Value))
                     tIgst -= row1("igstamo")
                     tCgst -= row1("cgstamo")
                     tSgst -= row1("sgstamo")
@@ -187,13 +187,14 @@ Partial Friend Class SalePurchaseRegisterForm
             tmpname = Trim(row1("code") & String.Empty)
         Next row1
 
-        ' The second source is filtered only by date and book, not by HSN, unit or rate.
+        ' The second source is filtered by date, book, HSN, unit and rate.
         If DataFrom = "server" Then
             qry_led = "select 'NO' AS prt,sum(d.qty) as qty," &
              "sum(d.taxable) as taxable," &
              "sum(d.igsta) as igstamo," &
              "sum(d.cgsta) as cgstamo," &
              "sum(d.sgsta) as sgstamo,0 as cess,0 as adcess,d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details as billname from gstdetail as d,hsnmst as h where h.nid=hsnid and d.pdate>=? and d.pdate<=? AND (d.mybook='O' or d.mybook='DS' or d.mybook='CS') " &
+             " and d.hsnid=? and d.unit=? and d.igstp+d.sgstp+d.cgstp=?" &
              " group by d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details order by d.mybook,h.details"
         Else
             qry_led = "select 'NO' AS prt,sum(d.qty) as qty," &
@@ -201,6 +202,7 @@ Partial Friend Class SalePurchaseRegisterForm
              "sum(d.igsta) as igstamo," &
              "sum(d.cgsta) as cgstamo," &
              "sum(d.sgsta) as sgstamo,0 as cess,0 as adcess,d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details as billname from gstdetail as d,hsnmst as h where h.nid=d.hsnid and d.pdate>=? and d.pdate<=? AND (d.mybook='O' or d.mybook='DS' or d.mybook='CS') " &
+             " and d.hsnid=? and d.unit=? and d.igstp+d.sgstp+d.cgstp=?" &
              " group by d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details order by d.mybook,h.details"
         End If
 
@@ -208,9 +210,12 @@ Partial Friend Class SalePurchaseRegisterForm
         qry_fill_led_dts.Connection = con
 
         qry_fill_led_dts.CommandText = qry_led
-        ' This query has only the two date placeholders.
+        ' This query has the two date placeholders, then HSN, unit and rate.
         qry_fill_led_dts.Parameters.AddWithValue("@df", CDate(myDateFrom))
         qry_fill_led_dts.Parameters.AddWithValue("@dt", CDate(myDateTo))
+        qry_fill_led_dts.Parameters.AddWithValue("@hsn", Val(myHsn))
+        qry_fill_led_dts.Parameters.AddWithValue("@unit", myUnit & String.Empty)
+        qry_fill_led_dts.Parameters.AddWithValue("@gst", myHsnGst)
 
 
         Dim da_fill_led_dts1 As OleDbDataAdapter = New OleDbDataAdapter(qry_fill_led_dts)
@@ -237,13 +242,13 @@ Partial Friend Class SalePurchaseRegisterForm
 
                 ' O and DS add and CS subtracts; the WHERE clause admits no other book.
                 If row1("mybook") = "O" Or row1("mybook") = "DS" Then
-                    .Cells("tqty").Value = IIf(row1("qty") <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(row1("qty")), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(row1("qty") <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(row1("qty")), "0.00"), IIf(.Cells("tqty").Value & String.Empty = String.Empty, "- ", .Cells("tqty").Value))
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(row1("taxable")) + Val(row1("igstamo")) + Val(row1("cgstamo")) + Val(row1("sgstamo"))), setupmodule.currencyFormat)
-                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(row1("taxable")), setupmodule.currencyFormat), "- ")
-                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(row1("igstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(row1("cgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(row1("sgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) + Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), "- ")
+                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(row1("taxable")), setupmodule.currencyFormat), IIf(.Cells("taxable").Value & String.Empty = String.Empty, "- ", .Cells("taxable").Value))
+                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(row1("igstamo")), setupmodule.currencyFormat), IIf(.Cells("igst").Value & String.Empty = String.Empty, "- ", .Cells("igst").Value))
+                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(row1("cgstamo")), setupmodule.currencyFormat), IIf(.Cells("cgst").Value & String.Empty = String.Empty, "- ", .Cells("cgst").Value))
+                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(row1("sgstamo")), setupmodule.currencyFormat), IIf(.Cells("sgst").Value & String.Empty = String.Empty, "- ", .Cells("sgst").Value))
+                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) + Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), IIf(.Cells("cess").Value & String.Empty = String.Empty, "- ", .Cells("cess").Value))
 
                     If cnt1 Mod 2 <> 0 Then
                         .DefaultCellStyle.ForeColor = Color.Purple
@@ -257,13 +262,13 @@ Partial Friend Class SalePurchaseRegisterForm
                     tCess += row1("cess") + row1("adcess")
                     GstTotalQty += 1
                 ElseIf row1("mybook") = "CS" Then
-                    .Cells("tqty").Value = IIf(row1("qty") > 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(row1("qty")), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(row1("qty") > 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(row1("qty")), "0.00"), IIf(.Cells("tqty").Value & String.Empty = String.Empty, "- ", .Cells("tqty").Value))
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(row1("taxable")) + Val(row1("igstamo")) + Val(row1("cgstamo")) + Val(row1("sgstamo"))), setupmodule.currencyFormat)
-                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(row1("taxable")), setupmodule.currencyFormat), "- ")
-                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(row1("igstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) - Val(row1("cgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(row1("sgstamo")), setupmodule.currencyFormat), "- ")
-                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) - Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), "- ")
+                    .Cells("taxable").Value = IIf(row1("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(row1("taxable")), setupmodule.currencyFormat), IIf(.Cells("taxable").Value & String.Empty = String.Empty, "- ", .Cells("taxable").Value))
+                    .Cells("igst").Value = IIf(row1("igstamo") > 0, Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(row1("igstamo")), setupmodule.currencyFormat), IIf(.Cells("igst").Value & String.Empty = String.Empty, "- ", .Cells("igst").Value))
+                    .Cells("cgst").Value = IIf(row1("cgstamo") > 0, Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) - Val(row1("cgstamo")), setupmodule.currencyFormat), IIf(.Cells("cgst").Value & String.Empty = String.Empty, "- ", .Cells("cgst").Value))
+                    .Cells("sgst").Value = IIf(row1("sgstamo") > 0, Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(row1("sgstamo")), setupmodule.currencyFormat), IIf(.Cells("sgst").Value & String.Empty = String.Empty, "- ", .Cells("sgst").Value))
+                    .Cells("cess").Value = IIf(Val(row1("cess") + row1("adcess")) > 0, Format(Val(Replace(.Cells("cess").Value & String.Empty, ",", "")) - Val(row1("cess") + row1("adcess")), setupmodule.currencyFormat), IIf(.Cells("cess").Value & String.Empty = String.Empty, "- ", .Cells("cess").Value))
 
                     tIgst -= row1("igstamo")
                     tCgst -= row1("cgstamo")
