@@ -27,6 +27,7 @@ Partial Friend Class SalePurchaseRegisterForm
         WhereTrue = String.Empty
         Dim txaccconn As New OleDbConnection
         txaccconn.ConnectionString = connectionString
+        Try
         txaccconn.Open()
         ' Both statements differ only in how the type column is bracketed, so keep their filters
         ' and grouping in step.
@@ -172,10 +173,12 @@ Partial Friend Class SalePurchaseRegisterForm
             End With
             DGVN.Rows(0).Frozen = True
         End If
+        Finally
         txaccconn.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
