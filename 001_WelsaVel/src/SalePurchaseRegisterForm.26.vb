@@ -123,7 +123,7 @@ Partial Class SalePurchaseRegisterForm
                         ' plus 300 gives 1500.00.
                         .Cells("namount").Value = Format(CDbl(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("taxable"))), currencyFormat)
 
-                        .Cells("ntax").Value = IIf(Val(dr.Item("cess") + dr.Item("adcess")) > 0, Format(CDbl(Val(dr.Item("cess") + dr.Item("adcess"))), currencyFormat), "- ")
+                        .Cells("ntax").Value = IIf(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("cess") + dr.Item("adcess")) <> 0, Format(CDbl(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("cess") + dr.Item("adcess"))), currencyFormat), "- ")
 
                         ' incounter rises once per voucher, so odd vouchers are purple and bills
                         ' alternate in colour.
@@ -155,7 +155,7 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("rtax").Value = IIf(dr.Item("igstp") > 0, Format(Val(dr.Item("igstp")), "0.00"), Format(Val(dr.Item("cgstp") + dr.Item("sgstp")), "0.00"))
                         .Cells("namount").Value = Format(CDbl(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) - Val(dr.Item("taxable"))), currencyFormat)
                         namt = namt - Val(dr.Item("taxable"))
-                        .Cells("ntax").Value = Format(CDbl(Val(.Cells("ntax").Value & String.Empty) - Val(dr.Item("cess") + dr.Item("adcess"))), currencyFormat)
+                        .Cells("ntax").Value = Format(CDbl(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) - Val(dr.Item("cess") + dr.Item("adcess"))), currencyFormat)
                         ntaxamt = ntaxamt - Val(dr.Item("cess") + dr.Item("adcess"))
                         If incounter Mod 2 <> 0 Then
                             .DefaultCellStyle.ForeColor = Color.Purple
