@@ -41,6 +41,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim connection As New OleDbConnection
         connection.ConnectionString = connectionString
         connection.Open()
+        Try
 
         ' This header row must be the first row added, because the total is written to Rows(0) at
         ' the end.
@@ -172,10 +173,12 @@ Partial Friend Class SalePurchaseRegisterForm
 
         ' Frozen so the total stays in view while scrolling.
         DGVN.Rows(0).Frozen = True
+        Finally
         connection.Close()
         Me.Enabled = True
 
         pleasewaitform.Close() : WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
