@@ -33,6 +33,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim cmd As OleDbCommand
 
         dbConnection.ConnectionString = CompanyModule.connectionString
+        Try
         dbConnection.Open()
 
         If DataFrom = "server" Then
@@ -254,16 +255,16 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("invno").Value = dRow("vcn")
                 .Cells("invdate").Value = Format(dRow("pdate"), "dd-MMM-yy")
                 .Cells("rate").Value = IIf(dRow("igstp") > 0, Format(Val(dRow("igstp")), "0.00"), Format(Val(dRow("cgstp") + dRow("sgstp")), "0.00"))
-                ' The existing cell value is added in, so journal rows that share a voucher and
-                ' rate add up into one grid row.
-                .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + Val(CStr(dRow("pamount") & String.Empty)), currencyFormat)
+                ' pamount is the whole voucher's amount, so it is shown once even when journal
+                ' rows that share a voucher and rate add up into one grid row.
+                .Cells("amount").Value = Format(Val(CStr(dRow("pamount") & String.Empty)), currencyFormat)
                 dcrYes = dcrYes + Val(CStr(dRow("pamount") & String.Empty))
                 CrAmt = CrAmt + Val(CStr(dRow("pamount") & String.Empty))
 
                 .Cells("taxable").Value = IIf(dRow("taxable") > 0, Format(Val(Replace(CStr(.Cells("taxable").Value & String.Empty), ",", "")) + Val(dRow("taxable")), currencyFormat), "- ")
-                .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(CStr(dRow("igstamo") & String.Empty)), currencyFormat)
-                .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(CStr(dRow("sgstamo") & String.Empty)), currencyFormat)
-                .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(CStr(dRow("cgstamo") & String.Empty)), currencyFormat)
+                .Cells("igst").Value = Format(Val(Replace(CStr(.Cells("igst").Value & String.Empty), ",", "")) + Val(CStr(dRow("igstamo") & String.Empty)), currencyFormat)
+                .Cells("sgst").Value = Format(Val(Replace(CStr(.Cells("sgst").Value & String.Empty), ",", "")) + Val(CStr(dRow("sgstamo") & String.Empty)), currencyFormat)
+                .Cells("cgst").Value = Format(Val(Replace(CStr(.Cells("cgst").Value & String.Empty), ",", "")) + Val(CStr(dRow("cgstamo") & String.Empty)), currencyFormat)
                 .Cells("namount").Value = Format(Val(Replace(CStr(.Cells("namount").Value & String.Empty), ",", "")) + (Val(dRow("igstamo")) + Val(dRow("sgstamo")) + Val(dRow("cgstamo"))), currencyFormat)
 
 
@@ -305,10 +306,12 @@ Partial Friend Class SalePurchaseRegisterForm
         ' Freezing keeps the totals row in view while the list scrolls.
         DGVN.Rows(0).Frozen = True
 
+        Finally
         dbConnection.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
