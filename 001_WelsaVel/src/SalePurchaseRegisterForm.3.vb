@@ -16,6 +16,7 @@ Partial Class SalePurchaseRegisterForm
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
         ' Each branch recomputes every ledger and group whose ordno starts with the prefix (J6
         ' sale, J5 purchase, D1 tax). The lists shown at the end hold only those rows matching the
         ' prefix exactly.
@@ -55,9 +56,9 @@ Partial Class SalePurchaseRegisterForm
                     cmd.Parameters.AddWithValue("@a", fromDate)
                     cmd.Parameters.AddWithValue("@b", toDate)
                 Else
-                    ' Monthly mode filters on the month number alone, so vouchers from that month
-                    ' in every year are summed.
-                    cmd.CommandText += " AND month(e_date)=" & myMonth & " group by pcode"
+                    ' Monthly mode filters on the month number and the year, so only vouchers from
+                    ' that month of that year are summed.
+                    cmd.CommandText += " AND month(e_date)=" & myMonth & " and year(e_date)=" & myYear & " group by pcode"
                 End If
                 Dim da As New OleDbDataAdapter(cmd)
                 ' Reassigning ds inside the loop does not disturb it, because For Each took the
@@ -153,7 +154,7 @@ Partial Class SalePurchaseRegisterForm
                     cmd.Parameters.AddWithValue("@a", fromDate)
                     cmd.Parameters.AddWithValue("@b", toDate)
                 Else
-                    cmd.CommandText += " AND month(e_date)=" & myMonth & " group by pcode"
+                    cmd.CommandText += " AND month(e_date)=" & myMonth & " and year(e_date)=" & myYear & " group by pcode"
                 End If
                 Dim da As New OleDbDataAdapter(cmd)
                 ds = New DataSet
@@ -396,6 +397,8 @@ Partial Class SalePurchaseRegisterForm
 
             lblTotMonth.Text = ""
         End If
-        con.Close()
+        Finally
+            con.Close()
+        End Try
     End Sub
 End Class
