@@ -22,6 +22,7 @@ Partial Class SalePurchaseRegisterForm
 
         Dim newcon As New OleDbConnection
         newcon.ConnectionString = connectionString
+        Try
         newcon.Open()
 
         ' The two queries differ only in how the type column is bracketed, m.[type] against
@@ -217,13 +218,13 @@ Partial Class SalePurchaseRegisterForm
                 ' subtracted, so credit notes show negative amounts and lower every total.
                 If gstRow("mybook") = "DP" Then
                     .Cells("doctype").Value = "Dn"
-                    .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + Val(gstRow("pamount") & String.Empty), currencyFormat)
+                    .Cells("amount").Value = Format(Val(gstRow("pamount") & String.Empty), currencyFormat)
                     mCash += Val(gstRow("pamount") & String.Empty)
                     tAmount += Val(gstRow("pamount") & String.Empty)
                     .Cells("taxable").Value = IIf(gstRow("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(gstRow("taxable")), currencyFormat), "- ")
-                    .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(gstRow("igstamo") & String.Empty), currencyFormat)
-                    .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(gstRow("sgstamo") & String.Empty), currencyFormat)
-                    .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(gstRow("cgstamo") & String.Empty), currencyFormat)
+                    .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(gstRow("igstamo") & String.Empty), currencyFormat)
+                    .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(gstRow("sgstamo") & String.Empty), currencyFormat)
+                    .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(gstRow("cgstamo") & String.Empty), currencyFormat)
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(gstRow("igstamo")) + Val(gstRow("sgstamo")) + Val(gstRow("cgstamo"))), currencyFormat)
                     .Cells("ntax").Value = "- "
                     totalTaxable += Val(gstRow("taxable"))
@@ -233,13 +234,13 @@ Partial Class SalePurchaseRegisterForm
                     mcess += 0
                 Else
                     .Cells("doctype").Value = "Cn"
-                    .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) - Val(gstRow("pamount") & String.Empty), currencyFormat)
+                    .Cells("amount").Value = Format(-Val(gstRow("pamount") & String.Empty), currencyFormat)
                     mCash -= Val(gstRow("pamount") & String.Empty)
                     tAmount -= Val(gstRow("pamount") & String.Empty)
                     .Cells("taxable").Value = IIf(gstRow("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(gstRow("taxable")), currencyFormat), "- ")
-                    .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) - Val(gstRow("igstamo") & String.Empty), currencyFormat)
-                    .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) - Val(gstRow("sgstamo") & String.Empty), currencyFormat)
-                    .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) - Val(gstRow("cgstamo") & String.Empty), currencyFormat)
+                    .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(gstRow("igstamo") & String.Empty), currencyFormat)
+                    .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(gstRow("sgstamo") & String.Empty), currencyFormat)
+                    .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) - Val(gstRow("cgstamo") & String.Empty), currencyFormat)
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) - (Val(gstRow("igstamo")) + Val(gstRow("sgstamo")) + Val(gstRow("cgstamo"))), currencyFormat)
                     .Cells("ntax").Value = "- "
                     totalTaxable -= Val(gstRow("taxable"))
@@ -273,8 +274,10 @@ Partial Class SalePurchaseRegisterForm
         ' Freezing keeps the totals row in view while the grid scrolls.
         DGVN.Rows(0).Frozen = True
 
+        Finally
         newcon.Close()
         Me.Enabled = True
         pleasewaitform.Close() : WaitShadow.Close() : DGVN.Focus()
+        End Try
     End Sub
 End Class
