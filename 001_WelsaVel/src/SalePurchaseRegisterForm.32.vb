@@ -75,6 +75,7 @@ Partial Class SalePurchaseRegisterForm
         Dim sqlServer As String = String.Empty
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
+        Try
         con.Open()
         ' The two queries differ only in how the type column is bracketed for each database.
         If DataFrom = "server" Then
@@ -191,7 +192,7 @@ Partial Class SalePurchaseRegisterForm
                     ' of leaving them all for the final pass.
                     If path.Length > 0 AndAlso dsjson.Tables("invoice") IsNot Nothing Then
                         Dim dra() As DataRow
-                        dra = dsjson.Tables("invoice").Select("prt='NO' and ctin='" & dr("gstno") & "'", "")
+                        dra = dsjson.Tables("invoice").Select("prt='NO' and " & If(IO.Path.GetExtension(path) = ".json", "ctin", "f3") & "='" & dr("gstno") & "'", "")
                         For Each dro As DataRow In dra
                             ' A filed row is listed only when its second column holds a positive
                             ' number. Rows that fail this test stay "NO" and are also skipped by
@@ -344,7 +345,7 @@ Partial Class SalePurchaseRegisterForm
                     Next
                     If path.Length > 0 AndAlso dsjson.Tables("invoice") IsNot Nothing Then
                         Dim dra() As DataRow
-                        dra = dsjson.Tables("invoice").Select("prt='NO' and ctin='" & dr4("gstno") & "'", "")
+                        dra = dsjson.Tables("invoice").Select("prt='NO' and " & If(IO.Path.GetExtension(path) = ".json", "ctin", "f3") & "='" & dr4("gstno") & "'", "")
                         For Each dro As DataRow In dra
                             If Val(dro(1) & String.Empty) > 0 Then
                                 DGVN.Rows.Add()
@@ -382,7 +383,7 @@ Partial Class SalePurchaseRegisterForm
         If path.Length > 0 AndAlso dsjson.Tables("invoice") IsNot Nothing Then
             Try
                 Dim dra() As DataRow
-                dra = dsjson.Tables("invoice").Select("prt='NO'", "cname")
+                dra = dsjson.Tables("invoice").Select("prt='NO'", If(IO.Path.GetExtension(path) = ".json", "cname", "F2"))
                 For Each dro As DataRow In dra
                     If Val(dro(1) & String.Empty) > 0 Then
                         DGVN.Rows.Add()
@@ -411,10 +412,12 @@ Partial Class SalePurchaseRegisterForm
 
             End Try
         End If
-        con.Close()
-        Me.Enabled = True
-        pleasewaitform.Close()
-        WaitShadow.Close()
+        Finally
+            con.Close()
+            Me.Enabled = True
+            pleasewaitform.Close()
+            WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
