@@ -22,6 +22,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim oCn As OleDbConnection
         oCn = New OleDbConnection
         oCn.ConnectionString = connectionString
+        Try
         oCn.Open()
         ' The two SQL texts serve the two data sources and must be kept in step when either is
         ' changed.
@@ -86,11 +87,11 @@ Partial Friend Class SalePurchaseRegisterForm
                     ' Cells hold formatted text, so separators are stripped before Val, which
                     ' stops at the first comma. Val("1,250.00") gives 1, while Val("1250.00")
                     ' gives 1250.
-                    .Cells("tqty").Value = IIf(dtr("qty") > 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dtr("qty")), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(Val(Replace(Replace(.Cells("tqty").Value & String.Empty, ",", ""), "- ", "")) + Val(dtr("qty")) <> 0, Format(Val(Replace(Replace(.Cells("tqty").Value & String.Empty, ",", ""), "- ", "")) + Val(dtr("qty")), "0.00"), "- ")
                     ' The row amount is taxable value plus IGST, CGST and SGST. Cess is not part
                     ' of it.
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(dtr("taxable")) + Val(dtr("igstamo")) + Val(dtr("cgstamo")) + Val(dtr("sgstamo"))), currencyFormat)
-                    .Cells("taxable").Value = IIf(dtr("taxable") <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(dtr("taxable")), currencyFormat), "- ")
+                    .Cells("taxable").Value = IIf(Val(Val(Replace(Replace(.Cells("taxable").Value & String.Empty, ",", ""), "- ", "")) + dtr("taxable")) <> 0, Format(Val(Replace(Replace(.Cells("taxable").Value & String.Empty, ",", ""), "- ", "")) + Val(dtr("taxable")), currencyFormat), "- ")
                     ' The "- " placeholder is stripped as well, so an earlier empty cell reads as
                     ' 0. When the running figure is zero, the cell shows "- " again.
                     .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + dtr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + Val(dtr("igstamo")), currencyFormat), "- ")
@@ -121,15 +122,15 @@ Partial Friend Class SalePurchaseRegisterForm
                     .Cells("desc").Value = dtr("name")
                     .Cells("mth").Value = myDateFrom
                     .Cells("yr").Value = myDateTo
-                    .Cells("tqty").Value = IIf(dtr("qty") > 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dtr("qty")), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(Val(Replace(Replace(.Cells("tqty").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("qty")) <> 0, Format(Val(Replace(Replace(.Cells("tqty").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("qty")), "0.00"), "- ")
                     ' The amount is reduced by the same sum that is added for flag "5" rows, so
                     ' returns net off against purchases.
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(dtr("taxable")) + Val(dtr("igstamo")) + Val(dtr("cgstamo")) + Val(dtr("sgstamo"))), currencyFormat)
-                    .Cells("taxable").Value = IIf(dtr("taxable") <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(dtr("taxable")), currencyFormat), "- ")
-                    .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + dtr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("igstamo")), currencyFormat), "- ")
-                    .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + dtr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("cgstamo")), currencyFormat), "- ")
-                    .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + dtr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("sgstamo")), currencyFormat), "- ")
-                    .Cells("cess").Value = IIf((Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) + Val(dtr("cess") + dtr("adcess"))) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("cess") + dtr("adcess")), currencyFormat), "- ")
+                    .Cells("taxable").Value = IIf(Val(Replace(Replace(.Cells("taxable").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("taxable")) <> 0, Format(Val(Replace(Replace(.Cells("taxable").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("taxable")), currencyFormat), "- ")
+                    .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - dtr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("igstamo")), currencyFormat), "- ")
+                    .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - dtr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("cgstamo")), currencyFormat), "- ")
+                    .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - dtr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("sgstamo")), currencyFormat), "- ")
+                    .Cells("cess").Value = IIf((Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("cess") + dtr("adcess"))) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dtr("cess") + dtr("adcess")), currencyFormat), "- ")
                     igst -= dtr("igstamo")
                     cgst -= dtr("cgstamo")
                     sgst -= dtr("sgstamo")
@@ -148,17 +149,19 @@ Partial Friend Class SalePurchaseRegisterForm
         '=========================================== CHALLAN ===========================================================
         '=========================================== CHALLAN ===========================================================
         If DataFrom = "server" Then
-            ' This query reads HSN-wise tax entries by date only. Cess and additional cess are
-            ' fixed at 0, so these rows never change the cess total.
-            sql = "select 'NO' AS prt,sum(d.qty) as qty,sum(d.taxable) as taxable,sum(d.igsta) as igstamo,sum(d.cgsta) as cgstamo,sum(d.sgsta) as sgstamo,0 as cess,0 as adcess,d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details as billname from gstdetail as d,hsnmst as h where h.nid=hsnid and d.pdate>=? and d.pdate<=? AND (d.mybook='I' or d.mybook='DP' or d.mybook='CP')  group by d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details order by d.mybook,h.details"
+            ' This query reads tax entries of this HSN, unit and rate by date. Cess and additional
+            ' cess are fixed at 0, so these rows never change the cess total.
+            sql = "select 'NO' AS prt,sum(d.qty) as qty,sum(d.taxable) as taxable,sum(d.igsta) as igstamo,sum(d.cgsta) as cgstamo,sum(d.sgsta) as sgstamo,0 as cess,0 as adcess,d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details as billname from gstdetail as d,hsnmst as h where h.nid=hsnid and d.pdate>=? and d.pdate<=? AND (d.mybook='I' or d.mybook='DP' or d.mybook='CP') and d.hsnid=? and d.unit=? and d.igstp+d.sgstp+d.cgstp=" & myHsnGst & "  group by d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details order by d.mybook,h.details"
         Else
-            sql = "select 'NO' AS prt,sum(d.qty) as qty,sum(d.taxable) as taxable,sum(d.igsta) as igstamo,sum(d.cgsta) as cgstamo,sum(d.sgsta) as sgstamo,0 as cess,0 as adcess,d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details as billname from gstdetail as d,hsnmst as h where h.nid=d.hsnid and d.pdate>=? and d.pdate<=? AND (d.mybook='I' or d.mybook='DP' or d.mybook='CP')  group by d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details order by d.mybook,h.details"
+            sql = "select 'NO' AS prt,sum(d.qty) as qty,sum(d.taxable) as taxable,sum(d.igsta) as igstamo,sum(d.cgsta) as cgstamo,sum(d.sgsta) as sgstamo,0 as cess,0 as adcess,d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details as billname from gstdetail as d,hsnmst as h where h.nid=d.hsnid and d.pdate>=? and d.pdate<=? AND (d.mybook='I' or d.mybook='DP' or d.mybook='CP') and d.hsnid=? and d.unit=? and d.igstp+d.sgstp+d.cgstp=" & myHsnGst & "  group by d.mybook,d.unit,d.hsnid,d.igstp,d.sgstp,d.cgstp,h.code,h.details order by d.mybook,h.details"
         End If
         oCmd = New OleDbCommand()
         oCmd.Connection = oCn
         oCmd.CommandText = sql
         oCmd.Parameters.AddWithValue("@df", myDateFrom)
         oCmd.Parameters.AddWithValue("@dt", myDateTo)
+        oCmd.Parameters.AddWithValue("@hsn", Val(myHsn))
+        oCmd.Parameters.AddWithValue("@unit", myUnit)
         oDA = New OleDbDataAdapter(oCmd)
         dst = New DataSet()
         oDA.Fill(dst, "led")
@@ -240,10 +243,12 @@ Partial Friend Class SalePurchaseRegisterForm
 
         ' Freezing keeps the total row in view while the item rows scroll.
         DGVN.Rows(0).Frozen = True
+        Finally
         oCn.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
