@@ -36,6 +36,7 @@ Partial Class SalePurchaseRegisterForm
         Dim sqlConnection1 As New OleDbConnection
         sqlConnection1.ConnectionString = connectionString
 
+        Try
         sqlConnection1.Open()
         If DataFrom = "server" Then
 
@@ -185,10 +186,10 @@ Partial Class SalePurchaseRegisterForm
 
                     myRow4.Cells("amount").Value = Format(Val(Replace(myRow4.Cells("amount").Value, ",", "")) - (Val(row!taxable) + Val(row!igstamo) + Val(row!cgstamo) + Val(row!sgstamo)), currencyFormat)
                     myRow4.Cells("taxable").Value = IIf(row!taxable <> 0, Format(Val(Replace(myRow4.Cells("taxable").Value & String.Empty, ",", "")) - Val(row("taxable")), currencyFormat), "- ")
-                    myRow4.Cells("igst").Value = IIf(Val(Val(Replace(Replace(myRow4.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + row!igstamo) <> 0, Format(Val(Replace(Replace(myRow4.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(row!igstamo), currencyFormat), "- ")
-                    myRow4.Cells("cgst").Value = IIf(Val(Val(Replace(Replace(myRow4.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + row!cgstamo) <> 0, Format(Val(Replace(Replace(myRow4.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(row!cgstamo), currencyFormat), "- ")
-                    myRow4.Cells("sgst").Value = IIf(Val(Val(Replace(Replace(myRow4.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + row!sgstamo) <> 0, Format(Val(Replace(Replace(myRow4.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(row!sgstamo), currencyFormat), "- ")
-                    myRow4.Cells("cess").Value = IIf(Val(Replace(Replace(myRow4.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) + Val(row!cess + row!adcess) <> 0, Format(Val(Replace(Replace(myRow4.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(row!cess + row!adcess), currencyFormat), "- ")
+                    myRow4.Cells("igst").Value = IIf(Val(Val(Replace(Replace(myRow4.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - row!igstamo) <> 0, Format(Val(Replace(Replace(myRow4.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(row!igstamo), currencyFormat), "- ")
+                    myRow4.Cells("cgst").Value = IIf(Val(Val(Replace(Replace(myRow4.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - row!cgstamo) <> 0, Format(Val(Replace(Replace(myRow4.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(row!cgstamo), currencyFormat), "- ")
+                    myRow4.Cells("sgst").Value = IIf(Val(Val(Replace(Replace(myRow4.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - row!sgstamo) <> 0, Format(Val(Replace(Replace(myRow4.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(row!sgstamo), currencyFormat), "- ")
+                    myRow4.Cells("cess").Value = IIf(Val(Replace(Replace(myRow4.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(row!cess + row!adcess) <> 0, Format(Val(Replace(Replace(myRow4.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(row!cess + row!adcess), currencyFormat), "- ")
 
 
                     tigst = tigst - row!igstamo
@@ -216,10 +217,12 @@ Partial Class SalePurchaseRegisterForm
             DGVN.Rows(0).Frozen = True
         End If
 
+        Finally
         sqlConnection1.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
 
     End Sub
