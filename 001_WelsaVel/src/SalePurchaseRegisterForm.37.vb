@@ -289,7 +289,7 @@ Partial Class SalePurchaseRegisterForm
         Dim myds As New DataSet
 
         Try
-            Dim mycon As New OleDbConnection
+            Using mycon As New OleDbConnection
             Dim com As OleDbCommand
 
             Dim myqry As String
@@ -390,6 +390,7 @@ Partial Class SalePurchaseRegisterForm
                     Next
                 Next
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -411,7 +412,7 @@ Partial Class SalePurchaseRegisterForm
 
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
         Try
-            Dim sr As New StreamWriter(ExcelFileName)
+            Using sr As New StreamWriter(ExcelFileName)
 
             'Header
             sr.Write(lblMonth.Text & ",")
@@ -478,6 +479,7 @@ Partial Class SalePurchaseRegisterForm
 
             ' The writer is closed before any workbook open so the file is fully written.
             sr.Close()
+            End Using
             ' "excel" opens the CSV in a visible Excel instance. "pdf" does nothing further after
             ' writing the CSV. Any other value ends every process named EXCEL on the machine, not
             ' only ones started here.
