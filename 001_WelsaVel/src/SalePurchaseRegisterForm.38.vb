@@ -41,6 +41,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim totaligstamo As Double, totalsgstamo As Double, totalcgstamo As Double
         Dim connection As New OleDbConnection
         connection.ConnectionString = connectionString
+        Try
         connection.Open()
         If DataFrom = "server" Then
             ' The two query texts differ only in how the type column is bracketed. Any other
@@ -120,9 +121,9 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' Val("1,234.00") gives 1, and a formatted cell would lose most of its
                         ' value.
                         .Cells("taxable").Value = Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(ro1.Item("taxable")), currencyFormat)
-                        .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
-                        .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
-                        .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
+                        .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
+                        .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
+                        .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
                         .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(ro1.Item("igstamo")) + Val(ro1.Item("sgstamo")) + Val(ro1.Item("cgstamo"))), currencyFormat)
                         ' "- " stands for no cess, when cess+adcess is 0.
                         .Cells("ntax").Value = IIf(Val(ro1.Item("cess") + ro1.Item("adcess")) > 0, Format(Val(ro1.Item("cess") + ro1.Item("adcess")), currencyFormat), "- ")
@@ -150,8 +151,8 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("invdate").Value = Format(ro1.Item("date"), "dd-MMM-yy")
                         .Cells("rate").Value = IIf(ro1.Item("igstp") > 0, Format(Val(ro1.Item("igstp")), "0.00"), Format(Val(ro1.Item("cgstp") + ro1.Item("sgstp")), "0.00"))
                         .Cells("amount").Value = Format(Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("final") & String.Empty) + Val(ro1.Item("amtCard1") & String.Empty) + Val(ro1.Item("amtCard2") & String.Empty) + Val(ro1.Item("amtCheque") & String.Empty), currencyFormat)
-                        totalamounw = totalamounw - (Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("amtCard1") & String.Empty) + Val(ro1.Item("amtCard2") & String.Empty) + Val(ro1.Item("amtCheque") & String.Empty))
-                        totalsamamount = totalsamamount - (Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("amtCard1") & String.Empty) + Val(ro1.Item("amtCard2") & String.Empty) + Val(ro1.Item("amtCheque") & String.Empty))
+                        totalamounw = totalamounw - (Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("final") & String.Empty) + Val(ro1.Item("amtCard1") & String.Empty) + Val(ro1.Item("amtCard2") & String.Empty) + Val(ro1.Item("amtCheque") & String.Empty))
+                        totalsamamount = totalsamamount - (Val(ro1.Item("cash") & String.Empty) + Val(ro1.Item("final") & String.Empty) + Val(ro1.Item("amtCard1") & String.Empty) + Val(ro1.Item("amtCard2") & String.Empty) + Val(ro1.Item("amtCheque") & String.Empty))
                         .Cells("taxable").Value = Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(ro1.Item("taxable")), currencyFormat)
                         .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
                         .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
@@ -237,15 +238,15 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("rate").Value = IIf(ro1.Item("igstp") > 0, Format(Val(ro1.Item("igstp")), "0.00"), Format(Val(ro1.Item("cgstp") + ro1.Item("sgstp")), "0.00"))
                 If ro1.Item("mybook") = "CS" Then
                     .Cells("doctype").Value = "Cn"
-                    .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + Val(ro1.Item("pamount") & String.Empty), currencyFormat)
+                    .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value & String.Empty, ",", "")) + Val(ro1.Item("pamount") & String.Empty), currencyFormat)
                     totalamounw += (Val(ro1.Item("pamount") & String.Empty))
                     totalsamamount += (Val(ro1.Item("pamount") & String.Empty))
                     ' A taxable amount of zero or less shows "- ", but it still goes into
                     ' totaltaxable. A later merge reads "- " as 0.
                     .Cells("taxable").Value = IIf(ro1.Item("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(ro1.Item("taxable")), currencyFormat), "- ")
-                    .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
-                    .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
-                    .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
+                    .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
+                    .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
+                    .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(ro1.Item("igstamo")) + Val(ro1.Item("sgstamo")) + Val(ro1.Item("cgstamo"))), currencyFormat)
                     ' Notes carry no cess here, so ntax is always "- " and totalntaxamo does not
                     ' change.
@@ -255,13 +256,13 @@ Partial Friend Class SalePurchaseRegisterForm
                     totalntaxamo = totalntaxamo + 0
                 Else
                     .Cells("doctype").Value = "Dn"
-                    .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) - Val(ro1.Item("pamount") & String.Empty), currencyFormat)
+                    .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value & String.Empty, ",", "")) - Val(ro1.Item("pamount") & String.Empty), currencyFormat)
                     totalamounw -= Val(ro1.Item("pamount") & String.Empty)
                     totalsamamount -= Val(ro1.Item("pamount") & String.Empty)
                     .Cells("taxable").Value = IIf(ro1.Item("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(ro1.Item("taxable")), currencyFormat), "- ")
-                    .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) - Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
-                    .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) - Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
-                    .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) - Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
+                    .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) - Val(ro1.Item("igstamo") & String.Empty), currencyFormat)
+                    .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) - Val(ro1.Item("sgstamo") & String.Empty), currencyFormat)
+                    .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) - Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) - (Val(ro1.Item("igstamo")) + Val(ro1.Item("sgstamo")) + Val(ro1.Item("cgstamo"))), currencyFormat)
                     .Cells("ntax").Value = "- "
                     totaltaxable -= Val(ro1.Item("taxable"))
@@ -294,11 +295,13 @@ Partial Friend Class SalePurchaseRegisterForm
         End With
 
 
+        Finally
         connection.Close()
 
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 End Class
