@@ -17,10 +17,10 @@ Partial Friend Class SalePurchaseRegisterForm
 
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
 
+        Dim writer As StreamWriter = Nothing
         Try
 
             Dim firstline As String = String.Empty
-            Dim writer As StreamWriter
             Dim rowNo As Double = 0.0
             writer = New StreamWriter(ExcelFileName)
 
@@ -105,6 +105,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 Next
             End If
         Catch ex As Exception
+            If writer IsNot Nothing Then writer.Close()
             MsgBox(ex.ToString)
 
         End Try
