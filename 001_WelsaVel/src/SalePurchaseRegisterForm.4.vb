@@ -170,6 +170,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim odda As OleDbDataAdapter
         odcon.ConnectionString = connectionString
         odcon.Open()
+        Try
         ' Zero every ledger in the group first. A ledger with no vouchers in the period gets no
         ' update below, so this keeps it from showing totals left over from an earlier run.
         trsq = "update ledgername set debitd=0,creditd=0  where ordno=?"
@@ -199,7 +200,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 odcom.Parameters.AddWithValue("@a", fromDate)
                 odcom.Parameters.AddWithValue("@b", toDate)
             Else
-                odcom.CommandText = odcom.CommandText & " AND month(e_date)=" & myMonth & " group by pcode"
+                odcom.CommandText = odcom.CommandText & " AND month(e_date)=" & myMonth & " and year(e_date)=" & myYear & " group by pcode"
             End If
             Dim odds As New OleDb.OleDbDataAdapter(odcom)
             dtds = New DataSet
@@ -302,7 +303,9 @@ Partial Friend Class SalePurchaseRegisterForm
             lblTotMonth.Text = ""
 
         End If
-        odcon.Close()
+        Finally
+            odcon.Close()
+        End Try
 
     End Sub
 
