@@ -34,6 +34,7 @@ Partial Class SalePurchaseRegisterForm
         Dim ds As DataSet
         Dim cmd As OleDbCommand
         con.ConnectionString = connectionString
+        Try
         con.Open()
         ' Both queries differ only in how the type column is bracketed; any other change must be
         ' made in both.
@@ -245,11 +246,13 @@ Partial Class SalePurchaseRegisterForm
             ' Freezing row 0 keeps the count and totals visible while the grid scrolls.
             DGVN.Rows.Item(0).Frozen = True
         End If
+        Finally
         con.Close()
         Me.Enabled = True
 
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
