@@ -19,7 +19,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim xl As Microsoft.Office.Interop.Excel.Application
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
         Try
-            Dim sWriter As New System.IO.StreamWriter(ExcelFileName)
+            Using sWriter As New System.IO.StreamWriter(ExcelFileName)
             ' The header line takes its values from the four summary labels, each followed by a
             ' comma, matching the trailing comma on data rows.
             sWriter.Write(lblMonth.Text & ",")
@@ -51,6 +51,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 End If
             Next
             sWriter.Close()
+            End Using
             ' "excel" opens the written file in a visible Excel window. Type.Missing fills Open's
             ' optional arguments.
             If typ = "excel" Then
@@ -100,7 +101,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Try
             ' The file is opened for append so the template's header lines stay at the top and the
             ' data rows follow them.
-            Dim objWriter As System.IO.StreamWriter = System.IO.File.AppendText(ExcelFileName)
+            Using objWriter As System.IO.StreamWriter = System.IO.File.AppendText(ExcelFileName)
 
             ' Starts the data on a fresh line in case the template does not end with a line break.
             objWriter.Write(Environment.NewLine)
@@ -164,6 +165,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 Next
             End If
 
+            End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -193,7 +195,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim xl As Microsoft.Office.Interop.Excel.Application
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
         Try
-            Dim objWriter As System.IO.StreamWriter = System.IO.File.AppendText(ExcelFileName)
+            Using objWriter As System.IO.StreamWriter = System.IO.File.AppendText(ExcelFileName)
 
             objWriter.Write(Environment.NewLine)
             pleasewaitform.pgBar.Visible = True
@@ -252,6 +254,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 Next
             End If
 
+            End Using
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
