@@ -42,7 +42,7 @@ Partial Friend Class SalePurchaseRegisterForm
         System.IO.File.Copy(My.Application.Info.DirectoryPath & "\GSTR1CSV\cdnr.csv", ExcelFileName)
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
         Try
-            Dim writer As StreamWriter = File.AppendText(ExcelFileName)
+            Using writer As StreamWriter = File.AppendText(ExcelFileName)
             ' Starts a fresh line so the first record never joins the template's last line.
             writer.Write(Environment.NewLine)
             pleasewaitform.pgBar.Visible = True
@@ -84,7 +84,7 @@ Partial Friend Class SalePurchaseRegisterForm
                     progressBarCounter = progressBarCounter + 1
                 End If
             Next
-            writer.Close()
+            End Using
 
             ' "excel" opens the file in Excel, "pdf" does nothing more, and any other value ends
             ' every running EXCEL process.
@@ -126,7 +126,7 @@ Partial Friend Class SalePurchaseRegisterForm
         System.IO.File.Copy(My.Application.Info.DirectoryPath & "\GSTR1CSV\hsn.csv", ExcelFileName)
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
         Try
-            Dim writer As StreamWriter = File.AppendText(ExcelFileName)
+            Using writer As StreamWriter = File.AppendText(ExcelFileName)
             writer.Write(Environment.NewLine)
             pleasewaitform.pgBar.Visible = True
             pleasewaitform.pgBar.Maximum = DGVN.Rows.Count + 1
@@ -174,7 +174,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 End If
             Next
 
-            writer.Close()
+            End Using
             If typ = "excel" Then
                 Dim exapp As excel.Application = New excel.Application()
                 exapp.Workbooks.Open(ExcelFileName)
