@@ -179,6 +179,13 @@ Partial Class SalePurchaseRegisterForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                If Not xlsApp.Visible Then
+                    xlsBook.Close(False)
+                    xlsApp.Quit()
+                End If
+            Catch
+            End Try
         Finally
             xlsApp = Nothing
             xlsBook = Nothing
