@@ -14,6 +14,7 @@ Partial Class SalePurchaseRegisterForm
         Dim myOperator As String, myLcode As String
         Dim GCAND As String
         Dim lcodeValues As New List(Of Object)
+        Dim acconn As OleDbConnection = Nothing
         Try
             Align_DGV_Main()
             ' Rows are cleared so each call rebuilds the grid instead of appending to it.
@@ -28,7 +29,7 @@ Partial Class SalePurchaseRegisterForm
             ElseIf meLoadAs = "tax" Then
                 GCAND = "select tcode as scode from supportall where " & SubstringCmd & "(tgcode,1,2)='D1'"
             End If
-            Dim acconn = New OleDbConnection
+            acconn = New OleDbConnection
             acconn.ConnectionString = connectionString
             acconn.Open()
             Dim GDA As New OleDbDataAdapter(GCAND, acconn)
@@ -125,6 +126,8 @@ Partial Class SalePurchaseRegisterForm
             acconn.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If acconn IsNot Nothing Then acconn.Close()
         End Try
         ' The chart is built in its own Try, so its errors are reported apart from grid loading.
         Dim i As Integer
@@ -133,7 +136,7 @@ Partial Class SalePurchaseRegisterForm
             ' Series are cleared so a reload does not add duplicate points.
             Chart1.Series.Clear()
             Chart1.ChartAreas.Item(0).BackColor = colorMybaseBack
-            If GDS.Tables("daily").Rows.Count > 0 Then
+            If GDS.Tables("daily") IsNot Nothing AndAlso GDS.Tables("daily").Rows.Count > 0 Then
                 '#######Chart Area
                 Chart1.Series.Add("Debit")
                 Chart1.Series.Add("Credit")
