@@ -147,6 +147,11 @@ Partial Public Class RajVatPeriodForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ' A failed save leaves the hidden application running; a shown one stays for the user.
+            If Not xlApp.Visible Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+            End If
         Finally
             xlApp = Nothing
             xlWB = Nothing
