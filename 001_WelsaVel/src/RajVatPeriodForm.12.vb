@@ -141,6 +141,11 @@ EXPORT_8A_II:
         Catch ex As Exception
 
             MsgBox(ex.ToString)
+            ' A failed save leaves the hidden application running; a shown one stays for the user.
+            If Not ExcelApp.Visible Then
+                ExcelApp.DisplayAlerts = False
+                ExcelApp.Quit()
+            End If
 
         Finally
 
