@@ -229,6 +229,10 @@ Partial Class RateListform
             ' Any failure shows the full exception text. The file may already be partly written or
             ' missing.
             MsgBox(ex.ToString)
+            If Not Excelapp.Visible Then
+                If excelbook IsNot Nothing Then excelbook.Close(False)
+                Excelapp.Quit()
+            End If
         Finally
             Excelapp = Nothing
             excelbook = Nothing
