@@ -29,11 +29,11 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim temp2 As String
         Dim xlWorkSheet1 As Excel.Worksheet
 
-        app = New Excel.Application
         temp2 = (r.Next()) & ".xlsm"
         ' Works on a copy in the TEMP folder so the file in the application folder is never opened
         ' or changed. File.Copy throws if TEMP does not exist.
         File.Copy(My.Application.Info.DirectoryPath & "\" & "LSKjgtri.DLL", My.Application.Info.DirectoryPath & "\" & "TEMP" & "\" & temp2)
+        app = New Excel.Application
         wb = app.Workbooks.Open(My.Application.Info.DirectoryPath & "\" & "temp" & "\" & temp2)
         xlWorkSheet1 = Nothing
         ' These settings let SaveAs overwrite without a prompt. They also stop workbook events
@@ -240,9 +240,15 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                wb.Close(False)
+                app.Quit()
+            Catch
+            End Try
         Finally
-            ' Clears only these local references; the release calls happen earlier, on the normal
-            ' path.
+            ' Closes the connection and clears these local references; the release calls happen
+            ' earlier, on the normal path.
+            c.Close()
             app = Nothing
             wb = Nothing
             xlWorkSheet1 = Nothing
