@@ -173,12 +173,12 @@ Partial Public Class GstR1R2Form
         ds = New DataSet
         oledbAdp.Fill(ds, "led")
         ' Manual GST entries are routed by mybook, and the first matching branch wins. A CP or DP
-        ' row with a zero rate is taken as exempt inward and never reaches the input-credit
+        ' row with both rates zero is taken as exempt inward; any other reaches the input-credit
         ' branches at 213 and 217.
         For Each drh As DataRow In ds.Tables("led").Rows
             ' Within exempt CP/DP, a nonzero SGST rate means intra-state. CP adds and DP
             ' subtracts.
-            If (drh("MYBOOK") = "DP" Or drh("MYBOOK") = "CP") And (drh("sgstp") = 0 Or drh("igstp") = 0) Then
+            If (drh("MYBOOK") = "DP" Or drh("MYBOOK") = "CP") And (drh("sgstp") = 0 And drh("igstp") = 0) Then
                 If drh("sgstp") > 0 Then
                     If drh("mybook") = "CP" Then
                         purExmpIntra += Val(drh("taxable") & String.Empty)

@@ -1434,10 +1434,12 @@ Partial Class RajVatPeriodForm
             objPont1 = New Point(650 + ((140 - objSizeF.Width)), g)
             e.Graphics.DrawString(objElement, objFont, objBrush2, objPont1)
 
-            ' The sums are cleared before the signature step, so any further Part III page sums
-            ' from 0.
-            totA = 0
-            totT = 0
+            ' The sums are cleared only when this page ends the job, so the extra page asked for
+            ' below prints the same grand totals.
+            If PK3 < 25 Then
+                totA = 0
+                totT = 0
+            End If
 
 
             g = g + 19
@@ -1561,9 +1563,9 @@ Partial Class RajVatPeriodForm
 
                 ' This asks for one more page without changing any state. On that call the Part
                 ' III header is drawn again and the loop finds curRow already past the last row.
-                ' It then prints grand totals of 0, because the sums were just cleared, and with
-                ' PK3 at 0 it draws the signature block and ends the job. curPage was not
-                ' advanced, so that page carries the same page number.
+                ' It then prints the kept grand totals again, and with PK3 at 0 it draws the
+                ' signature block and ends the job. curPage was not advanced, so that page carries
+                ' the same page number.
                 e.HasMorePages = True
 
             End If

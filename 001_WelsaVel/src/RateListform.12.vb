@@ -301,7 +301,7 @@ Partial Class RateListform
                     p1 = New Point(CInt(595 + (90 - sz1.Width)), CInt(Top))
                     e.Graphics.DrawString(Buffer, f1, b1, p1)
 
-                    Buffer = Format(Val(dr1("ratea")), "0." & (New String("0"c, setupmodule.Setting.Deci)))
+                    Buffer = Format(Val(dr1("ratea") & String.Empty), "0." & (New String("0"c, setupmodule.Setting.Deci)))
                     sz1 = New SizeF(e.Graphics.MeasureString(Buffer, f1))
                     b1.Dispose()
                     b1 = New SolidBrush(Color.Black)

@@ -228,6 +228,10 @@ Partial Friend Class RateListform
 
         Catch ex As Exception
             MsgBox(ex.ToString())
+            If Not xlapp.Visible Then
+                If xlwb IsNot Nothing Then xlwb.Close(False)
+                xlapp.Quit()
+            End If
         Finally
             ' These resets run even when an error occurred, so the wait cursor is always cleared.
             xlapp = Nothing

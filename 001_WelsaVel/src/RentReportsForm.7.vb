@@ -126,46 +126,54 @@ Partial Public Class RentReportsForm
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(50 + (30 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = repDr("challan")
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(120, ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yy")
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(250, ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = Format(Val(repDr("amountp")), "0." & New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(400 + (100 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = Format(Val(repDr("othamt1")), "0." & New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(500 + (100 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = Format(Val(repDr("cash")), "0." & New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(600 + (100 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = Format(Val(repDr("final")), "0." & New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(700 + (100 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
                 amt = amt + Val(repDr("amountp"))
                 sqt = sqt + Val(repDr("othamt1"))
                 adv = adv + Val(repDr("cash"))
                 due = due + Val(repDr("final"))
+                f.Dispose()
 
             ElseIf repDr("tp") = "name" Then
                 f = New Font("Arial", 11, FontStyle.Bold)
@@ -176,6 +184,8 @@ Partial Public Class RentReportsForm
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(120, ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
+                f.Dispose()
 
             ElseIf repDr("tp") = "sub" Then
                 f = New Font("Arial", 10, FontStyle.Italic)
@@ -186,6 +196,7 @@ Partial Public Class RentReportsForm
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(50 + (50 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
 
                 str = repDr("billname") & "  (" & repDr("batch") & ")"
@@ -193,18 +204,24 @@ Partial Public Class RentReportsForm
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(120, ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
 
                 str = Format(Convert.ToDateTime(repDr("deldate")), "dd-MM-yy  hh:mm tt")
                 sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(550 + (100 - sz.Width), ypos)
                 e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
+                f.Dispose()
 
                 str = Format(Convert.ToDateTime(repDr("recdate")), "dd-MM-yy  hh:mm tt")
-                sz = New SizeF(e.Graphics.MeasureString(str, New Font("Arial", 11, FontStyle.Bold)))
+                f = New Font("Arial", 11, FontStyle.Bold)
+                sz = New SizeF(e.Graphics.MeasureString(str, f))
                 b = New SolidBrush(Color.Black)
                 p1 = New Point(700 + (100 - sz.Width), ypos)
-                e.Graphics.DrawString(str, New Font("Arial", 11, FontStyle.Bold), b, p1)
+                e.Graphics.DrawString(str, f, b, p1)
+                b.Dispose()
+                f.Dispose()
 
             ElseIf repDr("tp") = "line" Then
                 i = i + 1

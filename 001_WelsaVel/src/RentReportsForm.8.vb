@@ -121,12 +121,14 @@ Partial Public Class RentReportsForm
                 ' Serial numbers are right-aligned to end 30 past the left margin.
                 p1 = New Point(STMarginLeft + (30 - drawSize.Width), yPos)
                 e.Graphics.DrawString(InfoToPrint, f, sb, p1)
+                sb.Dispose()
 
                 InfoToPrint = repDr("billname")
                 drawSize = e.Graphics.MeasureString(InfoToPrint, f)
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(STMarginLeft + 70, yPos)
                 e.Graphics.DrawString(InfoToPrint, f, sb, p1)
+                sb.Dispose()
 
                 InfoToPrint = repDr("qty")
                 drawSize = e.Graphics.MeasureString(InfoToPrint, f)
@@ -134,6 +136,8 @@ Partial Public Class RentReportsForm
                 ' Right-aligned to end 600 past the left margin, under the QTY. heading.
                 p1 = New Point(STMarginLeft + 500 + (100 - drawSize.Width), yPos)
                 e.Graphics.DrawString(InfoToPrint, f, sb, p1)
+                sb.Dispose()
+                f.Dispose()
                 ' amt carries across pages and is printed only on the last page, so it is the
                 ' grand total of every row, not a page total. Val turns the text column value into
                 ' a number and gives 0 for text with no leading digits.
@@ -426,18 +430,22 @@ Partial Public Class RentReportsForm
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(STMarginLeft + (30 - drawSize.Width), yPos)
                 e.Graphics.DrawString(InfoToPrint, f, sb, p1)
+                sb.Dispose()
 
                 InfoToPrint = repDr("billname")
                 drawSize = e.Graphics.MeasureString(InfoToPrint, f)
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(STMarginLeft + 70, yPos)
                 e.Graphics.DrawString(InfoToPrint, f, sb, p1)
+                sb.Dispose()
 
                 InfoToPrint = repDr("qty")
                 drawSize = e.Graphics.MeasureString(InfoToPrint, f)
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(STMarginLeft + 500 + (100 - drawSize.Width), yPos)
                 e.Graphics.DrawString(InfoToPrint, f, sb, p1)
+                sb.Dispose()
+                f.Dispose()
                 amt += Val(repDr("qty"))
             End If
             If crow >= rowPerPage Then

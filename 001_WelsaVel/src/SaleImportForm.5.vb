@@ -304,6 +304,7 @@ Partial Public Class SaleImportForm
         ' except on the last row.
         Select Case Asc(e.KeyChar)
             Case 43
+                If DGV.CurrentRow Is Nothing Then Exit Sub
                 ' Rows shown in red cannot be ticked by key, click or tick-all, but '-' and '/'
                 ' still untick them.
                 If DGV.Rows(DGV.CurrentRow.Index).DefaultCellStyle.ForeColor <> Color.Red Then
@@ -315,6 +316,7 @@ Partial Public Class SaleImportForm
                 End If
 
             Case 45
+                If DGV.CurrentRow Is Nothing Then Exit Sub
                 DGV("check", DGV.CurrentRow.Index).Value = False
                 If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("check")
@@ -322,6 +324,7 @@ Partial Public Class SaleImportForm
                 End If
 
             Case 32
+                If DGV.CurrentRow Is Nothing Then Exit Sub
                 If DGV.Rows(DGV.CurrentRow.Index).DefaultCellStyle.ForeColor <> Color.Red Then
                     ' An unset check cell compares as not True, so the first toggle ticks it.
                     If DGV("check", DGV.CurrentRow.Index).Value = True Then

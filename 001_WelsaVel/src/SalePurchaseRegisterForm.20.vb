@@ -173,6 +173,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("desc").Value = dr("details")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
+                        .Cells("uqc").Value = dr("unit")
                         .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(dr("taxable")) + Val(dr("igstamo")) + Val(dr("cgstamo")) + Val(dr("sgstamo"))), currencyFormat)
                         .Cells("rate").Value = Format(IIf(Val(dr("igstamo")) > 0, Val(dr("igstp")), Val(dr("sgstp")) + Val(dr("cgstp"))), "0.00")

@@ -126,7 +126,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(ro1.Item("cgstamo") & String.Empty), currencyFormat)
                         .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(ro1.Item("igstamo")) + Val(ro1.Item("sgstamo")) + Val(ro1.Item("cgstamo"))), currencyFormat)
                         ' "- " stands for no cess, when cess+adcess is 0.
-                        .Cells("ntax").Value = IIf(Val(ro1.Item("cess") + ro1.Item("adcess")) > 0, Format(Val(ro1.Item("cess") + ro1.Item("adcess")), currencyFormat), "- ")
+                        .Cells("ntax").Value = IIf(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(ro1.Item("cess") + ro1.Item("adcess")) > 0, Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(ro1.Item("cess") + ro1.Item("adcess")), currencyFormat), "- ")
                         ' Marking prt as "YES" flags the source row as placed in the grid.
                         ro1.Item("prt") = "YES" : .Cells("typ").Value = "gstr1sRs"
                         totaltaxable += Val(ro1.Item("taxable")) : totaligstamo = totaligstamo + ro1.Item("igstamo") : totalcgstamo = totalcgstamo + ro1.Item("cgstamo") : totalsgstamo = totalsgstamo + ro1.Item("sgstamo") : totalntaxamo = totalntaxamo + (ro1.Item("cess") + ro1.Item("adcess"))

@@ -87,16 +87,16 @@ Partial Friend Class SalePurchaseRegisterForm
                     .Cells("rate").Value = IIf((dro.Item("igstp")) > 0, Format(Val(dro.Item("igstp")), "0.00"), Format(Val(dro.Item("cgstp") + dro.Item("sgstp")), "0.00"))
                     .Cells("doctype").Value = "Input GST"
 
-                    ' Cells hold formatted text, so each running total is read back with Val
-                    ' before the new amount is added.
-                    .Cells("amount").Value = Format((Val(.Cells("amount").Value & String.Empty)) + Val(dro.Item("pamount") & String.Empty), currencyFormat)
+                    ' pamount is the whole voucher's amount, so it is shown once even when lines
+                    ' that share a voucher and rate add up into one grid line.
+                    .Cells("amount").Value = Format(Val(dro.Item("pamount") & String.Empty), currencyFormat)
                     amon += Val(dro.Item("pamount") & String.Empty) : amo += Val(dro.Item("pamount") & String.Empty)
                     ' Commas are stripped first because Val stops at a comma: "1,234.00" would
                     ' read as 1. A non-positive taxable value shows "- ".
                     .Cells("taxable").Value = IIf(dro.Item("taxable") > 0, Format((Val(Replace((.Cells("taxable").Value & String.Empty), ",", "")) + Val(dro.Item("taxable"))), currencyFormat), "- ")
-                    .Cells("igst").Value = Format((Val(.Cells("igst").Value & String.Empty) + Val(dro.Item("igstamo") & String.Empty)), currencyFormat)
-                    .Cells("sgst").Value = Format((Val(.Cells("sgst").Value & String.Empty) + Val(dro.Item("sgstamo") & String.Empty)), currencyFormat)
-                    .Cells("cgst").Value = Format((Val(.Cells("cgst").Value & String.Empty) + Val(dro.Item("cgstamo") & String.Empty)), currencyFormat)
+                    .Cells("igst").Value = Format((Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(dro.Item("igstamo") & String.Empty)), currencyFormat)
+                    .Cells("sgst").Value = Format((Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(dro.Item("sgstamo") & String.Empty)), currencyFormat)
+                    .Cells("cgst").Value = Format((Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(dro.Item("cgstamo") & String.Empty)), currencyFormat)
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(dro.Item("igstamo")) + Val(dro.Item("sgstamo")) + Val(dro.Item("cgstamo"))), currencyFormat)
                     .Cells("ntax").Value = "- "
                     nvt += Val(dro.Item("taxable"))

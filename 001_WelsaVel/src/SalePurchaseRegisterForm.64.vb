@@ -114,7 +114,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' shows as "18.00".
                 .Cells("rate").Value = IIf(dr("igstp") > 0, Format(Val(dr("igstp")), "0.00"), Format(Val(dr("cgstp") + dr("sgstp")), "0.00"))
                 .Cells("doctype").Value = "RCM"
-                .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + Val(dr("pamount") & String.Empty), setupmodule.currencyFormat)
+                .Cells("amount").Value = Format(Val(dr("pamount") & String.Empty), setupmodule.currencyFormat)
 
                 amountTo += Val(dr("pamount") & String.Empty)
                 voucherAmount += Val(dr("pamount") & String.Empty)
@@ -122,9 +122,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' stops at the first comma ("1,234.00" gives 1). A record with taxable not above
                 ' zero sets the cell to "- ".
                 .Cells("taxable").Value = IIf(dr("taxable") > 0, Format((Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(dr("taxable"))), setupmodule.currencyFormat), "- ")
-                .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(dr("igstamo") & String.Empty), setupmodule.currencyFormat)
-                .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(dr("sgstamo") & String.Empty), setupmodule.currencyFormat)
-                .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(dr("cgstamo") & String.Empty), setupmodule.currencyFormat)
+                .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(dr("igstamo") & String.Empty), setupmodule.currencyFormat)
+                .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(dr("sgstamo") & String.Empty), setupmodule.currencyFormat)
+                .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(dr("cgstamo") & String.Empty), setupmodule.currencyFormat)
                 .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(dr("igstamo")) + Val(dr("sgstamo")) + Val(dr("cgstamo"))), setupmodule.currencyFormat)
                 .Cells("ntax").Value = "- "
                 ttaxt += Val(dr("taxable"))

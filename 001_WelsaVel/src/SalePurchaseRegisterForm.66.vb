@@ -106,8 +106,8 @@ Partial Friend Class SalePurchaseRegisterForm
                 DGVN.Rows.Add()
             End If
             ' chg, a1 and xtotal move only on the first record of a voucher. So the header count
-            ' and amount count each voucher once, while gtotal and the row's amount cell add
-            ' pamount for every record.
+            ' and amount count each voucher once, while gtotal adds pamount for every record. The
+            ' row's amount cell shows pamount once, as it is the whole voucher's amount.
             If vatot <> DRow("voucher") Then
                 xtotal += Val(DRow("pamount") & String.Empty)
                 chg += 1
@@ -146,7 +146,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' IGST rate when present, else CGST plus SGST, e.g. 9 + 9 gives "18.00".
                 .Cells("rate").Value = IIf(DRow("igstp") > 0, Format(Val(DRow("igstp")), "0.00"), Format(Val(DRow("cgstp") + DRow("sgstp")), "0.00"))
                 .Cells("doctype").Value = "Rev"
-                .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + Val(DRow("pamount") & String.Empty), currencyFormat)
+                .Cells("amount").Value = Format(Val(DRow("pamount") & String.Empty), currencyFormat)
                 gtotal += Val(DRow("pamount") & String.Empty)
 
                 gtotalitem += Val(DRow("pamount") & String.Empty)
@@ -156,9 +156,9 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' of a sum.
                 .Cells("taxable").Value = IIf(DRow("taxable") > 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(DRow("taxable")), currencyFormat), "- ")
 
-                .Cells("igst").Value = Format(Val(.Cells("igst").Value & String.Empty) + Val(DRow("igstamo") & String.Empty), currencyFormat)
-                .Cells("sgst").Value = Format(Val(.Cells("sgst").Value & String.Empty) + Val(DRow("sgstamo") & String.Empty), currencyFormat)
-                .Cells("cgst").Value = Format(Val(.Cells("cgst").Value & String.Empty) + Val(DRow("cgstamo") & String.Empty), currencyFormat)
+                .Cells("igst").Value = Format(Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(DRow("igstamo") & String.Empty), currencyFormat)
+                .Cells("sgst").Value = Format(Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(DRow("sgstamo") & String.Empty), currencyFormat)
+                .Cells("cgst").Value = Format(Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(DRow("cgstamo") & String.Empty), currencyFormat)
                 .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(DRow("igstamo")) + Val(DRow("sgstamo")) + Val(DRow("cgstamo"))), currencyFormat)
                 .Cells("ntax").Value = "- "
 

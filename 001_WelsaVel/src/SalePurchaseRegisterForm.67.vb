@@ -92,12 +92,12 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' would read as 1 instead of 1250.
                         .Cells("taxable").Value = Format((Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(row!taxable)), currencyFormat)
 
-                        .Cells("igst").Value = Format((Val(.Cells("igst").Value & String.Empty) + Val(row!igstamo & String.Empty)), currencyFormat)
-                        .Cells("sgst").Value = Format((Val(.Cells("sgst").Value & String.Empty) + Val(row!sgstamo & String.Empty)), currencyFormat)
-                        .Cells("cgst").Value = Format((Val(.Cells("cgst").Value & String.Empty) + Val(row!cgstamo & String.Empty)), currencyFormat)
+                        .Cells("igst").Value = Format((Val(Replace(.Cells("igst").Value & String.Empty, ",", "")) + Val(row!igstamo & String.Empty)), currencyFormat)
+                        .Cells("sgst").Value = Format((Val(Replace(.Cells("sgst").Value & String.Empty, ",", "")) + Val(row!sgstamo & String.Empty)), currencyFormat)
+                        .Cells("cgst").Value = Format((Val(Replace(.Cells("cgst").Value & String.Empty, ",", "")) + Val(row!cgstamo & String.Empty)), currencyFormat)
                         .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + (Val(row!igstamo) + Val(row!sgstamo) + Val(row!cgstamo)), currencyFormat)
-                        .Cells("ntax").Value = IIf(Val(row!cess + row!adcess) > 0.0,
-                                                   Format(Val(row!cess + row!adcess), currencyFormat),
+                        .Cells("ntax").Value = IIf(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(row!cess + row!adcess) > 0.0,
+                                                   Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(row!cess + row!adcess), currencyFormat),
                                                    "- ")
                         ' Marks the source DataRow as included in the summary.
                         row!prt = "YES"

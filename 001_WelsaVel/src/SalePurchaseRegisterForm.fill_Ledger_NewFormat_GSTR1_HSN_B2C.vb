@@ -114,7 +114,7 @@ Partial Friend Class SalePurchaseRegisterForm
                 ' only when the key changes, and rows that differ only in flag, flg or party add
                 ' into the current grid row. Example: code 1001, details Rice, unit KG at
                 ' 0+2.5+2.5 gives the key "1001RiceKG5".
-                If myItemCode <> dr("code") & dr("details") & Trim(dr("unit") & String.Empty) & (Val(dr("igstp")) + Val(dr("cgstp")) + Val(dr("sgstp"))) Then
+                If myItemCode <> Trim(dr("code") & String.Empty) & dr("details") & Trim(dr("unit") & String.Empty) & (Val(dr("igstp")) + Val(dr("cgstp")) + Val(dr("sgstp"))) Then
                     DGVN.Rows.Add()
                     cnt += 1
                 End If
@@ -133,7 +133,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' Cells hold formatted text with thousands separators. The commas are
                         ' stripped before Val so the running sum can be read back. A zero quantity
                         ' shows "- " instead of a number.
-                        .Cells("tqty").Value = IIf(dr("qty") <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dr("qty")), "0.00"), "- ")
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dr("qty")) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dr("qty")), "0.00"), "- ")
                         ' Row value is taxable plus IGST, CGST and SGST. Cess is not part of it.
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(dr("taxable")) + Val(dr("igstamo")) + Val(dr("cgstamo")) + Val(dr("sgstamo"))), currencyFormat)
                         ' IGST rate is used when there is an IGST amount, otherwise CGST plus
@@ -172,14 +172,15 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("desc").Value = dr("details")
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
-                        .Cells("tqty").Value = IIf(dr("qty") <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")), "0.00"), "- ")
+                        .Cells("uqc").Value = dr("unit")
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(dr("taxable")) + Val(dr("igstamo")) + Val(dr("cgstamo")) + Val(dr("sgstamo"))), currencyFormat)
                         .Cells("rate").Value = Format(IIf(Val(dr("igstamo")) > 0, Val(dr("igstp")), Val(dr("sgstp")) + Val(dr("cgstp"))), "0.00")
                         .Cells("taxable").Value = Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(dr("taxable")), currencyFormat)
-                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + dr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("igstamo")), currencyFormat), "- ")
-                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + dr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cgstamo")), currencyFormat), "- ")
-                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + dr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("sgstamo")), currencyFormat), "- ")
-                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) + Val(dr("cess") + dr("adcess")) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cess") + dr("adcess")), currencyFormat), "- ")
+                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - dr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("igstamo")), currencyFormat), "- ")
+                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - dr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cgstamo")), currencyFormat), "- ")
+                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - dr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("sgstamo")), currencyFormat), "- ")
+                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cess") + dr("adcess")) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cess") + dr("adcess")), currencyFormat), "- ")
                         amtS -= dr("igstamo")
                         amtR -= dr("cgstamo")
                         amtD -= dr("sgstamo")
@@ -219,7 +220,7 @@ Partial Friend Class SalePurchaseRegisterForm
             ' myItemCode still holds the last key from the invoice pass. If the first adjustment
             ' row has that same key, it adds into the last invoice grid row instead of starting a
             ' new one.
-            If myItemCode <> dr("code") & dr("details") & Trim(dr("unit") & String.Empty) & (Val(dr("igstp")) + Val(dr("cgstp")) + Val(dr("sgstp"))) Then
+            If myItemCode <> Trim(dr("code") & String.Empty) & dr("details") & Trim(dr("unit") & String.Empty) & (Val(dr("igstp")) + Val(dr("cgstp")) + Val(dr("sgstp"))) Then
                 DGVN.Rows.Add()
                 cnt += 1
             End If
@@ -233,11 +234,11 @@ Partial Friend Class SalePurchaseRegisterForm
                 .Cells("yr").Value = myDateTo
                 .Cells("uqc").Value = dr("unit")
                 If dr("mybook") = "O" Or dr("mybook") = "DS" Then
-                    .Cells("tqty").Value = IIf(dr("qty") <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dr("qty")), "0.00"), "- ")
+                    .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dr("qty")) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(dr("qty")), "0.00"), "- ")
                     .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(dr("taxable")) + Val(dr("igstamo")) + Val(dr("cgstamo")) + Val(dr("sgstamo"))), currencyFormat)
                     .Cells("rate").Value = Format(IIf(Val(dr("igstamo")) > 0, Val(dr("igstp")), Val(dr("sgstp")) + Val(dr("cgstp"))), "0.00")
-                    ' Unlike the invoice pass, a zero taxable amount shows "- " here.
-                    .Cells("taxable").Value = IIf(dr("taxable") <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(dr("taxable")), currencyFormat), "- ")
+                    ' Unlike the invoice pass, a taxable sum of zero shows "- " here.
+                    .Cells("taxable").Value = IIf(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(dr("taxable")) <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(dr("taxable")), currencyFormat), "- ")
                     .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + dr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + Val(dr("igstamo")), currencyFormat), "- ")
                     .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + dr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + Val(dr("cgstamo")), currencyFormat), "- ")
                     .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + dr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + Val(dr("sgstamo")), currencyFormat), "- ")
@@ -249,14 +250,14 @@ Partial Friend Class SalePurchaseRegisterForm
                     amtC += (dr("cess") + dr("adcess"))
                 Else
                     If dr("mybook") = "CS" Then
-                        .Cells("tqty").Value = IIf(dr("qty") <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")), "0.00"), "- ")
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(dr("qty")), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(dr("taxable")) + Val(dr("igstamo")) + Val(dr("cgstamo")) + Val(dr("sgstamo"))), currencyFormat)
                         .Cells("rate").Value = Format(IIf(Val(dr("igstamo")) > 0, Val(dr("igstp")), Val(dr("sgstp")) + Val(dr("cgstp"))), "0.00")
-                        .Cells("taxable").Value = IIf(dr("taxable") <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(dr("taxable")), currencyFormat), "- ")
-                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + dr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("igstamo")), currencyFormat), "- ")
-                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + dr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cgstamo")), currencyFormat), "- ")
-                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + dr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("sgstamo")), currencyFormat), "- ")
-                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) + Val(dr("cess") + dr("adcess")) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cess") + dr("adcess")), currencyFormat), "- ")
+                        .Cells("taxable").Value = IIf(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(dr("taxable")) <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(dr("taxable")), currencyFormat), "- ")
+                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - dr("igstamo")) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("igstamo")), currencyFormat), "- ")
+                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - dr("cgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cgstamo")), currencyFormat), "- ")
+                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - dr("sgstamo")) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("sgstamo")), currencyFormat), "- ")
+                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cess") + dr("adcess")) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(dr("cess") + dr("adcess")), currencyFormat), "- ")
                         _taxable -= Val(dr("taxable"))
                         amtS -= dr("igstamo")
                         amtR -= dr("cgstamo")

@@ -111,7 +111,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
                 ' A new grid row starts only when code, details, unit or total rate changes.
                 ' Otherwise this row's values are folded into the previous grid row.
-                If PreHSN <> Rw!code & Rw!details & Trim(Rw!unit & String.Empty) & (Val(Rw!igstp) + Val(Rw!cgstp) + Val(Rw!sgstp)) Then
+                If PreHSN <> Trim(Rw!code & String.Empty) & Rw!details & Trim(Rw!unit & String.Empty) & (Val(Rw!igstp) + Val(Rw!cgstp) + Val(Rw!sgstp)) Then
                     DGVN.Rows.Add()
                     I += 1
                 End If
@@ -130,7 +130,7 @@ Partial Friend Class SalePurchaseRegisterForm
                         ' Cells hold formatted text, so earlier sums are read back by stripping
                         ' separators and the "- " placeholder before adding. Example: "1,000.00"
                         ' plus 250 shows 1250.00.
-                        .Cells("tqty").Value = IIf(Rw!qty <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(Rw!qty), "0.00"), "- ")
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(Rw!qty) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(Rw!qty), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(Rw!taxable) + Val(Rw!igstamo) + Val(Rw!cgstamo) + Val(Rw!sgstamo)), currencyFormat)
                         ' Shows the IGST rate when IGST is charged, else CGST plus SGST. igstp 18
                         ' gives 18.00, and cgstp 9 with sgstp 9 also gives 18.00.
@@ -163,14 +163,15 @@ Partial Friend Class SalePurchaseRegisterForm
                         .Cells("desc").Value = Rw!details
                         .Cells("mth").Value = myDateFrom
                         .Cells("yr").Value = myDateTo
-                        .Cells("tqty").Value = IIf(Rw!qty <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(Rw!qty), "0.00"), "- ")
+                        .Cells("uqc").Value = Rw!unit
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(Rw!qty) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(Rw!qty), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(Rw!taxable) + Val(Rw!igstamo) + Val(Rw!cgstamo) + Val(Rw!sgstamo)), currencyFormat)
                         .Cells("rate").Value = Format(IIf(Val(Rw!igstamo) > 0, Val(Rw!igstp), Val(Rw!sgstp) + Val(Rw!cgstp)), "0.00")
                         .Cells("taxable").Value = Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(Rw!taxable), currencyFormat)
-                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + Rw!igstamo) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!igstamo), currencyFormat), "- ")
-                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + Rw!cgstamo) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cgstamo), currencyFormat), "- ")
-                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + Rw!sgstamo) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!sgstamo), currencyFormat), "- ")
-                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) + Val(Rw!cess + Rw!adcess) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cess + Rw!adcess), currencyFormat), "- ")
+                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Rw!igstamo) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!igstamo), currencyFormat), "- ")
+                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Rw!cgstamo) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cgstamo), currencyFormat), "- ")
+                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Rw!sgstamo) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!sgstamo), currencyFormat), "- ")
+                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cess + Rw!adcess) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cess + Rw!adcess), currencyFormat), "- ")
 
                         Tigst -= Rw!igstamo
                         Tcgst -= Rw!cgstamo
@@ -227,7 +228,7 @@ Partial Friend Class SalePurchaseRegisterForm
         If ds1.Tables("led").Rows.Count > 0 Then
             For Each Rw As DataRow In ds1.Tables("led").Select("", "code,details,unit,gst")
 
-                If PreHSN <> Rw!code & Rw!details & Trim(Rw!unit & String.Empty) & (Val(Rw!igstp) + Val(Rw!cgstp) + Val(Rw!sgstp)) Then
+                If PreHSN <> Trim(Rw!code & String.Empty) & Rw!details & Trim(Rw!unit & String.Empty) & (Val(Rw!igstp) + Val(Rw!cgstp) + Val(Rw!sgstp)) Then
                     DGVN.Rows.Add()
                     I += 1
                 End If
@@ -243,12 +244,11 @@ Partial Friend Class SalePurchaseRegisterForm
                     ' The WHERE admits only I, CP and DP, so every row takes one of these two
                     ' branches: I and CP add, DP subtracts.
                     If Rw!mybook = "I" Or Rw!mybook = "CP" Then
-                        .Cells("tqty").Value = IIf(Rw!qty <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(Rw!qty), "0.00"), "- ")
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(Rw!qty) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) + Val(Rw!qty), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) + (Val(Rw!taxable) + Val(Rw!igstamo) + Val(Rw!cgstamo) + Val(Rw!sgstamo)), currencyFormat)
                         .Cells("rate").Value = Format(IIf(Val(Rw!igstamo) > 0, Val(Rw!igstp), Val(Rw!sgstp) + Val(Rw!cgstp)), "0.00")
-                        ' Unlike the first pass, taxable shows "- " when this row's taxable is
-                        ' zero.
-                        .Cells("taxable").Value = IIf(Rw!taxable <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(Rw!taxable), currencyFormat), "- ")
+                        ' Unlike the first pass, taxable shows "- " when its sum is zero.
+                        .Cells("taxable").Value = IIf(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(Rw!taxable) <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) + Val(Rw!taxable), currencyFormat), "- ")
                         .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + Rw!igstamo) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + Val(Rw!igstamo), currencyFormat), "- ")
                         .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + Rw!cgstamo) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + Val(Rw!cgstamo), currencyFormat), "- ")
                         .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + Rw!sgstamo) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + Val(Rw!sgstamo), currencyFormat), "- ")
@@ -260,14 +260,14 @@ Partial Friend Class SalePurchaseRegisterForm
                         Tsgst += Rw!sgstamo
                         Tcess += Rw!cess + Rw!adcess
                     ElseIf Rw!mybook = "DP" Then
-                        .Cells("tqty").Value = IIf(Rw!qty <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(Rw!qty), "0.00"), "- ")
+                        .Cells("tqty").Value = IIf(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(Rw!qty) <> 0, Format(Val(Replace(.Cells("tqty").Value & String.Empty, ",", "")) - Val(Rw!qty), "0.00"), "- ")
                         .Cells("amount").Value = Format(Val(Replace(.Cells("amount").Value, ",", "")) - (Val(Rw!taxable) + Val(Rw!igstamo) + Val(Rw!cgstamo) + Val(Rw!sgstamo)), currencyFormat)
                         .Cells("rate").Value = Format(IIf(Val(Rw!igstamo) > 0, Val(Rw!igstp), Val(Rw!sgstp) + Val(Rw!cgstp)), "0.00")
-                        .Cells("taxable").Value = IIf(Rw!taxable <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(Rw!taxable), currencyFormat), "- ")
-                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) + Rw!igstamo) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!igstamo), currencyFormat), "- ")
-                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) + Rw!cgstamo) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cgstamo), currencyFormat), "- ")
-                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) + Rw!sgstamo) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!sgstamo), currencyFormat), "- ")
-                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) + Val(Rw!cess + Rw!adcess) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cess + Rw!adcess), currencyFormat), "- ")
+                        .Cells("taxable").Value = IIf(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(Rw!taxable) <> 0, Format(Val(Replace(.Cells("taxable").Value & String.Empty, ",", "")) - Val(Rw!taxable), currencyFormat), "- ")
+                        .Cells("igst").Value = IIf(Val(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Rw!igstamo) <> 0, Format(Val(Replace(Replace(.Cells("igst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!igstamo), currencyFormat), "- ")
+                        .Cells("cgst").Value = IIf(Val(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Rw!cgstamo) <> 0, Format(Val(Replace(Replace(.Cells("cgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cgstamo), currencyFormat), "- ")
+                        .Cells("sgst").Value = IIf(Val(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Rw!sgstamo) <> 0, Format(Val(Replace(Replace(.Cells("sgst").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!sgstamo), currencyFormat), "- ")
+                        .Cells("cess").Value = IIf(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cess + Rw!adcess) <> 0, Format(Val(Replace(Replace(.Cells("cess").Value & String.Empty, ",", ""), "- ", "")) - Val(Rw!cess + Rw!adcess), currencyFormat), "- ")
 
                         pHighValue -= Val(Rw!taxable)
 

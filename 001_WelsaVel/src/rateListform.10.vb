@@ -152,7 +152,7 @@ Partial Class RateListform
 
         ypos += 30
         myfont = New Font("Courier New", 14, FontStyle.Bold)
-        msize = New SizeF(e.Graphics.MeasureString("P R I C E   L I S T", myfont))
+        msize = New SizeF(e.Graphics.MeasureString("P R I C E  L I S T", myfont))
         myBrush = New SolidBrush(Color.Black)
         mypoint = New Point(50 + ((800 - msize.Width) / 2), ypos)
         e.Graphics.DrawString("P R I C E  L I S T", myfont, myBrush, mypoint)
@@ -263,13 +263,13 @@ Partial Class RateListform
 
             ' Example: with Deci = 2 the format is "0.00", so 12.5 prints as "12.50". A blank
             ' value gives 0 through Val.
-            mymsg = Format(Val(dr("mrp")), "0." & New String("0", Setting.Deci))
+            mymsg = Format(Val(dr("mrp") & String.Empty), "0." & New String("0", Setting.Deci))
             msize = New SizeF(e.Graphics.MeasureString(mymsg, myfont))
             myBrush = New SolidBrush(Color.Black)
             mypoint = New Point(595 + (90 - msize.Width), ypos)
             e.Graphics.DrawString(mymsg, myfont, myBrush, mypoint)
 
-            mymsg = Format(Val(dr("ratea")), "0." & New String("0", Setting.Deci))
+            mymsg = Format(Val(dr("ratea") & String.Empty), "0." & New String("0", Setting.Deci))
             msize = New SizeF(e.Graphics.MeasureString(mymsg, myfont))
             myBrush = New SolidBrush(Color.Black)
             mypoint = New Point(695 + (90 - msize.Width), ypos)
