@@ -547,6 +547,46 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ' P&L from after the year's start with the opening rolled forward: a sale cancelled before that
+    ' start (3 at purchase rate 100) leaves the closing stock as it was, as the period itself leaves it out.
+    <Fact>
+    Public Sub I2_ProfitAndLoss_LaterStart_OpeningLeavesOutACancelledSale()
+        ProgramHost.RunDayFirst(Sub()
+                      CreateItem("I2 CANCEL SOAP", "I2 CANCEL SOAP", 200, 150, 100, "T", 5, "I2 GROUP")
+                      Dim item = CDbl(Query("select code from items where billname=?", "I2 CANCEL SOAP").Rows(0)(0))
+                      ' The item's stock movements on the year's first day: a purchase of 10, and a sale of 3 that was cancelled.
+                      Dim movement = Sub(vcn As String, flg As String, flag As String, qty As Double, mfritem As String) JetTestDb.Run(connectionString,
+                          "insert into dis(code,qty,free,pack,flg,flag,mfritem,vcn,voucher,[date]) values(?,?,0,0,?,?,?,?,0,?)", item, qty, flg, flag, mfritem, vcn, financialyearfrom)
+                      ProgramHost.ClickMenu("menuPandL")
+                      Dim pl = newProfitLossForm(plInd)
+                      ' F2, From the year's second day, To today, the value and Opening as set, Enter to the end.
+                      Dim closing = Function()
+                                        ProgramHost.PressKey(pl.DGV_GP, Keys.F2)
+                                        pl.txtDateFrom.Text = Format(financialyearfrom.AddDays(1), "dd-MM-yyyy")
+                                        ProgramHost.PressKey(pl.txtDateFrom, Keys.Enter)
+                                        pl.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
+                                        For Each box In {pl.txtDateTo, pl.txtValueOn, pl.txtOpening, pl.txtMonth}
+                                            ProgramHost.PressKey(box, Keys.Enter)
+                                        Next
+                                        Return CStr(pl.DGV_GL.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("name").Value) = "CLOSING STOCK").Cells("amt").Value)
+                                    End Function
+                      Try
+                          movement("I2P1", "P", "5", 10, "")
+                          ProgramHost.TypeKey(pl.txtOpening, " "c)
+                          Assert.Equal("YES", pl.txtOpening.Text)
+                          Dim shown = ProgramHost.Dialogs.Count
+                          Dim withoutSale = closing()
+                          movement("I2S1", "G", "9", 3, "CANCEL")
+                          Assert.Equal(withoutSale, closing())
+                          Assert.Empty(ProgramHost.Dialogs.Skip(shown))
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from dis where code=? and vcn in ('I2P1','I2S1')", item)
+                          pl.Close()
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub BalanceSheet_ShowsItsGroups_AndBalances()
         ProgramHost.RunDayFirst(Sub()

@@ -499,6 +499,40 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
+    ' VAT Form 07 A NEW's PART-III (inter-state purchases): a central purchase of 1000 and 25 tax from a party, posted to a
+    ' J51 purchase type's ledgers, is listed at its amount 1000 (the ledgers' lines, not the party's, less the tax) and 25.
+    <Fact>
+    Public Sub J3_RajVat07A_CentralPurchaseIsListedAtItsAmountLessTax()
+        Job(Sub()
+            For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
+                ProgramHost.PressKey(open.DGV, Keys.Escape)
+            Next
+            ' As a VAT-era purchase leaves it: the purchase type CP 2.5 % (J51, against form C) with its purchase and tax
+            ' ledgers, the party, the bill's header (the type's ledger in salun, its tax) and its vouchers, book A type YE:
+            ' party Cr 1025, purchase Dr 1000, tax Dr 25.
+            Dim voucher = 958001
+            Try
+                JetTestDb.Run(connectionString, "insert into ledgername (id, lname, city, stno, mobile, ordno) values ('95801', 'J CENTRAL PURCHASE 2.5 %', '', '', '', 'J51')")
+                JetTestDb.Run(connectionString, "insert into ledgername (id, lname, city, stno, mobile, ordno) values ('95802', 'J CENTRAL PURCHASE TAX 2.5 %', '', '', '', 'D11')")
+                JetTestDb.Run(connectionString, "insert into ledgername (id, lname, city, stno, mobile, ordno) values ('95803', 'J CENTRAL SUPPLIERS', 'JAIPUR', '', '9800000058', 'C5')")
+                JetTestDb.Run(connectionString, "insert into supportall (code, parnam, sgcode, scode, sname, tgcode, tcode, tname, tax, [type], form) values ('958', 'CP 2.5 %', 'J51', '95801', 'J CENTRAL PURCHASE 2.5 %', 'D11', '95802', 'J CENTRAL PURCHASE TAX 2.5 %', 2.5, 'TES', 'C')")
+                JetTestDb.Run(connectionString, "insert into mdis (voucher, vcn, [type], [date], codep, salun, taxun, amountt, taxamo, final, account) values (?, 'JCP1', 'P', ?, '95803', '95801', '95802', 1000, 25, 1025, 'Y')", voucher, Today)
+                Dim post = "insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, ?, ?, ?, ?, ?, 'A', 'YE', 'JCP1')"
+                JetTestDb.Run(connectionString, post, voucher, "95803", Today, "Cr", 0, 1025, 1, 1)
+                JetTestDb.Run(connectionString, post, voucher, "95801", Today, "Dr", 1000, 0, 2, 2)
+                JetTestDb.Run(connectionString, post, voucher, "95802", Today, "Dr", 25, 0, 3, 3)
+                ' I, VAT Form 07 A NEW (LSHJT.DLL), TIN BOTH: the party's row on PART-III, its form, name, no TIN, 1000 and 25.
+                Dim rows = RajVatExport(Keys.I, "LSHJT.DLL", "PART-III")
+                Assert.Equal("Inter-State Purchase against C||J CENTRAL SUPPLIERS||1000|25", rows.Single(Function(r) r.Contains("J CENTRAL SUPPLIERS")))
+            Finally
+                JetTestDb.Run(connectionString, "delete from vouchers where voucher=?", voucher)
+                JetTestDb.Run(connectionString, "delete from mdis where voucher=?", voucher)
+                JetTestDb.Run(connectionString, "delete from supportall where code='958' and sgcode='J51'")
+                JetTestDb.Run(connectionString, "delete from ledgername where id in ('95801', '95802', '95803')")
+            End Try
+        End Sub)
+    End Sub
+
     ''' <summary>Final Books > GST Forms, Enter on a return's heading, Accept on its period (the financial year).</summary>
     Private Shared Sub OpenGstReturn(heading As String)
         ProgramHost.ClickMenu("menuGSTform")

@@ -211,6 +211,28 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' A credit note of two lines at one IGST rate (against two invoices) is one row of the credit/debit
+    ' note register, its IGST 1,800 + 1,800 = 3,600.00 (the first line's "1,800.00" read whole, not as 1).
+    <Fact>
+    Public Sub J1_GstCreditNoteRegister_TwoLinesAtOneRate_AddTheirIgst()
+        Job(Sub()
+            For Each line In {1, 2}
+                Exec("insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                     990058, "", "JCN1", "JCN1", PartyCode, Today, "CENTRAL", 0, "Taxable", 18, 0, 0, 1, "Pcs", 11800, 10000, 1800, 0, 0, line, "CS", " S", "J SOAP", "3401", 23600, "JS" & line, Format(Today, "dd-MM-yyyy"))
+            Next
+            Try
+                GstFormFor("GST-SALES CREDIT/DEBIT NOTE REGISTER")
+                Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+                ProgramHost.WaitFor(Function() f.Enabled, "the credit/debit note register", 30)
+                Dim note = RowOf(f.DGVN, "invno", "JCN1")
+                Assert.Equal({"20,000.00", "3,600.00"}, {"taxable", "igst"}.Select(Function(c) CStr(note.Cells(c).Value)))
+                ProgramHost.PressKey(f.DGVN, Keys.Escape)
+            Finally
+                JetTestDb.Run(connectionString, "delete from gstdetail where voucher=990058")
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub J2_Gstr1_ExportsExcelAndJson()
         Job(Sub()
@@ -380,6 +402,28 @@ Public Class JobsReportsTests
             Assert.Equal("15.00", outward.Cells("cgst").Value)
             Dim itc = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("descp").Value).StartsWith("( 5) All other ITC"))
             Assert.Equal("25.00", itc.Cells("sgst").Value)
+        End Sub)
+    End Sub
+
+    ' GST-R3-B: a purchase debit note of the day at SGST and CGST 2.5% (IGST rate 0) takes its 25 and 25 off the
+    ' day's input credit of 25 and 25, and is no exempt purchase.
+    <Fact>
+    Public Sub J2_Gstr3B_APurchaseDebitNoteLowersTheInputCredit()
+        Job(Sub()
+            Exec("insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                 990059, "", "JDN1", "JDN1", PartyCode, Today, "LOCAL", 0, "Taxable", 0, 2.5, 2.5, 10, "Pcs", 1050, 1000, 0, 25, 25, 1, "DP", " P", "J SOAP", "3401", 1050, "JP1", Format(Today, "dd-MM-yyyy"))
+            Try
+                GstFormFor("GST-R3-B")
+                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-3B's data", 30)
+                Dim g = ProgramHost.Forms.GstR1R2Form.DGV
+                Dim itc = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("descp").Value).StartsWith("( 5) All other ITC"))
+                Dim exempt = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("descp").Value).StartsWith("From a supplier under composition"))
+                Dim shown = {CStr(itc.Cells("sgst").Value), CStr(itc.Cells("cgst").Value), CStr(exempt.Cells("cgst").Value)}
+                ProgramHost.PressKey(g, Keys.Escape)
+                Assert.Equal({"", "", ""}, shown)
+            Finally
+                JetTestDb.Run(connectionString, "delete from gstdetail where voucher=990059")
+            End Try
         End Sub)
     End Sub
 

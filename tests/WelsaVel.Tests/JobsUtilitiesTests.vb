@@ -134,6 +134,32 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' Re-Arrange for JOB: jobs keep their number in challan (vcn empty) and their lines in dis.vcn;
+    ' both take the series in date order, and the screen is usable after (on a copy of the company).
+    <Fact>
+    Public Sub ReArrangeBillNo_NumbersTheJobsInDateOrder()
+        ProgramHost.Run(Sub()
+                            OnCopy("S-rearrange-job", Sub()
+                                Execute(connectionString, "DELETE FROM mdis WHERE type='J'")
+                                For Each j In {Tuple.Create(9201, "9", New Date(2026, 4, 1)), Tuple.Create(9202, "7", New Date(2026, 4, 2))}
+                                    Execute(connectionString, "INSERT INTO mdis (voucher, challan, chdate, type, account) VALUES (?, ?, ?, 'J', 'N')", j.Item1, j.Item2, j.Item3)
+                                    Execute(connectionString, "INSERT INTO dis (voucher, vcn) VALUES (?, ?)", j.Item1, j.Item2)
+                                Next
+                                ProgramHost.ClickMenu("menuReArrangeBillNo")
+                                Dim f = ProgramHost.Forms.ReArrangeBillNoForm
+                                f.txtTask.Text = "RE-ARRANGE" : f.txtDoFor.Text = "JOB" : f.txtSearies.Text = "J" : f.txtLength.Text = "3"
+                                f.txtType.Text = "UPDATE MY BILL NUMBER"
+                                f.btnOK.PerformClick()
+                                Assert.True(f.Enabled)
+                                Assert.Equal("J001|J002", Scalar(connectionString, "SELECT challan FROM mdis WHERE voucher=9201") & "|" & Scalar(connectionString, "SELECT challan FROM mdis WHERE voucher=9202"))
+                                Assert.Equal("J001|J002", Scalar(connectionString, "SELECT vcn FROM dis WHERE voucher=9201") & "|" & Scalar(connectionString, "SELECT vcn FROM dis WHERE voucher=9202"))
+                                f.btnCancel.PerformClick()
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                                Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
+                            End Sub)
+                        End Sub)
+    End Sub
+
     ' Backup writes the year into a .wvs file; the gateway's C (restore) puts that file back as the
     ' year's database in the company's data folder, here a fresh one, with the same ledgers.
     <Fact>
