@@ -159,6 +159,8 @@ Partial Friend Class SalePurchaseRegisterForm
             ' Any Excel or grid error shows the full exception text and stops the rest of this
             ' export.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
