@@ -30,6 +30,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim anothercondition As String = String.Empty
         Dim oraconnection As OleDbConnection = New OleDbConnection()
         oraconnection.ConnectionString = connectionString
+        Try
         oraconnection.Open()
         ' Both statements return the same columns and grouping, and only the dialect differs
         ' (DatePart(quarter)/substring versus DatePart('q')/mid). mth holds the calendar quarter
@@ -568,12 +569,14 @@ Partial Friend Class SalePurchaseRegisterForm
                 End If
             End With
         End If
-        ' These steps run only when no exception escapes above. They re-enable the form and close
+        Finally
+        ' These steps run even when an exception escapes above. They re-enable the form and close
         ' the wait screens opened at the start.
         oraconnection.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 End Class
