@@ -163,7 +163,7 @@ Partial Class SalePurchaseRegisterForm
 
         ' DisplayIndex follows the header order and every width is copied from its header label,
         ' so each cell lines up under its heading. Change a label width and the column follows.
-        DGVN.Columns.Add("NAME", "NAME") : DGVN.Columns("NAME").DisplayIndex = Pos : DGVN.Columns("NAME").Width = lblParticularsHed.Width : DGVN.Columns("NAME").Visible = True : DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft : Pos += 1
+        DGVN.Columns.Add("NAME", "NAME") : DGVN.Columns("NAME").DisplayIndex = Pos : DGVN.Columns("NAME").Width = Math.Max(lblParticularsHed.Width, DGVN.Columns("NAME").MinimumWidth) : DGVN.Columns("NAME").Visible = True : DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft : Pos += 1
         DGVN.Columns.Add("gstin", "gstin") : DGVN.Columns("gstin").DisplayIndex = Pos : DGVN.Columns("gstin").Width = lblInfo1.Width : DGVN.Columns("gstin").Visible = True : Pos += 1
         DGVN.Columns.Add("invno", "invno") : DGVN.Columns("invno").DisplayIndex = Pos : DGVN.Columns("invno").Width = lblInfo2.Width : DGVN.Columns("invno").Visible = True : Pos += 1
         DGVN.Columns.Add("invdate", "invdate") : DGVN.Columns("invdate").DisplayIndex = Pos : DGVN.Columns("invdate").Width = lblInfo3.Width : DGVN.Columns("invdate").Visible = True : Pos += 1
