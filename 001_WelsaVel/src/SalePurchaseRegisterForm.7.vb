@@ -28,6 +28,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Dim IConnection As New OleDbConnection
         IConnection.ConnectionString = CompanyModule.connectionString
+        Try
         IConnection.Open()
         Dim IDbCommand As OleDbCommand
         ' The 'NO' AS prt column is a working marker. Rows printed under Sales or Purchase are
@@ -587,11 +588,14 @@ Partial Friend Class SalePurchaseRegisterForm
                 End If
             End With
         End If
-        ' The connection and the wait forms are closed only here, after all rows are added.
+        ' The connection and the wait forms are closed here, after all rows are added or when an
+        ' error stops the build.
+        Finally
         IConnection.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 End Class
