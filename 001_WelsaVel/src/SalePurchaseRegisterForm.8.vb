@@ -27,6 +27,7 @@ Partial Class SalePurchaseRegisterForm
         Dim scon As New OleDbConnection
         scon.ConnectionString = connectionString
 
+        Try
         scon.Open()
 
         ' Only the "gst" queries return mth and yr, and only they include ledgers 161 and 184.
@@ -787,10 +788,12 @@ Partial Class SalePurchaseRegisterForm
         End If
         ' All reading after the Fill works on the in-memory DataSet, so the connection is no
         ' longer needed.
+        Finally
         scon.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 
