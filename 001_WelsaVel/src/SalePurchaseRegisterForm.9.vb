@@ -16,6 +16,7 @@ Partial Friend Class SalePurchaseRegisterForm
         meAs = "gstQuaterly" : pleasewaitform.lblMsg1.Text = "Generating Computation Monthly" : WaitShadow.Close() : WaitShadow.Show() : WaitShadow.ShadoAlign(pleasewaitform) : pleasewaitform.Refresh() : Me.Enabled = False : Align_DGV_NewFormat() : DGVN.Rows.Clear()
         Dim ds As DataSet, MySql As String = String.Empty, MySqlTuple As String = String.Empty
         Dim cn As OleDbConnection = New OleDbConnection With {.ConnectionString = connectionString}
+        Try
         ' "gst" mode groups vouchers by ledger, quarter and year. The other mode groups by ledger
         ' only, over the whole date range.
         cn.Open() : If meLoadAs = "gst" Then
@@ -541,7 +542,9 @@ Partial Friend Class SalePurchaseRegisterForm
             End With
         End If
         ' These closing steps run whether or not any rows were found.
+        Finally
         cn.Close() : Me.Enabled = True : pleasewaitform.Close() : WaitShadow.Close() : DGVN.Focus()
+        End Try
     End Sub
 
 End Class
