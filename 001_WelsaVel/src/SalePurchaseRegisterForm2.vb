@@ -39,6 +39,7 @@ Partial Friend Class SalePurchaseRegisterForm
         acon = New OleDb.OleDbConnection
         acon.ConnectionString = CompanyModule.connectionString
         acon.Open()
+        Try
         ' Both query texts must be kept in step. They differ only in how the type column is
         ' bracketed for each data source.
         If DataFrom = "server" Then
@@ -105,14 +106,14 @@ Partial Friend Class SalePurchaseRegisterForm
                     .Cells("invno").Value = r("vcn")
                     .Cells("invdate").Value = Format(r("date"), "dd-MMM-yyyy")
                     .Cells("states").Value = r("paradd") & String.Empty
-                    .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + (Val(r("cash") & String.Empty) + Val(r("final") & String.Empty) + Val(r("amtCard1") & String.Empty) + Val(r("amtCard2") & String.Empty) + Val(r("amtCheque") & String.Empty)), currencyFormat)
+                    .Cells("amount").Value = Format((Val(r("cash") & String.Empty) + Val(r("final") & String.Empty) + Val(r("amtCard1") & String.Empty) + Val(r("amtCard2") & String.Empty) + Val(r("amtCheque") & String.Empty)), currencyFormat)
                     .Cells("rtax").Value = IIf((r("igstp") > 0), Format(Val((r("igstp"))), "0.00"), Format(Val(r("cgstp") + r("sgstp")), "0.00"))
                     ' The cell holds formatted text that may contain thousands separators. Val
                     ' stops at the first comma, so Val("1,234.00") gives 1 unless the commas are
                     ' removed first.
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) + Val(r("taxable")), currencyFormat)
                     totaltaxableamount = totaltaxableamount + Val(r("taxable"))
-                    .Cells("ntax").Value = Format(Val(.Cells("ntax").Value & String.Empty) + Val(r("cess") + r("adcess")), currencyFormat)
+                    .Cells("ntax").Value = Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) + Val(r("cess") + r("adcess")), currencyFormat)
 
                     totalcess = totalcess + Val(r("cess") + r("adcess"))
                     ' Odd invoice numbers are drawn in purple so that neighbouring invoices can be
@@ -134,11 +135,11 @@ Partial Friend Class SalePurchaseRegisterForm
                     .Cells("invno").Value = r("vcn")
                     .Cells("invdate").Value = Format(r("date"), "dd-MMM-yyyy")
                     .Cells("states").Value = r("paradd") & String.Empty
-                    .Cells("amount").Value = Format(Val(.Cells("amount").Value & String.Empty) + (Val(r("cash") & String.Empty) + Val(r("final") & String.Empty) + Val(r("amtCard1") & String.Empty) + Val(r("amtCard2") & String.Empty) + Val(r("amtCheque") & String.Empty)), currencyFormat)
+                    .Cells("amount").Value = Format((Val(r("cash") & String.Empty) + Val(r("final") & String.Empty) + Val(r("amtCard1") & String.Empty) + Val(r("amtCard2") & String.Empty) + Val(r("amtCheque") & String.Empty)), currencyFormat)
                     .Cells("rtax").Value = IIf((r("igstp") > 0), Format(Val((r("igstp"))), "0.00"), Format(Val(r("cgstp") + r("sgstp")), "0.00"))
                     .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", "")) - Val(r("taxable")), currencyFormat)
                     totaltaxableamount = totaltaxableamount - Val(r("taxable"))
-                    .Cells("ntax").Value = Format(Val(.Cells("ntax").Value & String.Empty) - Val(r("cess") + r("adcess")), currencyFormat)
+                    .Cells("ntax").Value = Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", "")) - Val(r("cess") + r("adcess")), currencyFormat)
                     totalcess = totalcess - Val(r("cess") + r("adcess"))
                     If slno Mod 2 <> 0 Then
                         .DefaultCellStyle.ForeColor = Color.Purple
@@ -192,7 +193,7 @@ Partial Friend Class SalePurchaseRegisterForm
             w.Cells("invno").Value = r("vcn")
             w.Cells("invdate").Value = Format(r("pdate"), "dd-MMM-yyyy")
             w.Cells("states").Value = r("paradd") & String.Empty
-            w.Cells("amount").Value = Format(Val(w.Cells("amount").Value & String.Empty) + Val(r("pamount") & String.Empty), currencyFormat)
+            w.Cells("amount").Value = Format(Val(r("pamount") & String.Empty), currencyFormat)
             w.Cells("rtax").Value = IIf((r("igstp") > 0), Format(Val((r("igstp"))), "0.00"), Format(Val(r("cgstp") + r("sgstp")), "0.00"))
             w.Cells("namount").Value = Format(Val(Replace(w.Cells("namount").Value & String.Empty, ",", "")) + Val(r("taxable")), currencyFormat)
             totaltaxableamount = totaltaxableamount + Val(r("taxable"))
@@ -215,10 +216,12 @@ Partial Friend Class SalePurchaseRegisterForm
         End With
         ' Frozen so the count and totals stay in view while scrolling.
         DGVN.Rows(0).Frozen = True
+        Finally
         acon.Close()
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
 
     End Sub
