@@ -11,9 +11,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
         ' by adding to it.
         Dim leftMargin As Double
         Dim myPen As Pen
-        Dim myBrush As SolidBrush
+        Dim myBrush As New SolidBrush(Color.Black)
         Dim myLoc, myLoc1 As Point
-        Dim myFont As Font
+        Dim myFont As Font = Nothing
         Dim mysize As SizeF
         Dim myString As String = String.Empty
 
@@ -23,48 +23,52 @@ Partial Public Class SalePurchaseRegisterPrintForm
             myString = "Page : " & curPage & " of " & TotalPage
             myFont = New Font("Courier New", 10, FontStyle.Regular)
             mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             myLoc = New Point(50 + (1080 - mysize.Width), 10)
             e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
         End If
 
 
         leftMargin = 30.0
+        If myFont IsNot Nothing Then myFont.Dispose()
         myFont = New Font("Times New Roman", 20, FontStyle.Bold)
         mysize = New SizeF(e.Graphics.MeasureString(compname, myFont))
-        myBrush = New SolidBrush(Color.Blue)
+        myBrush.Color = Color.Blue
         ' Centred across the 50..1130 span. For example, a 400-wide name starts at 50 + (1080 -
         ' 400) / 2 = 390.
         myLoc = New Point(50 + (1080 - mysize.Width) / 2, leftMargin)
         e.Graphics.DrawString(compname, myFont, myBrush, myLoc)
 
 
+        myFont.Dispose()
         myFont = New Font("Arial", 10, FontStyle.Regular)
 
         leftMargin += 40.0
         mysize = New SizeF(e.Graphics.MeasureString(companyadd, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(50 + (1080 - mysize.Width) / 2, leftMargin)
         e.Graphics.DrawString(companyadd, myFont, myBrush, myLoc)
 
         leftMargin += 20.0
         mysize = New SizeF(e.Graphics.MeasureString(companyAdd1, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(50 + (1080 - mysize.Width) / 2, leftMargin)
         e.Graphics.DrawString(companyAdd1, myFont, myBrush, myLoc)
 
         leftMargin += 20.0
         mysize = New SizeF(e.Graphics.MeasureString(compphon, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(50 + (1080 - mysize.Width) / 2, leftMargin)
         e.Graphics.DrawString(compphon, myFont, myBrush, myLoc)
 
+        myFont.Dispose()
         myFont = New Font("Courier New", 12, FontStyle.Regular)
         leftMargin += 30.0
         myString = "MONTH WISE " & UCase(myType) & " SUMMERY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        myFont.Dispose()
         myFont = New Font("Courier New", 14, FontStyle.Bold)
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(50 + (1080 - mysize.Width) / 2, leftMargin)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
         myPen = New Pen(Color.Black, 1)
@@ -75,17 +79,18 @@ Partial Public Class SalePurchaseRegisterPrintForm
         e.Graphics.DrawLine(myPen, myLoc, myLoc1)
 
         leftMargin += 15.0
+        myFont.Dispose()
         myFont = New Font("Courier New", 8, FontStyle.Bold)
 
         myString = "DATE"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(50, leftMargin)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
         myString = "NUMBER"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         ' Two-line column captions are offset 8 above and 8 below the caption row, so each pair
         ' stacks in one column.
         myLoc = New Point(110, leftMargin - 8)
@@ -93,19 +98,19 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         myString = "FROM"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(110, leftMargin + 8)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
         myString = "NUMBER"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(220, leftMargin - 8)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
         myString = "TO"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(220, leftMargin + 8)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -116,7 +121,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         taxtopline = 350
         myString = "BILL VALUE"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -138,7 +143,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End Try
 
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 ' Right-aligned over the combined 140 span of the amount and tax slots, on the
                 ' upper caption line.
                 myLoc = New Point(taxtopline + (140 - mysize.Width), leftMargin - 8)
@@ -153,14 +158,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End Try
 
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin - 8)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
             End If
 
             myString = "Amount"
             mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin + 8)
             e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -169,7 +174,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             If r("tax") <> 0 Then
                 myString = "Tax"
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (60 - mysize.Width), leftMargin + 8)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 60
@@ -178,14 +183,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         myString = "OTHERS"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
         taxtopline += 80
 
         myString = "R.OFF"
         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush.Color = Color.Black
         myLoc = New Point(taxtopline + (50 - mysize.Width), leftMargin)
         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -197,6 +202,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         e.Graphics.DrawLine(myPen, myLoc, myLoc1)
         leftMargin -= 10.0
 
+        myFont.Dispose()
         myFont = New Font("Arial", 12, FontStyle.Bold)
         Dim i As Integer = 0
         ' repDt rows are 1-based here, hence n - 1. Printing resumes at curRow, which the previous
@@ -207,34 +213,36 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Rows whose kind is not head, line, headtotal or total are skipped and do not count
             ' toward RowPerPage.
             If repDr("tp") & String.Empty = "head" Then
+                myFont.Dispose()
                 myFont = New Font("Arial", 10, FontStyle.Bold)
                 i += 1
                 leftMargin += 18.0
                 myString = Mid(repDr("status"), 1, 15)
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(50, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
             ElseIf repDr("tp") & String.Empty = "line" Then
+                myFont.Dispose()
                 myFont = New Font("Arial", 8, FontStyle.Regular)
                 i += 1
                 leftMargin += 18.0
                 myString = repDr("date")
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(50, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
                 myString = Mid(repDr("vcn"), 1, 15)
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(110, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
                 myString = Mid(repDr("lname"), 1, 20)
                 myString = Mid(myString, 1, 30)
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(220, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -243,7 +251,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 taxtopline = 350
                 myString = repDr("total")
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 80
@@ -261,7 +269,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         myString = "-"
                     End If
                     mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                     e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                     taxtopline += 80
@@ -276,7 +284,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             myString = "-"
                         End If
                         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush.Color = Color.Black
                         myLoc = New Point(taxtopline + (60 - mysize.Width), leftMargin)
                         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                         taxtopline += 60
@@ -286,18 +294,19 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 myString = repDr("others") & String.Empty
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 80
 
                 myString = repDr("roff") & String.Empty
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (50 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
             ElseIf repDr("tp") & String.Empty = "headtotal" Then
+                myFont.Dispose()
                 myFont = New Font("Arial", 8, FontStyle.Bold)
                 i += 1
                 taxtopline = 350
@@ -311,7 +320,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 leftMargin += 10.0
                 myString = "Totals : "
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline - 100, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -319,7 +328,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' 1234.5 prints as 1234.50.
                 myString = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 80
@@ -332,7 +341,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         myString = "-"
                     End If
                     mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                     e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                     taxtopline += 80
@@ -345,7 +354,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             myString = "-"
                         End If
                         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush.Color = Color.Black
                         myLoc = New Point(taxtopline + (60 - mysize.Width), leftMargin)
                         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                         taxtopline += 60
@@ -361,7 +370,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     myString = "-"
                 End If
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 80
@@ -372,11 +381,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     myString = "-"
                 End If
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (50 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
             ElseIf repDr("tp") & String.Empty = "total" Then
+                myFont.Dispose()
                 myFont = New Font("Arial", 8, FontStyle.Bold)
                 i += 1
                 taxtopline = 350
@@ -389,13 +399,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' Same layout as the group subtotal row. Only the label differs.
                 myString = "Grand Totals : "
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline - 100, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
                 myString = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 80
@@ -408,7 +418,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         myString = "-"
                     End If
                     mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                     e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                     taxtopline += 80
@@ -421,7 +431,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             myString = "-"
                         End If
                         mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush.Color = Color.Black
                         myLoc = New Point(taxtopline + (60 - mysize.Width), leftMargin)
                         e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                         taxtopline += 60
@@ -435,7 +445,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     myString = "-"
                 End If
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (80 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
                 taxtopline += 80
@@ -446,7 +456,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     myString = "-"
                 End If
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(taxtopline + (50 - mysize.Width), leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
             End If
@@ -466,21 +476,23 @@ Partial Public Class SalePurchaseRegisterPrintForm
             e.HasMorePages = True
             curPage += 1
             leftMargin += 10.0
+            myFont.Dispose()
             myFont = New Font("Arial", 10, FontStyle.Regular)
             myString = "Continue on Page " & curPage
             mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             ' Right-aligned to x = 1120, the right end of the rules.
             myLoc = New Point(50 + (1070 - mysize.Width), leftMargin)
             e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
         Else
 
             leftMargin += 4.0
+            myFont.Dispose()
             myFont = New Font("Arial", 7, FontStyle.Regular)
 
             myString = "**** End of document ****"
             mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             myLoc = New Point(50 + (1070 - mysize.Width), leftMargin)
             e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
 
@@ -493,7 +505,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     myString = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 mysize = New SizeF(e.Graphics.MeasureString(myString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush.Color = Color.Black
                 myLoc = New Point(50, leftMargin)
                 e.Graphics.DrawString(myString, myFont, myBrush, myLoc)
             End If
@@ -503,6 +515,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
             curPage = 1
             e.HasMorePages = False
         End If
+        myFont.Dispose()
+        myBrush.Dispose()
+        myPen.Dispose()
 
     End Sub
 End Class
