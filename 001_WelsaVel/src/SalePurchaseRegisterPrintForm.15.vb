@@ -107,6 +107,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim repCmd As New OleDbCommand
         repCmd.Connection = cn
@@ -323,6 +324,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         ' in this ordering.
                         Dim typeCharge As Double = 1
                         Dim curvoucher As Integer = 0
+                        rowCount = 0
                         For j = 0 To dt.Rows.Count - 1
                             Dim rd As DataRow = dt.Rows(j)
                             If rd("eno") = 1 Then
@@ -542,7 +544,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
             txtDateFrom.Focus()
         End If
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
     End Sub
 
