@@ -255,7 +255,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 hed = repDr("city")
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
                 PrintBrush = New System.Drawing.SolidBrush(Color.Black)
-                PrintLocation = New Point(300, y)
+                PrintLocation = New Point(250, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
                 'TIN
@@ -451,7 +451,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 rowCount = rowCount + 1
                 ' This kind draws its own separator and sets x itself, so it does not depend on a
                 ' preceding line row.
-                x = 350
+                x = 500
                 y = y + 15
                 pt1 = New Point(x - 100, y)
                 pt2 = New Point(1120, y)
