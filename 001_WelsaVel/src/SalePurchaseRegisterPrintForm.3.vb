@@ -78,6 +78,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = strSql
@@ -378,18 +379,18 @@ Partial Public Class SalePurchaseRegisterPrintForm
                                         End If
                                     Catch ex As Exception
                                         If r("status") & String.Empty = "SPLIT" Then
-                                            .Item("total") = Format(((Val(.Item("total") & String.Empty) + Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
-                                            othersFieldList("total") = Val(othersFieldList("total")) + Val(r("debit")) + Val(r("credit"))
-                                            othersFieldListTotal("total") = Val(othersFieldListTotal("total")) + Val(r("debit")) + Val(r("credit"))
+                                            .Item("total") = Format((Val(.Item("total") & String.Empty) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
+                                            othersFieldList("total") = Val(othersFieldList("total")) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
+                                            othersFieldListTotal("total") = Val(othersFieldListTotal("total")) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
                                         ElseIf lineOtherTotal = True Then
-                                            .Item("total") = Format(((Val(.Item("total") & String.Empty) + Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
-                                            othersFieldList("total") = Val(othersFieldList("total")) + Val(r("debit")) + Val(r("credit"))
-                                            othersFieldListTotal("total") = Val(othersFieldListTotal("total")) + Val(r("debit")) + Val(r("credit"))
+                                            .Item("total") = Format((Val(.Item("total") & String.Empty) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
+                                            othersFieldList("total") = Val(othersFieldList("total")) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
+                                            othersFieldListTotal("total") = Val(othersFieldListTotal("total")) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
                                             lineOtherTotal = False
                                         Else
-                                            .Item("others") = Format(((Val(.Item("others") & String.Empty) + Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
-                                            othersFieldList("others") = Val(othersFieldList("others")) + Val(r("debit")) + Val(r("credit"))
-                                            othersFieldListTotal("others") = Val(othersFieldListTotal("others")) + Val(r("debit")) + Val(r("credit"))
+                                            .Item("others") = Format((Val(.Item("others") & String.Empty) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
+                                            othersFieldList("others") = Val(othersFieldList("others")) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
+                                            othersFieldListTotal("others") = Val(othersFieldListTotal("others")) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
                                         End If
                                     End Try
                                 End If
@@ -490,7 +491,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
             Me.Enabled = True
             txtDateFrom.Focus()
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
 End Class
