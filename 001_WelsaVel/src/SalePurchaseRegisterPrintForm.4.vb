@@ -216,6 +216,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(50, y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
             ElseIf repDr("tp") & String.Empty = "line" Then
 
@@ -227,12 +228,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(50, y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
                 txt1 = Mid(repDr("vcn"), 1, 15)
                 SZ = New SizeF(e.Graphics.MeasureString(txt1, F))
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(110, y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
                 ' The name is cut to 20 characters before the city is added, and the whole to 30.
                 ' This keeps it clear of the column at 450.
@@ -242,6 +245,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(220, y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
                 x = 450
                 If txtTinNo.Text <> "WITHOUT TIN ONLY" Then
@@ -251,6 +255,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     B = New SolidBrush(Color.Black)
                     pt1 = New Point(x, y)
                     e.Graphics.DrawString(txt1, F, B, pt1)
+                    B.Dispose()
                     x = 550
                 End If
 
@@ -259,6 +264,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (80 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
                 x = x + 80
 
                 ' Rate columns in repDt start at index 6. Each sdt row uses one amount column,
@@ -281,6 +287,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     B = New SolidBrush(Color.Black)
                     pt1 = New Point(x + (80 - SZ.Width), y)
                     e.Graphics.DrawString(txt1, F, B, pt1)
+                    B.Dispose()
                     x = x + 80
                     K = K + 1
                     If m("tax") <> 0 Then
@@ -297,6 +304,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         B = New SolidBrush(Color.Black)
                         pt1 = New Point(x + (60 - SZ.Width), y)
                         e.Graphics.DrawString(txt1, F, B, pt1)
+                        B.Dispose()
                         x = x + 60
                         K = K + 1
                     End If
@@ -309,6 +317,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (80 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
                 x = x + 80
                 txt1 = repDr("roff") & String.Empty
@@ -316,6 +325,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (50 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
             ElseIf repDr("tp") & String.Empty = "headtotal" Then
 
@@ -338,6 +348,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x - 100, y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
                 ' Totals are formatted with Setting.Deci decimals. With Deci = 2 the pattern is
                 ' "0.00", so 1234.5 prints as 1234.50. Detail lines print the stored values as
@@ -347,6 +358,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (80 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
                 x = x + 80
                 Dim K As Integer = 6
                 For Each m As DataRow In sdt.Rows
@@ -363,6 +375,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     B = New SolidBrush(Color.Black)
                     pt1 = New Point(x + (80 - SZ.Width), y)
                     e.Graphics.DrawString(txt1, F, B, pt1)
+                    B.Dispose()
                     x = x + 80
                     K = K + 1
                     If m("tax") <> 0 Then
@@ -379,6 +392,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         B = New SolidBrush(Color.Black)
                         pt1 = New Point(x + (60 - SZ.Width), y)
                         e.Graphics.DrawString(txt1, F, B, pt1)
+                        B.Dispose()
                         x = x + 60
                         K = K + 1
                     End If
@@ -397,6 +411,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (80 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
                 x = x + 80
                 If Not IsDBNull(repDr("roff")) Then
                     If Val(repDr("roff")) <> 0 Then
@@ -411,6 +426,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (50 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
             ElseIf repDr("tp") & String.Empty = "total" Then
 
@@ -431,12 +447,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x - 100, y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
 
                 txt1 = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 SZ = New SizeF(e.Graphics.MeasureString(txt1, F))
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (80 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
                 x = x + 80
 
                 Dim K As Integer = 6
@@ -454,6 +472,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     B = New SolidBrush(Color.Black)
                     pt1 = New Point(x + (80 - SZ.Width), y)
                     e.Graphics.DrawString(txt1, F, B, pt1)
+                    B.Dispose()
                     x = x + 80
                     K = K + 1
                     If m("tax") <> 0 Then
@@ -470,6 +489,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         B = New SolidBrush(Color.Black)
                         pt1 = New Point(x + (60 - SZ.Width), y)
                         e.Graphics.DrawString(txt1, F, B, pt1)
+                        B.Dispose()
                         x = x + 60
                         K = K + 1
                     End If
@@ -488,6 +508,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (80 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
                 x = x + 80
                 If Not IsDBNull(repDr("roff")) Then
                     If Val(repDr("roff")) <> 0 Then
@@ -502,7 +523,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 B = New SolidBrush(Color.Black)
                 pt1 = New Point(x + (50 - SZ.Width), y)
                 e.Graphics.DrawString(txt1, F, B, pt1)
+                B.Dispose()
             End If
+            F.Dispose()
             ' vR counts only head, line and subtotal/total rows. Once RowPerPage of them are
             ' drawn, curRow moves to the next row so the following PrintPage call resumes there.
             If vR >= RowPerPage Then
