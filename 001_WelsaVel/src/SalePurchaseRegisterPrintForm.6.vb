@@ -95,6 +95,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim cn As OleDbConnection = New OleDbConnection()
         cn.ConnectionString = CompanyModule.connectionString
         cn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = sq
@@ -274,10 +275,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         dr6("status") = dr1("status")
                         dr6("tp") = "head"
                     End If
-                    ' A new line row starts only when both the voucher and the date change, so
-                    ' consecutive vouchers of one date add into the same row and the register
-                    ' shows one line per date.
-                    If cvno <> dr1("voucher") And [cdate] <> dr1("e_date") Then
+                    ' A new line row starts when both the voucher and the date change, or when a
+                    ' new status group starts, so consecutive vouchers of one date and status add
+                    ' into the same row and the register shows one line per date.
+                    If (cvno <> dr1("voucher") And [cdate] <> dr1("e_date")) Or (txtStatus.Text = "SEPERATE" And cvcn <> dr1("status") & String.Empty) Then
                         repDt.Rows.Add()
                         Dim dr2 As DataRow
                         dr2 = repDt.Rows(repDt.Rows.Count - 1)
@@ -426,6 +427,8 @@ Partial Public Class SalePurchaseRegisterPrintForm
             Me.Enabled = True
             Me.txtDateFrom.Focus()
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 End Class
