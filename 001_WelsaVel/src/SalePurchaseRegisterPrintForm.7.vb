@@ -15,7 +15,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         'A4 => W = 793 , H = 1122
         Dim Y As Double
         Dim PEN As Pen
-        Dim brush As SolidBrush
+        Dim brush As Brush
         Dim StartPoint As Point
         Dim endPoint As Point
         '---------------------------------------------- printing on top-----------------------------------------------------------
@@ -25,11 +25,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
             meter = "Page : " & curPage & " of " & TotalPage
             mf = New Font("Courier New", 10, FontStyle.Regular)
             Dim meterSize As New SizeF(e.Graphics.MeasureString(meter, mf))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             ' Right-aligns the page counter to x = 1130. It is shown only when the report has more
             ' than one page.
             StartPoint = New Point(50 + (1080 - meterSize.Width), 10)
             e.Graphics.DrawString(meter, mf, brush, StartPoint)
+            mf.Dispose()
         End If
         '------------------------------------------------------------------------------------------------------------------------------------
         Y = 30
@@ -38,88 +39,92 @@ Partial Public Class SalePurchaseRegisterPrintForm
         '------------------------------------------ Print Company Name ------------------------------------------------------------------
         Dim F As New Font("Times New Roman", 20, FontStyle.Bold)
         Dim CompanyNameSize As New SizeF(e.Graphics.MeasureString(compname, F))
-        brush = New SolidBrush(Color.Blue)
+        brush = Brushes.Blue
         ' Centres within the 1080-wide band starting at x = 50.
         StartPoint = New Point(50 + (1080 - CompanyNameSize.Width) / 2, Y)
         e.Graphics.DrawString(compname, F, brush, StartPoint)
 
         '------------------------------------------ Print company Address -------------------------------------------------------------------
+        F.Dispose()
         F = New Font("Arial", 10, FontStyle.Regular)
         Dim detAddress As New SizeF()
         Y = Y + 40
         detAddress = New SizeF(e.Graphics.MeasureString(companyadd, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(50 + (1080 - detAddress.Width) / 2, Y)
         e.Graphics.DrawString(companyadd, F, brush, StartPoint)
 
         Y = Y + 20
         detAddress = New SizeF(e.Graphics.MeasureString(companyAdd1, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(50 + (1080 - detAddress.Width) / 2, Y)
         e.Graphics.DrawString(companyAdd1, F, brush, StartPoint)
 
         Y = Y + 20
         detAddress = New SizeF(e.Graphics.MeasureString(compphon, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(50 + (1080 - detAddress.Width) / 2, Y)
         e.Graphics.DrawString(compphon, F, brush, StartPoint)
         '--------------------------------------------------------------------------------------------------------------------
 
+        F.Dispose()
         F = New Font("Courier New", 12, FontStyle.Regular)
         Y = Y + 30
 
 
         hsp = "DATE WISE " & UCase(myType) & " SUMMERY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        F.Dispose()
         F = New Font("Courier New", 14, FontStyle.Bold)
         Dim SummerySize As New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(50 + (1080 - SummerySize.Width) / 2, Y)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
-        PEN = New Pen(Color.Black, 1)
+        PEN = Pens.Black
         Y += 20
         StartPoint = New Point(50, Y)
         endPoint = New Point(1120, Y)
         e.Graphics.DrawLine(PEN, StartPoint, endPoint)
 
         Y = Y + 15
+        F.Dispose()
         F = New Font("Courier New", 8, FontStyle.Bold)
         Dim Barcode As New SizeF()
         hsp = "DATE"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(50, Y)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
         hsp = "NUMBER"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         ' Two-word headings are stacked 8 above and 8 below the heading baseline.
         StartPoint = New Point(110, Y - 8)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
         hsp = "FROM"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(110, Y + 8)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
         hsp = "NUMBER"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(220, Y - 8)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
         hsp = "TO"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(220, Y + 8)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
         vamt = 350
         hsp = "BILL VALUE"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         ' Each column is right-aligned within its width, starting from vamt. Bill value uses 350
         ' to 430, so the first rate's amount uses 430 to 510 and its tax 510 to 570. Others then
         ' takes 80 and R.OFF takes 50.
@@ -139,7 +144,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hsp = "[" & rowHeader("parnam") & "]"
                 End Try
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 ' The rate name goes on the upper heading line and spans amount plus tax (80 + 60
                 ' = 140). Amount and Tax go on the lower line at Y + 8.
                 StartPoint = New Point(vamt + (140 - Barcode.Width), Y - 8)
@@ -154,7 +159,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hsp = "[" & rowHeader("parnam") & "]"
                 End Try
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y - 8)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
@@ -162,14 +167,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
             hsp = "Amount"
             Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             StartPoint = New Point(vamt + (80 - Barcode.Width), Y + 8)
             e.Graphics.DrawString(hsp, F, brush, StartPoint)
             vamt = vamt + 80
             If rowHeader("tax") <> 0 Then
                 hsp = "Tax"
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (60 - Barcode.Width), Y + 8)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 60
@@ -178,14 +183,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Next
         hsp = "OTHERS"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
         vamt = vamt + 80
 
         hsp = "R.OFF"
         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(vamt + (50 - Barcode.Width), Y)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
@@ -200,6 +205,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         Dim PointF As New PointF
         Dim Count As Integer = 0
+        F.Dispose()
         F = New Font("Arial", 12, FontStyle.Bold)
         ' Runs from curRow to Rows.Count inclusive, so the row index is i - 1.
         For i = curRow To repDt.Rows.Count
@@ -207,6 +213,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Concatenating with String.Empty turns a DBNull tp into an empty string. That matches
             ' no branch, so the row is skipped.
             If repDr("tp") & String.Empty = "head" Then
+                F.Dispose()
                 F = New Font("Arial", 10, FontStyle.Bold)
                 Count += 1
                 Y = Y + 18
@@ -214,36 +221,37 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' columns.
                 hsp = Mid(repDr("status"), 1, 15)
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(50, Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
             ElseIf repDr("tp") & String.Empty = "line" Then  'collecting line info
+                F.Dispose()
                 F = New Font("Arial", 8, FontStyle.Regular)
                 Count += 1
                 Y = Y + 18
                 hsp = repDr("date")
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(50, Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
                 hsp = Mid(repDr("vcn"), 1, 15)
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(110, Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
                 hsp = Mid(repDr("lname"), 1, 20)
                 hsp = Mid(hsp, 1, 30)
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(220, Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
                 vamt = 350
                 hsp = repDr("total")
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 80
@@ -270,7 +278,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         hsp = "-"
                     End If
                     Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                     e.Graphics.DrawString(hsp, F, brush, StartPoint)
                     vamt = vamt + 80
@@ -286,7 +294,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             hsp = "-"
                         End If
                         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                        brush = New SolidBrush(Color.Black)
+                        brush = Brushes.Black
                         StartPoint = New Point(vamt + (60 - Barcode.Width), Y)
                         e.Graphics.DrawString(hsp, F, brush, StartPoint)
                         vamt = vamt + 60
@@ -296,7 +304,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 hsp = repDr("others") & String.Empty
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 80
@@ -304,11 +312,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 hsp = repDr("roff") & String.Empty
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (50 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
             ElseIf repDr("tp") & String.Empty = "headtotal" Then
+                F.Dispose()
                 F = New Font("Arial", 8, FontStyle.Bold)
                 Count += 1
                 vamt = 350
@@ -321,7 +330,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 hsp = "Totals : "
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt - 100, Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
@@ -329,7 +338,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' prints as 1234.50.
                 hsp = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 80
@@ -347,7 +356,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         hsp = "-"
                     End If
                     Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                     e.Graphics.DrawString(hsp, F, brush, StartPoint)
                     vamt = vamt + 80
@@ -363,7 +372,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             hsp = "-"
                         End If
                         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                        brush = New SolidBrush(Color.Black)
+                        brush = Brushes.Black
                         StartPoint = New Point(vamt + (60 - Barcode.Width), Y)
                         e.Graphics.DrawString(hsp, F, brush, StartPoint)
                         vamt = vamt + 60
@@ -380,7 +389,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hsp = "-"
                 End If
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 80
@@ -396,13 +405,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hsp = "-"
                 End If
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (50 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
             ElseIf repDr("tp") & String.Empty = "total" Then
                 ' Grand totals use the same column layout as the group totals above, so both must
                 ' change together.
+                F.Dispose()
                 F = New Font("Arial", 8, FontStyle.Bold)
                 Count += 1
                 vamt = 350
@@ -414,13 +424,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 hsp = "Grand Totals : "
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt - 100, Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
                 hsp = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 80
@@ -438,7 +448,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         hsp = "-"
                     End If
                     Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                     e.Graphics.DrawString(hsp, F, brush, StartPoint)
                     vamt = vamt + 80
@@ -454,7 +464,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             hsp = "-"
                         End If
                         Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                        brush = New SolidBrush(Color.Black)
+                        brush = Brushes.Black
                         StartPoint = New Point(vamt + (60 - Barcode.Width), Y)
                         e.Graphics.DrawString(hsp, F, brush, StartPoint)
                         vamt = vamt + 60
@@ -471,7 +481,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hsp = "-"
                 End If
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (80 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
                 vamt = vamt + 80
@@ -486,7 +496,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hsp = "-"
                 End If
                 Barcode = New SizeF(e.Graphics.MeasureString(hsp, F))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 StartPoint = New Point(vamt + (50 - Barcode.Width), Y)
                 e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
@@ -513,21 +523,24 @@ Partial Public Class SalePurchaseRegisterPrintForm
             curPage = curPage + 1
 
             Y = Y + 10
+            F.Dispose()
             F = New Font("Arial", 10, FontStyle.Regular)
             hsp = "Continue on Page " & curPage
             Dim PrintDate As New SizeF(e.Graphics.MeasureString(hsp, F))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             ' Right-aligned to x = 1120, matching the end of the rules.
             StartPoint = New Point(50 + (1070 - PrintDate.Width), Y)
             e.Graphics.DrawString(hsp, F, brush, StartPoint)
+            F.Dispose()
             ' Returns before the end marker and print date, which belong only on the final page.
             Exit Sub
         End If
         Y = Y + 4
+        F.Dispose()
         F = New Font("Arial", 7, FontStyle.Regular)
         hsp = "**** End of document ****"
         Dim PaimtDate As New SizeF(e.Graphics.MeasureString(hsp, F))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         StartPoint = New Point(50 + (1070 - PaimtDate.Width), Y)
         e.Graphics.DrawString(hsp, F, brush, StartPoint)
 
@@ -540,7 +553,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 hsp = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             Dim PaimtDate1 As New SizeF(e.Graphics.MeasureString(hsp, F))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             StartPoint = New Point(50, Y)
             e.Graphics.DrawString(hsp, F, brush, StartPoint)
         End If
@@ -549,6 +562,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         curRow = 1
         curPage = 1
         e.HasMorePages = False
+        F.Dispose()
 
     End Sub
 
