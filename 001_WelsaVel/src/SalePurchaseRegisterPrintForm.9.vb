@@ -110,6 +110,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim con1 As New OleDb.OleDbConnection
         con1.ConnectionString = CompanyModule.connectionString
         con1.Open()
+        Try
         Dim cmd As New OleDb.OleDbCommand
         cmd.Connection = con1
         cmd.CommandText = str
@@ -489,7 +490,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
             Me.Enabled = True
             txtDateFrom.Focus()
         End If
-        con1.Close()
+        Finally
+            con1.Close()
+        End Try
     End Sub
 
 End Class
