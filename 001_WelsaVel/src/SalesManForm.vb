@@ -350,7 +350,7 @@ Public Class SalesManForm
                                     Else
 
                                         Select_Pending_Transactions(newTranForm(TFindex).MyPartyCode, mdistype(TFindex), String.Empty)
-                                        DGV.Focus()
+                                        newTranForm(TFindex).DGV.Focus()
                                     End If
 
                                 End If
