@@ -239,7 +239,7 @@ Public Class SaltListForm
         ' The row index before the key is handled is kept in r. DGV_KeyPress uses it to place the
         ' edit boxes and then updates it.
         r = DGV.CurrentRow.Index
-        Dim mySalt As String = DGV.Item("code", DGV.CurrentRow.Index).Value
+        Dim mySalt As String = If(DGV.Columns.Contains("code"), DGV.Item("code", DGV.CurrentRow.Index).Value & String.Empty, String.Empty)
         ' Arrow and page keys are left to the grid's own navigation.
         If (KeyAscii <> System.Windows.Forms.Keys.Up AndAlso KeyAscii <> System.Windows.Forms.Keys.Down AndAlso KeyAscii <> System.Windows.Forms.Keys.PageDown AndAlso KeyAscii <> System.Windows.Forms.Keys.PageUp) Then
             '.........section(1)
@@ -255,9 +255,9 @@ Public Class SaltListForm
                     DGV.Enabled = False
                     ' The row's flags are copied into the overlay boxes. The grid is disabled, so
                     ' keys go to the boxes until the row is committed or dropped.
-                    txtNarcoMain.Text = DGV.Item("misc5", DGV.CurrentRow.Index).Value
-                    txtSchHMain.Text = DGV.Item("misc6", DGV.CurrentRow.Index).Value
-                    txtSchH1Main.Text = DGV.Item("misc7", DGV.CurrentRow.Index).Value
+                    txtNarcoMain.Text = DGV.Item("misc5", DGV.CurrentRow.Index).Value & String.Empty
+                    txtSchHMain.Text = DGV.Item("misc6", DGV.CurrentRow.Index).Value & String.Empty
+                    txtSchH1Main.Text = DGV.Item("misc7", DGV.CurrentRow.Index).Value & String.Empty
                     VisibleText(True)
                     txtNarcoMain.Focus()
                     EventArgs.Handled = True
@@ -378,7 +378,7 @@ Public Class SaltListForm
                 End If
                 mySaltCode = DGV("code", DGV.CurrentRow.Index).Value : mySaltName = DGV.Item("parnam", DGV.CurrentRow.Index).Value
                 'prn
-                If CheckOldRecord("items", "gcode2", mySaltCode, 1) = False Then
+                If CheckOldRecord("items", "gcode3", mySaltCode, 1) = False Then
                     reply = MsgBox("Delete Categary", MsgBoxStyle.YesNo)
                     If reply = vbYes Then
                         SaltDelete()
@@ -397,17 +397,15 @@ Public Class SaltListForm
         Dim KeyAscii As Short = CShort(Asc(e.KeyChar))
         Dim mode As Object = 0
         Dim b As Object
-        ' KeyChar codes are compared with Keys values here. A typed character whose code equals
-        ' one of them (for example 'q' = 113 = Keys.F2, or '(' = 40 = Keys.Down) is treated as
-        ' that key and never reaches the search. In multiselect, '+', '-', '*', '/' and space are
-        ' kept out of the search and handled below.
-        If Not (KeyAscii = Keys.F2 Or KeyAscii = Keys.Up Or KeyAscii = Keys.Down Or KeyAscii = Keys.PageDown Or KeyAscii = Keys.PageUp Or (KeyAscii = 43 And meLoadAs = "multiselect") Or (KeyAscii = 45 And meLoadAs = "multiselect") Or (KeyAscii = 42 And meLoadAs = "multiselect") Or (KeyAscii = 47 And meLoadAs = "multiselect") Or (KeyAscii = Keys.Space And meLoadAs = "multiselect")) Then
-            If KeyAscii <> Keys.Enter And KeyAscii <> Keys.Escape And KeyAscii <> Keys.F2 And KeyAscii <> Keys.F3 Then
+        ' KeyChar codes are compared with character codes here. In multiselect, '+', '-', '*',
+        ' '/' and space are kept out of the search and handled below.
+        If Not ((KeyAscii = 43 And meLoadAs = "multiselect") Or (KeyAscii = 45 And meLoadAs = "multiselect") Or (KeyAscii = 42 And meLoadAs = "multiselect") Or (KeyAscii = 47 And meLoadAs = "multiselect") Or (KeyAscii = Keys.Space And meLoadAs = "multiselect")) Then
+            If KeyAscii <> Keys.Enter And KeyAscii <> Keys.Escape Then
                 'add
                 If KeyAscii = Keys.Back Then
                     Dim hh4 As Short = CShort(Len(lblSearch.Text))
                     If hh4 > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, hh4 - 1)
-                ElseIf KeyAscii <> Keys.Escape And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Up And KeyAscii <> Keys.Down And KeyAscii <> Keys.Left And KeyAscii <> Keys.Right And KeyAscii <> Keys.Delete And KeyAscii <> Keys.PageUp And KeyAscii <> Keys.PageDown And KeyAscii <> Keys.Menu And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.End And KeyAscii <> Keys.Home Then
+                ElseIf KeyAscii <> Keys.Escape And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Menu And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.End And KeyAscii <> Keys.Home Then
                     lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
                 End If
                 'direct serch
@@ -422,7 +420,7 @@ Public Class SaltListForm
                     End If
                 Next
                 'then select the first match
-                If KeyAscii <> Keys.Escape And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Up And KeyAscii <> Keys.Down And KeyAscii <> Keys.Left And KeyAscii <> Keys.Right And KeyAscii <> Keys.Delete And KeyAscii <> Keys.PageUp And KeyAscii <> Keys.PageDown And KeyAscii <> Keys.Menu And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.End And KeyAscii <> Keys.Home Then
+                If KeyAscii <> Keys.Escape And KeyAscii <> Keys.Enter And KeyAscii <> Keys.Menu And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> Keys.End And KeyAscii <> Keys.Home Then
                     b = Len(Trim(lblSearch.Text))
                     For i = 0 To DGV.Rows.Count - 1 Step 1
                         ' The first row whose name starts with the search text becomes current. It
@@ -797,8 +795,8 @@ Public Class SaltListForm
         Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
         ' Saving is triggered by a KeyChar of 19 in any field, or by Enter in the last field
         ' (TabIndex 8, txtNotes). lastKeyCode picks insert (F2) or update (F3, or meLoadAs
-        ' "catEdit"). With any other value nothing is saved. lastKeyCode is reset to 0 in every
-        ' case.
+        ' "catEdit"). With any other value nothing is saved. lastKeyCode is reset to 0 unless the
+        ' save is declined.
         If KeyAscii = 19 Or (eventSender.TabIndex = 8 And KeyAscii = System.Windows.Forms.Keys.Enter) Then
             '.........section(12)
             reply = MsgBox("Save Salt", MsgBoxStyle.YesNo)
@@ -817,7 +815,7 @@ Public Class SaltListForm
                     DGV.Enabled = True : DGV.Focus()
                 End If
             Else
-                txtDrugName.Focus()
+                txtDrugName.Focus() : Exit Sub
             End If
             lastKeyCode = 0 : Exit Sub
             '.........section(13)
