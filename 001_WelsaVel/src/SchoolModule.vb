@@ -65,14 +65,15 @@ Module SchoolModule
     ''' document is always returned, even when the format row is missing or an exception is shown.
     ''' </summary>
     Public Function Admission_FormPageDesing(ByVal sn As Integer, ByVal myBill As String, ByVal myStudId As String, ByVal prnCopyNo As Integer, ByVal challan As Boolean, Optional ByVal format As String = "", Optional ByVal printWhat As String = "", Optional ByVal dType As String = "") As System.Drawing.Printing.PrintDocument
+        Dim cnF As New OleDbConnection
         Try
             ' This must be set before _get_Variables_value_HEADER_LASER runs below, because it
             ' chooses which COPYNAME is stored.
             printCopiesNo = prnCopyNo
+            PageNo = 1
             ' A new document per call means the single AddHandler below never stacks on a handler
             ' from an earlier call.
             laserPrintDocument = New System.Drawing.Printing.PrintDocument
-            Dim cnF As New OleDbConnection
             cnF.ConnectionString = connectionString
             cnF.Open()
 
@@ -132,7 +133,12 @@ Module SchoolModule
                     Try
                         laserPrintDocument.PrinterSettings.PrinterName = ftp_PrinterName
                         If ftp_PageSize = "A4" Then
-                            laserPrintDocument.DefaultPageSettings.PaperSize.PaperName = "A4"
+                            For Each ps As PaperSize In laserPrintDocument.PrinterSettings.PaperSizes
+                                If ps.Kind = PaperKind.A4 Then
+                                    laserPrintDocument.DefaultPageSettings.PaperSize = ps
+                                    Exit For
+                                End If
+                            Next
                         End If
                         If ftp_PageOrt = "LANDSCAPE" Then
                             laserPrintDocument.DefaultPageSettings.Landscape = True
@@ -168,6 +174,8 @@ Module SchoolModule
             End If
         Catch ex As Exception
             MsgBox("Format Not found, Please contact software provider")
+        Finally
+            cnF.Close()
         End Try
         Return laserPrintDocument
     End Function
@@ -335,7 +343,7 @@ Module SchoolModule
 
                         ' The origin moves before rotating, so the text turns about its anchor
                         ' rather than the page corner. The angle is in degrees, clockwise.
-                        e.Graphics.TranslateTransform(x1 + vf, ty)
+                        e.Graphics.TranslateTransform(x1 + vf + orint, y1 + vt)
                         e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
                         e.Graphics.DrawString(strFormat, myfont, myBrush, 0, 0)
@@ -345,20 +353,20 @@ Module SchoolModule
 
                         ' Here the right copy keeps the left margin: x1 + vf + vDupliHoriz.
                         If vDupliHoriz > 0 Then
-                            e.Graphics.TranslateTransform(x1 + vf + vDupliHoriz, ty)
+                            e.Graphics.TranslateTransform(x1 + vf + vDupliHoriz + orint, y1 + vt)
                             e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
                             e.Graphics.DrawString(strFormat, myfont, myBrush, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
                         If vDupliVert > 0 Then
-                            e.Graphics.TranslateTransform(0, ty + vDupliVert)
+                            e.Graphics.TranslateTransform(0, y1 + vt + vDupliVert)
                             e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
-                            e.Graphics.DrawString(strFormat, myfont, myBrush, x1, 0)
+                            e.Graphics.DrawString(strFormat, myfont, myBrush, x1 + orint, 0)
                             e.Graphics.ResetTransform()
                             If vDupliHoriz > 0 Then
-                                e.Graphics.TranslateTransform(x1 + vf, ty)
+                                e.Graphics.TranslateTransform(x1 + vf + vDupliHoriz + orint, y1 + vt)
                                 e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
                                 e.Graphics.DrawString(strFormat, myfont, myBrush, 0, vDupliVert)
@@ -483,6 +491,7 @@ Module SchoolModule
                                 e.Graphics.DrawImage(myimage, CShort(x1 + vDupliHoriz), CShort(y1 + vDupliVert), CInt(x2), CInt(y2))
                             End If
                         End If
+                        myimage.Dispose()
                     End If
                 Next
             Catch ex As Exception
@@ -812,6 +821,7 @@ Module SchoolModule
                                     Vari_Name = Mid(Vari_Name, 2, InStr(1, Vari_Name, ".") - 2)
                                 Else
                                     Vari_Length = Mid(Split(Vari_Name, ".")(1), 1, Len(Split(Vari_Name, ".")(1)) - 1)
+                                    Vari_Deci = 0
                                     Vari_Name = Mid(Vari_Name, 2, InStr(1, Vari_Name, ".") - 2)
                                 End If
                                 lblCnt = 0
@@ -1130,8 +1140,8 @@ Module SchoolModule
     ''' </summary>
     Private Sub _get_Variables_value_HEADER_LASER()
         Try
-            Dim dr0 As DataRow = myDtVch.Rows(0)
             variAble = New Dictionary(Of String, String)
+            Dim dr0 As DataRow = myDtVch.Rows(0)
 
             variAble.Add("COMPNAME", compname)
             variAble.Add("COMPADD1", companyadd)
