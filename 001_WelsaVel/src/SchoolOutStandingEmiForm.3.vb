@@ -11,6 +11,7 @@ Partial Public Class SchoolOutStandingEmiForm
     ''' then "line" and "total".
     ''' </summary>
     Sub LoadOutStanding(pp As String)
+        Dim con As OleDbConnection = Nothing
         Try
             open = 0
             fees = 0
@@ -53,7 +54,7 @@ Partial Public Class SchoolOutStandingEmiForm
             ' handler at the end.
             myToDate = Convert.ToDateTime(txtDateTo.Text)
 
-            Dim con As New OleDbConnection
+            con = New OleDbConnection
             Dim cmd As OleDbCommand
             Dim cn As OleDbDataAdapter
             con.ConnectionString = connectionString
@@ -417,6 +418,8 @@ Partial Public Class SchoolOutStandingEmiForm
         Catch ex As Exception
             ' Any failure, including a bad date, ends the load with the full exception text.
             MsgBox(ex.ToString)
+        Finally
+            If con IsNot Nothing Then con.Close()
         End Try
     End Sub
 End Class
