@@ -185,9 +185,10 @@ Partial Public Class SchoolOutStandingEmiForm
                 p = p + 18
                 msg = Mid(row1("lname") & String.Empty, 1, 50)
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(50, p)
                 e.Graphics.DrawString(msg, font, brush, point)
+                font.Dispose()
 
             ElseIf row1("row") = "main" Then
                 font = New Font("Arial Narrow", 9, FontStyle.Regular)
@@ -199,11 +200,12 @@ Partial Public Class SchoolOutStandingEmiForm
                     Dim rectf As RectangleF = New Drawing.RectangleF(50, p - 3, 1080, 18)
                     Dim brushf As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(brushf, rectf)
+                    brushf.Dispose()
                 End If
 
                 msg = row1("sno") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(50 + (50 - size.Width), p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
@@ -211,59 +213,60 @@ Partial Public Class SchoolOutStandingEmiForm
                 ' next column at 350 and 500. Mid returns shorter strings whole.
                 msg = Mid(row1("lname") & String.Empty, 1, 30)
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(60 + 50, p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
                 msg = Mid(row1("fname") & String.Empty, 1, 25)
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(350, p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
                 msg = row1("mobile") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(500, p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
 
                 msg = Val(row1("opening"))
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(600 + (70 - size.Width), p)
                 e.Graphics.DrawString(msg, font, brush, point)
                 If txtFeesCalculation.Text = "YES" Then
                     msg = Val(row1("fees"))
                     size = New SizeF(e.Graphics.MeasureString(msg, font))
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(670 + (70 - size.Width), p)
                     e.Graphics.DrawString(msg, font, brush, point)
                 End If
 
                 msg = Val(row1("rec"))
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(740 + (70 - size.Width) + adjust, p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
                 msg = Val(row1("sfees"))
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(810 + (70 - size.Width) + adjust, p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
                 msg = Val(row1("due"))
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(880 + (70 - size.Width) + adjust, p)
                 e.Graphics.DrawString(msg, font, brush, point)
 
                 msg = row1("remark") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(msg, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(950 + adjust, p)
                 e.Graphics.DrawString(msg, font, brush, point)
+                font.Dispose()
 
                 ' Only main rows feed the running totals. Total rows are printed but never added,
                 ' so class subtotals are not counted twice. Fees is summed even when its column is
