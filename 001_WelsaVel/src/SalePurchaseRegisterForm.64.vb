@@ -31,7 +31,7 @@ Partial Friend Class SalePurchaseRegisterForm
         WaitShadow.ShadoAlign(pleasewaitform)
         pleasewaitform.Refresh()
         ' The form stays disabled while the grid loads and is enabled again after the totals are
-        ' written.
+        ' written, or when loading fails.
         Me.Enabled = False
 
         DGVN.Rows.Clear()
@@ -40,6 +40,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Dim ComnECnnn As New OleDbConnection
         ComnECnnn.ConnectionString = CompanyModule.connectionString
+        Try
         ComnECnnn.Open()
         Dim cmd As New OleDbCommand
 
@@ -154,9 +155,11 @@ Partial Friend Class SalePurchaseRegisterForm
         End With
         ' Freezing keeps the totals row in view while scrolling.
         DGVN.Rows(0).Frozen = True
-        ComnECnnn.Close()
-        Me.Enabled = True
-        pleasewaitform.Close() : WaitShadow.Close()
+        Finally
+            ComnECnnn.Close()
+            Me.Enabled = True
+            pleasewaitform.Close() : WaitShadow.Close()
+        End Try
         DGVN.Focus()
 
 
@@ -169,8 +172,9 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim BackupFile As String = _rand.Next & ".csv"
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
 
+        Dim monthwisewriter As StreamWriter = Nothing
         Try
-            Dim monthwisewriter As New StreamWriter(ExcelFileName)
+            monthwisewriter = New StreamWriter(ExcelFileName)
             ' Header columns must stay in the same order as the fields written for each row below,
             ' which is 16 in all.
             monthwisewriter.Write(lblMonth.Text + ",")
@@ -254,6 +258,8 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If monthwisewriter IsNot Nothing Then monthwisewriter.Close()
         End Try
     End Sub
 
