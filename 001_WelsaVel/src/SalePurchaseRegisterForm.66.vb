@@ -51,6 +51,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
         cnGstRegisterSales = New OleDb.OleDbConnection()
         cnGstRegisterSales.ConnectionString = CompanyModule.connectionString
+        Try
         cnGstRegisterSales.Open()
         cmd = New OleDb.OleDbCommand
 
@@ -196,6 +197,7 @@ Partial Friend Class SalePurchaseRegisterForm
         DGVN.Rows(0).Frozen = True
 
 
+        Finally
         cnGstRegisterSales.Close()
 
         Me.Enabled = True
@@ -203,6 +205,7 @@ Partial Friend Class SalePurchaseRegisterForm
         pleasewaitform.Close()
 
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
 
     End Sub
