@@ -381,6 +381,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Errors are shown to the user and not rethrown, so callers cannot tell whether the
             ' export succeeded.
             MsgBox(ex.ToString)
+            If Not xlApp.Visible Then
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+            End If
 
         Finally
             xlApp = Nothing
