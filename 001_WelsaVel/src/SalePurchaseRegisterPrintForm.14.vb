@@ -392,6 +392,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Any failure, whether from Excel, a missing repDt column or a bad cast, ends the
             ' export here with the full exception text shown.
             MsgBox(ex.ToString)
+            If Not xlApp.Visible Then
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+            End If
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
