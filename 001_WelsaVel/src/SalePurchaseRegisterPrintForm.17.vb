@@ -417,6 +417,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Errors are shown to the user and not rethrown, so a caller cannot tell whether the
             ' export succeeded.
             MsgBox(ex.ToString)
+            If Not xlApp.Visible Then
+                If xlWb IsNot Nothing Then xlWb.Close(False)
+                xlApp.Quit()
+            End If
         Finally
             xlApp = Nothing
             xlWb = Nothing
