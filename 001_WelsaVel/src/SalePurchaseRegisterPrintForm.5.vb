@@ -404,6 +404,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Any failure is shown to the user as the full exception text. The Finally block still
             ' restores the cursor.
             MsgBox(ex.ToString())
+            If Not ex1.Visible Then
+                If eWorkBook IsNot Nothing Then eWorkBook.Close(False)
+                ex1.Quit()
+            End If
         Finally
             ex1 = Nothing
             eWorkBook = Nothing
