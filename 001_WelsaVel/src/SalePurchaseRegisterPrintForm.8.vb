@@ -395,6 +395,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' On any failure the user sees the full exception text, and nothing after the failing
             ' step runs.
             MsgBox(ex.ToString)
+            If Not xlApp.Visible Then
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+            End If
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
