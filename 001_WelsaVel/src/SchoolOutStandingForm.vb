@@ -153,8 +153,8 @@ Public Class SchoolOutStandingForm
         Me.Close()
     End Sub
     Private Sub btnView_Click(sender As Object, e As EventArgs) Handles btnView.Click
-        ' View leaves this form disabled on return. The preview window is given FromForm and
-        ' FromFormFocus to come back to.
+        ' View leaves this form disabled on return when a preview opens. The preview window is
+        ' given FromForm and FromFormFocus to come back to.
         Me.Enabled = False
         WaitShadow.Close()
         WaitShadow.Show()
@@ -207,8 +207,8 @@ Public Class SchoolOutStandingForm
         Exit Sub
     End Sub
     Private Sub btnEmail_Click(sender As Object, e As EventArgs) Handles btnEmail.Click
-        ' e-Mail leaves this form disabled; Email_send opens the mailer with this form as its
-        ' return point.
+        ' e-Mail leaves this form disabled when the mailer opens; Email_send opens the mailer with
+        ' this form as its return point.
         Me.Enabled = False
         WaitShadow.Close()
         WaitShadow.Show()
@@ -236,6 +236,7 @@ Public Class SchoolOutStandingForm
     ''' the method returns.
     ''' </summary>
     Public Sub LoadOutStanding(pp As String)
+        Dim cn As New OleDb.OleDbConnection
         Try
             Dim prints As New Printing.PrintDocument
 
@@ -253,7 +254,6 @@ Public Class SchoolOutStandingForm
             ' Catch below shows the error.
             myToDate = Convert.ToDateTime(txtDateTo.Text)
             '
-            Dim cn As New OleDb.OleDbConnection
             Dim cmd As New OleDb.OleDbCommand
             cn.ConnectionString = connectionString
             cn.Open()
@@ -277,6 +277,7 @@ Public Class SchoolOutStandingForm
             Dim dtt As New DataTable
             Dim daa As New OleDb.OleDbDataAdapter(cmd)
             daa.Fill(dtt)
+            dt = New DataTable
             ' With courses ALL and no course rows found, mybilt stays empty and the P.ord filter
             ' is left out, so every account is reported.
             If dtt.Rows.Count > 0 Or txtCourse.Text = "ALL" Then
@@ -347,9 +348,9 @@ Public Class SchoolOutStandingForm
                 Dim cid As String = String.Empty
                 Dim carr As Double = 0
                 Dim ccnt As Double = 0
-                ' Rows are sorted by lname only. A new account header starts whenever the lname &
-                ' city pair differs from the previous row.
-                For Each ro1 As DataRow In dtg.Select("", "lname")
+                ' Rows are sorted by lname and then city. A new account header starts whenever the
+                ' lname & city pair differs from the previous row.
+                For Each ro1 As DataRow In dtg.Select("", "lname, city")
                     ccnt += 1
                     If cid <> ro1("lname") & ro1("city") Then
                         ' The separator line and total row are written only when the carried
@@ -405,16 +406,10 @@ Public Class SchoolOutStandingForm
                         End If
                     End If
                 Next
-                ' The page count is worked out twice. The first pass counts pages for the data
-                ' rows alone. The second adds one row for each page break (totalPage - 1) and
-                ' counts again. At 48 rows per page, 100 rows give 3 pages, and 102 rows still
-                ' give 3. But 96 rows give 2 pages, and 97 rows then give 3.
+                ' Every dt row takes one of the rowPerPage lines of a page, so the page count is
+                ' the rows divided by rowPerPage, rounded up: at 48 rows per page, 96 rows give 2
+                ' pages and 97 give 3.
                 totalRows = dt.Rows.Count
-                totalPage = Int(totalRows / rowPerPage)
-                If totalPage * rowPerPage < totalRows Then
-                    totalPage = totalPage + 1
-                End If
-                totalRows = totalRows + totalPage - 1
                 totalPage = Int(totalRows / rowPerPage)
                 If totalPage * rowPerPage < totalRows Then
                     totalPage = totalPage + 1
@@ -443,14 +438,22 @@ Public Class SchoolOutStandingForm
                     ' path.
                     ReportExport_FullPage(pp)
                     If pp = "email" Then
-                        Email_send()
+                        If ExcelFilename <> "" Then
+                            Email_send()
+                        Else
+                            Me.Enabled = True
+                        End If
                     End If
                 End If
             Else
                 MsgBox("No record found")
+                Me.Enabled = True
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Me.Enabled = True
+        Finally
+            cn.Close()
         End Try
     End Sub
     ''' <summary>
@@ -880,8 +883,9 @@ Public Class SchoolOutStandingForm
                 ' file after publishing.
                 oSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, excelpath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
-                ' Any Open value other than "excel" or "pdf", including "email", quits the
-                ' Excel started here.
+                ' Any Open value other than "excel" or "pdf" quits the Excel started here;
+                ' "email" first saves the workbook that Email_send attaches.
+                If Open = "email" Then oBooks.SaveAs(ExcelFilename)
                 oExcel.Quit()
             End If
 
@@ -890,7 +894,10 @@ Public Class SchoolOutStandingForm
             releaseObject(oSheet)
 
         Catch ex As System.Exception
+            ExcelFilename = String.Empty
             MsgBox(ex.ToString)
+            If oBooks IsNot Nothing Then oBooks.Close(False)
+            oExcel.Quit()
         Finally
             ' The Finally clears the references even when an error skipped the release calls
             ' above.
@@ -946,6 +953,7 @@ Public Class SchoolOutStandingForm
     ''' pending invoice, one line per receipt.
     ''' </summary>
     Public Sub LoadOutStanding_FORMAT2(pp As String)
+        Dim cn As New OleDb.OleDbConnection
         Try
             Dim prints As New Printing.PrintDocument
 
@@ -957,7 +965,6 @@ Public Class SchoolOutStandingForm
             End If
             myToDate = Convert.ToDateTime(txtDateTo.Text)
             '
-            Dim cn As New OleDb.OleDbConnection
             Dim cmd As New OleDb.OleDbCommand
             cn.ConnectionString = connectionString
             cn.Open()
@@ -977,6 +984,7 @@ Public Class SchoolOutStandingForm
             Dim dtt As New DataTable
             Dim daa As New OleDb.OleDbDataAdapter(cmd)
             daa.Fill(dtt)
+            dt = New DataTable
             If dtt.Rows.Count > 0 Or txtCourse.Text = "ALL" Then
                 mybilt = String.Empty
                 For Each ro As DataRow In dtt.Rows
@@ -1120,14 +1128,8 @@ Public Class SchoolOutStandingForm
                         End If
                     End If
                 Next
-                ' Same two-pass page count as FORMAT-1: one extra row is counted for each page
-                ' break.
+                ' Same page count as FORMAT-1.
                 totalRows = dt.Rows.Count
-                totalPage = Int(totalRows / rowPerPage)
-                If totalPage * rowPerPage < totalRows Then
-                    totalPage = totalPage + 1
-                End If
-                totalRows = totalRows + totalPage - 1
                 totalPage = Int(totalRows / rowPerPage)
                 If totalPage * rowPerPage < totalRows Then
                     totalPage = totalPage + 1
@@ -1157,9 +1159,13 @@ Public Class SchoolOutStandingForm
                 End If
             Else
                 MsgBox("No record found")
+                Me.Enabled = True
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Me.Enabled = True
+        Finally
+            cn.Close()
         End Try
     End Sub
     ''' <summary>
@@ -1365,7 +1371,7 @@ Public Class SchoolOutStandingForm
                 strpageno = Format(Val(ro("balance")), "0." & New String("0", Setting.Deci))
                 FrmtSize = New SizeF(e.Graphics.MeasureString(strpageno, PrintFont))
                 brush = New SolidBrush(Color.Black)
-                p1 = New Point(550 + (100 - FrmtSize.Width), H)
+                p1 = New Point(420 + (80 - FrmtSize.Width), H)
                 e.Graphics.DrawString(strpageno, PrintFont, brush, p1)
                 H = H + 15
 
