@@ -196,7 +196,7 @@ Friend Class FormatFieldListForm
                 Dim xlen As Short
                 xlen = Len(lblSearch.Text)
                 If xlen > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, xlen - 1)
-            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = Keys.Up Or KeyAscii = Keys.Down Or KeyAscii = Keys.Left Or KeyAscii = Keys.Right Or KeyAscii = Keys.Delete Or KeyAscii = Keys.PageDown Or KeyAscii = Keys.PageUp Or KeyAscii = Keys.Menu Or KeyAscii = Keys.RWin Or KeyAscii = Keys.LWin Or KeyAscii = Keys.End Or KeyAscii = Keys.Home Then
+            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = Keys.Left Or KeyAscii = Keys.Menu Or KeyAscii = Keys.RWin Or KeyAscii = Keys.LWin Or KeyAscii = Keys.End Or KeyAscii = Keys.Home Then
                 'dont do nothing
             Else
                 lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
@@ -210,7 +210,7 @@ Friend Class FormatFieldListForm
             ' KeyPress gives characters, so these Keys values match characters with the same
             ' codes. Keys.Home is 36 ('$') and Keys.End is 35 ('#'), so such characters are never
             ' added to the search.
-            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = Keys.Up Or KeyAscii = Keys.Down Or KeyAscii = Keys.Left Or KeyAscii = Keys.Right Or KeyAscii = Keys.Delete Or KeyAscii = Keys.PageDown Or KeyAscii = Keys.PageUp Or KeyAscii = Keys.Menu Or KeyAscii = Keys.RWin Or KeyAscii = Keys.LWin Or KeyAscii = Keys.End Or KeyAscii = Keys.Home Then
+            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = Keys.Left Or KeyAscii = Keys.Menu Or KeyAscii = Keys.RWin Or KeyAscii = Keys.LWin Or KeyAscii = Keys.End Or KeyAscii = Keys.Home Then
                 'dont do nothing
             Else
                 Dim dv As DataView

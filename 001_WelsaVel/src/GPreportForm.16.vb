@@ -33,6 +33,7 @@ Partial Public Class GPreportForm
         For Each foundFile As String In My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\reports", FileIO.SearchOption.SearchAllSubDirectories, meLoadAs & "register_*.xls")
             If Trim(UCase(foundFile)) = UCase(My.Application.Info.DirectoryPath & "\REPORTS\" & meLoadAs & "register_" & intmaxids & ".XLS") Then intmaxids += 1
         Next
+        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & intmaxids & ".xls") : intmaxids += 1 : Loop
 
         Dim strexcelname As String = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & intmaxids & ".xls"
         ' Uses the same number as the workbook name but has no extension, so the PDF name is built
@@ -189,14 +190,16 @@ Partial Public Class GPreportForm
                     End If
                 Next
             End If
-            ' These calls run only when no exception occurs. On an error, the Finally block only
-            ' clears the references.
+            ' These calls run only when no exception occurs. On an error, the Catch block closes
+            ' the workbook and quits Excel.
             releaseObject(ExcelApp)
             releaseObject(ExcelBook)
             releaseObject(ExcelSheet)
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If ExcelBook IsNot Nothing Then ExcelBook.Close(False)
+            ExcelApp.Quit()
         Finally
             ExcelApp = Nothing
             ExcelBook = Nothing

@@ -22,6 +22,7 @@ Partial Public Class GPreportForm
                 I = I + 1
             End If
         Next
+        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & I & ".xls") OrElse My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & I & ".pdf") : I += 1 : Loop
         Fname = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & I & ".xls"
         ' Same name without the extension, used as the PDF target.
         Dim Fname1 As String = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & I
@@ -155,6 +156,8 @@ Partial Public Class GPreportForm
                 ' Publishes pages 1 to 10 only, ignoring print areas, and opens the PDF
                 ' afterwards; the workbook itself is not saved.
                 objSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, Fname1, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                objBook.Close(False)
+                objExcel.Quit()
             Else
                 ' Matches by name, so any Excel the user opened separately is ended too.
                 For Each p As Process In System.Diagnostics.Process.GetProcesses
@@ -170,8 +173,11 @@ Partial Public Class GPreportForm
             releaseObject(objSheet)
 
         Catch theException As Exception
-            ' An error skips the release calls above and shows the full exception text.
+            ' An error skips the release calls above, shows the full exception text, then closes
+            ' the workbook and quits Excel.
             MsgBox(theException.ToString)
+            If objBook IsNot Nothing Then objBook.Close(False)
+            objExcel.Quit()
         Finally
             objExcel = Nothing
             objBook = Nothing

@@ -23,6 +23,7 @@ Partial Public Class GPreportForm
                 Count += 1
             End If
         Next
+        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & Count & ".xls") OrElse My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & Count & ".pdf") : Count += 1 : Loop
         Dim FileName As String = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & Count & ".xls"
         Dim PDFName As String = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & Count
         Dim crCriteria As String = String.Empty
@@ -125,8 +126,8 @@ Partial Public Class GPreportForm
             SharedExport.FormatRow_Merge(nRow, 1, xlsWorkSheet, SharedExport.StyleExcel.Merge, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.White, 0, 6)
 
             If Open = "excel" Then
-                ' Only this branch writes an .xls, so a PDF export does not advance the number
-                ' found above, and the next export can reuse it.
+                ' Only this branch writes an .xls. A PDF export writes a .pdf, which the number
+                ' check above also skips.
                 xlsWorkBook.SaveAs(FileName)
                 ' The workbook stays open for the user, so the instance is not quit here.
                 xlsApp.Visible = True
@@ -134,6 +135,8 @@ Partial Public Class GPreportForm
                 ' Exports only pages 1 to 10, ignores print areas and opens the PDF once it is
                 ' published.
                 xlsWorkSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, PDFName, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                xlsWorkBook.Close(False)
+                xlsApp.Quit()
             Else
                 ' This ends every process named EXCEL, not only the instance created above.
                 For Each p As Process In Process.GetProcesses()
@@ -148,6 +151,8 @@ Partial Public Class GPreportForm
         Catch ex As Exception
             ' Any failure is shown to the user. Finally still restores the cursor.
             MsgBox(ex.ToString)
+            If xlsWorkBook IsNot Nothing Then xlsWorkBook.Close(False)
+            xlsApp.Quit()
         Finally
             xlsApp = Nothing
             xlsWorkBook = Nothing

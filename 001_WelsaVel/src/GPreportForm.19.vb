@@ -26,6 +26,7 @@ Partial Public Class GPreportForm
             If Trim(UCase(foundFile)) = UCase(My.Application.Info.DirectoryPath & "\REPORTS\" & meLoadAs & "register_" & cind & ".XLS") Then : cind += 1 : End If
 
         Next
+        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & cind & ".xls") OrElse My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & cind & ".pdf") : cind += 1 : Loop
         Dim abc As String = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & cind & ".xls"
         ' Same base name without an extension, used for the PDF export so both formats share one
         ' index.
@@ -143,6 +144,8 @@ Partial Public Class GPreportForm
                 ' ignoring print areas, and opens the PDF afterwards.
                 ws.ExportAsFixedFormat(XlFixedFormatType.xlTypePDF, abcd,
                         XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                wb.Close(False)
+                app.Quit()
 
             Else
                 For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
@@ -155,8 +158,11 @@ Partial Public Class GPreportForm
             releaseObject(ws)
 
         Catch ex As Exception
-            ' Any failure is only shown to the user. The Finally block still restores the cursor.
+            ' Any failure is shown to the user, then the workbook is closed and Excel quit. The
+            ' Finally block still restores the cursor.
             MsgBox(ex.ToString)
+            If wb IsNot Nothing Then wb.Close(False)
+            app.Quit()
         Finally
             app = Nothing
             wb = Nothing

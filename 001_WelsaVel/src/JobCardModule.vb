@@ -203,7 +203,12 @@ Module JobCardModule
             End If
 
             If ftp_PageSize = "A4" Then
-                jobPrintDocument.DefaultPageSettings.PaperSize.PaperName = "A4"
+                For Each ps As PaperSize In jobPrintDocument.PrinterSettings.PaperSizes
+                    If ps.Kind = PaperKind.A4 Then
+                        jobPrintDocument.DefaultPageSettings.PaperSize = ps
+                        Exit For
+                    End If
+                Next
             End If
             If ftp_PageOrt = "LANDSCAPE" Then
                 jobPrintDocument.DefaultPageSettings.Landscape = True
@@ -346,10 +351,10 @@ Module JobCardModule
                     ' 255,0,0 gives red.
                     br = New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
 
-                    ' The origin is x plus the left margin across, and the third field down with
-                    ' no top margin. Drawing at 0,0 after the rotation turns the text about that
-                    ' point.
-                    e.Graphics.TranslateTransform(x1 + LeftMargin, Tlen)
+                    ' The origin is x plus the left margin and alignment offset across, and y plus
+                    ' the top margin down. Drawing at 0,0 after the rotation turns the text about
+                    ' that point.
+                    e.Graphics.TranslateTransform(x1 + LeftMargin + Jst, y1 + Tmargin)
                     ' The last field is the angle in degrees, clockwise.
                     e.Graphics.RotateTransform(CSng(ary(11)))
                     e.Graphics.DrawString(FieldString, Fn, br, 0, 0)
@@ -397,6 +402,7 @@ Module JobCardModule
                     ' and height, so the fill shows only through transparent pixels.
                     If fillLogoRect = 1 Then e.Graphics.FillRectangle(br, x1 + LeftMargin, y1 + Tmargin, CInt(x2), CInt(y2))
                     e.Graphics.DrawImage(im, x1 + LeftMargin, y1 + Tmargin, CInt(x2), CInt(y2))
+                    im.Dispose()
 
                 End If
             Next

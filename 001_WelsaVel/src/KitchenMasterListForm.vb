@@ -288,15 +288,9 @@ Public Class KitchenMasterListForm
 
     Private Sub DGV_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DGV.KeyPress
         Dim kchar As Integer = Asc(e.KeyChar)
-        ' KeyPress gives characters, but they are compared with Keys values as plain numbers: Down
-        ' 40 is "(", Up 38 is "&", PageDown 34 is a double quote, PageUp 33 is "!", F2 113 is "q"
-        ' and F3 114 is "r". Typing any of these never reaches the search text.
-        If kchar <> Keys.Down And kchar <> Keys.Up _
-           And kchar <> Keys.PageDown And kchar <> Keys.PageUp _
-           And Not (meLoadAs = "multi" And kchar = Keys.Space) _
+        If Not (meLoadAs = "multi" And kchar = Keys.Space) _
            And kchar <> Asc("*"c) And kchar <> Asc("-"c) And kchar <> Asc("+"c) And kchar <> Asc("/"c) _
-           And Not kchar = Keys.Enter And Not kchar = Keys.Escape _
-           And Not kchar = Keys.F2 And Not kchar = Keys.F3 Then
+           And Not kchar = Keys.Enter And Not kchar = Keys.Escape Then
 
             Dim searchLen As Integer
             Dim textLen As Short
@@ -306,9 +300,7 @@ Public Class KitchenMasterListForm
                     lblSearch.Text = Strings.Left(lblSearch.Text, textLen - 1)
                 End If
 
-            ElseIf kchar <> Keys.Escape And kchar <> Keys.Enter And kchar <> Keys.Up _
-               And kchar <> Keys.Down And kchar <> Keys.Left And kchar <> Keys.Right _
-               And kchar <> Keys.Delete And kchar <> Keys.PageUp And kchar <> Keys.PageDown _
+            ElseIf kchar <> Keys.Escape And kchar <> Keys.Enter _
                And kchar <> Keys.Menu And kchar <> Asc("\"c) And kchar <> Asc("["c) _
                And kchar <> Keys.End And kchar <> Keys.Home Then
                 lblSearch.Text = UCase(lblSearch.Text & Chr(kchar))
@@ -323,9 +315,7 @@ Public Class KitchenMasterListForm
 
             Next
 
-            If kchar <> Keys.Escape And kchar <> Keys.Enter And kchar <> Keys.Up _
-               And kchar <> Keys.Down And kchar <> Keys.Left And kchar <> Keys.Right _
-               And kchar <> Keys.Delete And kchar <> Keys.PageUp And kchar <> Keys.PageDown _
+            If kchar <> Keys.Escape And kchar <> Keys.Enter _
                And kchar <> Keys.Menu And kchar <> Asc("\"c) And kchar <> Asc("["c) _
                And kchar <> Keys.End And kchar <> Keys.Home Then
 

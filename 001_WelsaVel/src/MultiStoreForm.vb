@@ -314,7 +314,7 @@ Public Class MultiStoreForm
                         Else
                             Select_Pending_Transactions(newTranForm(TFindex).MyPartyCode, mdistype(TFindex), String.Empty)
 
-                            DGV.Focus()
+                            newTranForm(TFindex).DGV.Focus()
                         End If
 
                     End If

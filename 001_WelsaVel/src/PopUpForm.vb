@@ -178,12 +178,9 @@ Public Class PopUpForm
     End Sub
     Private Sub DGV_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV.KeyPress
         Dim keyAscii As Integer = Asc(e.KeyChar)
-        ' Keys values are compared with character codes here, so these branches also ignore typed
-        ' characters with the same codes, such as '&' (Keys.Up, 38) and lowercase 'q' (Keys.F2,
-        ' 113).
-        If keyAscii = Keys.Up Or keyAscii = Keys.Down Or keyAscii = Keys.PageDown Or keyAscii = Keys.PageUp Or (keyAscii = 43 And meLoadAs = "multiselect") Or (keyAscii = 45 And meLoadAs = "multiselect") Or (keyAscii = 42 And meLoadAs = "multiselect") Or (keyAscii = 47 And meLoadAs = "multiselect") Or (keyAscii = 32 And meLoadAs = "multiselect") Then
+        If (keyAscii = 43 And meLoadAs = "multiselect") Or (keyAscii = 45 And meLoadAs = "multiselect") Or (keyAscii = 42 And meLoadAs = "multiselect") Or (keyAscii = 47 And meLoadAs = "multiselect") Or (keyAscii = 32 And meLoadAs = "multiselect") Then
 
-        ElseIf keyAscii = Keys.Enter Or keyAscii = Keys.Escape Or keyAscii = Keys.F2 Or keyAscii = Keys.F3 Then
+        ElseIf keyAscii = Keys.Enter Or keyAscii = Keys.Escape Then
         Else
                 Dim myLen As Integer
                 Dim selected As Integer
@@ -193,7 +190,7 @@ Public Class PopUpForm
                 If Asc(e.KeyChar) = 8 Then
                     I = Len(lblSearch.Text)
                     If I > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, I - 1)
-                ElseIf Asc(e.KeyChar) <> Keys.Escape And Asc(e.KeyChar) <> Keys.Enter And Asc(e.KeyChar) <> Keys.Up And Asc(e.KeyChar) <> Keys.Down And Asc(e.KeyChar) <> Keys.Left And Asc(e.KeyChar) <> Keys.Right And Asc(e.KeyChar) <> Keys.Delete And Asc(e.KeyChar) <> Keys.PageUp And Asc(e.KeyChar) <> Keys.PageDown And Asc(e.KeyChar) <> Keys.Menu And Asc(e.KeyChar) <> Keys.RWin And Asc(e.KeyChar) <> Keys.LWin And Asc(e.KeyChar) <> Keys.End And Asc(e.KeyChar) <> Keys.Home Then
+                ElseIf Asc(e.KeyChar) <> Keys.Escape And Asc(e.KeyChar) <> Keys.Enter And Asc(e.KeyChar) <> Keys.Menu And Asc(e.KeyChar) <> Keys.RWin And Asc(e.KeyChar) <> Keys.LWin And Asc(e.KeyChar) <> Keys.End And Asc(e.KeyChar) <> Keys.Home Then
                     ' The search text is upper-cased and compared case-sensitively, so only
                     ' entries starting with upper-case text can match.
                     lblSearch.Text = UCase(lblSearch.Text & Chr(Asc(e.KeyChar)))
@@ -207,7 +204,7 @@ Public Class PopUpForm
 
                     End If
                 Next
-                If Asc(e.KeyChar) <> Keys.Escape And Asc(e.KeyChar) <> Keys.Enter And Asc(e.KeyChar) <> Keys.Up And Asc(e.KeyChar) <> Keys.Down And Asc(e.KeyChar) <> Keys.Left And Asc(e.KeyChar) <> Keys.Right And Asc(e.KeyChar) <> Keys.Delete And Asc(e.KeyChar) <> Keys.PageUp And Asc(e.KeyChar) <> Keys.PageDown And Asc(e.KeyChar) <> Keys.Menu And Asc(e.KeyChar) <> Keys.RWin And Asc(e.KeyChar) <> Keys.LWin And Asc(e.KeyChar) <> Keys.End And Asc(e.KeyChar) <> Keys.Home Then
+                If Asc(e.KeyChar) <> Keys.Escape And Asc(e.KeyChar) <> Keys.Enter And Asc(e.KeyChar) <> Keys.Menu And Asc(e.KeyChar) <> Keys.RWin And Asc(e.KeyChar) <> Keys.LWin And Asc(e.KeyChar) <> Keys.End And Asc(e.KeyChar) <> Keys.Home Then
                     myLen = Len(Trim(lblSearch.Text))
                     For counter = 0 To DGV.Rows.Count - 1
                         ' Only the first matching row becomes current. It is scrolled to sit seven

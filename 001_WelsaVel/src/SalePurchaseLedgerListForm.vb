@@ -393,7 +393,7 @@ Public Class SalePurchaseLedgerListForm
         ' Codes 4, 5, 12 and 20 are left out so the keys of that chord never reach the search
         ' text. In multiselect mode +, -, *, / and space are left out too, because the block
         ' further down uses them to tick rows.
-        If KeyAscii <> Keys.Up And KeyAscii <> Keys.Down And KeyAscii <> Keys.PageDown And KeyAscii <> Keys.PageUp And (Not (KeyAscii = 43) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 45) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 42) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 47) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 32) Or Not (meLoadAs = "multiselect")) And KeyAscii <> 4 And KeyAscii <> 5 And KeyAscii <> 12 And KeyAscii <> 20 AndAlso Not (KeyAscii = 13) And Not (KeyAscii = 27) Then
+        If (Not (KeyAscii = 43) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 45) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 42) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 47) Or Not (meLoadAs = "multiselect")) And (Not (KeyAscii = 32) Or Not (meLoadAs = "multiselect")) And KeyAscii <> 4 And KeyAscii <> 5 And KeyAscii <> 12 And KeyAscii <> 20 AndAlso Not (KeyAscii = 13) And Not (KeyAscii = 27) Then
             Dim i As Integer
             Dim LastIndex As Integer
             Dim LastPerson As Short
@@ -405,7 +405,7 @@ Public Class SalePurchaseLedgerListForm
                     lblSearch.Text = CStr(Strings.Left(lblSearch.Text, LastPerson - 1))
                 End If
 
-            ElseIf Not (KeyAscii = 27) And Not (KeyAscii = 13) And Not (KeyAscii = 38) And Not (KeyAscii = 40) And Not (KeyAscii = 37) And Not (KeyAscii = 39) And Not (KeyAscii = 46) And Not (KeyAscii = 33) And Not (KeyAscii = 34) And Not (KeyAscii = 18) And Not (KeyAscii = 92) And Not (KeyAscii = 91) And Not (KeyAscii = 35) And Not (KeyAscii = 36) Then
+            ElseIf Not (KeyAscii = 27) And Not (KeyAscii = 13) And Not (KeyAscii = 18) And Not (KeyAscii = 92) And Not (KeyAscii = 91) And Not (KeyAscii = 35) And Not (KeyAscii = 36) Then
                 ' The search text is upper-cased. Matching is a case-sensitive prefix test on
                 ' sname, so it finds only names stored in upper case.
                 lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
@@ -420,7 +420,7 @@ Public Class SalePurchaseLedgerListForm
                 End If
             Next
 
-            If Not (KeyAscii = 27) And Not (KeyAscii = 13) And Not (KeyAscii = 38) And Not (KeyAscii = 40) And Not (KeyAscii = 37) And Not (KeyAscii = 39) And Not (KeyAscii = 46) And Not (KeyAscii = 33) And Not (KeyAscii = 34) And Not (KeyAscii = 18) And Not (KeyAscii = 92) And Not (KeyAscii = 91) And Not (KeyAscii = 35) And Not (KeyAscii = 36) Then
+            If Not (KeyAscii = 27) And Not (KeyAscii = 13) And Not (KeyAscii = 18) And Not (KeyAscii = 92) And Not (KeyAscii = 91) And Not (KeyAscii = 35) And Not (KeyAscii = 36) Then
                 Dim flag As Integer
                 LastIndex = Len(Trim(lblSearch.Text))
                 For i = 0 To DGV.Rows.Count - 1

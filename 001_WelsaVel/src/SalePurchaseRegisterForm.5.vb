@@ -31,7 +31,7 @@ Partial Class SalePurchaseRegisterForm
         ' show until the method ends.
         pleasewaitform.Refresh()
         ' Input stays blocked while rows are built; the form is enabled again at the end of the
-        ' method.
+        ' method, or when loading fails.
         Me.Enabled = False
 
         lblTitle.Text = "5. COMPUTATION MONTHLY"
@@ -44,6 +44,7 @@ Partial Class SalePurchaseRegisterForm
 
         Dim connection6 As New System.Data.OleDb.OleDbConnection
         connection6.ConnectionString = CompanyModule.connectionString
+        Try
         connection6.Open()
 
         ' Server data uses SUBSTRING and the local database uses MID; both queries must keep the
@@ -684,11 +685,13 @@ Partial Class SalePurchaseRegisterForm
             R10h = Nothing
         End If
 
+        Finally
         connection6.Close()
 
         Me.Enabled = True
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
 

@@ -60,7 +60,7 @@ Partial Class SalePurchaseRegisterForm
             Export_GST_OutputBook("excel")
         ElseIf meAs = "GstRCMBook" Then
             Export_GST_RCMBook("excel")
-        ElseIf meAs = "GstRevarsalBook" Then
+        ElseIf meAs = "GstReversalBook" Then
             Export_GST_ReversalBook("excel")
 
         End If

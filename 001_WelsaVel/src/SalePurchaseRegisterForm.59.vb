@@ -199,7 +199,7 @@ Partial Friend Class SalePurchaseRegisterForm
         ' its header label's width, so this order and the header order must change together.
         DGVN.Columns.Add("NAME", "NAME")
         DGVN.Columns("NAME").DisplayIndex = Ind
-        DGVN.Columns("NAME").Width = lblParticularsHed.Width
+        DGVN.Columns("NAME").Width = Math.Max(lblParticularsHed.Width, DGVN.Columns("NAME").MinimumWidth)
         DGVN.Columns("NAME").Visible = True
         DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         Ind += 1

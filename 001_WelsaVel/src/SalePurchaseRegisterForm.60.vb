@@ -18,6 +18,7 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Dim cn As New OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString
+        Try
         cn.Open()
         Dim com As New OleDbCommand
         Dim amon As Double = 0.0, amo As Double = 0.0, iga As Double = 0.0, cga As Double = 0.0, sga As Double = 0.0, naval1 As Double = 0.0
@@ -126,7 +127,9 @@ Partial Friend Class SalePurchaseRegisterForm
 
         ' Frozen keeps the totals row in view while scrolling.
         DGVN.Rows(0).Frozen = True
+        Finally
         cn.Close() : Me.Enabled = True : pleasewaitform.Close() : WaitShadow.Close()
+        End Try
 
 
         DGVN.Focus()
@@ -146,8 +149,9 @@ Partial Friend Class SalePurchaseRegisterForm
 
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
 
+        Dim WriteCSV As System.IO.StreamWriter = Nothing
         Try
-            Dim WriteCSV As New System.IO.StreamWriter(ExcelFileName)
+            WriteCSV = New System.IO.StreamWriter(ExcelFileName)
             WriteCSV.Write(lblMonth.Text + ",")
             WriteCSV.Write(lblInfo1.Text + ",")
             WriteCSV.Write(lblInfo2.Text + ",")
@@ -214,6 +218,8 @@ Partial Friend Class SalePurchaseRegisterForm
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If WriteCSV IsNot Nothing Then WriteCSV.Close()
         End Try
     End Sub
 

@@ -197,7 +197,7 @@ Partial Class SalePurchaseRegisterForm
         ' because var sets each DisplayIndex and each width comes from the matching label.
         DGVN.Columns.Add("NAME", "NAME")
         DGVN.Columns("NAME").DisplayIndex = var
-        DGVN.Columns("NAME").Width = lblParticularsHed.Width
+        DGVN.Columns("NAME").Width = Math.Max(lblParticularsHed.Width, DGVN.Columns("NAME").MinimumWidth)
         DGVN.Columns("NAME").Visible = True
         DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 

@@ -208,7 +208,7 @@ Partial Friend Class SalePurchaseRegisterForm
         ' match the header order left to right, or values land under the wrong heading.
         DGVN.Columns.Add("NAME", "NAME")
         DGVN.Columns("NAME").DisplayIndex = i
-        DGVN.Columns("NAME").Width = lblParticularsHed.Width
+        DGVN.Columns("NAME").Width = Math.Max(lblParticularsHed.Width, DGVN.Columns("NAME").MinimumWidth)
         DGVN.Columns("NAME").Visible = True
         DGVN.Columns("NAME").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 

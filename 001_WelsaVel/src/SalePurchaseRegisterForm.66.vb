@@ -225,11 +225,12 @@ Partial Friend Class SalePurchaseRegisterForm
         ExcelPath = num1 & ".csv"
 
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
+        Dim outstream As StreamWriter = Nothing
         Try
 
             ' Header has 16 columns in the same order as the row writes below: 7 label columns, 3
             ' account/HSN columns, then 6 amount columns.
-            Dim outstream As New StreamWriter(ExcelFileName)
+            outstream = New StreamWriter(ExcelFileName)
             outstream.Write(lblMonth.Text & ",")
             outstream.Write(lblInfo1.Text & ",")
             outstream.Write(lblInfo2.Text & ",")
@@ -325,6 +326,8 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If outstream IsNot Nothing Then outstream.Close()
         End Try
 
 

@@ -12,9 +12,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim B As Double
         Dim strItem As String = String.Empty
         Dim mypen As System.Drawing.Pen
-        Dim mybrush As SolidBrush
+        Dim mybrush As New SolidBrush(Color.Black)
         Dim mypoint1, mypoint2 As Point
-        Dim myfont As System.Drawing.Font
+        Dim myfont As System.Drawing.Font = Nothing
         Dim rectSize As SizeF
         Dim cnt As Integer
 
@@ -26,7 +26,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             strPage = "Page : " & curPage & " of " & TotalPage
             myfont = New Font("Courier New", 10, FontStyle.Regular)
             rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-            mybrush = New SolidBrush(Color.Black)
+            mybrush.Color = Color.Black
             ' Right-aligned so the text ends at x = 1130, the right edge used by the centred lines
             ' below. It is shown only when the report spans more than one page.
             mypoint1 = New Point(50 + (1080 - rectSize.Width), 10)
@@ -35,41 +35,45 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         B = 30
 
+        If myfont IsNot Nothing Then myfont.Dispose()
         myfont = New Font("Times New Roman", 20, FontStyle.Bold)
         rectSize = New SizeF(e.Graphics.MeasureString(compname, myfont))
-        mybrush = New SolidBrush(Color.Blue)
+        mybrush.Color = Color.Blue
         ' Centred in the band from 50 to 1130 with x = 50 + (1080 - width) / 2. A 400-wide title
         ' starts at 390.
         mypoint1 = New Point(50 + (1080 - rectSize.Width) / 2, B)
         e.Graphics.DrawString(compname, myfont, mybrush, mypoint1)
 
+        myfont.Dispose()
         myfont = New Font("Arial", 10, FontStyle.Regular)
         B = B + 40
         rectSize = New SizeF(e.Graphics.MeasureString(companyadd, myfont))
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(50 + (1080 - rectSize.Width) / 2, B)
         e.Graphics.DrawString(companyadd, myfont, mybrush, mypoint1)
 
         B = B + 20
         rectSize = New SizeF(e.Graphics.MeasureString(companyAdd1, myfont))
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(50 + (1080 - rectSize.Width) / 2, B)
         e.Graphics.DrawString(companyAdd1, myfont, mybrush, mypoint1)
 
         B = B + 20
         rectSize = New SizeF(e.Graphics.MeasureString(compphon, myfont))
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(50 + (1080 - rectSize.Width) / 2, B)
         e.Graphics.DrawString(compphon, myfont, mybrush, mypoint1)
 
 
+        myfont.Dispose()
         myfont = New Font("Courier New", 12, FontStyle.Regular)
         B += 30
 
         strPage = "PARTY WISE " & UCase(myType) & " REGISTER From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        myfont.Dispose()
         myfont = New Font("Courier New", 14, FontStyle.Bold)
         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(50 + (1080 - rectSize.Width) / 2, B)
         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
         mypen = New Pen(Color.Black, 1)
@@ -81,11 +85,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         B = B + 15
 
+        myfont.Dispose()
         myfont = New Font("Courier New", 8, FontStyle.Bold)
         strPage = "DATE"
         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(50, B)
         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -93,7 +98,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         strPage = "NUMBER"
         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(110, B)
         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -109,7 +114,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         strPage = "BILL VALUE"
         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
         CDAMT = CDAMT + 80
@@ -127,7 +132,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     strPage = "[" & sdr1.Item("parnam") & "]"
                 End Try
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 ' Group titles sit 8 above the row and "Amount"/"Tax" sit 8 below it. This gives a
                 ' two-line heading beside the one-line DATE, NUMBER and BILL VALUE titles.
                 mypoint1 = New Point(CDAMT + (140 - rectSize.Width), B - 8)
@@ -139,14 +144,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     strPage = "[" & sdr1.Item("parnam") & "]"
                 End Try
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B - 8)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
             End If
             strPage = "Amount"
             rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-            mybrush = New SolidBrush(Color.Black)
+            mybrush.Color = Color.Black
             mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B + 8)
             e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
             CDAMT = CDAMT + 80
@@ -154,7 +159,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = "Tax"
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (60 - rectSize.Width), B + 8)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 60
@@ -164,7 +169,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         strPage = "OTHERS"
         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
         CDAMT = CDAMT + 80
@@ -172,7 +177,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         strPage = "R.OFF"
         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-        mybrush = New SolidBrush(Color.Black)
+        mybrush.Color = Color.Black
         mypoint1 = New Point(CDAMT + (50 - rectSize.Width), B)
         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -195,6 +200,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Appending String.Empty makes a null tp compare as an empty string. A row whose tp
             ' matches no branch draws nothing and does not count toward the page's row limit.
             If repDr.Item("tp") & String.Empty = "head" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 10, FontStyle.Bold)
                 cnt += 1
                 B = B + 18
@@ -203,49 +209,51 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = Mid(repDr.Item("status"), 1, 15)
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(50, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
             ElseIf repDr.Item("tp") & String.Empty = "head1" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 10, FontStyle.Bold)
                 cnt += 1
                 B = B + 18
                 strPage = Mid(repDr.Item("lname"), 1, 30)
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(50, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
                 strPage = repDr.Item("city")
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(350, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 strPage = repDr.Item("tin")
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(500, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
             ElseIf repDr.Item("tp") & String.Empty = "line" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 8, FontStyle.Regular)
                 cnt += 1
                 B = B + 18
                 strPage = repDr.Item("date")
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(50, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
                 strPage = Mid(repDr.Item("vcn"), 1, 20)
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(110, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -255,7 +263,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = repDr.Item("total")
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -282,7 +290,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     End If
                     rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                    mybrush = New SolidBrush(Color.Black)
+                    mybrush.Color = Color.Black
                     mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                     e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                     CDAMT = CDAMT + 80
@@ -302,7 +310,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
                         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                        mybrush = New SolidBrush(Color.Black)
+                        mybrush.Color = Color.Black
                         mypoint1 = New Point(CDAMT + (60 - rectSize.Width), B)
                         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                         CDAMT = CDAMT + 60
@@ -316,7 +324,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -325,7 +333,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (50 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -342,6 +350,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 mypoint2 = New Point(1120, B)
                 e.Graphics.DrawLine(mypen, mypoint1, mypoint2)
             ElseIf repDr.Item("tp") & String.Empty = "headtotal1" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 8, FontStyle.Bold)
                 cnt += 1
                 B = B + 5
@@ -352,7 +361,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = "Totals : "
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT - 100, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -362,7 +371,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = Format(Val(repDr.Item("total")), "0." & New String("0", setupmodule.Setting.Deci))
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -382,7 +391,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                    mybrush = New SolidBrush(Color.Black)
+                    mybrush.Color = Color.Black
                     mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                     e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                     CDAMT = CDAMT + 80
@@ -401,7 +410,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                        mybrush = New SolidBrush(Color.Black)
+                        mybrush.Color = Color.Black
                         mypoint1 = New Point(CDAMT + (60 - rectSize.Width), B)
                         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                         CDAMT = CDAMT + 60
@@ -420,7 +429,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -436,7 +445,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (50 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 ' Adds 16 of extra space after this totals row, separating it from the row that
@@ -452,6 +461,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 mypoint2 = New Point(1120, B)
                 e.Graphics.DrawLine(mypen, mypoint1, mypoint2)
             ElseIf repDr.Item("tp") & String.Empty = "headtotal" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 8, FontStyle.Bold)
                 cnt += 1
                 CDAMT = 300
@@ -465,14 +475,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = "Totals : "
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT - 100, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
                 strPage = Format(Val(repDr.Item("total")), "0." & New String("0", setupmodule.Setting.Deci))
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -492,7 +502,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                    mybrush = New SolidBrush(Color.Black)
+                    mybrush.Color = Color.Black
                     mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                     e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                     CDAMT = CDAMT + 80
@@ -511,7 +521,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                        mybrush = New SolidBrush(Color.Black)
+                        mybrush.Color = Color.Black
                         mypoint1 = New Point(CDAMT + (60 - rectSize.Width), B)
                         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                         CDAMT = CDAMT + 60
@@ -530,7 +540,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -546,10 +556,11 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (50 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
             ElseIf repDr.Item("tp") & String.Empty = "total" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 8, FontStyle.Bold)
                 cnt += 1
                 CDAMT = 300
@@ -563,14 +574,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 strPage = "Grand Totals : "
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT - 100, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
                 strPage = Format(Val(repDr.Item("total")), "0." & New String("0", setupmodule.Setting.Deci))
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -589,7 +600,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                     rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                    mybrush = New SolidBrush(Color.Black)
+                    mybrush.Color = Color.Black
                     mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                     e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                     CDAMT = CDAMT + 80
@@ -608,7 +619,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                         rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                        mybrush = New SolidBrush(Color.Black)
+                        mybrush.Color = Color.Black
                         mypoint1 = New Point(CDAMT + (60 - rectSize.Width), B)
                         e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                         CDAMT = CDAMT + 60
@@ -626,7 +637,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (80 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
                 CDAMT = CDAMT + 80
@@ -643,7 +654,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
 
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(CDAMT + (50 - rectSize.Width), B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -674,19 +685,21 @@ Partial Public Class SalePurchaseRegisterPrintForm
             curPage += 1
 
             B = B + 10
+            myfont.Dispose()
             myfont = New Font("Arial", 10, FontStyle.Regular)
             strPage = "Continue on Page " & curPage
             rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-            mybrush = New SolidBrush(Color.Black)
+            mybrush.Color = Color.Black
             mypoint1 = New Point(50 + (1070 - rectSize.Width), B)
             e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
         Else
 
             B = B + 4
+            myfont.Dispose()
             myfont = New Font("Arial", 7, FontStyle.Regular)
             strPage = "**** End of document ****"
             rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-            mybrush = New SolidBrush(Color.Black)
+            mybrush.Color = Color.Black
             mypoint1 = New Point(50 + (1070 - rectSize.Width), B)
             e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
 
@@ -700,7 +713,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
 
                 rectSize = New SizeF(e.Graphics.MeasureString(strPage, myfont))
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Color = Color.Black
                 mypoint1 = New Point(50, B)
                 e.Graphics.DrawString(strPage, myfont, mybrush, mypoint1)
             End If
@@ -711,6 +724,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
             curPage = 1
             e.HasMorePages = False
         End If
+        myfont.Dispose()
+        myFontD.Dispose()
+        mybrush.Dispose()
+        mypen.Dispose()
 
     End Sub
 

@@ -11,9 +11,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim hed As String = String.Empty
 
         Dim printstr As String = String.Empty
-        Dim PrintFont As Font
+        Dim PrintFont As Font = Nothing
         Dim PrintSize As SizeF
-        Dim PrintBrush As System.Drawing.SolidBrush
+        Dim PrintBrush As New System.Drawing.SolidBrush(Color.Black)
         Dim PrintLocation As Point
 
         ' The page counter is drawn only for multi-page reports, right-aligned so it ends at x =
@@ -22,7 +22,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             printstr = "Page : " & curPage & " of " & TotalPage
             PrintFont = New Font("Courier New", 10, FontStyle.Regular)
             PrintSize = New SizeF(e.Graphics.MeasureString(printstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Color = Color.Black
             PrintLocation = New Point(50 + (1080 - PrintSize.Width), 10)
             e.Graphics.DrawString(printstr, PrintFont, PrintBrush, PrintLocation)
         End If
@@ -36,25 +36,27 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim PrintLocation1 As Point = New Point(50 + ((1080 - PrintSize1.Width) / 2), y)
         e.Graphics.DrawString(printstr1, PrintFont1, PrintBrush1, PrintLocation1)
 
+        PrintFont1.Dispose()
         PrintFont1 = New Font("Arial", 10, FontStyle.Regular)
         y += 40.0
         PrintSize1 = New SizeF(e.Graphics.MeasureString(CompanyModule.companyadd, PrintFont1))
-        PrintBrush1 = New SolidBrush(Color.Black)
+        PrintBrush1.Color = Color.Black
         PrintLocation1 = New Point(50 + ((1080 - PrintSize1.Width) / 2), y)
         e.Graphics.DrawString(CompanyModule.companyadd, PrintFont1, PrintBrush1, PrintLocation1)
 
         y += 20.0
         PrintSize1 = New SizeF(e.Graphics.MeasureString(CompanyModule.companyAdd1, PrintFont1))
-        PrintBrush1 = New SolidBrush(Color.Black)
+        PrintBrush1.Color = Color.Black
         PrintLocation1 = New Point(50 + ((1080 - PrintSize1.Width) / 2), y)
         e.Graphics.DrawString(CompanyModule.companyAdd1, PrintFont1, PrintBrush1, PrintLocation1)
 
         y += 20.0
         PrintSize1 = New SizeF(e.Graphics.MeasureString(CompanyModule.compphon, PrintFont1))
-        PrintBrush1 = New SolidBrush(Color.Black)
+        PrintBrush1.Color = Color.Black
         PrintLocation1 = New Point(50 + ((1080 - PrintSize1.Width) / 2), y)
         e.Graphics.DrawString(CompanyModule.compphon, PrintFont1, PrintBrush1, PrintLocation1)
 
+        If PrintFont IsNot Nothing Then PrintFont.Dispose()
         PrintFont = New Font("Courier New", 12, FontStyle.Regular)
 
         y += 30.0
@@ -63,9 +65,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
         ' range.
         hed = "PARTY WISE " + UCase(myType) + " SUMMERY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
         'Print Report Heading
+        PrintFont.Dispose()
         PrintFont = New Font("Courier New", 14, FontStyle.Bold)
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(50 + ((1080 - PrintSize.Width) / 2), y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
         Dim linPen As New System.Drawing.Pen(Color.Black, 1)
@@ -76,12 +79,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
         e.Graphics.DrawLine(linPen, pt1, pt2)
         y += 15
 
+        PrintFont.Dispose()
         PrintFont = New Font("Courier New", 8, FontStyle.Bold)
 
         'S.NO.
         hed = "S.No."
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         ' Right-aligns the text inside a 50-wide slot that starts at x = 50. Later columns use the
         ' same x + (width - textWidth) pattern.
         PrintLocation = New Point(50 + (50 - PrintSize.Width), y)
@@ -89,14 +93,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
         'NAME
         hed = "PARTY NAME"
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(110, y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
         'City
         hed = "CITY"
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(250, y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -104,7 +108,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         'TIN No.
         hed = "TIN No."
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(400, y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -115,7 +119,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         hed = "BILL VALUE"
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(x + (80 - PrintSize.Width), y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
         x = x + 80
@@ -137,7 +141,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End Try
 
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 ' The label goes 8 above the heading baseline and the Amount/Tax sub-labels 8
                 ' below, giving a two-line heading for the tax columns.
                 PrintLocation = New Point(x + (140 - PrintSize.Width), y - 8)
@@ -153,7 +157,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hed = "[" & rw.Item("parnam") & "]"
                 End Try
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y - 8)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -162,7 +166,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             'Print AMT
             hed = "Amount"
             PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-            PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+            PrintBrush.Color = Color.Black
             ' This is drawn for every sdt row, with or without a Tax column.
             PrintLocation = New Point(x + (80 - PrintSize.Width), y + 8)
             e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
@@ -171,7 +175,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 'Print TAXT
                 hed = "Tax"
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (60 - PrintSize.Width), y + 8)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 60
@@ -184,7 +188,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         hed = "OTHERS"
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(x + (80 - PrintSize.Width), y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
         x = x + 80
@@ -194,7 +198,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
         hed = "R.OFF"
         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         PrintLocation = New Point(x + (50 - PrintSize.Width), y)
         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -219,20 +223,23 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Appending String.Empty turns a DBNull tp into "". A row whose tp matches none of
             ' these kinds draws nothing and does not count toward rowCount.
             If repDr("tp") & String.Empty = "head" Then
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 10, FontStyle.Bold)
                 rowCount = rowCount + 1
                 y += 18
                 ' Group captions are cut to 15 characters.
                 hed = Mid(repDr("status"), 1, 15)
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(50, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
             ElseIf repDr("tp") & String.Empty = "head1" Then
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 10, FontStyle.Bold)
                 rowCount = rowCount + 1
                 y += 18
             ElseIf repDr("tp") & String.Empty = "line" Then
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 8, FontStyle.Regular)
                 rowCount = rowCount + 1
                 y += 18
@@ -241,27 +248,27 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' advance i, so serials on line rows can skip numbers.
                 hed = i
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(50 + (50 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 'NAME
                 hed = Mid(repDr("lname"), 1, 24)
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(110, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
                 'City
                 hed = repDr("city")
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(250, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
                 'TIN
                 hed = repDr("tin")
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(400, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -270,7 +277,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' DBNull total prints as blank.
                 hed = repDr("total") & String.Empty
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -292,7 +299,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     End If
 
                     PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                    PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                    PrintBrush.Color = Color.Black
                     PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                     e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                     x = x + 80
@@ -312,7 +319,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
 
                         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                        PrintBrush.Color = Color.Black
                         PrintLocation = New Point(x + (60 - PrintSize.Width), y)
                         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                         x = x + 60
@@ -323,14 +330,14 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 hed = repDr("others") & String.Empty
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
                 'Print ROF
                 hed = repDr("roff") & String.Empty
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (50 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
             ElseIf repDr("tp") & String.Empty = "headtotal1Line" Then
@@ -346,12 +353,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ElseIf repDr("tp") & String.Empty = "headtotal1" Then
                 ' Subtotal values start from the x left by the preceding headtotal1Line row.
                 ' "Totals :" is drawn 100 to its left.
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 8, FontStyle.Bold)
                 rowCount = rowCount + 1
                 y += 10
                 hed = "Totals : "
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x - 100, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -359,7 +367,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 ' pattern is "0.00", so 1234.5 prints as 1234.50.
                 hed = Format(Val(repDr("total")), "0." & StrDup(setupmodule.Setting.Deci, "0"))
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -379,7 +387,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     End If
 
                     PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                    PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                    PrintBrush.Color = Color.Black
                     PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                     e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                     x = x + 80
@@ -397,7 +405,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
 
                         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                        PrintBrush.Color = Color.Black
                         PrintLocation = New Point(x + (60 - PrintSize.Width), y)
                         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                         x = x + 60
@@ -418,7 +426,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
 
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -434,7 +442,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 End If
 
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (50 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
@@ -447,6 +455,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
 
                 e.Graphics.DrawLine(linPen, pt1, pt2)
             ElseIf repDr("tp") & String.Empty = "headtotal" Then
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 8, FontStyle.Bold)
                 rowCount = rowCount + 1
                 ' This kind draws its own separator and sets x itself, so it does not depend on a
@@ -460,13 +469,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 y += 10
                 hed = "Totals : "
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x - 100, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
                 hed = Format(Val(repDr("total")), "0." & StrDup(setupmodule.Setting.Deci, "0"))
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -484,7 +493,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     End If
 
                     PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                    PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                    PrintBrush.Color = Color.Black
                     PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                     e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                     x = x + 80
@@ -502,7 +511,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         End If
 
                         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                        PrintBrush.Color = Color.Black
                         PrintLocation = New Point(x + (60 - PrintSize.Width), y)
                         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                         x = x + 60
@@ -520,7 +529,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hed = "-"
                 End If
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -535,10 +544,11 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hed = "-"
                 End If
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (50 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
             ElseIf repDr("tp") & String.Empty = "total" Then
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 8, FontStyle.Bold)
                 rowCount = rowCount + 1
                 ' Grand totals start at x = 500, the same start as the line rows.
@@ -551,13 +561,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
                 y += 10
                 hed = "Grand Totals : "
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x - 100, y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
 
                 hed = Format(Val(repDr("total")), "0." & StrDup(setupmodule.Setting.Deci, "0"))
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -575,7 +585,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     End If
 
                     PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                    PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                    PrintBrush.Color = Color.Black
                     PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                     e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                     x = x + 80
@@ -592,7 +602,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             hed = "-"
                         End If
                         PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                        PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                        PrintBrush.Color = Color.Black
                         PrintLocation = New Point(x + (60 - PrintSize.Width), y)
                         e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                         x = x + 60
@@ -610,7 +620,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hed = "-"
                 End If
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (80 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
                 x = x + 80
@@ -625,7 +635,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     hed = "-"
                 End If
                 PrintSize = New SizeF(e.Graphics.MeasureString(hed, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(x + (50 - PrintSize.Width), y)
                 e.Graphics.DrawString(hed, PrintFont, PrintBrush, PrintLocation)
             End If
@@ -652,20 +662,22 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' print.
             curPage = curPage + 1
             y = y + 10
+            PrintFont.Dispose()
             PrintFont = New Font("Arial", 10, FontStyle.Regular)
             printstr = "Continue on Page " & curPage
             PrintSize = New SizeF(e.Graphics.MeasureString(printstr, PrintFont))
-            PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+            PrintBrush.Color = Color.Black
             PrintLocation = New Point(50 + ((1070 - PrintSize.Width)), y)
             e.Graphics.DrawString(printstr, PrintFont, PrintBrush, PrintLocation)
 
 
         Else
             y = y + 4
+            PrintFont.Dispose()
             PrintFont = New Font("Arial", 7, FontStyle.Regular)
             printstr = "**** End of document ****"
             PrintSize = New SizeF(e.Graphics.MeasureString(printstr, PrintFont))
-            PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+            PrintBrush.Color = Color.Black
             PrintLocation = New Point(50 + ((1070 - PrintSize.Width)), y)
             e.Graphics.DrawString(printstr, PrintFont, PrintBrush, PrintLocation)
             ' "N" suppresses the print stamp, "D" prints the date only, and "T" prints the date
@@ -677,7 +689,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                     printstr = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 PrintSize = New SizeF(e.Graphics.MeasureString(printstr, PrintFont))
-                PrintBrush = New System.Drawing.SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 PrintLocation = New Point(50, y)
                 e.Graphics.DrawString(printstr, PrintFont, PrintBrush, PrintLocation)
             End If
@@ -687,6 +699,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
             curPage = 1
             e.HasMorePages = False
         End If
+        PrintFont.Dispose()
+        PrintFont1.Dispose()
+        PrintFont2.Dispose()
+        PrintBrush.Dispose()
+        PrintBrush1.Dispose()
+        linPen.Dispose()
 
     End Sub
 End Class

@@ -320,9 +320,10 @@ Partial Public Class SalePurchaseRegisterPrintForm
                             .Item("tp") = "head"
                         End With
                     End If
-                    ' A new summary row starts only when both the voucher and the month change, so
-                    ' every voucher of one month adds into the same row.
-                    If voucherPre <> dw("voucher") And monthPre <> Month(dw("e_date")) Then
+                    ' A new summary row starts when both the voucher and the month change, or when a
+                    ' new status group starts, so every voucher of one month and status adds into
+                    ' the same row.
+                    If (voucherPre <> dw("voucher") And monthPre <> Month(dw("e_date"))) Or (txtStatus.Text = "SEPERATE" And statusPre <> dw("status") & String.Empty) Then
                         repDt.Rows.Add()
                         With repDt.Rows(repDt.Rows.Count - 1)
                             .Item("status") = dw("status")

@@ -27,6 +27,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim myOrd As String = String.Empty
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
+        Try
         cn.Open()
         Dim cm As New OleDb.OleDbCommand
         Dim myTaxable As Double = 0.0
@@ -160,9 +161,11 @@ Partial Friend Class SalePurchaseRegisterForm
         End With
         DGVN.Rows(0).Frozen = True
 
+        Finally
         cn.Close()
         Me.Enabled = True
         pleasewaitform.Close() : WaitShadow.Close()
+        End Try
         DGVN.Focus()
     End Sub
     ''' <summary>
@@ -177,8 +180,9 @@ Partial Friend Class SalePurchaseRegisterForm
         Dim csvfile As String = Obj.Next() & ".csv"
 
         pleasewaitform.lblMsg2.Text = "Exporting to CSV"
+        Dim sw As IO.StreamWriter = Nothing
         Try
-            Dim sw As New IO.StreamWriter(ExcelFileName)
+            sw = New IO.StreamWriter(ExcelFileName)
             sw.Write(Me.lblMonth.Text + ",")
             sw.Write(Me.lblInfo1.Text + ",")
             sw.Write(Me.lblInfo2.Text + ",")
@@ -259,6 +263,8 @@ Partial Friend Class SalePurchaseRegisterForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
 

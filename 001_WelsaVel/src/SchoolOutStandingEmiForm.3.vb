@@ -408,16 +408,24 @@ Partial Public Class SchoolOutStandingEmiForm
                     PD.Print()
                 Else
                     ReportExport_FullPage(pp)
-                    If pp = "email" Then Email_send()
+                    If pp = "email" Then
+                        If ExcelFilename <> "" Then
+                            Email_send()
+                        Else
+                            Me.Enabled = True
+                        End If
+                    End If
                 End If
             Else
                 ' Every class adds a header row, so this shows only when the class query returns
                 ' no classes.
                 MsgBox("No record found")
+                Me.Enabled = True
             End If
         Catch ex As Exception
             ' Any failure, including a bad date, ends the load with the full exception text.
             MsgBox(ex.ToString)
+            Me.Enabled = True
         Finally
             If con IsNot Nothing Then con.Close()
         End Try

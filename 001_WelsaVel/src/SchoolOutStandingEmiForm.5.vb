@@ -3,8 +3,8 @@ Partial Public Class SchoolOutStandingEmiForm
 
     ''' <summary>
     ''' Builds the outstanding-fees sheet in a new Excel instance. Open selects the outcome: "excel"
-    ''' saves the workbook and shows Excel, "pdf" writes a PDF of the sheet, and any other value
-    ''' discards the export.
+    ''' saves the workbook and shows Excel, "pdf" writes a PDF of the sheet, "email" saves the
+    ''' workbook and quits Excel, and any other value discards the export.
     ''' </summary>
     Sub ReportExport_FullPage(ByVal Open As String)
         Dim appXL As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application 'COMCLASS has excel RUNNING
@@ -251,7 +251,9 @@ Partial Public Class SchoolOutStandingEmiForm
                 ' the tenth are not written.
                 shXL.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, PDFFilename, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
-                ' This branch discards the export by quitting the Excel started above.
+                ' This branch quits the Excel started above; "email" first saves the workbook that
+                ' Email_send attaches.
+                If Open = "email" Then wbXl.SaveAs(ExcelFilename)
                 appXL.Quit()
             End If
 
@@ -261,7 +263,10 @@ Partial Public Class SchoolOutStandingEmiForm
 
         Catch ex As Exception
             ' The full exception text is shown, and no file is produced for the failed export.
+            ExcelFilename = String.Empty
             MsgBox(ex.ToString)
+            If wbXl IsNot Nothing Then wbXl.Close(False)
+            appXL.Quit()
         Finally
             appXL = Nothing
             wbXl = Nothing

@@ -1015,9 +1015,9 @@ Public Class SchoolOutStandingForm
                     cmd.Parameters.AddWithValue("@fd", myFromDate)
                     cmd.Parameters.AddWithValue("@td", myToDate)
                 End If
-                ' Ordering by account name first keeps each account's rows together, because the
-                ' loop below does not sort again.
-                cmd.CommandText &= " ORDER BY l.lname,year(P.ddate),month(P.ddate),day(P.ddate),P.VCN"
+                ' Ordering by account name and city first keeps each account's rows together,
+                ' because the loop below does not sort again.
+                cmd.CommandText &= " ORDER BY l.lname,l.city,year(P.ddate),month(P.ddate),day(P.ddate),P.VCN"
                 Dim da As New OleDb.OleDbDataAdapter(cmd)
                 Dim dtg As New DataTable
                 da.Fill(dtg)

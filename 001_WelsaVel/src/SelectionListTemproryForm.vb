@@ -766,23 +766,23 @@ Public Class SelectionListTemproryForm
     Private Sub DGV_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV.KeyPress
         ' KeyPress carries characters only, so arrow, paging, Home, End and Delete keys never
         ' arrive here. The Keys values below are compared as plain numbers, so a typed character
-        ' with the same code counts as that key, e.g. '&' is 38, the value of Keys.Up.
+        ' with the same code counts as that key, e.g. '%' is 37, the value of Keys.Left.
         Dim KeyAscii As Integer = Asc(e.KeyChar)
         Dim TextLength As Short
         ' In multiselect mode + - * / and Space are commands and are kept out of the search text.
         ' In single mode they are searched like any other character.
-        If Not KeyAscii = Keys.Up And Not KeyAscii = Keys.Down And Not KeyAscii = Keys.PageDown And Not KeyAscii = Keys.PageUp And Not (KeyAscii = Asc("+") And meLoadAs = "multiselect") And Not (KeyAscii = Asc("-") And meLoadAs = "multiselect") And Not (KeyAscii = Asc("*") And meLoadAs = "multiselect") And Not (KeyAscii = Asc("/") And meLoadAs = "multiselect") And Not (KeyAscii = Keys.Space And meLoadAs = "multiselect") AndAlso Not KeyAscii = Keys.Enter And Not KeyAscii = Keys.Escape And Not KeyAscii = Keys.F2 And Not KeyAscii = Keys.F3 Then
+        If Not (KeyAscii = Asc("+") And meLoadAs = "multiselect") And Not (KeyAscii = Asc("-") And meLoadAs = "multiselect") And Not (KeyAscii = Asc("*") And meLoadAs = "multiselect") And Not (KeyAscii = Asc("/") And meLoadAs = "multiselect") And Not (KeyAscii = Keys.Space And meLoadAs = "multiselect") AndAlso Not KeyAscii = Keys.Enter And Not KeyAscii = Keys.Escape Then
             ' Backspace on an empty search leaves it empty, and the refilter below then shows
             ' every row.
             If KeyAscii = Keys.Back Then
                 TextLength = Len(lblSearch.Text)
                 If TextLength > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, TextLength - 1)
 
-            ElseIf Not KeyAscii = Keys.Escape And Not KeyAscii = Keys.Enter And Not KeyAscii = Keys.Up And Not KeyAscii = Keys.Down And Not KeyAscii = Keys.Left And Not KeyAscii = Keys.Right And Not KeyAscii = Keys.Delete And Not KeyAscii = Keys.PageUp And Not KeyAscii = Keys.PageDown And Not KeyAscii = Keys.Menu And Not KeyAscii = Keys.RWin And Not KeyAscii = Keys.LWin And Not KeyAscii = Keys.End And Not KeyAscii = Keys.Home Then
+            ElseIf Not KeyAscii = Keys.Escape And Not KeyAscii = Keys.Enter And Not KeyAscii = Keys.Left And Not KeyAscii = Keys.Menu And Not KeyAscii = Keys.RWin And Not KeyAscii = Keys.LWin And Not KeyAscii = Keys.End And Not KeyAscii = Keys.Home Then
                 lblSearch.Text = lblSearch.Text & Chr(KeyAscii)
             End If
 
-            If Not KeyAscii = Keys.Escape And Not KeyAscii = Keys.Enter And Not KeyAscii = Keys.Up And Not KeyAscii = Keys.Down And Not KeyAscii = Keys.Left And Not KeyAscii = Keys.Right And Not KeyAscii = Keys.Delete And Not KeyAscii = Keys.PageUp And Not KeyAscii = Keys.PageDown And Not KeyAscii = Keys.Menu And Not KeyAscii = Keys.RWin And Not KeyAscii = Keys.LWin And Not KeyAscii = Keys.End And Not KeyAscii = Keys.Home Then
+            If Not KeyAscii = Keys.Escape And Not KeyAscii = Keys.Enter And Not KeyAscii = Keys.Left And Not KeyAscii = Keys.Menu And Not KeyAscii = Keys.RWin And Not KeyAscii = Keys.LWin And Not KeyAscii = Keys.End And Not KeyAscii = Keys.Home Then
 
                 ' The search is a DataView row filter. Single quotes are doubled so typed text
                 ' cannot end the literal. myFieldName is used without brackets, so it must be a

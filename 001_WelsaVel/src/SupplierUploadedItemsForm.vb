@@ -385,7 +385,7 @@ Public Class SupplierUploadedItemsForm
 
         slKey = Asc(e.KeyChar)
 
-        If slKey = Keys.Up Or slKey = Keys.Down Or slKey = Keys.PageDown Or slKey = Keys.PageUp Or slKey = Keys.XButton2 Then Exit Sub
+        If slKey = Keys.XButton2 Then Exit Sub
         If slKey = 43 Or slKey = 45 Or slKey = Keys.Space Or slKey = 42 Or slKey = 47 Then
 
             If slKey = 43 Then
@@ -428,7 +428,7 @@ Public Class SupplierUploadedItemsForm
             If slKey = Keys.Back Then
                 ghj = Len(lblSearch.Text)
                 If ghj > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, ghj - 1)
-            ElseIf Not (slKey = Keys.Escape Or slKey = Keys.Return Or slKey = Keys.Up Or slKey = Keys.Down Or slKey = Keys.Left Or slKey = Keys.Right Or slKey = Keys.Delete Or slKey = Keys.PageUp Or slKey = Keys.PageDown Or slKey = Keys.Menu Or slKey = Keys.RWin Or slKey = Keys.LWin Or slKey = Keys.End Or slKey = Keys.Home) Then
+            ElseIf Not (slKey = Keys.Escape Or slKey = Keys.Return Or slKey = Keys.Menu Or slKey = Keys.RWin Or slKey = Keys.LWin Or slKey = Keys.End Or slKey = Keys.Home) Then
                 lblSearch.Text = UCase(lblSearch.Text & Chr(slKey))
             End If
 
@@ -462,7 +462,7 @@ Public Class SupplierUploadedItemsForm
                 End If
             Next
 
-            If slKey <> Keys.Escape And slKey <> Keys.Return And slKey <> Keys.Up And slKey <> Keys.Down And slKey <> Keys.Left And slKey <> Keys.Right And slKey <> Keys.Delete And slKey <> Keys.PageUp And slKey <> Keys.PageDown And slKey <> Keys.Menu And slKey <> Keys.RWin And slKey <> Keys.LWin And slKey <> Keys.End And slKey <> Keys.Home Then
+            If slKey <> Keys.Escape And slKey <> Keys.Return And slKey <> Keys.Menu And slKey <> Keys.RWin And slKey <> Keys.LWin And slKey <> Keys.End And slKey <> Keys.Home Then
 
                 cmp = Len(Trim(lblSearch.Text))
                 For b = 0 To DGV.Rows.Count - 1

@@ -205,26 +205,26 @@ Partial Module VoucherPrintingModule
                         ' Translate comes before rotate so the text turns about its own anchor.
                         ' ResetTransform must follow every draw or the next item inherits the
                         ' rotation and offset.
-                        e.Graphics.TranslateTransform(x1 + LeftMarg, Height)
+                        e.Graphics.TranslateTransform(x1 + LeftMarg + Print_Amount, y1 + TopMarg)
                         e.Graphics.RotateTransform(Vari_Value(11))
                         e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, 0)
                         e.Graphics.ResetTransform()
 
                         If DupliHori > 0 Then
-                            e.Graphics.TranslateTransform(x1 + LeftMarg + DupliHori, Height)
+                            e.Graphics.TranslateTransform(x1 + LeftMarg + DupliHori + Print_Amount, y1 + TopMarg)
                             e.Graphics.RotateTransform(Vari_Value(11))
                             e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
 
                         If DupliVert > 0 Then
-                            e.Graphics.TranslateTransform(0, Height + DupliVert)
+                            e.Graphics.TranslateTransform(0, y1 + TopMarg + DupliVert)
                             e.Graphics.RotateTransform(Vari_Value(11))
-                            e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, x1, 0)
+                            e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, x1 + Print_Amount, 0)
                             e.Graphics.ResetTransform()
 
                             If DupliHori > 0 Then
-                                e.Graphics.TranslateTransform(x1 + LeftMarg, Height)
+                                e.Graphics.TranslateTransform(x1 + LeftMarg + DupliHori + Print_Amount, y1 + TopMarg)
                                 e.Graphics.RotateTransform(Vari_Value(11))
                                 e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, DupliVert)
                                 e.Graphics.ResetTransform()
@@ -340,6 +340,7 @@ Partial Module VoucherPrintingModule
 
                             End If
                         End If
+                        PicImage.Dispose()
                     End If
 
                 Next

@@ -201,7 +201,7 @@ Partial Module VoucherPrintingModule
 
                         ' Translate first and then rotate, so the text turns about its own
                         ' starting point rather than the page origin.
-                        e.Graphics.TranslateTransform(x1 + basePageHpos, sizex)
+                        e.Graphics.TranslateTransform(x1 + basePageHpos + Alignmnt, y1 + basePageVpos)
                         e.Graphics.RotateTransform(arrFields(11))
                         e.Graphics.DrawString(Text, Font, myBrush, 0, 0)
                         ' Clears both rotation and translation. Without it, every later drawing on
@@ -209,20 +209,20 @@ Partial Module VoucherPrintingModule
                         e.Graphics.ResetTransform()
 
                         If sngDupliHoriCol > 0 Then
-                            e.Graphics.TranslateTransform(x1 + basePageHpos + sngDupliHoriCol, sizex)
+                            e.Graphics.TranslateTransform(x1 + basePageHpos + sngDupliHoriCol + Alignmnt, y1 + basePageVpos)
                             e.Graphics.RotateTransform(arrFields(11))
                             e.Graphics.DrawString(Text, Font, myBrush, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
 
                         If sngDupliVertRow > 0 Then
-                            e.Graphics.TranslateTransform(0, sizex + sngDupliVertRow)
+                            e.Graphics.TranslateTransform(0, y1 + basePageVpos + sngDupliVertRow)
                             e.Graphics.RotateTransform(arrFields(11))
-                            e.Graphics.DrawString(Text, Font, myBrush, x1, 0)
+                            e.Graphics.DrawString(Text, Font, myBrush, x1 + Alignmnt, 0)
                             e.Graphics.ResetTransform()
 
                             If sngDupliHoriCol > 0 Then
-                                e.Graphics.TranslateTransform(x1 + basePageHpos, sizex)
+                                e.Graphics.TranslateTransform(x1 + basePageHpos + sngDupliHoriCol + Alignmnt, y1 + basePageVpos)
                                 e.Graphics.RotateTransform(arrFields(11))
                                 e.Graphics.DrawString(Text, Font, myBrush, 0, sngDupliVertRow)
                                 e.Graphics.ResetTransform()
@@ -314,6 +314,7 @@ Partial Module VoucherPrintingModule
                                 e.Graphics.DrawImage(a, x1 + sngDupliHoriCol, y1 + sngDupliVertRow, x2, y2)
                             End If
                         End If
+                        a.Dispose()
 
 
                     End If

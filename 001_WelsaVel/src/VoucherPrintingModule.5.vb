@@ -175,7 +175,7 @@ Partial Module VoucherPrintingModule
                         ' Translate first, then rotate, so the text turns about its own start
                         ' point by the angle in field 11. ResetTransform must follow every draw,
                         ' or the offset and rotation carry into each later element on the page.
-                        e.Graphics.TranslateTransform(x1 + Left_Margin, Region_Font_Width)
+                        e.Graphics.TranslateTransform(x1 + Left_Margin + Font_Alignment, y1 + Top_Margin)
                         e.Graphics.RotateTransform(variabelArr(11))
                         e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, 0)
                         e.Graphics.ResetTransform()
@@ -183,20 +183,20 @@ Partial Module VoucherPrintingModule
                         ' colset repeats the element to the right and rowset repeats it lower
                         ' down; together they add a fourth, diagonal copy.
                         If colset > 0 Then
-                            e.Graphics.TranslateTransform(x1 + Left_Margin + colset, Region_Font_Width)
+                            e.Graphics.TranslateTransform(x1 + Left_Margin + colset + Font_Alignment, y1 + Top_Margin)
                             e.Graphics.RotateTransform(variabelArr(11))
                             e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
 
                         If rowset > 0 Then
-                            e.Graphics.TranslateTransform(0, Region_Font_Width + rowset)
+                            e.Graphics.TranslateTransform(0, y1 + Top_Margin + rowset)
                             e.Graphics.RotateTransform(variabelArr(11))
-                            e.Graphics.DrawString(Print_Text, pofont, print_brush, x1, 0)
+                            e.Graphics.DrawString(Print_Text, pofont, print_brush, x1 + Font_Alignment, 0)
                             e.Graphics.ResetTransform()
 
                             If colset > 0 Then
-                                e.Graphics.TranslateTransform(x1 + Left_Margin, Region_Font_Width)
+                                e.Graphics.TranslateTransform(x1 + Left_Margin + colset + Font_Alignment, y1 + Top_Margin)
                                 e.Graphics.RotateTransform(variabelArr(11))
                                 e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, rowset)
                                 e.Graphics.ResetTransform()
@@ -285,6 +285,7 @@ Partial Module VoucherPrintingModule
                                 e.Graphics.DrawImage(picImage, x1 + colset, y1 + rowset, x2, y2)
                             End If
                         End If
+                        picImage.Dispose()
 
                     End If
                 Next

@@ -137,7 +137,12 @@ Partial Module VoucherPrintingModule
                     Try
                         laserPrintDocument.PrinterSettings.PrinterName = ftp_PrinterName
                         If ftp_PageSize = "A4" Then
-                            laserPrintDocument.DefaultPageSettings.PaperSize.PaperName = ftp_PageSize
+                            For Each ps As PaperSize In laserPrintDocument.PrinterSettings.PaperSizes
+                                If ps.Kind = PaperKind.A4 Then
+                                    laserPrintDocument.DefaultPageSettings.PaperSize = ps
+                                    Exit For
+                                End If
+                            Next
                         End If
                         If ftp_PageOrt = "LANDSCAPE" Then
                             laserPrintDocument.DefaultPageSettings.Landscape = True

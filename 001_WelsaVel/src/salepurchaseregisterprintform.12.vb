@@ -128,6 +128,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
         Dim connection As OleDbConnection = New OleDbConnection()
         connection.ConnectionString = connectionString
         connection.Open()
+        Try
         Dim cmd As OleDbCommand = New OleDbCommand
         cmd.Connection = connection
         cmd.CommandText = sqlString
@@ -344,6 +345,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         ' Starting at 0 makes the first row open a new line, as long as no voucher
                         ' is numbered 0.
                         Dim vchcode As Integer = 0
+                        totHead = 0
                         For j = 0 To dtt6.Rows.Count - 1
                             Dim r = dtt6.Rows(j)
                             If r("eno") = 1 Then
@@ -593,7 +595,9 @@ Partial Public Class SalePurchaseRegisterPrintForm
             Me.Enabled = True
             txtDateFrom.Focus()
         End If
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
 
     End Sub
 
