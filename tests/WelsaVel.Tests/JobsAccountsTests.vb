@@ -853,6 +853,57 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
+    ''' The same register (DATE WISE REGISTER) on a credit note alone on its day: the party Cr 105, the sale ledger (the
+    ''' type's support line) Dr 100, and two ledgers outside it, CGST and SGST Dr 2.50 each. Its row and the register's
+    ''' total show the return negative: -105, -100 and the two taxes' -5 under others.
+    ''' </summary>
+    <Fact>
+    Public Sub J1_VatSaleRegister_CreditNoteOfTwoOtherLines_ShowsThemNegativeInItsRowAndTotal()
+        ProgramHost.RunDayFirst(Sub()
+                      For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
+                          ProgramHost.PressKey(open.DGV, Keys.Escape)
+                      Next
+                      Dim voucher = 960001, day = financialyearto
+                      Try
+                          For Each fields In {"'96001', 'G LOCAL SALE', 'J62'", "'96002', 'G OUTPUT CGST', 'D11'", "'96003', 'G OUTPUT SGST', 'D11'", "'96004', 'G RETURN PARTY', 'C6'"}
+                              JetTestDb.Run(connectionString, "insert into ledgername (id, lname, ordno, city, stno, mobile) values (" & fields & ", 'PUNE', '', '')")
+                          Next
+                          JetTestDb.Run(connectionString, "insert into supportall (code, parnam, sgcode, scode, sname, tgcode, tcode, tname, tax, [type], form) values ('960', 'G LOCAL SALE', 'J62', '96001', 'G LOCAL SALE', '', '', '', 0, 'TES', '')")
+                          ' A credit note, book E type YF.
+                          Dim post = "insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, ?, ?, ?, ?, ?, 'E', 'YF', 'GCN1')"
+                          JetTestDb.Run(connectionString, post, voucher, "96004", day, "Cr", 0, 105, 1, 1)
+                          JetTestDb.Run(connectionString, post, voucher, "96001", day, "Dr", 100, 0, 2, 2)
+                          JetTestDb.Run(connectionString, post, voucher, "96002", day, "Dr", 2.5, 0, 3, 3)
+                          JetTestDb.Run(connectionString, post, voucher, "96003", day, "Dr", 2.5, 0, 4, 4)
+                          ProgramHost.ClickMenu("menuVATFORMS")
+                          ProgramHost.PressKey(ProgramHost.Forms.VatandSTForm.cmbState, Keys.Enter)
+                          Dim l = ProgramHost.Forms.VatAndSTListForm
+                          l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "VAT - SALE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(l.DGV, Keys.Enter)
+                          Dim m = ProgramHost.Forms.SalePurchaseRegisterMenuForm
+                          m.DGV.CurrentCell = m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "DATE WISE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(m.DGV, Keys.Enter)
+                          Dim f = ProgramHost.Forms.SalePurchaseRegisterPrintForm
+                          f.txtDateFrom.Text = Format(day, "dd-MM-yyyy") : f.txtDateTo.Text = Format(day, "dd-MM-yyyy")
+                          f.btnPreviewReport.PerformClick()
+                          ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                          Dim rep = CType(f.GetType().GetField("repDt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow)
+                          Dim shown = Function(tp As String) {"total", "96001", "others"}.Select(Function(c) Val(rep.Single(Function(r) CStr(r("tp")) = tp)(c) & "")).ToArray()
+                          Assert.Equal({-105.0, -100.0, -5.0}, shown("line"))
+                          Assert.Equal({-105.0, -100.0, -5.0}, shown("total"))
+                          f.btnCancelReort.PerformClick()
+                          ProgramHost.PressKey(m.DGV, Keys.Escape)
+                          ProgramHost.PressKey(l.DGV, Keys.Escape)
+                          Assert.True(ProgramHost.Forms.mainform.Enabled)
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from vouchers where voucher=?", voucher)
+                          JetTestDb.Run(connectionString, "delete from supportall where code='960' and sgcode='J62'")
+                          JetTestDb.Run(connectionString, "delete from ledgername where id in ('96001', '96002', '96003', '96004')")
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Multi Printing > Multi Ledger Printing lists the ledgers (AllLedgerFormNew, "multiprint"); + ticks the debtor and
     ''' the supplier of a journal, Ctrl+P opens the multi-print panel, Enter through its boxes, View: both ledgers previewed.
     ''' </summary>

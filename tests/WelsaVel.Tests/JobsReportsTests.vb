@@ -233,6 +233,39 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' An OUTPUT GST voucher's GST details of two lines at one IGST rate (against two invoice numbers), inter-state,
+    ' to a party with no GSTIN, its value 3,54,000 above the B2CL limit, is one row of GST-R1's B2C Large register:
+    ' the voucher's value once (not 3 + 3,54,000, the first line's "3,54,000.00" read as 3) and its taxable
+    ' 1,50,000 + 1,50,000.
+    <Fact>
+    Public Sub J2_Gstr1B2CL_TwoLinesAtOneRate_ShowTheInvoiceAmountOnce()
+        Job(Sub()
+            Dim party = Table("select id from ledgername where lname=?", "J SHYAM SUPPLIERS").Rows(0)(0).ToString
+            Exec("insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, 'Dr', 354000, 0, 1, 1, 'O', 'K', 'JCL1')", 990060, party, Today)
+            For Each line In {1, 2}
+                Exec("insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                     990060, "", "JCL1", "JCL1", party, Today, "CENTRAL", 0, "Taxable", 18, 0, 0, 1, "Pcs", 177000, 150000, 27000, 0, 0, line, "O", "K", "J SOAP", "3401", 354000, "JB" & line, Format(Today, "dd-MM-yyyy"))
+            Next
+            Try
+                ' GST-R1, Enter on its B2C Large row (2).
+                GstFormFor("GST-R1")
+                Dim g = ProgramHost.Forms.GstR1R2Form.DGV
+                ProgramHost.WaitFor(Function() g.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("sno").Value) = "2"), "GSTR-1's sections", 30)
+                g.CurrentCell = RowOf(g, "sno", "2").Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
+                ProgramHost.PressKey(g, Keys.Enter)
+                Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
+                ProgramHost.WaitFor(Function() f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible, "the B2CL register", 30)
+                Dim invoice = RowOf(f.DGVN, "invno", "JCL1")
+                Assert.Equal({"3,54,000.00", "3,00,000.00"}, {"amount", "namount"}.Select(Function(c) CStr(invoice.Cells(c).Value)))
+                ProgramHost.PressKey(f.DGVN, Keys.Escape)
+                ProgramHost.PressKey(g, Keys.Escape)
+            Finally
+                JetTestDb.Run(connectionString, "delete from gstdetail where voucher=990060")
+                JetTestDb.Run(connectionString, "delete from vouchers where voucher=990060")
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub J2_Gstr1_ExportsExcelAndJson()
         Job(Sub()

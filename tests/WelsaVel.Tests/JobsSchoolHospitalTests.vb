@@ -171,6 +171,38 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
+    ' Class outstanding: a student's account on a course with a pending fee of 1500; E-mail hands the mailer the
+    ' report's workbook, which is on disk and lists the student.
+    <Fact>
+    Public Sub School_OutstandingIsMailedWithItsWorkbook()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    JobsMastersTests.AddLedger("X1O MEENA KULKARNI", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                    Dim lid = CStr(Scalar("select id from ledgername where lname=?", "X1O MEENA KULKARNI"))
+                    Try
+                        JetTestDb.Run(connectionString, "insert into courses(sno,sid,cid,fees) values(?,?,?,?)", 1.0, lid, 9301.0, 1500.0)
+                        JetTestDb.Run(connectionString, "insert into pendings(ord,ddate,vcn,invtype,final,balance,duedays,duedate) values(?,?,?,?,?,?,?,?)", lid, financialyearfrom, "X1O/1", "O", 1500.0, 1500.0, 0.0, financialyearfrom)
+                        ProgramHost.ClickMenu("menuOutstandingClassWise")
+                        Dim f = ProgramHost.Forms.SchoolOutStandingForm
+                        f.btnEmail.PerformClick()
+                        Dim w = ProgramHost.Forms.WavesMailerForm
+                        Assert.True(w.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                        Dim attached = CStr(w.DGV.Rows(0).Cells("note").Value)
+                        Assert.True(IO.File.Exists(attached), "no file " & attached)
+                        Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(attached))
+                            Assert.Contains(pkg.Workbook.Worksheets(1).Cells, Function(c) CStr(c.Value & "").StartsWith("X1O MEENA KULKARNI (PUNE)"))
+                        End Using
+                        w.btnCancel.PerformClick()
+                        f.btnCancel.PerformClick()
+                    Finally
+                        JetTestDb.Run(connectionString, "delete from pendings where vcn=?", "X1O/1")
+                        JetTestDb.Run(connectionString, "delete from courses where sid=?", lid)
+                    End Try
+                End Sub)
+        End Sub)
+    End Sub
+
     ''' <summary>The open mailer sent from a new sender account on the mail stand-in's SMTP port, whose certificate
     ''' alone is trusted (as JobsCommTests.Bill_IsSentByEmail); the mail as the stand-in kept it.</summary>
     Friend Shared Function SendMail(gw As JobsPrintCommTests.Gateway, toAddress As String) As Newtonsoft.Json.Linq.JObject
