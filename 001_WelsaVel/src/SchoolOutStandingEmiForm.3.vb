@@ -11,7 +11,7 @@ Partial Public Class SchoolOutStandingEmiForm
     ''' then "line" and "total".
     ''' </summary>
     Sub LoadOutStanding(pp As String)
-        Dim con As OleDbConnection = Nothing
+        Dim con As New OleDbConnection
         Try
             open = 0
             fees = 0
@@ -54,7 +54,6 @@ Partial Public Class SchoolOutStandingEmiForm
             ' handler at the end.
             myToDate = Convert.ToDateTime(txtDateTo.Text)
 
-            con = New OleDbConnection
             Dim cmd As OleDbCommand
             Dim cn As OleDbDataAdapter
             con.ConnectionString = connectionString
@@ -427,7 +426,7 @@ Partial Public Class SchoolOutStandingEmiForm
             MsgBox(ex.ToString)
             Me.Enabled = True
         Finally
-            If con IsNot Nothing Then con.Close()
+            con.Close()
         End Try
     End Sub
 End Class
