@@ -416,6 +416,7 @@ Public Class JobsExportsTests
         Finally
             standIn.Kill()
             Directory.Delete(drive, True)
+            File.Delete(picture)
         End Try
     End Sub
 
