@@ -6,6 +6,7 @@ Partial Public Class SecondarySalesReportForm
         ' The whole report runs on the UI thread, so the form is disabled to block input until it
         ' finishes.
         Me.Enabled = False
+        Try
         WaitShadow.Show()
         WaitShadow.ShadoAlign(pleasewaitform)
         pleasewaitform.lblMsg1.Text = "Generating Report"
@@ -15,7 +16,7 @@ Partial Public Class SecondarySalesReportForm
         WaitShadow.Refresh()
         Refresh()
 
-        ' Convert.ToDateTime throws on text that is not a date, and then nothing below runs.
+        ' Convert.ToDateTime throws on text that is not a date, and then the report is skipped.
         repDateFrom = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
         repDateTo = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
         repNoFrom = txtNumberFrom.Text
@@ -36,10 +37,12 @@ Partial Public Class SecondarySalesReportForm
 
         Report_BillWise(pp)
 
+        Finally
         pleasewaitform.Close()
         WaitShadow.Close()
 
         Me.Enabled = True
+        End Try
         ' Every filter returns to "All" with an empty code list after each run.
         txtPartyReport.Text = "All"
         myPartyCodeList = ""
