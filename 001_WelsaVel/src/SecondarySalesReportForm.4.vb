@@ -110,6 +110,7 @@ Partial Public Class SecondarySalesReportForm
         CN1 = New OleDbConnection
         CN1.ConnectionString = connectionString
         CN1.Open()
+        Try
         cmd = New OleDbCommand
         cmd.Connection = CN1
         cmd.CommandText = sql
@@ -324,13 +325,15 @@ Partial Public Class SecondarySalesReportForm
             End If
 
         Next
-        CN1.Close()
         ' When TotalPage holds a whole number the division may round down; the next line adds a
         ' page if rows remain, e.g. 100 rows at 45 per page gives 2 and then 3.
         TotalPage = repDt.Rows.Count / RowPerPage
         If TotalPage * RowPerPage < repDt.Rows.Count Then TotalPage = TotalPage + 1
         ucash = 0.0
         ufinal = 0.0
+        Finally
+            CN1.Close()
+        End Try
         ' Paging starts at row 1 and page 1 on each run.
         qty = 0
         fqty = 0
