@@ -12,7 +12,7 @@ Partial Public Class SecondarySalesReportForm
         Dim SrNo As Integer
         Dim TopMargin As Double
         Dim Pn As System.Drawing.Pen
-        Dim brush As System.Drawing.SolidBrush
+        Dim brush As System.Drawing.Brush
         Dim startPoint, endPoint As Point
         Dim myFont, Sfont, Hfont As Font
         Dim titleFont As Font
@@ -24,52 +24,57 @@ Partial Public Class SecondarySalesReportForm
             PN1 = "Page : " & curPage & " of " & TotalPage
             Hfont = New Font("Courier New", 10, FontStyle.Regular)
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(50 + (750 - size.Width), 10)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
+            Hfont.Dispose()
         End If
         TopMargin = 30
         Hfont = New Font("Times New Roman", 24, FontStyle.Bold)
         size = New SizeF(e.Graphics.MeasureString(CompanyModule.compname, Hfont))
-        brush = New SolidBrush(Color.Blue)
+        brush = Brushes.Blue
         ' This centres the text over an 800-unit span starting at x = 50. For example, a
         ' 300-unit-wide name starts at 50 + 250 = 300. Fractional measured widths are rounded to
         ' whole units when the Point is built.
         startPoint = New Point(50 + (800 - size.Width) / 2, TopMargin)
         e.Graphics.DrawString(CompanyModule.compname, Hfont, brush, startPoint)
+        Hfont.Dispose()
 
         Sfont = New Font("Arial", 10, FontStyle.Regular)
 
 
         TopMargin += 40
         size = New SizeF(e.Graphics.MeasureString(CompanyModule.companyadd, Sfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(50 + (800 - size.Width) / 2, TopMargin)
         e.Graphics.DrawString(CompanyModule.companyadd, Sfont, brush, startPoint)
 
 
         TopMargin += 20
         size = New SizeF(e.Graphics.MeasureString(CompanyModule.companyAdd1, Sfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(50 + (800 - size.Width) / 2, TopMargin)
         e.Graphics.DrawString(CompanyModule.companyAdd1, Sfont, brush, startPoint)
 
         TopMargin += 20
         size = New SizeF(e.Graphics.MeasureString(CompanyModule.compphon, Sfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(50 + (800 - size.Width) / 2, TopMargin)
         e.Graphics.DrawString(CompanyModule.compphon, Sfont, brush, startPoint)
+        Sfont.Dispose()
 
 
         Hfont = New Font("Courier New", 12, FontStyle.Regular)
         TopMargin = TopMargin + 30
 
         PN1 = repFormat & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        Hfont.Dispose()
         Hfont = New Font("Courier New", 14, FontStyle.Bold)
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(50 + (800 - size.Width) / 2, TopMargin)
         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
+        Hfont.Dispose()
 
         Pn = New Pen(Color.Black, 1)
 
@@ -84,32 +89,32 @@ Partial Public Class SecondarySalesReportForm
 
         PN1 = "Number"
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(50, TopMargin)
         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
         PN1 = "Date"
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(125 + (80 - size.Width) / 2, TopMargin)
         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
         PN1 = "Party Name"
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(210, TopMargin)
         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
 
         PN1 = "Station"
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(490, TopMargin)
         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
         PN1 = "Cash"
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         ' This right-aligns the caption in a 90-unit column ending at x = 695. For example, a
         ' 40-unit-wide caption starts at 655. The matching figures in the rows use the same
         ' arithmetic, so captions and amounts line up on the right.
@@ -118,9 +123,10 @@ Partial Public Class SecondarySalesReportForm
 
         PN1 = "Credit"
         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(705 + (90 - size.Width), TopMargin)
         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
+        Hfont.Dispose()
 
         If repItem = "Yes" Then
             TopMargin = TopMargin + 20
@@ -128,7 +134,7 @@ Partial Public Class SecondarySalesReportForm
 
             PN1 = "Product Description"
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(80, TopMargin)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
@@ -141,28 +147,29 @@ Partial Public Class SecondarySalesReportForm
             End If
 
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(380, TopMargin)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
 
             PN1 = "Qty"
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(540 + (60 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
             PN1 = "Rate"
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(595 + (100 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
             PN1 = "Amount"
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(695 + (100 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
+            Hfont.Dispose()
         Else
             TopMargin = TopMargin + 20
         End If
@@ -198,7 +205,7 @@ Partial Public Class SecondarySalesReportForm
                     PN1 = Mid(repDr("challan"), 1, 20)
                 End If
                 size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 startPoint = New Point(50 + (80 - size.Width), TopMargin)
                 e.Graphics.DrawString(PN1, myFont, brush, startPoint)
 
@@ -207,20 +214,20 @@ Partial Public Class SecondarySalesReportForm
                 If Len(Trim(repDr("challan"))) > 12 Then
                     PN1 = Format(Convert.ToDateTime(repDr("date")), "dd-MMM")
                     size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(145, TopMargin)
                     e.Graphics.DrawString(PN1, myFont, brush, startPoint)
                 Else
                     PN1 = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yy")
                     size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(140, TopMargin)
                     e.Graphics.DrawString(PN1, myFont, brush, startPoint)
                 End If
 
                 PN1 = Mid(repDr("lname"), 1, 30)
                 size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 startPoint = New Point(210, TopMargin)
                 e.Graphics.DrawString(PN1, myFont, brush, startPoint)
 
@@ -232,7 +239,7 @@ Partial Public Class SecondarySalesReportForm
                 End If
 
                 size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 startPoint = New Point(490, TopMargin)
                 e.Graphics.DrawString(PN1, myFont, brush, startPoint)
 
@@ -244,7 +251,7 @@ Partial Public Class SecondarySalesReportForm
                     PN1 = "-"
                 End If
                 size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 startPoint = New Point(605 + (90 - size.Width), TopMargin)
                 e.Graphics.DrawString(PN1, myFont, brush, startPoint)
 
@@ -258,12 +265,13 @@ Partial Public Class SecondarySalesReportForm
                     PN1 = "-"
                 End If
                 size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 startPoint = New Point(705 + (90 - size.Width), TopMargin)
                 e.Graphics.DrawString(PN1, myFont, brush, startPoint)
 
                 totCr = totCr + Val(repDr("final"))
                 SubCr = SubCr + Val(repDr("final"))
+                myFont.Dispose()
             ElseIf repDr("tp") = "item" Then
                 ' Item rows count toward the page limit only when item lines are printed.
                 If repItem = "Yes" Then
@@ -272,13 +280,13 @@ Partial Public Class SecondarySalesReportForm
                     TopMargin = TopMargin + 18
                     PN1 = Mid(repDr("billname"), 1, 20)
                     size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(80, TopMargin)
                     e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
                     PN1 = repDr("batch") & " / " & repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
                     size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(380, TopMargin)
                     e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
@@ -288,7 +296,7 @@ Partial Public Class SecondarySalesReportForm
                     If Setting.MultiUnitBill = "Y" Then
                         PN1 = Int((Val(repDr("qty")) + Val(repDr("free"))) / repDr("pack"))
                         size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-                        brush = New SolidBrush(Color.Black)
+                        brush = Brushes.Black
                         startPoint = New Point(500 + (60 - size.Width), TopMargin)
                         e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
                     End If
@@ -301,21 +309,22 @@ Partial Public Class SecondarySalesReportForm
                         PN1 = Val(repDr("qty")) & IIf(Val(repDr("free")) <> 0, "+" & Val(repDr("free")), "")
                     End If
                     size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(540 + (60 - size.Width), TopMargin)
                     e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
                     PN1 = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
                     size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(595 + (100 - size.Width), TopMargin)
                     e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
 
                     PN1 = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
                     size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(695 + (100 - size.Width), TopMargin)
                     e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
+                    Hfont.Dispose()
                 End If
             ElseIf repDr("tp") = "total" Then
                 ' The cash and final values of total rows are printed as stored, without the
@@ -330,19 +339,19 @@ Partial Public Class SecondarySalesReportForm
                     TopMargin = TopMargin + 1
                     PN1 = repDr("billname")
                     size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(250, TopMargin)
                     e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
 
                     PN1 = repDr("cash")
                     size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(595 + (100 - size.Width), TopMargin)
                     e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
 
                     PN1 = repDr("final")
                     size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(695 + (100 - size.Width), TopMargin)
                     e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
                 End If
@@ -356,13 +365,13 @@ Partial Public Class SecondarySalesReportForm
 
                     PN1 = repDr("billname")
                     size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(250, TopMargin)
                     e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
 
                     PN1 = (Val(repDr("qty")) & IIf(Val(repDr("free")) <> 0, "+" & Val(repDr("free")), ""))
                     size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     startPoint = New Point(540 + (60 - size.Width), TopMargin)
                     e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
 
@@ -373,7 +382,7 @@ Partial Public Class SecondarySalesReportForm
                     If Val(repDr("free")) <> 0 Then
                         PN1 = (Val(repDr("qty")) + Val(repDr("free")))
                         size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                        brush = New SolidBrush(Color.Black)
+                        brush = Brushes.Black
                         startPoint = New Point(400 + (100 - size.Width), TopMargin)
                         e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
                     End If
@@ -407,22 +416,25 @@ Partial Public Class SecondarySalesReportForm
             ' curPage has already been advanced, so this footer names the page that prints next.
             PN1 = "Continue on Page " & curPage
             size = New SizeF(e.Graphics.MeasureString(PN1, Hfont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(50 + (750 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, Hfont, brush, startPoint)
+            Hfont.Dispose()
+            titleFont.Dispose()
+            Pn.Dispose()
             Exit Sub
         Else
             TopMargin = TopMargin + 10
             PN1 = "Grand Totals : "
             size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(450, TopMargin)
             e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
             ' Amounts use Setting.Deci decimals. For example, with Deci = 2 the pattern is "0.00",
             ' and 12.5 prints as "12.50".
             PN1 = Format(totCash, "0." & New String("0", Setting.Deci))
             size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(600 + (100 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
             ' Cash and credit totals are reset once printed, so a reprint does not carry them
@@ -431,7 +443,7 @@ Partial Public Class SecondarySalesReportForm
 
             PN1 = Format(totCr, "0." & New String("0", Setting.Deci))
             size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(700 + (100 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
             totCr = 0
@@ -440,14 +452,14 @@ Partial Public Class SecondarySalesReportForm
 
             PN1 = qty & IIf(fqty <> 0, "+" & fqty, "")
             size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(540 + (60 - size.Width), TopMargin)
             e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
 
             If fqty <> 0 Then
                 PN1 = qty + fqty
                 size = New SizeF(e.Graphics.MeasureString(PN1, titleFont))
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 startPoint = New Point(400 + (100 - size.Width), TopMargin)
                 e.Graphics.DrawString(PN1, titleFont, brush, startPoint)
             End If
@@ -464,7 +476,7 @@ Partial Public Class SecondarySalesReportForm
         myFont = New Font("Arial", 7, FontStyle.Regular)
         PN1 = "**** End of document ****"
         size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         startPoint = New Point(50 + (750 - size.Width), TopMargin)
         e.Graphics.DrawString(PN1, myFont, brush, startPoint)
         ' "D" prints only the date, and "T" prints the date and time. "N" suppresses the line.
@@ -475,10 +487,13 @@ Partial Public Class SecondarySalesReportForm
                 PN1 = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             size = New SizeF(e.Graphics.MeasureString(PN1, myFont))
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             startPoint = New Point(50, TopMargin)
             e.Graphics.DrawString(PN1, myFont, brush, startPoint)
         End If
+        myFont.Dispose()
+        titleFont.Dispose()
+        Pn.Dispose()
         e.HasMorePages = False
     End Sub
 
