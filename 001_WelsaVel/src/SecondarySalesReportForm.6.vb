@@ -29,40 +29,43 @@ Partial Public Class SecondarySalesReportForm
             str1 = "Page : " & curPage & " of " & TotalPage
             strFont = New Font("Courier New", 10, FontStyle.Regular)
             size = e.Graphics.MeasureString(str1, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             ' Right-aligns the page number so it ends at 800, the right end of the rules.
             p1 = New Point(50 + (750 - size.Width), 10)
             e.Graphics.DrawString(str1, strFont, brush, p1)
+            strFont.Dispose()
         End If
         topmargin = 30
         strFont = New Font("Times New Roman", 24, FontStyle.Bold)
         size = e.Graphics.MeasureString(CompanyModule.compname, strFont)
-        brush = New SolidBrush(Color.Blue)
+        brush = Brushes.Blue
         ' Centers text on an 800-wide area offset by 50. Text 300 wide is drawn at 50 + 250 = 300.
         p1 = New Point(50 + (800 - size.Width) / 2, topmargin)
         e.Graphics.DrawString(CompanyModule.compname, strFont, brush, p1)
+        strFont.Dispose()
         strFont = New Font("Arial", 10, FontStyle.Regular)
         topmargin += 40
         size = e.Graphics.MeasureString(CompanyModule.companyadd, strFont)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(50 + (800 - size.Width) / 2, topmargin)
         e.Graphics.DrawString(CompanyModule.companyadd, strFont, brush, p1)
         topmargin += 20
         size = e.Graphics.MeasureString(CompanyModule.companyAdd1, strFont)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(50 + (800 - size.Width) / 2, topmargin)
         e.Graphics.DrawString(CompanyModule.companyAdd1, strFont, brush, p1)
         topmargin += 20
         size = e.Graphics.MeasureString(CompanyModule.compphon, strFont)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(50 + (800 - size.Width) / 2, topmargin)
         e.Graphics.DrawString(CompanyModule.compphon, strFont, brush, p1)
         topmargin += 23
         ' The title shows the report format in upper case and both dates as dd-MM-yyyy.
         str = "SALE " & UCase(repFormat) & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        strFont.Dispose()
         strFont = New Font("Courier New", 14, FontStyle.Bold)
         size = e.Graphics.MeasureString(str, strFont)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(50 + (800 - size.Width) / 2, topmargin)
         e.Graphics.DrawString(str, strFont, brush, p1)
         pen = New Pen(Color.Black, 1)
@@ -74,34 +77,35 @@ Partial Public Class SecondarySalesReportForm
         ' descriptive columns to the left change with repOrder.
         If repOrder = "Date" Then
             topmargin += 5
+            strFont.Dispose()
             strFont = New Font("Courier New", 10, FontStyle.Bold)
             str = "Date"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
             topmargin += 15
             str = "Number"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Party Name"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(130, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Station"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(300, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Gross"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             ' Right-aligns text inside a column that starts at 370 and is 90 wide. The title
             ' "Gross" measuring 40 is drawn at 370 + 50 = 420, so it ends at 460, where the Disc.
             ' column begins. Every column with a "start + (width - size.Width)" pattern works the
@@ -111,223 +115,226 @@ Partial Public Class SecondarySalesReportForm
 
             str = "Disc."
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(460 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Tax"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(520 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Oth+-"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(580 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "R.Off"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(640 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Total"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(705 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
         ElseIf repOrder = "Party" Then
             topmargin += 5
+            strFont.Dispose()
             strFont = New Font("Courier New", 10, FontStyle.Bold)
             str = "Party Name"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Station"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(350, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             topmargin += 15
             str = "Number"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
             str = "Date"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(130, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
 
             str = "Gross"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(370 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Disc."
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(460 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Tax"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(520 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Oth+-"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(580 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "R.Off"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(640 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Total"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(705 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
         ElseIf repOrder = "Station" Then
             topmargin += 5
+            strFont.Dispose()
             strFont = New Font("Courier New", 10, FontStyle.Bold)
             str = "Station"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             topmargin += 15
             str = "Number"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Date"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(130, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Party Name"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(210, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Gross"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(370 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Disc."
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(460 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Tax"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(520 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Oth+-"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(580 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "R.Off"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(640 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Total"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(705 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
         ElseIf repOrder = "Status" Then
             topmargin += 5
+            strFont.Dispose()
             strFont = New Font("Courier New", 10, FontStyle.Bold)
             str = "Status"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             topmargin += 15
             str = "Number"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Date"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(130, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Party Name"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(210, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Gross"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(370 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Disc."
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(460 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Tax"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(520 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Oth+-"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(580 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "R.Off"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(640 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Total"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(705 + (90 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
@@ -337,10 +344,11 @@ Partial Public Class SecondarySalesReportForm
         ' gap keeps the rule below the titles at a similar height.
         If repItem = "Yes" Then
             topmargin += 15
+            strFont.Dispose()
             strFont = New Font("Arial", 10, FontStyle.Italic)
             str = "Product Description"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(80, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
             ' Companies whose type contains "OPTICAL" get fixed lens titles for the batch column.
@@ -351,25 +359,25 @@ Partial Public Class SecondarySalesReportForm
                 str = setupmodule.Setting.BatchHeading
             End If
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(380, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Qty"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(540 + (60 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Rate"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(595 + (100 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
 
             str = "Amount"
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(695 + (100 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
         Else
@@ -395,13 +403,14 @@ Partial Public Class SecondarySalesReportForm
             ' line) or total (group subtotal). Any other value prints nothing and does not count
             ' toward nn.
             If repDr("tp") = "order" Then
+                strFont.Dispose()
                 strFont = New Font("Arial", 9, FontStyle.Bold)
                 nn += 1
                 topmargin += 18
                 If repOrder = "Date" Then
                     str = repDr("date")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
                 ElseIf repOrder = "Party" Then
@@ -410,30 +419,31 @@ Partial Public Class SecondarySalesReportForm
                     ' at 350.
                     str = Mid(repDr("lname"), 1, 45)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
                     ' Appending an empty string lets a null city print as blank.
                     str = Mid(repDr("city") & "", 1, 30)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(350, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
                 ElseIf repOrder = "Station" Then
                     str = Mid(repDr("city") & "", 1, 30)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
                 ElseIf repOrder = "Status" Then
                     ' Status headings are cut to 12 characters.
                     str = Mid(repDr("status"), 1, 12)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
                 End If
             ElseIf repDr("tp") = "job" Then
+                strFont.Dispose()
                 strFont = New Font("Arial", 9, FontStyle.Bold)
                 nn += 1
                 topmargin += 18
@@ -443,29 +453,31 @@ Partial Public Class SecondarySalesReportForm
                 If repOrder = "Date" Then
                     ' In Date order the bill number is right-aligned so it ends at 120, just
                     ' before the party column at 130. A trailing " *" marks bills whose account
-                    ' field is "N".
-                    str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") = "N", " *", "")
+                    ' field is not "N".
+                    str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50 + (70 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = Mid(repDr("lname"), 1, 20)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(130, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     ' The city is printed in a 6-point font and cut to 12 characters so it fits
                     ' the narrow Station column between 300 and the Gross column at 370.
+                    strFont.Dispose()
                     strFont = New Font("Arial", 6, FontStyle.Regular)
                     str = Mid(repDr("city") & "", 1, 12)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(300, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
                     ' The amounts that follow in the Date layout use 8-point regular type. In the
                     ' other orders the 9-point bold font is kept for them.
+                    strFont.Dispose()
                     strFont = New Font("Arial", 8, FontStyle.Regular)
 
                     ' A zero or negative amount prints as "-". Round-off is the exception and uses
@@ -474,25 +486,25 @@ Partial Public Class SecondarySalesReportForm
                     ' "12.50".
                     str = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(370 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(460 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(520 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(580 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
@@ -500,13 +512,13 @@ Partial Public Class SecondarySalesReportForm
                     ' positive ones.
                     str = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(640 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(705 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
@@ -521,54 +533,55 @@ Partial Public Class SecondarySalesReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Party" Then
+                    strFont.Dispose()
                     strFont = New Font("Arial", 9, FontStyle.Bold)
                     ' In the Party, Station and Status layouts, the " *" marker is added when
                     ' account is not "N".
                     str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = repDr("date")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(130, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(370 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(460 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(520 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(580 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(640 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(705 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
@@ -579,58 +592,59 @@ Partial Public Class SecondarySalesReportForm
                     totRoff += Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 ElseIf repOrder = "Station" Then
+                    strFont.Dispose()
                     strFont = New Font("Arial", 9, FontStyle.Bold)
                     str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = repDr("date")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(130, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = Mid(repDr("lname"), 1, 20)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(210, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(370 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(460 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(520 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(580 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(640 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(705 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
@@ -642,58 +656,59 @@ Partial Public Class SecondarySalesReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Status" Then
+                    strFont.Dispose()
                     strFont = New Font("Arial", 9, FontStyle.Bold)
                     str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(50, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = repDr("date")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(130, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = Mid(repDr("lname"), 1, 20)
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(210, topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(370 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(460 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(520 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(580 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(640 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
                     str = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, strFont)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(705 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, strFont, brush, p1)
 
@@ -714,7 +729,7 @@ Partial Public Class SecondarySalesReportForm
                     topmargin += 18
                     str = Mid(repDr("billname"), 1, 20)
                     size = e.Graphics.MeasureString(str, fnt)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(80, topmargin)
                     e.Graphics.DrawString(str, fnt, brush, p1)
 
@@ -722,7 +737,7 @@ Partial Public Class SecondarySalesReportForm
                     ' heading the column has. Blank fields leave empty slots between the slashes.
                     str = repDr("batch") & " / " & repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
                     size = e.Graphics.MeasureString(str, fnt)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(380, topmargin)
                     e.Graphics.DrawString(str, fnt, brush, p1)
 
@@ -732,7 +747,7 @@ Partial Public Class SecondarySalesReportForm
                         ' prints in the column ending at 600.
                         str = Int(Val(repDr("qty")) / repDr("pack"))
                         size = e.Graphics.MeasureString(str, fnt)
-                        brush = New SolidBrush(Color.Black)
+                        brush = Brushes.Black
                         p1 = New Point(500 + (60 - size.Width), topmargin)
                         e.Graphics.DrawString(str, fnt, brush, p1)
                     End If
@@ -745,21 +760,22 @@ Partial Public Class SecondarySalesReportForm
                         str = Format(Val(repDr("qty")), "0." & New String("0", setupmodule.Setting.Deci))
                     End If
                     size = e.Graphics.MeasureString(str, fnt)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(540 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt, brush, p1)
 
                     str = Format(Val(repDr("rate")), "0." & New String("0", setupmodule.Setting.Deci))
                     size = e.Graphics.MeasureString(str, fnt)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(595 + (100 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt, brush, p1)
 
                     str = Format(Val(repDr("amount")), "0." & New String("0", setupmodule.Setting.Deci))
                     size = e.Graphics.MeasureString(str, fnt)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(695 + (100 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt, brush, p1)
+                    fnt.Dispose()
                 End If
 
             ElseIf repDr("tp") = "total" Then
@@ -777,37 +793,37 @@ Partial Public Class SecondarySalesReportForm
                     ' left of the Gross column.
                     str = repDr("billname")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(270, topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
                     str = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(370 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
                     str = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(460 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
                     str = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(520 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
                     str = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(580 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
                     str = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(640 + (60 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
@@ -815,7 +831,7 @@ Partial Public Class SecondarySalesReportForm
                     ' printed is cash plus final.
                     str = IIf(Val(repDr("total")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     size = e.Graphics.MeasureString(str, fnt1)
-                    brush = New SolidBrush(Color.Black)
+                    brush = Brushes.Black
                     p1 = New Point(705 + (90 - size.Width), topmargin)
                     e.Graphics.DrawString(str, fnt1, brush, p1)
 
@@ -843,13 +859,17 @@ Partial Public Class SecondarySalesReportForm
             curPage += 1
             'footer start
             topmargin += 10
+            strFont.Dispose()
             strFont = New Font("Arial", 10, FontStyle.Regular)
             str = "Continue on Page " & curPage
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50 + (750 - size.Width), topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
             'footer end
+            strFont.Dispose()
+            fnt1.Dispose()
+            pen.Dispose()
             Exit Sub
         End If
         'grand total
@@ -857,13 +877,13 @@ Partial Public Class SecondarySalesReportForm
         topmargin += 10
         str = "Grand Totals : "
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(270, topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
 
         str = IIf(totGross > 0, Format(totGross, "0." & New String("0", setupmodule.Setting.Deci)), "-")
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(370 + (90 - size.Width), topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
         ' The grand totals are fields that build up across all pages. Each one is cleared right
@@ -873,35 +893,35 @@ Partial Public Class SecondarySalesReportForm
 
         str = IIf(totDisc > 0, Format(totDisc, "0." & New String("0", setupmodule.Setting.Deci)), "-")
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(460 + (60 - size.Width), topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
         totDisc = 0
 
         str = IIf(totTax > 0, Format(totTax, "0." & New String("0", setupmodule.Setting.Deci)), "-")
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(520 + (60 - size.Width), topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
         totTax = 0
 
         str = IIf(totOther > 0, Format(totOther, "0." & New String("0", setupmodule.Setting.Deci)), "-")
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(580 + (60 - size.Width), topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
         totOther = 0
 
         str = IIf(totRoff <> 0, Format(totRoff, "0." & New String("0", setupmodule.Setting.Deci)), "-")
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(640 + (60 - size.Width), topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
         totRoff = 0
 
         str = IIf(totTotal > 0, Format(totTotal, "0." & New String("0", setupmodule.Setting.Deci)), "-")
         size = e.Graphics.MeasureString(str, fnt1)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(705 + (90 - size.Width), topmargin)
         e.Graphics.DrawString(str, fnt1, brush, p1)
         totTotal = 0
@@ -913,10 +933,11 @@ Partial Public Class SecondarySalesReportForm
         e.Graphics.DrawLine(pen, p1, p2)
         topmargin += 1
         'footer start
+        strFont.Dispose()
         strFont = New Font("Arial", 7, FontStyle.Regular)
         str = "**** End of document ****"
         size = e.Graphics.MeasureString(str, strFont)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         p1 = New Point(50 + (750 - size.Width), topmargin)
         e.Graphics.DrawString(str, strFont, brush, p1)
         ' N prints no date, D prints the date only, and T prints the date and time. With any other
@@ -930,10 +951,13 @@ Partial Public Class SecondarySalesReportForm
             End If
 
             size = e.Graphics.MeasureString(str, strFont)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             p1 = New Point(50, topmargin)
             e.Graphics.DrawString(str, strFont, brush, p1)
         End If
+        strFont.Dispose()
+        fnt1.Dispose()
+        pen.Dispose()
         ' Setting this explicitly ends the print job after the grand totals.
         e.HasMorePages = False
         'footer end
