@@ -68,13 +68,14 @@ Partial Public Class ShoeDistributorStockMatrixForm
             End If
             ' myIndexOn is prefixed with I., so it must name a column of items, not of probat.
             mySqlQuery = mySqlQuery & " ORDER BY I." & myIndexOn & " "
-            Dim dbConnection As New OleDbConnection
+            Using dbConnection As New OleDbConnection
             dbConnection.ConnectionString = connectionString
             dbConnection.Open()
             Dim da As New OleDbDataAdapter(mySqlQuery, dbConnection)
             dt = New DataTable
             da.Fill(dt)
             dbConnection.Close()
+            End Using
         Catch ex As Exception
             ' Errors are only shown to the user; the caller still gets a table, empty when the
             ' failure came before Fill.
