@@ -3,7 +3,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
 
 
     Public Sub Update_DGV()
-        ' Any exception leaves the grid as far as it got, with no message.
+        ' Any exception leaves the grid as far as it got and shows the error message.
         Try
             Dim i, j As Integer
             Dim t, e As Double
@@ -196,7 +196,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
             DGV.CurrentCell = DGV.Rows(1).Cells(1)
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
