@@ -80,9 +80,9 @@ Partial Public Class ShoeDistributorStockMatrixForm
         ' CInt rounds to nearest, so the next lines correct the count upward. For example, 30 rows
         ' gives CInt(1.2) = 1, then 30 > 25 gives 2 pages. 40 rows gives CInt(1.6) = 2, with no
         ' change.
-        vertPage = CInt(totalRow / rowPerPage)
+        vertPage = CInt(Math.Max(totalRow - curRow, 1) / rowPerPage)
         horPage = CInt(totalCol / colPerPage)
-        If totalRow > vertPage * rowPerPage Then vertPage += 1
+        If Math.Max(totalRow - curRow, 1) > vertPage * rowPerPage Then vertPage += 1
         ' Columns use totalCol - 1. For example, 26 columns stay on 1 horizontal page, while 27
         ' columns make 2.
         If (totalCol - 1) > (horPage * colPerPage) Then horPage += 1
@@ -193,6 +193,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
 
         tm = y
         Dim rowHeight As Integer = 0
+        Dim cellFont As New Font("Calibri", 8, FontStyle.Bold)
         left = e.MarginBounds.Left
         ' The heading row is built from the values in grid row 0, not from the column headers. It
         ' repeats on every page.
@@ -217,7 +218,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
                         rect.Offset(2, 0)
                 End Select
 
-                e.Graphics.DrawString(DGV.Item(c.ColumnIndex, 0).Value, New Font("Calibri", 8, FontStyle.Bold), Brushes.Black, rect, strFormat)
+                e.Graphics.DrawString(DGV.Item(c.ColumnIndex, 0).Value, cellFont, Brushes.Black, rect, strFormat)
 
                 left += rect.Width
                 ' rowHeight holds the tallest cell seen so far on this page. Each row moves tm
@@ -254,7 +255,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
                             rect.Offset(2, 0)
                     End Select
 
-                    e.Graphics.DrawString(c.Value, New Font("Calibri", 8, FontStyle.Bold), Brushes.Black, rect, strFormat)
+                    e.Graphics.DrawString(c.Value, cellFont, Brushes.Black, rect, strFormat)
                     left += rect.Width
                     rowHeight = Math.Max(rowHeight, rect.Height)
                 End If
@@ -273,6 +274,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
             End If
 
         Next
+        cellFont.Dispose()
         ' Together with the +30 that follows, the footer line lands 10 units below the last row
         ' drawn.
         y = tm - 20
