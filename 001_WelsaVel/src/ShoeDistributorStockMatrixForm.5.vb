@@ -238,6 +238,10 @@ Partial Public Class ShoeDistributorStockMatrixForm
             e.Handled = True
         End If
     End Sub
+    Private Function PowerField(ByVal p As DataRow, ByVal name As String) As String
+        If p.Table.Columns.Contains(name) Then Return p.Field(Of String)(name)
+        Return Nothing
+    End Function
     Private Sub update_StockUpTo()
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
@@ -313,9 +317,9 @@ Partial Public Class ShoeDistributorStockMatrixForm
                         ' The fetched rows are regrouped by power fields and filtered to this
                         ' item's code, so each item scans the whole fetched table.
                         Dim results = From p In ds.Tables("dis")
-                                      Group By flag = p.Field(Of String)("flag"), sph = p.Field(Of String)("sph"),
-                                                cyl = p.Field(Of String)("cyl"), axis = p.Field(Of String)("axis"),
-                                                addd = p.Field(Of String)("addd"), code = p.Field(Of Double)("code")
+                                      Group By flag = p.Field(Of String)("flag"), sph = PowerField(p, "sph"),
+                                                cyl = PowerField(p, "cyl"), axis = PowerField(p, "axis"),
+                                                addd = PowerField(p, "addd"), code = p.Field(Of Double)("code")
                                       Into g = Group
                                       Where code = row("code")
                                       Select flag, sph, cyl, axis, addd, code, qty = g.Sum(Function(p) p.Field(Of Double)("qty")), free = g.Sum(Function(p) p.Field(Of Double)("free"))
