@@ -48,7 +48,7 @@ Partial Public Class SingleItemLedgerForm
     End Sub
 
     Sub Report(ByVal pp As String)
-        ' The form stays disabled until the chosen report has finished.
+        ' The form stays disabled until the chosen report has finished, and while its preview is open.
         Me.Enabled = False
         WaitShadow.Show()
         WaitShadow.ShadoAlign(pleasewaitform)
@@ -67,7 +67,9 @@ Partial Public Class SingleItemLedgerForm
         End If
         pleasewaitform.Close()
         WaitShadow.Close()
-        Me.Enabled = True
+        If pp <> "view" OrElse Not PrintPriviewForm.Visible Then
+            Me.Enabled = True
+        End If
         panelPrintControl.Visible = False
         panelShadow.Visible = False
         panelTools.Enabled = True
@@ -163,7 +165,7 @@ Partial Public Class SingleItemLedgerForm
         ' page.
         curRow = 1
         curPage = 1
-        If DGV.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
             If txtPrintBatch.Text = "YES" Then
                 MyPrintDoc.DefaultPageSettings.Landscape = (True)
             End If
