@@ -75,7 +75,7 @@ Partial Public Class SingleItemLedgerForm
         textSize = e.Graphics.MeasureString(companyAdd1 + " " + compcity + " " + compphon, printFont)
         myBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Black)
         textLocation = New System.Drawing.Point(50 + ((printWidth - textSize.Width) / 2), leftMargin)
-        e.Graphics.DrawString(companyAdd1, printFont, myBrush, textLocation)
+        e.Graphics.DrawString(companyAdd1 + " " + compcity + " " + compphon, printFont, myBrush, textLocation)
 
         leftMargin = leftMargin + 20
         ss = "Item Name: " & myItemName
@@ -332,7 +332,7 @@ Partial Public Class SingleItemLedgerForm
             e.Graphics.DrawString(ss, printFont1, myBrush, textLocation)
 
             If Val(isuQtot) Then
-                ss = Val(isuQtot)
+                ss = Format(Val(isuQtot), "0." & New String("0", Setting.DeciStock))
             Else
                 ss = "- "
             End If
@@ -384,7 +384,7 @@ Partial Public Class SingleItemLedgerForm
             e.Graphics.DrawString(ss, printFont1, myBrush, textLocation)
 
             If Val(isuQtot) Then
-                ss = Val(isuQtot)
+                ss = Format(Val(isuQtot), "0." & New String("0", Setting.DeciStock))
             Else
                 ss = "- "
             End If
