@@ -63,7 +63,7 @@ Partial Public Class SingleItemLedgerForm
         brush = New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 
         pnt = New System.Drawing.Point(CInt(50 + (PRINT_WIDTH - sSize.Width) / 2), CInt(YY))
-        e.Graphics.DrawString(companyAdd1, reportFont, brush, pnt)
+        e.Graphics.DrawString(companyAdd1 & " " & compcity & " " & compphon, reportFont, brush, pnt)
         YY = YY + 20
 
         If meLoadForParty = "yes" Then
@@ -344,7 +344,7 @@ Partial Public Class SingleItemLedgerForm
 
 
             If Val(isuQtot) <> 0 Then
-                sText = Val(isuQtot)
+                sText = Format(Val(isuQtot), "0." & New String("0", Setting.DeciStock))
 
             Else
 
@@ -413,7 +413,7 @@ Partial Public Class SingleItemLedgerForm
 
 
             If Val(isuQtot) <> 0 Then
-                sText = Val(isuQtot)
+                sText = Format(Val(isuQtot), "0." & New String("0", Setting.DeciStock))
 
             Else
 
