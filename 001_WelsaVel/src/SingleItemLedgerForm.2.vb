@@ -408,6 +408,7 @@ Partial Public Class SingleItemLedgerForm
         ObjCn = New OleDb.OleDbConnection
         ObjCn.ConnectionString = connectionString
         ObjCn.Open()
+        Try
         objCmd = New OleDb.OleDbCommand
         objCmd.Connection = ObjCn
         If meLoadForParty = "yes" Then
@@ -479,7 +480,7 @@ Partial Public Class SingleItemLedgerForm
                     objCmdBal.Parameters.AddWithValue("@bat", myBatch)
                 End If
                 If InStr(comptype, "OPTICAL") Or setupmodule.Setting.ShoeDistributorsWorking = "Y" Then
-                    objCmdBal.CommandText += " and D.sph=? and D.cyl=? and D.axis=? and D.axis=? "
+                    objCmdBal.CommandText += " and D.sph=? and D.cyl=? and D.axis=? and D.addd=? "
                     objCmdBal.Parameters.AddWithValue("@sph", mySph)
                     objCmdBal.Parameters.AddWithValue("@cyl", myCyl)
                     objCmdBal.Parameters.AddWithValue("@axis", myAxis)
@@ -523,6 +524,9 @@ Partial Public Class SingleItemLedgerForm
             End If
         Next
         myOpe += BAL
+        Finally
+            ObjCn.Close()
+        End Try
 
     End Sub
 
