@@ -43,6 +43,10 @@ Partial Public Class SingleItemLedgerForm
         Dim cm As New OleDbCommand
         Dim cn As New OleDbConnection(connectionString)
         cn.Open()
+        Dim curqty As Double = 0
+        Dim anPack As Double = 1
+        Dim dtDisMasGene1 As New DataTable
+        Try
         cm.Connection = cn
         ' The "yes" and "group" modes join items instead of Ledgername. There, lname holds the
         ' item bill name and city holds the packing, and the balance column is later filled with
@@ -157,8 +161,6 @@ Partial Public Class SingleItemLedgerForm
         myDt = New DataTable
         da.Fill(myDt)
 
-        Dim curqty As Double = 0
-
         ' The balance is rounded before the zero test, so a tiny floating residue does not add an
         ' Opening row.
         BAL = Math.Round(BAL, setupmodule.Setting.DeciStock)
@@ -201,8 +203,6 @@ Partial Public Class SingleItemLedgerForm
                 .Item("Dtype") = "Open"
             End With
         End If
-        Dim anPack As Double = 1
-        Dim dtDisMasGene1 As New DataTable
         If meLoadForParty = "no" Then
             ' The list starts with "0", so the IN clause is never empty. A length above 1 means at
             ' least one real voucher was added.
@@ -221,7 +221,9 @@ Partial Public Class SingleItemLedgerForm
                 da2.Fill(dtDisMasGene1)
             End If
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         ' Numbering starts at 2 because 1 is reserved for the Opening row.
         Dim serNo As Double = 2
         For Each r As DataRow In myDt.Select("serno<>1")
@@ -231,7 +233,6 @@ Partial Public Class SingleItemLedgerForm
             Else
                 anPack = 1
             End If
-            anPack = r.Item("pack")
             If meLoadForParty = "no" Then
                 ' Adds gene1 from the mdis row with the same voucher and unid to the party name,
                 ' in brackets.
