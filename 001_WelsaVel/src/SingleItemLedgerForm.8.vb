@@ -31,7 +31,7 @@ Partial Public Class SingleItemLedgerForm
 
 
         Dim ip As Double
-        Dim cn As New OleDbConnection
+        Using cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
         Dim cmd As New OleDbCommand
@@ -118,6 +118,7 @@ Partial Public Class SingleItemLedgerForm
         myDt = New DataTable
         da1.Fill(myDt)
         cn.Close()
+        End Using
         Dim tPur, tSal, pack As Double
         tSal = 0
         tPur = 0
@@ -132,7 +133,6 @@ Partial Public Class SingleItemLedgerForm
             Else
                 pack = 1
             End If
-            pack = rowEdt("pack")
             ' Flag "5" counts as inward and adds to the purchase total. Every other flag counts as
             ' outward.
             If Trim(rowEdt("flag")) = "5" Then     ' Purchase Transaction
@@ -149,7 +149,7 @@ Partial Public Class SingleItemLedgerForm
                         Else
                             ' Other modes show whole packs and loose units: 25 units at pack 12
                             ' gives "2 : 1".
-                            rowEdt("colDebit") = IIf(Val(ip) = 0, "-", Int(Val(ip \ pack)) & " : " & Val(ip) - Int(Int(ip \ pack) * pack) & "")
+                            rowEdt("colDebit") = IIf(Val(ip) = 0, "-", Int(Val(ip / pack)) & " : " & Val(ip) - Int(Int(ip / pack) * pack) & "")
                         End If
                     Else
                         ' Without a pack split, the quantity gets DeciStock decimals: 12.5 with
@@ -170,7 +170,7 @@ Partial Public Class SingleItemLedgerForm
                         If Setting.StockInUnit = "B" Then
                             rowEdt("colCredit") = IIf(Val(ip) = 0, "-", Val(ip \ pack) & " : " & Val(ip) & "")
                         Else
-                            rowEdt("colCredit") = IIf(Val(ip) = 0, "-", Int(Val(ip \ pack)) & " : " & Val(ip) - Int(Int(ip \ pack) * pack) & "")
+                            rowEdt("colCredit") = IIf(Val(ip) = 0, "-", Int(Val(ip / pack)) & " : " & Val(ip) - Int(Int(ip / pack) * pack) & "")
                         End If
 
                     Else
@@ -214,6 +214,7 @@ Partial Public Class SingleItemLedgerForm
         Else
             ' With no rows, the grid is rebuilt unbound with a single "Record Not Found" row.
             ' Voucher "not" marks that row as a placeholder.
+            DGV.DataSource = Nothing
             DGV.Columns.Clear()
             DGV.Columns.Add("colDate", "")
             DGV.Columns.Add("vcn", "")
