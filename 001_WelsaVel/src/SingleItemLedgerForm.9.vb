@@ -32,6 +32,8 @@ Partial Public Class SingleItemLedgerForm
         'GET DATA ACCORDING TO GROUP
         cn.ConnectionString = connectionString
         cn.Open()
+        Dim dt1 As New DataTable
+        Try
         cmd = New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = "select D.code,D.flag,D.flg,sum(D.qty) as qty,sum(D.free) as free,D.Pack," & _
@@ -97,9 +99,10 @@ Partial Public Class SingleItemLedgerForm
                             "ORDER BY year(d.date),month(d.datE),D.flag,flg"
         Dim dr As OleDbDataAdapter
         dr = New OleDbDataAdapter(cmd)
-        Dim dt1 As New DataTable
         dr.Fill(dt1)
+        Finally
         cn.Close()
+        End Try
 
         myDt = New DataTable
         ' serno is numeric so the view sorts 0, 1, 2 and so on numerically. The quantity columns
@@ -233,6 +236,8 @@ Partial Public Class SingleItemLedgerForm
             r.Item("netpurch") = Val(r.Item("purch") & String.Empty) - Val(r.Item("pr") & String.Empty)
             r.Item("netsale") = Val(r.Item("sale") & String.Empty) - Val(r.Item("sr") & String.Empty)
             BAL = BAL + Val(r.Item("netpurch") & String.Empty) - Val(r.Item("netsale") & String.Empty)
+            pur = pur + Val(r.Item("netpurch") & String.Empty)
+            sale = sale + Val(r.Item("netsale") & String.Empty)
             r.Item("balance") = BAL
         Next
 
@@ -307,13 +312,13 @@ Partial Public Class SingleItemLedgerForm
                                 ' shows "2 : 6". Int floors, so a negative quantity drops to the
                                 ' next lower pack with a positive remainder: -5 with pack 12 shows
                                 ' "-1 : 7".
-                                .Cells("purch").Value = IIf(Val(purch) = 0, "-", Int(Val(k0)) & " : " & Val(purch) - Int(Int(k0) * pack) & "")
-                                .Cells("pr").Value = IIf(Val(pr) = 0, "-", Int(Val(k1)) & " : " & Val(pr) - Int(Int(k1) * pack) & "")
-                                .Cells("netpurch").Value = IIf(Val(netpurch) = 0, "-", Int(Val(k2)) & " : " & Val(netpurch) - Int(Int(k2) * pack) & "")
-                                .Cells("sale").Value = IIf(Val(saleQty) = 0, "-", Int(Val(k3)) & " : " & Val(saleQty) - Int(Int(k3) * pack) & "")
-                                .Cells("sr").Value = IIf(Val(sr) = 0, "-", Int(Val(k4)) & " : " & Val(sr) - Int(Int(k4) * pack) & "")
-                                .Cells("netsale").Value = IIf(Val(netsale) = 0, "-", Int(Val(k5)) & " : " & Val(netsale) - Int(Int(k5) * pack) & "")
-                                .Cells("balqty").Value = IIf(Val(balqty) = 0, "-", Int(Val(k6)) & " : " & Val(balqty) - Int(Int(k6) * pack) & "")
+                                .Cells("purch").Value = IIf(Val(purch) = 0, "-", Int(purch / pack) & " : " & Val(purch) - Int(Int(purch / pack) * pack) & "")
+                                .Cells("pr").Value = IIf(Val(pr) = 0, "-", Int(pr / pack) & " : " & Val(pr) - Int(Int(pr / pack) * pack) & "")
+                                .Cells("netpurch").Value = IIf(Val(netpurch) = 0, "-", Int(netpurch / pack) & " : " & Val(netpurch) - Int(Int(netpurch / pack) * pack) & "")
+                                .Cells("sale").Value = IIf(Val(saleQty) = 0, "-", Int(saleQty / pack) & " : " & Val(saleQty) - Int(Int(saleQty / pack) * pack) & "")
+                                .Cells("sr").Value = IIf(Val(sr) = 0, "-", Int(sr / pack) & " : " & Val(sr) - Int(Int(sr / pack) * pack) & "")
+                                .Cells("netsale").Value = IIf(Val(netsale) = 0, "-", Int(netsale / pack) & " : " & Val(netsale) - Int(Int(netsale / pack) * pack) & "")
+                                .Cells("balqty").Value = IIf(Val(balqty) = 0, "-", Int(balqty / pack) & " : " & Val(balqty) - Int(Int(balqty / pack) * pack) & "")
                             End If
                         Else
                             .Cells("purch").Value = IIf(Val(purch) = 0, "-", Format(purch, "0." & New String("0", setting.DeciStock)))
