@@ -256,7 +256,7 @@ Partial Friend Class singleledgerform
             ' This balance nets the deducted amounts together with the main debit and credit
             ' totals.
             carrBalance = carrDebit + carrDebitLess - carrCredit - carrCreditLess
-            tStr = Format(Val(carrBalance), "0." & New String("0", Setting.Deci)) & " " & IIf(carrBalance < 0, "Cr", "Dr")
+            tStr = Format(Val(Math.Abs(carrBalance)), "0." & New String("0", Setting.Deci)) & " " & IIf(carrBalance < 0, "Cr", "Dr")
             s = New SizeF(e.Graphics.MeasureString(tStr, f))
             brss = New SolidBrush(Color.Black)
             p1 = New Point(CInt(BRGR + 410 + (90 - (s.Width))), CInt(AMTT))
@@ -451,9 +451,9 @@ Partial Friend Class singleledgerform
             p1 = New Point(CInt(BRGR + 355 + (55 - (s.Width))), CInt(AMTT))
             e.Graphics.DrawString(tStr, f, brss, p1)
 
-            ' The page-end balance uses only colDebit and colCredit. Abs drops the sign, and Cr or
+            ' The page-end balance nets the deducted amounts with the main totals. Abs drops the sign, and Cr or
             ' Dr shows the side instead.
-            carrBalance = ((carrDebit) - (carrCredit))
+            carrBalance = carrDebit + carrDebitLess - carrCredit - carrCreditLess
             tStr = Format(Val(Math.Abs(carrBalance)), "0." & New String("0", Setting.Deci)) & " " & IIf(carrBalance < 0, "Cr", "Dr")
             s = New SizeF(e.Graphics.MeasureString(tStr, f))
             brss = New SolidBrush(Color.Black)
