@@ -263,18 +263,20 @@ Module SmsModule
                 ' Sending(False) fires as soon as the writes finish; Sending(True) comes later
                 ' from the reader thread when "+CMGS:" arrives.
                 RaiseEvent Sending(False)
+                Return True
             End If
-            Return True
+            Return False
         End Function
         Private Sub ReadPort()
             Dim SMS As String = Nothing
             ' A VB array bound is the upper index, so this buffer holds ReadBufferSize + 1 bytes.
             Dim b As Byte() = New Byte(SMSPort.ReadBufferSize) {}
             Do While SMSPort.IsOpen
+                Try
                 If SMSPort.BytesToRead <> 0 And SMSPort.IsOpen = True Then
                     Do While SMSPort.BytesToRead <> 0
-                        SMSPort.Read(b, 0, SMSPort.ReadBufferSize)
-                        SMS += System.Text.Encoding.ASCII.GetString(b)
+                        Dim n As Integer = SMSPort.Read(b, 0, SMSPort.ReadBufferSize)
+                        SMS += System.Text.Encoding.ASCII.GetString(b, 0, n)
                         ' ">" is the modem's prompt for message text and "+CMGS:" its confirmation
                         ' that the message went out.
                         If SMS.Contains(">") Then
@@ -292,6 +294,9 @@ Module SmsModule
                     RaiseEvent DataReceived(SMS)
                     SMS = String.Empty : b = New Byte(SMSPort.ReadBufferSize) {}
                 End If 'need this to read full data
+                Catch ex As InvalidOperationException
+                Catch ex As IOException
+                End Try
             Loop
         End Sub
         Public ReadOnly Property IsOpen() As Boolean
