@@ -11,6 +11,7 @@ Module SqlServerBackupModule
         Dim sqlConn As New SqlConnection
         sqlConn.ConnectionString = "Data Source=" + ServerPath + ";Initial Catalog=" & ServerDataBase & "_hms_" & comid & ";uid=" + ServerUserId + ";password=" + ServerUserPass + ""
         sqlConn.Open()
+        Try
         ' This check runs on this machine. BACKUP TO DISK resolves the path on the SQL Server
         ' machine.
         If Directory.Exists(path) = False Then
@@ -25,7 +26,9 @@ Module SqlServerBackupModule
         cmd.CommandTimeout = 2000
         cmd.Connection = sqlConn
         cmd.ExecuteNonQuery()
-        sqlConn.Close()
+        Finally
+            sqlConn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Backs up the shared login database. This variant does not create the directory, so path must
@@ -36,14 +39,16 @@ Module SqlServerBackupModule
         Dim sqlConn As New SqlConnection
         sqlConn.ConnectionString = "Data Source=" + ServerPath + ";Initial Catalog=" & ServerDataBase & "_hmslogin;uid=" + ServerUserId + ";password=" + ServerUserPass + ""
         sqlConn.Open()
-
+        Try
         Dim cmd As New SqlCommand
         cmd.CommandText = "BACKUP DATABASE " & ServerDataBase & "_hmslogin TO DISK=@filename"
         cmd.Parameters.AddWithValue("@filename", filename)
         cmd.CommandTimeout = 2000
         cmd.Connection = sqlConn
         cmd.ExecuteNonQuery()
-        sqlConn.Close()
+        Finally
+            sqlConn.Close()
+        End Try
     End Sub
     Public Sub Backup_YearWise(ByVal path As String, ByVal flName As String, ByVal compCode As String, ByVal myYearFrom As Date, ByVal myYearTo As Date)
         Dim rnd As New Random
@@ -52,6 +57,8 @@ Module SqlServerBackupModule
         Dim tempFileName As String = My.Application.Info.DirectoryPath & "\Temp\" & rnd.Next & ".mdb"
         Dim filePlace As String = path & "\" & flName & ".wvs"
         Dim myData As String = String.Empty
+        Dim myconn1 As New OleDb.OleDbConnection
+        Dim myConn22 As New OleDb.OleDbConnection
 
         Try
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
@@ -120,7 +127,6 @@ Module SqlServerBackupModule
             IndexUpdateForm.Refresh()
             IndexUpdateForm.lblTop.Text = "TASK      : Creating Backup File" & vbNewLine & "File Name : " + EncryptDecrypt.EncryptData("") & vbNewLine & "Data Year : " & DateAndTime.Year(myYearFrom) & " To " & DateAndTime.Year(myYearTo)
 
-            Dim myconn1 As New OleDb.OleDbConnection
             myconn1.ConnectionString = connectionString
             myconn1.Open()
             Dim dtSchema As New DataTable
@@ -151,7 +157,6 @@ Module SqlServerBackupModule
                 cnt = cnt + 1
             Next
             myconn1.Close()
-            Dim myConn22 As New OleDb.OleDbConnection
             ' Jet only changes a database password on a file opened exclusively.
             myConn22.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & tempFileName & ";Persist Security Info=False;Mode=Share Exclusive;"
             myConn22.Open()
@@ -193,6 +198,8 @@ Module SqlServerBackupModule
             ErrorInfoForm.lblDetail.Text = "Backup"
             ErrorInfoForm.ShowDialog()
         Finally
+            myconn1.Close()
+            myConn22.Close()
             pleasewaitform.Close()
             IndexUpdateForm.Close()
             ShadowForm1.Close()
@@ -232,6 +239,7 @@ Module SqlServerBackupModule
         ' Connects to master because a database cannot be restored while a session is using it.
         sqlConn.ConnectionString = "Data Source=" + ServerPath + ";Initial Catalog=Master;uid=" + ServerUserId + ";password=" + ServerUserPass + ""
         sqlConn.Open()
+        Try
         Dim myCMD As String = "USE master"
 
         Dim cmd As New SqlCommand(myCMD, sqlConn)
@@ -240,22 +248,26 @@ Module SqlServerBackupModule
 
         ' Disconnects other sessions and rolls back their open transactions, so RESTORE gets
         ' exclusive access.
-        myCMD = "ALTER DATABASE [" & ServerDataBase & "_hms_" & compid & "] SET Single_User WITH Rollback Immediate"
+        myCMD = "ALTER DATABASE [" & ServerDataBase & "_hms_" & comid & "] SET Single_User WITH Rollback Immediate"
         cmd = New SqlCommand(myCMD, sqlConn)
         cmd.ExecuteNonQuery()
 
         ' FILE = 1 restores the first backup set in the file. STATS = 10 reports progress every 10
         ' percent.
-        myCMD = "RESTORE DATABASE [" & ServerDataBase & "_hms_" & compid & "] FROM DISK = @path WITH  FILE = 1,  NOUNLOAD,  STATS = 10"
+        myCMD = "RESTORE DATABASE [" & ServerDataBase & "_hms_" & comid & "] FROM DISK = @path WITH  FILE = 1,  NOUNLOAD,  STATS = 10"
         cmd = New SqlCommand(myCMD, sqlConn)
         cmd.Parameters.AddWithValue("@path", path)
-        cmd.ExecuteNonQuery()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            myCMD = "ALTER DATABASE [" & ServerDataBase & "_hms_" & comid & "] SET Multi_User"
+            cmd = New SqlCommand(myCMD, sqlConn)
+            cmd.ExecuteNonQuery()
+        End Try
 
-        myCMD = "ALTER DATABASE [" & ServerDataBase & "_hms_" & compid & "] SET Multi_User"
-        cmd = New SqlCommand(myCMD, sqlConn)
-        cmd.ExecuteNonQuery()
-
-        sqlConn.Close()
+        Finally
+            sqlConn.Close()
+        End Try
 
     End Sub
 
