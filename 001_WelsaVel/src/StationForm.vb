@@ -92,7 +92,7 @@ Public Class StationForm
             DGV.Width = Me.Width - 10
             ' With the 33-pixel title, the panel starts at 32 and is 348 high, so the grid gets
             ' 348 - 40 = 308, which is 11 rows at the 28-pixel row height set in Load_Station.
-            DGV.Height = Int(panelMain.Height - 40) / 28 * 28
+            DGV.Height = Int((panelMain.Height - 40) / 28) * 28
 
 
         Catch ex As Exception
@@ -100,9 +100,9 @@ Public Class StationForm
         End Try
     End Sub
     Public Sub Load_Station()
+        Dim Passcn As New OleDb.OleDbConnection
         Try
 
-            Dim Passcn As New OleDb.OleDbConnection
             Dim DB_UploadAdapter As OleDb.OleDbDataAdapter
             Dim DB_UploadTable As DataSet
             Passcn.ConnectionString = connectionString
@@ -152,6 +152,8 @@ Public Class StationForm
             '==========================================================
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            Passcn.Dispose()
         End Try
     End Sub
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles DGV.KeyDown
@@ -310,8 +312,7 @@ Public Class StationForm
 
         ' In multiselect mode the characters + - * / and space are commands handled at the end of
         ' this routine. They are never added to the search text.
-        If Not (key_code = 38 Or key_code = 40 Or key_code = 34 Or key_code = 33 Or
-                key_code = 43 And meLoadAs = "multiselect" Or
+        If Not (key_code = 43 And meLoadAs = "multiselect" Or
                 key_code = 45 And meLoadAs = "multiselect" Or
                 key_code = 42 And meLoadAs = "multiselect" Or
                 key_code = 47 And meLoadAs = "multiselect" Or
@@ -319,7 +320,7 @@ Public Class StationForm
 
             ' Enter and Escape are handled in DGV_KeyDown, so they are kept out of the search text
             ' here.
-            If key_code <> 13 And key_code <> 27 And key_code <> 113 And key_code <> 114 Then
+            If key_code <> 13 And key_code <> 27 Then
 
                 Dim Search_len As Integer
                 Dim txtLen As Short
@@ -330,9 +331,7 @@ Public Class StationForm
                     If txtLen > 0 Then
                         lblSearch.Text = VB.Left(lblSearch.Text, txtLen - 1)
                     End If
-                ElseIf key_code = 27 Or key_code = 13 Or key_code = 38 Or key_code = 40 _
-                        Or key_code = 37 Or key_code = 39 Or key_code = 46 Or key_code = 33 Or key_code = 34 Or key_code = 18 _
-                        Or key_code = 92 Or key_code = 91 Or key_code = 35 Or key_code = 36 Then
+                ElseIf key_code = 27 Or key_code = 13 Or key_code = 18 Then
                 Else 'Enter the Search text to the Search label
                     lblSearch.Text = UCase(lblSearch.Text & Chr(key_code))
                 End If
@@ -346,9 +345,7 @@ Public Class StationForm
                     End If
                 Next
 
-                If key_code <> 27 And key_code <> 13 And key_code <> 38 And key_code <> 40 _
-                        And key_code <> 37 And key_code <> 39 And key_code <> 46 And key_code <> 33 And key_code <> 34 And key_code <> 18 _
-                        And key_code <> 92 And key_code <> 91 And key_code <> 35 And key_code <> 36 Then
+                If key_code <> 27 And key_code <> 13 And key_code <> 18 Then
                     Search_len = Len(Trim(lblSearch.Text))
                     For R As Integer = 0 To DGV.Rows.Count - 1
                         ' Only the first match becomes the current row. The second test below also
@@ -478,16 +475,24 @@ Public Class StationForm
         End If
         If CityList.Length > 0 Then
             Dim Passcn As New OleDb.OleDbConnection
-            Passcn.ConnectionString = connectionString
-            Passcn.Open()
-            Dim Strsql3 As String = "select id from ledgername where city in (" & CityList & ") "
-
-
-            Dim DB_UploadAdapter As OleDb.OleDbDataAdapter
-            DB_UploadAdapter = New OleDb.OleDbDataAdapter(Strsql3, Passcn)
             Dim DB_UploadTable As DataSet = New DataSet
-            DB_UploadAdapter.Fill(DB_UploadTable, "id")
-            Passcn.Close()
+            Try
+                Passcn.ConnectionString = connectionString
+                Passcn.Open()
+                Dim Strsql3 As String = "select id from ledgername where city in (" & CityList & ") "
+
+
+                Dim DB_UploadAdapter As OleDb.OleDbDataAdapter
+                DB_UploadAdapter = New OleDb.OleDbDataAdapter(Strsql3, Passcn)
+                DB_UploadAdapter.Fill(DB_UploadTable, "id")
+                Passcn.Close()
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+                CityList = String.Empty
+                Exit Sub
+            Finally
+                Passcn.Dispose()
+            End Try
             ' From here CityList holds quoted account ids from ledgername, not city names, e.g.
             ' '12','15'. Every caller below receives this id list. If no account matches, it stays
             ' empty.
