@@ -31,8 +31,8 @@ Partial Public Class StitchingForm
             ' not parse, stops the save after this call and before the header is written.
             Call Delete_Old(1)
             Save_Mdis()
-            ' Save_Dis catches its own errors and returns, so the voucher and stock steps still
-            ' run after a failed line insert.
+            ' Save_Dis shows its own error message and passes the error on, so the voucher and
+            ' stock steps do not run after a failed line insert.
             Save_Dis()
             Call Save_Voucher()
             Call rentUpdate_Stocks("add", myVoucherNo)
@@ -83,6 +83,7 @@ Partial Public Class StitchingForm
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = con
         cmd.CommandText = "Insert into mdis(type,codep,ccode,voucher,godwon,godwonto,amountp,amounte,amountt,ceby,cedt,cmby,cmdt,taxamo,itemdis,addis,bddis,addisamo,bddisamo,discount,othcode1,othamt1,otheffect1,othcode2,othamt2,otheffect2,othcode3,othamt3,otheffect3,round,cash,final,ltype,account,status,mr,area,rout,duedays,transport,lrno,lrda,nocs,pm,book,orn,odate,remark1,remark2,remark3,remark4,isuedate,gene1,gene2,gene3,gene4,gene5,gene6,salun,taxun,tax,rfndexia,bedonp,assval,bedhed,bedp,beda,ecesshed,ecessp,ecessa,hecesshed,hecessp,hecessa,canc,chdate,challan) " & _
@@ -210,17 +211,19 @@ Partial Public Class StitchingForm
         ' throws.
         txtEntryNo.Text = myEntryNo
         cmd.ExecuteNonQuery()
-        con.Close()
+        Finally
+            con.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Writes one dis row per grid row, then a second row for each row ticked as received, so a
-    ''' received garment appears twice under the same vcn and voucher. Any error shows one message
-    ''' and leaves the rows already inserted in place.
+    ''' received garment appears twice under the same vcn and voucher. Any error shows one message,
+    ''' leaves the rows already inserted in place and is passed on to the caller.
     ''' </summary>
     Private Sub Save_Dis()
+        Dim con As New OleDbConnection
         Try
             ''GST START
-            Dim con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             Dim cmd As New OleDbCommand
@@ -405,6 +408,8 @@ Partial Public Class StitchingForm
             ''GST
         Catch ex As Exception
             MsgBox("Error in Saving Dis")
+            con.Close()
+            Throw
         End Try
     End Sub
 
