@@ -111,8 +111,8 @@ Public Class StitchingTailorDressMappingForm
     End Sub
 
     Public Sub load_RateList()
+        Dim Mycon As New OleDbConnection
         Try
-            Dim Mycon As New OleDbConnection
             Mycon.ConnectionString = connectionString
             Mycon.Open()
 
@@ -230,6 +230,8 @@ Public Class StitchingTailorDressMappingForm
             DGV.Focus()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            Mycon.Close()
         End Try
     End Sub
 
@@ -314,7 +316,7 @@ Public Class StitchingTailorDressMappingForm
             DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("billname")
         ElseIf e.KeyCode = Keys.Home Then
             DGV.Rows(0).Selected = True
-            DGV.CurrentCell = DGV.Rows(0).Cells(1)
+            DGV.CurrentCell = DGV.Rows(0).Cells("billname")
         End If
     End Sub
 
@@ -336,7 +338,7 @@ Public Class StitchingTailorDressMappingForm
         If asciikey = 38 Or asciikey = 40 Or asciikey = 34 Or asciikey = 33 Or asciikey = 19 Then
 
         Else
-            If asciikey <> 13 And asciikey <> 27 And asciikey <> 113 And asciikey <> 114 Then
+            If asciikey <> 13 And asciikey <> 27 Then
                 Dim le As Integer
                 If asciikey = 8 Then
                     le = Len(lblSearch.Text)
@@ -367,9 +369,9 @@ Public Class StitchingTailorDressMappingForm
                     If uset_ItemIndex = "A" Then
                         If searchLen > 0 Then
                             If Setting.Itmcode = "A" Then
-                                st = "(name+''+billname) like '%" & lblSearch.Text & "%' "
+                                st = "(name+''+billname) like '%" & lblSearch.Text.Replace("*", "[*]") & "%' "
                             Else
-                                st = "billname like '%" & lblSearch.Text & "%' "
+                                st = "billname like '%" & lblSearch.Text.Replace("*", "[*]") & "%' "
                             End If
                         Else
                             st = "(" & TABLE & ")='" & lblSearch.Text & "' "
