@@ -145,6 +145,7 @@ Partial Public Class StockSalesAnalysisForm
         Dim con1 As New OleDbConnection
         con1.ConnectionString = connectionString
         con1.Open()
+        Try
         selqry = "select * from items "
         If txtCompany.Text = "SELECTED" Then
             If myGroupCode IsNot Nothing AndAlso myGroupCode.Length > 0 Then
@@ -268,6 +269,8 @@ Partial Public Class StockSalesAnalysisForm
                 repDt.Rows(repDt.Rows.Count - 1)("opeQ_" & myStore) = opening
                 repDt.Rows(repDt.Rows.Count - 1)("opeF_" & myStore) = 0
                 repDt.Rows(repDt.Rows.Count - 1)("opeV_" & myStore) = (opening * Val(dr1("rateA")))
+                balSt("opeQ_" & myStore) += opening
+                balSt("opeV_" & myStore) += (opening * Val(dr1("rateA")))
                 ' An item with no movements in the period keeps only its opening figures. Its
                 ' closing then equals the opening, and the closing value is 0 because no rate is
                 ' found.
@@ -276,11 +279,14 @@ Partial Public Class StockSalesAnalysisForm
                     Dim selBt As String = String.Empty
                     Dim I1 As Integer = 0
                     Dim selstr As String
+                    Dim doneBatch As New List(Of String)
                     For Each edr2 In ds2.Tables("dis").Rows
                         selstr = String.Empty
                         If txtBatch.Text = "YES" Then
                             ' The first batch of an item reuses the item row. Later batches get a
                             ' new row only when the batch differs from the one last seen.
+                            If doneBatch.Contains(edr2("batch") & String.Empty) Then Continue For
+                            doneBatch.Add(edr2("batch") & String.Empty)
                             If selBt <> edr2("batch") And I1 = 1 Then
                                 repDt.Rows.Add()
                             End If
@@ -300,9 +306,9 @@ Partial Public Class StockSalesAnalysisForm
                                 If edr("flag") = "5" And edr("flg") = "P" Then
                                     ' Quantities include free goods. For example, qt 10 with fr 2
                                     ' is shown as 12, with 2 in the free column.
-                                    repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = (Val(edr("qt")) + Val(edr("fr")))
-                                    repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = edr("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = edr("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) & String.Empty) + Val(edr("qt")) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) & String.Empty) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) & String.Empty) + Val(edr("amount"))
 
                                     balSt("recQ_" & myStore) = balSt("recQ_" & myStore) + Val(edr("qt")) + Val(edr("fr"))
                                     balSt("recF_" & myStore) += Val(edr("fr"))
@@ -313,9 +319,9 @@ Partial Public Class StockSalesAnalysisForm
                                     recF += Val(edr("fr"))
                                     recV += Val(edr("amount"))
                                 ElseIf edr("flag") = "9" And edr("flg") = "B" Then
-                                    repDt.Rows(repDt.Rows.Count - 1)("recRQ_" & myStore) = (Val(edr("qt")) + Val(edr("fr")))
-                                    repDt.Rows(repDt.Rows.Count - 1)("recRF_" & myStore) = edr("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1)("recRV_" & myStore) = edr("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1)("recRQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recRQ_" & myStore) & String.Empty) + Val(edr("qt")) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("recRF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recRF_" & myStore) & String.Empty) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("recRV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recRV_" & myStore) & String.Empty) + Val(edr("amount"))
 
                                     balSt("recRQ_" & myStore) = balSt("recRQ_" & myStore) + Val(edr("qt")) + Val(edr("fr"))
                                     balSt("recRF_" & myStore) += Val(edr("fr"))
@@ -326,9 +332,9 @@ Partial Public Class StockSalesAnalysisForm
                                     recRF += Val(edr("fr"))
                                     recRV += Val(edr("amount"))
                                 ElseIf edr("flag") = "9" And edr("flg") = "G" Then
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = (Val(edr("qt")) + Val(edr("fr")))
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = edr("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = edr("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) & String.Empty) + Val(edr("qt")) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) & String.Empty) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) & String.Empty) + Val(edr("amount"))
 
                                     balSt("isuQ_" & myStore) = balSt("isuQ_" & myStore) + Val(edr("qt")) + Val(edr("fr"))
                                     balSt("isuF_" & myStore) += Val(edr("fr"))
@@ -339,9 +345,9 @@ Partial Public Class StockSalesAnalysisForm
                                     isuF += Val(edr("fr"))
                                     isuV += Val(edr("amount"))
                                 ElseIf edr("flag") = "5" And edr("flg") = "R" Then
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuRQ_" & myStore) = (Val(edr("qt")) + Val(edr("fr")))
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuRF_" & myStore) = edr("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuRV_" & myStore) = edr("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuRQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuRQ_" & myStore) & String.Empty) + Val(edr("qt")) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuRF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuRF_" & myStore) & String.Empty) + Val(edr("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuRV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuRV_" & myStore) & String.Empty) + Val(edr("amount"))
 
                                     balSt("isuRQ_" & myStore) = balSt("isuRQ_" & myStore) + Val(edr("qt")) + Val(edr("fr"))
                                     balSt("isuRF_" & myStore) += Val(edr("fr"))
@@ -357,9 +363,9 @@ Partial Public Class StockSalesAnalysisForm
                             selstr = ""
                             repDt.Rows(repDt.Rows.Count - 1)("packt") = edr2("pack")
                             If edr2("flag") = "5" And edr2("flg") = "P" Then
-                                repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = (Val(edr2("qt")) + Val(edr2("fr")))
-                                repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = edr2("fr")
-                                repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = edr2("amount")
+                                repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) & String.Empty) + Val(edr2("qt")) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) & String.Empty) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) & String.Empty) + Val(edr2("amount"))
                                 balSt("recQ_" & myStore) = balSt("recQ_" & myStore) + Val(edr2("qt")) + Val(edr2("fr"))
                                 balSt("recF_" & myStore) += Val(edr2("fr"))
                                 balSt("recV_" & myStore) += Val(edr2("amount"))
@@ -368,9 +374,9 @@ Partial Public Class StockSalesAnalysisForm
                                 recF += Val(edr2("fr"))
                                 recV += Val(edr2("amount"))
                             ElseIf edr2("flag") = "9" And edr2("flg") = "B" Then
-                                repDt.Rows(repDt.Rows.Count - 1)("recRQ_" & myStore) = (Val(edr2("qt")) + Val(edr2("fr")))
-                                repDt.Rows(repDt.Rows.Count - 1)("recRF_" & myStore) = edr2("fr")
-                                repDt.Rows(repDt.Rows.Count - 1)("recRV_" & myStore) = edr2("amount")
+                                repDt.Rows(repDt.Rows.Count - 1)("recRQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recRQ_" & myStore) & String.Empty) + Val(edr2("qt")) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("recRF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recRF_" & myStore) & String.Empty) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("recRV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recRV_" & myStore) & String.Empty) + Val(edr2("amount"))
                                 balSt("recRQ_" & myStore) = balSt("recRQ_" & myStore) + Val(edr2("qt")) + Val(edr2("fr"))
                                 balSt("recRF_" & myStore) += Val(edr2("fr"))
                                 balSt("recRV_" & myStore) += Val(edr2("amount"))
@@ -379,9 +385,9 @@ Partial Public Class StockSalesAnalysisForm
                                 recRF += Val(edr2("fr"))
                                 recRV += Val(edr2("amount"))
                             ElseIf edr2("flag") = "9" And edr2("flg") = "G" Then
-                                repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = (Val(edr2("qt")) + Val(edr2("fr")))
-                                repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = edr2("fr")
-                                repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = edr2("amount")
+                                repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) & String.Empty) + Val(edr2("qt")) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) & String.Empty) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) & String.Empty) + Val(edr2("amount"))
                                 balSt("isuQ_" & myStore) = balSt("isuQ_" & myStore) + Val(edr2("qt")) + Val(edr2("fr"))
                                 balSt("isuF_" & myStore) += Val(edr2("fr"))
                                 balSt("isuV_" & myStore) += Val(edr2("amount"))
@@ -390,9 +396,9 @@ Partial Public Class StockSalesAnalysisForm
                                 isuF += Val(edr2("fr"))
                                 isuV += Val(edr2("amount"))
                             ElseIf edr2("flag") = "5" And edr2("flg") = "R" Then
-                                repDt.Rows(repDt.Rows.Count - 1)("isuRQ_" & myStore) = (Val(edr2("qt")) + Val(edr2("fr")))
-                                repDt.Rows(repDt.Rows.Count - 1)("isuRF_" & myStore) = edr2("fr")
-                                repDt.Rows(repDt.Rows.Count - 1)("isuRV_" & myStore) = edr2("amount")
+                                repDt.Rows(repDt.Rows.Count - 1)("isuRQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuRQ_" & myStore) & String.Empty) + Val(edr2("qt")) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("isuRF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuRF_" & myStore) & String.Empty) + Val(edr2("fr"))
+                                repDt.Rows(repDt.Rows.Count - 1)("isuRV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuRV_" & myStore) & String.Empty) + Val(edr2("amount"))
                                 balSt("isuRQ_" & myStore) = balSt("isuRQ_" & myStore) + Val(edr2("qt")) + Val(edr2("fr"))
                                 balSt("isuRF_" & myStore) += Val(edr2("fr"))
                                 balSt("isuRV_" & myStore) += Val(edr2("amount"))
@@ -427,13 +433,15 @@ Partial Public Class StockSalesAnalysisForm
                 ' had no movements.
                 If txtItems.Text = "TRANSACTION+CLOSING" And (opening + recQ + isuRQ - recRQ - isuQ) <> 0 Then
                     repDt.Rows(repDt.Rows.Count - 1)("tran") = "YES"
-                    rowNo += 1
                 End If
                 ' Closing totals are gathered here, once per item and store.
                 balSt("clsQ_" & myStore) += Val(repDt.Rows(repDt.Rows.Count - 1)("clsQ_" & myStore))
                 balSt("clsF_" & myStore) += Val(repDt.Rows(repDt.Rows.Count - 1)("clsF_" & myStore))
                 balSt("clsV_" & myStore) += Val(repDt.Rows(repDt.Rows.Count - 1)("clsV_" & myStore))
             Next
+            If txtItems.Text = "ALL" OrElse repDt.Rows(repDt.Rows.Count - 1)("tran") & String.Empty = "YES" Then
+                rowNo += 1
+            End If
         Next
 
         ' The "Z" total columns are added only when specific stores were chosen. They must exist
@@ -478,11 +486,11 @@ Partial Public Class StockSalesAnalysisForm
             balSt.Add("clsV_" & "Z", 0)
         End If
 
-        If txtItems.Text <> "ALL" Then
+        If txtItems.Text <> "ALL" OrElse txtGodwon.Text <> "ALL" Then
             For J As Integer = 0 To repDt.Rows.Count - 1
                 Try
                     Dim r1 As DataRow = repDt.Rows(J)
-                    If r1("tran") = "NO" Then
+                    If txtItems.Text <> "ALL" AndAlso r1("tran") = "NO" Then
                         ' J -= 1 makes the next pass read the row that moved into slot J. The For
                         ' bound is read only once, so after removals the final passes index past
                         ' the end. The empty Catch lets those passes finish without stopping the
@@ -513,6 +521,7 @@ Partial Public Class StockSalesAnalysisForm
                             r1("clsQ_" & "Z") = Val("" & r1("clsQ_" & "Z")) + Val("" & r1("clsQ_" & dstr1("store")))
                             r1("clsF_" & "Z") = Val("" & r1("clsF_" & "Z")) + Val("" & r1("clsF_" & dstr1("store")))
                             r1("clsV_" & "Z") = Val("" & r1("clsV_" & "Z")) + Val("" & r1("clsV_" & dstr1("store")))
+                        Next
 
                             balSt("opeQ_" & "Z") += Val(r1("opeQ_" & "Z"))
                             balSt("opeF_" & "Z") += Val(r1("opeF_" & "Z"))
@@ -533,7 +542,6 @@ Partial Public Class StockSalesAnalysisForm
                             balSt("clsF_" & "Z") += Val(r1("clsF_" & "Z"))
                             balSt("clsV_" & "Z") += Val(r1("clsV_" & "Z"))
 
-                        Next
                     End If
                 Catch ex As Exception
                 End Try
@@ -572,7 +580,9 @@ Partial Public Class StockSalesAnalysisForm
             Next
         End If
 
-        con1.Close()
+        Finally
+            con1.Close()
+        End Try
         totalPage += repDt.Rows.Count / rowPerPage
         ' Adds a page when totalPage pages of rowPerPage rows still hold fewer rows than repDt, so
         ' a partial last page is counted.
