@@ -373,7 +373,7 @@ Partial Public Class StockSalesAnalysisForm
                     ' followed by the store value of the dt row, so repDt must hold one such
                     ' column for each row of dt and each prefix.
                     If Val(repDr("opeQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
                             ' Splits a quantity into whole packs and loose units: Int(q / pack)
                             ' packs, then q minus those packs times pack. With q = 25 and pack =
                             ' 12 this prints "2 : 1.000". Int rounds toward minus infinity, so q =
@@ -417,7 +417,7 @@ Partial Public Class StockSalesAnalysisForm
                     posX += 60
 
                     If Val(repDr("recQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             prtStr = Int(Val(repDr("recQ_" & row("store")) & String.Empty) / repDr("packt")) & " : " & Format(Val(repDr("recQ_" & row("store")) & String.Empty) - (Int(Val(repDr("recQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt")), "0.000")
 
                         Else
@@ -450,7 +450,7 @@ Partial Public Class StockSalesAnalysisForm
                     posX += 60
 
                     If Val(repDr("recRQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             prtStr = Int(Val(repDr("recRQ_" & row("store")) & String.Empty) / repDr("packt")) & " : " & Format(Val(repDr("recRQ_" & row("store")) & String.Empty) - (Int(Val(repDr("recRQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt")), "0.000")
 
                         Else
@@ -483,7 +483,7 @@ Partial Public Class StockSalesAnalysisForm
                     posX += 60
 
                     If Val(repDr("isuQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             prtStr = Int(Val(repDr("isuQ_" & row("store")) & String.Empty) / repDr("packt")) & " : " & Format(Val(repDr("isuQ_" & row("store")) & String.Empty) - (Int(Val(repDr("isuQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt")), "0.000")
 
                         Else
@@ -516,7 +516,7 @@ Partial Public Class StockSalesAnalysisForm
                     posX += 60
 
                     If Val(repDr("isuRQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             prtStr = Int(Val(repDr("isuRQ_" & row("store")) & String.Empty) / repDr("packt")) & " : " & Format(Val(repDr("isuRQ_" & row("store")) & String.Empty) - (Int(Val(repDr("isuRQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt")), "0.000")
 
                         Else
@@ -549,8 +549,8 @@ Partial Public Class StockSalesAnalysisForm
                     posX += 60
 
                     If Val(repDr("clsQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
-                            prtStr = Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("packt")) & " : " & Format(Val(repDr("clsQ_" & row("store")) & String.Empty) - (Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt")), "0.000")
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
+                            prtStr = Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("pack")) & " : " & Format(Val(repDr("clsQ_" & row("store")) & String.Empty) - (Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("pack")) * repDr("pack")), "0.000")
 
                         Else
                             prtStr = Format(Val(repDr("clsQ_" & row("store")) & String.Empty), "0." & New String("0", Setting.DeciStock))
@@ -590,7 +590,7 @@ Partial Public Class StockSalesAnalysisForm
                     ' to *tot1 and nothing goes to *tot2.
                     opeQtot += Val(repDr("opeQ_" & row("store")) & String.Empty)
                     If Val(repDr("opeQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
                             opeQtot1 += Int(Val(repDr("opeQ_" & row("store")) & String.Empty) / repDr("pack"))
                             opeQtot2 = opeQtot2 + Val(repDr("opeQ_" & row("store")) & String.Empty) - (Int(Val(repDr("opeQ_" & row("store")) & String.Empty) / repDr("pack")) * repDr("pack"))
                         Else
@@ -601,7 +601,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     recQtot += Val(repDr("recQ_" & row("store")) & String.Empty)
                     If Val(repDr("recQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             recQtot1 += Int(Val(repDr("recQ_" & row("store")) & String.Empty) / repDr("packt"))
                             recQtot2 = recQtot2 + Val(repDr("recQ_" & row("store")) & String.Empty) - (Int(Val(repDr("recQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt"))
                         Else
@@ -613,7 +613,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     recRQtot += Val(repDr("recRQ_" & row("store")) & String.Empty)
                     If Val(repDr("recRQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             recRQtot1 += Int(Val(repDr("recRQ_" & row("store")) & String.Empty) / repDr("packt"))
                             recRQtot2 = recRQtot2 + Val(repDr("recRQ_" & row("store")) & String.Empty) - (Int(Val(repDr("recRQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt"))
                         Else
@@ -624,7 +624,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     isuQtot += Val(repDr("isuQ_" & row("store")) & String.Empty)
                     If Val(repDr("isuQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             isuQtot1 += Int(Val(repDr("isuQ_" & row("store")) & String.Empty) / repDr("packt"))
                             isuQtot2 = isuQtot2 + Val(repDr("isuQ_" & row("store")) & String.Empty) - (Int(Val(repDr("isuQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt"))
                         Else
@@ -635,7 +635,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     isuRQtot += Val(repDr("isuRQ_" & row("store")) & String.Empty)
                     If Val(repDr("isuRQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             isuRQtot1 += Int(Val(repDr("isuRQ_" & row("store")) & String.Empty) / repDr("packt"))
                             isuRQtot2 = isuRQtot2 + Val(repDr("isuRQ_" & row("store")) & String.Empty) - (Int(Val(repDr("isuRQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt"))
                         Else
@@ -647,9 +647,9 @@ Partial Public Class StockSalesAnalysisForm
 
                     balQtot += Val(repDr("clsQ_" & row("store")) & String.Empty)
                     If Val(repDr("clsQ_" & row("store")) & String.Empty) <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
-                            balQtot1 += Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("packt"))
-                            balQtot2 = balQtot2 + Val(repDr("clsQ_" & row("store")) & String.Empty) - (Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("packt")) * repDr("packt"))
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
+                            balQtot1 += Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("pack"))
+                            balQtot2 = balQtot2 + Val(repDr("clsQ_" & row("store")) & String.Empty) - (Int(Val(repDr("clsQ_" & row("store")) & String.Empty) / repDr("pack")) * repDr("pack"))
                         Else
                             balQtot1 += Val(repDr("clsQ_" & row("store")) & String.Empty)
                         End If
