@@ -300,10 +300,13 @@ Partial Public Class StockSalesAnalysisForm
             ' The workbook is shown but never saved or closed here, so it stays open for the user.
             xlApp.Visible = True
 
-            ' Runs only when no exception occurred. On error the references are only set to
-            ' Nothing in Finally.
+            ' Runs only when no exception occurred. On error the workbook is closed unsaved and
+            ' Excel is quit and released in Catch.
             releaseObject(xlApp) : releaseObject(xlWorkBook) : releaseObject(xlWorkSheet)
         Catch ex As Exception : MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlWorkSheet) : releaseObject(xlWorkBook) : releaseObject(xlApp)
         Finally
             xlApp = Nothing : xlWorkBook = Nothing : xlWorkSheet = Nothing : m_c = 0 : m_r = 0 : Me.Cursor = Cursors.Default
         End Try
