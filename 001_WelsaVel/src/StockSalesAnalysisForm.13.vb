@@ -206,6 +206,9 @@ Partial Public Class StockSalesAnalysisForm
             releaseObject(objSheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            objAppExcel.DisplayAlerts = False
+            objAppExcel.Quit()
+            releaseObject(objAppExcel)
         Finally
             objAppExcel = Nothing
             objBook = Nothing
