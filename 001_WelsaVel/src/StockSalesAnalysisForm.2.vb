@@ -279,7 +279,9 @@ Partial Public Class StockSalesAnalysisForm
                     ShadowForm3.ShadoAlign(MultiStoreForm)
                     MultiStoreForm.DGV.Focus()
                     If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                        ShadowForm3.Close()
                         MultiStoreForm.Close()
+                        txtParty.Focus()
                     End If
                 Else
                     txtGodwon.Text = "ALL"
