@@ -81,6 +81,7 @@ Partial Public Class StockSalesAnalysisForm
         pleasewaitform.Refresh()
         Me.Refresh()
 
+        Try
         ' An empty or unparsable date box makes Convert.ToDateTime throw before any report is
         ' built.
         repDateFrom = Format$(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
@@ -107,9 +108,11 @@ Partial Public Class StockSalesAnalysisForm
                 Stock_Summary(rpt)
             End If
         End If
-        pleasewaitform.Close()
-        WaitShadow.Close()
-        Me.Enabled = True
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+        End Try
         ' After every report, all filters go back to ALL with empty code lists, so the next report
         ' starts unfiltered.
         txtCompany.Text = "ALL"
@@ -164,6 +167,7 @@ Partial Public Class StockSalesAnalysisForm
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionstring
         cn.Open()
+        Try
 
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter(str, cn)
@@ -199,7 +203,6 @@ Partial Public Class StockSalesAnalysisForm
         Dim da1 As New OleDb.OleDbDataAdapter(acmd)
         Dim ds1 As New DataSet
         da1.Fill(ds1, "dis")
-        cn.Close()
 
         ' Opening at fd is the master figure plus every earlier movement. Rows with flag "5" add
         ' quantity plus free; every other flag subtracts. Example: master 100, a flag-5 row of
@@ -212,6 +215,9 @@ Partial Public Class StockSalesAnalysisForm
                 GetOpening = GetOpening - (dr("qty") + dr("free"))
             End If
         Next
+        Finally
+            cn.Close()
+        End Try
 
     End Function
 
