@@ -3,6 +3,7 @@ Partial Public Class StockSalesAnalysisForm
     Inherits System.Windows.Forms.Form
 
     Sub Stock_Summary(ByVal pp As String)
+        Dim con As OleDbConnection = Nothing
 
         Try
 
@@ -99,7 +100,7 @@ Partial Public Class StockSalesAnalysisForm
             Dim ds1 As DataSet
             Dim dv As OleDbDataAdapter
 
-            Dim con As New OleDbConnection
+            con = New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             sql = "select i.code,i.name,i.billname,i.packing,i.terhed,i.pack,i.gcode,i.gcode,i.gcode2,i.mrp,i.ratea,s.sname from items as i left join supportall as s on(s.code=i.gcode and s.sgcode='GROUP') where I.billname not like '$$$%' "
@@ -200,14 +201,19 @@ Partial Public Class StockSalesAnalysisForm
                     repDt.Rows(repDt.Rows.Count - 1)("opeQ_" & myStore) = totalAmount
                     repDt.Rows(repDt.Rows.Count - 1)("opeF_" & myStore) = 0
                     repDt.Rows(repDt.Rows.Count - 1)("opeV_" & myStore) = totalAmount * Val(rr("rateA"))
+                    DicTotalCalc("opeQ_" & myStore) = DicTotalCalc("opeQ_" & myStore) + totalAmount
+                    DicTotalCalc("opeV_" & myStore) = DicTotalCalc("opeV_" & myStore) + totalAmount * Val(rr("rateA"))
 
                     If ds1.Tables("dis").Rows.Count > 0 Then
 
                         Dim batchVal As String = String.Empty
                         Dim tt As Integer = 0
+                        Dim doneBatch As New List(Of String)
                         For Each rr1 As DataRow In ds1.Tables("dis").Rows
                             Dim tempCond As String = String.Empty
                             If txtBatch.Text = "YES" Then
+                                If doneBatch.Contains(rr1("batch") & String.Empty) Then Continue For
+                                doneBatch.Add(rr1("batch") & String.Empty)
                                 If batchVal <> rr1("batch") And tt = 1 Then
                                     repDt.Rows.Add()
                                 End If
@@ -218,9 +224,9 @@ Partial Public Class StockSalesAnalysisForm
                                 tempCond = "batch='" & rr1("batch") & "'"
                                 For Each r2 As DataRow In ds1.Tables("dis").Select(tempCond)
                                     If r2("flag") = "5" Then
-                                        repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = Val(r2("qt")) + Val(r2("fr"))
-                                        repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = r2("fr")
-                                        repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = r2("amount")
+                                        repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) & String.Empty) + Val(r2("qt")) + Val(r2("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) & String.Empty) + Val(r2("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) & String.Empty) + Val(r2("amount"))
                                         DicTotalCalc("recQ_" & myStore) = DicTotalCalc("recQ_" & myStore) + Val(r2("qt")) + Val(r2("fr"))
                                         DicTotalCalc("recF_" & myStore) = DicTotalCalc("recF_" & myStore) + Val(r2("fr"))
                                         DicTotalCalc("recV_" & myStore) = DicTotalCalc("recV_" & myStore) + Val(r2("amount"))
@@ -230,9 +236,9 @@ Partial Public Class StockSalesAnalysisForm
                                         recV = recV + Val(r2("amount"))
 
                                     Else
-                                        repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = Val(r2("qt")) + Val(r2("fr"))
-                                        repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = r2("fr")
-                                        repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = r2("amount")
+                                        repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) & String.Empty) + Val(r2("qt")) + Val(r2("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) & String.Empty) + Val(r2("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) & String.Empty) + Val(r2("amount"))
                                         DicTotalCalc("isuQ_" & myStore) = DicTotalCalc("isuQ_" & myStore) + Val(r2("qt")) + Val(r2("fr"))
                                         DicTotalCalc("isuF_" & myStore) = DicTotalCalc("isuF_" & myStore) + Val(r2("fr"))
                                         DicTotalCalc("isuV_" & myStore) = DicTotalCalc("isuV_" & myStore) + Val(r2("amount"))
@@ -247,9 +253,9 @@ Partial Public Class StockSalesAnalysisForm
                                 tempCond = ""
                                 repDt.Rows(repDt.Rows.Count - 1)("packt") = rr1("pack")
                                 If rr1("flag") = "5" Then
-                                    repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = Val(rr1("qt")) + Val(rr1("fr"))
-                                    repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = rr1("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = rr1("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recQ_" & myStore) & String.Empty) + Val(rr1("qt")) + Val(rr1("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recF_" & myStore) & String.Empty) + Val(rr1("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("recV_" & myStore) & String.Empty) + Val(rr1("amount"))
 
                                     DicTotalCalc("recQ_" & myStore) = DicTotalCalc("recQ_" & myStore) + Val(rr1("qt")) + Val(rr1("fr"))
                                     DicTotalCalc("recF_" & myStore) = DicTotalCalc("recF_" & myStore) + Val(rr1("fr"))
@@ -261,9 +267,9 @@ Partial Public Class StockSalesAnalysisForm
                                     recV = recV + Val(rr1("amount"))
 
                                 Else
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = Val(rr1("qt")) + Val(rr1("fr"))
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = rr1("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = rr1("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuQ_" & myStore) & String.Empty) + Val(rr1("qt")) + Val(rr1("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuF_" & myStore) & String.Empty) + Val(rr1("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1)("isuV_" & myStore) & String.Empty) + Val(rr1("amount"))
 
                                     DicTotalCalc("isuQ_" & myStore) = DicTotalCalc("isuQ_" & myStore) + Val(rr1("qt")) + Val(rr1("fr"))
                                     DicTotalCalc("isuF_" & myStore) = DicTotalCalc("isuF_" & myStore) + Val(rr1("fr"))
@@ -328,11 +334,11 @@ Partial Public Class StockSalesAnalysisForm
                 DicTotalCalc.Add("clsV_Z", 0)
             End If
 
-            If txtItems.Text <> "ALL" Then
+            If txtItems.Text <> "ALL" OrElse txtGodwon.Text <> "ALL" Then
                 For l = 0 To repDt.Rows.Count - 1
                     Try
                         Dim r As DataRow = repDt.Rows(l)
-                        If r("tran") = "NO" Then
+                        If txtItems.Text <> "ALL" AndAlso r("tran") = "NO" Then
                             repDt.Rows.RemoveAt(l)
                             l = l - 1
                         Else
@@ -351,19 +357,19 @@ Partial Public Class StockSalesAnalysisForm
                                     r("clsF_Z") = Val(r("clsF_Z") & String.Empty) + Val((r("clsF_" & rr("store")) & String.Empty))
                                     r("clsV_Z") = Val(r("clsV_Z") & String.Empty) + Val((r("clsV_" & rr("store")) & String.Empty))
 
-                                    DicTotalCalc("opeQ_Z") = DicTotalCalc("opeQ_Z") + Val(r("opeQ_Z"))
-                                    DicTotalCalc("opeF_Z") = DicTotalCalc("opeF_Z") + Val(r("opeF_Z"))
-                                    DicTotalCalc("opeV_Z") = DicTotalCalc("opeV_Z") + Val(r("opeV_Z"))
-                                    DicTotalCalc("recQ_Z") = DicTotalCalc("recQ_Z") + Val(r("recQ_Z"))
-                                    DicTotalCalc("recF_Z") = DicTotalCalc("recF_Z") + Val(r("recF_Z"))
-                                    DicTotalCalc("recV_Z") = DicTotalCalc("recV_Z") + Val(r("recV_Z"))
-                                    DicTotalCalc("isuQ_Z") = DicTotalCalc("isuQ_Z") + Val(r("isuQ_Z"))
-                                    DicTotalCalc("isuF_Z") = DicTotalCalc("isuF_Z") + Val(r("isuF_Z"))
-                                    DicTotalCalc("isuV_Z") = DicTotalCalc("isuV_Z") + Val(r("isuV_Z"))
-                                    DicTotalCalc("clsQ_Z") = DicTotalCalc("clsQ_Z") + Val(r("clsQ_Z"))
-                                    DicTotalCalc("clsF_Z") = DicTotalCalc("clsF_Z") + Val(r("clsF_Z"))
-                                    DicTotalCalc("clsV_Z") = DicTotalCalc("clsV_Z") + Val(r("clsV_Z"))
                                 Next
+                                DicTotalCalc("opeQ_Z") = DicTotalCalc("opeQ_Z") + Val(r("opeQ_Z"))
+                                DicTotalCalc("opeF_Z") = DicTotalCalc("opeF_Z") + Val(r("opeF_Z"))
+                                DicTotalCalc("opeV_Z") = DicTotalCalc("opeV_Z") + Val(r("opeV_Z"))
+                                DicTotalCalc("recQ_Z") = DicTotalCalc("recQ_Z") + Val(r("recQ_Z"))
+                                DicTotalCalc("recF_Z") = DicTotalCalc("recF_Z") + Val(r("recF_Z"))
+                                DicTotalCalc("recV_Z") = DicTotalCalc("recV_Z") + Val(r("recV_Z"))
+                                DicTotalCalc("isuQ_Z") = DicTotalCalc("isuQ_Z") + Val(r("isuQ_Z"))
+                                DicTotalCalc("isuF_Z") = DicTotalCalc("isuF_Z") + Val(r("isuF_Z"))
+                                DicTotalCalc("isuV_Z") = DicTotalCalc("isuV_Z") + Val(r("isuV_Z"))
+                                DicTotalCalc("clsQ_Z") = DicTotalCalc("clsQ_Z") + Val(r("clsQ_Z"))
+                                DicTotalCalc("clsF_Z") = DicTotalCalc("clsF_Z") + Val(r("clsF_Z"))
+                                DicTotalCalc("clsV_Z") = DicTotalCalc("clsV_Z") + Val(r("clsV_Z"))
                             End If
                         End If
                     Catch ex As Exception
@@ -427,6 +433,8 @@ Partial Public Class StockSalesAnalysisForm
         Catch ex As Exception
             MsgBox(ex.Message)
 
+        Finally
+            If con IsNot Nothing Then con.Close()
         End Try
     End Sub
 
