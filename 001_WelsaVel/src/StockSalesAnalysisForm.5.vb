@@ -302,7 +302,7 @@ Partial Public Class StockSalesAnalysisForm
                     ' the opeQ_, opeV_, recQ_, recV_, isuQ_, isuV_, clsQ_ and clsV_ columns
                     ' for every store in dt.
                     If Val(repDr("opeQ_" & Srw1("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & "") > 0 Then
                             ' Multi-unit quantities print as "packs : remainder". Opening and
                             ' closing use pack, while receive and issue use packt. For
                             ' example, 25 with pack 12 gives "2 : 1.000". Int rounds down, so
@@ -342,7 +342,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     If Val(repDr("recQ_" & Srw1("store")) & "") <> 0 Then
                         ' Receive and issue split by packt, not pack.
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & "") > 0 Then
                             PrintText = Int(Val(repDr("recQ_" & Srw1("store")) & "") / repDr("packt")) & " : " & Format(Val(repDr("recQ_" & Srw1("store")) & "") - (Int(Val(repDr("recQ_" & Srw1("store")) & "") / repDr("packt")) * repDr("packt")), "0.000")
                         Else
                             PrintText = Format(Val(repDr("recQ_" & Srw1("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
@@ -371,7 +371,7 @@ Partial Public Class StockSalesAnalysisForm
                     tcpy += 85
 
                     If Val(repDr("isuQ_" & Srw1("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & "") > 0 Then
                             PrintText = Int(Val(repDr("isuQ_" & Srw1("store")) & "") / repDr("packt")) & " : " & Format(Val(repDr("isuQ_" & Srw1("store")) & "") - (Int(Val(repDr("isuQ_" & Srw1("store")) & "") / repDr("packt")) * repDr("packt")), "0.000")
                         Else
                             PrintText = Format(Val(repDr("isuQ_" & Srw1("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
@@ -431,7 +431,7 @@ Partial Public Class StockSalesAnalysisForm
                     ' nothing to them.
                     opeQtot += Val(repDr("opeQ_" & Srw1("store")) & "")
                     If Val(repDr("opeQ_" & Srw1("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & "") > 0 Then
                             ' With a pack size, whole packs go to opeQtot1 and remainders to
                             ' opeQtot2. Remainders are summed without being carried into whole
                             ' packs, so remainders 7 and 8 with pack 12 total 15.000. Without
@@ -450,7 +450,7 @@ Partial Public Class StockSalesAnalysisForm
                     If Val(repDr("recQ_" & Srw1("store")) & "") <> 0 Then
                         ' Receive uses packt here, the same as the printed receive figure, so
                         ' the footer split matches the rows above it.
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & "") > 0 Then
                             recQtot1 += Int(Val(repDr("recQ_" & Srw1("store")) & "") / repDr("packt"))
                             recQtot2 = recQtot2 + Val(repDr("recQ_" & Srw1("store")) & "") - (Int(Val(repDr("recQ_" & Srw1("store")) & "") / repDr("packt")) * repDr("packt"))
                         Else
@@ -461,7 +461,7 @@ Partial Public Class StockSalesAnalysisForm
                     recVtot += Val(repDr("recV_" & Srw1("store")) & "")
                     isuQtot += Val(repDr("isuQ_" & Srw1("store")) & "")
                     If Val(repDr("isuQ_" & Srw1("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & "") > 0 Then
                             isuQtot1 += Int(Val(repDr("isuQ_" & Srw1("store")) & "") / repDr("packt"))
                             isuQtot2 = isuQtot2 + Val(repDr("isuQ_" & Srw1("store")) & "") - (Int(Val(repDr("isuQ_" & Srw1("store")) & "") / repDr("packt")) * repDr("packt"))
                         Else
