@@ -419,6 +419,11 @@ Partial Public Class StockSalesAnalysisForm
                     j = j + 1
                     SharedExport.FormatRow(i, j, xlWsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
 
+                    If TxtCategary.Text = "SELECTED" Then
+                        j = j + 1
+                        SharedExport.FormatRow(i, j, xlWsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
+                    End If
+
                     j = j + 1
                     xlWsheet.Cells(i, j).Value = "TOTAL :"
                     SharedExport.FormatRow(i, j, xlWsheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Black, Color.White, 0)
@@ -490,6 +495,11 @@ Partial Public Class StockSalesAnalysisForm
             ' Any failure while building or saving shows the full exception text. No file is
             ' written in that case.
             MsgBox(ex.ToString)
+            If xlwBook IsNot Nothing Then xlwBook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlWsheet)
+            releaseObject(xlwBook)
+            releaseObject(xlApp)
         Finally
 
             xlApp = Nothing
