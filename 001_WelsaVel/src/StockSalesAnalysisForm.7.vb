@@ -9,6 +9,7 @@ Partial Public Class StockSalesAnalysisForm
     ''' set. Every other case exports instead.
     ''' </summary>
     Public Sub GeneralParcha_Summary(ByVal pp As String)
+        Dim ConOpn As New OleDbConnection
         Try
             Dim pd As New Printing.PrintDocument
             Dim qrystr As String = String.Empty
@@ -120,7 +121,6 @@ Partial Public Class StockSalesAnalysisForm
             Dim itemIndex As Integer = 0
             Dim sql As String
             '---------------------------------------------------------------------------------------------------------------
-            Dim ConOpn As New OleDbConnection
             ConOpn.ConnectionString = CompanyModule.connectionString
             ConOpn.Open()
             sql = "select i.code,i.name,i.billname,i.packing,i.terhed,i.pack,i.gcode,i.gcode,i.gcode2,i.mrp,i.ratea,i.rateb,i.ratec,i.rated,i.ratee,i.ratef,i.rateg,i.rateh,i.ratei,i.prate,s.sname from items as i left join supportall as s on(s.code=i.gcode and s.sgcode='GROUP') where I.billname not like '$$$%' "
@@ -150,15 +150,16 @@ Partial Public Class StockSalesAnalysisForm
             Dim grpCloseQ As Double = 0
             Dim grpCloseF As Double = 0
             Dim grpCloseV As Double = 0
+            Dim grpStart As New Dictionary(Of String, Double)
             For itmIndex As Integer = 0 To itmDs.Tables("items").Rows.Count - 1
                 Dim itr As DataRow = itmDs.Tables("items").Rows(itmIndex)
                 itemIndex = itemIndex + 1
                 ' A change of group name closes the previous group and opens a header for the new
                 ' one.
-                If eachGCode <> itr("sname") Then
+                If itmIndex = 0 OrElse eachGCode <> (itr("sname") & String.Empty) Then
                     ' The first group has nothing before it to close. The last group is closed
                     ' after the loop.
-                    If eachGCode.Length > 0 Then
+                    If itmIndex > 0 Then
                         '---------------------------------------------------------------------
                         For Each row As DataRow In dt.Rows
                             ' myStore is a class field that is rewritten for each store, and later
@@ -168,23 +169,23 @@ Partial Public Class StockSalesAnalysisForm
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
 
-                            repDt.Rows(repDt.Rows.Count - 1).Item("opeQ_" & myStore) = grpOpnQ
+                            repDt.Rows(repDt.Rows.Count - 1).Item("opeQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "opeQ_" & myStore)
                             ' Free quantity is not kept for opening or closing, so these columns
                             ' are always 0.
                             repDt.Rows(repDt.Rows.Count - 1).Item("opeF_" & myStore) = 0
-                            repDt.Rows(repDt.Rows.Count - 1).Item("opeV_" & myStore) = grpOpnV
+                            repDt.Rows(repDt.Rows.Count - 1).Item("opeV_" & myStore) = GrpPart(storeWiseReport, grpStart, "opeV_" & myStore)
 
-                            repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = grpReciptQ
-                            repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = grpriciptF
-                            repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = grpRecriptV
+                            repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "recQ_" & myStore)
+                            repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = GrpPart(storeWiseReport, grpStart, "recF_" & myStore)
+                            repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = GrpPart(storeWiseReport, grpStart, "recV_" & myStore)
 
-                            repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = grpIsuQ
-                            repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = grpIssF
-                            repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = grpIssV
+                            repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "isuQ_" & myStore)
+                            repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = GrpPart(storeWiseReport, grpStart, "isuF_" & myStore)
+                            repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = GrpPart(storeWiseReport, grpStart, "isuV_" & myStore)
 
-                            repDt.Rows(repDt.Rows.Count - 1).Item("clsQ_" & myStore) = grpCloseQ
+                            repDt.Rows(repDt.Rows.Count - 1).Item("clsQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "clsQ_" & myStore)
                             repDt.Rows(repDt.Rows.Count - 1).Item("clsF_" & myStore) = 0
-                            repDt.Rows(repDt.Rows.Count - 1).Item("clsV_" & myStore) = grpCloseV
+                            repDt.Rows(repDt.Rows.Count - 1).Item("clsV_" & myStore) = GrpPart(storeWiseReport, grpStart, "clsV_" & myStore)
                         Next
                         grpOpnQ = 0
                         grpOpnF = 0
@@ -322,6 +323,8 @@ Partial Public Class StockSalesAnalysisForm
                     repDt.Rows(repDt.Rows.Count - 1).Item("opeQ_" & myStore) = opening
                     repDt.Rows(repDt.Rows.Count - 1).Item("opeF_" & myStore) = 0
                     repDt.Rows(repDt.Rows.Count - 1).Item("opeV_" & myStore) = opening * Val(itr("rateA"))
+                    storeWiseReport.Item("opeQ_" & myStore) = storeWiseReport.Item("opeQ_" & myStore) + opening
+                    storeWiseReport.Item("opeV_" & myStore) = storeWiseReport.Item("opeV_" & myStore) + opening * Val(itr("rateA"))
                     opeQ += opening
                     opeV += opening * Val(itr("rateA"))
 
@@ -331,10 +334,13 @@ Partial Public Class StockSalesAnalysisForm
                     If dsR.Tables("dis").Rows.Count > 0 Then
                         Dim batch As String = String.Empty
                         Dim ifBatch As Integer = 0
+                        Dim doneBatch As New List(Of String)
                         For Each rowT As DataRow In dsR.Tables("dis").Rows
                             Dim Insel As String = String.Empty
                             '--------------------------------------------------------------------------
                             If txtBatch.Text = "YES" Then
+                                If doneBatch.Contains(rowT("batch") & String.Empty) Then Continue For
+                                doneBatch.Add(rowT("batch") & String.Empty)
                                 ' A new report row starts only when the batch differs from the
                                 ' previous dis row. The first batch fills the item row that
                                 ' already exists.
@@ -356,9 +362,9 @@ Partial Public Class StockSalesAnalysisForm
                                     If rowN("flag") = "5" Then
                                         ' Quantity columns include the free quantity. Example: qt
                                         ' 10 and fr 2 show 12 here and 2 under free.
-                                        repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = Val(rowN("qt")) + Val(rowN("fr"))
-                                        repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = rowN("fr")
-                                        repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = rowN("amount")
+                                        repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) & String.Empty) + Val(rowN("qt")) + Val(rowN("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) & String.Empty) + Val(rowN("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) & String.Empty) + Val(rowN("amount"))
                                         storeWiseReport.Item("recQ_" & myStore) = storeWiseReport.Item("recQ_" & myStore) + Val(rowN("qt")) + Val(rowN("fr"))
                                         storeWiseReport.Item("recF_" & myStore) = storeWiseReport.Item("recF_" & myStore) + Val(rowN("fr"))
                                         storeWiseReport.Item("recV_" & myStore) = storeWiseReport.Item("recV_" & myStore) + Val(rowN("amount"))
@@ -372,9 +378,9 @@ Partial Public Class StockSalesAnalysisForm
                                         grpRecriptV += Val(rowN("amount"))
                                     Else
                                         '----------------------------------------------------------------------------------
-                                        repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = Val(rowN("qt")) + Val(rowN("fr"))
-                                        repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = rowN("fr")
-                                        repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = rowN("amount")
+                                        repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) & String.Empty) + Val(rowN("qt")) + Val(rowN("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) & String.Empty) + Val(rowN("fr"))
+                                        repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) & String.Empty) + Val(rowN("amount"))
                                         storeWiseReport.Item("isuQ_" & myStore) = storeWiseReport.Item("isuQ_" & myStore) + Val(rowN("qt")) + Val(rowN("fr"))
                                         storeWiseReport.Item("isuF_" & myStore) = storeWiseReport.Item("isuF_" & myStore) + Val(rowN("fr"))
                                         storeWiseReport.Item("isuV_" & myStore) = storeWiseReport.Item("isuV_" & myStore) + Val(rowN("amount"))
@@ -392,9 +398,9 @@ Partial Public Class StockSalesAnalysisForm
                                 Insel = ""
                                 repDt.Rows(repDt.Rows.Count - 1).Item("packt") = rowT("pack")
                                 If rowT("flag") = "5" Then
-                                    repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = Val(rowT("qt")) + Val(rowT("fr"))
-                                    repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = rowT("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = rowT("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) & String.Empty) + Val(rowT("qt")) + Val(rowT("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) & String.Empty) + Val(rowT("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) & String.Empty) + Val(rowT("amount"))
                                     storeWiseReport.Item("recQ_" & myStore) = storeWiseReport.Item("recQ_" & myStore) + Val(rowT("qt")) + Val(rowT("fr"))
                                     storeWiseReport.Item("recF_" & myStore) = storeWiseReport.Item("recF_" & myStore) + Val(rowT("fr"))
                                     storeWiseReport.Item("recV_" & myStore) = storeWiseReport.Item("recV_" & myStore) + Val(rowT("amount"))
@@ -407,9 +413,9 @@ Partial Public Class StockSalesAnalysisForm
                                     grpriciptF += Val(rowT("fr"))
                                     grpRecriptV += Val(rowT("amount"))
                                 Else
-                                    repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = Val(rowT("qt")) + Val(rowT("fr"))
-                                    repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = rowT("fr")
-                                    repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = rowT("amount")
+                                    repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) & String.Empty) + Val(rowT("qt")) + Val(rowT("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) & String.Empty) + Val(rowT("fr"))
+                                    repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) & String.Empty) + Val(rowT("amount"))
                                     storeWiseReport.Item("isuQ_" & myStore) = storeWiseReport.Item("isuQ_" & myStore) + Val(rowT("qt")) + Val(rowT("fr"))
                                     storeWiseReport.Item("isuF_" & myStore) = storeWiseReport.Item("isuF_" & myStore) + Val(rowT("fr"))
                                     storeWiseReport.Item("isuV_" & myStore) = storeWiseReport.Item("isuV_" & myStore) + Val(rowT("amount"))
@@ -476,7 +482,7 @@ Partial Public Class StockSalesAnalysisForm
                     '----------------------------------------------------------
                 Next
                 '------------------------------------------------------------------------------------------------------------------------------------------------------------
-                eachGCode = itr("sname")
+                eachGCode = itr("sname") & String.Empty
             Next
 
             '-----------last group----------------------------------------------------------------------------------------------------------------
@@ -484,21 +490,21 @@ Partial Public Class StockSalesAnalysisForm
                 myStore = row.Item("store")
                 repDt.Rows.Add()
                 repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
-                repDt.Rows(repDt.Rows.Count - 1).Item("opeQ_" & myStore) = grpOpnQ
+                repDt.Rows(repDt.Rows.Count - 1).Item("opeQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "opeQ_" & myStore)
                 repDt.Rows(repDt.Rows.Count - 1).Item("opeF_" & myStore) = 0
-                repDt.Rows(repDt.Rows.Count - 1).Item("opeV_" & myStore) = grpOpnV
+                repDt.Rows(repDt.Rows.Count - 1).Item("opeV_" & myStore) = GrpPart(storeWiseReport, grpStart, "opeV_" & myStore)
 
-                repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = grpReciptQ
-                repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = grpriciptF
-                repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = grpRecriptV
+                repDt.Rows(repDt.Rows.Count - 1).Item("recQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "recQ_" & myStore)
+                repDt.Rows(repDt.Rows.Count - 1).Item("recF_" & myStore) = GrpPart(storeWiseReport, grpStart, "recF_" & myStore)
+                repDt.Rows(repDt.Rows.Count - 1).Item("recV_" & myStore) = GrpPart(storeWiseReport, grpStart, "recV_" & myStore)
 
-                repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = grpIsuQ
-                repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = grpIssF
-                repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = grpIssV
+                repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "isuQ_" & myStore)
+                repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = GrpPart(storeWiseReport, grpStart, "isuF_" & myStore)
+                repDt.Rows(repDt.Rows.Count - 1).Item("isuV_" & myStore) = GrpPart(storeWiseReport, grpStart, "isuV_" & myStore)
 
-                repDt.Rows(repDt.Rows.Count - 1).Item("clsQ_" & myStore) = grpCloseQ
+                repDt.Rows(repDt.Rows.Count - 1).Item("clsQ_" & myStore) = GrpPart(storeWiseReport, grpStart, "clsQ_" & myStore)
                 repDt.Rows(repDt.Rows.Count - 1).Item("clsF_" & myStore) = 0
-                repDt.Rows(repDt.Rows.Count - 1).Item("clsV_" & myStore) = grpCloseV
+                repDt.Rows(repDt.Rows.Count - 1).Item("clsV_" & myStore) = GrpPart(storeWiseReport, grpStart, "clsV_" & myStore)
             Next
 
             grpOpnQ = 0
@@ -554,18 +560,18 @@ Partial Public Class StockSalesAnalysisForm
             itemIndex = 1
             ' Unless "ALL" is chosen, rows still marked "NO" are removed, and serial numbers are
             ' given again to the remaining item rows.
-            If txtItems.Text <> "ALL" Then
+            If txtItems.Text <> "ALL" OrElse txtGodwon.Text <> "ALL" Then
                 For i1 As Integer = 0 To repDt.Rows.Count - 1
                     Try
                         Dim row As DataRow = repDt.Rows(i1)
-                        If row("tran") = "NO" Then
+                        If txtItems.Text <> "ALL" AndAlso row("tran") = "NO" Then
                             repDt.Rows.RemoveAt(i1)
                             ' Steps back one so the row that moved into this index after RemoveAt
                             ' is checked next.
                             i1 -= 1
                         Else
                             If row("indexon") = "item" Then
-                                row("sno") = itemIndex
+                                If txtItems.Text <> "ALL" Then row("sno") = itemIndex
                                 itemIndex = itemIndex + 1
                                 ' The combined "Z" columns of each kept item row add up that row's
                                 ' figures for every selected store.
@@ -689,8 +695,17 @@ Partial Public Class StockSalesAnalysisForm
             End If
             '-------------------------------------------------------------------------------------------------------
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+        Finally
+            ConOpn.Close()
         End Try
     End Sub
+
+    Private Function GrpPart(ByVal totals As Dictionary(Of String, Double), ByVal groupStart As Dictionary(Of String, Double), ByVal key As String) As Double
+        Dim prev As Double = 0
+        groupStart.TryGetValue(key, prev)
+        groupStart.Item(key) = totals.Item(key)
+        Return totals.Item(key) - prev
+    End Function
 
 End Class
