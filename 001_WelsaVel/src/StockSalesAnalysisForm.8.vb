@@ -269,7 +269,7 @@ Partial Public Class StockSalesAnalysisForm
                         ' 25 with pack 12 gives "2 : 1.000". Int rounds down, so -25 gives "-3 :
                         ' 11.000". Without a positive pack the plain quantity prints with
                         ' DeciStock decimals, which also avoids dividing by zero.
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
                             ln1 = Int(Val(repDr("opeQ_" & store("store")) & "") / repDr("pack")) & " : " & Format(Val(repDr("opeQ_" & store("store")) & "") - Int(Val(repDr("opeQ_" & store("store")) & "") / repDr("pack")) * repDr("pack"), "0.000")
                         Else
                             ln1 = Format(Val(repDr("opeQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
@@ -286,7 +286,7 @@ Partial Public Class StockSalesAnalysisForm
                     If Val(repDr("recQ_" & store("store")) & "") <> 0 Then
                         ' Received and sale quantities split by packt; opening and closing split
                         ' by pack.
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             ln1 = Int(Val(repDr("recQ_" & store("store")) & "") / repDr("packt")) & " : " & Format(Val(repDr("recQ_" & store("store")) & "") - Int(Val(repDr("recQ_" & store("store")) & "") / repDr("packt")) * repDr("packt"), "0.000")
                         Else
                             ln1 = Format(Val(repDr("recQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
@@ -316,7 +316,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     columnX = 610
                     If Val(repDr("isuQ_" & store("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             ln1 = Int(Val(repDr("isuQ_" & store("store")) & "") / repDr("packt")) & " : " & Format(Val(repDr("isuQ_" & store("store")) & "") - Int(Val(repDr("isuQ_" & store("store")) & "") / repDr("packt")) * repDr("packt"), "0.000")
                         Else
                             ln1 = Format(Val(repDr("isuQ_" & store("store")) & ""), "0." & New String("0"c, Setting.DeciStock))
@@ -351,7 +351,7 @@ Partial Public Class StockSalesAnalysisForm
                         ' remainders. An item without a positive pack adds its full quantity to
                         ' opeQtot1. opeQtot keeps the unsplit sum, which decides whether the
                         ' footer shows "- ".
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("pack") & String.Empty) > 0 Then
                             opeQtot1 += Int(Val(repDr("opeQ_" & store("store")) & "") / repDr("pack"))
                             opeQtot2 = opeQtot2 + Val(repDr("opeQ_" & store("store")) & String.Empty) - Int(Val(repDr("opeQ_" & store("store")) & "") / repDr("pack")) * repDr("pack")
                         Else
@@ -362,7 +362,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     recQtot += Val(repDr("recQ_" & store("store")) & "")
                     If Val(repDr("recQ_" & store("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             recQtot1 += Int(Val(repDr("recQ_" & store("store")) & "") / repDr("packt"))
                             recQtot2 = recQtot2 + Val(repDr("recQ_" & store("store")) & String.Empty) - Int(Val(repDr("recQ_" & store("store")) & "") / repDr("packt")) * repDr("packt")
                         Else
@@ -373,7 +373,7 @@ Partial Public Class StockSalesAnalysisForm
 
                     isuQtot += Val(repDr("isuQ_" & store("store")) & "")
                     If Val(repDr("isuQ_" & store("store")) & "") <> 0 Then
-                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt")) > 0 Then
+                        If Setting.MultiUnitBill = "Y" And Val(repDr("packt") & String.Empty) > 0 Then
                             isuQtot1 += Int(Val(repDr("isuQ_" & store("store")) & "") / repDr("packt"))
                             isuQtot2 = isuQtot2 + Val(repDr("isuQ_" & store("store")) & String.Empty) - Int(Val(repDr("isuQ_" & store("store")) & "") / repDr("packt")) * repDr("packt")
                         Else
