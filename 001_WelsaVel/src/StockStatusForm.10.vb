@@ -91,13 +91,19 @@ Partial Public Class StockStatusForm
     End Sub
 
     Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
+        ' The masked date text may be incomplete or not a valid date; nothing is opened in that case.
+        Dim fromDate As DateTime
+        Dim toDate As DateTime
+        If Not DateTime.TryParse(txtDateFrom.Text, fromDate) OrElse Not DateTime.TryParse(txtDateTo.Text, toDate) Then
+            MsgBox("Invalid date")
+            Exit Sub
+        End If
         ' The slot number is raised before the ledger form is created; if no rows come back, it is
         ' lowered again so the slot is reused.
         silIndex = silIndex + 1
         newSingleItemLedgerForm(silIndex) = New SingleItemLedgerForm
-        ' Convert.ToDateTime throws if the masked date text is incomplete or not a valid date.
-        newSingleItemLedgerForm(silIndex).myFromDate = Convert.ToDateTime(txtDateFrom.Text)
-        newSingleItemLedgerForm(silIndex).myToDate = Convert.ToDateTime(txtDateTo.Text)
+        newSingleItemLedgerForm(silIndex).myFromDate = fromDate
+        newSingleItemLedgerForm(silIndex).myToDate = toDate
         newSingleItemLedgerForm(silIndex).myStore = myStore
         newSingleItemLedgerForm(silIndex).myStoreName = (myStoreName)
         newSingleItemLedgerForm(silIndex).myItemCode = MyItem.Code
