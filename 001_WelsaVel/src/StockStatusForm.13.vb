@@ -98,18 +98,18 @@ Partial Public Class StockStatusForm
         ElseIf e.KeyCode = Keys.Enter Then
             Dim cmdText As String = String.Empty
             ' With no store set, the items or probat columns change. A non-empty store redirects
-            ' the change to that store's STO_ column, and the store name becomes part of the
-            ' column name.
+            ' the change to that store's STO_ and STQ_ columns, and the store name becomes part of
+            ' the column names.
             If myStore = Nothing Then
-                cmdText = "opening=opening+?,balance=?-b_y+o_y"
+                cmdText = "opening=opening+?,balance=balance+?"
             Else
                 If myStore.Length > 0 Then
-                    cmdText = "STO_" & myStore & "=STO_" & myStore & "+?,STO_" & myStore & "=STO_" & myStore & "+? "
+                    cmdText = "STO_" & myStore & "=STO_" & myStore & "+?,STQ_" & myStore & "=STQ_" & myStore & "+? "
                 Else
                     cmdText = "opening=opening+?,balance=opening+?-b_y+o_y"
                 End If
             End If
-            Dim conN As New OleDbConnection
+            Using conN As New OleDbConnection
             conN.ConnectionString = connectionString
             conN.Open()
             Dim cmd As New OleDbCommand
@@ -132,9 +132,10 @@ Partial Public Class StockStatusForm
             End If
             cmd.ExecuteNonQuery()
             conN.Close()
-            DGV("balance1", DGV.CurrentRow.Index).Value = DGV("op", DGV.CurrentRow.Index).Value + Val(txtStock.Text)
-            DGV("bal", DGV.CurrentRow.Index).Value = DGV("op", DGV.CurrentRow.Index).Value + Val(txtStock.Text)
+            End Using
             DGV("op", DGV.CurrentRow.Index).Value = DGV("op", DGV.CurrentRow.Index).Value + Val(txtStock.Text) - Val(DGV("bal", DGV.CurrentRow.Index).Value)
+            DGV("balance1", DGV.CurrentRow.Index).Value = Val(txtStock.Text)
+            DGV("bal", DGV.CurrentRow.Index).Value = Val(txtStock.Text)
             txtStock.Visible = False
             DGV.Enabled = True
             DGV.Focus()
@@ -174,6 +175,9 @@ Partial Public Class StockStatusForm
         If keyAscii = 0 Then
             e.Handled = True
         End If
+    End Sub
+    Private Sub txtStock_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStock.KeyPress
+        If Not Char.IsDigit(e.KeyChar) And e.KeyChar <> "."c And Not Char.IsControl(e.KeyChar) Then e.Handled = True
     End Sub
     Private Sub txtStock_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtStock.Leave
         sender.BackColor = BackColor
