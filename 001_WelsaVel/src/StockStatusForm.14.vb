@@ -3,6 +3,10 @@ Partial Public Class StockStatusForm
     Inherits System.Windows.Forms.Form
 
     Private Sub btnPrintAccept_Click(sender As Object, e As EventArgs) Handles btnPrintAccept.Click
+        If Not IsDate(txtRepDateFrom.Text) OrElse Not IsDate(txtRepDateTo.Text) Then
+            MsgBox("Please enter a valid date.")
+            Exit Sub
+        End If
         panelPrintControl.Visible = False
         panelShadow.Visible = False
         WaitShadow.Show()
@@ -13,8 +17,8 @@ Partial Public Class StockStatusForm
         pleasewaitform.Refresh()
         WaitShadow.Refresh()
         Me.Refresh()
-        ' Text that does not parse as a date throws here, after the print panels are hidden and
-        ' the wait screen is shown.
+        ' Both date boxes were checked above, before the print panels were hidden and the wait
+        ' screen was shown.
         repDateFrom = Format(Convert.ToDateTime(txtRepDateFrom.Text), "dd-MM-yyyy")
         repDateTo = Format(Convert.ToDateTime(txtRepDateTo.Text), "dd-MM-yyyy")
         ' Any other choice, including empty text, maps to "pdf".
