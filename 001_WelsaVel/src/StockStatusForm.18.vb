@@ -146,9 +146,9 @@ Partial Public Class StockStatusForm
             If cmbIndex.Text <> "ITEM NAME" Then
                 If cmbIndex.Text = "COMPANY NAME" Then
                     If prevName <> r("sname") Then
-                        ' The closing line and total are written only when Module1.i is above
-                        ' zero.
-                        If Module1.i > 0 Then
+                        ' The closing line and total are written only when an earlier group
+                        ' is already in repDt.
+                        If repDt.Rows.Count > 0 Then
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1)("billname") = "line"
                             repDt.Rows(repDt.Rows.Count - 1)("indexon") = "line"
@@ -160,7 +160,7 @@ Partial Public Class StockStatusForm
                             Else
                                 repDt.Rows(repDt.Rows.Count - 1)("col") = "second"
                                 c = c + 1
-                                If c = 90 Then
+                                If c >= 90 Then
                                     c = 0
                                 End If
                             End If
@@ -202,7 +202,7 @@ Partial Public Class StockStatusForm
                         ' assignment rounds to nearest, so 1 is added when it rounded down. For
                         ' example, i = 91 gives 1.01, rounded to 1, and 90 < 91 makes it 2. i =
                         ' 135 gives 1.5, rounded to 2, and it stays 2.
-                        If cmbPrint.Text = "SEPARATE" And Module1.i > 0 Then
+                        If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                             If i < RowPerPage Then
                                 TotalPage = TotalPage + 1
                             Else
@@ -220,7 +220,7 @@ Partial Public Class StockStatusForm
                     ' The key joins the three tax fields with no separator, and any change in it
                     ' starts a new group.
                     If prevCode <> r("taxl") & r("salinex") & r("saltax") Then
-                        If Module1.i > 0 Then
+                        If repDt.Rows.Count > 0 Then
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1)("billname") = "line"
                             repDt.Rows(repDt.Rows.Count - 1)("indexon") = "line"
@@ -230,7 +230,7 @@ Partial Public Class StockStatusForm
                             Else
                                 repDt.Rows(repDt.Rows.Count - 1)("col") = "second"
                                 c = c + 1
-                                If c = 90 Then
+                                If c >= 90 Then
                                     c = 0
                                 End If
                             End If
@@ -267,7 +267,7 @@ Partial Public Class StockStatusForm
                         End If
 
                         prevCode = r("taxl") & r("salinex") & r("saltax")
-                        If cmbPrint.Text = "SEPARATE" And Module1.i > 0 Then
+                        If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                             If i < RowPerPage Then
                                 TotalPage = TotalPage + 1
                             Else
@@ -283,7 +283,7 @@ Partial Public Class StockStatusForm
 
                     ' A change in either the company or the tax key starts a new group.
                     If prevName <> r("sname") Or prevCode <> r("taxl") & r("salinex") & r("saltax") Then
-                        If Module1.i > 0 Then
+                        If repDt.Rows.Count > 0 Then
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1)("billname") = "line"
                             repDt.Rows(repDt.Rows.Count - 1)("indexon") = "line"
@@ -293,7 +293,7 @@ Partial Public Class StockStatusForm
                             Else
                                 repDt.Rows(repDt.Rows.Count - 1)("col") = "second"
                                 c = c + 1
-                                If c = 90 Then
+                                If c >= 90 Then
                                     c = 0
                                 End If
                             End If
@@ -330,7 +330,7 @@ Partial Public Class StockStatusForm
                         End If
                         prevName = r("sname")
                         prevCode = r("taxl") & r("salinex") & r("saltax")
-                        If cmbPrint.Text = "SEPARATE" And Module1.i > 0 Then
+                        If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                             If i < RowPerPage Then
                                 TotalPage = TotalPage + 1
                             Else
@@ -346,7 +346,7 @@ Partial Public Class StockStatusForm
 
                     ' Each change of rack number starts a new group.
                     If prevRackno <> r("rackno") Then
-                        If Module1.i > 0 Then
+                        If repDt.Rows.Count > 0 Then
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1)("billname") = "line"
                             repDt.Rows(repDt.Rows.Count - 1)("indexon") = "line"
@@ -356,7 +356,7 @@ Partial Public Class StockStatusForm
                             Else
                                 repDt.Rows(repDt.Rows.Count - 1)("col") = "second"
                                 c = c + 1
-                                If c = 90 Then
+                                If c >= 90 Then
                                     c = 0
                                 End If
                             End If
@@ -392,7 +392,7 @@ Partial Public Class StockStatusForm
                             End If
                         End If
                         prevRackno = r("rackno")
-                        If cmbPrint.Text = "SEPARATE" And Module1.i > 0 Then
+                        If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                             If i < RowPerPage Then
                                 TotalPage = TotalPage + 1
                             Else
@@ -458,7 +458,7 @@ Partial Public Class StockStatusForm
 
         ' SEPARATE mode closes the last group with a line and total row, then counts its pages the
         ' same way as the others.
-        If cmbPrint.Text = "SEPARATE" Then
+        If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 0 Then
             repDt.Rows.Add()
             repDt.Rows(repDt.Rows.Count - 1)("billname") = "line"
             repDt.Rows(repDt.Rows.Count - 1)("indexon") = "line"
@@ -477,6 +477,37 @@ Partial Public Class StockStatusForm
                 TotalPage = TotalPage + v
             End If
         Else
+            ' Continuous grouped mode closes the last group with a line and total row.
+            If cmbIndex.Text <> "ITEM NAME" And groupByOn <> String.Empty And repDt.Rows.Count > 0 Then
+                repDt.Rows.Add()
+                repDt.Rows(repDt.Rows.Count - 1)("billname") = "line"
+                repDt.Rows(repDt.Rows.Count - 1)("indexon") = "line"
+                If (c / 45) <= 1 Then
+                    repDt.Rows(repDt.Rows.Count - 1)("col") = "first"
+                    c = c + 1
+                Else
+                    repDt.Rows(repDt.Rows.Count - 1)("col") = "second"
+                    c = c + 1
+                    If c >= 90 Then
+                        c = 0
+                    End If
+                End If
+
+                repDt.Rows.Add()
+                repDt.Rows(repDt.Rows.Count - 1)("billname") = totCol
+                repDt.Rows(repDt.Rows.Count - 1)("indexon") = "total"
+                If (c / 45) <= 1 Then
+                    repDt.Rows(repDt.Rows.Count - 1)("col") = "first"
+                    c = c + 1
+                Else
+                    repDt.Rows(repDt.Rows.Count - 1)("col") = "second"
+                    c = c + 1
+                    If c >= 90 Then
+                        c = 0
+                    End If
+                End If
+                totCol = 0
+            End If
 
             ' Continuous mode: TotalPage is still 0 here, so this gives ceiling(rows / 90). For
             ' example, 100 rows gives 1.11, rounded to 1, and 90 < 100 makes it 2.
