@@ -186,6 +186,7 @@ Partial Public Class StockStatusForm
             End If
 
             If repDr.Item("indexon") = "group" Then
+                F1.Dispose()
                 F1 = New Font("Arial", 11, FontStyle.Bold)
                 curLevel = curLevel + 1
                 FHeight = FHeight + 18
@@ -194,6 +195,7 @@ Partial Public Class StockStatusForm
                 brush = New SolidBrush(Color.Black)
                 point = New Point(gdiff + 50, FHeight)
                 e.Graphics.DrawString(BString, F1, brush, point)
+                brush.Dispose()
 
 
             ElseIf repDr.Item("indexon") = "item" Then
@@ -209,18 +211,21 @@ Partial Public Class StockStatusForm
                 ' column offset.
                 point = New Point(gdiff + 50 + (30 - Size.Width), FHeight)
                 e.Graphics.DrawString(BString, F2, brush, point)
+                brush.Dispose()
 
                 BString = Mid(repDr.Item("billname"), 1, 20)
                 Size = e.Graphics.MeasureString(BString, F2)
                 brush = New SolidBrush(Color.Black)
                 point = New Point(gdiff + 85, FHeight)
                 e.Graphics.DrawString(BString, F2, brush, point)
+                brush.Dispose()
 
                 If Not IsDBNull(repDr.Item("packing")) Then BString = Mid(repDr.Item("packing"), 1, 5) Else BString = ""
                 Size = e.Graphics.MeasureString(BString, F2)
                 brush = New SolidBrush(Color.Black)
                 point = New Point(gdiff + 230, FHeight)
                 e.Graphics.DrawString(BString, F2, brush, point)
+                brush.Dispose()
 
                 ' The decimal count comes from Setting.DeciStock, so DeciStock = 2 gives "0.00"
                 ' and a qty of 12.5 prints as "12.50". A non-numeric qty prints as zero through
@@ -231,13 +236,16 @@ Partial Public Class StockStatusForm
                 ' Right-aligned in a 90-wide box ending at 380, where the Unit column starts.
                 point = New Point(gdiff + 290 + (90 - Size.Width), FHeight)
                 e.Graphics.DrawString(BString, F2, brush, point)
+                brush.Dispose()
 
 
-                BString = IIf(Not IsDBNull(repDr.Item("unit")), Mid(repDr.Item("unit"), 1, 3), "")
+                BString = If(Not IsDBNull(repDr.Item("unit")), Mid(repDr.Item("unit"), 1, 3), "")
                 Size = e.Graphics.MeasureString(BString, F2)
                 brush = New SolidBrush(Color.Black)
                 point = New Point(gdiff + 380, FHeight)
                 e.Graphics.DrawString(BString, F2, brush, point)
+                brush.Dispose()
+                F2.Dispose()
 
             ElseIf repDr.Item("indexon") = "line" Then
                 curLevel = curLevel + 1
@@ -256,6 +264,7 @@ Partial Public Class StockStatusForm
                 brush = New SolidBrush(Color.Black)
                 point = New Point(gdiff + 280 + (90 - Size.Width), FHeight)
                 e.Graphics.DrawString(BString, F1, brush, point)
+                brush.Dispose()
                 FHeight = FHeight + 13
             End If
 
@@ -347,6 +356,10 @@ Partial Public Class StockStatusForm
             e.HasMorePages = False
         End If
 
+        pen.Dispose()
+        F1.Dispose()
+        F3.Dispose()
+        brush.Dispose()
     End Sub
 
 #End Region
