@@ -122,7 +122,7 @@ Partial Public Class StockStatusForm
                 ' before the new group's header row. Each of these rows takes a column slot like
                 ' an item does.
                 If groupIndex1 <> r.Item("sname") Then
-                    If i > 0 Then
+                    If repDt.Rows.Count > 0 Then
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
                         ' "/" is floating-point division in VB, so with 45 rows per column,
                         ' totalLines 1 to 45 go to the first column, 46 to 90 to the second and
@@ -164,7 +164,7 @@ Partial Public Class StockStatusForm
                     groupIndex1 = r.Item("sname")
                     ' In SEPARATE mode each group is costed as whole pages of its own, at least
                     ' one, rather than sharing pages with the next group.
-                    If cmbPrint.Text = "SEPARATE" And i > 0 Then
+                    If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                         If totalItem < RowPerPage Then
                             TotalPage = TotalPage + 1
                         Else
@@ -188,7 +188,7 @@ Partial Public Class StockStatusForm
                 ' The three tax fields are joined with no separator to form the comparison key,
                 ' while the header row below shows them with spaces.
                 If groupIndex2 <> r.Item("taxl") & r.Item("salinex") & r.Item("saltax") Then
-                    If i > 0 Then
+                    If repDt.Rows.Count > 0 Then
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
                         If totalLines / (RowPerPage / 3) <= 1 Then
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "first" : totalLines = totalLines + 1
@@ -220,7 +220,7 @@ Partial Public Class StockStatusForm
                         If totalLines = RowPerPage Then totalLines = 0
                     End If
                     groupIndex2 = r.Item("taxl") & r.Item("salinex") & r.Item("saltax")
-                    If cmbPrint.Text = "SEPARATE" And i > 0 Then
+                    If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                         If totalItem < RowPerPage Then
                             TotalPage = TotalPage + 1
                         Else
@@ -236,7 +236,7 @@ Partial Public Class StockStatusForm
             ElseIf cmbIndex.Text = "COMPANY + TAX %" Then
                 ' A change in either company or tax key starts a new group.
                 If groupIndex1 <> r.Item("sname") Or groupIndex2 <> r.Item("taxl") & r.Item("salinex") & r.Item("saltax") Then
-                    If i > 0 Then
+                    If repDt.Rows.Count > 0 Then
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
                         If totalLines / (RowPerPage / 3) <= 1 Then
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "first" : totalLines = totalLines + 1
@@ -269,7 +269,7 @@ Partial Public Class StockStatusForm
                     End If
                     groupIndex1 = r.Item("sname")
                     groupIndex2 = r.Item("taxl") & r.Item("salinex") & r.Item("saltax")
-                    If cmbPrint.Text = "SEPARATE" And i > 0 Then
+                    If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                         If totalItem < RowPerPage Then
                             TotalPage = TotalPage + 1
                         Else
@@ -284,7 +284,7 @@ Partial Public Class StockStatusForm
                 End If
             ElseIf cmbIndex.Text = "RACK NO." Then
                 If groupIndex3 <> r.Item("rackno") Then
-                    If i > 0 Then
+                    If repDt.Rows.Count > 0 Then
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
                         If totalLines / (RowPerPage / 3) <= 1 Then
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "first" : totalLines = totalLines + 1
@@ -316,7 +316,7 @@ Partial Public Class StockStatusForm
                         If totalLines = RowPerPage Then totalLines = 0
                     End If
                     groupIndex3 = r.Item("rackno")
-                    If cmbPrint.Text = "SEPARATE" And i > 0 Then
+                    If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 1 Then
                         If totalItem < RowPerPage Then
                             TotalPage = TotalPage + 1
                         Else
@@ -369,7 +369,7 @@ Partial Public Class StockStatusForm
             End If
         Next
 
-        ' The last group is closed after the loop only in SEPARATE mode.
+        ' The last group is closed after the loop.
         If cmbPrint.Text = "SEPARATE" Then
             repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
             repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
@@ -386,6 +386,28 @@ Partial Public Class StockStatusForm
                 TotalPage = TotalPage + TotRowsPerpage
             End If
         Else
+            If repDt.Rows.Count > 0 And (cmbIndex.Text = "COMPANY NAME" Or cmbIndex.Text = "TAX %" Or cmbIndex.Text = "COMPANY + TAX %" Or cmbIndex.Text = "RACK NO.") Then
+                totalLines = totalLines + 1
+                repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
+                If totalLines / (RowPerPage / 3) <= 1 Then
+                    repDt.Rows(repDt.Rows.Count - 1).Item("col") = "first" : totalLines = totalLines + 1
+                ElseIf totalLines / (RowPerPage * 2 / 3) <= 1 Then
+                    repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
+                Else
+                    repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
+                    If totalLines = RowPerPage Then totalLines = 0
+                End If
+                repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
+                If totalLines / (RowPerPage / 3) <= 1 Then
+                    repDt.Rows(repDt.Rows.Count - 1).Item("col") = "first" : totalLines = totalLines + 1
+                ElseIf totalLines / (RowPerPage * 2 / 3) <= 1 Then
+                    repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
+                Else
+                    repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
+                    If totalLines = RowPerPage Then totalLines = 0
+                End If
+                totalAmount = 0
+            End If
             ' In this mode TotalPage is still 0 here and is the ceiling of all report rows over
             ' 135. Example: 200 rows / 135 = 1.48 gives 1; 135 < 200, so 2 pages.
             TotalPage = TotalPage + (repDt.Rows.Count / RowPerPage)
