@@ -227,6 +227,7 @@ Partial Public Class StockStatusForm
             ' Every row type increments i, so groups, rules and totals all use up column and page
             ' space.
             If repDr("indexon") = "group" Then
+                fontnow.Dispose()
                 fontnow = New Font("Arial", 9, FontStyle.Bold)
                 i = i + 1
                 strleft = strleft + 18
@@ -235,6 +236,7 @@ Partial Public Class StockStatusForm
                 brushnow = New SolidBrush(Color.Black)
                 pointnow = New Point(colnextX + 50, strleft)
                 e.Graphics.DrawString(Head, fontnow, brushnow, pointnow)
+                brushnow.Dispose()
 
             ElseIf repDr("indexon") = "item" Then
 
@@ -249,12 +251,14 @@ Partial Public Class StockStatusForm
                 brushnow = New SolidBrush(Color.Black)
                 pointnow = New Point(colnextX + 50 + (17 - sizeis.Width), strleft)
                 e.Graphics.DrawString(Head, fontcomp, brushnow, pointnow)
+                brushnow.Dispose()
 
                 Head = Mid(repDr("billname"), 1, 20)
                 sizeis = New SizeF(e.Graphics.MeasureString(Head, fontcomp))
                 brushnow = New SolidBrush(Color.Black)
                 pointnow = New Point((colnextX + 70), strleft)
                 e.Graphics.DrawString(Head, fontcomp, brushnow, pointnow)
+                brushnow.Dispose()
 
                 If Not IsDBNull(repDr("packing")) Then
                     Head = Mid(repDr("packing"), 1, 5)
@@ -265,6 +269,7 @@ Partial Public Class StockStatusForm
                 brushnow = New SolidBrush(Color.Black)
                 pointnow = New Point(colnextX + 180, strleft)
                 e.Graphics.DrawString(Head, fontcomp, brushnow, pointnow)
+                brushnow.Dispose()
 
                 ' With DeciStock = 3 the pattern is "0.000", so 12.5 prints as "12.500". Val gives
                 ' 0 for non-numeric text.
@@ -273,6 +278,7 @@ Partial Public Class StockStatusForm
                 brushnow = New SolidBrush(Color.Black)
                 pointnow = New Point(colnextX + 200 + (70 - sizeis.Width), strleft)
                 e.Graphics.DrawString(Head, fontcomp, brushnow, pointnow)
+                brushnow.Dispose()
 
                 If Not IsDBNull(repDr("unit")) Then
                     Head = Mid(repDr("unit"), 1, 3)
@@ -283,6 +289,8 @@ Partial Public Class StockStatusForm
                 brushnow = New SolidBrush(Color.Black)
                 pointnow = New Point(colnextX + 270, strleft)
                 e.Graphics.DrawString(Head, fontcomp, brushnow, pointnow)
+                brushnow.Dispose()
+                fontcomp.Dispose()
 
 
             ElseIf repDr("indexon") = "line" Then
