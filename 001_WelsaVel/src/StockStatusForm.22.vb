@@ -77,7 +77,7 @@ Partial Public Class StockStatusForm
             rcntn = 1
             ' A myLoadList ending in "batch" makes the opening balance batch-specific.
             If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
-                totOp = GetOpening(DGV.Item("code", e).Value, DGV.Item("batch", e).Value & "", repDateFrom)
+                totOp = GetOpening(DGV.Item("code", e).Value, DGV.Item("batchno", e).Value & "", repDateFrom)
             Else
                 totOp = GetOpening(DGV.Item("code", e).Value, "", repDateFrom)
             End If
@@ -98,21 +98,41 @@ Partial Public Class StockStatusForm
 
             Scon = New OleDb.OleDbConnection
             Scon.ConnectionString = connectionString
+            Try
             Scon.Open()
             Scmd = New OleDb.OleDbCommand
             Scmd.Connection = Scon
-            ' OleDb ignores the parameter names and binds by position, so the three AddWithValue
-            ' calls must stay in the order code, date from, date to.
-            Scmd.CommandText = "select d.date,d.vcn,d.code,d.codep,d.qty,d.free,d.rate,d.batch,d.flag,l.lname,l.city from dis as d,ledgername as l where d.code=? and d.date>=? and d.date<=? and l.id=d.codep and d.mfritem<>'CANCEL' and d.mfritem<>'DELETE' AND d.flg<>'X' and d.flg<>'V'  order by year(d.date),month(d.date),day(d.date)"
+            ' OleDb ignores the parameter names and binds by position, so the AddWithValue
+            ' calls must stay in the order code, date from, date to, then batch and store.
+            Dim bt As String = String.Empty
+            If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
+                bt = DGV.Item("batchno", e).Value & ""
+            End If
+            Scmd.CommandText = "select d.date,d.vcn,d.code,d.codep,d.qty,d.free,d.rate,d.batch,d.flag,l.lname,l.city from dis as d,ledgername as l where d.code=? and d.date>=? and d.date<=? and l.id=d.codep and d.mfritem<>'CANCEL' and d.mfritem<>'DELETE' AND d.flg<>'X' and d.flg<>'V' "
+            If bt.Length > 0 Then
+                Scmd.CommandText &= " and d.batch=? "
+            End If
+            If myStore <> Nothing AndAlso myStore <> "Z" Then
+                Scmd.CommandText &= " and d.godwon=? "
+            End If
+            Scmd.CommandText &= " order by year(d.date),month(d.date),day(d.date)"
 
             ' CDbl throws if the grid code is not numeric.
             Scmd.Parameters.AddWithValue("@code", CDbl(DGV.Item("code", e).Value))
             Scmd.Parameters.AddWithValue("@datefrom", repDateFrom)
             Scmd.Parameters.AddWithValue("@dateto", repDateTo)
+            If bt.Length > 0 Then
+                Scmd.Parameters.AddWithValue("@batch", bt)
+            End If
+            If myStore <> Nothing AndAlso myStore <> "Z" Then
+                Scmd.Parameters.AddWithValue("@store", myStore)
+            End If
             _Da = New OleDb.OleDbDataAdapter(Scmd)
             _Ds = New DataSet
             _Da.Fill(_Ds, "dis")
-            Scon.Close()
+            Finally
+                Scon.Close()
+            End Try
 
             Dim q, f, v As Double
             Dim iq, If1, iv As Double
@@ -176,10 +196,12 @@ Partial Public Class StockStatusForm
                     repDt.Rows(repDt.Rows.Count - 1)("batch") = dc("batch")
                     rcntn += 1
                 Next
+            End If
 
+                rcntn += 2
                 ' In SEPARATE mode each item is paged on its own. rcntn counts the item row, the
-                ' opening row and the entries, but not the line and total rows. An item with no
-                ' entries in the range adds no page here.
+                ' opening row, the entries and the line and total rows. An item with no
+                ' entries in the range still adds a page here.
                 If cmbPrint.Text = "SEPARATE" Then
                     ' Exactly 30 rows goes to the else branch, where 30 / 30 = 1 page.
                     If rcntn < RowPerPage Then
@@ -195,8 +217,6 @@ Partial Public Class StockStatusForm
                         TotalPage = TotalPage + bcnt
                     End If
                 End If
-
-            End If
 
 
             repDt.Rows.Add()
@@ -293,19 +313,20 @@ Partial Public Class StockStatusForm
         If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
             ' The code value is concatenated into the SQL, and only the batch is passed as a
             ' parameter.
-            _qry = "select " & op & " AS op from probat WHERE code=" & code & " and batch=? "
+            _qry = "select " & op & " AS op from probat WHERE code=" & code & " and batchno=? "
         Else
             _qry = "select " & op & " AS op from items WHERE code=" & code
         End If
         Dim _oCon As New OleDb.OleDbConnection
         _oCon.ConnectionString = connectionString
+        Dim _Ds As New DataSet
+        Try
         _oCon.Open()
         Dim _da As OleDb.OleDbDataAdapter
         _da = New OleDb.OleDbDataAdapter(_qry, _oCon)
         If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
             _da.SelectCommand.Parameters.AddWithValue("@batch", batch)
         End If
-        Dim _Ds As New DataSet
         _da.Fill(_Ds, "dis")
         If _Ds.Tables("dis").Rows.Count > 0 Then
             ' A missing row leaves the opening at 0, and a null column becomes 0 through Val.
@@ -316,7 +337,7 @@ Partial Public Class StockStatusForm
         ' which uses >=, and are not counted twice.
         _qry = "select d.qty,d.free,d.flag from dis as d WHERE d.code=" & code & " AND d.Date<? and mfritem<>'CANCEL' and mfritem<>'DELETE' AND flg<>'X' and flg<>'V' "
         If batch.Length > 0 Then
-            _qry = _qry & " and d.batchno=? "
+            _qry = _qry & " and d.batch=? "
         End If
         If myStore <> Nothing Then
             If myStore <> "Z" Then
@@ -341,7 +362,9 @@ Partial Public Class StockStatusForm
         Dim da1 As New OleDb.OleDbDataAdapter(cmd)
         _Ds = New DataSet
         da1.Fill(_Ds, "dis")
-        _oCon.Close()
+        Finally
+            _oCon.Close()
+        End Try
 
         For Each dc As DataRow In _Ds.Tables("dis").Rows
             If dc("flag") = "5" Then
