@@ -225,6 +225,14 @@ Partial Public Class StockStatusForm
             ' Any failure during the export shows the full exception text, stack trace included,
             ' to the user.
             MsgBox(ex.ToString)
+            Try
+                If excelWorkBook IsNot Nothing Then excelWorkBook.Close(False)
+                excelApp.Quit()
+            Catch
+            End Try
+            If excelWorkSheet IsNot Nothing Then releaseObject(excelWorkSheet)
+            If excelWorkBook IsNot Nothing Then releaseObject(excelWorkBook)
+            releaseObject(excelApp)
         Finally
             ' These assignments only drop the local references; the Excel process itself is not
             ' closed here.
