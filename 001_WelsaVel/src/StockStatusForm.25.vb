@@ -57,7 +57,7 @@ Partial Public Class StockStatusForm
             ' When the loaded list ends in "batch", opening stock is taken per batch rather than
             ' for the whole item.
             If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
-                Opening = GetOpening(DGV.Item("code", i).Value, DGV.Item("batch", i).Value & "", repDateFrom)
+                Opening = GetOpening(DGV.Item("code", i).Value, DGV.Item("batchno", i).Value & "", repDateFrom)
             Else
                 Opening = GetOpening(DGV.Item("code", i).Value, "", repDateFrom)
             End If
@@ -75,25 +75,34 @@ Partial Public Class StockStatusForm
                 End If
             End If
 
+            ' A batch-wise list takes only the grid row's batch, as its opening does.
+            Dim bt As String = String.Empty
+            If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then bt = DGV.Item("batchno", i).Value & ""
+            If bt.Length > 0 Then strQuery = strQuery & " and batch=? "
+
             strQuery = strQuery & " group by flag "
             Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
+            Dim Ds As New DataSet
+            Try
             cn.Open()
             Dim Cmd As New OleDbCommand
             Cmd.Connection = cn
             Cmd.CommandText = strQuery
             ' OLE DB binds "?" by position, so parameters must be added in the same order as the
-            ' placeholders: code, from date, to date, then store.
+            ' placeholders: code, from date, to date, then store, then batch.
             Cmd.Parameters.AddWithValue("@code", CDbl(DGV.Item("code", i).Value))
             Cmd.Parameters.AddWithValue("@df", Convert.ToDateTime(txtRepDateFrom.Text))
             Cmd.Parameters.AddWithValue("@dt", Convert.ToDateTime(txtRepDateTo.Text))
             If byStore Then
                 Cmd.Parameters.AddWithValue("@store", myStore)
             End If
+            If bt.Length > 0 Then Cmd.Parameters.AddWithValue("@batch", bt)
             Dim Da As New OleDbDataAdapter(Cmd)
-            Dim Ds As New DataSet
             Da.Fill(Ds, "dis")
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
             repDt.Rows.Add()
             repDt.Rows(repDt.Rows.Count - 1)("indexon") = "item"
             repDt.Rows(repDt.Rows.Count - 1)("sno") = ser
@@ -118,9 +127,9 @@ Partial Public Class StockStatusForm
                         recF = recF + Val(r("fr"))
                         recV = recV + Val(r("amount"))
                     Else
-                        repDt.Rows(repDt.Rows.Count - 1)("isuQ") = Val(r("qt")) + Val(r("fr"))
-                        repDt.Rows(repDt.Rows.Count - 1)("isuF") = r("fr")
-                        repDt.Rows(repDt.Rows.Count - 1)("isuV") = r("amount")
+                        repDt.Rows(repDt.Rows.Count - 1)("isuQ") = isuQ + Val(r("qt")) + Val(r("fr"))
+                        repDt.Rows(repDt.Rows.Count - 1)("isuF") = isuF + Val(r("fr"))
+                        repDt.Rows(repDt.Rows.Count - 1)("isuV") = isuV + Val(r("amount"))
 
                         isuQ = isuQ + Val(r("qt")) + Val(r("fr"))
                         isuF = isuF + Val(r("fr"))
