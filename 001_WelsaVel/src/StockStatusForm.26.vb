@@ -193,6 +193,7 @@ Partial Public Class StockStatusForm
             repDr = repDt.Rows(intCount - 1)
 
             ' Reset for each row because the excise column below switches to a 7-point font.
+            strFont.Dispose()
             strFont = New Font("Arial", 9, FontStyle.Regular)
 
             strll = strll + 1
@@ -204,6 +205,7 @@ Partial Public Class StockStatusForm
                 Dim r As New RectangleF(50.0F, (startY - 3), 750.0F, 18.0F)
                 Dim b As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                 e.Graphics.FillRectangle(b, r)
+                b.Dispose()
             End If
 
             ''Print Desc. No.
@@ -212,6 +214,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(50 + (50 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             ' With Itmcode "A" the name and bill name share the description area, cut to 12 and 14
             ' characters. Otherwise only the bill name is shown, cut to 25. Mid returns shorter
@@ -223,12 +226,14 @@ Partial Public Class StockStatusForm
                 SolidBrush = New SolidBrush(Color.Black)
                 strPoint = New Point(120, startY)
                 e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+                SolidBrush.Dispose()
 
                 j = Mid(repDr("billname") & "", 1, 14)
                 tsize = New SizeF(e.Graphics.MeasureString(j, strFont))
                 SolidBrush = New SolidBrush(Color.Black)
                 strPoint = New Point(220, startY)
                 e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+                SolidBrush.Dispose()
             Else
                 ''Print Descript
                 j = Mid(repDr("billname") & "", 1, 25)
@@ -236,10 +241,12 @@ Partial Public Class StockStatusForm
                 SolidBrush = New SolidBrush(Color.Black)
                 strPoint = New Point(120, startY)
                 e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+                SolidBrush.Dispose()
             End If
 
             'PRINT Terminal Heath Enable
             If Setting.Excise = "Y" Then
+                strFont.Dispose()
                 strFont = New Font("Arial", 7, FontStyle.Regular)
 
                 j = repDr("terHed") & ""
@@ -247,8 +254,10 @@ Partial Public Class StockStatusForm
                 SolidBrush = New SolidBrush(Color.Black)
                 strPoint = New Point(350, startY)
                 e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+                SolidBrush.Dispose()
 
                 ' Restores the 9-point font for the quantity and value columns that follow.
+                strFont.Dispose()
                 strFont = New Font("Arial", 9, FontStyle.Regular)
             Else
                 'PRINT Pack Size Enable
@@ -257,6 +266,7 @@ Partial Public Class StockStatusForm
                 SolidBrush = New SolidBrush(Color.Black)
                 strPoint = New Point(350, startY)
                 e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+                SolidBrush.Dispose()
             End If
 
             ''OPENING STOCK
@@ -271,6 +281,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(400 + (80 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             '''''Quantity AMOUNT
             If Val(repDr("opeV") & "") <> 0 Then
@@ -283,6 +294,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(485 + (90 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             If Val(repDr("recQ") & "") <> 0 Then
                 j = Format(Val(repDr("recQ") & ""), "0." & New String("0", Setting.DeciStock))
@@ -294,6 +306,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(580 + (80 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             ''''Received AMOUNT
             If Val(repDr("recV") & "") <> 0 Then
@@ -306,6 +319,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(665 + (90 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             If Val(repDr("isuQ") & "") <> 0 Then
                 j = Format(Val(repDr("isuQ") & ""), "0." & New String("0", Setting.DeciStock))
@@ -317,6 +331,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(760 + (80 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             If Val(repDr("isuV") & "") <> 0 Then
                 j = Format(Val(repDr("isuV") & ""), "0." & New String("0", Setting.DeciStock))
@@ -328,6 +343,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(845 + (90 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             ''CLOSING STOCK
             If Val(repDr("clsQ") & "") <> 0 Then
@@ -340,6 +356,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(935 + (80 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             ''Total CLOSING AMOUNT
             If Val(repDr("clsV") & "") <> 0 Then
@@ -352,6 +369,7 @@ Partial Public Class StockStatusForm
             SolidBrush = New SolidBrush(Color.Black)
             strPoint = New Point(1020 + (90 - tsize.Width), startY)
             e.Graphics.DrawString(j, strFont, SolidBrush, strPoint)
+            SolidBrush.Dispose()
 
             ''Value Assignment Tot. Summary....
 
@@ -370,6 +388,8 @@ Partial Public Class StockStatusForm
                 Exit For
             End If
         Next
+        strFont.Dispose()
+        prFont.Dispose()
 
         ' Which footer is drawn depends only on curPage against TotalPage, not on whether rows
         ' remain, so TotalPage must equal the number of pages the rows need. Example: 45 rows with
@@ -620,6 +640,11 @@ Partial Public Class StockStatusForm
 
             e.HasMorePages = False
         End If
+
+        Pen.Dispose()
+        strFont.Dispose()
+        prFont.Dispose()
+        SolidBrush.Dispose()
 
     End Sub
 
