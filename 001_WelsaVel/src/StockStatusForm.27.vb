@@ -119,12 +119,16 @@ Partial Public Class StockStatusForm
             sheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, sheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
 
+            If Setting.Itmcode = "A" Then
             col = col + 1
             sheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, sheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.Ledger, Color.Blue, Color.Silver, 2)
+            End If
+            If Setting.Excise = "Y" Then
             col = col + 1
             sheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, sheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
+            End If
             col = col + 1
             sheet.Cells(row, col).Value = ""
             SharedExport.FormatRow(row, col, sheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
@@ -234,6 +238,13 @@ Partial Public Class StockStatusForm
             releaseObject(book)
             releaseObject(sheet)
         Catch ex As Exception
+            If Not Obj.Visible Then
+                Obj.DisplayAlerts = False
+                Obj.Quit()
+                releaseObject(sheet)
+                releaseObject(book)
+                releaseObject(Obj)
+            End If
             ' Any failure, including one partway through the rows, is only shown to the user and
             ' not rethrown, so callers cannot tell that the export failed.
             MsgBox(ex.ToString)
