@@ -44,6 +44,10 @@ Public Class SelectionListTemproryForm
     ''' </summary>
     Dim dt As New DataTable
     Dim CityList As String = String.Empty
+    ''' <summary>
+    ''' The rows ticked in multiselect mode, kept while the search refilters the grid.
+    ''' </summary>
+    Dim checkedRows As New List(Of DataRow)
 
     Public Sub New()
         InitializeComponent()
@@ -166,7 +170,7 @@ Public Class SelectionListTemproryForm
                         End If
 
                     End If
-                    Dim cn As New OleDbConnection
+                    Using cn As New OleDbConnection
                     cn.ConnectionString = connectionString
                     cn.Open()
                     ' Order by is added last, after any group by.
@@ -174,6 +178,7 @@ Public Class SelectionListTemproryForm
                     Dim da As New OleDbDataAdapter(sql, cn)
                     da.Fill(dt)
                     cn.Close()
+                    End Using
                 Else
                     ' An empty table name shows the shared dtStates itself, not a copy.
                     dt = dtStates
@@ -204,9 +209,10 @@ Public Class SelectionListTemproryForm
                 Next
                 DGV.RowTemplate.Height = 28
                 If meLoadAs = "multiselect" Then
-                    ' The check column is unbound, so ticks live only in the grid rows and never
-                    ' in dt. It is added after the bound columns, so grid indices 0 to 3 still
-                    ' refer to dt's first four columns.
+                    ' The check column is unbound, so ticks live in the grid rows and never in dt
+                    ' (checkedRows keeps them while the search refilters the grid). It is added
+                    ' after the bound columns, so grid indices 0 to 3 still refer to dt's first
+                    ' four columns.
                     Dim column As DataGridViewColumn = New DataGridViewCheckBoxColumn()
                     column.Name = "check"
                     DGV.Columns.Add(column)
@@ -788,7 +794,9 @@ Public Class SelectionListTemproryForm
                 ' cannot end the literal. myFieldName is used without brackets, so it must be a
                 ' plain column name.
                 Dim dv As New DataView(dt, "(" & myFieldName & " like '%" & Replace(Replace(UCase(lblSearch.Text), "*", "[*]"), "'", "''") & "%')", myFieldName, DataViewRowState.CurrentRows)
+                If meLoadAs = "multiselect" Then SaveChecks()
                 DGV.DataSource = dv
+                If meLoadAs = "multiselect" Then RestoreChecks()
                 ' On no match a message is shown that returns focus to the grid. The last
                 ' character is dropped, and the next key refilters from the shortened text.
                 If DGV.Rows.Count = 0 Then
@@ -882,6 +890,25 @@ Public Class SelectionListTemproryForm
         Return "'" & Convert.ToString(value).Replace("'", "''") & "'"
     End Function
 
+    Private Sub SaveChecks()
+        For Each r As DataGridViewRow In DGV.Rows
+            Dim drv As DataRowView = TryCast(r.DataBoundItem, DataRowView)
+            If drv Is Nothing Then Continue For
+            If r.Cells("check").Value = True Then
+                If Not checkedRows.Contains(drv.Row) Then checkedRows.Add(drv.Row)
+            Else
+                checkedRows.Remove(drv.Row)
+            End If
+        Next
+    End Sub
+
+    Private Sub RestoreChecks()
+        For Each r As DataGridViewRow In DGV.Rows
+            Dim drv As DataRowView = TryCast(r.DataBoundItem, DataRowView)
+            If drv IsNot Nothing AndAlso checkedRows.Contains(drv.Row) Then r.Cells("check").Value = True
+        Next
+    End Sub
+
     ''' <summary>
     ''' Refilters the grid from the search text, using the same filter as typing.
     ''' </summary>
@@ -895,6 +922,12 @@ Public Class SelectionListTemproryForm
     ''' 'AGRA','DELHI'.
     ''' </summary>
     Private Sub selectStation()
+        ' Rows ticked before a search that now hides them are shown and ticked again first.
+        SaveChecks()
+        If checkedRows.Count > 0 Then
+            DGV.DataSource = New DataView(dt, "", myFieldName, DataViewRowState.CurrentRows)
+            RestoreChecks()
+        End If
         Dim DtDoctPat As New DataTable
         ' The first row is always the fixed SUSPENCE A/C entry. Ticked values add rows only when
         ' the opener is DoctorReportForm, and then the query must return a gene2 column.
