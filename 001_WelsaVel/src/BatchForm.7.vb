@@ -15,9 +15,8 @@ Partial Class Batchform
         Const bth As String = "batchno"
 
         ' These are KeyChar codes, not Keys values. 4, 12, 16 and 20 are the control characters
-        ' from Ctrl+D, Ctrl+L, Ctrl+P and Ctrl+T, and 113 and 114 are lowercase "q" and "r", so
-        ' those letters never reach the search text.
-        If mykey <> Keys.Enter And mykey <> 27 And mykey <> 113 And mykey <> 114 And mykey <> 9 _
+        ' from Ctrl+D, Ctrl+L, Ctrl+P and Ctrl+T.
+        If mykey <> Keys.Enter And mykey <> 27 And mykey <> 9 _
       And mykey <> 16 And mykey <> 4 And mykey <> 12 And mykey <> 20 Then
 
 

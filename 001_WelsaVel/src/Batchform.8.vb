@@ -86,13 +86,20 @@ Partial Friend Class Batchform
         End If
     End Sub
     Private Sub btnAccept_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAccept.Click
+        ' The masked date text may be incomplete or not a valid date; nothing is opened in that case.
+        Dim fromDate As DateTime
+        Dim toDate As DateTime
+        If Not DateTime.TryParse(txtDateFrom.Text, fromDate) OrElse Not DateTime.TryParse(txtDateTo.Text, toDate) Then
+            MsgBox("Invalid date")
+            Exit Sub
+        End If
         ' The index is advanced first, so each ledger opens in a new slot of
         ' newSingleItemLedgerForm.
         silIndex = silIndex + 1
 
         newSingleItemLedgerForm(silIndex) = New SingleItemLedgerForm
-        newSingleItemLedgerForm(silIndex).myFromDate = Convert.ToDateTime(txtDateFrom.Text)
-        newSingleItemLedgerForm(silIndex).myToDate = Convert.ToDateTime(txtDateTo.Text)
+        newSingleItemLedgerForm(silIndex).myFromDate = fromDate
+        newSingleItemLedgerForm(silIndex).myToDate = toDate
         newSingleItemLedgerForm(silIndex).myStore = myStore
         newSingleItemLedgerForm(silIndex).myStoreName = myStoreName
 
@@ -379,6 +386,9 @@ Partial Friend Class Batchform
             End If
         End If
         If KeyCode = 0 Then e.Handled = True
+    End Sub
+    Private Sub txtStock_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStock.KeyPress
+        If Not Char.IsDigit(e.KeyChar) And e.KeyChar <> "."c And Not Char.IsControl(e.KeyChar) Then e.Handled = True
     End Sub
     Private Sub AllText_Leave(ByVal Sender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtArate.Leave, txtBrate.Leave, txtCrate.Leave, txtDrate.Leave, txtErate.Leave, txtFrate.Leave, txtGrate.Leave, txtHrate.Leave, txtIrate.Leave, txtMRP.Leave, txtPurRate.Leave, txtCost.Leave, txtSaleQty.Leave
         Sender.BackColor = Color.Cornsilk

@@ -11,9 +11,8 @@ Partial Public Class ComplainListForm
         'shift hold - 16
         If kce = 38 Or kce = 40 Or kce = 34 Or kce = 33 Or (myDt.Rows.Count > 0 And lblSearch.Text.Length = 0 And kce = 32) Or (myDt.Rows.Count > 0 And kce = 42) Or (myDt.Rows.Count > 0 And kce = 45) Or (myDt.Rows.Count > 0 And kce = 43) Or (myDt.Rows.Count > 0 And kce = 47) Or myDt.Rows.Count = 0 Or kce = 16 Or (meLoadFrom = "mainform" And kce = 22) Then
         Else
-            ' Once the search branch is entered, Enter, Esc and character codes 113 and 114 leave
-            ' the search text untouched.
-            If kce <> 13 And kce <> 27 And kce <> 113 And kce <> 114 Then 'enter /arrows/esc  TO BE EXCLUDED 
+            ' Once the search branch is entered, Enter and Esc leave the search text untouched.
+            If kce <> 13 And kce <> 27 Then 'enter /arrows/esc  TO BE EXCLUDED 
                 If kce = 8 Then 'remove a letter
                     mylen = Len(lblSearch.Text)
                     If mylen > 0 Then

@@ -26,8 +26,8 @@ Partial Public Class CrmCustomerListForm
         If KeyAsc = 16 Then GoTo L4
         If meLoadFrom = "mainform" And KeyAsc = 22 Then GoTo L4
 
-        ' Enter, Esc, 113 and 114 neither change the search nor act on checks.
-        If KeyAsc = 13 Or KeyAsc = 27 Or KeyAsc = 113 Or KeyAsc = 114 Then GoTo L3
+        ' Enter and Esc neither change the search nor act on checks.
+        If KeyAsc = 13 Or KeyAsc = 27 Then GoTo L3
 
         If KeyAsc = 8 Then
             Dim lens As Integer = Len(lblSearch.Text)

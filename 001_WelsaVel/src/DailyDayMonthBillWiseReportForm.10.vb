@@ -13,7 +13,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim Ypos1 As Double
 
         Dim drawPen As Pen
-        Dim drawBrush As SolidBrush
+        Dim drawBrush As Brush
         Dim drawLine As Point
         Dim drawLine1 As Point
 
@@ -29,10 +29,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             nos = "Page : " & curPage & " of " & TotalPage
             drawFont = New Font("Courier New", 10, FontStyle.Regular)
             drawSize = New SizeF(e.Graphics.MeasureString(nos, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             ' Right-aligned so the text ends at x = 800, the right end of the ruled lines.
             drawPoint = New Point(50 + (750 - drawSize.Width), 10)
             e.Graphics.DrawString(nos, drawFont, drawBrush, drawPoint)
+            drawFont.Dispose()
         End If
 
         yPos = 30
@@ -40,39 +41,41 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ''Company Name
         drawFont = New Font("Times New Roman", 24, FontStyle.Bold)
         drawSize = New SizeF(e.Graphics.MeasureString(compname, drawFont))
-        drawBrush = New SolidBrush(Color.Blue)
+        drawBrush = Brushes.Blue
         ' Centred in an 800-wide band starting at x = 50.
         drawPoint = New Point(50 + (800 - drawSize.Width) / 2, yPos)
         e.Graphics.DrawString(compname, drawFont, drawBrush, drawPoint)
 
         ''ADDRESS
+        drawFont.Dispose()
         drawFont = New Font("Arial", 10, FontStyle.Regular)
         yPos = yPos + 40
         drawSize = New SizeF(e.Graphics.MeasureString(companyadd, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - drawSize.Width) / 2, yPos)
         e.Graphics.DrawString(companyadd, drawFont, drawBrush, drawPoint)
 
         ''ADDRESS1
         yPos = yPos + 20
         drawSize = New SizeF(e.Graphics.MeasureString(companyAdd1, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - drawSize.Width) / 2, yPos)
         e.Graphics.DrawString(companyAdd1, drawFont, drawBrush, drawPoint)
 
         '' PHONE NO
         yPos = yPos + 20
         drawSize = New SizeF(e.Graphics.MeasureString(compphon, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - drawSize.Width) / 2, yPos)
         e.Graphics.DrawString(compphon, drawFont, drawBrush, drawPoint)
 
         ''Report Heading 1
         yPos = yPos + 20
         reportFilterString = repFormat
+        drawFont.Dispose()
         drawFont = New Font("Courier New", 14, FontStyle.Bold)
         drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - drawSize.Width) / 2, yPos)
         e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
@@ -91,9 +94,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             tillRow = tillRow + 1
             yPos = yPos + 18
             reportFilterString = "Period         : " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+            drawFont.Dispose()
             drawFont = New Font("Courier New", 10, FontStyle.Regular)
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
@@ -117,9 +121,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 ' pos lives in a field so the next page continues from the first character not yet
                 ' printed.
                 pos = i + lng * lenOfNo
-                ' A full page of invoice numbers ends the page here with no item area. The next
-                ' call redraws the header and resumes the list.
-                If tillRow >= RowPerPage Then
+                ' A full page of invoice numbers, with numbers still to come, ends the page here
+                ' with no item area. The next call redraws the header and resumes the list.
+                If tillRow >= RowPerPage And pos < Len(noStringPrint) Then
                     curPage = curPage + 1
                     yPos = yPos + 25
                     drawLine = New Point(50, yPos)
@@ -128,13 +132,16 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
                     ''PAGE NO
                     yPos = yPos + 10
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 10, FontStyle.Regular)
                     reportFilterString = "Continue on Page " & curPage
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50 + (750 - drawSize.Width), yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                     e.HasMorePages = True
+                    drawFont.Dispose()
+                    drawPen.Dispose()
                     Return
                 End If
             Next
@@ -149,6 +156,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Rows already used by the invoice block, which shortens both item columns on this
             ' page.
             startRow = tillRow
+            drawPen.Dispose()
         End If
 
         ''LINE
@@ -162,15 +170,16 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         ''San Item Heading
         yPos = yPos + 5
+        drawFont.Dispose()
         drawFont = New Font("Arial", 8, FontStyle.Bold)
         reportFilterString = "QUANTITY"
         drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (60 - drawSize.Width), yPos)
         e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         reportFilterString = "ITEM DESCRIPTION"
         drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(120, yPos)
         e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         ' With batches on, M.R.P. ends at 360 to leave room for the batch column at 365. Otherwise
@@ -178,49 +187,50 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         If Setting.Askbatch = "Y" Then
             reportFilterString = "M.R.P."
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(290 + (70 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
             reportFilterString = UCase(Setting.BatchHeading)
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(365, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         Else
             reportFilterString = "M.R.P."
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(340 + (80 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         End If
+        drawFont.Dispose()
         drawFont = New Font("Arial", 8, FontStyle.Bold)
         reportFilterString = "QUANTITY"
         drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(430 + (60 - drawSize.Width), yPos)
         e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
         reportFilterString = "ITEM DESCRIPTION"
         drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(500, yPos)
         e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
         If Setting.Askbatch = "Y" Then
             reportFilterString = "M.R.P."
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(665 + (70 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
             reportFilterString = UCase(Setting.BatchHeading)
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(735, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         Else
             reportFilterString = "M.R.P."
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(715 + (80 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         End If
@@ -240,6 +250,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         For rowCount = curRow To repDt.Rows.Count
             repDr = repDt.Rows(rowCount - 1)
 
+            drawFont.Dispose()
             drawFont = New Font("Arial", 8, FontStyle.Regular)
             tillRow = tillRow + 1
             If startCol = 1 Then
@@ -247,7 +258,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 yPos = yPos + 18
                 reportFilterString = repDr("qty")
                 drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                drawBrush = New SolidBrush(Color.Black)
+                drawBrush = Brushes.Black
                 drawPoint = New Point(50 + (60 - drawSize.Width), yPos)
                 e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 ' With Askbatch "A" the first 12 characters of name come before the bill name,
@@ -255,36 +266,36 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 If Setting.Askbatch = "A" Then
                     reportFilterString = Mid(repDr("name") & "", 1, 12)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(120, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                     reportFilterString = Mid(repDr("billname"), 1, 20)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(170, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 Else
                     reportFilterString = Mid(repDr("billname"), 1, 20)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(120, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 End If
                 If Setting.Askbatch = "Y" Then
                     reportFilterString = Format(repDr("mrp"), "0." & New String("0", Setting.Deci))
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(290 + (70 - drawSize.Width), yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                     reportFilterString = Mid(repDr("batch") & "", 1, 8)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(365, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 Else
                     reportFilterString = Format(repDr("mrp"), "0." & New String("0", Setting.Deci))
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(340 + (80 - drawSize.Width), yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 End If
@@ -293,42 +304,42 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 yPos = yPos + 18
                 reportFilterString = repDr("qty")
                 drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                drawBrush = New SolidBrush(Color.Black)
+                drawBrush = Brushes.Black
                 drawPoint = New Point(430 + (60 - drawSize.Width), yPos)
                 e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 If Setting.Askbatch = "A" Then
                     reportFilterString = Mid(repDr("name") & "", 1, 12)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(500, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                     reportFilterString = Mid(repDr("billname"), 1, 20)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(550, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 Else
                     reportFilterString = Mid(repDr("billname"), 1, 20)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(500, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 End If
                 If Setting.Askbatch = "Y" Then
                     reportFilterString = Format(repDr("mrp"), "0." & New String("0", Setting.Deci))
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(665 + (70 - drawSize.Width), yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                     reportFilterString = Mid(repDr("batch") & "", 1, 8)
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(735, yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 Else
                     reportFilterString = Format(repDr("mrp"), "0." & New String("0", Setting.Deci))
                     drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(715 + (80 - drawSize.Width), yPos)
                     e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
                 End If
@@ -382,37 +393,39 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             e.HasMorePages = True
             curPage = curPage + 1
             yPos = yPos + 10
+            drawFont.Dispose()
             drawFont = New Font("Arial", 10, FontStyle.Regular)
             reportFilterString = "Continue on Page " & curPage
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50 + (750 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         Else
+            drawFont.Dispose()
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
             yPos = yPos + 5
             reportFilterString = "Total Item : "
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
             ' Counts print rounded to whole numbers.
             reportFilterString = Format(countItem, "0")
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(170, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
             reportFilterString = "Total Qty : "
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(250, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
             reportFilterString = Format(countQty, "0")
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(350, yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
@@ -424,10 +437,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
             ''End OF DOCUMENT
             yPos = yPos + 1
+            drawFont.Dispose()
             drawFont = New Font("Arial", 7, FontStyle.Regular)
             reportFilterString = "**** End of document ****"
             drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50 + (750 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
@@ -441,13 +455,15 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     reportFilterString = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
-                drawBrush = New SolidBrush(Color.Black)
+                drawBrush = Brushes.Black
                 drawPoint = New Point(50, yPos)
                 e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
 
             End If
             e.HasMorePages = False
         End If
+        drawFont.Dispose()
+        drawPen.Dispose()
 
     End Sub
 End Class

@@ -134,6 +134,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim conn As New OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = conn
         cmd.CommandText = sql
@@ -383,7 +384,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     End If
                 End If
             End If
-        Next : conn.Close() : TotalPage = repDt.Rows.Count / RowPerPage
+        Next
+        Finally
+            conn.Close()
+        End Try
+        TotalPage = repDt.Rows.Count / RowPerPage
         If TotalPage * RowPerPage < repDt.Rows.Count Then
             TotalPage += 1
         End If

@@ -134,6 +134,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim mConn As New OleDbConnection
         mConn.ConnectionString = connectionString
         mConn.Open()
+        Try
 
         Dim mCmd As New OleDbCommand
         mCmd.Connection = mConn
@@ -316,7 +317,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             End If
         Next
 
-        mConn.Close()
+        Finally
+            mConn.Close()
+        End Try
 
         ' Assigning a Double to an Integer rounds it. For example, 100 rows / 45 = 2.22 gives 2,
         ' and the next line raises it to 3. 70 / 45 = 1.56 already rounds up to 2.

@@ -19,7 +19,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
 
         Dim Pen As Pen
-        Dim Brush As SolidBrush
+        Dim Brush As Brush
         Dim Point As Point
         Dim Font1 As Font
         Dim Size1 As SizeF
@@ -36,44 +36,47 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             Str = "Page : " & curPage & " of " & TotalPage
             Font1 = New Font("Courier New", 10, FontStyle.Regular)
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             ' Right-aligns the text to x = 800 (50 + 750). For example, a width of 100 gives x =
             ' 700.
             Point = New Point(50 + (750 - Size1.Width), 10)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
+            Font1.Dispose()
         End If
 
         Sp = 30
 
         Font1 = New Font("Times New Roman", 24, FontStyle.Bold)
         Size1 = e.Graphics.MeasureString(CompanyModule.compname, Font1)
-        Brush = New SolidBrush(Color.Blue)
+        Brush = Brushes.Blue
         ' Centres the text in an 800-wide band starting at x = 50. For example, a width of 300
         ' gives x = 50 + 250 = 300.
         Point = New Point(50 + (800 - Size1.Width) / 2, Sp)
         e.Graphics.DrawString(CompanyModule.compname, Font1, Brush, Point)
 
+        Font1.Dispose()
         Font1 = New Font("Arial", 10, FontStyle.Regular)
 
         Sp = Sp + 40
         Size1 = e.Graphics.MeasureString(CompanyModule.companyadd, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(50 + (800 - Size1.Width) / 2, Sp)
         e.Graphics.DrawString(CompanyModule.companyadd, Font1, Brush, Point)
 
         Sp = Sp + 20
         Size1 = e.Graphics.MeasureString(CompanyModule.companyAdd1, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(50 + (800 - Size1.Width) / 2, Sp)
         e.Graphics.DrawString(CompanyModule.companyAdd1, Font1, Brush, Point)
 
         Sp = Sp + 20
         Size1 = e.Graphics.MeasureString(CompanyModule.compphon, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(50 + (800 - Size1.Width) / 2, Sp)
         e.Graphics.DrawString(CompanyModule.compphon, Font1, Brush, Point)
 
 
+        Font1.Dispose()
         Font1 = New Font("Courier New", 12, FontStyle.Regular)
 
         Sp = Sp + 30
@@ -83,9 +86,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Else
             Str = "DAY PURCHASE SUMMARY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
         End If
+        Font1.Dispose()
         Font1 = New Font("Courier New", 14, FontStyle.Bold)
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(50 + (800 - Size1.Width) / 2, Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -99,10 +103,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
 
         Sp = Sp + 10
+        Font1.Dispose()
         Font1 = New Font("Courier New", 10, FontStyle.Bold)
         Str = "<-------- CASH -------->"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         ' The CASH and CREDIT captions sit over the three cash columns (260 to 465) and the three
         ' credit columns (465 to 680).
         Point = New Point(260, Sp)
@@ -110,29 +115,30 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         Str = "<------- CREDIT ------->"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(470, Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Sp = Sp + 15
+        Font1.Dispose()
         Font1 = New Font("Courier New", 10, FontStyle.Bold)
 
         'Date, challan, cashSale, cashReturns, cashTotal, creditSale, creditReturns, CreditTotals,items 
         Str = "DATE"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(50, Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "NUMBER"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(98, Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "SALE"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         ' Amount headers and values right-align to a fixed edge, x = left + (width - text width).
         ' SALE ends at 330, S/R at 395, TOTAL at 465, then 540, 605, 680 and 760 for the credit
         ' and combined columns.
@@ -141,43 +147,43 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         Str = "S/R"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(330 + (65 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "TOTAL"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(395 + (70 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "SALE"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(465 + (75 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "S/R"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(540 + (65 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "TOTAL"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(605 + (75 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "TOTAL"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(680 + (80 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Str = "ITEM"
         Size1 = e.Graphics.MeasureString(Str, Font1)
-        Brush = New SolidBrush(Color.Black)
+        Brush = Brushes.Black
         Point = New Point(770 + (30 - Size1.Width), Sp)
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -203,6 +209,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             'Date, challan, cash sale, cash returns, total, credit sale, creditreturns, Totals(Including Credit of cash)
             If repDr("tp") = "job" Then
 
+                Font1.Dispose()
                 Font1 = New Font("Arial", 8, FontStyle.Regular)
 
                 i = i + 1
@@ -213,14 +220,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 'DayDate
                 Str = Format(Convert.ToDateTime(repDr("date")), "dd-MMM")
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(50, Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
                 'Challan
                 Str = Mid(repDr("challan"), 1, 30)
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(98, Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -233,7 +240,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(260 + (70 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -244,7 +251,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(330 + (65 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -255,7 +262,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(395 + (70 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -267,7 +274,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(465 + (75 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -278,7 +285,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(540 + (65 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -290,7 +297,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(605 + (75 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -302,7 +309,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(680 + (80 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -315,7 +322,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "-"
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 Point = New Point(770 + (25 - Size1.Width), Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -342,11 +349,12 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             curPage = curPage + 1
 
             Sp = Sp + 10
+            Font1.Dispose()
             Font1 = New Font("Arial", 10, FontStyle.Regular)
             ' curPage has already been raised, so this names the page about to be printed.
             Str = "Continue on Page " & curPage
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(50 + (750 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
         Else
@@ -356,7 +364,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Nothing in this method adds to them.
             Str = "Grand Totals : "
             Size1 = e.Graphics.MeasureString(Str, StringAlign)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(50, Sp)
             e.Graphics.DrawString(Str, StringAlign, Brush, Point)
 
@@ -369,7 +377,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Font1 is still the row font (Arial 8) from the loop if any job row was drawn on this
             ' page. Otherwise it is the bold Courier header font.
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(260 + (70 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -380,7 +388,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Str = "-"
             End If
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(330 + (65 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -391,7 +399,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Str = "-"
             End If
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(395 + (70 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -403,7 +411,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Str = "-"
             End If
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(465 + (75 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -414,7 +422,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Str = "-"
             End If
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(540 + (65 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -425,7 +433,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Str = "-"
             End If
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(605 + (75 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -436,7 +444,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Str = "-"
             End If
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(680 + (80 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -446,10 +454,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             e.Graphics.DrawLine(Pen, Point1, Point2)
 
             Sp = Sp + 1
+            Font1.Dispose()
             Font1 = New Font("Arial", 7, FontStyle.Regular)
             Str = "**** End of document ****"
             Size1 = e.Graphics.MeasureString(Str, Font1)
-            Brush = New SolidBrush(Color.Black)
+            Brush = Brushes.Black
             Point = New Point(50 + (750 - Size1.Width), Sp)
             e.Graphics.DrawString(Str, Font1, Brush, Point)
 
@@ -461,7 +470,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Str = "Print On : " & Format(Now(), "dd-MMM-yyyy HH:mm:ss")
                 End If
                 Size1 = e.Graphics.MeasureString(Str, Font1)
-                Brush = New SolidBrush(Color.Black)
+                Brush = Brushes.Black
                 ' The stamp shares the line with the right-aligned end marker, at the left edge.
                 Point = New Point(50, Sp)
                 e.Graphics.DrawString(Str, Font1, Brush, Point)
@@ -469,6 +478,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Ends the print job after the grand totals page.
             e.HasMorePages = False
         End If
+        Font1.Dispose()
+        StringAlign.Dispose()
+        Pen.Dispose()
 
     End Sub
 

@@ -274,6 +274,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Errors are shown as full exception text and not rethrown. The Finally block still
             ' runs afterwards.
             MsgBox(ex.ToString)
+            If xlBooksheet IsNot Nothing Then xlBooksheet.Close(False)
+            xlApp.Quit()
+            releaseObject(xlSheet)
+            releaseObject(xlBooksheet)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlBooksheet = Nothing

@@ -111,6 +111,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim conn As New OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim com As New OleDbCommand
         com.Connection = conn
         com.CommandText = strSQL
@@ -422,7 +423,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 totitems = 0
             End If
         Next
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
         ' CInt rounds to the nearest integer, so the next line adds a page when rounding went
         ' down. For example, 100 rows give 2.22, which rounds to 2, and 90 < 100 makes it 3 pages.

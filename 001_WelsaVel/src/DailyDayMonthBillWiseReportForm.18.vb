@@ -12,7 +12,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim pdate As String = String.Empty
         Dim rowPos As Double = 30
         Dim PrintFont As Font
-        Dim PrintBrush As SolidBrush
+        Dim PrintBrush As Brush
         Dim SF As SizeF
         Dim newPoint As Point
         Dim mypen As Pen
@@ -23,35 +23,38 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             tp = "Page : " & curPage & " of " & TotalPage
             PrintFont = New Font("Courier New", 10, FontStyle.Regular)
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             ' This right-aligns the page number to end at 800 (50 + 750 - width). It is only
             ' printed when there is more than one page.
             newPoint = New Point(50 + (750 - SF.Width), 10)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
+            PrintFont.Dispose()
         End If
         PrintFont = New Font("Times New Roman", 24, FontStyle.Bold)
         SF = New SizeF(e.Graphics.MeasureString(compname, PrintFont))
-        PrintBrush = New SolidBrush(Color.Blue)
+        PrintBrush = Brushes.Blue
         ' This centres over an 800-wide span starting at 50: a 300-wide name starts at 50 + 250 =
         ' 300. The Integer Point rounds the fractional result.
         newPoint = New Point(50 + (800 - SF.Width) / 2, rowPos)
         e.Graphics.DrawString(compname, PrintFont, PrintBrush, newPoint)
+        PrintFont.Dispose()
         PrintFont = New Font("Arial", 10, FontStyle.Regular)
         rowPos = rowPos + 40
         SF = New SizeF(e.Graphics.MeasureString(companyadd, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(50 + (800 - SF.Width) / 2, rowPos)
         e.Graphics.DrawString(companyadd, PrintFont, PrintBrush, newPoint)
         rowPos = rowPos + 20
         SF = New SizeF(e.Graphics.MeasureString(companyAdd1, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(50 + (800 - SF.Width) / 2, rowPos)
         e.Graphics.DrawString(companyAdd1, PrintFont, PrintBrush, newPoint)
         rowPos = rowPos + 20
         SF = New SizeF(e.Graphics.MeasureString(compphon, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(50 + (800 - SF.Width) / 2, rowPos)
         e.Graphics.DrawString(compphon, PrintFont, PrintBrush, newPoint)
+        PrintFont.Dispose()
         PrintFont = New Font("Courier New", 12, FontStyle.Regular)
         rowPos = rowPos + 30
         ' Any value other than "sale" gives the purchase title.
@@ -60,9 +63,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Else
             tp = "MONTH PURCHASE SUMMARY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
         End If
+        PrintFont.Dispose()
         PrintFont = New Font("Courier New", 14, FontStyle.Bold)
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(50 + (800 - SF.Width) / 2, rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         mypen = New Pen(Color.Black, 1)
@@ -71,32 +75,34 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         newPoint1 = New Point(800, rowPos)
         e.Graphics.DrawLine(mypen, newPoint, newPoint1)
         rowPos = rowPos + 10
+        PrintFont.Dispose()
         PrintFont = New Font("Courier New", 10, FontStyle.Bold)
         tp = "<-------- CASH -------->"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(260, rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "<------- CREDIT ------->"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(470, rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         rowPos = rowPos + 15
+        PrintFont.Dispose()
         PrintFont = New Font("Courier New", 10, FontStyle.Bold)
         tp = "DATE"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(50, rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "NUMBER"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(98, rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "SALE"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         ' Columns are right-aligned with x = left + width - text width. SALE spans 260 to 330, so
         ' a 40-wide text starts at 290 and ends at 330. Each column ends where the next begins
         ' (330, 395, 465, 540, 605, 680). Row values and grand totals reuse the same left and
@@ -105,39 +111,39 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "S/R"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(330 + (65 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "TOTAL"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(395 + (70 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "SALE"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(465 + (75 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "S/R"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(540 + (65 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         tp = "TOTAL"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(605 + (75 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
 
         tp = "TOTAL"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(680 + (80 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
 
         tp = "ITEM"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush = Brushes.Black
         newPoint = New Point(770 + (30 - SF.Width), rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
 
@@ -158,12 +164,13 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Only rows whose tp is "job" are drawn and counted toward the page limit; other rows
             ' are passed over.
             If repDr("tp") = "job" Then
+                PrintFont.Dispose()
                 PrintFont = New Font("Arial", 8, FontStyle.Regular)
                 i = i + 1
                 rowPos = rowPos + 18
                 tp = repDr("date")
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(50, rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '-------
@@ -171,7 +178,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 ' tp holds at most the first 30 characters of the number; shorter values print as
                 ' they are.
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(98, rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '*****
@@ -183,7 +190,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(260 + (70 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '-------
@@ -193,7 +200,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(330 + (65 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '------
@@ -203,7 +210,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(395 + (70 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '------
@@ -213,7 +220,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(465 + (75 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '------
@@ -223,7 +230,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(540 + (65 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '------
@@ -233,7 +240,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(605 + (75 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '------
@@ -245,7 +252,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(680 + (80 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
                 '------
@@ -256,7 +263,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     tp = "-"
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(770 + (25 - SF.Width), rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             End If
@@ -283,17 +290,18 @@ Line2:
             e.HasMorePages = True
             curPage = curPage + 1
             rowPos = rowPos + 10
+            PrintFont.Dispose()
             PrintFont = New Font("Arial", 10, FontStyle.Regular)
             tp = "Continue on Page " & curPage
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(50 + (750 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         Else
             rowPos = rowPos + 10
             tp = "Grand Totals : "
             SF = New SizeF(e.Graphics.MeasureString(tp, printFont1))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(50, rowPos)
             e.Graphics.DrawString(tp, printFont1, PrintBrush, newPoint)
             '-------
@@ -305,7 +313,7 @@ Line2:
             ' The grand total values use PrintFont as last set. That is Arial 8 if this page drew
             ' a row, otherwise the bold Courier heading font, not the label font printFont1.
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(260 + (70 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             '-------
@@ -315,7 +323,7 @@ Line2:
                 tp = "-"
             End If
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(330 + (65 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             '------
@@ -325,7 +333,7 @@ Line2:
                 tp = "-"
             End If
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(395 + (70 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             '------
@@ -335,7 +343,7 @@ Line2:
                 tp = "-"
             End If
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(465 + (75 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             '------
@@ -345,7 +353,7 @@ Line2:
                 tp = "-"
             End If
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(540 + (65 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             '------
@@ -355,7 +363,7 @@ Line2:
                 tp = "-"
             End If
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(605 + (75 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             '------
@@ -365,7 +373,7 @@ Line2:
                 tp = "-"
             End If
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(680 + (80 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             rowPos = rowPos + 19
@@ -373,10 +381,11 @@ Line2:
             newPoint1 = New Point(800, rowPos)
             e.Graphics.DrawLine(mypen, newPoint, newPoint1)
             rowPos = rowPos + 1
+            PrintFont.Dispose()
             PrintFont = New Font("Arial", 7, FontStyle.Regular)
             tp = "**** End of document ****"
             SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush = Brushes.Black
             newPoint = New Point(50 + (750 - SF.Width), rowPos)
             e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             ' "N" prints no date, "D" prints the date, and "T" prints date and time. Any other
@@ -390,12 +399,15 @@ Line2:
                     tp = "Print On : " & Format(Now(), "dd-MMM-yyyy HH:mm:ss")
                 End If
                 SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush = Brushes.Black
                 newPoint = New Point(50, rowPos)
                 e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
             End If
             e.HasMorePages = False
         End If
+        PrintFont.Dispose()
+        printFont1.Dispose()
+        mypen.Dispose()
     End Sub
 #End Region
 End Class

@@ -68,7 +68,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             SharedExport.FormatRow(I, J, xlSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
             ' repDt must be filled before this is called. If it is Nothing, the exception is
-            ' caught and shown in a message box, and only the header rows stay in the sheet.
+            ' caught and shown in a message box, and the unsaved workbook is closed.
             For Each dr As DataRow In repDt.Rows
                 ' Only rows whose tp is "job" become sheet rows. All other rows are skipped and do
                 ' not advance I.
@@ -224,6 +224,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If xlBook IsNot Nothing Then xlBook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlSheet)
+            releaseObject(xlBook)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlBook = Nothing

@@ -203,6 +203,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
     ''' </summary>
     Public Sub Report(ByVal pp As String)
         Me.Enabled = False
+        Try
         WaitShadow.Show()
         WaitShadow.ShadoAlign(pleasewaitform)
         pleasewaitform.lblMsg1.Text = "Generating Report"
@@ -241,9 +242,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             End If
         End If
 
+        Finally
         pleasewaitform.Close()
         WaitShadow.Close()
         Me.Enabled = True
+        End Try
         ' Party, city, area, route, representative and operator filters go back to "All" after
         ' every run, so each report starts unfiltered.
         txtPartyReport.Text = "All"

@@ -129,6 +129,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim da2 As OleDbDataAdapter
         MeConn.ConnectionString = connectionString
         MeConn.Open()
+        Try
         cmd = New OleDbCommand
         cmd.Connection = MeConn
         cmd.CommandText = str
@@ -426,7 +427,6 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 End If
             End If
         Next
-        MeConn.Close()
         ' If the division is stored rounded down, the next line adds the missing page. For
         ' example, 91 rows at 45 per page give 2, and this becomes 3.
         TotalPage = repDt.Rows.Count / RowPerPage
@@ -435,6 +435,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ' or export starts.
         ct = 0
         ctf = 0
+        Finally
+            MeConn.Close()
+        End Try
         qty = 0
         fqty = 0
         curRow = 1

@@ -12,7 +12,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim myStr As String = String.Empty
         Dim mrow As Double
         Dim myPen As Pen
-        Dim myBrush As SolidBrush
+        Dim myBrush As Brush
         Dim mpoint As Point
         Dim toPoint As Point
         Dim myFont As Font
@@ -26,41 +26,44 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             myStr = "Page : " & CStr(curPage) & " of " & CStr(TotalPage)
             myFont = New Font("Courier New", 10, FontStyle.Regular)
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             ' Right-aligns the text so that it ends at x = 800, the end of the ruled lines: 50 +
             ' (750 - width).
             mpoint = New Point(50 + (750 - mySize.Width), 10)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
+            myFont.Dispose()
         End If
 
         mrow = (30)
 
         myFont = New Font("Times New Roman", 24, FontStyle.Bold)
         mySize = New SizeF(e.Graphics.MeasureString(compname, myFont))
-        myBrush = New SolidBrush(Color.Blue)
+        myBrush = Brushes.Blue
         ' Centres the text on x = 450: 50 + (800 - width) / 2.
         mpoint = New Point(50 + (800 - mySize.Width) / 2, mrow)
         e.Graphics.DrawString(compname, myFont, myBrush, mpoint)
 
+        myFont.Dispose()
         myFont = New Font("Arial", 10, FontStyle.Regular)
         mrow += 40
         mySize = New SizeF(e.Graphics.MeasureString(companyadd, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(50 + (800 - mySize.Width) / 2, mrow)
         e.Graphics.DrawString(companyadd, myFont, myBrush, mpoint)
 
         mrow += 20
         mySize = New SizeF(e.Graphics.MeasureString(companyAdd1, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(50 + (800 - mySize.Width) / 2, mrow)
         e.Graphics.DrawString(companyAdd1, myFont, myBrush, mpoint)
 
         mrow += 20
         mySize = New SizeF(e.Graphics.MeasureString(compphon, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(50 + (800 - mySize.Width) / 2, mrow)
         e.Graphics.DrawString(compphon, myFont, myBrush, mpoint)
 
+        myFont.Dispose()
         myFont = New Font("Courier New", 12, FontStyle.Regular)
 
         mrow += 30
@@ -71,9 +74,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             myStr = "PURCHASE " & repFormat & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
         End If
 
+        myFont.Dispose()
         myFont = New Font("Courier New", 14, FontStyle.Bold)
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(50 + (800 - mySize.Width) / 2, mrow)
         e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
@@ -88,34 +92,35 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         mrow += 10
 
+        myFont.Dispose()
         myFont = New Font("Courier New", 12, FontStyle.Bold)
         myStr = "Number"
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(50, mrow)
         e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
         myStr = "Date"
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(125 + (80 - mySize.Width) / 2, mrow)
         e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
         myStr = "Party Name"
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(210, mrow)
         e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
         myStr = "Station"
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(490, mrow)
         e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
         myStr = "Cash"
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         ' Right-aligns the heading inside the 90-wide column that starts at 605, the same edge
         ' used by the cash amounts below it.
         mpoint = New Point(605 + (90 - mySize.Width), mrow)
@@ -123,7 +128,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         myStr = "Credit"
         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-        myBrush = New SolidBrush(Color.Black)
+        myBrush = Brushes.Black
         mpoint = New Point(705 + (90 - mySize.Width), mrow)
         e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
@@ -132,10 +137,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         If repItem = "Yes" Then
 
             mrow += 20
+            myFont.Dispose()
             myFont = New Font("Arial", 10, FontStyle.Italic)
             myStr = "Product Description"
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(80, mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
@@ -149,28 +155,28 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
             End If
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(380, mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
 
             myStr = "Qty"
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(540 + (60 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
 
             myStr = "Rate"
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(595 + (100 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
 
             myStr = "Amount"
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(695 + (100 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
@@ -215,7 +221,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(50 + (80 - mySize.Width), mrow)
                 e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
 
@@ -224,20 +230,20 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 If Len(Trim(repDr("challan"))) > 12 Then
                     myStr = Format(Convert.ToDateTime(repDr("date")), "dd-MMM")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(145, mrow)
                     e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
                 Else
                     myStr = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yy")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(140, mrow)
                     e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
                 End If
 
                 myStr = Mid(repDr("lname"), 1, 30)
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(210, mrow)
                 e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
 
@@ -249,7 +255,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(490, mrow)
                 e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
 
@@ -264,7 +270,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(605 + (90 - mySize.Width), mrow)
                 e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
 
@@ -280,9 +286,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont1))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(705 + (90 - mySize.Width), mrow)
                 e.Graphics.DrawString(myStr, myFont1, myBrush, mpoint)
+                myFont1.Dispose()
 
                 totCr = totCr + Val(repDr("final"))
                 SubCr = SubCr + Val(repDr("final"))
@@ -296,12 +303,12 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     mrow += 18
                     myStr = Mid(repDr("billname"), 1, 20)
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont3))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(80, mrow)
                     e.Graphics.DrawString(myStr, myFont3, myBrush, mpoint)
                     myStr = repDr("batch") & " / " & repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont3))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(380, mrow)
                     e.Graphics.DrawString(myStr, myFont3, myBrush, mpoint)
 
@@ -312,7 +319,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         ' non-zero.
                         myStr = Int((Val(repDr("qty")) + Val(repDr("free"))) / repDr("pack"))
                         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont3))
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush = Brushes.Black
                         mpoint = New Point(500 + (60 - mySize.Width), mrow)
                         e.Graphics.DrawString(myStr, myFont3, myBrush, mpoint)
                     End If
@@ -325,21 +332,22 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     End If
 
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont3))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(540 + (60 - mySize.Width), mrow)
                     e.Graphics.DrawString(myStr, myFont3, myBrush, mpoint)
 
                     myStr = Format(Val(repDr("rate")), "0." & New String("0"c, CInt(Setting.Deci)))
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont3))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(595 + (100 - mySize.Width), mrow)
                     e.Graphics.DrawString(myStr, myFont3, myBrush, mpoint)
 
                     myStr = Format(Val(repDr("amount")), "0." & New String("0"c, CInt(Setting.Deci)))
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont3))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(695 + (100 - mySize.Width), mrow)
                     e.Graphics.DrawString(myStr, myFont3, myBrush, mpoint)
+                    myFont3.Dispose()
                 End If
             ElseIf repDr("tp") = "total" Then
                 If repTotal = "Yes" Then
@@ -354,7 +362,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
                     myStr = repDr("billname")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(250, mrow)
                     e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
@@ -362,14 +370,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' Setting.Deci formatting used on bill lines.
                     myStr = repDr("cash")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(595 + (100 - mySize.Width), mrow)
                     e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
 
                     myStr = repDr("final")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(695 + (100 - mySize.Width), mrow)
                     e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
                 End If
@@ -379,7 +387,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     mrow += 19
                     myStr = repDr("billname")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(250, mrow)
                     e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
@@ -387,7 +395,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' with free 2 prints "10+2".
                     myStr = Val(repDr("qty")) & IIf(Val(repDr("free")) <> 0, "+" & Val(repDr("free")), "")
                     mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     mpoint = New Point(540 + (60 - mySize.Width), mrow)
                     e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
@@ -401,7 +409,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     If Val(repDr("free")) <> 0 Then
                         myStr = Val(repDr("qty")) + Val(repDr("free"))
                         mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush = Brushes.Black
                         mpoint = New Point(400 + (100 - mySize.Width), mrow)
                         e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
                     End If
@@ -438,23 +446,24 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             e.HasMorePages = True
             curPage += 1
             mrow += 10
+            myFont.Dispose()
             myFont = New Font("Arial", 10, FontStyle.Regular)
             myStr = "Continue on Page " & CStr(curPage)
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(50 + (750 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
         Else
             mrow += 10
             myStr = "Grand Totals : "
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(450, mrow)
             e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
             myStr = Format(totCash, "0." & New String("0"c, CInt(Setting.Deci)))
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(600 + (100 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
@@ -464,7 +473,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
             myStr = Format(totCr, "0." & New String("0"c, CInt(Setting.Deci)))
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(700 + (100 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
@@ -473,14 +482,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             mrow += 19
             myStr = qty & IIf(fqty <> 0, "+" & fqty, "")
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(540 + (60 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
 
             If fqty <> 0 Then
                 myStr = qty + fqty
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont2))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(400 + (100 - mySize.Width), mrow)
                 e.Graphics.DrawString(myStr, myFont2, myBrush, mpoint)
             End If
@@ -491,10 +500,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             toPoint = New Point(800, mrow)
             e.Graphics.DrawLine(myPen, mpoint, toPoint)
             mrow += 1
+            myFont.Dispose()
             myFont = New Font("Arial", 7, FontStyle.Regular)
             myStr = "**** End of document ****"
             mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = Brushes.Black
             mpoint = New Point(50 + (750 - mySize.Width), mrow)
             e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
 
@@ -508,13 +518,16 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     myStr = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 mySize = New SizeF(e.Graphics.MeasureString(myStr, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 mpoint = New Point(50, mrow)
                 e.Graphics.DrawString(myStr, myFont, myBrush, mpoint)
             End If
             ' Last page. Printing stops here even if TotalPage allowed for more rows.
             e.HasMorePages = False
         End If
+        myFont.Dispose()
+        myFont2.Dispose()
+        myPen.Dispose()
     End Sub
 
 

@@ -200,6 +200,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Errors are shown but not rethrown, so the caller cannot tell whether the export
             ' succeeded.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlWorkSheet)
+            releaseObject(xlWorkBook)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing

@@ -21,7 +21,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim lnSpace As Double
         Dim nofDetail As Integer = 0
         Dim drawFont As Font
-        Dim drawBrush As SolidBrush
+        Dim drawBrush As Brush
         Dim drawPen As Pen
         Dim sf As SizeF
         Dim drawPoint, drawPoint2 As Point
@@ -33,11 +33,12 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             pageNo = "Page : " & curPage & " of " & TotalPage
             drawFont = New Font("Courier New", 10, FontStyle.Regular)
             sf = e.Graphics.MeasureString(pageNo, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             ' The page number ends at x = 800, the right end of the horizontal rules. A 150-wide
             ' label starts at 650.
             drawPoint = New Point(50 + (750 - sf.Width), 10)
             e.Graphics.DrawString(pageNo, drawFont, drawBrush, drawPoint)
+            drawFont.Dispose()
         End If
 
         ' lnSpace is the running vertical position. Each block adds its own line height before
@@ -46,29 +47,30 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         drawFont = New Font("Times New Roman", 24, FontStyle.Bold)
         sf = e.Graphics.MeasureString(compname, drawFont)
-        drawBrush = New SolidBrush(Color.Blue)
+        drawBrush = Brushes.Blue
         ' Centred as 50 + (800 - width) / 2, so a 300-wide name starts at 300. Point takes whole
         ' numbers, so the fractional result is converted when the Point is built.
         drawPoint = New Point(50 + (800 - sf.Width) / 2, lnSpace)
         e.Graphics.DrawString(compname, drawFont, drawBrush, drawPoint)
 
+        drawFont.Dispose()
         drawFont = New Font("Arial", 10, FontStyle.Regular)
 
         lnSpace = lnSpace + 40
         sf = e.Graphics.MeasureString(companyadd, drawFont)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - sf.Width) / 2, lnSpace)
         e.Graphics.DrawString(companyadd, drawFont, drawBrush, drawPoint)
 
         lnSpace = lnSpace + 20
         sf = e.Graphics.MeasureString(companyAdd1, drawFont)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - sf.Width) / 2, lnSpace)
         e.Graphics.DrawString(companyAdd1, drawFont, drawBrush, drawPoint)
 
         lnSpace = lnSpace + 20
         sf = e.Graphics.MeasureString(compphon, drawFont)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + (800 - sf.Width) / 2, lnSpace)
         e.Graphics.DrawString(compphon, drawFont, drawBrush, drawPoint)
 
@@ -81,9 +83,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             drawHead = "PURCHASE " & UCase(repFormat) & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
         End If
 
+        drawFont.Dispose()
         drawFont = New Font("Courier New", 14, FontStyle.Bold)
         sf = e.Graphics.MeasureString(drawHead, drawFont)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + CInt((800 - sf.Width) / 2), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -99,11 +102,12 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ' without drawing or totalling.
         If repOrder = "Date" Then
             lnSpace = lnSpace + 5
+            drawFont.Dispose()
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
 
             drawHead = "Date"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -112,25 +116,25 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             lnSpace = lnSpace + 15
             drawHead = "Number"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Party Name"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(130, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Station"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(300, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Gross"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             ' Amount headings are right-aligned inside their column, at x = left + (width - text
             ' width). For Gross (left 370, width 90), a 40-wide heading starts at 420 and ends at
             ' the column edge 460. Values below use the same left and width, so they line up under
@@ -140,226 +144,229 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
             drawHead = "Disc."
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Tax"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Oth+-"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "R.Off"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Total"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
         ElseIf repOrder = "Party" Then
             lnSpace = lnSpace + 5
+            drawFont.Dispose()
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
 
             drawHead = "Party Name"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Station"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(350, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             lnSpace = lnSpace + 15
             drawHead = "Number"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Date"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(130, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Gross"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Disc."
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Tax"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Oth+-"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "R.Off"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Total"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
         ElseIf repOrder = "Station" Then
             lnSpace = lnSpace + 5
+            drawFont.Dispose()
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
 
             drawHead = "Station"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             lnSpace = lnSpace + 15
             drawHead = "Number"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Date"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(130, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Party Name"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(210, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Gross"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Disc."
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Tax"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Oth+-"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "R.Off"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Total"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
         ElseIf repOrder = "Status" Then
             lnSpace = lnSpace + 5
+            drawFont.Dispose()
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
 
             drawHead = "Status"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             lnSpace = lnSpace + 15
             drawHead = "Number"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Date"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(130, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Party Name"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(210, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Gross"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Disc."
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Tax"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Oth+-"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "R.Off"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Total"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -369,11 +376,12 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ' a gap is opened.
         If repItem = "Yes" Then
             lnSpace = lnSpace + 15
+            drawFont.Dispose()
             drawFont = New Font("Arial", 10, FontStyle.Italic)
 
             drawHead = "Product Description"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(80, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -385,25 +393,25 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 drawHead = Setting.BatchHeading
             End If
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(380, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Qty"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(540 + (60 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Rate"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(595 + (100 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
             drawHead = "Amount"
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(695 + (100 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
         Else
@@ -432,6 +440,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' product line, "total" a group subtotal. The loop does no grouping itself, so rows
             ' must arrive already in that nesting and order.
             If repDr("tp") = "order" Then
+                drawFont.Dispose()
                 drawFont = New Font("Arial", 9, FontStyle.Bold)
                 nofDetail = nofDetail + 1
                 lnSpace = lnSpace + 18
@@ -439,7 +448,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 If repOrder = "Date" Then
                     drawHead = repDr("date")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -448,42 +457,43 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' their columns. Mid returns shorter text unchanged.
                     drawHead = Mid(repDr("lname"), 1, 45)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     ' Appending "" lets a null city print as blank.
                     drawHead = Mid(repDr("city") & "", 1, 30)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(350, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                 ElseIf repOrder = "Station" Then
                     drawHead = Mid(repDr("city") & "", 1, 30)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                 ElseIf repOrder = "Status" Then
                     drawHead = Mid(repDr("status"), 1, 12)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                 End If
 
             ElseIf repDr("tp") = "job" Then
+                drawFont.Dispose()
                 drawFont = New Font("Arial", 9, FontStyle.Bold)
                 nofDetail = nofDetail + 1
                 lnSpace = lnSpace + 18
 
                 If repOrder = "Date" Then
-                    drawHead = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") = "N", " *", "")
+                    drawHead = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     ' The bill number is right-aligned in the 70-wide Number column, which runs
                     ' from 50 to 120.
                     drawPoint = New Point(50 + (70 - sf.Width), lnSpace)
@@ -491,19 +501,21 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
                     drawHead = Mid(repDr("lname"), 1, 20)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(130, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     ' The station gets a 6-point font because its column is only 70 wide, from 300
                     ' to the Gross column at 370.
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 6, FontStyle.Regular)
                     drawHead = Mid(repDr("city") & "", 1, 12)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(300, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 8, FontStyle.Regular)
                     ' A value of zero or below prints as "-". The mask has Setting.Deci decimal
                     ' places: with Deci = 2 the mask is "0.00" and 1234.5 prints as 1234.50. Val
@@ -511,25 +523,25 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' would read as 1.
                     drawHead = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -537,7 +549,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' therefore printed, while zero shows "-".
                     drawHead = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -545,7 +557,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' 1180.00 at Deci = 2.
                     drawHead = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -561,52 +573,53 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Party" Then
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 9, FontStyle.Bold)
                     drawHead = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = repDr("date")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(130, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -620,58 +633,59 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Station" Then
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 9, FontStyle.Bold)
                     drawHead = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = repDr("date")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(130, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = Mid(repDr("lname"), 1, 20)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(210, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -683,58 +697,59 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Status" Then
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 9, FontStyle.Bold)
                     drawHead = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(50, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = repDr("date")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(130, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = Mid(repDr("lname"), 1, 20)
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(210, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -756,7 +771,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
                     drawHead = Mid(repDr("billname"), 1, 20)
                     sf = e.Graphics.MeasureString(drawHead, drawFont8)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(80, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont8, drawBrush, drawPoint)
 
@@ -764,7 +779,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' whichever heading was printed above.
                     drawHead = repDr("batch") & " / " & repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
                     sf = e.Graphics.MeasureString(drawHead, drawFont8)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(380, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont8, drawBrush, drawPoint)
 
@@ -775,7 +790,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         ' loose.
                         drawHead = Int(Val(repDr("qty")) / repDr("pack"))
                         sf = e.Graphics.MeasureString(drawHead, drawFont8)
-                        drawBrush = New SolidBrush(Color.Black)
+                        drawBrush = Brushes.Black
                         drawPoint = New Point(500 + (60 - sf.Width), lnSpace)
                         e.Graphics.DrawString(drawHead, drawFont8, drawBrush, drawPoint)
                     End If
@@ -789,21 +804,22 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         drawHead = Format(Val(repDr("qty")), "0." & New String("0", Setting.Deci))
                     End If
                     sf = e.Graphics.MeasureString(drawHead, drawFont8)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(540 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont8, drawBrush, drawPoint)
 
                     drawHead = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
                     sf = e.Graphics.MeasureString(drawHead, drawFont8)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(595 + (100 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont8, drawBrush, drawPoint)
 
                     drawHead = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
                     sf = e.Graphics.MeasureString(drawHead, drawFont8)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(695 + (100 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont8, drawBrush, drawPoint)
+                    drawFont8.Dispose()
                 End If
 
             ElseIf repDr("tp") = "total" Then
@@ -823,43 +839,43 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     ' billname on a total row is drawn as the subtotal's label.
                     drawHead = repDr("billname")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(270, lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
                     drawHead = IIf(Val(repDr("total")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     sf = e.Graphics.MeasureString(drawHead, drawFont3)
-                    drawBrush = New SolidBrush(Color.Black)
+                    drawBrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
                     e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
@@ -893,14 +909,18 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             curPage = curPage + 1
             lnSpace = lnSpace + 10
 
+            drawFont.Dispose()
             drawFont = New Font("Arial", 10, FontStyle.Regular)
             ' curPage has already been advanced, so page 1 of 3 prints "Continue on Page 2".
             drawHead = "Continue on Page " & curPage
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50 + CInt(750 - sf.Width), lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
+            drawFont.Dispose()
+            drawFont3.Dispose()
+            drawPen.Dispose()
             ' Leaving here skips the grand totals and keeps the tot* sums for the next page.
             Exit Sub
         End If
@@ -910,13 +930,13 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         lnSpace = lnSpace + 10
         drawHead = "Grand Totals : "
         sf = e.Graphics.MeasureString(drawHead, drawFont3)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(270, lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
 
         drawHead = IIf(totGross > 0, Format(totGross, "0." & New String("0", Setting.Deci)), "-")
         sf = e.Graphics.MeasureString(drawHead, drawFont3)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(370 + (90 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
         ' Each total is cleared right after it is drawn, so the next print run starts from zero.
@@ -925,21 +945,21 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         drawHead = IIf(totDisc > 0, Format(totDisc, "0." & New String("0", Setting.Deci)), "-")
         sf = e.Graphics.MeasureString(drawHead, drawFont3)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(460 + (60 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
         totDisc = 0
 
         drawHead = IIf(totTax > 0, Format(totTax, "0." & New String("0", Setting.Deci)), "-")
-        sf = e.Graphics.MeasureString(drawHead, drawFont)
-        drawBrush = New SolidBrush(Color.Black)
+        sf = e.Graphics.MeasureString(drawHead, drawFont3)
+        drawBrush = Brushes.Black
         drawPoint = New Point(520 + (60 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
         totTax = 0
 
         drawHead = IIf(totOther > 0, Format(totOther, "0." & New String("0", Setting.Deci)), "-")
         sf = e.Graphics.MeasureString(drawHead, drawFont3)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(580 + (60 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
         totOther = 0
@@ -948,14 +968,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ' columns show "-".
         drawHead = IIf(totRoff <> 0, Format(totRoff, "0." & New String("0", Setting.Deci)), "-")
         sf = e.Graphics.MeasureString(drawHead, drawFont3)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(640 + (60 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
         totRoff = 0
 
         drawHead = IIf(totTotal > 0, Format(totTotal, "0." & New String("0", Setting.Deci)), "-")
         sf = e.Graphics.MeasureString(drawHead, drawFont3)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(705 + (90 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont3, drawBrush, drawPoint)
         totTotal = 0
@@ -966,10 +986,11 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         e.Graphics.DrawLine(drawPen, drawPoint, drawPoint2)
         lnSpace = lnSpace + 1
 
+        drawFont.Dispose()
         drawFont = New Font("Arial", 7, FontStyle.Regular)
         drawHead = "**** End of document ****"
         sf = e.Graphics.MeasureString(drawHead, drawFont)
-        drawBrush = New SolidBrush(Color.Black)
+        drawBrush = Brushes.Black
         drawPoint = New Point(50 + CInt(750 - sf.Width), lnSpace)
         e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
 
@@ -983,12 +1004,15 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             End If
 
             sf = e.Graphics.MeasureString(drawHead, drawFont)
-            drawBrush = New SolidBrush(Color.Black)
+            drawBrush = Brushes.Black
             drawPoint = New Point(50, lnSpace)
             e.Graphics.DrawString(drawHead, drawFont, drawBrush, drawPoint)
         End If
 
         ' Ends the print job after the last page.
+        drawFont.Dispose()
+        drawFont3.Dispose()
+        drawPen.Dispose()
         e.HasMorePages = False
 
     End Sub

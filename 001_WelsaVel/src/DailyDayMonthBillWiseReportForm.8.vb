@@ -238,9 +238,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             releaseObject(xlWorkBook)
             releaseObject(xlWorkSheet)
         Catch ex As Exception
-            ' The full exception text is shown and the method returns normally. Any rows already
-            ' written stay in the open workbook.
+            ' The full exception text is shown and the method returns normally. The hidden
+            ' workbook is closed unsaved and Excel is quit.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlexcel.Quit()
+            releaseObject(xlWorkSheet)
+            releaseObject(xlWorkBook)
+            releaseObject(xlexcel)
         Finally
             xlexcel = Nothing
             xlWorkBook = Nothing

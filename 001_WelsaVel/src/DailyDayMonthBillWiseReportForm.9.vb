@@ -59,12 +59,6 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ' A bill qualifies if either its bill date or its challan date falls in the range. Account
         ' 'C' is always excluded.
         query = "select M.*,l.lname,l.id,l.city from mdis m,ledgername l where ((m.date>=? AND m.Date<=?) or (m.chdate>=? AND m.chDate<=?)) and l.id=m.codep and m.account<>'C'"
-        If mySeries IsNot Nothing AndAlso mySeries.Length > 0 Then
-            ' The prefix length is inlined as a number, while the series text itself is bound, so
-            ' this placeholder must stay ahead of those added later.
-            query &= " AND mid(m.vcn,1," & Len(mySeries) & ")=? "
-            filterParams.Add(mySeries)
-        End If
         If myReportFor = "sale" Then
             If txtReportFor.Text = "SALE" Then
                 query &= " and (m.type='S'" & IIf(txtOther.Text = "YES", " or m.type='L') ", ") ")
@@ -145,6 +139,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
         Dim cmd As OleDbCommand
         cmd = New OleDbCommand
         cmd.Connection = con
@@ -203,17 +198,21 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             totCash += dr("cash")
             totCr += dr("final")
         Next
-        ' The optical layout groups by sph, cyl, axi and addd instead of batch.
+        If noString.Length = 0 Then
+            MsgBox("No record found")
+            Exit Sub
+        End If
+        ' The optical layout groups by sph, cyl, axis and addd instead of batch.
         If InStr(comptype, "OPTICAL") > 0 Then
-            query = "select d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp" &
-              ",d.rout,d.area,d.mr,d.asm,i.billname,i.name,i.packing from dis d,items i " &
-              "where d.vcn in (" & noString & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.sph,d.cyl,d.axi,d.addd,i.billname,i.name,i.packing order by i.billname"
+            query = "select d.code,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp" &
+              ",d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing from dis d,items i " &
+              "where d.vcn in (" & noString & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing order by i.billname"
         Else
             query = "select d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp" &
               ",i.billname,i.name,i.packing from dis d,items i " &
               "where d.vcn in (" & noString & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.batch,i.billname,i.name,i.packing order by i.billname"
         End If
-        ' The item query reuses the open connection, which is closed only after both fills.
+        ' The item query reuses the open connection, which the Finally below closes.
         Dim dadis As OleDbDataAdapter = New OleDbDataAdapter(query, con)
         Dim dtDis As DataSet = New DataSet
         dadis.Fill(dtDis, "dis")
@@ -247,7 +246,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ' Sets how many bill numbers fit in a 70-character line, using the last bill's number
         ' length plus its comma. For example, lenOfNo 8 gives 8 numbers per line.
         lng = Int(70 / lenOfNo)
-        con.Close()
+        Finally
+            con.Close()
+        End Try
         ' Counts lines as the wrapped bill-number lines plus half the item rows, divided by 47
         ' rows per page. For example, 160 characters at 64 per line gives Int(2.5)+1 = 3 lines,
         ' and 40 items add 20, so 23/47 gives CInt 0.

@@ -297,7 +297,7 @@ Partial Public Class DailyDiscountStatementForm
             ShadowForm3.ShadoAlign(MultiStoreForm)
             MultiStoreForm.DGV.Focus()
             ' If there are no stores, the picker is closed at once.
-            If MultiStoreForm.DGV.Rows.Count <= 0 Then MultiStoreForm.Close()
+            If MultiStoreForm.DGV.Rows.Count <= 0 Then ShadowForm3.Close() : MultiStoreForm.Close()
         Else
             Me.Enabled = False
             ShadowForm2.Close()
@@ -339,7 +339,7 @@ Partial Public Class DailyDiscountStatementForm
             MultiStoreForm.meFocusTo = btnPreviewReport
             ShadowForm3.ShadoAlign(MultiStoreForm)
             MultiStoreForm.DGV.Focus()
-            If MultiStoreForm.DGV.Rows.Count <= 0 Then MultiStoreForm.Close()
+            If MultiStoreForm.DGV.Rows.Count <= 0 Then ShadowForm3.Close() : MultiStoreForm.Close()
         Else
             Me.Enabled = False
             ShadowForm2.Close()
@@ -379,7 +379,7 @@ Partial Public Class DailyDiscountStatementForm
             MultiStoreForm.meFocusTo = btnPreviewReport
             ShadowForm3.ShadoAlign(MultiStoreForm)
             MultiStoreForm.DGV.Focus()
-            If MultiStoreForm.DGV.Rows.Count <= 0 Then MultiStoreForm.Close()
+            If MultiStoreForm.DGV.Rows.Count <= 0 Then ShadowForm3.Close() : MultiStoreForm.Close()
         Else
             Me.Enabled = False
             ShadowForm2.Close()

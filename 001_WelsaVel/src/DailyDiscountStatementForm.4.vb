@@ -29,6 +29,7 @@ Partial Public Class DailyDiscountStatementForm
             MultiStoreForm.DGV.Focus()
             ' If no stores are listed, the picker is closed and the email run is abandoned.
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
                 Exit Sub
             End If

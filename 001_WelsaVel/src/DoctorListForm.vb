@@ -264,8 +264,6 @@ Public Class DoctorListForm
             Or KeyPressed = 42 Or KeyPressed = 45 Or KeyPressed = 43 Or KeyPressed = 47 Then Exit Sub
         If KeyPressed = 13 Then Exit Sub
         If KeyPressed = 27 Then Exit Sub
-        If KeyPressed = 113 Then Exit Sub
-        If KeyPressed = 114 Then Exit Sub
         Dim Wase, Found As Integer
         If KeyPressed = 8 Then
             Wase = Len(lblSearch.Text)

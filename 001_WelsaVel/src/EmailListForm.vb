@@ -546,7 +546,7 @@ Public Class EmailListForm
             ' In "selectgroup" mode space, and in every mode * - + /, are left out of the search
             ' because KeyDown uses them.
             If Not (loadFor = "selectgroup" And kk = 32) And kk <> 42 And kk <> 45 And kk <> 43 And kk <> 47 Then
-                If kk <> 13 And kk <> 27 And kk <> 113 And kk <> 114 Then
+                If kk <> 13 And kk <> 27 Then
                     Dim length As Integer
                     If kk = 8 Then
                         length = Len(lblSearch.Text)

@@ -138,7 +138,7 @@ Partial Public Class FacultyPayrolListForm
         ' with one placeholder per fetched bill.
         Dim billMarks As String = String.Join(",", billNos.ConvertAll(Function(x) "?").ToArray())
         If InStr(comptype, "OPTICAL") > 0 Then
-            cmd = "select d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.rout,d.area,d.mr,d.asm,i.billname,i.name,i.packing from dis d,items i where d.vcn in (" & billMarks & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.sph,d.cyl,d.axi,d.addd,i.billname,i.name,i.packing order by i.billname"
+            cmd = "select d.code,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing from dis d,items i where d.vcn in (" & billMarks & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing order by i.billname"
         Else
             cmd = "select d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,i.billname,i.name,i.packing from dis d,items i where d.vcn in (" & billMarks & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.batch,i.billname,i.name,i.packing order by i.billname"
         End If

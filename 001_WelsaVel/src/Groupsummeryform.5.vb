@@ -23,8 +23,6 @@ Partial Public Class GroupSummeryForm
         If Asc(e.KeyChar) = 13 Then Exit Sub
         If Asc(e.KeyChar) = 27 Then Exit Sub
 
-        If Asc(e.KeyChar) = 113 Then Exit Sub
-        If Asc(e.KeyChar) = 114 Then Exit Sub
         ' Backspace removes one character. On an empty search text it does nothing.
         If Asc(e.KeyChar) = 8 Then
             Dim ln As Int16 = Len(lblSearch.Text)

@@ -85,9 +85,9 @@ Partial Public Class ImportFormatListForm
         ' handlers.
         If Not (A = 38 Or A = 40 Or A = 34 Or A = 33 Or (meLoadAs = "multiselect" And A = 32) Or (meLoadAs = "multiselect" And A = 42) Or (meLoadAs = "multiselect" And A = 45) Or (meLoadAs = "multiselect" And A = 43) Or (meLoadAs = "multiselect" And A = 47)) Then
 
-            ' Codes 13, 27, 113 and 114 leave the search text and highlighting untouched but are
-            ' still marked handled below.
-            If A = 13 Or A = 27 Or A = 113 Or A = 114 Then
+            ' Codes 13 and 27 leave the search text and highlighting untouched but are still
+            ' marked handled below.
+            If A = 13 Or A = 27 Then
                 ''Do Nothing
             Else
                 ' Backspace trims one character, then the highlight passes below run again on the

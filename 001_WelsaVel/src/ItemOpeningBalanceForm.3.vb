@@ -433,6 +433,9 @@ Partial Public Class ItemOpeningBalanceForm
             e.Handled = True
         End If
     End Sub
+    Private Sub txtStock_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtStock.KeyPress
+        If Not Char.IsDigit(e.KeyChar) And e.KeyChar <> "."c And Not Char.IsControl(e.KeyChar) Then e.Handled = True
+    End Sub
 
     Private Sub txtStock_Leave(sender As Object, e As EventArgs) Handles txtStock.Leave
         sender.BackColor = Me.BackColor

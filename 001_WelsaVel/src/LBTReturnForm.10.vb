@@ -12,7 +12,7 @@ Partial Public Class LBTReturnForm
 
         'Pen and Brush color
         Dim pen As Pen = Nothing
-        Dim brush As SolidBrush = Nothing
+        Dim brush As Brush = Nothing
         Dim rectPoint As Point
         Dim toPoint As Point
 
@@ -27,46 +27,50 @@ Partial Public Class LBTReturnForm
             strPage = "Page : " & curPage & " of " & TotalPage
             font = New System.Drawing.Font("Courier New", 10, FontStyle.Regular)
             fontSize = e.Graphics.MeasureString(strPage, font)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             ' Right-aligned so the text ends at x = 800. A 150-wide label starts at 650.
             rectPoint = New Point(CInt(50 + (750 - fontSize.Width)), 10)
             e.Graphics.DrawString(strPage, font, brush, rectPoint)
+            font.Dispose()
         End If
 
         yAxis = 30
         font = New Font("Times New Roman", 24, FontStyle.Bold)
         fontSize = e.Graphics.MeasureString(compname, font)
-        brush = New SolidBrush(Color.Blue)
+        brush = Brushes.Blue
         ' Centred in a 800-wide band starting at 50. "/" binds tighter than "+", so a 300-wide
         ' name gives 50 + (800 - 300) / 2 = 300.
         rectPoint = New Point(CInt(50 + (800 - (fontSize.Width)) / 2), CInt(yAxis))
         e.Graphics.DrawString(compname, font, brush, rectPoint)
 
+        font.Dispose()
         font = New Font("Arial", 10, FontStyle.Regular)
         yAxis += 40
         fontSize = e.Graphics.MeasureString(companyadd, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(50 + (800 - (fontSize.Width)) / 2), CInt(yAxis))
         e.Graphics.DrawString(companyadd, font, brush, rectPoint)
 
         yAxis += 20
         fontSize = e.Graphics.MeasureString(companyAdd1, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(50 + (800 - (fontSize.Width)) / 2), CInt(yAxis))
         e.Graphics.DrawString(companyAdd1, font, brush, rectPoint)
 
         yAxis += 20
         fontSize = e.Graphics.MeasureString(compphon, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(50 + (800 - (fontSize.Width)) / 2), CInt(yAxis))
         e.Graphics.DrawString(compphon, font, brush, rectPoint)
 
+        font.Dispose()
         font = New Font("Courier New", 12, FontStyle.Regular)
         yAxis += 30
         stt = "MONTH SALE SUMMARY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        font.Dispose()
         font = New Font("Courier New", 14, FontStyle.Bold)
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(50 + (800 - fontSize.Width) / 2), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -79,38 +83,40 @@ Partial Public Class LBTReturnForm
         e.Graphics.DrawLine(pen, rectPoint, toPoint)
         yAxis += 10
 
+        font.Dispose()
         font = New Font("Courier New", 10, FontStyle.Bold)
 
         stt = "<-------- CASH -------->"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(260), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "<------- CREDIT ------->"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(470), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
 
         yAxis += 15
+        font.Dispose()
         font = New Font("Courier New", 10, FontStyle.Bold)
         stt = "DATE"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(50, CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "NUMBER"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(98, CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "SALE"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         ' Numeric columns are right-aligned: x = column start + column width - text width. For
         ' example, with "SALE" 40 wide: 260 + (70 - 40) = 290, so the text ends at 330, where S/R
         ' begins.
@@ -119,43 +125,43 @@ Partial Public Class LBTReturnForm
 
         stt = "S/R"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(330 + (65 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "TOTAL"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(395 + (70 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "SALE"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(465 + (75 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "S/R"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(540 + (65 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "TOTAL"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(605 + (75 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "TOTAL"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(680 + (80 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
         stt = "ITEM"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(770 + (30 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -179,6 +185,7 @@ Partial Public Class LBTReturnForm
             ' vertical space.
             If repDr("tp") = "job" Then
 
+                font.Dispose()
                 font = New Font("Arial", 8, FontStyle.Regular)
                 cnt = cnt + 1
                 yAxis += 18
@@ -186,7 +193,7 @@ Partial Public Class LBTReturnForm
                 'Date
                 stt = repDr("date")
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(50, CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -194,7 +201,7 @@ Partial Public Class LBTReturnForm
                 ' toward the SALE column.
                 stt = Mid(repDr("challan"), 1, 30)
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(98, CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -205,7 +212,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(260 + (70 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -216,7 +223,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(330 + (65 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -227,7 +234,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(395 + (70 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -238,7 +245,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(465 + (75 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -249,7 +256,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(540 + (65 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -260,7 +267,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(605 + (75 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -271,7 +278,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 rectPoint = New Point(CInt(680 + (80 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -282,7 +289,7 @@ Partial Public Class LBTReturnForm
                     stt = "-"
                 End If
                 fontSize = e.Graphics.MeasureString(stt, font)
-                brush = New SolidBrush(Color.Black)
+                brush = Brushes.Black
                 ' Item counts end at 795, five short of the ITEM heading's right edge.
                 rectPoint = New Point(CInt(770 + (25 - (fontSize.Width))), CInt(yAxis))
                 e.Graphics.DrawString(stt, font, brush, rectPoint)
@@ -312,12 +319,16 @@ Partial Public Class LBTReturnForm
             curPage = curPage + 1
 
             yAxis += 10
+            font.Dispose()
             font = New System.Drawing.Font("Arial", 10, FontStyle.Regular)
             strPage = "Continue on Page " & curPage
             fontSize = e.Graphics.MeasureString(strPage, font)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             rectPoint = New Point(CInt(50 + (750 - fontSize.Width)), CInt(yAxis))
             e.Graphics.DrawString(strPage, font, brush, rectPoint)
+            font.Dispose()
+            secondFontBold.Dispose()
+            pen.Dispose()
             Exit Sub
         End If
 
@@ -325,7 +336,7 @@ Partial Public Class LBTReturnForm
         yAxis += 10
         stt = "Grand Totals : "
         fontSize = e.Graphics.MeasureString(stt, secondFontBold)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(50, CInt(yAxis))
         e.Graphics.DrawString(stt, secondFontBold, brush, rectPoint)
         'cashsale
@@ -337,7 +348,7 @@ Partial Public Class LBTReturnForm
         ' The total figures reuse whatever font was last assigned: Arial 8 if any row was drawn on
         ' this page, otherwise the bold Courier header font.
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(260 + (70 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -349,7 +360,7 @@ Partial Public Class LBTReturnForm
             stt = "-"
         End If
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(330 + (65 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -360,7 +371,7 @@ Partial Public Class LBTReturnForm
             stt = "-"
         End If
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(395 + (70 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -371,7 +382,7 @@ Partial Public Class LBTReturnForm
             stt = "-"
         End If
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(465 + (75 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -382,7 +393,7 @@ Partial Public Class LBTReturnForm
             stt = "-"
         End If
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(540 + (65 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -393,7 +404,7 @@ Partial Public Class LBTReturnForm
             stt = "-"
         End If
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(605 + (75 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -404,7 +415,7 @@ Partial Public Class LBTReturnForm
             stt = "-"
         End If
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(680 + (80 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -415,10 +426,11 @@ Partial Public Class LBTReturnForm
         ' The end marker sits just under the closing rule, right-aligned to 800.
         yAxis += 1
 
+        font.Dispose()
         font = New System.Drawing.Font("Arial", 7, FontStyle.Regular)
         stt = "**** End of document ****"
         fontSize = e.Graphics.MeasureString(stt, font)
-        brush = New SolidBrush(Color.Black)
+        brush = Brushes.Black
         rectPoint = New Point(CInt(50 + (750 - (fontSize.Width))), CInt(yAxis))
         e.Graphics.DrawString(stt, font, brush, rectPoint)
 
@@ -431,12 +443,15 @@ Partial Public Class LBTReturnForm
                 stt = "Print On : " + Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             fontSize = e.Graphics.MeasureString(stt, font)
-            brush = New SolidBrush(Color.Black)
+            brush = Brushes.Black
             rectPoint = New Point(50, CInt(yAxis))
             e.Graphics.DrawString(stt, font, brush, rectPoint)
         End If
 
         ' Clears any earlier true value so the print job ends after this page.
+        font.Dispose()
+        secondFontBold.Dispose()
+        pen.Dispose()
         e.HasMorePages = False
     End Sub
 

@@ -208,7 +208,7 @@ Partial Public Class LBTReturnForm
             Next
             exsheet.Columns.AutoFit()
             ' The sheet is shown only after all rows are written. If an error occurs earlier, the
-            ' Excel instance stays hidden.
+            ' Catch below closes the hidden Excel instance.
             exapp.Visible = True
             releaseObject(exapp)
             releaseObject(exbook)
@@ -216,6 +216,11 @@ Partial Public Class LBTReturnForm
         Catch ex As Exception
             ' The full exception text is shown. The Finally block still restores the cursor.
             MsgBox(ex.ToString)
+            If exbook IsNot Nothing Then exbook.Close(False)
+            exapp.Quit()
+            releaseObject(exsheet)
+            releaseObject(exbook)
+            releaseObject(exapp)
         Finally
             exapp = Nothing
             exbook = Nothing

@@ -69,6 +69,7 @@ Partial Public Class LBTReturnForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = strSql
@@ -224,7 +225,9 @@ Partial Public Class LBTReturnForm
             Me.Enabled = True
             txtDateFrom.Focus()
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
     End Sub
 

@@ -184,6 +184,11 @@ Partial Public Class LBTReturnForm
             releaseObject(esheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If ebk IsNot Nothing Then ebk.Close(False)
+            eapp.Quit()
+            releaseObject(esheet)
+            releaseObject(ebk)
+            releaseObject(eapp)
         Finally
             eapp = Nothing : ebk = Nothing : esheet = Nothing
             ' Runs after an error too, so the wait cursor is always restored.

@@ -122,6 +122,7 @@ Partial Public Class LBTReturnForm
 
         ConS.ConnectionString = connectionString
         ConS.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = ConS
         cmd.CommandText = qry
@@ -337,7 +338,9 @@ Partial Public Class LBTReturnForm
             End If
         Next
 
-        ConS.Close()
+        Finally
+            ConS.Close()
+        End Try
 
         ' Assigning a Double to an Integer rounds to the nearest whole number, and the next line
         ' adds a page only when rounding went down. For example, 100 rows / 45 = 2.22 rounds to 2,

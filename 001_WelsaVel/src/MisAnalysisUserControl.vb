@@ -738,8 +738,6 @@ Public Class MisAnalysisUserControl
         kascii = 22 Or kascii = 5 Or kascii = 7 Or kascii = 6 Or kascii = 20 Or kascii = 5) Then
             If kascii = 13 Then
             ElseIf kascii = 27 Then
-            ElseIf kascii = 113 Then
-            ElseIf kascii = 114 Then
             ElseIf kascii = 8 Then
                 ' Code 8 trims the last character from the search text. With empty text there is
                 ' nothing to trim.

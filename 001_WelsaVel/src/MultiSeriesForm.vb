@@ -530,8 +530,8 @@ Public Class MultiSeriesForm
         ' Codes 38, 40, 34 and 33 never reach the search. In multiselect mode, 43, 45, 42, 47 and
         ' 32 are row commands handled below and are also kept out of the search text.
         If Not (c = 38 Or c = 40 Or c = 34 Or c = 33 Or (c = 43 And meLoadAs = "multiselect") Or (c = 45 And meLoadAs = "multiselect") Or (c = 42 And meLoadAs = "multiselect") Or (c = 47 And meLoadAs = "multiselect") Or (c = 32 And meLoadAs = "multiselect")) Then
-            ' Codes 13, 27, 113 and 114 leave the search text and highlighting unchanged.
-            If Not (c = 13 Or c = 27 Or c = 113 Or c = 114) Then
+            ' Codes 13 and 27 leave the search text and highlighting unchanged.
+            If Not (c = 13 Or c = 27) Then
                 Dim RCounter As Integer, FoundFirst As Byte, X As Integer
                 X = 0
                 FoundFirst = 0
@@ -983,6 +983,7 @@ Public Class MultiSeriesForm
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else
@@ -1005,6 +1006,7 @@ Public Class MultiSeriesForm
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else

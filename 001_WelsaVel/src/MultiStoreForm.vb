@@ -642,8 +642,6 @@ Public Class MultiStoreForm
         Else
             If a = 13 Then
             ElseIf a = 27 Then
-            ElseIf a = 113 Then
-            ElseIf a = 114 Then
             Else
                 Dim i As Integer
                 Dim s As Int16

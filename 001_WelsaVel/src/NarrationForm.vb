@@ -253,7 +253,7 @@ Public Class NarrationForm
             ' code, so in every other case space is added to the search.
             Case 38, 40, 34, 33, If(loadFor = "selectgroup", 32, -1), 42, 45, 43, 47
                 Exit Sub
-            Case 13, 27, 113, 114
+            Case 13, 27
                 Exit Sub
             Case 8
                 ln = Len(lblSearch.Text)

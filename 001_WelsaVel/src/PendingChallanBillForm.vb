@@ -1308,7 +1308,6 @@ Public Class PendingChallanBillForm
         ' keys are kept out of the search text.
         If i <> 38 And i <> 40 And i <> 34 And i <> 33 And Not (i = 43 And meLoadAs = "multiselect") And Not (i = 45 And meLoadAs = "multiselect") And Not (i = 42 And meLoadAs = "multiselect") And Not (i = 47 And meLoadAs = "multiselect") And Not (i = 32 And meLoadAs = "multiselect") And i <> 21 And i <> 18 And i <> 5 Then
             If i <> 13 And i <> 27 Then
-                If i <> 113 And i <> 114 Then
                     If i = 8 Then
                         X = Len(lblSearch.Text)
                         If X > 0 Then
@@ -1343,7 +1342,6 @@ Public Class PendingChallanBillForm
 
                         End If
                     End If
-                End If
             End If
         End If
 

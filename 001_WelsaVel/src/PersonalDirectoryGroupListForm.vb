@@ -204,7 +204,7 @@ Public Class PersonalDirectoryGroupListForm
         ' In multi-select, + - * / and space are command keys and never reach the search text.
         If (KeyAsc = 38 Or KeyAsc = 40 Or KeyAsc = 34 Or KeyAsc = 33) Or (KeyAsc = 43 And meLoadAs = "multiselect") Or (KeyAsc = 45 And meLoadAs = "multiselect") Or (KeyAsc = 42 And meLoadAs = "multiselect") Or (KeyAsc = 47 And meLoadAs = "multiselect") Or (KeyAsc = Keys.Space And meLoadAs = "multiselect") Then
         Else
-            If Not KeyAsc = Keys.Enter And Not KeyAsc = Keys.Escape And Not KeyAsc = Keys.F2 And Not KeyAsc = Keys.F3 Then
+            If Not KeyAsc = Keys.Enter And Not KeyAsc = Keys.Escape Then
                 Dim sslen As Integer
                 Dim I As Short
                 If KeyAsc = 8 Then   'Backspace Condition To Delete The Last Letter Part 1 Of Part 2

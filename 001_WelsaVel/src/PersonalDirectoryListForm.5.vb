@@ -20,7 +20,7 @@ Partial Public Class PersonalDirectoryListForm
                              myDt.Rows.Count = 0 Or
                              K = 16 Or K = 19 Or (meLoadFrom = "mainform" And K = 22)) Then
 
-            If Not K = 13 And Not K = 27 And Not K = 113 And Not K = 114 Then 'enter,esc,F2,F3
+            If Not K = 13 And Not K = 27 Then 'enter,esc
                 If K = 8 Then
                     L = Len(lblSearch.Text)
                     If L > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, L - 1)

@@ -285,7 +285,7 @@ Partial Class RateListform
         Else
             'after find text
             Dim k As Integer
-            If Not keycode = Keys.Enter And Not keycode = Keys.Escape And Not keycode = Keys.F2 And Not keycode = Keys.F3 Then
+            If Not keycode = Keys.Enter And Not keycode = Keys.Escape Then
                 If keycode = 8 Then
                     Dim l As Integer
                     l = Len(lblSearch.Text)

@@ -696,8 +696,8 @@ Public Class SalesManForm
         ' In multiselect mode, + - * / and space are tick commands handled at the end of this
         ' method and never enter the search text; Tab only switches the match mode. Outside
         ' multiselect, space is typed into the search and splits it into words.
-        If keyascii = 113 Or keyascii = 38 Or keyascii = 40 Or keyascii = 34 Or keyascii = 33 Or (keyascii = 43 And meLoadAs = "multiselect") Or (keyascii = 45 And meLoadAs = "multiselect") Or (keyascii = 42 And meLoadAs = "multiselect") Or (keyascii = 47 And meLoadAs = "multiselect") Or (keyascii = 32 And meLoadAs = "multiselect") Or keyascii = 9 Then
-        ElseIf keyascii <> 13 And keyascii <> 27 And keyascii <> 113 And keyascii <> 114 Then
+        If keyascii = 38 Or keyascii = 40 Or keyascii = 34 Or keyascii = 33 Or (keyascii = 43 And meLoadAs = "multiselect") Or (keyascii = 45 And meLoadAs = "multiselect") Or (keyascii = 42 And meLoadAs = "multiselect") Or (keyascii = 47 And meLoadAs = "multiselect") Or (keyascii = 32 And meLoadAs = "multiselect") Or keyascii = 9 Then
+        ElseIf keyascii <> 13 And keyascii <> 27 Then
             If keyascii = 8 Then
                 p = Len(lblSearch.Text)
                 If p > 0 Then

@@ -29,6 +29,7 @@ Partial Public Class SingleItemLedgerForm
         Dim conSTR As New OleDbConnection
         conSTR.ConnectionString = connectionString
         conSTR.Open()
+        Try
         Dim cmd = New OleDbCommand
         cmd.Connection = conSTR
         lblHedName.Text = "Product Description"
@@ -117,8 +118,10 @@ Partial Public Class SingleItemLedgerForm
         Dim da As New OleDbDataAdapter(cmd)
         myDt = New DataTable
         da.Fill(myDt)
-        ' The connection is closed here; everything after works from myDt only.
-        conSTR.Close()
+        Finally
+            ' The connection is closed here; everything after works from myDt only.
+            conSTR.Close()
+        End Try
 
         TSal = 0
         Tpur = 0
@@ -139,7 +142,6 @@ Partial Public Class SingleItemLedgerForm
             Else
                 Pack = 1
             End If
-            Pack = row("pack")
             ' Flag "5" rows are inward movements and add to Tpur. All other flags are outward and
             ' add to TSal. Free quantity counts toward both.
             If Trim(row("flag")) = "5" Then
@@ -162,7 +164,7 @@ Partial Public Class SingleItemLedgerForm
                         If setting.StockInUnit = "B" Then
                             row("colDebit") = IIf(Val(kap) = 0, "-", Val(packsQty) & " : " & Val(kap) & "")
                         Else
-                            row("colDebit") = IIf(Val(kap) = 0, "-", Int(Val(packsQty)) & " : " & Val(kap) - Int(Int(packsQty) * Pack) & "")
+                            row("colDebit") = IIf(Val(kap) = 0, "-", Int(kap / Pack) & " : " & Val(kap) - Int(Int(kap / Pack) * Pack) & "")
                         End If
                     Else
                         row("colDebit") = IIf(Val(kap) = 0, "-", Format(kap, "0." & New String("0", setting.DeciStock)))
@@ -184,7 +186,7 @@ Partial Public Class SingleItemLedgerForm
                         If setting.StockInUnit = "B" Then
                             row("colCredit") = IIf(Val(kap) = 0, "-", Val(packsQty) & " : " & Val(kap) & "")
                         Else
-                            row("colCredit") = IIf(Val(kap) = 0, "-", Int(Val(packsQty)) & " : " & Val(kap) - Int(Int(packsQty) * Pack) & "")
+                            row("colCredit") = IIf(Val(kap) = 0, "-", Int(kap / Pack) & " : " & Val(kap) - Int(Int(kap / Pack) * Pack) & "")
                         End If
                     Else
                         row("colCredit") = IIf(Val(kap) = 0, "-", Format(kap, "0." & New String("0", setting.DeciStock)))
@@ -230,6 +232,7 @@ Partial Public Class SingleItemLedgerForm
         Else
             ' With no rows, unbound columns are created under the same names the bound grid uses,
             ' so SetDefaultsControlStates and the cell lookups below still find them.
+            DGV.DataSource = Nothing
             DGV.Columns.Clear()
             DGV.Columns.Add("colDate", "")
             DGV.Columns.Add("vcn", "")

@@ -12,6 +12,7 @@ Partial Public Class StitchingForm
         If meLoadAs = "modify" Then Call rentUpdate_Stocks("del", myVoucherNo)
         Dim cn As New OleDbConnection With {.ConnectionString = connectionString}
         cn.Open()
+        Try
         Dim sqls As New List(Of String) From {"delete from mdis where voucher=?", "delete from dis where voucher=?"}
         If delVouchers = 1 Then sqls.Add("delete from vouchers where voucher=?")
         For Each sql As String In sqls
@@ -19,7 +20,9 @@ Partial Public Class StitchingForm
             cmd.Parameters.AddWithValue("@voucher", myVoucherNo)
             cmd.ExecuteNonQuery()
         Next
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -44,6 +47,7 @@ Partial Public Class StitchingForm
 
         Dim cn As New OleDbConnection With {.ConnectionString = connectionString}
         cn.Open()
+        Try
         Dim eno As Integer = 0
         For Each p As Object() In pays
             eno += 1
@@ -72,7 +76,9 @@ Partial Public Class StitchingForm
                 cmd.ExecuteNonQuery()
             Next
         Next
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     ''' <summary>

@@ -311,6 +311,7 @@ Partial Public Class StockStatusForm
             ShadowForm3.ShadoAlign(MultiStoreForm)
             MultiStoreForm.DGV.Focus()
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
             End If
         End If

@@ -134,9 +134,10 @@ Partial Public Class StockStatusForm
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
                         Else
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
-                            ' Only the third column can reach 135. Resetting here makes the next
-                            ' row count as row 1 of a new page.
-                            If totalLines = RowPerPage Then totalLines = 0
+                            ' Only the third column can reach 135, and a line row that starts at
+                            ' 135 passes it. Resetting here makes the next row count as row 1 of a
+                            ' new page.
+                            If totalLines >= RowPerPage Then totalLines = 0
                         End If
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
                         If totalLines / (RowPerPage / 3) <= 1 Then
@@ -196,7 +197,7 @@ Partial Public Class StockStatusForm
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
                         Else
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
-                            If totalLines = RowPerPage Then totalLines = 0
+                            If totalLines >= RowPerPage Then totalLines = 0
                         End If
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
                         If totalLines / (RowPerPage / 3) <= 1 Then
@@ -244,7 +245,7 @@ Partial Public Class StockStatusForm
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
                         Else
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
-                            If totalLines = RowPerPage Then totalLines = 0
+                            If totalLines >= RowPerPage Then totalLines = 0
                         End If
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
                         If totalLines / (RowPerPage / 3) <= 1 Then
@@ -292,7 +293,7 @@ Partial Public Class StockStatusForm
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
                         Else
                             repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
-                            If totalLines = RowPerPage Then totalLines = 0
+                            If totalLines >= RowPerPage Then totalLines = 0
                         End If
                         repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
                         If totalLines / (RowPerPage / 3) <= 1 Then
@@ -369,8 +370,8 @@ Partial Public Class StockStatusForm
             End If
         Next
 
-        ' The last group is closed after the loop.
-        If cmbPrint.Text = "SEPARATE" Then
+        ' The last group is closed after the loop, when any row was built.
+        If cmbPrint.Text = "SEPARATE" And repDt.Rows.Count > 0 Then
             repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = "line" : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "line"
             repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
             totalAmount = 0
@@ -395,7 +396,7 @@ Partial Public Class StockStatusForm
                     repDt.Rows(repDt.Rows.Count - 1).Item("col") = "second" : totalLines = totalLines + 1
                 Else
                     repDt.Rows(repDt.Rows.Count - 1).Item("col") = "third" : totalLines = totalLines + 1
-                    If totalLines = RowPerPage Then totalLines = 0
+                    If totalLines >= RowPerPage Then totalLines = 0
                 End If
                 repDt.Rows.Add() : repDt.Rows(repDt.Rows.Count - 1).Item("billname") = totalAmount : repDt.Rows(repDt.Rows.Count - 1).Item("indexon") = "total"
                 If totalLines / (RowPerPage / 3) <= 1 Then

@@ -205,12 +205,14 @@ Partial Public Class StockStatusForm
                     mybrush = New SolidBrush(Color.Black)
                     myPoint = New Point(50, P1)
                     e.Graphics.DrawString(strPage, myFont, mybrush, myPoint)
+                    mybrush.Dispose()
 
                     strPage = repDr("billname")
                     objsize = e.Graphics.MeasureString(strPage, myFont)
                     mybrush = New SolidBrush(Color.Black)
                     myPoint = New Point(180, P1)
                     e.Graphics.DrawString(strPage, myFont, mybrush, myPoint)
+                    mybrush.Dispose()
 
                 Else
 
@@ -219,7 +221,9 @@ Partial Public Class StockStatusForm
                     mybrush = New SolidBrush(Color.Black)
                     myPoint = New Point(50, P1)
                     e.Graphics.DrawString(strPage, myFont, mybrush, myPoint)
+                    mybrush.Dispose()
                 End If
+                myFont.Dispose()
 
             ElseIf repDr("indexon") = "opening" Then
                 pFnt1 = New Font("Arial", 10, FontStyle.Bold)
@@ -230,6 +234,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 ' The opening balance goes under the Balance column, and the unit under the batch
                 ' column, whether or not batch printing is on.
@@ -238,12 +243,15 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(910 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 strPage = IIf(IsDBNull(repDr("unit")) = False, repDr("unit"), "")
                 objsize = e.Graphics.MeasureString(strPage, pFnt1)
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(1010, P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
+                pFnt1.Dispose()
 
             ElseIf repDr("indexon") = "entry" Then
                 pFnt1 = New Font("Arial Narrow", 9, FontStyle.Regular)
@@ -254,12 +262,14 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50 + (80 - objsize.Width) / 2, P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 strPage = repDr("bill")
                 objsize = e.Graphics.MeasureString(strPage, pFnt1)
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(140, P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 ' The party name is cut to 30 characters and the city to 10 so they fit before the
                 ' Received column at 510.
@@ -268,6 +278,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(240, P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If IsDBNull(repDr("city")) = False Then
                     strPage = Mid(repDr("city"), 1, 10)
@@ -278,6 +289,8 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(440, P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
+                pFnt1.Dispose()
 
                 pFnt1 = New Font("Courier New", 9, FontStyle.Bold)
 
@@ -296,6 +309,7 @@ Partial Public Class StockStatusForm
                 ' at 510 + 50 = 560 and ends at the column edge, 600.
                 myPoint = New Point(510 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If repDr("recV") = "-" Then
                     strPage = repDr("recV")
@@ -306,6 +320,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(610 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If repDr("isuQ") = "-" Then
                     strPage = repDr("isuQ")
@@ -316,6 +331,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(710 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If repDr("isuV") = "-" Then
                     strPage = repDr("isuV")
@@ -326,6 +342,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(810 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
 
                 If repDr("clsQ") = "-" Then
@@ -337,6 +354,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(910 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If cmbBatch.Text = "YES" Then
                     strPage = repDr("batch") & String.Empty
@@ -344,7 +362,9 @@ Partial Public Class StockStatusForm
                     mybrush = New SolidBrush(Color.Black)
                     myPoint = New Point(1010, P1)
                     e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                    mybrush.Dispose()
                 End If
+                pFnt1.Dispose()
 
             ElseIf repDr("indexon") = "line" Then
                 R += 1
@@ -368,6 +388,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(510 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If repDr("recV") = "-" Then
                     strPage = repDr("recV")
@@ -378,6 +399,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(610 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
 
                 If repDr("isuQ") = "-" Then
@@ -389,6 +411,7 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(710 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
 
                 If repDr("isuV") = "-" Then
                     strPage = repDr("isuV")
@@ -399,6 +422,8 @@ Partial Public Class StockStatusForm
                 mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(810 + (90 - objsize.Width), P1)
                 e.Graphics.DrawString(strPage, pFnt1, mybrush, myPoint)
+                mybrush.Dispose()
+                pFnt1.Dispose()
 
                 ' In SEPARATE mode each item's total row ends the page, so the next item always
                 ' starts on a fresh page, even when rows are left.
@@ -436,6 +461,10 @@ Partial Public Class StockStatusForm
             mybrush = New SolidBrush(Color.Black)
             myPoint = New Point(50 + (1070 - objsize.Width), P1)
             e.Graphics.DrawString(strPage, myFont, mybrush, myPoint)
+            myPen.Dispose()
+            myFont.Dispose()
+            myFont1.Dispose()
+            mybrush.Dispose()
             Exit Sub
         End If
 
@@ -469,6 +498,11 @@ Partial Public Class StockStatusForm
             myPoint = New Point(50, P1)
             e.Graphics.DrawString(strPage, myFont, mybrush, myPoint)
         End If
+
+        myPen.Dispose()
+        myFont.Dispose()
+        myFont1.Dispose()
+        mybrush.Dispose()
 
         ' These are reset after the last page so that printing the same document again, for
         ' example after a preview, starts from the first row and page 1.

@@ -186,6 +186,7 @@ Partial Public Class StockStatusForm
                 Ab1 = New RectangleF(50, y - 3, 750, 18)
                 brush1 = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                 e.Graphics.FillRectangle(brush1, Ab1)
+                brush1.Dispose()
             End If
 
             pname = CStr(intCnt)
@@ -194,6 +195,7 @@ Partial Public Class StockStatusForm
             ' Right-aligns the serial number so it ends at x = 100.
             Point = New Point(CInt(40 + (60 - FontWidth.Width)), y)
             e.Graphics.DrawString(pname, font44, brush, Point)
+            brush.Dispose()
 
             ' Cuts the name to 20 characters so it stays clear of the Stock column.
             pname = Mid(DR.Cells("billname").Value, 1, 20)
@@ -201,6 +203,7 @@ Partial Public Class StockStatusForm
             brush = New SolidBrush(Color.Black)
             Point = New Point(125, y)
             e.Graphics.DrawString(pname, font44, brush, Point)
+            brush.Dispose()
 
             If Microsoft.VisualBasic.Left(myLoadList, 5) = "value" Then
                 pname = DR.Cells("balance").Value
@@ -208,6 +211,7 @@ Partial Public Class StockStatusForm
                 brush = New SolidBrush(Color.Black)
                 Point = New Point(CInt(470 + (90 - FontWidth.Width)), y)
                 e.Graphics.DrawString(pname, font44, brush, Point)
+                brush.Dispose()
                 ' Adding String.Empty turns a null cell into "", and Val of "" is 0, so empty
                 ' balances add nothing.
                 balQ = balQ + Val(DR.Cells("balance").Value & String.Empty)
@@ -225,6 +229,7 @@ Partial Public Class StockStatusForm
                 brush = New SolidBrush(Color.Black)
                 Point = New Point(CInt(705 + (90 - FontWidth.Width)), y)
                 e.Graphics.DrawString(pname, font44, brush, Point)
+                brush.Dispose()
                 balV = balV + Val(DR.Cells("amount").Value & String.Empty)
             Else
                 pname = DR.Cells("balance").Value & ""
@@ -232,8 +237,10 @@ Partial Public Class StockStatusForm
                 brush = New SolidBrush(Color.Black)
                 Point = New Point(CInt(705 + (90 - FontWidth.Width)), y)
                 e.Graphics.DrawString(pname, font44, brush, Point)
+                brush.Dispose()
                 balQ = balQ + Val(DR.Cells("balance").Value & String.Empty)
             End If
+            font44.Dispose()
 
 
             ' After RowPerPage rows, this saves the next row for the following page and stops.
@@ -353,6 +360,10 @@ Partial Public Class StockStatusForm
             balQ = 0
             e.HasMorePages = False
         End If
+        pen.Dispose()
+        font.Dispose()
+        font44.Dispose()
+        brush.Dispose()
     End Sub
 #End Region
 

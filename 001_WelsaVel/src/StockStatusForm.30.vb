@@ -157,6 +157,14 @@ Partial Public Class StockStatusForm
             releaseObject(xlWorkSheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+            Catch
+            End Try
+            If xlWorkSheet IsNot Nothing Then releaseObject(xlWorkSheet)
+            If xlWorkBook IsNot Nothing Then releaseObject(xlWorkBook)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing

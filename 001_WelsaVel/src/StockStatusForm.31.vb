@@ -153,6 +153,7 @@ Partial Public Class StockStatusForm
                 Dim eRect As New System.Drawing.RectangleF(50, yPos - 3, 750, 18)
                 Dim backBrush As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                 e.Graphics.FillRectangle(backBrush, eRect)
+                backBrush.Dispose()
             End If
 
             ' A row with an empty billname still takes a line and its stripe, but draws no text
@@ -164,6 +165,7 @@ Partial Public Class StockStatusForm
                 mycolor = Color.Black
 
                 If Trim("" & dr.Cells("rowtype").Value & " ") = "tax" Then
+                    pFont.Dispose()
                     pFont = New Font("Arial", 10, FontStyle.Bold)
                     mycolor = Color.Red
                 End If
@@ -215,7 +217,9 @@ Partial Public Class StockStatusForm
                     balQ = balQ + Val("" & (dr.Cells("balance1").Value) & "")
 
                 End If
+                mybrush.Dispose()
             End If
+            pFont.Dispose()
 
             ' Blank rows are counted too, so each page holds exactly RowPerPage lines. If
             ' RowPerPage is 1 or less, each page holds a single row.
@@ -350,6 +354,10 @@ Partial Public Class StockStatusForm
             balV = 0
             e.HasMorePages = False
         End If
+        myPen.Dispose()
+        pFont.Dispose()
+        pFontD.Dispose()
+        mybrush.Dispose()
 
     End Sub
 

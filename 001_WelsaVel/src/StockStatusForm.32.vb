@@ -186,13 +186,21 @@ Partial Public Class StockStatusForm
                     End If
                 Next
             End If
-            ' The Excel COM objects are released only when the export succeeds; an exception goes
-            ' to the message box instead.
+            ' The Excel COM objects are released here when the export succeeds; after an
+            ' exception the Catch closes the workbook, quits Excel and releases them.
             releaseObject(appexcel)
             releaseObject(workbookexcel)
             releaseObject(worksheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                If workbookexcel IsNot Nothing Then workbookexcel.Close(False)
+                appexcel.Quit()
+            Catch
+            End Try
+            If worksheet IsNot Nothing Then releaseObject(worksheet)
+            If workbookexcel IsNot Nothing Then releaseObject(workbookexcel)
+            releaseObject(appexcel)
 
         Finally
             appexcel = Nothing

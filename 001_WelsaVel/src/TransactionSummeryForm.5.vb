@@ -72,7 +72,7 @@ Partial Public Class TransactionSummeryForm
         ' Navigation codes, the multiselect keys and control codes such as 19 (Ctrl+S) never touch
         ' the search text.
         If i <> 38 And i <> 40 And i <> 34 And i <> 33 And Not (meLoadAs = "multiselect" And i = 32) And Not (meLoadAs = "multiselect" And i = 42) And Not (meLoadAs = "multiselect" And i = 45) And Not (meLoadAs = "multiselect" And i = 43) And Not (meLoadAs = "multiselect" And i = 47) And i <> 19 And i <> 1 And i <> 22 And i <> 5 And i <> 20 And i <> 24 And i <> 4 Then
-            If i <> 13 And i <> 27 And i <> 113 And i <> 114 Then
+            If i <> 13 And i <> 27 Then
                 If i = 8 Then
                     l = Len(Me.lblSearch.Text)
                     If l > 0 Then Me.lblSearch.Text = Strings.Left(Me.lblSearch.Text, l - 1)

@@ -16,8 +16,7 @@ Partial Public Class TrialBalanceForm
             Call pbPrint_Click(pbPrint, New System.EventArgs)
         End If
 
-        ' These characters, Enter, Esc, "q" and "r" end the handler without changing the search
-        ' text.
+        ' These characters, Enter and Esc end the handler without changing the search text.
         If ky = 38 Or ky = 40 Or ky = 34 Or ky = 33 Or ky = 16 Then
             GoTo l1
         End If
@@ -30,9 +29,6 @@ Partial Public Class TrialBalanceForm
             GoTo l1
         End If
 
-        If ky = 113 Or ky = 114 Then
-            GoTo l1
-        End If
         If ky = 8 Then   'backspace
 
             txtLen = Len(lblSearch.Text)

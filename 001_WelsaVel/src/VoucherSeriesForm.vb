@@ -357,7 +357,7 @@ Public Class VoucherSeriesForm
         ' In multi mode, plus, minus, star, slash and space are reserved for checking rows and
         ' never reach the search text.
         If AscStr <> 38 And AscStr <> 40 And AscStr <> 34 And AscStr <> 33 And Not (AscStr = 43 And meLoadAs = "multi") And Not (AscStr = 45 And meLoadAs = "multi") And Not (AscStr = 42 And meLoadAs = "multi") And Not (AscStr = 47 And meLoadAs = "multi") And Not (AscStr = 32 And meLoadAs = "multi") Then
-            If AscStr <> 13 And AscStr <> 27 And AscStr <> 113 And AscStr <> 114 Then
+            If AscStr <> 13 And AscStr <> 27 Then
 
                 ' Backspace drops the last search character and then falls through to recolor the
                 ' rows.

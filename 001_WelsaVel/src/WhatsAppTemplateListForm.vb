@@ -106,7 +106,7 @@ Public Class WhatsAppTemplateListForm
         Dim MyLen As Integer = 0
         If (MyKey = 38 Or MyKey = 40 Or MyKey = 34 Or MyKey = 33) Then Exit Sub
         If (MyKey = 19 Or MyKey = 1 Or MyKey = 22 Or MyKey = 5 Or MyKey = 7 Or MyKey = 6 Or MyKey = 20 Or MyKey = 5) Then Exit Sub
-        If (MyKey = 13 Or MyKey = 27 Or MyKey = 113 Or MyKey = 114) Then Exit Sub
+        If (MyKey = 13 Or MyKey = 27) Then Exit Sub
         If MyKey = 8 Then
             MyLen = Len(Search.TxtSearch.Texts)
             If MyLen > 0 Then

@@ -110,8 +110,6 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
         kasc = 20 Or kasc = 5 Then
         ElseIf kasc = 13 Then
         ElseIf kasc = 27 Then
-        ElseIf kasc = 113 Then
-        ElseIf kasc = 114 Then
         Else
             ' Typing while the grid has focus edits the search text. Backspace removes the last
             ' character, and an empty box is left as is.

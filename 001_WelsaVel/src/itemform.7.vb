@@ -44,7 +44,7 @@ Partial Class itemform
         ' below can see them. Ctrl+S is 19, Ctrl+A is 1, Ctrl+T is 20, Ctrl+V is 22, Ctrl+G is 7
         ' and Ctrl+R is 18. Space, *, -, + and / skip the search only in multiselect mode.
         If Not (KeyCode = 38 Or KeyCode = 40 Or KeyCode = 34 Or KeyCode = 33 Or ((meLoadAs = "multiselect") And KeyCode = 32) Or ((meLoadAs = "multiselect") And KeyCode = 42) Or ((meLoadAs = "multiselect") And KeyCode = 45) Or ((meLoadAs = "multiselect") And KeyCode = 43) Or ((meLoadAs = "multiselect") And KeyCode = 47) Or KeyCode = 19 Or KeyCode = 1 Or KeyCode = 22 Or KeyCode = 5 Or KeyCode = 20 Or KeyCode = 24 Or KeyCode = 4 Or KeyCode = 6 Or KeyCode = 43 Or KeyCode = 7 Or KeyCode = 18) Then
-            If Not (KeyCode = 13 Or KeyCode = 27 Or KeyCode = 113 Or (KeyCode = 114 And e.KeyChar <> "r")) Then
+            If Not (KeyCode = 13 Or KeyCode = 27) Then
 
                 Dim lenght As Integer
 

@@ -320,6 +320,7 @@ Partial Friend Class mainform
 
             ' With no stores to choose from, the selector is closed and the handler returns.
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
                 Exit Sub
             End If
@@ -362,6 +363,7 @@ Partial Friend Class mainform
                 MultiStoreForm.DGV.Focus()
 
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                     Exit Sub
                 End If
@@ -419,6 +421,7 @@ Partial Friend Class mainform
             MultiStoreForm.DGV.Focus()
 
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
                 Exit Sub
             End If
@@ -469,6 +472,7 @@ Partial Friend Class mainform
             MultiStoreForm.DGV.Focus()
 
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
                 Exit Sub
             End If
@@ -519,6 +523,7 @@ Partial Friend Class mainform
             MultiStoreForm.DGV.Focus()
 
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
                 Exit Sub
             End If
@@ -559,6 +564,7 @@ Partial Friend Class mainform
             MultiStoreForm.DGV.Focus()
 
             If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                ShadowForm3.Close()
                 MultiStoreForm.Close()
                 Exit Sub
             End If

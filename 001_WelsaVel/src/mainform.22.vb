@@ -51,6 +51,7 @@ Partial Class mainform
                     ' With no rows to choose from, the picker is closed at once instead of staying
                     ' open empty.
                     If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                        ShadowForm3.Close()
                         MultiStoreForm.Close()
                     End If
                 Else
@@ -75,6 +76,7 @@ Partial Class mainform
                     ShadowForm3.ShadoAlign(MultiStoreForm)
                     MultiStoreForm.DGV.Focus()
                     If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                        ShadowForm3.Close()
                         MultiStoreForm.Close()
                     End If
                 Else
@@ -115,6 +117,7 @@ Partial Class mainform
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else
@@ -153,6 +156,7 @@ Partial Class mainform
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else
@@ -193,6 +197,7 @@ Partial Class mainform
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else
@@ -260,6 +265,7 @@ Partial Class mainform
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else
@@ -299,6 +305,7 @@ Partial Class mainform
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else
@@ -337,6 +344,7 @@ Partial Class mainform
                 ShadowForm3.ShadoAlign(MultiStoreForm)
                 MultiStoreForm.DGV.Focus()
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
             Else

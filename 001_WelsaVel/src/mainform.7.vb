@@ -324,6 +324,7 @@ Partial Friend Class mainform
                 ' With no stores listed, the picker closes at once instead of staying open and
                 ' empty.
                 If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                    ShadowForm3.Close()
                     MultiStoreForm.Close()
                 End If
 
@@ -373,6 +374,7 @@ Partial Friend Class mainform
                     MultiStoreForm.DGV.Focus()
 
                     If MultiStoreForm.DGV.Rows.Count <= 0 Then
+                        ShadowForm3.Close()
                         MultiStoreForm.Close()
                     End If
                 Else

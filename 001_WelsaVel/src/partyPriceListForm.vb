@@ -532,7 +532,7 @@ Public Class partyPriceListForm
         End Select
 
         ' Enter, Esc and the Ctrl keys handled above never reach the search text.
-        If Asc(e.KeyChar) <> 13 And Asc(e.KeyChar) <> 27 And Asc(e.KeyChar) <> 113 And Asc(e.KeyChar) <> 114 And Asc(e.KeyChar) <> 19 And Asc(e.KeyChar) <> 22 Then
+        If Asc(e.KeyChar) <> 13 And Asc(e.KeyChar) <> 27 And Asc(e.KeyChar) <> 19 And Asc(e.KeyChar) <> 22 Then
             ' Character 8 is Backspace; it drops the last search character.
             If Asc(e.KeyChar) = 8 Then
                 Dim l As Integer

@@ -296,10 +296,14 @@ Partial Friend Class singleledgerform
             point = New Point(leftPadder + 590 + (70 - strSize.Width), topPadder)
             e.Graphics.DrawString(mystr, pgFont, brush, point)
 
-            ' The balance is recomputed from the four carried totals, without the opening amount:
-            ' carrDebit + carrDebitLess - carrCredit - carrCreditLess.
-            carrBalance = carrDebit + carrDebitLess - carrCredit - carrCreditLess
-            mystr = Format(Val(carrBalance), "0." + New String("0", Setting.Deci)) & " " & IIf(carrBalance < 0, "Cr", "Dr")
+            ' The balance adds the opening amount to the four carried totals, as the page-end and
+            ' grand balances do. Math.Abs drops the sign here; the Cr/Dr suffix carries it instead.
+            If Microsoft.VisualBasic.Right(myOpeningText, 2) = "Dr" Then
+                carrBalance = Val(myOpeningText) + carrDebit + carrDebitLess - carrCredit - carrCreditLess
+            Else
+                carrBalance = carrDebit + carrDebitLess - (carrCredit + carrCreditLess + Val(myOpeningText))
+            End If
+            mystr = Format(Val(Math.Abs(carrBalance)), "0." + New String("0", Setting.Deci)) & " " & IIf(carrBalance < 0, "Cr", "Dr")
             strSize = New SizeF(e.Graphics.MeasureString(mystr, pgFont))
             brush = New SolidBrush(Color.Black)
             point = New Point(leftPadder + 660 + (80 - strSize.Width), topPadder)
@@ -558,12 +562,12 @@ Partial Friend Class singleledgerform
 
             ' Val reads only the leading number of myOpeningText, and the last two characters give
             ' its side. For example, opening "1000.00 Cr" with carrDebit 500 and carrCredit 200
-            ' gives 500 - (200 + 1000) = -700, printed "700.00 Cr". This running figure uses the
-            ' Debit/Credit pair only.
+            ' (no deducted amounts) gives 500 - (200 + 1000) = -700, printed "700.00 Cr". Like the
+            ' grand balance, this running figure nets both column pairs.
             If Microsoft.VisualBasic.Right(myOpeningText, 2) = "Dr" Then
-                carrBalance = Val(myOpeningText) + carrDebit - carrCredit
+                carrBalance = Val(myOpeningText) + carrDebit + carrDebitLess - carrCredit - carrCreditLess
             Else
-                carrBalance = carrDebit - (carrCredit + Val(myOpeningText))
+                carrBalance = carrDebit + carrDebitLess - (carrCredit + carrCreditLess + Val(myOpeningText))
             End If
 
             ' Math.Abs drops the sign here; the Cr/Dr suffix carries it instead.
