@@ -327,6 +327,51 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Inventories > Batch Stock, Ctrl+P, STOCK REGISTER of the day to PREVIEW: an item with batch A (opening 5, a
+    ' purchase of 10) and batch B (opening 7, a purchase of 3). Each batch's block holds its own opening and purchase
+    ' (before the mend the job threw on the grid's missing "batch" column, and no block was filtered by its batch).
+    <Fact>
+    Public Sub K3_BatchStockRegister_EachBatchShowsItsOwnOpeningAndEntries()
+        Job(Sub()
+            If Table("select code from supportall where sgcode='GROUP' and sname=?", "J BATCH GROUP").Rows.Count = 0 Then JobsMastersTests.AddItemGroup("J BATCH GROUP")
+            CreateItem("J BATCH OIL", "J BATCH OIL", 200, 150, 100, "T", 5, "J BATCH GROUP")
+            Dim code = CDbl(Table("select code from items where billname=?", "J BATCH OIL").Rows(0)(0))
+            Try
+                Exec("insert into probat(code,batchno,opening,balance) values(?,'A',5,15)", code)
+                Exec("insert into probat(code,batchno,opening,balance) values(?,'B',7,10)", code)
+                Exec("insert into dis(code,codep,[date],vcn,qty,free,rate,batch,flag,flg,mfritem) values(?,?,?,'JBA',10,0,100,'A','5','P','')", code, PartyCode, Today)
+                Exec("insert into dis(code,codep,[date],vcn,qty,free,rate,batch,flag,flg,mfritem) values(?,?,?,'JBB',3,0,100,'B','5','P','')", code, PartyCode, Today)
+                ProgramHost.ClickMenu("WholeBatchStockMenu")
+                JobsMastersTests.SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "J BATCH GROUP")
+                ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                Dim s = ProgramHost.Forms.StockStatusForm
+                s.btnValueOk.PerformClick()
+                ProgramHost.PressKey(s.DGV, Keys.ControlKey)
+                ProgramHost.PressKey(s.DGV, Keys.P)
+                s.cmbReportType.SelectedItem = "STOCK REGISTER"
+                s.txtRepDateFrom.Text = Format(Today, "dd-MM-yyyy") : s.txtRepDateTo.Text = s.txtRepDateFrom.Text
+                s.cmbReportTo.SelectedItem = "PREVIEW"
+                s.btnPrintAccept.PerformClick()
+                ' Each block: its opening, then its entries with the running closing.
+                Dim blocks As New List(Of String)
+                For Each r As DataRow In ReportTable(s).Rows
+                    Select Case CStr(r("indexon"))
+                        Case "item" : blocks.Add("")
+                        Case "opening" : blocks(blocks.Count - 1) &= "op " & CStr(r("recQ"))
+                        Case "entry" : blocks(blocks.Count - 1) &= ", " & CStr(r("bill")) & " " & CStr(r("clsQ"))
+                    End Select
+                Next
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                blocks.Sort()
+                Assert.Equal({"op 5, JBA 15", "op 7, JBB 10"}, blocks)
+            Finally
+                JetTestDb.Run(connectionString, "delete from dis where code=?", code)
+                JetTestDb.Run(connectionString, "delete from probat where code=?", code)
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L1_PartySummary_ShowsTheCreditSale()
         Job(Sub()
