@@ -218,6 +218,28 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Daily Working > Stock & Sales Analysis, Size Wise YES picked with "+": the purchase of 10 and sale of 4 are one
+    ' batch (no batch given); the mend takes each batch once (before it, each of its rows re-added the batch: 20, 8, 12).
+    <Fact>
+    Public Sub L4_StockSalesAnalysis_SizeWiseCountsTheBatchOnce()
+        Job(Sub()
+                ProgramHost.ClickMenu("menuStockSalesAnalysys")
+                Dim f = ProgramHost.Forms.StockSalesAnalysisForm
+                ProgramHost.PressKey(f.txtBatch, Keys.Add)
+                JobsMastersTests.SeekRow(ProgramHost.Forms.PopUpForm.DGV, "disp", "YES")
+                ProgramHost.PressKey(ProgramHost.Forms.PopUpForm.DGV, Keys.Enter)
+                Assert.Equal("YES", f.txtBatch.Text)
+                f.btnView.PerformClick()
+                ProgramHost.WaitFor(Function() ProgramHost.Forms.PrintPriviewForm.Visible, "the preview")
+                Dim listed = CType(GetType(StockSalesAnalysisForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                Dim row = listed.Rows.Cast(Of DataRow).Single(Function(r) CStr(r("billname") & "").Trim() = "J SOAP")
+                Assert.Equal({10.0, 4.0, 6.0}, {Val(row("recQ_Z") & ""), Val(row("isuQ_Z") & ""), Val(row("clsQ_Z") & "")})
+                ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                f.btnCancelReort.PerformClick()
+                Assert.True(ProgramHost.Forms.mainform.Enabled)
+            End Sub)
+    End Sub
+
     ' Daily Analysis > Narcotics/Schedule report, NARCOTICS picked with "+": the day's sale of
     ' an item marked narcotic (as the item master marks it; on a copy of the company) is listed.
     <Fact>
