@@ -529,6 +529,39 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
+    Public Sub K1_TotalStock_InsertSetsTheBalanceAndKeepsPurchasesAndSales()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("K1 INS GROUP")
+                            AddItem("K1 INS RICE", "K1 INS GROUP", "60")
+                            Dim code = Scalar("select code from items where billname=?", "K1 INS RICE")
+                            JetTestDb.Run(connectionString, "update items set opening=10,b_y=5,o_y=3,balance=12 where code=?", code)
+                            UserPowerModule.power()
+                            Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store}
+                            setupmodule.Setting.Askbatch = "N" : setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01"
+                            Try
+                                ' Opening 10, purchases 5, sales 3, balance 12; Insert, 20, Enter: opening 18, balance 20
+                                ' (the balance was written as 8 - 5 + 3 = 6, and the grid's opening as 0).
+                                ProgramHost.ClickMenu("WholeTotalStockMenu")
+                                Dim s = ProgramHost.Forms.StockStatusForm
+                                SeekRow(s.DGV, "billname", "K1 INS RICE")
+                                ProgramHost.PressKey(s.DGV, Keys.Insert)
+                                Assert.True(s.txtStock.Visible)
+                                s.txtStock.Text = "20"
+                                ProgramHost.PressKey(s.txtStock, Keys.Enter)
+                                Assert.Equal(18.0, CDbl(Scalar("select opening from items where code=?", code)))
+                                Assert.Equal(20.0, CDbl(Scalar("select balance from items where code=?", code)))
+                                Assert.Equal(18.0, Val(s.DGV.CurrentRow.Cells("op").Value & ""))
+                                Assert.Equal(20.0, Val(s.DGV.CurrentRow.Cells("bal").Value & ""))
+                                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                            Finally
+                                setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
+                                JetTestDb.Run(connectionString, "delete from items where code=?", code)
+                                JetTestDb.Run(connectionString, "delete from supportall where sgcode='GROUP' and sname=?", "K1 INS GROUP")
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub M5_OrderForm_LabelsOfTheLensesInTheRangesArePrinted()
         ProgramHost.Run(Sub()
                             AddItemGroup("M5 LENSES")
