@@ -159,6 +159,30 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
+    Public Sub C1_LedgerList_CityPickerFindsACityTypedInLowerCase()
+        ProgramHost.Run(Sub()
+                            AddLedger("C1 RAIPUR TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "RAIPUR")
+                            Try
+                                ' City (F8), City: the CITY LIST; a lower-case "r" typed finds RAIPUR (the picker dropped "q" and "r").
+                                ProgramHost.ClickMenu("lededit")
+                                Dim list = newLedgerForm(ledIndex)
+                                Click(list.LblCityCmd)
+                                Dim menu = list.Controls.OfType(Of Panel).SelectMany(Function(x) x.Controls.OfType(Of DataGridView)).Single(Function(g) g IsNot list.DGV AndAlso g.Visible)
+                                ProgramHost.PressKey(menu, Keys.Enter)
+                                Dim s = ProgramHost.Forms.StationForm
+                                Assert.True(s.Visible)
+                                ProgramHost.TypeKey(s.DGV, "r"c)
+                                Assert.Equal("R", s.lblSearch.Text)
+                                Assert.Equal("RAIPUR", CStr(s.DGV.CurrentRow.Cells("city").Value))
+                                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                                Click(list.LblClose)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from ledgername where lname=?", "C1 RAIPUR TRADERS")
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub C1_LedgerPicture_ChosenInItsFileDialogIsSavedAndShownOnTheList()
         ProgramHost.Run(Sub()
                             ' A 40 x 30 picture on the user's disk.
