@@ -352,4 +352,37 @@ Public Class JobsSchoolHospitalTests
                 End Sub)
         End Sub)
     End Sub
+
+    ' The student list's city filter (F7, a multiselect list) over students of X4M AGRA, DELHI and PUNE: AGRA ticked with
+    ' Space, "D" typed to search, DELHI ticked, Enter: the students of both are listed (before the mend the search's
+    ' refilter lost the first tick, and DELHI's alone was listed).
+    <Fact>
+    Public Sub School_StudentListCityFilter_KeepsATickAcrossTheSearch()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    Try
+                        For Each city In {"AGRA", "DELHI", "PUNE"}
+                            JetTestDb.Run(connectionString, "insert into ledgername(id,lname) values(?,?)", "X4M-" & city, "X4M STUDENT OF " & city)
+                            JetTestDb.Run(connectionString, "insert into students(sid,sname,city) values(?,?,?)", "X4M-" & city, "X4M STUDENT OF " & city, "X4M " & city)
+                        Next
+                        ProgramHost.ClickMenu("menuStudentAddmissionList")
+                        Dim l = newStudentListForm(stdlIndex)
+                        ProgramHost.PressKey(l.DGV, Keys.F7)
+                        Dim p = newSelectionListForm(sltIndex)
+                        JobsMastersTests.SeekRow(p.DGV, "city", "X4M AGRA")
+                        ProgramHost.TypeKey(p.DGV, " "c)
+                        ProgramHost.TypeKey(p.DGV, "D"c)
+                        JobsMastersTests.SeekRow(p.DGV, "city", "X4M DELHI")
+                        ProgramHost.TypeKey(p.DGV, " "c)
+                        ProgramHost.PressKey(p.DGV, Keys.Enter)
+                        Assert.Equal({"X4M AGRA", "X4M DELHI"}, l.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("city").Value)).OrderBy(Function(c) c).ToArray())
+                        ProgramHost.PressKey(l.DGV, Keys.Escape)
+                    Finally
+                        JetTestDb.Run(connectionString, "delete from students where sid like 'X4M-%'")
+                        JetTestDb.Run(connectionString, "delete from ledgername where id like 'X4M-%'")
+                    End Try
+                End Sub)
+        End Sub)
+    End Sub
 End Class
