@@ -946,4 +946,58 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A debtor's ledger of 20 journal debits of 100 and 20 "LESS BILL" credits of 7 (less-bill system on), Ctrl+P, page
+    ''' "Less Bill Small" (30 lines a page), View: page 1's closing balance (Totals Carried Over, the form's carrBalance
+    ''' after the page) is the ledger's running balance at the page's last line. Before the mend it left out the deductions.
+    ''' </summary>
+    <Fact>
+    Public Sub LessBillSmallLedger_PageEndBalanceNetsTheDeductions()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim lessBill = Setting.LessBillSystemRequired
+                      Setting.LessBillSystemRequired = "Y"
+                      JobsMastersTests.AddLedger("G4 LESS PARTY", "SUNDRY DEBTORS")
+                      Dim id = CStr(Query("select id from ledgername where lname=?", "G4 LESS PARTY").Rows(0)(0))
+                      Try
+                          For i = 1 To 20
+                              For Each line In New Object()() {({100.0, 0.0, ""}), ({0.0, 7.0, "LESS BILL"})}
+                                  JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,vchno,book,[type],debit,credit,remark,remark1,no5) values(?,?,?,?,?,?,?,?,?,?,?,0)",
+                                                -9400.0 - i, id, id, financialyearfrom, "G4/" & i, "J", " Z", line(0), line(1), "BILL " & i, line(2))
+                              Next
+                          Next
+                          ProgramHost.ClickMenu("menuDebtorsLedgers")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G4 LESS PARTY").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ProgramHost.TypeKey(ledger.DGV, ChrW(16))
+                          Do Until ledger.txtPage.Text = "Less Bill Small" : ProgramHost.TypeKey(ledger.txtPage, " "c) : Loop
+                          ledger.btnView.PerformClick()
+                          Dim pv = ProgramHost.Forms.PrintPriviewForm
+                          Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                          ' After each page the form's fields hold what it printed: carrBalance the page-end balance, curRow the next line.
+                          Dim field = Function(name As String) GetType(singleledgerform).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ledger)
+                          Dim doc = pv.PrintPreviewControl1.Document, pageEnds As New List(Of String()), ended = False
+                          AddHandler doc.PrintPage, Sub(s, e)
+                                                        If Not e.HasMorePages Then Return
+                                                        Dim closing = CDbl(field("carrBalance"))
+                                                        pageEnds.Add({CStr(ledger.DGV("colbaltype", CInt(field("curRow")) - 1).Value), Format(Math.Abs(closing), currencyFormat) & " " & If(closing < 0, "Cr", "Dr")})
+                                                    End Sub
+                          AddHandler doc.EndPrint, Sub(s, e) ended = True
+                          ProgramHost.WaitFor(Function() ended, "the preview's pages", 20)
+                          Assert.NotEmpty(pageEnds)
+                          Assert.Equal(pageEnds(0)(0), pageEnds(0)(1))            ' the page's last line's balance, its closing balance
+                          pv.btnClose.PerformClick()
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                          ProgramHost.Forms.mainform.Enabled = True
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from vouchers where pcode=?", id)
+                          Setting.LessBillSystemRequired = lessBill
+                      End Try
+                  End Sub)
+    End Sub
+
 End Class
