@@ -20,8 +20,24 @@ Public Class JobsUtilitiesTests
                                        If f.GetType() IsNot formType OrElse Not f.Visible Then Continue For
                                        Dim owner = formType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                                        If TypeOf owner Is FileDialog AndAlso nextFile IsNot Nothing Then
-                                           CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner), ComboBox).Text = nextFile
-                                           GetType(FileDialog).GetMethod("OnClickOpenSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(owner, {Nothing, EventArgs.Empty})
+                                           ' Mono draws the folder's picture thumbnails on a thread that holds a lock while it waits for this
+                                           ' (the window) thread, and Open waits for that lock: the thumbnails are stopped on one tick and Open
+                                           ' is pressed on a later one, each only while the lock is free.
+                                           Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+                                           Dim view = GetType(FileDialog).GetField("mwfFileView", flags).GetValue(owner)
+                                           Dim creator = view.GetType().GetField("thumbCreator", flags).GetValue(view)
+                                           Dim gate = If(creator Is Nothing, New Object, creator.GetType().GetField("lockobject", flags).GetValue(creator))
+                                           If Not Threading.Monitor.TryEnter(gate) Then Continue For
+                                           Try
+                                               If creator IsNot Nothing AndAlso Not CBool(creator.GetType().GetField("stopped", flags).GetValue(creator)) Then
+                                                   creator.GetType().GetField("stopped", flags).SetValue(creator, True)
+                                                   Continue For
+                                               End If
+                                               CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(owner), ComboBox).Text = nextFile
+                                               GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(owner, {Nothing, EventArgs.Empty})
+                                           Finally
+                                               Threading.Monitor.Exit(gate)
+                                           End Try
                                        Else
                                            f.DialogResult = DialogResult.Cancel
                                        End If
