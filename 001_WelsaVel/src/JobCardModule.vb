@@ -203,12 +203,7 @@ Module JobCardModule
             End If
 
             If ftp_PageSize = "A4" Then
-                For Each ps As PaperSize In jobPrintDocument.PrinterSettings.PaperSizes
-                    If ps.Kind = PaperKind.A4 Then
-                        jobPrintDocument.DefaultPageSettings.PaperSize = ps
-                        Exit For
-                    End If
-                Next
+                UseA4Paper(jobPrintDocument)
             End If
             If ftp_PageOrt = "LANDSCAPE" Then
                 jobPrintDocument.DefaultPageSettings.Landscape = True

@@ -133,12 +133,7 @@ Module SchoolModule
                     Try
                         laserPrintDocument.PrinterSettings.PrinterName = ftp_PrinterName
                         If ftp_PageSize = "A4" Then
-                            For Each ps As PaperSize In laserPrintDocument.PrinterSettings.PaperSizes
-                                If ps.Kind = PaperKind.A4 Then
-                                    laserPrintDocument.DefaultPageSettings.PaperSize = ps
-                                    Exit For
-                                End If
-                            Next
+                            UseA4Paper(laserPrintDocument)
                         End If
                         If ftp_PageOrt = "LANDSCAPE" Then
                             laserPrintDocument.DefaultPageSettings.Landscape = True

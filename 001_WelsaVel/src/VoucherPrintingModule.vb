@@ -137,12 +137,7 @@ Partial Module VoucherPrintingModule
                     Try
                         laserPrintDocument.PrinterSettings.PrinterName = ftp_PrinterName
                         If ftp_PageSize = "A4" Then
-                            For Each ps As PaperSize In laserPrintDocument.PrinterSettings.PaperSizes
-                                If ps.Kind = PaperKind.A4 Then
-                                    laserPrintDocument.DefaultPageSettings.PaperSize = ps
-                                    Exit For
-                                End If
-                            Next
+                            UseA4Paper(laserPrintDocument)
                         End If
                         If ftp_PageOrt = "LANDSCAPE" Then
                             laserPrintDocument.DefaultPageSettings.Landscape = True
@@ -192,5 +187,17 @@ Partial Module VoucherPrintingModule
 
         Return laserPrintDocument
     End Function
+
+    ''' <summary>
+    ''' Gives the document the printer's own A4 paper size, when the printer lists one.
+    ''' </summary>
+    Public Sub UseA4Paper(ByVal document As PrintDocument)
+        For Each ps As PaperSize In document.PrinterSettings.PaperSizes
+            If ps.Kind = PaperKind.A4 Then
+                document.DefaultPageSettings.PaperSize = ps
+                Exit For
+            End If
+        Next
+    End Sub
 
 End Module
