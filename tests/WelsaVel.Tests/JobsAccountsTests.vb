@@ -887,7 +887,7 @@ Public Class JobsAccountsTests
                           f.txtDateFrom.Text = Format(day, "dd-MM-yyyy") : f.txtDateTo.Text = Format(day, "dd-MM-yyyy")
                           f.btnPreviewReport.PerformClick()
                           ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
-                          Dim rep = CType(f.GetType().GetField("repDt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow)
+                          Dim rep = JobsReportsTests.ReportTable(f).Rows.Cast(Of DataRow)
                           Dim shown = Function(tp As String) {"total", "96001", "others"}.Select(Function(c) Val(rep.Single(Function(r) CStr(r("tp")) = tp)(c) & "")).ToArray()
                           Assert.Equal({-105.0, -100.0, -5.0}, shown("line"))
                           Assert.Equal({-105.0, -100.0, -5.0}, shown("total"))

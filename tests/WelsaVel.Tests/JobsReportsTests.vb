@@ -122,7 +122,7 @@ Public Class JobsReportsTests
                                 End Sub)
     End Sub
 
-    Private Shared Function ReportTable(f As Form) As DataTable
+    Friend Shared Function ReportTable(f As Form) As DataTable
         Return CType(f.GetType().GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
     End Function
 
