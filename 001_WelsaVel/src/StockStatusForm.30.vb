@@ -143,6 +143,8 @@ Partial Public Class StockStatusForm
                 ' Only pages 1 to 10 of the sheet go into the PDF, at minimum quality, and the
                 ' file is opened once it is published.
                 xlWorkSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, iSheetpath1, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                xlWorkBook.Close(False)
+                xlApp.Quit()
             Else
                 xlWorkBook.SaveAs(iSheetpath)
                 For Each proc As Process In Process.GetProcesses
