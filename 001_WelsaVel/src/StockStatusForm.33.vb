@@ -158,7 +158,7 @@ Partial Public Class StockStatusForm
     End Sub
 
     Private Sub txtUpToDate_KeyDown(sender As Object, e As KeyEventArgs) Handles txtUpToDate.KeyDown
-        If e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter AndAlso IsDate(txtUpToDate.Text) Then
             Update_StockUpToDate()
         End If
         If e.KeyCode = Keys.Escape Then
