@@ -99,12 +99,15 @@ Partial Public Class StockStatusForm
                     ' Picks the movement rows of this group by its code.
                     fltrExp = "gcode='" & drr("code") & "'  "
                     Dim grp As Integer = 0
+                    Dim seenOpening As New List(Of String)
                     For Each drAmt As DataRow In ds.Tables("dis").Select(fltrExp)
-                        ' The opening value is added only when the code differs from the previous
-                        ' row's code. Example: consecutive rows for code 5 with flags 1 and 9 add
+                        ' The opening value is added once for each distinct code, rate and opening
+                        ' value. Example: rows for code 5 with flags 1 and 9 add
                         ' it once. grp starts at 0, and a code that can't convert to Integer fails
                         ' this group.
-                        If grp <> drAmt("code") Then
+                        Dim openKey As String = Convert.ToString(drAmt("code")) & "|" & Convert.ToString(drAmt(Rate)) & "|" & Convert.ToString(drAmt(StoreBal))
+                        If Not seenOpening.Contains(openKey) Then
+                            seenOpening.Add(openKey)
                             drr("amount") = Val(drr("amount")) + (drAmt(StoreBal) * drAmt(Rate))
                         End If
                         ' Flag 9 moves stock out. Example: qty 10, free 2 at rate 5 gives balance
