@@ -417,8 +417,11 @@ Partial Public Class StockStatusForm
                 sa.SelectCommand.Parameters.AddWithValue("?", batchValue)
             Next
             dt = New DataTable
-            sa.Fill(dt)
-            DHU.Close()
+            Try
+                sa.Fill(dt)
+            Finally
+                DHU.Close()
+            End Try
             If myLoadList = "Evsano" Then
                 Try
 
