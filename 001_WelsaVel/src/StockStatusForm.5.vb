@@ -8,6 +8,7 @@ Partial Public Class StockStatusForm
     ''' units" text (or a single figure) and the stock value, and fills the grand-total labels.
     ''' </summary>
     Sub updateGroupList() 'for all groups
+        Dim con As New OleDbConnection()
         Try
             meAt = "group"
             WaitShadow.Close()
@@ -72,7 +73,6 @@ Partial Public Class StockStatusForm
             ''''For Group Wise
 
             Dim cmd As New OleDbCommand()
-            Dim con As New OleDbConnection()
             con.ConnectionString = connectionString
             con.Open()
             cmd.Connection = con
@@ -222,10 +222,10 @@ Partial Public Class StockStatusForm
                                 End If
                             Else
                                 If dr("bal") = 0 Then
-                                    drr("op1") = 0
-                                    drr("op2") = 0
-                                    drr("bal1") = 0
-                                    drr("bal2") = 0
+                                    drr("op1") = Val(drr("op1") & String.Empty)
+                                    drr("op2") = Val(drr("op2") & String.Empty)
+                                    drr("bal1") = Val(drr("bal1") & String.Empty)
+                                    drr("bal2") = Val(drr("bal2") & String.Empty)
                                 Else
                                     drr("op1") = Val(drr("op1") & String.Empty) + (dr("op"))
                                     drr("op2") = 0
@@ -243,13 +243,13 @@ Partial Public Class StockStatusForm
                                 drr("bal1") = Val(drr("bal1") & String.Empty) + dr("bal")
                                 drr("bal2") = 0
                                 GQty1 += dr("bal")
-                                GQty2 = 0
+                                GQty2 += 0
                             End If
                         End If
                         ' RateOnUnit "2" divides the value by the pack size when it is positive:
                         ' bal 24, rate 60, pack 12 gives 120.
                         If setupmodule.Setting.RateOnUnit = "2" Then
-                            If dr("pack") > 0 Then
+                            If Not IsDBNull(dr("pack")) AndAlso dr("pack") > 0 Then
                                 drr("amount") += dr("amo") / dr("pack")
                                 GAmt += dr("amo") / dr("pack")
                             Else
@@ -310,6 +310,7 @@ Partial Public Class StockStatusForm
             WaitShadow.Close()
         Catch ex As Exception
             ' Any failure while loading or totalling ends here with the full exception text.
+            con.Close()
             MsgBox(ex.ToString)
 
         End Try
