@@ -85,6 +85,7 @@ Partial Public Class StockStatusForm
             Dim dr() As DataRow = dt.Select(filt, IIf(meAt = "item", myIndexOn, "sname"))
             For Each row As DataRow In dr
                 If meAt = "item" Then
+                    Dim qtyBefore As Double = Qty, qtyLocalBefore As Double = QtyLocal, opvalBefore As Double = Opval
                     If IsDBNull(row!bal) Then
                         row!bal = 0
                     End If
@@ -176,11 +177,19 @@ Partial Public Class StockStatusForm
                         If setupmodule.Setting.RateOnUnit = "2" And row!pack > 0 Then
                             Opval += (Val(row(Rate) & String.Empty) * row!bal) / row!pack
                         Else
-                            If setupmodule.Setting.RateOnUnit = "I" And Mid(row("misc1"), 4, 1) = "Q" Then
+                            If setupmodule.Setting.RateOnUnit = "I" AndAlso Mid(row("misc1") & String.Empty, 4, 1) = "Q" Then
                                 Opval += Math.Round((Val(row(Rate) & String.Empty) * row!bal) / 100, Setting.Deci)
                             Else
                                 Opval += (Val(row(Rate) & String.Empty) * row!bal)
                             End If
+                        End If
+                    End If
+                    If (myLoadList = "minimum" Or myLoadList = "maximum") AndAlso (meBalanceOnly = "yes" Or meBalanceOnly = "neg") Then
+                        ' Totals count only the rows that the diff filter below keeps.
+                        If IsDBNull(row!diff) OrElse Not If(meBalanceOnly = "yes", CDbl(row!diff) > 0, CDbl(row!diff) < 0) Then
+                            Qty = qtyBefore
+                            QtyLocal = qtyLocalBefore
+                            Opval = opvalBefore
                         End If
                     End If
                 Else
@@ -260,9 +269,11 @@ Partial Public Class StockStatusForm
                         Next
                         dtTax.Rows.Add()
                     Next
-                    ' Removes the spacer left after the last group. This expects at least one tax
-                    ' group.
-                    dtTax.Rows(dtTax.Rows.Count - 1).Delete()
+                    ' Removes the spacer left after the last group. With no tax group there is
+                    ' nothing to remove.
+                    If dtTax.Rows.Count > 0 Then
+                        dtTax.Rows(dtTax.Rows.Count - 1).Delete()
+                    End If
                 End If
                 Me.lblGroupTotalQty.Text = gstqty
                 Me.lblGroupTotalAmount.Text = gstamt
