@@ -13,6 +13,7 @@ Partial Public Class StockStatusForm
         con.ConnectionString = CompanyModule.connectionString
         con.Open()
         Dim tmpSTR As String = String.Empty
+        Try
         Dim cmd As OleDbCommand = New OleDbCommand
         cmd = New OleDbCommand
         cmd.Connection = con
@@ -20,7 +21,9 @@ Partial Public Class StockStatusForm
         Dim adapt As OleDbDataAdapter = New OleDbDataAdapter(cmd)
         dt = New DataTable
         adapt.Fill(dt)
-        con.Close()
+        Finally
+            con.Close()
+        End Try
         For Each dr As DataRow In dt.Rows
             tmpSTR = tmpSTR + "'" & dr("code") & "',"
         Next
