@@ -35,6 +35,7 @@ Partial Friend Class StudentListForm
                 On Error Resume Next
                 ' A true result for the current row's sid in vouchers.pcode blocks the delete.
                 Dim myTrans As Boolean = transactionmodule.CheckOldRecord("vouchers", "pcode", DGV.Item("sid", DGV.CurrentRow.Index).Value, 1)
+                If Err.Number <> 0 Then Exit Sub
 
                 If myTrans = True Then
                     Me.Enabled = False
