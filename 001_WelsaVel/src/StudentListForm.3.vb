@@ -5,9 +5,9 @@ Partial Friend Class StudentListForm
     Inherits System.Windows.Forms.Form
 
     Friend Shared Sub CreateCustomer_FromImport(gene1 As String, gene2 As String, gene3 As String)
+        Dim conn As New OleDbConnection
         Try
 
-            Dim conn As New OleDbConnection
             conn.ConnectionString = connectionString
             conn.Open()
             ' The next cid is the highest existing cid plus 1. For example, 250 gives 251, and an
@@ -89,13 +89,15 @@ Partial Friend Class StudentListForm
             anychangeindata = "yes"
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            conn.Dispose()
         End Try
 
     End Sub
 
     Friend Shared Sub Create_PowerFromImport(ccode As Double, gene1 As String, gene2 As String, gene3 As String)
+        Dim Fcon As OleDbConnection = Nothing
         Try
-            Dim Fcon As OleDbConnection
             Dim Cmd As OleDbCommand
             Fcon = New OleDbConnection()
             Fcon.ConnectionString = connectionString
@@ -168,7 +170,7 @@ Partial Friend Class StudentListForm
                     Next
 
                     ' A null or empty field is left out of the match, so it acts as "any value".
-                    ' Batch is always compared, even when it is null.
+                    ' Batch is always compared, and a null batch matches only a null batch.
                     If Not IsDBNull(Dr1("sph")) AndAlso Dr1("sph").ToString.Length > 0 Then
                         Cmd.CommandText = Cmd.CommandText & " and sph=? "
                         Cmd.Parameters.AddWithValue("@sph", Dr1("sph"))
@@ -185,8 +187,12 @@ Partial Friend Class StudentListForm
                         Cmd.CommandText = Cmd.CommandText & " and addd=? "
                         Cmd.Parameters.AddWithValue("@addd", Dr1("addd"))
                     End If
-                    Cmd.CommandText = Cmd.CommandText & " and batch=? "
-                    Cmd.Parameters.AddWithValue("@batch", Dr1("batch"))
+                    If IsDBNull(Dr1("batch")) Then
+                        Cmd.CommandText = Cmd.CommandText & " and batch is null "
+                    Else
+                        Cmd.CommandText = Cmd.CommandText & " and batch=? "
+                        Cmd.Parameters.AddWithValue("@batch", Dr1("batch"))
+                    End If
 
 
                     Dim da1 As New OleDbDataAdapter(Cmd)
@@ -199,7 +205,7 @@ Partial Friend Class StudentListForm
                     ' An "F" row is never inserted. It only saves its item code in fcode for the
                     ' rows that follow it. Rows handled before any "F" row are written with fcode
                     ' 0, so changing the ORDER BY above changes which rows get a frame code.
-                    If Dr1("batch") = "F" Then
+                    If Dr1("batch").ToString = "F" Then
                         fcode = Dr("code")
                     Else
                         Cmd = New OleDbCommand
@@ -251,6 +257,8 @@ Partial Friend Class StudentListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If Fcon IsNot Nothing Then Fcon.Dispose()
         End Try
     End Sub
 
