@@ -263,7 +263,7 @@ Public Class SubDisForm
                 Dim da As New OleDb.OleDbDataAdapter(cmd)
                 da.Fill(dt)
                 mycon.Close()
-                For i As Integer = 0 To DGV.Rows.Count - 2
+                For i As Integer = 0 To DGV.Rows.Count - 1
                     ' Values found inside the literal "ABCDEFGHI" are not checked against stock.
                     If InStr("ABCDEFGHI", DGV("info1", i).Value) = 0 Then
                         Dim msgString As String = String.Empty
