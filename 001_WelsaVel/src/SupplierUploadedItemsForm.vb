@@ -297,10 +297,13 @@ Public Class SupplierUploadedItemsForm
                         With .Rows(.Rows.Count - 1)
                             Dim ImagePath As String = "http://" & ftpHost & "/" & ImgDown & "/" & dr.Item("filename")
 
-                            Dim webClient As New WebClient()
-                            Dim imageBytes As Byte() = webClient.DownloadData(ImagePath)
-                            Dim byteStream As New System.IO.MemoryStream(imageBytes)
-                            .Cells("colImage").Value = Image.FromStream(byteStream)
+                            Try
+                                Dim webClient As New WebClient()
+                                Dim imageBytes As Byte() = webClient.DownloadData(ImagePath)
+                                Dim byteStream As New System.IO.MemoryStream(imageBytes)
+                                .Cells("colImage").Value = Image.FromStream(byteStream)
+                            Catch ex As WebException
+                            End Try
 
                             .Cells("iname").Value = dr.Item("iname")
                             .Cells("billname").Value = dr.Item("billname")
@@ -786,10 +789,15 @@ Public Class SupplierUploadedItemsForm
 
                 If System.IO.File.Exists(getImagePath) Then System.IO.File.Delete(getImagePath)
 
-                My.Computer.Network.DownloadFile("http://" & ftpHost & "/" & ImgDown & "/" & dgvRow.Cells("fileName").Value & String.Empty, getImagePath)
+                Try
+                    My.Computer.Network.DownloadFile("http://" & ftpHost & "/" & ImgDown & "/" & dgvRow.Cells("fileName").Value & String.Empty, getImagePath)
 
-                itemeditform.myImagePath = getImagePath
-                itemeditform.Image1.Image = Image.FromFile(itemeditform.myImagePath)
+                    itemeditform.myImagePath = getImagePath
+                    Using loadedImage As Image = Image.FromFile(itemeditform.myImagePath)
+                        itemeditform.Image1.Image = New Bitmap(loadedImage)
+                    End Using
+                Catch ex As WebException
+                End Try
                 itemeditform.Refresh()
 
                 itemeditform.btnSaveYes_Click(itemeditform.btnSaveYes, New EventArgs())
