@@ -101,7 +101,8 @@ Partial Friend Class transactionform
                 bgw.RunWorkerAsync(mfr)
 
             Catch ex As Exception
-                ' Any failure ends the export silently, and no background job is started.
+                ' Any failure ends the export with a message, and no background job is started.
+                MsgBox("Sales export failed for bill " & txtBillNo.Text & ": " & ex.Message, MsgBoxStyle.Exclamation)
                 Exit Sub
             End Try
         End If
