@@ -29,6 +29,7 @@ Public Class ToastNotifyForm
             Process.Start(Me.myFilename)
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
         End Try
 
