@@ -6,8 +6,8 @@ Module Track_Integration_Module
     ''' nothing.
     ''' </summary>
     Public Sub Update_InvoiceDetail(ByVal st As String, ByVal orderno As String, ByVal billno As String, ByVal billdate As Date, ByVal billamt As Double, ByVal oldbillno As String)
+        Dim cnn As New System.Data.OleDb.OleDbConnection
         Try
-            Dim cnn As New System.Data.OleDb.OleDbConnection
             If ImportExportWithSoftware = "TRACK" And ImportDataFrom = "server" And orderno <> String.Empty Then
                 cnn.ConnectionString = "Provider=SQLOLEDB;Data Source=" & ImportServerPath & ";Initial Catalog=" & ImportServerDataBase & _
                 ";uid=" & ImportServerUserId & ";password=" & ImportServerUserPass
@@ -82,6 +82,9 @@ Module Track_Integration_Module
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            cnn.Dispose()
         End Try
     End Sub
 
@@ -89,9 +92,9 @@ Module Track_Integration_Module
     ''' This records or clears a payment for ordno, then recomputes paid totals and order status.
     ''' </summary>
     Public Sub UpdatePaymentStatus_OnServer(ByVal amount As Double, ByVal dt As Date, ByVal status As String, ByVal ordno As String, ByVal voucher As Double)
+        Dim cnn As New System.Data.OleDb.OleDbConnection
         Try
             Dim ln As Integer = Len(ordno)
-            Dim cnn As New System.Data.OleDb.OleDbConnection
             If ImportDataFrom = "server" Then
                 cnn.ConnectionString = "Provider=SQLOLEDB;Data Source=" & ImportServerPath & ";Initial Catalog=" & ImportServerDataBase & _
                 ";uid=" & ImportServerUserId & ";password=" & ImportServerUserPass
@@ -173,6 +176,8 @@ Module Track_Integration_Module
 
             End If
         Catch ex As Exception
+        Finally
+            cnn.Dispose()
         End Try
     End Sub
 
