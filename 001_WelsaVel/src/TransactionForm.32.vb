@@ -73,8 +73,8 @@ Partial Friend Class transactionform
             End If
             ' The form column packs an 8-character format code followed by its name, e.g.
             ' "ABCDEFGHRetail" gives "ABCDEFGH" and "Retail".
-            MyPartyInvFormat = Mid(mydatarow.Item("form"), 1, 8)
-            MyPartyInvFormatName = Mid(mydatarow.Item("form"), 9, Len(mydatarow.Item("form")))
+            MyPartyInvFormat = Mid(mydatarow.Item("form") & String.Empty, 1, 8)
+            MyPartyInvFormatName = Mid(mydatarow.Item("form") & String.Empty, 9, Len(mydatarow.Item("form") & String.Empty))
             MyPartyBillDis1 = Val(mydatarow.Item("addis") & String.Empty)
             MyPartyBillDis2 = Val(mydatarow.Item("bddis") & String.Empty)
             MyPartyItemDis1 = Val(mydatarow.Item("disc1") & String.Empty)
