@@ -26,8 +26,11 @@ Partial Friend Class transactionform
             cmdhead.Parameters.AddWithValue("@entryno", entryno)
             Dim daacc As New OleDbDataAdapter(cmdhead)
             Dim dsacc As New DataSet
-            daacc.Fill(dsacc, "mdis_table")
-            acconn.Close()
+            Try
+                daacc.Fill(dsacc, "mdis_table")
+            Finally
+                acconn.Close()
+            End Try
             ' With no matching row, the type codes, the title and meChallanConverted keep whatever
             ' values they already held.
             If dsacc.Tables("mdis_table").Rows.Count > 0 Then
@@ -82,8 +85,11 @@ Partial Friend Class transactionform
             cmdhead.Parameters.AddWithValue("@entryno", entryno)
             Dim daacc As New OleDbDataAdapter(cmdhead)
             Dim dsacc As New DataSet
-            daacc.Fill(dsacc, "dis")
-            acconn.Close()
+            Try
+                daacc.Fill(dsacc, "dis")
+            Finally
+                acconn.Close()
+            End Try
             ' If no converted row is found, the previous converted number and date stay as they
             ' were.
             If dsacc.Tables("dis").Rows.Count > 0 Then
