@@ -160,7 +160,7 @@ Partial Friend Class transactionform
         eventSender.ForeColor = colorMybaseTextFore
         ' Percent fields keep three decimals, for example "5" becomes "5.000". Text Val cannot
         ' read becomes "0.000".
-        If eventSender.Name = txtOtherAddLess1Per.Name Or eventSender.Name = txtBillDis1Per.Name Or eventSender.Name = txtBillDis2Per.Name Then
+        If eventSender.Name = txtOtherAddLess1Per.Name Or eventSender.Name = txtOtherAddLess2Per.Name Or eventSender.Name = txtOtherAddLess3Per.Name Or eventSender.Name = txtBillDis1Per.Name Or eventSender.Name = txtBillDis2Per.Name Then
             eventSender.Text = Format(Val(eventSender.Text), "0.000")
         Else
             formatofnumbers(eventSender)
