@@ -501,7 +501,7 @@ Partial Friend Class transactionform
                 End If
                 ' A modify writes two rows: "Last" with the values now saved, and "Prev" with the
                 ' old bill number, date, amount, status and party.
-                If (setupmodule.Setting.LogBook = "M") Or (setupmodule.Setting.LogBook = "B") Then
+                If MyCheckTransaction <> "new" AndAlso ((setupmodule.Setting.LogBook = "M") Or (setupmodule.Setting.LogBook = "B")) Then
                     If mdistype <> "L" OrElse (mdistype = "L" And setupmodule.Setting.OtherIssueNotInLogBook = "N") Then
                         LogIn_LogOut(New UserLogBookClass With {.WorkType = "Modify", .Ext = compid, .TranType = upWhatsapp, .TranNo = txtBillNo.Text, .TranDt = txtBillDate.Text, .TranAmt = billtotal.ToString, .TranStatus = txtStatus.Text, .TranParty = MyPartyName + ", " + MyPartyCity, .Misc1 = "", .Misc2 = "Last", .Misc3 = "", .Misc4 = "", .Voucher = MyVoucherNo, .Unid = myUniqueId})
                         LogIn_LogOut(New UserLogBookClass With {.WorkType = "Modify", .Ext = compid, .TranType = upWhatsapp, .TranNo = oldBillNo, .TranDt = oldBillDate, .TranAmt = oldBillamount.ToString, .TranStatus = oldStatus.TrimEnd, .TranParty = oldMyPartyName + ", " + oldMyPartyCity, .Misc1 = "O", .Misc2 = "Prev", .Misc3 = "", .Misc4 = "", .Voucher = MyVoucherNo, .Unid = myUniqueId})
@@ -1132,6 +1132,9 @@ x2:
                 Dim filldata2 As New ArgumentNotification With {._msg = "Dear Sir, " & messagetext & " Bill no. " & txtBillNo.Text & ", Date " & txtBillDate.Text & " and Amount " & lblNetAmount.Text & " is Generated to Customer " & txtBillToName.Text & " " & MyPartyCity & ". for More Detail click here. Thanks from " & compshort & " " & compname, _
                ._toMobile = Replace(compMobile, "Mobile : ", ""), ._totype = "O", ._notify_type = "Inventory_Voucher", ._voucherno = MyVoucherNo, ._entry_type_for_title = messagetext}
 
+                Do While MainMdi.bgwNotification.IsBusy
+                    Await Task.Delay(100)
+                Loop
                 MainMdi.bgwNotification.RunWorkerAsync(filldata2)
 
             End If
