@@ -40,6 +40,7 @@ Partial Friend Class transactionform
         Dim connection As New OleDbConnection
         connection.ConnectionString = CompanyModule.connectionString
         connection.Open()
+        Try
         Dim command As OleDbCommand
 
         If MeAsChallan = False Then
@@ -82,7 +83,9 @@ Partial Friend Class transactionform
         command.Parameters.AddWithValue("?", txtBillNo.Text)
         command.ExecuteNonQuery()
 
+        Finally
         connection.Close()
+        End Try
 
         'Modify Accounts--------------------------------------------------
 
