@@ -10,6 +10,7 @@ Partial Module transactionmodule
     ''' string.
     ''' </summary>
     Sub BillUpdate_Accounts_Sales(ByVal mdisDt As DataTable, ByVal disDt As DataTable, ByRef voucherno As Double, ByVal entryno As String)
+        Dim cn2 As New OleDb.OleDbConnection
         Try
             Dim Book As String = ""
             Dim bookcode As String = ""
@@ -392,7 +393,6 @@ Partial Module transactionmodule
                 'Sales And Tax Voucher
                 'Sales Voucher Cash
 
-                Dim cn2 As New OleDb.OleDbConnection
                 Dim cmdqty As OleDb.OleDbCommand
                 Dim ccode As Double
                 Dim cqty As Double
@@ -443,7 +443,7 @@ Partial Module transactionmodule
                         ' code; or the status is a card. It puts the party on the voucher while
                         ' the amount goes on the cash or card line that follows. A cash bill whose
                         ' party is 2001 gets no such line.
-                        If trrow.Item("codep").ToString <> "2001" Or (UserPower.UserWiseCashAccount = "Y" And trrow.Item("codep").ToString <> UserPower.UserWiseCashAccountCode) Or trrow.Item("status").ToString = "CARD-1" Or trrow.Item("status").ToString = "CARD-2" Or trrow.Item("status").ToString = "CHEQUE" Then
+                        If trrow.Item("codep").ToString <> "2001" Or (UserPower.UserWiseCashAccount = "Y" And trrow.Item("codep").ToString <> UserPower.UserWiseCashAccountCode) Or trrow.Item("status").ToString = "CARD-1" Or trrow.Item("status").ToString = "CARD-2" Or trrow.Item("status").ToString = "PUMPCARD" Then
                             cmd = New OleDb.OleDbCommand
                             cmd.Connection = cn2
                             ' Party, cash, card and split lines carry mr, gene1, ccode and the
@@ -517,7 +517,7 @@ Partial Module transactionmodule
                                 cmd.Parameters.AddWithValue("@debit", Math.Abs(Math.Round(Val(trrow.Item("cash")), Setting.Deci)))
                             End If
                             cmd.Parameters.AddWithValue("@credit", 0)
-                            LedgerBalanceUpdate_dtLedger(IIf(UserPower.UserWiseCashAccount = "Y", UserPower.UserWiseCashAccountCode, "2001"), Math.Abs(Math.Round(Val(trrow.Item("cash")), Setting.Deci)), "Dr")
+                            LedgerBalanceUpdate_dtLedger(cmd.Parameters("@pcode").Value, cmd.Parameters("@debit").Value, "Dr")
                         Else
                             cmd.Parameters.AddWithValue("@cd", "Cr")
                             cmd.Parameters.AddWithValue("@debit", 0)
@@ -526,7 +526,7 @@ Partial Module transactionmodule
                             Else
                                 cmd.Parameters.AddWithValue("@credit", Math.Abs(Math.Round(Val(trrow.Item("cash")), Setting.Deci)))
                             End If
-                            LedgerBalanceUpdate_dtLedger(IIf(UserPower.UserWiseCashAccount = "Y", UserPower.UserWiseCashAccountCode, "2001"), Math.Abs(Math.Round(Val(trrow.Item("cash")), Setting.Deci)), "Cr")
+                            LedgerBalanceUpdate_dtLedger(cmd.Parameters("@pcode").Value, cmd.Parameters("@credit").Value, "Cr")
                         End If
                         ' When the party is 2001, the contra code is left blank. The update at the
                         ' end fills it with the last sales ledger code.
@@ -914,6 +914,9 @@ Partial Module transactionmodule
                             salescode = tr1.Item("mfrmisc1")
                             tnam = tr1.Item("mfrmisc2")
                         Else
+                            amtexc = 0
+                            amtsst = 0
+                            amtssta = 0
                             Qry = "sgcode='J62'  and misc4='vat' and tax=" & tr1.Item("ssta") & " " & IIf(Setting.SalInExAccount = "Y", " and type='" & tr1.Item("tax") & "'", " and substring(type,1,1)='" & Mid(tr1.Item("tax"), 1, 1) & "' and substring(type,3,1)='" & Mid(tr1.Item("tax"), 3, 1) & "'") & ""
                             Dim foundrows() As DataRow = dtSupportAll.Select(Qry)
                             For i As Integer = 0 To foundrows.Length - 1
@@ -1579,6 +1582,7 @@ Partial Module transactionmodule
             ' Errors outside the per-block handlers end up here and are shown in a message box.
             ' Nothing is rethrown to the caller.
             MsgBox(ex.ToString)
+            cn2.Close()
         End Try
     End Sub
 End Module
