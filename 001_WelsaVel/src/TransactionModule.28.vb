@@ -138,7 +138,7 @@ Partial Module transactionmodule
                         cmd.Connection = cn
                         ' Opening store quantities are added only after the loop, because the loop
                         ' starts from the zeroed columns and applies movements only.
-                        cmd.CommandText = "UPDATE probat SET STQ_a=sto_a+stq_a,STQ_b=sto_b+stq_b,STQ_c=sto_c+stq_c,STQ_d=sto_d+stq_d,STf_a=stof_a+stf_a,STf_b=stof_b+stf_b,STf_c=stof_c+stf_c,STQ_f=stof_d+stf_d where  code=" & icode & " "
+                        cmd.CommandText = "UPDATE probat SET STQ_a=sto_a+stq_a,STQ_b=sto_b+stq_b,STQ_c=sto_c+stq_c,STQ_d=sto_d+stq_d,STf_a=stof_a+stf_a,STf_b=stof_b+stf_b,STf_c=stof_c+stf_c,STf_d=stof_d+stf_d where  code=" & icode & " "
                         cn.Open()
                         cmd.ExecuteNonQuery()
                         cn.Close()
@@ -278,7 +278,7 @@ Partial Module transactionmodule
 
                         Dim cmd As New OleDbCommand
                         cmd.Connection = cn
-                        cmd.CommandText = "UPDATE items SET STQ_a=sto_a+stq_a,STQ_b=sto_b+stq_b,STQ_c=sto_c+stq_c,STQ_d=sto_d+stq_d,STf_a=stof_a+stf_a,STf_b=stof_b+stf_b,STf_c=stof_c+stf_c,STQ_f=stof_d+stf_d where  code=" & icode & " "
+                        cmd.CommandText = "UPDATE items SET STQ_a=sto_a+stq_a,STQ_b=sto_b+stq_b,STQ_c=sto_c+stq_c,STQ_d=sto_d+stq_d,STf_a=stof_a+stf_a,STf_b=stof_b+stf_b,STf_c=stof_c+stf_c,STf_d=stof_d+stf_d where  code=" & icode & " "
                         cn.Open()
                         cmd.ExecuteNonQuery()
                         cn.Close()
@@ -385,7 +385,7 @@ Partial Module transactionmodule
 
                         Dim cmd As New OleDbCommand
                         cmd.Connection = cn
-                        cmd.CommandText = "UPDATE items SET STQ_a=sto_a+stq_a,STQ_b=sto_b+stq_b,STQ_c=sto_c+stq_c,STQ_d=sto_d+stq_d,STf_a=stof_a+stf_a,STf_b=stof_b+stf_b,STf_c=stof_c+stf_c,STQ_f=stof_d+stf_d where  code=" & icode & " "
+                        cmd.CommandText = "UPDATE items SET STQ_a=sto_a+stq_a,STQ_b=sto_b+stq_b,STQ_c=sto_c+stq_c,STQ_d=sto_d+stq_d,STf_a=stof_a+stf_a,STf_b=stof_b+stf_b,STf_c=stof_c+stf_c,STf_d=stof_d+stf_d where  code=" & icode & " "
                         cn.Open()
                         cmd.ExecuteNonQuery()
                         cn.Close()
@@ -441,6 +441,8 @@ Partial Module transactionmodule
                 ' The exception text is shown and not rethrown, so the method returns normally
                 ' even when a step failed.
                 MsgBox(ex.ToString)
+            Finally
+                cn.Dispose()
             End Try
 
         End If
