@@ -14,6 +14,7 @@ Partial Module transactionmodule
                 Dim MConnection As New OleDb.OleDbConnection
                 MConnection.ConnectionString = connectionString
                 MConnection.Open()
+                Try
                 ' Starts the voucher list at "0", so the IN lists in the updates below are never
                 ' empty. It is set only here, not between the three blocks.
                 newTranForm(TFindex).myPendingVoucher = "0"
@@ -120,7 +121,9 @@ Partial Module transactionmodule
                     If newTranForm(TFindex).DGV.Rows.Count > 0 Then newTranForm(TFindex).DGV.CurrentCell = newTranForm(TFindex).DGV.Rows(newTranForm(TFindex).DGV.Rows.Count - 1).Cells("billname")
                     newTranForm(TFindex).DGV.Focus()
                 End If
+                Finally
                 MConnection.Close()
+                End Try
             Else
                 newTranForm(TFindex).Activate()
                 newTranForm(TFindex).Focus()
@@ -257,10 +260,13 @@ Partial Module transactionmodule
         disDA.SelectCommand.Parameters.AddWithValue("?", If(challan, String.Empty))
         Dim disDS As New DataSet
         Dim disDR As DataRow
+        Try
         disDA.Fill(disDS, "dis")
         ' The rows are already in the DataSet, so the connection is closed before the loop that
         ' loads each line.
+        Finally
         MConnection.Close()
+        End Try
 
         If disDS.Tables("dis").Rows.Count > 0 Then
             For Each disDR In disDS.Tables("dis").Rows
