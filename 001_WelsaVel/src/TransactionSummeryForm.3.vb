@@ -32,7 +32,7 @@ Partial Public Class TransactionSummeryForm
                 ' Rows merge only while consecutive rows in this sort order give the same key. Any
                 ' change in the key starts a new summary row, so the sort decides which lines land
                 ' together.
-                For Each drr As DataRow In dtDis.Select("", "flg,tax,igstp,sgstp,disc1,disc2,vdisT1,svdis,vdisT2,svdis1")
+                For Each drr As DataRow In dtDis.Select("", "flg,tax,igstp,sgstp,disc1,disc2,vdisT1,svdis,vdisT2,svdis1,hsncodes")
                     If p <> drr("hsncodes") & drr("tax") & drr("igstp") & drr("sgstp") & drr("flg") & drr("disc1") & drr("disc2") & drr("vdisT1") & drr("svdis") & drr("vdisT2") & drr("svdis1") Then
                         c += 1
                         DGV_tax.Rows.Add()
