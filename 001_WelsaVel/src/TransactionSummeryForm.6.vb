@@ -12,6 +12,8 @@ Partial Public Class TransactionSummeryForm
                 txtDis2.Focus()
             ElseIf txtVDis1.Visible Then
                 txtVDis1.Focus()
+            ElseIf txtVDis2.Visible Then
+                txtVDis2.Focus()
             Else
                 txtDis1.Visible = False
                 txtDis2.Visible = False
