@@ -225,7 +225,7 @@ Public Class TreeViewUserSettingForm
             ' Only whole notches of exactly 120 scroll. Any other delta leaves the position as it
             ' is.
             Case -120 ' mouse wheel down.
-                DGV.FirstDisplayedScrollingRowIndex = currentScrollPosition + scrollLines
+                DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.Rows.Count - 1, currentScrollPosition + scrollLines)
             Case 120
                 '--------- mouse wheel up
                 DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, currentScrollPosition - scrollLines)
