@@ -311,7 +311,7 @@ Partial Public Class TrialBalanceForm
                         PrnStr = Format(Val(dr("opening")), "0." & StrDup(Setting.Deci, "0"))
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
-                        pt1 = New Point(385 + (100 - size.Width), myPrintMoveY)
+                        pt1 = New Point(285 + (100 - size.Width), myPrintMoveY)
                         e.Graphics.DrawString(PrnStr, myFont, sb, pt1)
                     End If
                 End If
@@ -322,14 +322,14 @@ Partial Public Class TrialBalanceForm
                         PrnStr = Format(Val(dr("debit")), "0." & StrDup(Setting.Deci, "0"))
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
-                        pt1 = New Point(485 + (100 - size.Width), myPrintMoveY)
+                        pt1 = New Point(385 + (100 - size.Width), myPrintMoveY)
                         e.Graphics.DrawString(PrnStr, myFont, sb, pt1)
                     End If
                     If Val(dr("credit")) <> 0 Then
                         PrnStr = Format(Val(dr("credit")), "0." & StrDup(Setting.Deci, "0"))
                         size = e.Graphics.MeasureString(PrnStr, myFont)
                         sb = New SolidBrush(Color.Black)
-                        pt1 = New Point(585 + (100 - size.Width), myPrintMoveY)
+                        pt1 = New Point(485 + (100 - size.Width), myPrintMoveY)
                         e.Graphics.DrawString(PrnStr, myFont, sb, pt1)
                     End If
                     ' With transaction columns shown, the ledger balance goes in the last column
