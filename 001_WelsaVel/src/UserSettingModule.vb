@@ -31,8 +31,8 @@ Module UserSettingModule
     ''' earlier values. Any error is ignored.
     ''' </summary>
     Public Sub GetUserSetting(uid As Double)
+        Dim con As New OleDbConnection
         Try
-            Dim con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
 
@@ -42,6 +42,7 @@ Module UserSettingModule
             da.Fill(ds, "seting")
 
             For Each r As DataRow In ds.Tables("seting").Rows
+                If IsDBNull(r!mf1) Then r!mf1 = String.Empty
                 uset_ItemIndex = Mid(r!mf1, 1, 1)
                 uset_CustomerIndex = Mid(r!mf1, 2, 1)
                 uset_NarrIndex = Mid(r!mf1, 3, 1)
@@ -95,6 +96,8 @@ Module UserSettingModule
             End If
 
         Catch ex As Exception
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -103,11 +106,11 @@ Module UserSettingModule
     ''' exists.
     ''' </summary>
     Public Sub UpdateUserSetting(ByVal uid As Double, ByVal fldname As String, ByVal sPos As Integer, ByVal lng As Integer, ByVal seting As String)
+        Dim con As New OleDbConnection
         Try
             ' fldname is joined into the SQL, so only word characters are accepted. Anything else
             ' silently does nothing.
             If Not System.Text.RegularExpressions.Regex.IsMatch(fldname, "^\w+$") Then Exit Sub
-            Dim con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             Dim str As String = "select * from uSet where uid=" & uid
@@ -124,24 +127,26 @@ Module UserSettingModule
                     Mid(s, sPos, lng) = seting
                     str = "UPDATE uSet SET " & fldname & "=? where uid=" & uid
                     cmd = New OleDbCommand(str, con)
-                    cmd.Parameters.AddWithValue("@a", Trim(s))
+                    cmd.Parameters.AddWithValue("@a", RTrim(s))
                     cmd.ExecuteNonQuery()
                 Next
             Else
-                ' A new row starts as ten spaces, so only positions 1 to 10 can be set here.
-                s = Space(10)
+                ' A new row starts as spaces reaching past the written range, so any position can be set here.
+                s = Space(sPos + lng)
                 Mid(s, sPos, lng) = seting
                 cmd = New OleDbCommand
                 cmd.Connection = con
                 cmd.CommandText = "insert into uset(uid," & fldname & ") values(?,?)"
                 cmd.Parameters.AddWithValue("@uid", uid)
-                cmd.Parameters.AddWithValue("@set", Trim(s))
+                cmd.Parameters.AddWithValue("@set", RTrim(s))
                 cmd.ExecuteNonQuery()
             End If
 
             con.Close()
         Catch ex As Exception
 
+        Finally
+            con.Close()
         End Try
     End Sub
 
