@@ -559,6 +559,7 @@ Module UsersModule
         Dim msj As String = String.Empty
         Dim user As New UserModels.UserClass
         user = js.Deserialize(Of UserModels.UserClass)(GetSeniorUserDetails(userid))
+        If user Is Nothing Then user = New UserModels.UserClass
         Dim UserPower As New UserPowersClass
         'senior user maximum discount permission
         UserPower = js.Deserialize(Of UserPowersClass)(GetUserPower(user.Id, True))
@@ -569,7 +570,7 @@ Module UsersModule
             If CuInfo.phone.Mobile IsNot Nothing AndAlso CuInfo.phone.Mobile.Length > 0 Then
                 user.Mobile = CuInfo.phone.Mobile
                 user.Name = CuInfo.phone.Mobile
-            ElseIf CuInfo.phone.Mobile Is Nothing AndAlso Replace(compMobile, "Mobile :", "").Trim.Length > 0 Then
+            ElseIf String.IsNullOrEmpty(CuInfo.phone.Mobile) AndAlso Replace(compMobile, "Mobile :", "").Trim.Length > 0 Then
                 user.Mobile = Replace(compMobile, "Mobile :", "").Trim
                 user.Name = Replace(compMobile, "Mobile :", "").Trim
             End If
