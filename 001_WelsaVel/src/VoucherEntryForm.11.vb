@@ -43,7 +43,7 @@ Partial Friend Class VoucherEntryForm
                         DGV.Item("balance", DGV.Rows.Count - 1).Value = Format(Math.Abs(Val(DGV.Item("balance", DGV.Rows.Count - 1).Value)), "0." & New String("0", setupmodule.Setting.Deci))
                     ElseIf dr("baltype") = "Cr" Then
                         DGV.Item("balance", DGV.Rows.Count - 1).Value = Format(dr("balance") - Val(DGV.Item("debit", DGV.Rows.Count - 1).Value), "0." & New String("0", setupmodule.Setting.Deci))
-                        If Val(DGV.Item("balance", DGV.Rows.Count - 1).Value) > 0 Then DGV.Item("baltype", DGV.Rows.Count - 1).Value = "Dr" Else DGV.Item("baltype", DGV.Rows.Count - 1).Value = "Cr"
+                        If Val(DGV.Item("balance", DGV.Rows.Count - 1).Value) < 0 Then DGV.Item("baltype", DGV.Rows.Count - 1).Value = "Dr" Else DGV.Item("baltype", DGV.Rows.Count - 1).Value = "Cr"
                         DGV.Item("balance", DGV.Rows.Count - 1).Value = Format(Math.Abs(Val(DGV.Item("balance", DGV.Rows.Count - 1).Value)), "0." & New String("0", setupmodule.Setting.Deci))
                     End If
                 Else
