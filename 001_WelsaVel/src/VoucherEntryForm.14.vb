@@ -11,6 +11,7 @@ Partial Class VoucherEntryForm
         Dim mycn As New OleDbConnection
         mycn.ConnectionString = connectionString
         mycn.Open()
+        Try
         Dim SqlStr As String
         Dim myds As New DataSet
         ' OLE DB placeholders are positional, so the book parameter is bound to the only "?" here.
@@ -44,7 +45,9 @@ Partial Class VoucherEntryForm
             ' single character, or blank, gives "A".
             meVoucherType = IIf(Len(Trim(mydr("type"))) > 1, "I", "A")
         End If
-        mycn.Close()
+        Finally
+            mycn.Close()
+        End Try
     End Sub
     Public Sub VoucherModify_LoadList(ByVal voucherNo As Double, Optional ByVal book As String = "", Optional ByVal unid As String = "")
         Dim mycn As New OleDbConnection
@@ -53,6 +56,7 @@ Partial Class VoucherEntryForm
         Dim dr As DataRow
         mycn.ConnectionString = connectionString
         mycn.Open()
+        Try
 
         LblBankReco.Text = ""
         isRecoDate = False
@@ -155,7 +159,7 @@ Partial Class VoucherEntryForm
 
             ' Builds a quoted, comma-terminated list with each ledger code added once, for example
             ' "'12','15',". The list is not cleared here, so it keeps codes from earlier content.
-            If InStr(MyLedgerCodes_ForBalanceUpdate, dr("pcode")) = 0 Then MyLedgerCodes_ForBalanceUpdate += "'" & dr("pcode") & "',"
+            If InStr(MyLedgerCodes_ForBalanceUpdate, "'" & dr("pcode") & "'") = 0 Then MyLedgerCodes_ForBalanceUpdate += "'" & dr("pcode") & "',"
         Next
 
         ' A duplicate loads only the adjustments not yet tied to any voucher (voucher=0), so the
@@ -169,7 +173,9 @@ Partial Class VoucherEntryForm
         da = New OleDbDataAdapter(sqlstr, mycn)
         dtOut = New DataTable
         da.Fill(dtOut)
-        mycn.Close()
+        Finally
+            mycn.Close()
+        End Try
 
         ' AndAlso binds tighter than Or, so each book pair is tested with its own type. The types
         ' " S" and " P" include a leading space and must match exactly. The test uses myBook and
