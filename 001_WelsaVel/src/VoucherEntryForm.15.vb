@@ -58,7 +58,7 @@ Partial Friend Class VoucherEntryForm
                             If dro("voucher") = myVoucherNo Then
                                 DGV.Item("pname", DGV.Rows.Count - 1).Value = Trim(IIf(dro("type") = "A", "Adjst.In", "New.Ref.") & " " & Mid(dro("vcn"), 1, 14))
                             Else
-                                DGV.Item("pname", DGV.Rows.Count - 1).Value = Trim(IIf(dro("type") = "A", "Adjst.In", "New.Ref.") & " " & Mid(dro("remark"), 1, 14))
+                                DGV.Item("pname", DGV.Rows.Count - 1).Value = Trim(IIf(dro("type") = "A", "Adjst.In", "New.Ref.") & " " & Mid(Trim(dro("remark") & String.Empty), 1, 14))
                             End If
                             DGV.Item("city", DGV.Rows.Count - 1).Value = dd
                             DGV.Item("balance", DGV.Rows.Count - 1).Value = Format(Val(Math.Abs(dro("final"))), "0." & New String("0", setting.Deci))
