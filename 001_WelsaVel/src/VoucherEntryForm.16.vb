@@ -24,6 +24,7 @@ Partial Friend Class VoucherEntryForm
     Public Sub Get_OutStanding(ByVal myPartyCode As String)
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString : cn.Open()
+        Try
 
         Dim cmd As OleDbCommand = New OleDbCommand
         cmd = New OleDbCommand
@@ -278,7 +279,9 @@ Partial Friend Class VoucherEntryForm
                 End With
             Next
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Public Sub get_GSTdetails()
@@ -300,7 +303,12 @@ Partial Friend Class VoucherEntryForm
             cmd.CommandText += " order by year(pdate),month(pdate),day(pdate),vcn,srno"
             Dim dataAdapter As New OleDbDataAdapter(cmd)
             dtGst = New DataTable
-            cn.Open() : dataAdapter.Fill(dtGst) : cn.Close()
+            cn.Open()
+            Try
+                dataAdapter.Fill(dtGst)
+            Finally
+                cn.Close()
+            End Try
 
         Catch ex As Exception
         End Try
