@@ -480,6 +480,7 @@ Partial Class VoucherEntryForm
             Next
 
         Catch ex As Exception
+            ordcn.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
