@@ -19,7 +19,11 @@ Partial Friend Class VoucherEntryForm
         ' its first row. If the party has no ledger row, that lookup fails.
         smsLedDt = New DataTable
         Dim cda As New OleDbDataAdapter(cmd)
-        cda.Fill(smsLedDt)
+        Try
+            cda.Fill(smsLedDt)
+        Finally
+            cn.Close()
+        End Try
 
         Dim fullsms As String = String.Empty
         Dim headtext As String = String.Empty
