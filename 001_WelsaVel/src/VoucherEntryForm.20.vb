@@ -15,6 +15,7 @@ Partial Friend Class VoucherEntryForm
         Dim myAccountVoucher As New transactionmodule.AccountVoucherWithGstClass
         Dim myModal As New transactionmodule.AccountVoucherClass
         Dim myGstModal As New transactionmodule.GstAccountVoucherClass
+        Dim MyCn As New OleDbConnection
 
         Try
             ' Keeps the latest account transaction date; an earlier date never moves it back.
@@ -115,7 +116,6 @@ Partial Friend Class VoucherEntryForm
                 End If
             End If
 
-            Dim MyCn As New OleDbConnection
             MyCn.ConnectionString = connectionString
             MyCn.Open()
             'NOTE I FOR SAVE GST DATA IA MUST'
@@ -502,7 +502,7 @@ Partial Friend Class VoucherEntryForm
                         myBook.Unid = myUniqueId
                         MyUserLogBook.NewBook = myBook
                         SetLogBook(MyUserLogBook)
-                    ElseIf setupmodule.Setting.LogBook = "M" Or setupmodule.Setting.LogBook = "B" Then
+                    ElseIf meNewModify <> "new" And (setupmodule.Setting.LogBook = "M" Or setupmodule.Setting.LogBook = "B") Then
                         Dim myBook As New PowerModule.UserLogBookClass
                         myBook.WorkType = "Modify"
                         myBook.Ext = compid
@@ -567,9 +567,11 @@ Partial Friend Class VoucherEntryForm
                 Exit Function
             End If
         Catch ex As Exception
-            ' After the message, execution still reaches the notification block, and the function
-            ' returns whatever myIsGstVoucher held.
+            ' After the message the connection is closed. When the save has not succeeded the
+            ' function returns False at once and no notification is sent.
             MsgBox(ex.ToString())
+            MyCn.Close()
+            If Not myIsGstVoucher Then Return False
         End Try
 
         Try
@@ -598,8 +600,11 @@ Partial Friend Class VoucherEntryForm
                 pArg._notify_type = "Accounting_Voucher"
                 pArg._voucherno = myVoucherNo
                 pArg._entry_type_for_title = mystr
-                ' RunWorkerAsync throws while the worker is still busy with the customer message,
-                ' and the empty Catch below absorbs that.
+                ' RunWorkerAsync throws while the worker is still busy, so the customer message is
+                ' allowed to finish first.
+                Do While MainMdi.bgwNotification.IsBusy
+                    Await Task.Delay(100)
+                Loop
                 MainMdi.bgwNotification.RunWorkerAsync(pArg)
             End If
         Catch ex As Exception
