@@ -130,8 +130,11 @@ Partial Class VoucherEntryForm
                                  "v.voucher=0 and l.id=v.pcode"
             Dim da As New OleDb.OleDbDataAdapter(SQL1, myConn)
             Dim dsName As New DataSet
-            da.Fill(dsName, "dis")
-            myConn.Close()
+            Try
+                da.Fill(dsName, "dis")
+            Finally
+                myConn.Close()
+            End Try
             If meNewModify = "new" Then
                 ' The comparison is exact, so the leading space in " S" and " P" is part of the
                 ' expected type value.
