@@ -483,14 +483,22 @@ Partial Class VoucherEntryForm
                 panelChq.Visible = False
 
                 ' Hides the receipt print button by sliding each button one slot left and cutting
-                ' the panel to btnPrintNo's old Left. The width test stops the shift once the
-                ' panel has been cut to 450 or less.
-                If txtVchType.Text <> "RECEIPT" And panelPrint.Width > 450 Then
+                ' the panel to btnPrintNo's old Left. The shift runs only while btnPrintVoucherYes
+                ' is not yet on the receipt button's slot, and a receipt book slides the buttons
+                ' back and restores the width.
+                Static printWidth As Integer = panelPrint.Width
+                If txtVchType.Text <> "RECEIPT" And btnPrintVoucherYes.Left <> btnPrintReceiptYes.Left Then
                     panelPrint.Width = btnPrintNo.Left
                     btnPrintNo.Left = btnPrintAdviseYes.Left
                     btnPrintAdviseYes.Left = btnPrintVoucherYes.Left
                     btnPrintVoucherYes.Left = btnPrintReceiptYes.Left
                     btnPrintReceiptYes.Visible = False
+                ElseIf txtVchType.Text = "RECEIPT" And btnPrintVoucherYes.Left = btnPrintReceiptYes.Left Then
+                    btnPrintVoucherYes.Left = btnPrintAdviseYes.Left
+                    btnPrintAdviseYes.Left = btnPrintNo.Left
+                    btnPrintNo.Left = panelPrint.Width
+                    panelPrint.Width = printWidth
+                    btnPrintReceiptYes.Visible = True
                 End If
 
                 panelPrint.Left = (Me.Width - panelPrint.Width) / 2
