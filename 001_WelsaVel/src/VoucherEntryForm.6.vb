@@ -177,14 +177,14 @@ Partial Friend Class VoucherEntryForm
         ' to Cr or Dr.
         If pbKeyUpper = 67 Or pbKeyUpper = 99 Then
             DGV.Rows.RemoveAt(di)
-            DGV.Rows.Add()
+            DGV.Rows.Insert(di, 1)
             DGV.Item("cd", di).Value = "Cr"
             DGV.CurrentCell = DGV.Rows(di).Cells("cd")
 
         End If
         If pbKeyUpper = 68 Or pbKeyUpper = 100 Then
             DGV.Rows.RemoveAt(di)
-            DGV.Rows.Add()
+            DGV.Rows.Insert(di, 1)
             DGV.Item("cd", di).Value = "Dr"
             DGV.CurrentCell = DGV.Rows(di).Cells("cd")
 
@@ -429,8 +429,7 @@ Partial Friend Class VoucherEntryForm
 
     Private Sub txtDate_Validating(sender As Object, e As CancelEventArgs) Handles txtDate.Validating
         Dim res As Date
-        Date.TryParseExact(txtDate.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, res)
-        If IsDate(res) = False Then
+        If Date.TryParseExact(txtDate.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, res) = False Then
             MsgBox("PLEASE FEED A VALID DATE", MsgBoxStyle.OkOnly + MsgBoxStyle.OkOnly)
             e.Cancel = True
             txtDate.Focus()
