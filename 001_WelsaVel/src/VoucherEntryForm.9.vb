@@ -17,7 +17,7 @@ Partial Friend Class VoucherEntryForm
             Dim cmd As New OleDbCommand
             myAutoCompleteVehileNo = New AutoCompleteStringCollection
             myAutoCompleteVehileNo.Clear()
-            Dim cn As OleDbConnection = New OleDbConnection
+            Using cn As OleDbConnection = New OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
             Dim daq As OleDbDataAdapter
@@ -62,6 +62,7 @@ Partial Friend Class VoucherEntryForm
             txtRemark2.AutoCompleteCustomSource = myAutoCompleteVehileNo
 
             cn.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.ToString)
