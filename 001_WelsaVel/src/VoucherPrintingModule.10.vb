@@ -21,8 +21,10 @@ Partial Module VoucherPrintingModule
             ' width "12" and decimals "2", with the closing bracket cut off.
             If CC = 2 Then
                 Vari_Length = Split(L, ".")(1) : Vari_Deci = Mid(Split(L, ".")(2), 1, Len(Split(L, ".")(2)) - 1) : Vari_Name = Mid(L, 2, InStr(1, L, ".") - 2)
+            ElseIf CC = 1 Then
+                Vari_Length = Mid(Split(L, ".")(1), 1, Len(Split(L, ".")(1)) - 1) : Vari_Deci = 0 : Vari_Name = Mid(L, 2, InStr(1, L, ".") - 2)
             Else
-                Vari_Length = Mid(Split(L, ".")(1), 1, Len(Split(L, ".")(1)) - 1) : Vari_Name = Mid(L, 2, InStr(1, L, ".") - 2)
+                Vari_Length = 0 : Vari_Deci = 0 : Vari_Name = Mid(L, 2, Len(L) - 2)
             End If
             Dim PrintText As String = String.Empty
             If typ = "H" Then
@@ -71,7 +73,7 @@ Partial Module VoucherPrintingModule
                 If CC = 2 Then
                     Vari_Length = Split(L, ".")(1) : Vari_Deci = Mid(Split(L, ".")(2), 1, Len(Split(L, ".")(2)) - 1) : Vari_Name = Mid(L, 2, InStr(1, L, ".") - 2)
                 Else
-                    Vari_Length = Mid(Split(L, ".")(1), 1, Len(Split(L, ".")(1)) - 1) : Vari_Name = Mid(L, 2, InStr(1, L, ".") - 2)
+                    Vari_Length = Mid(Split(L, ".")(1), 1, Len(Split(L, ".")(1)) - 1) : Vari_Deci = 0 : Vari_Name = Mid(L, 2, InStr(1, L, ".") - 2)
                 End If
             End If
             Print_Text = ""
