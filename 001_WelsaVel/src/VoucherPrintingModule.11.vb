@@ -356,12 +356,12 @@ Partial Module VoucherPrintingModule
                     End If
 
                 Next
-                ' Filler is added on the page where the items run out. With 3 pages of 10 item
-                ' lines and 25 items, 25 <= 30 first holds on page 3, and 3 * 10 - 25 = 5 filler
-                ' rows are added.
-                If totalItemsInBill <= (pagecount * ftp_itemLine) And ftp_SpaceBtGrandTotal = "Y" Then
+                ' Filler is added on the page where the items run out, for the item slots left
+                ' unused on it. With 10 item lines and 5 slots used on that page, 5 filler rows
+                ' are added.
+                If rowno >= myDtVch.Rows.Count And ftp_SpaceBtGrandTotal = "Y" Then
 
-                    For i As Integer = 1 To noOfPage * (ftp_itemLine) - totalItemsInBill
+                    For i As Integer = 1 To (ftp_itemLine - rowcout + 1) Mod ftp_itemLine
                         myViewMe.Rows.Add()
                         myViewMe.Rows(myViewMe.Rows.Count - 1)("field") = ""
                         myViewMe.Rows(myViewMe.Rows.Count - 1)("sno") = SERIALNO
@@ -413,11 +413,11 @@ Partial Module VoucherPrintingModule
                             varRow = 0
                             Vari_Deci = 0
                             Vari_Length = 0
-                            ' Unlike the header, any "$" in the name turns on words here, and the
-                            ' first character is dropped. The alignment suffix is then looked for
+                            ' As in the header, a leading "$" turns on words here, and the first
+                            ' character is dropped. The alignment suffix is then looked for
                             ' from the second character on.
                             If InStr(1, Vari_Name, "'") = 0 Then
-                                If InStr(1, Vari_Name, "$") <> 0 Then
+                                If InStr(1, Vari_Name, "$") = 1 Then
                                     word = "yes"
                                     Vari_Name = Mid(Vari_Name, 2, Len(Vari_Name))
                                 Else
@@ -519,7 +519,7 @@ Partial Module VoucherPrintingModule
                             Vari_Length = 0
 
                             If InStr(1, Vari_Name, "'") = 0 Then
-                                If InStr(1, Vari_Name, "$") <> 0 Then
+                                If InStr(1, Vari_Name, "$") = 1 Then
                                     word = "yes"
                                     Vari_Name = Mid(Vari_Name, 2, Len(Vari_Name))
                                 Else
