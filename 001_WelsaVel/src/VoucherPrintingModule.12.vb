@@ -410,10 +410,11 @@ Partial Module VoucherPrintingModule
 
                 ' Blank padding is added once the last item falls on or before this page and the
                 ' "Y" flag is set. The count covers all pages: 2 pages of 10 item lines with 14
-                ' items gives 6 blank rows.
-                If (totalItemsInBill <= (pg * ftp_itemLine)) And ftp_SpaceBtGrandTotal = "Y" Then
+                ' items and no brought-forward lines gives 6 blank rows.
+                Dim bfLines As Integer = fdt.Select("SUBSTRING(field,1,2)<>'**' AND FRMhead='" & "H. BROUGHT F/W" & "'").Length
+                If (totalItemsInBill + ((pg - 1) * bfLines) <= (pg * ftp_itemLine)) And ftp_SpaceBtGrandTotal = "Y" Then
 
-                    For j As Integer = 1 To ((noOfPage * ftp_itemLine) - (totalItemsInBill))
+                    For j As Integer = 1 To ((noOfPage * ftp_itemLine) - (totalItemsInBill) - ((noOfPage - 1) * bfLines))
                         myViewMe.Rows.Add()
                         With myViewMe.Rows(myViewMe.Rows.Count - 1)
                             .Item("field") = ""
@@ -475,10 +476,10 @@ Partial Module VoucherPrintingModule
 
                             If InStr(1, Vari_Name, "'") = 0 Then
 
-                                ' Unlike the header, a "$" anywhere turns on words and the first
-                                ' character is dropped. The alignment suffix is then looked for
+                                ' As in the header, a leading "$" turns on words and is
+                                ' dropped. The alignment suffix is then looked for
                                 ' from position 2.
-                                If InStr(1, Vari_Name, "$") <> 0 Then
+                                If InStr(1, Vari_Name, "$") = 1 Then
                                     word = "yes"
                                     Vari_Name = Mid(Vari_Name, 2, Len(Vari_Name))
                                 Else
@@ -598,7 +599,7 @@ Partial Module VoucherPrintingModule
 
                             If InStr(1, Vari_Name, "'") = 0 Then
 
-                                If InStr(1, Vari_Name, "$") <> 0 Then
+                                If InStr(1, Vari_Name, "$") = 1 Then
                                     word = "yes"
                                     Vari_Name = Mid(Vari_Name, 2, Len(Vari_Name))
                                 Else
