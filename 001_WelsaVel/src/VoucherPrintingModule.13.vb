@@ -36,7 +36,7 @@ Partial Module VoucherPrintingModule
         If varAlign = "C" Then
             ' Half the spare width goes on each side, so width 10 and text "ABCD" gives 3 spaces,
             ' the text, then 3 spaces.
-            modBillFormating.Print_Text = Space((modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) / 2) & Trim(modBillFormating.Print_Text) & Space((modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) / 2)
+            modBillFormating.Print_Text = Space((modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) \ 2) & Trim(modBillFormating.Print_Text) & Space((modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) - (modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) \ 2)
         ElseIf varAlign = "L" Then
             modBillFormating.Print_Text = Trim(modBillFormating.Print_Text) & Space(modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text)))
         ElseIf varAlign = "R" Then
@@ -56,20 +56,26 @@ Partial Module VoucherPrintingModule
         Dim voucherFileName As String = My.Application.Info.DirectoryPath & "\temp\prn" & strRandom & ".txt"
         Dim voucherFile As StreamWriter = File.CreateText(voucherFileName)
         Dim rowIndex As Short = 1
+        Try
+            Try
+                For Each row As DataRow In LaserFormatModule.myViewMe.Rows
+                    voucherFile.WriteLine(row("Field"))
+                    rowIndex = rowIndex + 1
+                Next
 
-        For Each row As DataRow In LaserFormatModule.myViewMe.Rows
-            voucherFile.WriteLine(row("Field"))
-            rowIndex = rowIndex + 1
-        Next
+                voucherFile.Flush()
+            Finally
+                ' The file is closed before sending so the printer reads the complete content.
+                voucherFile.Close()
+            End Try
 
-        voucherFile.Flush()
-        ' The file is closed before sending so the printer reads the complete content.
-        voucherFile.Close()
-
-        Dim printerRaw As New PrinterSettings()
-        ' A new PrinterSettings names the system default printer.
-        Dim printerName = printerRaw.PrinterName
-        RawPrinterHelper.SendFileToPrinter(printerName, voucherFileName)
+            Dim printerRaw As New PrinterSettings()
+            ' A new PrinterSettings names the system default printer.
+            Dim printerName = printerRaw.PrinterName
+            RawPrinterHelper.SendFileToPrinter(printerName, voucherFileName)
+        Finally
+            File.Delete(voucherFileName)
+        End Try
     End Sub
 
 #End Region
