@@ -111,7 +111,7 @@ Partial Module VoucherPrintingModule
             variAble.Add("CQ_GTOTALWORD1", AmountinWords(Val(dr("debit") + dr("credit"))))
             variAble.Add("CQ_GTOTALWORD2", AmountinWords(Val(dr("debit") + dr("credit"))))
 
-            Dim conect As New OleDbConnection
+            Using conect As New OleDbConnection
             conect.ConnectionString = connectionString
             conect.Open()
 
@@ -143,14 +143,14 @@ Partial Module VoucherPrintingModule
                     ' bill is not yet due.
                     variAble.Add("BH_OUTOVERDAYS-" & i, DateDiff(DateInterval.Day, CDate(dr3("duedate")), Today.Date))
                 Catch ex As Exception
-                    variAble.Add("BH_OLDSNO-" & i, i)
-                    variAble.Add("BH_OLDDATE-" & i, String.Empty)
-                    variAble.Add("BH_OLDENTRYNO-" & i, String.Empty)
-                    variAble.Add("BH_OLDAMOUNT-" & i, String.Empty)
-                    variAble.Add("BH_OLDRECEIVE-" & i, String.Empty)
-                    variAble.Add("BH_OLDBALANCE-" & i, String.Empty)
-                    variAble.Add("BH_OLDDUEDATE-" & i, String.Empty)
-                    variAble.Add("BH_OLDOVERDAYS-" & i, String.Empty)
+                    variAble("BH_OUTSNO-" & i) = i
+                    variAble("BH_OUTDATE-" & i) = String.Empty
+                    variAble("BH_OUTENTRYNO-" & i) = String.Empty
+                    variAble("BH_OUTAMOUNT-" & i) = String.Empty
+                    variAble("BH_OUTRECEIVE-" & i) = String.Empty
+                    variAble("BH_OUTBALANCE-" & i) = String.Empty
+                    variAble("BH_OUTDUEDATE-" & i) = String.Empty
+                    variAble("BH_OUTOVERDAYS-" & i) = String.Empty
                 End Try
             Next
 
@@ -167,10 +167,10 @@ Partial Module VoucherPrintingModule
                     variAble.Add("BH_ADJENTRYNO-" & i, dr3("vcn") & String.Empty)
                     variAble.Add("BH_ADJRECEIVE-" & i, Math.Abs(dr3("final")))
                 Catch ex As Exception
-                    variAble.Add("BH_ADJSNO-" & i, i)
-                    variAble.Add("BH_ADJDATE-" & i, String.Empty)
-                    variAble.Add("BH_ADJENTRYNO-" & i, String.Empty)
-                    variAble.Add("BH_ADJRECEIVE-" & i, String.Empty)
+                    variAble("BH_ADJSNO-" & i) = i
+                    variAble("BH_ADJDATE-" & i) = String.Empty
+                    variAble("BH_ADJENTRYNO-" & i) = String.Empty
+                    variAble("BH_ADJRECEIVE-" & i) = String.Empty
                 End Try
             Next
 
@@ -178,6 +178,7 @@ Partial Module VoucherPrintingModule
             variAble.Add("ST_CLASSYEAR", _Get_StudentClassYear(dr("pcode")))
 
             conect.Close()
+            End Using
 
         Catch ex As Exception
             MsgBox("Some problems found in Variable at Getting Value" & Vari_Name)
@@ -190,9 +191,9 @@ Partial Module VoucherPrintingModule
     Private Function get_Design_Varibale(ByVal vari As String) As String
         Dim chk_tmp_Value As String = String.Empty
         Try
-            ' Date keys are matched by exact name. A value that is not a date comes back as an
-            ' empty string.
-            If vari = "BH_DT" Or vari = "BH_OUTDATE" Or vari = "BH_OUTDEDATE" Or vari = "BH_ADJDATE" Or vari = "ST_FANNI" Then
+            ' Date keys are matched by name, and numbered date keys by prefix. A value that is not
+            ' a date comes back as an empty string.
+            If vari = "BH_DT" Or Mid(vari, 1, 10) = "BH_OUTDATE" Or Mid(vari, 1, 13) = "BH_OUTDUEDATE" Or Mid(vari, 1, 10) = "BH_ADJDATE" Or vari = "ST_FANNI" Then
                 If IsDate(variAble(vari)) = True Then
                     ' The field width chooses the date pattern: 10 gives dd-MM-yyyy, 11 gives
                     ' dd-MMM-yyyy, 8 gives dd-MM-yy, 6 gives dd-MMM, 5 gives dd-MM, and anything
