@@ -101,7 +101,7 @@ Partial Module VoucherPrintingModule
                         Print_Text = "CONTRA VOUCHER"
 
                     ElseIf dr.Item("book") = "J" Then
-                        Print_Text = "JOURANL VOUCHER"
+                        Print_Text = "JOURNAL VOUCHER"
 
                     ElseIf dr.Item("book") = "D" Then
                         Print_Text = "DEBIT NOTE VOUCHER"
@@ -266,19 +266,8 @@ Partial Module VoucherPrintingModule
 
                 Case Is = "BH_DT"
                     If IsDBNull(dr.Item("e_Date")) Then
-                        ' Only widths 5, 6, 8, 10 and 11 choose a date format. Any other width
-                        ' leaves Print_Text unchanged.
-                        If vari_length = 10 Then
-                            Print_Text = Format(Convert.ToDateTime(dr.Item("e_Date").ToString()), "dd-MM-yyyy")
-                        ElseIf vari_length = 11 Then
-                            Print_Text = Format(Convert.ToDateTime(dr.Item("e_Date").ToString()), "dd-MMM-yyyy")
-                        ElseIf vari_length = 8 Then
-                            Print_Text = Format(Convert.ToDateTime(dr.Item("e_Date").ToString()), "dd-MM-yy")
-                        ElseIf vari_length = 6 Then
-                            Print_Text = Format(Convert.ToDateTime(dr.Item("e_Date").ToString()), "dd-MMM")
-                        ElseIf vari_length = 5 Then
-                            Print_Text = Format(Convert.ToDateTime(dr.Item("e_Date").ToString()), "dd-MM")
-                        End If
+                        ' A null date prints an empty field.
+                        Print_Text = ""
                     Else
                         If vari_length = 10 Then
                             Print_Text = Format(Convert.ToDateTime(dr.Item("e_date").ToString()), "dd-MM-yyyy")
@@ -389,9 +378,9 @@ Partial Module VoucherPrintingModule
                     Print_Text = Trim(dr("remark1") & String.Empty)
 
                 Case Is = "BH_REMARK3"
-                    Print_Text = Trim(dr("remark3"))
+                    Print_Text = Trim(dr("remark3") & String.Empty)
                 Case Is = "BH_REMARK4"
-                    Print_Text = Trim(dr("remark4"))
+                    Print_Text = Trim(dr("remark4") & String.Empty)
 
 
                 Case Is = "BH_ISUETM"
@@ -421,9 +410,9 @@ Partial Module VoucherPrintingModule
                         manTC = manTC + dr1.Item("credit")
                     Next
 
-                    ' The total prints only when both sums are exactly equal as Doubles. Otherwise
+                    ' The total prints only when both sums agree at the printed decimals. Otherwise
                     ' the mismatch text goes out in the amount's place.
-                    If manTD = manTC Then
+                    If Format(manTD, "0." & StrDup(vari_deci, "0")) = Format(manTC, "0." & StrDup(vari_deci, "0")) Then
                         Print_Text = Format(manTD, "0." & StrDup(vari_deci, "0"))
                     Else
                         Print_Text = "Debit Credit Mismatch"
@@ -463,10 +452,10 @@ Partial Module VoucherPrintingModule
                             Exit For
                         End If
                     Next
-                    ' After Exit For, a stays at 6. So any text of seven or more words ends with a
+                    ' After Exit For, a stays at 6. So any text of more than seven words ends with a
                     ' hyphen. Shorter text ends the loop with a equal to the word count and gets
                     ' no hyphen.
-                    If a < strNumber.Length Then
+                    If a < strNumber.Length - 1 Then
                         Print_Text = Trim(Print_Text) & "-"
                     Else
                         Print_Text = Trim(Print_Text)
@@ -575,8 +564,9 @@ Partial Module VoucherPrintingModule
             End Select
 
         Catch ex As Exception
-            ' Any failure in a case lands here and names the variable. Print_Text then keeps
-            ' whatever it held before, which may be the previous variable's text.
+            ' Any failure in a case lands here and names the variable. Print_Text is then
+            ' cleared so the field prints empty.
+            Print_Text = ""
             MsgBox("Some problems found in Variable " & vari_name)
         End Try
     End Sub
