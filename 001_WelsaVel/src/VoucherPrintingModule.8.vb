@@ -130,7 +130,7 @@ Partial Module VoucherPrintingModule
                 Case "BI_AMOUNT"
                     ' No zero test here, so an entry with nothing in either column still prints,
                     ' e.g. "0.00" with Vari_Deci 2.
-                    Print_Text = Format(dr("credit") + dr("debit"), "0." & New String("0", Vari_Deci))
+                    Print_Text = Format(If(IsDBNull(dr("credit")), 0, dr("credit")) + If(IsDBNull(dr("debit")), 0, dr("debit")), "0." & New String("0", Vari_Deci))
 
 
                 Case Else
@@ -139,8 +139,9 @@ Partial Module VoucherPrintingModule
                     MsgBox("Variable " & Vari_Name & " Not Found")
             End Select
         Catch ex As Exception
-            ' Only the field name is shown. Print_Text keeps whatever it held before the failing
-            ' case.
+            ' Only the field name is shown. Print_Text is cleared so the failing field prints
+            ' blank.
+            Print_Text = ""
             MsgBox("Some problem found at Variable " & Vari_Name)
         End Try
 
