@@ -16,6 +16,7 @@ Partial Module VoucherPrintingModule
         Bquery = "select g.*,h.code,h.details from gstDetail as g,hsnmst as h where h.nid=g.hsnid and g.voucher=" & vch & " order by srno"
         Bda = New OleDbDataAdapter(Bquery, Bcon)
         Bda.Fill(Bdt)
+        Bcon.Close()
         ' Replaced on every call, so fields from the previous voucher never carry over. Add throws
         ' if a key repeats, which is why each slot number is filled only once.
         variAble = New Dictionary(Of String, String)
