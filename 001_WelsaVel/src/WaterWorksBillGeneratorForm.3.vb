@@ -18,7 +18,9 @@ Partial Public Class WaterWorksBillGeneratorForm
 
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
+        Dim ds As New DataSet
         cn.Open()
+        Try
         DataCmd = New OleDbCommand
         DataCmd.Connection = cn
         ' cno is compared through VAL so numbers order numerically. A To value of 0 or blank
@@ -54,14 +56,14 @@ Partial Public Class WaterWorksBillGeneratorForm
                 ' summing, and out is never scaled. Example, dividing by 2 with fix 25, rashi 15,
                 ' m_rent 5, out 10, rebet 3: rebate 2, amount 13+8+3+10-2 = 32.
                 If Val(txtDevidedBy.Text) > 1 Then
-                    divRebet = Math.Round((DRow("rebet") / Val(txtDevidedBy.Text)), 0, MidpointRounding.AwayFromZero)
+                    divRebet = Math.Round((Val(DRow("rebet") & String.Empty) / Val(txtDevidedBy.Text)), 0, MidpointRounding.AwayFromZero)
                     DpAmount = Math.Round(Val((DRow("fix") & String.Empty)) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val((DRow("rashi") & String.Empty)) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val((DRow("m_rent") & String.Empty)) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val((DRow("out") & String.Empty)) - divRebet
                 ElseIf Val(txtMultiBy.Text) > 1 Then
-                    divRebet = Math.Round(DRow("rebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                    divRebet = Math.Round(Val(DRow("rebet") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     DpAmount = Math.Round(Val((DRow("fix") & String.Empty)) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val((DRow("rashi") & String.Empty)) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val((DRow("m_rent") & String.Empty)) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val((DRow("out") & String.Empty)) - divRebet
                 Else
-                    divRebet = DRow("rebet")
-                    DpAmount = Val(DRow("fix") & String.Empty) + Val(DRow("out") & String.Empty) + Val(DRow("rashi") & String.Empty) + Val(DRow("m_rent") & String.Empty) - DRow("rebet")
+                    divRebet = Val(DRow("rebet") & String.Empty)
+                    DpAmount = Val(DRow("fix") & String.Empty) + Val(DRow("out") & String.Empty) + Val(DRow("rashi") & String.Empty) + Val(DRow("m_rent") & String.Empty) - Val(DRow("rebet") & String.Empty)
                 End If
                 ' A zero or negative amount is stored in both columns as it is. Otherwise kool
                 ' holds the amount before the rebate was taken off.
@@ -118,9 +120,10 @@ Partial Public Class WaterWorksBillGeneratorForm
         DataCmd.Connection = cn
         DataCmd.CommandText = Str1
         Dim da As New OleDbDataAdapter(DataCmd)
-        Dim ds As New DataSet
         da.Fill(ds, "mdis")
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         ' This rescales only the fetched copy, so the printed parts add up to the stored pAmount.
         ' It must use the same divisor, multiplier and rounding as the update loop, or the bill
