@@ -251,7 +251,7 @@ Partial Public Class WaterWorksBillGeneratorForm
             P1 = New Point(NewPosX + 130 + 115, VTop)
             e.Graphics.DrawString(stringAdd, myFont, BR, P1)
 
-            stringAdd = dr("series")
+            stringAdd = dr("series") & String.Empty
             BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, dataFont))
             P1 = New Point(NewPosX + 130 + 115 + 70, VTop)
             e.Graphics.DrawString(stringAdd, dataFont, BR, P1)
@@ -284,7 +284,7 @@ Partial Public Class WaterWorksBillGeneratorForm
             e.Graphics.DrawString(stringAdd, myFont, BR, P1)
 
             If Trim(dr("hCname") & String.Empty).Length > 0 Then
-                stringAdd = dr("hFname")
+                stringAdd = dr("hFname") & String.Empty
                 BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, cnameFont))
                 P1 = New Point(NewPosX + 100, VTop)
                 e.Graphics.DrawString(stringAdd, cnameFont, BR, P1)
@@ -309,7 +309,7 @@ Partial Public Class WaterWorksBillGeneratorForm
 
             If Trim(dr("hCname") & String.Empty).Length > 0 Then
 
-                stringAdd = dr("hAdd1")
+                stringAdd = dr("hAdd1") & String.Empty
                 BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, cnameFont))
                 P1 = New Point(NewPosX + 100, VTop)
                 e.Graphics.DrawString(stringAdd, cnameFont, BR, P1)
@@ -692,7 +692,7 @@ Partial Public Class WaterWorksBillGeneratorForm
             e.Graphics.DrawString(stringAdd, myFont, BR, P1)
 
             If Trim(dr("hCname") & String.Empty).Length > 0 Then
-                stringAdd = dr("hFname")
+                stringAdd = dr("hFname") & String.Empty
                 BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, cnameFont))
                 P1 = New Point(NewPosX + 118, VTop)
                 e.Graphics.DrawString(stringAdd, cnameFont, BR, P1)
@@ -755,7 +755,7 @@ Partial Public Class WaterWorksBillGeneratorForm
 
             stringAdd = txtLast2.Text
             BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, dataFont))
-            P1 = New Point(NewPosX + 116 + (110 - BkSize.Width) / 2, VTop + 22)
+            P1 = New Point(NewPosX + 120 + (110 - BkSize.Width) / 2, VTop + 22)
             e.Graphics.DrawString(stringAdd, dataFont, BR, P1)
 
             stringAdd = "ehVj fdjk;k"
@@ -934,6 +934,14 @@ Partial Public Class WaterWorksBillGeneratorForm
                     stringAdd = "Print On : " & Format(Date.Today.Date, "dd-MMM-yyyy")
                 ElseIf setupmodule.Setting.PrintReportDateTime = "T" Then
                     stringAdd = "Print On : " & Format(Date.Now, "dd-MMM-yyyy HH:mm:ss")
+                End If
+                If setupmodule.Setting.PrintReportDateTime = "D" OrElse setupmodule.Setting.PrintReportDateTime = "T" Then
+                    VTop += 10
+                    myFont = New Font("Arial", 10, FontStyle.Regular)
+                    BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, myFont))
+                    BR = New SolidBrush(Color.Black)
+                    P1 = New Point(50 + (750 - BkSize.Width), VTop)
+                    e.Graphics.DrawString(stringAdd, myFont, BR, P1)
                 End If
             End If
             ' Reset so that a later run of the same document starts again from the first bill and
