@@ -63,7 +63,8 @@ Partial Public Class WaterWorksBillGeneratorForm
         Dim kPart As String = String.Empty
 
         Try
-            Cursor = Cursors.WaitCursor
+            Me.Invoke(New MethodInvoker(Sub() Cursor = Cursors.WaitCursor))
+            Dim last2 As String = CStr(Me.Invoke(New Func(Of String)(Function() txtLast2.Text)))
             oBook = oExcel.Workbooks.Add
             oSheet = oBook.ActiveSheet
 
@@ -126,7 +127,7 @@ Partial Public Class WaterWorksBillGeneratorForm
                     i += 4
                     ' Every row gets the same value here, taken from the form rather than from the
                     ' data row.
-                    oSheet.Cells(r, i).Value = (txtLast2.Text)
+                    oSheet.Cells(r, i).Value = (last2)
                     i += 1
                     oSheet.Cells(r, i).Value = (ro("pamount"))
                     i += 1
@@ -152,24 +153,26 @@ Partial Public Class WaterWorksBillGeneratorForm
 
             oSheet.Columns.AutoFit()
             oBook.SaveAs(ExcelFilename)
-
-            ' Releases the COM references so the Excel instance created above can exit after the
-            ' save.
-            releaseObject(oExcel) : releaseObject(oBook) : releaseObject(oSheet)
         Catch ex As Exception
-            ' The exception is caught here, so the worker finishes normally and RunWorkerCompleted
-            ' still runs and tries to open ExcelFilename.
+            ' The exception is shown and rethrown, so RunWorkerCompleted receives it in e.Error
+            ' and does not open ExcelFilename.
             MsgBox(ex.ToString)
+            Throw
         Finally
+            ' Closes the workbook, quits Excel and releases the COM references so the Excel
+            ' instance created above can exit.
+            If oSheet IsNot Nothing Then releaseObject(oSheet)
+            If oBook IsNot Nothing Then oBook.Close(False) : releaseObject(oBook)
+            oExcel.Quit() : releaseObject(oExcel)
             oExcel = Nothing : oBook = Nothing : oSheet = Nothing
             i = 0 : r = 0
-            Cursor = Cursors.Default
+            Me.Invoke(New MethodInvoker(Sub() Cursor = Cursors.Default))
         End Try
     End Sub
 
     Public Sub BillReportExport_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         ' Opens the saved file with the program associated with .xls.
-        System.Diagnostics.Process.Start(ExcelFilename)
+        If e.Error Is Nothing Then System.Diagnostics.Process.Start(ExcelFilename)
         pleasewaitform.Close()
 
         WaitShadow.Close()
