@@ -7,9 +7,10 @@ Partial Public Class WaterWorksCustomerForm
 #Region "Add New Customer"
     ''' <summary>
     ''' Creates the waterBills row and its ledger account under one shared numeric ID. The two
-    ''' inserts run on one connection in sequence and are not in a transaction.
+    ''' inserts run on one connection in sequence inside one transaction.
     ''' </summary>
     Private Sub Add_Customer()
+        Dim ConVoucher As New OleDbConnection
         Try
 
             ' Keeps the variable non-Nothing until the lookup below replaces it.
@@ -26,14 +27,14 @@ Partial Public Class WaterWorksCustomerForm
                 query = "SELECT TOP 1 ID FROM ledgername ORDER BY val(ID) DESC"
             End If
 
-            Dim ConVoucher As New OleDbConnection
             ConVoucher.ConnectionString = connectionString
             ConVoucher.Open()
             Dim com As OleDbDataAdapter = New OleDbDataAdapter(query, ConVoucher)
             Dim dsLedgerName As New DataSet
             com.Fill(dsLedgerName, "ledgername_Table")
-            ' Only an empty result takes the else branch and starts numbering at 3001.
-            If dsLedgerName.Tables(0).Rows.Count > 0 Then
+            Dim tran As OleDbTransaction = ConVoucher.BeginTransaction()
+            ' An empty result or a NULL maximum takes the else branch and starts numbering at 3001.
+            If dsLedgerName.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(dsLedgerName.Tables(0).Rows(0)("ID")) Then
                 myLedgerCode = dsLedgerName.Tables("ledgername_Table").Rows(0)("ID").ToString()
                 ' Val turns the stored text into a number, and the result is put back into a
                 ' String. For example "1000" becomes 1001, giving newID "C61001".
@@ -47,6 +48,7 @@ Partial Public Class WaterWorksCustomerForm
 
             Dim cmd As OleDbCommand = New OleDbCommand
             cmd.Connection = ConVoucher
+            cmd.Transaction = tran
             ' OleDb binds "?" placeholders by position and ignores parameter names. The 64 columns
             ' here must stay in the same order as the AddWithValue calls below.
             cmd.CommandText = "insert into waterBills(id,status,cno,precname,[name],mobile,phone,email,so,prefname,fname,[add],add1,post,tehsil,city ,state ,country,prehcname,hcname,prehfname,hfname,hadd1,hadd2,hpost,htehsil,hcity ,hstate ,hcountry, ceby ,dob ,married ,anndate,adddate ,dsc,S_no,m_no,c_red,o_red,consm,[avg],damount,m_rent,amount,rebet,oldac,acno,out,[size],rashi,pamount,kool,[fix],[int],[type],series,nout,deposit,[date],recpt,f_rebet,emCode,emCode2,emCode3) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?, ?, ?,?,?,?,?,?,?,?,?,?, ?, ?, ?, ?, ?,?, ?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -140,13 +142,14 @@ Partial Public Class WaterWorksCustomerForm
             cmd.Parameters.AddWithValue("@emCode2", DGV.Item("emCode2", 0).Value & String.Empty)
             cmd.Parameters.AddWithValue("@emCode3", DGV.Item("emCode3", 0).Value & String.Empty)
 
-            ' The waterBills row is written at this point. If the ledger insert below throws, this
-            ' row stays in place and the message box shows the error.
+            ' The waterBills row is written at this point. If the ledger insert below throws, the
+            ' transaction is not committed, this row is rolled back and the message box shows the error.
             cmd.ExecuteNonQuery()
 
 
             cmd = New OleDbCommand
             cmd.Connection = ConVoucher
+            cmd.Transaction = tran
             ' These are also positional parameters. The 66 columns must line up one for one with
             ' the calls that follow.
             cmd.CommandText = "INSERT INTO ledgername(ordno, ID, ordnoid,scode, Lname,ref, [Add], add1, city, paradd2, paradd, paradd1, office, office1, mobile, phone, Email, Web, confir, desi, sthed, stno, csthed, cstno, dlhed, dlno, optype,Opening, debit, credit, balance, baltype, [Group], [Image],trans,type,price,duedays,tax,limit,no1,no2,con,status,rate,form,addis,bddis,disc1,disc2,mr,area,rout,reasion,mob2,mob3,mob4,email2,email3,email4,ceby,cedt,cmby,cmdt,edt,syncs)" &
@@ -228,6 +231,7 @@ Partial Public Class WaterWorksCustomerForm
             cmd.Parameters.AddWithValue("@edt", Now.Date)
             cmd.Parameters.AddWithValue("@syncs", "N")
             cmd.ExecuteNonQuery()
+            tran.Commit()
             ConVoucher.Close()
 
             ' These flags are set only when both commands succeed. An exception jumps straight to
@@ -236,6 +240,8 @@ Partial Public Class WaterWorksCustomerForm
             meAddNew = "yes"
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ConVoucher.Dispose()
         End Try
     End Sub
 #End Region
@@ -248,6 +254,7 @@ Partial Public Class WaterWorksCustomerForm
     ''' two updates are not in a transaction.
     ''' </summary>
     Private Sub Update_Customer()
+        Dim ConVoucher As New OleDbConnection
         Try
 
             ' Turns Nothing into an empty string so that the parameters always receive a string
@@ -255,7 +262,6 @@ Partial Public Class WaterWorksCustomerForm
             If myLedgerCode Is Nothing Then myLedgerCode = String.Empty
             If myMrCode Is Nothing Then myMrCode = String.Empty
 
-            Dim ConVoucher As New OleDbConnection
             ConVoucher.ConnectionString = connectionString
             ConVoucher.Open()
 
@@ -375,6 +381,8 @@ Partial Public Class WaterWorksCustomerForm
             meAddNew = "yes"
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ConVoucher.Dispose()
         End Try
     End Sub
 
