@@ -82,17 +82,20 @@ Public Class WaterWorksDisableBillCalculationForm
         pleasewaitform.Refresh()
         WaitShadow.Refresh()
         Me.Refresh()
-        Report_MonthWise()
-
-        pleasewaitform.Close()
-        WaitShadow.Close()
-        Me.Enabled = True
+        Try
+            Report_MonthWise()
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+        End Try
         TxtCategary.Focus()
     End Sub
     Public Sub Report_MonthWise()
         Dim mycn As OleDbConnection = New OleDbConnection()
         mycn.ConnectionString = connectionString
         mycn.Open()
+        Try
         Dim mycm As OleDbCommand = New OleDbCommand()
         mycm.Connection = mycn
         ' Every bill row of the chosen category gets the same value, with no filter on period or
@@ -103,8 +106,9 @@ Public Class WaterWorksDisableBillCalculationForm
         mycm.Parameters.AddWithValue("@ceby", TxtDisable.Text)
         mycm.Parameters.AddWithValue("@typ", TxtCategary.Text)
         mycm.ExecuteNonQuery()
-
-        mycn.Close()
+        Finally
+            mycn.Close()
+        End Try
     End Sub
     Public Sub GetTypes()
         Dim mycn As OleDbConnection = New OleDbConnection()
