@@ -235,8 +235,12 @@ Public Class WaterWorksDoubleRecForm
             doc.Print()        '------- Call report procedure
           End If
         Else                      '<<<--------export to excel
-          ' Every mode except view and print comes here, including email.
-          ReportExport()
+          ' Every mode except view and print comes here; email opens the mailer instead.
+          If pp = "email" Then
+            Email_send()
+          Else
+            ReportExport()
+          End If
         End If
       End If
     Else
@@ -366,12 +370,14 @@ Public Class WaterWorksDoubleRecForm
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(50 + (40 - strSize.Width), yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
       'ENTRY 
       strPaint = dr.Item("remark")
       strSize = New SizeF(e.Graphics.MeasureString(strPaint, printFont))
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(100, yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
 
       'date 
       strPaint = dr.Item("date")
@@ -379,6 +385,7 @@ Public Class WaterWorksDoubleRecForm
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(200, yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
 
       'name 
       strPaint = dr.Item("lname")
@@ -386,6 +393,7 @@ Public Class WaterWorksDoubleRecForm
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(280, yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
 
       'code
       strPaint = dr.Item("lcode")
@@ -393,6 +401,7 @@ Public Class WaterWorksDoubleRecForm
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(400, yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
 
 
       'dealername
@@ -401,12 +410,14 @@ Public Class WaterWorksDoubleRecForm
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(470, yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
       'dealercode
       strPaint = dr.Item("Scode")
       strSize = New SizeF(e.Graphics.MeasureString(strPaint, printFont))
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(650, yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
 
       'amount
       strPaint = dr.Item("amount")
@@ -414,6 +425,8 @@ Public Class WaterWorksDoubleRecForm
       sBrush = New SolidBrush(Color.Black)
       xp = New Point(700 + (80 - strSize.Width), yp)
       e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
+      sBrush.Dispose()
+      printFont.Dispose()
 
       ' After RowPerPage rows the next page begins at the following row; on the last page the loop
       ' simply runs out of rows.
@@ -426,7 +439,7 @@ Public Class WaterWorksDoubleRecForm
     ''----------Print Line
     yp = yp + 25
       xp = New Point(50, yp)
-      xp2 = New Point(1120, yp)
+      xp2 = New Point(800, yp)
       e.Graphics.DrawLine(tpen, xp, xp2)
 
       ' More pages are decided from totalPage, not from rows left, so totalPage must already match
@@ -439,8 +452,8 @@ Public Class WaterWorksDoubleRecForm
         strPaint = "Continue on Page " & curPage
         strSize = New SizeF(e.Graphics.MeasureString(strPaint, printFont))
         sBrush = New SolidBrush(Color.Black)
-        ' Aligned to a right edge of 1120 (50 + 1070), the same as the closing rule above.
-        xp = New Point(50 + (1070 - strSize.Width), yp)
+        ' Aligned to a right edge of 800 (50 + 750), the same as the closing rule above.
+        xp = New Point(50 + (750 - strSize.Width), yp)
         e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
       Else
         yp += 1
@@ -448,7 +461,7 @@ Public Class WaterWorksDoubleRecForm
         strPaint = "**** End of document ****"
         strSize = New SizeF(e.Graphics.MeasureString(strPaint, printFont))
         sBrush = New SolidBrush(Color.Black)
-        xp = New Point(50 + (1070 - strSize.Width), yp)
+        xp = New Point(50 + (750 - strSize.Width), yp)
         e.Graphics.DrawString(strPaint, printFont, sBrush, xp)
         '==================================================
         If Setting.PrintReportDateTime <> "N" Then
@@ -482,6 +495,7 @@ Public Class WaterWorksDoubleRecForm
     myViewMe.Columns.Add("sno")
     myViewMe.Columns.Add("field")
     SERIALNO = 0
+    totalPage = (repDt.Rows.Count \ 58) + 1
     Dim strPrint As String
     ' Centres the name in 80 columns. A 30-character name gets 25 spaces in front. A name longer
     ' than 80 gives Space a negative count, which throws.
@@ -762,6 +776,11 @@ Public Class WaterWorksDoubleRecForm
     Catch ex As Exception
       ' Any failure is shown in full in a message box. Finally always restores the cursor.
       MsgBox(ex.ToString)
+      If workbook IsNot Nothing Then workbook.Close(False)
+      excel.Quit()
+      releaseObject(worksheet)
+      releaseObject(workbook)
+      releaseObject(excel)
     Finally
       excel = Nothing
       workbook = Nothing
