@@ -206,7 +206,7 @@ Partial Public Class StockStatusForm
             brush.Dispose()
 
             If Microsoft.VisualBasic.Left(myLoadList, 5) = "value" Then
-                pname = DR.Cells("balance").Value
+                pname = DR.Cells("balance").Value & ""
                 FontWidth = New SizeF(e.Graphics.MeasureString(pname, font44))
                 brush = New SolidBrush(Color.Black)
                 Point = New Point(CInt(470 + (90 - FontWidth.Width)), y)
