@@ -186,7 +186,7 @@ Partial Public Class StockStatusForm
                 End If
 
                 If Microsoft.VisualBasic.Left(myLoadList, 5) = "value" Then
-                    mystr = "" & CStr(dr.Cells("balance1").Value)
+                    mystr = "" & (dr.Cells("balance1").Value) & ""
                     size = e.Graphics.MeasureString(mystr, pFont)
                     pPoint = New Point(470 + (90 - size.Width), yPos)
                     e.Graphics.DrawString(mystr, pFont, mybrush, pPoint)
