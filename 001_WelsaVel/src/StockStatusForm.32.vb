@@ -177,6 +177,8 @@ Partial Public Class StockStatusForm
                 ' Only pages 1 to 10 of the sheet go into the PDF, and the file opens once it is
                 ' published. The workbook itself is not saved in this mode.
                 worksheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, PdfPath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                workbookexcel.Close(False)
+                appexcel.Quit()
 
             Else
                 workbookexcel.SaveAs(ExcelPath)
@@ -295,8 +297,11 @@ Partial Public Class StockStatusForm
             ' item code is passed as a number.
             daTmp.SelectCommand.Parameters.AddWithValue("?", Val(MyItem.Code))
             Dim DsTmp As New DataSet
-            daTmp.Fill(DsTmp, "batch")
-            MyCon.Close()
+            Try
+                daTmp.Fill(DsTmp, "batch")
+            Finally
+                MyCon.Close()
+            End Try
             ' If at least one batch row exists, the batch form is opened and this form stays
             ' disabled. With none, the grid is enabled and focused again.
             If DsTmp.Tables("batch").Rows.Count > 0 Then
