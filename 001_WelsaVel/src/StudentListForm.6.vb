@@ -170,13 +170,13 @@ Partial Friend Class StudentListForm
             repDt = myDt
         End If
         totalPage = repDt.Rows.Count / rowPerPage
-        If (totalPage * rowPerPage) < myDt.Rows.Count Then
+        If (totalPage * rowPerPage) < repDt.Rows.Count Then
             totalPage += 1
         End If
 
         ' Row and page counters start at 1 on every call.
         curRow = 1 : curPage = 1
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
 
             If pp = "view" Then
                 ' This form stays disabled while the preview is shown.
