@@ -69,19 +69,19 @@ Partial Public Class TransactionSummeryForm
 
         JetLoad_KeyPress(i, sender, Me)
 
-        ' Navigation codes, the multiselect keys and control codes such as 19 (Ctrl+S) never touch
+        ' The multiselect keys and control codes such as 19 (Ctrl+S) never touch
         ' the search text.
-        If i <> 38 And i <> 40 And i <> 34 And i <> 33 And Not (meLoadAs = "multiselect" And i = 32) And Not (meLoadAs = "multiselect" And i = 42) And Not (meLoadAs = "multiselect" And i = 45) And Not (meLoadAs = "multiselect" And i = 43) And Not (meLoadAs = "multiselect" And i = 47) And i <> 19 And i <> 1 And i <> 22 And i <> 5 And i <> 20 And i <> 24 And i <> 4 Then
+        If Not (meLoadAs = "multiselect" And i = 32) And Not (meLoadAs = "multiselect" And i = 42) And Not (meLoadAs = "multiselect" And i = 45) And Not (meLoadAs = "multiselect" And i = 43) And Not (meLoadAs = "multiselect" And i = 47) And i <> 19 And i <> 1 And i <> 22 And i <> 5 And i <> 20 And i <> 24 And i <> 4 Then
             If i <> 13 And i <> 27 Then
                 If i = 8 Then
                     l = Len(Me.lblSearch.Text)
                     If l > 0 Then Me.lblSearch.Text = Strings.Left(Me.lblSearch.Text, l - 1)
-                ElseIf Not (i = 27 Or i = 13 Or i = 38 Or i = 40 Or i = 37 Or i = 39 Or i = 33 Or i = 34 Or i = 18 Or i = 92 Or i = 91 Or i = 35 Or i = 36) Then
+                ElseIf Not (i = 27 Or i = 13 Or i = 18) Then
                     Me.lblSearch.Text = UCase(Me.lblSearch.Text & Chr(i))
                 End If
 
                 ' Backspace also re-runs the search on the shortened text.
-                If Not (i = 27 Or i = 13 Or i = 38 Or i = 40 Or i = 37 Or i = 39 Or i = 46 Or i = 33 Or i = 34 Or i = 18 Or i = 92 Or i = 91 Or i = 35 Or i = 36) Then
+                If Not (i = 27 Or i = 13 Or i = 18) Then
                     Dim j As Integer
                     l = Len(Me.lblSearch.Text)
                     Dim y As String = String.Empty
