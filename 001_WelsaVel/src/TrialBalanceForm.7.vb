@@ -16,8 +16,8 @@ Partial Public Class TrialBalanceForm
             Call pbPrint_Click(pbPrint, New System.EventArgs)
         End If
 
-        ' These characters, Enter and Esc end the handler without changing the search text.
-        If ky = 38 Or ky = 40 Or ky = 34 Or ky = 33 Or ky = 16 Then
+        ' Ctrl+P, Enter and Esc end the handler without changing the search text.
+        If ky = 16 Then
             GoTo l1
         End If
 
@@ -35,25 +35,25 @@ Partial Public Class TrialBalanceForm
             If txtLen > 0 Then
                 lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, txtLen - 1)
             End If
-        ElseIf Not (ky = 27 Or ky = 13 Or ky = 38 Or ky = 40 Or ky = 37 Or ky = 39 Or ky = 46 Or ky = 33 Or ky = 34 Or ky = 18 Or ky = 92 Or ky = 91 Or ky = 35 Or ky = 36) Then
+        ElseIf Not (ky = 27 Or ky = 13 Or ky = 37 Or ky = 39 Or ky = 18 Or ky = 92 Or ky = 91 Or ky = 35 Or ky = 36) Then
             ' Typed characters are upper-cased before they are appended to the search text.
             lblSearch.Text = UCase(lblSearch.Text & Chr(ky))
         End If
         '- - - Disply colors selection
         For f As Integer = 0 To sender.Rows.Count - 1
-            ' Recolours every row whose name starts with the current search text. Rows that do not
-            ' match keep their colour.
+            ' Every row whose name does not start with the current search text goes back to the
+            ' normal colour.
             srchLen = Len(Trim(lblSearch.Text))
 
 
-            If (Microsoft.VisualBasic.Left(sender.Item("glname", f).Value, srchLen) = Trim(lblSearch.Text) And srchLen > 0) Then
+            If Not (Microsoft.VisualBasic.Left(sender.Item("glname", f).Value, srchLen) = Trim(lblSearch.Text) And srchLen > 0) Then
                 '- - - set selected row forecolor
                 sender.Rows(f).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
 
             End If
         Next f
 
-        If ky = 27 Or ky = 13 Or ky = 38 Or ky = 40 Or ky = 37 Or ky = 39 Or ky = 46 Or ky = 33 Or ky = 34 Or ky = 18 Or ky = 92 Or ky = 91 Or ky = 35 Or ky = 36 Then
+        If ky = 27 Or ky = 13 Or ky = 37 Or ky = 39 Or ky = 18 Or ky = 92 Or ky = 91 Or ky = 35 Or ky = 36 Then
             GoTo l1
         End If
         srchLen = Len(Trim(lblSearch.Text))
@@ -257,7 +257,7 @@ l1:
             da.Fill(ds, "ledger")
             rw = ds.Tables("ledger").Rows(0)
 
-            Label15.Text = Format(Val(rw("opning")), "0.00") & " " & Trim(rw("optype"))
+            Label15.Text = Format(Val(rw("opening")), "0.00") & " " & Trim(rw("optype"))
             Label16.Text = Format(Val(rw("debit")), "0.00") & "   "
             Label17.Text = Format(Val(rw("credit")), "0.00") & "   "
             Label19.Text = Format(Val(rw("balance")), "0.00") & " " & Trim(rw("baltype"))
