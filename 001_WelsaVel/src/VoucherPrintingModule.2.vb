@@ -211,22 +211,22 @@ Partial Module VoucherPrintingModule
                         e.Graphics.ResetTransform()
 
                         If DupliHori > 0 Then
-                            e.Graphics.TranslateTransform(x1 + LeftMarg + DupliHori + Print_Amount, y1 + TopMarg)
+                            e.Graphics.TranslateTransform(x1 + DupliHori + Print_Amount, y1 + TopMarg)
                             e.Graphics.RotateTransform(Vari_Value(11))
                             e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
 
                         If DupliVert > 0 Then
-                            e.Graphics.TranslateTransform(0, y1 + TopMarg + DupliVert)
+                            e.Graphics.TranslateTransform(x1 + Print_Amount, y1 + TopMarg + DupliVert)
                             e.Graphics.RotateTransform(Vari_Value(11))
-                            e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, x1 + Print_Amount, 0)
+                            e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, 0)
                             e.Graphics.ResetTransform()
 
                             If DupliHori > 0 Then
-                                e.Graphics.TranslateTransform(x1 + LeftMarg + DupliHori + Print_Amount, y1 + TopMarg)
+                                e.Graphics.TranslateTransform(x1 + DupliHori + Print_Amount, y1 + TopMarg + DupliVert)
                                 e.Graphics.RotateTransform(Vari_Value(11))
-                                e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, DupliVert)
+                                e.Graphics.DrawString(PrintVari_Value, FontPrint, SolidBrushColour, 0, 0)
                                 e.Graphics.ResetTransform()
                             End If
                         End If
@@ -248,7 +248,9 @@ Partial Module VoucherPrintingModule
                     Dim dr As DataRow = mrow(i)
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                        variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        End If
                     Else
 
                         variabel = Mid(dr("Field").ToString(), 13, Len(dr("Field").ToString()) - 13)
@@ -357,7 +359,9 @@ Partial Module VoucherPrintingModule
                     Dim dr As DataRow = mrow(i)
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        End If
                     Else
                         ' "PaintBox(" is 9 characters, hence start 10 and Len-10.
                         variabel = Mid(dr("Field").ToString(), 10, Len(dr("Field").ToString()) - 10)
@@ -410,7 +414,9 @@ Partial Module VoucherPrintingModule
                     Dim dr As DataRow = mrow(i)
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                        variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        End If
                     Else
 
                         ' "DrawBox(" is 8 characters, hence start 9 and Len-9.
@@ -482,7 +488,9 @@ Partial Module VoucherPrintingModule
                     Dim dr As DataRow = mrow(i)
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        End If
                     Else
 
                         ' "DrawLine(" is 9 characters, hence start 10 and Len-10.
