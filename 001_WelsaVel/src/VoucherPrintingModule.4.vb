@@ -209,22 +209,22 @@ Partial Module VoucherPrintingModule
                         e.Graphics.ResetTransform()
 
                         If sngDupliHoriCol > 0 Then
-                            e.Graphics.TranslateTransform(x1 + basePageHpos + sngDupliHoriCol + Alignmnt, y1 + basePageVpos)
+                            e.Graphics.TranslateTransform(x1 + sngDupliHoriCol + Alignmnt, y1 + basePageVpos)
                             e.Graphics.RotateTransform(arrFields(11))
                             e.Graphics.DrawString(Text, Font, myBrush, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
 
                         If sngDupliVertRow > 0 Then
-                            e.Graphics.TranslateTransform(0, y1 + basePageVpos + sngDupliVertRow)
+                            e.Graphics.TranslateTransform(x1 + Alignmnt, y1 + basePageVpos + sngDupliVertRow)
                             e.Graphics.RotateTransform(arrFields(11))
-                            e.Graphics.DrawString(Text, Font, myBrush, x1 + Alignmnt, 0)
+                            e.Graphics.DrawString(Text, Font, myBrush, 0, 0)
                             e.Graphics.ResetTransform()
 
                             If sngDupliHoriCol > 0 Then
-                                e.Graphics.TranslateTransform(x1 + basePageHpos + sngDupliHoriCol + Alignmnt, y1 + basePageVpos)
+                                e.Graphics.TranslateTransform(x1 + sngDupliHoriCol + Alignmnt, y1 + basePageVpos + sngDupliVertRow)
                                 e.Graphics.RotateTransform(arrFields(11))
-                                e.Graphics.DrawString(Text, Font, myBrush, 0, sngDupliVertRow)
+                                e.Graphics.DrawString(Text, Font, myBrush, 0, 0)
                                 e.Graphics.ResetTransform()
                             End If
                         End If
@@ -241,7 +241,9 @@ Partial Module VoucherPrintingModule
                         variabel = _IF_Condition_PrintText(row("field"), row("frmhead"))
                         ' "DrawPicture(" is 12 characters, and the closing bracket is dropped as
                         ' well.
-                        variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        End If
                     Else
                         variabel = Mid(row("Field").ToString, 13, Len(row("Field").ToString) - 13)
                     End If
@@ -329,7 +331,9 @@ Partial Module VoucherPrintingModule
                 For Each row As DataRow In rows
                     If InStr(row("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(row("field"), row("frmhead"))
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        End If
                     Else
                         variabel = Mid(row("Field").ToString, 10, Len(row("Field").ToString) - 10)
                     End If
@@ -383,7 +387,9 @@ Partial Module VoucherPrintingModule
                 For Each row As DataRow In rows
                     If InStr(row("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(row("field"), row("frmhead"))
-                        variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        End If
                     Else
                         variabel = Mid(Trim(row("Field").ToString), 9, Len(Trim(row("Field").ToString)) - 9)
                     End If
@@ -448,7 +454,9 @@ Partial Module VoucherPrintingModule
                 For Each row As DataRow In rows
                     If InStr(row("field"), "IIF(") > 0 Then
                         variabel = _IF_Condition_PrintText(row("field"), row("frmhead"))
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        End If
                     Else
                         variabel = Mid(row("Field").ToString(), 10, Len(row("Field").ToString) - 10)
                     End If
@@ -1205,14 +1213,16 @@ Partial Module VoucherPrintingModule
                     Next
 
 
-                    ' A page is full only when RowpageBreak is an exact multiple of ftp_itemLine.
+                    ' A page is full once RowpageBreak reaches ftp_itemLine.
                     ' The counter then returns to 1, the current item counts as printed, and the
                     ' loop ends so the remaining items go to the next page. With 20 lines per
-                    ' page, an item whose DL rows move the counter from 19 to 21 does not end the
-                    ' page.
-                    If RowpageBreak Mod (setupmodule.ftp_itemLine) = 0 Then
+                    ' page, an item whose DL rows move the counter from 19 to 21 also ends the
+                    ' page. DL rows can fill pages sooner than the item count foresaw, so a full
+                    ' last page with items left adds a page.
+                    If RowpageBreak >= setupmodule.ftp_itemLine Then
                         RowpageBreak = 1
                         rowno = rowno + 1
+                        If PageNo >= noOfPage And rowno < myDtVch.Rows.Count Then noOfPage = noOfPage + 1
                         Exit For
                     End If
                     ' Moves to the line after the item's last row.
