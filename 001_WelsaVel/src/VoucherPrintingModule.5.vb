@@ -183,25 +183,27 @@ Partial Module VoucherPrintingModule
                         ' colset repeats the element to the right and rowset repeats it lower
                         ' down; together they add a fourth, diagonal copy.
                         If colset > 0 Then
-                            e.Graphics.TranslateTransform(x1 + Left_Margin + colset + Font_Alignment, y1 + Top_Margin)
+                            e.Graphics.TranslateTransform(x1 + colset + Font_Alignment, y1 + Top_Margin)
                             e.Graphics.RotateTransform(variabelArr(11))
                             e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
 
                         If rowset > 0 Then
-                            e.Graphics.TranslateTransform(0, y1 + Top_Margin + rowset)
+                            e.Graphics.TranslateTransform(x1 + Font_Alignment, y1 + Top_Margin + rowset)
                             e.Graphics.RotateTransform(variabelArr(11))
-                            e.Graphics.DrawString(Print_Text, pofont, print_brush, x1 + Font_Alignment, 0)
+                            e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, 0)
                             e.Graphics.ResetTransform()
 
                             If colset > 0 Then
-                                e.Graphics.TranslateTransform(x1 + Left_Margin + colset + Font_Alignment, y1 + Top_Margin)
+                                e.Graphics.TranslateTransform(x1 + colset + Font_Alignment, y1 + Top_Margin + rowset)
                                 e.Graphics.RotateTransform(variabelArr(11))
-                                e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, rowset)
+                                e.Graphics.DrawString(Print_Text, pofont, print_brush, 0, 0)
                                 e.Graphics.ResetTransform()
                             End If
                         End If
+                        pofont.Dispose()
+                        print_brush.Dispose()
 
                     End If
                 Next
@@ -216,7 +218,7 @@ Partial Module VoucherPrintingModule
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                         ' Strips "DrawPicture(" (12 characters) and the closing character.
-                        variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        If variabel.Length > 0 Then variabel = Mid(variabel, 13, Len(variabel) - 13)
                     Else
                         variabel = Mid(dr("Field").ToString, 13, Len(dr("Field").ToString) - 13)
                     End If
@@ -300,7 +302,7 @@ Partial Module VoucherPrintingModule
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                         ' Strips "PaintBox(" (9 characters) and the closing character.
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                     Else
                         variabel = Mid(dr("Field").ToString, 10, Len(dr("Field").ToString) - 10)
                     End If
@@ -346,7 +348,7 @@ Partial Module VoucherPrintingModule
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                         ' Strips "DrawBox(" (8 characters) and the closing character.
-                        variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        If variabel.Length > 0 Then variabel = Mid(variabel, 9, Len(variabel) - 9)
                     Else
                         variabel = Mid(Trim(dr("Field").ToString), 9, Len(Trim(dr("Field").ToString)) - 9)
                     End If
@@ -400,7 +402,7 @@ Partial Module VoucherPrintingModule
                     If InStr(dr("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                         ' Strips "DrawLine(" (9 characters) and the closing character.
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                     Else
                         variabel = Mid(dr("Field").ToString, 10, Len(dr("Field").ToString) - 10)
                     End If
