@@ -35,15 +35,15 @@ Partial Module VoucherPrintingModule
     ''' box rather than thrown, and a document is returned on every path.
     ''' </summary>
     Public Function format_VoucherAll(ByVal sn As Integer, ByVal myBill As String, ByVal myvch As String, ByVal MyUnid As String, ByVal prnCopyNo As Integer, challan As Boolean, Optional format As String = "", Optional printWhat As String = "", Optional dType As String = "") As PrintDocument
+        Dim ourcon As New OleDb.OleDbConnection
         Try
-
-            Dim ourcon As New OleDb.OleDbConnection
-            ourcon.ConnectionString = connectionString
-            ourcon.Open()
-            printCopiesNo = prnCopyNo
             ' A fresh document on each call means the PrintPage handler added below is the only
             ' one attached.
             laserPrintDocument = New System.Drawing.Printing.PrintDocument()
+
+            ourcon.ConnectionString = connectionString
+            ourcon.Open()
+            printCopiesNo = prnCopyNo
             Dim sQuery As String = String.Empty
 
             If format.Length > 0 Then
@@ -119,7 +119,7 @@ Partial Module VoucherPrintingModule
 
                 ' Adds a page when the computed pages hold fewer lines than there are voucher
                 ' rows.
-                If noOfPage * ftp_itemLine < myDtVch.Rows.Count Then noOfPage = noOfPage + 1
+                If ftp_itemLine > 0 AndAlso noOfPage * ftp_itemLine < myDtVch.Rows.Count Then noOfPage = noOfPage + 1
 
                 If ftp_Dmp = "Y" Then
                     formatHead = "D.M.P."
@@ -183,6 +183,8 @@ Partial Module VoucherPrintingModule
             End If
         Catch ex As Exception
             MsgBox("Format Not found, Please contact software provider")
+        Finally
+            ourcon.Close()
         End Try
 
         Return laserPrintDocument
