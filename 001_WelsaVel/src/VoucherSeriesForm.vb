@@ -130,10 +130,13 @@ Public Class VoucherSeriesForm
             cmd.Parameters.AddWithValue("@serType", myType)
             Dim da As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(cmd)
             Dim ds As DataSet = New DataSet()
-            da.Fill(ds, "ser")
-            cn.Close()
-            ' When no series exist for this book and type, nothing below runs and the grid is not
-            ' rebound.
+            Try
+                da.Fill(ds, "ser")
+            Finally
+                cn.Close()
+            End Try
+            ' When no series exist for this book and type, nothing below runs and the grid is
+            ' cleared.
             If ds.Tables("ser").Rows.Count > 0 Then
                 ' A row that exists only in memory is appended after the sorted rows. It has an
                 ' empty series, the text "SELECT ALL" and sid 0, so the grid always has at least
@@ -160,7 +163,7 @@ Public Class VoucherSeriesForm
                     ' are lost whenever Load_Series rebinds.
                     Dim dtCol As New DataGridViewCheckBoxColumn
                     dtCol.Name = "check"
-                    DGV.Columns.Add(dtCol)
+                    If Not DGV.Columns.Contains("check") Then DGV.Columns.Add(dtCol)
                     DGV.Columns("check").Visible = True
                     DGV.Columns("check").DisplayIndex = 0
                     DGV.Columns("check").Width = 50
@@ -187,6 +190,8 @@ Public Class VoucherSeriesForm
                 DGV.CurrentCell = DGV.Rows(0).Cells("ser")
                 DGV.Focus()
 
+            Else
+                DGV.DataSource = Nothing
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -309,6 +314,7 @@ Public Class VoucherSeriesForm
                 ' until the panel is closed from txtSeries or txtFor.
                 If meLoadAs <> "multi" Then
                     meAs = "add"
+                    txtFor.Text = ""
                     DGV.Enabled = False
                     Shadow("add")
                     txtSeries.Focus()
@@ -366,7 +372,7 @@ Public Class VoucherSeriesForm
                     If CHARS > 0 Then
                         lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, CHARS - 1)
                     End If
-                ElseIf AscStr <> 27 And AscStr <> 13 And AscStr <> 38 And AscStr <> 40 And AscStr <> 37 And AscStr <> 39 And AscStr <> 46 And AscStr <> 33 And AscStr <> 34 And AscStr <> 18 And AscStr <> 92 And AscStr <> 91 And AscStr <> 35 And AscStr <> 36 Then
+                ElseIf AscStr <> 27 And AscStr <> 13 And AscStr <> 38 And AscStr <> 40 And AscStr <> 37 And AscStr <> 39 And AscStr <> 33 And AscStr <> 34 And AscStr <> 18 And AscStr <> 92 And AscStr <> 91 And AscStr <> 35 And AscStr <> 36 Then
                     lblSearch.Text = UCase(lblSearch.Text & Chr(AscStr))
                 End If
 
@@ -380,7 +386,7 @@ Public Class VoucherSeriesForm
                     End If
                 Next
 
-                If AscStr <> 27 And AscStr <> 13 And AscStr <> 38 And AscStr <> 40 And AscStr <> 37 And AscStr <> 39 And AscStr <> 46 And AscStr <> 33 And AscStr <> 34 And AscStr <> 18 And AscStr <> 92 And AscStr <> 91 And AscStr <> 35 And AscStr <> 36 Then
+                If AscStr <> 27 And AscStr <> 13 And AscStr <> 38 And AscStr <> 40 And AscStr <> 37 And AscStr <> 39 And AscStr <> 33 And AscStr <> 34 And AscStr <> 18 And AscStr <> 92 And AscStr <> 91 And AscStr <> 35 And AscStr <> 36 Then
                     Result = Len(Trim(lblSearch.Text))
                     For i = 0 To DGV.Rows.Count - 1 Step 1
                         If (Microsoft.VisualBasic.Left(DGV.Item("ser", i).Value, Result) = Trim(lblSearch.Text)) And (flag = 0) Then
@@ -526,7 +532,7 @@ Public Class VoucherSeriesForm
     ''' e.g. highest 14 gives 15. An empty table starts at "2".
     ''' </summary>
     Sub addSeries()
-        Dim cn As New OleDb.OleDbConnection
+        Using cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
 
@@ -558,10 +564,11 @@ Public Class VoucherSeriesForm
         cmd.Parameters.AddWithValue("@serType", myType)
         cmd.ExecuteNonQuery()
         cn.Close()
+        End Using
     End Sub
 
     Sub updateSeries()
-        Dim cn As New OleDb.OleDbConnection
+        Using cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
 
@@ -577,10 +584,11 @@ Public Class VoucherSeriesForm
         cmd.Parameters.AddWithValue("@sid", Val(mySeriesCode))
         cmd.ExecuteNonQuery()
         cn.Close()
+        End Using
     End Sub
 
     Sub DeleteSeries()
-        Dim cn As New OleDb.OleDbConnection
+        Using cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
         Dim cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
@@ -591,6 +599,7 @@ Public Class VoucherSeriesForm
         cmd.Parameters.AddWithValue("@sid", Val(mySeriesCode))
         cmd.ExecuteNonQuery()
         cn.Close()
+        End Using
     End Sub
     ''' <summary>
     ''' Builds the chosen series as a quoted, comma-separated list, e.g. checked A and B give
