@@ -119,10 +119,8 @@ Partial Public Class AllLedgerFormNew
             newISPForm(ISPindex).txtPlan.Focus()
         End If
 
-        ' Codes 33, 34, 38 and 40 equal the Keys values for PageUp, PageDown, Up and Down. The
-        ' others listed are the shortcuts above, the tick keys + - * /, Tab, Enter and Esc.
-        If asciiCode <> 38 And asciiCode <> 40 And asciiCode <> 34 And asciiCode <> 33 _
-            And asciiCode <> 16 _
+        ' The codes listed are the shortcuts above, the tick keys + - * /, Tab, Enter and Esc.
+        If asciiCode <> 16 _
             And asciiCode <> 42 And asciiCode <> 43 And asciiCode <> 45 _
             And asciiCode <> 47 And asciiCode <> 7 And asciiCode <> 25 _
             And asciiCode <> 9 And asciiCode <> 13 And asciiCode <> 27 _
@@ -135,13 +133,11 @@ Partial Public Class AllLedgerFormNew
                 If slen > 0 Then
                     lblSearch.Text = Strings.Left(lblSearch.Text, slen - 1)
                 End If
-            ElseIf asciiCode <> Keys.Escape And asciiCode <> Keys.Enter And asciiCode <> Keys.Up And asciiCode <> Keys.Left And asciiCode <> Keys.Down And asciiCode <> Keys.Right And asciiCode <> Keys.PageDown And asciiCode <> Keys.PageUp And asciiCode <> Keys.Menu And asciiCode <> 92 And asciiCode <> 91 And asciiCode <> Keys.Home And asciiCode <> Keys.End Then
+            ElseIf asciiCode <> Keys.Escape And asciiCode <> Keys.Enter And asciiCode <> Keys.Menu And asciiCode <> 37 And asciiCode <> 39 And asciiCode <> 91 Then
+                ' % ' and [ stay out: the view's LIKE filter below, which does not double quotes, reads them as pattern or quote characters.
                 lblSearch.Text = lblSearch.Text & Chr(asciiCode)
             End If
-            If asciiCode <> Keys.Escape And asciiCode <> Keys.Enter And asciiCode <> Keys.Up And asciiCode <> Keys.Left _
-                    And asciiCode <> Keys.Down And asciiCode <> Keys.Right And asciiCode <> Keys.PageDown _
-                    And asciiCode <> Keys.PageUp And asciiCode <> Keys.Menu And asciiCode <> 92 And asciiCode <> 91 _
-                    And asciiCode <> Keys.Home And asciiCode <> Keys.End Then
+            If asciiCode <> Keys.Escape And asciiCode <> Keys.Enter And asciiCode <> Keys.Menu And asciiCode <> 37 And asciiCode <> 39 And asciiCode <> 91 Then
                 Dim whereQuery As String = String.Empty
                 Dim dvLedger As DataView
                 Try

@@ -29,20 +29,15 @@ Partial Class Batchform
                     lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, mylen - 1)
                 End If
 
-            ElseIf mykey <> Keys.Escape And mykey <> 13 And mykey <> 38 And mykey <> 40 And mykey <> 37 And mykey <> 39 _
-            And mykey <> 33 And mykey <> 34 And mykey <> 18 And mykey <> 92 And mykey <> 91 And mykey <> 35 And mykey <> 36 Then
+            ElseIf mykey <> Keys.Escape And mykey <> 13 And mykey <> 37 And mykey <> 18 And mykey <> 91 Then
 
 
-                ' The characters listed in the ElseIf above are never appended. Among them are % '
-                ' [ \ & ( ! " # and $, so wildcards and quotes stay out of a single-word search.
+                ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
                 lblSearch.Text = UCase(lblSearch.Text & Chr(mykey))
 
             End If
 
-            ' Unlike the list above, this one also excludes 46 ("."). A typed period is added to
-            ' the search text, but the grid is not re-filtered until the next key.
-            If mykey <> 27 And mykey <> 13 And mykey <> 38 And mykey <> 40 And mykey <> 37 And mykey <> 39 _
-            And mykey <> 46 And mykey <> 33 And mykey <> 34 And mykey <> 18 And mykey <> 92 And mykey <> 91 And mykey <> 35 And mykey <> 36 Then
+            If mykey <> 27 And mykey <> 13 And mykey <> 37 And mykey <> 18 And mykey <> 91 Then
 
 
                 Dim mysch As String = String.Empty

@@ -9,16 +9,16 @@ Partial Public Class ComplainListForm
 
         Dim mylen As Integer
         'shift hold - 16
-        If kce = 38 Or kce = 40 Or kce = 34 Or kce = 33 Or (myDt.Rows.Count > 0 And lblSearch.Text.Length = 0 And kce = 32) Or (myDt.Rows.Count > 0 And kce = 42) Or (myDt.Rows.Count > 0 And kce = 45) Or (myDt.Rows.Count > 0 And kce = 43) Or (myDt.Rows.Count > 0 And kce = 47) Or myDt.Rows.Count = 0 Or kce = 16 Or (meLoadFrom = "mainform" And kce = 22) Then
+        If (myDt.Rows.Count > 0 And lblSearch.Text.Length = 0 And kce = 32) Or (myDt.Rows.Count > 0 And kce = 42) Or (myDt.Rows.Count > 0 And kce = 45) Or (myDt.Rows.Count > 0 And kce = 43) Or (myDt.Rows.Count > 0 And kce = 47) Or myDt.Rows.Count = 0 Or kce = 16 Or (meLoadFrom = "mainform" And kce = 22) Then
         Else
             ' Once the search branch is entered, Enter and Esc leave the search text untouched.
-            If kce <> 13 And kce <> 27 Then 'enter /arrows/esc  TO BE EXCLUDED 
+            If kce <> 13 And kce <> 27 Then 'enter /esc  TO BE EXCLUDED 
                 If kce = 8 Then 'remove a letter
                     mylen = Len(lblSearch.Text)
                     If mylen > 0 Then
                         lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, mylen - 1)
                     End If
-                ElseIf kce = 27 Or kce = 13 Or kce = 38 Or kce = 40 Or kce = 37 Or kce = 39 Or kce = 33 Or kce = 34 Or kce = 18 Or kce = 92 Or kce = 91 Or kce = 35 Or kce = 36 Then  'escape / enter / up/down arrow to be excluded
+                ElseIf kce = 27 Or kce = 13 Or kce = 18 Then  'escape / enter to be excluded
                     'don't do anything
                 Else
                     ' Typed characters are upper-cased, so matching works only against upper-case
@@ -36,7 +36,7 @@ Partial Public Class ComplainListForm
                     End If
                 Next
 
-                If kce = 27 Or kce = 13 Or kce = 38 Or kce = 40 Or kce = 37 Or kce = 39 Or kce = 46 Or kce = 33 Or kce = 34 Or kce = 18 Or kce = 92 Or kce = 91 Or kce = 35 Or kce = 36 Then  'escape / enter / up/down arrow to /delete/ pgup-dn/home/end to be excluded
+                If kce = 27 Or kce = 13 Or kce = 18 Then  'escape / enter to be excluded
                     'don't do anything
                 Else
                     x = Len(Trim(lblSearch.Text))

@@ -71,15 +71,19 @@ Partial Public Class ComplainListForm
                         cm.CommandText = cm.CommandText & " and addd=? "
                         cm.Parameters.AddWithValue("@addd", r("addd"))
                     End If
-                    cm.CommandText = cm.CommandText & " and batch=? ORDER by challan desc,vcn desc"
-                    cm.Parameters.AddWithValue("@batch", r("batch"))
+                    If IsDBNull(r("batch")) Then
+                        cm.CommandText = cm.CommandText & " and batch is null ORDER by challan desc,vcn desc"
+                    Else
+                        cm.CommandText = cm.CommandText & " and batch=? ORDER by challan desc,vcn desc"
+                        cm.Parameters.AddWithValue("@batch", r("batch"))
+                    End If
 
                     Dim da3 As New OleDbDataAdapter(cm)
                     Dim dt3 As New DataTable
                     da3.Fill(dt3)
                     Dim r3 As DataRow = dt3.Rows(0)
 
-                    If r("batch") = "F" Then
+                    If r("batch").ToString = "F" Then
                         fcode = r3("code")
                     Else
                         cm = New OleDbCommand

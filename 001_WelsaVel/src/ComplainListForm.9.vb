@@ -222,12 +222,12 @@ Partial Public Class ComplainListForm
 
         ' With 100 rows and 45 per page, 100 / 45 gives 2.22 before the page count is adjusted.
         totalPage = repDt.Rows.Count / rowPerPage
-        If totalPage * rowPerPage < myDt.Rows.Count Then totalPage = totalPage + 1
+        If totalPage * rowPerPage < repDt.Rows.Count Then totalPage = totalPage + 1
         ' The PrintPage handler starts from these, so they are reset on every run.
         curRow = 1
         curPage = 1
         ' An empty list shows a message and re-enables the form instead of printing or exporting.
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
             If pp = "view" Then
 
                 ' The form stays disabled while the preview is open; only the no-record branch

@@ -198,7 +198,7 @@ Partial Public Class CrmCustomerListForm
         ' The print handler starts again from the first row and page on every run.
         curRow = 1
         curPage = 1
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
             If pp = "view" Then
                 ' The form stays disabled while the preview is open. The preview is given this
                 ' form and the grid so it can return focus to them.

@@ -14,7 +14,6 @@ Partial Public Class CrmCustomerListForm
         Dim KeyAsc As Integer = Asc(e.KeyChar)
         JetLoad_KeyPress(KeyAsc, sender, Me)
 
-        If KeyAsc = 38 Or KeyAsc = 40 Or KeyAsc = 34 Or KeyAsc = 33 Then GoTo L4
         ' Space toggles the row check only while no search text is typed. Otherwise it joins the
         ' search text, which lets a search have several words.
         If myDt.Rows.Count > 0 And lblSearch.Text.Length = 0 And KeyAsc = 32 Then GoTo L4 'check row
@@ -32,8 +31,8 @@ Partial Public Class CrmCustomerListForm
         If KeyAsc = 8 Then
             Dim lens As Integer = Len(lblSearch.Text)
             If lens > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left$(lblSearch.Text, lens - 1)
-        ElseIf Not (KeyAsc = 27 Or KeyAsc = 13 Or KeyAsc = 38 Or KeyAsc = 40 Or KeyAsc = 37 Or KeyAsc = 39 Or KeyAsc = 33 Or KeyAsc = 34 _
-            Or KeyAsc = 18 Or KeyAsc = 92 Or KeyAsc = 91 Or KeyAsc = 35 Or KeyAsc = 36) Then
+        ElseIf Not (KeyAsc = 27 Or KeyAsc = 13 Or KeyAsc = 37 Or KeyAsc = 18 Or KeyAsc = 91) Then
+            ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
             lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAsc))
         End If
 
@@ -46,8 +45,7 @@ Partial Public Class CrmCustomerListForm
             End If
         Next
 
-        If KeyAsc = 27 Or KeyAsc = 13 Or KeyAsc = 38 Or KeyAsc = 40 Or KeyAsc = 37 Or KeyAsc = 39 Or KeyAsc = 46 Or
-            KeyAsc = 33 Or KeyAsc = 34 Or KeyAsc = 18 Or KeyAsc = 92 Or KeyAsc = 91 Or KeyAsc = 35 Or KeyAsc = 36 Then
+        If KeyAsc = 27 Or KeyAsc = 13 Or KeyAsc = 37 Or KeyAsc = 18 Or KeyAsc = 91 Then
             GoTo L3
         End If
 

@@ -260,7 +260,7 @@ Public Class DoctorListForm
     Private Sub DGV_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DGV.KeyPress
         Dim KeyPressed As Integer
         KeyPressed = Asc(e.KeyChar)
-        If KeyPressed = 38 Or KeyPressed = 40 Or KeyPressed = 34 Or KeyPressed = 33 Or (loadFor = "selectgroup" And KeyPressed = 32) _
+        If (loadFor = "selectgroup" And KeyPressed = 32) _
             Or KeyPressed = 42 Or KeyPressed = 45 Or KeyPressed = 43 Or KeyPressed = 47 Then Exit Sub
         If KeyPressed = 13 Then Exit Sub
         If KeyPressed = 27 Then Exit Sub
@@ -271,8 +271,7 @@ Public Class DoctorListForm
                 lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, Wase - 1)
             End If
 
-        ElseIf KeyPressed = 27 Or KeyPressed = 13 Or KeyPressed = 38 Or KeyPressed = 40 Or KeyPressed = 37 Or KeyPressed = 39 _
-            Or KeyPressed = 46 Or KeyPressed = 33 Or KeyPressed = 34 Or KeyPressed = 18 Or KeyPressed = 92 Or KeyPressed = 91 Or KeyPressed = 35 Or KeyPressed = 36 Then
+        ElseIf KeyPressed = 27 Or KeyPressed = 13 Or KeyPressed = 18 Then
             'nothing
         Else
             lblSearch.Text = UCase(lblSearch.Text & Chr(KeyPressed))
@@ -289,8 +288,7 @@ Public Class DoctorListForm
                 DGV.Rows(Y).DefaultCellStyle.ForeColor = Color.Blue
             End If
         Next
-        If KeyPressed = 27 Or KeyPressed = 13 Or KeyPressed = 38 Or KeyPressed = 40 Or KeyPressed = 37 Or KeyPressed = 39 _
-             Or KeyPressed = 46 Or KeyPressed = 33 Or KeyPressed = 34 Or KeyPressed = 18 Or KeyPressed = 92 Or KeyPressed = 91 Or KeyPressed = 35 Or KeyPressed = 36 Then
+        If KeyPressed = 27 Or KeyPressed = 13 Or KeyPressed = 18 Then
             'nothing
         Else
             Dim R1, Y1 As Integer

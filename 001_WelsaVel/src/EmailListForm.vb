@@ -542,7 +542,6 @@ Public Class EmailListForm
         Dim kkk As Integer
         Dim kk As Integer
         kk = Asc(e.KeyChar)
-        If kk <> 38 And kk <> 40 And kk <> 34 And kk <> 33 Then
             ' In "selectgroup" mode space, and in every mode * - + /, are left out of the search
             ' because KeyDown uses them.
             If Not (loadFor = "selectgroup" And kk = 32) And kk <> 42 And kk <> 45 And kk <> 43 And kk <> 47 Then
@@ -553,7 +552,7 @@ Public Class EmailListForm
                         If length > 0 Then
                             lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, length - 1)
                         End If
-                    ElseIf kk <> 27 And kk <> 13 And kk <> 38 And kk <> 40 And kk <> 37 And kk <> 39 And kk <> 46 And kk <> 33 And kk <> 34 And kk <> 18 And kk <> 92 And kk <> 91 And kk <> 35 And kk <> 36 Then
+                    ElseIf kk <> 27 And kk <> 13 And kk <> 18 Then
                         lblSearch.Text = UCase(lblSearch.Text + Chr(kk))
                     End If
                     ' Rows that do not match go back to blue, clearing the red of an earlier
@@ -564,7 +563,7 @@ Public Class EmailListForm
                             DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Blue
                         End If
                     Next i
-                    If kk <> 27 And kk <> 13 And kk <> 38 And kk <> 40 And kk <> 37 And kk <> 39 And kk <> 46 And kk <> 33 And kk <> 34 And kk <> 18 And kk <> 92 And kk <> 91 And kk <> 35 And kk <> 36 Then
+                    If kk <> 27 And kk <> 13 And kk <> 18 Then
                         X = Len(Trim(lblSearch.Text))
                         For i = 0 To DGV.Rows.Count - 1
                             If Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X) = Trim(lblSearch.Text) And kkk = 0 Then
@@ -592,7 +591,6 @@ Public Class EmailListForm
                     End If
                 End If
             End If
-        End If
     End Sub
     ''' <summary>
     ''' Deletes the current account by id after a Yes answer, then removes the row from the grid

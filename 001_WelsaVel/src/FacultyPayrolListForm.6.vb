@@ -7,7 +7,7 @@ Partial Public Class FacultyPayrolListForm
         ' Plus, star, slash and control keys skip the search. Minus skips it only when the current
         ' row is ticked; on an unticked row it is typed into the search text like any other
         ' character.
-        If Not (Ky = 38 Or Ky = 40 Or Ky = 34 Or Ky = 33 Or Asc(e.KeyChar) = 16 Or Ky = 43 Or (Ky = 45 And DGV.Item("check", DGV.CurrentRow.Index).Value = True) Or Ky = 42 Or Ky = 47 Or Ky = 19 Or Ky = 1 Or Ky = 22 Or Ky = 5 Or Ky = 4 Or Ky = 12 Or Ky = 20) Then
+        If Not (Asc(e.KeyChar) = 16 Or Ky = 43 Or (Ky = 45 And DGV.Item("check", DGV.CurrentRow.Index).Value = True) Or Ky = 42 Or Ky = 47 Or Ky = 19 Or Ky = 1 Or Ky = 22 Or Ky = 5 Or Ky = 4 Or Ky = 12 Or Ky = 20) Then
             If Not (Ky = 13 Or Ky = 27 Or Ky = 6) Then
                 Dim D6, D7, R As Integer
                 If Ky = 8 Then
@@ -15,7 +15,7 @@ Partial Public Class FacultyPayrolListForm
                     ' Backspace drops one character and does nothing when the search text is
                     ' already empty.
                     If D6 > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left((lblSearch.Text), D6 - 1)
-                ElseIf Not (Ky = 27 Or Ky = 13 Or Ky = 38 Or Ky = 40 Or Ky = 37 Or Ky = 39 Or Ky = 46 Or Ky = 33 Or Ky = 34 Or Ky = 18 Or Ky = 92 Or Ky = 91 Or Ky = 35 Or Ky = 36) Then
+                ElseIf Not (Ky = 27 Or Ky = 13 Or Ky = 18) Then
                     ' The search text is kept in upper case and compared with the leading D7
                     ' characters of the mySearchVariable column.
                     lblSearch.Text = UCase((lblSearch.Text) & Chr(Ky))
@@ -28,7 +28,7 @@ Partial Public Class FacultyPayrolListForm
                         DGV.Rows(I).DefaultCellStyle.ForeColor = colorMybaseTextFore
                     End If
                 Next
-                If Not (Ky = 27 Or Ky = 13 Or Ky = 38 Or Ky = 40 Or Ky = 37 Or Ky = 39 Or Ky = 46 Or Ky = 33 Or Ky = 34 Or Ky = 18 Or Ky = 92 Or Ky = 91 Or Ky = 35 Or Ky = 36) Then
+                If Not (Ky = 27 Or Ky = 13 Or Ky = 18) Then
                     D7 = Len(Trim(lblSearch.Text))
                     For I = 0 To DGV.Rows.Count - 1
                         ' R marks the first match, so only that row becomes current and is

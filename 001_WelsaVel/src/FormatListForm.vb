@@ -279,7 +279,7 @@ Public Class FormatListForm
                     End If
 
                 Else
-                    If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+                    If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 18) Then
                         ' The search text is kept in upper case and compared with the start of
                         ' each name in the fldName column.
                         lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
@@ -293,7 +293,7 @@ Public Class FormatListForm
                         DGV.Rows(I).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
                     End If
                 Next
-                If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+                If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 18) Then
                     X = Len(Trim(lblSearch.Text))
                     For I = 0 To DGV.Rows.Count - 1
 

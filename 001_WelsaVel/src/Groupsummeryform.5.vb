@@ -14,7 +14,7 @@ Partial Public Class GroupSummeryForm
         If Asc(e.KeyChar) = 16 Then
             pbPrint_Click(pbPrint, New System.EventArgs())
         End If
-        If KeyAscii0 = 38 Or KeyAscii0 = 40 Or KeyAscii0 = 34 Or KeyAscii0 = 33 Or KeyAscii0 = 16 Then
+        If KeyAscii0 = 16 Then
             Exit Sub
         End If
 
@@ -29,7 +29,7 @@ Partial Public Class GroupSummeryForm
             If ln > 0 Then
                 lblSearch.Text = Strings.Left(lblSearch.Text, ln - 1)
             End If
-        ElseIf Asc(e.KeyChar) <> 27 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 38 AndAlso Asc(e.KeyChar) <> 40 AndAlso Asc(e.KeyChar) <> 37 AndAlso Asc(e.KeyChar) <> 39 AndAlso Asc(e.KeyChar) <> 46 AndAlso Asc(e.KeyChar) <> 33 AndAlso Asc(e.KeyChar) <> 34 AndAlso Asc(e.KeyChar) <> 18 AndAlso Asc(e.KeyChar) <> 92 AndAlso Asc(e.KeyChar) <> 91 AndAlso Asc(e.KeyChar) <> 35 AndAlso Asc(e.KeyChar) <> 36 Then
+        ElseIf Asc(e.KeyChar) <> 27 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 18 Then
             lblSearch.Text = UCase(lblSearch.Text & Chr(Asc(e.KeyChar)))
         End If
 
@@ -45,7 +45,7 @@ Partial Public Class GroupSummeryForm
         Next
 
 
-        If Asc(e.KeyChar) <> 27 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 38 AndAlso Asc(e.KeyChar) <> 40 AndAlso Asc(e.KeyChar) <> 37 AndAlso Asc(e.KeyChar) <> 39 AndAlso Asc(e.KeyChar) <> 46 AndAlso Asc(e.KeyChar) <> 33 AndAlso Asc(e.KeyChar) <> 34 AndAlso Asc(e.KeyChar) <> 18 AndAlso Asc(e.KeyChar) <> 92 AndAlso Asc(e.KeyChar) <> 91 AndAlso Asc(e.KeyChar) <> 35 AndAlso Asc(e.KeyChar) <> 36 Then
+        If Asc(e.KeyChar) <> 27 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 18 Then
 
 
             Dim ln As Object = Len(Trim(lblSearch.Text))

@@ -114,10 +114,10 @@ Partial Public Class GstR1R2Form
         DGV.Top = (HeadDGV.Top + HeadDGV.Height)
         DGV.Width = Me.Width
 
-        ' "/" gives a Double, and assigning it to an Integer rounds to nearest (halves to even),
-        ' not down. If DGV.Top is 80 on a 600-px form, 510 / 35 = 14.57 gives 15 rows, or 525 px.
+        ' "\" divides whole numbers and drops the remainder, so the rows always fit above the
+        ' 10-px margin. If DGV.Top is 80 on a 600-px form, 510 \ 35 gives 14 rows, or 490 px.
         ' The height stays a whole number of 35-px rows, the same height RowTemplate gets below.
-        Dim RowCount As Integer = (Me.Height - DGV.Top - 10) / 35
+        Dim RowCount As Integer = (Me.Height - DGV.Top - 10) \ 35
         DGV.Height = RowCount * 35
 
         DGV.DefaultCellStyle.Font = New Font("Arial", 12, FontStyle.Regular)
@@ -257,7 +257,7 @@ Partial Public Class GstR1R2Form
         DGV.Top = (HeadDGV.Top + HeadDGV.Height)
         DGV.Width = Me.Width
 
-        Dim RowCount As Integer = (Me.Height - DGV.Top - 10) / 35
+        Dim RowCount As Integer = (Me.Height - DGV.Top - 10) \ 35
         DGV.Height = RowCount * 35
 
         DGV.DefaultCellStyle.Font = New Font("Arial", 12, FontStyle.Regular)
@@ -381,7 +381,7 @@ Partial Public Class GstR1R2Form
         DGV.Top = (HeadDGV.Top + HeadDGV.Height)
         DGV.Width = Me.Width
 
-        Dim RowCount As Integer = (Me.Height - DGV.Top - 10) / 35
+        Dim RowCount As Integer = (Me.Height - DGV.Top - 10) \ 35
         DGV.Height = RowCount * 35
 
         DGV.DefaultCellStyle.Font = New Font("Arial", 12, FontStyle.Regular)

@@ -399,7 +399,8 @@ Public Class HsnSacListForm
                 lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, x - 1)
             End If
         ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or
-        KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+        KeyAscii = 18 Or KeyAscii = 91 Then
+        ' %, ' and [ stay out: the view's LIKE filter below reads them as pattern or quote characters.
         Else
             lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
 
@@ -407,7 +408,7 @@ Public Class HsnSacListForm
 
         'Searching
         If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or
-        KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+        KeyAscii = 18 Or KeyAscii = 91 Then
         Else
             Dim str As String = String.Empty
             Dim itmView As DataView

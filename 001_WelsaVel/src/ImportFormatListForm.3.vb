@@ -80,10 +80,9 @@ Partial Public Class ImportFormatListForm
         If A = 16 Then
             Import_Transaction_CSV()
         End If
-        ' Characters with codes 38, 40, 34 and 33 never reach the search and are not marked
-        ' handled. In multiselect mode, space, '*', '-', '+' and '/' are likewise left to other
-        ' handlers.
-        If Not (A = 38 Or A = 40 Or A = 34 Or A = 33 Or (meLoadAs = "multiselect" And A = 32) Or (meLoadAs = "multiselect" And A = 42) Or (meLoadAs = "multiselect" And A = 45) Or (meLoadAs = "multiselect" And A = 43) Or (meLoadAs = "multiselect" And A = 47)) Then
+        ' In multiselect mode, space, '*', '-', '+' and '/' never reach the search and are not
+        ' marked handled; they are left to other handlers.
+        If Not ((meLoadAs = "multiselect" And A = 32) Or (meLoadAs = "multiselect" And A = 42) Or (meLoadAs = "multiselect" And A = 45) Or (meLoadAs = "multiselect" And A = 43) Or (meLoadAs = "multiselect" And A = 47)) Then
 
             ' Codes 13 and 27 leave the search text and highlighting untouched but are still
             ' marked handled below.
@@ -103,17 +102,7 @@ Partial Public Class ImportFormatListForm
                 Else
                     If A = 27 Then
                     ElseIf A = 13 Then
-                    ElseIf A = 38 Then
-                    ElseIf A = 40 Then
-                    ElseIf A = 37 Then
-                    ElseIf A = 39 Then
-                    ElseIf A = 33 Then
-                    ElseIf A = 34 Then
                     ElseIf A = 18 Then
-                    ElseIf A = 92 Then
-                    ElseIf A = 91 Then
-                    ElseIf A = 35 Then  'End
-                    ElseIf A = 36 Then  'start
                     Else
                         ' Search text is kept in upper case and compared against the raw fldName
                         ' cell value.
@@ -131,7 +120,7 @@ Partial Public Class ImportFormatListForm
                     End If
                 Next i
                 ' For these codes the highlight is not redone and the current row does not move.
-                If A = 27 Or A = 13 Or A = 38 Or A = 40 Or A = 37 Or A = 39 Or A = 46 Or A = 33 Or A = 34 Or A = 18 Or A = 92 Or A = 91 Or A = 35 Or A = 36 Then
+                If A = 27 Or A = 13 Or A = 18 Then
                 Else
                     X = Len(Trim(lblSearch.Text))
                     For i = 0 To DGV.Rows.Count - 1

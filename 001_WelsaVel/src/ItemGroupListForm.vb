@@ -1106,11 +1106,12 @@ Partial Friend Class ItemGroupListForm
             If KeyAscii = 8 Then
                 x = Len(lblSearch.Text) : If x > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, x - 1)
             ElseIf Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 18 Then
-                If Not (KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+                ' %, ' and [ stay out: the view's LIKE filter below reads them as pattern or quote characters.
+                If Not (KeyAscii = 91) Then
                     lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
                 End If
             End If
-            If Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 18 And Not KeyAscii = 92 And Not KeyAscii = 91 And Not KeyAscii = 35 And Not KeyAscii = 36 Then
+            If Not KeyAscii = 27 And Not KeyAscii = 13 And Not KeyAscii = 37 And Not KeyAscii = 39 And Not KeyAscii = 18 And Not KeyAscii = 91 Then
                 Dim SearchStr As String = String.Empty
                 Try
                     If uset_GroupIndex = "I" Then

@@ -336,7 +336,7 @@ Public Class ItemWiseCompanyForm
             If KeyAscii = 8 Then
                 Dim lent As Integer = Len(lblSearch.Text)
                 If lent > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, lent - 1)
-            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+            ElseIf KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 18 Then
             Else
                 lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
             End If
@@ -346,7 +346,7 @@ Public Class ItemWiseCompanyForm
                 If Not (Strings.Left(DGV.Item(myIndexOn, k).Value, X) = Trim(lblSearch.Text) And X > 0) Then DGV.Rows(k).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
             Next
 
-            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Then
+            If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 18 Then
             Else
 
 

@@ -367,7 +367,9 @@ Module JobCardModule
                     variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                     ' Drops the first twelve characters and the last one, the same way as the
                     ' watermark slicing.
-                    variabel = Mid(variabel, 13, Len(variabel) - 13)
+                    If variabel.Length > 0 Then
+                        variabel = Mid(variabel, 13, Len(variabel) - 13)
+                    End If
                 Else
                     variabel = Mid(dr("Field").ToString, 13, Len(dr("Field").ToString) - 13)
                 End If

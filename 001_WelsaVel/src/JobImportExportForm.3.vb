@@ -346,10 +346,8 @@ Partial Public Class JobImportExportForm
         Dim kasc As Short = Asc(e.KeyChar)
         Dim il As Integer, s As Integer = 0, m As Integer, q As Double = 0
 
-        ' KeyPress gives characters, not keys, so these Keys values match the character codes of
-        ' '&', '(', '!' and '"', plus code 6 (Ctrl+F). Those characters are left unhandled and the
-        ' grid's own handling applies.
-        If kasc = System.Windows.Forms.Keys.Up Or kasc = System.Windows.Forms.Keys.Down Or kasc = System.Windows.Forms.Keys.PageUp Or kasc = System.Windows.Forms.Keys.PageDown Or kasc = 6 Then
+        ' Code 6 (Ctrl+F) is left unhandled and the grid's own handling applies.
+        If kasc = 6 Then
             ''here one can edit the row
         Else
             ' '+' ticks and '-' unticks the current row, and space toggles it; each then moves to
@@ -403,10 +401,8 @@ Partial Public Class JobImportExportForm
                         lblSearch.Text = Strings.Left(lblSearch.Text, CInt(m) - 1)
                     End If
                 Else
-                    ' The same character-code rule applies here: '%', ''', '.', '#', '$', '[' and
-                    ' '\' match Keys values and are never added to the search text. Accepted
-                    ' characters are upper-cased.
-                    If Not (kasc = System.Windows.Forms.Keys.Enter Or kasc = System.Windows.Forms.Keys.Escape Or kasc = System.Windows.Forms.Keys.Up Or kasc = System.Windows.Forms.Keys.Down Or kasc = System.Windows.Forms.Keys.Left Or kasc = System.Windows.Forms.Keys.Right Or kasc = System.Windows.Forms.Keys.Delete Or kasc = System.Windows.Forms.Keys.PageDown Or kasc = System.Windows.Forms.Keys.PageUp Or kasc = System.Windows.Forms.Keys.Menu Or kasc = System.Windows.Forms.Keys.RWin Or kasc = System.Windows.Forms.Keys.LWin Or kasc = System.Windows.Forms.Keys.End Or kasc = System.Windows.Forms.Keys.Home) Then
+                    ' Accepted characters are upper-cased.
+                    If Not (kasc = System.Windows.Forms.Keys.Enter Or kasc = System.Windows.Forms.Keys.Escape Or kasc = System.Windows.Forms.Keys.Menu) Then
                         lblSearch.Text = UCase(lblSearch.Text & Chr(kasc))
                     End If
 
@@ -445,7 +441,7 @@ next_y:
                 Next
                 ' Second pass: the first matching row becomes the current row, and every matching
                 ' row is ticked and highlighted. q counts the matches for lblFind2.
-                If kasc <> System.Windows.Forms.Keys.Enter And kasc <> System.Windows.Forms.Keys.Escape And kasc <> System.Windows.Forms.Keys.Up And kasc <> System.Windows.Forms.Keys.Down And kasc <> System.Windows.Forms.Keys.Left And kasc <> System.Windows.Forms.Keys.Right And kasc <> System.Windows.Forms.Keys.Delete And kasc <> System.Windows.Forms.Keys.PageDown And kasc <> System.Windows.Forms.Keys.PageUp And kasc <> System.Windows.Forms.Keys.Menu And kasc <> System.Windows.Forms.Keys.RWin And kasc <> System.Windows.Forms.Keys.LWin And kasc <> System.Windows.Forms.Keys.End And kasc <> System.Windows.Forms.Keys.Home Then
+                If kasc <> System.Windows.Forms.Keys.Enter And kasc <> System.Windows.Forms.Keys.Escape And kasc <> System.Windows.Forms.Keys.Menu Then
                     il = Len(Trim(lblSearch.Text))
                     For io As Integer = 0 To DGV.Rows.Count - 1
                         If SearchIn = "name" Then

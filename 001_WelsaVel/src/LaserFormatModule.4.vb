@@ -69,11 +69,18 @@ Partial Module LaserFormatModule
                 Vari_Length = Split(tmp2, ".")(1)
                 Vari_Deci = Mid(Split(tmp2, ".")(2), 1, Len(Split(tmp2, ".")(2)) - 1)
                 Vari_Name = Mid(tmp2, 2, InStr(1, tmp2, ".") - 2)
+            ElseIf vicount = 0 Then
+                Vari_Length = 0
+                Vari_Name = Mid(tmp2, 2, Len(tmp2) - 2)
             Else
                 Vari_Length = Mid(Split(tmp2, ".")(1), 1, Len(Split(tmp2, ".")(1)) - 1)
                 Vari_Name = Mid(tmp2, 2, InStr(1, tmp2, ".") - 2)
             End If
             tmp3 = String.Empty
+            ' A field with fewer than two dots is looked up with no decimals. The line's count is
+            ' put back afterwards, as ResolveVariable proper-cases the line when it is 1.
+            Dim lineDeci As Integer = Vari_Deci
+            If vicount < 2 Then Vari_Deci = 0
             ' The lookup routines leave their result in Print_Text, so it is read only after the
             ' call.
             If typ = "P" Then
@@ -83,6 +90,7 @@ Partial Module LaserFormatModule
                 Get_Variables_value_HEADER_LASER(0.0)
                 tmp3 = Print_Text
             End If
+            Vari_Deci = lineDeci
             If Vari_Align = "R" Then
                 ' Right-aligned values are padded with leading spaces up to the field length. A
                 ' value longer than the field is kept whole, not cut.

@@ -137,7 +137,7 @@ Partial Public Class LoanListForm
         Dim myKeyAsc As Integer = Asc(e.KeyChar)
         JetLoad_KeyPress(myKeyAsc, sender, Me)
         Select Case myKeyAsc
-            Case 38, 40, 34, 33, 15, 16, 43, 42, 47, 19, 1, 22, 5, 4, 12, 20, 2, 18, 45, 3, 21 : Exit Sub
+            Case 15, 16, 43, 42, 47, 19, 1, 22, 5, 4, 12, 20, 2, 18, 45, 3, 21 : Exit Sub
         End Select
         If myKeyAsc = Keys.Enter Then Exit Sub
         If myKeyAsc = Keys.Escape Then Exit Sub
@@ -151,9 +151,8 @@ Partial Public Class LoanListForm
             mylen = Len(lblSearch.Text)
             If mylen > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, mylen - 1)
         Else
-            If myKeyAsc = Keys.Escape Or myKeyAsc = Keys.Enter Or myKeyAsc = Keys.Up Or myKeyAsc = Keys.Down Or myKeyAsc = Keys.Left Or _
-              myKeyAsc = Keys.Right Or myKeyAsc = Keys.Delete Or myKeyAsc = Keys.PageUp Or myKeyAsc = Keys.PageDown Or myKeyAsc = Keys.Menu Or _
-              myKeyAsc = Keys.RWin Or myKeyAsc = Keys.LWin Or myKeyAsc = Keys.End Or myKeyAsc = Keys.Home Then
+            ' % ' and [ stay out: the LIKE filter below, which does not double quotes, reads them as pattern or quote characters.
+            If myKeyAsc = Keys.Escape Or myKeyAsc = Keys.Enter Or myKeyAsc = Keys.Menu Or myKeyAsc = 37 Or myKeyAsc = 39 Or myKeyAsc = 91 Then
             Else
                 lblSearch.Text = UCase(lblSearch.Text & Chr(myKeyAsc))
             End If

@@ -734,7 +734,7 @@ Public Class MisAnalysisUserControl
         Dim kascii As Integer, u5 As Integer
         kascii = Asc(e.KeyChar)
         u5 = 0
-        If Not (kascii = 38 Or kascii = 40 Or kascii = 34 Or kascii = 33 Or kascii = 19 Or kascii = 1 Or
+        If Not (kascii = 19 Or kascii = 1 Or
         kascii = 22 Or kascii = 5 Or kascii = 7 Or kascii = 6 Or kascii = 20 Or kascii = 5) Then
             If kascii = 13 Then
             ElseIf kascii = 27 Then
@@ -747,9 +747,9 @@ Public Class MisAnalysisUserControl
                 Else
                     Exit Sub
                 End If
-            ElseIf Not (kascii = 27 Or kascii = 13 Or kascii = 38 Or kascii = 40 Or kascii = 37 Or kascii = 39 Or
-                kascii = 33 Or kascii = 34 Or kascii = 18 Or kascii = 92 Or kascii = 91 Or kascii = 35 Or kascii = 36) Then
-                ' Any code not excluded above is appended to the search text as typed.
+            ElseIf Not (kascii = 27 Or kascii = 13 Or kascii = 37 Or kascii = 18 Or kascii = 91) Then
+                ' Any code not excluded above is appended to the search text as typed. % and [
+                ' stay out, as the search box's LIKE filter reads them as pattern characters.
                 SearchMIS.TxtSearch.Texts = SearchMIS.TxtSearch.Texts & Chr(kascii)
             Else
                 Exit Sub

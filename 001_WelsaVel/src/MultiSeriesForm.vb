@@ -527,9 +527,9 @@ Public Class MultiSeriesForm
 
         Dim c As Integer = Asc(e.KeyChar), index As Integer
         JetLoad_KeyPress(c, DGV, Me)
-        ' Codes 38, 40, 34 and 33 never reach the search. In multiselect mode, 43, 45, 42, 47 and
-        ' 32 are row commands handled below and are also kept out of the search text.
-        If Not (c = 38 Or c = 40 Or c = 34 Or c = 33 Or (c = 43 And meLoadAs = "multiselect") Or (c = 45 And meLoadAs = "multiselect") Or (c = 42 And meLoadAs = "multiselect") Or (c = 47 And meLoadAs = "multiselect") Or (c = 32 And meLoadAs = "multiselect")) Then
+        ' In multiselect mode, 43, 45, 42, 47 and 32 are row commands handled below and are kept
+        ' out of the search text.
+        If Not ((c = 43 And meLoadAs = "multiselect") Or (c = 45 And meLoadAs = "multiselect") Or (c = 42 And meLoadAs = "multiselect") Or (c = 47 And meLoadAs = "multiselect") Or (c = 32 And meLoadAs = "multiselect")) Then
             ' Codes 13 and 27 leave the search text and highlighting unchanged.
             If Not (c = 13 Or c = 27) Then
                 Dim RCounter As Integer, FoundFirst As Byte, X As Integer
@@ -539,7 +539,7 @@ Public Class MultiSeriesForm
                 If c = 8 Then 'backspace
                     T3 = Len(lblSearch.Text)
                     If T3 > 0 Then : lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, T3 - 1) : End If
-                ElseIf Not (c = 27 Or c = 13 Or c = 38 Or c = 40 Or c = 37 Or c = 39 Or c = 46 Or c = 33 Or c = 34 Or c = 18 Or c = 92 Or c = 91 Or c = 35 Or c = 36) Then
+                ElseIf Not (c = 27 Or c = 13 Or c = 18) Then
                     lblSearch.Text = UCase(lblSearch.Text & Chr(c))
                 End If
                 ' Rows that no longer match lose their highlight. With an empty search every row
@@ -550,7 +550,7 @@ Public Class MultiSeriesForm
                         DGV.Rows(RCounter).DefaultCellStyle.ForeColor = colorMybaseFore
                     End If
                 Next
-                If Not (c = 27 Or c = 13 Or c = 38 Or c = 40 Or c = 37 Or c = 39 Or c = 46 Or c = 33 Or c = 34 Or c = 18 Or c = 92 Or c = 91 Or c = 35 Or c = 36) Then
+                If Not (c = 27 Or c = 13 Or c = 18) Then
                     X = Len(Trim(lblSearch.Text))
                     ' With an empty search, Left returns an empty string, so row 0 counts as the
                     ' first match and becomes current without being highlighted.

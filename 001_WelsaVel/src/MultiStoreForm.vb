@@ -638,7 +638,7 @@ Public Class MultiStoreForm
         Dim checkvalue As Integer
         ' Characters listed here never change the search text. They include the multi-mode tick
         ' keys, which are handled in KeyDown.
-        If a = 38 Or a = 40 Or a = 34 Or a = 33 Or (meLoadAs = "multi" And a = Keys.Space) Or a = 42 Or a = 45 Or a = 43 Or a = 47 Then
+        If (meLoadAs = "multi" And a = Keys.Space) Or a = 42 Or a = 45 Or a = 43 Or a = 47 Then
         Else
             If a = 13 Then
             ElseIf a = 27 Then
@@ -652,7 +652,7 @@ Public Class MultiStoreForm
                         lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, s - 1)
                     End If
                 Else
-                    If a = 27 Or a = 13 Or a = 38 Or a = 40 Or a = 37 Or a = 39 Or a = 46 Or a = 33 Or a = 34 Or a = 18 Or a = 92 Or a = 91 Or a = 35 Or a = 36 Then
+                    If a = 27 Or a = 13 Or a = 18 Then
                     Else
                         lblSearch.Text = UCase(lblSearch.Text & Chr(a))
                     End If
@@ -666,7 +666,7 @@ Public Class MultiStoreForm
                         DGV.Rows(i).DefaultCellStyle.ForeColor = colorMybaseFore
                     End If
                 Next
-                If a = 27 Or a = 13 Or a = 38 Or a = 40 Or a = 37 Or a = 39 Or a = 46 Or a = 33 Or a = 34 Or a = 18 Or a = 92 Or a = 91 Or a = 35 Or a = 36 Then
+                If a = 27 Or a = 13 Or a = 18 Then
                 Else
                     k = Len(Trim(lblSearch.Text))
                     For i = 0 To DGV.Rows.Count - 1

@@ -5,9 +5,8 @@ Partial Public Class OpticalJobListForm
     Private Sub DGV_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DGV.KeyPress
         Dim keyAscii As Short = Asc(e.KeyChar)
         ' This branch is left empty on purpose. Ctrl+P (16), Ctrl+D (4) and Ctrl+F (6) are not
-        ' typed into the search and are acted on near the end of this handler. '&', '(', '!' and
-        ' '"' are ignored.
-        If keyAscii = 38 Or keyAscii = 40 Or keyAscii = 33 Or keyAscii = 34 Or keyAscii = 16 Or keyAscii = 4 Or keyAscii = 6 Then
+        ' typed into the search and are acted on near the end of this handler.
+        If keyAscii = 16 Or keyAscii = 4 Or keyAscii = 6 Then
         ElseIf keyAscii = 43 Or keyAscii = 45 Or keyAscii = 32 Or keyAscii = 42 Or keyAscii = 47 Then
             If keyAscii = 43 Then
                 DGV.Item("colCheck", DGV.CurrentRow.Index).Value = True
@@ -54,12 +53,13 @@ Partial Public Class OpticalJobListForm
                 If lastChar > 0 Then
                     lblSearch.Text = Strings.Left(lblSearch.Text, lastChar - 1)
                 End If
-            ElseIf Not (keyAscii = 27 Or keyAscii = 13 Or keyAscii = 38 Or keyAscii = 40 Or keyAscii = 37 Or keyAscii = 39 Or keyAscii = 46 Or keyAscii = 33 Or keyAscii = 34 Or keyAscii = 18 Or keyAscii = 92 Or keyAscii = 91 Or keyAscii = 35 Or keyAscii = 36) Then
+            ElseIf Not (keyAscii = 27 Or keyAscii = 13 Or keyAscii = 37 Or keyAscii = 18 Or keyAscii = 91) Then
+                ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
                 lblSearch.Text = UCase(lblSearch.Text & Chr(keyAscii))
             End If
 
             ' Backspace also passes this test, so the filter is applied again after each deletion.
-            If Not (keyAscii = 27 Or keyAscii = 13 Or keyAscii = 38 Or keyAscii = 40 Or keyAscii = 37 Or keyAscii = 39 Or keyAscii = 46 Or keyAscii = 33 Or keyAscii = 34 Or keyAscii = 18 Or keyAscii = 92 Or keyAscii = 91 Or keyAscii = 35 Or keyAscii = 36) Then
+            If Not (keyAscii = 27 Or keyAscii = 13 Or keyAscii = 37 Or keyAscii = 18 Or keyAscii = 91) Then
                 Dim searchLen As Integer, searched_Acode As String
                 Dim tmpFp As DataView
                 searchLen = Len(Trim(lblSearch.Text))

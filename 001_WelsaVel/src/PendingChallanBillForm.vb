@@ -1304,9 +1304,9 @@ Public Class PendingChallanBillForm
 
         JetLoad_KeyPress(i, sender, Me)
 
-        ' Navigation keys, the Ctrl shortcuts handled below and, in multiselect mode, the marking
-        ' keys are kept out of the search text.
-        If i <> 38 And i <> 40 And i <> 34 And i <> 33 And Not (i = 43 And meLoadAs = "multiselect") And Not (i = 45 And meLoadAs = "multiselect") And Not (i = 42 And meLoadAs = "multiselect") And Not (i = 47 And meLoadAs = "multiselect") And Not (i = 32 And meLoadAs = "multiselect") And i <> 21 And i <> 18 And i <> 5 Then
+        ' The Ctrl shortcuts handled below and, in multiselect mode, the marking keys are kept out
+        ' of the search text.
+        If Not (i = 43 And meLoadAs = "multiselect") And Not (i = 45 And meLoadAs = "multiselect") And Not (i = 42 And meLoadAs = "multiselect") And Not (i = 47 And meLoadAs = "multiselect") And Not (i = 32 And meLoadAs = "multiselect") And i <> 21 And i <> 18 And i <> 5 Then
             If i <> 13 And i <> 27 Then
                     If i = 8 Then
                         X = Len(lblSearch.Text)
@@ -1314,12 +1314,12 @@ Public Class PendingChallanBillForm
                             lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, X - 1)
                         End If
                     Else
-                        If i <> 27 And i <> 13 And i <> 38 And i <> 40 And i <> 37 And i <> 39 And i <> 46 And i <> 33 And i <> 34 And i <> 18 And i <> 92 And i <> 91 And i <> 35 And i <> 36 Then
+                        If i <> 27 And i <> 13 And i <> 18 Then
                             lblSearch.Text = UCase(lblSearch.Text & Chr(i))
                         End If
                     End If
 
-                    If i <> 27 And i <> 13 And i <> 38 And i <> 40 And i <> 37 And i <> 39 And i <> 46 And i <> 33 And i <> 34 And i <> 18 And i <> 92 And i <> 91 And i <> 35 And i <> 36 Then
+                    If i <> 27 And i <> 13 And i <> 18 Then
                         X = Len(Trim(lblSearch.Text))
                         For j = 0 To DGV_CHALLAN.Rows.Count - 1
                             If Microsoft.VisualBasic.Left(DGV_CHALLAN.Item("lname", j).Value, X) = Trim(lblSearch.Text) And (b = 0) Then

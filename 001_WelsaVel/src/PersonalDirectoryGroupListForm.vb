@@ -202,7 +202,7 @@ Public Class PersonalDirectoryGroupListForm
         Dim KeyAsc As Integer = Asc(e.KeyChar)
         Dim J As Integer
         ' In multi-select, + - * / and space are command keys and never reach the search text.
-        If (KeyAsc = 38 Or KeyAsc = 40 Or KeyAsc = 34 Or KeyAsc = 33) Or (KeyAsc = 43 And meLoadAs = "multiselect") Or (KeyAsc = 45 And meLoadAs = "multiselect") Or (KeyAsc = 42 And meLoadAs = "multiselect") Or (KeyAsc = 47 And meLoadAs = "multiselect") Or (KeyAsc = Keys.Space And meLoadAs = "multiselect") Then
+        If (KeyAsc = 43 And meLoadAs = "multiselect") Or (KeyAsc = 45 And meLoadAs = "multiselect") Or (KeyAsc = 42 And meLoadAs = "multiselect") Or (KeyAsc = 47 And meLoadAs = "multiselect") Or (KeyAsc = Keys.Space And meLoadAs = "multiselect") Then
         Else
             If Not KeyAsc = Keys.Enter And Not KeyAsc = Keys.Escape Then
                 Dim sslen As Integer
@@ -210,10 +210,10 @@ Public Class PersonalDirectoryGroupListForm
                 If KeyAsc = 8 Then   'Backspace Condition To Delete The Last Letter Part 1 Of Part 2
                     I = Len(Me.lblSearch.Text)
                     If I > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(Me.lblSearch.Text, I - 1)
-                ElseIf Not (KeyAsc = Keys.Escape Or KeyAsc = Keys.Enter Or KeyAsc = Keys.Up Or KeyAsc = Keys.Down Or KeyAsc = Keys.Left Or KeyAsc = Keys.Right Or KeyAsc = Keys.Delete Or KeyAsc = Keys.PageUp Or KeyAsc = Keys.PageDown Or KeyAsc = Keys.Menu Or KeyAsc = Keys.RWin Or KeyAsc = Keys.LWin Or KeyAsc = Keys.End Or KeyAsc = Keys.Home) Then
+                ElseIf Not (KeyAsc = Keys.Escape Or KeyAsc = Keys.Enter Or KeyAsc = Keys.Menu) Then
                     lblSearch.Text = lblSearch.Text + Chr(KeyAsc)  '  and combines into Search Box
                 End If
-                If Not (KeyAsc = Keys.Escape Or KeyAsc = Keys.Enter Or KeyAsc = Keys.Up Or KeyAsc = Keys.Down Or KeyAsc = Keys.Left Or KeyAsc = Keys.Right Or KeyAsc = Keys.Delete Or KeyAsc = Keys.PageUp Or KeyAsc = Keys.PageDown Or KeyAsc = Keys.Menu Or KeyAsc = Keys.RWin Or KeyAsc = Keys.LWin Or KeyAsc = Keys.End Or KeyAsc = Keys.Home) Then
+                If Not (KeyAsc = Keys.Escape Or KeyAsc = Keys.Enter Or KeyAsc = Keys.Menu) Then
                     sslen = Len(Trim(Me.lblSearch.Text))
                     For K As Integer = 0 To DGV.Rows.Count - 1
                         ' Only the first row whose name starts with the typed text becomes

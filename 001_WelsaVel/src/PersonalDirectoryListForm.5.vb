@@ -11,8 +11,7 @@ Partial Public Class PersonalDirectoryListForm
         ' Keys in this list skip the type-ahead search and fall through to the blocks below. Space
         ' only toggles a check while the search text is empty; otherwise it is typed into the
         ' search. With no rows loaded, every key skips the search.
-        If Not (K = 38 Or K = 40 Or K = 34 Or K = 33 Or
-                             myDt.Rows.Count > 0 And lblSearch.Text.Length = 0 And K = 32 Or
+        If Not (myDt.Rows.Count > 0 And lblSearch.Text.Length = 0 And K = 32 Or
                              myDt.Rows.Count > 0 And K = 42 Or
                              myDt.Rows.Count > 0 And K = 45 Or
                              myDt.Rows.Count > 0 And K = 43 Or
@@ -24,17 +23,12 @@ Partial Public Class PersonalDirectoryListForm
                 If K = 8 Then
                     L = Len(lblSearch.Text)
                     If L > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, L - 1)
-                ElseIf Not K = 27 And Not K = 13 And Not K = 38 And Not K = 40 And Not K = 37 And Not K = 39 And Not K = 33 And Not K = 34 And Not K = 18 _
-                                           And Not K = 92 And Not K = 91 And Not K = 35 And Not K = 36 Then
+                ElseIf Not K = 27 And Not K = 13 And Not K = 18 Then
 
                     lblSearch.Text = UCase(lblSearch.Text & Chr(K))
                 End If
-                ' Character 46 ('.') is appended above but excluded here, so it lengthens the
-                ' search text without running a new search. Backspace (8) is not excluded, so
-                ' deleting a character re-runs the search.
-                If Not K = 27 And Not K = 13 And Not K = 38 And Not K = 40 And Not K = 37 And Not K = 39 And Not K = 46 _
-                                                                                       And Not K = 33 And Not K = 34 And Not K = 18 _
-                                                                                       And Not K = 92 And Not K = 91 And Not K = 35 And Not K = 36 Then
+                ' Backspace (8) is not excluded, so deleting a character re-runs the search.
+                If Not K = 27 And Not K = 13 And Not K = 18 Then
                     X = Len(lblSearch.Text)
                     Dim FND As Integer = 0
                     Dim I As Integer

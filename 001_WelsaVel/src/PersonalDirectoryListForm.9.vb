@@ -208,12 +208,12 @@ Partial Public Class PersonalDirectoryListForm
 
 
         totalPage = repDt.Rows.Count / rowPerPage
-        If totalPage * rowPerPage < myDt.Rows.Count Then totalPage += 1
+        If totalPage * rowPerPage < repDt.Rows.Count Then totalPage += 1
         ' These are form fields that keep their values between calls, so they are reset before
         ' every run.
         curRow = 1
         curPage = 1
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
             If pp = "view" Then
                 ' The form stays disabled while the preview is open. FromForm and FromFocus tell
                 ' the preview where to hand control back.

@@ -352,10 +352,9 @@ Friend Class PriceListQtyWise
             End If
         End If
 
-        ' Navigation, Enter and Escape codes skip the search. Backspace (8) removes the last
+        ' Ctrl+P (16), Enter and Escape codes skip the search. Backspace (8) removes the last
         ' search character.
-        If Not (KeyAscii = 38 Or KeyAscii = 40 Or KeyAscii = 33 Or
-            KeyAscii = 34 Or KeyAscii = 16 Or KeyAscii = 13 Or KeyAscii = 27) Then
+        If Not (KeyAscii = 16 Or KeyAscii = 13 Or KeyAscii = 27) Then
 
             If KeyAscii = 8 Then
                 i = Len(lblSearch.Text)
@@ -363,11 +362,9 @@ Friend Class PriceListQtyWise
                     lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, i - 1)
                 End If
             Else
+                ' % and [ stay out: the item filter below reads them as LIKE pattern characters.
                 If Not (KeyAscii = 27 Or KeyAscii = 13 Or
-                        KeyAscii = 38 Or KeyAscii = 40 Or
-                        KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or
-                        KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or
-                        KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = &H23 Or KeyAscii = 36) Then
+                        KeyAscii = 37 Or KeyAscii = 18 Or KeyAscii = 91) Then
                     ' Search text is kept upper-case.
                     lblSearch.Text = UCase(lblSearch.Text & Chr(KeyAscii))
                 End If
@@ -381,10 +378,7 @@ Friend Class PriceListQtyWise
             End If
 
             If Not (KeyAscii = 27 Or KeyAscii = 13 Or
-                    KeyAscii = 38 Or KeyAscii = 40 Or
-                    KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 46 Or
-                    KeyAscii = 33 Or KeyAscii = 34 Or KeyAscii = 18 Or
-                    KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = &H23 Or KeyAscii = 36) Then
+                    KeyAscii = 37 Or KeyAscii = 18 Or KeyAscii = 91) Then
 
                 Dim YY As Integer = Len(Trim(lblSearch.Text))
                 Dim strFind As String = String.Empty

@@ -281,7 +281,7 @@ Partial Class RateListform
 
         ' These keys skip type-ahead and fall through to the marking blocks below; Space only
         ' marks a row while the search text is blank, otherwise it becomes part of the search.
-        If keycode = Keys.Up Or keycode = Keys.Down Or keycode = Keys.PageDown Or keycode = Keys.PageUp Or (lblSearch.Text.Trim.Length = 0 And keycode = Keys.Space) Or keycode = 42 Or keycode = 45 Or keycode = 43 Or keycode = 47 Or keycode = 16 Then
+        If (lblSearch.Text.Trim.Length = 0 And keycode = Keys.Space) Or keycode = 42 Or keycode = 45 Or keycode = 43 Or keycode = 47 Or keycode = 16 Then
         Else
             'after find text
             Dim k As Integer
@@ -290,10 +290,8 @@ Partial Class RateListform
                     Dim l As Integer
                     l = Len(lblSearch.Text)
                     If l > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, l - 1)
-                ElseIf Not (keycode = Keys.Escape Or keycode = Keys.Enter Or keycode = Keys.Up Or keycode = Keys.Down _
-                Or keycode = Keys.Left Or keycode = Keys.Right Or keycode = Keys.PageUp Or keycode = Keys.PageDown _
-                Or keycode = Keys.Menu Or keycode = Keys.RWin Or keycode = Keys.LWin Or keycode = Keys.End _
-               Or keycode = Keys.Home) Then
+                ElseIf Not (keycode = Keys.Escape Or keycode = Keys.Enter Or keycode = Keys.Menu Or keycode = 37 Or keycode = 91) Then
+                    ' % and [ stay out: the LIKE filter below reads them as pattern characters.
                     ' The search is kept in upper case; the DataTable.Select comparison is
                     ' case-insensitive unless the table is set case-sensitive.
                     lblSearch.Text = UCase(lblSearch.Text & Chr(keycode))

@@ -696,19 +696,20 @@ Public Class SalesManForm
         ' In multiselect mode, + - * / and space are tick commands handled at the end of this
         ' method and never enter the search text; Tab only switches the match mode. Outside
         ' multiselect, space is typed into the search and splits it into words.
-        If keyascii = 38 Or keyascii = 40 Or keyascii = 34 Or keyascii = 33 Or (keyascii = 43 And meLoadAs = "multiselect") Or (keyascii = 45 And meLoadAs = "multiselect") Or (keyascii = 42 And meLoadAs = "multiselect") Or (keyascii = 47 And meLoadAs = "multiselect") Or (keyascii = 32 And meLoadAs = "multiselect") Or keyascii = 9 Then
+        If (keyascii = 43 And meLoadAs = "multiselect") Or (keyascii = 45 And meLoadAs = "multiselect") Or (keyascii = 42 And meLoadAs = "multiselect") Or (keyascii = 47 And meLoadAs = "multiselect") Or (keyascii = 32 And meLoadAs = "multiselect") Or keyascii = 9 Then
         ElseIf keyascii <> 13 And keyascii <> 27 Then
             If keyascii = 8 Then
                 p = Len(lblSearch.Text)
                 If p > 0 Then
                     lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, p - 1)
                 End If
-            ElseIf keyascii = 27 Or keyascii = 13 Or keyascii = 38 Or keyascii = 40 Or keyascii = 37 Or keyascii = 39 Or keyascii = 46 Or keyascii = 33 Or keyascii = 34 Or keyascii = 18 Or keyascii = 92 Or keyascii = 91 Or keyascii = 35 Or keyascii = 36 Then
+            ElseIf keyascii = 27 Or keyascii = 13 Or keyascii = 37 Or keyascii = 18 Or keyascii = 91 Then
+                ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
             Else
                 ' The search text is always held in uppercase.
                 lblSearch.Text = UCase(lblSearch.Text & Chr(keyascii))
             End If
-            If keyascii = 27 Or keyascii = 13 Or keyascii = 38 Or keyascii = 40 Or keyascii = 37 Or keyascii = 39 Or keyascii = 46 Or keyascii = 33 Or keyascii = 34 Or keyascii = 18 Or keyascii = 92 Or keyascii = 91 Or keyascii = 35 Or keyascii = 36 Then
+            If keyascii = 27 Or keyascii = 13 Or keyascii = 37 Or keyascii = 18 Or keyascii = 91 Then
             Else
                 Dim mysqlcond As String = String.Empty
                 Try

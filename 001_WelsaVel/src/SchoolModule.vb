@@ -346,25 +346,26 @@ Module SchoolModule
                         ' drawing.
                         e.Graphics.ResetTransform()
 
-                        ' Here the right copy keeps the left margin: x1 + vf + vDupliHoriz.
+                        ' Copies add vDupliHoriz to x1 without the left margin, as the other
+                        ' copied items do, and each copy's offset goes into the translation.
                         If vDupliHoriz > 0 Then
-                            e.Graphics.TranslateTransform(x1 + vf + vDupliHoriz + orint, y1 + vt)
+                            e.Graphics.TranslateTransform(x1 + vDupliHoriz + orint, y1 + vt)
                             e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
                             e.Graphics.DrawString(strFormat, myfont, myBrush, 0, 0)
                             e.Graphics.ResetTransform()
                         End If
                         If vDupliVert > 0 Then
-                            e.Graphics.TranslateTransform(0, y1 + vt + vDupliVert)
+                            e.Graphics.TranslateTransform(x1 + orint, y1 + vt + vDupliVert)
                             e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
-                            e.Graphics.DrawString(strFormat, myfont, myBrush, x1 + orint, 0)
+                            e.Graphics.DrawString(strFormat, myfont, myBrush, 0, 0)
                             e.Graphics.ResetTransform()
                             If vDupliHoriz > 0 Then
-                                e.Graphics.TranslateTransform(x1 + vf + vDupliHoriz + orint, y1 + vt)
+                                e.Graphics.TranslateTransform(x1 + vDupliHoriz + orint, y1 + vt + vDupliVert)
                                 e.Graphics.RotateTransform(vname(11)) ' Rotates .
 
-                                e.Graphics.DrawString(strFormat, myfont, myBrush, 0, vDupliVert)
+                                e.Graphics.DrawString(strFormat, myfont, myBrush, 0, 0)
                                 e.Graphics.ResetTransform()
                             End If
                         End If
@@ -380,7 +381,9 @@ Module SchoolModule
                 For Each mrow As DataRow In mrows
                     If InStr(mrow("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(mrow("field"), mrow("frmhead"))
-                        variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 13, Len(variabel) - 13)
+                        End If
                     Else
                         ' "DrawPicture(" is twelve characters, hence start 13 and a length of Len
                         ' minus 13 to drop the closing bracket.
@@ -498,7 +501,9 @@ Module SchoolModule
                 For Each mrow As DataRow In mrows
                     If InStr(mrow("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(mrow("field"), mrow("frmhead"))
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        End If
                     Else
                         ' "PaintBox(" is nine characters. The field is not trimmed here, so it
                         ' must end with the bracket or the last value keeps it.
@@ -541,7 +546,9 @@ Module SchoolModule
                 For Each mrow As DataRow In mrows
                     If InStr(mrow("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(mrow("field"), mrow("frmhead"))
-                        variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 9, Len(variabel) - 9)
+                        End If
                     Else
                         ' "DrawBox(" is eight characters. The field is trimmed first so trailing
                         ' spaces are not cut in place of the bracket.
@@ -602,7 +609,9 @@ Module SchoolModule
                 For Each mrow As DataRow In mrows
                     If InStr(mrow("field"), "IIF(") > 0 Then
                         variabel = IF_Condition_PrintText(mrow("field"), mrow("frmhead"))
-                        variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        If variabel.Length > 0 Then
+                            variabel = Mid(variabel, 10, Len(variabel) - 10)
+                        End If
                     Else
                         ' "DrawLine(" is nine characters and is not trimmed, as with PaintBox.
                         variabel = Mid(mrow("Field").ToString, 10, Len(mrow("Field").ToString) - 10)

@@ -335,7 +335,7 @@ Public Class StitchingTailorDressMappingForm
             btnSaveYes.Focus()
         End If
 
-        If asciikey = 38 Or asciikey = 40 Or asciikey = 34 Or asciikey = 33 Or asciikey = 19 Then
+        If asciikey = 19 Then
 
         Else
             If asciikey <> 13 And asciikey <> 27 Then
@@ -344,12 +344,13 @@ Public Class StitchingTailorDressMappingForm
                     le = Len(lblSearch.Text)
                     If le > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, le - 1)
                 Else
-                    If asciikey <> 27 And asciikey <> 13 And asciikey <> 38 And asciikey <> 40 And asciikey <> 37 And asciikey <> 39 And asciikey <> 33 And asciikey <> 34 And asciikey <> 18 And asciikey <> 92 And asciikey <> 91 And asciikey <> 35 And asciikey <> 36 Then
+                    ' % ' and [ stay out: the filter below does not double quotes and reads them as pattern or quote characters.
+                    If asciikey <> 27 And asciikey <> 13 And asciikey <> 37 And asciikey <> 39 And asciikey <> 18 And asciikey <> 91 Then
                         lblSearch.Text = UCase(lblSearch.Text & Chr(asciikey))
                     End If
                 End If
 
-                If asciikey <> 27 And asciikey <> 13 And asciikey <> 38 And asciikey <> 40 And asciikey <> 37 And asciikey <> 39 And asciikey <> 46 And asciikey <> 33 And asciikey <> 34 And asciikey <> 18 And asciikey <> 92 And asciikey <> 91 And asciikey <> 35 And asciikey <> 36 Then
+                If asciikey <> 27 And asciikey <> 13 And asciikey <> 37 And asciikey <> 39 And asciikey <> 18 And asciikey <> 91 Then
 
                     ' Below 10000 rows, earlier highlights are cleared and every match is
                     ' recoloured. Above 10000, the loop stops at the first match to save time.
@@ -408,8 +409,7 @@ Public Class StitchingTailorDressMappingForm
                 End If
             End If
             ' Setting asciikey to 0 marks the key as handled below, so the grid does not act on
-            ' characters used for the search. Codes 38, 40, 34, 33 and 19 skip this block and are
-            ' left unhandled.
+            ' characters used for the search. Code 19 skips this block and is left unhandled.
             asciikey = 0
         End If
 

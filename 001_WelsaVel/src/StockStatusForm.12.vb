@@ -44,7 +44,7 @@ Partial Public Class StockStatusForm
 
         End If
         ' Keys in this list pass through without changing the search text.
-        If (KeyAscii = 38) Or (KeyAscii = 40) Or (KeyAscii = 33) Or (KeyAscii = 34) Or (KeyAscii = 16) Or (KeySave = 17) _
+        If (KeyAscii = 16) Or (KeySave = 17) _
             Or (KeyAscii = 6) Then
         Else
             If KeyAscii = 13 Then
@@ -59,13 +59,14 @@ Partial Public Class StockStatusForm
                             lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, TempLen - 1)
                         End If
                     Else
-                        If (KeyAscii = 27) Or (KeyAscii = 13) Or (KeyAscii = 38) Or (KeyAscii = 40) Or (KeyAscii = 37) Or (KeyAscii = 39) Or (KeyAscii = 46) Or (KeyAscii = 33) Or (KeyAscii = 34) Or (KeyAscii = 18) Or (KeyAscii = 92) Or (KeyAscii = 91) Or (KeyAscii = 35) Or (KeyAscii = 36) Then
+                        If (KeyAscii = 27) Or (KeyAscii = 13) Or (KeyAscii = 37) Or (KeyAscii = 18) Or (KeyAscii = 91) Then
+                            ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
                         Else
                             ' Search text is kept in upper case.
                             lblSearch.Text = UCase(lblSearch.Text + Chr(KeyAscii))
                         End If
                     End If
-                    If (KeyAscii = 27) Or (KeyAscii = 13) Or (KeyAscii = 38) Or (KeyAscii = 40) Or (KeyAscii = 37) Or (KeyAscii = 39) Or (KeyAscii = 46) Or (KeyAscii = 33) Or (KeyAscii = 34) Or (KeyAscii = 18) Or (KeyAscii = 92) Or (KeyAscii = 91) Or (KeyAscii = 35) Or (KeyAscii = 36) Then
+                    If (KeyAscii = 27) Or (KeyAscii = 13) Or (KeyAscii = 37) Or (KeyAscii = 18) Or (KeyAscii = 91) Then
                     Else
                         ' Single quotes are doubled to keep the filter literal closed. A literal
                         ' '*' is bracketed so LIKE in a DataView filter does not treat it as a

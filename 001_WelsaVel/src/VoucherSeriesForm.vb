@@ -362,7 +362,7 @@ Public Class VoucherSeriesForm
         AscStr = Asc(e.KeyChar)
         ' In multi mode, plus, minus, star, slash and space are reserved for checking rows and
         ' never reach the search text.
-        If AscStr <> 38 And AscStr <> 40 And AscStr <> 34 And AscStr <> 33 And Not (AscStr = 43 And meLoadAs = "multi") And Not (AscStr = 45 And meLoadAs = "multi") And Not (AscStr = 42 And meLoadAs = "multi") And Not (AscStr = 47 And meLoadAs = "multi") And Not (AscStr = 32 And meLoadAs = "multi") Then
+        If Not (AscStr = 43 And meLoadAs = "multi") And Not (AscStr = 45 And meLoadAs = "multi") And Not (AscStr = 42 And meLoadAs = "multi") And Not (AscStr = 47 And meLoadAs = "multi") And Not (AscStr = 32 And meLoadAs = "multi") Then
             If AscStr <> 13 And AscStr <> 27 Then
 
                 ' Backspace drops the last search character and then falls through to recolor the
@@ -372,7 +372,7 @@ Public Class VoucherSeriesForm
                     If CHARS > 0 Then
                         lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, CHARS - 1)
                     End If
-                ElseIf AscStr <> 27 And AscStr <> 13 And AscStr <> 38 And AscStr <> 40 And AscStr <> 37 And AscStr <> 39 And AscStr <> 33 And AscStr <> 34 And AscStr <> 18 And AscStr <> 92 And AscStr <> 91 And AscStr <> 35 And AscStr <> 36 Then
+                ElseIf AscStr <> 27 And AscStr <> 13 And AscStr <> 18 Then
                     lblSearch.Text = UCase(lblSearch.Text & Chr(AscStr))
                 End If
 
@@ -386,7 +386,7 @@ Public Class VoucherSeriesForm
                     End If
                 Next
 
-                If AscStr <> 27 And AscStr <> 13 And AscStr <> 38 And AscStr <> 40 And AscStr <> 37 And AscStr <> 39 And AscStr <> 33 And AscStr <> 34 And AscStr <> 18 And AscStr <> 92 And AscStr <> 91 And AscStr <> 35 And AscStr <> 36 Then
+                If AscStr <> 27 And AscStr <> 13 And AscStr <> 18 Then
                     Result = Len(Trim(lblSearch.Text))
                     For i = 0 To DGV.Rows.Count - 1 Step 1
                         If (Microsoft.VisualBasic.Left(DGV.Item("ser", i).Value, Result) = Trim(lblSearch.Text)) And (flag = 0) Then

@@ -1181,7 +1181,7 @@ Public Class WaterWorksOutStandigReportForm
         curRow = 1
         curPage = 1
         If repDt.Rows.Count > 0 Then
-            ' Any value other than view or print, including email, goes to the Excel export.
+            ' Any value other than view or print goes to the Excel export; email opens the mailer.
             If pp = "view" Then
                 Me.Enabled = False
                 ' The dot-matrix preview shows the text lines in myViewMe, while the laser preview
@@ -1213,6 +1213,8 @@ Public Class WaterWorksOutStandigReportForm
                 WaitShadow.Close()
                 Me.Enabled = True
                 txtFormatReport.Focus()
+            ElseIf pp = "email" Then
+                Email_send()
             Else
                 ExcelReturnStatus = Await ReportExport_Generate()
             End If

@@ -703,11 +703,12 @@ Public Class WavesOnlineCustomersForm
                     Me.lblSearch.Text = Mid(Me.lblSearch.Text, 1, k - 1)
                 End If
 
-            ElseIf Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+            ElseIf Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 18 Or KeyAscii = 91) Then
+                ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
                 Me.lblSearch.Text = Me.lblSearch.Text + Chr(KeyAscii)
             End If
 
-            If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36) Then
+            If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 18 Or KeyAscii = 91) Then
                 ' The search text is upper-cased, '*' is wrapped in brackets and quotes are
                 ' doubled, so the RowFilter LIKE reads them literally. Example: O'NEIL* becomes
                 ' O''NEIL[*].

@@ -350,8 +350,8 @@ Partial Module WavesSelfDoctor
         Dim ds As New DataSet
 
 
-        ' All rows are read once before either loop. The second loop therefore starts from the mf1
-        ' values loaded here, not from what the first loop wrote.
+        ' All rows are read once before either loop. The second loop starts from the mf1 values
+        ' loaded here, taking a null mf1 as the "I" the first loop wrote.
         da.Fill(ds, "set")
         Dim Accvou As String = String.Empty
 
@@ -375,13 +375,13 @@ Partial Module WavesSelfDoctor
             For Each dRow As DataRow In ds.Tables("set").Rows
                 ' The 250-space padding guarantees position 4 exists before the Mid statement
                 ' writes it. For "IAB" the value saved is "IABG".
-                Accvou = dRow("mf1") & Space(250)
+                Accvou = IIf(IsDBNull(dRow("mf1")), "I", dRow("mf1")) & Space(250)
                 Mid(Accvou, 4, 1) = "G"
                 ' This matches a null mf1 or one shorter than four characters. Longer values keep
                 ' their own fourth character.
                 str = "UPDATE uSet SET mf1=? where (isnull(mid(mf1,4,1))=TRUE OR mid(mf1,4,1)='')  and uid=?"
                 cmd = New OleDbCommand(str, connection1)
-                cmd.Parameters.AddWithValue("@mf1", Trim(Accvou))
+                cmd.Parameters.AddWithValue("@mf1", RTrim(Accvou))
                 cmd.Parameters.AddWithValue("@uid", dRow("uid"))
                 cmd.ExecuteNonQuery()
             Next

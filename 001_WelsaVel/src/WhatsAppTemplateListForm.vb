@@ -104,7 +104,6 @@ Public Class WhatsAppTemplateListForm
         ' character, and any code not excluded here is appended.
         Dim MyKey As Integer = Asc(e.KeyChar)
         Dim MyLen As Integer = 0
-        If (MyKey = 38 Or MyKey = 40 Or MyKey = 34 Or MyKey = 33) Then Exit Sub
         If (MyKey = 19 Or MyKey = 1 Or MyKey = 22 Or MyKey = 5 Or MyKey = 7 Or MyKey = 6 Or MyKey = 20 Or MyKey = 5) Then Exit Sub
         If (MyKey = 13 Or MyKey = 27) Then Exit Sub
         If MyKey = 8 Then
@@ -112,7 +111,7 @@ Public Class WhatsAppTemplateListForm
             If MyLen > 0 Then
                 Search.TxtSearch.Texts = Mid(Search.TxtSearch.Texts, 1, MyLen - 1)
             End If
-        ElseIf Not (MyKey = 27 Or MyKey = 13 Or MyKey = 38 Or MyKey = 40 Or MyKey = 37 Or MyKey = 39 Or MyKey = 33 Or MyKey = 34 Or MyKey = 18 Or MyKey = 92 Or MyKey = 91 Or MyKey = 35 Or MyKey = 36) Then
+        ElseIf Not (MyKey = 27 Or MyKey = 13 Or MyKey = 18) Then
             Search.TxtSearch.Texts = Search.TxtSearch.Texts + Chr(MyKey)
         End If
     End Sub

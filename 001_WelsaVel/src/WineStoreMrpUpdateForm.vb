@@ -105,8 +105,7 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
         Dim CurrentCursorLocation As Integer = 0
 
         kasc = Asc(e.KeyChar)
-        If kasc = 38 Or kasc = 40 Or kasc = 34 Or kasc = 33 _
-        Or kasc = 19 Or kasc = 1 Or kasc = 22 Or kasc = 5 Or kasc = 7 Or kasc = 6 Or _
+        If kasc = 19 Or kasc = 1 Or kasc = 22 Or kasc = 5 Or kasc = 7 Or kasc = 6 Or _
         kasc = 20 Or kasc = 5 Then
         ElseIf kasc = 13 Then
         ElseIf kasc = 27 Then
@@ -118,9 +117,8 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
                 If CurrentCursorLocation > 0 Then
                     Search.TxtSearch.Texts = Mid(Search.TxtSearch.Texts, 1, CurrentCursorLocation - 1)
                 End If
-            ElseIf kasc = 27 Or kasc = 13 Or kasc = 38 Or kasc = 40 Or kasc = 37 Or kasc = 39 Or _
-                kasc = 33 Or kasc = 34 Or kasc = 18 Or kasc = 92 Or kasc = 91 Or kasc = 35 Or kasc = 36 Then
-                'esc, enter, arrows, page up/down, alt, window keys, end, home
+            ElseIf kasc = 27 Or kasc = 13 Or kasc = 37 Or kasc = 18 Or kasc = 91 Then
+                'esc, enter, ctrl+R; % and [ would be read as pattern characters by the search box's LIKE filter
             Else
                 ' Any other character is appended, which raises the search box's text-changed
                 ' handler and refilters the grid.

@@ -486,7 +486,7 @@ Partial Friend Class categaryListForm
                 If sln > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, sln - 1)
             Else
                 ' The search text is kept upper case and compared as a prefix of sname.
-                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 37 And KeyAscii <> 39 And KeyAscii <> 18 And KeyAscii <> 92 And KeyAscii <> 91 And KeyAscii <> 35 And KeyAscii <> 36 Then lblSearch.Text = UCase(lblSearch.Text & Microsoft.VisualBasic.Chr(KeyAscii))
+                If KeyAscii <> 27 And KeyAscii <> 13 And KeyAscii <> 18 Then lblSearch.Text = UCase(lblSearch.Text & Microsoft.VisualBasic.Chr(KeyAscii))
             End If
 			Dim kk As Object
             ' Every row that does not match the current prefix is first reset to blue.
@@ -497,7 +497,7 @@ Partial Friend Class categaryListForm
                 End If
             Next
 
-			If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 37 Or KeyAscii = 39 Or KeyAscii = 18 Or KeyAscii = 92 Or KeyAscii = 91 Or KeyAscii = 35 Or KeyAscii = 36 Or meLoadAs = "multiselect" And KeyAscii = 32 Or meLoadAs = "multiselect" And KeyAscii = 42 Or meLoadAs = "multiselect" And KeyAscii = 45 Or meLoadAs = "multiselect" And KeyAscii = 43 Or meLoadAs = "multiselect" And KeyAscii = 47) Then
+			If Not (KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 18 Or meLoadAs = "multiselect" And KeyAscii = 32 Or meLoadAs = "multiselect" And KeyAscii = 42 Or meLoadAs = "multiselect" And KeyAscii = 45 Or meLoadAs = "multiselect" And KeyAscii = 43 Or meLoadAs = "multiselect" And KeyAscii = 47) Then
 
 				kk = Len(Trim(lblSearch.Text))
                 For r As Integer = 0 To DGV.Rows.Count - 1
@@ -528,14 +528,6 @@ Partial Friend Class categaryListForm
                     If sln > 0 Then lblSearch.Text = Microsoft.VisualBasic.Left(lblSearch.Text, sln - 1)
 				End If
 			End If
-            If KeyAscii = 35 Then
-                DGV.Rows(DGV.Rows.Count - 1).Selected = True
-                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells(1)
-            End If
-            If KeyAscii = 36 Then
-                DGV.Rows(0).Selected = True
-                DGV.CurrentCell = DGV.Rows(0).Cells(1)
-            End If
 		End If
 	End Sub
 	Private Sub DGV_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseWheel

@@ -43,7 +43,7 @@ Partial Class itemform
         ' Keys listed here skip the search and keep their code, so the Ctrl sequence counters
         ' below can see them. Ctrl+S is 19, Ctrl+A is 1, Ctrl+T is 20, Ctrl+V is 22, Ctrl+G is 7
         ' and Ctrl+R is 18. Space, *, -, + and / skip the search only in multiselect mode.
-        If Not (KeyCode = 38 Or KeyCode = 40 Or KeyCode = 34 Or KeyCode = 33 Or ((meLoadAs = "multiselect") And KeyCode = 32) Or ((meLoadAs = "multiselect") And KeyCode = 42) Or ((meLoadAs = "multiselect") And KeyCode = 45) Or ((meLoadAs = "multiselect") And KeyCode = 43) Or ((meLoadAs = "multiselect") And KeyCode = 47) Or KeyCode = 19 Or KeyCode = 1 Or KeyCode = 22 Or KeyCode = 5 Or KeyCode = 20 Or KeyCode = 24 Or KeyCode = 4 Or KeyCode = 6 Or KeyCode = 43 Or KeyCode = 7 Or KeyCode = 18) Then
+        If Not (((meLoadAs = "multiselect") And KeyCode = 32) Or ((meLoadAs = "multiselect") And KeyCode = 42) Or ((meLoadAs = "multiselect") And KeyCode = 45) Or ((meLoadAs = "multiselect") And KeyCode = 43) Or ((meLoadAs = "multiselect") And KeyCode = 47) Or KeyCode = 19 Or KeyCode = 1 Or KeyCode = 22 Or KeyCode = 5 Or KeyCode = 20 Or KeyCode = 24 Or KeyCode = 4 Or KeyCode = 6 Or KeyCode = 43 Or KeyCode = 7 Or KeyCode = 18) Then
             If Not (KeyCode = 13 Or KeyCode = 27) Then
 
                 Dim lenght As Integer
@@ -54,12 +54,13 @@ Partial Class itemform
                             lblSearch.Text = Strings.Left(lblSearch.Text, lenght - 1)
                         End If
                     Else
-                        If Not (KeyCode = 27 Or KeyCode = 13 Or KeyCode = 38 Or KeyCode = 40 Or KeyCode = 37 Or KeyCode = 39 Or KeyCode = 33 Or KeyCode = 34 Or KeyCode = 18 Or KeyCode = 92 Or KeyCode = 91 Or KeyCode = 35 Or KeyCode = 36) Then
+                        ' % and [ stay out: the view's LIKE filter below reads them as pattern characters.
+                        If Not (KeyCode = 27 Or KeyCode = 13 Or KeyCode = 37 Or KeyCode = 18 Or KeyCode = 91) Then
                             lblSearch.Text = UCase(lblSearch.Text & Chr(KeyCode))
                         End If
                     End If
 
-                    If Not (KeyCode = 27 Or KeyCode = 13 Or KeyCode = 38 Or KeyCode = 40 Or KeyCode = 37 Or KeyCode = 39 Or KeyCode = 46 Or KeyCode = 33 Or KeyCode = 34 Or KeyCode = 18 Or KeyCode = 92 Or KeyCode = 91 Or KeyCode = 35 Or KeyCode = 36) Then   '46=Dot
+                    If Not (KeyCode = 27 Or KeyCode = 13 Or KeyCode = 37 Or KeyCode = 18 Or KeyCode = 91) Then
                         Dim NewFilter As String = String.Empty
                         ' Apostrophes are doubled so the typed text cannot close the quoted
                         ' literal in the DataView filter expression.

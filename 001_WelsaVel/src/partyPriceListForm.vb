@@ -538,7 +538,7 @@ Public Class partyPriceListForm
                 Dim l As Integer
                 l = Len(lblSearch.Text)
                 If l > 0 Then lblSearch.Text = Strings.Left(lblSearch.Text, l - 1)
-            ElseIf Asc(e.KeyChar) <> 27 And Asc(e.KeyChar) <> 13 And Asc(e.KeyChar) <> 38 And Asc(e.KeyChar) <> 40 And Asc(e.KeyChar) <> 37 And Asc(e.KeyChar) <> 39 And Asc(e.KeyChar) <> 33 And Asc(e.KeyChar) <> 34 And Asc(e.KeyChar) <> 18 And Asc(e.KeyChar) <> 92 And Asc(e.KeyChar) <> 91 And Asc(e.KeyChar) <> 35 And Asc(e.KeyChar) <> 36 Then
+            ElseIf Asc(e.KeyChar) <> 27 And Asc(e.KeyChar) <> 13 And Asc(e.KeyChar) <> 18 Then
                 ' Search text is uppercased, so it matches only billnames whose stored prefix is
                 ' uppercase.
                 lblSearch.Text = UCase(lblSearch.Text + Chr(Asc(e.KeyChar)))
@@ -549,7 +549,7 @@ Public Class partyPriceListForm
                 X = Len(Trim(lblSearch.Text))
                 If Not (Strings.Left(DGV.Item("billname", r).Value, X) = Trim(lblSearch.Text) And X > 0) Then DGV.Rows(r).DefaultCellStyle.ForeColor = Color.Blue
             Next
-            If Asc(e.KeyChar) <> 27 And Asc(e.KeyChar) <> 13 And Asc(e.KeyChar) <> 38 And Asc(e.KeyChar) <> 40 And Asc(e.KeyChar) <> 37 And Asc(e.KeyChar) <> 39 And Asc(e.KeyChar) <> 46 And Asc(e.KeyChar) <> 33 And Asc(e.KeyChar) <> 34 And Asc(e.KeyChar) <> 18 And Asc(e.KeyChar) <> 92 And Asc(e.KeyChar) <> 91 And Asc(e.KeyChar) <> 35 And Asc(e.KeyChar) <> 36 Then
+            If Asc(e.KeyChar) <> 27 And Asc(e.KeyChar) <> 13 And Asc(e.KeyChar) <> 18 Then
                 X = Len(Trim(lblSearch.Text))
                 Dim f As Integer
                 For r As Integer = 0 To DGV.Rows.Count - 1

@@ -139,7 +139,7 @@ Partial Friend Class transactionform
                 ' For example, codes 5 and 7 give "0,5,7".
                 Dim mycodes As String = "0"
                 For Each drrCode As DataRow In mymddismdis.Tables("dis").Rows
-                    If InStr(mycodes, drrCode("code")) = 0 Then mycodes += "," & drrCode("code")
+                    If InStr(mycodes & ",", "," & drrCode("code") & ",") = 0 Then mycodes += "," & drrCode("code")
                 Next
 
                 Mycm = New OleDbCommand

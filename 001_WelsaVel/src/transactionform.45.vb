@@ -408,9 +408,8 @@ Partial Friend Class transactionform
             End If
 
 
-            ' Free quantity is shown only for FreeQty "A" or "S". Trim lets padded setting values
-            ' still match.
-            If Trim(setupmodule.Setting.FreeQty) = "A" Or Trim(setupmodule.Setting.FreeQty) = "S" Then
+            ' Like the heading, free quantity is shown for FreeQty "A" or the current type letter.
+            If setupmodule.Setting.FreeQty = "A" Or setupmodule.Setting.FreeQty = mdistype(TFindex) Then
                 txtItemQtyFree.Visible = True
             Else
                 txtItemQtyFree.Visible = False

@@ -444,7 +444,7 @@ Partial Module transactionmodule
                         LedgerBalanceUpdate_dtLedger(drAdv.Item("codep"), Math.Abs(Math.Round(Val(drAdv.Item("netamo")), setupmodule.Setting.Deci)), TransSide)
                     Next
                 ElseIf billStatus = "CASH" Or billStatus = "CARD-1" Or billStatus = "CARD-2" Or billStatus = "PUMPCARD" Then
-                    If partyCode <> "2001" Or (UserPower.UserWiseCashAccount = "Y" And partyCode <> UserPower.UserWiseCashAccountCode) Or billStatus.StartsWith("CARD") Or billStatus = "CHEQUE" Then
+                    If partyCode <> "2001" Or (UserPower.UserWiseCashAccount = "Y" And partyCode <> UserPower.UserWiseCashAccountCode) Or billStatus.StartsWith("CARD") Or billStatus = "PUMPCARD" Then
                         ' This party voucher carries a zero amount. The money is posted to the
                         ' cash or card ledger below.
                         tmpvouchers.Add(GenerateVoucher(drMain, partyCode, TransSide, 0, d_headcode_sal, otherAmount1, saletype1, saletype2, PaySgstamo, PayCgstamo, PayIgstamo, Nothing, ""))

@@ -98,6 +98,7 @@ Public Class RawPrinterHelper
         bSuccess = RawPrinterHelper.SendBytesToPrinter(szPrinterName, pUnmanagedBytes, fs.Length)
         ' Freed only after the send returns, since the spooler reads the buffer during that call.
         Marshal.FreeCoTaskMem(pUnmanagedBytes)
+        fs.Close()
         Return bSuccess
     End Function 'SendFileToPrinter
 

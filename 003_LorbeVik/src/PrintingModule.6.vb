@@ -522,10 +522,9 @@ Partial Module PrintingModule
 #Region "For Print Preview Scroll Page Check This and Uncheck These Codes in All Printing Modules if Necessary"
 
     ''' <summary>
-    ''' Strips every single quote, then replaces each [NAME.len] or [NAME.len.deci] with
-    ''' variAble(NAME). A bracket with no dot fails at Split(...)(1), and an unknown NAME throws
-    ''' KeyNotFoundException. For example, 'No: [INVNO.10]' becomes "No: " followed by the INVNO
-    ''' value.
+    ''' Strips every single quote, then replaces each [NAME], [NAME.len] or [NAME.len.deci] with
+    ''' variAble(NAME). An unknown NAME throws KeyNotFoundException. For example, 'No: [INVNO.10]'
+    ''' becomes "No: " followed by the INVNO value.
     ''' </summary>
     Public Function ConcatenateTextHeader(ByVal txtValue As String, ByVal typ As String) As String
         Dim pos1 As Integer = 0
@@ -556,6 +555,8 @@ Partial Module PrintingModule
                     Vari_Length = Split(varSTR, ".")(1)
                     Vari_Deci = Mid((Split(varSTR, ".")(2)), 1, Len(Split(varSTR, ".")(2)) - 1)
                     Vari_Name = Mid(varSTR, 2, InStr(1, varSTR, ".") - 2)
+                ElseIf dotCount = 0 Then
+                    Vari_Name = Mid(varSTR, 2, Len(varSTR) - 2)
                 Else
                     Vari_Length = Mid((Split(varSTR, ".")(1)), 1, Len(Split(varSTR, ".")(1)) - 1)
                     Vari_Name = Mid(varSTR, 2, InStr(1, varSTR, ".") - 2)
