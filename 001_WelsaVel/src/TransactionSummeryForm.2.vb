@@ -246,7 +246,7 @@ Partial Public Class TransactionSummeryForm
         DGV_tax.Columns.Add("taxtype", "")
         DGV_tax.Columns.Add("taxp", "")
         DGV_tax.Columns.Add("taxp1", "")
-        DGV_tax.Columns.Add("qtyCONV", "")
+        DGV_tax.Columns.Add("qtyconv", "")
         DGV_tax.Columns.Add("qty", "")
         DGV_tax.Columns.Add("amount", "")
         DGV_tax.Columns.Add("tax", "")
@@ -307,8 +307,6 @@ Partial Public Class TransactionSummeryForm
             DGV_tax.Columns("taxp").Visible = True
             DGV_tax.Columns("taxp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End If
-        ' The Columns indexer matches names without regard to case, so this finds the column added
-        ' as "qtyCONV".
         DGV_tax.Columns("qtyconv").Width = lblTaxQtyConv.Width
         DGV_tax.Columns("qtyconv").Visible = True
         DGV_tax.Columns("qtyconv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
