@@ -605,6 +605,7 @@ create table slipno (
     voucher double);
 
 create table supportall (
+    amount double,
     aper double,
     box_b double,
     bper double,
