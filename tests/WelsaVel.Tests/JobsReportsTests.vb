@@ -372,6 +372,85 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Inventories > Minimum Stock of a group of two items, F10 (only items below their minimum): the item at 3 of a minimum
+    ' of 10 is listed, the one at 5 with no minimum is not, and the total quantity is the listed item's 3 (before the mend
+    ' it counted both, 8).
+    <Fact>
+    Public Sub K4_MinimumStock_F10TotalsOnlyTheListedItems()
+        Job(Sub()
+            Dim groupWise = Setting.GroupWiseStockStatus
+            Setting.GroupWiseStockStatus = "N"
+            If Table("select code from supportall where sgcode='GROUP' and sname=?", "J MIN GROUP").Rows.Count = 0 Then JobsMastersTests.AddItemGroup("J MIN GROUP")
+            CreateItem("J LOW SALT", "J LOW SALT", 20, 15, 10, "T", 5, "J MIN GROUP")
+            CreateItem("J FULL SALT", "J FULL SALT", 20, 15, 10, "T", 5, "J MIN GROUP")
+            Try
+                Exec("update items set minimum=10, balance=3 where billname=?", "J LOW SALT")
+                Exec("update items set minimum=0, balance=5 where billname=?", "J FULL SALT")
+                ProgramHost.ClickMenu("MinimumTotalStockMenu")
+                JobsMastersTests.SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "J MIN GROUP")
+                ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                Dim s = ProgramHost.Forms.StockStatusForm
+                ProgramHost.PressKey(s.DGV, Keys.F10)
+                Dim listed = s.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("billname").Value).Trim).ToArray()
+                Dim total = s.lblTotalQty.Text
+                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                Assert.Equal({"J LOW SALT"}, listed)
+                Assert.Equal(3.0, Val(total))
+            Finally
+                Setting.GroupWiseStockStatus = groupWise
+                JetTestDb.Run(connectionString, "delete from items where billname in ('J LOW SALT', 'J FULL SALT')")
+            End Try
+        End Sub)
+    End Sub
+
+    ' Final Books > Trial Balance, Enter on CURRENT ASSETS: the search takes "&" ("LOANS &"); Enter on SUNDRY DEBTORS,
+    ' then a debtor with an opening of 500 Dr: its opening is shown (before the mend the row before's stayed).
+    <Fact>
+    Public Sub TrialBalance_GroupSearchTakesAmpersand_LedgerShowsItsOpening()
+        Job(Sub()
+            CreateLedger("J OPENING TRADERS", "", "", "", "C6", "AcName", "PUNE")
+            Dim id = Table("select id from ledgername where lname=?", "J OPENING TRADERS").Rows(0)(0).ToString
+            Try
+                Exec("update ledgername set opening=500, optype='Dr' where id=?", id)
+                LorbeVik.LedgerModule.DataTable_Ledgers()
+                ProgramHost.ClickMenu("menuTrialBalance")
+                Dim tb = newTrialBalanceForm(tbInd)
+                ' The grid laid out before its row is picked (Mono's grid works from the rows it last drew).
+                Dim pick = Sub(g As DataGridView, column As String, text As String)
+                               g.Focus()
+                               Application.DoEvents()
+                               g.CurrentCell = RowOf(g, column, text).Cells("glname")
+                           End Sub
+                ' Enter on a group row. Mono's grid moves on after the Enter its handler marked handled, and fails on the
+                ' grid the handler hid or the rows it replaced.
+                Dim enter = Sub(g As DataGridView, ordno As String)
+                                pick(g, "ordno", ordno)
+                                Try
+                                    ProgramHost.PressKey(g, Keys.Enter)
+                                Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is ArgumentOutOfRangeException
+                                End Try
+                            End Sub
+                enter(tb.DGV_Trial, "C")
+                tb.DGV.Focus()
+                Application.DoEvents()
+                For Each c In "LOANS &"
+                    ProgramHost.TypeKey(tb.DGV, c)
+                Next
+                Dim search = tb.lblSearch.Text
+                enter(tb.DGV, "C6")
+                pick(tb.DGV, "glname", "J OPENING TRADERS")
+                Dim opening = tb.Label15.Text
+                tb.Close()
+                ProgramHost.Forms.mainform.Enabled = True
+                Assert.Equal("LOANS &", search)
+                Assert.Equal("500.00 Dr", opening)
+            Finally
+                JetTestDb.Run(connectionString, "delete from ledgername where id=?", id)
+                LorbeVik.LedgerModule.DataTable_Ledgers()
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L1_PartySummary_ShowsTheCreditSale()
         Job(Sub()
