@@ -340,6 +340,40 @@ Public Class JobsTransactionTests
         ProgramHost.PressKey(l.DGV, Keys.Escape)
     End Sub
 
+    ' SetUps' log book of modifications (LogBook "M"): a new sale bill, keyed and saved, writes no "Modify" row; reopened
+    ' from Modify Sale Bills and saved again, it writes its two (the bill as saved, "Last", and as it was, "Prev").
+    <Fact>
+    Public Sub F3_LogBookOfModifications_NoneForANewBill_TwoForAModifiedOne()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("F3 LOG STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    Dim since = Val(JetTestDb.Scalar(connectionStringLogin, "select max(sno) from userlog") & "")
+                                    Dim modifyRows = Function() JetTestDb.Table(connectionStringLogin, "select misc2, tranNo, tranParty from userlog where sno>? and [type]=? order by sno", since, EncryptData("Modify")).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) DecryptData(v & "")))).ToArray()
+                                    Dim old = {Setting.LogBook, UserPower.SaleBillModifyUptoDays}
+                                    Setting.LogBook = "M" : UserPower.SaleBillModifyUptoDays = "999"
+                                    Try
+                                        QuitEntry(KeyBill("newsalesmenu", "S", "F3 LOG STORES", "", "1", "F1 SOAP"))
+                                        Assert.Empty(modifyRows())
+                                        Dim vcn = Bill("S", "F3 LOG STORES").Rows(0)("vcn").ToString()
+                                        Dim l = SaleBillsList(vcn)
+                                        Try
+                                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                            Dim f = newTranForm(TFindex)
+                                            f.btnModifyTransaction.PerformClick()
+                                            ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                            f.btnSaveBill.PerformClick()
+                                            ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                            If Not f.IsDisposed Then QuitEntry(f)
+                                        Finally
+                                            CloseList(l)
+                                        End Try
+                                        Assert.Equal({"Last " & vcn & " F3 LOG STORES, PUNE", "Prev " & vcn & " F3 LOG STORES, PUNE"}, modifyRows())
+                                    Finally
+                                        Setting.LogBook = old(0) : UserPower.SaleBillModifyUptoDays = old(1)
+                                    End Try
+                                End Sub)
+    End Sub
+
     ' Modify Sale Bills' command bar: each label clicked opens what its key opens, and that screen's
     ' Esc (or Cancel, Exit) gives the list back.
     <Fact>
@@ -688,6 +722,29 @@ Public Class JobsTransactionTests
                                         Assert.Equal({"10"}, Lines(Rows("select qty from dis where voucher=?", m.Rows(0)("voucher"))))
                                     Finally
                                         QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' Stock kept store-wise (SetUps: 6 stores) and the user's store F (Users > Powers): a purchase of 10 F4 TALC keyed and
+    ' saved; the stock worker's rebuild puts the 10 in store F (none in store A).
+    <Fact>
+    Public Sub F4_PurchaseBill_InTheUsersStore_StockLandsInThatStore()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("F4 STORE SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    CreateItem("F4 TALC", "F4 TALC", 80, 60, 40, "T", 5, "F1 GROUP", "3304")
+                                    JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname=?", "F4 TALC")
+                                    DataTable_Items(0, "")
+                                    Dim old = {Setting.Store, UserPower.Godwon}
+                                    Setting.Store = "06" : UserPower.Godwon = "F"
+                                    Try
+                                        QuitEntry(KeyBill("newPurchaseMenu", "P", "F4 STORE SUPPLIERS", "F4P2", "10", "F4 TALC"))
+                                        ' The balance is the rebuild's last step.
+                                        ProgramHost.WaitFor(Function() Rows("select balance from items where billname='F4 TALC'").Rows(0)(0).ToString() = "10", "the stock worker")
+                                        Assert.Equal({"10 0"}, Lines(Rows("select stq_f, stq_a from items where billname='F4 TALC'")))
+                                    Finally
+                                        Setting.Store = old(0) : UserPower.Godwon = old(1)
                                     End Try
                                 End Sub)
     End Sub
