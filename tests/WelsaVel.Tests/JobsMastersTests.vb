@@ -860,4 +860,82 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ' An operator added under Operators after the company's structure check has no settings row in it yet.
+    ' Logged in, his first Ctrl+F on the ledger list turns the search to anywhere (his place 5) and keeps it
+    ' there (before the mend the new row's leading blanks were trimmed: the A went to place 1, the item list's).
+    <Fact>
+    Public Sub UserSettings_ANewOperatorsFirstSettingIsKeptInItsPlace()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("oper_name")
+                            Dim l = ProgramHost.Forms.userlistform
+                            ProgramHost.PressKey(l.DGV, Keys.F2)
+                            Dim n = ProgramHost.Forms.NewUserForm
+                            n.CmbGroup.Text = "Admin"
+                            n.txtName.Text = "W4 SETTINGS CLERK" : n.txtPassword.Text = "W4PASS" : n.txtRePass.Text = "W4PASS"
+                            n.btnSave.PerformClick()
+                            l.BtnCLose.PerformClick()
+                            Try
+                                UserPowerModule.CloseUser(currentuserID)
+                                Dim users = GetTableLogin()
+                                ProgramHost.WaitFor(Function() users.IsCompleted, "the users")
+                                pass2("W4 SETTINGS CLERK")
+                                pass3("W4PASS", currentuserID, False)
+                                Assert.Equal(1, confirmuserpass)
+                                UserPowerModule.power()
+                                ProgramHost.ClickMenu("lededit")
+                                Dim list = newLedgerForm(ledIndex)
+                                ProgramHost.TypeKey(list.DGV, ChrW(6))
+                                Assert.Equal("Search AnWh.[", list.Label1.Text)
+                                ProgramHost.PressKey(list.DGV, Keys.Escape)
+                            Finally
+                                UserPowerModule.CloseUser(currentuserID)
+                                pass2("ADMIN")
+                                pass3("ADMIN", currentuserID, False)
+                                UserPowerModule.power()
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' The student list's birthday report (View; "Only Print Records Have Birthdate": Yes) over one city's students
+    ' (F7): 46 students of whom 23 have a birth date fill one page, "1 Of 1" (before the mend the pages were counted
+    ' from all 46, and page 2 printed the 23 again); a city whose students have none says "No record found" (before,
+    ' an empty report opened).
+    <Fact>
+    Public Sub StudentBirthdayReport_TakesOnlyTheStudentsWithABirthDate()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    Try
+                        For i = 1 To 47
+                            JetTestDb.Run(connectionString, "insert into ledgername(id,lname) values(?,?)", "W4B-" & i, "W4B STUDENT " & i)
+                            JetTestDb.Run(connectionString, "insert into students(sid,sname,city) values(?,?,?)", "W4B-" & i, "W4B STUDENT " & i, If(i <= 46, "W4B PUNE", "W4B NASIK"))
+                            If i <= 23 Then JetTestDb.Run(connectionString, "update students set dob=? where sid=?", #6/5/2015#, "W4B-" & i)
+                        Next
+                        ProgramHost.ClickMenu("menuStudentAddmissionList")
+                        Dim l = newStudentListForm(stdlIndex)
+                        Dim pickCity = Sub(city As String)
+                                           ProgramHost.PressKey(l.DGV, Keys.F7)
+                                           Dim p = newSelectionListForm(sltIndex)
+                                           SeekRow(p.DGV, "city", city)
+                                           ProgramHost.TypeKey(p.DGV, " "c)
+                                           ProgramHost.PressKey(p.DGV, Keys.Enter)
+                                       End Sub
+                        pickCity("W4B PUNE")
+                        l.btnRptBirthday.PerformClick()
+                        l.btnRptView.PerformClick()
+                        Assert.Equal("1 Of 1", ProgramHost.Forms.PrintPriviewForm.txtPageno.Text)
+                        ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                        pickCity("W4B NASIK")
+                        l.btnRptView.PerformClick()
+                        Assert.Contains("No record found", ProgramHost.Dialogs)
+                        Assert.False(ProgramHost.Forms.PrintPriviewForm.Visible)
+                        ProgramHost.PressKey(l.DGV, Keys.Escape)
+                    Finally
+                        JetTestDb.Run(connectionString, "delete from students where sid like 'W4B-%'")
+                        JetTestDb.Run(connectionString, "delete from ledgername where id like 'W4B-%'")
+                    End Try
+                End Sub)
+        End Sub)
+    End Sub
+
 End Class

@@ -607,4 +607,35 @@ Public Class JobsTradeModulesTests
                        End Function)
     End Sub
 
+    ' The water works' double receipts (Double Rec) in DOT MATRIX, previewed over 20 consumers who each paid twice
+    ' (40 rows): every page title's "Page : n of N" and the preview count the pages the listing makes (it breaks
+    ' every 58 rows: one page here); before the mend N was counted at 35 rows a page ("of 2").
+    <Fact>
+    Public Sub WaterWorks_DoubleReceiptsInDotMatrix_CountThePagesTheListingMakes()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("WATER WORKS", Sub()
+            Try
+                JetTestDb.Run(connectionString, "insert into ledgername(id,lname) values(?,?)", "W4D-DEALER", "W4D DEALER")
+                For c = 1 To 20
+                    JetTestDb.Run(connectionString, "insert into ledgername(id,lname,scode) values(?,?,?)", "W4D-" & c, "W4D CONSUMER " & c, CStr(c))
+                    For paid = 1 To 2
+                        JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,eno,credit,remark) values(?,?,?,?,1,155,?)",
+                                      -9440.0 - c * 2 - paid, "W4D-" & c, "W4D-DEALER", financialyearfrom, "W4D/" & c & "/" & paid)
+                    Next
+                Next
+                ProgramHost.ClickMenu("menuWWDuplicateRecd")
+                Dim f = ProgramHost.Forms.WaterWorksDoubleRecForm
+                f.txtFormatReport.Text = "DOT MATRIX"
+                f.btnPreviewReport.PerformClick()
+                Dim titles = myViewMe.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("field"))).Where(Function(t) t.Contains(" Page : ")).ToList()
+                Assert.All(titles, Sub(t) Assert.EndsWith(" of " & titles.Count, t))
+                Assert.Equal(titles.Count, ProgramHost.Forms.PrintPriviewForm.totalPage)
+                ProgramHost.Forms.PrintPriviewForm.btnClose.PerformClick()
+                f.btnCancelReort.PerformClick()
+            Finally
+                JetTestDb.Run(connectionString, "delete from vouchers where pcode like 'W4D-%'")
+                JetTestDb.Run(connectionString, "delete from ledgername where id like 'W4D-%'")
+            End Try
+        End Sub))
+    End Sub
+
 End Class
