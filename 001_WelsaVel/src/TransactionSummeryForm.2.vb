@@ -307,7 +307,7 @@ Partial Public Class TransactionSummeryForm
             DGV_tax.Columns("taxp").Visible = True
             DGV_tax.Columns("taxp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         End If
-        DGV_tax.Columns("qtyconv").Width = lblTaxQtyConv.Width
+        DGV_tax.Columns("qtyconv").Width = Math.Max(lblTaxQtyConv.Width, DGV_tax.Columns("qtyconv").MinimumWidth)
         DGV_tax.Columns("qtyconv").Visible = True
         DGV_tax.Columns("qtyconv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGV_tax.Columns("qty").Width = lblTaxQty.Width

@@ -41,7 +41,7 @@ Partial Public Class TransactionSummeryForm
         DGV_item.Columns("cnt").Width = lblItemCount.Width : DGV_item.Columns("cnt").Visible = True
         DGV_item.Columns("cnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGV_item.Columns("name").Width = lblItemName.Width : DGV_item.Columns("name").Visible = True
-        DGV_item.Columns("qtyconv").Width = lblItemQtyConv.Width : DGV_item.Columns("qtyconv").Visible = True
+        DGV_item.Columns("qtyconv").Width = Math.Max(lblItemQtyConv.Width, DGV_item.Columns("qtyconv").MinimumWidth) : DGV_item.Columns("qtyconv").Visible = True
         DGV_item.Columns("qtyconv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGV_item.Columns("qty").Width = lblItemQty.Width : DGV_item.Columns("qty").Visible = True
         DGV_item.Columns("qty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -197,7 +197,7 @@ Partial Public Class TransactionSummeryForm
         DGV_comp.Columns("cnt").Width = lblCompCount.Width : DGV_comp.Columns("cnt").Visible = True
         DGV_comp.Columns("cnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGV_comp.Columns("name").Width = lblCompName.Width : DGV_comp.Columns("name").Visible = True
-        DGV_comp.Columns("qtyconv").Width = lblCompQtyConv.Width : DGV_comp.Columns("qtyconv").Visible = True
+        DGV_comp.Columns("qtyconv").Width = Math.Max(lblCompQtyConv.Width, DGV_comp.Columns("qtyconv").MinimumWidth) : DGV_comp.Columns("qtyconv").Visible = True
         DGV_comp.Columns("qtyconv").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         DGV_comp.Columns("qty").Width = lblCompQty.Width : DGV_comp.Columns("qty").Visible = True
         DGV_comp.Columns("qty").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
