@@ -1092,4 +1092,53 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' F10 on a GST sale bill's grid, its three lines of the same 5% tax with HSN 3306, 1806, 3306 in that order: the
+    ' summary's tax tab has one row per HSN (the 3306 lines together); on its item tab "M", "&", "M" find M&M.
+    <Fact>
+    Public Sub F10_SaleBillSummary_TaxRowPerHsn_ItemFoundWithItsAmpersand()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    ' The HSN master's rows (id and nid alike, as JobsExportsTests makes them) and the items' HSN.
+                                    For Each h In {({"9512", "3306", "F10 PASTE", "F10 TOOTHPASTE"}), ({"9513", "1806", "F10 CHOCOLATE", "M&M"}), ({"9512", "3306", "F10 PASTE", "F10 TOOTHPOWDER"})}
+                                        If CInt(JetTestDb.Scalar(connectionString, "select count(*) from hsnmst where nid=" & h(0))) = 0 Then
+                                            JetTestDb.Run(connectionString, "insert into hsnmst (id, nid, code, details, codetype, gst) values (?, ?, ?, ?, 'HSN', '5')", h(0), h(0), h(1), h(2))
+                                        End If
+                                        CreateItem(h(3), h(3), 100, 80, 60, "T", 5, "F10 GROUP", h(1))
+                                        JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No', hsn=? where billname=?", h(0), h(3))
+                                    Next
+                                    DataTable_HSNSAC()
+                                    DataTable_Items(0, "")
+                                    ' SetUps > GST: GST applies, from 01-07-2017 (as JobsReportsTests sets it).
+                                    Dim old = {Setting.GstApply, Setting.GstApplyFromDate}
+                                    Setting.GstApply = "Y" : Setting.GstApplyFromDate = "01-07-2017"
+                                    Dim f As transactionform = Nothing, s As TransactionSummeryForm = Nothing
+                                    Try
+                                        f = KeyParty("newsalesmenu", "S", "F10 KIRAN STORES", "")
+                                        EnterToGrid(f, "")
+                                        For Each item In {"F10 TOOTHPASTE", "M&M", "F10 TOOTHPOWDER"}
+                                            ProgramHost.PressKey(f.DGV, Keys.Space)
+                                            JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", item)
+                                            ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
+                                            f.txtItemQty.Text = "1"
+                                            EnterToGrid(f, "")
+                                        Next
+                                        ProgramHost.PressKey(f.DGV, Keys.F10)
+                                        s = ProgramHost.Forms.TransactionSummeryForm
+                                        Assert.True(s.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                        Assert.Equal({"1806 1", "3306 2"}, s.DGV_tax.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("name").Value & " " & r.Cells("cnt").Value))
+                                        For Each c In "M&M"
+                                            ProgramHost.TypeKey(s.DGV_item, c)
+                                        Next
+                                        Assert.Equal("M&M", s.lblSearch.Text)
+                                        Assert.Equal("M&M", s.DGV_item.CurrentRow.Cells("name").Value)
+                                        ProgramHost.PressKey(s.DGV_item, Keys.Escape)
+                                        Assert.True(f.Enabled)
+                                    Finally
+                                        If s IsNot Nothing AndAlso s.Visible Then s.Close()
+                                        If f IsNot Nothing Then CloseEntry(f)
+                                        Setting.GstApply = old(0) : Setting.GstApplyFromDate = old(1)
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
