@@ -666,4 +666,71 @@ Public Class JobsReportsTests
             If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
         End Sub)
     End Sub
+
+    ' Inventories > Whole Group Stock, group-wise ("Y"), stock in packs and units ("P"), rates from batches ("B"): a group
+    ' of a 12-pack item with 25 in its batch and, after it, an item without pack and no stock is listed with 2 : 1
+    ' (before supportall held "amount" each group failed on it and the list stayed empty; before the mend of
+    ' updateGroupList the item without stock reset the group to 0 : 0).
+    <Fact>
+    Public Sub K5_GroupStock_ListsTheGroupsPacksAndUnits()
+        Job(Sub()
+            Dim groupWise = Setting.GroupWiseStockStatus, inUnit = Setting.StockInUnit, ratesFrom = Setting.RatesFrom
+            Setting.GroupWiseStockStatus = "Y" : Setting.StockInUnit = "P" : Setting.RatesFrom = "B"
+            CreateItem("J PACK TEA", "J PACK TEA", 20, 15, 10, "T", 5, "J TEA GROUP")
+            CreateItem("J LOOSE TEA", "J LOOSE TEA", 20, 15, 10, "T", 5, "J TEA GROUP")
+            Dim codes = Table("select code from items where billname in ('J PACK TEA', 'J LOOSE TEA') order by code").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))).ToArray()
+            Try
+                Exec("update items set pack=12 where code=?", codes(0))
+                Exec("insert into probat(code,batchno,opening,balance,lprate) values(?,'A',0,25,10)", codes(0))
+                Exec("insert into probat(code,batchno,opening,balance,lprate) values(?,'A',0,0,10)", codes(1))
+                ProgramHost.ClickMenu("WholeGroupStockMenu")
+                JobsMastersTests.SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "J TEA GROUP")
+                ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                Dim s = ProgramHost.Forms.StockStatusForm
+                Dim listed = s.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("billname").Value).Trim & " " & CStr(r.Cells("balance").Value)).ToArray()
+                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                Assert.Equal({"J TEA GROUP 2 : 1"}, listed)
+            Finally
+                Setting.GroupWiseStockStatus = groupWise : Setting.StockInUnit = inUnit : Setting.RatesFrom = ratesFrom
+                For Each code In codes
+                    JetTestDb.Run(connectionString, "delete from probat where code=?", code)
+                    JetTestDb.Run(connectionString, "delete from items where code=?", code)
+                Next
+            End Try
+        End Sub)
+    End Sub
+
+    ' Inventories > Valuation > Group Stock, group-wise, stock in units ("S"), Enter on a group with no items, OK: it is
+    ' listed with no stock. Ctrl+P to PREVIEW draws its page (before the mend the blank stock aborted the page).
+    <Fact>
+    Public Sub K6_GroupValueStock_PreviewsAGroupWithoutStock()
+        Job(Sub()
+            Dim groupWise = Setting.GroupWiseStockStatus, inUnit = Setting.StockInUnit
+            Setting.GroupWiseStockStatus = "Y" : Setting.StockInUnit = "S"
+            If Table("select code from supportall where sgcode='GROUP' and sname=?", "J EMPTY GROUP").Rows.Count = 0 Then JobsMastersTests.AddItemGroup("J EMPTY GROUP")
+            Try
+                Dim before = ProgramHost.Dialogs.Count
+                ProgramHost.ClickMenu("ValuationGroupStockMenu")
+                JobsMastersTests.SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "J EMPTY GROUP")
+                ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                Dim s = ProgramHost.Forms.StockStatusForm
+                s.btnValueOk.PerformClick()
+                Assert.Equal({"J EMPTY GROUP"}, s.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("billname").Value).Trim))
+                ProgramHost.PressKey(s.DGV, Keys.ControlKey)
+                ProgramHost.PressKey(s.DGV, Keys.P)
+                s.txtRepDateFrom.Text = Format(Today, "dd-MM-yyyy") : s.txtRepDateTo.Text = s.txtRepDateFrom.Text
+                s.cmbReportTo.SelectedItem = "PREVIEW"
+                s.btnPrintAccept.PerformClick()
+                Dim pv = ProgramHost.Forms.PrintPriviewForm
+                Dim doc = pv.PrintPreviewControl1.Document, ended = False
+                AddHandler doc.EndPrint, Sub(o, e) ended = True
+                ProgramHost.WaitFor(Function() ended OrElse ProgramHost.Dialogs.Count > before, "the preview's page", 20)
+                ProgramHost.PressKey(pv, Keys.Escape)
+                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                Assert.Empty(ProgramHost.Dialogs.Skip(before))
+            Finally
+                Setting.GroupWiseStockStatus = groupWise : Setting.StockInUnit = inUnit
+            End Try
+        End Sub)
+    End Sub
 End Class
