@@ -1000,4 +1000,158 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A payment of 200 to a supplier the books owe 500 (500 Cr): the line's running balance shows what is still owed,
+    ''' 300.00 Cr. Before the mend it showed 300.00 Dr.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentLine_OnASupplierOwedMore_ShowsTheRestStillCredit()
+        ProgramHost.RunDayFirst(Sub()
+                      SaveJournal("500", "G5 OWED SUPPLIER")
+                      Assert.Equal(-500.0, Signed("G5 OWED SUPPLIER"))
+                      ProgramHost.ClickMenu("menupayment")
+                      Dim f = newVchForm(VFindex)
+                      ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                      ProgramHost.TypeKey(f.txtVchNo, ChrW(13))
+                      EnterLine(f, "Dr", "G5 OWED SUPPLIER", "D31", "SUNDRY CREDITORS (SUPPLIERS)", "200")
+                      Assert.Equal({"300.00", "Cr"}, {CStr(f.DGV.Item("balance", 0).Value), CStr(f.DGV.Item("baltype", 0).Value)})
+                      ' Esc leaves the lines (the exit question answered Yes), then the voucher.
+                      ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                      If f.panelExit.Visible Then f.btnExitYes.PerformClick()
+                      ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A D.M.P. receipt format (Formats, I) of no item lines, its grand total part the voucher's heading and its remark 3.
+    ''' A receipt saved through Single Entry on CASH (which leaves remark 3 empty, NULL), reopened from the cash book and
+    ''' printed with its Print Receipt button: the printer gets the receipt once (5 header lines, then the 6 footer lines),
+    ''' the remark a blank field, and no message. Before the mends the 0 item lines made it two pages (22 lines), and the
+    ''' remark put up "Some problems found in Variable BH_REMARK3" and printed the text before it ("REF:REF:      /").
+    ''' </summary>
+    <Fact>
+    Public Sub DmpReceiptFormatOfNoItemLines_PrintsASingleEntryReceiptOnce_ItsEmptyRemarkBlank()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim c = JobsExportsTests.NewFormat(Keys.I, "G RECEIPT DMP")
+                      JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String) From {{2, "0"}, {33, "Y"}})
+                      Dim ed = JobsExportsTests.PartLines(c, "F", {"[BH_ENTRYHEAD.20]", "['REF:'][BH_REMARK3.10]['/']"})
+                      ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+                      JobsExportsTests.CloseFormats(c)
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry, dmp = ftp_Dmp
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Try
+                          ProgramHost.ClickMenu("singleaccountsentry")
+                          PickLedger("CASH", "C2", "CASH IN HAND")
+                          Dim f = newAcSEForm(SEindex)
+                          Dim vch = f.myVoucherNo
+                          ProgramHost.PressKey(f.txtCD, Keys.C)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G RAM TRADERS", "C6", "SUNDRY DEBTORS")
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtDebit.Text = "250"
+                          ProgramHost.TypeKey(f.txtDebit, ChrW(13))
+                          f.txtRemark1.Text = "G DMP RECEIPT"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          ' The cash book: CASH, Enter, the period accepted; Enter on the receipt's line shows the voucher.
+                          ProgramHost.ClickMenu("menucashbankbook")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("lname").Value) = "CASH").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ledger.DGV.CurrentCell = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) Val(CStr(x.Cells("colVoucher").Value)) = vch).Cells("colDate")
+                          ProgramHost.PressKey(ledger.DGV, Keys.Enter)
+                          Dim v = newVchForm(VFindex)
+                          Dim since = Date.UtcNow.AddSeconds(-1), before = ProgramHost.Dialogs.Count
+                          v.btnPrintReceipt.PerformClick()
+                          ProgramHost.Forms.VoucherPrintingForm.txtFormatName.Text = "G RECEIPT DMP"
+                          ProgramHost.Forms.VoucherPrintingForm.btnPreview.PerformClick()
+                          ' What the printer gets: the winspool stand-in's file, named after the default printer and the job.
+                          Dim spool = Path.Combine(Directory.GetCurrentDirectory(), "spool")
+                          Dim sent = File.ReadAllLines(Directory.GetFiles(spool, New System.Drawing.Printing.PrinterSettings().PrinterName & "-*.prn").Single(Function(x) File.GetLastWriteTimeUtc(x) >= since))
+                          Assert.Equal(New String() {}, ProgramHost.Dialogs.Skip(before).ToArray())
+                          Assert.Equal({"", "", "", "", "", "RECEIPT VOUCHER     ", "REF:          /", "", "", "", ""}, sent)
+                          v.btnExit.PerformClick()
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ' The D.M.P. setting the print loaded stays with the program (only the preview's Close clears it): the
+                          ' next preview of another screen would open as text.
+                          ftp_Dmp = dmp
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A company's 101st ledger (id 2102; id 2101 stands for the 100 before it) credited 100 in a journal against DISCOUNT
+    ''' (id 102); the journal reopened from the party's ledger, Modify, DISCOUNT's line moved to SHORT AND EXCESS and saved:
+    ''' DISCOUNT's balance loses the 100 again. Before the mend code 102 was found inside '2102' when the voucher was loaded,
+    ''' so DISCOUNT was left out of the balance update and kept the 100.
+    ''' </summary>
+    <Fact>
+    Public Sub JournalModified_OffALedgerWhoseIdSitsInTheOthers_RefreshesItsBalance()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim days = UserPower.AccountsMenu.JournalDays
+                      UserPower.AccountsMenu.JournalDays = "999"
+                      Try
+                          JetTestDb.Run(connectionString, "insert into ledgername (id, lname, ordno, balance, baltype) values ('2101', 'G6 LEDGER 2101', 'K', 0, 'Dr')")
+                          Dim discount = Signed("DISCOUNT"), other = Signed("SHORT AND EXCESS")
+                          Dim f = OpenJournal()
+                          EnterLine(f, "Cr", "G6 PARTY", "C6", "SUNDRY DEBTORS", "100")
+                          JetTestDb.Run(connectionString, "delete from ledgername where id='2101'")
+                          Assert.Equal({"2102", "102"}, {CStr(Query("select id from ledgername where lname='G6 PARTY'").Rows(0)(0)), CStr(Query("select id from ledgername where lname='DISCOUNT'").Rows(0)(0))})
+                          EnterLine(f, "Dr", "DISCOUNT", "J11", "", "100")
+                          ProgramHost.TypeKey(f.txtRemark1, ChrW(13))
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          f.btnSaveYes.PerformClick()
+                          WaitPosted("DISCOUNT", discount + 100, "G6 PARTY", -100)
+                          ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                          ' The party's ledger: Enter on the journal's line shows it; Modify, Enter through the header.
+                          ProgramHost.ClickMenu("menuDebtorsLedgers")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G6 PARTY").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ledger.DGV.CurrentCell = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("colCredit").Value) = "100.00").Cells("colDate")
+                          ProgramHost.PressKey(ledger.DGV, Keys.Enter)
+                          Dim v = newVchForm(VFindex)
+                          v.btnModify.PerformClick()
+                          ProgramHost.PressKey(v.txtDate, Keys.Enter)
+                          ProgramHost.PressKey(v.txtVchType, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtVchNo, ChrW(13))
+                          ' The party's line passed with Enter; on DISCOUNT's, Space opens the ledgers and SHORT AND EXCESS is taken.
+                          ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                          ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                          ProgramHost.TypeKey(v.txtCredit, ChrW(13))
+                          ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                          Assert.Equal("DISCOUNT", v.txtParty.Text)
+                          ProgramHost.TypeKey(v.txtParty, " "c)
+                          PickLedger("SHORT AND EXCESS", "J11", "")
+                          Assert.Equal("SHORT AND EXCESS", v.txtParty.Text)
+                          ProgramHost.TypeKey(v.txtDebit, ChrW(13))
+                          ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                          ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                          Assert.True(v.panelSave.Visible)
+                          v.btnSaveYes.PerformClick()
+                          WaitPosted("SHORT AND EXCESS", other + 100, "G6 PARTY", -100)
+                          Assert.Equal(discount, Signed("DISCOUNT"))
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          UserPower.AccountsMenu.JournalDays = days
+                          JetTestDb.Run(connectionString, "delete from ledgername where id='2101'")
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
 End Class
