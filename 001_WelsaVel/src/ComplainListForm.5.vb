@@ -72,11 +72,12 @@ Partial Public Class ComplainListForm
                         cm.Parameters.AddWithValue("@addd", r("addd"))
                     End If
                     If IsDBNull(r("batch")) Then
-                        cm.CommandText = cm.CommandText & " and batch is null ORDER by challan desc,vcn desc"
+                        cm.CommandText = cm.CommandText & " and batch is null"
                     Else
-                        cm.CommandText = cm.CommandText & " and batch=? ORDER by challan desc,vcn desc"
+                        cm.CommandText = cm.CommandText & " and batch=?"
                         cm.Parameters.AddWithValue("@batch", r("batch"))
                     End If
+                    cm.CommandText = cm.CommandText & " ORDER by challan desc,vcn desc"
 
                     Dim da3 As New OleDbDataAdapter(cm)
                     Dim dt3 As New DataTable

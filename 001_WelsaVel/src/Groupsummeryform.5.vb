@@ -10,11 +10,9 @@ Partial Public Class GroupSummeryForm
         Dim flag As Object = 0
         JetLoadModule.JetLoad_KeyPress(Asc(e.KeyChar), sender, Me)
 
-        ' Ctrl+P arrives as character 16 and triggers printing.
-        If Asc(e.KeyChar) = 16 Then
-            pbPrint_Click(pbPrint, New System.EventArgs())
-        End If
+        ' Ctrl+P arrives as character 16, triggers printing and leaves the search text unchanged.
         If KeyAscii0 = 16 Then
+            pbPrint_Click(pbPrint, New System.EventArgs())
             Exit Sub
         End If
 

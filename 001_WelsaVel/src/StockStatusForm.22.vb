@@ -75,12 +75,13 @@ Partial Public Class StockStatusForm
             repDt.Rows(repDt.Rows.Count - 1)("billname") = DGV.Item("billname", e).Value
             repDt.Rows(repDt.Rows.Count - 1)("packing") = DGV.Item("packing", e).Value
             rcntn = 1
-            ' A myLoadList ending in "batch" makes the opening balance batch-specific.
+            ' A myLoadList ending in "batch" makes the opening balance and the entries below
+            ' batch-specific.
+            Dim bt As String = String.Empty
             If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
-                totOp = GetOpening(DGV.Item("code", e).Value, DGV.Item("batchno", e).Value & "", repDateFrom)
-            Else
-                totOp = GetOpening(DGV.Item("code", e).Value, "", repDateFrom)
+                bt = DGV.Item("batchno", e).Value & ""
             End If
+            totOp = GetOpening(DGV.Item("code", e).Value, bt, repDateFrom)
 
             ' A zero opening adds no row, but totOp still seeds the running closing quantity for
             ' the entries below.
@@ -104,10 +105,6 @@ Partial Public Class StockStatusForm
             Scmd.Connection = Scon
             ' OleDb ignores the parameter names and binds by position, so the AddWithValue
             ' calls must stay in the order code, date from, date to, then batch and store.
-            Dim bt As String = String.Empty
-            If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
-                bt = DGV.Item("batchno", e).Value & ""
-            End If
             Scmd.CommandText = "select d.date,d.vcn,d.code,d.codep,d.qty,d.free,d.rate,d.batch,d.flag,l.lname,l.city from dis as d,ledgername as l where d.code=? and d.date>=? and d.date<=? and l.id=d.codep and d.mfritem<>'CANCEL' and d.mfritem<>'DELETE' AND d.flg<>'X' and d.flg<>'V' "
             If bt.Length > 0 Then
                 Scmd.CommandText &= " and d.batch=? "

@@ -56,11 +56,9 @@ Partial Public Class StockStatusForm
             ser = ser + 1
             ' When the loaded list ends in "batch", opening stock is taken per batch rather than
             ' for the whole item.
-            If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then
-                Opening = GetOpening(DGV.Item("code", i).Value, DGV.Item("batchno", i).Value & "", repDateFrom)
-            Else
-                Opening = GetOpening(DGV.Item("code", i).Value, "", repDateFrom)
-            End If
+            Dim bt As String = String.Empty
+            If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then bt = DGV.Item("batchno", i).Value & ""
+            Opening = GetOpening(DGV.Item("code", i).Value, bt, repDateFrom)
 
             ' Results are grouped by flag: flag "5" counts as receipts and every other flag as
             ' issues.
@@ -75,9 +73,7 @@ Partial Public Class StockStatusForm
                 End If
             End If
 
-            ' A batch-wise list takes only the grid row's batch, as its opening does.
-            Dim bt As String = String.Empty
-            If Microsoft.VisualBasic.Right(myLoadList, 5) = "batch" Then bt = DGV.Item("batchno", i).Value & ""
+            ' A batch-wise list takes only the grid row's batch (bt above), as its opening does.
             If bt.Length > 0 Then strQuery = strQuery & " and batch=? "
 
             strQuery = strQuery & " group by flag "

@@ -243,7 +243,6 @@ Partial Public Class StockStatusForm
                                 drr("bal1") = Val(drr("bal1") & String.Empty) + dr("bal")
                                 drr("bal2") = 0
                                 GQty1 += dr("bal")
-                                GQty2 += 0
                             End If
                         End If
                         ' RateOnUnit "2" divides the value by the pack size when it is positive:

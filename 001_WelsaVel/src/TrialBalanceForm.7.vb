@@ -11,13 +11,10 @@ Partial Public Class TrialBalanceForm
         Dim cnt As Object = 0
         Call JetLoad_KeyPress(Asc(e.KeyChar), sender, Me)
 
-        ' Character 16 is Ctrl+P, which prints.
-        If Asc(e.KeyChar) = 16 Then
-            Call pbPrint_Click(pbPrint, New System.EventArgs)
-        End If
-
-        ' Ctrl+P, Enter and Esc end the handler without changing the search text.
+        ' Character 16 is Ctrl+P, which prints. Ctrl+P, Enter and Esc end the handler without
+        ' changing the search text.
         If ky = 16 Then
+            Call pbPrint_Click(pbPrint, New System.EventArgs)
             GoTo l1
         End If
 

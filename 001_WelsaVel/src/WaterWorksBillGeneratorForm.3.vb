@@ -63,7 +63,7 @@ Partial Public Class WaterWorksBillGeneratorForm
                     DpAmount = Math.Round(Val((DRow("fix") & String.Empty)) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val((DRow("rashi") & String.Empty)) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val((DRow("m_rent") & String.Empty)) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val((DRow("out") & String.Empty)) - divRebet
                 Else
                     divRebet = Val(DRow("rebet") & String.Empty)
-                    DpAmount = Val(DRow("fix") & String.Empty) + Val(DRow("out") & String.Empty) + Val(DRow("rashi") & String.Empty) + Val(DRow("m_rent") & String.Empty) - Val(DRow("rebet") & String.Empty)
+                    DpAmount = Val(DRow("fix") & String.Empty) + Val(DRow("out") & String.Empty) + Val(DRow("rashi") & String.Empty) + Val(DRow("m_rent") & String.Empty) - divRebet
                 End If
                 ' A zero or negative amount is stored in both columns as it is. Otherwise kool
                 ' holds the amount before the rebate was taken off.

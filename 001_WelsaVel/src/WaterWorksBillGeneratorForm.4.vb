@@ -927,22 +927,20 @@ Partial Public Class WaterWorksBillGeneratorForm
             e.Graphics.DrawString(stringAdd, myFont, BR, P1)
             Exit Sub
         Else
-            ' "N" turns the stamp off, "D" gives the date as dd-MMM-yyyy and "T" adds HH:mm:ss.
-            ' Any other value leaves stringAdd as it was.
-            If setupmodule.Setting.PrintReportDateTime <> "N" Then
+            ' "D" gives the date as dd-MMM-yyyy and "T" adds HH:mm:ss. "N" turns the stamp off, and
+            ' like any other value it draws nothing and leaves stringAdd as it was.
+            If setupmodule.Setting.PrintReportDateTime = "D" OrElse setupmodule.Setting.PrintReportDateTime = "T" Then
                 If setupmodule.Setting.PrintReportDateTime = "D" Then
                     stringAdd = "Print On : " & Format(Date.Today.Date, "dd-MMM-yyyy")
-                ElseIf setupmodule.Setting.PrintReportDateTime = "T" Then
+                Else
                     stringAdd = "Print On : " & Format(Date.Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
-                If setupmodule.Setting.PrintReportDateTime = "D" OrElse setupmodule.Setting.PrintReportDateTime = "T" Then
-                    VTop += 10
-                    myFont = New Font("Arial", 10, FontStyle.Regular)
-                    BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, myFont))
-                    BR = New SolidBrush(Color.Black)
-                    P1 = New Point(50 + (750 - BkSize.Width), VTop)
-                    e.Graphics.DrawString(stringAdd, myFont, BR, P1)
-                End If
+                VTop += 10
+                myFont = New Font("Arial", 10, FontStyle.Regular)
+                BkSize = New SizeF(e.Graphics.MeasureString(stringAdd, myFont))
+                BR = New SolidBrush(Color.Black)
+                P1 = New Point(50 + (750 - BkSize.Width), VTop)
+                e.Graphics.DrawString(stringAdd, myFont, BR, P1)
             End If
             ' Reset so that a later run of the same document starts again from the first bill and
             ' page 1.
