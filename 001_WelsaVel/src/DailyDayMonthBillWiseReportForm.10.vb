@@ -82,10 +82,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         ''FOR SHOWING BILL NO
         Dim tillRow As Integer = 0
         Dim startRow As Integer = 0
+        drawPen = New Pen(Color.Black, 1)
         ' The invoice block runs only while pos is short of the string length. On pages after the
         ' list is done it is skipped, and startRow stays 0.
         If pos < Len(noStringPrint) Then
-            drawPen = New Pen(Color.Black, 1)
             yPos = yPos + 25
             drawLine = New Point(50, yPos)
             drawLine1 = New Point(800, yPos)
@@ -156,11 +156,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Rows already used by the invoice block, which shortens both item columns on this
             ' page.
             startRow = tillRow
-            drawPen.Dispose()
         End If
 
         ''LINE
-        drawPen = New Pen(Color.Black, 1)
         yPos = yPos + 25
         drawLine = New Point(50, yPos)
         drawLine1 = New Point(800, yPos)
@@ -202,8 +200,6 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             drawPoint = New Point(340 + (80 - drawSize.Width), yPos)
             e.Graphics.DrawString(reportFilterString, drawFont, drawBrush, drawPoint)
         End If
-        drawFont.Dispose()
-        drawFont = New Font("Arial", 8, FontStyle.Bold)
         reportFilterString = "QUANTITY"
         drawSize = New SizeF(e.Graphics.MeasureString(reportFilterString, drawFont))
         drawBrush = Brushes.Black

@@ -120,8 +120,6 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         e.Graphics.DrawString(Str, Font1, Brush, Point)
 
         Sp = Sp + 15
-        Font1.Dispose()
-        Font1 = New Font("Courier New", 10, FontStyle.Bold)
 
         'Date, challan, cashSale, cashReturns, cashTotal, creditSale, creditReturns, CreditTotals,items 
         Str = "DATE"

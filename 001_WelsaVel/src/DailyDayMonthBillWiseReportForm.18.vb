@@ -88,8 +88,6 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         newPoint = New Point(470, rowPos)
         e.Graphics.DrawString(tp, PrintFont, PrintBrush, newPoint)
         rowPos = rowPos + 15
-        PrintFont.Dispose()
-        PrintFont = New Font("Courier New", 10, FontStyle.Bold)
         tp = "DATE"
         SF = New SizeF(e.Graphics.MeasureString(tp, PrintFont))
         PrintBrush = Brushes.Black

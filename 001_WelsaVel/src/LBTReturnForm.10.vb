@@ -100,8 +100,6 @@ Partial Public Class LBTReturnForm
 
 
         yAxis += 15
-        font.Dispose()
-        font = New Font("Courier New", 10, FontStyle.Bold)
         stt = "DATE"
         fontSize = e.Graphics.MeasureString(stt, font)
         brush = Brushes.Black

@@ -533,8 +533,6 @@ Partial Public Class SecondarySalesReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Party" Then
-                    strFont.Dispose()
-                    strFont = New Font("Arial", 9, FontStyle.Bold)
                     ' In the Party, Station and Status layouts, the " *" marker is added when
                     ' account is not "N".
                     str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
@@ -592,8 +590,6 @@ Partial Public Class SecondarySalesReportForm
                     totRoff += Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 ElseIf repOrder = "Station" Then
-                    strFont.Dispose()
-                    strFont = New Font("Arial", 9, FontStyle.Bold)
                     str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     size = e.Graphics.MeasureString(str, strFont)
                     brush = Brushes.Black
@@ -656,8 +652,6 @@ Partial Public Class SecondarySalesReportForm
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
 
                 ElseIf repOrder = "Status" Then
-                    strFont.Dispose()
-                    strFont = New Font("Arial", 9, FontStyle.Bold)
                     str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     size = e.Graphics.MeasureString(str, strFont)
                     brush = Brushes.Black

@@ -404,12 +404,12 @@ Partial Public Class StitchingForm
                     cmd.ExecuteNonQuery()
                 End If
             Next
-            con.Close()
             ''GST
         Catch ex As Exception
             MsgBox("Error in Saving Dis")
-            con.Close()
             Throw
+        Finally
+            con.Close()
         End Try
     End Sub
 

@@ -153,10 +153,6 @@ Partial Public Class StockStatusForm
                     End If
                 Next proc
             End If
-
-            releaseObject(xlApp)
-            releaseObject(xlWorkBook)
-            releaseObject(xlWorkSheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
@@ -164,10 +160,10 @@ Partial Public Class StockStatusForm
                 xlApp.Quit()
             Catch
             End Try
+        Finally
             If xlWorkSheet IsNot Nothing Then releaseObject(xlWorkSheet)
             If xlWorkBook IsNot Nothing Then releaseObject(xlWorkBook)
             releaseObject(xlApp)
-        Finally
             xlApp = Nothing
             xlWorkBook = Nothing
             xlWorkSheet = Nothing

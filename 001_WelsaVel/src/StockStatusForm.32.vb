@@ -188,11 +188,6 @@ Partial Public Class StockStatusForm
                     End If
                 Next
             End If
-            ' The Excel COM objects are released here when the export succeeds; after an
-            ' exception the Catch closes the workbook, quits Excel and releases them.
-            releaseObject(appexcel)
-            releaseObject(workbookexcel)
-            releaseObject(worksheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
             Try
@@ -200,11 +195,13 @@ Partial Public Class StockStatusForm
                 appexcel.Quit()
             Catch
             End Try
+
+        Finally
+            ' The Excel COM objects are released here on both paths; after an exception the
+            ' Catch has already closed the workbook and quit Excel.
             If worksheet IsNot Nothing Then releaseObject(worksheet)
             If workbookexcel IsNot Nothing Then releaseObject(workbookexcel)
             releaseObject(appexcel)
-
-        Finally
             appexcel = Nothing
             workbookexcel = Nothing
             worksheet = Nothing

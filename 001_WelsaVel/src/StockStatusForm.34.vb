@@ -99,15 +99,14 @@ Partial Public Class StockStatusForm
                     ' Picks the movement rows of this group by its code.
                     fltrExp = "gcode='" & drr("code") & "'  "
                     Dim grp As Integer = 0
-                    Dim seenOpening As New List(Of String)
+                    Dim seenOpening As New HashSet(Of String)
                     For Each drAmt As DataRow In ds.Tables("dis").Select(fltrExp)
                         ' The opening value is added once for each distinct code, rate and opening
                         ' value. Example: rows for code 5 with flags 1 and 9 add
                         ' it once. grp starts at 0, and a code that can't convert to Integer fails
                         ' this group.
                         Dim openKey As String = Convert.ToString(drAmt("code")) & "|" & Convert.ToString(drAmt(Rate)) & "|" & Convert.ToString(drAmt(StoreBal))
-                        If Not seenOpening.Contains(openKey) Then
-                            seenOpening.Add(openKey)
+                        If seenOpening.Add(openKey) Then
                             drr("amount") = Val(drr("amount")) + (drAmt(StoreBal) * drAmt(Rate))
                         End If
                         ' Flag 9 moves stock out. Example: qty 10, free 2 at rate 5 gives balance

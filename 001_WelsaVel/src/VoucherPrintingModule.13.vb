@@ -36,7 +36,8 @@ Partial Module VoucherPrintingModule
         If varAlign = "C" Then
             ' Half the spare width goes on each side, so width 10 and text "ABCD" gives 3 spaces,
             ' the text, then 3 spaces.
-            modBillFormating.Print_Text = Space((modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) \ 2) & Trim(modBillFormating.Print_Text) & Space((modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) - (modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))) \ 2)
+            Dim spare As Integer = modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text))
+            modBillFormating.Print_Text = Space(spare \ 2) & Trim(modBillFormating.Print_Text) & Space(spare - spare \ 2)
         ElseIf varAlign = "L" Then
             modBillFormating.Print_Text = Trim(modBillFormating.Print_Text) & Space(modBillFormating.Vari_Length - Len(Trim(modBillFormating.Print_Text)))
         ElseIf varAlign = "R" Then
@@ -57,17 +58,13 @@ Partial Module VoucherPrintingModule
         Dim voucherFile As StreamWriter = File.CreateText(voucherFileName)
         Dim rowIndex As Short = 1
         Try
-            Try
+            ' The file is closed before sending so the printer reads the complete content.
+            Using voucherFile
                 For Each row As DataRow In LaserFormatModule.myViewMe.Rows
                     voucherFile.WriteLine(row("Field"))
                     rowIndex = rowIndex + 1
                 Next
-
-                voucherFile.Flush()
-            Finally
-                ' The file is closed before sending so the printer reads the complete content.
-                voucherFile.Close()
-            End Try
+            End Using
 
             Dim printerRaw As New PrinterSettings()
             ' A new PrinterSettings names the system default printer.
