@@ -138,18 +138,6 @@ Partial Public Class StockSalesAnalysisForm
             Dim itmDs As New DataSet
             itmCmd.Fill(itmDs, "items")
             Dim eachGCode As String = String.Empty
-            Dim grpOpnQ As Double = 0
-            Dim grpOpnF As Double = 0
-            Dim grpOpnV As Double = 0
-            Dim grpReciptQ As Double = 0
-            Dim grpriciptF As Double = 0
-            Dim grpRecriptV As Double = 0
-            Dim grpIsuQ As Double = 0
-            Dim grpIssF As Double = 0
-            Dim grpIssV As Double = 0
-            Dim grpCloseQ As Double = 0
-            Dim grpCloseF As Double = 0
-            Dim grpCloseV As Double = 0
             Dim grpStart As New Dictionary(Of String, Double)
             For itmIndex As Integer = 0 To itmDs.Tables("items").Rows.Count - 1
                 Dim itr As DataRow = itmDs.Tables("items").Rows(itmIndex)
@@ -187,21 +175,6 @@ Partial Public Class StockSalesAnalysisForm
                             repDt.Rows(repDt.Rows.Count - 1).Item("clsF_" & myStore) = 0
                             repDt.Rows(repDt.Rows.Count - 1).Item("clsV_" & myStore) = GrpPart(storeWiseReport, grpStart, "clsV_" & myStore)
                         Next
-                        grpOpnQ = 0
-                        grpOpnF = 0
-                        grpOpnV = 0
-
-                        grpReciptQ = 0
-                        grpriciptF = 0
-                        grpRecriptV = 0
-
-                        grpIsuQ = 0
-                        grpIssF = 0
-                        grpIssV = 0
-
-                        grpCloseQ = 0
-                        grpCloseF = 0
-                        grpCloseV = 0
                     End If
                     '----------------------------------------------------------------------------------------
                     repDt.Rows.Add()
@@ -327,9 +300,6 @@ Partial Public Class StockSalesAnalysisForm
                     storeWiseReport.Item("opeV_" & myStore) = storeWiseReport.Item("opeV_" & myStore) + opening * Val(itr("rateA"))
                     opeQ += opening
                     opeV += opening * Val(itr("rateA"))
-
-                    grpOpnQ += opening
-                    grpOpnV += opening * Val(itr("rateA"))
                     '-------------------------------------------------------------
                     If dsR.Tables("dis").Rows.Count > 0 Then
                         Dim batch As String = String.Empty
@@ -373,9 +343,6 @@ Partial Public Class StockSalesAnalysisForm
                                         recQ += Val(rowN("qt")) + Val(rowN("fr"))
                                         recF += Val(rowN("fr"))
                                         recV += Val(rowN("amount"))
-                                        grpReciptQ += Val(rowN("qt")) + Val(rowN("fr"))
-                                        grpriciptF += Val(rowN("fr"))
-                                        grpRecriptV += Val(rowN("amount"))
                                     Else
                                         '----------------------------------------------------------------------------------
                                         repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) & String.Empty) + Val(rowN("qt")) + Val(rowN("fr"))
@@ -389,9 +356,6 @@ Partial Public Class StockSalesAnalysisForm
                                         isuQ += Val(rowN("qt")) + Val(rowN("fr"))
                                         isuF += Val(rowN("fr"))
                                         isuV += Val(rowN("amount"))
-                                        grpIsuQ += Val(rowN("qt")) + Val(rowN("fr"))
-                                        grpIssF += Val(rowN("fr"))
-                                        grpIssV += Val(rowN("amount"))
                                     End If
                                 Next
                             Else
@@ -409,9 +373,6 @@ Partial Public Class StockSalesAnalysisForm
                                     recQ += Val(rowT("qt")) + Val(rowT("fr"))
                                     recF += Val(rowT("fr"))
                                     recV += Val(rowT("amount"))
-                                    grpReciptQ += Val(rowT("qt")) + Val(rowT("fr"))
-                                    grpriciptF += Val(rowT("fr"))
-                                    grpRecriptV += Val(rowT("amount"))
                                 Else
                                     repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuQ_" & myStore) & String.Empty) + Val(rowT("qt")) + Val(rowT("fr"))
                                     repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) = Val(repDt.Rows(repDt.Rows.Count - 1).Item("isuF_" & myStore) & String.Empty) + Val(rowT("fr"))
@@ -424,9 +385,6 @@ Partial Public Class StockSalesAnalysisForm
                                     isuQ += Val(rowT("qt")) + Val(rowT("fr"))
                                     isuF += Val(rowT("fr"))
                                     isuV += Val(rowT("amount"))
-                                    grpIsuQ += Val(rowT("qt")) + Val(rowT("fr"))
-                                    grpIssF += Val(rowT("fr"))
-                                    grpIssV += Val(rowT("amount"))
                                 End If
 
                             End If
@@ -475,10 +433,6 @@ Partial Public Class StockSalesAnalysisForm
                     balQ += itemCloseQ
                     balF += 0
                     balV += itemCloseQ * itemClsRate
-
-                    grpCloseQ += itemCloseQ
-                    grpCloseF += 0
-                    grpCloseV += itemCloseQ * itemClsRate
                     '----------------------------------------------------------
                 Next
                 '------------------------------------------------------------------------------------------------------------------------------------------------------------
@@ -507,21 +461,6 @@ Partial Public Class StockSalesAnalysisForm
                 repDt.Rows(repDt.Rows.Count - 1).Item("clsV_" & myStore) = GrpPart(storeWiseReport, grpStart, "clsV_" & myStore)
             Next
 
-            grpOpnQ = 0
-            grpOpnF = 0
-            grpOpnV = 0
-
-            grpReciptQ = 0
-            grpriciptF = 0
-            grpRecriptV = 0
-
-            grpIsuQ = 0
-            grpIssF = 0
-            grpIssV = 0
-
-            grpCloseQ = 0
-            grpCloseF = 0
-            grpCloseV = 0
             '------------------------------------------------------------------------------------
             If txtGodwon.Text <> "ALL" AndAlso myStore <> "Z" Then
                 repDt.Columns.Add("opeQ_Z")
