@@ -251,7 +251,7 @@ Public Class NarrationForm
         Select Case Asc(e.KeyChar)
             ' Space is ignored only when loadFor is "selectgroup". -1 never equals a character
             ' code, so in every other case space is added to the search.
-            Case 38, 40, 34, 33, If(loadFor = "selectgroup", 32, -1), 42, 45, 43, 47
+            Case If(loadFor = "selectgroup", 32, -1), 42, 45, 43, 47
                 Exit Sub
             Case 13, 27
                 Exit Sub
@@ -260,9 +260,8 @@ Public Class NarrationForm
                 If ln > 0 Then
                     lblSearch.Text = Strings.Left(lblSearch.Text, ln - 1)
                 End If
-            ' These codes (apart from 13 and 27, already handled above) fall through without being
-            ' added to the search text.
-            Case 27, 13, 38, 40, 37, 39, 46, 33, 34, 18, 92, 91, 35, 36
+            ' Ctrl+R (18) falls through without being added to the search text.
+            Case 18
             Case Else
                 ' The search text is upper-cased before it is compared with the start of each
                 ' sname value.
@@ -279,7 +278,7 @@ Public Class NarrationForm
             End If
         Next
         Select Case Asc(e.KeyChar)
-            Case 27, 13, 38, 40, 37, 39, 46, 33, 34, 18, 92, 91, 35, 36
+            Case 27, 13, 18
             Case Else
                 X = Strings.Len(Trim(lblSearch.Text))
                 For i = 0 To DGV.Rows.Count - 1
