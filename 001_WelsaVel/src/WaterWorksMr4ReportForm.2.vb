@@ -136,8 +136,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
                 ElseIf row("type") & String.Empty = "CGO" Then
@@ -172,8 +172,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
 
@@ -204,19 +204,19 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
 
                 ElseIf row("type") & String.Empty = "GOV" Or row("type") & String.Empty = "SGM" Then
                     ' GO, like ff and MU, makes sure only the first code of its pair adds a row.
-                    ' The second code then relies on that row still being last.
+                    ' GO keeps that row's position, so the second code adds into the same row.
                     If GO = 0 Then
                         repDt.Rows.Add()
-                        GO = 1
+                        GO = repDt.Rows.Count
                     End If
-                    Dim r As DataRow = repDt.Rows(repDt.Rows.Count - 1)
+                    Dim r As DataRow = repDt.Rows(GO - 1)
                     r("categary") = "GOVT."
                     r("dcnt") = dsm.Compute("sum(dcnt)", "[type]='GOV' or [type]='SGM'")
                     r("tp") = "row"
@@ -241,8 +241,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
                 ElseIf row("type") & String.Empty = "COM" Then
@@ -272,8 +272,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
 
@@ -304,8 +304,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
                 ElseIf row("type") & String.Empty = "MPB" Or row("type") & String.Empty = "PSP" Then
@@ -338,8 +338,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
                 ElseIf row("type") & String.Empty = "CGM" Then
@@ -369,18 +369,17 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
                 Else
                     repDt.Rows.Add()
                     Dim r As DataRow = repDt.Rows(repDt.Rows.Count - 1)
                     r("categary") = "OTHERS"
-                    ' This filter matches only rows whose type is the empty string. Every OTHERS
-                    ' row gets that same count, whatever its own type, and a NULL type does not
-                    ' match it.
-                    r("dcnt") = dsm.Compute("sum(dcnt)", "[type]='' ")
+                    ' This filter matches only rows of this row's own type. A NULL type is read as
+                    ' the empty string, so it does not match a NULL type in dsm.
+                    r("dcnt") = dsm.Compute("sum(dcnt)", "[type]='" & (row("type") & String.Empty).Replace("'", "''") & "' ")
                     r("tp") = "row"
                     r("out") = row("out")
                     r("deposit") = row("deposit")
@@ -401,8 +400,8 @@ Partial Public Class WaterWorksMr4ReportForm
                     Else
                         r("waterchg") = Val(r("waterchg") & String.Empty) + row("amount")
                         r("fix") = Val(r("fix") & String.Empty) + row("fix")
-                        r("mrent") = Val(r("mrent") & String.Empty) + row("mrent")
-                        r("total") = Val(r("total") & String.Empty) + (row("mrent") + row("amount") + row("fix") + row("out"))
+                        r("mrent") = Val(r("mrent") & String.Empty) + Val(row("mrent") & String.Empty)
+                        r("total") = Val(r("total") & String.Empty) + (Val(row("mrent") & String.Empty) + row("amount") + row("fix") + row("out"))
                         r("rebet") = Val(r("rebet") & String.Empty) + row("frebet")
                     End If
                 End If
