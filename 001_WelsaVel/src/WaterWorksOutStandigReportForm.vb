@@ -247,7 +247,14 @@ Public Class WaterWorksOutStandigReportForm
         ' Not awaited. On the view and print paths the called method reaches no Await, so it
         ' finishes before the next line runs. On the Excel path it returns at its Await, and the
         ' lines below run while the export is still going.
-        Report_MonthWiseAsync(pp)
+        Report_MonthWiseAsync(pp).ContinueWith(Sub(t)
+                                                   If t.IsFaulted Then
+                                                       MsgBox(t.Exception.InnerException.ToString)
+                                                       pleasewaitform.Close()
+                                                       WaitShadow.Close()
+                                                       Me.Enabled = True
+                                                   End If
+                                               End Sub, TaskScheduler.FromCurrentSynchronizationContext())
 
         ' Overwritten with the export result once the awaited export completes.
         ExcelReturnStatus = False
@@ -604,8 +611,8 @@ Public Class WaterWorksOutStandigReportForm
                 myPrint = myPrint & Trim(Mid(dtr1.Item("lname"), 1, 17)) & Space(17 - Len(Trim(Mid(dtr1.Item("lname"), 1, 17)))) & " "
                 myPrint = myPrint & Trim(Mid(dtr1.Item("fname"), 1, 17)) & Space(17 - Len(Trim(Mid(dtr1.Item("fname"), 1, 17)))) & " "
                 myPrint = myPrint & Trim(Mid(dtr1.Item("add1"), 1, 15)) & Space(15 - Len(Trim(Mid(dtr1.Item("add1"), 1, 15)))) & " "
-                ' The amount is cut to its first seven characters, so 12345.67 prints as 12345.6.
-                myPrint = myPrint & Space(7 - Len(Trim(Mid(dtr1.Item("out"), 1, 7)))) & Trim(Mid(dtr1.Item("out"), 1, 7))
+                ' The amount is right-aligned in seven characters and printed in full when longer.
+                myPrint = myPrint & Space(Math.Max(0, 7 - Len(Trim(dtr1.Item("out"))))) & Trim(dtr1.Item("out"))
                 ' The "out" column holds text, so this relies on late-bound conversion back to
                 ' Double.
                 PageTotal = PageTotal + dtr1.Item("out")
@@ -629,9 +636,9 @@ Public Class WaterWorksOutStandigReportForm
                 dtr("field") = myPrint
                 SERIALNO = SERIALNO + 1
                 ' Right-aligned to column 78 with the amount padded to 9 characters. A total of
-                ' 1500 gives 56 spaces, then "Page Total : ", five spaces and 1500. An amount
-                ' longer than 9 characters makes Space throw.
-                myPrint = Space(78 - Len("Page Total : " & Space(9 - Len(Trim(PageTotal))) & Trim(PageTotal))) + "Page Total : " & Space(9 - Len(Trim(PageTotal))) & Trim(PageTotal)
+                ' 1500 gives 56 spaces, then "Page Total : ", five spaces and 1500. A longer
+                ' amount is printed in full without padding.
+                myPrint = Space(Math.Max(0, 78 - Len("Page Total : " & Space(Math.Max(0, 9 - Len(Trim(PageTotal)))) & Trim(PageTotal)))) + "Page Total : " & Space(Math.Max(0, 9 - Len(Trim(PageTotal)))) & Trim(PageTotal)
                 myViewMe.Rows.Add()
                 dtr = myViewMe.Rows(myViewMe.Rows.Count - 1)
                 dtr("sno") = SERIALNO
@@ -696,7 +703,7 @@ Public Class WaterWorksOutStandigReportForm
         dtr("field") = myPrint
         SERIALNO = SERIALNO + 1
         ' Uses the same right alignment as the page total, applied to the grand total in out.
-        myPrint = Space(78 - Len("Grand Total : " & Space(9 - Len(Trim(out))) & Trim(out))) + "Grand Total : " & Space(9 - Len(Trim(out))) & Trim(out)
+        myPrint = Space(Math.Max(0, 78 - Len("Grand Total : " & Space(Math.Max(0, 9 - Len(Trim(out)))) & Trim(out)))) + "Grand Total : " & Space(Math.Max(0, 9 - Len(Trim(out)))) & Trim(out)
         myViewMe.Rows.Add()
         dtr = myViewMe.Rows(myViewMe.Rows.Count - 1)
         dtr("sno") = SERIALNO
@@ -730,7 +737,7 @@ Public Class WaterWorksOutStandigReportForm
             ' here is every row.
             myProgressMaxCount.Report(repDt.Rows.Count)
 
-            Me.Cursor = Cursors.WaitCursor
+            Me.Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.WaitCursor))
             wb = app.Workbooks.Add
             ws = wb.ActiveSheet
 
@@ -832,7 +839,7 @@ Public Class WaterWorksOutStandigReportForm
             cCol = Nothing
             roww = Nothing
             rowwCount = Nothing
-            Me.Cursor = Cursors.Default
+            Me.Invoke(New MethodInvoker(Sub() Me.Cursor = Cursors.Default))
         End Try
         Return True
     End Function
@@ -1119,17 +1126,20 @@ Public Class WaterWorksOutStandigReportForm
         Dim dtrrr As DataRow
         cn.ConnectionString = connectionString
         cn.Open()
-        cm.Connection = cn
-        cm.CommandText = fName
-        ' This condition must stay in step with the one that writes "?" into the query. Otherwise
-        ' the placeholder is left unbound, or a parameter is added with no placeholder.
-        If txtOrder.Text = "TYPE" And txtOrderType.Text <> "ALL" And txtOrderType.Text <> "BLANK" Then
-            cm.Parameters.AddWithValue("?", txtOrderType.Text)
-        End If
-        rdr = New OleDbDataAdapter(cm)
-        ds = New DataSet
-        rdr.Fill(ds, "mdis")
-        cn.Close()
+        Try
+            cm.Connection = cn
+            cm.CommandText = fName
+            ' This condition must stay in step with the one that writes "?" into the query. Otherwise
+            ' the placeholder is left unbound, or a parameter is added with no placeholder.
+            If txtOrder.Text = "TYPE" And txtOrderType.Text <> "ALL" And txtOrderType.Text <> "BLANK" Then
+                cm.Parameters.AddWithValue("?", txtOrderType.Text)
+            End If
+            rdr = New OleDbDataAdapter(cm)
+            ds = New DataSet
+            rdr.Fill(ds, "mdis")
+        Finally
+            cn.Close()
+        End Try
 
         ' Every column is untyped and so holds strings. "tp" marks the rows that the print and
         ' export loops output.
