@@ -52,14 +52,17 @@ Public Class WaterWorksSubmitReceiptForm
         ' The work runs on the UI thread, so the form is disabled to block a second Submit, and
         ' the explicit Refresh calls are what redraw the progress bar.
         Me.Enabled = False
-        WaitShadow.Close()
-        WaitShadow.Show()
-        pleasewaitform.lblMsg1.Text = "Updating Amount"
-        WaitShadow.ShadoAlign(pleasewaitform)
-        recpt_Submit()
-        pleasewaitform.Close()
-        WaitShadow.Close()
-        Me.Enabled = True
+        Try
+            WaitShadow.Close()
+            WaitShadow.Show()
+            pleasewaitform.lblMsg1.Text = "Updating Amount"
+            WaitShadow.ShadoAlign(pleasewaitform)
+            recpt_Submit()
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+        End Try
         txtLastDate.Focus()
     End Sub
     Private Sub btnCancelReort_Click(sender As Object, e As EventArgs) Handles btnCancelReort.Click
@@ -76,9 +79,12 @@ Public Class WaterWorksSubmitReceiptForm
         pleasewaitform.pgBar.Visible = True
         pleasewaitform.Refresh()
 
+        Dim lastDate As DateTime = Convert.ToDateTime(txtLastDate.Text)
+
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim cm As New OleDbCommand
         cm = New OleDbCommand
@@ -119,8 +125,8 @@ Public Class WaterWorksSubmitReceiptForm
                 cm.Parameters.AddWithValue("@recpt", row1("entrySno"))
                 cm.Parameters.AddWithValue("@eDate", row1("e_date"))
                 ' The masked text includes the dashes and is parsed with the current culture. A
-                ' blank or partial date throws here, after the reset has already run.
-                cm.Parameters.AddWithValue("@lDate", Convert.ToDateTime(txtLastDate.Text))
+                ' blank or partial date throws before the reset runs.
+                cm.Parameters.AddWithValue("@lDate", lastDate)
                 cm.Parameters.AddWithValue("@id", row1("pcode"))
                 cm.ExecuteNonQuery()
                 total += row1("credit")
@@ -148,7 +154,7 @@ Public Class WaterWorksSubmitReceiptForm
                 ' If the bill was paid on or before the last date, nout = pamount - deposit; for
                 ' example, 500 - 300 = 200.
                 If row("deposit") > 0 Then
-                    If Convert.ToDateTime(row("edate")) <= Convert.ToDateTime(txtLastDate.Text) Then
+                    If Convert.ToDateTime(row("edate")) <= lastDate Then
                         cm = New OleDbCommand
                         cm.Connection = cn
                         cm.CommandText = "update waterbills set nout=pamount-deposit where id=? "
@@ -196,6 +202,8 @@ Public Class WaterWorksSubmitReceiptForm
             Next
         End If
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 End Class
