@@ -141,8 +141,16 @@ Public Class WavesAppSettingForm
         cmd.Parameters.AddWithValue("@h", myCompId)
 
         ' The record is saved before the upload, and a failed upload does not undo it.
-        cmd.ExecuteNonQuery()
-        cn.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Catch ex As Exception
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            MsgBox(ex.Message)
+            Exit Sub
+        Finally
+            cn.Close()
+        End Try
         pleasewaitform.lblMsg1.Text = "Uploading Image"
         pleasewaitform.lblMsg2.Text = "to Server"
         pleasewaitform.Refresh()
@@ -158,7 +166,7 @@ Public Class WavesAppSettingForm
                 myRequest.KeepAlive = True
                 myRequest.UseBinary = True
                 myRequest.Method = "STOR"
-                Dim fs As FileStream = File.OpenRead(MyPhotoReducedFolder & myImage)
+                Using fs As FileStream = File.OpenRead(MyPhotoReducedFolder & myImage)
 
 
                 ' An upper bound of Length - 1 gives Length bytes; a 40000-byte file fills indices
@@ -167,11 +175,13 @@ Public Class WavesAppSettingForm
                 fs.Read(buffer, 0, buffer.Length)
                 fs.Close()
 
-                Dim requestStream As Stream = myRequest.GetRequestStream()
+                Using requestStream As Stream = myRequest.GetRequestStream()
 
 
                 requestStream.Write(buffer, 0, buffer.Length)
                 requestStream.Close()
+                End Using
+                End Using
             End If
         Catch ex As Exception
 
