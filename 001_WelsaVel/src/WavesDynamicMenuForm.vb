@@ -87,50 +87,36 @@ Public Class WavesDynamicMenuForm
 
     Private Sub DGV_KeyDown(sender As Object, e As KeyEventArgs) Handles DGV.KeyDown
         Dim pressedKey As Integer = e.KeyCode
-        ' Letters A to N pick rows 0 to 13 by position in the grid, sub-entry rows included.
+        ' Letters A to N pick the top-level row whose sno shows that letter, if there is one.
         ' pressedKey becomes 13, the Enter key code, so the chosen row is then handled as Enter.
         If e.KeyCode = Keys.A Then
-            DGV.CurrentCell = DGV.Rows(0).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.A) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.B Then
-            DGV.CurrentCell = DGV.Rows(1).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.B) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.C Then
-            DGV.CurrentCell = DGV.Rows(2).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.C) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.D Then
-            DGV.CurrentCell = DGV.Rows(3).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.D) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.E Then
-            DGV.CurrentCell = DGV.Rows(4).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.E) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.F Then
-            DGV.CurrentCell = DGV.Rows(5).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.F) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.G Then
-            DGV.CurrentCell = DGV.Rows(6).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.G) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.H Then
-            DGV.CurrentCell = DGV.Rows(7).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.H) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.I Then
-            DGV.CurrentCell = DGV.Rows(8).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.I) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.J Then
-            DGV.CurrentCell = DGV.Rows(9).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.J) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.K Then
-            DGV.CurrentCell = DGV.Rows(10).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.K) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.L Then
-            DGV.CurrentCell = DGV.Rows(11).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.L) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.M Then
-            DGV.CurrentCell = DGV.Rows(12).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.M) Then pressedKey = 13
         ElseIf e.KeyCode = Keys.N Then
-            DGV.CurrentCell = DGV.Rows(13).Cells("mnu")
-            pressedKey = 13
+            If SelectLetterRow(Keys.N) Then pressedKey = 13
         End If
 
 
@@ -175,4 +161,14 @@ Public Class WavesDynamicMenuForm
 
         End If
     End Sub
+
+    Private Function SelectLetterRow(letter As Keys) As Boolean
+        For Each row As DataGridViewRow In DGV.Rows
+            If row.Cells("sno").Value IsNot Nothing AndAlso row.Cells("sno").Value.ToString = Chr(CInt(letter)).ToString Then
+                DGV.CurrentCell = row.Cells("mnu")
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 End Class
