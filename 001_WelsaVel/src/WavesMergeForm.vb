@@ -128,7 +128,7 @@ Public Class WavesMergeForm
         End If
     End Sub
     Private Sub txtTo_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtTo.KeyDown
-        If e.KeyCode = Keys.Enter And txtFrom.Text.Length > 0 Then
+        If e.KeyCode = Keys.Enter And txtTo.Text.Length > 0 Then
             btnMerge.Focus()
         ElseIf e.KeyCode = Keys.Escape Then
             Me.Close()
@@ -269,6 +269,7 @@ Public Class WavesMergeForm
         ' One connection serves every statement in the branch and is closed at the end.
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         If meLoadAs = "ledger" Then
             Dim cmd2 As OleDbCommand
             'dis
@@ -835,7 +836,9 @@ Public Class WavesMergeForm
                                         .Misc4 = ""})
 
         End If
+        Finally
         cn.Close()
+        End Try
         ' Shown after every call, whichever branch ran.
         MsgBox("Please Run UPDATION OF DATA" & vbCrLf & "For Error free working")
     End Sub
