@@ -661,7 +661,7 @@ Public Class WavesOnlineCustomersForm
                     txtStock.Text = DGV("stock", DGV.CurrentRow.Index).Value & String.Empty
                 End If
                 txtMsg.Text = DGV("mf1", DGV.CurrentRow.Index).Value & String.Empty
-                txtDash.Text = DGV("mf1", DGV.CurrentRow.Index).Value & String.Empty
+                txtDash.Text = DGV("mf2", DGV.CurrentRow.Index).Value & String.Empty
                 txtStock.Focus()
             Else
                 MsgBox("Please enter correct mobile number")
@@ -678,8 +678,8 @@ Public Class WavesOnlineCustomersForm
             btnSaveYes.Focus()
         ElseIf e.KeyCode = Keys.F4 Then
             DGV.Enabled = False
-            txtMsgO.Text = DGV("msg1", DGV.CurrentRow.Index).Value & String.Empty
-            txtDashO.Text = DGV("msg2", DGV.CurrentRow.Index).Value & String.Empty
+            txtMsgO.Text = DGV("mf1", DGV.CurrentRow.Index).Value & String.Empty
+            txtDashO.Text = DGV("mf2", DGV.CurrentRow.Index).Value & String.Empty
             shadow("msg")
             txtMsgO.Focus()
         End If
