@@ -38,12 +38,15 @@ Public Class WavesPhotoForm
         ' nothing.
         tmpFile = myOFD.FileName
         ' Image.FromFile keeps the source file locked while this preview image is alive.
-        pbFromFile.Image = Image.FromFile(myOFD.FileName)
+        Dim newImg As Image = Image.FromFile(myOFD.FileName)
+        If pbFromFile.Image IsNot Nothing Then pbFromFile.Image.Dispose()
+        pbFromFile.Image = newImg
       Else
         tmpFile = String.Empty
       End If
     Catch ex As Exception
-
+      tmpFile = String.Empty
+      MessageBox.Show(ex.Message)
     End Try
   End Sub
 
