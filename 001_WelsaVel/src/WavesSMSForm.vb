@@ -169,7 +169,7 @@ Public Class WavesSMSForm
                     ' The date is parsed with the current culture on every row. If it cannot be
                     ' parsed, that row shows the message and is not sent, and the loop goes on.
                     Dim mdate As Date = Convert.ToDateTime(MaskedTextBox1.Text)
-                    SmsSend(viewDGVMobile, viewDGVMessage, True, mdate.ToString, "")
+                    SmsSend(txtSenderId.Text, viewDGVMobile, viewDGVMessage, True, mdate.ToString)
                 Catch ex As Exception
                     MsgBox("Date time not valid, Please Check")
                 End Try
@@ -486,7 +486,7 @@ Public Class WavesSMSForm
                 If Mobile.Length > 0 Then
                     viewDGV.Rows.Add()
                     Dim vDGVRow As DataGridViewRow = viewDGV.Rows(viewDGV.Rows.Count - 1)
-                    vDGVRow.Cells("sno").Value = 1
+                    vDGVRow.Cells("sno").Value = 2
                     vDGVRow.Cells("Mobile").Value = Mobile
                     vDGVRow.Cells("Length").Value = Len(Trim(msg))
                     vDGVRow.Cells("msg").Value = msg
