@@ -166,7 +166,7 @@ Partial Module WavesSelfDoctor
                 command.Connection = cn
                 ' Rows with pdc = 'Y' are left out of the totals. Each group is one combination of
                 ' voucher, unid and remark.
-                command.CommandText = "select SUM(DEBIT)AS db,sum(credit)as cr,voucher,unid,remark from vouchers where (pdc IS NULL or pdc<>'Y') group by voucher,unid,remark ORDER by remark"
+                command.CommandText = "select SUM(DEBIT)AS db,sum(credit)as cr,voucher,unid,remark,max(e_date) as e_date from vouchers where (pdc IS NULL or pdc<>'Y') group by voucher,unid,remark ORDER by remark"
                 Dim da As New OleDb.OleDbDataAdapter(command)
                 ds = New DataSet
                 da.Fill(ds, "voucher")
@@ -194,7 +194,7 @@ Partial Module WavesSelfDoctor
             Loop
             Dim mfile As String = myfile
             If Not System.IO.File.Exists(mfile) Then
-                Dim sw As StreamWriter = System.IO.File.CreateText(mfile)
+                Using sw As StreamWriter = System.IO.File.CreateText(mfile)
                 For Each dr As DataRow In ds.Tables("voucher").Rows
                     If Math.Round(dr!db, 2) <> Math.Round(dr!cr, 2) Then
                         sw.WriteLine("Party Name :")
@@ -210,6 +210,7 @@ Partial Module WavesSelfDoctor
 
                 sw.Flush()
                 sw.Close()
+                End Using
             End If
             ' The file is created even when no group mismatches, but it is only opened when at
             ' least one entry was written.
@@ -294,7 +295,7 @@ a1:
                 ' The left join leaves a.voucher null for a bill with no matching voucher row.
                 ' Only bills with account = 'Y' and canc other than 'Y' are checked. Under SQL
                 ' comparison rules a null canc also fails canc<>'Y', so those bills are left out.
-                command.CommandText = "select v.date,v.vcn,v.type,v.final,v.cash,v.voucher as myvoucher,a.voucher from mdis v left join vouchers as a on (a.voucher=v.voucher AND (a.unid=v.unid or a.unid<>'' or a.unid is not null)) WHERE (v.Date>=? or v.Date<=?) and v.account='Y' AND v.canc<>'Y'  ORDER BY year(v.date),month(v.date),day(v.date),v.challan"
+                command.CommandText = "select v.date,v.vcn,v.type,v.final,v.cash,v.voucher as myvoucher,a.voucher from mdis v left join vouchers as a on (a.voucher=v.voucher AND (a.unid=v.unid or a.unid<>'' or a.unid is not null)) WHERE (v.Date>=? and v.Date<=?) and v.account='Y' AND v.canc<>'Y'  ORDER BY year(v.date),month(v.date),day(v.date),v.challan"
                 command.Parameters.AddWithValue("@fd", financialyearfrom)
                 command.Parameters.AddWithValue("@fd", financialyearto)
                 Dim da As New OleDb.OleDbDataAdapter(command)
@@ -435,7 +436,7 @@ a2:
                 command.Connection = cn
                 ' The join here matches on voucher alone, without unid. Only type 'L' rows are
                 ' read, so the entry type line prints blank for all of them.
-                command.CommandText = "select v.date,v.vcn,v.type,v.final,v.cash,a.voucher from mdis v left join vouchers as a on a.voucher=v.voucher WHERE (v.Date>=? or v.Date<=?) and v.type='L' AND v.canc<>'Y'  ORDER BY year(v.date),month(v.date),day(v.date),v.challan"
+                command.CommandText = "select v.date,v.vcn,v.type,v.final,v.cash,a.voucher from mdis v left join vouchers as a on a.voucher=v.voucher WHERE (v.Date>=? and v.Date<=?) and v.type='L' AND v.canc<>'Y'  ORDER BY year(v.date),month(v.date),day(v.date),v.challan"
                 command.Parameters.AddWithValue("@fd", financialyearfrom)
                 command.Parameters.AddWithValue("@fd", financialyearto)
                 Dim da As New OleDb.OleDbDataAdapter(command)
