@@ -46,8 +46,8 @@ Partial Module WavesSelfDoctor
     End Sub
 
     Sub Delete_DuplicateBatch()
+        Dim CN As New OleDbConnection
         Try
-            Dim CN As New OleDbConnection
             Dim CMD As OleDbCommand
             CN.ConnectionString = connectionString
             CN.Open()
@@ -103,6 +103,7 @@ Partial Module WavesSelfDoctor
             CN.Close()
 
         Catch EX As Exception
+            CN.Close()
             MsgBox("Error found when deleting duplicate batch")
         End Try
     End Sub
