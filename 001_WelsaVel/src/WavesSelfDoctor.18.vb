@@ -5,6 +5,7 @@ Partial Module WavesSelfDoctor
     ''' default answers into slipno fields. It opens its own connection from connectionString.
     ''' </summary>
     Sub update_newSetups_atDataUpdateOnly()
+        Dim mConnection As OleDbConnection = Nothing
 
         Try
 
@@ -43,7 +44,7 @@ Partial Module WavesSelfDoctor
             IndexUpdateForm.Refresh()
 
 
-            Dim mConnection As OleDbConnection = New OleDbConnection
+            mConnection = New OleDbConnection
             mConnection.ConnectionString = connectionString
             mConnection.Open()
 
@@ -439,6 +440,8 @@ Partial Module WavesSelfDoctor
             ' Any failure stops the remaining entries. Each command runs on its own with no
             ' transaction, so writes already made stay in the database.
             MsgBox(ex.ToString)
+        Finally
+            If mConnection IsNot Nothing Then mConnection.Dispose()
         End Try
     End Sub
 
