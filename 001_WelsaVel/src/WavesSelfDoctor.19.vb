@@ -18,6 +18,7 @@ Partial Module WavesSelfDoctor
 
         Dim cmd2 As OleDbCommand
         Dim ds_setups As DataSet
+        Dim connection As New OleDb.OleDbConnection
 
         Try
             NewUserPoewerModule.powers_Rearange()
@@ -51,7 +52,6 @@ Partial Module WavesSelfDoctor
             Dim tmpConStr As String = CompanyModule.connectionStringLogin
 
 
-            Dim connection As New OleDb.OleDbConnection
             connection.ConnectionString = tmpConStr
 
 
@@ -86,35 +86,28 @@ Partial Module WavesSelfDoctor
 
             For i = 1 To 218
 
-                ' powers is reloaded only when the previous item left foundSetup False. After an
-                ' item that found its row, ds3 still holds the strings read before that item's
-                ' writes, and this item builds its strings from them.
-                If (foundSetup = False) Then
+                ' powers is reloaded for every item, so this item builds its strings from the
+                ' values written by the items before it.
+                sqlPowers = "select * from powers"
 
+                Dim da_powers As New OleDbDataAdapter(sqlPowers, connection)
 
-                    sqlPowers = "select * from powers"
+                ds3 = New DataSet
 
-                    Dim da2 As New OleDbDataAdapter(sqlPowers, connection)
+                connection.Open()
+                da_powers.Fill(ds3, "power")
 
-                    ds3 = New DataSet
-
-                    connection.Open()
-                    da2.Fill(ds3, "power")
-
-                    connection.Close()
-
-
-                End If
+                connection.Close()
 
 
                 ' Only row counts are compared, against the login snapshot taken before the loop.
-                ' When powers has fewer rows, the insert copies every login id. powers is then
-                ' reloaded so the default writes below reach the new rows.
+                ' When powers has fewer rows, the insert adds each login id that has no powers row.
+                ' powers is then reloaded so the default writes below reach the new rows.
                 If ds3.Tables("power").Rows.Count < dsUsers.Tables("login").Rows.Count Then
                     Dim cmd2_p As New OleDbCommand
 
                     cmd2_p.Connection = connection
-                    cmd2_p.CommandText = "insert into powers(userid) select id from login"
+                    cmd2_p.CommandText = "insert into powers(userid) select id from login where not exists (select 1 from powers where powers.userid = login.id)"
                     connection.Open()
                     cmd2_p.ExecuteNonQuery()
                     connection.Close()
@@ -212,9 +205,9 @@ Partial Module WavesSelfDoctor
                 ' at the start, the loop body never runs and foundSetup stays False. That is the
                 ' only path to the insert after the loop.
                 For ii = i To ds_setups.Tables("setups").Rows.Count
-                    ' Reached only after a row set foundSetup without leaving the loop, which only
-                    ' the misc1-only branch does. powers is reloaded so the next row's writes
-                    ' start from the current strings.
+                    ' Reached only after a row set foundSetup without leaving the loop. Every
+                    ' branch that sets foundSetup leaves the loop, so this is not expected. powers
+                    ' is reloaded so the next row's writes start from the current strings.
                     If foundSetup = True Then
 
 
@@ -247,8 +240,8 @@ Partial Module WavesSelfDoctor
 
                                             ' When only misc1 differs, this branch rewrites the
                                             ' setups row without touching any permission string.
-                                            ' It also does not leave the loop, so the next row is
-                                            ' examined as well.
+                                            ' It then leaves the loop, so no other row is
+                                            ' examined.
                                             If Trim(dr2.Item("misc1").ToString) = Trim(pwd_PowerFor(i)) Then
 
 
@@ -286,6 +279,7 @@ Partial Module WavesSelfDoctor
                                                 connection.Open()
                                                 cmd_update_in_setups1.ExecuteNonQuery()
                                                 connection.Close()
+                                                Exit For
 
                                             End If
 
@@ -651,6 +645,8 @@ next_file:
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            connection.Dispose()
         End Try
 
     End Sub
