@@ -185,7 +185,7 @@ Partial Module WavesSelfDoctor
                         cmd3.Parameters.AddWithValue("@misc", "DEFAULT")
                         cmd3.Parameters.AddWithValue("@misc1", "DEFAULT,SELECT")
                         cmd3.Parameters.AddWithValue("@misc2", setup_Defaultans(ik))
-                        cmd3.Parameters.AddWithValue("@oldsno", Val(setup_serial(ik) & ""))
+                        cmd3.Parameters.AddWithValue("@oldsno", Val(dr("sno") & ""))
                         co.Open()
                         cmd3.ExecuteNonQuery()
                         co.Close()
@@ -369,7 +369,7 @@ Partial Module WavesSelfDoctor
                         cmd3.Parameters.AddWithValue("@misc", "DEFAULT")
                         cmd3.Parameters.AddWithValue("@misc1", "DEFAULT,SELECT")
                         cmd3.Parameters.AddWithValue("@misc2", setup_Defaultans(i))
-                        cmd3.Parameters.AddWithValue("@oldsno", Val(setup_serial(i) & ""))
+                        cmd3.Parameters.AddWithValue("@oldsno", Val(dr("sno") & ""))
                         cmd3.ExecuteNonQuery()
                         Exit For
                     End If
