@@ -85,7 +85,7 @@ Partial Module WavesSelfDoctor
         cn.Close()
     End Sub
     ''' <summary>
-    ''' Fills defaults into ledgername, acgroup, classes, students and customer. There is no Try, so
+    ''' Fills defaults into ledgername, acgroup, classes, students and customer. There is no Catch, so
     ''' the first failing statement ends the routine. Each earlier statement has already taken
     ''' effect, since no transaction is used.
     ''' </summary>
@@ -101,6 +101,7 @@ Partial Module WavesSelfDoctor
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         str = "UPDATE ledgername SET MR='' where mr is null"
         Dim cmd As OleDbCommand = New OleDbCommand(str, cn)
@@ -223,7 +224,7 @@ Partial Module WavesSelfDoctor
         str = "UPDATE Ledgername SET sendsms='YES' where sendsms IS NULL or sendsms='' "
         cmd = New OleDbCommand(str, cn)
         cmd.ExecuteNonQuery()
-        str = "UPDATE Ledgername SET gsttype='REGISTERED' where gsttype IS NULL and (gstno<>'' or gstno is not null) "
+        str = "UPDATE Ledgername SET gsttype='REGISTERED' where gsttype IS NULL and (gstno<>'' and gstno is not null) "
         cmd = New OleDbCommand(str, cn)
         cmd.ExecuteNonQuery()
         ' Runs after the REGISTERED pass, so it only sees rows that pass left with gsttype still
@@ -235,7 +236,9 @@ Partial Module WavesSelfDoctor
         str = "UPDATE customer SET syncs='N' where syncs IS NULL"
         cmd = New OleDbCommand(str, cn)
         cmd.ExecuteNonQuery()
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Fills defaults and derived values into mdis. Statements run one at a time without a
@@ -255,8 +258,9 @@ Partial Module WavesSelfDoctor
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
-        ' This runs outside the Try, so a failure here propagates to the caller without the
+        ' This runs outside the inner Try, so a failure here propagates to the caller without the
         ' message box.
         str = "UPDATE mdis SET amountt=0 where amountt<0"
         Dim cmd As OleDbCommand = New OleDbCommand(str, cn)
@@ -546,6 +550,8 @@ Partial Module WavesSelfDoctor
         Catch ex As Exception
             MsgBox("Some issue while Updating Master Invoices")
         End Try
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 End Module
