@@ -23,7 +23,7 @@ Partial Module WavesSelfDoctor
         IndexUpdateForm.ProgressBar1.Value = 0
         IndexUpdateForm.Refresh()
 
-        Dim cn As New OleDbConnection
+        Using cn As New OleDbConnection
         cn.ConnectionString = CompanyModule.connectionstring
         cn.Open()
 
@@ -132,11 +132,11 @@ Partial Module WavesSelfDoctor
 
         If Module1.DataFrom = "server" Then
             ' The server form changes only rows that have a matching mdis voucher and a different
-            ' mtype, treating null as ''. The desktop LEFT JOIN form sets mtype on every dis row.
-            ' Rows with no matching mdis voucher get null there.
+            ' mtype, treating null as ''. The desktop INNER JOIN form sets mtype on every dis row
+            ' that has a matching mdis voucher. Other rows keep their mtype.
             str = "UPDATE d SET d.mtype = p.[type] FROM dis AS d INNER JOIN mdis AS p ON p.voucher = d.voucher WHERE ISNULL(d.mtype, '') <> ISNULL(p.[type], '')"
         Else
-            str = "UPDATE dis as d LEFT JOIN mdis as p ON p.voucher=d.voucher SET d.mtype=p.[type]"
+            str = "UPDATE dis as d INNER JOIN mdis as p ON p.voucher=d.voucher SET d.mtype=p.[type]"
         End If
         cmd = New OleDbCommand(str, cn)
         cmd.ExecuteNonQuery()
@@ -145,6 +145,7 @@ Partial Module WavesSelfDoctor
         IndexUpdateForm.lblCentre.Text = "100 %"
 
         cn.Close()
+        End Using
     End Sub
 
     ''' <summary>
@@ -161,7 +162,7 @@ Partial Module WavesSelfDoctor
         IndexUpdateForm.ProgressBar1.Value = 0
         IndexUpdateForm.Refresh()
 
-        Dim cn As New OleDbConnection
+        Using cn As New OleDbConnection
         cn.ConnectionString = CompanyModule.connectionstring
         cn.Open()
 
@@ -418,6 +419,7 @@ Partial Module WavesSelfDoctor
         cmd.ExecuteNonQuery()
 
         cn.Close()
+        End Using
     End Sub
 
 End Module
