@@ -20,6 +20,7 @@ Module WavesSelfDoctor
         cn = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         sql = "UPDATE probat SET mini='0' where mini is null"
         cmd = New OleDbCommand(sql, cn)
         cmd.ExecuteNonQuery()
@@ -160,7 +161,9 @@ Module WavesSelfDoctor
         sql = "UPDATE probat SET online='Yes' where online IS NULL "
         cmd = New OleDbCommand(sql, cn)
         cmd.ExecuteNonQuery()
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Public Sub update_ErrorsInItemsGroups()
@@ -177,6 +180,7 @@ Module WavesSelfDoctor
         cn = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         ' Group rows get default flags only where they are NULL, so values already set are kept.
         sql = "UPDATE SUPPORTALL SET [TYPE]='Y' where sgcode='GROUP' and type IS NULL"
         cmd = New OleDbCommand(sql, cn)
@@ -232,7 +236,9 @@ Module WavesSelfDoctor
         Next
 
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
     Public Sub update_ErrorsInSlipno()
         IndexUpdateForm.Show()
@@ -272,6 +278,7 @@ Module WavesSelfDoctor
         cn = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         sql = "UPDATE vouchers SET vchno='' where vchno IS NULL"
         cmd = New OleDbCommand(sql, cn)
         cmd.ExecuteNonQuery()
@@ -317,7 +324,9 @@ Module WavesSelfDoctor
         sql = "UPDATE vouchers SET ccode='' where ccode IS NULL"
         cmd = New OleDbCommand(sql, cn)
         cmd.ExecuteNonQuery()
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Public Sub update_ErrorsInMLID()
@@ -452,8 +461,9 @@ Module WavesSelfDoctor
         IndexUpdateForm.Refresh()
         ' No transaction is used, so updates made before an exception stay in the database. The
         ' exception is swallowed and the pass just stops.
+        Dim cn As OleDbConnection = Nothing
         Try
-            Dim cn As New OleDbConnection(connectionString)
+            cn = New OleDbConnection(connectionString)
             cn.Open()
             Dim cmd As New OleDbCommand
             cmd.Connection = cn
@@ -516,6 +526,8 @@ Module WavesSelfDoctor
             cn.Close()
         Catch ex As Exception
 
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Sub
 End Module
