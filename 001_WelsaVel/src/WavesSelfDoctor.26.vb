@@ -179,8 +179,9 @@ Partial Module WavesSelfDoctor
         End Try
 
 
-        ' Unlike the other create routines, this CREATE has no Try, so a failure here reaches the
-        ' caller and the connection is left open.
+        ' Unlike the other create routines, this CREATE has no Catch, so a failure here reaches the
+        ' caller after the connection is closed.
+        Try
         sqlquery = New OleDbCommand()
         sqlquery.Connection = conn
         sqlquery.CommandText = "CREATE TABLE myFiles(id " & autoDataType & "" &
@@ -189,8 +190,9 @@ Partial Module WavesSelfDoctor
             ",msg " & textDataType & "" &
             ",pcname " & textDataType & ")"
         sqlquery.ExecuteNonQuery()
-
+        Finally
         conn.Close()
+        End Try
     End Sub
 
     Public Sub CreateTable_VehicleDetails()
