@@ -62,7 +62,7 @@ Partial Module WavesSelfDoctor
             cmd.Parameters.AddWithValue("@cedt", EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
             cmd.Parameters.AddWithValue("@cmby", EncryptDecrypt.EncryptData(""))
             cmd.Parameters.AddWithValue("@cmdt", EncryptDecrypt.EncryptData(""))
-            cmd.Parameters.AddWithValue("@edt", Format(Now, "dd-MM-yyyy HH:mm:ss"))
+            If DataFrom = "server" Then cmd.Parameters.AddWithValue("@edt", Now) Else cmd.Parameters.AddWithValue("@edt", Format(Now, "dd-MM-yyyy HH:mm:ss"))
             cmd.ExecuteNonQuery()
         End If
 
