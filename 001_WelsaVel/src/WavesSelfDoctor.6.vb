@@ -24,6 +24,7 @@ Partial Module WavesSelfDoctor
             Dim acctrl As New appLoginSer.appLoginSer1
             acctrl.Update_AcGroupsBalanceMethod(q1)
         Else
+            Dim cn As New OleDbConnection
             Try
                 sums = 0 : optype = String.Empty : balance = 0 : baltype = String.Empty : sql = String.Empty
                 If pgbar = True Then
@@ -34,7 +35,6 @@ Partial Module WavesSelfDoctor
                     IndexUpdateForm.ProgressBar1.Value = 0
                     IndexUpdateForm.Refresh()
                 End If
-                Dim cn As New OleDbConnection
                 cn.ConnectionString = connectionString
                 ' Every group is zeroed first, so a group with no ledger rows ends with zero
                 ' totals.
@@ -230,6 +230,8 @@ Partial Module WavesSelfDoctor
                 ' Updates that already ran are not rolled back, so a failure part-way leaves some
                 ' groups recalculated and others zeroed.
                 MsgBox(ex.ToString)
+            Finally
+                cn.Close()
             End Try
         End If
     End Sub
