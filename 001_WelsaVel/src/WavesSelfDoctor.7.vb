@@ -122,9 +122,9 @@ Partial Module WavesSelfDoctor
                                 " group by code,sph,cyl,axis,addd,flag,godwon order by CODE,sph,cyl,axis,addd"
 
                     ElseIf comptype = "TIMBER MERCHANT" Then
-                        str = "select sum(qty) as qty,sum(free) as free,sum(lnQty) as lnQty,sum(pcsQty) as pcsQty,code,wtQty,htQty,flag from dis where mfritem<>'DELETE' and mfritem<>'CANCEL' and flg<>'V' and flg<>'X' and flg<>'J' " &
+                        str = "select sum(qty) as qty,sum(free) as free,sum(lnQty) as lnQty,sum(pcsQty) as pcsQty,code,wtQty,htQty,flag,godwon from dis where mfritem<>'DELETE' and mfritem<>'CANCEL' and flg<>'V' and flg<>'X' and flg<>'J' " &
                             If(icode > 0, " and code=" & icode, If(icodeList.Length > 0, " and code in(" & icodeList & ")", "")) &
-                                " group by code,wtQty,htQty,flag order by CODE"
+                                " group by code,wtQty,htQty,flag,godwon order by CODE"
                     Else 'store wise balance
                         ' When stock is MRP-wise, mrp is part of both the select and the group. A
                         ' batch with two mrp values therefore yields two rows, each later matched
@@ -614,7 +614,8 @@ Partial Module WavesSelfDoctor
                     ' The kiln figures are added to probat before the balance is recomputed below,
                     ' so they reach balance.
                     If comptype = "BRICKS" Then
-                        sql = "select * from bricksdetail"
+                        sql = "select * from bricksdetail" &
+                            If(icode > 0, " where itemcode=" & icode, If(icodeList.Length > 0, " where itemcode in(" & icodeList & ")", ""))
                         Dim daBricks As New OleDbDataAdapter(sql, cnn)
                         Dim dsBricks As New DataSet
                         ' Fill opens the closed connection itself and closes it again afterwards.
@@ -836,7 +837,7 @@ Partial Module WavesSelfDoctor
                             str3 = "STF_" & dr.Item("godwon")
                             cmd = New OleDbCommand
                             cmd.Connection = cnn
-                            cmd.CommandText = "UPDATE items SET " & str2 & "=" & str2 & "-?, " & str3 & "=" & str3 & "-?,o_y=o_y+?,o_a=o_a+?,fo_a=fo_a+?,IlnQty=IlnQty-?,IpcsQty=IpcsQty-? where code=" & dr.Item("code")
+                            cmd.CommandText = "UPDATE items SET " & str2 & "=" & str2 & "-?, " & str3 & "=" & str3 & "-?,o_y=o_y+?,o_a=o_a+?,fo_a=fo_a+?,IlnQty=IlnQty+?,IpcsQty=IpcsQty+? where code=" & dr.Item("code")
 
                             ' Positional order: store qty, store free, o_y, o_a, fo_a, then the
                             ' line and piece values.
@@ -853,7 +854,7 @@ Partial Module WavesSelfDoctor
                             str3 = "STF_" & dr.Item("godwon")
                             cmd = New OleDbCommand
                             cmd.Connection = cnn
-                            cmd.CommandText = "UPDATE items SET " & str2 & "=" & str2 & "+?, " & str3 & "=" & str3 & "+?,B_y=B_y+?,B_a=B_a+?,fB_a=fB_a+?,RlnQty=RlnQty-?,RpcsQty=RpcsQty-? where code=" & dr.Item("code")
+                            cmd.CommandText = "UPDATE items SET " & str2 & "=" & str2 & "+?, " & str3 & "=" & str3 & "+?,B_y=B_y+?,B_a=B_a+?,fB_a=fB_a+?,RlnQty=RlnQty+?,RpcsQty=RpcsQty+? where code=" & dr.Item("code")
 
                             cmd.Parameters.AddWithValue("@STQ_q", dr.Item("qty") + dr.Item("free"))
                             cmd.Parameters.AddWithValue("@STF_f", dr.Item("free"))
@@ -987,10 +988,11 @@ Partial Module WavesSelfDoctor
                     Next
                     cnn.Close()
 
-                    ' Reads every probat row, not only the chosen codes, and adds its b_y and b_a
-                    ' to that row's item.
+                    ' Reads the probat rows of the chosen codes (all rows when none is chosen) and
+                    ' adds each row's b_y and b_a to its item.
                     If comptype = "BRICKS" Then
-                        sql = "select * from probat"
+                        sql = "select * from probat" &
+                            If(icode > 0, " where code=" & icode, If(icodeList.Length > 0, " where code in(" & icodeList & ")", ""))
                         Dim daBatch As New OleDbDataAdapter(sql, cnn)
                         Dim dsBatch As New DataSet
                         cnn.Open()
@@ -1047,6 +1049,7 @@ Partial Module WavesSelfDoctor
         Catch ex As Exception
             ' descp is shown first, then the exception. No transaction is used, so statements that
             ' already ran stay in place; running the procedure again starts over from the resets.
+            cnn.Close()
             MsgBox(descp)
             MsgBox(ex.ToString)
         End Try
