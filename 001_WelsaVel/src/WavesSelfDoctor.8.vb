@@ -155,7 +155,7 @@ Partial Module WavesSelfDoctor
             cmd.ExecuteNonQuery()
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
         m.Close()
 
