@@ -279,7 +279,9 @@ Partial Module WavesSelfDoctor
                         cmd.CommandText = cmd.CommandText & " from items i join(SELECT code,SUM(OPENING)as opening,sum(freeope)as freeope,sum(balance)as balance,sum(freebal)as freebal,SUM(O_Y)AS O_Y,SUM(O_A)AS O_A,SUM(FO_A)AS FO_A,SUM(B_Y)AS B_Y,SUM(B_A)AS B_A,SUM(FB_A)AS FB_A, sum(BlnQty)as BlnQty,sum(OlnQty)as OlnQty,sum(RlnQty) as RlnQty,sum(IlnQty)as IlnQty,sum(BpcsQty)as BpcsQty,sum(OpcsQty)as OpcsQty,sum(RpcsQty) as RpcsQty,sum(IpcsQty)as IpcsQty,"
                         cmd.CommandText = cmd.CommandText & " sum(" & trqty1 & ") as " & trqty1 & ", sum(" & trqty2 & ") as " & trqty2 & ", sum(" & ColName1 & ") as " & ColName1 & ", sum(" & ColName2 & ")as " & ColName2 & " "
                         cmd.CommandText = cmd.CommandText & " from probat group by code) as b on b.code=i.code "
-                        If icodeList.Length > 0 Then
+                        If icode > 0 Then
+                            cmd.CommandText = cmd.CommandText & " where i.code=" & icode & ""
+                        ElseIf icodeList.Length > 0 Then
                             cmd.CommandText = cmd.CommandText & " where i.code in(" & icodeList & ")"
                         End If
 
@@ -458,6 +460,11 @@ Partial Module WavesSelfDoctor
 
 
                         Dim stockqry As String = "select * from bricksdetail"
+                        If icode > 0 Then
+                            stockqry = stockqry & " where itemcode=" & icode & ""
+                        ElseIf icodeList.Length > 0 Then
+                            stockqry = stockqry & " where itemcode in(" & icodeList & ")"
+                        End If
                         Dim da2 As New OleDbDataAdapter(stockqry, cn1)
                         Dim ds As New DataSet
                         da2.Fill(ds, "Table_bricksdetail")
@@ -544,7 +551,9 @@ Partial Module WavesSelfDoctor
                     cmd.CommandText = " update i set opening=b.opening,freeope=b.freeope,balance=b.balance,freebal=b.freebal,o_y=b.O_Y,o_a=b.O_A,fo_a=b.FO_A,b_y=b.B_Y,b_a=b.B_A,fb_a=b.FB_A,"
                     cmd.CommandText = cmd.CommandText & " blnQty=b.BlnQty,OlnQty=b.OlnQty,RlnQty=b.RlnQty,IlnQty=b.IlnQty,BpcsQty=b.BpcsQty,OpcsQty=b.OpcsQty,RpcsQty=b.RpcsQty,IpcsQty=b.IpcsQty,stq_y=b.stq_y,stf_y=b.stf_y "
                     cmd.CommandText = cmd.CommandText & " from items i join(SELECT code,SUM(OPENING)as opening,sum(freeope)as freeope,sum(balance)as balance,sum(freebal)as freebal,SUM(O_Y)AS O_Y,SUM(O_A)AS O_A,SUM(FO_A)AS FO_A,SUM(B_Y)AS B_Y,SUM(B_A)AS B_A,SUM(FB_A)AS FB_A, sum(BlnQty)as BlnQty,sum(OlnQty)as OlnQty,sum(RlnQty) as RlnQty,sum(IlnQty)as IlnQty,sum(BpcsQty)as BpcsQty,sum(OpcsQty)as OpcsQty,sum(RpcsQty) as RpcsQty,sum(IpcsQty)as IpcsQty,sum(stq_y)as stq_y,sum(stf_y)as stf_y from probat group by code) as b on b.code=i.code "
-                    If icodeList.Length > 0 Then
+                    If icode > 0 Then
+                        cmd.CommandText = cmd.CommandText & " where i.code=" & icode & ""
+                    ElseIf icodeList.Length > 0 Then
                         cmd.CommandText = cmd.CommandText & " where i.code in(" & icodeList & ")"
                     End If
                     cmd.ExecuteNonQuery()
@@ -706,15 +715,20 @@ Partial Module WavesSelfDoctor
                 End If
                 cmd.ExecuteNonQuery()
 
-                ' probat is not recalculated in this path. The stored b_y and b_a of every batch
-                ' row are added to its item as they stand, on top of the dis receipts summed
-                ' above.
+                ' probat is not recalculated in this path. The stored b_y and b_a of each batch
+                ' row of the chosen codes are added to its item as they stand, on top of the dis
+                ' receipts summed above.
                 If comptype = "BRICKS" Then
 
 
                     Dim updtstock As OleDbCommand
 
                     Dim stockqry As String = "select * from probat"
+                    If icode > 0 Then
+                        stockqry = stockqry & " where code=" & icode & ""
+                    ElseIf icodeList.Length > 0 Then
+                        stockqry = stockqry & " where code in(" & icodeList & ")"
+                    End If
                     Dim da As New OleDbDataAdapter(stockqry, cn1)
                     Dim ds2 As New DataSet
                     da.Fill(ds2, "batch")
