@@ -376,7 +376,8 @@ Partial Public Class WavesSyncForm
 
                             Dim serializer As New JavaScriptSerializer With {.MaxJsonLength = Int32.MaxValue}
                             Dim clss = New With {.SerIp = SP, .SerDb = SDB, .SerUs = SUI, .SerPsw = SUP, .TableName = "l" & CuInfo.licNo & "_" & compid & "_items", .ItemClass = codelist}
-                            If serlog.UploadData_ItemInsert(serializer.Serialize(clss)) AndAlso Setting.Askbatch = "Y" And Setting.BatchSyncsToServer = "Y" Then
+                            Dim itemsUploaded As Boolean = serlog.UploadData_ItemInsert(serializer.Serialize(clss))
+                            If itemsUploaded AndAlso Setting.Askbatch = "Y" And Setting.BatchSyncsToServer = "Y" Then
                                 serializer = New JavaScriptSerializer With {.MaxJsonLength = Int32.MaxValue}
                                 Dim clssb = New With {.SerIp = SP, .SerDb = SDB, .SerUs = SUI, .SerPsw = SUP, .TableName = "l" & CuInfo.licNo & "_" & compid & "_probat", .BatchClass = batchlist}
                                 If serlog.UploadData_BatchInsert(serializer.Serialize(clssb)) Then
@@ -384,7 +385,7 @@ Partial Public Class WavesSyncForm
                                         codes.Append("," & it.Code)
                                     Next
                                 End If
-                            Else
+                            ElseIf itemsUploaded Then
                                 For Each it As ItemClass In codelist
                                     codes.Append("," & it.Code)
                                 Next
@@ -408,7 +409,8 @@ Partial Public Class WavesSyncForm
                     If codelist.Count > 0 Then
                         Dim serializer As New JavaScriptSerializer With {.MaxJsonLength = Int32.MaxValue}
                         Dim clss = New With {.SerIp = SP, .SerDb = SDB, .SerUs = SUI, .SerPsw = SUP, .TableName = "l" & CuInfo.licNo & "_" & compid & "_items", .ItemClass = codelist}
-                        If serlog.UploadData_ItemInsert(serializer.Serialize(clss)) AndAlso Setting.Askbatch = "Y" And Setting.BatchSyncsToServer = "Y" Then
+                        Dim itemsUploaded As Boolean = serlog.UploadData_ItemInsert(serializer.Serialize(clss))
+                        If itemsUploaded AndAlso Setting.Askbatch = "Y" And Setting.BatchSyncsToServer = "Y" Then
                             serializer = New JavaScriptSerializer With {.MaxJsonLength = Int32.MaxValue}
                             Dim clssb = New With {.SerIp = SP, .SerDb = SDB, .SerUs = SUI, .SerPsw = SUP, .TableName = "l" & CuInfo.licNo & "_" & compid & "_probat", .BatchClass = batchlist}
                             If serlog.UploadData_BatchInsert(serializer.Serialize(clssb)) Then
@@ -416,7 +418,7 @@ Partial Public Class WavesSyncForm
                                     codes.Append("," & it.Code)
                                 Next
                             End If
-                        Else
+                        ElseIf itemsUploaded Then
                             For Each it As ItemClass In codelist
                                 codes.Append("," & it.Code)
                             Next
