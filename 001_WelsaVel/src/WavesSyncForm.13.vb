@@ -107,6 +107,7 @@ Partial Public Class WavesSyncForm
                 pkflg = False
                 If Trim(row("syncs") & String.Empty).Length = 0 OrElse Trim(row("syncs") & String.Empty) = "N" OrElse (Trim(row("syncs") & String.Empty) = "Y" And EntColCheck = True) Then
                     '##Delete Upload
+                    Dim mstOk As Boolean = False
                     Try
                         Dim upVoucher As New transactionmodule.MdisTransactionClass
                         With upVoucher
@@ -134,7 +135,7 @@ Partial Public Class WavesSyncForm
                             .Taxes.Cgstt = Val(row("cgstt") & String.Empty)
                             .Discount.Itemdis = Val(row("itemdis") & String.Empty)
                             .Discount.Addis = Val(row("addis") & String.Empty)
-                            .Discount.Bddis = Val(row("bddis"))
+                            .Discount.Bddis = Val(row("bddis") & String.Empty)
                             .Discount.Addisamo = Val(row("addisamo") & String.Empty)
                             .Discount.Bddisamo = Val(row("bddisamo") & String.Empty)
                             .Discount.Discount = Val(row("discount") & String.Empty)
@@ -269,6 +270,7 @@ Partial Public Class WavesSyncForm
 
                         End With
                         ToUpl.Add(upVoucher)
+                        mstOk = True
                     Catch ex As Exception
                         MsgBox(row("vcn") & row("challan") & " is Not Updated to Server")
                     End Try
@@ -280,7 +282,7 @@ Partial Public Class WavesSyncForm
                         fil &= " and vcn='" & row("challan").ToString().Replace("'", "''") & "' "
                     End If
 
-                    Dim drp As DataRow() = tbd.Select(fil)
+                    Dim drp As DataRow() = If(mstOk, tbd.Select(fil), New DataRow() {})
 
                     For Each row1 As DataRow In drp
 
