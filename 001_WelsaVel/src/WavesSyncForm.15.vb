@@ -145,7 +145,7 @@ Partial Public Class WavesSyncForm
                                     .No5 = Val(ffrow("no5") & String.Empty)
                                    }
                             If IsDate(ffrow("rdate")) Then
-                                SThead.Rdate = Format(dr("rdate"), "dd-MM-yyyy")
+                                SThead.Rdate = Format(ffrow("rdate"), "dd-MM-yyyy")
                             Else
                                 SThead.Rdate = String.Empty
                             End If
@@ -177,7 +177,7 @@ Partial Public Class WavesSyncForm
                         If ors = True Then
                             Dim vchstr As String = "0"
                             For Each item In WhatsAppSalesList
-                                If InStr(vchstr, item.Voucher) = 0 Then
+                                If InStr("," & vchstr & ",", "," & item.Voucher & ",") = 0 Then
                                     vchstr = vchstr & "," & item.Voucher
                                 End If
 
@@ -210,7 +210,7 @@ Partial Public Class WavesSyncForm
                 If ors = True Then
                     Dim vchstr As String = "0"
                     For Each item In WhatsAppSalesList
-                        If InStr(vchstr, item.Voucher) = 0 Then
+                        If InStr("," & vchstr & ",", "," & item.Voucher & ",") = 0 Then
                             vchstr = vchstr & "," & item.Voucher
                         End If
 
