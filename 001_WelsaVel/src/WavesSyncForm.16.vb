@@ -127,6 +127,7 @@ Partial Public Class WavesSyncForm
             MsgBox(ex.ToString)
             MessageBox.Show("Company Export Failed")
         End Try
+        connectionlogin.Close()
         connectionlogin = New OleDbConnection()
         connectionlogin.ConnectionString = connectionString
         connectionlogin.Open()
@@ -204,6 +205,7 @@ Partial Public Class WavesSyncForm
         Dim acString As String = String.Empty
         Dim batchString As String = String.Empty
         Dim batchSingString As String = String.Empty
+        Dim mdocBatchRows As New List(Of DataRow)
         Commandlogin = New OleDbCommand
         Commandlogin.Connection = connectionlogin
         Commandlogin.CommandText = "select * from mdoc "
@@ -262,14 +264,7 @@ Partial Public Class WavesSyncForm
                         Next
 
                         batchString = batchString & ";;mdrow;;"
-                        Commandlogin = New OleDbCommand
-                        Commandlogin.Connection = connectionlogin
-                        Commandlogin.CommandText = "update mdoc set syncs='U' where frmType=? and frmHead=? and frmName=? and sno=?"
-                        Commandlogin.Parameters.AddWithValue("@frmType", drow("frmType"))
-                        Commandlogin.Parameters.AddWithValue("@frmHead", drow("frmHead"))
-                        Commandlogin.Parameters.AddWithValue("@frmName", drow("frmName"))
-                        Commandlogin.Parameters.AddWithValue("@sno", drow("sno"))
-                        Commandlogin.ExecuteNonQuery()
+                        mdocBatchRows.Add(drow)
                     Catch ex As Exception
                         MsgBox(drow("frmType") & " Not Updated to Server")
                     End Try
@@ -281,7 +276,10 @@ Partial Public Class WavesSyncForm
                     Dim mstr As String = cserv.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_mdoc(" & columnNames & ") Values(" & columnString & ")", columnparam, batchString)
                     If Trim(mstr) <> "Submited Succesfuly!" Then
                         MsgBox(mstr)
+                    Else
+                        MarkMdocRowsUploaded(mdocBatchRows, connectionlogin)
                     End If
+                    mdocBatchRows.Clear()
                     batchSingString = String.Empty
                     batchString = String.Empty
                     innerString = String.Empty
@@ -297,7 +295,10 @@ Partial Public Class WavesSyncForm
                 Dim mstr As String = cserv.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_mdoc(" & columnNames & ") Values(" & columnString & ")", columnparam, batchString)
                 If Trim(mstr) <> "Submited Succesfuly!" Then
                     MsgBox(mstr)
+                Else
+                    MarkMdocRowsUploaded(mdocBatchRows, connectionlogin)
                 End If
+                mdocBatchRows.Clear()
                 batchSingString = String.Empty
                 batchString = String.Empty
                 innerString = String.Empty
@@ -363,6 +364,19 @@ Partial Public Class WavesSyncForm
 
         End Try
 
+    End Sub
+
+    Private Sub MarkMdocRowsUploaded(rows As List(Of DataRow), conn As OleDbConnection)
+        For Each mrow As DataRow In rows
+            Dim markCmd As New OleDbCommand
+            markCmd.Connection = conn
+            markCmd.CommandText = "update mdoc set syncs='U' where frmType=? and frmHead=? and frmName=? and sno=?"
+            markCmd.Parameters.AddWithValue("@frmType", mrow("frmType"))
+            markCmd.Parameters.AddWithValue("@frmHead", mrow("frmHead"))
+            markCmd.Parameters.AddWithValue("@frmName", mrow("frmName"))
+            markCmd.Parameters.AddWithValue("@sno", mrow("sno"))
+            markCmd.ExecuteNonQuery()
+        Next
     End Sub
 
 #End Region
