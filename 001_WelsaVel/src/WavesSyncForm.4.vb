@@ -17,6 +17,8 @@ Partial Public Class WavesSyncForm
             conlocal.Open()
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         Dim cmm As New OleDbCommand
@@ -39,7 +41,7 @@ Partial Public Class WavesSyncForm
             sync_CheckDataTables(dt, "suppItems", "eno", conlocal)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
 
         Try
@@ -52,7 +54,7 @@ Partial Public Class WavesSyncForm
             sync_CheckDataTables(dt, "favTask", "eno", conlocal)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
         Try
             cmm = New OleDbCommand
@@ -64,7 +66,7 @@ Partial Public Class WavesSyncForm
             sync_CheckDataTables(dt, "cartTask", "eno", conlocal)
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
 
         Dim uploadCode As Integer = 0
@@ -521,7 +523,7 @@ Partial Public Class WavesSyncForm
                     If isTableUpdate = False Then
                         Try
 
-                            un = "delete from l" & CuInfo.licNo & "_" & compid & "_order_Customer where id='" & QuoteText(r("id")) & "' " & ";;del;;"
+                            un = un & "delete from l" & CuInfo.licNo & "_" & compid & "_order_Customer where id='" & QuoteText(r("id")) & "' " & ";;del;;"
 
                         Catch ex As Exception
                             MsgBox(r("lname") & " is Not Deleted from Server")
