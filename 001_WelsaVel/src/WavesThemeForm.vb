@@ -95,7 +95,7 @@ Public Class WavesThemeForm
         Dim chkRectangle As Rectangle
         ' Handled is set to True, so this cell's default checkbox is not drawn. A 14x14 radio
         ' glyph is centred in its place. For a 110x30 cell the glyph sits 48 px in and 8 px down.
-        If e.Value.ToString = "False" And e.RowIndex >= 0 Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso DGV.Columns(e.ColumnIndex).Name = "checked" Then
             e.PaintBackground(e.ClipBounds, True)
             chkRectangle.Width = 14
             chkRectangle.Height = 14
@@ -166,8 +166,11 @@ Public Class WavesThemeForm
             cmd5.Parameters.AddWithValue("@mf12", "05")
             Original = "05"
         End If
-        cmd5.ExecuteNonQuery()
-        connection11.Close()
+        Try
+            cmd5.ExecuteNonQuery()
+        Finally
+            connection11.Close()
+        End Try
 
         Setting.Theme = Original
 
