@@ -42,7 +42,7 @@ Partial Class WhatsAppTemplateNewForm
         Me.TableLayoutPanel1.ColumnCount = 2
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.TableLayoutPanel1.Controls.Add(Me.BtnClose, 2, 6)
+        Me.TableLayoutPanel1.Controls.Add(Me.BtnClose, 1, 6)
         Me.TableLayoutPanel1.Controls.Add(Me.TxtTemplate, 0, 5)
         Me.TableLayoutPanel1.Controls.Add(Me.Label4, 0, 3)
         Me.TableLayoutPanel1.Controls.Add(Me.Label1, 0, 1)
