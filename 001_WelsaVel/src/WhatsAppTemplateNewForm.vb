@@ -56,12 +56,14 @@ Public Class WhatsAppTemplateNewForm
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles BtnSave.Click
         Enabled = False
         If TxtName.Texts.Length = 0 Or TxtUsedFor.Texts.Length = 0 Then
+            Enabled = True
             If MessageBox.Show("Please enter the value", "Some Value Required", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = DialogResult.OK Then
                 TxtName.Focus()
             End If
+            Exit Sub
         Else
                 Try
-                    Dim cn As OleDbConnection = New OleDbConnection
+                    Using cn As OleDbConnection = New OleDbConnection
                     cn.ConnectionString = connectionString
                     cn.Open()
                     Dim cmd As OleDbCommand = New OleDbCommand
@@ -108,8 +110,11 @@ Public Class WhatsAppTemplateNewForm
                         cmd.ExecuteNonQuery()
                     End If
                     cn.Close()
+                    End Using
                 Catch ex As Exception
-
+                    Enabled = True
+                    MessageBox.Show(ex.Message, "Save Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
 
             End If
