@@ -6,9 +6,9 @@ Imports CaldaTro.MasterEnum
 Module WineStoreModule
     Public Function ConvertToDataTable(Of T)(list As IList(Of T)) As DataTable
         Dim table As New DataTable()
-        ' Columns come from the first item's runtime type, so an empty list throws here, and every
+        ' Columns come from the first item's runtime type (or from T when the list is empty), and every
         ' later item must share that type for GetValue to succeed.
-        Dim fields() = list.First().GetType().GetProperties()
+        Dim fields() = If(list.Count = 0, GetType(T), list.First().GetType()).GetProperties()
         For Each field In fields
             table.Columns.Add(field.Name, field.PropertyType)
         Next
