@@ -9,6 +9,7 @@ Partial Public Class WineStoreParchaForm
         LblAllItems.BackColor = Color.LawnGreen
         LblRateLessMrp.BackColor = Color.Gainsboro
         LblRateGreaterMrp.BackColor = Color.Gainsboro
+        LblRateEqualMrp.BackColor = Color.Gainsboro
         MyItems = "all"
         DGV_Columns()
         get_Rates()
@@ -22,6 +23,7 @@ Partial Public Class WineStoreParchaForm
         LblAllItems.BackColor = Color.Gainsboro
         LblRateLessMrp.BackColor = Color.LawnGreen
         LblRateGreaterMrp.BackColor = Color.Gainsboro
+        LblRateEqualMrp.BackColor = Color.Gainsboro
         MyItems = "rate<mrp"
         DGV_Columns()
         get_Rates()
@@ -54,6 +56,7 @@ Partial Public Class WineStoreParchaForm
         LblAllItems.BackColor = Color.Gainsboro
         LblRateLessMrp.BackColor = Color.Gainsboro
         LblRateGreaterMrp.BackColor = Color.LawnGreen
+        LblRateEqualMrp.BackColor = Color.Gainsboro
         MyItems = "rate>mrp"
         DGV_Columns()
         get_Rates()
@@ -63,7 +66,8 @@ Partial Public Class WineStoreParchaForm
         If MyItems = "rate=mrp" Then Exit Sub
         LblAllItems.BackColor = Color.Gainsboro
         LblRateLessMrp.BackColor = Color.Gainsboro
-        LblRateGreaterMrp.BackColor = Color.LawnGreen
+        LblRateGreaterMrp.BackColor = Color.Gainsboro
+        LblRateEqualMrp.BackColor = Color.LawnGreen
         MyItems = "rate=mrp"
         DGV_Columns()
         get_Rates()
@@ -213,9 +217,14 @@ Partial Public Class WineStoreParchaForm
             cm.Parameters.AddWithValue("@b", myVoucher)
 
 
-            cn.Open()
-            cm.ExecuteNonQuery()
-            cn.Close()
+            Try
+                cn.Open()
+                cm.ExecuteNonQuery()
+            Finally
+                cn.Close()
+                cm.Dispose()
+                cn.Dispose()
+            End Try
 
 
             pleasewaitform.Close()
