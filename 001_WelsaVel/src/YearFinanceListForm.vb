@@ -63,6 +63,7 @@ Friend Class YearFinanceListForm
                 mainform.Buttons.Button0.Focus()
             End If
         ElseIf KeyAscii = 13 Then
+            e.Handled = True
             ' The selected row is copied into the shared globals that every action below uses; a
             ' null regdetail becomes "".
             compid = DGV.Item("id", DGV.CurrentRow.Index).Value
@@ -126,7 +127,7 @@ Friend Class YearFinanceListForm
             ElseIf CompanyModule.YearMenuChoice = "C" Then
                 compid = DGV.Item("id", DGV.CurrentRow.Index).Value
                 Dim d = New OpenFileDialog()
-                d.ShowDialog()
+                If d.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
                 panelShadow.Visible = True
                 panelBackup.Visible = True
                 txtPath.Text = d.FileName
