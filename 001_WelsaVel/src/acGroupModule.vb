@@ -11,6 +11,7 @@ Module acGroupModule
         Dim conn As New OleDbConnection
         conn.ConnectionString = connString
         conn.Open()
+        Dim stockInHand As Double = 0
         For Each grp As DataRow In dtGroup.Select("ordno='C'")    '' Current Assets
             For Each ldrow As DataRow In dtLed.Select("ordno='C5'")  '' Stock In Hand/Inventory
                 ' Rows are sorted by rough1 descending and only the first is used, so each ledger
@@ -50,9 +51,10 @@ Module acGroupModule
                     Else
                         ldrow("baltype") = "Cr"
                     End If
+                    ' The group shows the sum of its stock ledgers, as each ledger shows its own.
+                    stockInHand += Val(chkrow("debit")) - Val(chkrow("credit"))
                     For Each ldrow1 As DataRow In dtGroup.Select("ordno='C5'")
-                        ' This is assigned, not added, so each ledger overwrites it.
-                        ldrow1("balance") = Val(chkrow("debit")) - Val(chkrow("credit"))
+                        ldrow1("balance") = stockInHand
                         If Val(ldrow1("balance")) >= 0 Then
                             ldrow1("baltype") = "Dr"
                         Else
