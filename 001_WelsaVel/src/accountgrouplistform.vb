@@ -326,6 +326,7 @@ Friend Class accountgrouplistform
         If KeyAscii = 13 Then
             Dim cn As OleDb.OleDbConnection = New OleDb.OleDbConnection
             cn.ConnectionString = connectionString
+            Try
             cn.Open()
             If meLoadAs = "new" Then
                 ' Only add mode rejects a name that already exists. Rename mode performs no such
@@ -357,10 +358,10 @@ Friend Class accountgrouplistform
                     If ds.Tables("acgroup").Rows.Count > 0 Then
                         Dim rowno As Integer = 0
                         For Each dr As DataRow In ds.Tables("acgroup").Rows
-                            ' Scans every ordno that starts with the parent's ordno and takes the
-                            ' largest numeric tail. For parent "A2" with "A21" and "A23", rowno
+                            ' Scans only the direct children, whose group is the parent's ordno, and
+                            ' takes the largest numeric tail. For parent "A2" with "A21" and "A23", rowno
                             ' becomes 3.
-                            If Val(CDbl(Strings.Right(dr.Item("ordno"), Len(Trim(dr.Item("ordno"))) - Len(Trim(acgrOrdno))))) > rowno Then
+                            If Trim(dr.Item("group").ToString) = Trim(acgrOrdno) AndAlso Val(CDbl(Strings.Right(dr.Item("ordno"), Len(Trim(dr.Item("ordno"))) - Len(Trim(acgrOrdno))))) > rowno Then
                                 rowno = CDbl(Strings.Right(dr.Item("ordno"), Len(Trim(dr.Item("ordno"))) - Len(Trim(acgrOrdno))))
                             End If
                         Next
@@ -426,7 +427,11 @@ Friend Class accountgrouplistform
                 DGV.Focus()
                 Text1.Text = ""
             End If
-            cn.Close()
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+            Finally
+                cn.Close()
+            End Try
 
         ElseIf KeyAscii = 27 Then
             panelShadow.Visible = False
