@@ -12,7 +12,7 @@ Partial Friend Class addledgerform
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii = 13 Or KeyAscii = 24 Then
             TxtBankAccountNo.Focus()
-        ElseIf KeyAscii = 32 And txtCity.Text.Trim.Length = 0 Then
+        ElseIf KeyAscii = 32 And txtBankN.Text.Trim.Length = 0 Then
             ' This form is disabled so keys reach only the list. sltIndex and IndexShadow each
             ' grow by one for every list opened.
             Me.Enabled = False
@@ -52,7 +52,7 @@ Partial Friend Class addledgerform
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii = 13 Or KeyAscii = 24 Then
             TxtBankUPI.Focus()
-        ElseIf KeyAscii = 32 And txtCity.Text.Trim.Length = 0 Then
+        ElseIf KeyAscii = 32 And txtBankB.Text.Trim.Length = 0 Then
             Me.Enabled = False
             sltIndex = sltIndex + 1
             newSelectionListForm(sltIndex) = New SelectionListTemproryForm
@@ -186,9 +186,9 @@ Partial Friend Class addledgerform
         If txtAcGroup.Text = "" Then
             Exit Sub
         End If
+        Dim CmDatabase As New OleDb.OleDbConnection
         Try
             anychangeindata = "Yes"
-            Dim CmDatabase As New OleDb.OleDbConnection
             CmDatabase.ConnectionString = connectionString
             CmDatabase.Open()
             Dim MyId As String = String.Empty
@@ -225,6 +225,7 @@ Partial Friend Class addledgerform
                 If ds.Tables("slipno").Rows.Count > 0 Then
                     If Val(ds.Tables("slipno").Rows(0).Item("codep") & String.Empty) > 2000 Then ' Updating Codep on the Basis of Ledger ID More than 2000
                         MyId = CStr(Val(ds.Tables("slipno").Rows(0).Item("codep") & String.Empty) + 1)
+                        myhashid = Trim(MyOrdno) & MyId
                         Dim cmdupdate As New OleDb.OleDbCommand
                         cmdupdate.Connection = CmDatabase
                         cmdupdate.CommandText = "update slipno set codep=? where srno=1 "
@@ -414,6 +415,7 @@ Partial Friend Class addledgerform
                 WaitShadow.Close()
             End If
         Catch ex As Exception
+            CmDatabase.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
