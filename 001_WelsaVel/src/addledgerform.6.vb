@@ -146,7 +146,7 @@ Partial Friend Class addledgerform
                 End If
                 myMr = rowLed("mr")
                 myArea = rowLed("area")
-                myRout = rowLed("rout")
+                myRout = rowLed("rout") & String.Empty
                 myStore = rowLed("dsm") & String.Empty
                 txtNote.Text = rowLed("reasion")
                 txtSendSMS.Text = rowLed("sendsms") & String.Empty
@@ -221,7 +221,7 @@ Partial Friend Class addledgerform
                     End If
                 End If
 
-                If IsDBNull(rowLed("rout")) = False Then
+                If IsDBNull(rowLed("dsm")) = False Then
                     ' The store is matched by scode against the dsm value, and parnam is shown.
                     sqlSc = "select scode,parnam from supportall where scode=? and sgcode='GODWON'"
                     Dim dsGodwon As New DataSet
