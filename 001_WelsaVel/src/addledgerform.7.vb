@@ -310,8 +310,9 @@ Partial Class addledgerform
         sender.BackColor = Color.White
     End Sub
     ''' <summary>
-    ''' Fills the form from the first customer row whose code matches. Any exception ends the fill
-    ''' silently, including a DBNull in a field. Fields set before it keep their values.
+    ''' Fills the form from the first customer row whose code matches. An empty address, city or
+    ''' mobile field fills as blank. Any other exception ends the fill with a message, and fields
+    ''' set before it keep their values.
     ''' </summary>
     Public Sub FillDetail_FromCRM(ByVal code As String)
         Try
@@ -331,14 +332,14 @@ Partial Class addledgerform
                 With dt.Rows(0)
                     txtLName.Text = .Item("cname")
                     txtLcode.Text = .Item("code")
-                    txtAdd1.Text = .Item("add1")
-                    txtAdd2.Text = .Item("add2")
-                    txtCity.Text = .Item("city")
-                    txtPhMo.Text = .Item("mobile")
+                    txtAdd1.Text = .Item("add1").ToString()
+                    txtAdd2.Text = .Item("add2").ToString()
+                    txtCity.Text = .Item("city").ToString()
+                    txtPhMo.Text = .Item("mobile").ToString()
                 End With
             End If
         Catch ex As Exception
-
+            MsgBox("Customer details could not be loaded: " & ex.Message)
         End Try
     End Sub
     ''' <summary>
