@@ -106,6 +106,7 @@ Module batchModule
             myConnection1 = New OleDb.OleDbConnection
             myConnection1.ConnectionString = connString
             myConnection1.Open()
+            Try
 
 
             myCommand1 = New OleDb.OleDbCommand
@@ -243,6 +244,9 @@ Module batchModule
                 LogIn_LogOut(New UserLogBookClass With {.WorkType = "New", .Ext = db("id"), .TranType = "Batch Created", .TranNo = "", .TranDt = "", .TranAmt = "", .TranStatus = "", .TranParty = myBatchClass.Batchno, .Misc1 = "", .Misc2 = "Last", .Misc3 = "", .Misc4 = ""})
             End If
 
+            Finally
+                myConnection1.Close()
+            End Try
         Next
         myConnection1.Close()
 
@@ -364,10 +368,11 @@ Module batchModule
         End With
 
         myConnection.Open()
-
-        myCommand.ExecuteNonQuery()
-
-        myConnection.Close()
+        Try
+            myCommand.ExecuteNonQuery()
+        Finally
+            myConnection.Close()
+        End Try
 
     End Sub
 
