@@ -695,6 +695,8 @@ Partial Class batchaddform
                     End If
                 End If
             End If
+        Else
+            tcon.Close()
         End If
 
     End Sub
