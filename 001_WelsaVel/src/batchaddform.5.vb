@@ -123,6 +123,7 @@ Partial Friend Class batchaddform
         Dim cnn As OleDbConnection = New OleDbConnection
         cnn.ConnectionString = CompanyModule.connectionString
         cnn.Open()
+        Try
         Dim OcmdSelect2 As OleDbCommand = New OleDbCommand
         OcmdSelect2.Connection = cnn
         ' The key that finds an existing batch depends on the company type: optical power (sph,
@@ -363,5 +364,8 @@ Partial Friend Class batchaddform
                 Call DataTable_Items(myItemCode, "")
             End If
         End If
+        Finally
+            cnn.Close()
+        End Try
     End Sub
 End Class
