@@ -42,8 +42,8 @@ Partial Class batchaddform
                         txtContinue.Text = "Yes"
                     End If
                     txtPacking.Text = .Item("packing") & String.Empty
-                    txtConv.Text = .Item("pack")
-                    txtUnit.Text = .Item("unit")
+                    txtConv.Text = .Item("pack") & String.Empty
+                    txtUnit.Text = .Item("unit") & String.Empty
                     txtUnit2.Text = .Item("unit2") & String.Empty
 
                     ' A decimal value that is null, empty or a single character becomes "Yes".
@@ -53,9 +53,9 @@ Partial Class batchaddform
                         txtDecimal.Text = "Yes"
                     End If
 
-                    txtSmsCode.Text = .Item("smscode")
-                    txtMin.Text = .Item("minimum")
-                    txtMax.Text = .Item("maximum")
+                    txtSmsCode.Text = .Item("smscode") & String.Empty
+                    txtMin.Text = .Item("minimum") & String.Empty
+                    txtMax.Text = .Item("maximum") & String.Empty
                     If Setting.BestBeforeDayMonthItemWise = "Y" Then
                         ' Padding makes sure position 5 always exists, even for a null or short
                         ' misc1. Its D or M sets the best-before unit. Otherwise the global
@@ -79,7 +79,7 @@ Partial Class batchaddform
                         MyOldBestBefore = TxtBestBefore.Text
                     End If
 
-                    txtRack.Text = .Item("rackno")
+                    txtRack.Text = .Item("rackno") & String.Empty
 
                     If Not IsDBNull(.Item("taxl")) Then
                         txtSalType.Text = .Item("taxl")
