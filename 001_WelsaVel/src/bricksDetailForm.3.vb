@@ -483,13 +483,17 @@ Partial Friend Class bricksdetailform
 
     Private Sub txtWast_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtWast.KeyDown
 
-        ' In new mode only this form closes; otherwise mainform is also re-enabled.
+        ' In new mode mainform is re-enabled; otherwise the modify list is re-enabled.
         If e.KeyCode = Keys.Escape Then
             If meLoadAs = "new" Then
                 Me.Close()
+                mainform.Enabled = True
+                mainform.Activate()
+                mainform.Buttons.Button0.Focus()
             Else
                 Me.Close()
-                mainform.Enabled = True
+                bricksModifyForm.Enabled = True
+                bricksModifyForm.DGV.Focus()
             End If
         End If
 
@@ -500,13 +504,7 @@ Partial Friend Class bricksdetailform
             ' make with vbYes.
             If reply = CStr(6) Then
 
-                ' Only in new mode are the rows stored for bricksmodule.modifyBricksvoucher
-                ' deleted, and always before update_BricksDetail runs; in other modes the update
-                ' runs without that delete.
-                If meLoadAs = "new" Then
-                    delete_oldBricksDetail(bricksmodule.modifyBricksvoucher)
-                End If
-
+                ' In modify mode update_BricksDetail deletes the voucher's old rows itself.
                 update_BricksDetail()
             Else
                 ' Answering No returns to the first detail field without saving.
