@@ -195,7 +195,7 @@ Partial Public Class bricksModifyForm
         '                               IF ENTERED ENTRY IS NOT A VALID DATE, WARN THE USER AND CANCEL VALIDATION
         '                               IF ENTERED DATE IS VALID DATE, THEN CONVERT IT TO APPROPRIATE FY DATE FORMAT AGAINST THE COMPANY
         '---------------------------------------------------------------------------------------------------
-        If IsDate(myDate) = False Or IsDate(txtDateFrom.Text) = False Then
+        If Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) = False Or IsDate(txtDateFrom.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             ' Cancelling keeps focus in the box until a parseable dd-MM-yyyy date is entered.
             e.Cancel = True
@@ -239,7 +239,7 @@ Partial Public Class bricksModifyForm
         '                               IF ENTERED ENTRY IS NOT A VALID DATE, WARN THE USER AND CANCEL VALIDATION
         '                               IF ENTERED DATE IS VALID DATE, THEN CONVERT IT TO APPROPRIATE FY DATE FORMAT AGAINST THE COMPANY
         '---------------------------------------------------------------------------------------------------
-        If VB.IsDate(myDate) = False Or VB.IsDate(txtDateTo.Text) = False Then
+        If Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) = False Or VB.IsDate(txtDateTo.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateTo.Focus()
@@ -254,10 +254,8 @@ Partial Public Class bricksModifyForm
 
     Private Sub txtDateFrom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtDateFrom.KeyDown
         If e.KeyCode = Keys.Escape Then
-            ' Escape restores and refocuses the main form and decrements mTFind, as btnCancel
-            ' does, before closing.
+            ' Escape restores and refocuses the main form, as btnCancel does, before closing.
             loadframe()
-            mTFind -= 1
             mainform.Enabled = True
             mainform.Activate()
             mainform.Buttons.Button0.Focus()
@@ -278,7 +276,6 @@ Partial Public Class bricksModifyForm
     Private Sub txtDateTo_KeyDown(sender As Object, e As KeyEventArgs) Handles txtDateTo.KeyDown
         If e.KeyCode = Keys.Escape Then
             loadframe()
-            mTFind -= 1
             mainform.Enabled = True
             mainform.Activate()
             mainform.Buttons.Button0.Focus()
@@ -324,7 +321,6 @@ Partial Public Class bricksModifyForm
         mainform.Enabled = True
         mainform.Activate()
         mainform.Buttons.Button0.Focus()
-        mTFind -= 1
         Me.Close()
     End Sub
 
