@@ -1200,7 +1200,7 @@ Public Class bricksReportForm
                 p = New Point(125, CInt(curY))
                 e.Graphics.DrawString(pn, f, b, p)
 
-                pn = repDr("x2")
+                pn = repDr("x3") & String.Empty
                 sz = New SizeF(e.Graphics.MeasureString(pn, f2))
                 b = New SolidBrush(Color.Black)
                 p = New Point(350 + (50 - sz.Width), CInt(curY))
