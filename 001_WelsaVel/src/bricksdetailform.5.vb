@@ -91,9 +91,9 @@ Partial Class bricksdetailform
         End If
     End Sub
     Public Sub getrates()
+        Dim sql_con As New OleDbConnection
         Try
             Dim a As String
-            Dim sql_con As New OleDbConnection
             Dim adp As OleDbDataAdapter
             sql_con.ConnectionString = connectionString
             sql_con.Open()
@@ -137,12 +137,14 @@ Partial Class bricksdetailform
             End If
         Catch exp As Exception
             MsgBox(exp.ToString)
+        Finally
+            sql_con.Close()
         End Try
     End Sub
     Public Sub getsales()
+        Dim sql_con As New OleDbConnection
         Try
             Dim a As String
-            Dim sql_con As New OleDbConnection
             Dim adp As OleDbDataAdapter
             sql_con.ConnectionString = connectionString
             sql_con.Open()
@@ -157,9 +159,9 @@ Partial Class bricksdetailform
             Dim ds2 As DataSet = New DataSet
             adp.Fill(ds2, "bricksdetail_Table")
             ' Totals are rebuilt only when no other entry exists for this item and date (the
-            ' current entry number is excluded), or when loading as "new". Otherwise only the
+            ' current entry number is excluded). Otherwise only the
             ' rates are loaded.
-            If ds2.Tables("bricksdetail_Table").Rows.Count = 0 Or meLoadAs = "new" Then
+            If ds2.Tables("bricksdetail_Table").Rows.Count = 0 Then
 
                 ' The counters are class-level, so they are reset before summing. Otherwise a
                 ' second call would add onto the previous day's totals.
@@ -185,6 +187,7 @@ Partial Class bricksdetailform
                         getrates()
                     Else
                         txtDate.Focus()
+                        Exit Sub
                     End If
                 Else
                     For i = 0 To ds2.Tables("mdis_Table").Rows.Count - 1
@@ -237,7 +240,9 @@ Partial Class bricksdetailform
             End If
             sql_con.Close()
         Catch exp As Exception
-
+            MsgBox(exp.ToString)
+        Finally
+            sql_con.Close()
         End Try
     End Sub
 
