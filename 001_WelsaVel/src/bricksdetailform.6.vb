@@ -11,6 +11,8 @@ Partial Class bricksdetailform
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Dim tr As OleDbTransaction = cn.BeginTransaction()
+        Try
 
         Dim cmd = New OleDbCommand
         ' Only "modify" deletes the earlier rows for this voucher, so an edit replaces them
@@ -18,12 +20,14 @@ Partial Class bricksdetailform
         If meLoadAs = "modify" Then
             Dim cmd1 As New OleDbCommand
             cmd1.Connection = cn
+            cmd1.Transaction = tr
             cmd1.CommandText = "delete from bricksdetail where voucher=? "
             cmd1.Parameters.AddWithValue("@a", myVoucherNo)
             cmd1.ExecuteNonQuery()
 
             Dim cmd4 As New OleDbCommand
             cmd4.Connection = cn
+            cmd4.Transaction = tr
             cmd4.CommandText = "delete from bricks_mt where voucher=? "
             cmd4.Parameters.AddWithValue("@a", myVoucherNo)
             cmd4.ExecuteNonQuery()
@@ -31,6 +35,7 @@ Partial Class bricksdetailform
         End If
         Dim cmd2 As New OleDbCommand
         cmd2.Connection = cn
+        cmd2.Transaction = tr
         ' OleDb placeholders are positional and the parameter names are ignored, so the
         ' AddWithValue calls below must follow this column list exactly (28 values).
         cmd2.CommandText = "INSERT INTO bricksdetail(" _
@@ -78,6 +83,7 @@ Partial Class bricksdetailform
         For Each dtr As DataRow In dtD.Rows
             Dim cmd3 = New OleDbCommand
             cmd3.Connection = cn
+            cmd3.Transaction = tr
 
             ' [date] is bracketed because DATE is a reserved word in Access SQL. The 27
             ' placeholders must match the parameters below in order.
@@ -89,7 +95,7 @@ Partial Class bricksdetailform
             ' voucher, date, entry and page.
             cmd3.Parameters.AddWithValue("@voucher", myVoucherNo)
             cmd3.Parameters.AddWithValue("@Date", txtDate.Text)
-            cmd3.Parameters.AddWithValue("@entryno", txtEntryNo.Text)
+            cmd3.Parameters.AddWithValue("@entryno", Trim(txtEntryNo.Text))
             cmd3.Parameters.AddWithValue("@pagno", Trim(txtPageNo.Text))
             cmd3.Parameters.AddWithValue("@itemcode", dtr("itemcode"))
             cmd3.Parameters.AddWithValue("@mname", dtr("mname"))
@@ -118,7 +124,10 @@ Partial Class bricksdetailform
         Next
 
         ' Accounts are updated only after the header and every line have been written.
-        cn.Close()
+        tr.Commit()
+        Finally
+            cn.Close()
+        End Try
         update_Accounts(myVoucherNo)
 
         ' Any mode other than "new" takes the else branch. After a new entry the header is
