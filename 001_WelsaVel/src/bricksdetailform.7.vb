@@ -68,7 +68,6 @@ Partial Class bricksdetailform
                                 dr = dtX.Rows(j + 1)
                             End If
                             i = i + 1
-                            j = j + 1
                         Else
                             Exit For
                         End If
@@ -145,13 +144,12 @@ Partial Class bricksdetailform
             If i <> dtX.Rows.Count - 1 Then
                 dr = dtX.Rows(i + 1)
                 For j As Integer = i + 1 To dtX.Rows.Count - 1
-                    If dr("voucher") = myvchno And dr("tcode") = myMCODE Then
+                    If dr("voucher") = myvchno And dr("mcode") = myMCODE Then
                         myMQty += dr("qty_total")
                         If j + 1 < dtX.Rows.Count Then
                             dr = dtX.Rows(j + 1)
                         End If
                         i = i + 1
-                        j = j + 1
                     Else
                         Exit For
                     End If
@@ -229,7 +227,6 @@ Partial Class bricksdetailform
                                 dr = dtX.Rows(j + 1)
                             End If
                             i = i + 1
-                            j = j + 1
                         Else
                             Exit For
                         End If
