@@ -388,9 +388,9 @@ Friend Class changeuserform
         Else
             If (UserPowerModule.UserPower.UserForSingleCompany <> "0") Then
 
-                ' InStr matches UserForSingleCompany anywhere in compid, not only at the start.
-                ' Example: "2" passes for compid "124".
-                If InStr(compid, UserPowerModule.UserPower.UserForSingleCompany) > 0 Then
+                ' UserForSingleCompany must match at the start of compid.
+                ' Example: "2" fails for compid "124".
+                If InStr(compid, UserPowerModule.UserPower.UserForSingleCompany) = 1 Then
                     If (UserPowerModule.UserPower.UserForSingleCompanyYear <> "00") Then
 
                         If compid = Trim(UserPowerModule.UserPower.UserForSingleCompany & UserPowerModule.UserPower.UserForSingleCompanyYear) Then
