@@ -76,13 +76,13 @@ Partial Friend Class ClassAddForm
 
     Public Sub btnSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSave.Click
 
+        Dim myConn As New OleDbConnection
         Try
             ' Recomputes lblTotal and Fees_Discounted from the grid so the saved class totals
             ' match the rows being saved.
             _Fees_sum()
 
 
-            Dim myConn As New OleDbConnection
             Dim myCmd As OleDbCommand
             myConn.ConnectionString = connectionString
             myConn.Open()
@@ -181,7 +181,9 @@ Partial Friend Class ClassAddForm
             myConn.Close()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+        Finally
+            myConn.Dispose()
         End Try
 
 
@@ -433,8 +435,8 @@ Partial Friend Class ClassAddForm
         txtDisc.Top = DGV.Top + ((rowIndex - DGV.FirstDisplayedScrollingRowIndex) * 22)
     End Sub
     Public Sub Load_ClassDetail()
+        Dim myConn As New OleDbConnection
         Try
-            Dim myConn As New OleDbConnection
             Dim myCmd As OleDbCommand
             myConn.ConnectionString = connectionString
             myConn.Open()
@@ -475,6 +477,8 @@ Partial Friend Class ClassAddForm
             DGV.Focus()
         Catch ex As Exception
 
+        Finally
+            myConn.Dispose()
         End Try
     End Sub
     ''' <summary>
