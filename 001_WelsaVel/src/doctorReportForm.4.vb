@@ -425,7 +425,7 @@ Partial Class DoctorReportForm
         myBrush = New SolidBrush(Color.Black)
         pt1 = New Point(250, nortMargin)
         e.Graphics.DrawString(str, myFont, myBrush, pt1)
-        If txtItem.Text = "Yes" Then
+        If txtItem.Text = "YES" Then
 
 
             str = Format(totQty, "0." & New String("0", setupmodule.Setting.Deci))
