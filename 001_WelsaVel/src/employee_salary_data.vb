@@ -47,7 +47,7 @@ Public Class employee_salary_data
         End If
     End Sub
     Private Sub txtDepart_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDepart.KeyPress
-        If Asc(e.KeyChar) = Keys.Space AndAlso txtDesig.Text.Trim.Length = 0 Then
+        If Asc(e.KeyChar) = Keys.Space AndAlso txtDepart.Text.Trim.Length = 0 Then
             Me.Enabled = False
             sltIndex += 1
             newSelectionListForm(sltIndex) = New SelectionListTemproryForm
@@ -85,19 +85,20 @@ Public Class employee_salary_data
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim tempDataTable As New DataTable
         Try
-            Dim con As New OleDb.OleDbConnection
+            Using con As New OleDb.OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
+            Dim tr As OleDb.OleDbTransaction = con.BeginTransaction()
 
             ' Saving replaces the record: any existing row for myEmpId is deleted first, then one
             ' new row is inserted, so this form leaves at most one row per empId.
             s = "delete from empSalMst where empId=?"
-            Dim cmd As New OleDb.OleDbCommand(s, con)
+            Dim cmd As New OleDb.OleDbCommand(s, con, tr)
             cmd.Parameters.AddWithValue("?", myEmpId)
             cmd.ExecuteNonQuery()
 
             s = "insert into empSalMst(empId,empName,empcl,emppl,empUnpd,empHd,empTotSal,chkInTime,chkOutTime,dept,desig,empClCls) values(?,?,?,?,?,?,?,?,?,?,?,?)"
-            cmd = New OleDb.OleDbCommand(s, con)
+            cmd = New OleDb.OleDbCommand(s, con, tr)
             ' OleDb binds parameters by position and ignores their names, so these calls must stay
             ' in the same order as the column list above.
             cmd.Parameters.AddWithValue("@empId", myEmpId)
@@ -116,7 +117,9 @@ Public Class employee_salary_data
             cmd.Parameters.AddWithValue("@clcls", txtClCls.Text)
 
             cmd.ExecuteNonQuery()
+            tr.Commit()
             con.Close()
+            End Using
 
             ' The attendance view is regenerated only after the insert succeeds.
             waves_payroll.btnAttGen_Click(Nothing, Nothing)
