@@ -444,7 +444,7 @@ Friend Class formatPageSettingFORM
         Dim r As Integer = SystemInformation.MouseWheelScrollLines
         Select Case e.Delta
             Case -120
-                DGV.FirstDisplayedScrollingRowIndex = a + r
+                DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.Rows.Count - 1, a + r)
 
             Case 120
                 DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, a - r)
@@ -458,6 +458,7 @@ Friend Class formatPageSettingFORM
             If Val(DGV("serial", DGV.CurrentRow.Index).Value) = 1 And (formatTyp = "LABEL FOR ITEMS" Or formatTyp = "LABEL FOR LEDGERS") Then
                 lblTitleLabels.Text = "Columns"
                 Line_Detail_Vertical(DGV("misc1", DGV.CurrentRow.Index).Value, Val(txtEdit.Text))
+                If DGV_labels.Rows.Count = 0 Then Exit Sub
                 Shadow("label")
                 ' DGV_labels is disabled so that keys go to txtLabelEdit instead of the grid.
                 DGV_labels.CurrentCell = DGV_labels.Rows(0).Cells("valu") : DGV_labels.Enabled = False
@@ -469,6 +470,7 @@ Friend Class formatPageSettingFORM
             ElseIf Val(DGV("serial", DGV.CurrentRow.Index).Value) = 2 And (formatTyp = "LABEL FOR ITEMS" Or formatTyp = "LABEL FOR LEDGERS") Then
                 lblTitleLabels.Text = "Rows"
                 Line_Detail_Vertical(DGV("misc1", DGV.CurrentRow.Index).Value, Val(txtEdit.Text))
+                If DGV_labels.Rows.Count = 0 Then Exit Sub
                 Shadow("label")
                 DGV_labels.CurrentCell = DGV_labels.Rows(0).Cells("valu") : DGV_labels.Enabled = False
                 txtLabelEdit.Text = DGV_labels("valu", DGV_labels.CurrentRow.Index).Value
