@@ -60,7 +60,7 @@ Public Class WhatsAppTemplateListForm
             DGV.Columns("usedfor").Width = 200
             DGV.Columns("usedfor").HeaderText = "Used for"
             DGV.Columns("tHeader").Width = 150
-            DGV.Columns("tHeader").HeaderText = "Used for"
+            DGV.Columns("tHeader").HeaderText = "Header"
             DGV.ColumnHeadersDefaultCellStyle.Font = New Font("Calibri", 18, FontStyle.Bold)
             DGV.Columns("misc1").Visible = False
         Catch ex As Exception
@@ -122,6 +122,7 @@ Public Class WhatsAppTemplateListForm
         WhatsAppTemplateNewForm.TxtName.Focus()
     End Sub
     Private Sub BtnEdit_Click(sender As Object, e As EventArgs) Handles BtnEdit.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Me.Enabled = False
         WhatsAppTemplateNewForm.myTemplateTask = "edit"
 
@@ -143,6 +144,7 @@ Public Class WhatsAppTemplateListForm
 
     End Sub
     Private Sub BtnSelect_Click(sender As Object, e As EventArgs) Handles BtnSelect.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Try
             Dim con As New OleDb.OleDbConnection
             Dim cmd As New OleDb.OleDbCommand
