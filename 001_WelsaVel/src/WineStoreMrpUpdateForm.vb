@@ -79,6 +79,7 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
             Return
         End If
 
+        If FlTile.Controls.Count = 0 Then Return
         If e.KeyCode = Keys.Right Then
             ' Right and Left wrap around the tile strip: from the last tile Right goes to "All",
             ' and from "All" Left goes to the last tile.
@@ -321,7 +322,7 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
         If Search.TxtSearch.Texts.Trim.Length > 0 Then
             ' Matches the typed text anywhere in the product name. The filter runs over the whole
             ' table, not just the group of the selected tile.
-            FLT_STR = " (billname like '%" & Search.TxtSearch.Texts.Replace("'", "''") & "%')"
+            FLT_STR = " (billname like '%" & System.Text.RegularExpressions.Regex.Replace(Search.TxtSearch.Texts.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%')"
         End If
         Dim vDv As New DataView(MyDt, FLT_STR, "billname", DataViewRowState.CurrentRows)
         ' When nothing matches, the grid keeps its previous rows instead of going empty.
