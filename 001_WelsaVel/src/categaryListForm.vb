@@ -103,7 +103,7 @@ Partial Friend Class categaryListForm
                     DGV.Columns("sname").Width = DGV.Width
                 End If
                 ' Reselects the row remembered in catIndex from the last key press.
-                If catIndex >= 0 Then
+                If catIndex >= 0 AndAlso catIndex < DGV.Rows.Count Then
                     DGV.Rows(catIndex).Selected = True
                     DGV.CurrentCell = DGV.Rows(catIndex).Cells("sname")
                 End If
@@ -362,6 +362,9 @@ Partial Friend Class categaryListForm
                 DGV.Enabled = False
                 panelShadow.Visible = True : panelCreateCateg.Visible = True
                 txtCategery.Text = ""
+                Image1.Image = My.Resources.nophotoicon
+                myImagePath = String.Empty
+                myImageServerPath = String.Empty
                 txtCategery.Focus()
             End If
         End If
@@ -539,7 +542,7 @@ Partial Friend Class categaryListForm
 			Case 120
 				DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, index - scrollLines)
 			Case -120
-				DGV.FirstDisplayedScrollingRowIndex = index + scrollLines
+				DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.RowCount - 1, index + scrollLines)
 		End Select
         DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("sname")
 		DGV.Focus()
@@ -699,6 +702,7 @@ Partial Friend Class categaryListForm
         Catch ex As Exception
 
         End Try
+        conn.Close()
 
         Dim cmd As New OleDbCommand
         Dim Condition As String = String.Empty
@@ -762,7 +766,7 @@ Partial Friend Class categaryListForm
                     request.KeepAlive = True
                     request.UseBinary = True
                     request.Method = WebRequestMethods.Ftp.UploadFile
-                    Dim fs As FileStream = File.OpenRead(myImagePath)
+                    Dim fs As FileStream = File.OpenRead(PowerModule.MyPhotoReducedFolder & myImagePath)
                     Dim buffer() As Byte = New Byte(fs.Length - 1) {}
                     fs.Read(buffer, 0, buffer.Length)
                     fs.Close()
@@ -771,7 +775,7 @@ Partial Friend Class categaryListForm
                     requestStream.Close()
                 End If
             Catch ex As Exception
-
+                MsgBox("Image could not be uploaded to server" & vbNewLine & ex.Message, MsgBoxStyle.Critical)
             End Try
             pleasewaitform.Close()
             WaitShadow.Close()
@@ -980,7 +984,8 @@ Partial Friend Class categaryListForm
         End If
 
         If File.Exists(PowerModule.MyPhotoReducedFolder & _DL.myImageLocal) Then
-            Image1.Image = Image.FromFile(PowerModule.MyPhotoReducedFolder & _DL.myImageLocal)
+            Dim img As Image = Image.FromFile(PowerModule.MyPhotoReducedFolder & _DL.myImageLocal)
+            Me.BeginInvoke(New MethodInvoker(Sub() Image1.Image = img))
         Else
             If Setting.ImageCategarytoServer = "Y" Then
                 If _DL.myImageServer.Length > 0 Then
@@ -995,6 +1000,8 @@ Partial Friend Class categaryListForm
                             Dim Stream1 As System.IO.FileStream = System.IO.File.Create(MyPhotoReducedFolder & _DL.myImageLocal)
                             Stream1.Write(Bytes, 0, Bytes.Length)
                             Stream1.Close()
+                            Dim dlImg As Image = Image.FromFile(MyPhotoReducedFolder & _DL.myImageLocal)
+                            Me.BeginInvoke(New MethodInvoker(Sub() Image1.Image = dlImg))
                         End If
                     Catch ex As Exception
 
