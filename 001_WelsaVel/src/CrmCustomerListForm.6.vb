@@ -351,7 +351,7 @@ L4:
         Dim scrollLines As Integer = SystemInformation.MouseWheelScrollLines
         Select Case e.Delta
             Case -120
-                DGV.FirstDisplayedScrollingRowIndex = offset + scrollLines
+                DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.RowCount - 1, offset + scrollLines)
             Case 120
                 DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, offset - scrollLines)
         End Select

@@ -203,7 +203,7 @@ Partial Public Class FacultyPayrolListForm
         If DGV.DisplayedRowCount(True) < DGV.Rows.Count Then
             Select Case e.Delta
                 Case -120 'wheel down  
-                    DGV.FirstDisplayedScrollingRowIndex = x + NumberOfLinesToScroll
+                    DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.RowCount - 1, x + NumberOfLinesToScroll)
                 Case 120 'wheel up 
                     DGV.FirstDisplayedScrollingRowIndex = Max(0, x - NumberOfLinesToScroll)
             End Select

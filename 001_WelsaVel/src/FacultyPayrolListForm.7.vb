@@ -8,7 +8,7 @@ Partial Public Class FacultyPayrolListForm
         DateTime.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy", Nothing,
                                      Globalization.DateTimeStyles.AdjustToUniversal, myDate)
 
-        If IsDate(myDate) = False Then
+        If DateTime.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtRepDateFrom.Focus()
@@ -37,7 +37,7 @@ Partial Public Class FacultyPayrolListForm
         DateTime.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy", Nothing,
                                       Globalization.DateTimeStyles.AdjustToUniversal, myDate)
 
-        If IsDate(myDate) = False Then
+        If DateTime.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtRepDateTo.Focus()

@@ -302,7 +302,7 @@ Partial Public Class MetreReadingModifyForm
     Private Sub txtDateFrom_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateFrom.Validating
         Dim vDate As Date
         Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate)
-        If Not IsDate(vDate) Then
+        If Not Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateFrom.Focus()
@@ -325,7 +325,7 @@ Partial Public Class MetreReadingModifyForm
     Private Sub txtDateTo_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateTo.Validating
         Dim vDate As Date
         Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate)
-        If Not IsDate(vDate) Then
+        If Not Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateTo.Focus()

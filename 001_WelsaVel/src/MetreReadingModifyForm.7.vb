@@ -266,7 +266,7 @@ Partial Public Class MetreReadingModifyForm
                 Case 120
                     DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, CurrentScrollingRowIndex - NumberOfLinesToScrollBy)
                 Case -120
-                    DGV.FirstDisplayedScrollingRowIndex = CurrentScrollingRowIndex + NumberOfLinesToScrollBy
+                    DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.RowCount - 1, CurrentScrollingRowIndex + NumberOfLinesToScrollBy)
             End Select
             ' Moves the current cell to the first visible row, so wheel scrolling also changes
             ' which bill is current.

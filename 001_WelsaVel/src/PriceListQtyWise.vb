@@ -390,9 +390,9 @@ Friend Class PriceListQtyWise
                 If uset_ItemIndex = "A" Then
                     If YY > 0 Then
                         If Setting.Itmcode = "A" Then
-                            strFind = "(name+''+billname) like '%" & Replace(Me.lblSearch.Text, "'", "''") & "%' "
+                            strFind = "(name+''+billname) like '%" & System.Text.RegularExpressions.Regex.Replace(Replace(Me.lblSearch.Text, "'", "''"), "[\[\]*%]", "[$0]") & "%' "
                         Else
-                            strFind = "billname like '%" & Replace(Me.lblSearch.Text, "'", "''") & "%' "
+                            strFind = "billname like '%" & System.Text.RegularExpressions.Regex.Replace(Replace(Me.lblSearch.Text, "'", "''"), "[\[\]*%]", "[$0]") & "%' "
                         End If
                     Else
                         strFind = "(" & myIndexOn & ")=" & "'" & lblSearch.Text & "' "

@@ -626,7 +626,7 @@ Public Class PrintPriviewForm
         ' 0.
         Select Case e.Delta
             Case -120
-                DGV.FirstDisplayedScrollingRowIndex = i + lines
+                DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.RowCount - 1, i + lines)
             Case 120 'Up
                 DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, i - lines)
         End Select

@@ -551,8 +551,8 @@ Public Class WaterWorksDoubleRecForm
       strPrint = strPrint & Trim(Mid(dr.Item("sname"), 1, 14)) & Space(14 - Len(Trim(Mid(dr.Item("sname"), 1, 14)))) & " "
       strPrint = strPrint & Trim(Mid(dr.Item("scode"), 1, 5)) & Space(5 - Len(Trim(Mid(dr.Item("scode"), 1, 5)))) & " "
       ' Widths 4, 12, 8, 16, 5, 14, 5 and 7, each followed by a space, give 79 characters, which
-      ' fits the 80-column ruled lines. An amount longer than 7 characters keeps only its first 7.
-      strPrint = strPrint & Space(7 - Len(Trim(Mid(dr.Item("amount"), 1, 7)))) & Trim(Mid(dr.Item("amount"), 1, 7)) & " "
+      ' fits the 80-column ruled lines. An amount longer than 7 characters is printed in full.
+      strPrint = strPrint & Space(Math.Max(0, 7 - Len(Trim(dr.Item("amount"))))) & Trim(dr.Item("amount")) & " "
 
 
       myViewMe.Rows.Add()

@@ -167,6 +167,7 @@ Partial Module WavesSelfDoctor
 
     Sub update_AcGroups_atDataUpdateOnlyServer(pgbar As Boolean)
         Dim status As String = String.Empty
+        Dim m As New OleDbConnection
         Try
 
             Dim opb As Double = 0
@@ -189,7 +190,6 @@ Partial Module WavesSelfDoctor
                 IndexUpdateForm.Refresh()
             End If
 
-            Dim m As New OleDbConnection
             m.ConnectionString = connectionString
 
             ' Groups are cleared first so a group with no matching ledgers ends at zero.
@@ -388,6 +388,8 @@ Partial Module WavesSelfDoctor
 
             MsgBox(ex.ToString)
 
+        Finally
+            m.Close()
         End Try
 
     End Sub

@@ -17,11 +17,12 @@ Partial Class itemform
     Private Sub BgImage_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         Dim img As Images = e.Argument
         If img.myImageLocal.Length = 0 Then
-            Image1.Image = My.Resources.nophotoicon
+            Me.BeginInvoke(New MethodInvoker(Sub() Image1.Image = My.Resources.nophotoicon))
             Exit Sub
         End If
         If System.IO.File.Exists(MyPhotoReducedFolder & img.myImageLocal) Then
-            Image1.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & img.myImageLocal)
+            Dim pic As System.Drawing.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & img.myImageLocal)
+            Me.BeginInvoke(New MethodInvoker(Sub() Image1.Image = pic))
             Exit Sub
         End If
         If Setting.ImageCategarytoServer = "Y" AndAlso img.myImageServer.Length > 0 Then
@@ -30,7 +31,8 @@ Partial Class itemform
                 If ServInfo.dType = "ONLINE" Then
                     My.Computer.Network.DownloadFile("https://" & ServInfo.ftpHost & "/" & ServInfo.imgUpload & "/" & img.myImageServer, MyPhotoReducedFolder & img.myImageLocal)
                     If System.IO.File.Exists(MyPhotoReducedFolder & img.myImageLocal) Then
-                        Image1.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & img.myImageLocal)
+                        Dim dlPic As System.Drawing.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & img.myImageLocal)
+                        Me.BeginInvoke(New MethodInvoker(Sub() Image1.Image = dlPic))
                     End If
                 End If
             Catch ex As Exception

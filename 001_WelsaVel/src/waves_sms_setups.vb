@@ -262,6 +262,7 @@ Public Class waves_sms_setups
             Shadow("template")
             Text_template_name.Focus()
         ElseIf e.KeyCode = Keys.F3 Then
+            If DGV_SMS.CurrentRow Is Nothing Then Exit Sub
             ' Fills the editor from the hidden columns of the current row.
             Text_template_name.Text = DGV_SMS.Item("sNAME", DGV_SMS.CurrentRow.Index).Value
             txtSmsHead.Text = DGV_SMS.Item("smsHead", DGV_SMS.CurrentRow.Index).Value
@@ -583,10 +584,11 @@ Public Class waves_sms_setups
 
         ' The name and header are required. Item and footer may be empty.
         If txtSmsHead.TextLength = 0 Or Text_template_name.TextLength = 0 Then
+            Me.Enabled = True : Shadow("template")
             If MessageBox.Show("Please enter the value", "Some Value Required", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.OK Then
                 Text_template_name.Focus()
             End If
-
+            Exit Sub
         Else
             Try
 
