@@ -802,6 +802,28 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ' Account group add (job C3): a group keyed under CURRENT LIABILITIES (D, whose children are D1, D3 and the
+    ' structure check's D4 OTHER CURRENT LIABILITIES) takes the code D5 (before the mend the grandchildren D11-D13
+    ' and D31-D32 were counted too, and it took D33, inside SUNDRY CREDITORS' codes).
+    <Fact>
+    Public Sub C3_AccountGroupAdd_TakesTheNextCodeOfItsParentsChildren()
+        ProgramHost.RunDayFirst(Sub()
+                                    Try
+                                        ProgramHost.ClickMenu("menuaccountgroupadd")
+                                        Dim f = ProgramHost.Forms.accountgrouplistform
+                                        SeekRow(f.DGV, "colName", "CURRENT LIABILITIES")
+                                        ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                        f.Text1.Text = "C3 NEW LIABILITIES"
+                                        ProgramHost.TypeKey(f.Text1, ChrW(13))
+                                        Assert.Equal("D5", Scalar("select ordno from acgroup where parnam=?", "C3 NEW LIABILITIES"))
+                                        Assert.Equal("D", Scalar("select [group] from acgroup where parnam=?", "C3 NEW LIABILITIES"))
+                                        ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                    Finally
+                                        JetTestDb.Run(connectionString, "delete from acgroup where parnam=?", "C3 NEW LIABILITIES")
+                                    End Try
+                                End Sub)
+    End Sub
+
     <Fact>
     Public Sub D3_HsnSacList_IsShown()
         ProgramHost.Run(Sub()
