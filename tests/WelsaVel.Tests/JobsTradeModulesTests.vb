@@ -638,4 +638,64 @@ Public Class JobsTradeModulesTests
         End Sub))
     End Sub
 
+    ' The water works' Submit Receipt with its last date left blank: the date is refused before anything is
+    ' written, so a bill's deposit (500) stays and the form is given back. Before the mend every bill's deposit
+    ' and receipt was reset first, and the blank date threw on the first voucher: the deposit was 0 and the form
+    ' stayed disabled.
+    <Fact>
+    Public Sub WaterWorks_SubmitWithBlankLastDate_KeepsTheDeposits()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("WATER WORKS", Sub()
+            Dim s As WaterWorksSubmitReceiptForm = Nothing
+            Try
+                JetTestDb.Run(connectionString, "insert into ledgername(id,lname) values(?,?)", "W1S-DEALER", "W1S DEALER")
+                JetTestDb.Run(connectionString, "insert into waterbills(id,[name],[type],deposit,recpt,rashi,rebet,amount,pamount,kool,nout,f_rebet) values(?,?,?,500,9,0,0,0,0,0,0,0)",
+                              "W1S-1", "W1S CONSUMER", "DOM")
+                JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,eno,credit,entrysno,remark) values(?,?,?,?,1,500,9,?)",
+                              -9471.0, "W1S-1", "W1S-DEALER", financialyearfrom, "W1S/1")
+                ProgramHost.ClickMenu("menuWWSubmit")
+                s = ProgramHost.Forms.WaterWorksSubmitReceiptForm
+                s.txtLastDate.Text = ""
+                Assert.Throws(Of FormatException)(Sub() s.btnSubmit.PerformClick())
+                Assert.Equal(500.0, CDbl(Scalar("select deposit from waterbills where id=?", "W1S-1")))
+                Assert.True(s.Enabled)
+                s.btnCancelReort.PerformClick()
+            Finally
+                If s IsNot Nothing AndAlso Not s.IsDisposed AndAlso s.Visible Then
+                    ProgramHost.Forms.pleasewaitform.Close() : ProgramHost.Forms.WaitShadow.Close()
+                    s.Enabled = True : s.btnCancelReort.PerformClick()
+                End If
+                JetTestDb.Run(connectionString, "delete from vouchers where pcode='W1S-1'")
+                JetTestDb.Run(connectionString, "delete from waterbills where id='W1S-1'")
+                JetTestDb.Run(connectionString, "delete from ledgername where id='W1S-DEALER'")
+            End Try
+        End Sub))
+    End Sub
+
+    ' MR-4 in DOT MATRIX, previewed over government (GOV 100), industrial (IND 50) and government-sector (SGM 30)
+    ' bills: one GOVT. line with GOV and SGM together (130), and INDUSTRIAL keeps its own 50. Before the mend
+    ' SGM was added into the row made last (INDUSTRIAL), which was relabelled: two GOVT. lines, 100 and 80.
+    <Fact>
+    Public Sub WaterWorks_Mr4_GovAndSgmShareOneGovtLine()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("WATER WORKS", Sub()
+            Try
+                For Each bill In {("W1M-1", "GOV", 100), ("W1M-2", "IND", 50), ("W1M-3", "SGM", 30)}
+                    JetTestDb.Run(connectionString, "insert into waterbills(id,[name],[type],amount,m_rent,[fix],[out],deposit,nout,f_rebet,rashi) values(?,?,?,?,0,0,0,0,0,0,0)",
+                                  bill.Item1, bill.Item1 & " CONSUMER", bill.Item2, CDbl(bill.Item3))
+                Next
+                ProgramHost.ClickMenu("menuWWMR4")
+                Dim m = ProgramHost.Forms.WaterWorksMr4ReportForm
+                m.txtFormatReport.Text = "DOT MATRIX"
+                m.btnPreviewReport.PerformClick()
+                ' Each line: the category in 12 columns, then the water charges in 14.
+                Dim lines = myViewMe.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("field")))
+                Dim heads = lines.Where(Function(t) t.StartsWith("GOVT.") OrElse t.StartsWith("INDUSTRIAL")).Select(Function(t) t.Substring(0, 26)).ToArray()
+                Assert.Equal({"GOVT.".PadRight(12) & "130".PadLeft(14), "INDUSTRIAL".PadRight(12) & "50".PadLeft(14)}, heads)
+                ProgramHost.Forms.PrintPriviewForm.btnClose.PerformClick()
+                m.btnCancelReort.PerformClick()
+            Finally
+                JetTestDb.Run(connectionString, "delete from waterbills where id like 'W1M-%'")
+            End Try
+        End Sub))
+    End Sub
+
 End Class
