@@ -158,13 +158,100 @@ Public Class JobsPayrollPumpTests
                                 End Sub)
     End Sub
 
+    ' Bricks Manufacturing: an entry for one item saved, then opened from Bricks Detail Modify (Enter on
+    ' its row) and left with Escape and Yes to "Want to Exit"; a new entry for another item is then saved
+    ' the same day. The first entry keeps its header, its filling row and its postings beside the new one.
+    <Fact>
+    Public Sub Bricks_NewEntryAfterOpeningAnotherKeepsIt()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsTradeModulesTests.AsCompanyType("BRICKS",
+                                        Sub()
+                                            Dim first = BricksItemWithRates("Y12 BRICKS")
+                                            Dim second = BricksItemWithRates("Y13 BRICKS")
+                                            Dim f = NewBricksEntry("Y12 BRICKS")
+                                            AddFilling(f, "10", "8", "5")
+                                            ProgramHost.PressKey(f.txtWast, Keys.Enter)
+                                            Dim v = Scalar("select voucher from bricksdetail where itemcode=?", first)
+                                            ProgramHost.PressKey(f.txtDate, Keys.Escape)
+
+                                            ProgramHost.ClickMenu("modifydailybricksmenu")
+                                            Dim m = ProgramHost.Forms.bricksModifyForm
+                                            m.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : m.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
+                                            m.btnAccept.PerformClick()
+                                            JobsMastersTests.SeekRow(m.DGV, "billname", "Y12 BRICKS")
+                                            ProgramHost.PressKey(m.DGV, Keys.Enter)
+                                            ProgramHost.PressKey(ProgramHost.Forms.bricksdetailform.txtBricksFilling, Keys.Escape)
+                                            ProgramHost.PressKey(m.DGV, Keys.Escape)
+
+                                            f = NewBricksEntry("Y13 BRICKS")
+                                            AddFilling(f, "10", "8", "4")
+                                            ProgramHost.PressKey(f.txtWast, Keys.Enter)
+                                            ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                                            Assert.Equal(1, CInt(Scalar("select count(*) from bricksdetail where itemcode=?", second)))
+                                            Assert.Equal("1 1 2", String.Join(" ", Scalar("select count(*) from bricksdetail where voucher=?", v),
+                                                         Scalar("select count(*) from bricks_mt where voucher=?", v),
+                                                         Scalar("select count(*) from vouchers where voucher=? and vchfrom='bricks'", v)))
+                                        End Sub)
+                                End Sub)
+    End Sub
+
+    ' Bricks Manufacturing with transport posted (setup BricksTransport "Y"): three filling stacks
+    ' carried by the same transporter (10 x 8 x 5, 10 x 8 x 4, 10 x 8 x 3: 960 at 1.5) are posted to
+    ' the transporter as one credit of 1440.
+    <Fact>
+    Public Sub Bricks_OneTransporterIsCreditedOnce()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsTradeModulesTests.AsCompanyType("BRICKS",
+                                        Sub()
+                                            Dim keep = Setting.BricksTransport
+                                            Setting.BricksTransport = "Y"
+                                            Try
+                                                JobsMastersTests.AddLedger("Y14 RAMU", "SUNDRY CREDITORS (FIELD STAFF)")
+                                                Dim id = CStr(Scalar("select id from ledgername where lname=?", "Y14 RAMU"))
+                                                Dim code = BricksItemWithRates("Y14 BRICKS")
+                                                Dim f = NewBricksEntry("Y14 BRICKS")
+                                                Dim carrier = f.cmbFillTransName.Items.Cast(Of String).ToList().FindIndex(Function(t) t.StartsWith("Y14 RAMU "))
+                                                Assert.True(carrier >= 0, "Y14 RAMU is not offered")
+                                                AddFilling(f, "10", "8", "5", carrier)
+                                                AddFilling(f, "10", "8", "4", carrier)
+                                                AddFilling(f, "10", "8", "3", carrier)
+                                                ProgramHost.PressKey(f.txtWast, Keys.Enter)
+                                                ProgramHost.PressKey(f.txtDate, Keys.Escape)
+                                                Dim v = Scalar("select voucher from bricksdetail where itemcode=?", code)
+                                                Assert.Equal("1 1440", String.Join(" ", Scalar("select count(*) from vouchers where voucher=? and pcode=? and cd='Cr' and vchfrom='bricks'", v, id),
+                                                             Scalar("select sum(credit) from vouchers where voucher=? and pcode=? and cd='Cr' and vchfrom='bricks'", v, id)))
+                                            Finally
+                                                Setting.BricksTransport = keep
+                                            End Try
+                                        End Sub)
+                                End Sub)
+    End Sub
+
+    ''' <summary>A new bricks item with its rates for the days around today (maker 2, carrier 1.5); its code.</summary>
+    Private Shared Function BricksItemWithRates(name As String) As Object
+        CreateItem(name, name, 10, 8, 6, "E", 0, name)
+        DataTable_Items(0, "")
+        Dim code = Scalar("select code from items where billname=?", name)
+        JetTestDb.Run(connectionString, "insert into rate(code,datefrom,dateto,srno,ratef,rateg,rateh,ratei) values(?,?,?,1,1,3,2,1.5)", code, Today.AddDays(-1), Today.AddDays(1))
+        Return code
+    End Function
+
+    ''' <summary>Filling: one stack keyed (its transporter picked when given), Enter on the broken count, then Update.</summary>
+    Private Shared Sub AddFilling(f As bricksdetailform, x1 As String, x2 As String, x3 As String, Optional carrier As Integer = -1)
+        f.btnFilling.PerformClick()
+        If carrier >= 0 Then f.cmbFillTransName.SelectedIndex = carrier
+        f.txtFillX1.Text = x1 : f.txtFillX2.Text = x2 : f.txtFillX3.Text = x3 : f.txtFillX4.Text = "0"
+        ProgramHost.PressKey(f.txtFillX4, Keys.Enter)
+        f.btnFillUpdate.PerformClick()
+    End Sub
+
     ''' <summary>Bricks Manufacturing > New as the user keys it: Enter on the date and the entry number, the item picked.</summary>
-    Private Shared Function NewBricksEntry() As bricksdetailform
+    Private Shared Function NewBricksEntry(Optional item As String = "Y9 BRICKS") As bricksdetailform
         If Not ProgramHost.Forms.bricksdetailform.Visible Then ProgramHost.ClickMenu("newdailybricksmenu")
         Dim f = ProgramHost.Forms.bricksdetailform
         ProgramHost.PressKey(f.txtDate, Keys.Enter)
         ProgramHost.PressKey(f.txtEntryNo, Keys.Enter)
-        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", "Y9 BRICKS")
+        JobsMastersTests.SeekRow(newItemListForm(ifIndex).DGV, "billname", item)
         ProgramHost.PressKey(newItemListForm(ifIndex).DGV, Keys.Enter)
         Return f
     End Function
