@@ -121,7 +121,8 @@ Public Class JobsPayrollPumpTests
 
     ' In a bricks company, a day's bricks entry for an item with its day's rates: one filling
     ' stack of 10 x 8 x 5 less 12 broken gives 400 made (800 to the maker at 2) and 388 carried (582 at
-    ' 1.5); it is saved and listed in Bricks Detail Modify. A second entry for the item that day is refused.
+    ' 1.5); it is saved and listed in Bricks Detail Modify, and listed again when the list is left with
+    ' Escape and opened once more. A second entry for the item that day is refused.
     <Fact>
     Public Sub Bricks_EntryIsSavedAndListed()
         ProgramHost.RunDayFirst(Sub()
@@ -151,8 +152,15 @@ Public Class JobsPayrollPumpTests
 
                                             ProgramHost.ClickMenu("modifydailybricksmenu")
                                             Dim m = ProgramHost.Forms.bricksModifyForm
+                                            m.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : m.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
                                             m.btnAccept.PerformClick()
                                             Assert.Contains(m.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("billname").Value & "") = "Y9 BRICKS" AndAlso CStr(r.Cells("entryno").Value) = entry)
+                                            ProgramHost.PressKey(m.txtDateFrom, Keys.Escape)
+                                            ProgramHost.ClickMenu("modifydailybricksmenu")
+                                            m = ProgramHost.Forms.bricksModifyForm
+                                            m.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : m.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
+                                            m.btnAccept.PerformClick()
+                                            Assert.Contains(m.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("entryno").Value) = entry)
                                             ProgramHost.PressKey(m.txtDateFrom, Keys.Escape)
                                         End Sub)
                                 End Sub)
