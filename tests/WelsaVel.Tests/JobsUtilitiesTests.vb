@@ -361,6 +361,38 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' Updation Inventory with stock kept store-wise (SetUps: 6 stores) and no batches, on a copy of the company:
+    ' J SOAP's sale line carrying a length of 3 (as a timber line keeps it) counts as an issue of 3 (IlnQty 3),
+    ' beside store A's stock of 6 (the purchase of 10 less the sale of 4).
+    <Fact>
+    Public Sub UpdationInventory_StoreWise_ASaleLinesLengthIsAnIssue()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    Dim code = JobsReportsTests.ItemCode
+                                    Dim was = Setting
+                                    OnCopy("S-store-inventory", Sub()
+                                        Try
+                                            ' SetUps > Inventory as the screen saves it in slipno row 1's mf1: no batches (3),
+                                            ' 6 stores (78-79), stock kept (207).
+                                            Dim mf1 = Scalar(connectionString, "select mf1 from slipno where srno=1").ToString().PadRight(207)
+                                            Mid(mf1, 3, 1) = "N" : Mid(mf1, 78, 2) = "06" : Mid(mf1, 207, 1) = "Y"
+                                            Execute(connectionString, "update slipno set mf1=? where srno=1", mf1)
+                                            Execute(connectionString, "update dis set lnQty=3 where code=? and flag='9'", code)
+                                            ProgramHost.Dialogs.Clear()
+                                            ProgramHost.ClickMenu("menuUpdationInventory")
+                                            Assert.Equal("06 N", Setting.Store & " " & Setting.Askbatch)
+                                            Assert.Empty(ProgramHost.Dialogs)
+                                            Dim item = JetTestDb.Table(connectionString, "select IlnQty, stq_a from items where code=?", code).Rows(0)
+                                            Assert.Equal("3 6", String.Join(" ", item.ItemArray))
+                                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                                        Finally
+                                            Setting = was
+                                            currencyFormat = was.CurrencyFormat : currencyFormatRounded = was.CurrencyFormatRounded
+                                        End Try
+                                    End Sub)
+                                End Sub)
+    End Sub
+
     ''' <summary>Runs work on a copy of the company (DATA\name.MDB), so that its bills stay out of the other tests' reports; then the company and its ledger and item lists are put back.</summary>
     Friend Shared Sub OnCopy(name As String, work As Action)
         Dim a01 = connectionString

@@ -104,6 +104,39 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ' The gateway's F (updation of data), the year A01 and F8 (structure verification) on a company whose structure
+    ' was verified once before: ADMIN's refused "Can user Add Item" (pow1 slot 1, N) stays refused, and a party
+    ' saved without a GST number and GST type (an import's row) becomes UN-REGISTERED.
+    <Fact>
+    Public Sub DataUpdation_F8_KeepsTheUsersPowers_AndAPartyWithoutGstNumberIsUnregistered()
+        Job(Sub()
+                ' The setups rows as the first verification wrote them (no misc1), whatever ran since.
+                JetTestDb.Run(connectionStringLogin, "update setups set misc1=null")
+                Dim pow1 = JetTestDb.Scalar(connectionStringLogin, "select pow1 from powers where userid=1").ToString()
+                JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", "N" & Mid(pow1, 2))
+                JetTestDb.Run(A01, "delete from ledgername where id='7402'")
+                JetTestDb.Run(A01, "insert into ledgername(id,lname,ordno,gstno) values('7402','A6 NOGST TRADERS','C2','')")
+                Try
+                    ProgramHost.Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                    Dim g = ProgramHost.Forms.GateWayFrom
+                    g.DGV.CurrentCell = g.DGV("MENU", 5)
+                    ProgramHost.PressKey(g.DGV, Keys.Enter)
+                    Dim y = ProgramHost.Forms.YearFinanceListForm
+                    Assert.Equal(" DATA UPDATION", y.lblTitle.Text)
+                    y.DGV.CurrentCell = y.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("id").Value) = "A01").Cells("id")
+                    ProgramHost.PressKey(y.DGV, Keys.F8)
+                    Assert.True(y.Enabled)
+                    Assert.Equal("N", Left(JetTestDb.Scalar(connectionStringLogin, "select pow1 from powers where userid=1").ToString(), 1))
+                    Assert.Equal("UN-REGISTERED", JetTestDb.Scalar(A01, "select gsttype from ledgername where id='7402'"))
+                    ProgramHost.PressKey(y.DGV, Keys.Escape)
+                Finally
+                    JetTestDb.Run(connectionStringLogin, "update powers set pow1=? where userid=1", pow1)
+                    JetTestDb.Run(A01, "delete from ledgername where id='7402'")
+                    ReopenA01()
+                End Try
+            End Sub)
+    End Sub
+
     ' Utilities > Re-Update > Batch makes the batches of the bills' lines (J SOAP's purchase and sale), then
     ' Item Rates from Batch (SURE, Enter) writes the batch's rates into its item. The items' rates and the batches are put back.
     <Fact>
