@@ -147,37 +147,37 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
             DGV.ColumnHeadersVisible = True
             DGV.ColumnHeadersDefaultCellStyle.Font = New Font("Arial", 13, FontStyle.Regular)
             DGV.ColumnHeadersHeight = 100
-            DGV.Columns("billname").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-            DGV.Columns("billname").HeaderText = "Product Name"
+            DGV.Columns("Billname").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            DGV.Columns("Billname").HeaderText = "Product Name"
 
-            DGV.Columns("batchno").Width = 80
-            DGV.Columns("batchno").HeaderText = "Size"
-            DGV.Columns("batchno").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-            DGV.Columns("batchno").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            DGV.Columns("Batchno").Width = 80
+            DGV.Columns("Batchno").HeaderText = "Size"
+            DGV.Columns("Batchno").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+            DGV.Columns("Batchno").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            DGV.Columns("mrpold").Width = 130
-            DGV.Columns("mrpold").HeaderText = "Old MRP"
-            DGV.Columns("mrpold").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("mrpold").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("mrpold").DefaultCellStyle.Padding = New Padding(0, 0, 20, 0)
-
-
-            DGV.Columns("mrp").Width = 130
-            DGV.Columns("mrp").HeaderText = "New MRP"
-            DGV.Columns("mrp").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("mrp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("mrp").DefaultCellStyle.Padding = New Padding(0, 0, 20, 0)
+            DGV.Columns("Mrpold").Width = 130
+            DGV.Columns("Mrpold").HeaderText = "Old MRP"
+            DGV.Columns("Mrpold").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Mrpold").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Mrpold").DefaultCellStyle.Padding = New Padding(0, 0, 20, 0)
 
 
-            DGV.Columns("rate").Width = 130
-            DGV.Columns("rate").HeaderText = "Sale Rate"
-            DGV.Columns("rate").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("rate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-            DGV.Columns("rate").DefaultCellStyle.Padding = New Padding(0, 0, 20, 0)
+            DGV.Columns("Mrp").Width = 130
+            DGV.Columns("Mrp").HeaderText = "New MRP"
+            DGV.Columns("Mrp").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Mrp").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Mrp").DefaultCellStyle.Padding = New Padding(0, 0, 20, 0)
 
 
-            DGV.Columns("code").Visible = False
-            DGV.Columns("groupname").Visible = False
+            DGV.Columns("Rate").Width = 130
+            DGV.Columns("Rate").HeaderText = "Sale Rate"
+            DGV.Columns("Rate").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Rate").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            DGV.Columns("Rate").DefaultCellStyle.Padding = New Padding(0, 0, 20, 0)
+
+
+            DGV.Columns("Code").Visible = False
+            DGV.Columns("Groupname").Visible = False
 
             GetColorList()
             Dim rn As Random = New Random
