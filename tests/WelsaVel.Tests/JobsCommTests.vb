@@ -63,6 +63,61 @@ Public Class JobsCommTests
                                 End Sub)
     End Sub
 
+    ' The bill's print panel, SMS, "Schedule SMS" with a day and time typed, then Send, with SetUps' SMS engine on
+    ' (the send is queued in the company's sentSms table for the engine to send at its time): the bill's message is
+    ' queued for the party's mobile at the typed time, with no "Date time not valid".
+    <Fact>
+    Public Sub Bill_ScheduledSmsIsQueuedForItsTime()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsReportsTests.MakeData()
+                                    Dim engine = Setting.SmsEngine, viaWhatsApp = Setting.SendSmsUsingWhatsApp
+                                    Setting.SmsEngine = "Y" : Setting.SendSmsUsingWhatsApp = "N"
+                                    Dim due = Today.AddDays(2).AddHours(10.5)
+                                    Try
+                                        Dim f = OpenBillPrintPanel("JS1", "630.00")
+                                        f.btnPrint_Msg.PerformClick()
+                                        Dim s = ProgramHost.Forms.WavesSMSForm
+                                        s.rbtnSchedule.Checked = True
+                                        s.MaskedTextBox1.Text = Format(due, "ddMMyyyyHHmm")
+                                        ProgramHost.Dialogs.Clear()
+                                        s.btnSendSms.PerformClick()
+                                        Assert.Empty(ProgramHost.Dialogs)
+                                        Dim queued = JetTestDb.Table(connectionString, "select emess, etime from sentSms where eto=? and status='P'", "9800000001")
+                                        Assert.Equal(1, queued.Rows.Count)
+                                        Assert.StartsWith("Thanks for Shopping", CStr(queued.Rows(0)("emess")))
+                                        Assert.Equal(due, CDate(queued.Rows(0)("etime")))
+                                    Finally
+                                        Setting.SmsEngine = engine : Setting.SendSmsUsingWhatsApp = viaWhatsApp
+                                        JetTestDb.Run(connectionString, "delete from sentSms where eto=?", "9800000001")
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' SetUps > WhatsApp Templates, Enter on the first setup, F2, a template and its use typed but no name, Save: the
+    ' "Please enter the value" warning, and the new-template form stays open and usable (enabled) with what was typed.
+    <Fact>
+    Public Sub WhatsAppTemplate_SavedWithoutAName_StaysOpenWithItsText()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("MenuWhatsAppTemplates")
+                            Dim st = ProgramHost.Forms.WhatsAppSetupsForm
+                            st.DGV.CurrentCell = st.DGV("question", 0)
+                            ProgramHost.PressKey(st.DGV, Keys.Enter)
+                            Dim l = ProgramHost.Forms.WhatsAppTemplateListForm
+                            ProgramHost.PressKey(l.DGV, Keys.F2)
+                            Dim n = ProgramHost.Forms.WhatsAppTemplateNewForm
+                            n.TxtUsedFor.Texts = "SALE BILL" : n.TxtTemplate.Texts = "Dear {{1}}, your bill is ready"
+                            ProgramHost.Dialogs.Clear()
+                            n.BtnSave.PerformClick()
+                            Assert.Equal({"Please enter the value"}, ProgramHost.Dialogs)
+                            Assert.Equal({True, True}, {n.Visible, n.Enabled})
+                            Assert.Equal("Dear {{1}}, your bill is ready", n.TxtTemplate.Texts)
+                            n.BtnClose.PerformClick()
+                            ProgramHost.PressKey(l.DGV, Keys.Escape)
+                            ProgramHost.PressKey(st.DGV, Keys.Escape)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub Bill_IsSentByEmail()
         ProgramHost.RunDayFirst(Sub()

@@ -392,6 +392,35 @@ Public Class JobsSyncTests
         End Try
     End Sub
 
+    ' Wine Reports > Update MRP from: IEMS when the excise system has no new MRP for the shop (the program's own
+    ' service stand-in holds no "evsano_mrp" list, so it answers "[]"); the shop code is typed into the menu's input
+    ' box. The screen opens with an empty grid under its own headings, and Esc goes back to the main window.
+    <Fact>
+    Public Sub S4_UpdateMrpWithNoNewMrp_OpensAnEmptyList()
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    ProgramHost.Dialogs.Clear()
+                    AnswerInputBox("M6SHOP")
+                    ProgramHost.ClickMenu("MenuUpdateMRPfromEVSANO")
+                    Assert.Equal("M6SHOP", Setting.ShopCode)
+                    Dim u = ProgramHost.Forms.WineStoreMrpUpdateForm
+                    ProgramHost.WaitFor(Function() u.DGV.DataSource IsNot Nothing OrElse ProgramHost.Dialogs.Count > 0, "the new MRP list")
+                    Assert.True(ProgramHost.Dialogs.Count = 0, String.Join(" | ", ProgramHost.Dialogs.Select(Function(d) d.Split(ChrW(10))(0))))
+                    Assert.True(u.Visible)
+                    Assert.Equal(0, u.DGV.Rows.Count)
+                    Assert.Equal("Product Name", u.DGV.Columns("Billname").HeaderText)
+                    ProgramHost.PressKey(u.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+        Finally
+            ProgramHost.Run(Sub()
+                                JetTestDb.Run(connectionString, "update slipno set footi1='' where srno=2")
+                                Setting.ShopCode = ""
+                            End Sub)
+        End Try
+    End Sub
+
     ''' <summary>Answers the next input box (a modal form with a text box) as the user does: types the text, then OK.</summary>
     Friend Shared Sub AnswerInputBox(text As String)
         Dim t As New Windows.Forms.Timer With {.Interval = 200}
