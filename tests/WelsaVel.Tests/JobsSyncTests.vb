@@ -157,6 +157,144 @@ Public Class JobsSyncTests
              End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Accounts > Payment (a party to the bank) or Contra (a bank to a bank, when debit names a bank): the debit line first,
+    ''' the bank's credit line second, each bank line with the cheque; saved. Returns the voucher's number.
+    ''' </summary>
+    Private Shared Function BankVoucher(debit As String, bank As String, cheque As String, amount As String) As Object
+        Dim contra = debit.EndsWith(" BANK")
+        ProgramHost.ClickMenu(If(contra, "menuContra", "menupayment"))
+        Dim v = newVchForm(VFindex)
+        ProgramHost.PressKey(v.txtDate, Keys.Enter)
+        ProgramHost.TypeKey(v.txtVchNo, ChrW(13))
+        For Each line In {({"Dr", debit, If(contra, "C1", "D31"), If(contra, "BANK ACCOUNTS", "SUNDRY CREDITORS (SUPPLIERS)")}), ({"Cr", bank, "C1", "BANK ACCOUNTS"})}
+            JobsAccountsTests.EnterLine(v, line(0), line(1), line(2), line(3), amount)
+            If line(2) = "C1" Then
+                v.txtCheque.Text = cheque
+                ProgramHost.PressKey(v.txtCheque, Keys.Enter)
+                ProgramHost.PressKey(v.txtBankName, Keys.Enter)
+                ProgramHost.PressKey(v.txtBankBranch, Keys.Enter)
+            End If
+        Next
+        ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+        ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+        v.btnSaveYes.PerformClick()
+        ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where chqno=?", cheque)) = 2, "the saved cheque", 30)
+        If v.panelPrint.Visible Then ProgramHost.PressKey(v.btnPrintNo, Keys.Escape)
+        ProgramHost.PressKey(v.txtDate, Keys.Escape)
+        Return JetTestDb.Scalar(connectionString, "select voucher from vouchers where chqno=?", cheque)
+    End Function
+
+    ''' <summary>Account Books > Bank Reconciliation: the bank, the period accepted; Enter on the voucher's row, the clearing date, Enter.</summary>
+    Private Shared Sub Reconcile(bank As String, vch As Object, cleared As String)
+        ProgramHost.ClickMenu("menuBankReconciliation")
+        Dim al = newAllLedgerForm(alIndex)
+        JobsMastersTests.SeekRow(al.DGV, "lname", bank)
+        ProgramHost.PressKey(al.DGV, Keys.Enter)
+        newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+        Dim f = newSingleLedgerDisplayForm(slIndex)
+        Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) Val(CStr(r.Cells("colVoucher").Value)) = CDbl(vch)).Cells("colDate")
+        f.DGV.CurrentCell = row
+        ProgramHost.PressKey(f.DGV, Keys.Enter)
+        ' Mono's grid moves to the next row after the Enter (README, still open): back to the voucher's row.
+        f.DGV.CurrentCell = row
+        f.TxtRecDate.Text = cleared
+        ProgramHost.PressKey(f.TxtRecDate, Keys.Enter)
+        ProgramHost.PressKey(f.DGV, Keys.Escape)
+        al.Close()
+        alIndex -= 1
+        ProgramHost.Forms.mainform.Enabled = True
+    End Sub
+
+    ' Utilities > Upload Data to Server after Account Books > Bank Reconciliation: a payment (the party's line first, the
+    ' bank's second) whose cheque is reconciled, and a contra from one bank to another whose two lines are reconciled on
+    ' two days. Each bank line reaches the server with its own clearing date, the other lines with none, each line once.
+    <Fact>
+    Public Sub T1_ReconciledBankLines_ReachTheServerWithTheirOwnClearingDates()
+        Dim payment, contra As Object
+        Dim today = Format(Date.Today, "dd-MM-yyyy"), tomorrow = Format(Date.Today.AddDays(1), "dd-MM-yyyy")
+        ProgramHost.RunDayFirst(
+            Sub()
+                For Each bank In {"W30 BANK", "W30 FROM BANK", "W30 TO BANK"}
+                    JobsMastersTests.AddLedger(bank, "BANK ACCOUNTS")
+                Next
+                payment = BankVoucher("W30 SUPPLIER", "W30 BANK", "300001", "800")
+                Reconcile("W30 BANK", payment, today)
+                contra = BankVoucher("W30 TO BANK", "W30 FROM BANK", "300002", "500")
+                Reconcile("W30 TO BANK", contra, today)
+                Reconcile("W30 FROM BANK", contra, tomorrow)
+            End Sub)
+        Sync(Sub(f) f.txtInventory.Focus(),
+             Sub()
+                 Dim lines = Function(vch As Object) JetTestDb.Table(Server, "select cd, rdate from " & Pre() & "vouchers where voucher=? order by eno", vch).Rows.Cast(Of DataRow).Select(Function(r) r("cd") & "|" & r("rdate"))
+                 Assert.Equal({"Dr|", "Cr|" & today, "Dr|" & today, "Cr|" & tomorrow}, lines(payment).Concat(lines(contra)).ToArray())
+             End Sub)
+    End Sub
+
+    ' Utilities > Upload Data to Server after a voucher is modified: payment A, then payment B numbered 90<A> (the
+    ' voucher counter as a company's later entries leave it; with A = 12, B = 9012), then A reopened from the bank book,
+    ' Modify, Enter through it and saved (its lines written again, after B's). The sync sends both in one batch and
+    ' marks both vouchers' lines sent (syncs Y), A's too.
+    <Fact>
+    Public Sub T1_AVoucherModifiedAfterOneWhoseNumberHoldsIts_IsMarkedSent()
+        Dim a, b As Object
+        ProgramHost.RunDayFirst(
+            Sub()
+                Dim days = UserPower.AccountsMenu.PaymentDays
+                UserPower.AccountsMenu.PaymentDays = "999"
+                Try
+                    JobsMastersTests.AddLedger("W31 BANK", "BANK ACCOUNTS")
+                    a = BankVoucher("W30 SUPPLIER", "W31 BANK", "310001", "100")
+                    JetTestDb.Run(connectionString, "update slipno set voucher=? where srno=1", CDbl("90" & CStr(a)))
+                    b = BankVoucher("W30 SUPPLIER", "W31 BANK", "310002", "200")
+                    Assert.Equal("90" & CStr(a), CStr(b))
+                    ' The bank book: W31 BANK, Enter, the period accepted; Enter on A's line, then Modify.
+                    ProgramHost.ClickMenu("menucashbankbook")
+                    Dim al = newAllLedgerForm(alIndex)
+                    JobsMastersTests.SeekRow(al.DGV, "lname", "W31 BANK")
+                    ProgramHost.PressKey(al.DGV, Keys.Enter)
+                    newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                    Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                    ledger.DGV.CurrentCell = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) Val(CStr(r.Cells("colVoucher").Value)) = CDbl(a)).Cells("colDate")
+                    ProgramHost.PressKey(ledger.DGV, Keys.Enter)
+                    Dim v = newVchForm(VFindex)
+                    v.btnModify.PerformClick()
+                    ProgramHost.PressKey(v.txtDate, Keys.Enter)
+                    ProgramHost.PressKey(v.txtVchType, Keys.Enter)
+                    ProgramHost.TypeKey(v.txtVchNo, ChrW(13))
+                    ' Both lines passed with Enter, then the cheque's boxes and the remarks.
+                    ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                    ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                    ProgramHost.TypeKey(v.txtDebit, ChrW(13))
+                    ProgramHost.PressKey(v.txtCD, Keys.Enter)
+                    ProgramHost.TypeKey(v.txtParty, ChrW(13))
+                    ProgramHost.TypeKey(v.txtCredit, ChrW(13))
+                    ProgramHost.PressKey(v.txtCheque, Keys.Enter)
+                    ProgramHost.PressKey(v.txtBankName, Keys.Enter)
+                    ProgramHost.PressKey(v.txtBankBranch, Keys.Enter)
+                    ProgramHost.TypeKey(v.txtRemark1, ChrW(13))
+                    ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
+                    Assert.True(v.panelSave.Visible)
+                    v.btnSaveYes.PerformClick()
+                    ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where voucher=? and mdt is not null", a)) = 2, "the modified voucher", 30)
+                    ' Its lines now follow B's, in the order the sync reads them (select * from vouchers).
+                    Assert.Equal({CStr(b), CStr(a)}, JetTestDb.Table(connectionString, "select * from vouchers where chqno like '3100%'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("voucher"))).Distinct().ToArray())
+                    If v.panelPrint.Visible Then ProgramHost.PressKey(v.btnPrintNo, Keys.Escape)
+                    If v.Visible Then ProgramHost.PressKey(v.txtDate, Keys.Escape)
+                    al.Close()
+                    alIndex -= 1
+                Finally
+                    UserPower.AccountsMenu.PaymentDays = days
+                    ProgramHost.Forms.mainform.Enabled = True
+                End Try
+            End Sub)
+        Sync(Sub(f) f.txtInventory.Focus(),
+             Sub()
+                 Dim syncs = Function(vch As Object) String.Join("", JetTestDb.Table(connectionString, "select syncs from vouchers where voucher=?", vch).Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+                 Assert.Equal({"YY", "YY"}, {syncs(b), syncs(a)})
+             End Sub)
+    End Sub
+
     ' ---- Branch Connect & Sync (SetUps > Software Control > Connect && Sync): the branch's day file goes up by FTP to
     ' ftp://sync.example/<foldersync>/ and the head office fetches it from https://sync.example/<foldersync>/. That host
     ' is written in the code (a name that reaches nowhere); the tests map it to the local stand-in stubs/SyncFtp through
