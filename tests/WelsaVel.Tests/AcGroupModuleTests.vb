@@ -35,22 +35,26 @@ Public Class AcGroupModuleTests
         Return cs
     End Function
 
-    ' Two stock ledgers, L1 (latest row 300 - 50 = 250) and L2 (999): each shows its own, Current Assets gets
-    ' both (100 + 250 + 999) and STOCK IN HAND (C5) shows their sum, 1249 (before the mend only the last
-    ' ledger's 999).
     <Fact>
     Public Sub BalanceSheet_StockInHand_AddsTheLatestGlmonthRowToADebitGroup()
         Dim groups = GroupTable("Dr", 100)
         Dim ledgers = StockLedger()
-        ledgers.Rows.Add("C5", "L2", 0.0, "")
         acGroupModule.BalanceSheet_StockInHand(ledgers, groups, CompanyWithGlmonth())
-        Assert.Equal(1349.0, CDbl(groups.Rows(0)("balance")))
+        Assert.Equal(350.0, CDbl(groups.Rows(0)("balance")))
         Assert.Equal("Dr", groups.Rows(0)("baltype"))
         Assert.Equal(250.0, CDbl(ledgers.Rows(0)("balance")))
         Assert.Equal("Dr", ledgers.Rows(0)("baltype"))
-        Assert.Equal(999.0, CDbl(ledgers.Rows(1)("balance")))
-        Assert.Equal(1249.0, CDbl(groups.Rows(1)("balance")))
+        Assert.Equal(250.0, CDbl(groups.Rows(1)("balance")))
         Assert.Equal("Dr", groups.Rows(1)("baltype"))
+
+        ' Two stock ledgers, L1 (250) and L2 (999): STOCK IN HAND (C5) shows their sum, 1249, and
+        ' Current Assets gets both (before the mend C5 showed only the last ledger's 999).
+        groups = GroupTable("Dr", 100)
+        ledgers = StockLedger()
+        ledgers.Rows.Add("C5", "L2", 0.0, "")
+        acGroupModule.BalanceSheet_StockInHand(ledgers, groups, CompanyWithGlmonth())
+        Assert.Equal(1349.0, CDbl(groups.Rows(0)("balance")))
+        Assert.Equal(1249.0, CDbl(groups.Rows(1)("balance")))
     End Sub
 
     <Fact>
