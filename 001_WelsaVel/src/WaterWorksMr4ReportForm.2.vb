@@ -119,7 +119,7 @@ Partial Public Class WaterWorksMr4ReportForm
                         ' 2.5 would give 2 instead of 3.
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         ' Each part is rounded on its own before summing, and out is added
                         ' unscaled. Example with divisor 10: amount 1005, fix 15, mrent 25 and out
                         ' 40 give 101 + 2 + 3 + 40 = 146. This matches the sum of the shown
@@ -130,7 +130,7 @@ Partial Public Class WaterWorksMr4ReportForm
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -159,14 +159,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -191,14 +191,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -228,14 +228,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -259,14 +259,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -291,14 +291,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -325,14 +325,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -356,14 +356,14 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -388,13 +388,13 @@ Partial Public Class WaterWorksMr4ReportForm
                     If Val(txtDevidedBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                     ElseIf Val(txtMultiBy.Text) > 1 Then
                         r("waterchg") = Val(r("waterchg") & String.Empty) + Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("fix") = Val(r("fix") & String.Empty) + Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                        r("mrent") = Val(r("mrent") & String.Empty) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                         r("total") = Val(r("total") & String.Empty) + (Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty))
                         r("rebet") = Val(r("rebet") & String.Empty) + Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     Else
@@ -412,14 +412,14 @@ Partial Public Class WaterWorksMr4ReportForm
                 If Val(txtDevidedBy.Text) > 1 Then
                     waterchg += Math.Round(row("amount") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                     fix += Math.Round(row("fix") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
-                    mrent += Math.Round(row("mrent") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
+                    mrent += Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
                     total += Math.Round(Val(row("fix") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty)
                     rebet += Math.Round(row("frebet") / Val(txtDevidedBy.Text), 0, MidpointRounding.AwayFromZero)
 
                 ElseIf Val(txtMultiBy.Text) > 1 Then
                     waterchg += Math.Round(row("amount") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     fix += Math.Round(row("fix") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
-                    mrent += Math.Round(row("mrent") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
+                    mrent += Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
                     total += Math.Round(Val(row("fix") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("amount") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Math.Round(Val(row("mrent") & String.Empty) * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero) + Val(row("out") & String.Empty)
                     rebet += Math.Round(row("frebet") * Val(txtMultiBy.Text), 0, MidpointRounding.AwayFromZero)
 
