@@ -5,9 +5,6 @@ Partial Public Class FacultyPayrolListForm
     Private Sub txtRepDateFrom_Validating(sender As Object, e As CancelEventArgs) Handles txtRepDateFrom.Validating
 
         Dim myDate As Date
-        DateTime.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy", Nothing,
-                                     Globalization.DateTimeStyles.AdjustToUniversal, myDate)
-
         If DateTime.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
@@ -34,9 +31,6 @@ Partial Public Class FacultyPayrolListForm
     End Sub
     Private Sub txtRepDateTo_Validating(sender As Object, e As CancelEventArgs) Handles txtRepDateTo.Validating
         Dim myDate As Date
-        DateTime.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy", Nothing,
-                                      Globalization.DateTimeStyles.AdjustToUniversal, myDate)
-
         If DateTime.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True

@@ -301,7 +301,6 @@ Partial Public Class MetreReadingModifyForm
     End Sub
     Private Sub txtDateFrom_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateFrom.Validating
         Dim vDate As Date
-        Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate)
         If Not Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
@@ -324,7 +323,6 @@ Partial Public Class MetreReadingModifyForm
 
     Private Sub txtDateTo_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateTo.Validating
         Dim vDate As Date
-        Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate)
         If Not Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True

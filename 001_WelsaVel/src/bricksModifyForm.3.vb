@@ -186,12 +186,6 @@ Partial Public Class bricksModifyForm
         Dim myDate As Date
 
         '---------------------------------------------------------------------------------------------------
-        '                               CONVERT THE ENTERED DATE INTO DATE FORMAT  
-        '                               TO VALIDATE IF THE ENTERED IS A VALID DATE
-        '---------------------------------------------------------------------------------------------------
-        Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
-
-        '---------------------------------------------------------------------------------------------------
         '                               IF ENTERED ENTRY IS NOT A VALID DATE, WARN THE USER AND CANCEL VALIDATION
         '                               IF ENTERED DATE IS VALID DATE, THEN CONVERT IT TO APPROPRIATE FY DATE FORMAT AGAINST THE COMPANY
         '---------------------------------------------------------------------------------------------------
@@ -228,12 +222,6 @@ Partial Public Class bricksModifyForm
         '*      PROCEDURE : VALIDATING EVENT OF TO DATE TEXT BOX                 *
         '*************************************************************************
         Dim myDate As Date
-
-        '---------------------------------------------------------------------------------------------------
-        '                               CONVERT THE ENTERED DATE INTO DATE FORMAT  
-        '                               TO VALIDATE IF THE ENTERED IS A VALID DATE
-        '---------------------------------------------------------------------------------------------------
-        Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
 
         '---------------------------------------------------------------------------------------------------
         '                               IF ENTERED ENTRY IS NOT A VALID DATE, WARN THE USER AND CANCEL VALIDATION
