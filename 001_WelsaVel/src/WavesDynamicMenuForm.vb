@@ -89,34 +89,8 @@ Public Class WavesDynamicMenuForm
         Dim pressedKey As Integer = e.KeyCode
         ' Letters A to N pick the top-level row whose sno shows that letter, if there is one.
         ' pressedKey becomes 13, the Enter key code, so the chosen row is then handled as Enter.
-        If e.KeyCode = Keys.A Then
-            If SelectLetterRow(Keys.A) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.B Then
-            If SelectLetterRow(Keys.B) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.C Then
-            If SelectLetterRow(Keys.C) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.D Then
-            If SelectLetterRow(Keys.D) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.E Then
-            If SelectLetterRow(Keys.E) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.F Then
-            If SelectLetterRow(Keys.F) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.G Then
-            If SelectLetterRow(Keys.G) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.H Then
-            If SelectLetterRow(Keys.H) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.I Then
-            If SelectLetterRow(Keys.I) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.J Then
-            If SelectLetterRow(Keys.J) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.K Then
-            If SelectLetterRow(Keys.K) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.L Then
-            If SelectLetterRow(Keys.L) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.M Then
-            If SelectLetterRow(Keys.M) Then pressedKey = 13
-        ElseIf e.KeyCode = Keys.N Then
-            If SelectLetterRow(Keys.N) Then pressedKey = 13
+        If e.KeyCode >= Keys.A AndAlso e.KeyCode <= Keys.N Then
+            If SelectLetterRow(e.KeyCode) Then pressedKey = 13
         End If
 
 
