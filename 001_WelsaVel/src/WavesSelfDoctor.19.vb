@@ -205,24 +205,6 @@ Partial Module WavesSelfDoctor
                 ' at the start, the loop body never runs and foundSetup stays False. That is the
                 ' only path to the insert after the loop.
                 For ii = i To ds_setups.Tables("setups").Rows.Count
-                    ' Reached only after a row set foundSetup without leaving the loop. Every
-                    ' branch that sets foundSetup leaves the loop, so this is not expected. powers
-                    ' is reloaded so the next row's writes start from the current strings.
-                    If foundSetup = True Then
-
-
-                        sqlPowers = "select * from powers"
-
-                        Dim da2 As New OleDbDataAdapter(sqlPowers, connection)
-
-                        ds3 = New DataSet
-
-                        connection.Open()
-                        da2.Fill(ds3, "power")
-
-                        connection.Close()
-
-                    End If
                     ' DataTable rows are 0-based, while item indexes start at 1.
                     dr2 = ds_setups.Tables("setups").Rows(ii - 1)
 
