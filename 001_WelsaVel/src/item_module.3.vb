@@ -7,7 +7,7 @@ Partial Module item_module
         ' Inserts the item into every company database picked by the filter below: one open,
         ' insert and close per database, with no shared transaction. A failure stops the loop,
         ' leaves earlier inserts in place, and goes to the error report in the Catch. The
-        ' connection is not closed on that path.
+        ' connection is closed on that path.
         Dim MyConnG As New OleDb.OleDbConnection
         Dim MyCommandG As OleDb.OleDbCommand
         Try
@@ -228,6 +228,7 @@ Partial Module item_module
                 End If
             Next
         Catch ex As Exception
+            MyConnG.Close()
             ' Writes the error message and the item as JSON to a text file next to the program,
             ' then opens it with the default viewer.
             Dim js As New System.Web.Script.Serialization.JavaScriptSerializer
@@ -244,7 +245,7 @@ Partial Module item_module
     End Sub
     ''' <summary>
     ''' Updates the item, matched by code, in every company database picked by the filter. There is
-    ''' no Try here, so any failure goes to the caller, and databases already updated stay changed.
+    ''' no Catch here, so any failure goes to the caller, and databases already updated stay changed.
     ''' A database with no row for the code is left unchanged without any error.
     ''' </summary>
     Public Sub Item_Update(myItemClass As ItemClass)
@@ -366,8 +367,11 @@ Partial Module item_module
                 MyCommandG.Parameters.AddWithValue("@code", .Code)
 
 
-                MyCommandG.ExecuteNonQuery()
-                MyConnG.Close()
+                Try
+                    MyCommandG.ExecuteNonQuery()
+                Finally
+                    MyConnG.Close()
+                End Try
                 ' Modification is logged when LogBook is "M" or "B". Two entries are written for
                 ' each database: the new code and bill name marked "Last", then the old ones
                 ' marked "Prev".
