@@ -114,14 +114,21 @@ Partial Module item_module
             ' path.
             xlWorkBook.SaveAs(args._filename)
             xlWorkBook.Close()
+            xlApp.Quit()
 
             releaseObject(xlApp)
             releaseObject(xlWorkBook)
             releaseObject(xlWorkSheet)
         Catch ex As Exception
-            ' The exception is shown but not rethrown. RunWorkerCompleted still runs, so the ready
-            ' notification appears even when this step fails.
+            ' The exception is shown and then rethrown, so RunWorkerCompleted sees the error and
+            ' does not show the ready notification.
             MsgBox(ex.ToString())
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlApp)
+            releaseObject(xlWorkBook)
+            releaseObject(xlWorkSheet)
+            Throw
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
@@ -137,6 +144,7 @@ Partial Module item_module
     ''' stored by DoWork.
     ''' </summary>
     Public Sub NonMovingItemExport_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then Exit Sub
         Dim obj As New Module5.Toast_Notification("Your Excel File is Ready", "Exporting data to excel file is finish." & vbNewLine & "File is saved at " & vbNewLine & myFilename, myFilename, myMsg)
     End Sub
     ''' <summary>
@@ -231,7 +239,7 @@ Partial Module item_module
                 xlWorkSheet.Cells(iRow, iCol).Value = Val(dr("balance"))
                 iCol = iCol + 1
                 xlWorkSheet.Cells(iRow, iCol).numberformat = "@"
-                xlWorkSheet.Cells(iRow, iCol).Value = Val(dr("unit"))
+                xlWorkSheet.Cells(iRow, iCol).Value = dr("unit") & String.Empty
 
             Next
             xlWorkSheet.Columns.AutoFit()
@@ -249,12 +257,14 @@ Partial Module item_module
 
             xlWorkBook.SaveAs(args._filename)
             xlWorkBook.Close()
+            xlApp.Quit()
 
             releaseObject(xlApp)
             releaseObject(xlWorkBook)
             releaseObject(xlWorkSheet)
         Catch ex As Exception
             MsgBox(ex.ToString())
+            Throw
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
@@ -266,6 +276,7 @@ Partial Module item_module
     End Sub
 
     Public Sub SlowMovingItemExport_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then Exit Sub
         Dim obj As New Module5.Toast_Notification("Your Excel File is Ready", "Exporting data to excel file is finish." & vbNewLine & "File is saved at " & vbNewLine & myFilename, myFilename, myMsg)
     End Sub
     ''' <summary>
