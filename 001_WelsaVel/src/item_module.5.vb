@@ -9,6 +9,7 @@ Partial Module item_module
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim sql As String = String.Empty
         If DataFrom = "server" Then
@@ -58,7 +59,9 @@ Partial Module item_module
         Catch ex As Exception
 
         End Try
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         Return itemGroupcode
 
     End Function
@@ -80,8 +83,11 @@ Partial Module item_module
         da.SelectCommand.Parameters.AddWithValue("@a", If(sgcode, String.Empty))
 
         Dim ds As New DataSet
-        da.Fill(ds, "supt_Table")
-        cn.Close()
+        Try
+            da.Fill(ds, "supt_Table")
+        Finally
+            cn.Close()
+        End Try
         If ds.Tables(0).Rows.Count > 0 Then
             itemGroupcode = ds.Tables("supt_Table").Rows(0)("code").ToString
             itemGroupcode = Val(itemGroupcode) + 1
@@ -104,8 +110,11 @@ Partial Module item_module
         _command.CommandText = "select secondType from items where code=" & icd
         Dim _adp As OleDb.OleDbDataAdapter
         _adp = New OleDb.OleDbDataAdapter(_command)
-        _adp.Fill(_datatable)
-        cn.Close()
+        Try
+            _adp.Fill(_datatable)
+        Finally
+            cn.Close()
+        End Try
 
         For Each _rw As DataRow In _datatable.Rows
             If Trim(_rw("secondType") & String.Empty) = "YES" Then
