@@ -19,6 +19,9 @@ Partial Module item_module
     End Sub
 
     Public Sub SingleItemLedgerExport_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            Return
+        End If
         Dim toastNotification As New Toast_Notification("Your Excel File is Ready", "Exporting data to excel file is finish." + vbCrLf + "File is saved at " + vbCrLf + myFilename, myFilename, myMsg)
         Process.Start(myFilename)
     End Sub
@@ -41,8 +44,8 @@ Partial Module item_module
             Catch ex As Exception
                 ' Handle the case where the file is in use
                 MsgBox("Error: The file is open. Please close it.")
-                ' Nothing is written in this case, but the completed handler still runs with the
-                ' same file name.
+                ' Nothing is written in this case, so the work is marked as cancelled.
+                e.Cancel = True
                 Return
             End Try
         End If
@@ -183,8 +186,9 @@ Partial Module item_module
             End Using
 
         Catch ex As Exception
-            ' If saving fails, the completed handler still runs with the same file name.
+            ' If saving fails, the work is marked as cancelled.
             MsgBox("Error Exporting: " + ex.Message)
+            e.Cancel = True
             Return
         End Try
     End Sub
