@@ -842,7 +842,7 @@ NewItemSearch:
                 OpticalDetailForm.Enabled = True
                 OpticalDetailForm.myItemL_Code = ""
                 OpticalDetailForm.myItemL_Name = ""
-                OpticalDetailForm.txtItemNameR.Text = ""
+                OpticalDetailForm.txtItemNameL.Text = ""
                 OpticalDetailForm.txtPartyName.Focus()
                 ShadowForm.Close()
                 Me.Visible = False
@@ -1132,6 +1132,7 @@ NewItemSearch:
             ShadowForm2.ShadoAlign(ItemGroupListForm)
             ItemGroupListForm.DGV.Focus()
             If ItemGroupListForm.DGV.Rows.Count <= 0 Then
+                ShadowForm2.Close()
                 ItemGroupListForm.Close()
                 Me.Enabled = True
                 DGV.Focus()
@@ -1177,6 +1178,7 @@ NewItemSearch:
                 StopForm.meFocusTo = DGV
                 WaitShadow.ShadoAlign(StopForm)
             Else
+                If DGV.CurrentRow Is Nothing Then Return
                 MyItem = GetItemDetailsAsClass(Val(DGV.Item("code", DGV.CurrentRow.Index).Value))
                 Dim chkTranOld As Boolean = False
                 chkTranOld = CheckOldRecord("dis", "code", MyItem.Code.ToString, 2)
