@@ -9,7 +9,7 @@ Partial Class itemform
     ''' </summary>
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
         Try
-            If DGV.CurrentRow IsNot Nothing AndAlso uset_ItemListFooterShow = "X" AndAlso (meLoadAs <> "OpticalDetailFormLenseR" Or meLoadAs <> "OpticalDetailFormLenseL" Or meLoadAs <> "OpticalDetailFormFrame") Then
+            If DGV.CurrentRow IsNot Nothing AndAlso uset_ItemListFooterShow = "X" AndAlso (meLoadAs <> "OpticalDetailFormLenseR" AndAlso meLoadAs <> "OpticalDetailFormLenseL" AndAlso meLoadAs <> "OpticalDetailFormFrame") Then
                 ' Labels are cleared first so an item code with no matching row shows blanks
                 ' rather than the previous item's values.
                 lblMRP.Text = ""
@@ -73,7 +73,7 @@ Partial Class itemform
                         If Setting.SaleMarginOn = "C" Then phyCol = "lprate"
                         ' Margin over cost, for example ratea 120 on cost 100 gives "20.00%". Cost
                         ' is prate, or lprate when SaleMarginOn is "C".
-                        lblSaleMargin.Text = Format(((Val(ro("ratea")) - Val(ro(phyCol))) / Val(ro(phyCol))) * 100, "0." & StrDup(Setting.Deci, "0")) & "%"
+                        If Val(ro(phyCol)) <> 0 Then lblSaleMargin.Text = Format(((Val(ro("ratea")) - Val(ro(phyCol))) / Val(ro(phyCol))) * 100, "0." & StrDup(Setting.Deci, "0")) & "%"
                     End If
                     If Trim(ro("purinex")) = "Exclusive S/R" Then
                         Dim phyCol As String = "prate"
@@ -159,8 +159,11 @@ Partial Class itemform
                         ' in the query.
                         daB.SelectCommand.Parameters.AddWithValue("?", ro("code"))
                         Dim dsB As DataSet = New DataSet
-                        daB.Fill(dsB, "item")
-                        conB.Close()
+                        Try
+                            daB.Fill(dsB, "item")
+                        Finally
+                            conB.Close()
+                        End Try
                         If dsB.Tables("item").Rows.Count > 0 Then
                             Dim rob As DataRow = dsB.Tables("item").Rows(0)
                             ' Writes the fresh figures into the cached itemDt row so the grid
@@ -200,8 +203,11 @@ Partial Class itemform
                     Dim daB As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(qryB, conB)
                     daB.SelectCommand.Parameters.AddWithValue("?", ro("code"))
                     Dim dsB As DataSet = New DataSet
-                    daB.Fill(dsB, "item")
-                    conB.Close()
+                    Try
+                        daB.Fill(dsB, "item")
+                    Finally
+                        conB.Close()
+                    End Try
                     If dsB.Tables("item").Rows.Count > 0 Then
                         Dim rob As DataRow = dsB.Tables("item").Rows(0)
                         ' Only the store column is updated here; the plain balance column is left
