@@ -141,7 +141,7 @@ Friend Class last
             backpath = folDia.SelectedPath
             LblPath.Text = Trim(backpath)
 
-            Dim scon As New OleDbConnection
+            Using scon As New OleDbConnection
             scon.ConnectionString = connectionStringLogin
             scon.Open()
             Dim scmd3 As New OleDbCommand
@@ -151,7 +151,7 @@ Friend Class last
             scmd3.CommandText = "UPDATE company SET backpath=? where type='ZZZZZ'"
             scmd3.Parameters.AddWithValue("@path", Trim(backpath))
             scmd3.ExecuteNonQuery()
-            scon.Close()
+            End Using
             BackupYearForm.backpath = backpath
             BackupYearForm.Show()
             BackupYearForm.DGV.Focus()
