@@ -962,7 +962,7 @@ Partial Class ledgerform
                         ShadowForm.Close()
                         GoTo 10
                     End If
-                    If newTranForm(TFindex).MyCheckTransaction = "new" Or newTranForm(TFindex).MyCheckTransaction = "modify" Or newTranForm(TFindex).MyCheckTransaction = "Ledger" _
+                    If newTranForm(TFindex).MyCheckTransaction = "new" Or newTranForm(TFindex).MyCheckTransaction = "modify" Or newTranForm(TFindex).MyCheckTransaction = "modify_fromNew" Or newTranForm(TFindex).MyCheckTransaction = "Ledger" _
            Or newTranForm(TFindex).MyCheckTransaction = "DayBook" Or newTranForm(TFindex).MyCheckTransaction = "ItemLedger" Or newTranForm(TFindex).MyCheckTransaction = "SalePurchaseRegisterForm" Then
                         ' When the party of an existing bill is being changed, Escape restores
                         ' oldBillToName. Otherwise the party fields are cleared and focus returns
