@@ -25,7 +25,7 @@ Partial Friend Class ledgeropeningbalanceform
             ' space left for the grid can round up. For example, 300 px / 28 = 10.71 gives 11 rows
             ' (308 px).
             dv1 = dv1 / 28
-            If dv1 * 28 >= (Me.panelSearch.Top - Me.panelHeder.Top + Me.panelHeder.Height) + 10 Then
+            If dv1 * 28 >= (Me.panelSearch.Top - Me.panelHeder.Top - Me.panelHeder.Height) - 10 Then
                 dv1 = dv1 - 1
             End If
             With DGV
