@@ -300,8 +300,8 @@ Partial Friend Class ledgeropeningbalanceform
     ''' included.
     ''' </summary>
     Private Sub getDiffInOpening()
+        Dim mycon As New OleDb.OleDbConnection
         Try
-            Dim mycon As New OleDb.OleDbConnection
             mycon.ConnectionString = connectionString
             mycon.Open()
             Dim sql As String = String.Empty
@@ -347,6 +347,7 @@ Partial Friend Class ledgeropeningbalanceform
                 lblDiffrence.Text = ""
             End If
         Catch ex As Exception
+            mycon.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
