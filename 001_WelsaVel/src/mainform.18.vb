@@ -11,7 +11,7 @@ Partial Friend Class mainform
         ' In shortcut mode the click only names the button and stores this handler's name in
         ' butpat, and no voucher opens.
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Input GST Voucher"
+            Shortcut_ButtonForm.Text1.Text = "Output GST Voucher"
             butpat = "menuAccountsGSToutput_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
