@@ -229,7 +229,7 @@ Partial Friend Class mainform
 
     Private Sub menuImportPaymentFromApp_Click(sender As System.Object, e As System.EventArgs) Handles menuImportPaymentFromApp.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Receipt Import"
+            Shortcut_ButtonForm.Text1.Text = "Payment Import"
             butpat = "menuImportPaymentFromApp_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
@@ -336,7 +336,7 @@ Partial Friend Class mainform
     ''' </summary>
     Private Sub DayBookToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DayBookToolStripMenuItem.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Journal Book"
+            Shortcut_ButtonForm.Text1.Text = "Day Book"
             butpat = "DayBookToolStripMenuItem_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
