@@ -24,8 +24,8 @@ Partial Friend Class mainform
         ' In shortcut-setup mode the click only records a caption and the handler name in butpat,
         ' then returns without opening anything. Every handler below starts with the same guard.
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Creditors Ledger"
-            butpat = "menuCreditorsLedger_click"
+            Shortcut_ButtonForm.Text1.Text = "Multi Printing Ledger"
+            butpat = "menuMultiPrintingLedger_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
 
@@ -201,8 +201,8 @@ Partial Friend Class mainform
 
     Private Sub menuFormIssRec_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuFormIssRec.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Balance Sheet"
-            butpat = "menuVATFORMS_click"
+            Shortcut_ButtonForm.Text1.Text = "Form Issue/Receipt"
+            butpat = "menuFormIssRec_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
 
@@ -245,7 +245,7 @@ Partial Friend Class mainform
 
     Private Sub menuVATFORMS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuVATFORMS.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Balance Sheet"
+            Shortcut_ButtonForm.Text1.Text = "VAT Forms"
             butpat = "menuVATFORMS_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
