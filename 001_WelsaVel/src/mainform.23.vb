@@ -165,7 +165,7 @@ Partial Class mainform
     End Sub
     Private Sub SalesWasteChallanInventoryMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesWasteChallanInventoryMenu.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Sale Ret.Chl Book "
+            Shortcut_ButtonForm.Text1.Text = "Sale Ret.Chl(Waste) Book "
             butpat = "SalesWasteChallanInventoryMenu_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
