@@ -97,6 +97,18 @@ Partial Friend Class mainform
             Shortcut_ButtonForm.Text1.Visible = True
         Else
             Me.Enabled = False
+            If comptype = "PERSONAL ACCOUNTENT" Then
+                unloadframe()
+                WaitShadow.Close()
+                WaitShadow.Show()
+                StopForm.lblInfo1.Text = "Sorry!"
+                StopForm.lblMsg1.Text = "You are Not Authorised"
+                StopForm.lblMsg2.Text = "To Use This Option"
+                StopForm.meLoadFrom = Me
+                StopForm.meFocusTo = Me
+                WaitShadow.ShadoAlign(StopForm)
+                Exit Sub
+            End If
             mTFind += 1
             modifyTranHeading(mTFind) = "PARTY TRANSACTION CHALLAN BOOK"
             modMDIStype(mTFind) = "ALL"
