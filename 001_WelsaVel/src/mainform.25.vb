@@ -468,7 +468,7 @@ Partial Class mainform
     Private Sub menuGroupSupplierSummary_Click(sender As Object, e As EventArgs) Handles menuGroupSupplierSummary.Click
         If shortClick = 1 Then
             Shortcut_ButtonForm.Text1.Text = "Group Party Summary"
-            butpat = "menuGroupPartySalesSummary_Click"
+            butpat = "menuGroupSupplierSummary_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
         Else
