@@ -146,6 +146,8 @@ Partial Friend Class mainform
             Exit Sub
         ElseIf UserPower.ReportsMenu.LiftingReport = "Y" Or UserPower.ReportsMenu.LiftingReport = "D" Then
             LiftingReportForm.Show()
+        Else
+            Me.Enabled = True
         End If
     End Sub
 
