@@ -81,8 +81,8 @@ Partial Class mainform
 
     Private Sub menuBackupYear_Click(sender As Object, e As EventArgs) Handles menuBackupYear.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Updation Inventory"
-            butpat = "menuUpdationInventory_click"
+            Shortcut_ButtonForm.Text1.Text = "Backup Year"
+            butpat = "menuBackupYear_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
             Exit Sub
@@ -95,12 +95,12 @@ Partial Class mainform
         objFBD.ShowDialog()
         backpath = objFBD.SelectedPath
         ' Server data is backed up as a .bak named after the server database. Local data
-        ' becomes "Hms_<compid>_dd-MMM-yyyy_hh_mm_ss.wvs", so the company id and the time of
+        ' becomes "Hms_<compid>_dd-MMM-yyyy_HH_mm_ss.wvs", so the company id and the time of
         ' the backup are part of the file name.
         If DataFrom = "server" Then
-            filenameforbackup = ServerDataBase & "_hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".bak"
+            filenameforbackup = ServerDataBase & "_hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".bak"
         Else
-            filenameforbackup = "Hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".wvs"
+            filenameforbackup = "Hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".wvs"
         End If
 
         WaitShadow.Close()
@@ -201,7 +201,7 @@ Partial Class mainform
             OCMD.Connection = OCN
             OCMD.CommandText = "update slipno set misc17=? where srno=2"
             OCMD.Parameters.AddWithValue("@a", PD.PrinterSettings.PrinterName)
-            OCMD.ExecuteNonQuery()
+            OCMD.ExecuteNonQuery() : OCN.Close()
             Setting.PrintToPDF = PD.PrinterSettings.PrinterName
         End If
         Me.Enabled = True
