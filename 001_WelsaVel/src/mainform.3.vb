@@ -55,7 +55,7 @@ Partial Class mainform
             mainheight3 = frameDeveloper.Top - 50
         Catch ex As Exception
             ' Any failure is shown and swallowed, and the steps after the failing one are skipped.
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
