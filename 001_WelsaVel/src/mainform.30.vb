@@ -31,8 +31,8 @@ Partial Class mainform
         ' button label. Nothing else in the handler runs; this pattern repeats in every handler
         ' below.
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Import Item"
-            butpat = "menuImportItemMaster_click"
+            Shortcut_ButtonForm.Text1.Text = "Item Rate Repost"
+            butpat = "menuRepostItemMasterRate_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
         Else
@@ -65,8 +65,8 @@ Partial Class mainform
     Private Sub menuCostRepostforGP_Click(sender As Object, e As EventArgs) Handles menuCostRepostforGP.Click
 
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Import Item"
-            butpat = "menuImportItemMaster_click"
+            Shortcut_ButtonForm.Text1.Text = "Cost Repost For GP"
+            butpat = "menuCostRepostforGP_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
         Else
@@ -236,8 +236,8 @@ Partial Class mainform
     Private Sub menuImportPartyMaster_Click(sender As Object, e As EventArgs) Handles menuImportPartyMaster.Click
 
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Import Item"
-            butpat = "menuImportItemMaster_click"
+            Shortcut_ButtonForm.Text1.Text = "Import Party"
+            butpat = "menuImportPartyMaster_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
         Else
@@ -324,8 +324,8 @@ Partial Class mainform
     End Sub
     Private Sub menuBarStockDiplay_Click(sender As Object, e As EventArgs) Handles menuBarStockDiplay.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Token Display"
-            butpat = "menuTokenDisplay_click"
+            Shortcut_ButtonForm.Text1.Text = "Bar Stock Display"
+            butpat = "menuBarStockDiplay_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
         Else
