@@ -383,8 +383,8 @@ Partial Friend Class mainform
 
     Private Sub menuMergeInventoryItem_Click(sender As Object, e As EventArgs) Handles menuMergeInventoryItem.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Merge " & Setting.BatchHeading
-            butpat = "menuMergeInventoryBatch_click"
+            Shortcut_ButtonForm.Text1.Text = "Merge Item"
+            butpat = "menuMergeInventoryItem_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
             Exit Sub
