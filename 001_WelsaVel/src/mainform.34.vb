@@ -109,6 +109,7 @@ Partial Class mainform
         Dim flag As Boolean = False
         Dim BCon As New OleDbConnection
         BCon.ConnectionString = connectionStringLogin
+        Try
         BCon.Open()
         compcode = Get_PreviousAlfaNumericValue(Module1.compid)
 
@@ -126,7 +127,9 @@ Partial Class mainform
         If fdataTable1.Rows.Count > 0 Then
             flag = True
         End If
-        BCon.Close()
+        Finally
+            BCon.Close()
+        End Try
         Return flag
     End Function
     Private Sub menuSmsBalance_Click_1(sender As Object, e As EventArgs)
@@ -170,10 +173,15 @@ Partial Class mainform
             pleasewaitform.lblMsg2.Text = "from " & compbranchsync
             pleasewaitform.Refresh()
             Me.Refresh()
-            ' Import errors are swallowed, so the user sees no message on failure.
+            ' On an import error the message is shown and the main window is restored.
             Try
                 Connect_Sync_Import_Mapping_Ledger()
             Catch ex As Exception
+                MsgBox(ex.Message)
+                Me.Enabled = True
+                loadframe()
+                pleasewaitform.Close()
+                WaitShadow.Close()
             End Try
         Else
             ' On Cancel the cleanup runs at once, because ledger mapping is left to the main
@@ -187,8 +195,8 @@ Partial Class mainform
 
         ' All four deletes share one Try, so a failure skips the remaining deletes, but the
         ' screens below are still restored.
+        Dim BCon As New OleDbConnection
         Try
-            Dim BCon As New OleDbConnection
             BCon.ConnectionString = connectionString
             BCon.Open()
             Dim mycmd As New OleDbCommand
@@ -211,6 +219,8 @@ Partial Class mainform
             mycmd.ExecuteNonQuery()
             BCon.Close()
         Catch ex As Exception
+        Finally
+            BCon.Close()
         End Try
 
         ShadowForm1.Close()
