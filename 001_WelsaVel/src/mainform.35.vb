@@ -23,6 +23,9 @@ Partial Friend Class mainform
         ' export on the same day reuses the name, so any earlier file is deleted first.
         Dim fileName As String = Replace(compshort, " ", "") & Format(Today.Date, "dd_MM_yyyy") & ".wvs"
         NewPath = My.Application.Info.DirectoryPath & "\Temp\" & fileName
+        Dim tempDb As New OleDbConnection
+        Dim accdb As New OleDbConnection
+        Dim accdbVouchers As New OleDbConnection
 
         Try
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
@@ -36,13 +39,11 @@ Partial Friend Class mainform
                 End If
             Catch ex As Exception
             End Try
-            Dim tempDb As New OleDbConnection
             Dim qry As OleDbCommand
             Dim gcode As List(Of Object)
             tempDb.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & tempFilename & ";Persist Security Info=False;"
             tempDb.Open()
 
-            Dim accdb As New OleDbConnection
             accdb.ConnectionString = connectionStringLogin
             accdb.Open()
             qry = New OleDbCommand
@@ -71,7 +72,6 @@ Partial Friend Class mainform
             qry.ExecuteNonQuery()
             accdb.Close()
 
-            Dim accdbVouchers As New OleDbConnection
             accdbVouchers.ConnectionString = connectionString
             accdbVouchers.Open()
 
@@ -121,11 +121,13 @@ Partial Friend Class mainform
             qry = New OleDbCommand
             qry.Connection = accdbVouchers
             sql = "SELECT D.CODE FROM dis as d,mdis as m where m.voucher=d.voucher and (m.account='Y' or (m.account='N' and (m.type='L' or m.type='D')))  and (m.transfer is null or m.transfer='')"
-            sql = sql + " and (M.date>=? and m.date<=?) "
+            sql = sql + " and ((M.date>=? and m.date<=?) or (M.chdate>=? and m.chdate<=?)) "
             sql = sql + " group by d.code "
             qry.CommandText = sql
             qry.Parameters.AddWithValue("@a", financialyearfrom)
             qry.Parameters.AddWithValue("@b", financialyearto)
+            qry.Parameters.AddWithValue("@c", financialyearfrom)
+            qry.Parameters.AddWithValue("@d", financialyearto)
             Dim GetQty As New OleDbDataAdapter(qry)
             Dim DtGetQty As New DataTable()
             GetQty.Fill(DtGetQty)
@@ -300,6 +302,7 @@ Partial Friend Class mainform
                 End Using
 
             Catch ex As Exception
+                Throw
             End Try
 
             Try
@@ -318,8 +321,9 @@ Partial Friend Class mainform
                 requestStream.Close()
 
             Catch ex As Exception
+                Throw
             End Try
-            ' Both local files are deleted even when the upload fails. By this point the exported
+            ' Both local files are deleted only after a successful upload. By this point the exported
             ' records are already marked as transferred.
             Try
                 If File.Exists(NewPath) Then
@@ -336,12 +340,16 @@ Partial Friend Class mainform
             Catch ex As Exception
             End Try
         Catch ex As Exception
-            ' Any failure before the inner Try blocks lands here. Updates that already ran stay
+            ' Any failure outside the file cleanup Try blocks lands here. Updates that already ran stay
             ' committed.
             ErrorInfoForm.lblLineNo.Text = "0"
             ErrorInfoForm.lblOnPage.Text = "Transaction"
             ErrorInfoForm.lblDetail.Text = "Exporting"
             ErrorInfoForm.ShowDialog()
+        Finally
+            tempDb.Close()
+            accdb.Close()
+            accdbVouchers.Close()
         End Try
 
     End Sub
