@@ -23,9 +23,9 @@ Partial Friend Class mainform
         ' the same name.
         Dim fileZipName As String = Replace(compshort, " ", "") & Format(Today.Date, "dd_MM_yyyy") & ".wvs"
         Dim fileName As String = My.Application.Info.DirectoryPath & "\Temp\" & fileZipName
+        Dim connSource As New OleDb.OleDbConnection()
+        Dim connDestination As New OleDb.OleDbConnection()
         Try
-            Dim connSource As New OleDb.OleDbConnection()
-            Dim connDestination As New OleDb.OleDbConnection()
             Dim cmd As OleDb.OleDbCommand
             Dim cat As DataRow
             Dim bybill As DataRow
@@ -137,12 +137,14 @@ Partial Friend Class mainform
             cmd = New OleDb.OleDbCommand
             cmd.Connection = connDestination
             cmdText = "SELECT D.CODE FROM dis as d,mdis as m where m.voucher=d.voucher and (m.account='Y' or (m.account='N' and (m.type='L' or m.type='D')))  and (m.transfer is null or m.transfer='')"
-            cmdText += " and (M.date>=? and m.date<=?) "
+            cmdText += " and ((M.date>=? and m.date<=?) or (M.chdate>=? and m.chdate<=?)) "
             cmdText += " group by d.code "
 
             cmd.CommandText = cmdText
             cmd.Parameters.AddWithValue("@a", financialyearfrom)
             cmd.Parameters.AddWithValue("@b", financialyearto)
+            cmd.Parameters.AddWithValue("@c", financialyearfrom)
+            cmd.Parameters.AddWithValue("@d", financialyearto)
 
 
             ds = New OleDb.OleDbDataAdapter(cmd)
@@ -346,7 +348,7 @@ Partial Friend Class mainform
                 ' Reading the file to be Compressed 
                 Using fStream As FileStream = myfile.OpenRead()
                     ' Hidden files and files already ending in .gz are not compressed. If either
-                    ' holds, no .gz is written and the upload below fails silently.
+                    ' holds, no .gz is written and the upload below fails.
                     If (File.GetAttributes(myfile.FullName) And FileAttributes.Hidden) <> FileAttributes.Hidden And myfile.Extension <> ".gz" Then
                         ' Creating the compressed file
                         Using compressedFileStream As FileStream = File.Create(myfile.FullName & ".gz")
@@ -358,7 +360,7 @@ Partial Friend Class mainform
                     End If
                 End Using
             Catch ex As Exception
-
+                Throw
             End Try
 
             Try
@@ -379,10 +381,10 @@ Partial Friend Class mainform
                 requeststream.Write(buffer, 0, buffer.Length)
                 requeststream.Close()
             Catch ex As Exception
-
+                Throw
             End Try
 
-            ' The uncompressed copy is removed whether or not the upload succeeded. Errors here
+            ' The uncompressed copy is removed once the upload has succeeded. Errors here
             ' are ignored.
             Try
                 If File.Exists(fileName) Then
@@ -393,7 +395,7 @@ Partial Friend Class mainform
 
             End Try
 
-            ' The archive is removed too, so nothing is kept locally after the attempt.
+            ' The archive is removed too, so nothing is kept locally after a successful upload.
             Try
                 If File.Exists(fileName & ".gz") Then
                     FileSystemObject = CreateObject("Scripting.FileSystemObject")
@@ -404,13 +406,21 @@ Partial Friend Class mainform
             End Try
 
         Catch ex As Exception
-            ' Only failures outside the inner Try blocks reach this point. Errors in compression,
-            ' upload and cleanup are swallowed where they occur, by which time the rows are
-            ' already marked as sent.
+            ' Errors in cleanup are swallowed where they occur. A compression or upload failure
+            ' reaches this point after the rows are marked as sent, and its files are kept in
+            ' the Temp folder.
             ErrorInfoForm.lblLineNo.Text = "0"
             ErrorInfoForm.lblOnPage.Text = "Transaction"
             ErrorInfoForm.lblDetail.Text = "Exporting"
             ErrorInfoForm.ShowDialog()
+        Finally
+            connSource.Close()
+            connDestination.Close()
+            Try
+                If File.Exists(desPath) Then File.Delete(desPath)
+            Catch ex As Exception
+
+            End Try
         End Try
     End Sub
 End Class
