@@ -43,6 +43,8 @@ Partial Friend Class mainform
                         strColType = strColType & " [" & col.ColumnName & "] Double,"
                     ElseIf col.DataType.Name = "Counter" Then
                         strColType = strColType & " [" & col.ColumnName & "] counter,"
+                    Else
+                        strColType = strColType & " [" & col.ColumnName & "] text(250),"
                     End If
                 End If
             Next
@@ -128,8 +130,8 @@ Partial Friend Class mainform
     Public Sub Connect_Sync_Import_Mapping_Ledger()
 
         Dim x As New Random
-        ' Each pass picks a new random temp name. The loop ends only once DownloadFile returns
-        ' without throwing; a failed download retries with no limit.
+        ' Each pass picks a new random temp name. A failed download or decompression ends the
+        ' method, and the caller reports it.
         Do
             filenm = My.Application.Info.DirectoryPath & "\temp\waves" & x.Next() & ".wvs.gz"
             Try
@@ -152,20 +154,18 @@ Partial Friend Class mainform
                         Using decompressedFileStream As IO.FileStream = IO.File.Create(currentFileName.Remove(currentFileName.Length - fileToDecompress.Extension.Length))
                             ' Decompress the file.
                             Using decompressionStream As IO.Compression.GZipStream = New IO.Compression.GZipStream(originalFileStream, IO.Compression.CompressionMode.Decompress)
-                                ' A failed decompression is swallowed and still leaves the loop
-                                ' through Exit Do, so the later steps can run against a missing or
-                                ' partial file.
+                                ' A failed decompression ends the method before the import.
                                 decompressionStream.CopyTo(decompressedFileStream)
                             End Using
                         End Using
                     End Using
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Exit Do
             Catch ex As Exception
-
+                Throw
             End Try
         Loop
 
@@ -177,6 +177,7 @@ Partial Friend Class mainform
         ' Jet opens a copy under an .mdb name, never the decompressed file itself.
         Dim tmpFn As String = My.Application.Info.DirectoryPath & "\Temp\tmp" & x.Next() & ".mdb"
 
+        Dim db As OleDbConnection = Nothing
         If fn.ToString.Length > 0 Then
             Try
                 ' The main form stays disabled while the mapping form is open; nothing in this
@@ -193,7 +194,7 @@ Partial Friend Class mainform
                 FileSystemObject = CreateObject("Scripting.FileSystemObject")
                 FileSystemObject.copyfile(fn, tmpFn)
 
-                Dim db As New OleDbConnection
+                db = New OleDbConnection
                 db.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & tmpFn & ";Persist Security Info=False;"
                 db.Open()
 
@@ -233,6 +234,14 @@ Partial Friend Class mainform
                 MapPartyForm.DGV.Focus()
 
             Catch ex As Exception
+                ' Before the mapping form has the connection, the caller reports the error and
+                ' restores the main form.
+                If db IsNot Nothing AndAlso MapPartyForm.myImportConn Is db Then
+                    MsgBox(ex.Message)
+                Else
+                    If db IsNot Nothing Then db.Close()
+                    Throw
+                End If
             End Try
         End If
 
@@ -249,6 +258,7 @@ Partial Friend Class mainform
         Dim cons As New OleDbConnection
         cons.ConnectionString = connectionString
         cons.Open()
+        Try
 
 
         Connect_Sync_CheckLedger = String.Empty
@@ -371,7 +381,9 @@ Partial Friend Class mainform
 
             Next
         End If
-        cons.Close()
+        Finally
+            cons.Close()
+        End Try
 
     End Function
     ''' <summary>
@@ -384,6 +396,7 @@ Partial Friend Class mainform
         Dim cons As New OleDbConnection
         cons.ConnectionString = connectionString
         cons.Open()
+        Try
         Connect_Sync_CheckItem = 0
         Dim com As OleDbCommand = New OleDbCommand()
 
@@ -516,7 +529,9 @@ Partial Friend Class mainform
 
             Next
         End If
-        cons.Close()
+        Finally
+            cons.Close()
+        End Try
 
     End Function
 
@@ -528,6 +543,7 @@ Partial Friend Class mainform
         Dim cons As New OleDbConnection
         cons.ConnectionString = connectionString
         cons.Open()
+        Try
         Dim SQLQuery As String = String.Empty
 
 
@@ -555,7 +571,9 @@ Partial Friend Class mainform
         com1.Parameters.AddWithValue("@a", dtfrom)
         com1.Parameters.AddWithValue("@b", dtTo)
         com1.ExecuteNonQuery()
-        cons.Close()
+        Finally
+            cons.Close()
+        End Try
 
     End Sub
 
