@@ -40,6 +40,7 @@ Partial Friend Class mainform
 
         Dim sqlServerConnection As OleDbConnection
         sqlServerConnection = New OleDbConnection
+        Try
         sqlServerConnection.ConnectionString = connectionString
         sqlServerConnection.Open()
         comm = New OleDbCommand
@@ -71,12 +72,14 @@ Partial Friend Class mainform
             pleasewaitform.pgBar.Value += 1
             pleasewaitform.pgBar.Refresh()
         Next
+        Finally
         sqlServerConnection.Close()
 
 
 
 
         accessConnection.Close()
+        End Try
 
         Try
             Dim acc As New OleDbConnection
@@ -135,6 +138,7 @@ Partial Friend Class mainform
         sqlServerConnection.Open()
 
         Dim comm As New OleDbCommand
+        Try
 
         pleasewaitform.lblMsg1.Text = "Downloading"
         pleasewaitform.Refresh()
@@ -275,9 +279,11 @@ Partial Friend Class mainform
         pleasewaitform.pgBar.Value += 1
         pleasewaitform.pgBar.Refresh()
 
+        Finally
         sqlServerConnection.Close()
 
         accessConnection.Close()
+        End Try
 
 
         Try
@@ -327,7 +333,9 @@ Partial Friend Class mainform
         Dim imgServerCode As String = String.Empty
         If fileSpec.Length > 0 Then
             Dim rn As New Random
-            PbCustLogo.Image = Image.FromFile(fileSpec)
+            Dim oldLogo As Image = PbCustLogo.Image
+            PbCustLogo.Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(fileSpec)))
+            If oldLogo IsNot Nothing Then oldLogo.Dispose()
             ' The local and server names are built separately, each with the current second and
             ' its own random number, so they usually differ. For example, licNo 7, second 42,
             ' random 12345 and a.png give L7CustLogo4212345a.png.
@@ -339,6 +347,7 @@ Partial Friend Class mainform
             Dim conWaves As New OleDbConnection
             conWaves.ConnectionString = connectionStringLogin
             conWaves.Open()
+            Try
             Dim com As New OleDbCommand
             com.Connection = conWaves
             ' Deleting before inserting keeps a single CUSTLOGO row. The delete only matches if
@@ -354,7 +363,9 @@ Partial Friend Class mainform
             com.Parameters.AddWithValue("@sname", EncryptDecrypt.EncryptData(Trim(imgServerCode)))
             com.Parameters.AddWithValue("@sgcode", EncryptDecrypt.EncryptData("CUSTLOGO"))
             com.ExecuteNonQuery()
+            Finally
             conWaves.Close()
+            End Try
         Else
             PbCustLogo.Image = My.Resources.your_logo_here
             imgSaveCode = ""
@@ -387,17 +398,19 @@ Partial Friend Class mainform
                         request.Method = WebRequestMethods.Ftp.UploadFile
 
                         ' The whole reduced image is read into memory and sent in one write.
-                        Dim fs As IO.FileStream = IO.File.OpenRead(MyPhotoReducedFolder & imgSaveCode)
+                        Using fs As IO.FileStream = IO.File.OpenRead(MyPhotoReducedFolder & imgSaveCode)
 
                         Dim buffer(0 To fs.Length - 1) As Byte
                         fs.Read(buffer, 0, buffer.Length)
                         fs.Close()
-                        Dim requestStream As IO.Stream = request.GetRequestStream()
+                        Using requestStream As IO.Stream = request.GetRequestStream()
                         requestStream.Write(buffer, 0, buffer.Length)
                         requestStream.Close()
+                        End Using
+                        End Using
                     End If
                 Catch ex As Exception
-
+                    MsgBox("Image could not be uploaded to server." & vbCrLf & ex.Message)
                 End Try
 
                 ' The wait forms close whether the upload succeeded, failed or was skipped because
@@ -454,8 +467,8 @@ Partial Friend Class mainform
             Dim parser = New WelsaVel.AI.Services.InvoiceParserService()
             ' Await resumes on the UI thread, so the MessageBox below can be shown directly.
             Dim purchaseBill = Await parser.ExtractInvoiceDataAsync("i:\BILLPIC3.jpeg")
-            ' If Items is empty, Items(0) throws. The empty Catch swallows it, along with any scan
-            ' failure, so no result is shown.
+            ' If Items is empty, Items(0) throws. The Catch shows its message, along with any scan
+            ' failure, instead of the result.
             MessageBox.Show($"पार्टी का नाम: {purchaseBill.VendorName}" & vbCrLf &
                         $"बिल नंबर: {purchaseBill.InvoiceNumber}" & vbCrLf &
                         $"तारीख: {purchaseBill.InvoiceDate}" & vbCrLf &
@@ -470,6 +483,7 @@ Partial Friend Class mainform
                         $"Amount {purchaseBill.Items(0).Amount}",
                         "स्कैन सफलतापूर्वक पूरा हुआ!")
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
