@@ -57,12 +57,11 @@ Partial Friend Class mainform
             downloadTask.Start()
             MyVersionDownLoad = Await downloadTask
         Catch ex As Exception
-
+            MyVersionDownLoad = New DownloadClass With {.Message = "Please check your internet connection"}
         End Try
 
         Try
-            ' If the check threw, MyVersionDownLoad keeps its previous value; a Nothing here is
-            ' caught below.
+            ' If the check threw, MyVersionDownLoad holds only that message, shown below.
             If MyVersionDownLoad.InstallNewVersion Then
                 Dim json As String = String.Empty
                 ' IIf evaluates both branches and returns Object, so userid is the numeric ID or
@@ -78,7 +77,7 @@ Partial Friend Class mainform
                 MsgBox(MyVersionDownLoad.Message, MsgBoxStyle.OkOnly)
             End If
         Catch ex As Exception
-
+            MsgBox("Could not check for updates: " & ex.Message, MsgBoxStyle.OkOnly)
         End Try
 
         pleasewaitform.Close()
