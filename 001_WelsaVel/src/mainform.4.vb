@@ -15,6 +15,7 @@ Partial Friend Class mainform
                 If c.Name <> panelMain.Name Then
                     i = i - 1
                     TableLayoutPanel4.Controls.Remove(c)
+                    CType(c, Control).Dispose()
                 End If
             Catch ex As Exception
 
@@ -99,6 +100,7 @@ Partial Friend Class mainform
                 If c.Name <> panelMain.Name Then
                     i = i - 1
                     TableLayoutPanel4.Controls.Remove(c)
+                    CType(c, Control).Dispose()
                 End If
             Catch ex As Exception
 
