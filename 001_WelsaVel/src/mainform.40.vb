@@ -34,6 +34,7 @@ Partial Class mainform
         Dim cx3 As New OleDbConnection
         cx3.ConnectionString = connectionString
         cx3.Open()
+        Try
 
 
         ' A single transfer code per run ties every row imported by this call together. It goes
@@ -610,7 +611,7 @@ Partial Class mainform
                             Next
                             cm.ExecuteNonQuery()
 
-                            dr("ordno1") = "Y"
+                            vdr("ordno1") = "Y"
                         Next
 
                     End If
@@ -650,11 +651,14 @@ Partial Class mainform
             End If
         Catch ex As Exception
         End Try
-        ' Re-enables the form before the wait displays are taken down.
-        Enabled = True
+        Finally
+            cx3.Close()
+            ' Re-enables the form before the wait displays are taken down.
+            Enabled = True
 
-        pleasewaitform.Close()
-        WaitShadow.Close()
+            pleasewaitform.Close()
+            WaitShadow.Close()
+        End Try
 
     End Sub
 
