@@ -231,8 +231,8 @@ Partial Class mainform
     End Sub
     Public Sub menuManufReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menuManufReport.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Labor Out Report"
-            butpat = "menuLaborOutReport_click"
+            Shortcut_ButtonForm.Text1.Text = "Manufacturing Report"
+            butpat = "menuManufReport_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
             Exit Sub
@@ -432,7 +432,7 @@ Partial Class mainform
 
     Public Sub jobModifyMenu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles jobModifyMenu.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "New Job "
+            Shortcut_ButtonForm.Text1.Text = "Modify Job "
             butpat = "jobModifyMenu_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
