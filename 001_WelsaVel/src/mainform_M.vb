@@ -279,7 +279,7 @@ Partial Friend Class mainform
         ' GST input book: TypeOfBook "I" on the "Cr" side, with the same steps as
         ' receiptbook_Click.
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Sales Book"
+            Shortcut_ButtonForm.Text1.Text = "GST Input Book"
             ' Shortcut entries are told apart by butpat, not by the caption set above.
             butpat = "menuGSTInputBook_click"
             Shortcut_ButtonForm.Activate()
