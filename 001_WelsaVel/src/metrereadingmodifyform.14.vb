@@ -57,6 +57,7 @@ Partial Public Class MetreReadingModifyForm
         repConn = New OleDbConnection
         repConn.ConnectionString = CompanyModule.connectionString
         repConn.Open()
+        Try
 
         repCmd = New OleDbCommand
         repCmd.Connection = repConn
@@ -471,7 +472,9 @@ Partial Public Class MetreReadingModifyForm
             End If
         Next
 
-        repConn.Close()
+        Finally
+            repConn.Close()
+        End Try
 
 
         TotalPage = CInt(repDt.Rows.Count / RowPerPage)
