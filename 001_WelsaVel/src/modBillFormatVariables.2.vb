@@ -119,13 +119,14 @@ Module modBillFormatVariables
     ''' few exist.
     ''' </summary>
     Sub DataTable_ButPath()
+        Dim conn As OleDbConnection = Nothing
         Try
-            Dim conn As OleDbConnection
             conn = New OleDbConnection
             conn.ConnectionString = connectionString
             conn.Open()
             Dim mstr As String
-            ' The loop ends only once the current user has at least five rows.
+            ' The loop ends once the current user has at least five rows, or when user 1 has too
+            ' few to copy from.
             Do
                 Dim cmd As OleDbCommand
                 mstr = "select * from butpath where usid=? ORDER by id"
@@ -141,18 +142,19 @@ Module modBillFormatVariables
                 ' Five rows is the least count treated as a complete button set.
                 If dtButPath.Rows.Count >= 5 Then Exit Do
 
+                mstr = "select * from butpath where usid=1"
+                cmd = New OleDbCommand(mstr, conn)
+                Dim dr1 = New OleDbDataAdapter(cmd)
+                Dim dt1 As New DataTable
+                dr1.Fill(dt1)
+                If dt1.Rows.Count < 5 Then Exit Do
+
                 ' Existing rows are removed first, so the copy replaces a partial set instead of
                 ' being added to it.
                 mstr = "delete from butpath where usid=?"
                 cmd = New OleDbCommand(mstr, conn)
                 cmd.Parameters.AddWithValue("@usid", currentuserID)
                 cmd.ExecuteNonQuery()
-
-                mstr = "select * from butpath where usid=1"
-                cmd = New OleDbCommand(mstr, conn)
-                Dim dr1 = New OleDbDataAdapter(cmd)
-                Dim dt1 As New DataTable
-                dr1.Fill(dt1)
                 If dt1.Rows.Count > 0 Then
                     For Each Row As DataRow In dt1.Rows
                         cmd = New OleDbCommand
@@ -174,6 +176,8 @@ Module modBillFormatVariables
             Loop
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If conn IsNot Nothing Then conn.Close()
         End Try
     End Sub
     ''' <summary>
