@@ -99,6 +99,7 @@ Partial Friend Class modifyTransactionform
         Dim Brest As String = String.Empty
         Dim BType As String = modMDIStype(mTFind)
         Dim NT As Integer
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         ' In the "ALL" list, each row carries its own type in the "type" column.
         If modMDIStype(mTFind) = "ALL" Then BType = DGV.Item("type", DGV.CurrentRow.Index).Value
         If meChallan = False Then
