@@ -49,15 +49,14 @@ Partial Class modifyTransactionform
             _argumentNotification._notify_type = "Call"
             _argumentNotification._voucherno = 0
             _argumentNotification._entry_type_for_title = "Call"
-            ' RunWorkerAsync raises InvalidOperationException if the shared worker is still busy
-            ' with an earlier request.
-            MainMdi.bgwNotification.RunWorkerAsync(_argumentNotification)
+            ' A click while the shared worker is still busy with an earlier request places no call.
+            If Not MainMdi.bgwNotification.IsBusy Then MainMdi.bgwNotification.RunWorkerAsync(_argumentNotification)
         End If
         DGV.Focus()
     End Sub
     Sub Direct_Search()
         Dim str As String = String.Empty
-        str = " (searchtext like '%" & UCase(lblSearch.Text) & "%') "
+        str = " (searchtext like '%" & EscapeLikeValue(UCase(lblSearch.Text)) & "%') "
         ' The view keeps only current rows, sorts by vcnname, and uses the same filter string as
         ' the totals below.
         Dim dv As New DataView(myDt, str, vcnname, DataViewRowState.CurrentRows)
@@ -77,6 +76,20 @@ Partial Class modifyTransactionform
         ' The search text is cleared after each search, so the next one starts empty.
         lblSearch.Text = ""
     End Sub
+    Private Function EscapeLikeValue(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In s
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
     ''' <summary>
     ''' Counts and sums only checked rows whose canc is not "Y". For example, two such rows with
     ''' cash 100 and final 250 show Tot.Cash:100 Tot.Credit:250 Total: 350.
@@ -324,8 +337,7 @@ Partial Class modifyTransactionform
     End Sub
     Private Sub txtRepDateFrom_Validating(sender As Object, e As CancelEventArgs) Handles txtRepDateFrom.Validating
         Dim dFrom As Date
-        Date.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dFrom)
-        If Not IsDate(dFrom) Then
+        If Not Date.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dFrom) Then
             MsgBox("PLEASE FEED A VALID DATE") : e.Cancel = True : txtRepDateFrom.Focus()
         Else
             dFrom = Check_DateFromValidated(dFrom)
@@ -340,8 +352,7 @@ Partial Class modifyTransactionform
     End Sub
     Private Sub txtRepDateTo_Validating(sender As Object, e As CancelEventArgs) Handles txtRepDateTo.Validating
         Dim dTo As Date
-        Date.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dTo)
-        If Not IsDate(dTo) Then
+        If Not Date.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dTo) Then
             MsgBox("PLEASE FEED A VALID DATE") : e.Cancel = True : txtRepDateTo.Focus()
         Else
             ' The to-date is checked against the current from-date.
