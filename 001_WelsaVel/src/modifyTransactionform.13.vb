@@ -329,13 +329,13 @@ Partial Class modifyTransactionform
         SendKeys.Send("{Home}")
     End Sub
     Private Sub pbDetail_Click(sender As Object, e As EventArgs) Handles pbDetail.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Me.Focus()
         Me.Enabled = False
         ShadowForm.Close()
         ShadowForm.Show()
         transaction_OtherDetailform.meLoadAs = "ModifyList"
 
-        ' DGV.CurrentRow must not be Nothing, or every row read here fails.
         transaction_OtherDetailform.myVoucher = DGV.Item("voucher", DGV.CurrentRow.Index).Value
         ' Challan lists key the document by the challan and chdate columns instead of vcn and
         ' date.
@@ -356,6 +356,7 @@ Partial Class modifyTransactionform
 
     End Sub
     Private Sub PbQrCode_Click(sender As Object, e As EventArgs) Handles PbQrCode.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Me.Enabled = False
         PhotoViewerForm.meCallTo = Me
         PhotoViewerForm.MeFocusTo = DGV
