@@ -495,7 +495,7 @@ Partial Friend Class modifyTransactionform
                             myText = repDr("rem5")
                             mySize = New SizeF(e.Graphics.MeasureString(myText, rowFont))
                             myBrush = New SolidBrush(Color.Black)
-                            myPoint = New Point(CInt(470 + (60 - mySize.Width)), CInt(StartY))
+                            myPoint = New Point(CInt(480 + (60 - mySize.Width)), CInt(StartY))
                             e.Graphics.DrawString(myText, rowFont, myBrush, myPoint)
                         End If
                         myText = Format(Val(repDr("qty")), "0." & New String("0", setting.Deci))
@@ -520,7 +520,7 @@ Partial Friend Class modifyTransactionform
                     myPoint = New Point(CInt(695 + (90 - mySize.Width)), CInt(StartY))
                     e.Graphics.DrawString(myText, rowFont, myBrush, myPoint)
 
-                    If setting.MultiAdjustmentCashReceived = "Y" Then
+                    If (txtRemarkCond.Text = "Not Req." Or txtRemarkCond.Text = "Item Rem") And setting.MultiAdjustmentCashReceived = "Y" Then
                         If Val(repDr("Card1")) <> 0 Then
                             myText = Format(Val(repDr("Card1")), "0." & New String("0", setting.Deci))
                         Else
@@ -605,7 +605,7 @@ Partial Friend Class modifyTransactionform
                 Else
                     myText = "-"
                 End If
-                mySize = New SizeF(e.Graphics.MeasureString(myText, myFont))
+                mySize = New SizeF(e.Graphics.MeasureString(myText, rowFont))
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(CInt(795 + (90 - mySize.Width)), CInt(StartY))
                 e.Graphics.DrawString(myText, rowFont, myBrush, myPoint)
@@ -615,7 +615,7 @@ Partial Friend Class modifyTransactionform
                 Else
                     myText = "-"
                 End If
-                mySize = New SizeF(e.Graphics.MeasureString(myText, myFont))
+                mySize = New SizeF(e.Graphics.MeasureString(myText, rowFont))
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(CInt(895 + (90 - mySize.Width)), CInt(StartY))
                 e.Graphics.DrawString(myText, rowFont, myBrush, myPoint)
