@@ -178,7 +178,9 @@ Partial Class modifyTransactionform
                 drawBrush6 = New SolidBrush(Color.Black)
                 drawPoint6 = New Point(mLeft + 50, yPos)
                 e.Graphics.DrawString(line, fnt, drawBrush6, drawPoint6)
+                drawBrush6.Dispose()
             ElseIf repDr("tp") = "job" Then
+                fnt.Dispose()
                 fnt = New Font("Arial", 11, FontStyle.Bold Or FontStyle.Underline)
                 ' Only job rows, and item rows when repItem is "Yes", use up column capacity.
                 co += 1
@@ -189,12 +191,14 @@ Partial Class modifyTransactionform
                 drawBrush11 = New SolidBrush(Color.Black)
                 drawPoint11 = New Point(mLeft + 50, yPos)
                 e.Graphics.DrawString(line, fnt, drawBrush11, drawPoint11)
+                drawBrush11.Dispose()
 
                 line = Mid(repDr("lname"), 1, 18)
                 sz = New SizeF(e.Graphics.MeasureString(line, fnt))
                 Dim drawBrush12 = New SolidBrush(Color.Black)
                 Dim drawPoint12 = New Point(mLeft + 120, yPos)
                 e.Graphics.DrawString(line, fnt, drawBrush12, drawPoint12)
+                drawBrush12.Dispose()
 
 
                 ' These totals are form-level and accumulate on every page drawn. This method
@@ -214,6 +218,7 @@ Partial Class modifyTransactionform
                         Dim p11 As New RectangleF(mLeft + 55, yPos - 3, 245, 21)
                         Dim myfillColor As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                         e.Graphics.FillRectangle(myfillColor, p11)
+                        myfillColor.Dispose()
                     End If
                     If setupmodule.Setting.MultiUnitBill = "Y" Then
                         ' Prints the loose quantity left after whole packs. For example, qty 25
@@ -228,12 +233,15 @@ Partial Class modifyTransactionform
                     Dim drawBrush = New SolidBrush(Color.Black)
                     Dim drawPoint = New Point(mLeft + 50 + (60 - sz.Width), yPos)
                     e.Graphics.DrawString(line, fntItalic, drawBrush, drawPoint)
+                    drawBrush.Dispose()
 
                     line = Mid(repDr("billname"), 1, 19)
                     sz = New SizeF(e.Graphics.MeasureString(line, fntItalic))
                     drawBrush1 = New SolidBrush(Color.Black)
                     drawPoint1 = New Point(mLeft + 120, yPos)
                     e.Graphics.DrawString(line, fntItalic, drawBrush1, drawPoint1)
+                    drawBrush1.Dispose()
+                    fntItalic.Dispose()
 
                 End If
 
