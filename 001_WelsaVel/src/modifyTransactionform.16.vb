@@ -522,7 +522,7 @@ Partial Class modifyTransactionform
                 totGross += Val(repDr.Item("gross"))
                 totDisc += Val(repDr.Item("disc"))
                 totTax += Val(repDr.Item("tax"))
-                totOther += Val(repDr.Item("other"))
+                totOther += Val(repDr.Item(If(setupmodule.Setting.Excise = "Y", "exise", "other")))
                 totRoff += Val(repDr.Item("roff"))
                 totTotal = totTotal + Val(repDr.Item("cash")) + Val(repDr.Item("final"))
 
@@ -721,7 +721,7 @@ Partial Class modifyTransactionform
             drawstring = IIf(totOther <> 0, Format(totOther, "0." & StrDup(setupmodule.Setting.Deci, "0")), "-")
             sizemeasure = e.Graphics.MeasureString(drawstring, drawFontHead)
             solidbrush = New SolidBrush(Color.FromArgb(0, 0, 0))
-            drawpoint = New Point(580 + (50 - sizemeasure.Width), ysize)
+            drawpoint = New Point(540 + (50 - sizemeasure.Width), ysize)
             e.Graphics.DrawString(drawstring, drawFontHead, solidbrush, drawpoint)
             totOther = 0
 
