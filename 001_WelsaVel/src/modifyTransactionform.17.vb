@@ -47,6 +47,8 @@ Partial Class modifyTransactionform
         Dim objconnection As New OleDbConnection
         objconnection.ConnectionString = connectionString
         objconnection.Open()
+        Dim totalCash, totalFinal, totalGross, totalDisc, totalTax, totalOth, totalRoundOff, totalCardCharge, totalCard2, totalCheque As Double
+        Try
         Dim objcmd As New OleDbCommand
         objcmd.Connection = objconnection
         If meChallan = False Then
@@ -193,7 +195,6 @@ Partial Class modifyTransactionform
         repDt.Columns.Add("rem1")
         repDt.Columns.Add("tp")
 
-        Dim totalCash, totalFinal, totalGross, totalDisc, totalTax, totalOth, totalRoundOff, totalCardCharge, totalCard2, totalCheque As Double
         Dim y As Date
         Dim curQty As Double = 0
         Dim z As String = String.Empty
@@ -439,7 +440,9 @@ Partial Class modifyTransactionform
                 End If
             End If
         Next
-        objconnection.Close()
+        Finally
+            objconnection.Close()
+        End Try
         TotalPage = CInt(repDt.Rows.Count / RowPerPage)
         If (TotalPage * RowPerPage) < repDt.Rows.Count Then TotalPage += 1
 
