@@ -223,14 +223,14 @@ Partial Friend Class modifyTransactionform
 
                         Case "comp"
                             col = 1
-                            ' The blue font covers columns 3 to 9 only.
-                            SheetNo.Cells(i, 3, i, 9).Style.Font.Color.SetColor(Color.Blue)
+                            ' The blue font covers columns 3 to 10, the component's cells.
+                            SheetNo.Cells(i, 3, i, 10).Style.Font.Color.SetColor(Color.Blue)
                             AddCell(3, RowSg("billname"), False, Style.ExcelHorizontalAlignment.Left)
                             AddCell(5, RowSg("qty"), True, Style.ExcelHorizontalAlignment.Right)
-                            AddCell(6, RowSg("disc1"), True, Style.ExcelHorizontalAlignment.Right)
-                            AddCell(7, RowSg("disc2"), True, Style.ExcelHorizontalAlignment.Right)
-                            AddCell(8, RowSg("addis"), True, Style.ExcelHorizontalAlignment.Right)
-                            AddCell(9, RowSg("amount"), True, Style.ExcelHorizontalAlignment.Right)
+                            AddCell(7, RowSg("disc1"), True, Style.ExcelHorizontalAlignment.Right)
+                            AddCell(8, RowSg("disc2"), True, Style.ExcelHorizontalAlignment.Right)
+                            AddCell(9, RowSg("addis"), True, Style.ExcelHorizontalAlignment.Right)
+                            AddCell(10, RowSg("amount"), True, Style.ExcelHorizontalAlignment.Right)
                             i += 1
 
                         Case "total"
