@@ -119,7 +119,7 @@ Partial Class modifyTransactionform
                 ' below it. Rows are not advanced inside the helper.
                 Dim printKPI = Sub(startCol As Integer, endCol As Integer, lbl As String, val As String, valColor As System.Drawing.Color)
                                    ' Label (Top Mid)
-                                   With worksheet.Cells(rIndex, startCol, rIndex + 1, endCol)
+                                   With worksheet.Cells(rIndex, startCol, rIndex, endCol)
                                        .Merge = True
                                        .Value = lbl
                                        .Style.HorizontalAlignment = Style.ExcelHorizontalAlignment.Center
