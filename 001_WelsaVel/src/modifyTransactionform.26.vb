@@ -50,11 +50,11 @@ Partial Class modifyTransactionform
                         .Connection = cn
                         sb.Clear()
                         If Not meChallan Then
-                            sb.Append("select 'NO' as prn, m.codep, m.voucher, m.vcn as vcn, m.account, m.canc, m.cash, m.final, m.rfndexia, m.gene1, l.lname, l.id, l.city ")
+                            sb.Append("select 'NO' as prn, m.codep, m.voucher, m.vcn as vcn, m.account, m.canc, m.cash, m.final, m.rfndexia, m.gene1, m.status, m.date, l.lname, l.id, l.city ")
                             sb.Append("from mdis m, ledgername l ")
                             sb.Append("where m.date>=? AND m.Date<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' ")
                         Else
-                            sb.Append("select 'NO' as prn, m.codep, m.voucher, m.challan as vcn, m.account, m.canc, m.cash, m.final, m.rfndexia, m.gene1, l.lname, l.id, l.city ")
+                            sb.Append("select 'NO' as prn, m.codep, m.voucher, m.challan as vcn, m.account, m.canc, m.cash, m.final, m.rfndexia, m.gene1, m.status, m.chdate as [date], l.lname, l.id, l.city ")
                             sb.Append("from mdis m, ledgername l ")
                             sb.Append("where m.chdate>=? AND m.chDate<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' ")
 
