@@ -61,7 +61,7 @@ Partial Friend Class modifyTransactionform
                     .View.ShowGridLines = False
                     Dim tIndex As Integer = 1
                     ' The decimal places come from Setting.Deci; for example, 2 gives "#,##0.00".
-                    Dim numFormat As String = "#,##0." & New String("0", Setting.Deci)
+                    Dim numFormat As String = "#,##0" & If(Setting.Deci > 0, "." & New String("0", Setting.Deci), "")
 
                     ' --- 1. DATA CALCULATIONS ---
                     Dim jobRows = repDt.AsEnumerable().Where(Function(r) r.Field(Of String)("tp") = "job").ToList()
