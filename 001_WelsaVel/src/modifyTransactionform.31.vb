@@ -315,7 +315,7 @@ Partial Friend Class modifyTransactionform
                     lastLine = Int((Val(repDr("qty")) / repDr("pack")))
                     csize = New SizeF(e.Graphics.MeasureString(lastLine, font1))
                     cBrush = New SolidBrush(Drawing.Color.Black)
-                    cpoint = New Point(500 + (60 - csize.Width), y)
+                    cpoint = New Point(400 + (60 - csize.Width), y)
                     e.Graphics.DrawString(lastLine, font1, cBrush, cpoint)
                 End If
 
