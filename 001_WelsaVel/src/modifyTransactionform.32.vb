@@ -132,9 +132,11 @@ Partial Friend Class modifyTransactionform
             stBill = stBill & ",m.vcn"
         End If
 
+        Dim rr As Boolean = False
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
 
         Dim cm As New OleDbCommand
@@ -225,6 +227,10 @@ Partial Friend Class modifyTransactionform
 
             strVcn = Mid(strVcn, 1, Len(strVcn) - 1)
         End If
+        If strVcn.Length = 0 Then
+            MsgBox("No record found")
+            Exit Sub
+        End If
 
         repDt = New DataTable
         repDt.Columns.Add("name")
@@ -295,7 +301,6 @@ Partial Friend Class modifyTransactionform
         countQty2 = 0
         countQtyR = 0
         Dim mult As Integer = 1
-        Dim rr As Boolean = False
         Dim iC As Integer = 0
         Dim CompName As String = String.Empty
         Dim cMr As String = String.Empty
@@ -346,12 +351,22 @@ Partial Friend Class modifyTransactionform
                 Dim qqntQty As Double = qqnt / Val(rK("pack"))
                 If setting.StockInUnit = "M" Then
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = Int(qqntQty) & " : " & Format((qqnt - (Int(qqntQty) * rK("pack"))), "0.000")
-                    countQty2 = countQty2 + Int(qqntQty)
-                    countQty1 = countQty1 + qqnt - (Int(qqntQty) * rK("pack"))
+                    If Val(rK("flag")) = myFlag Then
+                        countQty2 = countQty2 + Int(qqntQty)
+                        countQty1 = countQty1 + qqnt - (Int(qqntQty) * rK("pack"))
+                    Else
+                        countQty2R = countQty2R + Int(qqntQty)
+                        countQty1R = countQty1R + qqnt - (Int(qqntQty) * rK("pack"))
+                    End If
                 ElseIf setting.StockInUnit = "B" Then
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = Int(qqntQty) & " : " & Format((qqnt), "0.000")
-                    countQty2 = countQty2 + Int(qqntQty)
-                    countQty1 = countQty1 + qqnt
+                    If Val(rK("flag")) = myFlag Then
+                        countQty2 = countQty2 + Int(qqntQty)
+                        countQty1 = countQty1 + qqnt
+                    Else
+                        countQty2R = countQty2R + Int(qqntQty)
+                        countQty1R = countQty1R + qqnt
+                    End If
                 End If
             ElseIf rK("fqty") > 0 Then
                 repDt.Rows(repDt.Rows.Count - 1)("qty") = (rK("qty") * mult) & "+" & rK("fqty") * mult
@@ -405,7 +420,7 @@ Partial Friend Class modifyTransactionform
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
             repDt.Rows.Add()
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
-            If countQty1 <> 0 Then
+            If countQty1R <> 0 Then
                 repDt.Rows(repDt.Rows.Count - 1)("qty") = countQty2R & " : " & countQty1R
             Else
                 repDt.Rows(repDt.Rows.Count - 1)("qty") = countQtyR
@@ -420,7 +435,9 @@ Partial Friend Class modifyTransactionform
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
 
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         lng = Int(70 / lenOfNo)
         If rr Then
