@@ -75,14 +75,15 @@ Partial Friend Class modifyTransactionform
         p = New Point(50 + (800 - SizeF.Width) / 2, curY)
         e.Graphics.DrawString(billHead, Prn_Font, mybrush, p)
 
-        Dim totY As Double, curY2 As Double
+        Dim totY As Double, curY2 As Double, rowTop As Double
         Dim c1 As Integer = 0
         Dim breakline As Integer
 
-        ' The invoice block prints only while pos has not reached the end of noStringPrint. Once
-        ' the numbers have all been printed, later pages skip this block and breakline stays 0, so
+        ' The invoice block prints while pos has not passed the end of noStringPrint, or while a
+        ' page break has left the value line unprinted. Once the value line has been printed,
+        ' later pages skip this block and breakline stays 0, so
         ' those pages give both columns the full RowPerPage rows.
-        If pos < Len(noStringPrint) Then
+        If pos <= Len(noStringPrint) OrElse (pos > 1 AndAlso pos <= Len(noStringPrint) + lng * lenOfNo) Then
             p1 = New Pen(Color.Black, 1)
             curY += 25
             p = New Point(50, curY)
@@ -147,6 +148,7 @@ Partial Friend Class modifyTransactionform
             ' breakline holds the number of rows the invoice block used on this page. Both item
             ' columns lose that many rows below.
             breakline = c1
+            pos = Len(noStringPrint) + lng * lenOfNo + 1
         End If
 
         p1 = New Pen(Color.Black, 1)
@@ -255,6 +257,7 @@ Partial Friend Class modifyTransactionform
         ' Each row adds 18 before drawing, so this puts the first row 8 units below the heading
         ' rule.
         curY -= 10
+        rowTop = curY
 
         row = 1
         ' curRow is 1-based, so the DataTable is read at by - 1.
@@ -478,23 +481,22 @@ Partial Friend Class modifyTransactionform
                     End If
 
                 End If
+            End If
 
-                ' The left column is full. curY2 saves the left column's bottom for the closing
-                ' rule. curY is rewound by the left column's rows, (RowPerPage - breakline) * 18,
-                ' back to the heading. For example, RowPerPage=40 and breakline=4 give 36 rows and
-                ' a rewind of 648 units. This relies on every row having used 18 units.
-                If c1 >= RowPerPage And row = 1 Then
-                    curY2 = curY + 25
-                    row = 2
-                    curY -= (RowPerPage - breakline) * 18
-                End If
-                ' The right column also holds RowPerPage - breakline rows. With RowPerPage=40 and
-                ' breakline=4, it ends when c1 reaches 76. curRow then points to the first row of
-                ' the next page.
-                If c1 + breakline >= RowPerPage * 2 Then
-                    curRow = by + 1
-                    Exit For
-                End If
+            ' The left column is full. curY2 saves the left column's bottom for the closing
+            ' rule. curY is rewound to rowTop, the position above the left column's first row,
+            ' so the right column starts level with it whatever each row used.
+            If c1 >= RowPerPage And row = 1 Then
+                curY2 = curY + 25
+                row = 2
+                curY = rowTop
+            End If
+            ' The right column also holds RowPerPage - breakline rows. With RowPerPage=40 and
+            ' breakline=4, it ends when c1 reaches 76. curRow then points to the first row of
+            ' the next page.
+            If c1 + breakline >= RowPerPage * 2 Then
+                curRow = by + 1
+                Exit For
             End If
         Next
         curY += 25
