@@ -36,6 +36,7 @@ Partial Friend Class modifyTransactionform
         Dim myc As New OleDb.OleDbConnection
         myc.ConnectionString = connectionString
         myc.Open()
+        Try
         Dim mcom As New OleDb.OleDbCommand
         mcom.Connection = myc
         If Not meChallan Then
@@ -218,6 +219,8 @@ Partial Friend Class modifyTransactionform
             Dim flagv = 1
             Dim calqtycartonqty As Double = 0
             Dim calfreecartonqty As Double = 0
+            Dim sumQty As Double = 0
+            Dim sumFree As Double = 0
             For Each mrow As DataRow In dbsctqty.Rows
                 If Val(mrow("flag")) = myFlag Then
                     flagv = 1
@@ -247,7 +250,11 @@ Partial Friend Class modifyTransactionform
                 End If
                 calqtycartonqty = calqtycartonqty * flagv
                 calfreecartonqty = calfreecartonqty * flagv
+                sumQty += calqtycartonqty
+                sumFree += calfreecartonqty
             Next
+            calqtycartonqty = sumQty
+            calfreecartonqty = sumFree
             repDt.Rows(repDt.Rows.Count - 1)("qty") = calqtycartonqty
             repDt.Rows(repDt.Rows.Count - 1)("free") = calfreecartonqty
 
@@ -341,7 +348,6 @@ Partial Friend Class modifyTransactionform
                     repDt.Rows(repDt.Rows.Count - 1)("addi") = mrow("addd")
                     repDt.Rows(repDt.Rows.Count - 1)("rem1") = mrow("rem1")
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "item"
-                    mrowqty += ((Val(mrow("qty")) + Val(mrow("free"))) * itemFlagv)
 
                 Next
 
@@ -449,6 +455,9 @@ Partial Friend Class modifyTransactionform
         Else
             MsgBox("No record found")
         End If
+        Finally
+            myc.Close()
+        End Try
     End Sub
 #End Region
 End Class
