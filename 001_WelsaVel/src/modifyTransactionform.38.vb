@@ -587,7 +587,7 @@ Partial Friend Class modifyTransactionform
                 Else
                     temp = "-"
                 End If
-                TS = New SizeF(e.Graphics.MeasureString(temp, T))
+                TS = New SizeF(e.Graphics.MeasureString(temp, T2))
                 SB = New SolidBrush(Color.Black)
                 P = New Point(CInt(795 + ((90 - TS.Width))), nY)
                 e.Graphics.DrawString(temp, T2, SB, P)
@@ -598,10 +598,11 @@ Partial Friend Class modifyTransactionform
                 Else
                     temp = "-"
                 End If
-                TS = New SizeF(e.Graphics.MeasureString(temp, T))
+                TS = New SizeF(e.Graphics.MeasureString(temp, T2))
                 SB = New SolidBrush(Color.Black)
                 P = New Point(CInt(895 + ((90 - TS.Width))), nY)
                 e.Graphics.DrawString(temp, T2, SB, P)
+                totCard2Net = 0
             End If
 
             nY = nY + 19
