@@ -56,7 +56,7 @@ Partial Friend Class modifyTransactionform
                     Dim row As Integer = 1
                     ' The number of decimal places comes from Setting.Deci. For example, Deci = 2
                     ' gives "#,##0.00", so 12345.6 shows as 12,345.60.
-                    Dim decimalFormat As String = "#,##0." & New String("0"c, Setting.Deci)
+                    Dim decimalFormat As String = If(Setting.Deci > 0, "#,##0." & New String("0"c, Setting.Deci), "#,##0")
 
                     ' ==================== CALCULATE TOTALS ====================
                     Dim totalInvoices As Integer = 0
