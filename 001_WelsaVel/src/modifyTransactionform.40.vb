@@ -269,8 +269,7 @@ Partial Class modifyTransactionform
         Dim dateValue As Date
         ' The text is parsed with the same "dd-MM-yyyy" pattern used when it is written back, so a
         ' validated value parses again the same way.
-        Date.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateValue)
-        If Not IsDate(dateValue) Then
+        If Not Date.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateValue) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtFiltDateFrom.Focus()
@@ -289,8 +288,7 @@ Partial Class modifyTransactionform
     End Sub
     Private Sub txtFiltDateTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtFiltDateTo.Validating
         Dim dateValue As Date
-        Date.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateValue)
-        If Not IsDate(dateValue) Then
+        If Not Date.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateValue) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtFiltDateTo.Focus()
