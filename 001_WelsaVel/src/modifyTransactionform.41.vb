@@ -5,10 +5,8 @@ Partial Friend Class modifyTransactionform
 
     Private Sub txtDateFrom_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateFrom.Validating
         Dim dt As DateTime
-        ' The text must match dd-MM-yyyy exactly; if it does not, dt keeps its default value.
-        DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
-
-        If Not IsDate(dt) Then
+        ' The text must match dd-MM-yyyy exactly; any other text is refused.
+        If Not DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateFrom.Focus()
@@ -39,8 +37,7 @@ Partial Friend Class modifyTransactionform
     End Sub
     Private Sub txtDateTo_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateTo.Validating
         Dim dt As DateTime
-        DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If Not IsDate(dt) Then
+        If Not DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateTo.Focus()
