@@ -22,7 +22,7 @@ Partial Friend Class modifyTransactionform
                     ' With ftp_vert labels across, e.g. 3, labels 1 to 3 fill columns 1 to 3 of a
                     ' row and label 4 starts the next row. The LabelNo > ftp_vert test stops label
                     ' 1 from moving down a row.
-                    If LabelNo Mod Val(ftp_vert) = 1 And (LabelNo > Val(ftp_vert)) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And (LabelNo > Val(ftp_vert)) Then
                         LabelRowNo = LabelRowNo + 1
                         yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                     Else
@@ -31,7 +31,7 @@ Partial Friend Class modifyTransactionform
 
                     ' Same test as above, so the column restarts at 1 on the same label that moves
                     ' down a row.
-                    If LabelNo Mod Val(ftp_vert) = 1 And (LabelNo > Val(ftp_vert)) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And (LabelNo > Val(ftp_vert)) Then
                         LabelColNo = 1
                         xxxx = Val(ftp_LRightMargin) + Val(ftp_LabelColumn(LabelColNo))
                     Else
@@ -88,6 +88,9 @@ Partial Friend Class modifyTransactionform
                                     e.Graphics.FillRectangle(format_fill_1, x1, y1, x2, y2)
                                 End If
                                 e.Graphics.DrawImage(PPicture, x1, y1, x2, y2)
+                                PPicture.Dispose()
+                                format_Pen_1.Dispose()
+                                format_fill_1.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -123,6 +126,7 @@ Partial Friend Class modifyTransactionform
 
                                 Dim format_fill_1 As New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 e.Graphics.FillRectangle(format_fill_1, x1, y1, x2, y2)
+                                format_fill_1.Dispose()
                             End If
                         Next
 
@@ -159,6 +163,7 @@ Partial Friend Class modifyTransactionform
 
                                 Dim format_Pen_1 As New Pen(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))), LineSize)
                                 e.Graphics.DrawRectangle(format_Pen_1, x1, y1, x2, y2)
+                                format_Pen_1.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -195,6 +200,7 @@ Partial Friend Class modifyTransactionform
                                 Dim point2 As New Point(x2, y2)
                                 Dim point1 As New Point(x1, y1)
                                 e.Graphics.DrawLine(format_Pen_1, point2, point1)
+                                format_Pen_1.Dispose()
                             End If
                         Next
 
@@ -307,6 +313,8 @@ Partial Friend Class modifyTransactionform
                                 Dim format_fill_1 As New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 Dim point0 As New Point(x1 + Wdth, y1)
                                 e.Graphics.DrawString(Printer_Str, format_font_1, format_fill_1, point0)
+                                format_font_1.Dispose()
+                                format_fill_1.Dispose()
                             End If
                         Next
                     Catch ex As Exception
