@@ -66,7 +66,7 @@ Partial Friend Class modifyTransactionform
             Case "BH_PARTYPHM" : Print_Text = Strings.Left("Mobile : " & row1("phone4"), Vari_Length)
             Case "BH_PARTYEMAIL" : Print_Text = Strings.Left("E-mail : " & row1("email"), Vari_Length)
             Case "BH_PARTYWEB" : Print_Text = Strings.Left("Web : " & row1("web"), Vari_Length)
-            Case "BH_STATUS" : Print_Text = Trim(row1("status")) & ""
+            Case "BH_STATUS" : Print_Text = Trim(row1("status") & "")
             Case "BH_NO"
                 ' The challan number takes precedence, and vcn is used only when challan is
                 ' DBNull.
@@ -94,10 +94,10 @@ Partial Friend Class modifyTransactionform
             Case "BH_ORDBY" : Print_Text = row1("book")
             Case "BH_ORDNO" : Print_Text = row1("orn")
             Case "BH_REMARKALL" : Print_Text = Trim(row1("remark1") & " " & row1("remark2") & " " & row1("remark3") & " " & row1("remark4"))
-            Case "BH_REMARK1" : Print_Text = Trim(row1("remark1"))
-            Case "BH_REMARK2" : Print_Text = Trim(row1("remark2"))
-            Case "BH_REMARK3" : Print_Text = Trim(row1("remark3"))
-            Case "BH_REMARK4" : Print_Text = Trim(row1("remark4"))
+            Case "BH_REMARK1" : Print_Text = Trim(row1("remark1") & "")
+            Case "BH_REMARK2" : Print_Text = Trim(row1("remark2") & "")
+            Case "BH_REMARK3" : Print_Text = Trim(row1("remark3") & "")
+            Case "BH_REMARK4" : Print_Text = Trim(row1("remark4") & "")
 
             Case "BH_ISUETM" : Print_Text = Trim(row1("isuedate"))
 
