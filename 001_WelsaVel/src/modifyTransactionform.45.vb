@@ -164,7 +164,7 @@ Partial Class modifyTransactionform
                     SelectedVouchers.Add(dr.Cells("voucher").Value)
                 End If
             Next
-            Dim ncConnection As New OleDbConnection
+            Using ncConnection As New OleDbConnection
             ncConnection.ConnectionString = connectionString
             ncConnection.Open()
 
@@ -358,6 +358,7 @@ Partial Class modifyTransactionform
                     printDtMdis = Nothing
                 Next
             End If
+            End Using
 
             ' Restores the screen the same way Cancel does.
             pleasewaitform.Close()
