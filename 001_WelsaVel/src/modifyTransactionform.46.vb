@@ -13,6 +13,7 @@ Partial Friend Class modifyTransactionform
         Dim ieConn As New OleDbConnection
         ieConn.ConnectionString = connectionString
         ieConn.Open()
+        Try
         ' The list starts with "0" so the IN clause is never empty, even when no row is checked.
         ' Each checked row adds one ?. With two checked rows it reads "0,?,?".
         Dim voc As String = "0"
@@ -40,7 +41,9 @@ Partial Friend Class modifyTransactionform
         ' True means at least one selected voucher matched the query and blocks deletion. False
         ' means none matched.
         If DT1.Rows.Count > 0 Then id_CanNotDelete = True
-        ieConn.Close()
+        Finally
+            ieConn.Close()
+        End Try
         Return id_CanNotDelete
     End Function
     Private Sub DateTimePicker1_ValueChanged(sender As Object, e As EventArgs) Handles DateTimePicker1.ValueChanged
@@ -357,7 +360,7 @@ Partial Friend Class modifyTransactionform
                 Design_EwayTextBoxes()
             ElseIf (Setting.EInvoiceRequired = "Y" AndAlso Mid(eDGV("cmd", eDGV.CurrentRow.Index).Value, 1, 1) = "E") Or
                 (Setting.EInvoiceRequired = "N" AndAlso Mid(eDGV("cmd", eDGV.CurrentRow.Index).Value, 1, 1) = "D") Then
-                ' The form is disabled during the dialog and the import. Errors are swallowed, and
+                ' The form is disabled during the dialog and the import. Errors are shown, and
                 ' the form is enabled again afterwards.
                 Me.Enabled = False
                 Try
@@ -373,6 +376,7 @@ Partial Friend Class modifyTransactionform
                     End If
 
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
                 Me.Enabled = True
             End If
