@@ -257,7 +257,7 @@ Partial Friend Class modifyTransactionform
                         End If
                         ' The e-way bill number is written unquoted, so it appears in the JSON
                         ' exactly as stored.
-                        objWrite.WriteLine(Space(38) & """ewbno"":" & r("ewaybill") & ",")
+                        objWrite.WriteLine(Space(38) & """ewbno"":" & r("ewaybill"))
                         r("prt") = "YES"
                      End If
                      i = 1
