@@ -40,6 +40,7 @@ Partial Friend Class modifyTransactionform
         Dim connection1 As New OleDbConnection
         connection1.ConnectionString = connectionString
         connection1.Open()
+        Try
         cmd = New OleDbCommand
         cmd.Connection = connection1
         ' When the setting for this type is "Y", type L or D is selected by challan number;
@@ -124,6 +125,9 @@ Partial Friend Class modifyTransactionform
 
 nextv1:
         Next
+        Finally
+            connection1.Dispose()
+        End Try
 
 TheEnd:
         pleasewaitform.Close()
