@@ -71,13 +71,15 @@ Partial Class modifyTransactionform
         panelHeader.Top = lblHeading.Top + lblHeading.Height
 
         lblNumber.Left = 5
+        Static numberBaseWidth As Integer = 0
+        If numberBaseWidth = 0 Then numberBaseWidth = lblNumber.Width
 
         ' This condition must stay identical to the one in Align_DGV_column, because the extra 100
         ' here is taken back there as entrynowidth. For example, a 150-wide label becomes 250, and
         ' the vcn column becomes 250 - 30 - 100 = 120.
         If (Setting.EntryNoinBill = "P" And modMDIStype(mTFind) = "P") Or (Setting.EntryNoinBill = "R" And (modMDIStype(mTFind) = "P" Or modMDIStype(mTFind) = "B" Or
                                                                                modMDIStype(mTFind) = "Q" Or modMDIStype(mTFind) = "C")) Then
-            lblNumber.Width = lblNumber.Width + 100
+            lblNumber.Width = numberBaseWidth + 100
         ElseIf modMDIStype(mTFind) = "S" Then
             lblNumber.Width = Val(Setting.WidthNumberModifyTran)
         End If
