@@ -49,6 +49,7 @@ Partial Class modifyTransactionform
         Dim mycon As New OleDbConnection
         mycon.ConnectionString = connectionString
         mycon.Open()
+        Try
         Dim mycom As New OleDb.OleDbCommand
         mycom.Connection = mycon
         If meChallan = False Then
@@ -319,7 +320,7 @@ Partial Class modifyTransactionform
                 End If
 
                 repDt.Rows(repDt.Rows.Count - 1)("final") = Format(arow("final"), "0." & New String("0", setupmodule.Setting.Deci))
-                repDt.Rows(repDt.Rows.Count - 1)("total") = Format((arow("cash") + arow("final")), "0." & New String("0", setupmodule.Setting.Deci))
+                repDt.Rows(repDt.Rows.Count - 1)("total") = Format((arow("cash") - Val(arow("rfndexia") & String.Empty) + arow("final")), "0." & New String("0", setupmodule.Setting.Deci))
 
                 repDt.Rows(repDt.Rows.Count - 1)("card1") = Format(Val(arow("amtCard1") & String.Empty), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("card2") = Format(Val(arow("amtCard2") & String.Empty), "0." & New String("0", setupmodule.Setting.Deci))
@@ -574,6 +575,9 @@ Partial Class modifyTransactionform
         Else
             MsgBox("No record found")
         End If
+        Finally
+            mycon.Close()
+        End Try
 
     End Function
 
