@@ -58,6 +58,7 @@ Partial Class modifyTransactionform
 
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim da As OleDbCommand = New OleDbCommand
         da.Connection = cn
@@ -275,7 +276,9 @@ Partial Class modifyTransactionform
         Next
 
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
 
         TotalPage = repDt.Rows.Count / RowPerPage
