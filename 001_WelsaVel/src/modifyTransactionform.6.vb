@@ -174,7 +174,12 @@ Partial Class modifyTransactionform
 
         Dim ds As New OleDbDataAdapter(dbcomX)
         myDt = New DataTable
-        ds.Fill(myDt)
+        Try
+            ds.Fill(myDt)
+        Finally
+            dbconX.Close()
+            dbconX.Dispose()
+        End Try
 
         If myOrderNumberTrack IsNot Nothing Then
             For Each myDr As DataRow In myDt.Rows
