@@ -47,10 +47,9 @@ Partial Class modifyTransactionform
 
                 DGV_TOTAL.Rows.Add()
                 With DGV_TOTAL.Rows(DGV_TOTAL.Rows.Count - 1)
-                    ' And evaluates both sides, so GstApplyFromDate is parsed even when GstApply
-                    ' is not "Y". If it does not parse, the exception ends the method and the grid
-                    ' holds only the rows added so far.
-                    If Setting.GstApply = "Y" And tDate >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
+                    ' AndAlso parses GstApplyFromDate only when GstApply is "Y". If it does not
+                    ' parse, the exception ends the method and the grids are cleared.
+                    If Setting.GstApply = "Y" AndAlso tDate >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
                         .Cells("colTotHed").Value = "GST Total"
                     Else
                         .Cells("colTotHed").Value = "VAT Total"
@@ -216,7 +215,7 @@ Partial Class modifyTransactionform
                 End With
 
                 ' The label is hidden only after both grids above are filled. An exception earlier
-                ' in this branch leaves it as it was.
+                ' in this branch also hides it and clears the grids.
                 lblCancel.Visible = False
 
                 DGV_PARTY.Rows.Clear()
@@ -227,8 +226,8 @@ Partial Class modifyTransactionform
                     .Cells("PartyColon").Value = ":"
                     ' A non-null add1 always wins, even if it is blank. gene3 is used only when
                     ' add1 is DBNull and AskPatient is "Y". And evaluates both tests either way.
-                    If Not IsDBNull(DGV.Item("add1", DGV.CurrentRow.Index).Value) Then
-                        .Cells("PValue").Value = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value)
+                    If Not IsDBNull(DGV.Item("Add1", DGV.CurrentRow.Index).Value) Then
+                        .Cells("PValue").Value = Trim(DGV.Item("Add1", DGV.CurrentRow.Index).Value)
                     ElseIf Not IsDBNull(DGV.Item("gene3", DGV.CurrentRow.Index).Value) And Setting.AskPatient = "Y" Then
                         .Cells("PValue").Value = Trim(DGV.Item("gene3", DGV.CurrentRow.Index).Value)
                     Else
@@ -242,14 +241,14 @@ Partial Class modifyTransactionform
                     .Cells("PHead").Value = ""
                     .Cells("PIcon").Value = My.Resources.blank
                     .Cells("PartyColon").Value = ":"
-                    If Not IsDBNull(DGV.Item("add2", DGV.CurrentRow.Index).Value) Then
-                        .Cells("PValue").Value = Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value)
+                    If Not IsDBNull(DGV.Item("Add2", DGV.CurrentRow.Index).Value) Then
+                        .Cells("PValue").Value = Trim(DGV.Item("Add2", DGV.CurrentRow.Index).Value)
                     Else
                         .Cells("PValue").Value = ""
                     End If
-                    If Not IsDBNull(DGV.Item("add3", DGV.CurrentRow.Index).Value) Then
+                    If Not IsDBNull(DGV.Item("Add3", DGV.CurrentRow.Index).Value) Then
                         ' add3 is appended directly after add2 with no separator inserted.
-                        .Cells("PValue").Value = .Cells("PValue").Value & Trim(DGV.Item("add3", DGV.CurrentRow.Index).Value)
+                        .Cells("PValue").Value = .Cells("PValue").Value & Trim(DGV.Item("Add3", DGV.CurrentRow.Index).Value)
                     End If
                 End With
 
@@ -258,8 +257,8 @@ Partial Class modifyTransactionform
                     .Cells("PHead").Value = "City"
                     .Cells("PIcon").Value = My.Resources.blank
                     .Cells("PartyColon").Value = ":"
-                    If Not IsDBNull(DGV.Item("lcity", DGV.CurrentRow.Index).Value) Then
-                        .Cells("PValue").Value = Trim(DGV.Item("lcity", DGV.CurrentRow.Index).Value)
+                    If Not IsDBNull(DGV.Item("Lcity", DGV.CurrentRow.Index).Value) Then
+                        .Cells("PValue").Value = Trim(DGV.Item("Lcity", DGV.CurrentRow.Index).Value)
                     Else
                         .Cells("PValue").Value = ""
                     End If
@@ -287,7 +286,7 @@ Partial Class modifyTransactionform
                     .Cells("PIcon").Value = My.Resources.blank
                     .Cells("PartyColon").Value = ":"
 
-                    If Setting.GstApply = "Y" And tDate >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
+                    If Setting.GstApply = "Y" AndAlso tDate >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
                         If Trim(DGV.Item("gsthead", DGV.CurrentRow.Index).Value & String.Empty).Length = 0 Then
                             .Cells("PHead").Value = "GSTIN"
                         Else
@@ -342,6 +341,10 @@ Partial Class modifyTransactionform
 
             End If
         Catch ex As Exception
+            DGV_TOTAL.Rows.Clear()
+            DGV_OTHER.Rows.Clear()
+            DGV_PARTY.Rows.Clear()
+            lblCancel.Visible = False
         End Try
     End Sub
 
