@@ -94,7 +94,7 @@ Partial Friend Class modifyTransactionform
                         mainform.Buttons.Button0.Focus()
                     End If
                 End If
-            ElseIf kycode = Keys.Insert Then
+            ElseIf kycode = Keys.Insert AndAlso DGV.CurrentRow IsNot Nothing Then
                 ' Challan rows are dated by "chdate" and bill rows by "date". The freeze check
                 ' below reads whichever applies.
                 Dim dtx1 As String = "date"
@@ -265,7 +265,7 @@ Partial Friend Class modifyTransactionform
                     StopForm.meFocusTo = DGV
                     WaitShadow.ShadoAlign(StopForm)
                 End If
-            ElseIf kycode = Keys.Enter Then
+            ElseIf kycode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
                 Dim CheckPermissionString As String = String.Empty
                 Dim Mymod = modMDIStype(mTFind)
                 If modMDIStype(mTFind) = "ALL" Then
@@ -520,7 +520,7 @@ Partial Friend Class modifyTransactionform
             End If
             ' End, Home, Left, Right and F5 are separate If blocks, so they run after the chain
             ' above.
-            If kycode = Keys.End Then
+            If kycode = Keys.End AndAlso DGV.Rows.Count > 0 Then
                 DGV.Rows(DGV.Rows.Count - 1).Selected = True
                 Try
                     ' Scrolls so the last row sits at the bottom. For example, 100 rows with 20
@@ -531,7 +531,7 @@ Partial Friend Class modifyTransactionform
                 End Try
                 DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
             End If
-            If kycode = Keys.Home Then
+            If kycode = Keys.Home AndAlso DGV.Rows.Count > 0 Then
                 DGV.Rows(0).Selected = True
                 DGV.CurrentCell = DGV.Rows(0).Cells("lname")
                 DGV.FirstDisplayedScrollingRowIndex = 0
@@ -708,11 +708,11 @@ Partial Friend Class modifyTransactionform
         End If
 
         ' 40 and 38 are Down and Up. A sound plays when moving past the last or first row.
-        If kycode = 40 Then
+        If kycode = 40 AndAlso DGV.CurrentRow IsNot Nothing Then
             If DGV.CurrentRow.Index = DGV.Rows.Count - 1 Then
                 Play_LastRecordSound()
             End If
-        ElseIf kycode = 38 Then
+        ElseIf kycode = 38 AndAlso DGV.CurrentRow IsNot Nothing Then
             If DGV.CurrentRow.Index = 0 Then
                 Play_LastRecordSound()
             End If
