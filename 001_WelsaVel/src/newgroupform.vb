@@ -254,8 +254,11 @@ Friend Class newgroupform
             sp_Command.Parameters.AddWithValue("@tax", Val(txtIGSt.Text))
             sp_Command.Parameters.AddWithValue("@disc2d", myHsnCode)
 
-            sp_Command.ExecuteNonQuery()
-            sp_connection.Close()
+            Try
+                sp_Command.ExecuteNonQuery()
+            Finally
+                sp_connection.Close()
+            End Try
         Next
 
         alignlabeltextbox()
@@ -317,15 +320,15 @@ Friend Class newgroupform
 
             sp_Command.Parameters.AddWithValue("@onbases", txtRateBase.Text)
 
-            sp_Command.Parameters.AddWithValue("@aper", Trim(txtARate.Text))
-            sp_Command.Parameters.AddWithValue("@bper", Trim(txtBRate.Text))
-            sp_Command.Parameters.AddWithValue("@cper", Trim(txtCRate.Text))
-            sp_Command.Parameters.AddWithValue("@dper", Trim(txtDRate.Text))
-            sp_Command.Parameters.AddWithValue("@eper", Trim(txtERate.Text))
-            sp_Command.Parameters.AddWithValue("@fper", Trim(txtFRate.Text))
-            sp_Command.Parameters.AddWithValue("@gper", Trim(txtGRate.Text))
-            sp_Command.Parameters.AddWithValue("@hper", Trim(txtHRate.Text))
-            sp_Command.Parameters.AddWithValue("@iper", Trim(txtIRate.Text))
+            sp_Command.Parameters.AddWithValue("@aper", Val(txtARate.Text))
+            sp_Command.Parameters.AddWithValue("@bper", Val(txtBRate.Text))
+            sp_Command.Parameters.AddWithValue("@cper", Val(txtCRate.Text))
+            sp_Command.Parameters.AddWithValue("@dper", Val(txtDRate.Text))
+            sp_Command.Parameters.AddWithValue("@eper", Val(txtERate.Text))
+            sp_Command.Parameters.AddWithValue("@fper", Val(txtFRate.Text))
+            sp_Command.Parameters.AddWithValue("@gper", Val(txtGRate.Text))
+            sp_Command.Parameters.AddWithValue("@hper", Val(txtHRate.Text))
+            sp_Command.Parameters.AddWithValue("@iper", Val(txtIRate.Text))
             sp_Command.Parameters.AddWithValue("@type", IIf((txtMain.Text = "Yes"), "Y", "N"))
 
             sp_Command.Parameters.AddWithValue("@cmby", EncryptDecrypt.EncryptData(currentuserNAME))
@@ -811,6 +814,7 @@ txtSgst.Enter, txtCgst.Enter, txtGstSalInEx.Enter, txtGstPurInEx.Enter, txtItemT
                 End If
                 command.Parameters.AddWithValue("@gcode", If(myGroupCode, ""))
                 command.ExecuteNonQuery()
+                connection2.Close()
                 DataTable_Items(0, "")
             End If
 
@@ -928,6 +932,7 @@ txtSgst.Enter, txtCgst.Enter, txtGstSalInEx.Enter, txtGstPurInEx.Enter, txtItemT
                         ElseIf meLoadAs = "edit" Then
 
                             groupupdate()
+                            UPdate_Stauts()
                             Me.Close()
                             ShadowForm3.Close()
                             ShadowForm2.Close()
