@@ -158,6 +158,7 @@ Public Class partyPriceListForm
         End Try
     End Sub
     Public Sub load_RateList()
+        Dim connection As OleDb.OleDbConnection = Nothing
         Try
             lblParty.Text = MyPartyName & IIf(MyPartyCity = String.Empty, "", ", " & MyPartyCity)
             DGV.Refresh()
@@ -167,7 +168,7 @@ Public Class partyPriceListForm
             ' becomes 230,230,230.
             DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(Me.BackColor.R - 10, Me.BackColor.G - 10, Me.BackColor.B - 10))
 
-            Dim connection = New OleDb.OleDbConnection
+            connection = New OleDb.OleDbConnection
             connection.ConnectionString = connectionString
             connection.Open()
             Dim Str As String = String.Empty
@@ -334,13 +335,14 @@ Public Class partyPriceListForm
             Next
             DGV.Enabled = True : DGV.Refresh() : DGV.Focus()
         Catch ex As Exception
+            If connection IsNot Nothing Then connection.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
     Public Sub load_RateListCopy(ByVal codep As String)
         Try
-            ' A copied list counts as a change, so closing offers to save. myItemCodeList is not
-            ' rebuilt here, so a later save deletes only the codes from the last load_RateList.
+            ' A copied list counts as a change, so closing offers to save. myItemCodeList is
+            ' rebuilt here from the copied rows, so a later save deletes those codes.
             meChange = True
             DGV.Columns.Clear()
 
@@ -352,11 +354,19 @@ Public Class partyPriceListForm
             connection.ConnectionString = connectionString
             connection.Open()
             ' Codes are matched with trim and like, so stored padding does not prevent a match.
-            Str = "select i.code,i.name,i.billname,i.packing,i.mrp,i.ratea,i.rateb,i.ratec,i.rated,i.ratee,i.ratef,i.rateg,i.rateh,i.ratei,i.prate,i.lprate,i.fixdis,i.fixdis1," & _
+            If Setting.RatesFrom = "B" And InStr(comptype, "OPTICAL") = 0 Then
+                Str = "select i.code,i.name,i.billname,i.packing,i.gcode,b.batchno,b.mrp,b.ratea,b.rateb,b.ratec,b.rated,b.ratee,b.ratef,b.rateg,b.rateh,b.ratei,b.prate,b.lprate,i.fixdis,i.fixdis1," & _
+                    "(select ratea from rate where trim(rate.code) like trim(i.code) and rate.pcode=? and rate.billname=b.batchno)as splrates," & _
+                    "(select disc1 from rate where trim(rate.code) like trim(i.code) and rate.pcode=? and rate.billname=b.batchno)as spldisc1," & _
+                    "(select disc2 from rate where trim(rate.code) like trim(i.code) and rate.pcode=? and rate.billname=b.batchno)as spldisc2 " & _
+                    "from items as i,probat as b where b.code=i.code order by i.billname,b.batchno "
+            Else
+                Str = "select i.code,i.name,i.billname,i.packing,i.gcode,i.mrp,i.ratea,i.rateb,i.ratec,i.rated,i.ratee,i.ratef,i.rateg,i.rateh,i.ratei,i.prate,i.lprate,i.fixdis,i.fixdis1," & _
                     "(select ratea from rate where trim(rate.code) like trim(i.code) and rate.pcode=?)as splrates," & _
                     "(select disc1 from rate where trim(rate.code) like trim(i.code) and rate.pcode=?)as spldisc1," & _
                     "(select disc2 from rate where trim(rate.code) like trim(i.code) and rate.pcode=?)as spldisc2 " & _
                     "from items i order by i.billname "
+            End If
             Dim dataadapter1 = New OleDb.OleDbDataAdapter(Str, connection)
             dataadapter1.SelectCommand.Parameters.AddWithValue("@pcode1", codep & String.Empty)
             dataadapter1.SelectCommand.Parameters.AddWithValue("@pcode2", codep & String.Empty)
@@ -439,10 +449,12 @@ Public Class partyPriceListForm
                 .DisplayIndex = ind
                 .DefaultCellStyle.Format = Format(0, "0.00")
             End With
+            myItemCodeList = 0
             For i As Integer = 0 To DGV.Rows.Count - 1
                 If IsDBNull(DGV.Item("splrates", i).Value) = False Then DGV.Item("splrate", i).Value = Format(Val(DGV.Item("splrates", i).Value), "0." & New String("0", Setting.Deci))
                 If IsDBNull(DGV.Item("spldisc1", i).Value) = False Then DGV.Item("spldis1", i).Value = Format(Val(DGV.Item("spldisc1", i).Value), "0.00")
                 If IsDBNull(DGV.Item("spldisc2", i).Value) = False Then DGV.Item("spldis2", i).Value = Format(Val(DGV.Item("spldisc2", i).Value), "0.00")
+                myItemCodeList = myItemCodeList & "," & DGV.Item("code", i).Value
             Next
             DGV.Refresh() : DGV.Focus()
         Catch ex As Exception
@@ -453,6 +465,7 @@ Public Class partyPriceListForm
         Dim connection = New OleDb.OleDbConnection
         connection.ConnectionString = connectionString
         connection.Open()
+        Try
 
         Dim command As New OleDb.OleDbCommand
         command.Connection = connection
@@ -476,7 +489,9 @@ Public Class partyPriceListForm
         command.Parameters.AddWithValue("@pcode", CopyLedgerId & String.Empty)
         command.ExecuteNonQuery()
 
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -598,7 +613,7 @@ Public Class partyPriceListForm
                 DGV.Rows(DGV.Rows.Count - 1).Selected = True : DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("billname")
             End If
             If KeyCode = Keys.Home Then
-                DGV.Rows(0).Selected = True : DGV.CurrentCell = DGV.Rows(0).Cells(1)
+                DGV.Rows(0).Selected = True : DGV.CurrentCell = DGV.Rows(0).Cells("billname")
             End If
             ' Zeroing KeyCode makes the test below always true. Every key except the arrow and
             ' page keys is marked handled, which stops the grid's own action (for example Enter
@@ -863,9 +878,11 @@ Public Class partyPriceListForm
         ' There is no transaction. An exception partway through leaves the deletes in place along
         ' with only the rows inserted so far.
         connection.Open()
+        Try
         ' myItemCodeList goes into the SQL text unquoted, so codes must be numeric. Only codes
-        ' shown by the last load_RateList are deleted; special rates for items outside the group
-        ' filter are kept. The list has a leading "0", so IN() is never empty.
+        ' shown by the last load_RateList or load_RateListCopy are deleted; special rates for
+        ' items outside the group filter are kept. The list has a leading "0", so IN() is never
+        ' empty.
         Str = "delete from rate where pcode=? and code in(" & myItemCodeList & ") "
         Dim command1 = New OleDb.OleDbCommand(Str, connection)
         command1.Parameters.AddWithValue("@pcode", MyPartyCode & String.Empty)
@@ -897,7 +914,9 @@ Public Class partyPriceListForm
                 command1.ExecuteNonQuery()
             End If
         Next
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
     End Sub
 #End Region
 
