@@ -20,6 +20,7 @@ Partial Public Class rentForm
         If myCustCode = Nothing Then myCustCode = String.Empty
         If myMrCode Is Nothing Then myMrCode = String.Empty
         Dim cn As New OleDbConnection() : cn.ConnectionString = connectionString : cn.Open()
+        Try
         Dim cm As New OleDbCommand() : cm.Connection = cn
         cm.CommandText = "Insert into mdis(type,codep,ccode,voucher,godwon,godwonto,amountp,amounte,amountt,ceby,cedt,cmby,cmdt,taxamo,itemdis,addis,bddis,addisamo,bddisamo,discount,othcode1,othamt1,otheffect1,othcode2,othamt2,otheffect2,othcode3,othamt3,otheffect3,round,cash,final,ltype,account,status,mr,area,rout,duedays,transport,lrno,lrda,nocs,pm,book,orn,odate,remark1,remark2,remark3,remark4,isuedate,gene1,gene2,gene3,gene4,gene5,gene6,salun,taxun,tax,rfndexia,bedonp,assval,bedhed,bedp,beda,ecesshed,ecessp,ecessa,hecesshed,hecessp,hecessa,canc,chdate,challan) " &
         " values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -150,7 +151,9 @@ Partial Public Class rentForm
         ' The entry number is put on the form before the insert runs.
         txtEntryNo.Text = myEntryNo
         cm.ExecuteNonQuery()
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
 
@@ -162,8 +165,9 @@ Partial Public Class rentForm
     Private Sub Save_Dis()
         ' Each insert commits on its own. An error stops the remaining rows, leaves earlier rows
         ' in place and only shows a message.
+        Dim cn As New OleDbConnection() : cn.ConnectionString = connectionString
         Try
-            Dim cn As New OleDbConnection() : cn.ConnectionString = connectionString : cn.Open()
+            cn.Open()
             Dim cm As New OleDbCommand
             ' First pass writes one row per grid row, whether or not it was issued or received.
             For i As Integer = 0 To DGV.Rows.Count - 1
@@ -361,9 +365,10 @@ Partial Public Class rentForm
                     cm.ExecuteNonQuery()
                 End If
             Next
-            cn.Close()
         Catch ex As Exception
             MsgBox("Error in Saving Dis")
+        Finally
+            cn.Close()
         End Try
     End Sub
 
