@@ -29,6 +29,8 @@ Partial Public Class SaleImportForm
         pleasewaitform.Refresh()
         Dim CompCon As New OleDbConnection
         CompCon.ConnectionString = connectionString
+        Dim baseIndex As Integer = TFindex
+        Try
         CompCon.Open()
         For r As Integer = 0 To DGV.Rows.Count - 1
             If DGV.Item("check", r).Value = True Then
@@ -714,16 +716,22 @@ Partial Public Class SaleImportForm
 
 
         Next
-        CompCon.Close()
         ' Me.ds is emptied before Load_DGV_Order. The Evsano and WelsaVel_Import paths read their
         ' lines from Me.ds "order", so the reload has to fill that table again before the next
         ' import.
         Me.ds = New DataSet
         Load_DGV_Order()
+        Finally
+        CompCon.Close()
+        Do While TFindex > baseIndex
+            newTranForm(TFindex).Close()
+            TFindex = TFindex - 1
+        Loop
         pleasewaitform.Close()
         WaitShadow.Close()
 
         Enabled = True
+        End Try
         DGV.Focus()
 
 
