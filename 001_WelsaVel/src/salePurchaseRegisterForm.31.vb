@@ -9,7 +9,7 @@ Partial Friend Class SalePurchaseRegisterForm
     ''' </summary>
     Public Sub gstr2_PurchaseReturnSummary_NEW_Export(ByVal typ As String)
         Dim f As Double
-        Dim fr As System.IO.StreamWriter
+        Dim fr As System.IO.StreamWriter = Nothing
         Dim dr As DataGridViewRow
         Dim myExcelapp As Excel.Application
 
@@ -110,6 +110,7 @@ Partial Friend Class SalePurchaseRegisterForm
         Catch ex As Exception
             ' Any failure while writing or opening the file ends up here as a message box.
             MsgBox(ex.ToString)
+            If fr IsNot Nothing Then fr.Close()
         End Try
 
     End Sub
