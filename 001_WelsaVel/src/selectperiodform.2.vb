@@ -137,9 +137,7 @@ Partial Public Class Selectperiodform
     End Sub
     Private Sub txtDateFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtDateFrom.Validating
         Dim dt As Date
-        ' On a parse failure, dt keeps its default value.
-        DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If IsDate(dt) = False Then
+        If DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateFrom.Focus()
@@ -162,8 +160,7 @@ Partial Public Class Selectperiodform
 
     Private Sub txtDateTo_Validating1(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtDateTo.Validating
         Dim dt As Date
-        DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If IsDate(dt) = False Then
+        If DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, dt) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateTo.Focus()
@@ -184,7 +181,7 @@ Partial Public Class Selectperiodform
     ''' If a CLUBING record already overlaps the period, it offers to modify that voucher instead.
     ''' </summary>
     Private Sub tax_Clubing()
-        Dim cn As OleDbConnection = New OleDbConnection
+        Using cn As OleDbConnection = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
         Dim command As OleDbCommand = New OleDbCommand
@@ -445,5 +442,6 @@ Partial Public Class Selectperiodform
 
         End If
         cn.Close()
+        End Using
     End Sub
 End Class
