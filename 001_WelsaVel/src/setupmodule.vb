@@ -430,7 +430,7 @@ Module setupmodule
                 ds.Tables("slp_table").Rows(0)("mf1") = mf1
                 ds.Tables("slp_table").Rows(0)("mf3") = mf3
             End If
-            If software.softType = "W07" And comptype <> "CHEMIST SHOP" Then
+            If software.softType = "W07" And InStr(comptype, "CHEMIST SHOP") = 0 Then
                 mf1 = ds.Tables("slp_table").Rows(0)("mf1")
                 Mid(mf1, 3, 1) = "N"
                 ds.Tables("slp_table").Rows(0)("mf1") = mf1
@@ -1301,10 +1301,10 @@ Module setupmodule
                     ftp_VolumeDis2TotalPrint = "Y"
                 ElseIf InStr(sRow("field"), "BF_VDISAMO") > 0 Then
                     ftp_VolumeDis12TotalPrint = "Y"
-                ElseIf InStr(sRow("field"), "BH_SALMAN") > 0 Then
-                    ftp_SalManNamePrint = "Y"
                 ElseIf InStr(sRow("field"), "BH_SALMANMOB") > 0 Then
                     ftp_SalManMobilePrint = "Y"
+                ElseIf InStr(sRow("field"), "BH_SALMAN") > 0 Then
+                    ftp_SalManNamePrint = "Y"
                 ElseIf InStr(sRow("field"), "BH_SALESHORT") > 0 Then
                     ftp_SaleShortNamePrint = "Y"
                 ElseIf InStr(sRow("field"), "BH_SALENAME") > 0 Then
