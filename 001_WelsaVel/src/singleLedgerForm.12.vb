@@ -38,7 +38,7 @@ Partial Class singleledgerform
     Private Sub DGV_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs) Handles DGV.CellPainting
         ' Only unposted rows, with both party code and isPDC blank, get custom painting. All other
         ' cells keep the grid's default paint.
-        If Trim(DGV("colPcode1", e.RowIndex).Value & String.Empty).Length = 0 AndAlso Trim(DGV("isPDC", e.RowIndex).Value & String.Empty).Length = 0 Then
+        If e.RowIndex >= 0 AndAlso Trim(DGV("colPcode1", e.RowIndex).Value & String.Empty).Length = 0 AndAlso Trim(DGV("isPDC", e.RowIndex).Value & String.Empty).Length = 0 Then
             ' The order matters: background first, then the highlight, then content, so the text
             ' is drawn over the yellow band.
             e.Handled = True
@@ -303,6 +303,13 @@ Partial Class singleledgerform
                 CrmCustomerListForm.Enabled = True
                 CrmCustomerListForm.DGV.Enabled = True
                 CrmCustomerListForm.DGV.Focus()
+            ElseIf meLoadAs = "PendingChallanBillForm" Then
+                newPendingChallanBillForm(pcbIndex).Enabled = True
+                newPendingChallanBillForm(pcbIndex).DGV_CHALLAN.Focus()
+            ElseIf meLoadAs = "LedgerOpening" Then
+                ledgeropeningbalanceform.Enabled = True
+                ledgeropeningbalanceform.DGV.Enabled = True
+                ledgeropeningbalanceform.DGV.Focus()
             ElseIf meLoadAs = mainform.Name & "treeview" Then
                 mainform.Enabled = True
                 mainform.Activate()
