@@ -236,6 +236,7 @@ Partial Class singleledgerform
         pleasewaitform.Refresh()
         pleasewaitform.Close()
         WaitShadow.Close()
+        ShadowForm3.Close()
         ShadowForm2.Close()
         ShadowForm2.Show()
         WavesSMSForm.meLoadFrom = Me.Name
