@@ -68,7 +68,7 @@ Partial Friend Class singleledgerform
         With DGV_TOTAL.Rows(DGV_TOTAL.Rows.Count - 1)
             .Cells("colTotHed").Value = "Balance"
             .Cells("colTotColon").Value = ":"
-            .Cells("colTotValue").Value = Format(Val(myBalance), "0." & New String("0", Setting.Deci)) + " " + Trim(myBalType)
+            .Cells("colTotValue").Value = Format(Val(Math.Abs(myBalance)), "0." & New String("0", Setting.Deci)) + " " + Trim(myBalType)
         End With
     End Sub
     Private Sub ChangeStyle()
