@@ -16,7 +16,7 @@ Partial Friend Class singleledgerform
         End If
 
         If e.KeyCode = Keys.Enter AndAlso IsDate(TxtRecDate.Text) Then
-            Dim con As New OleDbConnection
+            Using con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             ' OleDb binds "?" placeholders by position, not by name, so the parameters must be
@@ -27,6 +27,7 @@ Partial Friend Class singleledgerform
             cmd.Parameters.AddWithValue("@vch", DGV.Rows(DGV.CurrentRow.Index).Cells("colVoucher").Value)
             cmd.ExecuteNonQuery()
             con.Close()
+            End Using
             ' Totals change only when the row crosses the From–To range: a blank or out-of-range
             ' old date with an in-range new date adds the row, and the reverse branch removes it.
             ' Two in-range dates, or two out-of-range dates, leave the totals alone.
@@ -91,7 +92,7 @@ Partial Friend Class singleledgerform
             End Try
             DGV.Focus()
         ElseIf e.KeyCode = Keys.Enter AndAlso Not IsDate(TxtRecDate.Text) Then
-            Dim con As New OleDbConnection
+            Using con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             Dim cmd As New OleDbCommand With {.Connection = con, .CommandText = "update vouchers set rdate=? WHERE pcode=? and voucher=? "}
@@ -100,6 +101,7 @@ Partial Friend Class singleledgerform
             cmd.Parameters.AddWithValue("@vch", DGV.Rows(DGV.CurrentRow.Index).Cells("colVoucher").Value)
             cmd.ExecuteNonQuery()
             con.Close()
+            End Using
             If IsDate(DGV.Rows(DGV.CurrentRow.Index).Cells("rdate").Value) AndAlso Convert.ToDateTime(DGV.Rows(DGV.CurrentRow.Index).Cells("rdate").Value) >= myFromDate AndAlso Convert.ToDateTime(DGV.Rows(DGV.CurrentRow.Index).Cells("rdate").Value) <= myToDate Then
                 If DGV.Rows(DGV.CurrentRow.Index).Cells("colDebit").Value = "-" Then
                     myRecCredit -= Val(Replace(DGV.Rows(DGV.CurrentRow.Index).Cells("colCredit").Value, ",", ""))
@@ -147,8 +149,7 @@ Partial Friend Class singleledgerform
         ' clear the date.
         If IsDate(TxtRecDate.Text) Then
             Dim mydate As Date
-            Date.TryParseExact(TxtRecDate.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, mydate)
-            If Not IsDate(mydate) Then
+            If Not Date.TryParseExact(TxtRecDate.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, mydate) Then
                 MsgBox("PLEASE FEED A VALID DATE")
                 e.Cancel = True
                 TxtRecDate.Focus()
