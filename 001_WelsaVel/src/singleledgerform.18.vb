@@ -53,7 +53,8 @@ Partial Friend Class singleledgerform
         Directory.CreateDirectory(directoryPath)
         ' The timestamp runs to the second, so repeated exports for the same party get different
         ' names unless they fall within the same second.
-        Dim fileName As String = $"{MyPartyName}_{Now:yyyyMMdd_HHmmss}.xlsx"
+        Dim safePartyName As String = String.Join("_", If(MyPartyName, "").Split(Path.GetInvalidFileNameChars()))
+        Dim fileName As String = $"{safePartyName}_{Now:yyyyMMdd_HHmmss}.xlsx"
         Dim file As New FileInfo(System.IO.Path.Combine(directoryPath, fileName))
 
         Try
@@ -181,7 +182,7 @@ Partial Friend Class singleledgerform
                     End If
                 Else
                     Sheet.Cells(rowposition, col).Value = ""
-                    col += 1
+                    col += 2 + If(InStr(CompanyModule.comptype, "PETROL PUMP") > 0, 1, 0) + If(myStyle = "new", 1, 0)
                 End If
 
                 Sheet.Cells(rowposition, col).Value = "Debit"
