@@ -84,8 +84,12 @@ Partial Class singleledgerform
                 Bal = myOpening
             End If
 
-            ' Months with no vouchers get no query row, so their debit, credit and balance all
-            ' stay at 0. The balance is not carried forward into those months.
+            For Each grw As DataRow In DtGraph.Rows
+                grw.Item("bal") = Bal / 100000
+            Next
+
+            ' Months with no vouchers get no query row, so their debit and credit stay at 0.
+            ' The running balance is carried forward into those months.
             For Each rw As DataRow In OkDs.Tables("mdis").Rows
                 Bal = Bal + Val(rw.Item("cash")) - Val(rw.Item("credit"))
                 ' Month and year come back from the query as numbers and are matched as text,
@@ -110,12 +114,14 @@ Partial Class singleledgerform
                         mrw.Item("credit") = 0
                     End If
 
-                    If Not Bal = 0 Then
-                        mrw.Item("bal") = Bal / 100000
-                    Else
-                        mrw.Item("bal") = 0
+                    For i As Integer = DtGraph.Rows.IndexOf(mrw) To DtGraph.Rows.Count - 1
+                        If Not Bal = 0 Then
+                            DtGraph.Rows(i).Item("bal") = Bal / 100000
+                        Else
+                            DtGraph.Rows(i).Item("bal") = 0
 
-                    End If
+                        End If
+                    Next
 
                 Next
             Next
