@@ -185,6 +185,10 @@ Partial Class singleledgerform
             Else
                 xlsSheet.Cells(Row, Col).Value = ""
                 FormatRow(Row, Col, xlsSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Blue, Color.WhiteSmoke, 4)
+                If myStyle = "new" Then
+                    Col = Col + 1
+                    FormatRow(Row, Col, xlsSheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Blue, Color.WhiteSmoke, 4)
+                End If
             End If
             Col = Col + 1
             xlsSheet.Cells(Row, Col).Value = "     Debit"
