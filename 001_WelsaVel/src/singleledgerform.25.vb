@@ -218,6 +218,10 @@ Partial Friend Class singleledgerform
                     End If
                 End If
             Else
+                If myStyle = "new" Then
+                    FormatRow(xRow, xCol, xlWS, StyleExcel.TopHeading, StyleExcel.SubHeading, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
+                    xCol = xCol + 1
+                End If
                 xlWS.Cells(xRow, xCol).Value() = ""
                 FormatRow(xRow, xCol, xlWS, StyleExcel.TopHeading, StyleExcel.SubHeading, Drawing.Color.Blue, Drawing.Color.WhiteSmoke, 4)
             End If
