@@ -318,6 +318,7 @@ Partial Friend Class singleledgerform
             ' txtStar is "Yes". With "Yes", hidden grid rows are printed too.
             If DGV.Rows(i).Visible And txtStar.Text = "No" Or txtStar.Text = "Yes" Then
                 ' Item rows use a smaller italic font to set them apart from ledger entries.
+                p1f.Dispose()
                 If DGV.Item("LedType", i).Value = "item" Then
                     p1f = New Font("Arial", 7, FontStyle.Italic)
                 Else
@@ -335,6 +336,7 @@ Partial Friend Class singleledgerform
                     ' RGB returns an OLE colour value, so FromOle converts it to a Color.
                     Dim myBrush As System.Drawing.Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(myBrush, rectF1)
+                    myBrush.Dispose()
                 End If
 
                 ' Long values are cut to fixed lengths, 20 characters here, 6 for type and 30 for
