@@ -35,6 +35,7 @@ Partial Module item_module
                 myColumnCnt = myColumnCnt + 1
             End If
             myColumnCnt = myColumnCnt + 1
+            Dim myStockCol As Integer = myColumnCnt
             myColumnCnt = myColumnCnt + 1
             If Left(a._reportType, 5) = "value" Then
                 myColumnCnt = myColumnCnt + 1
@@ -53,34 +54,34 @@ Partial Module item_module
                 myWorkSheet.Columns("D").ColumnWidth = 15
                 If Right(a._reportType, 5) = "batch" Then
                     If Setting.AskExp = "Y" Then myWorkSheet.Columns("E").ColumnWidth = 8
-                    myWorkSheet.Columns("F").ColumnWidth = 10
+                    myWorkSheet.Columns(myStockCol - 1).ColumnWidth = 10
                 End If
-                myWorkSheet.Columns("G").ColumnWidth = 10
-                myWorkSheet.Columns("H").ColumnWidth = 8
+                myWorkSheet.Columns(myStockCol).ColumnWidth = 10
+                myWorkSheet.Columns(myStockCol + 1).ColumnWidth = 8
                 If Left(a._reportType, 5) = "value" Then
-                    myWorkSheet.Columns("I").ColumnWidth = 10
-                    myWorkSheet.Columns("J").ColumnWidth = 10
+                    myWorkSheet.Columns(myStockCol + 2).ColumnWidth = 10
+                    myWorkSheet.Columns(myStockCol + 3).ColumnWidth = 10
                 End If
-                myWorkSheet.Columns("G").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                myWorkSheet.Columns("I").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                myWorkSheet.Columns("J").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
+                myWorkSheet.Columns(myStockCol).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
+                myWorkSheet.Columns(myStockCol + 2).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
+                myWorkSheet.Columns(myStockCol + 3).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
             Else
                 myWorkSheet.Columns("B").ColumnWidth = 30
                 myWorkSheet.Columns("B").WrapText = True
                 myWorkSheet.Columns("C").ColumnWidth = 15
                 If Right(a._reportType, 5) = "batch" Then
                     If Setting.AskExp = "Y" Then myWorkSheet.Columns("D").ColumnWidth = 8
-                    myWorkSheet.Columns("E").ColumnWidth = 10
+                    myWorkSheet.Columns(myStockCol - 1).ColumnWidth = 10
                 End If
-                myWorkSheet.Columns("F").ColumnWidth = 10
-                myWorkSheet.Columns("G").ColumnWidth = 8
+                myWorkSheet.Columns(myStockCol).ColumnWidth = 10
+                myWorkSheet.Columns(myStockCol + 1).ColumnWidth = 8
                 If Left(a._reportType, 5) = "value" Then
-                    myWorkSheet.Columns("H").ColumnWidth = 10
-                    myWorkSheet.Columns("I").ColumnWidth = 10
+                    myWorkSheet.Columns(myStockCol + 2).ColumnWidth = 10
+                    myWorkSheet.Columns(myStockCol + 3).ColumnWidth = 10
                 End If
-                myWorkSheet.Columns("F").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                myWorkSheet.Columns("H").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
-                myWorkSheet.Columns("I").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
+                myWorkSheet.Columns(myStockCol).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
+                myWorkSheet.Columns(myStockCol + 2).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
+                myWorkSheet.Columns(myStockCol + 3).HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
             End If
 
             c = 1
@@ -202,10 +203,10 @@ Partial Module item_module
                     myWorkSheet.Cells(r, c).NumberFormat = "@"
                 Else
                     Dim myt As String = Format(Val(r1.Item("balance1") & String.Empty), "0." & New String("0", CInt(Setting.DeciStock)))
-                    ' "#.00" always shows two decimals, whatever the stock decimal setting is. For
-                    ' example, 12.5 shows as 12.50 and 0.5 as .50, because "#" drops the leading
+                    ' The number of decimals follows the stock decimal setting. For example, with
+                    ' two decimals 12.5 shows as 12.50 and 0.5 as .50, because "#" drops the leading
                     ' zero.
-                    myWorkSheet.Cells(r, c).NumberFormat = "#.00"
+                    myWorkSheet.Cells(r, c).NumberFormat = "#." & New String("0", CInt(Setting.DeciStock))
                     myTotal1 = myTotal1 + Val(r1.Item("balance1") & String.Empty)
                 End If
                 ' The raw balance is written after its number format has been chosen above,
@@ -281,6 +282,7 @@ Partial Module item_module
             ' objects are released.
             myWorkBook.SaveAs(a._filename)
             myWorkBook.Close()
+            xlApp.Quit()
             releaseObject(xlApp)
             releaseObject(myWorkBook)
             releaseObject(myWorkSheet)
@@ -288,6 +290,8 @@ Partial Module item_module
             ' On any failure the full exception text is shown, and the code after the failing
             ' step, including saving, does not run.
             MsgBox(ex.ToString)
+            If Not myWorkBook Is Nothing Then myWorkBook.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             myWorkBook = Nothing
