@@ -126,9 +126,9 @@ Partial Friend Class itemform
                         ' The loop runs past the last word. The out-of-range Split index throws,
                         ' the exception is swallowed, and the terms built so far are kept.
                         For j = 0 To Len(lblSearch.Text)
-                            ' "*" is bracketed so the DataView LIKE treats it as a literal
-                            ' character, not a wildcard.
-                            Dim j1 As String = Split(Replace(lblSearch.Text, "*", "[*]"), " ")(j)
+                            ' "*" and "%" are bracketed so the DataView LIKE treats them as
+                            ' literal characters, not wildcards.
+                            Dim j1 As String = Split(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]"), " ")(j)
                             If j = 0 Then
                                 ' The first word must start billname, and later words must start
                                 ' any word inside it.
@@ -140,15 +140,15 @@ Partial Friend Class itemform
                     Catch ex As Exception
                     End Try
                 Else
-                    wher = " (billname like '" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%') "
+                    wher = " (billname like '" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
                 End If
             ElseIf uset_ItemIndex = "C" Then
-                wher = " (name like '" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%') "
+                wher = " (name like '" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
             Else
                 If InStr(lblSearch.Text, " ") > 0 Then
                     Try
                         For j = 0 To Len(lblSearch.Text)
-                            Dim j1 As String = Split(Replace(lblSearch.Text, "*", "[*]"), " ")(j)
+                            Dim j1 As String = Split(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]"), " ")(j)
                             If j = 0 Then
                                 ' In this mode the first word may appear anywhere in billname.
                                 wher = wher & " (billname like '%" & j1 & "%') "
@@ -159,11 +159,11 @@ Partial Friend Class itemform
                     Catch ex As Exception
                     End Try
                 Else
-                    wher = " (billname like '%" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%' OR product like '%" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%') "
+                    wher = " (billname like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%' OR product like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
                 End If
             End If
         Catch ex As Exception
-            wher = " (billname like '%" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%' OR product like '%" & UCase(Replace(lblSearch.Text, "*", "[*]")) & "%') "
+            wher = " (billname like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%' OR product like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
         End Try
         ' Any existing filter is kept and ANDed with the search condition.
         If filt.Length > 0 Then
@@ -212,9 +212,12 @@ Partial Friend Class itemform
         Dim UnitOrBill As String = "U"
         Dim fd As Object
         If setupmodule.Setting.SearchPaternItem = "F" Then
-            ' Every row is hidden first, so only rows matched below end up visible.
+            ' Every row is hidden first, so only rows matched below end up visible. The row at the
+            ' binding position cannot be hidden until the first match takes the position, and the
+            ' new row cannot be hidden at all.
+            Dim posRow As Integer = DGV.BindingContext(DGV.DataSource).Position
             For j = 0 To DGV.Rows.Count - 1
-                DGV.Rows(j).Visible = False
+                If j <> posRow And Not DGV.Rows(j).IsNewRow Then DGV.Rows(j).Visible = False
             Next
 ' Each pass drops the last typed character and searches again, widening the match until some
 ' billname fits. With empty text the pattern is just "*".
@@ -229,7 +232,8 @@ again:      wher = String.Empty
             For Each dr In fd
                 ' srno is used directly as the grid row index, so srno must equal each row's
                 ' position in DGV as currently bound and sorted.
-                Dim rowIndex As Short = dr!srno
+                Dim rowIndex As Integer = dr!srno
+                If rowIndex = posRow Then posRow = -1
                 DGV.Rows(rowIndex).Visible = True
                 If FirstFind = 0 Then
                     DGV.Rows(rowIndex).Selected = True
@@ -246,6 +250,7 @@ again:      wher = String.Empty
                 End If
                 GoTo again
             End If
+            If posRow >= 0 AndAlso FirstFind = 1 AndAlso Not DGV.Rows(posRow).IsNewRow Then DGV.Rows(posRow).Visible = False
         Else
             If uset_ItemIndex = "A" Then
                 If lensearch > 0 Then
@@ -288,7 +293,7 @@ again:      wher = String.Empty
             End If
             For Each dr In fd
                 ' Same rule as above: srno must match the row's position in DGV.
-                Dim rowIndex As Short = dr!srno
+                Dim rowIndex As Integer = dr!srno
                 If FirstFind = 0 Then
 
                     DGV.Rows(rowIndex).Selected = True
