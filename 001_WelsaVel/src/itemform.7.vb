@@ -166,10 +166,12 @@ Partial Class itemform
 
         Dim flagSave As Boolean = False
         ' KeySave keeps a running sum of control codes while it is 19, 20 or 42. The prompt
-        ' appears only when the sum lands exactly on 47, which then resets it to 0.
+        ' appears only when the sum lands exactly on 47, which then resets it to 0. Any other
+        ' sum starts it again, at 19 when the key was Ctrl+S.
         If KeyCode = 19 Or KeySave = 19 Or KeySave = 20 Or KeySave = 42 Then
             flagSave = True
             KeySave = KeySave + KeyCode
+            If KeySave <> 19 And KeySave <> 20 And KeySave <> 42 And KeySave <> 47 Then KeySave = If(KeyCode = 19, 19, 0)
             If KeySave = 47 Then ' CTRL+SHIFT+S+A
                 KeySave = 0 : reply = MsgBox("Save All", MsgBoxStyle.YesNo)
                 If reply = vbYes Then AutoResave()
