@@ -13,9 +13,8 @@ Partial Friend Class ledgeropeningbalanceform
             Exit Sub
         End If
 
-        ' Every key below reads the current row, so the grid must have a current row when this
-        ' runs.
-        MyLed_Index = DGV.CurrentRow.Index
+        ' Most keys below read the current row. MyLed_Index is only set when the grid has one.
+        If DGV.CurrentRow IsNot Nothing Then MyLed_Index = DGV.CurrentRow.Index
         Select Case KeyCode
             Case Keys.Escape
                 Close()
@@ -303,8 +302,8 @@ Partial Friend Class ledgeropeningbalanceform
             End If
         End If
 
-        ' + ticks the current row, - unticks it, and a space toggles it. Each then moves to the
-        ' next row's check cell, except on the last row.
+        ' + ticks the current row, - unticks it, and a space toggles it while the search text is
+        ' empty. Each then moves to the next row's check cell, except on the last row.
         If KeyAscii = 43 Then
             DGV.Item("check", DGV.CurrentRow.Index).Value = True
             If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
@@ -320,7 +319,7 @@ Partial Friend Class ledgeropeningbalanceform
             End If
         End If
 
-        If KeyAscii = Keys.Space Then
+        If KeyAscii = Keys.Space And lblSearch.Text.Trim.Length = 0 Then
             If DGV.Item("check", DGV.CurrentRow.Index).Value = True Then
                 DGV.Item("check", DGV.CurrentRow.Index).Value = False
             Else
@@ -389,7 +388,7 @@ Partial Friend Class ledgeropeningbalanceform
         Select Case delta
             Case -120
                 ' Scroll down
-                DGV.FirstDisplayedScrollingRowIndex = topRow + numLines
+                DGV.FirstDisplayedScrollingRowIndex = System.Math.Min(DGV.Rows.Count - 1, topRow + numLines)
             Case 120
                 ' Scroll up
                 DGV.FirstDisplayedScrollingRowIndex = System.Math.Max(0, topRow - numLines)
