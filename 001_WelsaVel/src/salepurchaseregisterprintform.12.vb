@@ -345,6 +345,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
                         ' Starting at 0 makes the first row open a new line, as long as no voucher
                         ' is numbered 0.
                         Dim vchcode As Integer = 0
+                        sString = String.Empty
                         totHead = 0
                         For j = 0 To dtt6.Rows.Count - 1
                             Dim r = dtt6.Rows(j)
@@ -438,12 +439,12 @@ Partial Public Class SalePurchaseRegisterPrintForm
                                                 ' other entries take drSign. Example: sale, tax
                                                 ' ledger Cr 90, drSign 1 gives +90.
                                                 If (myType = "sale" And r("cd") = "Dr") Or (myType = "purchase" And r("cd") = "Cr") Then
-                                                    .Item(r("pcode")) = Format(((Val(r("debit")) + Val(r("credit"))) * Val(-1)), "0." & New String("0", setupmodule.Setting.Deci))
+                                                    .Item(r("pcode")) = Format(Val(.Item(r("pcode")) & String.Empty) + ((Val(r("debit")) + Val(r("credit"))) * Val(-1)), "0." & New String("0", setupmodule.Setting.Deci))
                                                     dbtot(r("pcode")) = Val(dbtot(r("pcode"))) + ((Val(r("debit")) + Val(r("credit"))) * Val(-1))
                                                     crtot(r("pcode")) = Val(crtot(r("pcode"))) + ((Val(r("debit")) + Val(r("credit"))) * Val(-1))
                                                     catot(r("pcode")) = Val(catot(r("pcode"))) + ((Val(r("debit")) + Val(r("credit"))) * Val(-1))
                                                 Else
-                                                    .Item(r("pcode")) = Format(((Val(r("debit")) + Val(r("credit"))) * Val(DrSign)), "0." & New String("0", setupmodule.Setting.Deci))
+                                                    .Item(r("pcode")) = Format(Val(.Item(r("pcode")) & String.Empty) + ((Val(r("debit")) + Val(r("credit"))) * Val(DrSign)), "0." & New String("0", setupmodule.Setting.Deci))
                                                     dbtot(r("pcode")) = Val(dbtot(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(DrSign)
                                                     crtot(r("pcode")) = Val(crtot(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(DrSign)
                                                     catot(r("pcode")) = Val(catot(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(DrSign)
