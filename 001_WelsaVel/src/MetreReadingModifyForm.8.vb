@@ -355,10 +355,7 @@ Partial Public Class MetreReadingModifyForm
     End Sub
     Private Sub txtRepDateFrom_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtRepDateFrom.Validating
         Dim dt As DateTime
-        DateTime.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy".ToCharArray(), Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
-
-
-        If Not IsDate(dt) Then
+        If Not DateTime.TryParseExact(txtRepDateFrom.Text, "dd-MM-yyyy".ToCharArray(), Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtRepDateFrom.Focus()
@@ -380,9 +377,7 @@ Partial Public Class MetreReadingModifyForm
 
     Private Sub txtRepDateTo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtRepDateTo.Validating
         Dim dt As DateTime
-        DateTime.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy".ToCharArray(), Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
-
-        If Not IsDate(dt) Then
+        If Not DateTime.TryParseExact(txtRepDateTo.Text, "dd-MM-yyyy".ToCharArray(), Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtRepDateTo.Focus()
