@@ -251,12 +251,12 @@ Partial Public Class MetreReadingModifyForm
         SendKeys.Send("{Home}")
     End Sub
     Private Sub pbDetail_Click(sender As Object, e As EventArgs) Handles pbDetail.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Me.Focus()
         Me.Enabled = False
         ShadowForm.Close()
         ShadowForm.Show()
         transaction_OtherDetailform.meLoadAs = "ModifyList"
-        ' This needs a current row in DGV.
         transaction_OtherDetailform.myVoucher = DGV.Item("voucher", DGV.CurrentRow.Index).Value
         ' Challan mode takes the entry number and date from the challan and chdate columns.
         ' Otherwise it uses vcn and date.
