@@ -444,7 +444,7 @@ Partial Public Class MetreReadingModifyForm
                     bnk = New SolidBrush(Drawing.Color.Black)
                     topLabel1 = New Point(695 + ((90 - val1.Width)), mLeft)
                     e.Graphics.DrawString(pgNo, topLabelFont, bnk, topLabel1)
-                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+                    If (txtRemarkCond.Text = "Not Req." Or txtRemarkCond.Text = "Item Rem") And setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
                         If Val(repDr.Item("Card1")) <> 0 Then
                             pgNo = Format(Val(repDr.Item("Card1")), "0." + StrDup(setupmodule.Setting.Deci, "0"))
                         Else
