@@ -45,9 +45,9 @@ Partial Public Class MetreReadingModifyForm
         Dim mPcom As New OleDb.OleDbCommand
         mPcom.Connection = mPCon
         If meChallan = False Then
-            mPcom.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.vcn as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,l.lname,l.id,l.city from mdis m,ledgername l where m.date>=? AND m.Date<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' "
+            mPcom.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.vcn as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,m.status,m.date,l.lname,l.id,l.city from mdis m,ledgername l where m.date>=? AND m.Date<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' "
         Else
-            mPcom.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.challan as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,l.lname,l.id,l.city from mdis m,ledgername l where m.chdate>=? AND m.chDate<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N'"
+            mPcom.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.challan as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,m.status,m.chdate as [date],l.lname,l.id,l.city from mdis m,ledgername l where m.chdate>=? AND m.chDate<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N'"
         End If
         If vch.Length > 0 Then
             mPcom.CommandText = mPcom.CommandText & " and voucher in (" & vch & ") "
