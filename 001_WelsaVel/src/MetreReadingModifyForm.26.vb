@@ -225,6 +225,8 @@ Partial Public Class MetreReadingModifyForm
             Dim qty As Double = 0
             Dim free As Double = 0
             Dim pack As String
+            Dim sumQty As Double = 0
+            Dim sumFree As Double = 0
             For Each drOW As DataRow In dt.Rows
                 If Val(drow.Item("flag")) = myFlag Then
                     flg = 1
@@ -252,7 +254,11 @@ Partial Public Class MetreReadingModifyForm
                 End If
                 qty *= flg
                 free *= flg
+                sumQty += qty
+                sumFree += free
             Next
+            qty = sumQty
+            free = sumFree
             repDt.Rows(repDt.Rows.Count - 1).Item("qty") = qty
             repDt.Rows(repDt.Rows.Count - 1).Item("free") = free
 
@@ -343,7 +349,6 @@ Partial Public Class MetreReadingModifyForm
                     repDt.Rows(repDt.Rows.Count - 1).Item("addi") = drOW.Item("addd")
                     repDt.Rows(repDt.Rows.Count - 1).Item("rem1") = drOW.Item("rem1")
                     repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "item"
-                    grandQty += (Val(drOW.Item("qty")) + Val(drOW.Item("free"))) * flg1
                 Next
             End If
             If repTotal = "Yes" Then
