@@ -80,9 +80,9 @@ Partial Friend Class OpticalDetailForm
         itemUnitPriceL = Val(txtL_rate.Text)
         ' The GST item settings are copied into the fields used below only from the GST start
         ' date onward, and only when GST is switched on. Before that, the values already in
-        ' those fields are used. An entry date that does not parse throws here and ends the
-        ' calculation.
-        If Convert.ToDateTime(txtEntryDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) And Setting.GstApply = "Y" Then
+        ' those fields are used. The dates are parsed only when GST is on; an entry date that
+        ' does not parse then throws here and ends the calculation.
+        If Setting.GstApply = "Y" AndAlso Convert.ToDateTime(txtEntryDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
             myItemR_TaxIE = gstInExR
             myItemL_TaxIE = gstInExL
             itemFrametaxie = gstInExF
@@ -145,7 +145,7 @@ Partial Friend Class OpticalDetailForm
             End If
         End If
         '----------------------------------comp-------------------
-        If Convert.ToDateTime(txtEntryDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) And Setting.GstApply = "Y" Then
+        If Setting.GstApply = "Y" AndAlso Convert.ToDateTime(txtEntryDate.Text) >= Convert.ToDateTime(Setting.GstApplyFromDate) Then
             ' Under the composition system no tax is charged, and each line's full amount goes
             ' to gross.
             If Setting.GSTcompositionSystem = "Y" Then
