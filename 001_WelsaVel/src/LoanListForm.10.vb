@@ -258,9 +258,7 @@ Partial Public Class LoanListForm
 
         Dim tmpDateFrom As Date
 
-        Date.TryParseExact(Me.txtRepDateFrom.Text, "dd-MM-yyyy".ToCharArray, Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDateFrom)
-
-        If Not IsDate(tmpDateFrom) Then
+        If Not Date.TryParseExact(Me.txtRepDateFrom.Text, "dd-MM-yyyy".ToCharArray, Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDateFrom) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtRepDateFrom.Focus()
@@ -284,9 +282,7 @@ Partial Public Class LoanListForm
     Private Sub txtRepDateTo_Validating(sender As Object, e As CancelEventArgs) Handles txtRepDateTo.Validating
 
         Dim tmpDateTo As Date
-        Date.TryParseExact(Me.txtRepDateTo.Text, "dd-MM-yyyy".ToCharArray, Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDateTo)
-
-        If Not IsDate(tmpDateTo) Then
+        If Not Date.TryParseExact(Me.txtRepDateTo.Text, "dd-MM-yyyy".ToCharArray, Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDateTo) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtRepDateTo.Focus()
