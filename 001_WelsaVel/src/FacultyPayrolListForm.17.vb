@@ -294,10 +294,8 @@ Partial Public Class FacultyPayrolListForm
     End Sub
     Private Sub txtFiltDateFrom_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtFiltDateFrom.Validating
         Dim dt As DateTime
-        ' When the text does not match dd-MM-yyyy, TryParseExact leaves dt at DateTime.MinValue
-        ' before the checks below.
-        DateTime.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If IsDate(dt) Then
+        ' The text must match dd-MM-yyyy exactly; any other text is refused.
+        If DateTime.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             dt = Check_DateFromValidated(dt)
             txtFiltDateFrom.Text = Format(dt, "dd-MM-yyyy")
             ' Moving From past To pulls To up to the same date, so the range is never left
@@ -316,8 +314,7 @@ Partial Public Class FacultyPayrolListForm
     End Sub
     Private Sub txtFiltDateTo_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtFiltDateTo.Validating
         Dim dt As DateTime
-        DateTime.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If IsDate(dt) Then
+        If DateTime.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             ' The To date is checked together with the current From field's date.
             dt = Check_DateToValidated(dt, Convert.ToDateTime(txtFiltDateFrom.Text))
             txtFiltDateTo.Text = Format(dt, "dd-MM-yyyy")
@@ -335,8 +332,7 @@ Partial Public Class FacultyPayrolListForm
     End Sub
     Private Sub txtDateFrom_Validating1(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDateFrom.Validating
         Dim dt As DateTime
-        DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If IsDate(dt) Then
+        If DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             dt = Check_DateFromValidated(dt)
             txtDateFrom.Text = Format(dt, "dd-MM-yyyy")
             If Convert.ToDateTime(txtDateFrom.Text) > Convert.ToDateTime(txtDateTo.Text) Then
@@ -353,8 +349,7 @@ Partial Public Class FacultyPayrolListForm
     End Sub
     Private Sub txtDateTo_Validating1(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDateTo.Validating
         Dim dt As DateTime
-        DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
-        If IsDate(dt) Then
+        If DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
             dt = Check_DateToValidated(dt, Convert.ToDateTime(txtDateFrom.Text))
             txtDateTo.Text = Format(dt, "dd-MM-yyyy")
         Else
