@@ -109,8 +109,7 @@ Public Class OperatorLogBookForm
     ''' </summary>
     Private Sub txtDateFrom_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDateFrom.Validating
         Dim mydatefrom As DateTime
-        DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy".ToCharArray, Nothing, Globalization.DateTimeStyles.AdjustToUniversal, mydatefrom)
-        If Not IsDate(mydatefrom) Then
+        If Not DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy".ToCharArray, Nothing, Globalization.DateTimeStyles.AdjustToUniversal, mydatefrom) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateFrom.Focus()
