@@ -748,8 +748,7 @@ Public Class FacultyPayrolForm
     ''' </summary>
     Private Sub txtEntryDate_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtEntryDate.Validating
         Dim dDate As DateTime
-        DateTime.TryParseExact(txtEntryDate.Text, {"dd-MM-yyyy"}, Nothing, DateTimeStyles.AdjustToUniversal, dDate)
-        If Not IsDate(dDate) Then
+        If Not DateTime.TryParseExact(txtEntryDate.Text, {"dd-MM-yyyy"}, Nothing, DateTimeStyles.AdjustToUniversal, dDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True : txtEntryDate.Focus()
             Exit Sub
