@@ -49,9 +49,9 @@ Partial Public Class LoanListForm
         Dim myCommand As New OleDbCommand
         myCommand.Connection = myConn
         If meChallan = False Then
-            myCommand.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.vcn as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,l.lname,l.id,l.city from mdis m,ledgername l where m.date>=? AND m.Date<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' "
+            myCommand.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.vcn as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,m.status,m.date,l.lname,l.id,l.city from mdis m,ledgername l where m.date>=? AND m.Date<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' "
         Else
-            myCommand.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.challan as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,l.lname,l.id,l.city from mdis m,ledgername l where m.chdate>=? AND m.chDate<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N'"
+            myCommand.CommandText = "select 'NO' as prn,m.codep,m.voucher,m.challan as vcn,m.account,m.canc,m.cash,m.final,m.rfndexia,m.gene1,m.status,m.chdate as [date],l.lname,l.id,l.city from mdis m,ledgername l where m.chdate>=? AND m.chDate<=? and l.id=m.codep and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N'"
         End If
         myCommand.Parameters.AddWithValue("@df", repDateFrom)
         myCommand.Parameters.AddWithValue("@dt", repDateTo)
