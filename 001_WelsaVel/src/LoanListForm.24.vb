@@ -266,6 +266,7 @@ Partial Public Class LoanListForm
 
             Dim varFlag As Integer = 1
             Dim varQty As Double = 0, varFree As Double = 0, myQty As String
+            Dim sumQty As Double = 0, sumFree As Double = 0
             For Each drr As DataRow In dt.Rows
                 ' Lines whose flag equals myFlag count as positive; any other flag counts as a
                 ' return and is negative.
@@ -303,8 +304,12 @@ Partial Public Class LoanListForm
                 ' negative loose units.
                 varQty = varQty * varFlag
                 varFree = varFree * varFlag
+                sumQty += varQty
+                sumFree += varFree
 
             Next
+            varQty = sumQty
+            varFree = sumFree
             repDt.Rows(repDt.Rows.Count - 1)("qty") = varQty
             repDt.Rows(repDt.Rows.Count - 1)("free") = varFree
             myFooterQty = myFooterQty + varQty
@@ -425,7 +430,6 @@ Partial Public Class LoanListForm
                     ' Each row is tagged "job" for a record, "item" for a line or "total" for a
                     ' subtotal.
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "item"
-                    myFooterQty = myFooterQty + ((Val(rItem("qty")) + Val(rItem("free"))) * varFlag2)
                 Next
 
             End If
