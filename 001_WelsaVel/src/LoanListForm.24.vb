@@ -343,10 +343,9 @@ Partial Public Class LoanListForm
                 Else
                     repDt.Rows(repDt.Rows.Count - 1)("final") = Format(rmdis("final"), "0." & New String("0", setupmodule.Setting.Deci))
                 End If
-                ' Total adds the raw cash and final values, before the refund deduction. It can
-                ' therefore differ from the two cells shown: cash 500, rfndexia 50 and final 200
-                ' show cash 450, final 200 and total 700.
-                repDt.Rows(repDt.Rows.Count - 1)("total") = Format(rmdis("cash") + rmdis("final"), "0." & New String("0", setupmodule.Setting.Deci))
+                ' Total takes the refund off cash as the cash cell does: cash 500, rfndexia 50 and
+                ' final 200 show cash 450, final 200 and total 650.
+                repDt.Rows(repDt.Rows.Count - 1)("total") = Format(rmdis("cash") - Val(rmdis("rfndexia") & String.Empty) + rmdis("final"), "0." & New String("0", setupmodule.Setting.Deci))
                 ' Appending String.Empty before Val makes a DBNull card or cheque amount count as
                 ' 0.
                 repDt.Rows(repDt.Rows.Count - 1)("card1") = Format(Val(rmdis("amtCard1") & String.Empty), "0." & New String("0", setupmodule.Setting.Deci))
