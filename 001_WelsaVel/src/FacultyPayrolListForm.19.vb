@@ -25,7 +25,7 @@ Partial Public Class FacultyPayrolListForm
                     LabelColNo = LabelColNo + 1
                     ' A new row starts at the first label after each full row. With ftp_vert = 3,
                     ' labels 4 and 7 move down one row and back to column 1.
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         LabelRowNo += 1
                         ' The row and column offset arrays are used from index 1. LabelColNo is
                         ' raised before use, and LabelRowNo is reset to 1 at the end of each
@@ -34,7 +34,7 @@ Partial Public Class FacultyPayrolListForm
                     Else
                         yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                     End If
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         LabelColNo = 1
                         xxxx = Val(ftp_LRightMargin) + Val(ftp_LabelColumn(LabelColNo))
                     Else
