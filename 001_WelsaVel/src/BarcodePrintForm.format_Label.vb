@@ -72,7 +72,7 @@ Partial Public Class BarcodePrintForm
                     ' acts as the label count across. Example with ftp_vert 3: LabelNo 4 moves to
                     ' the next row and column 1. Labels on the first row of a sheet keep the
                     ' LabelRowNo set at page start.
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         LabelRowNo = LabelRowNo + 1
                         ' xxxx and yyyy are the origin of the current label (margin plus that
                         ' row's or column's offset). Every drawing command below adds its own
@@ -81,7 +81,7 @@ Partial Public Class BarcodePrintForm
                     Else
                         yyyy = Val(ftp_LTopMargin) + Val(CInt(ftp_LabelRow(LabelRowNo)))
                     End If
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         LabelColNo = 1
                         xxxx = Val(ftp_LRightMargin) + Val(CInt(ftp_LabelColumn(LabelColNo)))
                     Else
