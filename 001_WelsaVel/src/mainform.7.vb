@@ -276,8 +276,8 @@ Partial Friend Class mainform
 
     Private Sub menuaccountgroupedit_Click(sender As Object, e As EventArgs) Handles menuaccountgroupedit.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "New AcGroup"
-            butpat = "menuaccountgroupadd_click"
+            Shortcut_ButtonForm.Text1.Text = "Edit AcGroup"
+            butpat = "menuaccountgroupedit_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
         Else
