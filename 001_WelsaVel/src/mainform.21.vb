@@ -70,8 +70,8 @@ Partial Friend Class mainform
 
     Private Sub menuBankReconciliation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuBankReconciliation.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Cash Bank Book"
-            butpat = "menucashbankbook_click"
+            Shortcut_ButtonForm.Text1.Text = "Bank Reconciliation"
+            butpat = "menuBankReconciliation_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
 
