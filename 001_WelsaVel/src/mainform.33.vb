@@ -47,8 +47,8 @@ Partial Friend Class mainform
     '
     Private Sub menuSchoolBatchList_Click(sender As Object, e As EventArgs) Handles menuSchoolBatchList.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Class List"
-            butpat = "classedit_click"
+            Shortcut_ButtonForm.Text1.Text = "Batch List"
+            butpat = "menuSchoolBatchList_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
             Exit Sub
@@ -74,8 +74,8 @@ Partial Friend Class mainform
     '
     Public Sub subedit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles subedit.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Class List"
-            butpat = "classedit_click"
+            Shortcut_ButtonForm.Text1.Text = "Subject List"
+            butpat = "subedit_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
             Exit Sub
