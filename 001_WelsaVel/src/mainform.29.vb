@@ -316,7 +316,7 @@ Partial Friend Class mainform
     End Sub
     Private Sub menuMultiEditing_ItemWiseCategary_Click(sender As Object, e As EventArgs) Handles menuMultiEditing_ItemWiseCategary.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Item Wise Company"
+            Shortcut_ButtonForm.Text1.Text = "Item Wise Category"
             butpat = "menuMultiEditing_ItemWiseCategary_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
