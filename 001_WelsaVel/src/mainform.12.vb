@@ -238,7 +238,7 @@ Partial Friend Class mainform
 	
 	Public Sub modifySaleReturnWasteChallanMenu_Click(eventSender As Object, eventArgs As EventArgs) Handles modifySaleReturnWasteChallanMenu.Click
 		If shortClick = 1 Then
-			Shortcut_ButtonForm.Text1.Text = "Sale Ret.Chl Book "
+			Shortcut_ButtonForm.Text1.Text = "Sale Ret.Chl(Waste) Book "
 			butpat = "modifySaleReturnWasteChallanMenu_click"
 			Shortcut_ButtonForm.Activate()
 			Shortcut_ButtonForm.Text1.Visible = True
