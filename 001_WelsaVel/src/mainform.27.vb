@@ -124,7 +124,7 @@ Partial Friend Class mainform
 
     Private Sub MenuLiftingReport_Click(sender As System.Object, e As System.EventArgs) Handles MenuLiftingReport.Click
         If shortClick = 1 Then
-            Shortcut_ButtonForm.Text1.Text = "Parcha"
+            Shortcut_ButtonForm.Text1.Text = "Lifting Report"
             butpat = "MenuLiftingReport_click"
             Shortcut_ButtonForm.Activate()
             Shortcut_ButtonForm.Text1.Visible = True
