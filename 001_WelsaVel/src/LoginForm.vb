@@ -282,7 +282,7 @@ Partial Friend Class LoginForm
             End If
             cn.Close()
         Catch ex As Exception
-            MsgBox(ex)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Private Sub Text_Leave(sender As Object, e As EventArgs) Handles TxtInput.Leave
