@@ -156,12 +156,12 @@ Public Class DesktopTabUserControls
             If DataFrom = "server" Then
                 ' Server data gets .bak files, local data .wvs. Both names carry the same
                 ' timestamp pattern, e.g. "_hms_" plus compid 3 gives
-                ' "<db>_hms_3_dd-MMM-yyyy_hh_mm_ss.bak".
-                filenameforbackup = ServerDataBase & "_hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".bak"
-                fileNameforBackupLogin = ServerDataBase & "_hmsLogin_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".bak"
+                ' "<db>_hms_3_dd-MMM-yyyy_HH_mm_ss.bak".
+                filenameforbackup = ServerDataBase & "_hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".bak"
+                fileNameforBackupLogin = ServerDataBase & "_hmsLogin_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".bak"
             Else
-                filenameforbackup = "Hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".wvs"
-                fileNameforBackupLogin = "HmsLogin_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".wvs"
+                filenameforbackup = "Hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".wvs"
+                fileNameforBackupLogin = "HmsLogin_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".wvs"
             End If
 
             pathforbackup = backpath
