@@ -435,9 +435,9 @@ Friend Class YearFinanceListForm
             If DataFrom = "server" Then
                 ' The timestamp in the name keeps backups of the same year apart down to the
                 ' second.
-                filenameforbackup = ServerDataBase & "_hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".bak"
+                filenameforbackup = ServerDataBase & "_hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".bak"
             Else
-                filenameforbackup = "Hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".wvs"
+                filenameforbackup = "Hms_" & compid & "_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".wvs"
             End If
             ' The wait forms are closed and then shown again so they come up fresh on top.
             WaitShadow.Close()
