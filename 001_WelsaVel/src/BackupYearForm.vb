@@ -166,7 +166,7 @@ Public Class BackupYearForm
         DGV.Focus()
     End Sub
     Sub backup_Year()
-        Dim pth As String = backpath & "\" & ReplaceSpecialChar(CuInfo.Name) & "_Backup_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".ZIP"
+        Dim pth As String = backpath & "\" & ReplaceSpecialChar(CuInfo.Name) & "_Backup_" & Format(Now, "dd-MMM-yyyy_HH_mm_ss") & ".ZIP"
         If DataFrom = "server" Then
             fileNameforBackupLogin = ServerDataBase & "_hmsLogin_" & Format(Now, "dd-MMM-yyyy_hh_mm_ss") & ".bak"
         Else
