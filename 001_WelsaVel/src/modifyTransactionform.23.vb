@@ -65,7 +65,7 @@ Partial Class modifyTransactionform
                 Dim rIndex As Integer = 1
                 ' Deci sets the number of decimal places. For example, Deci = 2 gives "#,##0.00".
                 ' The same format is used for the KPI text and every numeric cell.
-                Dim decimalFormat As String = "#,##0." & New String("0"c, setupmodule.Setting.Deci)
+                Dim decimalFormat As String = If(setupmodule.Setting.Deci > 0, "#,##0." & New String("0"c, setupmodule.Setting.Deci), "#,##0")
 
                 ' --- 3. PRE-CALCULATE KPIs ---
                 Dim jobRows As List(Of DataRow) = repDt.AsEnumerable().Where(Function(row) row.Field(Of String)("tp") = "job").ToList()
