@@ -55,7 +55,7 @@ Partial Friend Class modifyTransactionform
 
                 Dim i As Integer = 1
                 ' With Deci = 2 this gives "#,##0.00", so 1234.5 shows as 1,234.50.
-                Dim CurFmt As String = "#,##0." & New String("0", setupmodule.Setting.Deci)
+                Dim CurFmt As String = If(setupmodule.Setting.Deci > 0, "#,##0." & New String("0", setupmodule.Setting.Deci), "#,##0")
                 Dim lastCol As Integer = 10
 
                 ' Each title is written at row i, merged across columns 1 to lastCol, and then i
