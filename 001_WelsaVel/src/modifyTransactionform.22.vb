@@ -73,7 +73,7 @@ Partial Class modifyTransactionform
 
                 Dim R As Integer = 1
                 ' Setting.Deci sets the decimal places, so 2 gives "#,##0.00".
-                Dim moneyFmt As String = "#,##0." & New String("0", Setting.Deci)
+                Dim moneyFmt As String = If(Setting.Deci > 0, "#,##0." & New String("0", Setting.Deci), "#,##0")
                 ' Only "job" rows feed the revenue, invoice and party figures. "item" rows feed
                 ' only the quantity and item figures.
                 Dim jobs As List(Of DataRow) = repDt.AsEnumerable().Where(Function(dRow) dRow.Field(Of String)("tp") = "job").ToList()
