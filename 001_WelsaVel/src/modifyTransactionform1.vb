@@ -53,7 +53,7 @@ Partial Friend Class modifyTransactionform
                 ws.View.ShowGridLines = False
                 Dim R As Integer = 1
                 ' With Setting.Deci = 2 this gives "#,##0.00", so 12345.6 shows as 12,345.60.
-                Dim DecimalFormat As String = "#,##0." & New String("0"c, Setting.Deci)
+                Dim DecimalFormat As String = If(Setting.Deci > 0, "#,##0." & New String("0"c, Setting.Deci), "#,##0")
 
                 ' --- ANALYSIS LOGIC (Pre-Calculation) ---
                 Dim jobRows As List(Of DataRow) = repDt.AsEnumerable().Where(Function(dRow) dRow.Field(Of String)("tp") = "job").ToList()
