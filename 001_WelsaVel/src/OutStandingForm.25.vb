@@ -69,7 +69,7 @@ Partial Public Class OutStandingForm
                     EXL.RowIndex = 1
 
                     ' --- DEFINE NumberFormat once to apply everywhere ---
-                    Dim NumberFormat As String = "#,##0." & New String("0"c, Setupmodule.Setting.Deci)
+                    Dim NumberFormat As String = If(Setupmodule.Setting.Deci > 0, "#,##0." & New String("0"c, Setupmodule.Setting.Deci), "#,##0")
 
                     ' --- Pre-Calculate Dashboard Totals ---
                     Dim grandBalance As Double = 0
