@@ -369,13 +369,13 @@ Partial Public Class SalePurchaseRegisterPrintForm
                                         ' whatever crMultiply holds. For example, a Dr 180 line on
                                         ' a sale shows -180.
                                         If (myType = "sale" And r("cd") = "Dr") Or (myType = "purchase" And r("cd") = "Cr") Then
-                                            .Item(r("pcode")) = Format(((Val(r("debit")) + Val(r("credit"))) * Val(-1)), "0." & New String("0", setting.Deci))
-                                            othersFieldList(r("pcode")) = Val(othersFieldList(r("pcode"))) + .Item(r("pcode"))
-                                            othersFieldListTotal(r("pcode")) = Val(othersFieldListTotal(r("pcode"))) + .Item(r("pcode"))
+                                            .Item(r("pcode")) = Format(Val(.Item(r("pcode")) & String.Empty) + ((Val(r("debit")) + Val(r("credit"))) * Val(-1)), "0." & New String("0", setting.Deci))
+                                            othersFieldList(r("pcode")) = Val(othersFieldList(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(-1)
+                                            othersFieldListTotal(r("pcode")) = Val(othersFieldListTotal(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(-1)
                                         Else
-                                            .Item(r("pcode")) = Format(((Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
-                                            othersFieldList(r("pcode")) = Val(othersFieldList(r("pcode"))) + .Item(r("pcode"))
-                                            othersFieldListTotal(r("pcode")) = Val(othersFieldListTotal(r("pcode"))) + .Item(r("pcode"))
+                                            .Item(r("pcode")) = Format(Val(.Item(r("pcode")) & String.Empty) + ((Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)), "0." & New String("0", setting.Deci))
+                                            othersFieldList(r("pcode")) = Val(othersFieldList(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
+                                            othersFieldListTotal(r("pcode")) = Val(othersFieldListTotal(r("pcode"))) + (Val(r("debit")) + Val(r("credit"))) * Val(crMultiply)
                                         End If
                                     Catch ex As Exception
                                         If r("status") & String.Empty = "SPLIT" Then
