@@ -65,11 +65,41 @@ Public Class JobsChartFormsTests
                 ProgramHost.WaitFor(Function() f.Enabled, "the bill list")
                 Assert.Equal({"JS1"}, Texts(f.DGV, "vcn"))
                 Assert.Equal("J RAM TRADERS", Texts(f.DGV, "lname").Single())
+                ' The bill's panel beside the list: the party's address and city, the bill's totals.
+                Dim panel = Function(g As DataGridView, head As String, value As String) g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(head).Value) & " " & CStr(r.Cells(value).Value)).ToList()
+                Assert.Equal({"Address 1 MG ROAD", "City PUNE"}, panel(f.DGV_PARTY, "PHead", "PValue").Where(Function(t) t.StartsWith("Address") OrElse t.StartsWith("City")))
+                Assert.Equal({"Sub Total 600.00", "Discount 0.00", "GST Total 30.00"}, panel(f.DGV_TOTAL, "colTotHed", "colTotValue").Take(3))
                 Assert.Empty(ProgramHost.Dialogs.Skip(before))
                 ' Cancel leaves the list. Mono validates every box of a closing form, the hidden report
                 ' dates too (empty here, which their Validating cannot parse); .NET only the focused one.
                 f.AutoValidate = AutoValidate.Disable
                 f.btnCancel.PerformClick()
+            End Sub)
+    End Sub
+
+    ' Modify sale bills on a day with no bill: "Record not found", and the list, held open by Mono (its close
+    ' validates the hidden report dates, PLEASE FEED A VALID DATE), stays empty; Enter, a double click and the
+    ' detail button on it do nothing and leave it usable.
+    <Fact>
+    Public Sub F_ModifySales_EmptyList_EnterDoubleClickAndDetailDoNothing()
+        Job(Sub()
+                Setting.WidthNumberModifyTran = "256"
+                Dim empty = If(Today = financialyearto, financialyearfrom, financialyearto)
+                ProgramHost.ClickMenu("modifysalesmenu")
+                Dim f = modTranForm(mTFind)
+                f.txtDateFrom.Text = Format(empty, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                Dim before = ProgramHost.Dialogs.Count
+                f.btnAccept.PerformClick()
+                Assert.Equal({"Record not found", "PLEASE FEED A VALID DATE"}, ProgramHost.Dialogs.Skip(before))
+                Assert.Equal(0, f.DGV.Rows.Count)
+                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                ProgramHost.Raise(f.DGV, "OnDoubleClick", EventArgs.Empty)
+                ProgramHost.Raise(f.pbDetail, "OnClick", EventArgs.Empty)
+                Assert.True(f.Enabled)
+                Assert.Equal(2, ProgramHost.Dialogs.Count - before)
+                ' The close that followed "Record not found" (the list's index already stepped back), without Mono's validation.
+                f.AutoValidate = AutoValidate.Disable
+                f.Close()
             End Sub)
     End Sub
 

@@ -451,6 +451,52 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Transaction > Sale > Modify Bills on the day with a second bill (2 of J SOAP to F DEBTOR; on a copy of the
+    ' company), its Report command: Party Summary with Totals "Yes" on the default order "Date" previews both bills
+    ' and the day's total; Summary with QTY with Items and Totals "Yes" totals the day's quantity once (4 + 2);
+    ' Register's Export writes its workbook with both bills.
+    <Fact>
+    Public Sub F_ModifySalesReport_PartySummarySummaryWithQtyAndRegister()
+        Job(Sub()
+            JobsUtilitiesTests.OnCopy("F-report", Sub()
+                JobsUtilitiesTests.PartyWithBill("F DEBTOR", "FS2", ItemCode, 2)
+                Setting.WidthNumberModifyTran = "256"
+                ProgramHost.ClickMenu("modifysalesmenu")
+                Dim f = modTranForm(mTFind)
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                f.btnAccept.PerformClick()
+                ProgramHost.WaitFor(Function() f.Enabled, "the bill list")
+                Dim before = ProgramHost.Dialogs.Count
+                Dim preview = Function(format As String, items As String) As DataRow()
+                                  ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
+                                  f.txtFormatReport.Text = format : f.txtItemsReport.Text = items : f.txtTotalReport.Text = "Yes"
+                                  f.btnPreviewReport.PerformClick()
+                                  Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                                  ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                  Return ReportTable(f).Rows.Cast(Of DataRow).ToArray()
+                              End Function
+                Assert.Equal({"job 315.00", "job 630.00", "total 945.00"}, preview("Party Summary", "No").Select(Function(r) r("tp") & " " & r("total")))
+                ' The bills' quantities as the report signs them (a sale's line against its unset flag: minus), and their total once.
+                Dim qty = preview("Summary with QTY", "Yes").ToLookup(Function(r) CStr(r("tp")), Function(r) Val(r("qty")))
+                Assert.Equal({6.0, 6.0, 6.0}, {Math.Abs(qty("job").Sum()), Math.Abs(qty("item").Sum()), Math.Abs(qty("total").Single())})
+                Assert.Equal(qty("job").Sum(), qty("total").Single())
+                Dim start = Now.AddSeconds(-1)
+                ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
+                f.txtFormatReport.Text = "Register"
+                f.btnExportReport.PerformClick()
+                ProgramHost.WaitFor(Function() f.DGV.Enabled, "the export")
+                Dim book = IO.Directory.GetFiles(IO.Path.Combine(My.Application.Info.DirectoryPath, "Exports"), "Register_Dashboard_*.xlsx").Single(Function(b) IO.File.GetLastWriteTime(b) >= start)
+                Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(book))
+                    Dim cells = pkg.Workbook.Worksheets("Register").Cells.Select(Function(c) c.Text).ToList()
+                    Assert.Equal({"FS2", "JS1", "GRAND TOTALS"}, cells.Where(Function(t) {"FS2", "JS1", "GRAND TOTALS"}.Contains(t)))
+                    Assert.Equal("945.00", cells.Last())
+                End Using
+                f.AutoValidate = AutoValidate.Disable
+                f.btnCancel.PerformClick()
+            End Sub)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L1_PartySummary_ShowsTheCreditSale()
         Job(Sub()
