@@ -258,6 +258,12 @@ Public Class JobsMastersTests
                             Assert.Equal("Dr", Scalar("select optype from ledgername where lname=?", "C4 OPENING TRADERS"))
                             Assert.Equal(400.0, CDbl(Scalar("select opening from ledgername where lname=?", "C4 OPENING STORES")))
                             Assert.Equal("Cr", Scalar("select optype from ledgername where lname=?", "C4 OPENING STORES"))
+                            ' "C4 OP" typed on the list: its space only searches, so the stores are found and no row is ticked.
+                            For Each c In "C4 OP"
+                                ProgramHost.TypeKey(f.DGV, c)
+                            Next
+                            Assert.Equal("C4 OPENING STORES", CStr(f.DGV.CurrentRow.Cells("lname").Value))
+                            Assert.DoesNotContain(f.DGV.Rows.Cast(Of DataGridViewRow), Function(r) True.Equals(r.Cells("check").Value))
                             ProgramHost.PressKey(f.DGV, Keys.Escape)
                             ' The ledger list (Edit Ledger) shows both with their balances.
                             ProgramHost.ClickMenu("lededit")
@@ -304,6 +310,31 @@ Public Class JobsMastersTests
                                     Assert.Equal(2000.0, CDbl(Scalar("select balance from pendings where ord=? and vcn='C4/I1'", id)))
                                     ProgramHost.PressKey(f.DGV, Keys.Escape)
                                 End Sub)
+                        End Sub)
+    End Sub
+
+    ' Ledger Opening in a company without openings (a second company, made as the sync tests make it): F10 lists
+    ' the ledgers with an opening, none; F10 again lists them all, and Escape on the empty list closes the screen.
+    <Fact>
+    Public Sub C4_LedgerOpening_NoOpenings_F10ListsNoneAndEscapeCloses()
+        ProgramHost.Run(Sub()
+                            JobsSyncTests.MakeHeadOffice()
+                            JobsSyncTests.OpenCompany(JobsSyncTests.hoId)
+                            Try
+                                ProgramHost.ClickMenu("menuLedgerOpening")
+                                Dim f = ProgramHost.Forms.ledgeropeningbalanceform
+                                Dim all = f.DGV.Rows.Count
+                                ProgramHost.PressKey(f.DGV, Keys.F10)
+                                Assert.Equal(0, f.DGV.Rows.Count)
+                                ProgramHost.PressKey(f.DGV, Keys.F10)
+                                Assert.Equal(all, f.DGV.Rows.Count)
+                                ProgramHost.PressKey(f.DGV, Keys.F10)
+                                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                Assert.False(f.Visible)
+                                Assert.True(ProgramHost.Forms.mainform.Enabled)
+                            Finally
+                                JobsSyncTests.DropHeadOffice()
+                            End Try
                         End Sub)
     End Sub
 

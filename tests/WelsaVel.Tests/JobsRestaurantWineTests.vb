@@ -322,4 +322,14 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
+    ' Daily Analysis > Wine Reports > Lifting Report with the powers the login gives (no lifting right is set):
+    ' nothing opens, and the main window is given back.
+    <Fact>
+    Public Sub Wine_LiftingReport_WithoutItsRight_GivesTheMainWindowBack()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("MenuLiftingReport")
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
 End Class

@@ -301,7 +301,7 @@ Public Class JobsSyncTests
     ' WebRequest.RegisterPrefix, so the program's own FtpWebRequest and DownloadFile calls run unchanged.
 
     Private Shared ftpPort, webPort As Integer
-    Private Shared hoId As String
+    Friend Shared hoId As String
 
     Private Class ToStandIn
         Implements Net.IWebRequestCreate
@@ -312,7 +312,7 @@ Public Class JobsSyncTests
     End Class
 
     ''' <summary>What the start runs for a company (its details, year, Registration up to the refusing licence check), then the check's pass.</summary>
-    Private Shared Sub OpenCompany(id As String)
+    Friend Shared Sub OpenCompany(id As String)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If f IsNot ProgramHost.Forms.mainform AndAlso f IsNot ProgramHost.Forms.MainMdi AndAlso f.MdiParent IsNot Nothing Then f.Close()
         Next
@@ -331,7 +331,7 @@ Public Class JobsSyncTests
     End Sub
 
     ''' <summary>The head office "T2 HEAD OFFICE", made as a new company is made (company list F2, the fields, saveform's Yes, its structure).</summary>
-    Private Shared Sub MakeHeadOffice()
+    Friend Shared Sub MakeHeadOffice()
         Load_CompanyTables()
         ProgramHost.Forms.companyform.Show()
         With ProgramHost.Forms.newcompanyform
@@ -351,7 +351,7 @@ Public Class JobsSyncTests
     End Sub
 
     ''' <summary>A01 open again, and the head office gone (the other classes' jobs, the POS login among them, know one company).</summary>
-    Private Shared Sub DropHeadOffice()
+    Friend Shared Sub DropHeadOffice()
         JetTestDb.Run(connectionStringLogin, "delete from company where id=?", hoId)
         OpenCompany("A01")
         File.Delete(Path.Combine(My.Application.Info.DirectoryPath, "DATA", "hms-" & hoId & ".mdb"))

@@ -1141,4 +1141,31 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' Items asked by their code (setup Itmcode "A"): "10%OFF" keyed in a sale's code box is no item's code, so the
+    ' item list opens searching the text, and lists the item whose name begins with it.
+    <Fact>
+    Public Sub F1_SaleBill_CodeBoxTextWithPercent_ListsTheItemNamedSo()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    CreateItem("10%OFF F1 SOAP", "10%OFF F1 SOAP", 200, 150, 100, "T", 5, "F1 GROUP", "3401")
+                                    DataTable_Items(0, "")
+                                    Dim keep = Setting.Itmcode
+                                    Setting.Itmcode = "A"
+                                    Dim f As transactionform = Nothing
+                                    Try
+                                        f = KeyParty("newsalesmenu", "S", "F1 RAM STORES", "")
+                                        EnterToGrid(f, "")
+                                        ProgramHost.PressKey(f.DGV, Keys.Space)
+                                        f.txtItemCode.Text = "10%OFF"
+                                        ProgramHost.TypeKey(f.txtItemCode, ChrW(13))
+                                        Dim il = newItemListForm(ifIndex)
+                                        Assert.Equal({"10%OFF F1 SOAP"}, il.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("billname").Value)))
+                                        ProgramHost.PressKey(il.DGV, Keys.Escape)
+                                    Finally
+                                        Setting.Itmcode = keep
+                                        If f IsNot Nothing Then CloseEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
