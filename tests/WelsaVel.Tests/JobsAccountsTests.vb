@@ -904,6 +904,63 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
+    ''' The same register's PARTY WISE REGISTER, status SEPERATE (Space in its box), on a day of two credit sales (book S
+    ''' type YA, each bill's header CREDIT) to two parties: the first's posts the sale ledger twice (Cr 100 and 60), the
+    ''' second's once (Cr 80). Under each party's name its CREDIT heading, then its bill with the ledger's whole amount.
+    ''' </summary>
+    <Fact>
+    Public Sub J1_VatSaleRegister_PartyWise_SumsALedgerPostedTwice_AndHeadsEachPartysStatus()
+        ProgramHost.RunDayFirst(Sub()
+                      For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
+                          ProgramHost.PressKey(open.DGV, Keys.Escape)
+                      Next
+                      Dim day = financialyearto
+                      Try
+                          For Each fields In {"'96101', 'G PW SALE', 'J62'", "'96102', 'G PW ALPHA', 'C6'", "'96103', 'G PW BETA', 'C6'"}
+                              JetTestDb.Run(connectionString, "insert into ledgername (id, lname, ordno, city, stno, mobile) values (" & fields & ", 'PUNE', '', '')")
+                          Next
+                          JetTestDb.Run(connectionString, "insert into supportall (code, parnam, sgcode, scode, sname, tgcode, tcode, tname, tax, [type], form) values ('961', 'G PW SALE', 'J62', '96101', 'G PW SALE', '', '', '', 0, 'TES', '')")
+                          Dim post = "insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, ?, ?, ?, ?, ?, 'S', 'YA', ?)"
+                          For Each bill In {(961001, "96102", "GPW1", {100.0, 60.0}), (961002, "96103", "GPW2", {80.0})}
+                              JetTestDb.Run(connectionString, "insert into mdis (voucher, vcn, [type], [date], codep, status, account) values (?, ?, 'S', ?, ?, 'CREDIT', 'Y')", bill.Item1, bill.Item3, day, bill.Item2)
+                              JetTestDb.Run(connectionString, post, bill.Item1, bill.Item2, day, "Dr", bill.Item4.Sum(), 0, 1, 1, bill.Item3)
+                              For k = 0 To bill.Item4.Length - 1
+                                  JetTestDb.Run(connectionString, post, bill.Item1, "96101", day, "Cr", 0, bill.Item4(k), k + 2, k + 2, bill.Item3)
+                              Next
+                          Next
+                          ProgramHost.ClickMenu("menuVATFORMS")
+                          ProgramHost.PressKey(ProgramHost.Forms.VatandSTForm.cmbState, Keys.Enter)
+                          Dim l = ProgramHost.Forms.VatAndSTListForm
+                          l.DGV.CurrentCell = l.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "VAT - SALE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(l.DGV, Keys.Enter)
+                          Dim m = ProgramHost.Forms.SalePurchaseRegisterMenuForm
+                          m.DGV.CurrentCell = m.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("heading").Value) = "PARTY WISE REGISTER").Cells("heading")
+                          ProgramHost.PressKey(m.DGV, Keys.Enter)
+                          Dim f = ProgramHost.Forms.SalePurchaseRegisterPrintForm
+                          f.txtDateFrom.Text = Format(day, "dd-MM-yyyy") : f.txtDateTo.Text = Format(day, "dd-MM-yyyy")
+                          Do Until f.txtStatus.Text = "SEPERATE" : ProgramHost.PressKey(f.txtStatus, Keys.Space) : Loop
+                          f.btnPreviewReport.PerformClick()
+                          ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                          Dim rep = JobsReportsTests.ReportTable(f).Rows.Cast(Of DataRow)
+                          ' The two rows under a party's name (its head1 row): kind, status, bill and the sale ledger's amount.
+                          Dim under = Function(party As String) rep.SkipWhile(Function(r) CStr(r("tp")) <> "head1" OrElse CStr(r("lname")) <> party).Skip(1).Take(2).
+                                                                     Select(Function(r) r("tp") & "|" & r("status") & "|" & r("vcn") & "|" & Val(r("96101") & "")).ToArray()
+                          Assert.Equal({"head|CREDIT||0", "line|CREDIT|GPW1|160"}, under("G PW ALPHA"))
+                          Assert.Equal({"head|CREDIT||0", "line|CREDIT|GPW2|80"}, under("G PW BETA"))
+                          f.btnCancelReort.PerformClick()
+                          ProgramHost.PressKey(m.DGV, Keys.Escape)
+                          ProgramHost.PressKey(l.DGV, Keys.Escape)
+                          Assert.True(ProgramHost.Forms.mainform.Enabled)
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from vouchers where voucher in (961001, 961002)")
+                          JetTestDb.Run(connectionString, "delete from mdis where voucher in (961001, 961002)")
+                          JetTestDb.Run(connectionString, "delete from supportall where code='961' and sgcode='J62'")
+                          JetTestDb.Run(connectionString, "delete from ledgername where id in ('96101', '96102', '96103')")
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Multi Printing > Multi Ledger Printing lists the ledgers (AllLedgerFormNew, "multiprint"); + ticks the debtor and
     ''' the supplier of a journal, Ctrl+P opens the multi-print panel, Enter through its boxes, View: both ledgers previewed.
     ''' </summary>

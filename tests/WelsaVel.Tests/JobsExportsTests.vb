@@ -188,6 +188,14 @@ Public Class JobsExportsTests
                 Assert.Equal({"JS1", "MH12AB1234", "27AAAPJ1234C1ZG"}, {CStr(bill("docNo")), CStr(bill("vehicleNo")), CStr(bill("toGstin"))})
                 Assert.Equal(3401, CInt(bill("itemList").Single()("hsnCode")))
                 Assert.Equal(630.0, CDbl(bill("totInvValue")))
+                ' C. Consolidated E-Way Bill for it: the trip sheet under Exports, read as the portal reads it (strict JSON).
+                before = Directory.GetFiles(exports)
+                EwayAction(l, "C")
+                Transport(l)
+                Using trip = System.Text.Json.JsonDocument.Parse(File.ReadAllText(NewFiles(exports, "CEWB_JSON_*.json", before).Single()))
+                    Dim sheet = trip.RootElement.GetProperty("tripSheets")(0)
+                    Assert.Equal({"MH12AB1234", number}, {sheet.GetProperty("vehicleNo").GetString(), sheet.GetProperty("tripSheetEwbBills")(0).GetProperty("ewbno").GetRawText()})
+                End Using
                 CloseList(l)
             Finally
                 CompGSTno = gstin : Setting.EInvoiceRequired = einv
@@ -298,6 +306,33 @@ Public Class JobsExportsTests
         ProgramHost.TypeKey(p.DGV, ChrW(19))
     End Sub
 
+    ''' <summary>
+    ''' Page settings (part A) of a label format: labels across (setting 1) and down (2), each typed as its count, whose
+    ''' Enter opens the places panel, and each label's place typed there with Enter; then Ctrl+S.
+    ''' </summary>
+    Friend Shared Sub LabelPlaces(c As CREATEFORMATform, across As String(), down As String())
+        OpenPart(c, "A")
+        Dim p = ProgramHost.Forms.formatPageSettingFORM
+        ProgramHost.PressKey(p.txtSearch, Keys.Enter)
+        ProgramHost.PressKey(p.txtWhere, Keys.Enter)
+        For Each kind In {(1, across), (2, down)}
+            Dim row = p.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells("serial").Value & "") = kind.Item1)
+            p.DGV.CurrentCell = row.Cells("srno")
+            ProgramHost.PressKey(p.DGV, Keys.Enter)
+            p.DGV.CurrentCell = row.Cells("srno")
+            p.txtEdit.Text = CStr(kind.Item2.Length)
+            ProgramHost.PressKey(p.txtEdit, Keys.Enter)
+            For Each place In kind.Item2
+                ' Mono edits the current cell of the disabled places grid (EditOnEnter), .NET does not: that edit ended, or
+                ' Mono refuses the Enter's move to the next place.
+                p.DGV_labels.EndEdit()
+                p.txtLabelEdit.Text = place
+                ProgramHost.PressKey(p.txtLabelEdit, Keys.Enter)
+            Next
+        Next
+        ProgramHost.TypeKey(p.DGV, ChrW(19))
+    End Sub
+
     ''' <summary>A part's lines typed into the layout editor (left open).</summary>
     Friend Shared Function PartLines(c As CREATEFORMATform, part As String, lines As String()) As FORMATform
         OpenPart(c, part)
@@ -376,6 +411,44 @@ Public Class JobsExportsTests
             Assert.Equal(2, Text.RegularExpressions.Regex.Matches(sent, """J SOAP""").Count)
             Assert.Equal(1, Text.RegularExpressions.Regex.Matches(sent, """M OIL""").Count)
             b.btnQuit.PerformClick()
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub M5_LedgerLabelsOneAcross_PreviewsTwoTickedBillsDownTheSheet()
+        Job(Sub()
+            ' A second sale of today beside JS1: one J SOAP to a new party, keyed and saved.
+            JobsMastersTests.AddLedger("M LABEL STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+            JobsTransactionTests.QuitEntry(JobsTransactionTests.KeyBill("newsalesmenu", "S", "M LABEL STORES", "", "1", "J SOAP"))
+            Dim second = JobsTransactionTests.Bill("S", "M LABEL STORES").Rows(0)("vcn").ToString()
+            ' Format type F (LABEL FOR LEDGERS): one label across (at 10), three down (at 10, 110 and 210).
+            Dim c = NewFormat(Keys.F, "M LEDGER LABEL")
+            LabelPlaces(c, {"10"}, {"10", "110", "210"})
+            CloseFormats(c)
+            ' Transaction > Sale > Modify Bills for today, both bills ticked; its Export command's Print Label: the format,
+            ' the ticked bills (SELECTED) from label 1, View.
+            ProgramHost.ClickMenu("modifysalesmenu")
+            Dim l = modTranForm(mTFind)
+            l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
+            l.btnAccept.PerformClick()
+            ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
+            For Each vcn In {"JS1", second}
+                l.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("vcn").Value) = vcn).Cells("check").Value = True
+            Next
+            ProgramHost.Raise(l.LblExportCmd, "OnClick", EventArgs.Empty)
+            l.btnPrintLabel.PerformClick()
+            l.txtLabelFormatName.Text = "M LEDGER LABEL" : l.txtLabelNo.Text = "1"
+            Dim before = ProgramHost.Dialogs.Count
+            l.btnLabelView.PerformClick()
+            Dim pv = ProgramHost.Forms.PrintPriviewForm
+            Dim doc = pv.PrintPreviewControl1.Document, ended = False
+            AddHandler doc.EndPrint, Sub(s, e) ended = True
+            ProgramHost.WaitFor(Function() ended, "the preview's page", 20)
+            Assert.Empty(ProgramHost.Dialogs.Skip(before))
+            ' The page's last label, the second bill's, starts the second row.
+            Assert.Equal({2, 1}, {CInt(l.LabelRowNo), CInt(l.LabelColNo)})
+            pv.btnClose.PerformClick()
+            CloseList(l)
         End Sub)
     End Sub
 
