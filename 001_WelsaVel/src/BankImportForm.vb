@@ -102,7 +102,7 @@ Public Class BankImportForm
     ''' and % are wrapped in brackets, and a single quote is doubled so it cannot end the quoted
     ''' string. For example, "A%B" becomes "A[%]B" and "O'Neil" becomes "O''Neil".
     ''' </summary>
-    Private Shared Function EscapeLikeValue(ByVal value As String) As String
+    Friend Shared Function EscapeLikeValue(ByVal value As String) As String
         Dim sb As New System.Text.StringBuilder
         For Each ch As Char In value
             Select Case ch

@@ -322,7 +322,7 @@ Key .A = EcServerPath, Key .B = EcServerDataBase, Key .C = EcServerUserId, Key .
         If Search.TxtSearch.Texts.Trim.Length > 0 Then
             ' Matches the typed text anywhere in the product name. The filter runs over the whole
             ' table, not just the group of the selected tile.
-            FLT_STR = " (billname like '%" & System.Text.RegularExpressions.Regex.Replace(Search.TxtSearch.Texts.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%')"
+            FLT_STR = " (billname like '%" & BankImportForm.EscapeLikeValue(Search.TxtSearch.Texts) & "%')"
         End If
         Dim vDv As New DataView(MyDt, FLT_STR, "billname", DataViewRowState.CurrentRows)
         ' When nothing matches, the grid keeps its previous rows instead of going empty.

@@ -56,7 +56,7 @@ Partial Class modifyTransactionform
     End Sub
     Sub Direct_Search()
         Dim str As String = String.Empty
-        str = " (searchtext like '%" & EscapeLikeValue(UCase(lblSearch.Text)) & "%') "
+        str = " (searchtext like '%" & BankImportForm.EscapeLikeValue(UCase(lblSearch.Text)) & "%') "
         ' The view keeps only current rows, sorts by vcnname, and uses the same filter string as
         ' the totals below.
         Dim dv As New DataView(myDt, str, vcnname, DataViewRowState.CurrentRows)
@@ -76,20 +76,6 @@ Partial Class modifyTransactionform
         ' The search text is cleared after each search, so the next one starts empty.
         lblSearch.Text = ""
     End Sub
-    Private Function EscapeLikeValue(ByVal s As String) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each c As Char In s
-            Select Case c
-                Case "["c, "]"c, "*"c, "%"c
-                    sb.Append("[").Append(c).Append("]")
-                Case "'"c
-                    sb.Append("''")
-                Case Else
-                    sb.Append(c)
-            End Select
-        Next
-        Return sb.ToString()
-    End Function
     ''' <summary>
     ''' Counts and sums only checked rows whose canc is not "Y". For example, two such rows with
     ''' cash 100 and final 250 show Tot.Cash:100 Tot.Credit:250 Total: 350.
