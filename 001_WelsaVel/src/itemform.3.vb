@@ -118,6 +118,9 @@ Partial Friend Class itemform
         ' Single quotes are removed because they would close the string literals in the filter
         ' expression.
         lblSearch.Text = lblSearch.Text.Replace("'", "")
+        ' "*" and "%" are bracketed so the DataView LIKE treats them as literal characters, not
+        ' wildcards.
+        Dim likeText As String = Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")
         Dim newDV As DataView
         Try
             If uset_ItemIndex = "I" Then
@@ -126,9 +129,7 @@ Partial Friend Class itemform
                         ' The loop runs past the last word. The out-of-range Split index throws,
                         ' the exception is swallowed, and the terms built so far are kept.
                         For j = 0 To Len(lblSearch.Text)
-                            ' "*" and "%" are bracketed so the DataView LIKE treats them as
-                            ' literal characters, not wildcards.
-                            Dim j1 As String = Split(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]"), " ")(j)
+                            Dim j1 As String = Split(likeText, " ")(j)
                             If j = 0 Then
                                 ' The first word must start billname, and later words must start
                                 ' any word inside it.
@@ -140,15 +141,15 @@ Partial Friend Class itemform
                     Catch ex As Exception
                     End Try
                 Else
-                    wher = " (billname like '" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
+                    wher = " (billname like '" & UCase(likeText) & "%') "
                 End If
             ElseIf uset_ItemIndex = "C" Then
-                wher = " (name like '" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
+                wher = " (name like '" & UCase(likeText) & "%') "
             Else
                 If InStr(lblSearch.Text, " ") > 0 Then
                     Try
                         For j = 0 To Len(lblSearch.Text)
-                            Dim j1 As String = Split(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]"), " ")(j)
+                            Dim j1 As String = Split(likeText, " ")(j)
                             If j = 0 Then
                                 ' In this mode the first word may appear anywhere in billname.
                                 wher = wher & " (billname like '%" & j1 & "%') "
@@ -159,11 +160,11 @@ Partial Friend Class itemform
                     Catch ex As Exception
                     End Try
                 Else
-                    wher = " (billname like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%' OR product like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
+                    wher = " (billname like '%" & UCase(likeText) & "%' OR product like '%" & UCase(likeText) & "%') "
                 End If
             End If
         Catch ex As Exception
-            wher = " (billname like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%' OR product like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "%", "[%]")) & "%') "
+            wher = " (billname like '%" & UCase(likeText) & "%' OR product like '%" & UCase(likeText) & "%') "
         End Try
         ' Any existing filter is kept and ANDed with the search condition.
         If filt.Length > 0 Then
