@@ -287,8 +287,11 @@ Public Class JobsExportsTests
         ProgramHost.PressKey(c.DGV, Keys.Enter)
     End Sub
 
-    ''' <summary>Page settings (part A): each given setting (by its serial) entered in its box, then Ctrl+S.</summary>
-    Friend Shared Sub PageSettings(c As CREATEFORMATform, values As Dictionary(Of Integer, String))
+    ''' <summary>
+    ''' Page settings (part A): each given setting (by its serial) entered in its box, then Ctrl+S. A label format's
+    ''' labels across (setting 1) and down (2) open the places panel on their Enter: each place in places typed there.
+    ''' </summary>
+    Friend Shared Sub PageSettings(c As CREATEFORMATform, values As Dictionary(Of Integer, String), Optional places As Dictionary(Of Integer, String()) = Nothing)
         OpenPart(c, "A")
         ' The settings screen opens on its search: Enter, Enter lists every setting.
         Dim p = ProgramHost.Forms.formatPageSettingFORM
@@ -302,33 +305,15 @@ Public Class JobsExportsTests
             p.DGV.CurrentCell = row.Cells("srno")
             p.txtEdit.Text = v.Value
             ProgramHost.PressKey(p.txtEdit, Keys.Enter)
-        Next
-        ProgramHost.TypeKey(p.DGV, ChrW(19))
-    End Sub
-
-    ''' <summary>
-    ''' Page settings (part A) of a label format: labels across (setting 1) and down (2), each typed as its count, whose
-    ''' Enter opens the places panel, and each label's place typed there with Enter; then Ctrl+S.
-    ''' </summary>
-    Friend Shared Sub LabelPlaces(c As CREATEFORMATform, across As String(), down As String())
-        OpenPart(c, "A")
-        Dim p = ProgramHost.Forms.formatPageSettingFORM
-        ProgramHost.PressKey(p.txtSearch, Keys.Enter)
-        ProgramHost.PressKey(p.txtWhere, Keys.Enter)
-        For Each kind In {(1, across), (2, down)}
-            Dim row = p.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) Val(r.Cells("serial").Value & "") = kind.Item1)
-            p.DGV.CurrentCell = row.Cells("srno")
-            ProgramHost.PressKey(p.DGV, Keys.Enter)
-            p.DGV.CurrentCell = row.Cells("srno")
-            p.txtEdit.Text = CStr(kind.Item2.Length)
-            ProgramHost.PressKey(p.txtEdit, Keys.Enter)
-            For Each place In kind.Item2
-                ' Mono edits the current cell of the disabled places grid (EditOnEnter), .NET does not: that edit ended, or
-                ' Mono refuses the Enter's move to the next place.
-                p.DGV_labels.EndEdit()
-                p.txtLabelEdit.Text = place
-                ProgramHost.PressKey(p.txtLabelEdit, Keys.Enter)
-            Next
+            If places IsNot Nothing AndAlso places.ContainsKey(v.Key) Then
+                For Each place In places(v.Key)
+                    ' Mono edits the current cell of the disabled places grid (EditOnEnter), .NET does not: that edit
+                    ' ended, or Mono refuses the Enter's move to the next place.
+                    p.DGV_labels.EndEdit()
+                    p.txtLabelEdit.Text = place
+                    ProgramHost.PressKey(p.txtLabelEdit, Keys.Enter)
+                Next
+            End If
         Next
         ProgramHost.TypeKey(p.DGV, ChrW(19))
     End Sub
@@ -423,7 +408,7 @@ Public Class JobsExportsTests
             Dim second = JobsTransactionTests.Bill("S", "M LABEL STORES").Rows(0)("vcn").ToString()
             ' Format type F (LABEL FOR LEDGERS): one label across (at 10), three down (at 10, 110 and 210).
             Dim c = NewFormat(Keys.F, "M LEDGER LABEL")
-            LabelPlaces(c, {"10"}, {"10", "110", "210"})
+            PageSettings(c, New Dictionary(Of Integer, String) From {{1, "1"}, {2, "3"}}, New Dictionary(Of Integer, String()) From {{1, {"10"}}, {2, {"10", "110", "210"}}})
             CloseFormats(c)
             ' Transaction > Sale > Modify Bills for today, both bills ticked; its Export command's Print Label: the format,
             ' the ticked bills (SELECTED) from label 1, View.
