@@ -345,6 +345,8 @@ Partial Friend Class singleledgerform
         curY = curY - 10
 
         Dim myFont1 As New Font("Arial", 12, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBoldFont As New Font("Arial", 8, FontStyle.Bold)
 
         Dim sno = 0
 
@@ -365,19 +367,20 @@ Partial Friend Class singleledgerform
                     Dim shadowBrushRec As New RectangleF(leftMargin, curY - 3, 750, 18)
                     shadowBrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(shadowBrush, shadowBrushRec)
+                    shadowBrush.Dispose()
                 End If
-                myFont = New Font("Arial", 8, FontStyle.Regular)
+                myFont = rowFont
 
                 curString = Format(Convert.ToDateTime(dr.Item("date")), "dd-MMM-yy")
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
 
                 curString = dr.Item("vcn")
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 70), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -386,14 +389,14 @@ Partial Friend Class singleledgerform
                 curString = Mid(dr.Item("gene1"), 1, 14)
 
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 150), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 If TxtSlipNo.Text = "Yes" Then
                     curString = Mid(dr.Item("gene2") & String.Empty, 1, 12)
                     mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     p1 = New Point(CInt(leftMargin + 250), CInt(curY))
                     e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -401,14 +404,14 @@ Partial Friend Class singleledgerform
                     ' at 430.
                     curString = Mid(dr.Item("billname") & String.Empty, 1, 20)
                     mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     p1 = New Point(CInt(leftMargin + 320), CInt(curY))
                     e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 Else
                     curString = Mid(dr.Item("billname") & String.Empty, 1, 20)
                     mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     p1 = New Point(CInt(leftMargin + 250), CInt(curY))
                     e.Graphics.DrawString(curString, myFont, myBrush, p1)
                 End If
@@ -424,13 +427,13 @@ Partial Friend Class singleledgerform
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 430 + (70 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 curString = Format(dr.Item("rate"), "0." + New String("0"c, Setting.Deci))
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 500 + (55 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -441,7 +444,7 @@ Partial Friend Class singleledgerform
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 555 + (70 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -462,7 +465,7 @@ Partial Friend Class singleledgerform
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 625 + (45 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -484,7 +487,7 @@ Partial Friend Class singleledgerform
                 End If
 
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 665 + (80 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -495,32 +498,33 @@ Partial Friend Class singleledgerform
                     Dim shadowBrushRec As New RectangleF(leftMargin, curY - 3, 750, 18)
                     shadowBrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(shadowBrush, shadowBrushRec)
+                    shadowBrush.Dispose()
                 End If
-                myFont = New Font("Arial", 8, FontStyle.Regular)
+                myFont = rowFont
 
                 curString = Format(Convert.ToDateTime(dr.Item("date")), "dd-MMM-yy")
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 curString = dr.Item("vcn")
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 70), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 curString = Mid(dr.Item("gene1"), 1, 14)
 
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 150), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 If TxtSlipNo.Text = "Yes" Then
                     curString = Mid(dr.Item("gene2") & String.Empty, 1, 12)
                     mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     p1 = New Point(CInt(leftMargin + 250), CInt(curY))
                     e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -528,14 +532,14 @@ Partial Friend Class singleledgerform
                     ' 40 characters from 320, or 50 from 250.
                     curString = Mid(dr.Item("billname") & String.Empty, 1, 40)
                     mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     p1 = New Point(CInt(leftMargin + 320), CInt(curY))
                     e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 Else
                     curString = Mid(dr.Item("billname") & String.Empty, 1, 50)
                     mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush = Brushes.Black
                     p1 = New Point(CInt(leftMargin + 250), CInt(curY))
                     e.Graphics.DrawString(curString, myFont, myBrush, p1)
                 End If
@@ -544,7 +548,7 @@ Partial Friend Class singleledgerform
                 ' without Deci formatting or a sign change.
                 curString = dr.Item("otheramount")
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 665 + (80 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
             ElseIf dr.Item("typ") = "linetot" Then
@@ -556,12 +560,12 @@ Partial Friend Class singleledgerform
 
                 curY = curY + 3
             ElseIf dr.Item("typ") = "orderTotal" Then
-                myFont = New Font("Arial", 8, FontStyle.Bold)
+                myFont = rowBoldFont
                 curY = curY + 0
 
                 curString = Mid(dr.Item("billname") & String.Empty, 1, 20)
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.DarkMagenta)
+                myBrush = Brushes.DarkMagenta
                 p1 = New Point(CInt(leftMargin + 250), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -645,7 +649,7 @@ Partial Friend Class singleledgerform
 
                 curString = "<<<<<<<< Summary >>>>>>>>>"
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 300), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -657,17 +661,18 @@ Partial Friend Class singleledgerform
                     Dim shadowBrushRec As New RectangleF(leftMargin, curY - 3, 750, 18)
                     shadowBrush = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(shadowBrush, shadowBrushRec)
+                    shadowBrush.Dispose()
                 End If
 
                 curString = Mid(dr.Item("billname") & String.Empty, 1, 20)
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 250), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
                 curString = Format(dr.Item("qty"), "0." + New String("0"c, Setting.Deci))
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 ' In total rows, quantity is right-aligned in the band 375 to 455, not in the item
                 ' QTY band 430 to 500.
                 p1 = New Point(CInt(leftMargin + 375 + (80 - mySize.Width)), CInt(curY))
@@ -675,7 +680,7 @@ Partial Friend Class singleledgerform
 
                 curString = Format(dr.Item("rate_qty"), "0." + New String("0"c, Setting.Deci))
                 mySize = New SizeF(e.Graphics.MeasureString(curString, myFont))
-                myBrush = New SolidBrush(Color.Black)
+                myBrush = Brushes.Black
                 p1 = New Point(CInt(leftMargin + 665 + (80 - mySize.Width)), CInt(curY))
                 e.Graphics.DrawString(curString, myFont, myBrush, p1)
 
@@ -692,6 +697,8 @@ Partial Friend Class singleledgerform
             ' leaves curRow equal to billDt.Rows.Count.
             curRow = i + 1
         Next
+        rowFont.Dispose()
+        rowBoldFont.Dispose()
 
         ' Whether another page follows depends only on curPage against totalPage, not on rows left
         ' in billDt. So totalPage must be at least the rows divided by rowPerPage, rounded up. For
