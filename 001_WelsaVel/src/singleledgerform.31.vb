@@ -499,14 +499,19 @@ Partial Friend Class singleledgerform
                 Next
             End If
 
-            ' The COM objects are released only on the success path.
-            releaseObject(ExcelApp)
-            releaseObject(WBook)
-            releaseObject(WSheet)
+            ' The COM objects are released in Finally.
             ret = True
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                If WBook IsNot Nothing Then WBook.Close(False)
+                ExcelApp.Quit()
+            Catch
+            End Try
         Finally
+            If WSheet IsNot Nothing Then releaseObject(WSheet)
+            If WBook IsNot Nothing Then releaseObject(WBook)
+            releaseObject(ExcelApp)
             ' Runs whether or not the export failed, so the wait cursor is always restored.
             ExcelApp = Nothing
             WBook = Nothing
