@@ -125,9 +125,8 @@ Partial Class singleledgerform
                     rowCnt = rowCnt + 1
                 Next
                 If TxtOrderBy.Text = "Date with Total" Then
-                    ' The closing group total is written only when its net quantity is positive. A
-                    ' last group that nets to zero or below gets no total row.
-                    If totQty > 0 Then
+                    ' The closing group total is written whenever at least one row was read.
+                    If rowCnt > 0 Then
                         billDt.Rows.Add()
                         billDt.Rows(billDt.Rows.Count - 1)("typ") = "linetot"
                         billDt.Rows.Add()
@@ -191,7 +190,7 @@ Partial Class singleledgerform
                     rowCnt = rowCnt + 1
                 Next
                 If TxtOrderBy.Text = "Vehicle with Total" Then
-                    If totQty > 0 Then
+                    If rowCnt > 0 Then
                         billDt.Rows.Add()
                         billDt.Rows(billDt.Rows.Count - 1)("typ") = "linetot"
                         billDt.Rows.Add()
