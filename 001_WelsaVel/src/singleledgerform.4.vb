@@ -14,15 +14,14 @@ Partial Friend Class singleledgerform
         ' values.
         For Each row In result
             myOpType = row("optype")
-            myOpening = row("opening")
-            myDebit = row("debit")
-            myCredit = row("credit")
-            myBalance = row("balance")
+            myOpening = If(IsDBNull(row("opening")), 0, row("opening"))
+            myDebit = If(IsDBNull(row("debit")), 0, row("debit"))
+            myCredit = If(IsDBNull(row("credit")), 0, row("credit"))
+            myBalance = If(IsDBNull(row("balance")), 0, row("balance"))
             myBalType = row("baltype")
             myPartyOrdno = row("ordno")
-            MyPartyName = row!Lname
-            ' Appending String.Empty turns DBNull into "" so these reads never fail; the reads
-            ' above lack it.
+            MyPartyName = row!Lname & String.Empty
+            ' Appending String.Empty turns DBNull into "" so these reads never fail.
             MyPartyAdd = row("add") & String.Empty
             MyPartyAdd2 = row("add1") & String.Empty
             MyPartyCity = row("city") & String.Empty
@@ -52,14 +51,14 @@ Partial Friend Class singleledgerform
         Dim conStr As OleDbConnection
         conStr = New OleDbConnection
         conStr.ConnectionString = connectionString
-        conStr.Open()
         Dim cmd As String = "select * from customer where Cid=?"
         Dim ad As OleDbDataAdapter = New OleDbDataAdapter(cmd, conStr)
         ' OleDb binds "?" by position, so parameters must follow placeholder order.
         ad.SelectCommand.Parameters.AddWithValue("?", MyPartyCode)
         Dim ds As DataSet = New DataSet
+        ' Fill opens the closed connection and closes it again, also when it fails (On Error
+        ' below rules out a Try in this Sub).
         ad.Fill(ds, "led")
-        conStr.Close()
         If ds.Tables("led").Rows.Count > 0 Then
             Dim row As DataRow
             row = ds.Tables("led").Rows(0)
@@ -76,21 +75,24 @@ Partial Friend Class singleledgerform
             myBalType = row("baltype")
             myPartyOrdno = ""
             MyPartyName = row!Cname
-            ' Without String.Empty, a null column fails and keeps the earlier value.
-            MyPartyAdd = row("add1")
-            MyPartyAdd2 = row("add2")
-            MyPartyCity = row("city")
+            ' Appending String.Empty turns DBNull into "" so these reads never fail.
+            MyPartyAdd = row("add1") & String.Empty
+            MyPartyAdd2 = row("add2") & String.Empty
+            MyPartyCity = row("city") & String.Empty
             MyPartyCont = ""
-            MyPartyPhone1 = row("mobile")
+            MyPartyPhone1 = row("mobile") & String.Empty
             MyPartyTin = ""
-            single_ledgerMobile = row("mobile")
-            single_ledgerEmail = row("email")
+            myPartyGSTIN = ""
+            myPartyGSTHead = ""
+            single_ledgerMobile = row("mobile") & String.Empty
+            single_ledgerEmail = row("email") & String.Empty
             lblTitle.Text = Trim(Replace(MyPartyName, "&", "&&"))
             If myGene1 IsNot Nothing Then
                 If myGene1.Length > 0 Then lblTitle.Text &= " (" & myGene1 & ")"
             End If
             lblLedgerAddress.Text = Trim(Replace(MyPartyAdd, "&", "&&") & " " & Replace(MyPartyCity, "&", "&&"))
             LblPhone.Text = Trim(MyPartyPhone1 & " " & MyPartyPhone4) & "     "
+            LblGstNo.Text = ""
 
         End If
     End Sub
