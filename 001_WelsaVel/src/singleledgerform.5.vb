@@ -289,7 +289,7 @@ Partial Friend Class singleledgerform
 
                     oleDbCommand = New System.Data.OleDb.OleDbCommand
                     oleDbCommand.Connection = OleDbConnection
-                    oleDbCommand.CommandText = "select v.unid,v.pcode,v.pcode1,v.e_date,v.voucher,v.vchno,v.book,v.Remark,v.type,v.Debit,v.Credit,v.REMARK1,v.ceby,v.cdt,v.cmby,v.mdt,v.eno,v.gene1,v.pdc,l.lname,L.Scode,l.ordno,l.city from vouchers as v left join ledgername as l on l.id=v.pcode1  WHERE v.pcode=? AND v.e_Date>=? AND v.e_Date<=? AND (v.pdc is null or v.pdc<>'Y') "
+                    oleDbCommand.CommandText = "select v.unid,v.pcode,v.pcode1,v.e_date,v.voucher,v.vchno,v.book,v.Remark,v.type,v.Debit,v.Credit,v.REMARK1,v.ceby,v.cdt,v.cmby,v.mdt,v.eno,v.gene1,v.pdc,l.lname,L.Scode,l.ordno,l.city from vouchers as v left join ledgername as l on l.id=v.pcode1  WHERE " & IIf(meLoadAs = "Crm", "v.ccode=?", "v.pcode=?") & " AND v.e_Date>=? AND v.e_Date<=? AND (v.pdc is null or v.pdc<>'Y') "
 
                     If Setting.ZeroBill = "N" Then
                         oleDbCommand.CommandText = oleDbCommand.CommandText & " and (v.debit>0 or v.credit>0) "
@@ -319,7 +319,7 @@ Partial Friend Class singleledgerform
                     End If
 
                     If Val(txtFiltAmo1.Text) > 0 Then
-                        If Val(txtFiltAmo1.Text) > 0 Then
+                        If Val(txtFiltAmo2.Text) > 0 Then
                             If txtFiltAmountType.Text = "Both" Then
                                 oleDbCommand.CommandText = oleDbCommand.CommandText & " and v.debit+V.credit>=" & Val(txtFiltAmo1.Text) & " and v.debit+v.credit<=" & Val(txtFiltAmo2.Text) & " "
                             ElseIf txtFiltAmountType.Text = "Debit" Then
@@ -456,6 +456,7 @@ Partial Friend Class singleledgerform
         Dim OleDbConnection1 As OleDbConnection
         OleDbConnection1 = New System.Data.OleDb.OleDbConnection
         OleDbConnection1.ConnectionString = connectionString
+        Try
         OleDbConnection1.Open()
 
         oleDbCommand = New OleDbCommand
@@ -493,12 +494,12 @@ Partial Friend Class singleledgerform
             End If
         End If
 
-        ' Amount bounds pass through Val, so blank or non-numeric text counts as 0. When a lower
-        ' bound is given, both bounds apply, so a blank upper bound means at most 0. Both compares
-        ' debit plus credit in that case. With only an upper bound, Both keeps rows where either
-        ' side is within it.
+        ' Amount bounds pass through Val, so blank or non-numeric text counts as 0. When both
+        ' bounds are given, both apply, and Both compares debit plus credit. With only a lower
+        ' bound, Both keeps rows where either side reaches it. With only an upper bound, Both
+        ' keeps rows where either side is within it.
         If Val(txtFiltAmo1.Text) > 0 Then
-            If Val(txtFiltAmo1.Text) > 0 Then
+            If Val(txtFiltAmo2.Text) > 0 Then
                 If txtFiltAmountType.Text = "Both" Then
                     oleDbCommand.CommandText = oleDbCommand.CommandText & " and v.debit+V.credit>=" & Val(txtFiltAmo1.Text) & " and v.debit+v.credit<=" & Val(txtFiltAmo2.Text) & " "
                 ElseIf txtFiltAmountType.Text = "Debit" Then
@@ -720,8 +721,8 @@ Partial Friend Class singleledgerform
                     If Convert.ToDateTime(dr("rDate")) >= myFromDate AndAlso Convert.ToDateTime(dr("rDate")) <= myToDate Then
                         myRecDebit += dr("DEBIT")
                         myRecCredit += dr("credit")
-                        myRecDebitCount += 1
-                        myRecCreditCount += 1
+                        If Val(dr("DEBIT").ToString()) <> 0 Then myRecDebitCount += 1
+                        If Val(dr("credit").ToString()) <> 0 Then myRecCreditCount += 1
                     End If
                 End If
             End If
@@ -1253,7 +1254,7 @@ Partial Friend Class singleledgerform
                             .Cells("colDebitLess").Value = ""
                             .Cells("colCreditLess").Value = ""
                             .Cells("colDebit").Value = ""
-                            .Cells("colCredit").Value = dr1("othamt3") & ""
+                            .Cells("colCredit").Value = "A: " & dr1("othamt3") & ""
                             .Cells("colbaltype").Value = ""
                             .Cells("colID").Value = dr("voucher")
                             .Cells("colVoucher").Value = dr("voucher")
@@ -1398,7 +1399,10 @@ Partial Friend Class singleledgerform
             End With
         End If
 
-        OleDbConnection1.Close()
+        Finally
+            OleDbConnection1.Close()
+            OleDbConnection.Close()
+        End Try
 
         DGV_TOTAL.Rows.Clear()
 
@@ -1451,9 +1455,9 @@ Partial Friend Class singleledgerform
             ElseIf Mid(myPartyOrdno, 1, 2) = "D3" AndAlso myBalType = "Dr" Then
                 NetbalStr = Format(Val(myBalance + myPdc.Rows(0)("amount")), "0." & New String("0", Setting.Deci)) & " Dr"
             ElseIf Mid(myPartyOrdno, 1, 2) = "C6" Then
-                NetbalStr = Format(Val(myBalance - myPdc.Rows(0)("amount")), "0." & New String("0", Setting.Deci)) & " " & IIf((Val(myBalance - myPdc.Rows(0)("amount")) > 0), "Dr", "Cr")
+                NetbalStr = Format(Abs(Val(myBalance - myPdc.Rows(0)("amount"))), "0." & New String("0", Setting.Deci)) & " " & IIf((Val(myBalance - myPdc.Rows(0)("amount")) > 0), "Dr", "Cr")
             Else
-                NetbalStr = Format(Val(myBalance - myPdc.Rows(0)("amount")), "0." & New String("0", Setting.Deci)) & " " & IIf((Val(myBalance - myPdc.Rows(0)("amount")) > 0), "Cr", "Dr")
+                NetbalStr = Format(Abs(Val(myBalance - myPdc.Rows(0)("amount"))), "0." & New String("0", Setting.Deci)) & " " & IIf((Val(myBalance - myPdc.Rows(0)("amount")) > 0), "Cr", "Dr")
             End If
             DGV_TOTAL.Rows.Add()
             With DGV_TOTAL.Rows(DGV_TOTAL.Rows.Count - 1)
