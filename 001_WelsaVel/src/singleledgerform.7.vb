@@ -177,8 +177,11 @@ Partial Class singleledgerform
 
         Dim DAP As New OleDbDataAdapter(CMD)
         Dim DS As New DataSet
-        DAP.Fill(DS, "vouchers")
-        CON.Close()
+        Try
+            DAP.Fill(DS, "vouchers")
+        Finally
+            CON.Close()
+        End Try
 
         myDebit = 0
         myCredit = 0
