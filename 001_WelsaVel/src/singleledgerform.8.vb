@@ -23,6 +23,7 @@ Partial Class singleledgerform
         Dim cn = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         cmd = New OleDbCommand
         cmd.Connection = cn
         Dim filtParams As New List(Of Object)
@@ -364,6 +365,8 @@ Partial Class singleledgerform
                 myBalance = 0
             End With
         End If
+        Finally
         cn.Close()
+        End Try
     End Sub
 End Class
