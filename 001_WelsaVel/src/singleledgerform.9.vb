@@ -228,6 +228,7 @@ Partial Class singleledgerform
         Dim filtValues As New List(Of Object)
         myConn.ConnectionString = connectionString
         myConn.Open()
+        Try
         myComm = New OleDbCommand
         myComm.Connection = myConn
         ' Sums debit and credit per counter party (pcode1) for this ledger within the period. The
@@ -265,7 +266,7 @@ Partial Class singleledgerform
         ' Amounts are inlined through Val, so a non-numeric box counts as 0. When neither bound is
         ' above zero, no amount condition is added.
         If Val(txtFiltAmo1.Text) > 0 Then
-            If Val(txtFiltAmo1.Text) > 0 Then
+            If Val(txtFiltAmo2.Text) > 0 Then
                 If txtFiltAmountType.Text = "Both" Then
                     myComm.CommandText = myComm.CommandText & " and v.debit+V.credit>=" & Val(txtFiltAmo1.Text) & " and v.debit+v.credit<=" & Val(txtFiltAmo2.Text) & " "
                 ElseIf txtFiltAmountType.Text = "Debit" Then
@@ -391,6 +392,7 @@ Partial Class singleledgerform
                 ' Zero amounts are shown as a dash instead of a formatted zero.
                 .Cells("colDebit").Value = IIf(dr("debit") = 0, "-", Format(dr("debit"), currencyFormat))
                 .Cells("colCredit").Value = IIf(dr("credit") = 0, "-", Format(dr("credit"), currencyFormat))
+                .Cells("colbaltype").Value = Format(myBalance, currencyFormat) & " " & Trim(myBalType)
             End With
             i = i + 1
         Next
@@ -412,7 +414,9 @@ Partial Class singleledgerform
         End If
 
 
-        myConn.Close()
+        Finally
+            myConn.Close()
+        End Try
 
         '############## Total
         DGV_TOTAL.Rows.Clear()
@@ -464,9 +468,9 @@ Partial Class singleledgerform
                 ElseIf Mid(myPartyOrdno, 1, 2) = "D3" And myBalType = "Dr" Then
                     stm = Format(Val(myBalance + myPdc.Rows(0)("amount")), "0." & New String("0", Setting.Deci)) & " Dr"
                 ElseIf Mid(myPartyOrdno, 1, 2) = "C6" Then
-                    stm = Format(Val(myBalance - myPdc.Rows(0)("amount")), "0." & New String("0", Setting.Deci)) & " " & IIf(Val(myBalance - myPdc.Rows(0)("amount")) > 0, "Dr", "Cr")
+                    stm = Format(Abs(Val(myBalance - myPdc.Rows(0)("amount"))), "0." & New String("0", Setting.Deci)) & " " & IIf(Val(myBalance - myPdc.Rows(0)("amount")) > 0, "Dr", "Cr")
                 Else
-                    stm = Format(Val(myBalance - myPdc.Rows(0)("amount")), "0." & New String("0", Setting.Deci)) & " " & IIf(Val(myBalance - myPdc.Rows(0)("amount")) > 0, "Cr", "Dr")
+                    stm = Format(Abs(Val(myBalance - myPdc.Rows(0)("amount"))), "0." & New String("0", Setting.Deci)) & " " & IIf(Val(myBalance - myPdc.Rows(0)("amount")) > 0, "Cr", "Dr")
                 End If
                 DGV_TOTAL.Rows.Add()
                 With DGV_TOTAL.Rows(DGV_TOTAL.Rows.Count - 1)
