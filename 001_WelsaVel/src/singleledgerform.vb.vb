@@ -201,8 +201,8 @@ Partial Class singleledgerform
         ' an opening of 100 Dr, then a day with debit 30 and credit 200, gives 100 + 30 - 200 =
         ' -70, which becomes 70 Cr. On the next day the Cr branch starts from 70.
         For Each mRow As DataRow In ds.Tables("vouchers").Rows
-            ' Days where both sums are zero are skipped, but i is still incremented below, so only
-            ' the first data row counts as i = 1.
+            ' Days where both sums are zero are skipped and do not advance i, so the first day
+            ' with movement counts as i = 1.
             If mRow.Item("debit") > 0 Or mRow.Item("credit") > 0 Then
                 ' Only the first row starts from Old_Opening. If the opening type is neither "Dr"
                 ' nor "Cr", that row falls to the last branch, starts from the zeroed BAL and is
@@ -261,8 +261,8 @@ Partial Class singleledgerform
                         .Cells("canExpanded").Value = "YES"
                     End With
                 End If
+                i += 1
             End If
-            i += 1
         Next
 
         ' The summary is cleared on each load, so repeated calls do not add rows.
