@@ -115,6 +115,7 @@ Friend Class softsetupmenuform
         ' panels.
         AlignMe()
         cnn.ConnectionString = connectionString
+        Try
         cnn.Open()
         cmd.Connection = cnn
         cmd.CommandText = "select * from slipno"
@@ -127,6 +128,9 @@ Friend Class softsetupmenuform
         da = New OleDbDataAdapter(cmd)
         dtSetups = New DataTable()
         da.Fill(dtSetups)
+        Finally
+            cnn.Dispose()
+        End Try
     End Sub
     ''' <summary>
     ''' Shows the full menu at 543 pixels high with the save prompt hidden. ShadowForm is not moved
