@@ -89,7 +89,7 @@ Public Class stpControlRoomForm
     End Sub
 
     Sub Load_Setups()
-        design_DGV()
+        If DGV.Columns.Count = 0 Then design_DGV()
 
 
         Dim str As String = String.Empty
