@@ -174,6 +174,8 @@ Partial Module transactionmodule
                 ' becomes 10-05-2023.
                 If DateAdd(DateInterval.Year, -1, bdate) >= financialyearfrom And DateAdd(DateInterval.Year, -1, bdate) <= financialyearto And DateAdd(DateInterval.Year, -1, bdate) >= dateFrom Then
                     bdate = CDate(DateAdd(DateInterval.Year, -1, bdate))
+                Else
+                    bdate = CDate(financialyearto)
                 End If
             ElseIf Month(bdate) < Month(financialyearfrom) And Year(bdate) = Year(financialyearfrom) Then
                 bdate = CDate(financialyearto)
@@ -234,16 +236,16 @@ Partial Module transactionmodule
                 Using con As New OleDbConnection(connectionString)
                     con.Open()
                     Using transaction As OleDbTransaction = con.BeginTransaction(IsolationLevel.ReadCommitted)
+                        Dim updateQuery As String = "UPDATE slipno SET voucher = voucher + 1 WHERE srno=1"
+                        Using updateCmd As New OleDbCommand(updateQuery, con, transaction)
+                            updateCmd.ExecuteNonQuery()
+                        End Using
                         Dim selectQuery As String = "SELECT voucher FROM slipno WHERE srno=1"
                         Using selectCmd As New OleDbCommand(selectQuery, con, transaction)
                             Dim currentVoucher = selectCmd.ExecuteScalar()
                             If currentVoucher IsNot Nothing AndAlso Not DBNull.Value.Equals(currentVoucher) Then
-                                vch = Convert.ToDouble(currentVoucher)
+                                vch = Convert.ToDouble(currentVoucher) - 1
                             End If
-                        End Using
-                        Dim updateQuery As String = "UPDATE slipno SET voucher = voucher + 1 WHERE srno=1"
-                        Using updateCmd As New OleDbCommand(updateQuery, con, transaction)
-                            updateCmd.ExecuteNonQuery()
                         End Using
                         transaction.Commit()
                     End Using
@@ -326,30 +328,30 @@ Partial Module transactionmodule
                     con.Open()
 
                     Using transaction As OleDbTransaction = con.BeginTransaction(IsolationLevel.ReadCommitted)
+                        Using updateCmd As New OleDbCommand("UPDATE slipno SET svoucher = svoucher + 1 WHERE srno=1", con, transaction)
+                            updateCmd.ExecuteNonQuery()
+                        End Using
                         Dim selectQuery As String = "SELECT svoucher FROM slipno WHERE srno=1"
                         Using selectCmd As New OleDbCommand(selectQuery, con, transaction)
                             Dim currentVoucher = selectCmd.ExecuteScalar()
                             If currentVoucher IsNot Nothing AndAlso Not DBNull.Value.Equals(currentVoucher) Then
-                                vch = Convert.ToDouble(currentVoucher)
+                                vch = Convert.ToDouble(currentVoucher) - 1
                             End If
                         End Using
 
                         If vch > 0 Then
-                            Dim updateQuery As String = "UPDATE slipno SET svoucher = svoucher + 1 WHERE srno=1"
-                            Using updateCmd As New OleDbCommand(updateQuery, con, transaction)
-                                updateCmd.ExecuteNonQuery()
-                            End Using
                             transaction.Commit()
                             Return vch
                         Else
                             ' Sets the counter 100 above the highest svoucher in pend and
-                            ' commits. The next pass reads it without using an attempt, so a
+                            ' commits. The next pass reads it and the reseed uses an attempt, so a
                             ' top of 450 yields 550 and stores 551.
                             Dim updateQuery As String = "UPDATE slipno SET svoucher = 100 + (SELECT TOP 1 svoucher FROM pend ORDER BY svoucher DESC) WHERE srno=1"
                             Using updateCmd As New OleDbCommand(updateQuery, con, transaction)
                                 updateCmd.ExecuteNonQuery()
                             End Using
                             transaction.Commit()
+                            attempt += 1
                         End If
                     End Using
                 End Using
