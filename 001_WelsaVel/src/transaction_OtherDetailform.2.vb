@@ -146,7 +146,7 @@ Partial Class transaction_OtherDetailform
                 newTranForm(TFindex).MyTranOtherDetails.MyPM = txtPM.Text
                 newTranForm(TFindex).MyTranOtherDetails.MyOrderBy = txtOrderBookBy.Text
                 newTranForm(TFindex).MyTranOtherDetails.MyOrderNo = txtOrderNo.Text
-                newTranForm(TFindex).MyTranOtherDetails.MyOrderDate = Convert.ToDateTime(txtOrderDate.Text)
+                If txtOrderDate.TextLength > 0 Then newTranForm(TFindex).MyTranOtherDetails.MyOrderDate = Convert.ToDateTime(txtOrderDate.Text) Else newTranForm(TFindex).MyTranOtherDetails.MyOrderDate = myDate
                 newTranForm(TFindex).MyTranOtherDetails.MyRemark1 = txtRemark1.Text
                 newTranForm(TFindex).MyTranOtherDetails.MyRemark2 = txtRemark2.Text
                 newTranForm(TFindex).MyTranOtherDetails.MyRemark3 = txtRemark3.Text
@@ -182,6 +182,7 @@ Partial Class transaction_OtherDetailform
         Catch ex As Exception
             ' Any failure ends the method at this point and shows the full exception text.
             ' Database steps that already ran are not undone, and the caller is not updated.
+            If gCon IsNot Nothing Then gCon.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
