@@ -32,8 +32,11 @@ Partial Friend Class transactionform
         CancelOldTransaction(MyVoucherNo, MyTransNo)
 
         Dim arType = New ArgumentType With {._Voucher = MyVoucherNo, ._Vcn = MyTransNo, ._MdisType = mdistype(TFindex), ._LedgerCodes = LedgerCodesOf_DeletedVouchers}
-        ' RunWorkerAsync throws InvalidOperationException if the worker is still busy. This call
-        ' sits outside the Try, so that exception is not routed to the error dialog.
+        ' RunWorkerAsync throws InvalidOperationException if the worker is still busy, so any
+        ' earlier run is allowed to finish first.
+        Do While MainMdi.backGroundAccounts.IsBusy
+            System.Windows.Forms.Application.DoEvents()
+        Loop
         MainMdi.backGroundAccounts.RunWorkerAsync(arType)
 
         Dim transType2 As String = String.Empty
