@@ -330,8 +330,8 @@ Partial Friend Class transactionform
         End If
 
         ' This runs after the branches above, so TFindex may already have been decremented. The
-        ' check then reads that slot's type, not this form's.
-        If mdistype(TFindex) = "S" AndAlso Not MeAsChallan AndAlso CustomerDisplay AndAlso CustomerDisplayScreen > 0 Then
+        ' check therefore reads this form's type from myTranTypeTemp and skips a closed form.
+        If myTranTypeTemp = "S" AndAlso Not IsDisposed AndAlso Not MeAsChallan AndAlso CustomerDisplay AndAlso CustomerDisplayScreen > 0 Then
             ' Sends an empty list, serialised as "[]", so the customer display shows no items for
             ' the next bill.
             CustomerDisplayItemList = New List(Of CustomerDisplayItemClass)()
