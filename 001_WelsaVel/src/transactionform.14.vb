@@ -243,8 +243,8 @@ Partial Class transactionform
                                 ' myItemSpecialQty at the entered rate. The second line gets the
                                 ' rest at myItemSpecialQtyWiseRate. For example, a special
                                 ' quantity of 10 and an entry of 25 give 10 at the entered rate
-                                ' and 15 at the special rate. Free quantity is repeated on both
-                                ' lines. RowIndex advances in between, so the two lines get
+                                ' and 15 at the special rate. Free quantity goes on the first line
+                                ' only. RowIndex advances in between, so the two lines get
                                 ' consecutive row numbers. The rate box is left showing the
                                 ' special rate.
                                 sType_1 = Trim(disType1(TFindex))
@@ -281,7 +281,7 @@ Partial Class transactionform
                                 sType_1 = Trim(txtItemBatch.Text)
                                 sMfgMonth = MfgDate
                                 sQty = ExtraQty - myItemSpecialQty
-                                sFree = txtItemQtyFree.Text
+                                sFree = 0
                                 sRate = txtItemRate.Text
                                 sDis1 = txtItemDis1.Text
                                 sDis2 = txtItemDis2.Text
@@ -377,7 +377,7 @@ Partial Class transactionform
                             sBatch = Trim(txtItemBatch.Text)
                             sMfgMonth = MfgDate
                             sQty = ExtraQty - myItemSpecialQty
-                            sFree = txtItemQtyFree.Text
+                            sFree = 0
                             sRate = txtItemRate.Text
                             sDis1 = txtItemDis1.Text
                             sDis2 = txtItemDis2.Text
