@@ -280,8 +280,8 @@ Partial Class transactionform
                         gstper = Math.Round((bamount - staamo) * ACGSTT / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                         SgstT = Math.Round((bamount - staamo) * ASGSTT / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                     ElseIf gsttyp = "TIS" Or gsttyp = "PIS" Then
-                        gstper = Math.Round((bamount - staamo) * ACGSTT / (100 + ACGSTT), Setting.Deci, MidpointRounding.AwayFromZero)
-                        SgstT = Math.Round((bamount - staamo) * ASGSTT / (100 + ASGSTT), Setting.Deci, MidpointRounding.AwayFromZero)
+                        gstper = Math.Round((bamount - staamo) * ACGSTT / (100 + ACGSTT + ASGSTT), Setting.Deci, MidpointRounding.AwayFromZero)
+                        SgstT = Math.Round((bamount - staamo) * ASGSTT / (100 + ACGSTT + ASGSTT), Setting.Deci, MidpointRounding.AwayFromZero)
                     End If
                 ElseIf txtType.Text = "CENTRAL" Then
                     If gsttyp = "TES" Or gsttyp = "PES" Then
@@ -383,7 +383,7 @@ Partial Class transactionform
                         Dim c As String = RW("qtyOnUnit") & Space(200)
                         Mid(c, 1, 1) = IIf(lblHeightHed.Text = "Hgt/In:", "I", "F")
                         Mid(c, 2, 1) = IIf(lblLengthHed.Text = "Ln/In:", "I", "F")
-                        RW("qtyOnUnit") = c
+                        RW("qtyOnUnit") = Mid(c, 1, 250)
 
                         RW("decimal") = myItemDecimal
                         RW("sed") = Val(boxno)
