@@ -230,7 +230,7 @@ Partial Friend Class transactionform
                 myGrossAmountLevel2 = Math.Round(myRate * myQty, Setting.Deci)
                 ' An "A" in misc5 on an exclusive row reuses the stored rate_qty. That column is
                 ' rewritten from Level2 further down, so the value carries forward between runs.
-                If (Mid(dr("misc5"), 1, 1) = "A") And (mySaleTaxType = "ES") Then
+                If (Mid(dr("misc5") & String.Empty, 1, 1) = "A") And (mySaleTaxType = "ES") Then
                     myGrossAmount = Math.Round(dr("rate_qty"), Setting.Deci)
                     myGrossAmountLevel2 = Math.Round(dr("rate_qty"), Setting.Deci)
                 End If
@@ -598,7 +598,7 @@ Partial Friend Class transactionform
                             ' 9 + 9 gives 90 + 90, so amount is 1180 while ammmount stays 1000.
                             mySgstAmount = Math.Round(((myGrossAmount + IncludeTax - myBillDiscTotalAmount) * mySgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                             myCgstAmount = Math.Round(((myGrossAmount + IncludeTax - myBillDiscTotalAmount) * myCgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
-                            If Mid(dr("misc5"), 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
+                            If Mid(dr("misc5") & String.Empty, 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
                                 mySgstAmount += Math.Round((myRateqty * myFreeQty * mySgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                                 myCgstAmount += Math.Round((myRateqty * myFreeQty * myCgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                             End If
@@ -616,7 +616,7 @@ Partial Friend Class transactionform
                         ElseIf txtType.Text = "CENTRAL" Then
 
                             myIgstAmount = Math.Round(((myGrossAmount + IncludeTax - myBillDiscTotalAmount) * myIgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
-                            If Mid(dr("misc5"), 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
+                            If Mid(dr("misc5") & String.Empty, 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
                                 myIgstAmount += Math.Round((myRateqty * myFreeQty * myIgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                             End If
                             dr("sstaamo") = 0
@@ -655,7 +655,7 @@ Partial Friend Class transactionform
                                 ' plain percentage is used instead of p / (100 + p).
                                 mySgstAmount = Math.Round(((myGrossAmount - myBillDiscTotalAmount) * mySgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                                 myCgstAmount = Math.Round(((myGrossAmount - myBillDiscTotalAmount) * myCgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
-                                If Mid(dr("misc5"), 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
+                                If Mid(dr("misc5") & String.Empty, 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
                                     ' In the inclusive branches the free-quantity flag replaces
                                     ' the computed tax with one on the full gross, with no
                                     ' discount deducted. In the exclusive branches it adds to the
@@ -670,7 +670,7 @@ Partial Friend Class transactionform
                                 tmpback = Math.Round(((myGrossAmountLevel2 - myBillDiscTotalAmount) * (mySgstPer + myCgstPer)) / (100 + (mySgstPer + myCgstPer)), Setting.Deci, MidpointRounding.AwayFromZero)
                                 mySgstAmount = Math.Round(((myGrossAmountLevel2 - myBillDiscTotalAmount - tmpback) * mySgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                                 myCgstAmount = Math.Round(((myGrossAmountLevel2 - myBillDiscTotalAmount - tmpback) * myCgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
-                                If Mid(dr("misc5"), 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
+                                If Mid(dr("misc5") & String.Empty, 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
                                     mySgstAmount = Math.Round((myGrossAmountLevel2 * mySgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                                     myCgstAmount = Math.Round((myGrossAmountLevel2 * myCgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                                 End If
@@ -690,14 +690,14 @@ Partial Friend Class transactionform
                         ElseIf txtType.Text = "CENTRAL" Then
                             If Setting.DiscAfter = "B" Then
                                 myIgstAmount = Math.Round(((myGrossAmount - myBillDiscTotalAmount) * myIgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
-                                If Mid(dr("misc5"), 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
+                                If Mid(dr("misc5") & String.Empty, 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
                                     myIgstAmount = Math.Round(((myGrossAmount) * myIgstPer) / 100, Setting.Deci, MidpointRounding.AwayFromZero)
                                 End If
                             Else
                                 ' Inclusive IGST is carved out as p / (100 + p). For example, 1120
                                 ' at 12% gives 120.
                                 myIgstAmount = Math.Round(((myGrossAmountLevel2 - myBillDiscTotalAmount) * myIgstPer) / (100 + myIgstPer), Setting.Deci, MidpointRounding.AwayFromZero)
-                                If Mid(dr("misc5"), 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
+                                If Mid(dr("misc5") & String.Empty, 3, 1) = "Y" And Setting.TaxOnFreeQty = "Y" Then
                                     myIgstAmount = Math.Round((myGrossAmountLevel2 * myIgstPer) / (100 + myIgstPer), Setting.Deci, MidpointRounding.AwayFromZero)
                                 End If
                             End If
@@ -822,6 +822,9 @@ Partial Friend Class transactionform
             MyTranTotals.TotalCgstAmount = 0
             MyTranTotals.TotalIgstAmount = 0
             For Each dr As DataRow In dtDis.Select("mfritem<>'DELETE' and mfritem<>'CANCEL'")
+                If Setting.ExtraChargeTax = "B" Then
+                    IncludeTax = Val(dr("ssex") & String.Empty)
+                End If
                 myVatType = Mid(dr("tax"), 1, 1)
                 If txtCalculation.Text = "P" Then
                     mySaleTaxType = Mid(dr("tax"), 2, 2)
@@ -833,10 +836,9 @@ Partial Friend Class transactionform
                     mySaleTaxType = Mid(dr("tax"), 2, 2)
                 End If
                 If (mdistype(TFindex) = "S" And dr("flag") = "5") Or (mdistype(TFindex) = "L" And dr("flag") = "5") Or (mdistype(TFindex) = "P" And dr("flag") = "9") Or (mdistype(TFindex) = "D" And dr("flag") = "9") Then
-                    ' IncludeTax is not per row in this loop; it holds whatever the first loop
-                    ' last set.
+                    ' IncludeTax is taken from this row's ssex at the top of this loop.
                     If myVatType & mySaleTaxType = "TES" Or myVatType & mySaleTaxType = "TEM" Then
-                        MyTranTotals.TotalTAXABLE -= (dr("rate_qty_dis") - IncludeTax)
+                        MyTranTotals.TotalTAXABLE -= (dr("rate_qty_dis") + IncludeTax)
                     End If
                     If (myVatType & mySaleTaxType = "TIS") Then
                         If meAsGst = "yes" And (txtType.Text = "LOCAL" Or txtType.Text = "CENTRAL") Then
@@ -852,9 +854,9 @@ Partial Friend Class transactionform
                     If (myVatType & mySaleTaxType = "TIM") Then
                         MyTranTotals.TotalTAXABLE -= dr("rate_qty_dis")
                     End If
-                    ' PEM is matched on the stored tax column rather than the derived type. It
-                    ' therefore counts even when txtCalculation forces "I" or "E".
-                    If myVatType & mySaleTaxType = "PES" Or dr("tax") = "PEM" Then
+                    ' PEM is matched on the derived type, so a row forced to "I" or "E" is
+                    ' counted once, under PIS or PES.
+                    If myVatType & mySaleTaxType = "PES" Or myVatType & mySaleTaxType = "PEM" Then
                         MyTranTotals.TotalTAXPAID -= dr("rate_qty_dis")
                     End If
                     If myVatType & mySaleTaxType = "PIS" Then
@@ -867,7 +869,7 @@ Partial Friend Class transactionform
                         MyTranTotals.TotalEXEMPTED -= dr("rate_qty_dis")
                     End If
                     If Setting.ExtraChargeTax = "A" Then
-                        MyTranTotals.TotalExtraSSex -= ExtraChargeTaxAmount
+                        MyTranTotals.TotalExtraSSex -= dr("ssex")
                     End If
                     MyTranTotals.TotalSgstAmount -= dr("sgstt")
                     MyTranTotals.TotalCgstAmount -= dr("cgstt")
@@ -891,7 +893,7 @@ Partial Friend Class transactionform
                     If (myVatType & mySaleTaxType = "TIM") Then
                         MyTranTotals.TotalTAXABLE += dr("rate_qty_dis")
                     End If
-                    If myVatType & mySaleTaxType = "PES" Or dr("tax") = "PEM" Then
+                    If myVatType & mySaleTaxType = "PES" Or myVatType & mySaleTaxType = "PEM" Then
                         MyTranTotals.TotalTAXPAID += dr("rate_qty_dis")
                     End If
                     If (myVatType & mySaleTaxType = "PIS") Then
