@@ -108,7 +108,7 @@ Partial Friend Class transactionform
                             ' to the bar VAT totals instead of the GST totals, but they still
                             ' count in TaxAmount and Totalvat.
                             TaxAmount = Val(DR!sgstt & String.Empty) + Val(DR!cgstt & String.Empty)
-                            If Mid(DR!misc5, 4, 1) = "V" Then
+                            If Mid(DR!misc5 & String.Empty, 4, 1) = "V" Then
                                 BarVatCessTotal = BarVatCessTotal - Val(DR!sgstt & String.Empty)
                                 BarVatTotal = BarVatTotal - Val(DR!cgstt & String.Empty)
                             Else
@@ -207,7 +207,7 @@ Partial Friend Class transactionform
                         End If
                         ' Both branches add qty plus free to totalQty. The condition only decides
                         ' how totalQty1 and totalQty2 are split.
-                        If setting.MultiUnitBill = "Y" And setting.MultiQuantityOnConversionBase = "Y" Then
+                        If setting.MultiUnitBill = "Y" And setting.MultiQuantityOnConversionBase = "Y" And Val(DR!pack) > 0 Then
                             totalQty1 = totalQty1 - Int(DR!qty / DR!pack)
                             totalQty2 = totalQty2 - (DR!qty - (Int(DR!qty / DR!pack) * DR!PACK))
                             totalQty = totalQty - (DR!qty + DR!free)
@@ -222,7 +222,7 @@ Partial Friend Class transactionform
                     If meAsGst = "yes" And (txtType.Text = "LOCAL" Or txtType.Text = "CENTRAL") Then
                         If txtType.Text = "LOCAL" Then
                             TaxAmount = Val(DR!sgstt & String.Empty) + Val(DR!cgstt & String.Empty)
-                            If Mid(DR!misc5, 4, 1) = "V" Then
+                            If Mid(DR!misc5 & String.Empty, 4, 1) = "V" Then
                                 BarVatCessTotal = BarVatCessTotal + Val(DR!sgstt & String.Empty)
                                 BarVatTotal = BarVatTotal + Val(DR!cgstt & String.Empty)
                             Else
@@ -296,7 +296,7 @@ Partial Friend Class transactionform
                             totalQty1 = totalQty1 + Val(DR!rem5)
                             totalQty2 = totalQty2 + DR!qty
                         End If
-                        If setting.MultiUnitBill = "Y" And setting.MultiQuantityOnConversionBase = "Y" Then
+                        If setting.MultiUnitBill = "Y" And setting.MultiQuantityOnConversionBase = "Y" And Val(DR!pack) > 0 Then
                             totalQty1 = totalQty1 + Int(DR!qty / DR!pack)
                             totalQty2 = totalQty2 + (DR!qty - (Int(DR!qty / DR!pack) * DR!PACK))
                             totalQty = totalQty + (DR!qty + DR!free)
