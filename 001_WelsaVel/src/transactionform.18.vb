@@ -44,7 +44,7 @@ Partial Friend Class transactionform
                 If Setting.OtherAddLess1Negative = "Y" Then
                     MyTranTotals.OtherTotal += Val(txtOther1Amount.Text) * -1
                 Else
-                    MyTranTotals.OtherTotal += txtOther1Amount.Text
+                    MyTranTotals.OtherTotal += Val(txtOther1Amount.Text)
                 End If
             End If
 
@@ -98,7 +98,7 @@ Partial Friend Class transactionform
                     txtRoundOff.Text = Format(Fix(Val(Replace(lblNetAmount.Text, ",", ""))) - Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero), "0." & New String("0", Setting.Deci))
                 ElseIf Setting.RoundOffSalesIssue = "U" Then
                     ' "U" goes to the next whole number, so 1234.56 gives 0.44.
-                    txtRoundOff.Text = Format(Fix(Val(Replace(lblNetAmount.Text, ",", ""))) + 1 - Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero), "0." & New String("0", Setting.Deci))
+                    txtRoundOff.Text = Format(Math.Ceiling(Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero)) - Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero), "0." & New String("0", Setting.Deci))
                 ElseIf Setting.RoundOffSalesIssue = "M" Then
                     ' "M" keeps the round-off typed by the user and only reformats it.
                     If Val(txtRoundOff.Text) <> 0 Then
@@ -118,7 +118,7 @@ Partial Friend Class transactionform
                 ElseIf Setting.RoundOffPurchRec = "L" Then
                     txtRoundOff.Text = Format(Fix(Val(Replace(lblNetAmount.Text, ",", ""))) - Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero), "0." & New String("0", Setting.Deci))
                 ElseIf Setting.RoundOffPurchRec = "U" Then
-                    txtRoundOff.Text = Format(Fix(Val(Replace(lblNetAmount.Text, ",", ""))) + 1 - Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero), "0." & New String("0", Setting.Deci))
+                    txtRoundOff.Text = Format(Math.Ceiling(Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero)) - Math.Round(Val(Replace(lblNetAmount.Text, ",", "")), Setting.Deci, MidpointRounding.AwayFromZero), "0." & New String("0", Setting.Deci))
                 ElseIf Setting.RoundOffPurchRec = "M" Then
                     If Val(txtRoundOff.Text) <> 0 Then
                         txtRoundOff.Text = Format(Val(txtRoundOff.Text), "0." & New String("0", Setting.Deci))
