@@ -49,6 +49,7 @@ Partial Friend Class transactionform
                     ' NoCess.
                     If Convert.ToDateTime(txtBillDate.Text) >= Convert.ToDateTime("01-04-2020") Then
                         Dim MRPUnit, cal As Double
+                        NoCess = 0
                         ' Example: mrp 100 gives 96.7741. Beer overrides this with 96.775 to three
                         ' places.
                         MRPUnit = Math.Round((ro("mrp") * 96.7741 / 100), 4)
