@@ -182,8 +182,11 @@ Partial Class transactionform
                 Dim itemWiseRptDa As OleDbDataAdapter = New OleDbDataAdapter(itemWiseRptAdp)
 
                 testRptDt = New DataTable
-                itemWiseRptDa.Fill(testRptDt)
-                dtypeTestReportItemWise.Close()
+                Try
+                    itemWiseRptDa.Fill(testRptDt)
+                Finally
+                    dtypeTestReportItemWise.Close()
+                End Try
             End If
             ' In VB, And binds tighter than Or. So the purchase/"D" type check only applies when
             ' AskExtraItemDetail is "R". The "Y" settings and "I" build the table for any type.
