@@ -99,7 +99,7 @@ Partial Friend Class transactionform
         End If
     End Function
     Private Function getStore_PurchaseBases(ByVal icod As Double, ByVal batch As String) As String
-        Dim mycon As New OleDbConnection
+        Using mycon As New OleDbConnection
         mycon.ConnectionString = CompanyModule.connectionString
         mycon.Open()
         getStore_PurchaseBases = String.Empty
@@ -120,6 +120,7 @@ Partial Friend Class transactionform
             getStore_PurchaseBases = dtn.Rows(0)!godwon
         End If
         mycon.Close()
+        End Using
     End Function
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         GetTotalBillValue()
