@@ -95,11 +95,11 @@ Partial Class transactionform
                 If setting.MarginColumnInReceive = "Y" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "D") Then
                     If setting.MarginColumnFormula = "A" Then
                         ' Margin as a share of MRP: mrp 100 and rate 80 give "20.00".
-                        DGV.Item("mrgin", RowIndex).Value = Format(((dtrow("mrp") - dtrow("rate")) / dtrow("mrp")) * 100, "0.00")
+                        DGV.Item("mrgin", RowIndex).Value = If(Val(dtrow("mrp") & String.Empty) = 0, "-", Format(((dtrow("mrp") - dtrow("rate")) / dtrow("mrp")) * 100, "0.00"))
                     ElseIf setting.MarginColumnFormula = "B" Then
                         ' Formula B measures against the last purchase rate instead of the entry
                         ' rate.
-                        DGV.Item("mrgin", RowIndex).Value = Format(((dtrow("mrp") - dtrow("lprate")) / dtrow("mrp")) * 100, "0.00")
+                        DGV.Item("mrgin", RowIndex).Value = If(Val(dtrow("mrp") & String.Empty) = 0, "-", Format(((dtrow("mrp") - dtrow("lprate")) / dtrow("mrp")) * 100, "0.00"))
                     End If
                 ElseIf setting.MarginColumnInSales = "Y" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "L") Then
                     If setting.MarginColumnFormula = "A" Then
@@ -111,7 +111,7 @@ Partial Class transactionform
                         ' packs, compared against the last purchase rate. For example, 1200 over
                         ' (24 / 12) is 600, and with lprate 500 that gives (600 − 500) / 500 × 100
                         ' = "20.00".
-                        DGV.Item("mrgin", RowIndex).Value = Format((((Val(dtrow("rate_qty_dis")) / (dtrow("qty") / packUnit)) - dtrow("lprate")) / dtrow("lprate")) * 100, "0.00")
+                        DGV.Item("mrgin", RowIndex).Value = If(Val(dtrow("lprate") & String.Empty) = 0, "-", Format((((Val(dtrow("rate_qty_dis")) / (dtrow("qty") / packUnit)) - dtrow("lprate")) / dtrow("lprate")) * 100, "0.00"))
                     End If
                 End If
 
