@@ -310,7 +310,8 @@ Partial Friend Class transactionform
         ' shown per unit by dividing by qty: ssex 30 and qty 12 give 2.50 PerUnit. Any other nera
         ' shows ssex as a LumSum.
         If Mid(Trim(DGV.Item("nera", RowIndex).Value & String.Empty), 1, 1) = "P" Then
-            txtExtraCharge.Text = Format(Val(DGV.Item("ssex", RowIndex).Value & String.Empty) / Val(DGV.Item("qty", RowIndex).Value & String.Empty), "0.00")
+            Dim myExtraQty As Double = Val(DGV.Item("qty", RowIndex).Value & String.Empty)
+            txtExtraCharge.Text = Format(Val(DGV.Item("ssex", RowIndex).Value & String.Empty) / If(myExtraQty = 0, 1, myExtraQty), "0.00")
             txtExtraOnUnit.Text = "PerUnit"
         Else
             txtExtraCharge.Text = Format(Val(DGV.Item("ssex", RowIndex).Value & String.Empty), "0.00")
