@@ -35,8 +35,11 @@ RetryS:
                 Dim Item_ADO As New OleDbDataAdapter(Item_Command)
                 Dim ItemDS As New DataSet
                 Item_Connection.Open()
-                Item_ADO.Fill(ItemDS, "dis")
-                Item_Connection.Close()
+                Try
+                    Item_ADO.Fill(ItemDS, "dis")
+                Finally
+                    Item_Connection.Close()
+                End Try
                 ' The fallback is tried only when the current company returned no rows, and only
                 ' once.
                 If ItemDS.Tables("dis").Rows.Count = 0 And isNotComp = False Then
@@ -172,8 +175,11 @@ RetryP:
                     Dim Item_ADO As New OleDbDataAdapter(Item_Command)
                     Dim PartyDS As New DataSet
                     Item_Connection.Open()
-                    Item_ADO.Fill(PartyDS, "dis")
-                    Item_Connection.Close()
+                    Try
+                        Item_ADO.Fill(PartyDS, "dis")
+                    Finally
+                        Item_Connection.Close()
+                    End Try
                     If PartyDS.Tables("dis").Rows.Count = 0 And isNotComp = False Then
                         Dim newCm As String = Get_PreviousAlfaNumericValue(compId)
                         If Mid(newCm, 2, 2) <> "00" Then
@@ -233,7 +239,7 @@ RetryP:
                     If Setting.FreeQty = "A" Then
                         ' "sign" is an unbound column with no data. It leaves a 5-pixel gap
                         ' between the quantity and the free quantity.
-                        OldDeal_DGV.Columns.Add("sign", "sign")
+                        If Not OldDeal_DGV.Columns.Contains("sign") Then OldDeal_DGV.Columns.Add("sign", "sign")
                         OldDeal_DGV.Columns("sign").Width = 5
                         OldDeal_DGV.Columns("sign").DisplayIndex = x : x = x + 1
                         OldDeal_DGV.Columns("free").Width = 40
