@@ -33,8 +33,11 @@ Partial Friend Class transactionform
                 ' The connection is opened and closed once per bill line, so each line costs one
                 ' query.
                 my_Connection.Open()
-                saleda1.Fill(ds, "items")
-                my_Connection.Close()
+                Try
+                    saleda1.Fill(ds, "items")
+                Finally
+                    my_Connection.Close()
+                End Try
                 If ds.Tables("items").Rows.Count > 0 Then
                     dr1 = ds.Tables("items").Rows(0)
                 End If
@@ -113,13 +116,16 @@ Partial Friend Class transactionform
     Public Sub PathFinderEntry()
         ' Every exception is swallowed here, and the caller gets no sign that the reporting row
         ' was not written.
+        Dim dcon As New OleDbConnection
+        Dim dtrn As OleDbTransaction = Nothing
         Try
-            Dim dcon As New OleDbConnection
             dcon.ConnectionString = CompanyModule.pathFinderConnectionString
             dcon.Open()
+            dtrn = dcon.BeginTransaction()
             Dim dcmd As OleDbCommand
             dcmd = New OleDbCommand
             dcmd.Connection = dcon
+            dcmd.Transaction = dtrn
             ' Rows for this receipt number are deleted first, so saving the same bill again
             ' replaces its reporting row instead of adding a second one.
             dcmd.CommandText = "delete from " & CompanyModule.pathFinderTable & " where rcpt_num=? "
@@ -127,6 +133,7 @@ Partial Friend Class transactionform
             Dim upd As Integer = dcmd.ExecuteNonQuery
             dcmd = New OleDbCommand
             dcmd.Connection = dcon
+            dcmd.Transaction = dtrn
             dcmd.CommandText = "insert into " & CompanyModule.pathFinderTable & " (location_code,terminal_id,shift_no,rcpt_num,rcpt_dt,business_dt,rcpt_tm,inv_amt,tax_amt,ret_amt,cust_name,cust_gen,cust_cont,cust_email,payment_name,currency_code,exchange_rate,tender_amount,payment_status) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?) "
             ' OLE DB binds ? placeholders by position and ignores the names, so these 19
             ' AddWithValue calls must stay in the same order as the column list.
@@ -135,7 +142,7 @@ Partial Friend Class transactionform
             dcmd.Parameters.AddWithValue("@c", "01")
             dcmd.Parameters.AddWithValue("@d", txtBillNo.Text)
             ' Convert.ToDateTime throws on an unparseable bill date. The delete has already run by
-            ' then, so the receipt is left with no row at all.
+            ' then, but it is not committed, so the old row stays.
             dcmd.Parameters.AddWithValue("@e", Format(Convert.ToDateTime(txtBillDate.Text), "yyyy-MM-dd"))
             dcmd.Parameters.AddWithValue("@f", Format(Convert.ToDateTime(txtBillDate.Text), "yyyy-MM-dd"))
             ' The receipt time is the clock time at saving, while both date columns take the bill
@@ -156,9 +163,13 @@ Partial Friend Class transactionform
             dcmd.Parameters.AddWithValue("@r", Val(Replace(lblNetAmount.Text, ",", "")))
             dcmd.Parameters.AddWithValue("@s", "SALE")
             Dim upd1 As Integer = dcmd.ExecuteNonQuery()
+            dtrn.Commit()
             dcon.Close()
         Catch ex As Exception
 
+        Finally
+            If dtrn IsNot Nothing Then dtrn.Dispose()
+            dcon.Close()
         End Try
     End Sub
 
