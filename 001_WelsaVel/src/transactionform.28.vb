@@ -62,8 +62,11 @@ RetryToReadBarcode:
         If setupmodule.Setting.Barcode <> "B" Then cm.Parameters.AddWithValue("?", Trim(txtItemCode.Text))
         Da = New OleDbDataAdapter(cm)
         ds = New DataSet
-        Da.Fill(ds, "items_table")
-        cn.Close()
+        Try
+            Da.Fill(ds, "items_table")
+        Finally
+            cn.Close()
+        End Try
         ' No match but a stored barcode exists: retry once with it. Clearing it first means the
         ' second pass cannot loop again.
         If ds.Tables("items_table").Rows.Count = 0 AndAlso myBarcodeTemprory.Trim.Length > 0 Then
