@@ -255,11 +255,12 @@ Partial Friend Class transactionform
             Try
                 cdadpt.Fill(cds, "rate")
             Catch ex As Exception
-
+                Throw
             End Try
 
 
         Catch ex As Exception
+            Throw
         End Try
 
         ' Date-wise rates are loaded only under this condition, and the same condition guards the
@@ -682,7 +683,7 @@ Partial Friend Class transactionform
             myItemRateE = Val(cds.Tables("rate").Rows(0).Item("rateE").ToString)
             myItemRateF = Val(cds.Tables("rate").Rows(0).Item("rateF").ToString)
             myItemRateG = Val(cds.Tables("rate").Rows(0).Item("rateG").ToString)
-            myItemRateG = Val(cds.Tables("rate").Rows(0).Item("rateG").ToString)
+            myItemRateH = Val(cds.Tables("rate").Rows(0).Item("rateH").ToString)
             myItemRateI = Val(cds.Tables("rate").Rows(0).Item("rateI").ToString)
             myItemPrate = Val(cds.Tables("rate").Rows(0).Item("prate").ToString)
             myItemLPRate = Val(cds.Tables("rate").Rows(0).Item("lprate").ToString)
