@@ -117,8 +117,11 @@ Partial Friend Class transactionform
 
         Dim da As New OleDbDataAdapter(cmd)
         Dim ds As New DataSet()
-        da.Fill(ds, "probat_table")
-        cnAccount.Close()
+        Try
+            da.Fill(ds, "probat_table")
+        Finally
+            cnAccount.Close()
+        End Try
 
         ' Set Batch & Maximum Quantity for tabbing
         If ds.Tables("probat_table").Rows.Count > 0 Then
