@@ -14,6 +14,7 @@ Partial Friend Class transactionform
 
         cn1.ConnectionString = connectionString
         cn1.Open()
+        Try
         Dim adp1 As OleDbDataAdapter
         Dim dt2 As New DataTable
 
@@ -285,7 +286,9 @@ Partial Friend Class transactionform
             Next
 
         End If
-        cn1.Close()
+        Finally
+            cn1.Close()
+        End Try
     End Sub
 
 
@@ -371,12 +374,12 @@ Partial Friend Class transactionform
                 End If
 
             End If
-            If MyPartyCreditAmount < partyBalance Or MyPartyCreditBill < partyBills Or MyPartyCreditDays < partyDays Then
+            If (MyPartyCreditAmount > 0 AndAlso MyPartyCreditAmount < partyBalance) Or MyPartyCreditBill < partyBills Or MyPartyCreditDays < partyDays Then
                 ' Both of these conditions only warn and let the entry go on; only Stop Billing
                 ' clears the party.
                 If MyPartyCondition = "Only Indicate" Or MyPartyCondition = "Follow Strictly" Then
                     Dim mstring As String = "Party Crossed His Limits"
-                    If MyPartyCreditAmount < partyBalance Then
+                    If MyPartyCreditAmount > 0 AndAlso MyPartyCreditAmount < partyBalance Then
                         mstring = mstring & vbCrLf & "Limit Amount=" & MyPartyCreditAmount & "    Dues=" & partyBalance
                     End If
                     If MyPartyCreditBill < partyBills Then
@@ -408,7 +411,7 @@ Partial Friend Class transactionform
                     Exit Sub
                 ElseIf MyPartyCondition = "Stop Billing" Then
                     Dim mstring As String = "Party Crossed His Limits"
-                    If MyPartyCreditAmount < partyBalance Then
+                    If MyPartyCreditAmount > 0 AndAlso MyPartyCreditAmount < partyBalance Then
                         mstring = mstring & vbCrLf & "Limit Amount=" & MyPartyCreditAmount & "    Dues=" & partyBalance
                     End If
                     If MyPartyCreditBill < partyBills Then
