@@ -31,8 +31,11 @@ Partial Friend Class transactionform
             End If
             da = New OleDbDataAdapter(cmd)
             dt = New DataTable
-            da.Fill(dt)
-            cn.Close()
+            Try
+                da.Fill(dt)
+            Finally
+                cn.Close()
+            End Try
             If dt.Rows.Count > 0 Then
                 myPartyCrmEmail = dt.Rows(0)("email") & String.Empty
                 myPartyCrmMobileNo = dt.Rows(0)("mobile") & String.Empty
@@ -66,8 +69,11 @@ Partial Friend Class transactionform
             End If
             da = New OleDbDataAdapter(cmd)
             dt = New DataTable
-            da.Fill(dt)
-            cn.Close()
+            Try
+                da.Fill(dt)
+            Finally
+                cn.Close()
+            End Try
             If dt.Rows.Count > 0 Then
                 ' This replaces myDoctCode with the id of the row actually loaded, so an auto load
                 ' leaves it at that doctor's id.
