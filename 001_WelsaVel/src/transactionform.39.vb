@@ -108,8 +108,11 @@ Partial Friend Class transactionform
         End If
         Dim da As New OleDbDataAdapter(cmd)
         Dim dt As New DataTable
-        da.Fill(dt)
-        conn.Close()
+        Try
+            da.Fill(dt)
+        Finally
+            conn.Close()
+        End Try
         For Each row As DataRow In dt.Rows
             ' Sale-book rows whose debit and credit are both zero are also skipped here when
             ' ZeroBill is "N".
@@ -300,8 +303,11 @@ Partial Friend Class transactionform
         cmd.Parameters.AddWithValue("@dfrom", liDt)
         Dim da As New OleDbDataAdapter(cmd)
         Dim dt As New DataTable
-        da.Fill(dt)
-        conn.Close()
+        Try
+            da.Fill(dt)
+        Finally
+            conn.Close()
+        End Try
         lblCreditSales.Text = "DAY CREDIT SALES"
         For Each row As DataRow In dt.Rows
             DGVsales.Rows.Add()
@@ -388,8 +394,11 @@ Partial Friend Class transactionform
             cmd.Parameters.AddWithValue("@dfrom", liDt)
             Dim da As New OleDbDataAdapter(cmd)
             Dim dt As New DataTable
-            da.Fill(dt)
-            conn.Close()
+            Try
+                da.Fill(dt)
+            Finally
+                conn.Close()
+            End Try
             lblProductSummary.Text = "PRODUCT SUMMARY " & liDt
             Dim ItemOldName As String = String.Empty
             Dim name As String = String.Empty
