@@ -193,7 +193,7 @@ Partial Friend Class transactionform
             ' blocked.
             If (Val(uptoDays) <= DateDiff(DateInterval.Day, Convert.ToDateTime(txtBillDate.Text, DateCulture), BillDate)) Then beyondModifyCriteria = True
         End If
-        If Val(uptoDays) < 999 Or userPowerModule = "N" Or userPowerModule = "H" Or beyondModifyCriteria = True Then
+        If Val(uptoDays) = 0 Or userPowerModule = "N" Or userPowerModule = "H" Or beyondModifyCriteria = True Then
             panelModify.Visible = True
             panelModify.Enabled = True
 
