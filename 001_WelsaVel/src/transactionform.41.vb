@@ -78,9 +78,9 @@ Partial Friend Class transactionform
 
 
 	Public Sub CancelOldTransaction(ByRef mvch As Double, ByVal entryno As String)
+		Dim con As New OleDbConnection
 		Try
 
-			Dim con As New OleDbConnection
 			con.ConnectionString = connectionString
 			' The rows are read before the delete so their ledger codes are still available
 			' afterwards.
@@ -153,6 +153,7 @@ Partial Friend Class transactionform
 
 		Catch ex As Exception
 			' Any failure skips the remaining steps, and deletes already run stay applied.
+			con.Close()
 			MsgBox("Error when canceling transaction")
 		End Try
 	End Sub
