@@ -224,10 +224,10 @@ Partial Class transactionform
             lblItemFreeQty.Width = lblItemFreeQty.Width
         Else
             lblItemFreeQty.Text = ""
-            lblItemFreeQty.Width = 0
             If lblItemBatch.Width > 0 Then
                 lblItemBatch.Width += lblItemFreeQty.Width
             End If
+            lblItemFreeQty.Width = 0
         End If
 
 
@@ -408,7 +408,7 @@ Partial Class transactionform
         txtItemQty.Left = txtItemQtyFree.Left - txtItemQty.Width
         txtItemQty1.Left = txtItemQty.Left - txtItemQty1.Width
         txtItemBatchMRP.Left = txtItemQty1.Left - txtItemBatchMRP.Width
-        txtItemBatch.Left = txtItemMrp.Left - txtItemBatch.Width
+        txtItemBatch.Left = txtItemBatchMRP.Left - txtItemBatch.Width
         txtItemPacking.Left = txtItemBatch.Left - txtItemPacking.Width
         If Trim(setting.Askbatch) = "Y" Then
             panelItemBatchDetail.Visible = True
