@@ -219,9 +219,9 @@ Partial Friend Class transactionform
                                     panelExciseDetail.Visible = True
                                     txtExciseOn.Focus()
                                 End If
-
-                                panelHeader.Enabled = False
                             End If
+
+                            panelHeader.Enabled = False
                         End If
                     Else
                         txtStatus.Focus()
