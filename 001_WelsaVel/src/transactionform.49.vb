@@ -247,7 +247,7 @@ Partial Friend Class transactionform
                             If myStoreFrom = Nothing Then
                                 myStoreFrom = IIf(UserPower.Godwon <> "Z", UserPower.Godwon, "A")
                             End If
-                            txtStoreFrom.Text = GetStoreName("A")
+                            txtStoreFrom.Text = GetStoreName(myStoreFrom)
                         End If
                         txtStoreFrom.Focus()
                         Label21.Visible = True
