@@ -241,6 +241,7 @@ Partial Class transactionform
             btnModifyDateTransaction.Visible = False
             btnModifyPartyTransaction.Visible = False
             btnModifyStatusTransaction.Visible = False
+            BtnViewTransaction.Visible = False
 
             lblConverted.Visible = True
             lblConverted.Top = 0
