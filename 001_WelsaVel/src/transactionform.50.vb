@@ -198,7 +198,7 @@ Partial Class transactionform
                         If myStoreFrom = Nothing Then
                             myStoreFrom = IIf(UserPower.Godwon <> "Z", UserPower.Godwon, "A")
                         End If
-                        txtStoreFrom.Text = GetStoreName("A")
+                        txtStoreFrom.Text = GetStoreName(myStoreFrom)
                     End If
                     txtStoreFrom.Focus()
                     Label21.Visible = True
