@@ -24,7 +24,7 @@ Partial Class transactionform
                             ' which is harmless with plain values.
                             myStoreFrom = IIf(UserPower.Godwon <> "Z", UserPower.Godwon, "A")
                         End If
-                        txtStoreFrom.Text = GetStoreName("A")
+                        txtStoreFrom.Text = GetStoreName(myStoreFrom)
                     End If
                     txtStoreFrom.Focus()
                     Label21.Visible = True
