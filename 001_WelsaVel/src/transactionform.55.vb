@@ -110,7 +110,7 @@ Partial Class transactionform
             Else
                 MsgBox("NO RECORD FOUND")
                 newAllLedgerForm(alIndex).Close()
-                alIndex = alIndex + 1
+                alIndex = alIndex - 1
                 Me.Enabled = True
                 Activate()
                 Me.Focus()
@@ -119,7 +119,7 @@ Partial Class transactionform
 
         ' With Itmcode A or S, keys typed on the grid start item entry through the code box. Esc
         ' is excluded.
-        If KeyCode <> 27 AndAlso (Trim(setting.Itmcode) = "A" Or Trim(setting.Itmcode) = "S") AndAlso LimitedItemsInSales = False Then '' search in global setup
+        If KeyCode <> 27 AndAlso (Trim(setting.Itmcode) = "A" Or Trim(setting.Itmcode) = "S") AndAlso LimitedItemsInSales = False AndAlso Not MeAsViewOnly Then '' search in global setup
             DGV_GSTS.Visible = False
             myListModify = False
             ' And binds tighter than Or. For an S bill, Enter opens entry only when both
