@@ -170,7 +170,7 @@ Partial Class transactionform
 
         ElseIf keyChar = 42 AndAlso (transactionmodule.mdistype(TFindex) = "S" Or transactionmodule.mdistype(TFindex) = "P" Or transactionmodule.mdistype(TFindex) = "L" Or transactionmodule.mdistype(TFindex) = "D") AndAlso MyPartyCode <> "165" AndAlso MeAsViewOnly = False Then
             cmbReturn.Visible = True : cmbReturn.DroppedDown = True : cmbReturn.Focus()
-        ElseIf MeAsViewOnly = False AndAlso LimitedItemsInSales = False AndAlso ((keyChar >= 65 And keyChar <= 90) Or (keyChar >= 96 And keyChar <= 121) Or (keyChar >= 48 And keyChar <= 57 And keyChar <> 42)) And Val(DGV("misc1", DGV.CurrentRow.Index).Value) = 0 Then
+        ElseIf MeAsViewOnly = False AndAlso LimitedItemsInSales = False AndAlso ((keyChar >= 65 And keyChar <= 90) Or (keyChar >= 97 And keyChar <= 122) Or (keyChar >= 48 And keyChar <= 57 And keyChar <> 42)) And Val(DGV("misc1", DGV.CurrentRow.Index).Value) = 0 Then
             DGV_GSTS.Visible = False : myListModify = False
             If Microsoft.VisualBasic.Trim(setupmodule.Setting.Itmcode) = "N" Then
                 ' When a store must be asked for each item, the store prompt comes before the item
