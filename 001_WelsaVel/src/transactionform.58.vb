@@ -331,7 +331,7 @@ Partial Friend Class transactionform
                     ' The item's salesman is shown when SalManItemWise is "B", or when it is "I"
                     ' with type S, or "R" with type P.
                     If setupmodule.Setting.SalManItemWise = "B" Or (mdistype(TFindex) = "S" And setupmodule.Setting.SalManItemWise = "I") Or (mdistype(TFindex) = "P" And setupmodule.Setting.SalManItemWise = "R") Then
-                        If DGV("mr", DGV.CurrentRow.Index).Value <> "" Then
+                        If DGV("mr", DGV.CurrentRow.Index).Value & "" <> "" Then
                             Dim B_AGENT As String
                             B_AGENT = GetMrName(DGV("mr", DGV.CurrentRow.Index).Value)
                             txtSalesMan.Text = B_AGENT
