@@ -46,7 +46,7 @@ Partial Class transactionform
             End If
 
             ' Flag 5 on S or L documents and flag 9 on P or D documents make the row's amounts
-            ' negative, so it subtracts from each group sum. Only the six columns below are
+            ' negative, so it subtracts from each group sum. Only the seven columns below are
             ' flipped.
             If (mdistype(TFindex) = "S" And drDisGroup!flag = "5") Or
                    (mdistype(TFindex) = "L" And drDisGroup!flag = "5") Or
@@ -59,6 +59,7 @@ Partial Class transactionform
                 drDisGroup!sgstt = drDisGroup!sgstt * -1
                 drDisGroup!cgstt = drDisGroup!cgstt * -1
                 drDisGroup!igstt = drDisGroup!igstt * -1
+                drDisGroup!exiamo = drDisGroup!exiamo * -1
             End If
         Next
         ' Columns are untyped because row 0 holds captions and the totals row may start with
