@@ -19,7 +19,7 @@ Partial Class transactionform
                     DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, CurRow - MouseScrollStep)
                 Case -120 '1 Step Scroll Down
 
-                    DGV.FirstDisplayedScrollingRowIndex = CurRow + MouseScrollStep
+                    DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.Rows.Count - 1, CurRow + MouseScrollStep)
             End Select
             ' The current cell follows the new first visible row, in the column named by
             ' myDgvCurrentCellName. SelectionChanged is raised by hand so any selection-driven
@@ -266,8 +266,11 @@ Partial Class transactionform
             cmd.Parameters.AddWithValue("?", MyItemCode)
             Dim da_batch As New OleDbDataAdapter(cmd)
             Dim ds_batch As New DataSet
-            da_batch.Fill(ds_batch, "batch")
-            cn.Close()
+            Try
+                da_batch.Fill(ds_batch, "batch")
+            Finally
+                cn.Close()
+            End Try
             ' An item that already has rows in probat opens the batch lookup with MyBatch "old".
             ' Otherwise the line is marked "new" and the item detail is updated directly.
             If ds_batch.Tables("batch").Rows.Count > 0 Then
