@@ -179,6 +179,8 @@ myskip:
 
                         Dim mycon = New OleDb.OleDbConnection
                         mycon.ConnectionString = connectionString
+                        Dim ds = New DataSet
+                        Try
                         mycon.Open()
 
                         ' Only whether any probat row exists for the item matters. OLE DB binds
@@ -192,11 +194,13 @@ myskip:
                         cmd1.Parameters.AddWithValue("@code", MyItemCode)
 
                         Dim da = New OleDbDataAdapter(cmd1)
-                        Dim ds = New DataSet
 
                         da.Fill(ds, "batch")
 
+                        Finally
                         mycon.Close()
+                        mycon.Dispose()
+                        End Try
                         ' When the item has batches, this form is disabled and Batchform opens
                         ' over a shadow form with MyBatch "old". When it has none, MyBatch becomes
                         ' "new" and the batch is typed in txtItemBatch. The "@@@" branch above
