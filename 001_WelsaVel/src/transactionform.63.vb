@@ -257,7 +257,7 @@ Partial Friend Class transactionform
                 DGV.Focus()
             Case Keys.Enter
                 If txtItemQty.TextLength > 0 Then
-                    If CDbl(txtItemQty.Text) <> 0 Then
+                    If Val(txtItemQty.Text) <> 0 Then
                         If Setting.RateOnQtyBases = "Y" Then
                             getRate_QtyBases(MyItemCode, Val(txtItemQty.Text))
                         End If
@@ -278,7 +278,7 @@ Partial Friend Class transactionform
                                         ' A line is saved only if at least one of the three
                                         ' quantities is non-zero. Otherwise the batch marker is
                                         ' reset and entry closes without saving.
-                                        If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Then
+                                        If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
                                             SaveItemInDis(False)
                                         Else
                                             checknewbatch = 0
@@ -287,7 +287,7 @@ Partial Friend Class transactionform
                                     End If
                                 End If
                             Else
-                                If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Then
+                                If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
                                     SaveItemInDis(False)
                                 Else
                                     checknewbatch = 0
@@ -296,7 +296,7 @@ Partial Friend Class transactionform
                             End If
                         End If
                     ElseIf Setting.MultiUnitBill = "Y" Then
-                        If CDbl(txtItemQty1.Text) <> 0 Then
+                        If Val(txtItemQty1.Text) <> 0 Then
                             If Trim(Setting.FreeQty) = "A" Or Trim(Setting.FreeQty) = "S" Then
                                 txtItemQtyFree.Focus()
                             Else
@@ -375,7 +375,7 @@ Partial Friend Class transactionform
     Private Sub txtItemQtyFree_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtItemQtyFree.KeyPress
         Dim keyAscii As Short = Asc(e.KeyChar)
         Select Case Asc(e.KeyChar)
-            Case Keys.Escape, Keys.Up
+            Case Keys.Escape
                 textsOfItems = False
                 disabletext()
                 DGV.Enabled = True
@@ -390,9 +390,6 @@ Partial Friend Class transactionform
                     txtItemRate.Focus()
                 End If
         End Select
-        If keyAscii = Keys.Up Then
-            txtItemQty.Focus()
-        End If
 
         If (keyAscii < 48 Or keyAscii > 57) And (keyAscii <> 46 And keyAscii <> 8) Then
             keyAscii = 0
