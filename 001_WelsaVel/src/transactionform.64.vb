@@ -73,8 +73,8 @@ Partial Class transactionform
                    (Setting.ItemWiseExpensesAsk = "Y" Or
                     (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
                     (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or
-                    (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or
-                    (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D")))) Then
+                    (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or
+                    (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D")))) Then
                             shado("expensesItemWise")
                             txtExpensesItem1.Focus()
 
@@ -113,7 +113,7 @@ Partial Class transactionform
 
                             shado("ratechange")
 
-                        ElseIf txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0 Then
+                        ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
 
                             SaveItemInDis(False)
                         Else
@@ -137,8 +137,8 @@ Partial Class transactionform
                    (Setting.ItemWiseExpensesAsk = "Y" Or
                     (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
                     (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or
-                    (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or
-                    (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D")))) Then
+                    (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or
+                    (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D")))) Then
                             shado("expensesItemWise")
                             txtExpensesItem1.Focus()
                         Else
@@ -148,7 +148,7 @@ Partial Class transactionform
                                 shado("ItemTaxDetail")
                             ElseIf Setting.RateChangeSave = "Y" And Val(txtItemRate.Text) <> MyItemSrate Then
                                 shado("ratechange")
-                            ElseIf txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0 Then
+                            ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
                                 SaveItemInDis(False)
                             Else
                                 checknewbatch = 0
