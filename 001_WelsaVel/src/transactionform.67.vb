@@ -45,7 +45,7 @@ Partial Class transactionform
                     shado(findType)
                     panelVolumeDis.Visible = True '(3-Jun-18)
                     txtVDis2.Focus()
-                ElseIf (Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L") Or (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P" Or Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D")))) Then
+                ElseIf (Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L") Or (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P" Or Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D")))) Then
 
                     findType = "expensesItemWise"
                     shado(findType)
@@ -84,7 +84,7 @@ Partial Class transactionform
                 ElseIf Setting.RateChangeSave = "Y" And Val(txtItemRate.Text) <> MyItemSrate Then
                     findType = "ratechange"
                     shado(findType)
-                ElseIf Not CDbl(txtItemQty.Text) = 0 Or Not CDbl(txtItemQty1.Text) = 0 Or Not CDbl(txtItemQtyFree.Text) = 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+                ElseIf Not Val(txtItemQty.Text) = 0 Or Not Val(txtItemQty1.Text) = 0 Or Not Val(txtItemQtyFree.Text) = 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
                     SaveItemInDis(False)
                 Else
                     ' With all quantities 0 the row is not saved. Batch state resets and the
@@ -157,7 +157,7 @@ Partial Class transactionform
             ' becomes 0.
             If MyItemMaximumDiscount > 0 AndAlso salesQty + Val(txtItemDis2.Text) > MyItemMaximumDiscount AndAlso transactionmodule.disType2(TFindex) = "9" Then
                 ErrorProvider1.SetError(sender, "Discount Allowed Upto : " & MyItemMaximumDiscount - salesQty & " and Max Limit is : " & MyItemMaximumDiscount)
-                txtItemDis1.Text = "0.000"
+                txtItemDis2.Text = "0.000"
                 sender.focus()
                 MessageForm.meLoadFrom = Me
                 MessageForm.meFocusTo = sender
@@ -177,7 +177,7 @@ Partial Class transactionform
 
                     If (salesQty + Val(txtItemDis2.Text) > UserPowerMaximumDiscount) And transactionmodule.disType2(TFindex) = "9" Then
                         ErrorProvider1.SetError(sender, "Discount Allowed Upto : " & UserPowerMaximumDiscount - salesQty & " and Max Limit is : " & UserPowerMaximumDiscount)
-                        txtItemDis1.Text = "0.000"
+                        txtItemDis2.Text = "0.000"
                         sender.focus()
                         MessageForm.meLoadFrom = Me
                         MessageForm.meFocusTo = sender
@@ -206,7 +206,7 @@ Partial Class transactionform
             ' refocus hold the user back.
             e.Cancel = False
             ErrorProvider1.SetError(sender, "Discount Allowed Upto : " & MyItemMaximumDiscount)
-            txtItemDis1.Text = "0.000"
+            sender.Text = "0.000"
             sender.focus()
             MessageForm.meLoadFrom = Me
             MessageForm.meFocusTo = sender
@@ -227,7 +227,7 @@ Partial Class transactionform
                     If (Val(txtItemDis1.Text) + Val(txtItemDis2.Text) + Val(txtBillDis1Per.Text) + Val(txtBillDis2Per.Text) > UserPowerMaximumDiscount) And transactionmodule.disType2(TFindex) = "9" Then
                         e.Cancel = False
                         ErrorProvider1.SetError(sender, "Discount Allowed Upto : " & UserPowerMaximumDiscount)
-                        txtItemDis1.Text = "0.000"
+                        sender.Text = "0.000"
                         sender.focus()
                         MessageForm.meLoadFrom = Me
                         MessageForm.meFocusTo = sender
