@@ -63,10 +63,10 @@ Partial Friend Class transactionform
                     ' Val reads only the leading number, so a blank rate counts as 0 and differs
                     ' from any non-zero MyItemSrate.
                     shado("ratechange")
-                ElseIf CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+                ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
                     ' A line is saved only when at least one of the three quantities is non-zero,
-                    ' or for voucher type "D" with party "176". CDbl throws on blank or
-                    ' non-numeric text, where Val would give 0.
+                    ' or for voucher type "D" with party "176". Val reads blank or
+                    ' non-numeric text as 0.
                     SaveItemInDis(False)
                 Else
                     ' Otherwise nothing is saved: the batch flag is reset and the inputs are
@@ -165,7 +165,7 @@ Partial Friend Class transactionform
                     shado("ItemTaxDetail")
                 ElseIf Setting.RateChangeSave = "Y" And Not Val(txtItemRate.Text) = MyItemSrate Then
                     shado("ratechange")
-                ElseIf CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+                ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
                     SaveItemInDis(False)
                 Else
                     checknewbatch = 0
@@ -210,7 +210,7 @@ Partial Friend Class transactionform
                 ElseIf Setting.RateChangeSave = "Y" And Not Val(txtItemRate.Text) = MyItemSrate Then
                     shado("ratechange")
                     Exit Sub
-                ElseIf CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+                ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
                     SaveItemInDis(False)
                 Else
                     checknewbatch = 0
@@ -255,7 +255,7 @@ Partial Friend Class transactionform
             ElseIf Setting.RateChangeSave = "Y" And Not Val(txtItemRate.Text) = MyItemSrate Then
                 shado("ratechange")
                 Exit Sub
-            ElseIf CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Then
+            ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
                 SaveItemInDis(False)
             Else
                 checknewbatch = 0
