@@ -95,11 +95,10 @@ Partial Friend Class transactionform
                         If Setting.RateChangeSave = "Y" And Val(txtItemRate.Text) <> MyItemSrate Then
                             shado("ratechange")
                         Else
-                            ' All three quantity boxes must hold numeric text here, because CDbl,
-                            ' unlike Val, throws on empty or non-numeric text. The line is saved
+                            ' Val reads an empty quantity box as 0. The line is saved
                             ' if any quantity is nonzero, or for type "D" with party "176" even
                             ' when all quantities are zero.
-                            If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+                            If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
 
                                 SaveItemInDis(False)
                             Else
@@ -154,7 +153,7 @@ Partial Friend Class transactionform
     ''' </summary>
     Private Sub btnRateChange_KeyDown(sender As Object, e As KeyEventArgs) Handles btnRateChangeDont.KeyDown, btnRateChangeList.KeyDown, btnRateChangeParty.KeyDown, btnRateChangeGroup.KeyDown
         If e.KeyCode = Keys.Escape Then
-            If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+            If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
 
                 SaveItemInDis(False)
             Else
@@ -178,7 +177,7 @@ Partial Friend Class transactionform
     ''' row is inserted per item.
     ''' </summary>
     Private Sub btnRateChangeGroup_Click(sender As Object, e As EventArgs) Handles btnRateChangeGroup.Click
-        If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+        If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
             Dim newCon As New OleDbConnection
             newCon.ConnectionString = CompanyModule.connectionString
             newCon.Open()
@@ -233,7 +232,7 @@ Partial Friend Class transactionform
     ''' Otherwise it is keyed by item.
     ''' </summary>
     Private Sub btnRateChangeParty_Click(sender As Object, e As EventArgs) Handles btnRateChangeParty.Click
-        If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+        If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
             Dim newCon As New OleDbConnection
             newCon.ConnectionString = CompanyModule.connectionString
             newCon.Open()
@@ -278,11 +277,17 @@ Partial Friend Class transactionform
                     newCmd123.Parameters.AddWithValue("@addd", txtAdd.Text)
                     newCmd123.ExecuteNonQuery()
                 Else
-                    newCmd123.CommandText = "update rate set ratea=?,syncs='N' where pcode=? and code=? and billname=? "
+                    If Setting.RatesFrom = "B" Then
+                        newCmd123.CommandText = "update rate set ratea=?,syncs='N' where pcode=? and code=? and billname=? "
+                    Else
+                        newCmd123.CommandText = "update rate set ratea=?,syncs='N' where pcode=? and code=? "
+                    End If
                     newCmd123.Parameters.AddWithValue("@ratea", Val(txtItemRate.Text))
                     newCmd123.Parameters.AddWithValue("@pcode", MyPartyCode)
                     newCmd123.Parameters.AddWithValue("@code", MyItemCode)
-                    newCmd123.Parameters.AddWithValue("@billname", txtItemBatch.Text)
+                    If Setting.RatesFrom = "B" Then
+                        newCmd123.Parameters.AddWithValue("@billname", txtItemBatch.Text)
+                    End If
                     newCmd123.ExecuteNonQuery()
                 End If
 
@@ -329,7 +334,7 @@ Partial Friend Class transactionform
     ''' rates come from batches.
     ''' </summary>
     Private Sub btnRateChangeList_Click(sender As Object, e As EventArgs) Handles btnRateChangeList.Click
-        If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+        If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
             Dim newCon As New OleDbConnection
             newCon.ConnectionString = CompanyModule.connectionString
             newCon.Open()
@@ -387,7 +392,7 @@ Partial Friend Class transactionform
     ''' Saves the line with the typed rate but does not store that rate anywhere.
     ''' </summary>
     Private Sub btnRateChangeDont_Click(sender As Object, e As EventArgs) Handles btnRateChangeDont.Click
-        If CDbl(txtItemQty.Text) <> 0 Or CDbl(txtItemQty1.Text) <> 0 Or CDbl(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+        If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
 
             SaveItemInDis(False)
         Else
