@@ -216,7 +216,7 @@ Partial Friend Class transactionform
             If (Setting.RateChangeSave = "Y") And (Val(txtItemRate.Text) <> MyItemSrate) Then
                 shado("ratechange")
                 Exit Sub
-            ElseIf (txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0) Then
+            ElseIf (Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0) Then
                 SaveItemInDis(False)
             Else
                 batchModule.checknewbatch = 0
