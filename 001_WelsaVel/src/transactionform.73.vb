@@ -38,7 +38,7 @@ Partial Friend Class transactionform
                     Else
                         ' A line is saved when any quantity is nonzero. Type D with party 176 is
                         ' also saved with all quantities zero.
-                        If txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0 Or
+                        If Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or
                             (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
                             SaveItemInDis(False)
                         Else
@@ -392,7 +392,7 @@ Partial Friend Class transactionform
                 txtBillDis2Amount.Text = Format(Val(sum) * Val(txtBillDis2Per.Text) / 100, "0." & StrDup(Setting.Deci, "0"))
             End If
 
-            txtBillDis2Per.Text = Format(CDbl(txtBillDis2Per.Text), "0.000")
+            txtBillDis2Per.Text = Format(Val(txtBillDis2Per.Text), "0.000")
             txtBillDis2Amount.Focus()
         End If
 
