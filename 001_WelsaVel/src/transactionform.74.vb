@@ -70,7 +70,7 @@ Partial Friend Class transactionform
 
     Private Sub txtOther1Amount_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles txtOther1Amount.PreviewKeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Tab Then
-            txtOther1Amount.Text = Format(CDbl(txtOther1Amount.Text), "0." & New String("0", Setting.Deci))
+            txtOther1Amount.Text = Format(Val(txtOther1Amount.Text), "0." & New String("0", Setting.Deci))
             ' With a zero amount nothing else runs, and the Tab key moves focus as usual.
             If txtOther1Amount.Text <> 0 Then
                 call_OtherLedger(1)
@@ -190,7 +190,7 @@ Partial Friend Class transactionform
 
     Private Sub txtOther2Amount_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles txtOther2Amount.PreviewKeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Tab Then
-            txtOther2Amount.Text = Format(CDbl(txtOther2Amount.Text), "0." & New String("0", Setting.Deci))
+            txtOther2Amount.Text = Format(Val(txtOther2Amount.Text), "0." & New String("0", Setting.Deci))
             If txtOther2Amount.Text <> 0 Then
                 call_OtherLedger(2)
                 Exit Sub
@@ -325,7 +325,7 @@ Partial Friend Class transactionform
 
     Private Sub txtOther3Amount_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles txtOther3Amount.PreviewKeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Tab Then
-            txtOther3Amount.Text = Format(CDbl(txtOther3Amount.Text), "0." & New String("0", Setting.Deci))
+            txtOther3Amount.Text = Format(Val(txtOther3Amount.Text), "0." & New String("0", Setting.Deci))
             ' A SPLIT status never opens the ledger picker, even for a nonzero amount; it always
             ' goes on to the payment and save step.
             If txtOther3Amount.Text <> 0 And Trim(txtStatus.Text) <> "SPLIT" Then
