@@ -99,8 +99,15 @@ Partial Class transactionform
                     Next
                     mySqlDa = New OleDbDataAdapter(mySqlCmd)
                     dsSub = New DataSet
-                    mySqlDa.Fill(dsSub, "items")
-                    cnSub.Close()
+                    Try
+                        mySqlDa.Fill(dsSub, "items")
+                    Catch
+                        WaitShadow.Close()
+                        pleasewaitform.Close()
+                        Throw
+                    Finally
+                        cnSub.Close()
+                    End Try
 
                     ' If the item code is not found, the line keeps its current rate and tax.
                     If dsSub.Tables("items").Rows.Count > 0 Then
