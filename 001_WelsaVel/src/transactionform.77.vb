@@ -162,8 +162,11 @@ Partial Friend Class transactionform
                     dataCmd11.CommandText = "select s.box_b from items as i,supportall as s where s.code=i.gcode and i.code in(" & groupcodeStr & ") and s.sgcode='GROUP' GROUP by s.box_b order by s.box_b"
                     Dim ddbben12 As New DataTable
                     Dim ddbknm12 As New OleDbDataAdapter(dataCmd11)
-                    ddbknm12.Fill(ddbben12)
-                    cnn.Close()
+                    Try
+                        ddbknm12.Fill(ddbben12)
+                    Finally
+                        cnn.Close()
+                    End Try
                     Dim row As DataRow
                     ' If no row matches, nothing is printed in this branch.
                     For Each row In ddbben12.Rows
@@ -201,8 +204,11 @@ Partial Friend Class transactionform
                     dataCmd11.CommandText = "select s.box_b,s.parnam from items as i,supportall as s where s.code=i.gcode2 and i.code in(" & groupcodeStr & ") and s.sgcode='CATEG' GROUP by s.parnam,s.box_b order by s.parnam"
                     Dim ddbben12 As New DataTable
                     Dim ddbknm12 As New OleDbDataAdapter(dataCmd11)
-                    ddbknm12.Fill(ddbben12)
-                    cnn.Close()
+                    Try
+                        ddbknm12.Fill(ddbben12)
+                    Finally
+                        cnn.Close()
+                    End Try
                     Dim row As DataRow
                     For Each row In ddbben12.Rows
                         prnPreview.Document = format_LaserAll(PrintType, txtBillNo.Text, MyVoucherNo, prnCopyNo, MeAsChallan,
@@ -317,8 +323,11 @@ Partial Friend Class transactionform
                     dataCmd11.CommandText = "select s.box_b from items as i,supportall as s where s.code=i.gcode and i.code in(" & groupcodeStr & ") and s.sgcode='GROUP' GROUP by s.box_b order by s.box_b"
                     Dim ddbben12 As New DataTable
                     Dim ddbknm12 As New OleDbDataAdapter(dataCmd11)
-                    ddbknm12.Fill(ddbben12)
-                    cnn.Close()
+                    Try
+                        ddbknm12.Fill(ddbben12)
+                    Finally
+                        cnn.Close()
+                    End Try
                     Dim row As DataRow
                     For Each row In ddbben12.Rows
                         prnPreview.Document = format_LaserAll(PrintType, txtBillNo.Text, MyVoucherNo, prnCopyNo, MeAsChallan,
@@ -411,7 +420,7 @@ Partial Friend Class transactionform
             pleasewaitform.lblMsg1.Text = "Generating file"
 
             ' Email and messaging always build copy 1. Any exception from sending is caught and
-            ' dropped, so the method returns normally.
+            ' shown to the user, so the method returns normally.
             If Print_View = "email" Then
                 pleasewaitform.lblMsg2.Text = "PDF"
                 pleasewaitform.Refresh()
@@ -421,6 +430,7 @@ Partial Friend Class transactionform
                 Try
                     Email_Sending(pdd)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf Print_View = "wapp" Then
                 pleasewaitform.lblMsg2.Text = "PDF"
@@ -431,6 +441,7 @@ Partial Friend Class transactionform
                 Try
                     WhApp_Sending(pdd)
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Print_View = "word" Then
