@@ -83,11 +83,12 @@ Partial Friend Class transactionform
                 pleasewaitform.Refresh()
                 format_LaserAll(myPrintingName_Symbol_ID, txtBillNo.Text, MyVoucherNo, 1, MeAsChallan, IIf(Setting.PrintFormatAsk = "Y", cmbFormat.Text, ""), "pdf")
                 Try
-                    ' The file name must match the one format_LaserAll writes under reports. Any
-                    ' failure to open it is swallowed silently, and the "word" export opens
+                    ' The file name must match the one format_LaserAll writes under reports. A
+                    ' failure to open it is shown to the user, and the "word" export opens
                     ' nothing.
                     Process.Start(My.Application.Info.DirectoryPath & "\reports\" & txtBillNo.Text & ".pdf")
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
 
             ElseIf Print_View = "word" Then
@@ -170,6 +171,7 @@ Partial Friend Class transactionform
                 Try
                     Process.Start(My.Application.Info.DirectoryPath & "\reports\" & txtBillNo.Text & ".pdf")
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
 
             ElseIf Print_View = "word" Then
@@ -250,6 +252,7 @@ Partial Friend Class transactionform
                 Try
                     Process.Start(My.Application.Info.DirectoryPath & "\reports\" & txtBillNo.Text & ".pdf")
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
 
             ElseIf Print_View = "word" Then
@@ -290,15 +293,22 @@ Partial Friend Class transactionform
             Dim pd As New PrintDialog
             pd.AllowSomePages = False
             If pd.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim cn As New OleDbConnection
-                cn.ConnectionString = connectionString
-                cn.Open()
-                Dim cmds As New OleDbCommand
-                cmds.Connection = cn
-                cmds.CommandText = "update slipno set misc17=? where srno=2"
-                cmds.Parameters.AddWithValue("@a", pd.PrinterSettings.PrinterName)
-                cmds.ExecuteNonQuery()
+                Using cn As New OleDbConnection
+                    cn.ConnectionString = connectionString
+                    cn.Open()
+                    Using cmds As New OleDbCommand
+                        cmds.Connection = cn
+                        cmds.CommandText = "update slipno set misc17=? where srno=2"
+                        cmds.Parameters.AddWithValue("@a", pd.PrinterSettings.PrinterName)
+                        cmds.ExecuteNonQuery()
+                    End Using
+                End Using
                 Setting.PrintToPDF = pd.PrinterSettings.PrinterName
+            Else
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Me.Enabled = True
+                Exit Sub
             End If
         End If
         Dim rnd As New Random()
