@@ -33,6 +33,8 @@ Partial Class transactionform
                 mycmd.Parameters.AddWithValue("@a", y.PrinterSettings.PrinterName)
 
                 mycmd.ExecuteNonQuery()
+                mycmd.Dispose()
+                thiscn.Close()
                 Setting.PrintToPDF = y.PrinterSettings.PrinterName
 
             End If
@@ -263,6 +265,8 @@ Partial Class transactionform
             Ledger_Outstanding_Update(MyPartyCode, "")
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            thiscn.Close()
         End Try
     End Sub
 
