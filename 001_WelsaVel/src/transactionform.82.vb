@@ -10,13 +10,19 @@ Partial Friend Class transactionform
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Dim tr As OleDb.OleDbTransaction = cn.BeginTransaction()
+        Try
         meChanged = True
         Dim dr As DataRow
         iquery = ""
         ' In-memory rows are re-dated before the database writes, so the form's tables match the
         ' saved record.
         For Each dr In dtDis.Rows
-            dr("date") = Convert.ToDateTime(txtBillDate.Text, DateCulture)
+            If (mdistype(TFindex) = "P" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D") And setupmodule.Setting.StockReceiveDate = "Y" Then
+                dr("date") = Convert.ToDateTime(txtStockRecDate.Text, DateCulture)
+            Else
+                dr("date") = Convert.ToDateTime(txtBillDate.Text, DateCulture)
+            End If
         Next
         For Each dr In mydtMdis.Rows
             If MeAsChallan = False Then
@@ -36,6 +42,7 @@ Partial Friend Class transactionform
         End If
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
+        cmd.Transaction = tr
         cmd.CommandText = iquery
         cmd.Parameters.AddWithValue("@date", Convert.ToDateTime(txtBillDate.Text, DateCulture))
         ' OLE DB binds these ? markers by position, not by name, so the four AddWithValue calls
@@ -55,6 +62,7 @@ Partial Friend Class transactionform
         "SET [Date]=? where voucher=? and vcn=?"
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
+        cmd.Transaction = tr
         cmd.CommandText = iquery
         ' dis gets the same date choice as mdis pdate, so item rows follow the stock receive date
         ' in that case.
@@ -70,6 +78,7 @@ Partial Friend Class transactionform
                 "SET ordno1='',e_Date =?,[Date]=? where voucher=" & MyVoucherNo
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
+        cmd.Transaction = tr
         cmd.CommandText = iquery
         cmd.Parameters.AddWithValue("@e_date", Convert.ToDateTime(txtBillDate.Text, DateCulture))
         cmd.Parameters.AddWithValue("@date", Convert.ToDateTime(txtBillDate.Text, DateCulture))
@@ -78,6 +87,7 @@ Partial Friend Class transactionform
         meModifyOrNot = True
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
+        cmd.Transaction = tr
         cmd.CommandText = "update pendings set ddate=?,duedate=? where voucher=" & MyVoucherNo
         cmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(txtBillDate.Text, DateCulture))
         ' Due date is the bill date plus MyDueDays when that is positive. For example, 15 due days
@@ -86,12 +96,19 @@ Partial Friend Class transactionform
         cmd.ExecuteNonQuery()
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
+        cmd.Transaction = tr
         ' Matching on adjvoucher as well re-dates pending entries that were adjusted against this
         ' voucher, not only its own.
         cmd.CommandText = "update pend set ddate=? where voucher=" & MyVoucherNo & " or adjvoucher=" & MyVoucherNo
         cmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(txtBillDate.Text, DateCulture))
         cmd.ExecuteNonQuery()
-        cn.Close()
+        tr.Commit()
+        Catch
+            tr.Rollback()
+            Throw
+        Finally
+            cn.Close()
+        End Try
         ' An unrecognised type code leaves mytrantype empty and the log entry has no type.
         Dim mytrantype As String = String.Empty
         If MeAsChallan = False Then
