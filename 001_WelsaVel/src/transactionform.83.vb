@@ -37,8 +37,9 @@ Partial Friend Class transactionform
             For Each s As String In MyLineArray
 
                 If InStr(s, "[") > 0 Then
-                    ' Each pass fills the first placeholder left in the line. Replace changes
-                    ' every copy of that exact token at once.
+                    ' Each pass fills the first placeholder left in the line and moves it, with
+                    ' the text before it, into MyDone so the inserted value is not scanned again.
+                    Dim MyDone As String = String.Empty
                     Do Until InStr(s, "[") = 0
                         Dim MyCloseSymbol As String = String.Empty
                         ' This is the text after the first "[". A token with no closing "]" is
@@ -48,6 +49,7 @@ Partial Friend Class transactionform
                             myVariable = Split(myVariable, "]")(0)
                             MyCloseSymbol = "]"
                         End If
+                        Dim MyToken As String = myVariable
 
                         Dim mylng = String.Empty
                         Dim Mydec = String.Empty
@@ -68,11 +70,13 @@ Partial Friend Class transactionform
                         End If
 
                         Dim hd As String = sms_HeaderValue(myVariable, mylng, Mydec)
-                        ' The token is rebuilt from its parts so the whole bracketed text,
-                        ' including the suffixes, is swapped for the value.
-                        s = Replace(s, "[" & myVariable & IIf(mylng.Length > 0, "." & mylng, "") & IIf(Mydec.Length > 0, "." & Mydec, "") & MyCloseSymbol, hd)
+                        ' The whole bracketed text as written, including the suffixes, is
+                        ' swapped for the value.
+                        Dim MyPos As Integer = InStr(s, "[")
+                        MyDone &= s.Substring(0, MyPos - 1) & hd
+                        s = Mid(s, MyPos + 1 + Len(MyToken) + Len(MyCloseSymbol))
                     Loop
-                    st.Variables.Add(s)
+                    st.Variables.Add(MyDone & s)
                 Else
                     st.Variables.Add(s)
                 End If
