@@ -30,6 +30,7 @@ Partial Friend Class transactionform
                 txtImportFrom.Text = tempFileName
                 txtImportBase.Focus()
             Catch ex As Exception
+                MsgBox("Import file could not be opened" & vbNewLine & ex.Message)
             End Try
 
         End If
@@ -224,9 +225,11 @@ Partial Friend Class transactionform
 
             adp = New OleDbDataAdapter(cmd)
             Dim tblbat As New DataTable
+            Dim batchStarted As Boolean = False
             Try
                 adp.Fill(tblbat)
                 If tblbat.Rows.Count > 0 Then
+                    batchStarted = True
                     batchaddform.meLoadAs = "new"
                     If InStr(CompanyModule.comptype, "OPTICALS") > 0 AndAlso Setting.OpticalPower = "Y" Then
                         batchaddform.mySph = sph
@@ -246,7 +249,12 @@ Partial Friend Class transactionform
                     batchaddform.Close()
                 End If
             Catch ex As Exception
-                MsgBox(Setting.BatchHeading & " file not available in import file")
+                If batchStarted Then
+                    batchaddform.Close()
+                    MsgBox(Setting.BatchHeading & " could not be created" & vbNewLine & ex.Message)
+                Else
+                    MsgBox(Setting.BatchHeading & " file not available in import file")
+                End If
 
             End Try
 
