@@ -35,6 +35,7 @@ Partial Friend Class transactionform
         pleasewaitform.Refresh()
 
         Me.Refresh()
+        Dim Conn As OleDbConnection = Nothing
         Try
             Dim mCmd As OleDbCommand
             Dim myvar As String = "ratea"
@@ -77,7 +78,7 @@ Partial Friend Class transactionform
 
             pleasewaitform.Refresh()
 
-            Dim Conn As OleDbConnection = New OleDbConnection
+            Conn = New OleDbConnection
             Conn.ConnectionString = connectionString
             Conn.Open()
 
@@ -120,7 +121,7 @@ Partial Friend Class transactionform
                         Dim col As DataColumn
                         For Each col In dtDis.Columns
                             Try
-                                If col.ColumnName <> "sname" Or col.ColumnName <> "sfrateqty" Then
+                                If col.ColumnName <> "sname" And col.ColumnName <> "sfrateqty" Then
                                     ' Same-named source columns are copied first. The branches
                                     ' below then overwrite the columns that must come from our
                                     ' item or from the current bill.
@@ -319,6 +320,7 @@ Partial Friend Class transactionform
 
             ' Rows already added before the failure stay in dtDis. The grid is re-enabled so the
             ' user can continue.
+            If Conn IsNot Nothing Then Conn.Close()
             MessageBox.Show("Import Failed, Please Select a Valid file or Call Software Provider")
             DGV.Enabled = True
             DGV.Focus()
