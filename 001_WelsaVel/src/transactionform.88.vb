@@ -295,6 +295,7 @@ Partial Class transactionform
         If (comptype <> "WINE STORE") Or ((comptype = "WINE STORE") AndAlso Setting.FixedBatchForWineStore = "Y" AndAlso (txtItemBatch.Text = "Q" Or txtItemBatch.Text = "P" Or txtItemBatch.Text = "N" Or txtItemBatch.Text = "M" Or txtItemBatch.Text = "CAN")) Then
 
         Else
+            If Setting.FixedBatchForWineStore = "Y" Then e.Cancel = True
             txtItemBatch.Focus()
         End If
     End Sub
