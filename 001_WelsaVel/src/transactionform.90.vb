@@ -186,6 +186,7 @@ Partial Friend Class transactionform
                 ' Grouping works on a copy because the split keys are written into its "sname"
                 ' column.
                 Dim dtDisWork = dtDis.Copy
+                Dim lastSplitVoucherNo = MyVoucherNo
                 If Setting.AutoDiffrentBill = "B" Then 'Batch wise
                     ' LINQ Group By keeps the order in which each key first appears. Rows with
                     ' batches A, B, A give two bills: A with two rows, then B with one.
@@ -200,6 +201,7 @@ Partial Friend Class transactionform
                         ' Called with the grouping column and the current group's key, once per
                         ' group, before that group's totals are worked out.
                         Auto_Generate_DifferentBills(dtDisWork, "batch", vch_rw.batch)
+                        lastSplitVoucherNo = MyVoucherNo
 
                         ' Totals are recalculated for each split, so each saved bill carries its
                         ' own net amount and round-off.
@@ -278,6 +280,7 @@ Partial Friend Class transactionform
                         pleasewaitform.lblMsg1.Text = "Saving Inventory"
                         pleasewaitform.Refresh()
 
+                        lastSplitVoucherNo = MyVoucherNo
                         If Setting.AutoDiffrentBillSeries = "Y" Then
                             ' The series is the group name's first letter plus "-", so "Grocery"
                             ' gives "G-". Groups that start with the same letter share one series
@@ -357,6 +360,7 @@ Partial Friend Class transactionform
                         pleasewaitform.lblMsg1.Text = "Saving Inventory"
                         pleasewaitform.Refresh()
 
+                        lastSplitVoucherNo = MyVoucherNo
                         If Setting.AutoDiffrentBillSeries = "Y" Then
                             MySeries.Series = Mid(vch_rw.sname, 1, 1) & "-"
                             MyTransNo = GetNewBillNo(mdistype(TFindex), MeAsChallan, "no", MySeries.Series)
@@ -425,6 +429,7 @@ Partial Friend Class transactionform
                         pleasewaitform.lblMsg1.Text = "Saving Inventory"
                         pleasewaitform.Refresh()
 
+                        lastSplitVoucherNo = MyVoucherNo
                         If Setting.AutoDiffrentBillSeries = "Y" Then
                             ' Only key "M" uses series "M-". Every other key uses "V-" but is
                             ' still saved as its own bill.
@@ -493,6 +498,7 @@ Partial Friend Class transactionform
                         pleasewaitform.lblMsg1.Text = "Saving Inventory"
                         pleasewaitform.Refresh()
 
+                        lastSplitVoucherNo = MyVoucherNo
                         If Setting.AutoDiffrentBillSeries = "Y" Then
                             MySeries.Series = vch_rw.mrpvat
                             MyTransNo = GetNewBillNo(mdistype(TFindex), MeAsChallan, "no", MySeries.Series)
@@ -570,6 +576,7 @@ Partial Friend Class transactionform
                         ' The connection string points at this company's database file while its
                         ' bill is saved.
                         connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " + My.Application.Info.DirectoryPath + "\data\hms-" & vch_rw.compcode & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
+                        lastSplitVoucherNo = MyVoucherNo
 
                         Auto_Generate_DifferentBills(dtDisWork, "sname", vch_rw.compcode)
 
@@ -625,6 +632,7 @@ Partial Friend Class transactionform
                     ' After the loop the connection goes back to the current company's database.
                     connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " + My.Application.Info.DirectoryPath + "\data\hms-" & compid & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
                 End If
+                MyVoucherNo = lastSplitVoucherNo
 
             Else
 
