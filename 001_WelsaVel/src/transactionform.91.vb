@@ -169,12 +169,12 @@ Partial Friend Class transactionform
     ''' still refreshes outstanding.
     ''' </summary>
     Async Sub deleteOldTransaction(ByVal mvch As Double, ByVal entryno As String, ByVal chl As Boolean, Optional ByVal multiDel As Boolean = False, Optional ByVal DontDelete As Boolean = False)
+        Dim cn As New OleDb.OleDbConnection
         Try
 
             ' A missing value counts as "no", so a normal delete still collects ledger codes and
             ' reverses stock.
             If meAutoReSave = Nothing Then meAutoReSave = "no"
-            Dim cn As New OleDb.OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
 
             Dim cmd As New OleDb.OleDbCommand
@@ -310,6 +310,8 @@ nodeleting:
             ' Each step runs as its own command, so deletes finished before a failure stay
             ' applied.
             MsgBox("Problem found when Deleting Transaction")
+        Finally
+            cn.Dispose()
         End Try
 
     End Sub
