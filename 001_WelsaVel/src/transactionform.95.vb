@@ -40,6 +40,7 @@ Partial Friend Class transactionform
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
         ' A challan is matched on its challan column and a bill on vcn. Transfer is cleared in
         ' both cases.
         If MeAsChallan = False Then
@@ -71,7 +72,9 @@ Partial Friend Class transactionform
         ' The previous party is quoted as a list entry and passed as _LedgerCodes, so the accounts
         ' rebuild also reaches the ledger the bill has left.
         Me.LedgerCodesOf_DeletedVouchers = "'" & oldMypartyCode & "'"
-        con.Close()
+        Finally
+            con.Close()
+        End Try
         Dim ModifyJournalList As New List(Of AccountVoucherClass)
         ' And binds tighter than Or, so journals are rebuilt for every bill, and for a challan
         ' only when it is type L with OtherIssueInAccounts "Y" or type D with
