@@ -211,7 +211,7 @@ Partial Friend Class transactionform
                             myStoreFrom = IIf(UserPower.Godwon <> "Z", UserPower.Godwon, "A")
                         End If
 
-                        txtStoreFrom.Text = GetStoreName("A")
+                        txtStoreFrom.Text = GetStoreName(myStoreFrom)
                     End If
 
                     txtStoreFrom.Focus()
