@@ -164,7 +164,7 @@ Friend Class subjectlistform
             txtSubject.Text = String.Empty
             txtSubject.Focus()
 
-        ElseIf e.KeyCode = Keys.F3 Then
+        ElseIf e.KeyCode = Keys.F3 AndAlso DGV.CurrentRow IsNot Nothing Then
 
             mySubTask = "edit"
             DGV.Enabled = False
