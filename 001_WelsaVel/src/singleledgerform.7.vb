@@ -214,8 +214,8 @@ Partial Class singleledgerform
         Old_Opening = myOpening
         Old_Opntype = myOpType
 
-        ' i counts every grouped row, including ones skipped below, so the i = 1 branches apply
-        ' only to the first row the query returns.
+        ' i counts only months with movement, so the i = 1 branches apply to the first month that
+        ' has a debit or credit.
         For Each DROW As DataRow In DS.Tables("vouchers").Rows
             If DROW("debit") > 0 Or DROW("credit") > 0 Then
                 DGV.Rows.Add()
@@ -279,8 +279,8 @@ Partial Class singleledgerform
                     .Cells("LedType").Value = "monthly"
                     .Cells("canExpanded").Value = "YES"
                 End With
+                i = i + 1
             End If
-            i = i + 1
         Next
 
         ' The totals rows are cleared first so repeated calls do not stack them.
