@@ -349,6 +349,11 @@ Partial Class singleledgerform
             ' On any failure the full exception text is shown and the function keeps its False
             ' result. The cursor is still reset in Finally.
             MsgBox(ex.ToString)
+            Try
+                If xlsBook IsNot Nothing Then xlsBook.Close(False)
+                If xlsApp IsNot Nothing Then xlsApp.Quit()
+            Catch
+            End Try
         Finally
             xlsApp = Nothing
             xlsBook = Nothing

@@ -410,6 +410,11 @@ Partial Friend Class singleledgerform
         Catch ex As Exception
             ' The full exception text, including the stack trace, is shown to the user.
             MsgBox(ex.ToString)
+            Try
+                If xlWB IsNot Nothing Then xlWB.Close(False)
+                xlApp.Quit()
+            Catch
+            End Try
         Finally
             xlApp = Nothing
             xlWB = Nothing

@@ -420,6 +420,11 @@ Partial Class singleledgerform
             ReportExport_LessBillLedger = True
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                If owb IsNot Nothing Then owb.Close(False)
+                oxcl.Quit()
+            Catch
+            End Try
         Finally
             oxcl = Nothing
             owb = Nothing
