@@ -267,9 +267,9 @@ Partial Public Class ItemWiseTestReportForm
             newTranForm(TFindex).btnRateChangeDont.Focus()
             Exit Sub
         End If
-        ' The item is saved when any of the three quantities is non-zero. CDbl throws on text it
-        ' cannot convert, so each quantity box must hold a number here.
-        If Not CDbl(newTranForm(TFindex).txtItemQty.Text) = 0 Or Not CDbl(newTranForm(TFindex).txtItemQty1.Text) = 0 Or Not CDbl(newTranForm(TFindex).txtItemQtyFree.Text) = 0 Then
+        ' The item is saved when any of the three quantities is non-zero. Val reads blank or
+        ' non-numeric text as 0.
+        If Not Val(newTranForm(TFindex).txtItemQty.Text) = 0 Or Not Val(newTranForm(TFindex).txtItemQty1.Text) = 0 Or Not Val(newTranForm(TFindex).txtItemQtyFree.Text) = 0 Then
             newTranForm(TFindex).SaveItemInDis(False)
         Else
             ' When all three quantities are zero, nothing is saved.

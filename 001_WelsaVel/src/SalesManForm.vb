@@ -402,7 +402,7 @@ Public Class SalesManForm
                         newTranForm(TFindex).btnRateChangeParty.Focus()
 
                     Else
-                        If newTranForm(TFindex).txtItemQty.Text <> 0 Or newTranForm(TFindex).txtItemQty1.Text <> 0 Or newTranForm(TFindex).txtItemQtyFree.Text <> 0 Then
+                        If Val(newTranForm(TFindex).txtItemQty.Text) <> 0 Or Val(newTranForm(TFindex).txtItemQty1.Text) <> 0 Or Val(newTranForm(TFindex).txtItemQtyFree.Text) <> 0 Then
                             newTranForm(TFindex).SaveItemInDis(False)
                         Else
                             checknewbatch = 0

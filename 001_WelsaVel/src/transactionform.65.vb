@@ -78,7 +78,7 @@ Partial Friend Class transactionform
 
                             shado("ratechange")
 
-                        ElseIf txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0 Then
+                        ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
 
                             SaveItemInDis(False)
 
@@ -120,7 +120,7 @@ Partial Friend Class transactionform
 
                             shado("ratechange")
 
-                        ElseIf txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0 Then
+                        ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Then
 
                             SaveItemInDis(False)
 

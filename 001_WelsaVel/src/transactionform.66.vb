@@ -85,7 +85,7 @@ Partial Friend Class transactionform
                         shado("ItemTaxDetail")
                     ElseIf Setting.RateChangeSave = "Y" And Val((txtItemRate.Text)) <> MyItemSrate Then
                         shado("ratechange")
-                    ElseIf txtItemQty.Text <> 0 Or txtItemQty1.Text <> 0 Or txtItemQtyFree.Text <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
+                    ElseIf Val(txtItemQty.Text) <> 0 Or Val(txtItemQty1.Text) <> 0 Or Val(txtItemQtyFree.Text) <> 0 Or (mdistype(TFindex) = "D" And MyPartyCode = "176") Then
                         SaveItemInDis(False)
                     Else
                         ' With no quantity at all, nothing is saved and the pending new-batch flag

@@ -130,7 +130,7 @@ Partial Friend Class transactionform
                 Call shado("ItemTaxDetail")
             ElseIf Setting.RateChangeSave = "Y" And Val(Me.txtItemRate.Text) <> Me.MyItemSrate Then
                 Call shado("ratechange")
-            ElseIf Me.txtItemQty.Text <> 0 Or Me.txtItemQty1.Text <> 0 Or Me.txtItemQtyFree.Text <> 0 Or mdistype(TFindex) = "D" And MyPartyCode = "176" Then
+            ElseIf Val(Me.txtItemQty.Text) <> 0 Or Val(Me.txtItemQty1.Text) <> 0 Or Val(Me.txtItemQtyFree.Text) <> 0 Or mdistype(TFindex) = "D" And MyPartyCode = "176" Then
                 Call SaveItemInDis(False)
             Else
                 ' Nothing is saved here. Only the new-batch marker is reset.
