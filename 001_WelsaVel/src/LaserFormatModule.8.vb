@@ -846,7 +846,7 @@ Partial Module LaserFormatModule
                     If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or _
                      (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
                      (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or _
-                     (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+                     (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                         If Trim(.Item("othexp") & String.Empty).Length > 0 Then
                             ' othexp holds up to four expense entries, each ended by ";" and
                             ' shaped "name,type,value". Type U multiplies the value by qty; any
@@ -899,7 +899,7 @@ Partial Module LaserFormatModule
                     If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or _
                     (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
                     (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or _
-                    (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+                    (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                         If Trim(.Item("othexp") & String.Empty).Length > 0 Then
                             If InStr(.Item("othexp"), ";") > 0 Then
                                 Dim ii As Integer = 0
@@ -941,7 +941,7 @@ Partial Module LaserFormatModule
                     If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or _
                     (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
                     (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or _
-                    (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+                    (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                         If Trim(.Item("othexp") & String.Empty).Length > 0 Then
                             If InStr(.Item("othexp"), ";") > 0 Then
                                 Dim ii As Integer = 0
@@ -983,7 +983,7 @@ Partial Module LaserFormatModule
                     If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or _
                    (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
                    (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or _
-                   (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+                   (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                         If Trim(.Item("othexp") & String.Empty).Length > 0 Then
                             If InStr(.Item("othexp"), ";") > 0 Then
                                 Dim ii As Integer = 0

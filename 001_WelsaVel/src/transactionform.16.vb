@@ -34,9 +34,9 @@ Partial Friend Class transactionform
             Dim tmoth3 As Double = 0.0
             ' Deleted and cancelled rows are skipped in both loops.
             For Each dr As DataRow In dtDis.Select("mfritem<>'DELETE' and mfritem<>'CANCEL'")
-                ' Item-wise expenses apply only when the expense or volume-discount setting covers
-                ' the current document type.
-                If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+                ' Item-wise expenses apply only when the expense setting covers the current document
+                ' type.
+                If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                     If Trim(dr("othexp") & String.Empty).Length > 0 Then
                         ' othexp holds entries that each end in ";". Text after the last ";" is
                         ' never read. Only the first three entries are used.

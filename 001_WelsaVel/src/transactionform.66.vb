@@ -54,7 +54,7 @@ Partial Friend Class transactionform
                         shado("Volume")
                         panelVolumeDis.Visible = True
                         txtVDis2.Focus()
-                    ElseIf (Setting.ItemWiseExpensesAsk <> "N") And (Setting.ItemWiseExpensesAsk = "Y" Or (Setting.ItemWiseExpensesAsk = "S") And mdistype(TFindex) = "S" Or (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+                    ElseIf (Setting.ItemWiseExpensesAsk <> "N") And (Setting.ItemWiseExpensesAsk = "Y" Or (Setting.ItemWiseExpensesAsk = "S") And mdistype(TFindex) = "S" Or (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                         shado("expensesItemWise")
                         txtExpensesItem1.Focus()
                     ElseIf Setting.TestReportItemWise = "A" Then

@@ -24,8 +24,8 @@ Partial Friend Class transactionform
             ElseIf Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or
             (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
             (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or
-            (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or
-            (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+            (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or
+            (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                 panelVolumeDis.Visible = False
                 panelShadow.Visible = False
                 shado("expensesItemWise")
@@ -127,13 +127,12 @@ Partial Friend Class transactionform
             DGV.Focus()
         End If
         If KeyAsc = 13 Then
-            ' The VolumeDisAsk tests sit inside the same bracket, so they only count when
-            ' ItemWiseExpensesAsk is not "N". "Y" asks for every voucher type.
+            ' "Y" asks for every voucher type.
             If Setting.ItemWiseExpensesAsk <> "N" And (Setting.ItemWiseExpensesAsk = "Y" Or
             (Setting.ItemWiseExpensesAsk = "S" And mdistype(TFindex) = "S") Or
             (Setting.ItemWiseExpensesAsk = "I" And (mdistype(TFindex) = "S" Or mdistype(TFindex) = "R" Or mdistype(TFindex) = "W" Or mdistype(TFindex) = "O" Or mdistype(TFindex) = "L")) Or
-            (Setting.VolumeDisAsk = "P" And mdistype(TFindex) = "P") Or
-            (Setting.VolumeDisAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
+            (Setting.ItemWiseExpensesAsk = "P" And mdistype(TFindex) = "P") Or
+            (Setting.ItemWiseExpensesAsk = "R" And (mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D"))) Then
                 panelShadow.Visible = False
                 panelVolumeDis.Visible = False
                 shado("expensesItemWise")
