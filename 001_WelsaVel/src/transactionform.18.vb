@@ -52,7 +52,7 @@ Partial Friend Class transactionform
                 If Setting.OtherAddLess2Negative = "Y" Then
                     MyTranTotals.OtherTotal += Val(txtOther2Amount.Text) * -1
                 Else
-                    MyTranTotals.OtherTotal += txtOther2Amount.Text
+                    MyTranTotals.OtherTotal += Val(txtOther2Amount.Text)
                 End If
 
             End If
@@ -62,13 +62,13 @@ Partial Friend Class transactionform
 
                 ' In split mode the third amount is always deducted, whatever OthEffect3 and
                 ' OtherAddLess3Negative say.
-                MyTranTotals.OtherTotal -= txtOther3Amount.Text
+                MyTranTotals.OtherTotal -= Val(txtOther3Amount.Text)
             Else
                 If Setting.OthEffect3 = "Y" Then
                     If Setting.OtherAddLess3Negative = "Y" Then
                         MyTranTotals.OtherTotal += Val(txtOther3Amount.Text) * -1
                     Else
-                        MyTranTotals.OtherTotal += txtOther3Amount.Text
+                        MyTranTotals.OtherTotal += Val(txtOther3Amount.Text)
                     End If
 
                 End If
