@@ -156,7 +156,8 @@ Partial Friend Class transactionform
                     ' shown per unit. Example: ssex 50 with qty 10 shows 5.00 PerUnit. Any other
                     ' value shows ssex as it is, as a lump sum.
                     If Mid(Trim(DGV("nera", DGV.CurrentRow.Index).Value & String.Empty), 1, 1) = "P" Then
-                        TxtExtraCharge.Text = Format(Val(DGV("ssex", DGV.CurrentRow.Index).Value & String.Empty) / Val(DGV("qty", DGV.CurrentRow.Index).Value & String.Empty), "0.00")
+                        Dim myExtraQty As Double = Val(DGV("qty", DGV.CurrentRow.Index).Value & String.Empty)
+                        TxtExtraCharge.Text = Format(Val(DGV("ssex", DGV.CurrentRow.Index).Value & String.Empty) / If(myExtraQty = 0, 1, myExtraQty), "0.00")
                         txtExtraOnUnit.Text = "PerUnit"
 
                     Else
