@@ -122,7 +122,7 @@ Partial Class transactionform
                             End If
                             ' Replaces only the first character of misc5 with "R" and keeps up to
                             ' 250 characters after it, e.g. "XABC" becomes "RABC".
-                            drMfrdue("misc5") = "R" & Mid(drMfrdue("misc5"), 2, 250)
+                            drMfrdue("misc5") = "R" & Mid(drMfrdue("misc5") & String.Empty, 2, 250)
                         End If
                         If txtLoadTax.Text = "Yes" Then
                             If meAsGst = "yes" Then
