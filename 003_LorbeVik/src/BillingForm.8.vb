@@ -28,7 +28,7 @@ Partial Public Class BillingForm
         ElseIf stp_RoundOffSalesIssue = "U" Then
             ' Mode "U" goes to the next whole amount. For example, 125.20 gives 126 - 125.20 =
             ' 0.80.
-            txtRoundOff.Text = Format(Fix(Val(lblNetAmount.Text)) + 1 - Math.Round(Val(lblNetAmount.Text), stp_deci, MidpointRounding.AwayFromZero), "0." & StrDup(stp_deci, "0"))
+            txtRoundOff.Text = Format(Math.Ceiling(Math.Round(Val(lblNetAmount.Text), stp_deci, MidpointRounding.AwayFromZero)) - Math.Round(Val(lblNetAmount.Text), stp_deci, MidpointRounding.AwayFromZero), "0." & StrDup(stp_deci, "0"))
         ElseIf stp_RoundOffSalesIssue = "M" Then
             ' Mode "M" keeps the round-off already typed in txtRoundOff and only reformats it to
             ' stp_deci places. Empty or non-numeric text reads as zero through Val.
