@@ -246,7 +246,7 @@ Partial Friend Class OpticalDetailForm
         challanString = "'" & txtEntryNo.Text & "'"
         jobPrintDocument = format_PrintJobCard(vouchernoString, challanString, IIf(Setting.AskJobFormat = "Y", txtFormatNameJOB.Text, ""), 0)
         ' The PDF printer is asked for only once. The chosen name is stored in slipno.misc17 for
-        ' srno=2 and cached in Setting. If the dialog is cancelled, the setting stays empty.
+        ' srno=2 and cached in Setting. If the dialog is cancelled, nothing is sent.
         If Setting.PrintToPDF = String.Empty Then
             MsgBox("Please Select PDF Creator Printer Driver to Create PDF File" + Chr(13) + Chr(10) + "If PDF printer is not installed, Please install it Before Using Email Service")
 
@@ -261,7 +261,13 @@ Partial Friend Class OpticalDetailForm
                 command.CommandText = "update slipno set misc17=? where srno=2"
                 command.Parameters.AddWithValue("@a", CType(pdoc.PrinterSettings.PrinterName, String))
                 command.ExecuteNonQuery()
+                con.Close()
                 Setting.PrintToPDF = pdoc.PrinterSettings.PrinterName
+            Else
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Me.Enabled = True
+                Exit Sub
             End If
         End If
         Try
@@ -359,7 +365,13 @@ Partial Friend Class OpticalDetailForm
                 command.CommandText = "update slipno set misc17=? where srno=2"
                 command.Parameters.AddWithValue("@a", CType(pdoc.PrinterSettings.PrinterName, String))
                 command.ExecuteNonQuery()
+                con.Close()
                 Setting.PrintToPDF = pdoc.PrinterSettings.PrinterName
+            Else
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Me.Enabled = True
+                Exit Sub
             End If
         End If
         Dim rand As New Random

@@ -280,7 +280,13 @@ Partial Public Class OpticalToolCalcForm
                 comParr.CommandText = "update slipno set misc17=? where srno=2"
                 comParr.Parameters.AddWithValue("@a", PrtDlg.PrinterSettings.PrinterName)
                 comParr.ExecuteNonQuery()
+                CnCompArr.Close()
                 Setting.PrintToPDF = PrtDlg.PrinterSettings.PrinterName
+            Else
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Me.Enabled = True
+                Exit Sub
             End If
         End If
         Try
@@ -357,7 +363,13 @@ Partial Public Class OpticalToolCalcForm
                 comParr.CommandText = "update slipno set misc17=? where srno=2"
                 comParr.Parameters.AddWithValue("@a", PrtDlg.PrinterSettings.PrinterName)
                 comParr.ExecuteNonQuery()
+                CnCompArr.Close()
                 Setting.PrintToPDF = PrtDlg.PrinterSettings.PrinterName
+            Else
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Me.Enabled = True
+                Exit Sub
             End If
         End If
 

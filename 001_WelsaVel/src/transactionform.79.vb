@@ -15,7 +15,7 @@ Partial Class transactionform
         pleasewaitform.Refresh()
         Dim js As New System.Web.Script.Serialization.JavaScriptSerializer()
         ' If no PDF printer is set, the user's pick is saved to slipno misc17 (srno=2) and to the
-        ' setting. If the user cancels, the setting stays empty.
+        ' setting. If the user cancels, nothing is sent.
         If Setting.PrintToPDF = String.Empty Then
             MsgBox("Please Select PDF Creator Printer Driver to Create PDF File" & vbCrLf & "If PDF printer is not installed, Please install it Before Using Email Service")
             Dim y As New PrintDialog()
@@ -37,6 +37,11 @@ Partial Class transactionform
                 thiscn.Close()
                 Setting.PrintToPDF = y.PrinterSettings.PrinterName
 
+            Else
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Me.Enabled = True
+                Exit Sub
             End If
 
         End If
