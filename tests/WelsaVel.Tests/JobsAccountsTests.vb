@@ -1211,4 +1211,85 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A debtor's ledger of a journal debit of 300 and one of 50; F10, a minimum amount of 100 (the maximum left at 0.00),
+    ''' PageDown: the 300 line is listed, the 50 line not. Before the mend the blank maximum capped the amount at 0 and the
+    ''' ledger showed only "No record availabel".
+    ''' </summary>
+    <Fact>
+    Public Sub LedgerFilter_MinimumAmountOnly_ListsTheVouchersAtOrAboveIt()
+        ProgramHost.RunDayFirst(Sub()
+                      JobsMastersTests.AddLedger("G7 AMOUNT PARTY", "SUNDRY DEBTORS")
+                      Dim id = CStr(Query("select id from ledgername where lname=?", "G7 AMOUNT PARTY").Rows(0)(0))
+                      Try
+                          For Each amount In {300.0, 50.0}
+                              JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,vchno,book,[type],debit,credit,remark,remark1,no5) values(?,?,?,?,?,?,?,?,?,?,?,0)",
+                                            -9700.0 - amount, id, id, financialyearfrom, "G7/" & amount, "J", " Z", amount, 0.0, "BILL " & amount, "")
+                          Next
+                          ProgramHost.ClickMenu("menuDebtorsLedgers")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G7 AMOUNT PARTY").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ProgramHost.PressKey(ledger.DGV, Keys.F10)
+                          Assert.True(ledger.panelFilter.Visible)
+                          ledger.txtFiltAmo1.Text = "100"
+                          Assert.Equal({"0.00", "Both"}, {ledger.txtFiltAmo2.Text, ledger.txtFiltAmountType.Text})
+                          ProgramHost.PressKey(ledger.txtFiltAmo1, Keys.PageDown)
+                          Dim debits = ledger.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colDebit").Value)).ToArray()
+                          Assert.Contains("300.00", debits)
+                          Assert.DoesNotContain("50.00", debits)
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from vouchers where pcode=?", id)
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A debtor with an opening of 100 Dr and no earlier vouchers, a credit bill of 0 (its 0/0 party line) on the year's
+    ''' first day and a debit of 50 the next: the ledger's Monthly view, D on the month, shows the daily ledger, whose
+    ''' second day and closing balance are 150.00 Dr. Before the mend the zero day used up the opening's turn, and the
+    ''' balance read 50.00 Dr.
+    ''' </summary>
+    <Fact>
+    Public Sub DailyLedger_ZeroBillOnTheFirstDay_KeepsTheOpening()
+        ProgramHost.RunDayFirst(Sub()
+                      JobsMastersTests.AddLedger("G7 ZERO DAY PARTY", "SUNDRY DEBTORS")
+                      Dim id = CStr(Query("select id from ledgername where lname=?", "G7 ZERO DAY PARTY").Rows(0)(0))
+                      Try
+                          JetTestDb.Run(connectionString, "update ledgername set opening=100, optype='Dr' where id=?", id)
+                          LorbeVik.LedgerModule.DataTable_Ledgers()
+                          For Each line In New Object()() {({financialyearfrom, 0.0, "S"}), ({financialyearfrom.AddDays(1), 50.0, "J"})}
+                              JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,vchno,book,[type],cd,debit,credit,remark,remark1,no5) values(?,?,?,?,?,?,?,?,?,?,?,?,0)",
+                                            -9710.0 - line(1), id, "", line(0), "G7/" & line(1), line(2), " Z", "Dr", line(1), 0.0, "BILL " & line(1), "")
+                          Next
+                          ProgramHost.ClickMenu("menuDebtorsLedgers")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G7 ZERO DAY PARTY").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnMonthly.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ledger.DGV.CurrentCell = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("colPcode1").Value) = CStr(Month(financialyearfrom))).Cells("colDate")
+                          ProgramHost.PressKey(ledger.DGV, Keys.D)
+                          Dim day2 = ledger.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("colDate").Value) = Format(financialyearfrom.AddDays(1), "dd-MM-yyyy"))
+                          Assert.Equal("150.00 Dr", CStr(day2.Cells("colbaltype").Value).Trim())
+                          Assert.Equal("150.00 Dr", CStr(ledger.DGV_TOTAL.Rows(3).Cells("colTotValue").Value))
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from vouchers where pcode=?", id)
+                          JetTestDb.Run(connectionString, "update ledgername set opening=0 where id=?", id)
+                          LorbeVik.LedgerModule.DataTable_Ledgers()
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
 End Class
