@@ -255,15 +255,21 @@ Public Class JobsTransactionTests
         Return t.Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToArray()
     End Function
 
-    ' A credit sale of 2 F1 SOAP at 150 and 2 F1 OIL at 90, 5% GST, keyed from the menu.
+    ' A credit sale of 2 F1 SOAP at 150 and 2 F1 OIL at 90, 5% GST, keyed from the menu, with sale bills rounded up
+    ' to the next whole amount: the net, 504.00, is whole already, so nothing is added.
     <Fact>
     Public Sub F1_SaleBill_TwoItems_WritesBillStockVouchersAndPending()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
-                                    Dim f = KeyBill("newsalesmenu", "S", "F1 RAM STORES", "", "2", "F1 SOAP", "F1 OIL")
+                                    ' SetUps > Transaction: round-off of sale bills "U" (up).
+                                    Dim oldRound = Setting.RoundOffSalesIssue
+                                    Setting.RoundOffSalesIssue = "U"
+                                    Dim f As transactionform = Nothing
                                     Try
+                                        f = KeyBill("newsalesmenu", "S", "F1 RAM STORES", "", "2", "F1 SOAP", "F1 OIL")
                                         Dim m = Bill("S", "F1 RAM STORES")
                                         Assert.Equal({"CREDIT 504 480"}, Lines(m.DefaultView.ToTable(False, "status", "final", "amountt")))
+                                        Assert.Equal("0.00", f.txtRoundOff.Text)
                                         Dim v = m.Rows(0)("voucher")
                                         ' Item lines (dis) and each item's stock down by 2.
                                         Assert.Equal({"F1 OIL 2 189", "F1 SOAP 2 315"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=? order by i.billname", v)))
@@ -274,7 +280,8 @@ Public Class JobsTransactionTests
                                         ProgramHost.WaitFor(Function() Rows("select balance from pendings where voucher=?", v).Rows.Count = 1, "the outstanding worker")
                                         Assert.True(f.panelPrint.Visible)
                                     Finally
-                                        QuitEntry(f)
+                                        Setting.RoundOffSalesIssue = oldRound
+                                        If f IsNot Nothing Then QuitEntry(f)
                                     End Try
                                 End Sub)
     End Sub
