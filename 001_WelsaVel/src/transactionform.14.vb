@@ -256,7 +256,7 @@ Partial Class transactionform
                                 sICode = Val(MyItemCode)
                                 sBatch = Trim(txtItemBatch.Text)
                                 sMfgMonth = MfgDate
-                                sFree = txtItemQtyFree.Text
+                                sFree = Val(txtItemQtyFree.Text)
                                 sRate = txtItemRate.Text
                                 sDis1 = txtItemDis1.Text
                                 sDis2 = txtItemDis2.Text
@@ -304,7 +304,7 @@ Partial Class transactionform
                                 sBatch = Trim(txtItemBatch.Text)
                                 sMfgMonth = MfgDate
                                 sQty = ExtraQty
-                                sFree = txtItemQtyFree.Text
+                                sFree = Val(txtItemQtyFree.Text)
                                 sRate = txtItemRate.Text
                                 sDis1 = txtItemDis1.Text
                                 sDis2 = txtItemDis2.Text
@@ -352,7 +352,7 @@ Partial Class transactionform
                             sICode = Val(MyItemCode)
                             sBatch = Trim(txtItemBatch.Text)
                             sMfgMonth = MfgDate
-                            sFree = txtItemQtyFree.Text
+                            sFree = Val(txtItemQtyFree.Text)
                             sRate = txtItemRate.Text
                             sDis1 = txtItemDis1.Text
                             sDis2 = txtItemDis2.Text
@@ -400,7 +400,7 @@ Partial Class transactionform
                             sBatch = Trim(txtItemBatch.Text)
                             sMfgMonth = MfgDate
                             sQty = ExtraQty
-                            sFree = txtItemQtyFree.Text
+                            sFree = Val(txtItemQtyFree.Text)
                             sRate = txtItemRate.Text
                             sDis1 = txtItemDis1.Text
                             sDis2 = txtItemDis2.Text
