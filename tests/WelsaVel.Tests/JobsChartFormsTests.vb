@@ -103,6 +103,31 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Modify sale bills, its report panel (the report button): From 01-06 of the year's first calendar year and To 10-05 of
+    ' its last, past the year's end and a year back still before From; leaving the To box brings it back as the year's last
+    ' day. Its check once looped without end on such a To (the runner's time limit then fails the class).
+    <Fact>
+    Public Sub F_ModifySales_ReportToDatePastTheYear_ComesBackAsTheYearsLastDay()
+        Job(Sub()
+                Setting.WidthNumberModifyTran = "256"
+                ProgramHost.ClickMenu("modifysalesmenu")
+                Dim f = modTranForm(mTFind)
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                f.btnAccept.PerformClick()
+                ProgramHost.WaitFor(Function() f.Enabled, "the bill list")
+                ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
+                f.txtRepDateFrom.Text = Format(financialyearfrom.AddMonths(2), "dd-MM-yyyy")
+                ProgramHost.PressKey(f.txtRepDateFrom, Keys.Enter)
+                f.txtRepDateTo.Text = Format(financialyearto.AddDays(40), "dd-MM-yyyy")
+                ProgramHost.Raise(f.txtRepDateTo, "OnValidating", New CancelEventArgs())
+                Assert.Equal(Format(financialyearto, "dd-MM-yyyy"), f.txtRepDateTo.Text)
+                ' Esc cancels the panel and Cancel leaves the list, without Mono's validation of the hidden boxes.
+                f.AutoValidate = AutoValidate.Disable
+                ProgramHost.PressKey(f.txtRepDateTo, Keys.Escape)
+                f.btnCancel.PerformClick()
+            End Sub)
+    End Sub
+
     ' A credit bill saved without its open-bill rows; Dues/Outstanding > Edit O/s Debtors (the
     ' re-adjust screen, "UPDATE OUTSTANDING") makes them, and Debtors > Whole Party then lists the
     ' unpaid bill with its balance.

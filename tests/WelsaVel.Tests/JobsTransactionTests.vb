@@ -1175,4 +1175,39 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' Users > Powers: a sale bill's modify day limit of 365 (a plain limit, as stored in the powers CaldaTroLoadersTests
+    ' reads). Today's bill, taken from Modify Sale Bills with Insert (straight to change), opens for change: no "You can't
+    ' Modify" screen and its grid enabled (before the mend every limit below 999 refused).
+    <Fact>
+    Public Sub F3_SaleBill_InsertWithinAPlainDayLimit_OpensForChange()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("F3 DAYS STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F3 DAYS STORES", "", "1", "F1 SOAP"))
+                                    Dim oldDays = UserPower.SaleBillModifyUptoDays
+                                    UserPower.SaleBillModifyUptoDays = "365"
+                                    Dim l = SaleBillsList(Bill("S", "F3 DAYS STORES").Rows(0)("vcn").ToString())
+                                    Try
+                                        ProgramHost.PressKey(l.DGV, Keys.Insert)
+                                        Dim f = newTranForm(TFindex)
+                                        Dim stopForm = ProgramHost.Forms.StopForm
+                                        If stopForm.Visible Then
+                                            Dim refusal = stopForm.lblMsg1.Text & " " & stopForm.lblMsg2.Text
+                                            ' Esc on the refusal gives the entry back; its modify bar's Esc leaves it.
+                                            ProgramHost.PressKey(stopForm, Keys.Escape)
+                                            ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
+                                            Assert.Fail("Modify refused: " & refusal)
+                                        End If
+                                        Assert.True(f.DGV.Enabled)
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                        If Not f.IsDisposed Then QuitEntry(f)
+                                    Finally
+                                        CloseList(l)
+                                        UserPower.SaleBillModifyUptoDays = oldDays
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
