@@ -252,11 +252,7 @@ Partial Friend Class transactionform
             cdadpt = New OleDb.OleDbDataAdapter(ccomm)
             cds = New DataSet
 
-            Try
-                cdadpt.Fill(cds, "rate")
-            Catch ex As Exception
-                Throw
-            End Try
+            cdadpt.Fill(cds, "rate")
 
 
         Catch ex As Exception
