@@ -276,7 +276,7 @@ Public Class JobsSyncTests
                     ProgramHost.PressKey(v.txtRemark2, Keys.Enter)
                     Assert.True(v.panelSave.Visible)
                     v.btnSaveYes.PerformClick()
-                    ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where voucher=? and mdt is not null", a)) = 2, "the modified voucher", 30)
+                    ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where voucher=? and mdt<>''", a)) = 2, "the modified voucher", 30)
                     ' Its lines now follow B's, in the order the sync reads them (select * from vouchers).
                     Assert.Equal({CStr(b), CStr(a)}, JetTestDb.Table(connectionString, "select * from vouchers where chqno like '3100%'").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("voucher"))).Distinct().ToArray())
                     If v.panelPrint.Visible Then ProgramHost.PressKey(v.btnPrintNo, Keys.Escape)
