@@ -703,8 +703,9 @@ Partial Module transactionmodule
 
         Catch ex As Exception
             ' Any exception outside the inner Try blocks ends the build here. The vouchers added
-            ' so far are still returned, so the caller can get a partial set.
+            ' so far are discarded, so the caller gets an empty list.
             MsgBox(ex.ToString)
+            tmpvouchers.Clear()
         End Try
         Return tmpvouchers
     End Function
