@@ -45,10 +45,13 @@ Partial Module transactionmodule
                 End If
                 ' Any exception ends the call without being rethrown, so the caller cannot tell
                 ' from here whether the row was written.
-                cmd.ExecuteNonQuery()
-                If st = True Then
-                    myCon2.Close()
-                End If
+                Try
+                    cmd.ExecuteNonQuery()
+                Finally
+                    If st = True Then
+                        myCon2.Close()
+                    End If
+                End Try
             End Using
         Catch ex As Exception
 
@@ -165,6 +168,7 @@ Partial Module transactionmodule
                 End Using
             End If
         Catch ex As Exception
+            Throw
         Finally
             If wasClosed AndAlso myCon2.State = ConnectionState.Open Then
                 myCon2.Close()
