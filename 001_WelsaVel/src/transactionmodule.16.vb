@@ -236,12 +236,12 @@ Partial Module transactionmodule
                                     Cmd.Connection = MainCon
                                     ' The balance is rebased on the stored final, not on the old
                                     ' balance. A re-saved voucher with a changed amount therefore
-                                    ' ends up as final minus all adjustments. Math.Abs makes the
-                                    ' adjustment total always reduce the final. For example, final
-                                    ' 1000 with adjustments summing to -400 gives 1000 - 400 =
+                                    ' ends up as final net of all adjustments. The signed
+                                    ' adjustment total is added, as in the insert path. For example, final
+                                    ' 1000 with adjustments summing to -400 gives 1000 + (-400) =
                                     ' 600. With no type 'A' rows this never runs, and balance
                                     ' keeps the value written above.
-                                    Cmd.CommandText = "update pendings set balance=(final)-" & Math.Abs(dr1("total")) & " where voucher=" & Dr("voucher")
+                                    Cmd.CommandText = "update pendings set balance=(final)+(" & dr1("total") & ") where voucher=" & Dr("voucher")
                                     MainCon.Open()
                                     Cmd.ExecuteNonQuery()
                                     MainCon.Close()
@@ -252,6 +252,7 @@ Partial Module transactionmodule
                             ' The insert path below does not call this.
                             Ledger_Outstanding_Update(Dr("codep"), "")
                         Catch ex As Exception
+                            MainCon.Close()
                             ErrorInfoForm.lblLineNo.Text = "1"
                             ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                             ErrorInfoForm.lblDetail.Text = "Updting OutStanding"
@@ -423,6 +424,7 @@ Partial Module transactionmodule
                                 Next
                             End If
                         Catch ex As Exception
+                            MainCon.Close()
                             ' A different code marks failures while creating records rather than
                             ' updating them.
                             ErrorInfoForm.lblLineNo.Text = "2"
