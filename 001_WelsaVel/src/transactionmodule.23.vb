@@ -85,7 +85,7 @@ Partial Module transactionmodule
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("cash")), Setting.Deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("cash") & String.Empty), Setting.Deci))
                         End If
                         ' If the party is 2001 itself, the counter account is 177, so the line
                         ' never points back to its own account.
@@ -135,7 +135,7 @@ Partial Module transactionmodule
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("cash")), Setting.Deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("cash") & String.Empty), Setting.Deci))
                         End If
                         .Pcode1 = dr("codep")
                         .Ceby = dr("ceby")
@@ -170,7 +170,7 @@ Partial Module transactionmodule
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("final")), Setting.Deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("final") & String.Empty), Setting.Deci))
                         End If
                         .Pcode1 = "2001"
                         .Ceby = dr("ceby")
@@ -214,7 +214,7 @@ Partial Module transactionmodule
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("final")), Setting.Deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("final") & String.Empty), Setting.Deci))
                         End If
                         .Pcode1 = "177"
                         .Ceby = dr("ceby")
@@ -258,10 +258,10 @@ Partial Module transactionmodule
                     If Val(dr("cash") & String.Empty) + Val(dr("final") & String.Empty) > 0 Then
                         .Cd = "Cr"
                         .Debit = 0
-                        .Credit = Math.Abs(Math.Round(Val(dr("final")) + Val(dr("cash")), Setting.Deci))
+                        .Credit = Math.Abs(Math.Round(Val(dr("final") & String.Empty) + Val(dr("cash") & String.Empty), Setting.Deci))
                     Else
                         .Cd = "Dr"
-                        .Debit = Math.Abs(Math.Round(Val(dr("final")) + Val(dr("cash")), Setting.Deci))
+                        .Debit = Math.Abs(Math.Round(Val(dr("final") & String.Empty) + Val(dr("cash") & String.Empty), Setting.Deci))
                         .Credit = 0
                     End If
                     .Pcode1 = dr("codep").ToString
