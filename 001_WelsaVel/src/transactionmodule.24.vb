@@ -120,13 +120,15 @@ Partial Module transactionmodule
                     End With
                     AVC.Add(AC)
                 Catch ex As Exception
-                    ' A failure here shows the dialog and carries on, so the closing 177 line is
-                    ' still attempted and the returned list may hold only some of this branch's
-                    ' lines.
+                    ' A failure here shows the dialog and returns an empty list, so no partial
+                    ' voucher is handed back.
                     ErrorInfoForm.lblLineNo.Text = "6"
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Other Rec Voucher CASH"
                     ErrorInfoForm.ShowDialog()
+                    AVC.Clear()
+                    __TempConnection_Delete()
+                    Return AVC
                 End Try
 
             '-------Split-------------
@@ -211,6 +213,9 @@ Partial Module transactionmodule
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Other Rec Voucher SPLIT"
                     ErrorInfoForm.ShowDialog()
+                    AVC.Clear()
+                    __TempConnection_Delete()
+                    Return AVC
                 End Try
 
             Else
@@ -257,6 +262,9 @@ Partial Module transactionmodule
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Other Rec Voucher Credit"
                     ErrorInfoForm.ShowDialog()
+                    AVC.Clear()
+                    __TempConnection_Delete()
+                    Return AVC
                 End Try
             End If
 
@@ -310,10 +318,11 @@ Partial Module transactionmodule
                 ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                 ErrorInfoForm.lblDetail.Text = "Creating Other Rec Voucher Credit"
                 ErrorInfoForm.ShowDialog()
+                AVC.Clear()
             End Try
 
-            ' This is reached even when a branch failed, since the branch handlers swallow their
-            ' errors; it is skipped only when the outer handler catches.
+            ' This is reached unless a branch above failed, which calls it itself and
+            ' returns; it is skipped only when the outer handler catches.
             __TempConnection_Delete()
 
 
