@@ -10,7 +10,7 @@ Partial Module transactionmodule
         ' matching row means nothing changes.
         For Each dr As DataRow In dtLedger.Select("id='" & codep & "' ")
             If typ = "Dr" Then
-                dr("debit") = Val(amt) - Val(dr("debit"))
+                dr("debit") = Val(dr("debit")) + Val(amt)
                 If dr("baltype") = "Dr" Then
                     ' A posting on the balance's own side adds: 500 Dr plus a 200 debit gives 700
                     ' Dr.
@@ -22,10 +22,11 @@ Partial Module transactionmodule
                         dr("baltype") = "Dr"
                     Else
                         dr("baltype") = "Cr"
+                        dr("balance") = Math.Abs(Val(dr("balance")))
                     End If
                 End If
             Else
-                dr("credit") = Val(amt) - Val(dr("credit"))
+                dr("credit") = Val(dr("credit")) + Val(amt)
                 If dr("baltype") = "Cr" Then
                     dr("balance") = Val(dr("balance")) + Val(amt)
                 Else
@@ -34,6 +35,7 @@ Partial Module transactionmodule
                         dr("baltype") = "Cr"
                     Else
                         dr("baltype") = "Dr"
+                        dr("balance") = Math.Abs(Val(dr("balance")))
                     End If
                 End If
             End If
@@ -53,7 +55,7 @@ Partial Module transactionmodule
         ' Must mirror the loop above so the search list shows the same values.
         For Each dr As DataRow In dtLedgerFind.Select("id='" & codep & "' ")
             If typ = "Dr" Then
-                dr("debit") = Val(amt) - Val(dr("debit"))
+                dr("debit") = Val(dr("debit")) + Val(amt)
                 If dr("baltype") = "Dr" Then
                     dr("balance") = Val(dr("balance")) + Val(amt)
                 Else
@@ -62,10 +64,11 @@ Partial Module transactionmodule
                         dr("baltype") = "Dr"
                     Else
                         dr("baltype") = "Cr"
+                        dr("balance") = Math.Abs(Val(dr("balance")))
                     End If
                 End If
             Else
-                dr("credit") = Val(amt) - Val(dr("credit"))
+                dr("credit") = Val(dr("credit")) + Val(amt)
                 If dr("baltype") = "Cr" Then
                     dr("balance") = Val(dr("balance")) + Val(amt)
                 Else
@@ -74,6 +77,7 @@ Partial Module transactionmodule
                         dr("baltype") = "Cr"
                     Else
                         dr("baltype") = "Dr"
+                        dr("balance") = Math.Abs(Val(dr("balance")))
                     End If
                 End If
             End If
