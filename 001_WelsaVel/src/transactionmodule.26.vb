@@ -10,11 +10,12 @@ Partial Module transactionmodule
     ''' already posted applied.
     ''' </summary>
     Public Sub update_StockDis(ByVal dtDis As DataTable)
+        Dim cnStock As OleDbConnection = Nothing
         Try
 
             If setupmodule.Setting.MaintainStockItems = "Y" Then
 
-                Dim cnStock As OleDbConnection = New OleDbConnection
+                cnStock = New OleDbConnection
                 cnStock.ConnectionString = CompanyModule.connectionString
                 cnStock.Open()
                 Dim dtsale1 As DataRow()
@@ -323,26 +324,11 @@ Partial Module transactionmodule
                         For Each ro As DataRow In dtsale1
                             SQLQ1 = "STQ_" & ro.Item("godwon")
                             sqlf = "STF_" & ro.Item("godwon")
-                            ' In this pass flg "Q" and "W" move the common stq_y and stf_y columns
-                            ' on items. Only flag "9" and "5" rows reach the per-store columns.
-                            If ro.Item("flg") = "Q" Then
-                                sqlq = New OleDbCommand
-                                sqlq.Connection = cnStock
-                                ' Every UPDATE on items also sets syncs to 'N'.
-                                sqlq.CommandText = "UPDATE items SET stq_y=stq_y-?, stf_y=stf_y-?,syncs='N' where code=?"
-                                sqlq.Parameters.AddWithValue("@STQ_q", ro.Item("qty") + ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@STF_f", ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@code", ro.Item("code"))
-                                sqlq.ExecuteNonQuery()
-                            ElseIf ro.Item("flg") = "W" Then
-                                sqlq = New OleDbCommand
-                                sqlq.Connection = cnStock
-                                sqlq.CommandText = "UPDATE items SET stq_y=stq_y+?, stf_y=stf_y+?,syncs='N' where code=?"
-                                sqlq.Parameters.AddWithValue("@STQ_q", ro.Item("qty") + ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@STF_f", ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@code", ro.Item("code"))
-                                sqlq.ExecuteNonQuery()
-
+                            ' In this pass flg "Q" and "W" rows are skipped; the common pass below
+                            ' moves stq_y and stf_y on items for them. Only flag "9" and "5" rows
+                            ' reach the per-store columns. Every UPDATE on items also sets syncs to 'N'.
+                            If ro.Item("flg") = "Q" Or ro.Item("flg") = "W" Then
+                                ' Posted once in the common pass below.
                             ElseIf ro.Item("flag") = "9" Then
                                 sqlq = New OleDbCommand
                                 sqlq.Connection = cnStock
@@ -480,23 +466,8 @@ Partial Module transactionmodule
                         For Each ro As DataRow In dtsale1
                             SQLQ1 = "STQ_" & ro.Item("godwon")
                             sqlf = "STF_" & ro.Item("godwon")
-                            If ro.Item("flg") = "Q" Then
-                                sqlq = New OleDbCommand
-                                sqlq.Connection = cnStock
-                                sqlq.CommandText = "UPDATE items SET stq_y=stq_y-?, stf_y=stf_y-?,syncs='N' where code=?"
-                                sqlq.Parameters.AddWithValue("@STQ_q", ro.Item("qty") + ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@STF_f", ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@code", ro.Item("code"))
-                                sqlq.ExecuteNonQuery()
-                            ElseIf ro.Item("flg") = "W" Then
-                                sqlq = New OleDbCommand
-                                sqlq.Connection = cnStock
-                                sqlq.CommandText = "UPDATE items SET stq_y=stq_y+?, stf_y=stf_y+?,syncs='N' where code=?"
-                                sqlq.Parameters.AddWithValue("@STQ_q", ro.Item("qty") + ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@STF_f", ro.Item("free"))
-                                sqlq.Parameters.AddWithValue("@code", ro.Item("code"))
-                                sqlq.ExecuteNonQuery()
-
+                            If ro.Item("flg") = "Q" Or ro.Item("flg") = "W" Then
+                                ' Posted once in the common pass below.
                             ElseIf ro.Item("flag") = "9" Then
                                 sqlq = New OleDbCommand
                                 sqlq.Connection = cnStock
@@ -611,7 +582,7 @@ Partial Module transactionmodule
 
                 End If
 
-                ' The connection is closed only when every pass completes without an error.
+                ' The connection is closed here when every pass completes, and in Finally otherwise.
                 cnStock.Close()
 
             End If
@@ -621,6 +592,8 @@ Partial Module transactionmodule
             ' posting had finished.
             MsgBox(ex.ToString)
 
+        Finally
+            If cnStock IsNot Nothing Then cnStock.Close()
         End Try
         Exit Sub
 
