@@ -157,6 +157,9 @@ Partial Module transactionmodule
                 ' The error is shown and not rethrown, so the caller cannot tell that the totals
                 ' were only partly updated.
                 MsgBox(ex.ToString)
+            Finally
+                cn.Close()
+                cn.Dispose()
             End Try
         End If
 
