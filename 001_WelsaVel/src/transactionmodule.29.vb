@@ -9,7 +9,7 @@ Partial Module transactionmodule
         Dim dt As DataSet
         Dim dr As DataRow
         Dim lcode As String
-        Dim ocon As OleDbConnection
+        Dim ocon As OleDbConnection = Nothing
         Try
             dt = New DataSet
             If vch <> 0 Then
@@ -46,6 +46,8 @@ Partial Module transactionmodule
             ' Errors are shown to the user and not rethrown, so the caller continues as if the
             ' update succeeded.
             MsgBox(ex.ToString)
+        Finally
+            If ocon IsNot Nothing Then ocon.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -55,7 +57,7 @@ Partial Module transactionmodule
         Dim sql, sql1 As String
         Dim dt, dt1 As DataSet
         Dim ocmd As OleDbCommand
-        Dim ocon As OleDbConnection
+        Dim ocon As OleDbConnection = Nothing
         Dim dr As DataRow
         Dim debit, credit, bal As Double
         If DataFrom = "server" Then
@@ -275,6 +277,8 @@ Partial Module transactionmodule
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If ocon IsNot Nothing Then ocon.Dispose()
         End Try
     End Sub
 End Module
