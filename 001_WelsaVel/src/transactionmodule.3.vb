@@ -19,8 +19,8 @@ Partial Module transactionmodule
         Dim Tempo As String
         Dim noy As String
         Dim temp As String = String.Empty
+        Dim mdisoledbconnection1 As New OleDb.OleDbConnection
         Try
-            Dim mdisoledbconnection1 As New OleDb.OleDbConnection
             mdisoledbconnection1.ConnectionString = CompanyModule.connectionString
             mdisoledbconnection1.Open()
 
@@ -98,6 +98,8 @@ Partial Module transactionmodule
             ' On any error the message is shown and the value built so far is returned, usually
             ' "".
             MsgBox(ex.ToString)
+        Finally
+            mdisoledbconnection1.Dispose()
         End Try
         getnewbillno_DebitCreditNoteGST = temp
 
@@ -158,8 +160,11 @@ Partial Module transactionmodule
         obj_oleDbCommand.Parameters.AddWithValue("@scode", If(store, String.Empty))
         Dim obj_oleDbDataAdapter As New OleDb.OleDbDataAdapter(obj_oleDbCommand)
         Dim obj_dataSet As New DataSet
-        obj_oleDbDataAdapter.Fill(obj_dataSet, "store")
-        obj_oleDbConnection.Close()
+        Try
+            obj_oleDbDataAdapter.Fill(obj_dataSet, "store")
+        Finally
+            obj_oleDbConnection.Close()
+        End Try
         If obj_dataSet.Tables("store").Rows.Count > 0 Then store_name = obj_dataSet.Tables("store").Rows(0).Item("parnam")
         Return store_name
     End Function
@@ -176,8 +181,11 @@ Partial Module transactionmodule
         obj_oleDbCommand.Parameters.AddWithValue("@id", If(mrId, String.Empty))
         Dim obj_oleDbDataAdapter As New OleDb.OleDbDataAdapter(obj_oleDbCommand)
         Dim obj_dataSet As New DataSet
-        obj_oleDbDataAdapter.Fill(obj_dataSet, "mr")
-        obj_oleDbConnection.Close()
+        Try
+            obj_oleDbDataAdapter.Fill(obj_dataSet, "mr")
+        Finally
+            obj_oleDbConnection.Close()
+        End Try
         If obj_dataSet.Tables("mr").Rows.Count > 0 Then
             mrName = obj_dataSet.Tables("mr").Rows(0).Item("lname")
         End If
