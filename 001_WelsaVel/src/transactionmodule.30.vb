@@ -19,8 +19,8 @@ Partial Module transactionmodule
                 cn.ConnectionString = connectionString
                 Dim cmd As New OleDbCommand
                 cn.Open()
-                ' Errors in the update steps are swallowed here. The ledger rows are still read
-                ' back and the cache is still refreshed, even if only some steps ran.
+                ' An error in any update step closes the connection and is passed to the outer
+                ' handler, so the cache is not refreshed and the groups are not updated.
                 Try
                     cmd = New OleDbCommand
                     cmd.Connection = cn
@@ -110,7 +110,8 @@ Partial Module transactionmodule
                     End If
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
-
+                    cn.Close()
+                    Throw
                 End Try
 
                 cmd = New OleDbCommand
@@ -130,7 +131,7 @@ Partial Module transactionmodule
                 For Each dRowp As DataRow In dt.Rows
                     ' Only rows already present in the cached dtLedger are updated. Ids with no
                     ' cached row are skipped.
-                    Dim rows As DataRow() = dtLedger.Select("id='" & dRowp("id") & "'")
+                    Dim rows As DataRow() = dtLedger.Select("id='" & dRowp("id").ToString().Replace("'", "''") & "'")
                     For Each row As DataRow In rows
                         row("debit") = dRowp("debit")
                         row("credit") = dRowp("credit")
