@@ -81,7 +81,7 @@ Partial Module transactionmodule
 
         newTranForm(TFindex).dtDis.Rows.Clear()
         If fldN = "batch" Or fldN = "sname" Then
-            For Each dt In dtDis.Select(fldN & "='" & fldV & "'")
+            For Each dt In dtDis.Select(fldN & "='" & fldV.Replace("'", "''") & "'")
                 newTranForm(TFindex).dtDis.Rows.Add()
                 For Each tr As DataColumn In dtDis.Columns
                     ' Columns are copied by name, so the target table needs every column that
@@ -107,9 +107,9 @@ Partial Module transactionmodule
             cnT.Open()
             cmd = New OleDbCommand
             cmd.Connection = cnT
-            ' Rows come newest supply date first, so the first row seen for a code carries its
-            ' latest rates.
-            cmd.CommandText = "select * from probat order by supdat desc"
+            ' Rows come grouped by code, newest supply date first within each code, so the first
+            ' row seen for a code carries its latest rates.
+            cmd.CommandText = "select * from probat order by code,supdat desc"
             da = New OleDbDataAdapter(cmd)
             dt = New DataTable
             da.Fill(dt)
