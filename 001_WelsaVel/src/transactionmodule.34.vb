@@ -10,6 +10,9 @@ Partial Module transactionmodule
         Dim fileName As String = My.Application.Info.DirectoryPath & "\Temp\" & rannum.Next & ".mdb"
         fileTempName = My.Application.Info.DirectoryPath & "\Exports\" & reply & ".wvs"
         Dim msg As String = String.Empty
+        Dim connTemp As New OleDb.OleDbConnection
+        Dim connlogin As New OleDb.OleDbConnection
+        Dim conn As New OleDb.OleDbConnection
         Try
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
             FileSystemObject.copyfile((My.Application.Info.DirectoryPath & "\blk.dll"), fileName)
@@ -21,11 +24,9 @@ Partial Module transactionmodule
             Catch ex As Exception
 
             End Try
-            Dim connTemp As New OleDb.OleDbConnection
             connTemp.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & fileName & ";Persist Security Info=False;"
             connTemp.Open()
 
-            Dim connlogin As New OleDb.OleDbConnection
             connlogin.ConnectionString = connectionStringLogin
             connlogin.Open()
             Dim cmd As New OleDb.OleDbCommand
@@ -52,7 +53,6 @@ Partial Module transactionmodule
             connlogin.Close()
 
             'dis
-            Dim conn As New OleDb.OleDbConnection
             conn.ConnectionString = connectionString
             conn.Open()
             cmd = New OleDb.OleDbCommand
@@ -85,7 +85,7 @@ Partial Module transactionmodule
             For Each rowDT As DataRow In dt_temp.Rows
                 codelist = codelist & rowDT.Item("code") & ","
             Next
-            If codelist.Length > 0 Then codelist = Mid(codelist, 1, Len(codelist) - 1)
+            If codelist.Length > 0 Then codelist = Mid(codelist, 1, Len(codelist) - 1) Else codelist = "NULL"
 
             cmd = New OleDb.OleDbCommand
             cmd.Connection = conn
@@ -106,7 +106,7 @@ Partial Module transactionmodule
             For Each rowDT As DataRow In dt_temp.Rows
                 codelist2 = codelist2 & "'" & rowDT.Item("gcode") & "',"
             Next
-            If codelist2.Length > 0 Then codelist2 = Mid(codelist2, 1, Len(codelist2) - 1)
+            If codelist2.Length > 0 Then codelist2 = Mid(codelist2, 1, Len(codelist2) - 1) Else codelist2 = "NULL"
             cmd = New OleDb.OleDbCommand
             cmd.Connection = conn
             cmd.CommandText = "SELECT g.* FROM supportall as g where g.code in(" & codelist2 & ") and sgcode='GROUP'"
@@ -140,10 +140,10 @@ Partial Module transactionmodule
                     codelist_add = codelist_add & "'" & rowDT.Item("addd") & "',"
                 Next
                 If codelist_batch.Length > 0 Then codelist_batch = Mid(codelist_batch, 1, Len(codelist_batch) - 1)
-                If codelist_sph.Length > 0 Then codelist_sph = Mid(codelist_sph, 1, Len(codelist_sph) - 1)
-                If codelist_cyl.Length > 0 Then codelist_cyl = Mid(codelist_cyl, 1, Len(codelist_cyl) - 1)
-                If codelist_axis.Length > 0 Then codelist_axis = Mid(codelist_axis, 1, Len(codelist_axis) - 1)
-                If codelist_add.Length > 0 Then codelist_add = Mid(codelist_add, 1, Len(codelist_add) - 1)
+                If codelist_sph.Length > 0 Then codelist_sph = Mid(codelist_sph, 1, Len(codelist_sph) - 1) Else codelist_sph = "NULL"
+                If codelist_cyl.Length > 0 Then codelist_cyl = Mid(codelist_cyl, 1, Len(codelist_cyl) - 1) Else codelist_cyl = "NULL"
+                If codelist_axis.Length > 0 Then codelist_axis = Mid(codelist_axis, 1, Len(codelist_axis) - 1) Else codelist_axis = "NULL"
+                If codelist_add.Length > 0 Then codelist_add = Mid(codelist_add, 1, Len(codelist_add) - 1) Else codelist_add = "NULL"
                 cmd = New OleDb.OleDbCommand
                 cmd.Connection = conn
                 cmd.CommandText = "SELECT b.* FROM probat as b where b.code in(" & codelist & ") "
@@ -188,6 +188,10 @@ Partial Module transactionmodule
             ErrorInfoForm.lblOnPage.Text = "Transaction"
             ErrorInfoForm.lblDetail.Text = "Exporting"
             ErrorInfoForm.ShowDialog()
+        Finally
+            connTemp.Close()
+            connlogin.Close()
+            conn.Close()
         End Try
 
         Return fileTempName
@@ -206,6 +210,7 @@ Partial Module transactionmodule
         Dim conn As New OleDb.OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Dim NewFile As IO.StreamWriter = Nothing
         Try
 
             Dim cmd As New OleDb.OleDbCommand
@@ -219,7 +224,7 @@ Partial Module transactionmodule
             If IO.File.Exists(fileTempName) Then
                 IO.File.Delete(fileTempName)
             End If
-            Dim NewFile As IO.StreamWriter = New IO.StreamWriter(fileTempName)
+            NewFile = New IO.StreamWriter(fileTempName)
 
             NewFile.Write("Name,City,Bill No.,Date,")
             NewFile.Write(IIf(setupmodule.Setting.Itmcode <> "N", "Item Code,", ""))
@@ -227,14 +232,14 @@ Partial Module transactionmodule
             NewFile.Write(Environment.NewLine)
 
             For Each rowExp As DataRow In dt_exp.Rows
-                NewFile.Write(Replace(rowExp.Item("lname"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("city"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("vcn"), ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("lname") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("city") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("vcn") & String.Empty, ",", " ") & String.Empty & ",")
                 NewFile.Write(Replace(Format(rowExp.Item("date"), "dd-MMM-yyyy"), ",", " ") & String.Empty & ",")
-                If setupmodule.Setting.Itmcode <> "N" Then NewFile.Write(Replace(rowExp.Item("name"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("billname"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("packing"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("batch"), ",", " ") & String.Empty & ",")
+                If setupmodule.Setting.Itmcode <> "N" Then NewFile.Write(Replace(rowExp.Item("name") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("billname") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("packing") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("batch") & String.Empty, ",", " ") & String.Empty & ",")
 
                 If IsDate(rowExp.Item("exp")) Then
                     NewFile.Write(Replace(Format(rowExp.Item("exp"), "MMM-yyyy"), ",", " ") & String.Empty & ",")
@@ -242,21 +247,21 @@ Partial Module transactionmodule
                     NewFile.Write(String.Empty & ",")
                 End If
 
-                NewFile.Write(Replace(rowExp.Item("mrp"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("qty"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("free"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("rate"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("disc1"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("disc2"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("svdis"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("svdis1"), ",", " ") & String.Empty & ",")
-                NewFile.Write(Replace(rowExp.Item("amount"), ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("mrp") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("qty") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("free") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("rate") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("disc1") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("disc2") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("svdis") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("svdis1") & String.Empty, ",", " ") & String.Empty & ",")
+                NewFile.Write(Replace(rowExp.Item("amount") & String.Empty, ",", " ") & String.Empty & ",")
                 If Val(rowExp.Item("igstp") & String.Empty) > 0 Then
                     NewFile.Write(Replace(rowExp.Item("igstp"), ",", " ") & String.Empty & ",")
                 Else
                     NewFile.Write(Replace(Val(rowExp.Item("sgstp") & String.Empty) + Val(rowExp.Item("cgstp") & String.Empty), ",", " ") & String.Empty & ",")
                 End If
-                Dim find() As DataRow = hsnDt.Select("id=" & rowExp.Item("hsn") & "")
+                Dim find() As DataRow = hsnDt.Select("id=" & Val(rowExp.Item("hsn") & String.Empty) & "")
                 For Each rowFind As DataRow In find
                     NewFile.Write(Replace(rowFind.Item("code"), ",", " ") & String.Empty & ",")
                     Exit For
@@ -269,11 +274,13 @@ Partial Module transactionmodule
             MsgBox("Data Export Completed Successfully")
             If opn = "yes" Then System.Diagnostics.Process.Start(fileTempName)
         Catch ex As Exception
-            ErrorInfoForm.lblLineNo.Text = "0"
+            fileTempName = String.Empty
+            ErrorInfoForm.lblLineNo.Text = ex.Message
             ErrorInfoForm.lblOnPage.Text = "Transaction"
             ErrorInfoForm.lblDetail.Text = "Exporting"
             ErrorInfoForm.ShowDialog()
         Finally
+            If NewFile IsNot Nothing Then NewFile.Close()
             conn.Close()
         End Try
 
