@@ -11,9 +11,9 @@ Partial Module transactionmodule
     ''' fqty are used instead of the row's.
     ''' </summary>
     Sub Load_Pending_Transaction(ByRef vch As Double, Optional ByVal tranType As String = "", Optional ByVal qty As Double = 0, Optional ByVal fqty As Double = 0, Optional ByVal icode As Double = 0, Optional ByVal batch As String = "", Optional ByVal sph As String = "", Optional ByVal cyl As String = "", Optional ByVal axis As String = "", Optional ByVal addd As String = "", Optional ByVal misc1 As Double = 0, Optional ByVal dr As DataRow = Nothing)
+        Dim sqlconn As New OleDbConnection
         Try
             Dim tstr As String = String.Empty
-            Dim sqlconn As New OleDbConnection
             sqlconn.ConnectionString = connectionString
             sqlconn.Open()
             Dim cmdstr As String = String.Empty
@@ -74,9 +74,9 @@ Partial Module transactionmodule
                                     For Each col As DataColumn In newTranForm(TFindex).dtDis.Columns()
                                         If col.ColumnName <> "sname" Then
                                             If col.ColumnName = "sfrateqty" Then
-                                                ' Uses the full ordered qty from dr, not this
-                                                ' batch's share. For example, sfrate 2.5 and qty 10
-                                                ' give 25 on every split row. Appending String.Empty
+                                                ' Uses the full ordered qty from dr for now. It is
+                                                ' set to this batch's share once the split is
+                                                ' known. Appending String.Empty
                                                 ' lets Val turn a null into 0.
                                                 newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)(col.ColumnName) = Val(dr("sfrate") & String.Empty) * dr("qty")
                                             Else
@@ -129,6 +129,7 @@ Partial Module transactionmodule
                                         qty = qty - qty
                                         fqty = fqty - fqty
                                     End If
+                                    newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("sfrateqty") = Val(dr("sfrate") & String.Empty) * newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("qty")
                                     newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("vcn") = newTranForm(TFindex).txtBillNo.Text
                                     newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("date") = Convert.ToDateTime(newTranForm(TFindex).txtBillDate.Text)
                                     newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("voucher") = newTranForm(TFindex).MyVoucherNo
@@ -172,7 +173,13 @@ Partial Module transactionmodule
                                         newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("batch") = dr4("batchno")
                                         newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("qty") = qty
                                         newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("free") = fqty
+                                        newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("vcn") = newTranForm(TFindex).txtBillNo.Text
+                                        newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("date") = Convert.ToDateTime(newTranForm(TFindex).txtBillDate.Text)
+                                        newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("voucher") = newTranForm(TFindex).MyVoucherNo
+                                        newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("flg") = disType1(TFindex)
+                                        newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("flag") = disType2(TFindex)
                                         newTranForm(TFindex).dtDis.Rows(newTranForm(TFindex).dtDis.Rows.Count - 1)("Godwon") = newTranForm(TFindex).myStoreFrom
+                                        myRowNo = myRowNo + 1
 
                                         qty = qty - qty
                                         fqty = fqty - fqty
@@ -322,6 +329,8 @@ Partial Module transactionmodule
             ' Errors are only shown. Rows already added to dtDis are kept, and nothing is rethrown
             ' to the caller.
             MsgBox(ex.ToString)
+        Finally
+            sqlconn.Dispose()
         End Try
     End Sub
 
