@@ -20,12 +20,13 @@ Partial Module transactionmodule
     ''' message.
     ''' </summary>
     Sub Load_Pending_Transaction_OtherDetail(ByVal vch As String)
+        Dim conn As New OleDbConnection
         Try
             Dim nusql As String = String.Empty
             Dim DtTran As DataTable
             Dim adap As OleDbDataAdapter
 
-            Dim conn As New OleDbConnection : conn.ConnectionString = connectionString : conn.Open()
+            conn.ConnectionString = connectionString : conn.Open()
             Dim cmd As New OleDbCommand(String.Empty, conn)
             ' Each voucher is bound as its own positional OleDb parameter, and the helper returns
             ' the matching "?,?" marks for the IN list.
@@ -183,6 +184,8 @@ Partial Module transactionmodule
             conn.Close()
         Catch ex As Exception
             MsgBox("Error In Loading OtherDetail")
+        Finally
+            conn.Close()
         End Try
     End Sub
     ''' <summary>
