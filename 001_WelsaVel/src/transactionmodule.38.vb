@@ -35,9 +35,12 @@ Partial Module transactionmodule
                 Dim dt As New DataTable
                 ' The main-database connection is opened only around each command and closed right
                 ' after.
-                bcn.Open()
-                dp.Fill(dt)
-                bcn.Close()
+                Try
+                    bcn.Open()
+                    dp.Fill(dt)
+                Finally
+                    bcn.Close()
+                End Try
                 If dt.Rows.Count > 0 Then
                     ' If several ledgers share the name (and city), the first returned id is
                     ' reused.
@@ -49,9 +52,12 @@ Partial Module transactionmodule
                     cmd.CommandText = "update ledgername set syncs=? where id=? "
                     cmd.Parameters.AddWithValue("@a", "N")
                     cmd.Parameters.AddWithValue("@b", CheckLedger)
-                    bcn.Open()
-                    cmd.ExecuteNonQuery()
-                    bcn.Close()
+                    Try
+                        bcn.Open()
+                        cmd.ExecuteNonQuery()
+                    Finally
+                        bcn.Close()
+                    End Try
                 Else
                     CheckLedger = new_LedgerCode()
                     Dim fldstr As String = String.Empty
@@ -98,6 +104,7 @@ Partial Module transactionmodule
                         bcn.Close()
                     Catch ex As Exception
                         bcn.Close()
+                        CheckLedger = String.Empty
                         MsgBox("Account not Created of " & row("lname"))
                     End Try
                 End If
@@ -129,9 +136,12 @@ Partial Module transactionmodule
 
                 Dim dp As New OleDbDataAdapter(cmd)
                 Dim dt As New DataTable
-                bcn.Open()
-                dp.Fill(dt)
-                bcn.Close()
+                Try
+                    bcn.Open()
+                    dp.Fill(dt)
+                Finally
+                    bcn.Close()
+                End Try
                 If dt.Rows.Count > 0 Then
                     CheckItem = dt.Rows(0).Item("code")
                     cmd = New OleDbCommand
@@ -139,9 +149,12 @@ Partial Module transactionmodule
                     cmd.CommandText = "update items set syncs=? where code=? "
                     cmd.Parameters.AddWithValue("@a", "N")
                     cmd.Parameters.AddWithValue("@b", CheckItem)
-                    bcn.Open()
-                    cmd.ExecuteNonQuery()
-                    bcn.Close()
+                    Try
+                        bcn.Open()
+                        cmd.ExecuteNonQuery()
+                    Finally
+                        bcn.Close()
+                    End Try
                     ' Batches are checked for both reused and new items, but only when Askbatch is
                     ' "Y". The temp code and the main code are both passed.
                     If Setting.Askbatch = "Y" Then
