@@ -214,6 +214,7 @@ Partial Module transactionmodule
                 Next
             End If
         Catch ex As Exception
+            tempcn.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -396,7 +397,7 @@ Partial Module transactionmodule
     Public Sub BgAlmeviaMallExportSales_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
         ' The invoice counts as delivered only when the reply contains "Saved". InStr returns 0
         ' for a Nothing reply, so a missing reply is written to the error file too.
-        If InStr(MyAlmeviaResponce, "Saved") = 0 Then
+        If e.Error IsNot Nothing OrElse InStr(MyAlmeviaResponce, "Saved") = 0 Then
             Dim r As New Random
             ' The ERRORS folder must already exist, because File.CreateText does not create
             ' folders. The random suffix lets several failures on the same day go to separate
@@ -444,8 +445,11 @@ Partial Module transactionmodule
             cmd.CommandText = "select * from mdis where voucher=0"
             Dim da = New OleDbDataAdapter(cmd)
             dtMdis = New DataTable
-            da.Fill(dtMdis)
-            cn.Close()
+            Try
+                da.Fill(dtMdis)
+            Finally
+                cn.Close()
+            End Try
 
             ' Columns added by name alone are typed String, so amounts in dtPayModes are held as
             ' text.
@@ -478,11 +482,15 @@ Partial Module transactionmodule
             sql = "select unid,flg,flag,vcn,[date],voucher,codep,code,pack,ssex,nera,qty,free,wtQty,htQty,lnQty,pcsQty,qtyOnUnit,sed,mrp,rate,lprate,sfrate,disc1,discamo1,disc2,discamo2,vdisT1,svdis,vdisT2,svdis1,vdisamo,othexp,addis,bddis,addisamo,bddisamo,abcsamo,batch,exp,mfd,mfrmisc1,ssta,tax,sstaamo,igstt,igstp,sgstt,sgstp,cgstt,cgstp,lbtp,lbta,rate_qty,rate_qty_dis,amount,ammmount,misc1,misc2,misc3,mfritem,godwon,clmamt,clmqty,rem1,rem2,rem3,rem4,rem5,rem6,rem7,rem8,sph,cyl,axis,addd,bedyn,bedonp,assval,bedp,beda,ecessp,ecessa,hecessp,hecessa,exiamo,mr,area,rout,asm,rsm,misc4,misc5,ceby,cedt,cmby,cmdt,uncheck,mtype,isbachat,cardno,challan,cdate from slhssktt WHERE 1=0 "
             Dim da = New OleDbDataAdapter(sql, cn)
             dtDisDGV = New DataTable
-            da.Fill(dtDisDGV)
-            cn.Close()
+            Try
+                da.Fill(dtDisDGV)
+            Finally
+                cn.Close()
+            End Try
 
 
         Catch ex As Exception
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
