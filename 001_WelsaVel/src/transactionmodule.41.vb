@@ -1413,27 +1413,33 @@ Partial Module transactionmodule
         ''' </summary>
         Private allocated As New List(Of StringBuilder)()
 
+        Private Shared ReadOnly sharedRandom As New Random()
+
         ''' <summary>
         ''' Returns 16 random letters and digits followed by a 17-digit timestamp, 33 characters in
         ''' all.
         ''' </summary>
         Public Function Generate() As String
             Dim pattern = "ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789abcdefghijklmnopqrstuvwxyz"
-            Dim rand = New Random()
+            Dim rand = sharedRandom
             Dim buffer = New StringBuilder()
             ' Keep generating a new string until a unique value is created.
             Do
+                buffer.Clear()
                 ' Each pass adds 16 characters to the buffer.
                 For i = 1 To 16
-                    Dim index = rand.[Next](0, 61)
+                    Dim index As Integer
+                    SyncLock rand
+                        index = rand.[Next](0, pattern.Length)
+                    End SyncLock
                     buffer.Append(pattern.Substring(index, 1))
                 Next
-            Loop While allocated.Contains(buffer)
-            allocated.Add(buffer)
+            Loop While allocated.Exists(Function(b) b.ToString() = buffer.ToString())
+            allocated.Add(New StringBuilder(buffer.ToString()))
             ' The suffix has 2 digits each for day, month, hour, minute and second, 4 for the year
             ' and 3 for milliseconds (2+2+4+2+2+2+3 = 17). It is appended after the buffer is
             ' added to the list.
-            buffer.Append(Format(Now, "ddMMyyyyhhmmssfff"))
+            buffer.Append(Format(Now, "ddMMyyyyHHmmssfff"))
             ' The string is taken only after the timestamp has been appended.
             Return buffer.ToString()
         End Function
