@@ -7,8 +7,8 @@ Partial Module transactionmodule
 
         ' Starts as False so that any exception caught below makes the function return False.
         InsertTransactionDis = False
+        Dim myConnection As New OleDb.OleDbConnection
         Try
-            Dim myConnection As New OleDb.OleDbConnection
             myConnection.ConnectionString = connectionString
             myConnection.Open()
 
@@ -192,6 +192,9 @@ Partial Module transactionmodule
             ' The error is shown to the user and not rethrown, so the caller only sees False.
             MsgBox(ex.Message)
 
+        Finally
+            ' Disposing the connection also rolls back a transaction that was not committed.
+            myConnection.Dispose()
         End Try
     End Function
     ''' <summary>
@@ -202,6 +205,7 @@ Partial Module transactionmodule
     Public Function InsertAccountingVoucher(ByVal NewModify As String, ByVal MyVoucherList As List(Of AccountVoucherClass)) As Boolean
 
         InsertAccountingVoucher = False
+        Dim myConnection As New OleDb.OleDbConnection
         Try
 
             ' These hold the values of the last item whose TempLedgerPCode1 is not empty. A later
@@ -210,7 +214,6 @@ Partial Module transactionmodule
             Dim TempLedgerUNID As String = String.Empty
             Dim TempLedgerVoucher As Double = 0
 
-            Dim myConnection As New OleDb.OleDbConnection
             myConnection.ConnectionString = connectionString
             myConnection.Open()
 
@@ -367,6 +370,9 @@ Partial Module transactionmodule
             ' The error is shown to the user and not rethrown, so the caller only sees False.
             MsgBox(ex.Message)
 
+        Finally
+            ' Disposing the connection also rolls back a transaction that was not committed.
+            myConnection.Dispose()
         End Try
 
 
