@@ -14,26 +14,26 @@ Partial Module transactionmodule
         Dim strType As String
         Dim strNo As String
         getnewEntryNo = String.Empty
+        Dim cn As New OleDbConnection
         Try
-            Dim cn As New OleDbConnection
             Dim ds As New DataSet
 
             cn.ConnectionString = connectionString
             cn.Open()
-            ' "desc" sorts entryno as text. This finds the highest number only while every stored
-            ' number has the same padding width.
+            ' Sorting by length first, then "desc" as text, keeps a wider number above a shorter
+            ' one.
             strSql = "SELECT TOP 1 entryno from mdis where [type]=? and entryno<>'' "
             If series <> "" Then
                 ' The series length goes into the SQL as a literal. The series text itself is
                 ' passed as a parameter. SUBSTRING is used against the server and MID against the
                 ' local database.
                 If DataFrom = "server" Then
-                    strSql = strSql & "and substring(entryno,1," & Len(series) & ")=? order by entryno desc"
+                    strSql = strSql & "and substring(entryno,1," & Len(series) & ")=? order by len(entryno) desc,entryno desc"
                 Else
-                    strSql = strSql & "and mid(entryno,1," & Len(series) & ")=? order by entryno desc"
+                    strSql = strSql & "and mid(entryno,1," & Len(series) & ")=? order by len(entryno) desc,entryno desc"
                 End If
             Else
-                strSql = strSql & " order by entryno desc"
+                strSql = strSql & " order by len(entryno) desc,entryno desc"
             End If
 
             Dim da = New OleDbDataAdapter(strSql, cn)
@@ -97,7 +97,7 @@ Partial Module transactionmodule
                 Catch ex As Exception
                     vNo = 0
                     intLimit = 1
-                    arNos(0) = Len(strType)
+                    arNos(0) = Len(strType) + 1
                 End Try
                 vNo = Val(vNo) + 1
                 If arNos(0) > 1 Then
@@ -133,6 +133,8 @@ Partial Module transactionmodule
             ' On any error the message is shown and the function returns String.Empty. Callers
             ' must handle an empty number.
             MsgBox(ex.ToString)
+        Finally
+            cn.Dispose()
         End Try
         Return (getnewEntryNo)
     End Function
@@ -237,8 +239,8 @@ Partial Module transactionmodule
         Dim strType As String
         Dim strNo As String
         getNew_VoucherEntryNo = String.Empty
+        Dim cn As New OleDbConnection
         Try
-            Dim cn As New OleDbConnection
             Dim ds As New DataSet
 
             cn.ConnectionString = connectionString
@@ -346,6 +348,8 @@ Partial Module transactionmodule
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Dispose()
         End Try
         Return (getNew_VoucherEntryNo)
     End Function
