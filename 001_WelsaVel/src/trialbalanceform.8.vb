@@ -38,6 +38,7 @@ Partial Public Class TrialBalanceForm
         Dim led_connection As New OleDbConnection
         led_connection.ConnectionString = connectionString
         led_connection.Open()
+        Try
         ' Both forms select only rows whose ordno equals the parameter. StrComp with compare mode
         ' 0 is a binary comparison, so case matters. Setting txtFiltBal to "YES" limits the result
         ' to positive balances.
@@ -153,7 +154,9 @@ Partial Public Class TrialBalanceForm
             Next
         End If
 
-        led_connection.Close()
+        Finally
+            led_connection.Close()
+        End Try
     End Sub
 
     Sub InsertedRow_Remove()
@@ -445,9 +448,13 @@ Partial Public Class TrialBalanceForm
                 ElseIf mydate > financialyearto Then
                     txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
                 End If
-                Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy",
+                If Not Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy",
                                Nothing,
-                               Globalization.DateTimeStyles.AdjustToUniversal, mydate)
+                               Globalization.DateTimeStyles.AdjustToUniversal, mydate) Then
+                    MsgBox("PLEASE FEED A VALID DATE")
+                    e.Cancel = True
+                    Exit While
+                End If
             End While
 
         End If
