@@ -330,6 +330,7 @@ Friend Class userlistform
             ' Code 16 is Ctrl+P, which opens the print panel.
             Case 16
                 pbPrint_Click(pbPrint, New System.EventArgs)
+                Exit Sub
         End Select
         Dim xLen As Short
         Dim Xfound As Short = 0
@@ -624,16 +625,9 @@ Friend Class userlistform
         If txtStyle.Text = "SIMPLE LIST" And pp <> "EXCEL" Then
             rowPerPage = 40
             AddHandler PrintDoc.PrintPage, AddressOf Print_Operator_SimpleList
-            ' Each group row is counted twice because the print routine adds 18 extra units of
-            ' space above it. Example: 85 grid rows with 5 groups give 90, Int(90/40)=2, rounded
-            ' up to 3 pages.
-            totalRows = DGV.Rows.Count + MyGroupCount
-            totalPage = Int(totalRows / rowPerPage)
-            If totalPage * rowPerPage < totalRows Then totalPage = totalPage + 1
-
-            ' The second pass adds one row for each page break except the last, then rounds again.
-            ' Example: 90 + 3 - 1 = 92, which still gives 3 pages of 40.
-            totalRows = totalRows + totalPage - 1
+            ' The print routine puts rowPerPage grid rows on each page. Example: 85 grid rows give
+            ' Int(85/40)=2, rounded up to 3 pages.
+            totalRows = DGV.Rows.Count
             totalPage = Int(totalRows / rowPerPage)
             If totalPage * rowPerPage < totalRows Then totalPage = totalPage + 1
         ElseIf txtStyle.Text = "POWERS" Then
@@ -698,9 +692,10 @@ Friend Class userlistform
                                 ' The choice is the slice of the powers column named by fldname,
                                 ' taken from position for length characters. Example: position 3
                                 ' and length 2 on "ABCDE" give "CD". Any error leaves choice
-                                ' unset.
+                                ' empty.
                                 .Item("choice") = Mid(drpow.Item(dr("fldname")), dr("position"), dr("length"))
                             Catch ex As Exception
+                                .Item("choice") = String.Empty
                             End Try
 
                             .Item("tp") = "sub"
@@ -726,12 +721,6 @@ Friend Class userlistform
                 rowPerPage = 30
                 AddHandler PrintDoc.PrintPage, AddressOf Print_Operator_Powers
                 totalRows = dt.Rows.Count
-                totalPage = Int(totalRows / rowPerPage)
-                If totalPage * rowPerPage < totalRows Then totalPage = totalPage + 1
-
-                ' This uses the same two-pass page count as the simple list, with 30 rows per
-                ' page. Example: 65 rows give 3 pages, and 65 + 2 = 67 still gives 3.
-                totalRows = totalRows + totalPage - 1
                 totalPage = Int(totalRows / rowPerPage)
                 If totalPage * rowPerPage < totalRows Then totalPage = totalPage + 1
 
@@ -866,8 +855,7 @@ Friend Class userlistform
             rowno = rowno + 1
             Y = Y + 18
 
-            ' Group rows get 18 extra units of space and a bold italic font, which is why
-            ' Report_Operator counts groups twice.
+            ' Group rows get 18 extra units of space and a bold italic font.
             If DGV.Item("userType", i).Value & String.Empty = "group" Then
                 Y = Y + 18
                 BFont = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Italic)
@@ -1159,10 +1147,9 @@ Friend Class userlistform
         Dim oSheet As Excel.Worksheet = Nothing
         Dim rowincrease As Integer = 0
         Dim colincrease As Integer = 1
-        ' The date part is converted with the current culture's short date pattern, so the file
-        ' name depends on regional settings. The reports folder under the application directory
-        ' must already exist for SaveAs.
-        Dim filename As String = "Operator_SimpleList_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        ' The date part is written as day-month-year with dashes. The reports folder under the
+        ' application directory must already exist for SaveAs.
+        Dim filename As String = "Operator_SimpleList_" & Format(Now.Date, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         Dim FileSave As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filename & ".xls"
         Dim PDFfileSave As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filename
         Dim sumrowfrom As String = String.Empty
@@ -1273,14 +1260,19 @@ Friend Class userlistform
                     End If
                 Next
             End If
-            ' The COM objects are released only on the success path. The Finally block just drops
-            ' the references.
+            ' On failure the Catch block quits Excel and releases the COM objects. The Finally
+            ' block just drops the references.
             releaseObject(oExcel)
             releaseObject(oBook)
             releaseObject(oSheet)
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If oSheet IsNot Nothing Then releaseObject(oSheet)
+            If oBook IsNot Nothing Then releaseObject(oBook)
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
+            releaseObject(oExcel)
         Finally
             oExcel = Nothing
             oBook = Nothing
@@ -1296,7 +1288,7 @@ Friend Class userlistform
         Dim oSheet As Excel.Worksheet = Nothing
         Dim rowincrease As Integer = 0
         Dim colincrease As Integer = 1
-        Dim filename As String = "Operator_Powers_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim filename As String = "Operator_Powers_" & Format(Now.Date, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         Dim FileSave As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filename & ".xls"
         Dim PDFfileSave As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & filename
         Dim sumrowfrom As String = String.Empty
@@ -1356,9 +1348,9 @@ Friend Class userlistform
 
             For i As Integer = 0 To dt.Rows.Count - 1
                 Dim dr As DataRow = dt.Rows(i)
-                ' Only "main" rows get their own layout, in column B. Both "user" and "sub" rows
-                ' take the four-column path below.
-                If dr("tp") = "main" Then
+                ' "main" and "user" rows get their own layout, in column B. "sub" rows take the
+                ' four-column path below.
+                If dr("tp") = "main" Or dr("tp") = "user" Then
                     'increase to next row
                     colincrease = colincrease + 1
                     rowincrease = 0
@@ -1431,6 +1423,11 @@ Friend Class userlistform
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If oSheet IsNot Nothing Then releaseObject(oSheet)
+            If oBook IsNot Nothing Then releaseObject(oBook)
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
+            releaseObject(oExcel)
         Finally
             oExcel = Nothing
             oBook = Nothing
