@@ -9,7 +9,7 @@ Partial Class wavesAdvancePayrollForm
         Me.Width = mainwidth
         Me.Height = mainheight2 - 1
 
-        ' This runs outside the Try, so a database error stops the rest of Load.
+        ' This runs outside the Try; Get_DepartMent reports its own database errors.
         Get_DepartMent()
 
         panelMain.Left = 0
@@ -76,15 +76,20 @@ Partial Class wavesAdvancePayrollForm
         'get department list to combo
         Dim oledbconnection As OleDb.OleDbConnection = New OleDb.OleDbConnection()
         oledbconnection.ConnectionString = CompanyModule.connectionString
-        oledbconnection.Open()
-        Dim oledbcommand As OleDb.OleDbCommand = New OleDb.OleDbCommand()
-        oledbcommand.Connection = oledbconnection
-        oledbcommand.CommandText = "select dept from empsalmst group by dept order by dept"
-        Dim oleDbAdapter As OleDb.OleDbDataAdapter
-        oleDbAdapter = New OleDb.OleDbDataAdapter(oledbcommand)
         Dim dt As New DataTable
-        oleDbAdapter.Fill(dt)
-        oledbconnection.Close()
+        Try
+            oledbconnection.Open()
+            Dim oledbcommand As OleDb.OleDbCommand = New OleDb.OleDbCommand()
+            oledbcommand.Connection = oledbconnection
+            oledbcommand.CommandText = "select dept from empsalmst group by dept order by dept"
+            Dim oleDbAdapter As OleDb.OleDbDataAdapter
+            oleDbAdapter = New OleDb.OleDbDataAdapter(oledbcommand)
+            oleDbAdapter.Fill(dt)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            oledbconnection.Close()
+        End Try
 
         cmbDept.Items.Clear()
         ' "ALL" stays at index 0, ahead of the distinct, sorted department names.
