@@ -3,10 +3,10 @@ Partial Public Class wavesAdvancePayrollForm
     Inherits Form
 
     Public Sub Create_Payroll_Grid()
+        Dim cn As OleDbConnection = New OleDbConnection
         Try
 
 
-            Dim cn As OleDbConnection = New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             ' The month number comes from SelectedIndex, so the month list must have index 1 for
@@ -448,6 +448,11 @@ Partial Public Class wavesAdvancePayrollForm
                         ' In this mode the code column shows the ledger id, not scode.
                         DGV_PAYROLL.Rows(i).Cells("ECODE").Value = dt_attend.Rows(i)(1)
                         DGV_PAYROLL.Rows(i).Cells("eNAME").Value = dt_attend.Rows(i)(0)
+                        off_day = String.Empty
+                        Dim drs() As DataRow = dtEmpSalMst.Select("empid='" & dt_attend.Rows(i)(1) & "'")
+                        For Each dr In drs
+                            off_day = Mid(dr("empHoliday"), 1, 3)
+                        Next
 
                         For j = 1 To monthday
 
@@ -461,7 +466,7 @@ Partial Public Class wavesAdvancePayrollForm
                             cmd_pad.Parameters.AddWithValue("?", att_dte)
                             da_pad = New OleDbDataAdapter(cmd_pad)
                             da_pad.Fill(dt_pad)
-                            If DGV_PAYROLL.Columns("Day" & j).HeaderText = j & " " & off_day.Substring(0, 2) Then
+                            If UCase(DGV_PAYROLL.Columns("Day" & j).HeaderText) = j & " " & UCase(off_day) Then
                                 DGV_PAYROLL.Rows(i).Cells("Day" & j).Style.BackColor = Color.Orange
                                 DGV_PAYROLL.Rows(i).Cells("Day" & j).Value = "OFF"
                                 DGV_PAYROLL.Rows(i).Cells("Day" & j).Style.ForeColor = Color.Black
@@ -511,6 +516,7 @@ Partial Public Class wavesAdvancePayrollForm
             Dim dsafsad As Exception
             dsafsad = ex
             MsgBox(dsafsad.ToString)
+            cn.Close()
 
         End Try
 
