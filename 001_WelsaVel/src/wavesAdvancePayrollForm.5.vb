@@ -45,7 +45,7 @@ Partial Public Class wavesAdvancePayrollForm
                         employee_salary_data.txtPl.Text = Format(Val(dt_sal.Rows(0).Item(2) & String.Empty), "00")
                         employee_salary_data.txtUnL.Text = Format(Val(dt_sal.Rows(0).Item(3) & String.Empty), "00")
                         employee_salary_data.txtHD.Text = Format(Val(dt_sal.Rows(0).Item(4) & String.Empty), "00")
-                        employee_salary_data.txtSalary.Text = Format(Val(dt_sal.Rows(0).Item(5) & String.Empty), "00")
+                        employee_salary_data.txtSalary.Text = Format(Val(dt_sal.Rows(0).Item(5) & String.Empty), "0.00")
                         employee_salary_data.txtDepart.Text = dt_sal.Rows(0).Item("dept")
                         employee_salary_data.txtDesig.Text = dt_sal.Rows(0).Item("desig")
                         employee_salary_data.txtClCls.Text = dt_sal.Rows(0).Item("empclcls")
@@ -107,10 +107,10 @@ Partial Public Class wavesAdvancePayrollForm
 
         Dim chkin As DateTime = dtp_chkIn.Text
         Dim chkOut As DateTime = dtp_chkout.Text
-        ' Any failure in this block, including a date that will not parse, shows the month-or-year
-        ' message and leaves the panel open.
+        ' Any failure in this block other than a database error, including a date that will not
+        ' parse, shows the month-or-year message; every failure leaves the panel open.
+        Dim cn As New OleDbConnection With {.ConnectionString = connectionString}
         Try
-            Dim cn As New OleDbConnection With {.ConnectionString = connectionString}
             cn.Open()
             Dim row As Integer
             Dim coln As Integer = DGV_PAYROLL.CurrentCell.ColumnIndex
@@ -128,9 +128,9 @@ Partial Public Class wavesAdvancePayrollForm
                 ' characters give whole hours, so "08" counts as under 9 and characters 1 to 4 are
                 ' kept ("8:30", read as 8.30). For 10:15:00, "10:15" is kept and read as 10.15.
                 If CDbl((chkOut - chkin).ToString.Substring(0, 2)) < 9 Then
-                    DGV_PAYROLL.CurrentCell.Value = Format("hh:MM", (chkOut - chkin).ToString.Substring(1, 4).Replace(":", "."))
+                    DGV_PAYROLL.CurrentCell.Value = (chkOut - chkin).ToString.Substring(1, 4).Replace(":", ".")
                 Else
-                    DGV_PAYROLL.CurrentCell.Value = Format("h:MM", (chkOut - chkin).ToString.Substring(0, 5).Replace(":", "."))
+                    DGV_PAYROLL.CurrentCell.Value = (chkOut - chkin).ToString.Substring(0, 5).Replace(":", ".")
                 End If
 
                 ' OLE DB binds parameters by position, not name, so the seven values below must
@@ -148,9 +148,9 @@ Partial Public Class wavesAdvancePayrollForm
             Else
                 row = DGV_PAYROLL.CurrentCell.RowIndex
                 If CDbl((chkOut - chkin).ToString.Substring(0, 2)) < 9 Then
-                    DGV_PAYROLL.CurrentCell.Value = Format("h:MM", (chkOut - chkin).ToString.Substring(1, 4).Replace(":", "."))
+                    DGV_PAYROLL.CurrentCell.Value = (chkOut - chkin).ToString.Substring(1, 4).Replace(":", ".")
                 Else
-                    DGV_PAYROLL.CurrentCell.Value = Format("h:MM", (chkOut - chkin).ToString.Substring(0, 5).Replace(":", "."))
+                    DGV_PAYROLL.CurrentCell.Value = (chkOut - chkin).ToString.Substring(0, 5).Replace(":", ".")
                 End If
                 ' The named markers are still bound by position, so the five parameters below must
                 ' be added in the order their placeholders appear.
@@ -167,8 +167,12 @@ Partial Public Class wavesAdvancePayrollForm
             cn.Close()
             panelTime.Visible = False
             panelShadow.Visible = False
+        Catch ex As OleDbException
+            MessageBox.Show(ex.Message, "Incorrect Time", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
             MessageBox.Show("Please select the month or year", "Incorrect Time", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            cn.Close()
         End Try
     End Sub
     ''' <summary>
@@ -360,17 +364,20 @@ Partial Public Class wavesAdvancePayrollForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
-        Dim cmd As New OleDbCommand
-        cmd.Connection = cn
-        cmd.CommandText = "select * from empTime where empId=? and attDate=?"
-        cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Item("empId", RowIndex).Value & String.Empty)
-        ' Column 8 in March 2024 gives "05-March-2024".
-        cmd.Parameters.AddWithValue("@a", Convert.ToDateTime(Format(colIndex - 3, "00") & "-" & MonthName(cmb_mnth.SelectedIndex, False) & "-" & cmb_year.Text))
         Dim dt As New DataTable
-        Dim da As New OleDbDataAdapter(cmd)
+        Try
+            Dim cmd As New OleDbCommand
+            cmd.Connection = cn
+            cmd.CommandText = "select * from empTime where empId=? and attDate=?"
+            cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Item("empId", RowIndex).Value & String.Empty)
+            ' Column 8 in March 2024 gives "05-March-2024".
+            cmd.Parameters.AddWithValue("@a", Convert.ToDateTime(Format(colIndex - 3, "00") & "-" & MonthName(cmb_mnth.SelectedIndex, False) & "-" & cmb_year.Text))
+            Dim da As New OleDbDataAdapter(cmd)
 
-        da.Fill(dt)
-        cn.Close()
+            da.Fill(dt)
+        Finally
+            cn.Close()
+        End Try
         If dt.Rows.Count > 0 Then
             dtp_chkIn.Text = dt.Rows(0).Item("chkInTime")
             dtp_chkout.Text = dt.Rows(0).Item("chkOutTime")
@@ -383,6 +390,7 @@ Partial Public Class wavesAdvancePayrollForm
             If DGV_PAYROLL.Columns(DGV_PAYROLL.CurrentCell.ColumnIndex).Name = "cmb" Then
                 Dim cmb As ComboBox = e.Control
                 If Not cmb Is Nothing Then
+                    RemoveHandler cmb.SelectedIndexChanged, AddressOf cmbDefa_TextChanged
                     AddHandler cmb.SelectedIndexChanged, AddressOf cmbDefa_TextChanged
                 End If
             End If
