@@ -156,7 +156,7 @@ Partial Public Class wavesAdvancePayrollForm
                                     Else
                                         DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells(k).Value = Math.Round((r("eValue") / noOfDays) * (p + w + ccl + csl + cpl), 2)
                                     End If
-                                ElseIf (DGV_SALARY.Columns(DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells(k).ColumnIndex).Name = (r("etype") & "V") And (UCase(Mid(r("eFormula"), 1, 2)) = "IF" Or Val(r("eValue") & String.Empty) = 0)) Then
+                                ElseIf (DGV_SALARY.Columns(DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells(k).ColumnIndex).Name = (r("etype") & "V") And (UCase(Mid(r("eFormula"), 1, 2)) = "IF" Or Val(r("eValue") & String.Empty) = 0) And (r("eHead") & String.Empty) <> "TOTAL") Then
                                     Dim crVal As Double = 0
                                     Dim formulaStr As String
                                     Dim addFrmula As Integer
@@ -251,6 +251,7 @@ Partial Public Class wavesAdvancePayrollForm
                 DGV_SALARY.ScrollBars = ScrollBars.Horizontal
                 DGV_SALARY.Width = Me.Width - 50
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Else
 
@@ -265,7 +266,7 @@ Partial Public Class wavesAdvancePayrollForm
 
                 DGV_SALARY.Rows.Clear()
                 create_Salary_Grid()
-                Dim cn As New OleDb.OleDbConnection
+                Using cn As New OleDb.OleDbConnection
                 cn.ConnectionString = CompanyModule.connectionString
                 cn.Open()
                 For i = 0 To DGV_PAYROLL.Rows.Count - 1
@@ -341,9 +342,10 @@ Partial Public Class wavesAdvancePayrollForm
                             emp_sal = Convert.ToInt32(dt_emp_Data.Rows(0).Item(5))
                         End If
 
-                        ' Only LightPink hours are paid here, and the hours.minutes figure is
-                        ' multiplied as a decimal. For example, 11.15 * 100 = 1115.
-                        grossSal = CInt(presentDaysWork * emp_sal)
+                        ' Only LightPink hours are paid here, and the minutes part of the
+                        ' hours.minutes figure is turned into a fraction of an hour first. For
+                        ' example, 11.15 gives 11.25 * 100 = 1125.
+                        grossSal = CInt((Partialdays + clocked / 0.6) * emp_sal)
 
                         Dim dt_salAdj As New DataTable
                         s = "Select salDeduct,salIncen,salExtra from empAttend where  empCode=?"
@@ -353,7 +355,7 @@ Partial Public Class wavesAdvancePayrollForm
                         adapP.Fill(dt_salAdj)
                         ' Net is gross - salDeduct + salIncen + salExtra. A missing empAttend row
                         ' for the code throws and ends the sheet.
-                        sal = grossSal - dt_salAdj.Rows(0).Item(0) + dt_salAdj(0)(1) + dt_salAdj.Rows(0).Item(2)
+                        sal = grossSal - dt_salAdj.Rows(0).Item(0) + dt_salAdj.Rows(0).Item(1) + dt_salAdj.Rows(0).Item(2)
                         DGV_SALARY.Rows.Add()
 
                         DGV_SALARY.Rows(DGV_SALARY.Rows.Count - 1).Cells("BTN").Value = "Salary"
@@ -378,8 +380,9 @@ Partial Public Class wavesAdvancePayrollForm
 
                     End If
                 Next
-                cn.Close()
+                End Using
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End If
 
