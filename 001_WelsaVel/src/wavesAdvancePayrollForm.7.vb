@@ -38,7 +38,16 @@ Partial Public Class wavesAdvancePayrollForm
         ' SelectedIndex is used as the month number, so the first list entry must not be a month
         ' and the selection must be 1 to 12. Otherwise DaysInMonth throws before any database work
         ' starts.
-        Dim chk_mth_dy As Integer = DateTime.DaysInMonth(cmb_year.Text, cmb_mnth.SelectedIndex)
+        Dim chk_mth_dy As Integer
+        Try
+            chk_mth_dy = DateTime.DaysInMonth(cmb_year.Text, cmb_mnth.SelectedIndex)
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+            Exit Sub
+        End Try
 
         con = New OleDbConnection
         con.ConnectionString = connectionString
@@ -125,6 +134,7 @@ Partial Public Class wavesAdvancePayrollForm
         Else
 
             panelTime.Visible = False
+            Try
 
             ' Hourly mode loads the month's existing rows only to tell whether any exist yet.
             s = "select * from empAttend where empMonth=? and empYear=?"
@@ -140,9 +150,9 @@ Partial Public Class wavesAdvancePayrollForm
                 ' Blank rows are inserted only when the month has no rows at all. Once any row
                 ' exists, no employee gets a new one here.
                 If dt.Rows.Count = 0 AndAlso dt.Rows.Count <> DGV_PAYROLL.Rows.Count Then
-                    ' There is no column list, so the 39 values bind by position and must follow
-                    ' the table's column order.
-                    s = "insert into empAttend values(@CODE,@YEAR,@MONTH,@DAY1,@DAY2,@DAY3,@DAY4,@DAY5,@DAY6,@DAY7,@DAY8,@DAY9,@DAY10,@DAY11,@DAY12,@DAY13,@DAY14,@DAY15,@DAY16,@DAY17,@DAY18,@DAY19,@DAY20,@DAY21,@DAY22,@DAY23,@DAY24,@DAY25,@DAY26,@DAY27,@DAY28,@DAY29,@DAY30,@DAY31,@OFF,@DED,@INCEN,@EXTRA,@empId)"
+                    ' The column list names the 39 columns, and the values bind by position in
+                    ' that order.
+                    s = "insert into empAttend(empCode,empYear,empMonth,Day1,Day2,Day3,Day4,Day5,Day6,Day7,Day8,Day9,Day10,Day11,Day12,Day13,Day14,Day15,Day16,Day17,Day18,Day19,Day20,Day21,Day22,Day23,Day24,Day25,Day26,Day27,Day28,Day29,Day30,Day31,weekOff,salDeduct,salIncen,salExtra,empId) values(@CODE,@YEAR,@MONTH,@DAY1,@DAY2,@DAY3,@DAY4,@DAY5,@DAY6,@DAY7,@DAY8,@DAY9,@DAY10,@DAY11,@DAY12,@DAY13,@DAY14,@DAY15,@DAY16,@DAY17,@DAY18,@DAY19,@DAY20,@DAY21,@DAY22,@DAY23,@DAY24,@DAY25,@DAY26,@DAY27,@DAY28,@DAY29,@DAY30,@DAY31,@OFF,@DED,@INCEN,@EXTRA,@empId)"
                     cmd = New OleDbCommand(s, con)
                     cmd.Parameters.AddWithValue("@CODE", DGV_PAYROLL.Rows(i).Cells("empId").Value)
                     cmd.Parameters.AddWithValue("@YEAR", cmb_year.SelectedItem)
@@ -162,27 +172,33 @@ Partial Public Class wavesAdvancePayrollForm
 
 
             Next
-            ' Errors in this loop are discarded, and the success message below is shown either
-            ' way.
+            ' Errors in this loop are shown, and the success message below follows only a clean
+            ' run.
             Try
 
                 For i As Integer = 0 To DGV_PAYROLL.Rows.Count - 1
-                    ' The filter is on empCode alone, so this sets weekOff to "SUN" in every month
-                    ' and year stored for the employee.
+                    ' The filter is on empCode, year and month, so this sets weekOff to "SUN" for
+                    ' the selected period only.
                     If off_day <> old_hld Then
-                        s = "update empAttend set weekOff=@OFF where empCode=?"
+                        s = "update empAttend set weekOff=@OFF where empCode=? and empYear=? and empMonth=?"
                         cmd = New OleDbCommand(s, con)
                         cmd.Parameters.AddWithValue("@OFF", "SUN")
                         cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Rows(i).Cells("empId").Value)
+                        cmd.Parameters.AddWithValue("?", cmb_year.SelectedItem)
+                        cmd.Parameters.AddWithValue("?", MonthName(cmb_mnth.SelectedIndex, False))
                         cmd.ExecuteNonQuery()
                     End If
                 Next
+                MessageBox.Show("Attendence Update Successfully", "Successfully Done", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Create_Payroll_Grid()
 
             Catch ex As Exception
-
+                MsgBox(ex.ToString)
             End Try
-            MessageBox.Show("Attendence Update Successfully", "Successfully Done", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Create_Payroll_Grid()
+
+            Catch ex As Exception
+                MsgBox(ex.ToString)
+            End Try
 
         End If
         con.Close()
