@@ -185,9 +185,9 @@ Partial Public Class wavesAdvancePayrollForm
 #End Region
 
     Private Sub GetImportFormat()
+        Dim con As New OleDb.OleDbConnection
         Try
 
-            Dim con As New OleDb.OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             Dim cmd As New OleDb.OleDbCommand
@@ -215,6 +215,8 @@ Partial Public Class wavesAdvancePayrollForm
             ' purchase message instead of the import panel.
             If txtFormatString.Length > 0 Then txtFormatString = Mid(txtFormatString, 1, Len(txtFormatString) - 1)
         Catch ex As Exception
+        Finally
+            con.Close()
         End Try
     End Sub
 
