@@ -67,7 +67,7 @@ Partial Public Class wavesAdvancePayrollForm
                 End If
                 objConn1 = New System.Data.OleDb.OleDbConnection(qstr)
                 objConn1.Open() : Catch ex As Exception
-                MsgBox("Connection Error") : End Try
+                MsgBox("Connection Error") : pleasewaitform.Close() : WaitShadow.Close() : Exit Sub : End Try
 
             Dim objcon As New System.Data.OleDb.OleDbConnection
 
@@ -94,7 +94,7 @@ Partial Public Class wavesAdvancePayrollForm
                     arr(row("vari")) = row("coln")
                 Next
             Catch ex As Exception
-                MsgBox("Error In Getting Variable") : Exit Sub
+                MsgBox("Error In Getting Variable") : objcon.Close() : objConn1.Close() : pleasewaitform.Close() : WaitShadow.Close() : Exit Sub
             End Try
 
             ' Existing rows for the month are deleted first, so running the import again replaces
@@ -139,7 +139,7 @@ Partial Public Class wavesAdvancePayrollForm
                         adp = New OleDb.OleDbDataAdapter(objcmd)
                         adp.Fill(dto)
                     Catch ex As Exception
-                        MsgBox("Error In Getting Data") : Exit Sub
+                        MsgBox("Error In Getting Data") : objcon.Close() : objConn1.Close() : pleasewaitform.Close() : WaitShadow.Close() : Exit Sub
                     End Try
 
                     Dim j As Integer = 0
@@ -183,7 +183,7 @@ Partial Public Class wavesAdvancePayrollForm
                                     ' gives the punch day at the master check-in time. For
                                     ' example, a master time of 9:30 AM gives that day at 9:30 AM.
                                     extm = Convert.ToDateTime(Format(RW2("chkInTime"), (Format(dted, "dd-MM-yyyy") & " " & "h:mm tt")))
-                                    chkin = Convert.ToDateTime(Format(RW2("chkInTime"), (Format(dted, "dd-MM-yyyy") & " " & "h:mm tt")))
+                                    chkin = dted
 
                                     ' Branch order matters: the txtHMin test comes before the
                                     ' txtLMin test. With 10 and 60, a check-in 30 minutes late
