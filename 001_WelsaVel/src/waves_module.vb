@@ -28,11 +28,13 @@ Module waves_module
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
-
-        Dim cmd As New OleDbCommand(s, cn)
-        Dim da As New OleDb.OleDbDataAdapter(cmd)
-        da.Fill(dt1)
-        cn.Close()
+        Try
+            Dim cmd As New OleDbCommand(s, cn)
+            Dim da As New OleDb.OleDbDataAdapter(cmd)
+            da.Fill(dt1)
+        Finally
+            cn.Close()
+        End Try
 
         Return dt1
     End Function
