@@ -31,7 +31,7 @@ Partial Public Class waves_payroll
             ' Index 0 is treated as "no month", so SelectedIndex is used directly as the calendar
             ' month (1 = January) below.
             Dim m As Integer = cmb_mnth.SelectedIndex
-            Dim monthcount As Boolean = True
+            Dim monthcount As Boolean = False
             If cmb_mnth.SelectedIndex = -1 Or cmb_mnth.SelectedIndex = 0 Then
                 MessageBox.Show("Please Select the month", "Month Required", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
                 cmb_year.SelectedIndex = -1
@@ -250,10 +250,10 @@ Partial Public Class waves_payroll
 
                                     ' Day j's code sits at column j + 4 of dt_attend, after the
                                     ' name at 0 and the employee id at 1. This runs after the
-                                    ' holiday/off marking, so the value from dt_attend, even an
-                                    ' empty one, replaces the "HLD" or "OFF" text.
+                                    ' holiday/off marking, so a non-empty value from dt_attend
+                                    ' replaces the "HLD" or "OFF" text, while an empty one leaves it.
                                     If dt_attend.Rows(i).Item(j + 4).ToString() = "" Then
-                                        DGV_PAYROLL.Rows(i).Cells("Day" & j).Value = dt_attend.Rows(i).Item(j + 4)
+                                        If DGV_PAYROLL.Rows(i).Cells("Day" & j).Value Is Nothing Then DGV_PAYROLL.Rows(i).Cells("Day" & j).Value = dt_attend.Rows(i).Item(j + 4)
                                     Else
                                         ' Absent is shown red, "*" light sky blue, and any other
                                         ' code light pink.
@@ -309,10 +309,9 @@ Partial Public Class waves_payroll
                             cn.ConnectionString = connectionString
                             cn.Open()
                             For j = 1 To rdays 'rdays no of days in the month
-                                ' CDate parses the "day-month-year" text under the current
-                                ' culture. For day 3 of month 4, a month-first culture would read
-                                ' it as the 4th of March.
-                                dt = CDate(j & "-" & cmb_mnth.SelectedIndex & "-" & cmb_year.Text)
+                                ' The date is built from its year, month and day parts, so the
+                                ' current culture does not affect it.
+                                dt = New DateTime(CInt(cmb_year.Text), cmb_mnth.SelectedIndex, j)
                                 ' OLE DB parameters are positional, so empID must be added before
                                 ' attDate.
                                 s = "select * from empTime where empID=? and attDate=?"
@@ -335,13 +334,14 @@ Partial Public Class waves_payroll
                                 End If
 
                                 If dt_hld.Rows.Count <> 0 Then
-                                    ' Only the first dt_hld row is compared here, as a date in
-                                    ' column 1. The loop above uses the "dt" column as a day
-                                    ' number instead.
-                                    If dt_hld.Rows(0).Item(1) = dt Then 'check whether days is holiday
-                                        DGV_PAYROLL.Rows(i).Cells("Day" & j).Style.BackColor = Color.Maroon
-                                        DGV_PAYROLL.Rows(i).Cells("Day" & j).ReadOnly = True
-                                    End If
+                                    ' Every dt_hld row is compared here by its day number in
+                                    ' the "dt" column, its only column, as in the loop above.
+                                    For Each hrow As DataRow In dt_hld.Rows
+                                        If hrow.Item("dt") = j Then 'check whether days is holiday
+                                            DGV_PAYROLL.Rows(i).Cells("Day" & j).Style.BackColor = Color.Maroon
+                                            DGV_PAYROLL.Rows(i).Cells("Day" & j).ReadOnly = True
+                                        End If
+                                    Next
                                 End If
                                 If dtt.Rows.Count <> 0 Then 'check days attendence status in emp
                                     ' Column 4 of the first matching empTime row is shown as the
@@ -369,6 +369,9 @@ Partial Public Class waves_payroll
             pleasewaitform.Close()
             Enabled = True
         Catch ex As Exception
+            pleasewaitform.Close()
+            Enabled = True
+            MsgBox(ex.ToString())
         End Try
 
     End Sub
