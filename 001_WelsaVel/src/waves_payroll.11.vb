@@ -23,6 +23,7 @@ Partial Public Class waves_payroll
         Dim con As OleDbConnection = New OleDbConnection()
         con.ConnectionString = connectionString
         con.Open()
+        Try
         If setupmodule.Setting.PayrolCalc = "D" Or setupmodule.Setting.PayrolCalc = "d" Then
             panelTime.Visible = False
             Try
@@ -106,9 +107,9 @@ Partial Public Class waves_payroll
                 ' employee already has a row, nobody else gets one.
                 If dt.Rows.Count = 0 Then
                     If dt.Rows.Count <> DGV_PAYROLL.Rows.Count Then
-                        ' With no column list, the values fill the table's columns in order, so
-                        ' the parameter order must match the table layout.
-                        s = "insert into empAttend values(@CODE,@YEAR,@MONTH,@DAY1,@DAY2,@DAY3,@DAY4,@DAY5,@DAY6,@DAY7,@DAY8,@DAY9,@DAY10,@DAY11,@DAY12,@DAY13,@DAY14,@DAY15,@DAY16,@DAY17,@DAY18,@DAY19,@DAY20,@DAY21,@DAY22,@DAY23,@DAY24,@DAY25,@DAY26,@DAY27,@DAY28,@DAY29,@DAY30,@DAY31,@OFF,@DED,@INCEN,@EXTRA,@empId)"
+                        ' The values fill the listed columns in order, so the parameter order
+                        ' must match the column list.
+                        s = "insert into empAttend(empCode,empYear,empMonth,Day1,Day2,Day3,Day4,Day5,Day6,Day7,Day8,Day9,Day10,Day11,Day12,Day13,Day14,Day15,Day16,Day17,Day18,Day19,Day20,Day21,Day22,Day23,Day24,Day25,Day26,Day27,Day28,Day29,Day30,Day31,weekOff,salDeduct,salIncen,salExtra,empId) values(@CODE,@YEAR,@MONTH,@DAY1,@DAY2,@DAY3,@DAY4,@DAY5,@DAY6,@DAY7,@DAY8,@DAY9,@DAY10,@DAY11,@DAY12,@DAY13,@DAY14,@DAY15,@DAY16,@DAY17,@DAY18,@DAY19,@DAY20,@DAY21,@DAY22,@DAY23,@DAY24,@DAY25,@DAY26,@DAY27,@DAY28,@DAY29,@DAY30,@DAY31,@OFF,@DED,@INCEN,@EXTRA,@empId)"
                         cmd = New OleDbCommand(s, con)
                         cmd.Parameters.AddWithValue("@CODE", DGV_PAYROLL.Rows(I).Cells("empId").Value)
                         cmd.Parameters.AddWithValue("@YEAR", cmb_year.SelectedItem)
@@ -130,25 +131,32 @@ Partial Public Class waves_payroll
                 For I As Integer = 0 To DGV_PAYROLL.Rows.Count - 1
                     ' The week-off is rewritten only when off_day differs from old_hld.
                     If off_day <> old_hld Then
-                        ' This filters on empCode alone, so it sets weekOff on every month's row
-                        ' for that employee.
-                        s = "update empAttend set weekOff=@OFF where empCode=?"
+                        ' This filters on the employee, year and month, so only the chosen
+                        ' month's row changes.
+                        s = "update empAttend set weekOff=@OFF where empCode=? and empYear=? and empMonth=?"
                         cmd = New OleDbCommand(s, con)
                         ' Takes the first three letters, for example "Sunday" gives "Sun". Shorter
-                        ' text throws, the remaining rows are skipped, and the success message
-                        ' still shows.
+                        ' text throws, the remaining rows are skipped, and the error is shown
+                        ' instead of the success message.
                         cmd.Parameters.AddWithValue("@OFF", cmb_weekOff.Text.Substring(0, 3))
                         cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Rows(I).Cells("empId").Value)
+                        cmd.Parameters.AddWithValue("@YEAR", cmb_year.SelectedItem)
+                        cmd.Parameters.AddWithValue("@MONTH", MonthName(cmb_mnth.SelectedIndex))
                         cmd.ExecuteNonQuery()
                     End If
                 Next
             Catch ex As Exception
+                Throw
 
             End Try
             MessageBox.Show("Attendence Update Successfully", "Successfully Done", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Await GetGridWithData()
         End If
-        con.Close()
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
+            con.Close()
+        End Try
         ' Locks the grid after saving and frees the month and year selectors for the next pick.
         DGV_PAYROLL.Enabled = False
         cmb_mnth.Enabled = True
@@ -158,7 +166,7 @@ Partial Public Class waves_payroll
     ''' <summary>
     ''' Writes each DGV_SALARY row's deductions, incentives and voucher into that employee's row for
     ''' the chosen month and year. Each command runs on its own, so a failure leaves earlier rows
-    ''' updated, skips the rest and shows no message.
+    ''' updated, skips the rest and shows the error.
     ''' </summary>
     Private Async Sub btnSalUpdate_Click(sender As Object, e As EventArgs) Handles btnSalUpdate.Click
         Try
@@ -190,6 +198,7 @@ Partial Public Class waves_payroll
             ' Rebuilds the attendance view so it reflects the saved figures.
             btnAttGen_Click(Nothing, Nothing)
         Catch ex As Exception
+            MsgBox(ex.ToString)
 
         End Try
     End Sub
