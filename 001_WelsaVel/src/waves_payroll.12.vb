@@ -28,6 +28,7 @@ Partial Public Class waves_payroll
             con1.ConnectionString = connectionString
             con1.Open()
 
+            Try
             For i = 0 To DGV_SALARY.Rows.Count - 1
                 ' Val of the cell text concatenated with an empty string turns an empty or missing
                 ' cell into 0. Only rows without a nonzero voucher get a new number, so saving
@@ -58,8 +59,10 @@ Partial Public Class waves_payroll
                 cmd1.Parameters.AddWithValue("@MONTH", MonthName(cmb_mnth.SelectedIndex, 0))
                 cmd1.ExecuteNonQuery()
             Next
+            Finally
             ' Each row's update is written on its own, with no enclosing transaction.
             con1.Close()
+            End Try
 
             ' The posting loop below reads voucher and sal from the grid after this reload, so
             ' every row's update must be written before this point.
@@ -72,7 +75,7 @@ Partial Public Class waves_payroll
             pleasewaitform.Refresh()
             WaitShadow.Refresh()
 
-            ' Errors while posting are swallowed here, so the wait form still closes and the
+            ' Errors while posting are reported here, so the wait form still closes and the
             ' screen is enabled again afterwards.
             Try
                 ' Takes the next slot in newVchForm for this run's voucher form. The decrement
@@ -167,14 +170,19 @@ Partial Public Class waves_payroll
                 VFindex = VFindex - 1
 
             Catch ex As Exception
-
+                If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                VFindex = VFindex - 1
+                MsgBox(ex.Message)
             End Try
 
             pleasewaitform.Close()
             WaitShadow.Close()
             Me.Enabled = True
         Catch ex As Exception
-
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+            MsgBox(ex.Message)
         End Try
 
     End Sub
