@@ -109,8 +109,9 @@ Partial Public Class waves_payroll
     ''' </summary>
     Public Function Create_Payroll_Grid() As Boolean
         Create_Payroll_Grid = False
+        Dim gridcn As OleDb.OleDbConnection = Nothing
+        Dim cn As OleDb.OleDbConnection = Nothing
         Try
-            Dim gridcn As OleDb.OleDbConnection
             gridcn = New OleDb.OleDbConnection
             gridcn.ConnectionString = connectionString
             gridcn.Open()
@@ -194,7 +195,7 @@ Partial Public Class waves_payroll
 
 
             'Reading Calender Holydays
-            Dim cn As New OleDb.OleDbConnection
+            cn = New OleDb.OleDbConnection
             cn.ConnectionString = connectionStringLogin
             cn.Open()
 
@@ -215,6 +216,9 @@ Partial Public Class waves_payroll
 
         Catch ex As Exception
             MsgBox(ex.ToString())
+        Finally
+            If gridcn IsNot Nothing Then gridcn.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
 
     End Function
