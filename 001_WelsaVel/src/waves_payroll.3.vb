@@ -369,7 +369,9 @@ Partial Public Class waves_payroll
             ' header.
             If DGV_SALARY.Columns(e.ColumnIndex).Name = "BTN" And e.RowIndex >= 0 Then
                 employee_salary_data.txtName.Text = DGV_SALARY.Rows(e.RowIndex).Cells("eNAME").Value
-                employee_salary_data.myEmpId = DGV_SALARY.Item("empId", DGV_SALARY.CurrentRow.Index).Value
+                ' The hourly layout has no empId column; its ECODE holds the ledger id.
+                Dim idCol As String = If(DGV_SALARY.Columns.Contains("empId"), "empId", "ECODE")
+                employee_salary_data.myEmpId = DGV_SALARY.Item(idCol, DGV_SALARY.CurrentRow.Index).Value
 
                 'Getting the employee details
                 Dim dt As New DataTable
@@ -385,7 +387,7 @@ Partial Public Class waves_payroll
                     cmd = New OleDbCommand(s, cn)
                     ' OleDb binds parameters by position, so the name "@a" is ignored and the
                     ' value fills the single "?".
-                    cmd.Parameters.AddWithValue("@a", DGV_SALARY.Rows(e.RowIndex).Cells("empId").Value)
+                    cmd.Parameters.AddWithValue("@a", DGV_SALARY.Rows(e.RowIndex).Cells(idCol).Value)
                     cmd.ExecuteNonQuery()
                     Dim da = New OleDbDataAdapter(cmd)
                     dt = New DataTable
@@ -413,12 +415,10 @@ Partial Public Class waves_payroll
                         employee_salary_data.txtUnL.Text = Format(Val(dt.Rows(0).Item(3) & String.Empty), "00")
                         employee_salary_data.txtHD.Text = Format(Val(dt.Rows(0).Item(4) & String.Empty), "00")
                         employee_salary_data.txtSalary.Text = Format(Val(dt.Rows(0).Item(5) & String.Empty), "00")
-                        ' These three are read without a null check. A DBNull here throws into the
-                        ' inner catch, leaving the fields above already filled, and the dialog
-                        ' still opens.
-                        employee_salary_data.txtDepart.Text = dt.Rows(0).Item("dept")
-                        employee_salary_data.txtDesig.Text = dt.Rows(0).Item("desig")
-                        employee_salary_data.txtClCls.Text = dt.Rows(0).Item("empclcls")
+                        ' Appending String.Empty turns a DBNull in these three into "".
+                        employee_salary_data.txtDepart.Text = dt.Rows(0).Item("dept") & String.Empty
+                        employee_salary_data.txtDesig.Text = dt.Rows(0).Item("desig") & String.Empty
+                        employee_salary_data.txtClCls.Text = dt.Rows(0).Item("empclcls") & String.Empty
 
                     End If
 
@@ -427,9 +427,9 @@ Partial Public Class waves_payroll
                 End Try
 
 
-                ' This checks only an uppercase "H", while the grid builder treats any value other
-                ' than D or d as hourly.
-                If Setting.PayrolCalc = "H" Then
+                ' This matches the grid builder, which treats any value other than D or d as
+                ' hourly.
+                If Setting.PayrolCalc <> "D" And Setting.PayrolCalc <> "d" Then
                     employee_salary_data.lbl_per_hr.Visible = True
                 End If
 
