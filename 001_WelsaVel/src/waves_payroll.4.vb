@@ -6,7 +6,7 @@ Partial Public Class waves_payroll
         Dim c1 As Date = dtp_chkIn.Text
         Dim c2 As Date = dtp_chkout.Text
         Try
-            Dim cn As New OleDbConnection
+            Using cn As New OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
             Dim row As Integer
@@ -25,9 +25,9 @@ Partial Public Class waves_payroll
                 ' hours. Under 9 hours, "08:30:00" is cut from index 1 to "8:30" and stored as
                 ' "8.30". From 9 hours up, "09:15:00" keeps both hour digits as "09.15".
                 If CDbl((c2 - c1).ToString().Substring(0, 2)) < 9 Then
-                    DGV_PAYROLL.CurrentCell.Value = Format("hh:MM", CStr((c2 - c1).ToString().Substring(1, 4).Replace(":", ".")))
+                    DGV_PAYROLL.CurrentCell.Value = CStr((c2 - c1).ToString().Substring(1, 4).Replace(":", "."))
                 Else
-                    DGV_PAYROLL.CurrentCell.Value = Format("h:MM", CStr((c2 - c1).ToString().Substring(0, 5).Replace(":", ".")))
+                    DGV_PAYROLL.CurrentCell.Value = CStr((c2 - c1).ToString().Substring(0, 5).Replace(":", "."))
                 End If
                 ' The values are positional, so this list must match the column order of empTIME.
                 s = " insert into empTIME values(@ID,@NAME,@INTIME,@OUTIME,@TOTHR,@DATE,@HLD)"
@@ -45,9 +45,9 @@ Partial Public Class waves_payroll
             Else
                 row = DGV_PAYROLL.CurrentCell.RowIndex
                 If CDbl((c2 - c1).ToString().Substring(0, 2)) < 9 Then
-                    DGV_PAYROLL.CurrentCell.Value = Format("h:MM", CStr((c2 - c1).ToString().Substring(1, 4).Replace(":", ".")))
+                    DGV_PAYROLL.CurrentCell.Value = CStr((c2 - c1).ToString().Substring(1, 4).Replace(":", "."))
                 Else
-                    DGV_PAYROLL.CurrentCell.Value = Format("h:MM", CStr((c2 - c1).ToString().Substring(0, 5).Replace(":", ".")))
+                    DGV_PAYROLL.CurrentCell.Value = CStr((c2 - c1).ToString().Substring(0, 5).Replace(":", "."))
                 End If
                 ' OLE DB binds parameters by position, not by name. The AddWithValue calls below
                 ' must stay in the same order as the placeholders: in time, out time, total,
@@ -62,6 +62,7 @@ Partial Public Class waves_payroll
                 upd.ExecuteNonQuery()
             End If
             cn.Close()
+            End Using
             panelTime.Visible = False
             panelShadow.Visible = False
         Catch ex As Exception
@@ -78,7 +79,7 @@ Partial Public Class waves_payroll
         Dim dt_empTime As New DataTable
 
         Try
-            Dim cn As New OleDbConnection
+            Using cn As New OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
             s = "select * from empTime where empID=? and attDate=?"
@@ -88,6 +89,7 @@ Partial Public Class waves_payroll
             Dim ida_empTime As New OleDbDataAdapter(da)
             ida_empTime.Fill(dt_empTime)
             cn.Close()
+            End Using
         Catch ex As Exception
         End Try
         Return dt_empTime
@@ -260,7 +262,7 @@ Partial Public Class waves_payroll
         End Try
     End Sub
     Private Sub Get_TimeData(RowIndex As Integer, colIndex As Integer)
-        Dim cn As New OleDbConnection
+        Using cn As New OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString
         cn.Open()
         Dim cmd As New OleDbCommand
@@ -278,12 +280,14 @@ Partial Public Class waves_payroll
             dtp_chkIn.Text = da.Rows(0)("chkInTime")
             dtp_chkout.Text = da.Rows(0)("chkOutTime")
         End If
+        End Using
     End Sub
     Private Sub DGV_PAYROLL_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DGV_PAYROLL.EditingControlShowing
         Try
             If Me.DGV_PAYROLL.Columns(Me.DGV_PAYROLL.CurrentCell.ColumnIndex).Name = "cmb" Then
                 Dim combo As ComboBox = DirectCast(e.Control, ComboBox)
                 If combo IsNot Nothing Then
+                    RemoveHandler combo.SelectedIndexChanged, AddressOf cmbDefa_TextChanged
                     AddHandler combo.SelectedIndexChanged, AddressOf cmbDefa_TextChanged
                 End If
             End If
@@ -360,12 +364,12 @@ Partial Public Class waves_payroll
 
 
     ''' <summary>
-    ''' Writes "YES" or "NO" to ledgername.payrol. Errors are swallowed, so the grid and database
-    ''' can disagree.
+    ''' Writes "YES" or "NO" to ledgername.payrol. Errors are shown to the user, as the grid and
+    ''' database can then disagree.
     ''' </summary>
     Private Sub UpdateLedger(id As String, chk As String)
         Try
-            Dim cn As New OleDbConnection
+            Using cn As New OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
             Dim cmd As New OleDbCommand
@@ -375,8 +379,9 @@ Partial Public Class waves_payroll
             cmd.Parameters.AddWithValue("@id", id & String.Empty)
             cmd.ExecuteNonQuery()
             cn.Close()
+            End Using
         Catch ex As Exception
-
+            MessageBox.Show("The payroll setting could not be saved." & vbCrLf & ex.Message, "Payroll", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
