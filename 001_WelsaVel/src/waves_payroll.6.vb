@@ -18,6 +18,7 @@ Partial Public Class waves_payroll
         Dim prSize As SizeF
 
         Dim strformat As New StringFormat()
+        prfont1.Dispose()
         prfont1 = New Font("Arial", 14, FontStyle.Bold)
         prSize = e.Graphics.MeasureString(CompanyModule.compname, prfont1)
         prBrush = New SolidBrush(Color.Blue)
@@ -26,6 +27,7 @@ Partial Public Class waves_payroll
         prPoint = New Point(CInt(50 + (1050 - prSize.Width) / 2), 20)
         e.Graphics.DrawString(CompanyModule.compname, prfont1, prBrush, prPoint)
 
+        prfont1.Dispose()
         prfont1 = New Font("Arial", 10, FontStyle.Bold)
         prSize = e.Graphics.MeasureString(CompanyModule.companyAddAll, prfont1)
         prBrush = New SolidBrush(Color.Black)
@@ -33,6 +35,7 @@ Partial Public Class waves_payroll
         e.Graphics.DrawString(CompanyModule.companyAddAll, prfont1, prBrush, prPoint)
 
         prString = "Salary Sheet For the Month : " & cmb_mnth.SelectedItem & ", " & cmb_year.SelectedItem
+        prfont1.Dispose()
         prfont1 = New Font("Arial", 10, FontStyle.Bold)
         prSize = e.Graphics.MeasureString(prString, prfont1)
         prBrush = New SolidBrush(Color.DarkBlue)
@@ -43,6 +46,7 @@ Partial Public Class waves_payroll
         Dim ARect As New Drawing.Rectangle(50, 100, 1055, 50)
         e.Graphics.DrawRectangle(Pens.Black, ARect)
 
+        prfont1.Dispose()
         prfont1 = New Font("Arial", 9, FontStyle.Regular)
 
         prString = "Name"
@@ -208,7 +212,9 @@ Partial Public Class waves_payroll
             If current_row Mod 2 = 0 Then
                 e.Graphics.FillRectangle(prgray, 50, prFrom - 7, 1055, 28)
             End If
+            prgray.Dispose()
 
+            prBrush.Dispose()
             prBrush = New SolidBrush(Color.Black)
             ' Names are printed in proper case whatever their case in the grid.
             prString = StrConv(DGV_SALARY.Rows(i).Cells("eNAME").Value, vbProperCase)
@@ -334,6 +340,10 @@ Partial Public Class waves_payroll
 
         ' Closing rule just below the last row drawn on this page.
         e.Graphics.DrawLine(Pens.Black, 50, prFrom, 1105, prFrom)
+        prBrush.Dispose()
+        prfont1.Dispose()
+        prfont2.Dispose()
+        strformat.Dispose()
 
         ' Column dividers run from the top of the header box down to the closing rule. They are
         ' drawn only for the "D" layout.
