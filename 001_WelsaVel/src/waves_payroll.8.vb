@@ -102,6 +102,9 @@ Partial Public Class waves_payroll
 
             Catch ex As Exception
                 MsgBox("Connection Error")
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                Exit Sub
             End Try
 
             Dim ConnetionString As New OleDbConnection
@@ -123,6 +126,10 @@ Partial Public Class waves_payroll
                 Next
             Catch ex As Exception
                 MsgBox("Error In Getting Variable")
+                pleasewaitform.Close()
+                WaitShadow.Close()
+                ConnetionString.Close()
+                OleCon.Close()
                 Exit Sub
             End Try
 
@@ -169,6 +176,8 @@ Partial Public Class waves_payroll
                         MsgBox("Error In Getting Data")
                         pleasewaitform.Close()
                         WaitShadow.Close()
+                        ConnetionString.Close()
+                        OleCon.Close()
                         Exit Sub
                     End Try
 
@@ -186,8 +195,8 @@ Partial Public Class waves_payroll
                                 cmd = New OleDbCommand(s, ConnetionString)
                                 cmd.Parameters.AddWithValue("@ID", row.Cells("empId").Value)
                                 cmd.Parameters.AddWithValue("@NAME", row.Cells("eNAME").Value)
-                                cmd.Parameters.AddWithValue("@INTIME", Format(dtrow.Item(arr("PY_TIMEIN")), "H:mm tt"))
-                                cmd.Parameters.AddWithValue("@OUTIME", Format(dtrow.Item(arr("PY_TIMEOUT")), "H:mm tt"))
+                                cmd.Parameters.AddWithValue("@INTIME", Format(dtrow.Item(arr("PY_TIMEIN")), "h:mm tt"))
+                                cmd.Parameters.AddWithValue("@OUTIME", Format(dtrow.Item(arr("PY_TIMEOUT")), "h:mm tt"))
                                 ' DateDiff by hour counts hour boundaries crossed. For example,
                                 ' 9:55 to 10:05 gives 1, and 9:05 to 17:50 gives 8.
                                 cmd.Parameters.AddWithValue("@TOTHR", DateDiff(DateInterval.Hour, dtrow.Item(arr("PY_TIMEIN")), dtrow.Item(arr("PY_TIMEOUT"))))
@@ -203,16 +212,16 @@ Partial Public Class waves_payroll
 
                             Try
                                 For Each rmem As DataRow In dt1.Select("empId='" & row.Cells("empId").Value & "' ")
-                                    ' The string is parsed back with Convert.ToDateTime, which
-                                    ' uses the current culture.
-                                    Dim chkintime As Date = Convert.ToDateTime(Format(dtrow.Item(arr("PY_TIMEIN")), "dd-MM-yyyy h:mm tt"))
-                                    Dim chkouttime As Date = Convert.ToDateTime(Format(dtrow.Item(arr("PY_TIMEOUT")), "dd-MM-yyyy h:mm tt"))
+                                    ' The string is parsed back with the same pattern it was
+                                    ' formatted with.
+                                    Dim chkintime As Date = Date.ParseExact(Format(dtrow.Item(arr("PY_TIMEIN")), "dd-MM-yyyy h:mm tt"), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
+                                    Dim chkouttime As Date = Date.ParseExact(Format(dtrow.Item(arr("PY_TIMEOUT")), "dd-MM-yyyy h:mm tt"), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
 
                                     ' The digits in the format string are literal, so a 9:30 AM
                                     ' shift on 15-03-2024 becomes "15-03-2024 9:30 AM". This puts
                                     ' the shift time on the punch day.
-                                    Dim ssInTime As Date = Convert.ToDateTime(Format(rmem("chkInTime"), Format(chkintime, "dd-MM-yyyy") & " h:mm tt"))
-                                    Dim ssOutTime As Date = Convert.ToDateTime(Format(rmem("chkOutTime"), Format(chkouttime, "dd-MM-yyyy") & " h:mm tt"))
+                                    Dim ssInTime As Date = Date.ParseExact(Format(rmem("chkInTime"), Format(chkintime, "dd-MM-yyyy") & " h:mm tt"), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
+                                    Dim ssOutTime As Date = Date.ParseExact(Format(rmem("chkOutTime"), Format(chkouttime, "dd-MM-yyyy") & " h:mm tt"), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
 
                                     ' Equal shift in and out times mean no fixed shift, so any
                                     ' punch counts as present.
