@@ -20,6 +20,7 @@ Partial Public Class BillingForm
     ''' </summary>
     Public Class UniqueRandomString
         Private allocated As List(Of StringBuilder)
+        Private Shared ReadOnly sharedRnd As New Random()
 
         Public Sub New()
             allocated = New List(Of StringBuilder)
@@ -28,20 +29,21 @@ Partial Public Class BillingForm
         Public Function Generate() As String
             Dim CharList As String = _
                 "ABCDEFGHIJKLMNOPQRSTUVWXYZ" & "0123456789" & "abcdefghijklmnopqrstuvwxyz"
-            Dim rnd_base As New Random()
+            Dim rnd_base As Random = sharedRnd
             Dim unique_name As New StringBuilder()
             Dim rndSeed As Integer
             Dim charPos As Integer
             ' Random.Next excludes its upper bound, so each index falls in 0 to 61, covering all
             ' 62 characters.
             Do
+                unique_name.Clear()
                 For i = 1 To 16
                     rndSeed = rnd_base.Next(0, CharList.Length)
                     charPos = rndSeed
                     unique_name.Append(CharList.Substring(charPos, 1))
 
                 Next i
-            Loop While allocated.Contains(unique_name)
+            Loop While allocated.Any(Function(b) b.ToString() = unique_name.ToString())
             ' The list keeps the builder itself, so this instance holds every id it has generated.
             allocated.Add(unique_name)
 
