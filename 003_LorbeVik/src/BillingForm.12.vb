@@ -120,8 +120,8 @@ Partial Public Class BillingForm
             Dim totFinal As Double = 0
             myPayModes = New List(Of PayModesClass)
 
-            ' An exception while reading pay modes is caught without a message. Saving then goes
-            ' on with the pay modes collected so far.
+            ' An exception while reading pay modes is shown in a message box and the bill is not
+            ' saved.
             Try
                 If myDtPayModes.Rows.Count > 0 Then
                     For Each dr As DataRow In myDtPayModes.Rows
@@ -170,7 +170,8 @@ Partial Public Class BillingForm
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message)
+                Return False
             End Try
 
             myDt = New MdisTransactionClass
@@ -394,6 +395,7 @@ Partial Public Class BillingForm
 
             Catch ex1 As Exception
                 MsgBox(ex1.Message)
+                Return False
             End Try
 
             Try
@@ -420,12 +422,11 @@ Partial Public Class BillingForm
                                                insertIntoVoucherEntry(from:=myIt)
                                                Return tmpSts
                                            End Function)
-                Await pragatiTask
+                Dim pragatiOk As Boolean = Await pragatiTask
 
-                ' allSuccessed becomes True once the item lines, vouchers and the writePragati
-                ' task have finished without throwing. The Boolean returned by writePragati does
-                ' not change it.
-                allSuccessed = True
+                ' allSuccessed takes the Boolean returned by writePragati once the item lines,
+                ' vouchers and the writePragati task have finished without throwing.
+                allSuccessed = pragatiOk
                 'Newly added as per instruction by dating on 21 SEP 2023 - sms is being sent based on client's instruction
                 Dim smsAmount As String = lblNetAmount.Text
                 Dim smsParty As String = CustomerName_Label.Text & "," & CustomerMobile_Label.Text
