@@ -198,7 +198,7 @@ Partial Public Class BillingForm
                     DGV_pay("pamount", DGV_pay.CurrentRow.Index).Value = Val(lblNetAmount.Text)
                     DGV_pay("retamo", DGV_pay.CurrentRow.Index).Value = 0
                     DGV_pay("netamo", DGV_pay.CurrentRow.Index).Value = Val(LblBillAmount.Text)
-                    LblReturn.Text = Format(Val(txtRec.Text) - Val(LblBillAmount.Text), "0." & StrDup(stp_deci, "0"))
+                    LblReturn.Text = Format(0, "0." & StrDup(stp_deci, "0"))
                     update_Cash()
                     PanelPayments.Enabled = False
                     PanelProgress.Visible = True
@@ -258,6 +258,7 @@ Partial Public Class BillingForm
                 PanelProgress.BringToFront()
                 Refresh()
                 MyPartyCode = DGV_pay("codep", DGV_pay.CurrentRow.Index).Value
+                e.Handled = True
 
                 Await SaveBill()
 
