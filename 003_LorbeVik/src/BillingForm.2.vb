@@ -310,7 +310,7 @@ Partial Public Class BillingForm
             DGVBatch.Columns("baxis").Visible = True
             DGVBatch.Columns("baxis").Width = 80
 
-            batchWidth = 225
+            batchWidth = DGV.Columns("sph").Width + DGV.Columns("cyl").Width + DGV.Columns("axis").Width
         ElseIf stp_askbatch = "Y" Then
             DGV.Columns("batch").Width = stp_WidthBatchInTransaction
             ' An M.R.P heading means the column holds prices, so it is right-aligned like other
