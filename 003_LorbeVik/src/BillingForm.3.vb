@@ -45,7 +45,7 @@ Partial Public Class BillingForm
             Dim SplitView() As String = Split(TxtBarcode.Text, "D")
             If Val(SplitView(1)) >= 1 Then
 
-                Dim pItems As DataRow() = MyDtDisDGV.Select("misc1=" & Split(TxtBarcode.Text, "D")(1), "")
+                Dim pItems As DataRow() = MyDtDisDGV.Select("misc1=" & Val(SplitView(1)), "")
                 For ij As Integer = 0 To pItems.Length - 1
                     ' Lines are only flagged "DELETE" in mfritem. They are not removed from the
                     ' table.
@@ -98,7 +98,7 @@ Partial Public Class BillingForm
             GetWeldaLioInfo(TxtBarcode.Text)
             TxtBarcode.Text = String.Empty
 
-        ElseIf e.KeyCode = Keys.Enter AndAlso Trim(TxtBarcode.Text).Length > 2 AndAlso Mid(TxtBarcode.Text, 1, 2) = "R-" AndAlso (pwd_UserCanDecreaseSalesRate = "Y" Or MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("rate") < Val(Split(TxtBarcode.Text, "-")(1))) Then
+        ElseIf e.KeyCode = Keys.Enter AndAlso Trim(TxtBarcode.Text).Length > 2 AndAlso Mid(TxtBarcode.Text, 1, 2) = "R-" AndAlso (pwd_UserCanDecreaseSalesRate = "Y" OrElse (MyDtDisDGV.Rows.Count > 0 AndAlso MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("rate") < Val(Split(TxtBarcode.Text, "-")(1)))) Then
             ' Change Rate code here
             Try
                 ' This branch is entered only when the user may lower rates or the new rate is
@@ -184,7 +184,7 @@ Partial Public Class BillingForm
         ElseIf pwd_LessThan99AsChangeQty = "Y" AndAlso e.KeyCode = Keys.Enter AndAlso Trim(TxtBarcode.Text).Length > 0 AndAlso Trim(TxtBarcode.Text).Length <= 2 AndAlso Val(TxtBarcode.Text) > 0 AndAlso Val(TxtBarcode.Text) <= 99 Then
             ' With the setting on, a bare number from 1 to 99 of at most two characters sets the
             ' quantity of the last line. This happens only when that line has a misc1 above 0.
-            If Val(MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("misc1")) > 0 Then
+            If MyDtDisDGV.Rows.Count > 0 AndAlso Val(MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("misc1")) > 0 Then
                 MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("qty") = Val(TxtBarcode.Text)
             End If
             TxtBarcode.Text = String.Empty
@@ -198,7 +198,7 @@ Partial Public Class BillingForm
             End If
             TxtBarcode.Focus()
         ElseIf pwd_LessThan99AsChangeQty = "Y" AndAlso e.KeyCode = Keys.Enter AndAlso Trim(TxtBarcode.Text).Length > 0 AndAlso Trim(TxtBarcode.Text).Length <= 6 AndAlso Val(TxtBarcode.Text) > 0 AndAlso Val(TxtBarcode.Text) <= 99 AndAlso InStr(TxtBarcode.Text, ".") > 0 Then
-            If Val(MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("misc1")) > 0 Then
+            If MyDtDisDGV.Rows.Count > 0 AndAlso Val(MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("misc1")) > 0 Then
                 MyDtDisDGV.Rows(MyDtDisDGV.Rows.Count - 1)("qty") = Val(TxtBarcode.Text)
             End If
             TxtBarcode.Text = String.Empty
@@ -290,7 +290,7 @@ Partial Public Class BillingForm
                 Try
                     ' "*" is a LIKE wildcard in a DataView filter, so wrapping it as "[*]" matches
                     ' a literal asterisk.
-                    Dim myStrAry() As String = Split(Replace(mItem, "*", "[*]"), " ")
+                    Dim myStrAry() As String = Split(Replace(Replace(mItem, "*", "[*]"), "%", "[%]"), " ")
                     Dim xx As Integer = myStrAry.Length
                     For i As Integer = 0 To xx
                         If i = 0 Then
@@ -308,7 +308,7 @@ Partial Public Class BillingForm
                 End Try
             Else
                 ' A single word may match either billname or product.
-                stDesign = " (billname like '%" & UCase(Replace(mItem, "*", "[*]")) & "%' OR product like '%" & UCase(Replace(mItem, "*", "[*]")) & "%') "
+                stDesign = " (billname like '%" & UCase(Replace(Replace(mItem, "*", "[*]"), "%", "[%]")) & "%' OR product like '%" & UCase(Replace(Replace(mItem, "*", "[*]"), "%", "[%]")) & "%') "
             End If
 
             Dim DV As New DataView(itemDtFind, stDesign, "billname", DataViewRowState.CurrentRows)
