@@ -336,7 +336,7 @@ Partial Public Class BillingForm
     Private Sub Qty_TextBox_KeyDown(sender As Object, e As KeyEventArgs) Handles Qty_TextBox.KeyDown
         ' 13 is Enter and 27 is Escape.
         If e.KeyCode = 13 Then
-            QtyChange_Button_Click(QtyChange_Button, New EventArgs)
+            QtyChange_Button_Old_Click(QtyChange_Button, New EventArgs)
 
         ElseIf e.KeyCode = 27 Then
             PanelQty.Visible = False
@@ -345,7 +345,7 @@ Partial Public Class BillingForm
     End Sub
 
     ''' <summary>
-    ''' Not bound to a click event. It runs when Enter is pressed in Qty_TextBox, and it takes both
+    ''' Not bound to a click event. It takes both
     ''' quantity and rate from QtyRateChange.
     ''' </summary>
     Private Sub QtyChange_Button_Click(sender As Object, e As EventArgs)
