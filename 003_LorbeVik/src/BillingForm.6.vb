@@ -574,7 +574,7 @@ Partial Public Class BillingForm
                 ' Return lines reverse the sign of everything they add to the totals.
                 If MyMdisType = "S" And drr("flag") = "5" Or MyMdisType = "L" And drr("flag") = "5" Then
                     If tmpsal & tmpSerisCalculation = "TES" Or tmpsal & tmpSerisCalculation = "TEM" Then
-                        totalTAXABLE = totalTAXABLE - drr("rate_qty_dis") - tmpEXTRA
+                        totalTAXABLE = totalTAXABLE - drr("rate_qty_dis") - If(stp_ExtraChargeTax = "B", Val(drr("ssex") & String.Empty), 0.0)
                     End If
                     If tmpsal & tmpSerisCalculation = "TIS" Then
                         ' Inclusive-series taxable value excludes the GST contained in
@@ -584,11 +584,11 @@ Partial Public Class BillingForm
                     If tmpsal & tmpSerisCalculation = "TIM" Then
                         totalTAXABLE = totalTAXABLE - drr("rate_qty_dis")
                     End If
-                    If tmpsal & tmpSerisCalculation = "PES" Or drr("tax") = "PEM" Then
+                    If tmpsal & tmpSerisCalculation = "PES" Or tmpsal & tmpSerisCalculation = "PEM" Then
                         totalTAXPAID = totalTAXPAID - drr("rate_qty_dis")
                     End If
                     If tmpsal & tmpSerisCalculation = "PIS" Then
-                        totalTAXPAID = totalTAXPAID - (drr("rate_qty_dis") - drr("sstaamo"))
+                        totalTAXPAID = totalTAXPAID - (drr("rate_qty_dis") - drr("sgstt") - drr("cgstt"))
                     End If
                     If tmpsal & tmpSerisCalculation = "PIM" Then
                         totalTAXPAID = totalTAXPAID - drr("rate_qty_dis")
@@ -600,7 +600,7 @@ Partial Public Class BillingForm
                     ' With "A", extra charges are totalled apart instead of entering the taxable
                     ' value.
                     If stp_ExtraChargeTax = "A" Then
-                        totalExtraSSex = totalExtraSSex - tmpExtras
+                        totalExtraSSex = totalExtraSSex - Val(drr("ssex") & String.Empty)
                     End If
 
                     totalSgstAmount = totalSgstAmount - drr("sgstt")
@@ -608,7 +608,7 @@ Partial Public Class BillingForm
                     totalIgstAmount = totalIgstAmount - drr("igstt")
                 Else
                     If tmpsal & tmpSerisCalculation = "TES" Or tmpsal & tmpSerisCalculation = "TEM" Then
-                        totalTAXABLE = totalTAXABLE + drr("rate_qty_dis") + tmpEXTRA
+                        totalTAXABLE = totalTAXABLE + drr("rate_qty_dis") + If(stp_ExtraChargeTax = "B", Val(drr("ssex") & String.Empty), 0.0)
                     End If
                     If tmpsal & tmpSerisCalculation = "TIS" Then
                         totalTAXABLE = totalTAXABLE + (drr("rate_qty_dis") - drr("Sgstt") - drr("cgstt"))
@@ -616,11 +616,11 @@ Partial Public Class BillingForm
                     If tmpsal & tmpSerisCalculation = "TIM" Then
                         totalTAXABLE = totalTAXABLE + (drr("rate_qty_dis"))
                     End If
-                    If tmpsal & tmpSerisCalculation = "PES" Or drr("tax") = "PEM" Then
+                    If tmpsal & tmpSerisCalculation = "PES" Or tmpsal & tmpSerisCalculation = "PEM" Then
                         totalTAXPAID = totalTAXPAID + (drr("rate_qty_dis"))
                     End If
                     If tmpsal & tmpSerisCalculation = "PIS" Then
-                        totalTAXPAID = totalTAXPAID + (drr("rate_qty_dis") - drr("sstaamo"))
+                        totalTAXPAID = totalTAXPAID + (drr("rate_qty_dis") - drr("sgstt") - drr("cgstt"))
                     End If
                     If tmpsal & tmpSerisCalculation = "PIM" Then
                         totalTAXPAID = totalTAXPAID + (drr("rate_qty_dis"))
