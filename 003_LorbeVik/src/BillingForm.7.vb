@@ -125,8 +125,10 @@ Partial Public Class BillingForm
                         If stp_MultiUnitBill = "Y" And stp_MultiQuantityOnConversionBase = "Y" Then
                             ' This splits qty into whole packs and a remainder. For example, qty
                             ' 25 with pack 12 gives 2 and 1. It needs pack to be nonzero.
-                            totalQty1 -= Int(Drg("qty") / Drg("pack"))
-                            totalQty2 -= Drg("qty") - (Int(Drg("qty") / Drg("pack")) * Drg("PACK"))
+                            If Val(Drg("pack") & String.Empty) > 0 Then
+                                totalQty1 -= Int(Drg("qty") / Drg("pack"))
+                                totalQty2 -= Drg("qty") - (Int(Drg("qty") / Drg("pack")) * Drg("PACK"))
+                            End If
                             totalQty -= (Drg("qty") + Drg("free"))
                             totalQtyFree -= Drg("free")
                         Else
@@ -193,8 +195,10 @@ Partial Public Class BillingForm
                             totalQty2 += Drg("qty")
                         End If
                         If stp_MultiUnitBill = "Y" And stp_MultiQuantityOnConversionBase = "Y" Then
-                            totalQty1 += Int(Drg("qty") / Drg("pack"))
-                            totalQty2 += Drg("qty") - (Int(Drg("qty") / Drg("pack")) * Drg("PACK"))
+                            If Val(Drg("pack") & String.Empty) > 0 Then
+                                totalQty1 += Int(Drg("qty") / Drg("pack"))
+                                totalQty2 += Drg("qty") - (Int(Drg("qty") / Drg("pack")) * Drg("PACK"))
+                            End If
                             totalQty += (Drg("qty") + Drg("free"))
                             totalQtyFree += Drg("free")
                         Else
