@@ -13,6 +13,9 @@ Partial Public Class BillingForm
 
     Public Sub Load_Items()
 
+        For i As Integer = Me.MyProductList.FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            Me.MyProductList.FlowLayoutPanel1.Controls(i).Dispose()
+        Next
         Me.MyProductList.FlowLayoutPanel1.Controls.Clear()
         Dim aProduct As New ProductUC
 
@@ -27,7 +30,10 @@ Partial Public Class BillingForm
         Me.TotalPage = Math.Ceiling(itemDt.Rows.Count / some)
         ' A different column count changes the page count, so a page number that no longer exists
         ' falls back to page 1.
-        If Me.PageCurrent > Me.TotalPage Then Me.PageCurrent = 1
+        If Me.PageCurrent > Me.TotalPage Then
+            Me.PageCurrent = 1
+            Me.PageCurrent_TotalPage = 1
+        End If
 
         Dim start, startPage, finalsize As Double
         start = 0
@@ -91,7 +97,7 @@ Partial Public Class BillingForm
                 start = start + 1
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             Me.MyProductList.FlowLayoutPanel1.ResumeLayout(True)
         End Try
@@ -111,6 +117,7 @@ Partial Public Class BillingForm
         Dim PageDataSize As Integer = Int((Me.MyProductList.FlowLayoutPanel2.Width) / aPage.Width)
         Me.TotalPageOf_TotalPage = Int(Me.TotalPage / PageDataSize)
         If TotalPageOf_TotalPage * PageDataSize < TotalPage Then TotalPageOf_TotalPage += 1
+        If Me.PageCurrent_TotalPage > TotalPageOf_TotalPage Then Me.PageCurrent_TotalPage = Math.Ceiling(Me.PageCurrent / PageDataSize)
         Dim PageStartTEMP As Double = 1
         ' Group 2 of size 10 shows page buttons 11 to 20.
         Dim PageFinalTEMP As Double = PageDataSize * PageCurrent_TotalPage
@@ -376,6 +383,7 @@ Partial Public Class BillingForm
         ' the matching id column. A missing file shows the text Error instead.
         If TypeOf DGVButton.Rows(e.RowIndex).Cells(e.ColumnIndex) Is DataGridViewButtonCell Then
             Dim b As DataGridViewButtonCell = DGVButton.Rows(e.RowIndex).Cells(e.ColumnIndex)
+            If TypeOf b.Value Is Image Then Exit Sub
             Try
                 Dim DtRowItem() As DataRow = itemDt.Select("code=" & DGVButton.Rows(e.RowIndex).Cells("id" & e.ColumnIndex + 1).Value)
                 For Each Row As DataRow In DtRowItem
@@ -384,7 +392,9 @@ Partial Public Class BillingForm
                     Dim imageName As String = MyPhotoReducedFolder & imagesFile
                     If File.Exists(imageName) Then
                         Dim Iconfile As Image
-                        Iconfile = System.Drawing.Image.FromFile(imageName)
+                        Using tmp As Image = System.Drawing.Image.FromFile(imageName)
+                            Iconfile = New Bitmap(tmp)
+                        End Using
                         b.Value = Iconfile
                         Exit For
                     Else
@@ -463,10 +473,12 @@ Partial Public Class BillingForm
 
     Private Sub SerialPort_DataReceived(sender As Object, e As Ports.SerialDataReceivedEventArgs)
         Dim data As String = mySerialPort.ReadExisting()
-        rawData.Append(data)
 
         ' Call a method to update the UI (on the main thread)
-        Me.Invoke(New Action(AddressOf UpdateWeightDisplay))
+        Me.BeginInvoke(New Action(Sub()
+                                      rawData.Append(data)
+                                      UpdateWeightDisplay()
+                                  End Sub))
     End Sub
 
     Private Sub UpdateWeightDisplay()
