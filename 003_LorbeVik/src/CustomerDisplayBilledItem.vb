@@ -17,7 +17,7 @@ Public Class CustomerDisplayBilledItem
                 If IO.File.Exists(MyPhotoReducedFolder & value) Then
                     ' A file that fails to load is ignored, and the previous picture stays.
                     Try
-                        WavesPicBoxRC1.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & value)
+                        ShowPicture(System.Drawing.Image.FromFile(MyPhotoReducedFolder & value))
                     Catch ex As Exception
                     End Try
                 Else
@@ -42,6 +42,11 @@ Public Class CustomerDisplayBilledItem
         Public myImageLocal As String = String.Empty
         Public myImageServer As String = String.Empty
     End Class
+    Private Sub ShowPicture(ByVal NewImage As System.Drawing.Image)
+        Dim OldImage As System.Drawing.Image = WavesPicBoxRC1.Image
+        WavesPicBoxRC1.Image = NewImage
+        If OldImage IsNot Nothing Then OldImage.Dispose()
+    End Sub
     Public Property ProductName As String
         Get
             Return _productName
@@ -143,7 +148,7 @@ Public Class CustomerDisplayBilledItem
         Dim Filename As Images = DirectCast(e.Argument, Images)
         If Filename.myImageLocal.Length <> 0 Then
             If IO.File.Exists(MyPhotoReducedFolder & Filename.myImageLocal) Then
-                WavesPicBoxRC1.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & Filename.myImageLocal)
+                Me.Invoke(New Action(Of System.Drawing.Image)(AddressOf ShowPicture), System.Drawing.Image.FromFile(MyPhotoReducedFolder & Filename.myImageLocal))
             Else
                 If stp_ImageCategarytoServer = "Y" Then
                     If Filename.myImageServer.Length > 0 Then
@@ -154,7 +159,7 @@ Public Class CustomerDisplayBilledItem
                                 ' finds it on disk without downloading.
                                 My.Computer.Network.DownloadFile(RemoteFile, MyPhotoReducedFolder & Filename.myImageLocal)
                                 If IO.File.Exists(MyPhotoReducedFolder & Filename.myImageLocal) Then
-                                    WavesPicBoxRC1.Image = System.Drawing.Image.FromFile(MyPhotoReducedFolder & Filename.myImageLocal)
+                                    Me.Invoke(New Action(Of System.Drawing.Image)(AddressOf ShowPicture), System.Drawing.Image.FromFile(MyPhotoReducedFolder & Filename.myImageLocal))
                                 End If
                             End If
                         Catch ex As Exception
