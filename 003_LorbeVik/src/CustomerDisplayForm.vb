@@ -18,6 +18,7 @@ Public Class CustomerDisplayForm
     Dim ImageFromServer As Boolean = False
     Dim fadeAlpha As Single = 1.0F
     Const FADE_STEPS As Single = 0.05F
+    Private Shared ReadOnly slideClient As New HttpClient()
 #End Region
     Private Sub CustomerDisplayForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
@@ -51,7 +52,12 @@ Public Class CustomerDisplayForm
         Dim j As New JavaScriptSerializer()
         ItemList = New List(Of ItemModule.CustomerDisplayItemClass)
         ItemList = j.Deserialize(Of List(Of ItemModule.CustomerDisplayItemClass))(Items)
+        Dim oldItems(Me.FlowLayoutPanel1.Controls.Count - 1) As Control
+        Me.FlowLayoutPanel1.Controls.CopyTo(oldItems, 0)
         Me.FlowLayoutPanel1.Controls.Clear()
+        For Each c As Control In oldItems
+            c.Dispose()
+        Next
         Me.FlowLayoutPanel1.AutoScroll = True
 
         Label2.Text = ItemList.Count & " item in your cart"
@@ -189,12 +195,19 @@ Public Class CustomerDisplayForm
         ' Load and preload the next image
         If ImageFromServer Then
             Try
-                Dim client As New HttpClient()
-                Dim imageBytes As Byte() = Await client.GetByteArrayAsync(imagePaths(currentImageIndex))
+                Dim imageBytes As Byte() = Await slideClient.GetByteArrayAsync(imagePaths(currentImageIndex))
                 Using ms As New MemoryStream(imageBytes)
-                    newImage = Image.FromStream(ms)
+                    Using img As Image = Image.FromStream(ms)
+                        newImage = New Bitmap(img)
+                    End Using
                 End Using
             Catch ex As Exception
+                currentImageIndex += 1
+                If currentImageIndex >= imagePaths.Count Then
+                    currentImageIndex = 0
+                End If
+                SlideshowTimer.Start()
+                Return
             End Try
         Else
             ' Image.FromFile keeps the file open until the image is disposed.
@@ -252,11 +265,16 @@ Public Class CustomerDisplayForm
             If imagePaths.Count > 1 Then
 
                 If ImageFromServer Then
-                    Dim client As New HttpClient()
-                    Dim imageBytes As Byte() = Await client.GetByteArrayAsync(imagePaths(currentImageIndex))
-                    Using ms As New MemoryStream(imageBytes)
-                        oldImage = Image.FromStream(ms)
-                    End Using
+                    Try
+                        Dim imageBytes As Byte() = Await slideClient.GetByteArrayAsync(imagePaths(currentImageIndex))
+                        Using ms As New MemoryStream(imageBytes)
+                            Using img As Image = Image.FromStream(ms)
+                                oldImage = New Bitmap(img)
+                            End Using
+                        End Using
+                    Catch ex As Exception
+                        Return
+                    End Try
                 Else
                     oldImage = Image.FromFile(imagePaths(currentImageIndex))
                 End If
