@@ -125,6 +125,10 @@ Public Class KeyBoardNumericHZ
         SendKeys.Send("{BACKSPACE 1}")
     End Sub
 
+    Private Sub PictNumBack_DoubleClick(sender As Object, e As EventArgs) Handles PictNumBack.DoubleClick
+        SendKeys.Send("{BACKSPACE 1}")
+    End Sub
+
     Private Sub PictNumEnter_Click(sender As Object, e As EventArgs) Handles PictNumEnter.Click
         SendKeys.Send("{Enter}")
 
