@@ -89,6 +89,7 @@ Public Class RawPrinterHelper
         Dim fs As New FileStream(szFileName, FileMode.Open)
         ' Create a BinaryReader on the file.
         Dim br As New BinaryReader(fs)
+        Try
         Dim bytes(fs.Length) As Byte
         Dim bSuccess As Boolean
         Dim pUnmanagedBytes As IntPtr
@@ -100,6 +101,10 @@ Public Class RawPrinterHelper
         Marshal.FreeCoTaskMem(pUnmanagedBytes)
         fs.Close()
         Return bSuccess
+        Finally
+            ' Closing the reader also closes the underlying file stream.
+            br.Close()
+        End Try
     End Function 'SendFileToPrinter
 
     ''' <summary>
