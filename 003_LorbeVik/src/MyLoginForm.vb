@@ -306,8 +306,11 @@ Public Class MyLoginForm
                     ' The holder's machine is read from the used column written by the last
                     ' successful check.
                     If ds1.Tables("login").Rows.Count > 0 Then
-                        MsgBox("Allready Login on " & ds1.Tables("login").Rows(0)("used").ToString, MsgBoxStyle.OkOnly, "Smart POS")
-                        TxtInput.Focus()
+                        Dim usedOn As String = ds1.Tables("login").Rows(0)("used").ToString
+                        Me.Invoke(New MethodInvoker(Sub()
+                                                        MsgBox("Allready Login on " & usedOn, MsgBoxStyle.OkOnly, "Smart POS")
+                                                        TxtInput.Focus()
+                                                    End Sub))
                     End If
                 End Try
                 Conn.Close()
@@ -600,12 +603,13 @@ Public Class MyLoginForm
                 CustomerDisplayScreen = Nothing
             End If
         Catch ex As Exception
+            FileClose(13)
             CustomerDisplay = False
             CustomerDisplayScreen = Nothing
         End Try
     End Sub
     Private Async Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        If myLogin Then
+        If myLogin AndAlso e.Error Is Nothing Then
             Dim isDetails As Boolean
             Dim taskInit As Task(Of Boolean) = New Task(Of Boolean)(Function() Get_ServerDetails())
             taskInit.Start()
@@ -616,8 +620,8 @@ Public Class MyLoginForm
             BillingForm.Enabled = True
             Me.Hide()
         Else
-            ' Every path that leaves myLogin False ends here, including a correct password with an
-            ' unresolved company. The message shown is always "Wrong password".
+            ' Every path that leaves myLogin False or fails in the worker ends here, including a
+            ' correct password with an unresolved company. The message is always "Wrong password".
             PanelProgress.Visible = False
             Panel_Login.Visible = True
             Me.Refresh()
