@@ -434,7 +434,8 @@ Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Integer, 
     ''' RunWorkerAsync is called.
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        MyPrinting(MyPrintType)
+        Dim viewPrint As String = MyPrintType
+        Me.Invoke(New MethodInvoker(Sub() MyPrinting(viewPrint)))
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
