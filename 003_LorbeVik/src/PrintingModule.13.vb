@@ -26,8 +26,11 @@ Partial Module PrintingModule
         ' A Nothing code is sent as an empty string.
         dad.SelectCommand.Parameters.AddWithValue("@id", If(othCode, String.Empty))
         Dim dst As New DataSet
-        dad.Fill(dst, "led")
-        conn.Close()
+        Try
+            dad.Fill(dst, "led")
+        Finally
+            conn.Close()
+        End Try
         For Each row As DataRow In dst.Tables("led").Rows
             If mobi = String.Empty Then
                 ' Concatenating String.Empty turns a DBNull column into an empty string.
