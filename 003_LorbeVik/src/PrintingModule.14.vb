@@ -154,9 +154,12 @@ Partial Module PrintingModule
 
         Dim daD As New OleDb.OleDbDataAdapter(sele)
         Dim data As New DataSet
-        daD.Fill(data, "mdis")
-        ' Fill has already buffered the rows, so the connection can close before they are read.
-        conn.Close()
+        Try
+            daD.Fill(data, "mdis")
+        Finally
+            ' Fill has already buffered the rows, so the connection can close before they are read.
+            conn.Close()
+        End Try
 
         If data.Tables("mdis").Rows.Count > 0 Then
             Dim k As DataRow
