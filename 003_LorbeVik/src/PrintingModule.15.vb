@@ -44,6 +44,7 @@ Partial Module PrintingModule
         Dim dtTemp As DataTable
         con.ConnectionString = connectionString
         con.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = con
         ' OleDb binds "?" markers by position, so the two parameters must be added in this order.
@@ -54,7 +55,9 @@ Partial Module PrintingModule
         da = New OleDbDataAdapter(cmd)
         dtTemp = New DataTable
         da.Fill(dtTemp)
+        Finally
         con.Close()
+        End Try
         ' Grouping by codep gives at most one row. With no row, or a variName other than "T" or
         ' "R", the result is 0.
         If dtTemp.Rows.Count > 0 Then
@@ -78,9 +81,9 @@ Partial Module PrintingModule
         For Each ro As DataRow In tdt.Rows
             If (ro.Item("challan") & String.Empty).ToString.Length > 0 Then
                 If tp = "C" Then
-                    ' The duplicate test looks for the value anywhere inside the text built so
-                    ' far.
-                    If InStr(tstr, ro.Item("challan")) = 0 Then
+                    ' The duplicate test looks for the whole value between commas in the text
+                    ' built so far.
+                    If InStr("," & tstr, "," & ro.Item("challan") & ",") = 0 Then
                         tstr = tstr & ro.Item("challan") & ","
                     End If
                 ElseIf tp = "D" Then
@@ -88,7 +91,7 @@ Partial Module PrintingModule
                         tstr = tstr & Format(Convert.ToDateTime(ro.Item("cdate")), "dd-MM-yy") & ","
                     End If
                 ElseIf tp = "CD" Then
-                    If InStr(tstr, ro.Item("challan")) = 0 Then
+                    If InStr("," & tstr, "," & ro.Item("challan") & "/") = 0 Then
                         tstr = tstr & ro.Item("challan") & "/" & Format(Convert.ToDateTime(ro.Item("cdate")), "dd-MM") & ","
                     End If
                 End If
@@ -174,10 +177,11 @@ Partial Module PrintingModule
                     Else
                         Print_Text = splitChr(i)
                     End If
-                    ' Every occurrence of the term's text is replaced with its value before NCalc
-                    ' evaluates the whole expression.
-                    vari = Replace(vari, splitChr(i), Print_Text)
+                    ' Each term is replaced with its value, and the terms are joined again before
+                    ' NCalc evaluates the whole expression.
+                    splitChr(i) = Print_Text
                 Next
+                vari = String.Join("+", splitChr, 0, varCount + 1)
                 Dim evs As NCalc.Expression = New NCalc.Expression(vari)
                 Try
                     If Vari_Deci > 0 Then
@@ -189,6 +193,7 @@ Partial Module PrintingModule
                         Print_Text = Format(Math.Round(Val(evs.Evaluate), 0), "0")
                     End If
                 Catch ex As Exception
+                    Print_Text = String.Empty
                     Exit Sub
                 End Try
                 Exit Sub
@@ -326,8 +331,8 @@ Partial Module PrintingModule
         Dim tRows() = dtMdoc.Select(str, "sno")
         For Each dRow As DataRow In tRows
             formatFOUND = True
-            ' "DEFAULT" has a length, so it still takes frmtype. Only an empty name takes misc2.
-            If formatN.Length > 0 Then
+            ' A named format takes frmtype. "DEFAULT" or an empty name takes misc2.
+            If formatN.Length > 0 And formatN <> "DEFAULT" Then
                 fType = dRow!frmtype
             Else
                 fType = dRow!misc2
