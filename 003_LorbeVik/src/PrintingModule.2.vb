@@ -40,7 +40,7 @@ Partial Module PrintingModule
                 End If
             End If
 
-            sql = "frmtype = '" & Trim(ftype) & "' and frmname = '" & Trim(fname) & "' and frmhead = 'SETTING'"
+            sql = "frmtype = '" & Replace(Trim(ftype), "'", "''") & "' and frmname = '" & Replace(Trim(fname), "'", "''") & "' and frmhead = 'SETTING'"
             ' SETTING rows are read by position in sno order, not by name. The first row is the
             ' head line count, the eighth is the left margin, and so on. Inserting or removing a
             ' row shifts every setting after it.
@@ -148,16 +148,17 @@ Partial Module PrintingModule
                 MsgBox("Format Not Found")
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         ' This block runs even if the settings block above fails, because that exception is caught
-        ' and ignored.
+        ' and reported.
         Try
             ' Flags must be cleared before the scan, because the scan only ever sets "Y".
             ' Otherwise items switched on by a previously loaded format would stay on.
             ResetPrintFlags()
             ' Only layout field rows are scanned. SETTING rows and fields whose text starts with
             ' "**" are left out.
-            sql = "frmtype = '" & Trim(ftype) & "' and frmname = '" & Trim(fname) & "' and frmhead<>'SETTING' and SUBSTRING(field,1,2)<>'**' "
+            sql = "frmtype = '" & Replace(Trim(ftype), "'", "''") & "' and frmname = '" & Replace(Trim(fname), "'", "''") & "' and frmhead<>'SETTING' and SUBSTRING(field,1,2)<>'**' "
             Dim dr() As DataRow = dtMdoc.Select(sql, "sno")
             Dim str As New System.Text.StringBuilder
             For Each drr In dr
@@ -244,7 +245,7 @@ Partial Module PrintingModule
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
