@@ -332,7 +332,7 @@ Partial Module PrintingModule
                     Case "G"
                         groupCount = disDs.AsEnumerable.Select(Function(r) r("gcode")).Distinct.Count
                     Case "C"
-                        groupCount = disDs.AsEnumerable.Select(Function(r) r("gcode")).Distinct.Count
+                        groupCount = disDs.AsEnumerable.Select(Function(r) r("sname")).Distinct.Count
                     Case "R"
                         Dim cmdText As String = "select count(distinct i.rackno) from items as i,dis as d where i.code=d.code and d.voucher=" & myVoucher
                         Using cmdCount As OleDbCommand = New OleDbCommand(cmdText, cn)
