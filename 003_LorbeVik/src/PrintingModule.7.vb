@@ -190,7 +190,7 @@ Partial Module PrintingModule
                 End If
             Loop Until flag = True
         Catch ex As Exception
-
+            Return String.Empty
         End Try
 
         ' This strips the surrounding quotes, so "'Yes'" becomes "Yes".
