@@ -44,9 +44,11 @@ Partial Module PrintingModule
             ' both are empty, the call fails and the Catch reports it.
             rowLeg0 = If(printDtMdis.Rows.Count = 0, mdisDs.Tables("mdis").Rows(0), printDtMdis.Rows(0))
 
-            ' The loop exits only when dtLedger holds a row whose id equals the bill's codep. Each
-            ' miss reloads dtLedger through DataTable_Ledgers and searches again. Rows(0) is only
-            ' a placeholder, and it needs dtLedger to have at least one row.
+            ' The loop exits when dtLedger holds a row whose id equals the bill's codep. A first
+            ' miss reloads dtLedger through DataTable_Ledgers and searches again; a second miss
+            ' ends in the Catch. Rows(0) is only a placeholder, and it needs dtLedger to have at
+            ' least one row.
+            Dim ledReloaded As Boolean = False
             Do
                 rowLedP = dtLedger.Rows(0)
                 reclegP = False
@@ -55,7 +57,9 @@ Partial Module PrintingModule
                     rowLedP = row1 : reclegP = True : Exit For
                 Next
                 If reclegP = True Then Exit Do
+                If ledReloaded = True Then Throw New Exception("Ledger not found for party code " & rowLeg0("codep"))
                 Call DataTable_Ledgers()
+                ledReloaded = True
             Loop
 
 
@@ -959,9 +963,9 @@ Partial Module PrintingModule
                         grossTotal += Val(r("rate_qty"))
                     End If
                 ElseIf r("flag") = returnFlag Then
-                    ' Return-side rows always take out sstaamo here, not the GST taxAmount worked
-                    ' out above, while grossTotal uses taxAmount.
-                    subTotalInc -= Val(r("rate_qty")) - Val(r("sstaamo"))
+                    ' Return-side rows take out the taxAmount worked out above, as grossTotal
+                    ' does.
+                    subTotalInc -= Val(r("rate_qty")) - taxAmount
                     If rowLeg0("ltype") = "P" Then
                         If Mid(r("tax"), 2, 2) = "IS" Then
                             grossTotal -= Val(r("rate_qty")) - taxAmount
