@@ -75,7 +75,7 @@ Partial Public Class waves_payroll
 
                 ' The first four characters of an IFSC code identify the bank, so a matching
                 ' prefix marks the transfer DCR (same bank) and any other prefix marks it NEFT.
-                If Mid(CompBank1IFSC, 1, 4) = Mid(dr("bankifsc"), 1, 4) Then
+                If Mid(CompBank1IFSC, 1, 4) = Mid(dr("bankifsc").ToString(), 1, 4) Then
                     col = col + 1
                     ws.Cells(row, col).Value = "DCR"
                 Else
@@ -91,6 +91,11 @@ Partial Public Class waves_payroll
             releaseObject(ws)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Excel.DisplayAlerts = False
+            Excel.Quit()
+            releaseObject(ws)
+            releaseObject(wb)
+            releaseObject(Excel)
         Finally
             Excel = Nothing
             wb = Nothing
@@ -109,7 +114,7 @@ Partial Public Class waves_payroll
         filename = ofd.FileName
         ' A cancelled dialog leaves FileName empty, so nothing is imported.
         If filename.ToString.Length > 0 Then
-            Dim strCon1 As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & filename & ";Extended Properties=Excel 3.0;"
+            Dim strCon1 As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & filename & ";Extended Properties=Excel 8.0;"
             Dim ConExcel As New OleDbConnection
             ConExcel = New OleDbConnection(strCon1)
             ConExcel.Open()
@@ -130,6 +135,10 @@ Partial Public Class waves_payroll
                 daExcel.Fill(dtExcel)
                 ConExcel.Close()
             Catch Excepobj As Exception
+                MsgBox(Excepobj.ToString)
+            Finally
+                ConExcel.Close()
+                con.Close()
             End Try
         End If
     End Sub
