@@ -590,10 +590,10 @@ Public Class waves_sms_setups
             End If
             Exit Sub
         Else
+            Dim CN As New OleDbConnection
             Try
 
 
-                Dim CN As New OleDbConnection
                 CN.ConnectionString = connectionString
 
 
@@ -647,13 +647,16 @@ Public Class waves_sms_setups
 
                 CN.Close()
             Catch ex As Exception
-
+                CN.Close()
+                MessageBox.Show(ex.Message, "Template Not Saved", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Me.Enabled = True : Shadow("template")
+                Text_template_name.Focus()
+                Exit Sub
             End Try
         End If
 
         Me.Enabled = True
-        ' Reloads so the edited text and renumbered SNO show. It runs even when validation failed
-        ' or the save threw.
+        ' Reloads so the edited text and renumbered SNO show.
         Load_Template()
         DGV_SMS.Enabled = True
         DGV_SMS.Focus()
