@@ -172,7 +172,9 @@ Partial Public Class BillingForm
 
         End Try
         ' The current cell moves to the first visible row so the selection follows the scroll.
-        DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("billname")
+        If DGV.FirstDisplayedScrollingRowIndex >= 0 Then
+            DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("billname")
+        End If
         TxtBarcode.Focus()
     End Sub
 
@@ -494,11 +496,10 @@ Partial Public Class BillingForm
             If Not stp_MarkCheckBill = "N" Then
                 If stp_MarkCheckBill = "I" And (MyMdisType = "S" Or MyMdisType = "L") Then
                     Dr("uncheck") = "U"
-                    If stp_MarkCheckBill = "B" Then
-                        Dr("uncheck") = "U"
-                    Else
-                        Dr("uncheck") = "N"
-                    End If
+                ElseIf stp_MarkCheckBill = "B" Then
+                    Dr("uncheck") = "U"
+                Else
+                    Dr("uncheck") = "N"
                 End If
             Else
                 Dr("uncheck") = "N"
