@@ -6,7 +6,7 @@ Partial Module transactionmodule
     ''' <summary>
     ''' Builds the voucher lines for one purchase bill. Row 0 of mdisDt is the bill header and disDt
     ''' holds its items. For a Type other than P, B, Q, C, CP or DP nothing is added and an empty
-    ''' list comes back. Any exception is shown in a message box and the lines built so far are
+    ''' list comes back. Any exception is shown in a message box and an empty list is
     ''' returned.
     ''' </summary>
     Public Function BillUpdate_Accounts_Purchase_GST(ByVal mdisDt As DataTable,
@@ -161,9 +161,8 @@ Partial Module transactionmodule
                                                 taxName2 = "LOCAL C-GST PURCHASE TAX " & Format(cn.cgst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                             ElseIf cn.mfrmisc1 = "CENTRAL" Then
                                                 sScode = "J51" : sTcode = "D11"
-                                                shortName = "CP GST " & Format(cn.sgst + cn.cgst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
-                                                ' CENTRAL names use igst, while shortName still adds
-                                                ' sgst and cgst.
+                                                shortName = "CP GST " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
+                                                ' CENTRAL names use igst, since interstate lines carry zero sgst and cgst.
                                                 purName = "CENTRAL GST PURCHASE " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                                 taxName = "CENTRAL I-GST PURCHASE TAX " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                                 taxName2 = "CENTRAL I-GST PURCHASE TAX " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
@@ -178,7 +177,7 @@ Partial Module transactionmodule
                                                 taxName2 = "LOCAL C-GST PURCHASE TAX ON MRP " & Format(cn.cgst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                             ElseIf cn.mfrmisc1 = "CENTRAL" Then
                                                 sScode = "J51" : sTcode = "D11"
-                                                shortName = "CP GST " & Format(cn.sgst + cn.cgst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
+                                                shortName = "CP GST " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                                 purName = "CENTRAL GST PURCHASE MRP " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                                 taxName = "CENTRAL I-GST PURCHASE TAX ON MRP " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
                                                 taxName2 = "CENTRAL I-GST PURCHASE TAX ON MRP " & Format(cn.igst, "0." & New String("0"c, CInt(setupmodule.Setting.DecimalGSTper))) & " %"
@@ -485,9 +484,9 @@ Partial Module transactionmodule
             End If
 
         Catch ex As Exception
-            ' The caller gets whatever lines were added before the failure, so a partial list is
-            ' possible.
+            ' The lines added before the failure are discarded, so the caller gets an empty list.
             MsgBox(ex.ToString())
+            Klist.Clear()
         End Try
 
         Return Klist
