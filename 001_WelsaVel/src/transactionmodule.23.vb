@@ -4,7 +4,7 @@ Partial Module transactionmodule
     ''' <summary>
     ''' Builds the voucher lines for one bill from the first row of mdisDt only, and returns them
     ''' without saving anything. An empty table throws at the row lookup; the outer handler shows
-    ''' the exception text and an empty list is returned.
+    ''' the exception text and an empty list is returned, as it is after any failed line.
     ''' </summary>
     Public Function BillUpdate_Accounts_OthersIssue(ByVal mdisDt As DataTable, ByRef voucherno As Double, ByVal entryno As String) As List(Of AccountVoucherClass)
         Dim vchList As New List(Of AccountVoucherClass)
@@ -32,8 +32,8 @@ Partial Module transactionmodule
             ' The status comparison is exact and case-sensitive. Any value other than "CASH" or
             ' "SPLIT", including blank, is treated as a credit bill.
             If dr("status").ToString = "CASH" Then
-                ' Each branch has its own handler, so a failure shows the dialog and skips the
-                ' rest of that branch. The closing line on 177 is still built afterwards.
+                ' Each branch has its own handler, so a failure shows the dialog and returns an
+                ' empty list; the closing line on 177 is not built.
                 Try
                     ' This line only records the link between the party and 2001: it is marked Dr
                     ' but both amounts are zero.
@@ -117,6 +117,8 @@ Partial Module transactionmodule
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher CASH"
                     ErrorInfoForm.ShowDialog()
+                    vchList.Clear()
+                    Return vchList
                 End Try
             ElseIf dr("status").ToString = "SPLIT" Then
                 ' SPLIT posts the cash part on 2001 and the final part on the party. Each part
@@ -196,6 +198,8 @@ Partial Module transactionmodule
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher Split"
                     ErrorInfoForm.ShowDialog()
+                    vchList.Clear()
+                    Return vchList
                 End Try
             Else
                 ' A credit bill has no 2001 line. The party is posted against 177 for the final
@@ -240,11 +244,13 @@ Partial Module transactionmodule
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher Credit"
                     ErrorInfoForm.ShowDialog()
+                    vchList.Clear()
+                    Return vchList
                 End Try
             End If
 
-            ' This line is built for every status, even when the branch above failed, so the list
-            ' can hold this line without its matching lines.
+            ' This line is built for every status once the branch above succeeded. If it fails,
+            ' the list is emptied, so no unbalanced voucher is returned.
             Try
                 ct = New AccountVoucherClass
                 With ct
@@ -288,10 +294,12 @@ Partial Module transactionmodule
                 ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                 ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher Credit"
                 ErrorInfoForm.ShowDialog()
+                vchList.Clear()
             End Try
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            vchList.Clear()
         End Try
         Return vchList
     End Function
