@@ -1678,7 +1678,7 @@ Partial Module Transactionfunctions
                 End Try
 
                 ' This test sits outside the Try below; a DBNull Round ends the method through
-                ' the outer Catch, which returns the lines built so far.
+                ' the outer Catch, which returns an empty list.
                 If mdisDr("Round") <> 0 Then
                     'Round Account
                     Try
@@ -2244,9 +2244,10 @@ Partial Module Transactionfunctions
                 ssaCon.Close()
             End If
         Catch ex As Exception
-            ' Any uncaught failure shows the full exception and returns the lines built so
-            ' far, with nothing to tell the caller the list is incomplete.
+            ' Any uncaught failure shows the full exception; the lines built so far are
+            ' discarded, so the caller gets an empty list.
             MsgBox(ex.ToString())
+            objServList.Clear()
         End Try
 
         Return objServList
