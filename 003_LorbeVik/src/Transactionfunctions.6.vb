@@ -36,8 +36,8 @@ Partial Module Transactionfunctions
                         fl.Unid = dr("unid") & String.Empty
                         fl.Voucher = dr("voucher")
                         fl.Pcode = dr("codep").ToString
-                        ' A DBNull or unparsable chDate throws here, and the whole line is dropped
-                        ' through this section's Catch.
+                        ' A DBNull or unparsable chDate throws here, and this section's Catch
+                        ' returns an empty list.
                         fl.E_date = Convert.ToDateTime(dr("chDate"))
                         fl.Cd = "Dr"
                         fl.Debit = 0
@@ -82,7 +82,7 @@ Partial Module Transactionfunctions
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("cash")), stp_deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("cash") & String.Empty), stp_deci))
                         End If
                         ' When the party is 2001 itself, the opposite account becomes 177 instead
                         ' of 2001.
@@ -110,8 +110,8 @@ Partial Module Transactionfunctions
                     End With
                     avc.Add(fl)
                     ' GoTo jmp skips both the SPLIT and the credit sections, so a CASH bill gets
-                    ' only its cash lines plus the closing line at jmp. The Catch below also jumps
-                    ' there, so the closing line is attempted even after a failure.
+                    ' only its cash lines plus the closing line at jmp. The Catch below returns an
+                    ' empty list instead, so no partial voucher is handed back.
                     GoTo jmp
                 Catch ex As Exception
                     ' ShowDialog blocks until the user closes the error form. The label value
@@ -120,7 +120,8 @@ Partial Module Transactionfunctions
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher CASH"
                     ErrorInfoForm.ShowDialog()
-                    GoTo jmp
+                    avc.Clear()
+                    Return avc
                 End Try
             End If
             ' The split path writes two lines: the cash amount on 2001 against the party, then
@@ -141,7 +142,7 @@ Partial Module Transactionfunctions
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("cash")), stp_deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("cash") & String.Empty), stp_deci))
                         End If
                         .Pcode1 = dr("codep")
                         .Ceby = dr("ceby")
@@ -175,7 +176,7 @@ Partial Module Transactionfunctions
                         Else
                             .Cd = "Cr"
                             .Debit = 0
-                            .Credit = Math.Abs(Math.Round(Val(dr("final")), stp_deci))
+                            .Credit = Math.Abs(Math.Round(Val(dr("final") & String.Empty), stp_deci))
                         End If
                         .Pcode1 = "2001"
                         .Ceby = dr("ceby")
@@ -202,7 +203,8 @@ Partial Module Transactionfunctions
                     ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                     ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher Split"
                     ErrorInfoForm.ShowDialog()
-                    GoTo jmp
+                    avc.Clear()
+                    Return avc
                 End Try
             End If
 
@@ -223,7 +225,7 @@ Partial Module Transactionfunctions
                     Else
                         .Cd = "Cr"
                         .Debit = 0
-                        .Credit = Math.Abs(Math.Round(Val(dr("final")), stp_deci))
+                        .Credit = Math.Abs(Math.Round(Val(dr("final") & String.Empty), stp_deci))
                     End If
                     .Pcode1 = "177"
                     .Ceby = dr("ceby")
@@ -245,15 +247,17 @@ Partial Module Transactionfunctions
                 End With
                 avc.Add(fl)
             Catch ex As Exception
-                ' This Catch has no GoTo, but the jmp label directly follows, so the closing line
-                ' still runs. It also reuses code 8, the same as the closing section.
+                ' This returns an empty list, so the closing line is not built. It reuses code
+                ' 8, the same as the closing section.
                 ErrorInfoForm.lblLineNo.Text = "8"
                 ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                 ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher Credit"
                 ErrorInfoForm.ShowDialog()
+                avc.Clear()
+                Return avc
             End Try
-' Every path ends here: CASH, SPLIT, the credit path and each failed section all reach this
-' closing line. A status other than CASH or SPLIT goes through the credit section first.
+' CASH, SPLIT and the credit path all end at this closing line; a failed section returns
+' before it. A status other than CASH or SPLIT goes through the credit section first.
 jmp:
             Try
                 fl = New TransactionDataClasses.AccountVoucherClass()
@@ -268,10 +272,10 @@ jmp:
                     If Val(dr("cash") & String.Empty) + Val(dr("final") & String.Empty) > 0 Then
                         .Cd = "Cr"
                         .Debit = 0
-                        .Credit = Math.Abs(Math.Round(Val(dr("final")) + Val(dr("cash")), stp_deci))
+                        .Credit = Math.Abs(Math.Round(Val(dr("final") & String.Empty) + Val(dr("cash") & String.Empty), stp_deci))
                     Else
                         .Cd = "Dr"
-                        .Debit = Math.Abs(Math.Round(Val(dr("final")) + Val(dr("cash")), stp_deci))
+                        .Debit = Math.Abs(Math.Round(Val(dr("final") & String.Empty) + Val(dr("cash") & String.Empty), stp_deci))
                         .Credit = 0
                     End If
                     .Pcode1 = dr("codep").ToString
@@ -298,12 +302,14 @@ jmp:
                 ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
                 ErrorInfoForm.lblDetail.Text = "Creating Sales Voucher Credit"
                 ErrorInfoForm.ShowDialog()
+                avc.Clear()
             End Try
 
         Catch ex As Exception
-            ' Whatever lines were added before the failure are still returned below, so callers
-            ' can receive a partial voucher.
+            ' Whatever lines were added before the failure are discarded, so callers get an
+            ' empty list rather than a partial voucher.
             MsgBox(ex.ToString)
+            avc.Clear()
         End Try
         Return avc
     End Function
