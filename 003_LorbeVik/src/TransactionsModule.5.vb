@@ -16,10 +16,11 @@ Partial Module TransactionsModule
     ''' fails, the earlier updates stay applied and the exception text is only shown to the user.
     ''' </summary>
     Public Sub Update_StockDis(ByVal dtDis As DataTable)
+        Dim gcn1 As OleDbConnection = Nothing
         Try
             ' Nothing is written unless stock maintenance is switched on.
             If stp_MaintainStockItems = "Y" Then
-                Dim gcn1 As New OleDbConnection
+                gcn1 = New OleDbConnection
                 gcn1.ConnectionString = connectionString
                 gcn1.Open()
                 Dim qtyColumn As String
@@ -511,11 +512,14 @@ Partial Module TransactionsModule
                         cmd.ExecuteNonQuery()
                     End If
                 End If
+                ' The connection is closed here when every pass completes, and in Finally otherwise.
                 gcn1.Close()
             End If
         Catch ex As Exception
             ' Any failure ends the whole update at that point and shows the full exception text.
             MsgBox(ex.ToString)
+        Finally
+            If gcn1 IsNot Nothing Then gcn1.Close()
         End Try
     End Sub
 
