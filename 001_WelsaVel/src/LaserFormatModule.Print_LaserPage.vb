@@ -154,7 +154,7 @@ Partial Module LaserFormatModule
                         DrawMyText(e.Graphics, txtOut, oneR, LeftMargin, TopMargin, Y_Pos, DupliHoriCol, DupliVertRow)
 
                     ElseIf FieldString.StartsWith("DP") Then 'DP2(376,'{IF([T(acc)]='','','PIC\'+[T(acc)]+'.JPG')}#2',560,80)
-                        Dim txtOut As String = ResolveVariable(oneR(3), "I", myVoucher, rowno)
+                        Dim txtOut As String = ResolveVariable(oneR(1), "I", myVoucher, rowno)
                         ' Item pictures resolve against the application folder, not the reports
                         ' folder.
                         Dim myImg As Image = GetCachedImage(My.Application.Info.DirectoryPath & "\" + txtOut)
@@ -232,6 +232,7 @@ Partial Module LaserFormatModule
                         FieldSql = FieldName
                     End If
 
+                    If String.IsNullOrEmpty(FieldSql) Then Continue For
                     Dim Tmp As String = FieldSql.Substring(FieldSql.IndexOf("(") + 1).TrimEnd(")")
                     Dim oneR As String() = ParseSettingsString(Tmp)
 
