@@ -149,11 +149,11 @@ Partial Module PrintingModule
                                 ' with balance 400 gives 600.
                                 variAble.Add("BH_OUTRECEIVE_" & iKounter, Math.Abs(Val(dr_Pend("final"))) - Val(dr_Pend("balance")))
                                 variAble.Add("BH_OUTBALANCE_" & iKounter, dr_Pend("balance"))
-                                variAble.Add("BH_OUTDUEDATE_" & iKounter, dr_Pend("duedate"))
+                                variAble.Add("BH_OUTDUEDATE_" & iKounter, dr_Pend("duedate") & "")
                                 ' Days from the due date to today. This is negative when the due
                                 ' date is still ahead. Example: due on the 10th, printed on the
-                                ' 15th gives 5.
-                                variAble.Add("BH_OUTOVERDAYS_" & iKounter, DateDiff(DateInterval.Day, CType(dr_Pend("duedate"), Date), Date.Today.Date))
+                                ' 15th gives 5. Blank when the row has no due date.
+                                variAble.Add("BH_OUTOVERDAYS_" & iKounter, If(IsDBNull(dr_Pend("duedate")), "", DateDiff(DateInterval.Day, CType(dr_Pend("duedate"), Date), Date.Today.Date).ToString))
                                 iKounter += 1
                             Loop
                             ' Pads the list so keys _1 to _15 always exist for the layout. After
