@@ -1119,7 +1119,7 @@ Module setupmodule
 
             ' frmtype and frmname are compared after trimming, and only rows whose frmhead is
             ' SETTING count.
-            where = "frmtype = '" & Trim(ftype) & "' and frmname = '" & Trim(fname) & "' and frmhead = 'SETTING'"
+            where = "frmtype = '" & Replace(Trim(ftype), "'", "''") & "' and frmname = '" & Replace(Trim(fname), "'", "''") & "' and frmhead = 'SETTING'"
             F_dt = New DataTable
             F_dt = dtMdoc.Clone
             Dim foundRow = dtMdoc.Select(where, "sno")
@@ -1265,7 +1265,7 @@ Module setupmodule
 
             ' Layout rows are all non-SETTING rows of the same format, except those whose field
             ' starts with "**".
-            where = "frmtype = '" & Trim(ftype) & "' and frmname = '" & Trim(fname) & "' and frmhead<>'SETTING' and SUBSTRING(field,1,2)<>'**' "
+            where = "frmtype = '" & Replace(Trim(ftype), "'", "''") & "' and frmname = '" & Replace(Trim(fname), "'", "''") & "' and frmhead<>'SETTING' and SUBSTRING(field,1,2)<>'**' "
             Dim foundRow_m = dtMdoc.Select(where, "sno")
             For Each sRow As DataRow In foundRow_m
                 ' InStr matches substrings, so a field only needs to contain the token. Each row
