@@ -106,7 +106,7 @@ Partial Module PrintingModule
                 ' A named format uses its first row (sno=1) among non-default formats. Otherwise
                 ' the default format numbered sn is used.
                 If formatN.Length > 0 Then
-                    str2 = "frmname='" & formatN.Trim & "' and sno=1 AND frmtype<>'DEFAULT'"
+                    str2 = "frmname='" & Replace(formatN.Trim, "'", "''") & "' and sno=1 AND frmtype<>'DEFAULT'"
                 Else
                     str2 = "frmtype='DEFAULT' and sno = " & sn
                 End If
@@ -348,7 +348,7 @@ Partial Module PrintingModule
 
                 'LINE-COUNT
                 linebreak = 1
-                Dim xLineDr() As DataRow = dtMdoc.Select("frmname='" & Trim(FormatName) & "' AND Field like '%LINE%' AND SUBSTRING(field,1,2)<>'**' AND FRMhead='C. ITEMS'")
+                Dim xLineDr() As DataRow = dtMdoc.Select("frmname='" & Replace(Trim(FormatName), "'", "''") & "' AND Field like '%LINE%' AND SUBSTRING(field,1,2)<>'**' AND FRMhead='C. ITEMS'")
                 If xLineDr.Length > 0 Then
                     Try
                         ' A field such as "LINE(2)" makes each item take 1 + 2 = 3 lines. If the
@@ -361,7 +361,7 @@ Partial Module PrintingModule
                 End If
                 ' Each group takes two lines when group headings print and the subtotal section
                 ' has a DT field.
-                If (ftp_IndexHeadPrint = "Y") AndAlso dtMdoc.Select("frmname='" & Trim(FormatName) & "' AND Field like '%DT%' AND FRMhead='E. SUB TOTAL'").Length > 0 Then
+                If (ftp_IndexHeadPrint = "Y") AndAlso dtMdoc.Select("frmname='" & Replace(Trim(FormatName), "'", "''") & "' AND Field like '%DT%' AND FRMhead='E. SUB TOTAL'").Length > 0 Then
                     groupCount = groupCount * 2
                 End If
                 'possible no of Line 
