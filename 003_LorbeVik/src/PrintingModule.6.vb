@@ -46,7 +46,7 @@ Partial Module PrintingModule
             End If
 
             'ft_Header
-            Dim rows As DataRow() = dtMdoc.[Select]("frmname='" + FormatName.Trim() + "' and FRMhead='B. HEADER' AND SUBSTRING(field,1,2)<>'**'", "sno")
+            Dim rows As DataRow() = dtMdoc.[Select]("frmname='" + Replace(FormatName.Trim(), "'", "''") + "' and FRMhead='B. HEADER' AND SUBSTRING(field,1,2)<>'**'", "sno")
 
             For Each rr As DataRow In rows
 
@@ -117,7 +117,7 @@ Partial Module PrintingModule
             If PageNo > 1 Then
                 '--------------------------------------------------Header Brought Forward Amt-------------------------------------------------------------
                 'DT1(1,3,[H(txtBroughtFw)],4,3,0,16,0,0,'Courier New',600,1,2)
-                Dim Hrows1 As DataRow() = dtMdoc.[Select]("frmname='" + FormatName.Trim() + "' and Field like 'DT%' AND FRMhead='H. BROUGHT F/W'", "sno")
+                Dim Hrows1 As DataRow() = dtMdoc.[Select]("frmname='" + Replace(FormatName.Trim(), "'", "''") + "' and Field like 'DT%' AND FRMhead='H. BROUGHT F/W'", "sno")
                 For Each Hr1 As DataRow In Hrows1
 
 
@@ -141,7 +141,7 @@ Partial Module PrintingModule
             '_________________________________________________________________________________________________
 
             '-----------------------------LINE ITEMS------------------------------------------------
-            Dim Drows As DataRow() = dtMdoc.[Select]("frmname='" + FormatName.Trim() + "' and FRMhead='C. ITEMS' AND SUBSTRING(field,1,2)<>'**'", "sno")
+            Dim Drows As DataRow() = dtMdoc.[Select]("frmname='" + Replace(FormatName.Trim(), "'", "''") + "' and FRMhead='C. ITEMS' AND SUBSTRING(field,1,2)<>'**'", "sno")
             ' The row drawn is always DmpPrintingModule.rowno, not rowIndex. rowno survives
             ' between PrintPage calls, so each new page resumes at the first row not yet finished.
             ' The loop count is fixed from rowno at entry, and both advance together unless the
@@ -226,7 +226,7 @@ Partial Module PrintingModule
 
             '-----------------------------LAST PRINT portion------------------------------------------------
             If PageNo = noOfPage Then   'only last page print
-                Dim Frows As DataRow() = dtMdoc.[Select]("frmname='" + FormatName.Trim() + "' and FRMhead='F. GRAND TOTAL' AND SUBSTRING(field,1,2)<>'**'", "sno")
+                Dim Frows As DataRow() = dtMdoc.[Select]("frmname='" + Replace(FormatName.Trim(), "'", "''") + "' and FRMhead='F. GRAND TOTAL' AND SUBSTRING(field,1,2)<>'**'", "sno")
                 For Each Fr As DataRow In Frows
                     Dim FieldName As String = Fr("field").ToString()
                     Dim FieldSql As String = ""
