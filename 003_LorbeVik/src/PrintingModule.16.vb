@@ -11,9 +11,9 @@ Partial Module PrintingModule
         Try
             Dim itemLines As Integer = Math.Max(1, ftp_itemLine)
             Dim pageLines As Integer = Math.Max(1, ftp_headLine + itemLines + ftp_footLine)
-            Dim Hrows As DataRow() = dtMdoc.Select("frmname='" & FormatName.Trim() & "' and FRMhead='B. HEADER' AND SUBSTRING(field,1,2)<>'**'", "sno")
-            Dim Drows As DataRow() = dtMdoc.Select("frmname='" & FormatName.Trim() & "' and FRMhead='C. ITEMS' AND SUBSTRING(field,1,2)<>'**'", "sno")
-            Dim Frows As DataRow() = dtMdoc.Select("frmname='" & FormatName.Trim() & "' and FRMhead='F. GRAND TOTAL' AND SUBSTRING(field,1,2)<>'**'", "sno")
+            Dim Hrows As DataRow() = dtMdoc.Select("frmname='" & Replace(FormatName.Trim(), "'", "''") & "' and FRMhead='B. HEADER' AND SUBSTRING(field,1,2)<>'**'", "sno")
+            Dim Drows As DataRow() = dtMdoc.Select("frmname='" & Replace(FormatName.Trim(), "'", "''") & "' and FRMhead='C. ITEMS' AND SUBSTRING(field,1,2)<>'**'", "sno")
+            Dim Frows As DataRow() = dtMdoc.Select("frmname='" & Replace(FormatName.Trim(), "'", "''") & "' and FRMhead='F. GRAND TOTAL' AND SUBSTRING(field,1,2)<>'**'", "sno")
             PageNo = 1
             DmpPrintingModule.rowno = 0
             Do
