@@ -324,7 +324,7 @@ Partial Module PrintingModule
         ' A named format uses its row with sno 1. "DEFAULT" or an empty name picks the default row
         ' for formatSrno.
         If formatN.Length > 0 And formatN <> "DEFAULT" Then
-            str = "frmname='" & formatN.Trim & "' and sno=1 AND frmtype<>'DEFAULT'"
+            str = "frmname='" & Replace(formatN.Trim, "'", "''") & "' and sno=1 AND frmtype<>'DEFAULT'"
         Else
             str = "frmtype='DEFAULT' and sno = " & formatSrno & ""
         End If
