@@ -165,7 +165,7 @@ Partial Module transactionmodule
 
                     ' The group is taken from CheckItemGroup for the temp gcode. gcode2 and gcode3
                     ' are copied from the row as they are.
-                    Dim groupcode As String = CheckItemGroup(cn, row("gcode"))
+                    Dim groupcode As String = CheckItemGroup(cn, row("gcode") & String.Empty)
                     Dim fldstr As String = String.Empty
                     Dim valstr As String = String.Empty
                     For Each col As DataColumn In dtt.Columns
