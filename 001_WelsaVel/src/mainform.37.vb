@@ -469,7 +469,7 @@ Partial Friend Class mainform
                         Connect_Sync_CheckItem = new_ItemCode()
                         ' The imported group code is resolved to a local one before the insert, so
                         ' the new item points at a local group.
-                        Dim GCode As String = CheckItemGroup(cn, dr("gcode"))
+                        Dim GCode As String = CheckItemGroup(cn, dr("gcode") & String.Empty)
 
                         Dim strColumns As String = String.Empty
                         Dim strParameters As String = String.Empty
