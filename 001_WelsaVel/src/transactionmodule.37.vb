@@ -58,7 +58,7 @@ Partial Module transactionmodule
                     ' taken only while the running amount is still zero, so the first voucher with
                     ' a non-zero charge names it. For example, 10.00 plus 5 shows "15.00".
                     If Val(newTranForm(TFindex).txtOther1Amount.Text) = 0 Then
-                        For Each dRow1 As DataRow In dtLedger.Select("id='" & dRow("othcode1") & "'")
+                        For Each dRow1 As DataRow In dtLedger.Select("id='" & dRow("othcode1").ToString().Replace("'", "''") & "'")
                             newTranForm(TFindex).MyOtherLedCode1 = dRow("othcode1")
                             newTranForm(TFindex).txtOther1Name.Text = dRow1("lname")
                             Exit For
@@ -70,7 +70,7 @@ Partial Module transactionmodule
             For Each dRow As DataRow In DtTran.Select("othcode2<>''")
                 If dRow("othcode2").ToString.Length > 0 Then
                     If Val(newTranForm(TFindex).txtOther2Amount.Text) = 0 Then
-                        For Each dRow1 As DataRow In dtLedger.Select("id='" & dRow("othcode2") & "'")
+                        For Each dRow1 As DataRow In dtLedger.Select("id='" & dRow("othcode2").ToString().Replace("'", "''") & "'")
                             newTranForm(TFindex).MyOtherLedCode2 = dRow("othcode2")
                             newTranForm(TFindex).txtOther2Name.Text = dRow1("lname")
                             Exit For
@@ -83,7 +83,7 @@ Partial Module transactionmodule
                 If dRow("othcode3").ToString.Length > 0 Then
 
                     If Val(newTranForm(TFindex).txtOther3Amount.Text) = 0 Then
-                        For Each dRow1 As DataRow In dtLedger.Select("id='" & dRow("othcode3") & "'")
+                        For Each dRow1 As DataRow In dtLedger.Select("id='" & dRow("othcode3").ToString().Replace("'", "''") & "'")
                             newTranForm(TFindex).MyOtherLedCode3 = dRow("othcode3")
                             newTranForm(TFindex).txtOther3Name.Text = dRow1("lname")
                             Exit For
@@ -104,7 +104,7 @@ Partial Module transactionmodule
                             .Item("codep") = dRow("othcode1")
                             ' No Exit For here, so if several ledger rows match, the last one sets
                             ' ordno and mf1.
-                            For Each dR As DataRow In dtLedger.Select("id='" & dRow("othcode1") & "' ")
+                            For Each dR As DataRow In dtLedger.Select("id='" & dRow("othcode1").ToString().Replace("'", "''") & "' ")
                                 .Item("ordno") = dR("ordno")
                                 .Item("mf1") = dR("lname") & " From Job"
                             Next
