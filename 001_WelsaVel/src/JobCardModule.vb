@@ -955,7 +955,7 @@ Module JobCardModule
         Try
             Dim dr As DataRow = dtMdis.Rows(0)
             Dim drI As DataRow = dtDis.Rows(0)
-            Dim rs() As DataRow = dtDis.Select("batch='" & batch & "'")
+            Dim rs() As DataRow = dtDis.Select("batch='" & batch.Replace("'", "''") & "'")
             Dim i As Integer = 0
             While i < rs.Length
                 drI = rs(i)
