@@ -24,8 +24,11 @@ Partial Module transactionmodule
         cmd3.Parameters.AddWithValue("@challan", challan & String.Empty)
         da3 = New OleDbDataAdapter(cmd3)
         ds3 = New DataSet
-        da3.Fill(ds3, "challan")
-        cn3.Close()
+        Try
+            da3.Fill(ds3, "challan")
+        Finally
+            cn3.Close()
+        End Try
         If ds3.Tables("challan").Rows.Count > 0 Then
             If ds3.Tables("challan").Rows(0)("account").ToString & String.Empty = "N" Then
                 Get_BillNo_of_ChallanNo = "Challan No."
