@@ -244,9 +244,12 @@ Partial Module transactionmodule
                 cmdItem.Parameters.AddWithValue("@a", ro.Item("parnam"))
                 Dim da As New OleDbDataAdapter(cmdItem)
                 Dim tbl As New DataTable
-                tempcn.Open()
-                da.Fill(tbl)
-                tempcn.Close()
+                Try
+                    tempcn.Open()
+                    da.Fill(tbl)
+                Finally
+                    tempcn.Close()
+                End Try
                 If tbl.Rows.Count > 0 Then
                     itemGroupCode = tbl.Rows(0).Item("code")
                     cmdItem = New OleDbCommand
@@ -254,9 +257,12 @@ Partial Module transactionmodule
                     cmdItem.CommandText = "update supportall set syncs=? where sgcode='GROUP' and code=? "
                     cmdItem.Parameters.AddWithValue("@a", "N")
                     cmdItem.Parameters.AddWithValue("@b", itemGroupCode)
-                    tempcn.Open()
-                    cmdItem.ExecuteNonQuery()
-                    tempcn.Close()
+                    Try
+                        tempcn.Open()
+                        cmdItem.ExecuteNonQuery()
+                    Finally
+                        tempcn.Close()
+                    End Try
                 Else
                     itemGroupCode = new_ItemGroupCode()
                     Dim field1, field2 As String
@@ -285,9 +291,12 @@ Partial Module transactionmodule
                             cmdItem.Parameters.AddWithValue("@" & col.ColumnName, ro.Item(col.ColumnName))
                         End If
                     Next
-                    tempcn.Open()
-                    cmdItem.ExecuteNonQuery()
-                    tempcn.Close()
+                    Try
+                        tempcn.Open()
+                        cmdItem.ExecuteNonQuery()
+                    Finally
+                        tempcn.Close()
+                    End Try
                 End If
             Next
         End If
