@@ -200,17 +200,18 @@ Partial Module transactionmodule
         Dim strType As String
         Dim strNo As String
         getnewSlipNo_Accounts = String.Empty
+        Dim cn As New OleDbConnection
         Try
 
-            Dim cn As New OleDbConnection
             Dim ds As New DataSet
 
             cn.ConnectionString = connectionString
             cn.Open()
             ' The slip query does not filter by series. The series is only used to prefix the
-            ' default first slip.
+            ' default first slip. Sorting by length first, then "desc" as text, keeps a wider
+            ' number above a shorter one.
             strSql = "SELECT TOP 1 slip from vouchers where slip<>'' "
-            strSql = strSql & " order by slip desc"
+            strSql = strSql & " order by len(slip) desc,slip desc"
 
             Dim da = New OleDbDataAdapter(strSql, cn)
             da.Fill(ds, "vch")
@@ -226,6 +227,8 @@ Partial Module transactionmodule
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Dispose()
         End Try
     End Function
 
