@@ -196,8 +196,8 @@ Partial Module transactionmodule
         Dim a1 As String
         getnewTokenNo = String.Empty
         '  *** change 20 feb 2005 ****
+        Dim cn As New OleDbConnection()
         Try
-            Dim cn As New OleDbConnection()
             cn.ConnectionString = connectionString
             cn.Open()
 
@@ -288,6 +288,8 @@ Partial Module transactionmodule
             ' On error the message is shown and the function returns whatever value it held, which
             ' is empty if nothing was built yet.
             MsgBox(ex.ToString)
+        Finally
+            cn.Dispose()
         End Try
         ' *** end of change 20 feb 2005 ***
     End Function
