@@ -21,7 +21,11 @@ Partial Public Class TrialBalanceForm
                 ElseIf myDate > financialyearto Then
                     txtDateTo.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
                 End If
-                System.DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
+                If Not System.DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) Then
+                    MsgBox("PLEASE FEED A VALID DATE")
+                    e.Cancel = True
+                    Exit While
+                End If
             End While
         End If
     End Sub
@@ -227,7 +231,11 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFiltBal.KeyPress
                     ElseIf myDate > financialyearto Then
                         txtFiltFrom.Text = Mid(txtFiltFrom.Text, 1, 5) & Year(financialyearfrom)
                     End If
-                    System.DateTime.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
+                    If Not System.DateTime.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) Then
+                        MsgBox("PLEASE FEED A VALID DATE")
+                        e.Cancel = True
+                        Exit While
+                    End If
                 End While
 
             End If
@@ -253,7 +261,11 @@ ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtFiltBal.KeyPress
                 ElseIf myDate > financialyearto Then
                     txtFiltTo.Text = Mid(txtFiltTo.Text, 1, 5) & Year(financialyearfrom)
                 End If
-                System.DateTime.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate)
+                If Not System.DateTime.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, myDate) Then
+                    MsgBox("PLEASE FEED A VALID DATE")
+                    e.Cancel = True
+                    Exit While
+                End If
             End While
 
         End If
