@@ -182,7 +182,11 @@ Partial Public Class GroupSummeryForm
                 ElseIf tmpDate > financialyearto Then
                     txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
                 End If
-                DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDate)
+                If Not DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDate) Then
+                    MsgBox("PLEASE FEED A VALID DATE")
+                    e.Cancel = True
+                    Exit While
+                End If
             End While
         End If
     End Sub
@@ -206,7 +210,11 @@ Partial Public Class GroupSummeryForm
                 ElseIf tmpDate > financialyearto Then
                     txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
                 End If
-                DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDate)
+                If Not DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, tmpDate) Then
+                    MsgBox("PLEASE FEED A VALID DATE")
+                    e.Cancel = True
+                    Exit While
+                End If
 
             End While
         End If
