@@ -301,7 +301,11 @@ Partial Friend Class BalanceSheetForm
             ElseIf dt > financialyearto Then
                 txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
             End If
-            DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
+            If Not DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
+                MsgBox("PLEASE FEED A VALID DATE")
+                e.Cancel = True
+                Exit While
+            End If
         End While
     End Sub
 
@@ -325,7 +329,11 @@ Partial Friend Class BalanceSheetForm
             ElseIf dt > financialyearto Then
                 txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
             End If
-            DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt)
+            If Not DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dt) Then
+                MsgBox("PLEASE FEED A VALID DATE")
+                e.Cancel = True
+                Exit While
+            End If
         End While
     End Sub
 
