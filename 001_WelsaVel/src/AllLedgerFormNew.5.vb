@@ -68,7 +68,11 @@ Partial Public Class AllLedgerFormNew
                 ElseIf MyDate1 > financialyearto Then
                     txtFiltFrom.Text = Mid(txtFiltFrom.Text, 1, 5) & Year(financialyearfrom)
                 End If
-                Date.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1)
+                If Not Date.TryParseExact(txtFiltFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1) Then
+                    MsgBox("PLEASE FEED A VALID DATE")
+                    e.Cancel = True
+                    Exit Do
+                End If
             Loop
         End If
     End Sub
@@ -98,7 +102,11 @@ Partial Public Class AllLedgerFormNew
             ElseIf MyDate1 > financialyearto Then
                 txtFiltTo.Text = Mid(txtFiltTo.Text, 1, 5) & Year(financialyearfrom)
             End If
-            Date.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1)
+            If Not Date.TryParseExact(txtFiltTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, MyDate1) Then
+                MsgBox("PLEASE FEED A VALID DATE")
+                e.Cancel = True
+                Exit Do
+            End If
         Loop
     End Sub
 
