@@ -860,7 +860,15 @@ Partial Friend Class transactionform
                         MyTranTotals.TotalTAXPAID -= dr("rate_qty_dis")
                     End If
                     If myVatType & mySaleTaxType = "PIS" Then
-                        MyTranTotals.TotalTAXPAID -= (dr("rate_qty_dis") - dr("sstaamo"))
+                        If meAsGst = "yes" And (txtType.Text = "LOCAL" Or txtType.Text = "CENTRAL") Then
+                            If txtType.Text = "LOCAL" Then
+                                MyTranTotals.TotalTAXPAID -= (dr("rate_qty_dis") - dr("Sgstt") - dr("cgstt"))
+                            Else
+                                MyTranTotals.TotalTAXPAID -= (dr("rate_qty_dis") - dr("igstt"))
+                            End If
+                        Else
+                            MyTranTotals.TotalTAXPAID -= (dr("rate_qty_dis") - dr("sstaamo"))
+                        End If
                     End If
                     If (myVatType & mySaleTaxType = "PIM") Then
                         MyTranTotals.TotalTAXPAID -= dr("rate_qty_dis")
@@ -897,7 +905,15 @@ Partial Friend Class transactionform
                         MyTranTotals.TotalTAXPAID += dr("rate_qty_dis")
                     End If
                     If (myVatType & mySaleTaxType = "PIS") Then
-                        MyTranTotals.TotalTAXPAID += (dr("rate_qty_dis") - dr("sstaamo"))
+                        If meAsGst = "yes" And (txtType.Text = "LOCAL" Or txtType.Text = "CENTRAL") Then
+                            If txtType.Text = "LOCAL" Then
+                                MyTranTotals.TotalTAXPAID += (dr("rate_qty_dis") - dr("Sgstt") - dr("cgstt"))
+                            Else
+                                MyTranTotals.TotalTAXPAID += (dr("rate_qty_dis") - dr("igstt"))
+                            End If
+                        Else
+                            MyTranTotals.TotalTAXPAID += (dr("rate_qty_dis") - dr("sstaamo"))
+                        End If
                     End If
                     If (myVatType & mySaleTaxType = "PIM") Then
                         MyTranTotals.TotalTAXPAID += dr("rate_qty_dis")
