@@ -78,17 +78,21 @@ Partial Public Class waves_payroll
     Private Sub Get_DepartMent()
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
-        cn.Open()
-        Dim cmd As New OleDb.OleDbCommand
-        cmd.Connection = cn
-        cmd.CommandText = "select dept from empsalmst group by dept order by dept"
-
-        Dim da As New OleDb.OleDbDataAdapter(cmd)
         Dim dt As New DataTable
+        Try
+            cn.Open()
+            Dim cmd As New OleDb.OleDbCommand
+            cmd.Connection = cn
+            cmd.CommandText = "select dept from empsalmst group by dept order by dept"
 
-        da.Fill(dt)
+            Dim da As New OleDb.OleDbDataAdapter(cmd)
 
-        cn.Close()
+            da.Fill(dt)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        Finally
+            cn.Close()
+        End Try
 
         cmbDept.Items.Clear()
         ' "ALL" always sits at index 0. Create_Payroll_Grid checks this exact text to drop the
@@ -207,6 +211,7 @@ Partial Public Class waves_payroll
             cmdadp.Parameters.AddWithValue("b", Val(cmb_year.Text))
 
             Dim da As New OleDb.OleDbDataAdapter(cmdadp)
+            dt_hld.Clear()
             da.Fill(dt_hld)
 
             cn.Close()
