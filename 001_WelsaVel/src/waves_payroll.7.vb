@@ -419,8 +419,8 @@ Partial Public Class waves_payroll
     ''' the names for the key handler.
     ''' </summary>
     Private Sub GetImportFormat()
+        Dim salaryConn = New OleDbConnection
         Try
-            Dim salaryConn = New OleDbConnection
             salaryConn.ConnectionString = connectionString
             salaryConn.Open()
 
@@ -432,8 +432,8 @@ Partial Public Class waves_payroll
             Dim impFormatDA As New OleDbDataAdapter(attDayWiseCMD)
             impFormatDA.Fill(impFormatDt)
             ' The table is fully filled at this point, so the loop below reads it without the
-            ' connection. If Open or Fill throws, the Catch skips Close and leaves txtFormatString
-            ' unchanged.
+            ' connection. If Open or Fill throws, txtFormatString stays unchanged and Finally
+            ' closes the connection.
             salaryConn.Close()
             txtFormatString = String.Empty
             For Each ttRow As DataRow In impFormatDt.Rows
@@ -450,6 +450,8 @@ Partial Public Class waves_payroll
             If txtFormatString.Length > 0 Then txtFormatString = Mid(txtFormatString, 1, Len(txtFormatString) - 1)
         Catch ex As Exception
 
+        Finally
+            salaryConn.Close()
         End Try
     End Sub
 
