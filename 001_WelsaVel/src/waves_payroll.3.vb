@@ -408,13 +408,13 @@ Partial Public Class waves_payroll
                         End If
                         ' These read empSalMst columns 1 to 5 by position, so the table's column
                         ' order matters. Appending String.Empty turns DBNull into "", which Val
-                        ' reads as 0. Format "00" pads single digits, so 5 becomes "05", 0 becomes
-                        ' "00" and 15000 stays "15000".
+                        ' reads as 0. Format "00" pads single digits, so 5 becomes "05" and 0 becomes
+                        ' "00"; the salary keeps two decimals, so 15000.5 shows "15000.50".
                         employee_salary_data.txtCl.Text = Format(Val(dt.Rows(0).Item(1) & String.Empty), "00")
                         employee_salary_data.txtPl.Text = Format(Val(dt.Rows(0).Item(2) & String.Empty), "00")
                         employee_salary_data.txtUnL.Text = Format(Val(dt.Rows(0).Item(3) & String.Empty), "00")
                         employee_salary_data.txtHD.Text = Format(Val(dt.Rows(0).Item(4) & String.Empty), "00")
-                        employee_salary_data.txtSalary.Text = Format(Val(dt.Rows(0).Item(5) & String.Empty), "00")
+                        employee_salary_data.txtSalary.Text = Format(Val(dt.Rows(0).Item(5) & String.Empty), "0.00")
                         ' Appending String.Empty turns a DBNull in these three into "".
                         employee_salary_data.txtDepart.Text = dt.Rows(0).Item("dept") & String.Empty
                         employee_salary_data.txtDesig.Text = dt.Rows(0).Item("desig") & String.Empty
