@@ -221,9 +221,9 @@ Partial Public Class waves_payroll
                             s = "select totHour from empTime where empName=? and attDate=?"
                             cmd = New OleDbCommand(s, dbcon)
                             cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Rows(j).Cells("eNAME").Value)
-                            ' The date string is parsed with the current culture, so reading it as
-                            ' day-month-year depends on the machine's date format.
-                            cmd.Parameters.AddWithValue("?", Convert.ToDateTime(i & "-" & cmb_mnth.SelectedIndex & "-" & cmb_year.SelectedItem))
+                            ' The date is built from its year, month and day parts, so the
+                            ' current culture does not affect it.
+                            cmd.Parameters.AddWithValue("?", New DateTime(CInt(cmb_year.Text), cmb_mnth.SelectedIndex, i))
                             da = New OleDbDataAdapter(cmd)
                             da.Fill(dt_AttTime)
                             ' Cell colours carry status here. Orange counts as off, Maroon goes to
@@ -281,10 +281,10 @@ Partial Public Class waves_payroll
                             salday_month = Convert.ToInt32(dt_emp_Data.Rows(0).Item(5))
                         End If
 
-                        ' tot_salday is hours.minutes but is multiplied as a plain decimal, and
-                        ' CInt rounds halves to even. For example, 16.15 hours at a rate of 100
-                        ' gives 1615.
-                        gross_sal = CInt(tot_salday * salday_month)
+                        ' tot_salday is hours.minutes, so the minutes part is turned into a
+                        ' fraction of an hour first, and CInt rounds halves to even. For example,
+                        ' 16.15 hours at a rate of 100 gives 16.25 * 100 = 1625.
+                        gross_sal = CInt((working_hr_month + sal_day_hr / 0.6) * salday_month)
                         Dim dt_AttEmp As New DataTable
                         s = "Select salDeduct,salIncen,salExtra from empAttend where  empCode=?"
                         cmd = New OleDbCommand(s, dbcon)
