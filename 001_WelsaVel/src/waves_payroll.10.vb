@@ -293,8 +293,9 @@ Partial Public Class waves_payroll
                                 DGV_PAYROLL.Rows(i).Cells("chk").Value = True
                             End If
                             ' Here ECODE takes column 1, the same value used as empID in the query
-                            ' below.
+                            ' below; empId gets it too, as in the day-wise path, for the submit.
                             DGV_PAYROLL.Rows(i).Cells("ECODE").Value = dt_attend.Rows(i).Item(1)
+                            DGV_PAYROLL.Rows(i).Cells("empId").Value = dt_attend.Rows(i).Item(1)
                             DGV_PAYROLL.Rows(i).Cells("eNAME").Value = dt_attend.Rows(i).Item(0)
                             DGV_PAYROLL.Rows(i).Cells("rem1").Value = dt_attend.Rows(i).Item("rem1") & String.Empty
 
