@@ -157,8 +157,8 @@ Partial Public Class wavesAdvancePayrollForm
                                 objcmd = New System.Data.OleDb.OleDbCommand(s, objcon)
                                 objcmd.Parameters.AddWithValue("@ID", row.Cells("empId").Value)
                                 objcmd.Parameters.AddWithValue("@NAME", row.Cells("eNAME").Value)
-                                objcmd.Parameters.AddWithValue("@INTIME", Format(row1(arr("PY_TIMEIN")), "H:mm tt"))
-                                objcmd.Parameters.AddWithValue("@OUTIME", Format(row1(arr("PY_TIMEOUT")), "H:mm tt"))
+                                objcmd.Parameters.AddWithValue("@INTIME", Format(row1(arr("PY_TIMEIN")), "h:mm tt"))
+                                objcmd.Parameters.AddWithValue("@OUTIME", Format(row1(arr("PY_TIMEOUT")), "h:mm tt"))
                                 ' This counts hour boundaries crossed, not elapsed time. For
                                 ' example, 9:55 to 10:05 gives 1, and 9:00 to 17:59 gives 8.
                                 objcmd.Parameters.AddWithValue("@TOTHR", DateDiff(DateInterval.Hour, row1(arr("PY_TIMEIN")), row1(arr("PY_TIMEOUT"))))
@@ -174,15 +174,15 @@ Partial Public Class wavesAdvancePayrollForm
                                 For Each RW2 As DataRow In dtEmp.Select("empId='" & FilterLiteral(row.Cells("empId").Value & String.Empty) & "' ")
 
                                     Dim extm, dted, chkin, chkout As DateTime
-                                    ' The text round trip drops seconds, and it parses only if the
-                                    ' current culture accepts day-month-year order.
-                                    dted = Convert.ToDateTime(Format(row1(arr("PY_TIMEIN")), "dd-MM-yyyy h:mm tt"))
-                                    chkout = Convert.ToDateTime(Format(row1(arr("PY_TIMEOUT")), "dd-MM-yyyy h:mm tt"))
+                                    ' The text round trip drops seconds; it is parsed back with the
+                                    ' same pattern it was formatted with.
+                                    dted = Date.ParseExact(Format(row1(arr("PY_TIMEIN")), "dd-MM-yyyy h:mm tt"), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
+                                    chkout = Date.ParseExact(Format(row1(arr("PY_TIMEOUT")), "dd-MM-yyyy h:mm tt"), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
 
                                     ' The date digits are literal text in the format, so this
                                     ' gives the punch day at the master check-in time. For
                                     ' example, a master time of 9:30 AM gives that day at 9:30 AM.
-                                    extm = Convert.ToDateTime(Format(RW2("chkInTime"), (Format(dted, "dd-MM-yyyy") & " " & "h:mm tt")))
+                                    extm = Date.ParseExact(Format(RW2("chkInTime"), (Format(dted, "dd-MM-yyyy") & " " & "h:mm tt")), "dd-MM-yyyy h:mm tt", System.Globalization.CultureInfo.CurrentCulture)
                                     chkin = dted
 
                                     ' Branch order matters: the txtHMin test comes before the
