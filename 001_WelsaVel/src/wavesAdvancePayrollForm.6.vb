@@ -287,9 +287,9 @@ Partial Public Class wavesAdvancePayrollForm
                             s = "select totHour from empTime where empName=? and attDate=?"
                             cmd = New System.Data.OleDb.OleDbCommand(s, cn)
                             cmd.Parameters.AddWithValue("?", DGV_PAYROLL.Rows(i).Cells("eNAME").Value)
-                            ' The date text is day-month-year, parsed with the current culture, so
-                            ' that culture must read the day first.
-                            cmd.Parameters.AddWithValue("?", Convert.ToDateTime(j & "-" & cmb_mnth.SelectedIndex & "-" & cmb_year.SelectedItem))
+                            ' The date is built from its year, month and day parts, so the
+                            ' current culture does not affect it.
+                            cmd.Parameters.AddWithValue("?", New DateTime(CInt(cmb_year.Text), cmb_mnth.SelectedIndex, j))
                             adapA = New System.Data.OleDb.OleDbDataAdapter(cmd)
                             adapA.Fill(dt_day_time)
 
