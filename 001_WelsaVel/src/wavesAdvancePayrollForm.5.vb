@@ -19,7 +19,9 @@ Partial Public Class wavesAdvancePayrollForm
         Try
             If DGV_SALARY.Columns(e.ColumnIndex).Name = "BTN" And e.RowIndex >= 0 Then
                 employee_salary_data.txtName.Text = CStr(DGV_SALARY.Rows(e.RowIndex).Cells("eNAME").Value)
-                employee_salary_data.myEmpId = DGV_SALARY.Item("empId", DGV_SALARY.CurrentRow.Index).Value
+                ' The hourly layout has no empId column; its ECODE holds the ledger id.
+                Dim idCol As String = If(DGV_SALARY.Columns.Contains("empId"), "empId", "ECODE")
+                employee_salary_data.myEmpId = DGV_SALARY.Item(idCol, DGV_SALARY.CurrentRow.Index).Value
                 Dim dt_sal As New DataTable
                 Try
 
@@ -27,7 +29,7 @@ Partial Public Class wavesAdvancePayrollForm
                     cn.Open()
                     s = "select * from empSalMst where empId=?"
                     Dim cmd As New OleDbCommand(s, cn)
-                    cmd.Parameters.AddWithValue("@a", DGV_SALARY.Rows(e.RowIndex).Cells("empId").Value)
+                    cmd.Parameters.AddWithValue("@a", DGV_SALARY.Rows(e.RowIndex).Cells(idCol).Value)
                     Dim da As New OleDbDataAdapter(cmd)
                     dt_sal = New DataTable
                     da.Fill(dt_sal)
@@ -46,17 +48,18 @@ Partial Public Class wavesAdvancePayrollForm
                         employee_salary_data.txtUnL.Text = Format(Val(dt_sal.Rows(0).Item(3) & String.Empty), "00")
                         employee_salary_data.txtHD.Text = Format(Val(dt_sal.Rows(0).Item(4) & String.Empty), "00")
                         employee_salary_data.txtSalary.Text = Format(Val(dt_sal.Rows(0).Item(5) & String.Empty), "0.00")
-                        employee_salary_data.txtDepart.Text = dt_sal.Rows(0).Item("dept")
-                        employee_salary_data.txtDesig.Text = dt_sal.Rows(0).Item("desig")
-                        employee_salary_data.txtClCls.Text = dt_sal.Rows(0).Item("empclcls")
+                        ' Appending String.Empty turns a DBNull in these three into "".
+                        employee_salary_data.txtDepart.Text = dt_sal.Rows(0).Item("dept") & String.Empty
+                        employee_salary_data.txtDesig.Text = dt_sal.Rows(0).Item("desig") & String.Empty
+                        employee_salary_data.txtClCls.Text = dt_sal.Rows(0).Item("empclcls") & String.Empty
 
                     End If
                 Catch ex As Exception
                 End Try
 
-                ' Only an upper-case "H" shows the per-hour label, whereas the grid click also
-                ' accepts "h".
-                If Setting.PayrolCalc = "H" Then
+                ' This matches the grid builder, which treats any value other than D or d as
+                ' hourly.
+                If Setting.PayrolCalc <> "D" And Setting.PayrolCalc <> "d" Then
                     employee_salary_data.lbl_per_hr.Visible = True
                 End If
 
