@@ -38,9 +38,7 @@ Partial Public Class BillingForm
                 DGV_pay("pamount", DGV_pay.CurrentRow.Index).Value = Val(lblNetAmount.Text)
                 DGV_pay("retamo", DGV_pay.CurrentRow.Index).Value = 0
                 DGV_pay("netamo", DGV_pay.CurrentRow.Index).Value = Val(LblBillAmount.Text)
-                ' With nothing received this shows the bill amount as a negative, for example
-                ' "-85.50".
-                LblReturn.Text = Format(Val(txtRec.Text) - Val(LblBillAmount.Text), "0." & New String("0", stp_deci))
+                LblReturn.Text = Format(0, "0." & New String("0", stp_deci))
                 update_Cash()
 
                 PanelPayments.Enabled = False
