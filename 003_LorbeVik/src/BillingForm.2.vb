@@ -206,7 +206,7 @@ Partial Public Class BillingForm
         SendKeys.Send("{Delete}")
     End Sub
 
-    Private Sub PictNumBack_Click(sender As Object, e As EventArgs) Handles PictNumBack.Click
+    Private Sub PictNumBack_Click(sender As Object, e As EventArgs) Handles PictNumBack.Click, PictNumBack.DoubleClick
         ' At item level with the find grid hidden, Back sends Esc to the button grid; in every
         ' other case it deletes one character from the barcode box.
         If myGroupItemLevel = "item" Then
