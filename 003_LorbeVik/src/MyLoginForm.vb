@@ -82,7 +82,7 @@ Public Class MyLoginForm
         ' Home then Shift+End selects the whole text, and Delete removes it.
         SendKeys.Send("{Home}") : SendKeys.Send("+{End}") : SendKeys.Send("{Delete}")
     End Sub
-    Private Sub PictNumBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictNumBack.Click
+    Private Sub PictNumBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictNumBack.Click, PictNumBack.DoubleClick
         SendKeys.Send("{BACKSPACE 1}")
     End Sub
     Private Sub PictNumEnter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictNumEnter.Click
