@@ -110,7 +110,15 @@ Partial Public Class BillingForm
         Me.DGVButton.Visible = False
 
         '=============== PAGENING CONTROL
+        ' Page_Clicked runs inside one of these buttons' Click, so they are disposed once it returns.
+        Dim oldPages(Me.MyProductList.FlowLayoutPanel2.Controls.Count - 1) As Control
+        Me.MyProductList.FlowLayoutPanel2.Controls.CopyTo(oldPages, 0)
         Me.MyProductList.FlowLayoutPanel2.Controls.Clear()
+        Me.BeginInvoke(New Action(Sub()
+                                      For Each c As Control In oldPages
+                                          c.Dispose()
+                                      Next
+                                  End Sub))
         Dim aPage As New PagingUC
 
         'CHECKING PAGE DATA SIZE
