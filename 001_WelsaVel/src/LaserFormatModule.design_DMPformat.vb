@@ -68,6 +68,7 @@ Partial Module LaserFormatModule
                     For Each Fr As DataRow In Frows
                         Dim FieldName As String = Fr("field").ToString()
                         If FieldName.Contains("IIF") Then FieldName = IF_Condition_PrintText(FieldName, "F. GRAND TOTAL")
+                        If String.IsNullOrEmpty(FieldName) Then Continue For
                         Dim oneR As String() = ParseSettingsString(FieldName.Substring(FieldName.IndexOf("(") + 1).TrimEnd(")"))
                         ' An "L" prefix counts lines below the item area, as on the laser page.
                         Dim lineNo As Integer = If(oneR(1).StartsWith("L"), ftp_headLine + itemLines + CInt(Val(oneR(1).Substring(1))), CInt(Val(oneR(1))))
