@@ -55,6 +55,14 @@ Public Class PosBillingTests
         started = True
     End Sub
 
+    ''' <summary>Log-off, then the password again: the sign-in reads the setups and the user's powers anew.</summary>
+    Private Shared Sub SignInAgain()
+        Click(Pos.BillingForm.LogOff_PictureBox)
+        Pos.MyLoginForm.TxtInput.Text = "WAVES"
+        ProgramHost.PressKey(Pos.MyLoginForm.TxtInput, Keys.Enter)
+        ProgramHost.WaitFor(Function() Pos.BillingForm.Visible AndAlso Pos.BillingForm.Enabled, "BillingForm")
+    End Sub
+
     Private Shared Sub Scan(ParamArray codes() As String)
         For Each code In codes
             Pos.BillingForm.TxtBarcode.Text = code
@@ -62,8 +70,8 @@ Public Class PosBillingTests
         Next
     End Sub
 
-    ''' <summary>Save: the licence check refuses; behind it what its pass does, then cash 500 received and Enter.</summary>
-    Private Shared Sub PayCash(lines As Integer)
+    ''' <summary>Save: the licence check refuses; behind it what its pass does, then cash received (500 unless given) and Enter.</summary>
+    Private Shared Sub PayCash(lines As Integer, Optional received As Double = 500)
         Click(Pos.BillingForm.SaveBill_PictureBox)
         Assert.Contains("Please renew your license for continue!", ProgramHost.Dialogs)
         With Pos.BillingForm
@@ -79,12 +87,15 @@ Public Class PosBillingTests
             .Panel1.Enabled = False
             .DGV_pay.Enabled = True
             .DGV_pay.Focus()
-            ' Cash: Enter on the cash row (C2), 500 received, Enter.
+            ' Cash: Enter on the cash row (C2), the amount received, Enter.
             .DGV_pay.CurrentCell = .DGV_pay.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ordno").Value) = "C2").Cells("lname")
             ProgramHost.PressKey(.DGV_pay, Keys.Enter)
-            .txtRec.Text = "500"
+            .txtRec.Text = received.ToString()
             ProgramHost.PressKey(.txtRec, Keys.Enter)
-            Assert.Equal(500 - Val(.LblBillAmount.Text), Val(.LblReturn.Text))
+            ' Nothing received is the bill paid in full: no change.
+            Assert.Equal(If(received = 0, 0, received - Val(.LblBillAmount.Text)), Val(.LblReturn.Text))
+            ' The save and the print run on; the bill is cleared after them.
+            ProgramHost.WaitFor(Function() Not .PanelPayments.Visible, "the bill cleared")
         End With
     End Sub
 
@@ -196,6 +207,139 @@ Public Class PosBillingTests
                             sf.BtnApply.PerformClick()
                             Assert.False(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COMPORTS.TXT")))
                             Assert.False(LorbeVik.MainModule.GetQtyComPort)
+                        End Sub)
+    End Sub
+
+    ' A discount typed in the quantity panel and Enter: the line takes it and keeps its quantity and rate.
+    <Fact>
+    Public Sub ADiscountTypedInTheQuantityPanelKeepsTheLinesQuantityAndRate()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            Scan("8900001")
+                            With Pos.BillingForm
+                                ' A double click on the line's discount cell opens the quantity panel for the discount: 5, Enter.
+                                .DGV.CurrentCell = .DGV.Rows(0).Cells("disc")
+                                ProgramHost.Raise(.DGV, "OnCellDoubleClick", New DataGridViewCellEventArgs(.DGV.Columns("disc").Index, 0))
+                                .Qty_TextBox.Text = "5"
+                                ProgramHost.PressKey(.Qty_TextBox, Keys.Enter)
+                                Assert.Equal({1.0, 55.0, 5.0}, {Val(.DGV.Rows(0).Cells("qty").Value & ""), Val(.DGV.Rows(0).Cells("rate").Value & ""), Val(.DGV.Rows(0).Cells("disc").Value & "")})
+                                Assert.Equal(52.25, Val(.lblNetAmount.Text))
+                                PayCash(1)
+                            End With
+                        End Sub)
+    End Sub
+
+    ' Line commands entered on an empty bill change nothing and throw nothing out of the barcode box.
+    <Fact>
+    Public Sub ShortEntriesOnAnEmptyBillLeaveItAsItIs()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            ' 001's power "less than 99 as change quantity" (powers.pow1, place 179) on for WAVES.
+                            Dim pow1 = CStr(JetTestDb.Scalar(LorbeVik.MainModule.connectionStringLogin, "select pow1 from powers where userid=2"))
+                            JetTestDb.Run(LorbeVik.MainModule.connectionStringLogin, "update powers set pow1=? where userid=2", pow1.PadRight(179).Remove(178, 1).Insert(178, "Y"))
+                            Try
+                                SignInAgain()
+                                ' A quantity for the last line, a rate for the last line and a line to delete.
+                                For Each entry In {"5", "R-50", "D5x"}
+                                    Scan(entry)
+                                    Assert.Equal("", Pos.BillingForm.DGV.Rows(0).Cells("billname").Value & "")
+                                    Assert.Equal(0.0, Val(Pos.BillingForm.lblNetAmount.Text))
+                                Next
+                            Finally
+                                Pos.BillingForm.TxtBarcode.Text = ""
+                                JetTestDb.Run(LorbeVik.MainModule.connectionStringLogin, "update powers set pow1=? where userid=2", pow1)
+                                SignInAgain()
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' With check marking on invoices (I), a sale is saved unchecked (U).
+    <Fact>
+    Public Sub ASaleSavedWithMarkCheckOnInvoicesIsStoredUnchecked()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            ' 001's setup "mark check bill" (slipno mf1, place 117) I: sales are saved unchecked (U).
+                            Dim mf1 = CStr(Scalar("select mf1 from slipno where srno=1"))
+                            JetTestDb.Run(connectionString, "update slipno set mf1=? where srno=1", mf1.PadRight(117).Remove(116, 1).Insert(116, "I"))
+                            Try
+                                SignInAgain()
+                                Dim unchecked = CInt(Scalar("select count(*) from mdis where uncheck='U'"))
+                                Scan("8900001")
+                                PayCash(1)
+                                Assert.Equal(unchecked + 1, CInt(Scalar("select count(*) from mdis where uncheck='U'")))
+                            Finally
+                                JetTestDb.Run(connectionString, "update slipno set mf1=? where srno=1", mf1)
+                                SignInAgain()
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' A bill whose party has no ledger: the print reports it and goes on, instead of reloading the ledgers forever.
+    <Fact>
+    Public Sub ABillWhosePartyHasNoLedgerStillPrints()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            ' The cash ledger is deleted while the POS is open; F5 reloads the ledgers, the pay modes stay on screen.
+                            Dim cash = CStr(Pos.BillingForm.DGV_pay.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("ordno").Value) = "C2").Cells("codep").Value)
+                            Dim ledger = JetTestDb.Table(connectionString, "select * from ledgername where id=?", cash).Rows(0)
+                            Dim restore = Sub()
+                                              If CInt(JetTestDb.Scalar(connectionString, "select count(*) from ledgername where id=?", cash)) = 0 Then
+                                                  InsertRow("ledgername", ledger.Table.Columns.Cast(Of DataColumn).ToDictionary(Function(c) c.ColumnName.ToLower(), Function(c) ledger(c)))
+                                              End If
+                                          End Sub
+                            JetTestDb.Run(connectionString, "delete from ledgername where id=?", cash)
+                            ' Should the print hang, the ledger comes back after 30 seconds, which ends it.
+                            Dim hung = False
+                            Dim watchdog As New Threading.Timer(Sub(state)
+                                                                    hung = True
+                                                                    restore()
+                                                                End Sub, Nothing, 30000, Threading.Timeout.Infinite)
+                            Try
+                                ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.F5)
+                                ProgramHost.WaitFor(Function() Pos.BillingForm.TxtBarcode.Enabled, "the reload")
+                                Dim notices = ProgramHost.Dialogs.Count
+                                Scan("8900002")
+                                PayCash(1)
+                                ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(notices).Any(Function(d) d.StartsWith("Format Error")), "the print")
+                                Assert.False(hung, "The print hung until the ledger came back.")
+                                Assert.Contains(ProgramHost.Dialogs.Skip(notices), Function(d) d.Contains("Ledger not found for party code " & cash))
+                            Finally
+                                watchdog.Dispose()
+                                restore()
+                                ' F5, and a bill resumed (cleared) puts the cash row back among the pay modes.
+                                ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.F5)
+                                ProgramHost.WaitFor(Function() Pos.BillingForm.TxtBarcode.Enabled, "the reload")
+                                Scan("8900001", "R")
+                                Click(Pos.BillingForm.Ok_Button)
+                            End Try
+                        End Sub)
+    End Sub
+
+    ' Enter on the cash box left at 0: the bill is saved as paid in full, and the change shown is 0 (PayCash checks it).
+    <Fact>
+    Public Sub CashWithNothingTypedInIsTheBillPaidWithNoChange()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            Dim bills = CInt(Scalar("select count(*) from mdis"))
+                            Scan("8900001")
+                            PayCash(1, 0)
+                            Assert.Equal(bills + 1, CInt(Scalar("select count(*) from mdis")))
+                        End Sub)
+    End Sub
+
+    ' A bill of a tax-paid item whose rate holds the GST stores its tax-paid total without that GST.
+    <Fact>
+    Public Sub ABillOfATaxPaidItemStoresItsValueLessTheGstInIt()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            ' A tax-paid item at 118 with GST 9+9 inside its rate; F5 reloads the items.
+                            InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9103}, {"name", "POS3"}, {"barcode", "8900003"}, {"billname", "POS TEA"}, {"unit", "PCS"}, {"ratea", 118}, {"mrp", 120}, {"pack", 1},
+                                                                                       {"gsttype", "Taxpaid"}, {"sgstinex", "Inclusive S/R"}, {"sgst", 9}, {"cgst", 9}})
+                            ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.F5)
+                            ProgramHost.WaitFor(Function() Pos.BillingForm.TxtBarcode.Enabled, "the reload")
+                            Scan("8900003")
+                            PayCash(1)
+                            Assert.Equal(100.0, CDbl(Scalar("select amountp from mdis where unid in (select unid from dis where code=9103)")))
                         End Sub)
     End Sub
 
