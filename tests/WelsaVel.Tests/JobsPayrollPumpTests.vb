@@ -57,6 +57,47 @@ Public Class JobsPayrollPumpTests
                                         Dim paid = CDbl(s.Cells("TOTP").Value)
                                         Assert.True(paid >= 2)
                                         Assert.Equal(Math.Round(15000 / Date.DaysInMonth(Today.Year, Today.Month) * paid, 2), CDbl(s.Cells("AV").Value))
+                                        p.btnSalBack.PerformClick()
+                                        p.btnAttExit.PerformClick()
+                                    Finally
+                                        Setting.PayrolCalc = keep
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' The sheet hour-wise (Setups' payroll calculation "H") for a month two years back, with no attendance yet:
+    ' every employee has a row, and the Sundays of an employee whose weekly holiday is the master's SUNDAY read
+    ' OFF; the submit gives him the month's row.
+    <Fact>
+    Public Sub Payroll_HourWiseSheetShowsTheWeeklyOffAndIsSubmitted()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("Z72 GITA", "SUNDRY CREDITORS (FIELD STAFF)")
+                                    ProgramHost.ClickMenu("menuPayrollEmployee")
+                                    Dim list = newLedgerForm(ledIndex)
+                                    JobsMastersTests.SeekRow(list.DGV, "lname", "Z72 GITA")
+                                    ProgramHost.PressKey(list.DGV, Keys.F3)
+                                    ProgramHost.PressKey(ProgramHost.Forms.addledgerform.txtCity, Keys.PageDown)
+                                    ProgramHost.Forms.addledgerform.btnSaveYes.PerformClick()
+                                    Dim e = ProgramHost.Forms.EmployeeMasterForm
+                                    ProgramHost.TypeKey(e.txtFather, ChrW(19))
+                                    e.btnSave.PerformClick()
+                                    Dim id = CStr(Scalar("select id from ledgername where lname=?", "Z72 GITA"))
+                                    Assert.Equal("SUNDAY", CStr(Scalar("select empHoliday from empSalMst where empId=?", id)))
+
+                                    Dim keep = Setting.PayrolCalc
+                                    Setting.PayrolCalc = "H"
+                                    Try
+                                        ProgramHost.ClickMenu("menuPayrollSalary")
+                                        Dim p = ProgramHost.Forms.wavesAdvancePayrollForm
+                                        Dim y = Today.Year - 2, m = Today.Month
+                                        p.cmb_year.SelectedItem = CStr(y)
+                                        Assert.Equal(CInt(Scalar("select count(*) from ledgername where ordno='D32'")), p.DGV_PAYROLL.Rows.Count)
+                                        Dim row = RowOf(p.DGV_PAYROLL, "eNAME", "Z72 GITA")
+                                        Dim days = Enumerable.Range(1, Date.DaysInMonth(y, m))
+                                        Assert.All(days.Where(Function(d) New Date(y, m, d).DayOfWeek = DayOfWeek.Sunday), Sub(d) Assert.Equal("OFF", CStr(row.Cells("Day" & d).Value)))
+                                        p.btnAttEdit.PerformClick()
+                                        p.btnAttSubmit.PerformClick()
+                                        Assert.Equal("1", CStr(Scalar("select count(*) from empAttend where empId=? and empYear=? and empMonth=?", id, CStr(y), MonthName(m))))
                                         p.btnAttExit.PerformClick()
                                     Finally
                                         Setting.PayrolCalc = keep

@@ -369,8 +369,10 @@ Public Class JobsTradeModulesTests
                             ProgramHost.TypeKey(e.txtFather, ChrW(19))
                             e.btnSave.PerformClick()
                             Assert.Equal("W8 CLERK", CStr(Scalar("select desig from empSalMst where empId=?", CStr(id))))
-                            ' The month's sheet hour-wise (Setups' payroll calculation other than "D"), then day-wise:
-                            ' day 1 marked present and submitted.
+                            ' The month's sheet hour-wise (Setups' payroll calculation other than "D"), the month with no
+                            ' attendance yet: the submit gives him the month's row. Then day-wise: a calendar holiday and the
+                            ' weekly off read HLD and OFF; day 1 marked present and submitted; no month chosen is refused and
+                            ' the screen is usable again.
                             Dim keep = Setting.PayrolCalc
                             Dim p = ProgramHost.Forms.waves_payroll
                             Try
@@ -378,20 +380,32 @@ Public Class JobsTradeModulesTests
                                 ProgramHost.ClickMenu("menuPayrollAttendence")
                                 ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the hour-wise sheet", 20)
                                 Assert.Contains("W8 RAVI", p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("eNAME").Value & "")))
+                                p.btnAttEdit.PerformClick()
+                                p.btnAttSubmit.PerformClick()
+                                ProgramHost.WaitFor(Function() p.cmb_mnth.Enabled, "the hour-wise submit", 20)
+                                Assert.Equal("1", CStr(Scalar("select count(*) from empAttend where empId=? and empYear=? and empMonth=?", CStr(id), CStr(Today.Year), MonthName(Today.Month))))
                                 p.btnAttExit.PerformClick()
                                 Setting.PayrolCalc = "D"
+                                JetTestDb.Run(connectionStringLogin, "insert into calender(apdate,misc1,remark) values(?,?,?)", New Date(Today.Year, Today.Month, 2), "hldy", "W8 HOLIDAY")
+                                ProgramHost.Dialogs.Clear()
                                 ProgramHost.ClickMenu("menuPayrollAttendence")
                                 p = ProgramHost.Forms.waves_payroll
                                 ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the attendance sheet", 20)
                                 Dim row = p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("eNAME").Value & "") = "W8 RAVI")
+                                Assert.Equal("HLD", CStr(row.Cells("Day2").Value & ""))
+                                Assert.Contains("OFF", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value & "")))
                                 p.btnAttEdit.PerformClick()
                                 row.Cells("Day1").Value = "P"
                                 p.btnAttSubmit.PerformClick()
                                 ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Contains("Attendence Update Successfully"), "the submit", 20)
                                 Assert.Equal("P", CStr(Scalar("select Day1 from empAttend where empCode=? and empYear=?", CStr(id), CStr(Now.Year))))
+                                p.cmb_mnth.SelectedIndex = 0
+                                Assert.Equal("Please Select the month", ProgramHost.Dialogs.Last())
+                                Assert.True(p.Enabled)
                                 p.btnAttExit.PerformClick()
                             Finally
                                 Setting.PayrolCalc = keep
+                                JetTestDb.Run(connectionStringLogin, "delete from calender where remark=?", "W8 HOLIDAY")
                             End Try
                         End Sub)
     End Sub
