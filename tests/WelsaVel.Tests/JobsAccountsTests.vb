@@ -725,6 +725,44 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ' Trial Balance, F4 twice (the ledgers under their groups), Enter on a ledger: its period's From date is typed as 29-02 of a
+    ' leap year outside the financial year, which the form moves into a year without that day. Enter says "PLEASE FEED A
+    ' VALID DATE" and keeps the box (before the mend the move was retried for ever and the form hung).
+    <Fact>
+    Public Sub TrialBalance_PeriodFromA29FebMovedIntoTheYear_AsksForAValidDate()
+        ProgramHost.RunDayFirst(Sub()
+                      ' The year the form moves the date into (the year's end year, for a date before it) has no 29-02.
+                      Dim typed = If(Date.IsLeapYear(Year(financialyearto)), "29-02-" & (Year(financialyearto) + 4),
+                                     "29-02-" & Enumerable.Range(Year(financialyearfrom) - 3, 4).Last(AddressOf Date.IsLeapYear))
+                      ProgramHost.ClickMenu("menuTrialBalance")
+                      Dim tb = newTrialBalanceForm(tbInd)
+                      Try
+                          ProgramHost.PressKey(tb.DGV_Trial, Keys.F4)
+                          ProgramHost.PressKey(tb.DGV_Trial, Keys.F4)
+                          ' The grid laid out before its row is picked (Mono's grid works from the rows it last drew).
+                          Application.DoEvents()
+                          tb.DGV_Trial.CurrentCell = tb.DGV_Trial.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("typ").Value) = "led").Cells("glname")
+                          Try
+                              ProgramHost.PressKey(tb.DGV_Trial, Keys.Enter)
+                          Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is ArgumentOutOfRangeException
+                              ' Mono's grid moves on after the Enter its handler marked handled (README), and fails on the grid the handler disabled.
+                          End Try
+                          Assert.True(tb.panelSelectPeriod.Visible)
+                          Dim before = ProgramHost.Dialogs.Count
+                          tb.txtDateFrom.Text = typed
+                          ProgramHost.PressKey(tb.txtDateFrom, Keys.Enter)
+                          Assert.Equal({"PLEASE FEED A VALID DATE"}, ProgramHost.Dialogs.Skip(before).ToArray())
+                          Assert.Same(tb.txtDateFrom, tb.ActiveControl)
+                      Finally
+                          ' A valid date lets the box go (the form checks it again as it closes).
+                          tb.txtDateFrom.Text = Format(financialyearfrom, "dd-MM-yyyy")
+                          ProgramHost.PressKey(tb.txtDateFrom, Keys.Escape)
+                          tb.Close()
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
     ''' <summary>
     ''' A receipt saved through Single Entry on CASH; in the cash book Enter on its line opens it in the
     ''' voucher entry (VoucherModify), Modify, the party's amount changed (the cash line follows) and saved: the same

@@ -63,6 +63,30 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    ' SetUps' entry number on purchase bills (EntryNoinBill "P"), with purchases stored under entry numbers 9 and 10: a new
+    ' purchase bill offers 11 (before the mend the numbers were ordered as text, 9 came first and 10 was offered again).
+    <Fact>
+    Public Sub NewPurchaseBill_EntryNumberFollowsTheHighestOf9And10()
+        ProgramHost.Run(Sub()
+                            Dim old = Setting.EntryNoinBill
+                            Setting.EntryNoinBill = "P"
+                            Try
+                                For Each entry In {({972001, "9"}), ({972002, "10"})}
+                                    JetTestDb.Run(connectionString, "insert into mdis (voucher, vcn, [type], [date], entryno, account) values (?, ?, 'P', ?, ?, 'Y')", entry(0), "E" & entry(1), Today, entry(1))
+                                Next
+                                Dim f = OpenEntry("newPurchaseMenu", "P")
+                                Try
+                                    Assert.Equal("11", f.txtBillEntryNo.Text)
+                                Finally
+                                    CloseEntry(f)
+                                End Try
+                            Finally
+                                Setting.EntryNoinBill = old
+                                JetTestDb.Run(connectionString, "delete from mdis where voucher in (972001, 972002)")
+                            End Try
+                        End Sub)
+    End Sub
+
     ' A rent booking's number is the same whatever entry window TFindex points at: the first number of a type followed the
     ' window's type, and with a purchase bill's there (a purchase's first number has no digits) every booking had none.
     <Fact>
@@ -324,11 +348,11 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
-    ''' <summary>Modify Sale Bills on today's bills, the bill found by typing its number in the list (it finds by number first).</summary>
-    Private Shared Function SaleBillsList(vcn As String) As modifyTransactionform
+    ''' <summary>Modify Sale Bills (or the modify list menu given) on today's bills, the bill found by typing its number in the list (it finds by number first).</summary>
+    Private Shared Function SaleBillsList(vcn As String, Optional menu As String = "modifysalesmenu") As modifyTransactionform
         ' SetUps > Transaction: the number column's width, as the setup screen leaves it.
         Setting.WidthNumberModifyTran = "256"
-        ProgramHost.ClickMenu("modifysalesmenu")
+        ProgramHost.ClickMenu(menu)
         Dim l = modTranForm(mTFind)
         l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
         l.btnAccept.PerformClick()
@@ -797,6 +821,64 @@ Public Class JobsTransactionTests
                                         UserPower.EditItemAfterEntry = oldEdit
                                         ' The entry closes itself after the save (as after a modified bill's).
                                         If Not f.IsDisposed Then QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' A purchase of 2 F1 SOAP and 2 F1 OIL (336) and a debit note returning the oil (126), adjusted against it with +. The
+    ' purchase reopened from Modify Purchase Bills, its supplier changed on the modify bar and changed back: its open
+    ' balance is 336 less 126 (before the mend the re-save took the note's 126 off the purchase's -336 the wrong way: -462).
+    <Fact>
+    Public Sub F4_PurchaseBill_SupplierChangedAndBack_OpenBalanceIsLessTheDebitNote()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("F4 ADJ SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    QuitEntry(KeyBill("newPurchaseMenu", "P", "F4 ADJ SUPPLIERS", "F4P3", "2", "F1 SOAP", "F1 OIL"))
+                                    Dim v = Bill("P", "F4 ADJ SUPPLIERS").Rows(0)("voucher")
+                                    Dim pending = Function() Lines(Rows("select l.lname, p.balance from pendings p, ledgername l where l.id=p.ord and p.voucher=?", v))
+                                    ProgramHost.WaitFor(Function() pending().Length = 1, "the outstanding worker")
+                                    ' Users > Powers: lines may be edited after entry (the note's Delete), purchases modified up to 999 days back.
+                                    Dim old = {UserPower.EditItemAfterEntry, UserPower.PurchaseBillModifyUptoDays}
+                                    UserPower.EditItemAfterEntry = "Y" : UserPower.PurchaseBillModifyUptoDays = "999"
+                                    Try
+                                        Dim d = KeyParty("newPurchReturnMenu", "B", "F4 ADJ SUPPLIERS", "")
+                                        EnterToGrid(d, "")
+                                        JobsMastersTests.SeekRow(d.DGV, "billname", "F1 SOAP")
+                                        ProgramHost.PressKey(d.DGV, Keys.Delete)
+                                        ProgramHost.TypeKey(d.DGV, ChrW(19))
+                                        d.btnSaveBill.PerformClick()
+                                        Dim a = ProgramHost.Forms.OutstandingAdjustForm
+                                        ProgramHost.WaitFor(Function() a.Visible, "the bills to adjust")
+                                        a.DGV.CurrentCell = a.DGV.Rows(0).Cells("no")
+                                        ProgramHost.PressKey(a.DGV, Keys.Add)
+                                        ProgramHost.WaitFor(Function() d.IsDisposed OrElse (d.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the debit note's save")
+                                        ' Its print panel's Quit would open the next note's party list: the entry is closed.
+                                        If Not d.IsDisposed Then CloseEntry(d)
+                                        ProgramHost.WaitFor(Function() Rows("select final from pend where adjvoucher=?", v).Rows.Count = 2, "the adjustment")
+                                        Assert.Equal({"N -336", "A 126"}, Lines(Rows("select type, final from pend where adjvoucher=? order by final", v)))
+                                        Dim l = SaleBillsList("F4P3", "modifyPurchaseMenu")
+                                        Try
+                                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                            Dim f = newTranForm(TFindex)
+                                            For Each party In {"F4 SHYAM SUPPLIERS", "F4 ADJ SUPPLIERS"}
+                                                f.btnModifyPartyTransaction.PerformClick()
+                                                ProgramHost.TypeKey(f.txtBillToName, "F"c)
+                                                Dim p = newLedgerForm(ledIndex)
+                                                p.lblSearch.Text = party : p.DirectSerch()
+                                                ProgramHost.PressKey(p.DGV, Keys.Enter)
+                                                ProgramHost.TypeKey(f.txtBillToName, ChrW(13))
+                                                ProgramHost.WaitFor(Function() pending().Length = 1 AndAlso pending()(0).StartsWith(party), "the outstanding moved to " & party)
+                                                ' The outstanding worker starts once the rows are moved: a moment is let pass for it.
+                                                Dim sw = Diagnostics.Stopwatch.StartNew()
+                                                Do While sw.ElapsedMilliseconds < 1000 : Application.DoEvents() : Loop
+                                            Next
+                                            Assert.Equal({"F4 ADJ SUPPLIERS -210"}, pending())
+                                            ProgramHost.TypeKey(f.btnModifyExitTransaction, ChrW(27))
+                                        Finally
+                                            CloseList(l)
+                                        End Try
+                                    Finally
+                                        UserPower.EditItemAfterEntry = old(0) : UserPower.PurchaseBillModifyUptoDays = old(1)
                                     End Try
                                 End Sub)
     End Sub
