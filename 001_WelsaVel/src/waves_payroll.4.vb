@@ -65,9 +65,11 @@ Partial Public Class waves_payroll
             End Using
             panelTime.Visible = False
             panelShadow.Visible = False
+        Catch ex As OleDbException
+            MessageBox.Show(ex.Message, "Incorrect Time", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch ex As Exception
-            ' Every failure lands here, including database errors, with this month/year message.
-            ' The time panel stays open because the hide steps are skipped.
+            ' Any other failure shows this month/year message. The time panel stays open because
+            ' the hide steps are skipped.
             MessageBox.Show("Please select the month or year", "Incorrect Time", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
