@@ -91,8 +91,8 @@ Partial Module PrintingModule
     ''' caller.
     ''' </summary>
     Public Sub DataTable_MDOC()
+        Dim ConDispObj As New OleDbConnection
         Try
-            Dim ConDispObj As New OleDbConnection
             ConDispObj.ConnectionString = connectionString
             ConDispObj.Open()
 
@@ -106,6 +106,8 @@ Partial Module PrintingModule
             ConDispObj.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ConDispObj.Close()
         End Try
     End Sub
     ''' <summary>
@@ -113,8 +115,8 @@ Partial Module PrintingModule
     ''' handling.
     ''' </summary>
     Public Sub DataTable_PrnSetup()
+        Dim ConDispObj As New OleDbConnection
         Try
-            Dim ConDispObj As New OleDbConnection
             ConDispObj.ConnectionString = connectionString
             ConDispObj.Open()
 
@@ -128,6 +130,8 @@ Partial Module PrintingModule
             ConDispObj.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            ConDispObj.Close()
         End Try
     End Sub
     ''' <summary>
