@@ -27,7 +27,7 @@ Public Class ProductListUC
             Dim deltaY As Integer = e.Location.Y - initialTouchPoint.Y
             ' Getter offsets are negative and the setter takes positive ones: a stored -200 plus a
             ' 30-pixel drag down gives 170, so content follows the pointer.
-            sender.AutoScrollPosition = New Point(Math.Abs(initialScrollPosition.X + deltaX), Math.Abs(initialScrollPosition.Y + deltaY))
+            sender.AutoScrollPosition = New Point(-(initialScrollPosition.X + deltaX), -(initialScrollPosition.Y + deltaY))
         End If
     End Sub
 
