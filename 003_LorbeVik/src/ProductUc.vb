@@ -22,7 +22,7 @@ Public Class ProductUC
                 If File.Exists(MyPhotoReducedFolder & value) Then
                     Try
                         ' If the file cannot be loaded, the previous image stays.
-                        PictureBox1.Image = Image.FromFile(MyPhotoReducedFolder & value)
+                        SetPictureFromFile(MyPhotoReducedFolder & value)
                     Catch ex As Exception
                     End Try
                 Else
@@ -79,6 +79,7 @@ Public Class ProductUC
             If value = 0 Then
                 LblMrp.Visible = False
             Else
+                LblMrp.Visible = True
                 LblMrp.Text = Format(value, currencyFormat)
             End If
             Me.Invalidate()
@@ -134,7 +135,7 @@ Public Class ProductUC
     ''' Clicks on the child controls are raised as the tile's own Click, so callers subscribe only
     ''' once.
     ''' </summary>
-    Private Sub All_Click(sender As Object, e As EventArgs) Handles WavesPanel1.Click, WavesPanel2.Click, LblNameHindi.Click, PictureBox1.Click, LblMrp.Click, LblRate.Click, TableLayoutPanel1.Click
+    Private Sub All_Click(sender As Object, e As EventArgs) Handles WavesPanel1.Click, WavesPanel2.Click, LblNameHindi.Click, LblName1.Click, PictureBox1.Click, LblMrp.Click, LblRate.Click, TableLayoutPanel1.Click
         OnClick(e)
     End Sub
 
@@ -146,14 +147,28 @@ Public Class ProductUC
         End With
 
     End Sub
-    Private Sub All_MouseDown(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseDown, WavesPanel2.MouseDown, LblNameHindi.MouseDown, PictureBox1.MouseDown, LblMrp.MouseDown, LblRate.MouseDown, TableLayoutPanel1.MouseDown
+    Private Sub All_MouseDown(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseDown, WavesPanel2.MouseDown, LblNameHindi.MouseDown, LblName1.MouseDown, PictureBox1.MouseDown, LblMrp.MouseDown, LblRate.MouseDown, TableLayoutPanel1.MouseDown
         OnMouseDown(e)
     End Sub
-    Private Sub WavesPanel2_MouseUp(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseUp, WavesPanel2.MouseUp, LblNameHindi.MouseUp, PictureBox1.MouseUp, LblMrp.MouseUp, LblRate.MouseUp, TableLayoutPanel1.MouseUp
+    Private Sub WavesPanel2_MouseUp(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseUp, WavesPanel2.MouseUp, LblNameHindi.MouseUp, LblName1.MouseUp, PictureBox1.MouseUp, LblMrp.MouseUp, LblRate.MouseUp, TableLayoutPanel1.MouseUp
         OnMouseUp(e)
     End Sub
-    Private Sub WavesPanel2_MouseMove(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseMove, WavesPanel2.MouseMove, LblNameHindi.MouseMove, PictureBox1.MouseMove, LblMrp.MouseMove, LblRate.MouseMove, TableLayoutPanel1.MouseMove
+    Private Sub WavesPanel2_MouseMove(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseMove, WavesPanel2.MouseMove, LblNameHindi.MouseMove, LblName1.MouseMove, PictureBox1.MouseMove, LblMrp.MouseMove, LblRate.MouseMove, TableLayoutPanel1.MouseMove
         OnMouseMove(e)
+    End Sub
+    Private Shared Function LoadImageUnlocked(path As String) As Image
+        Using src As Image = Image.FromFile(path)
+            Return New Bitmap(src)
+        End Using
+    End Function
+    Private Sub SetPictureFromFile(path As String)
+        If PictureBox1.InvokeRequired Then
+            PictureBox1.Invoke(New Action(Of String)(AddressOf SetPictureFromFile), path)
+            Return
+        End If
+        Dim oldImage As Image = PictureBox1.Image
+        PictureBox1.Image = LoadImageUnlocked(path)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
     Private Class Images
         Public myImageLocal As String = String.Empty
@@ -166,14 +181,14 @@ Public Class ProductUC
         ' An empty local name does nothing.
         If im.myImageLocal.Length = 0 Then
         ElseIf File.Exists(MyPhotoReducedFolder + im.myImageLocal) Then
-            PictureBox1.Image = Image.FromFile(MyPhotoReducedFolder + im.myImageLocal)
+            SetPictureFromFile(MyPhotoReducedFolder + im.myImageLocal)
         ElseIf stp_ImageCategarytoServer = "Y" AndAlso im.myImageServer.Length > 0 Then
             Try
                 If ServInfo.dType = "ONLINE" Then
                     Dim ftpst As String = "https://" + ServInfo.ftpHost + "/" + ServInfo.imgUpload + "/" + im.myImageServer
                     My.Computer.Network.DownloadFile(ftpst, MyPhotoReducedFolder + im.myImageLocal)
                     If File.Exists(MyPhotoReducedFolder + im.myImageLocal) Then
-                        PictureBox1.Image = Image.FromFile(MyPhotoReducedFolder + im.myImageLocal)
+                        SetPictureFromFile(MyPhotoReducedFolder + im.myImageLocal)
                     End If
                 End If
             Catch ex As Exception
