@@ -74,7 +74,7 @@ Public Class QtyRateChangeUC
         If e.KeyCode = Keys.Escape Then
             TitleBar1.BtnCLose.PerformClick()
         ElseIf e.KeyCode = Keys.Enter Then
-            TitleBar1.BtnCLose.Focus()
+            BtnChange.Focus()
         End If
     End Sub
     Private Sub QtyRateChangeUC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
