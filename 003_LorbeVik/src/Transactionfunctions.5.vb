@@ -303,8 +303,11 @@ Partial Module Transactionfunctions
                                 Dim nCom As New OleDbDataAdapter(madd, nCon)
                                 maddSet = New DataSet
                                 nCon.Open()
-                                nCom.Fill(maddSet, "supportall")
-                                nCon.Close()
+                                Try
+                                    nCom.Fill(maddSet, "supportall")
+                                Finally
+                                    nCon.Close()
+                                End Try
                                 If maddSet.Tables("supportall").Rows.Count > 0 Then
                                     Dim nRow As DataRow
                                     nRow = maddSet.Tables("supportall").Rows(maddSet.Tables("supportall").Rows.Count - 1)
@@ -379,30 +382,32 @@ Partial Module Transactionfunctions
                                     ErrorInfoForm.lblDetail.Text = "Creating Sales Short Name"
                                     ErrorInfoForm.ShowDialog()
                                 End Try
-                                Try
-                                    InsertInto_SupportAll_SalesPurchLedgers(nCon, saltype, salescode, salename)
-                                Catch ex As Exception
-                                    ErrorInfoForm.lblLineNo.Text = "2"
-                                    ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
-                                    ErrorInfoForm.lblDetail.Text = "Creating Sales Ledger Name"
-                                    ErrorInfoForm.ShowDialog()
-                                End Try
-                                If Left(rowd.tax, 1) <> "E" Then
+                                If Left(rowd.tax, 1) = "E" Or (Left(rowd.tax, 1) = "T" And Right(rowd.tax, 1) = "S") Then
                                     Try
-                                        ' LOCAL needs two tax ledgers, tcode for S-GST and
-                                        ' vatcode for C-GST; CENTRAL needs only tcode.
-                                        InsertInto_SupportAll_SalesPurchLedgers(nCon, salevattar, tcode, pd)
-                                        If rowd.mfrmisc1 = "LOCAL" Then
-                                            InsertInto_SupportAll_SalesPurchLedgers(nCon, salevattar, vatcode, saleafter)
-                                        End If
+                                        InsertInto_SupportAll_SalesPurchLedgers(nCon, saltype, salescode, salename)
                                     Catch ex As Exception
-                                        ErrorInfoForm.lblLineNo.Text = "3"
+                                        ErrorInfoForm.lblLineNo.Text = "2"
                                         ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
-                                        ErrorInfoForm.lblDetail.Text = "Creating Sales Tax Ledger Name"
+                                        ErrorInfoForm.lblDetail.Text = "Creating Sales Ledger Name"
                                         ErrorInfoForm.ShowDialog()
                                     End Try
+                                    If Left(rowd.tax, 1) <> "E" Then
+                                        Try
+                                            ' LOCAL needs two tax ledgers, tcode for S-GST and
+                                            ' vatcode for C-GST; CENTRAL needs only tcode.
+                                            InsertInto_SupportAll_SalesPurchLedgers(nCon, salevattar, tcode, pd)
+                                            If rowd.mfrmisc1 = "LOCAL" Then
+                                                InsertInto_SupportAll_SalesPurchLedgers(nCon, salevattar, vatcode, saleafter)
+                                            End If
+                                        Catch ex As Exception
+                                            ErrorInfoForm.lblLineNo.Text = "3"
+                                            ErrorInfoForm.lblOnPage.Text = "Transaction_Function"
+                                            ErrorInfoForm.lblDetail.Text = "Creating Sales Tax Ledger Name"
+                                            ErrorInfoForm.ShowDialog()
+                                        End Try
+                                    End If
+                                    DataTable_Ledgers()
                                 End If
-                                DataTable_Ledgers()
                             Else
                                 Dim matchf1 As New DataSet
 
@@ -531,8 +536,11 @@ Partial Module Transactionfunctions
                     Dim ssaCom As New OleDbDataAdapter(ssaCmd)
                     Dim ssaDs As New DataSet
                     ssaCon.Open()
-                    ssaCom.Fill(ssaDs, "dis")
-                    ssaCon.Close()
+                    Try
+                        ssaCom.Fill(ssaDs, "dis")
+                    Finally
+                        ssaCon.Close()
+                    End Try
                     For Each row As DataRow In ssaDs.Tables(0).Rows
                         If row("flag") = "5" Then
                             Qtyincode = row("code") : Qty = row("qty") : Qtyinrate = row("rate")
@@ -1130,12 +1138,13 @@ Partial Module Transactionfunctions
                 For Each row1 In masterDt.Select(godownQuery, "tax")
                     Try
                         Dim pocharge As Double = 0
+                        localCentralTaxTotal = 0
                         ' A group whose state is a ledger code, not LOCAL or CENTRAL, skips
                         ' the supportall lookup and posts to the codes stored on the row.
                         If row1("mfrmisc1") <> "" And row1("mfrmisc1") <> "LOCAL" And row1("mfrmisc1") <> "CENTRAL" Then
                             exciseamount = row1("excise")
                             nontaxable = row1("rate_qty_dis")
-                            sstamount = row1("sstaamo")
+                            sstamount = row1("sgstamo") + row1("cgstamo") + row1("igstamo")
                             salescode = row1("mfrmisc1")
                             tcode = row1("mfrmisc2")
                         Else
@@ -1148,14 +1157,15 @@ Partial Module Transactionfunctions
                             ' Only the first matching supportall row is used (Exit For). Its
                             ' scode, tcode and misc2 become the ledger codes for this group.
                             ' Any error inside is swallowed without a message.
+                            exciseamount = 0 : nontaxable = 0 : sstamount = 0
                             For Each rowsupp In dtSupportAll.Select(madd)
                                 Try
                                     exciseamount = row1("excise")
                                     nontaxable = row1("rate_qty_dis")
                                     ' With tax on margin, the margin is the summed disDt
                                     ' rate_qty_dis less the summed ammmount, e.g. 1100 - 1000
-                                    ' = 100. The value and its state live outside the per-row
-                                    ' loop, so they only change when a supportall row matches.
+                                    ' = 100. The value is cleared for each group and is only
+                                    ' set again when a supportall row matches.
                                     ' The last margin found also sets inovatcode, which the
                                     ' closing update writes to vouchers.
                                     If SetupsModule.stp_TaxOnMargin = "Y" Then
@@ -1492,7 +1502,7 @@ Partial Module Transactionfunctions
 
                     For Each row In disDt.Select("mfritem<>'DELETE' and mfritem<>'CANCEL'")
                         If SetupsModule.stp_ExciseItemWise = "Y" AndAlso SetupsModule.stp_ExciseOnMrpOrRate = "I" Then
-                            If row("bedyn") = "MRP" Then
+                            If row("bedyn") & String.Empty = "MRP" Then
                                 If mdisDr("Type").ToString = "S" And row("flag") = "5" Then
                                     mexc = mexc + row("exiamo") * (-1)
                                 Else
@@ -2099,9 +2109,9 @@ Partial Module Transactionfunctions
                 End Try
                 'COMMISSION
                 Try
-                    ' The 131 line's side depends only on the sign of the sum, not on the bill
-                    ' type. Example: othamt1 50 with effect N on a sale credits 50 to othcode1
-                    ' and debits 50 here.
+                    ' The 131 line takes the side opposite the other-amount lines, from the
+                    ' sign of the sum and the party side. Example: othamt1 50 with effect N on
+                    ' a sale credits 50 to othcode1 and debits 50 here.
                     If othamo <> 0 Then
                         objTransData = New TransactionDataClasses.AccountVoucherClass
                         With objTransData
@@ -2110,7 +2120,7 @@ Partial Module Transactionfunctions
 
                             .Pcode = 131
                             .E_date = Convert.ToDateTime(mdisDr("Date"))
-                            If othamo > 0 Then
+                            If (othamo > 0) = (accountpname = "Dr") Then
                                 .cd = "Dr"
                                 .Debit = Math.Abs(Math.Round(othamo, stp_deci))
                                 .Credit = 0
@@ -2240,8 +2250,12 @@ Partial Module Transactionfunctions
                 updatemycmd.Parameters.AddWithValue("@pcode1", inovatcode)
                 updatemycmd.Parameters.AddWithValue("@voucher", mdisDr("voucher"))
                 ssaCon.Open()
-                updatemycmd.ExecuteNonQuery()
-                ssaCon.Close()
+                Try
+                    updatemycmd.ExecuteNonQuery()
+                Finally
+                    ssaCon.Close()
+                    updatemycmd.Dispose()
+                End Try
             End If
         Catch ex As Exception
             ' Any uncaught failure shows the full exception; the lines built so far are
