@@ -356,8 +356,11 @@ Partial Module TransactionsModule
             myCmd5.Parameters.AddWithValue("@iper", gstper)
             myCmd5.Parameters.AddWithValue("@misc4", stype)
             myCon2.Open()
-            myCmd5.ExecuteNonQuery()
-            myCon2.Close()
+            Try
+                myCmd5.ExecuteNonQuery()
+            Finally
+                myCon2.Close()
+            End Try
         Catch ex As Exception
 
         End Try
