@@ -23,43 +23,45 @@ Partial Module TransactionsModule
     Public PbValue As Double = 0.0
     Public Sub DataTable_Mdis()
         Try
-            Dim con1 As New OleDb.OleDbConnection
-            con1.ConnectionString = connectionString
-            con1.Open()
-            Dim cmd1 As New OleDb.OleDbCommand
-            cmd1.Connection = con1
-            cmd1.CommandText = "select * from mdis where voucher=0"
-            Dim da2 As New OleDb.OleDbDataAdapter(cmd1)
-            ' A new table replaces the old one, so callers still holding the previous dtMdis keep
-            ' their own instance.
-            dtMdis = New DataTable
-            da2.Fill(dtMdis)
-            con1.Close()
+            Using con1 As New OleDb.OleDbConnection
+                con1.ConnectionString = connectionString
+                con1.Open()
+                Dim cmd1 As New OleDb.OleDbCommand
+                cmd1.Connection = con1
+                cmd1.CommandText = "select * from mdis where voucher=0"
+                Dim da2 As New OleDb.OleDbDataAdapter(cmd1)
+                ' A new table replaces the old one, so callers still holding the previous dtMdis keep
+                ' their own instance.
+                dtMdis = New DataTable
+                da2.Fill(dtMdis)
+                con1.Close()
+            End Using
 
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
 
     End Sub
     Public Sub DataTable_Dis()
         Try
 
-            Dim con1 As New OleDb.OleDbConnection
-            con1.ConnectionString = connectionString
+            Using con1 As New OleDb.OleDbConnection
+                con1.ConnectionString = connectionString
 
-            con1.Open()
+                con1.Open()
 
-            ' WHERE 1=0 returns no rows, so the fill only builds the column schema in the
-            ' DisField_ListString order.
-            Dim str1 As String = "select " & DisField_ListString & " from slhssktt WHERE 1=0 "
+                ' WHERE 1=0 returns no rows, so the fill only builds the column schema in the
+                ' DisField_ListString order.
+                Dim str1 As String = "select " & DisField_ListString & " from slhssktt WHERE 1=0 "
 
-            Dim da2 As New OleDb.OleDbDataAdapter(str1, con1)
-            ' If the fill fails after this line, the error is swallowed and dtDisDGV stays an
-            ' empty table with no columns.
-            dtDisDGV = New DataTable
-            da2.Fill(dtDisDGV)
-            con1.Close()
+                Dim da2 As New OleDb.OleDbDataAdapter(str1, con1)
+                ' If the fill fails after this line, the error is shown and dtDisDGV stays an
+                ' empty table with no columns.
+                dtDisDGV = New DataTable
+                da2.Fill(dtDisDGV)
+                con1.Close()
+            End Using
             ' These columns are not selected from slhssktt and are added after the fill; all are
             ' String except sfrateqty, which is Double.
             dtDisDGV.Columns.Add("sname")
@@ -88,7 +90,7 @@ Partial Module TransactionsModule
 
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
 
     End Sub
