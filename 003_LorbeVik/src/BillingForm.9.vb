@@ -355,10 +355,10 @@ Partial Public Class BillingForm
             Dim dy As Integer = e.Location.Y - initialTouchPoint.Y
 
             ' AutoScrollPosition reads back as negative offsets but is set with positive ones, so
-            ' Math.Abs flips the sign. For example, a stored Y of -200 and a drag of 50 down gives
-            ' 150, and the tiles follow the finger.
-            Dim newX As Integer = Math.Abs(initialScrollPosition.X + dx)
-            Dim newY As Integer = Math.Abs(initialScrollPosition.Y + dy)
+            ' the sign is flipped. For example, a stored Y of -200 and a drag of 50 down gives
+            ' 150, and the tiles follow the finger; a drag past the start stops there.
+            Dim newX As Integer = -(initialScrollPosition.X + dx)
+            Dim newY As Integer = -(initialScrollPosition.Y + dy)
 
             Me.MyProductList.FlowLayoutPanel1.AutoScrollPosition = New Point(newX, newY)
         End If
