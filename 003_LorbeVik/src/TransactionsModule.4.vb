@@ -84,8 +84,11 @@ Partial Module TransactionsModule
         ledgerCmd.Parameters.AddWithValue("@syncs", "N")
         ' The connection must be closed on entry, because Open throws if it is already open.
         myCon2.Open()
-        ledgerCmd.ExecuteNonQuery()
-        myCon2.Close()
+        Try
+            ledgerCmd.ExecuteNonQuery()
+        Finally
+            myCon2.Close()
+        End Try
 
     End Sub
 
