@@ -19,10 +19,13 @@ Module LedgerModule
         cmd.CommandText = "select * from ledgername"
         Dim da As New OleDbDataAdapter(cmd)
         dtLedger = New DataTable
-        da.Fill(dtLedger)
+        Try
+            da.Fill(dtLedger)
+        Finally
+            cn.Close()
+        End Try
         AddLedgerDisplayColumns(dtLedger)
         dtLedgerFind = dtLedger.Copy()
-        cn.Close()
     End Sub
     Public Sub DataTable_AcGroup()
         Dim cn As New OleDbConnection
@@ -34,8 +37,11 @@ Module LedgerModule
         cmd.CommandText = "select * from acGroup "
         Dim da As New OleDbDataAdapter(cmd)
         dtAcGroup = New DataTable
-        da.Fill(dtAcGroup)
-        cn.Close()
+        Try
+            da.Fill(dtAcGroup)
+        Finally
+            cn.Close()
+        End Try
     End Sub
     Public Sub DataTable_SupportAll()
         Dim cn As New OleDbConnection
@@ -47,8 +53,11 @@ Module LedgerModule
         cmd.CommandText = "select * from SupportAll "
         Dim da As New OleDbDataAdapter(cmd)
         dtSupportAll = New DataTable
-        da.Fill(dtSupportAll)
-        cn.Close()
+        Try
+            da.Fill(dtSupportAll)
+        Finally
+            cn.Close()
+        End Try
         ' "00" or an empty code means no per-user series, so the series fields keep their current
         ' values.
         If pwd_UserWiseSeries <> "00" And pwd_UserWiseSeries <> "" Then

@@ -133,8 +133,8 @@ Module ItemModule
     Public hsnDt As DataTable
     Public dtDateRate As DataTable
     Public Sub DataTable_Items()
+        Dim conItem As OleDb.OleDbConnection = New OleDb.OleDbConnection
         Try
-            Dim conItem As OleDb.OleDbConnection = New OleDb.OleDbConnection
             conItem.ConnectionString = connectionString
             conItem.Open()
             Dim cmditem As OleDb.OleDbCommand = New OleDb.OleDbCommand
@@ -185,11 +185,13 @@ Module ItemModule
             Next
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            conItem.Close()
         End Try
     End Sub
     Public Sub DataTable_Probat()
+        Dim conProbat As OleDb.OleDbConnection = New OleDb.OleDbConnection
         Try
-            Dim conProbat As OleDb.OleDbConnection = New OleDb.OleDbConnection
             conProbat.ConnectionString = connectionString
             conProbat.Open()
             Dim cmdProbat As OleDb.OleDbCommand = New OleDb.OleDbCommand
@@ -202,14 +204,16 @@ Module ItemModule
             conProbat.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            conProbat.Close()
         End Try
     End Sub
     ''' <summary>
     ''' Rows come ordered by code, then details.
     ''' </summary>
     Public Sub DataTable_HSNSAC()
+        Dim conHSNSAC As OleDb.OleDbConnection = New OleDb.OleDbConnection
         Try
-            Dim conHSNSAC As OleDb.OleDbConnection = New OleDb.OleDbConnection
             conHSNSAC.ConnectionString = connectionString
             conHSNSAC.Open()
 
@@ -224,6 +228,8 @@ Module ItemModule
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            conHSNSAC.Close()
         End Try
     End Sub
     ''' <summary>
