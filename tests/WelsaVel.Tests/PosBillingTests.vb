@@ -343,4 +343,24 @@ Public Class PosBillingTests
                         End Sub)
     End Sub
 
+    ' An exempt item and a tax-paid one on one bill: the tax-paid group, which has no sale type, makes no
+    ' ledgers and does not post the exempt group's sales line again.
+    <Fact>
+    Public Sub ATaxPaidItemBesideAnExemptOneLeavesTheExemptSalesPostedOnce()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            InsertRow("items", New Dictionary(Of String, Object) From {{"code", 9104}, {"name", "POS4"}, {"barcode", "8900004"}, {"billname", "POS SALT"}, {"unit", "PCS"}, {"ratea", 118}, {"mrp", 120}, {"pack", 1},
+                                                                                       {"gsttype", "Taxpaid"}, {"sgstinex", "Inclusive S/R"}, {"sgst", 9}, {"cgst", 9}})
+                            ProgramHost.PressKey(Pos.BillingForm.TxtBarcode, Keys.F5)
+                            ProgramHost.WaitFor(Function() Pos.BillingForm.TxtBarcode.Enabled, "the reload")
+                            Scan("8900001", "8900004")
+                            PayCash(2)
+                            Dim vch = Scalar("select voucher from mdis where unid in (select unid from dis where code=9104)")
+                            ProgramHost.WaitFor(Function() CInt(JetTestDb.Scalar(connectionString, "select count(*) from vouchers where voucher=?", vch)) > 0, "the bill's vouchers", 30)
+                            Dim exempt = Scalar("select scode from supportall where misc4='gst' and type='EES'")
+                            Assert.Equal({55.0}, JetTestDb.Table(connectionString, "select credit from vouchers where voucher=? and pcode=?", vch, exempt).Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))).ToArray())
+                            Assert.Equal(1, CInt(Scalar("select count(*) from ledgername where lname='LOCAL GST SALES EXEMPTED'")))
+                        End Sub)
+    End Sub
+
 End Class
