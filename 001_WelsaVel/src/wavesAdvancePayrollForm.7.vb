@@ -136,45 +136,44 @@ Partial Public Class wavesAdvancePayrollForm
             panelTime.Visible = False
             Try
 
-            ' Hourly mode loads the month's existing rows only to tell whether any exist yet.
-            s = "select * from empAttend where empMonth=? and empYear=?"
-            cmd = New OleDbCommand(s, con)
+                ' Hourly mode loads the month's existing rows only to tell whether any exist yet.
+                s = "select * from empAttend where empMonth=? and empYear=?"
+                cmd = New OleDbCommand(s, con)
 
-            cmd.Parameters.AddWithValue("?", cmb_mnth.SelectedItem)
-            cmd.Parameters.AddWithValue("?", cmb_year.SelectedItem)
-            Dim da1 As New OleDbDataAdapter(cmd)
-            da1.Fill(dt)
+                cmd.Parameters.AddWithValue("?", cmb_mnth.SelectedItem)
+                cmd.Parameters.AddWithValue("?", cmb_year.SelectedItem)
+                Dim da1 As New OleDbDataAdapter(cmd)
+                da1.Fill(dt)
 
-            For i As Integer = 0 To DGV_PAYROLL.Rows.Count - 1
+                For i As Integer = 0 To DGV_PAYROLL.Rows.Count - 1
 
-                ' Blank rows are inserted only when the month has no rows at all. Once any row
-                ' exists, no employee gets a new one here.
-                If dt.Rows.Count = 0 AndAlso dt.Rows.Count <> DGV_PAYROLL.Rows.Count Then
-                    ' The column list names the 39 columns, and the values bind by position in
-                    ' that order.
-                    s = "insert into empAttend(empCode,empYear,empMonth,Day1,Day2,Day3,Day4,Day5,Day6,Day7,Day8,Day9,Day10,Day11,Day12,Day13,Day14,Day15,Day16,Day17,Day18,Day19,Day20,Day21,Day22,Day23,Day24,Day25,Day26,Day27,Day28,Day29,Day30,Day31,weekOff,salDeduct,salIncen,salExtra,empId) values(@CODE,@YEAR,@MONTH,@DAY1,@DAY2,@DAY3,@DAY4,@DAY5,@DAY6,@DAY7,@DAY8,@DAY9,@DAY10,@DAY11,@DAY12,@DAY13,@DAY14,@DAY15,@DAY16,@DAY17,@DAY18,@DAY19,@DAY20,@DAY21,@DAY22,@DAY23,@DAY24,@DAY25,@DAY26,@DAY27,@DAY28,@DAY29,@DAY30,@DAY31,@OFF,@DED,@INCEN,@EXTRA,@empId)"
-                    cmd = New OleDbCommand(s, con)
-                    cmd.Parameters.AddWithValue("@CODE", DGV_PAYROLL.Rows(i).Cells("empId").Value)
-                    cmd.Parameters.AddWithValue("@YEAR", cmb_year.SelectedItem)
-                    cmd.Parameters.AddWithValue("@MONTH", MonthName(cmb_mnth.SelectedIndex, False))
-                    Dim count As Integer = 1
-                    While count <= 31
-                        cmd.Parameters.AddWithValue("DAY" & count, "")
-                        count += 1
-                    End While
-                    cmd.Parameters.AddWithValue("@OFF", off_day)
-                    cmd.Parameters.AddWithValue("@DED", "0")
-                    cmd.Parameters.AddWithValue("@INCEN", "0")
-                    cmd.Parameters.AddWithValue("@EXTRA", "0")
-                    cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(i).Cells("ECODE").Value)
-                    cmd.ExecuteNonQuery()
-                End If
+                    ' Blank rows are inserted only when the month has no rows at all. Once any row
+                    ' exists, no employee gets a new one here.
+                    If dt.Rows.Count = 0 AndAlso dt.Rows.Count <> DGV_PAYROLL.Rows.Count Then
+                        ' The column list names the 39 columns, and the values bind by position in
+                        ' that order.
+                        s = "insert into empAttend(empCode,empYear,empMonth,Day1,Day2,Day3,Day4,Day5,Day6,Day7,Day8,Day9,Day10,Day11,Day12,Day13,Day14,Day15,Day16,Day17,Day18,Day19,Day20,Day21,Day22,Day23,Day24,Day25,Day26,Day27,Day28,Day29,Day30,Day31,weekOff,salDeduct,salIncen,salExtra,empId) values(@CODE,@YEAR,@MONTH,@DAY1,@DAY2,@DAY3,@DAY4,@DAY5,@DAY6,@DAY7,@DAY8,@DAY9,@DAY10,@DAY11,@DAY12,@DAY13,@DAY14,@DAY15,@DAY16,@DAY17,@DAY18,@DAY19,@DAY20,@DAY21,@DAY22,@DAY23,@DAY24,@DAY25,@DAY26,@DAY27,@DAY28,@DAY29,@DAY30,@DAY31,@OFF,@DED,@INCEN,@EXTRA,@empId)"
+                        cmd = New OleDbCommand(s, con)
+                        cmd.Parameters.AddWithValue("@CODE", DGV_PAYROLL.Rows(i).Cells("empId").Value)
+                        cmd.Parameters.AddWithValue("@YEAR", cmb_year.SelectedItem)
+                        cmd.Parameters.AddWithValue("@MONTH", MonthName(cmb_mnth.SelectedIndex, False))
+                        Dim count As Integer = 1
+                        While count <= 31
+                            cmd.Parameters.AddWithValue("DAY" & count, "")
+                            count += 1
+                        End While
+                        cmd.Parameters.AddWithValue("@OFF", off_day)
+                        cmd.Parameters.AddWithValue("@DED", "0")
+                        cmd.Parameters.AddWithValue("@INCEN", "0")
+                        cmd.Parameters.AddWithValue("@EXTRA", "0")
+                        cmd.Parameters.AddWithValue("@empId", DGV_PAYROLL.Rows(i).Cells("ECODE").Value)
+                        cmd.ExecuteNonQuery()
+                    End If
 
 
-            Next
-            ' Errors in this loop are shown, and the success message below follows only a clean
-            ' run.
-            Try
+                Next
+                ' An error in either loop is shown, and the success message below follows only a
+                ' clean run.
 
                 For i As Integer = 0 To DGV_PAYROLL.Rows.Count - 1
                     ' The filter is on empCode, year and month, so this sets weekOff to "SUN" for
@@ -191,10 +190,6 @@ Partial Public Class wavesAdvancePayrollForm
                 Next
                 MessageBox.Show("Attendence Update Successfully", "Successfully Done", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Create_Payroll_Grid()
-
-            Catch ex As Exception
-                MsgBox(ex.ToString)
-            End Try
 
             Catch ex As Exception
                 MsgBox(ex.ToString)
