@@ -167,8 +167,6 @@ Partial Module transactionmodule
                     cmd.ExecuteNonQuery()
                 End Using
             End If
-        Catch ex As Exception
-            Throw
         Finally
             If wasClosed AndAlso myCon2.State = ConnectionState.Open Then
                 myCon2.Close()
