@@ -119,13 +119,9 @@ Public Class KeyBoardNumericHZ
 
     End Sub
 
-    Private Sub PictNumBack_Click(sender As Object, e As EventArgs) Handles PictNumBack.Click
+    Private Sub PictNumBack_Click(sender As Object, e As EventArgs) Handles PictNumBack.Click, PictNumBack.DoubleClick
         ' No End is sent here, so this deletes the one character before the caret, wherever it
         ' sits.
-        SendKeys.Send("{BACKSPACE 1}")
-    End Sub
-
-    Private Sub PictNumBack_DoubleClick(sender As Object, e As EventArgs) Handles PictNumBack.DoubleClick
         SendKeys.Send("{BACKSPACE 1}")
     End Sub
 
