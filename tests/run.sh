@@ -13,14 +13,18 @@ passed=0; failed=0; status=0
 # Runs one class; sets total, fails, skipped, and outcome (done, crashed or broken).
 # Mono sometimes aborts in libgdiplus (its heap found corrupt: a font freed twice, or fonts freed on the finalizer
 # thread while the window thread draws), most often while it unloads the test domain, and then hangs in its crash
-# reporter. The runner gets 60 s after its "Finished:" line, or 5 s after a native crash report, before it is killed.
+# reporter. The runner gets 60 s after its "Finished:" line, or 5 s after a native crash report, before it is killed;
+# it hangs when it prints nothing for 5 minutes (each test prints a line as it starts and as it ends): a class's whole
+# run, 120 s for JobsTransactionTests here, took more than 5 minutes on a slower CI machine.
 run_class() {
   local log; log=$(mktemp)
-  setsid timeout -k 10 300 mono "$runner" "$1" -noshadow -verbose -class "$2" > "$log" 2>&1 &
-  local pid=$! waited=0
+  setsid mono "$runner" "$1" -noshadow -verbose -class "$2" > "$log" 2>&1 &
+  local pid=$! waited=0 size=0 idle=0
   while kill -0 "$pid" 2>/dev/null; do
     if grep -q "^  Finished: " "$log"; then waited=$((waited + 1)); [ "$waited" -le 60 ] || kill -9 -- -"$pid" 2>/dev/null || true
     elif grep -q "Native Crash Reporting" "$log"; then waited=$((waited + 12)); [ "$waited" -le 60 ] || kill -9 -- -"$pid" 2>/dev/null || true; fi
+    if [ "$(stat -c %s "$log")" -ne "$size" ]; then size=$(stat -c %s "$log"); idle=0
+    else idle=$((idle + 1)); [ "$idle" -le 300 ] || kill -9 -- -"$pid" 2>/dev/null || true; fi
     sleep 1
   done
   wait "$pid" || true
@@ -48,7 +52,7 @@ for proj in tests/*.Tests; do
   name=$(basename "$proj")
   dll="$proj/bin/Debug/net48/$name.dll"
   for class in $(grep -l "<Fact>" "$proj"/*.vb | xargs grep -ho "^Public Class [A-Za-z0-9_]*" | awk '{print $3}' | sort -u); do
-    # A class that did not finish (Mono aborted in libgdiplus, or the run hung for 5 minutes) runs once more.
+    # A class that did not finish (Mono aborted in libgdiplus, or its runner printed nothing for 5 minutes) runs once more.
     for try in 1 2; do
       run_class "$dll" "$name.$class"
       [ "$outcome" != done ] || break
