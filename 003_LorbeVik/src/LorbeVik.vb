@@ -201,7 +201,6 @@ Module ItemModule
             Dim adpt As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(cmdProbat)
             probatDt = New DataTable
             adpt.Fill(probatDt)
-            conProbat.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -224,7 +223,6 @@ Module ItemModule
             Dim adpt As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(cmdHSNSAC)
             hsnDt = New DataTable
             adpt.Fill(hsnDt)
-            conHSNSAC.Close()
 
         Catch ex As Exception
             MsgBox(ex.ToString)

@@ -103,7 +103,6 @@ Partial Module PrintingModule
             Dim DAREP As New OleDbDataAdapter(cmd_GETRECORD)
             dtMdoc = New DataTable
             DAREP.Fill(dtMdoc)
-            ConDispObj.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally
@@ -127,7 +126,6 @@ Partial Module PrintingModule
             Dim DAREP As New OleDbDataAdapter(cmd_GETRECORD)
             dtPrnSetup = New DataTable
             DAREP.Fill(dtPrnSetup)
-            ConDispObj.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
         Finally

@@ -156,18 +156,16 @@ Public Class ProductUC
     Private Sub WavesPanel2_MouseMove(sender As Object, e As MouseEventArgs) Handles WavesPanel1.MouseMove, WavesPanel2.MouseMove, LblNameHindi.MouseMove, LblName1.MouseMove, PictureBox1.MouseMove, LblMrp.MouseMove, LblRate.MouseMove, TableLayoutPanel1.MouseMove
         OnMouseMove(e)
     End Sub
-    Private Shared Function LoadImageUnlocked(path As String) As Image
-        Using src As Image = Image.FromFile(path)
-            Return New Bitmap(src)
-        End Using
-    End Function
     Private Sub SetPictureFromFile(path As String)
         If PictureBox1.InvokeRequired Then
             PictureBox1.Invoke(New Action(Of String)(AddressOf SetPictureFromFile), path)
             Return
         End If
         Dim oldImage As Image = PictureBox1.Image
-        PictureBox1.Image = LoadImageUnlocked(path)
+        ' A copy of the file's image, so the file is not held open.
+        Using src As Image = Image.FromFile(path)
+            PictureBox1.Image = New Bitmap(src)
+        End Using
         If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
     Private Class Images

@@ -34,7 +34,6 @@ Partial Module TransactionsModule
                 ' their own instance.
                 dtMdis = New DataTable
                 da2.Fill(dtMdis)
-                con1.Close()
             End Using
 
 
@@ -60,7 +59,6 @@ Partial Module TransactionsModule
                 ' empty table with no columns.
                 dtDisDGV = New DataTable
                 da2.Fill(dtDisDGV)
-                con1.Close()
             End Using
             ' These columns are not selected from slhssktt and are added after the fill; all are
             ' String except sfrateqty, which is Double.
