@@ -44,7 +44,7 @@ Partial Public Class ComplainListForm
         ' reset before each print or preview, or output starts mid-list.
         curRow = 1
         curPage = 1
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
 
 
             If pp = "view" Then
@@ -183,6 +183,7 @@ Partial Public Class ComplainListForm
             ' Right-aligns the serial number to end at x = 100.
             p1 = New Point(50 + ((50 - prnFontSize.Width)), yPos)
             e.Graphics.DrawString(prnString, prnFont, sglbrush, p1)
+            sglbrush.Dispose()
             ' Appending "" turns a null name into an empty string. Mid keeps at most the first 50
             ' characters.
             prnString = Mid(myDtRow("Cname") & "", 1, 50)
@@ -190,6 +191,7 @@ Partial Public Class ComplainListForm
             sglbrush = New SolidBrush(Color.Black)
             p1 = New Point(120, yPos)
             e.Graphics.DrawString(prnString, prnFont, sglbrush, p1)
+            sglbrush.Dispose()
             If IsDate(myDtRow("anndate")) = True Then
                 prnString = Format(Convert.ToDateTime(myDtRow("anndate")), "dd-MMM-yyyy")
             Else
@@ -201,6 +203,7 @@ Partial Public Class ComplainListForm
             sglbrush = New SolidBrush(Color.Black)
             p1 = New Point(400, yPos)
             e.Graphics.DrawString(prnString, prnFont, sglbrush, p1)
+            sglbrush.Dispose()
             ' Trim drops the three-space separator when mobile or phone is empty, so no stray
             ' comma appears. The fourth argument of Replace is the start position, so every run of
             ' three spaces becomes ", ", including any inside the values.
@@ -210,6 +213,8 @@ Partial Public Class ComplainListForm
             sglbrush = New SolidBrush(Color.Black)
             p1 = New Point(500, yPos)
             e.Graphics.DrawString(prnString, prnFont, sglbrush, p1)
+            sglbrush.Dispose()
+            prnFont.Dispose()
 
             ' After rowPerPage rows, store the next row number so the following call continues
             ' from there.
