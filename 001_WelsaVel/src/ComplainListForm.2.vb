@@ -39,16 +39,16 @@ Partial Public Class ComplainListForm
             Label4.Text = "        Find City :<"
             lblCode.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
             lblName.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
-            lblCity.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
-            lblMoile.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Bold)
+            lblCity.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Bold)
+            lblMoile.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
             lblComplain.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
         ElseIf uset_ComplainIndex = "M" Then
             Label4.Text = "      Find Mobile :<"
             lblCode.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
             lblName.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
             lblCity.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
-            lblMoile.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
-            lblComplain.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Bold)
+            lblMoile.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Bold)
+            lblComplain.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Regular)
         ElseIf uset_ComplainIndex = "C" Then
             Label4.Text = "        Find ID   :<"
             lblCode.Font = New System.Drawing.Font("Courier New", 16, FontStyle.Bold)
@@ -151,6 +151,7 @@ Partial Public Class ComplainListForm
     End Sub
 
     Sub Load_Customers()
+        Dim con As New System.Data.OleDb.OleDbConnection
         Try
             pleasewaitform.lblMsg1.Text = "Loading List"
             WaitShadow.Close()
@@ -159,7 +160,6 @@ Partial Public Class ComplainListForm
             pleasewaitform.Refresh()
             WaitShadow.Refresh()
 
-            Dim con As New System.Data.OleDb.OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
 
@@ -172,7 +172,7 @@ Partial Public Class ComplainListForm
             If DataFrom = "server" Then
                 cmd.CommandText = "select c.*,L.lname as ledName,l.city as ledCity,(isnull(l.mobile,'') + ' ' + isnull(c.mobile,'')) as ledMobile,l.id,s.lname as aname from (complains as c LEFT join ledgername as l on l.id=c.codep) left join ledgername as s on s.id=c.asignid where c.codep<>'' "
             Else
-                cmd.CommandText = "select c.*,L.lname as ledName,l.city as ledCity,(l.mobile+' '+C.mobile) as ledMobile,l.id,s.lname as aname from (complains as c LEFT join ledgername as l on l.id=c.codep) left join ledgername as s on s.id=c.asignid where c.codep<>'' "
+                cmd.CommandText = "select c.*,L.lname as ledName,l.city as ledCity,(l.mobile & ' ' & C.mobile) as ledMobile,l.id,s.lname as aname from (complains as c LEFT join ledgername as l on l.id=c.codep) left join ledgername as s on s.id=c.asignid where c.codep<>'' "
             End If
 
             If pend = "pending" Then
@@ -189,14 +189,14 @@ Partial Public Class ComplainListForm
 
             If txtBirthDay.Text = "YES" Then
                 ' The mask text is dd/MM. Chars 1-2 give the day and 4-5 the month, and Val gives
-                ' 0 for non-digits. Day and month are tested separately: "15/08" keeps rows whose
-                ' day is at least 15 and month at least 8.
+                ' 0 for non-digits. Month and day are compared together as month*100+day:
+                ' "15/08" keeps rows from 15 August onwards.
                 If txtBirthFrom.Text.Trim.Length = 5 Then
-                    cmd.CommandText = cmd.CommandText + " and day(c.dob)>=" & Val(Mid(txtBirthFrom.Text, 1, 2)) & " and month(c.dob)>=" & Val(Mid(txtBirthFrom.Text, 4, 2)) & " "
+                    cmd.CommandText = cmd.CommandText + " and (month(c.dob)*100+day(c.dob))>=" & (Val(Mid(txtBirthFrom.Text, 4, 2)) * 100 + Val(Mid(txtBirthFrom.Text, 1, 2))) & " "
                 End If
 
                 If txtBirthTo.Text.Trim.Length = 5 Then
-                    cmd.CommandText = cmd.CommandText + " and day(c.dob)<=" & Val(Mid(txtBirthTo.Text, 1, 2)) & " and month(c.dob)<=" & Val(Mid(txtBirthTo.Text, 4, 2)) & " "
+                    cmd.CommandText = cmd.CommandText + " and (month(c.dob)*100+day(c.dob))<=" & (Val(Mid(txtBirthTo.Text, 4, 2)) * 100 + Val(Mid(txtBirthTo.Text, 1, 2))) & " "
                 End If
             End If
 
@@ -208,11 +208,11 @@ Partial Public Class ComplainListForm
 
             If txtAnniv.Text = "YES" Then
                 If txtAnnFrom.Text.Trim.Length = 5 Then
-                    cmd.CommandText = cmd.CommandText + " and day(c.anndate)>=" & Val(Mid(txtAnnFrom.Text, 1, 2)) & " and month(c.anndate)>=" & Val(Mid(txtAnnFrom.Text, 4, 2)) & " "
+                    cmd.CommandText = cmd.CommandText + " and (month(c.anndate)*100+day(c.anndate))>=" & (Val(Mid(txtAnnFrom.Text, 4, 2)) * 100 + Val(Mid(txtAnnFrom.Text, 1, 2))) & " "
                 End If
 
                 If txtAnnTo.Text.Trim.Length = 5 Then
-                    cmd.CommandText = cmd.CommandText + " and day(c.anndate)<=" & Val(Mid(txtAnnTo.Text, 1, 2)) & " and month(c.anndate)<=" & Val(Mid(txtAnnTo.Text, 4, 2)) & " "
+                    cmd.CommandText = cmd.CommandText + " and (month(c.anndate)*100+day(c.anndate))<=" & (Val(Mid(txtAnnTo.Text, 4, 2)) * 100 + Val(Mid(txtAnnTo.Text, 1, 2))) & " "
                 End If
             End If
 
@@ -393,6 +393,9 @@ Partial Public Class ComplainListForm
             pleasewaitform.Close()
             WaitShadow.Close()
         Catch ex As Exception
+            con.Close()
+            pleasewaitform.Close()
+            WaitShadow.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
