@@ -159,6 +159,7 @@ Partial Public Class ComplainListForm
             End If
             Load_Customers()
         ElseIf e.KeyCode = Keys.F7 Then
+            If DGV.CurrentRow Is Nothing OrElse myDt.Rows.Count = 0 Then Exit Sub
             Me.Enabled = False
             ShadowForm1.Close()
             ShadowForm1.Show()
@@ -173,6 +174,7 @@ Partial Public Class ComplainListForm
             ComplainForm.Load_CustomerInfo()
             ComplainForm.txtCname.Focus()
         ElseIf e.KeyCode = Keys.F8 Then
+            If DGV.CurrentRow Is Nothing OrElse myDt.Rows.Count = 0 Then Exit Sub
             ' The form is disabled for the reload and re-enabled after it.
             Me.Enabled = False
             ' Concatenating String.Empty turns a null cell into "", so Val gives 0 and the row's
@@ -189,12 +191,16 @@ Partial Public Class ComplainListForm
             myVoucher = 0
             DGV.Focus()
         ElseIf e.KeyCode = Keys.F9 Then
-            Me.Enabled = False
-            myCodep = DGV.Item("codep", DGV.CurrentRow.Index).Value
-            Load_Customers()
-            Me.Enabled = True
-            myVoucher = 0
-            DGV.Focus()
+            Try
+                Me.Enabled = False
+                myCodep = DGV.Item("codep", DGV.CurrentRow.Index).Value
+                Load_Customers()
+                Me.Enabled = True
+                myVoucher = 0
+                DGV.Focus()
+            Catch ex As Exception
+                Me.Enabled = True
+            End Try
         ElseIf e.KeyCode = Keys.F10 Then
             Me.Enabled = False
             myVoucher = 0
