@@ -109,17 +109,20 @@ Partial Public Class ComplainListForm
         Y = Y - 15
         Dim myFont2 As New Font("Arial", 12, FontStyle.Bold)
         Dim i As Integer = 0
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim labelFont As New Font("Courier New", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' n counts rows from 1, so the row index is n - 1. The loop's end value is read once, when
         ' the loop starts.
         For n As Integer = curRow To myDt.Rows.Count
             Dim DR As DataRow = myDt.Rows(n - 1)
-            myFont = New Font("Arial", 8, FontStyle.Regular)
+            myFont = rowFont
 
             i = i + 1
             Y = Y + 18
             strToPrint = n
             tm = e.Graphics.MeasureString(strToPrint, myFont)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = rowBrush
             myPoint = New Point(50 + (50 - tm.Width), Y)
             e.Graphics.DrawString(strToPrint, myFont, myBrush, myPoint)
 
@@ -128,7 +131,7 @@ Partial Public Class ComplainListForm
             strToPrint = Mid(DR("Cname") & "", 1, 50)
 
             tm = e.Graphics.MeasureString(strToPrint, myFont)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = rowBrush
             myPoint = New Point(120, Y)
             e.Graphics.DrawString(strToPrint, myFont, myBrush, myPoint)
 
@@ -137,37 +140,37 @@ Partial Public Class ComplainListForm
             ' leaves no stray separator, and two numbers become "mobile, phone".
             strToPrint = Replace(Trim(DR("mobile") & "   " & DR("phone")), "   ", ", ")
             tm = e.Graphics.MeasureString(strToPrint, myFont)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = rowBrush
             myPoint = New Point(500, Y)
             e.Graphics.DrawString(strToPrint, myFont, myBrush, myPoint)
 
 
-            myFont = New Font("Arial", 8, FontStyle.Regular)
+            myFont = rowFont
             i = i + 1
 
             Y = Y + 18
 
             strToPrint = "Address : "
-            tm = e.Graphics.MeasureString(strToPrint, New Font("Courier New", 8, FontStyle.Regular))
-            myBrush = New SolidBrush(Color.Black)
+            tm = e.Graphics.MeasureString(strToPrint, labelFont)
+            myBrush = rowBrush
             myPoint = New Point(120, Y)
-            e.Graphics.DrawString(strToPrint, New Font("Courier New", 8, FontStyle.Regular), myBrush, myPoint)
+            e.Graphics.DrawString(strToPrint, labelFont, myBrush, myPoint)
 
             strToPrint = DR("add1") & "," & DR("add2")
             tm = e.Graphics.MeasureString(strToPrint, myFont)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = rowBrush
             myPoint = New Point(200, Y)
             e.Graphics.DrawString(strToPrint, myFont, myBrush, myPoint)
 
 
-            myFont = New Font("Arial", 8, FontStyle.Regular)
+            myFont = rowFont
             i = i + 1
             Y = Y + 18
             strToPrint = "City    : "
-            tm = e.Graphics.MeasureString(strToPrint, New Font("Courier New", 8, FontStyle.Regular))
-            myBrush = New SolidBrush(Color.Black)
+            tm = e.Graphics.MeasureString(strToPrint, labelFont)
+            myBrush = rowBrush
             myPoint = New Point(120, Y)
-            e.Graphics.DrawString(strToPrint, New Font("Courier New", 8, FontStyle.Regular), myBrush, myPoint)
+            e.Graphics.DrawString(strToPrint, labelFont, myBrush, myPoint)
 
             strToPrint = DR("city") & ""
             ' The state is shown in parentheses only when it is neither DBNull nor empty. The city
@@ -179,7 +182,7 @@ Partial Public Class ComplainListForm
             End If
 
             tm = e.Graphics.MeasureString(strToPrint, myFont)
-            myBrush = New SolidBrush(Color.Black)
+            myBrush = rowBrush
             myPoint = New Point(200, Y)
             e.Graphics.DrawString(strToPrint, myFont, myBrush, myPoint)
 
@@ -188,6 +191,9 @@ Partial Public Class ComplainListForm
             ' entries, and curRow = n + 1 resumes the next page at the following row.
             If i >= rowPerPage Then curRow = n + 1 : Exit For
         Next
+        rowFont.Dispose()
+        labelFont.Dispose()
+        rowBrush.Dispose()
         Y = Y + 25
         myPoint = New Point(50, Y)
         myPoint1 = New Point(800, Y)
