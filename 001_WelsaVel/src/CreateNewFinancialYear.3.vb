@@ -301,7 +301,7 @@ Partial Friend Class CreateNewFinancialYear
             cmd.ExecuteNonQuery()
         End If
 
-
+        Return True
     End Function
 
 
