@@ -6,6 +6,7 @@ Partial Friend Class CreateNewFinancialYear
         ' or ddate in CDate, leaves it False, and the exception is not rethrown.
         GetOutstanding = False
         Dim Dt As New DataTable
+        Dim tr As OleDb.OleDbTransaction = Nothing
         Try
             Dim cmd As OleDb.OleDbCommand
             cmd = New OleDb.OleDbCommand
@@ -131,7 +132,6 @@ Partial Friend Class CreateNewFinancialYear
             Dim Qry As String = "ord<>'0' and balance<>0 "
             Dim Srt As String = " ddate,VCN"
 
-            Dim tr As OleDb.OleDbTransaction = Nothing
             tr = NewConnection.BeginTransaction
             kCount = 0
             For Each Dr As DataRow In Dt.Select(Qry, Srt)
@@ -174,7 +174,13 @@ Partial Friend Class CreateNewFinancialYear
             tr.Commit()
             GetOutstanding = True
         Catch ex As Exception
-
+            If tr IsNot Nothing Then
+                Try
+                    tr.Rollback()
+                Catch
+                End Try
+                tr.Dispose()
+            End If
         End Try
     End Function
     Function ItemClosingBal() As Boolean
