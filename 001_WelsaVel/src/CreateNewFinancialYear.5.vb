@@ -9,7 +9,7 @@ Partial Friend Class CreateNewFinancialYear
     Public Function PurScrapeWaste() As Boolean
         Dim sql As String = String.Empty
         Dim CMD As New OleDbCommand
-        If txtLedgerClosingbal.Text = "Yes" Then
+        If txtPurScrapeWaste.Text = "Yes" Then
             ' The new year's copy is marked and dated to NewFromYear. The old year's copy is only
             ' marked, so DeleteOldRecord can remove it there. Only rows with account='N' and
             ' canc='N' move.
@@ -446,9 +446,9 @@ Partial Friend Class CreateNewFinancialYear
                         cmd = New OleDbCommand
                         cmd.Connection = toCon
                         cmd.CommandText = "update ledgername set opening=?,optype=? where id=?"
-                        ' The opening keeps its sign here, e.g. debit 300 and credit 500 store
-                        ' -200 with Cr. A zero difference is Dr.
-                        cmd.Parameters.AddWithValue("@op", Val(gDS.Rows(0)("debit")) - Val(gDS.Rows(0)("credit")))
+                        ' The opening is stored as the absolute difference, e.g. debit 300 and
+                        ' credit 500 store 200 with Cr. A zero difference is Dr.
+                        cmd.Parameters.AddWithValue("@op", Math.Abs(Val(gDS.Rows(0)("debit")) - Val(gDS.Rows(0)("credit"))))
                         If Val(gDS.Rows(0)("debit")) - Val(gDS.Rows(0)("credit")) >= 0 Then
                             cmd.Parameters.AddWithValue("@tp", "Dr")
                         Else
