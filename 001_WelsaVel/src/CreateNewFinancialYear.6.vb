@@ -135,6 +135,7 @@ Partial Friend Class CreateNewFinancialYear
             Else
                 tcn.ConnectionString = ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & carryTo & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";")
             End If
+            Try
             scn.Open()
             tcn.Open()
             Dim tcur As String = String.Empty
@@ -298,6 +299,10 @@ Partial Friend Class CreateNewFinancialYear
                     tpcscount = tpcscount + 1
                 Next
             End If
+            Finally
+                scn.Dispose()
+                tcn.Dispose()
+            End Try
         End If
         Return True
     End Function
