@@ -58,6 +58,7 @@ Partial Class CreateNewFinancialYear
                                  "\data\hms-" + carryTo + ".MDB;Jet OLEDB:Database Password=" + dbPass + ";"
             End If
             cn1.Open()
+            Try
             cn2.Open()
             Dim cmd As New OleDb.OleDbCommand
             cmd.Connection = cn2
@@ -69,8 +70,10 @@ Partial Class CreateNewFinancialYear
             ' Both connections must be open for this call and are closed right after it.
             GetOutstanding(cn1, cn2)
 
-            cn1.Close()
-            cn2.Close()
+            Finally
+                cn1.Close()
+                cn2.Close()
+            End Try
         End If
 
         Return True
@@ -102,6 +105,7 @@ Partial Class CreateNewFinancialYear
             End If
 
             cn1.Open()
+            Try
             cn2.Open()
             cm = New OleDb.OleDbCommand
             cm.Connection = cn2
@@ -149,6 +153,10 @@ Partial Class CreateNewFinancialYear
                     cm.ExecuteNonQuery()
                 End If
             Next
+            Finally
+                cn1.Close()
+                cn2.Close()
+            End Try
 
         End If
     End Sub
@@ -162,21 +170,24 @@ Partial Class CreateNewFinancialYear
         Dim cn1 As New OleDb.OleDbConnection
         cn1.ConnectionString = fromConnString
         cn1.Open()
+        Dim dt As New DataTable
+        Dim dt3 As New DataTable
+        Try
         Dim cm As New OleDb.OleDbCommand
         cm.Connection = cn1
         cm.CommandText = "select * from ledgername"
         Dim da As New OleDb.OleDbDataAdapter(cm)
-        Dim dt As New DataTable
         da.Fill(dt)
 
         cm = New OleDb.OleDbCommand
         cm.Connection = cn1
         cm.CommandText = "select * from acgroup"
         da = New OleDb.OleDbDataAdapter(cm)
-        Dim dt3 As New DataTable
         da.Fill(dt3)
         ' The connection is closed before the call, which is given the connection string instead.
-        cn1.Close()
+        Finally
+            cn1.Close()
+        End Try
 
         BalanceSheet_StockInHand(dt, dt3, fromConnString)
 
