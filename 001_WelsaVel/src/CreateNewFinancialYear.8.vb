@@ -31,6 +31,7 @@ Partial Class CreateNewFinancialYear
             tocon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & carryTo & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
         End If
 
+        Try
         Fromcon.Open()
         tocon.Open()
 
@@ -174,9 +175,11 @@ Partial Class CreateNewFinancialYear
             Next
         End If
 
-        Fromcon.Close()
-        tocon.Close()
         Return True
+        Finally
+            Fromcon.Close()
+            tocon.Close()
+        End Try
     End Function
 #End Region
 
