@@ -18,9 +18,15 @@ Partial Friend Class CreateNewFinancialYear
 
         ' The comparison is exact and case-sensitive, so any other value does nothing.
         If meLoadAs = "newyear" Then
-            ' Convert.ToDateTime throws on unparsable text here, before any screen is hidden or
+            ' Unparsable text stops the flow here, before any screen is hidden or
             ' any data is touched.
-            NewFinancialYearModule.NewToYear = Convert.ToDateTime(Me.txtDateTo.Text)
+            Dim parsedDateTo As Date
+            If Not Date.TryParse(Me.txtDateTo.Text, parsedDateTo) Then
+                MsgBox("Please enter a valid end date.")
+                Me.txtDateTo.Focus()
+                Exit Sub
+            End If
+            NewFinancialYearModule.NewToYear = parsedDateTo
             Me.Hide()
             ShadowForm.Close()
             WaitShadow.Close()
