@@ -120,6 +120,7 @@ Partial Public Class CrmCustomerListForm
 
         Dim dRow As DataRow
         Dim pFont9 As Font
+        Dim pFontC8 As Font = New Font("Courier New", 8, FontStyle.Regular)
         Dim rowCount As Integer = 0
         Dim rowNo As Integer
         ' rowCount counts printed lines, and each record takes three lines. That makes rowPerPage
@@ -135,6 +136,7 @@ Partial Public Class CrmCustomerListForm
             ' Right-aligns the serial number in a 50-wide column so it ends at x = 100.
             pLoc10 = New Point(50 + (50 - pSize10.Width), pY)
             e.Graphics.DrawString(rptHead, pFont9, pBrush10, pLoc10)
+            pBrush10.Dispose()
 
             ' Concatenating with "" turns a DBNull name into an empty string. Mid then caps the
             ' name at 50 characters.
@@ -143,6 +145,7 @@ Partial Public Class CrmCustomerListForm
             pBrush10 = New SolidBrush(Color.Black)
             pLoc10 = New Point(120, pY)
             e.Graphics.DrawString(rptHead, pFont9, pBrush10, pLoc10)
+            pBrush10.Dispose()
 
             ' Joins the two numbers with three spaces and trims, so an empty side leaves no
             ' separator. The gap then becomes ", ". For example, "98" and "" gives "98", and "98"
@@ -152,30 +155,36 @@ Partial Public Class CrmCustomerListForm
             pBrush10 = New SolidBrush(Color.Black)
             pLoc10 = New Point(500, pY)
             e.Graphics.DrawString(rptHead, pFont9, pBrush10, pLoc10)
+            pBrush10.Dispose()
+            pFont9.Dispose()
 
             pFont9 = New Font("Arial", 8, FontStyle.Regular)
             rowCount += 1
             pY += 18
             rptHead = "Address : "
-            pSize10 = New SizeF(e.Graphics.MeasureString(rptHead, New Font("Courier New", 8, FontStyle.Regular)))
+            pSize10 = New SizeF(e.Graphics.MeasureString(rptHead, pFontC8))
             pBrush10 = New SolidBrush(Color.Black)
             pLoc10 = New Point(120, pY)
-            e.Graphics.DrawString(rptHead, New Font("Courier New", 8, FontStyle.Regular), pBrush10, pLoc10)
+            e.Graphics.DrawString(rptHead, pFontC8, pBrush10, pLoc10)
+            pBrush10.Dispose()
 
             rptHead = dRow("add1") & "," & dRow("add2")
             pSize10 = New SizeF(e.Graphics.MeasureString(rptHead, pFont9))
             pBrush10 = New SolidBrush(Color.Black)
             pLoc10 = New Point(200, pY)
             e.Graphics.DrawString(rptHead, pFont9, pBrush10, pLoc10)
+            pBrush10.Dispose()
+            pFont9.Dispose()
 
             pFont9 = New Font("Arial", 8, FontStyle.Regular)
             rowCount += 1
             pY += 18
             rptHead = "City    : "
-            pSize10 = New SizeF(e.Graphics.MeasureString(rptHead, New Font("Courier New", 8, FontStyle.Regular)))
+            pSize10 = New SizeF(e.Graphics.MeasureString(rptHead, pFontC8))
             pBrush10 = New SolidBrush(Color.Black)
             pLoc10 = New Point(120, pY)
-            e.Graphics.DrawString(rptHead, New Font("Courier New", 8, FontStyle.Regular), pBrush10, pLoc10)
+            e.Graphics.DrawString(rptHead, pFontC8, pBrush10, pLoc10)
+            pBrush10.Dispose()
 
             rptHead = dRow("city") & ""
             ' The state is added in parentheses only when present and non-empty. The city is
@@ -187,6 +196,8 @@ Partial Public Class CrmCustomerListForm
             pBrush10 = New SolidBrush(Color.Black)
             pLoc10 = New Point(200, pY)
             e.Graphics.DrawString(rptHead, pFont9, pBrush10, pLoc10)
+            pBrush10.Dispose()
+            pFont9.Dispose()
 
             ' The check runs after all three lines of a record. A page can therefore exceed
             ' rowPerPage by up to two lines: rowPerPage 40 prints 14 records (42 lines). curRow
@@ -198,6 +209,7 @@ Partial Public Class CrmCustomerListForm
 
 
         Next
+        pFontC8.Dispose()
 
         pY += 25
 
