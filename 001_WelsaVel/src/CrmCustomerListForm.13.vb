@@ -54,7 +54,7 @@ Partial Public Class CrmCustomerListForm
         curRow = 1
         curPage = 1
 
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
 
             If pp = "view" Then
                 Me.Enabled = False
@@ -198,11 +198,13 @@ Partial Public Class CrmCustomerListForm
         ' so numbering continues across pages instead of restarting at 1.
         For i = CInt(curRow) To repDt.Rows.Count
             Dim r As DataRow = repDt.Rows(i - 1)
+            printFont.Dispose()
             printFont = New Font("Arial", 8, FontStyle.Regular)
             ord = ord + 1
             y += 18
             s = CStr(i)
             textSize = e.Graphics.MeasureString(s, printFont)
+            textBrush.Dispose()
             textBrush = New SolidBrush(Color.Black)
             ' Right-aligns the serial number so it ends at x = 100, whatever its width.
             textPoint = New Point(50 + (50 - textSize.Width), CInt(y))
@@ -212,6 +214,7 @@ Partial Public Class CrmCustomerListForm
             ' characters so it stays clear of the date column.
             s = Mid(r.Item("Cname") & "", 1, 50)
             textSize = e.Graphics.MeasureString(s, printFont)
+            textBrush.Dispose()
             textBrush = New SolidBrush(Color.Black)
             textPoint = New Point(120, y)
             e.Graphics.DrawString(s, printFont, textBrush, textPoint)
@@ -221,6 +224,7 @@ Partial Public Class CrmCustomerListForm
                 s = ""
             End If
             textSize = e.Graphics.MeasureString(s, printFont)
+            textBrush.Dispose()
             textBrush = New SolidBrush(Color.Black)
             textPoint = New Point(400, y)
             e.Graphics.DrawString(s, printFont, textBrush, textPoint)
@@ -229,6 +233,7 @@ Partial Public Class CrmCustomerListForm
             ' and "2345" give "98765, 2345", while an empty phone leaves just "98765".
             s = Replace(Trim(r.Item("mobile") & "   " & r.Item("phone")), "   ", ", ")
             textSize = e.Graphics.MeasureString(s, printFont)
+            textBrush.Dispose()
             textBrush = New SolidBrush(Color.Black)
             textPoint = New Point(500, y)
             e.Graphics.DrawString(s, printFont, textBrush, textPoint)
