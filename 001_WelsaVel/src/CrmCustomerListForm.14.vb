@@ -103,11 +103,11 @@ Partial Public Class CrmCustomerListForm
                 col = col + 1
                 xlWorkSheet.Cells(row, col).Value = My_Heading
 
-                My_Heading = dr.Item("mobile")
+                My_Heading = dr.Item("mobile").ToString()
                 col = col + 1
                 xlWorkSheet.Cells(row, col).Value = My_Heading
 
-                My_Heading = dr.Item("phone")
+                My_Heading = dr.Item("phone").ToString()
                 col = col + 1
                 xlWorkSheet.Cells(row, col).Value = My_Heading
 
