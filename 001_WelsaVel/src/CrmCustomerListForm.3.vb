@@ -286,9 +286,9 @@ Partial Public Class CrmCustomerListForm
     End Sub
 
     Sub Load_Customers()
+        Dim cn As OleDbConnection = Nothing
         Try
 
-            Dim cn As OleDbConnection
             cn = New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
@@ -333,10 +333,10 @@ Partial Public Class CrmCustomerListForm
                     ' The filter text must be five characters, with the day in characters 1-2 and
                     ' the month in 4-5. "15/08" gives day 15 and month 8. Any other length leaves
                     ' that bound out.
-                    cm.CommandText = cm.CommandText & " and day(c.dob)>=" & Val(Mid(txtBirthFrom.Text, 1, 2)) & " and month(c.dob)>=" & Val(Mid(txtBirthFrom.Text, 4, 2)) & " "
+                    cm.CommandText = cm.CommandText & " and (month(c.dob)*100+day(c.dob))>=" & (Val(Mid(txtBirthFrom.Text, 4, 2)) * 100 + Val(Mid(txtBirthFrom.Text, 1, 2))) & " "
                 End If
                 If txtBirthTo.Text.Trim.Length = 5 Then
-                    cm.CommandText = cm.CommandText & " and day(c.dob)<=" & Val(Mid(txtBirthTo.Text, 1, 2)) & " and month(c.dob)<=" & Val(Mid(txtBirthTo.Text, 4, 2)) & " "
+                    cm.CommandText = cm.CommandText & " and (month(c.dob)*100+day(c.dob))<=" & (Val(Mid(txtBirthTo.Text, 4, 2)) * 100 + Val(Mid(txtBirthTo.Text, 1, 2))) & " "
                 End If
             End If
 
@@ -349,18 +349,18 @@ Partial Public Class CrmCustomerListForm
 
             If txtAnniv.Text = "YES" Then
                 If txtAnnFrom.Text.Trim.Length = 5 Then
-                    cm.CommandText = cm.CommandText & " and day(c.anndate)>=" & Val(Mid(txtAnnFrom.Text, 1, 2)) & " and month(c.anndate)>=" & Val(Mid(txtAnnFrom.Text, 4, 2)) & " "
+                    cm.CommandText = cm.CommandText & " and (month(c.anndate)*100+day(c.anndate))>=" & (Val(Mid(txtAnnFrom.Text, 4, 2)) * 100 + Val(Mid(txtAnnFrom.Text, 1, 2))) & " "
                 End If
                 If txtAnnTo.Text.Trim.Length = 5 Then
-                    cm.CommandText = cm.CommandText & " and day(c.anndate)<=" & Val(Mid(txtAnnTo.Text, 1, 2)) & " and month(c.anndate)<=" & Val(Mid(txtAnnTo.Text, 4, 2)) & " "
+                    cm.CommandText = cm.CommandText & " and (month(c.anndate)*100+day(c.anndate))<=" & (Val(Mid(txtAnnTo.Text, 4, 2)) * 100 + Val(Mid(txtAnnTo.Text, 1, 2))) & " "
                 End If
             End If
 
             If txtDescText.Text.Trim.Length > 0 Then
                 If txtDesc.Text = "IN START" Then
                     ' The match length is written into the text while the value goes as a
-                    ' parameter. "ABC" becomes mid(c.dsc,1,3)=?.
-                    cm.CommandText = cm.CommandText & " AND mid(c.dsc,1," & Len(txtDescText.Text.Trim) & ")=? "
+                    ' parameter. "ABC" becomes left(c.dsc,3)=?.
+                    cm.CommandText = cm.CommandText & " AND left(c.dsc," & Len(txtDescText.Text.Trim) & ")=? "
                     cm.Parameters.AddWithValue("@dsc", txtDescText.Text.Trim)
                 ElseIf txtDesc.Text = "EXACT" Then
                     cm.CommandText = cm.CommandText & " AND c.dsc=? "
@@ -431,7 +431,7 @@ Partial Public Class CrmCustomerListForm
             ElseIf uset_CustomerIndex = "F" Then
                 If InStr(comptype, "PETROL PUMP") > 0 Then
                     cm.CommandText = cm.CommandText & " order by L.Lname"
-                    SqlOrder = "lname"
+                    SqlOrder = "ledName"
                 Else
                     cm.CommandText = cm.CommandText & " order by c.fname"
                     SqlOrder = "fname"
@@ -524,9 +524,11 @@ Partial Public Class CrmCustomerListForm
                 DGV.Columns("mobile").Width = lblMobile.Width
 
             End If
-            lblCount.Text = DGV.Rows.Count
+            lblCount.Text = myDt.Rows.Count
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If Not cn Is Nothing Then cn.Close()
         End Try
     End Sub
     Private Sub DGV_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles DGV.Enter
