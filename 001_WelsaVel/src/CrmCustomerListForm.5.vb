@@ -52,7 +52,7 @@ Partial Public Class CrmCustomerListForm
             Shadow("delete")
             btnDeleteNo.Focus()
             Label3.Text = "Delete Customer"
-        ElseIf e.KeyCode = Keys.F3 Or (meLoadFrom = "mainform" And e.KeyCode = Keys.Enter) Then
+        ElseIf (e.KeyCode = Keys.F3 Or (meLoadFrom = "mainform" And e.KeyCode = Keys.Enter)) And DGV.CurrentRow IsNot Nothing AndAlso myDt.Rows.Count > 0 Then
             Me.Enabled = False
             ' Last matching row wins. If no row matches the cid, CrmCustomerNewForm.myDr keeps
             ' whatever row it held before.
@@ -78,10 +78,10 @@ Partial Public Class CrmCustomerListForm
             If myDt.Rows.Count > 0 Then
                 rentForm.myCustCode = DGV.Item("cid", DGV.CurrentRow.Index).Value
                 rentForm.txtPatName.Text = DGV.Item("cname", DGV.CurrentRow.Index).Value
-                rentForm.txtMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value
+                rentForm.txtMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value & String.Empty
                 ' The address is add1, add2 and city, each trimmed, joined by single spaces. An
                 ' empty add2 leaves two spaces: "12 Main St", "", "Pune" gives "12 Main St  Pune".
-                rentForm.txtAddPat.Text = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value)
+                rentForm.txtAddPat.Text = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value & String.Empty)
             End If
             Me.Close()
             rentForm.Enabled = True
@@ -90,8 +90,8 @@ Partial Public Class CrmCustomerListForm
             If myDt.Rows.Count > 0 Then
                 StitchingForm.myCustCode = DGV.Item("cid", DGV.CurrentRow.Index).Value
                 StitchingForm.txtPatName.Text = DGV.Item("cname", DGV.CurrentRow.Index).Value
-                StitchingForm.txtMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value
-                StitchingForm.txtAddPat.Text = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value)
+                StitchingForm.txtMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value & String.Empty
+                StitchingForm.txtAddPat.Text = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value & String.Empty)
             End If
             Me.Close()
             StitchingForm.Enabled = True
@@ -100,11 +100,11 @@ Partial Public Class CrmCustomerListForm
             If myDt.Rows.Count > 0 Then
                 OpticalDetailForm.myCustCode = DGV.Item("cid", DGV.CurrentRow.Index).Value
                 OpticalDetailForm.myCustName = DGV.Item("cname", DGV.CurrentRow.Index).Value
-                OpticalDetailForm.myCustMobile = DGV.Item("mobile", DGV.CurrentRow.Index).Value
-                OpticalDetailForm.myCustAdd = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value)
+                OpticalDetailForm.myCustMobile = DGV.Item("mobile", DGV.CurrentRow.Index).Value & String.Empty
+                OpticalDetailForm.myCustAdd = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value & String.Empty)
                 OpticalDetailForm.txtPatName.Text = DGV.Item("cname", DGV.CurrentRow.Index).Value
-                OpticalDetailForm.txtPatMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value
-                OpticalDetailForm.txtPatAdd.Text = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value)
+                OpticalDetailForm.txtPatMobile.Text = DGV.Item("mobile", DGV.CurrentRow.Index).Value & String.Empty
+                OpticalDetailForm.txtPatAdd.Text = Trim(DGV.Item("add1", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("add2", DGV.CurrentRow.Index).Value & String.Empty) & " " & Trim(DGV.Item("city", DGV.CurrentRow.Index).Value & String.Empty)
             End If
             Me.Close()
             OpticalDetailForm.Enabled = True
@@ -168,7 +168,7 @@ Partial Public Class CrmCustomerListForm
                 StopForm.meLoadFrom = Me
                 StopForm.meFocusTo = DGV
                 WaitShadow.ShadoAlign(StopForm)
-            Else
+            ElseIf DGV.CurrentRow IsNot Nothing AndAlso myDt.Rows.Count > 0 Then
                 Single_ledgerid = DGV.Item("cID", DGV.CurrentRow.Index).Value
                 Me.Enabled = False
                 ' Each ledger request takes a fresh slot in newSelectPeriodForm, and another in
