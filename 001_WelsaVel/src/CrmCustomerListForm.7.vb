@@ -98,12 +98,15 @@ Partial Public Class CrmCustomerListForm
     End Sub
     Private Sub btnDeleteYes_Click(sender As Object, e As EventArgs) Handles btnDeleteYes.Click
         Dim cmd As New OleDbCommand
+        Dim con As New OleDbConnection
+        Dim tx As OleDbTransaction = Nothing
         Try
-            Dim con As New OleDbConnection
             con.ConnectionString = CompanyModule.connectionString
             con.Open()
             If myDelTask = "customer" Then
+                tx = con.BeginTransaction()
                 cmd.Connection = con
+                cmd.Transaction = tx
                 ' The customer row goes first, then its job records, whose ccode holds the
                 ' customer's cid. Both deletes read the cid from the current grid row, so the grid
                 ' row must not be removed before the second delete.
@@ -115,14 +118,15 @@ Partial Public Class CrmCustomerListForm
                 cmd.CommandText = "delete from opower where ccode=?"
                 cmd.Parameters.AddWithValue("@ccode", DGV.Item("cid", DGV.CurrentRow.Index).Value)
                 cmd.ExecuteNonQuery()
-                ' After the row is removed, the grid's current row is the next remaining row, and
-                ' the name cell of that row gets focus.
+                tx.Commit()
+                ' After the row is removed, the grid's current row, if any row remains, is the next
+                ' remaining row, and the name cell of that row gets focus.
                 DGV.Rows.RemoveAt(DGV.CurrentRow.Index)
                 panelDelete.Visible = False
                 panelShadow.Visible = False
                 panelFooter.Enabled = True
                 DGV.Enabled = True
-                DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("cname")
+                If DGV.CurrentRow IsNot Nothing Then DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("cname")
                 DGV.Focus()
             ElseIf myDelTask = "power" Then
                 ' Only job records with this voucher are deleted. The customer stays, and the main
@@ -144,7 +148,11 @@ Partial Public Class CrmCustomerListForm
             End If
             con.Close()
         Catch ex As Exception
-            DGV.Focus()
+            If tx IsNot Nothing AndAlso tx.Connection IsNot Nothing Then tx.Rollback()
+            MsgBox(ex.Message)
+            btnDeleteNo_Click(btnDeleteNo, New System.EventArgs)
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
