@@ -158,6 +158,9 @@ Partial Public Class CrmCustomerListForm
         Y = Y - 15
 
         Dim printFont33 As New Font("Arial", 12, FontStyle.Bold)
+        Dim dateFont As New Font("Arial", 11, FontStyle.Italic)
+        Dim entryFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
 
         Dim S As Integer = 0
         For r As Integer = curRow To phDt.Rows.Count
@@ -165,23 +168,23 @@ Partial Public Class CrmCustomerListForm
                 ' Appending String.Empty turns a DBNull mf10 into "" rather than failing the
                 ' comparison.
                 If .Item("mf10") & String.Empty = "date" Then
-                    printFont1 = New Font("Arial", 11, FontStyle.Italic)
+                    printFont1 = dateFont
                     S = S + 1
                     Y = Y + 18
                     str = (Format(Convert.ToDateTime(.Item("edate")), "dd-MMM-yyyy"))
                     sizeOfString1 = New SizeF(e.Graphics.MeasureString(str, printFont1))
-                    printBrush1 = New SolidBrush(Color.Black)
+                    printBrush1 = rowBrush
                     point1 = New Point(50, Y)
                     e.Graphics.DrawString(str, printFont1, printBrush1, point1)
                 Else
-                    printFont1 = New Font("Arial", 8, FontStyle.Regular)
+                    printFont1 = entryFont
                     S = S + 1
                     Y = Y + 18
                     ' The serial is the row's position in phDt, so in the date-wise layout heading
                     ' rows also use up a number.
                     str = r
                     sizeOfString1 = New SizeF(e.Graphics.MeasureString(str, printFont1))
-                    printBrush1 = New SolidBrush(Color.Black)
+                    printBrush1 = rowBrush
                     ' The serial is right-aligned to end at x = 100. For example, a 20-wide string
                     ' starts at 50 + (50 - 20) = 80.
                     printStart1 = New Point(CInt(50 + ((50 - (sizeOfString1.Width)))), Y)
@@ -192,19 +195,19 @@ Partial Public Class CrmCustomerListForm
                     str = Mid(.Item("Cname") & "", 1, 25)
                     str = Mid(str, 1, 40)
                     sizeOfString1 = New SizeF(e.Graphics.MeasureString(str, printFont1))
-                    printBrush1 = New SolidBrush(Color.Black)
+                    printBrush1 = rowBrush
                     printStart1 = New Point(120, Y)
                     e.Graphics.DrawString(str, printFont1, printBrush1, printStart1)
 
                     str = .Item("mobile") & ""
                     sizeOfString1 = New SizeF(e.Graphics.MeasureString(str, printFont1))
-                    printBrush1 = New SolidBrush(Color.Black)
+                    printBrush1 = rowBrush
                     printStart1 = New Point(420, Y)
                     e.Graphics.DrawString(str, printFont1, printBrush1, printStart1)
 
                     str = .Item("phone") & ""
                     sizeOfString1 = New SizeF(e.Graphics.MeasureString(str, printFont1))
-                    printBrush1 = New SolidBrush(Color.Black)
+                    printBrush1 = rowBrush
                     printStart1 = New Point(550, Y)
                     e.Graphics.DrawString(str, printFont1, printBrush1, printStart1)
 
@@ -217,6 +220,9 @@ Partial Public Class CrmCustomerListForm
                 Exit For
             End If
         Next
+        dateFont.Dispose()
+        entryFont.Dispose()
+        rowBrush.Dispose()
         Y = Y + 25
         point1 = New Point(50, Y)
         point2 = New Point(800, Y)
