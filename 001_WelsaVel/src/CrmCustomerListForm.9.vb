@@ -104,15 +104,15 @@ Partial Public Class CrmCustomerListForm
                     colY = 1
                     XcelWs.Cells(rowX, colY).Value = str
 
-                    str = ro("cname")
+                    str = ro("cname") & String.Empty
                     colY += 1
                     XcelWs.Cells(rowX, colY).Value = str
 
-                    str = ro("mobile")
+                    str = ro("mobile") & String.Empty
                     colY += 1
                     XcelWs.Cells(rowX, colY).Value = str
 
-                    str = ro("phone")
+                    str = ro("phone") & String.Empty
                     colY += 1
                     XcelWs.Cells(rowX, colY).Value = str
 
