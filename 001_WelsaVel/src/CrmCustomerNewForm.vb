@@ -20,6 +20,7 @@ Public Class CrmCustomerNewForm
     ''' </summary>
     Dim meAddNew As String = String.Empty
     Dim mySearchName As String = String.Empty
+    Dim mySaveOk As Boolean = False
 
     Public Sub New()
         InitializeComponent()
@@ -371,7 +372,7 @@ Public Class CrmCustomerNewForm
                 newSelectionListForm(sltIndex).myFieldName = "state"
                 newSelectionListForm(sltIndex).myTableName = "customer"
                 newSelectionListForm(sltIndex).myGroupBy = "yes"
-                newSelectionListForm(sltIndex).meFocusTo = txtCity
+                newSelectionListForm(sltIndex).meFocusTo = txtState
                 newSelectionListForm(sltIndex).lblTitle.Text = "SELECT STATE"
 
                 IndexShadow = IndexShadow + 1
@@ -493,7 +494,7 @@ Public Class CrmCustomerNewForm
                 newSelectionListForm(sltIndex).myFieldName = "mf1"
                 newSelectionListForm(sltIndex).myTableName = "customer"
                 newSelectionListForm(sltIndex).myGroupBy = "yes"
-                newSelectionListForm(sltIndex).meFocusTo = txtQuery1
+                newSelectionListForm(sltIndex).meFocusTo = txtQuery2
                 newSelectionListForm(sltIndex).lblTitle.Text = "SELECT QUERY2"
 
                 IndexShadow = IndexShadow + 1
@@ -516,7 +517,7 @@ Public Class CrmCustomerNewForm
                 newSelectionListForm(sltIndex).myFieldName = "mf2"
                 newSelectionListForm(sltIndex).myTableName = "customer"
                 newSelectionListForm(sltIndex).myGroupBy = "yes"
-                newSelectionListForm(sltIndex).meFocusTo = txtQuery1
+                newSelectionListForm(sltIndex).meFocusTo = txtQuery3
                 newSelectionListForm(sltIndex).lblTitle.Text = "SELECT QUERY3"
 
                 IndexShadow = IndexShadow + 1
@@ -531,8 +532,9 @@ Public Class CrmCustomerNewForm
 
 
     Private Sub Add_Customer()
+        mySaveOk = False
+        Dim cn As New OleDbConnection
         Try
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
 
@@ -618,14 +620,17 @@ Public Class CrmCustomerNewForm
 
             anychangeindata = "yes"
             meAddNew = "yes"
+            mySaveOk = True
 
         Catch ex As Exception
+            cn.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
     Private Sub Update_Customer()
+        mySaveOk = False
+        Dim cn As New OleDbConnection
         Try
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
 
@@ -736,8 +741,10 @@ Public Class CrmCustomerNewForm
             CrmCustomerListForm.DGV("mf2", CrmCustomerListForm.DGV.CurrentRow.Index).Value = txtQuery3.Text
 
             anychangeindata = "yes"
+            mySaveOk = True
 
         Catch ex As Exception
+            cn.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -788,8 +795,8 @@ Public Class CrmCustomerNewForm
             panelSave.Visible = False
             lblMsg.Text = "Saving Customer"
             Call Shadow("msg")
-            ' Add_Customer catches and reports its own errors, so the SMS, optical and hand-off
-            ' steps below still run after a failed insert. meAddNew becomes "yes" only when the
+            ' Add_Customer catches and reports its own errors; after a failed insert the SMS,
+            ' optical and hand-off steps below are skipped. meAddNew becomes "yes" only when the
             ' insert went through.
             Call Add_Customer()
             ledgermodule.DataTable_VehicleNo()
@@ -800,6 +807,9 @@ Public Class CrmCustomerNewForm
             txtStatus.Focus()
 
             Refresh()
+            If Not mySaveOk Then
+                Exit Sub
+            End If
             ' SmsCrmEntry "S" sends without asking and "A" asks first; any other value sends
             ' nothing. With an empty name the text reads "Dear Sir, Thanks for Connecting with us.
             ' Your id is 10001 from " followed by the signature.
@@ -893,6 +903,13 @@ Public Class CrmCustomerNewForm
             lblMsg.Text = "Updating Customer"
             Call Shadow("msg")
             Call Update_Customer()
+            If Not mySaveOk Then
+                panelShadow.Visible = False
+                panelMessage.Visible = False
+                panelMain.Enabled = True
+                txtStatus.Focus()
+                Exit Sub
+            End If
             ledgermodule.DataTable_VehicleNo()
             Me.Close()
             ShadowForm3.Close()
