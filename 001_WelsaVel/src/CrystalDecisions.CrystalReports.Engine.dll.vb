@@ -125,7 +125,7 @@ Partial Public Class MetreReadingModifyForm
 
         End If
 
-        If repItem = "Yes" Then
+        If repItem = "Yes" Or repItem = "Batch" Then
 
             Y = Y + 20
             Font10 = New Font("Arial", 10, FontStyle.Italic)
@@ -159,6 +159,7 @@ Partial Public Class MetreReadingModifyForm
                 e.Graphics.DrawString(BodyText, Font10, DrawBrush, DrawPoint)
 
             End If
+            If repItem = "Batch" Then
             ' Optical companies show lens values (Sph/Cyl/Axis/Add) in place of the batch
             ' heading.
             If InStr(CompanyModule.comptype, "OPTICAL") > 0 Then
@@ -172,6 +173,7 @@ Partial Public Class MetreReadingModifyForm
             DrawBrush = New SolidBrush(Color.Black)
             DrawPoint = New Point(380, Y)
             e.Graphics.DrawString(BodyText, Font10, DrawBrush, DrawPoint)
+            End If
 
             BodyText = "Qty"
             StrLen = e.Graphics.MeasureString(BodyText, Font10)
