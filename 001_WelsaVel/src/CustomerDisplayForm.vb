@@ -45,6 +45,9 @@ Public Class CustomerDisplayForm
         Dim serializer As New JavaScriptSerializer()
         ItemList = New List(Of CustomerDisplayItemClass)
         ItemList = serializer.Deserialize(Of List(Of CustomerDisplayItemClass))(Items)
+        For i As Integer = FlowLayoutPanel1.Controls.Count - 1 To 0 Step -1
+            FlowLayoutPanel1.Controls(i).Dispose()
+        Next
         FlowLayoutPanel1.Controls.Clear()
         ' The count includes rows flagged IsDeleted.
         Label2.Text = ItemList.Count & " item in your cart"
@@ -112,11 +115,15 @@ Public Class CustomerDisplayForm
             If imagePaths.Count > 1 Then
 
                 If ImageFromServer Then
-                    Dim httpClient As New HttpClient()
-                    Dim image = Await httpClient.GetByteArrayAsync(imagePaths(currentImageIndex))
-                    Using ms As New MemoryStream(image)
-                        oldImage = System.Drawing.Image.FromStream(ms)
-                    End Using
+                    Try
+                        Using httpClient As New HttpClient()
+                            Dim image = Await httpClient.GetByteArrayAsync(imagePaths(currentImageIndex))
+                            Using ms As New MemoryStream(image)
+                                oldImage = System.Drawing.Image.FromStream(ms)
+                            End Using
+                        End Using
+                    Catch ex As Exception
+                    End Try
                 Else
                     oldImage = Image.FromFile(imagePaths(currentImageIndex))
                 End If
@@ -151,14 +158,20 @@ Public Class CustomerDisplayForm
 
         If ImageFromServer Then
             Try
-                Dim httpClient As New HttpClient()
-                Dim image = Await httpClient.GetByteArrayAsync(imagePaths(currentImageIndex))
-                Using ms As New MemoryStream(image)
-                    newImage = System.Drawing.Image.FromStream(ms)
+                Using httpClient As New HttpClient()
+                    Dim image = Await httpClient.GetByteArrayAsync(imagePaths(currentImageIndex))
+                    Using ms As New MemoryStream(image)
+                        newImage = System.Drawing.Image.FromStream(ms)
+                    End Using
                 End Using
 
             Catch ex As Exception
-
+                currentImageIndex += 1
+                If currentImageIndex >= imagePaths.Count Then
+                    currentImageIndex = 0
+                End If
+                SlideshowTimer.Start()
+                Return
             End Try
 
         Else
