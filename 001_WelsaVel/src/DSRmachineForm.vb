@@ -38,6 +38,9 @@ Public Class DSRmachineForm
         txtStop.Left = lblStop.Left
         txtStop.Width = lblStop.Width
 
+        txtIn.Left = lblIn.Left
+        txtIn.Width = lblIn.Width
+
         txtRemark.Left = lblRemark.Left
         txtRemark.Width = lblRemark.Width
 
