@@ -549,7 +549,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 If repOrder = "Date" Then
                     ' In Date order the bill number, cut to 20 characters, is right-aligned to end
                     ' at 120. The other orders print it left-aligned at 50.
-                    Str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") = "N", " *", "")
+                    Str = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     Dim stringSize131 As New SizeF
                     stringSize131 = e.Graphics.MeasureString(Str, bfont)
                     brush = New SolidBrush(Color.Black)
