@@ -214,10 +214,15 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             ' Visible is set only on success. A workbook started before the failure is never
             ' shown.
             MsgBox(ex.ToString)
+            If wbXl IsNot Nothing Then wbXl.Close(False)
+            If appXL IsNot Nothing Then appXL.Quit()
+            If shXL IsNot Nothing Then releaseObject(shXL)
+            If wbXl IsNot Nothing Then releaseObject(wbXl)
+            If appXL IsNot Nothing Then releaseObject(appXL)
         Finally
 
-            ' releaseObject is called only on the success path. After a failure these references
-            ' are just dropped.
+            ' releaseObject has already been called on both the success and failure paths, so
+            ' these references are just dropped.
             appXL = Nothing
             wbXl = Nothing
             shXL = Nothing
