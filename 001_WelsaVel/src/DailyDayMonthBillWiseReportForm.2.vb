@@ -127,7 +127,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         Dim keyascii As Integer = e.KeyCode
         setupmodule.ChangeTextForAll(Me, keyascii, txtFormatReport, "Summary,Dispatch Summary,Register,Tax Register")
         If keyascii = Keys.Enter Then txtCashCreditReport.Focus()
-        If e.KeyCode = Keys.Up Then txtNumberTo.Focus()
+        If e.KeyCode = Keys.Up Then txtOther.Focus()
     End Sub
 
     Private Sub txtCashCreditReport_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCashCreditReport.KeyDown
