@@ -136,6 +136,9 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 Exit For
             End If
         Next K
+        If P(0) = 0 Then
+            P(0) = L + 1
+        End If
         Dim TEMP As Double
         ' The numeric part runs from the first digit to the end. Its length is kept so it can be
         ' padded back to the same width.
