@@ -550,10 +550,10 @@ Partial Public Class DailyDiscountStatementForm
                 excel.Visible = True
             ElseIf Open = "pdf" Then
                 ' The arguments are type, file name, quality, include document properties, ignore
-                ' print areas, from page, to page and open after publish. Only pages 1 to 10 go
-                ' into the PDF, and it opens when done. The workbook itself is not saved in this
+                ' print areas, from page, to page and open after publish. All pages go into the
+                ' PDF, and it opens when done. The workbook itself is not saved in this
                 ' branch.
-                wSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, tStr, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                wSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, tStr, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, Type.Missing, Type.Missing, True)
             Else
                 wBook.SaveAs(ExcelFilename)
                 ' Any Open value other than "excel" or "pdf" saves the workbook and then quits
