@@ -24,6 +24,7 @@ Partial Public Class DailyDiscountStatementForm
 
     Public Sub Report_BillDetail(ByVal pp As String)
 
+        Dim cnn1 As OleDbConnection = New OleDbConnection
         Try
             Dim v_objPrintDoc As New Printing.PrintDocument
 
@@ -95,8 +96,6 @@ Partial Public Class DailyDiscountStatementForm
             End If
 
             sqlStr = sqlStr + " group by m.code,m.codep,m.flag,m.vcn,m.date "
-
-            Dim cnn1 As OleDbConnection = New OleDbConnection
 
             cnn1.ConnectionString = connectionString
             cnn1.Open()
@@ -303,6 +302,8 @@ Partial Public Class DailyDiscountStatementForm
                                   vdis2 = g.Sum(Function(p As DataRow) p.Field(Of Double)("vdis2"))
             End If
 
+            newTable = newTable.ToList()
+            Dim rIdx As Integer = 0
             For Each r In newTable
                 If entryNoOld <> r.vcn Then
 
@@ -392,8 +393,8 @@ Partial Public Class DailyDiscountStatementForm
 
 
                 If repFormat = "Detail" Then
-                    If ds.Tables("mdis").Rows.Count - 1 > i Then
-                        If ds.Tables("mdis").Rows(i).Item("vcn") <> ds.Tables("mdis").Rows(i + 1).Item("vcn") Then
+                    If newTable.Count() - 1 > rIdx Then
+                        If r.vcn <> newTable.ElementAt(rIdx + 1).vcn Then
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "line"
                             repDt.Rows.Add()
@@ -439,6 +440,7 @@ Partial Public Class DailyDiscountStatementForm
                 End If
 
                 sno = sno + 1
+                rIdx = rIdx + 1
 
             Next
 
@@ -490,6 +492,8 @@ Partial Public Class DailyDiscountStatementForm
             MsgBox("No record found")
             Me.Enabled = True
             txtDateFrom.Focus()
+        Finally
+            cnn1.Close()
         End Try
 
 
