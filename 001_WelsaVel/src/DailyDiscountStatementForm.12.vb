@@ -206,6 +206,9 @@ Partial Public Class DailyDiscountStatementForm
         nYDot -= 10
 
         Dim ledFont As Font = New Font("Arial", 10, FontStyle.Bold)
+        Dim mainFont As Font = New Font("Arial", 8, FontStyle.Bold Or FontStyle.Italic)
+        Dim itemFont As Font = New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         Dim rowNum As Integer = 0, totQty As Double
         ' curRow is a 1-based row number, hence the K - 1 index. Each page resumes at the row
         ' after the last one printed. With an empty table the loop body never runs, but the
@@ -215,7 +218,7 @@ Partial Public Class DailyDiscountStatementForm
 
             If repDr("tp") = "main" Then
 
-                mfont = New Font("Arial", 8, FontStyle.Bold Or FontStyle.Italic)
+                mfont = mainFont
                 rowNum += 1
 
                 nYDot += 18
@@ -223,19 +226,19 @@ Partial Public Class DailyDiscountStatementForm
                 ' than overflowing into the next column.
                 MyString = Mid(repDr("sno"), 1, 20)
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 ' Party serials end at x = 80. Item serials end at x = 120, which indents
                 ' products under their party.
                 MyPoint1 = New Point(30 + (50 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 MyString = Mid(repDr("vcn"), 1, 15)
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(100, nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 MyString = repDr("date")
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(200, nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
@@ -245,7 +248,7 @@ Partial Public Class DailyDiscountStatementForm
                 MyString = Mid(repDr("lname") & IIf(repDr("city").ToString.Length > 0, "(" & repDr("city").ToString.Trim & ")", ""), 1, 35)
 
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(250, nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 ' Only the summary layout prints quantity and amounts on party rows. In the
@@ -253,7 +256,7 @@ Partial Public Class DailyDiscountStatementForm
                 If repFormat = "Summary" Then
                     MyString = repDr("qty")
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(500 + (70 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                     ' The format string has Setting.Deci zeros after the point. With Deci = 2
@@ -261,55 +264,55 @@ Partial Public Class DailyDiscountStatementForm
                     ' not start with a number.
                     MyString = Format(Val(repDr("gramount")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(600 + (70 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                     MyString = Format(Val(repDr("DISCamo1")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(670 + (60 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                     MyString = Format(Val(repDr("discamo2")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(730 + (60 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                     MyString = Format(Val(repDr("vdis1")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(790 + (60 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                     MyString = Format(Val(repDr("vdis2")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(850 + (60 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                     MyString = Format(Val(repDr("addisamo")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(915 + (90 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                     MyString = Format(Val(repDr("total")), "0." & New String("0", CInt(Setting.Deci)))
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(1005 + (90 - sh.Width), nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 End If
             ElseIf repDr("tp") = "item" Then
 
-                mfont = New Font("Arial", 8, FontStyle.Regular)
+                mfont = itemFont
                 rowNum += 1
 
                 nYDot += 18
                 MyString = Mid(repDr("sno"), 1, 20)
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(70 + (50 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 ' With Itmcode "A" the item row shows name at 140 and lname at 240. Otherwise
@@ -317,27 +320,27 @@ Partial Public Class DailyDiscountStatementForm
                 If Setting.Itmcode = "A" Then
                     MyString = Mid(repDr("name"), 1, 30)
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(140, nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
 
                     MyString = Mid(repDr("lname"), 1, 30)
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(240, nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 Else
                     MyString = Mid(repDr("lname"), 1, 30)
                     sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                    myBrush1 = New SolidBrush(Color.Black)
+                    myBrush1 = rowBrush
                     MyPoint1 = New Point(140, nYDot)
                     e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 End If
 
                 MyString = Mid(repDr("packing") & "", 1, 10)
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(400, nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
@@ -346,55 +349,55 @@ Partial Public Class DailyDiscountStatementForm
                 ' format used for amounts.
                 MyString = repDr("qty")
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(500 + (70 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = repDr("unit")
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(570, nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("gramount")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(600 + (70 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("DISCamo1")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(670 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("discamo2")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(730 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("vdis1")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(790 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("vdis2")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(850 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("addisamo")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(915 + (90 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("total")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(1005 + (90 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
@@ -409,56 +412,56 @@ Partial Public Class DailyDiscountStatementForm
                 p2 = New Point(1100, nYDot)
                 e.Graphics.DrawLine(myPen, p1, p2)
 
-                mfont = New Font("Arial", 8, FontStyle.Regular)
+                mfont = itemFont
                 rowNum += 1
                 nYDot += 5
 
                 MyString = repDr("qty")
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(500 + (70 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
 
                 MyString = Format(Val(repDr("gramount")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(600 + (70 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("DISCamo1")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(670 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("discamo2")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(730 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("vdis1")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(790 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("vdis2")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(850 + (60 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("addisamo")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(915 + (90 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
 
                 MyString = Format(Val(repDr("total")), "0." & New String("0", CInt(Setting.Deci)))
                 sh = New SizeF(e.Graphics.MeasureString(MyString, mfont))
-                myBrush1 = New SolidBrush(Color.Black)
+                myBrush1 = rowBrush
                 MyPoint1 = New Point(1005 + (90 - sh.Width), nYDot)
                 e.Graphics.DrawString(MyString, mfont, myBrush1, MyPoint1)
                 nYDot += 13
@@ -473,6 +476,7 @@ Partial Public Class DailyDiscountStatementForm
                 Exit For
             End If
         Next
+        mainFont.Dispose() : itemFont.Dispose() : rowBrush.Dispose()
         nYDot += 25
         p1 = New Point(50, nYDot)
         p2 = New Point(1100, nYDot)
