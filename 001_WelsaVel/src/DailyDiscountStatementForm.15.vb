@@ -88,30 +88,35 @@ Partial Public Class DailyDiscountStatementForm
 
         rptstr = "S.NO."
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(50, topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "NUMBER"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(100, topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "DATE"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(200, topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "PARTY NAME"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(250, topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "QUANTITY"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         ' Numeric headings and values use x + (width - text width), putting the right edge at x +
         ' width; QUANTITY ends at 520, matching the quantity values below it.
@@ -120,30 +125,35 @@ Partial Public Class DailyDiscountStatementForm
 
         rptstr = "UNIT"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(520, topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "GROSS"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(550 + (70 - Fsize.Width), topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "DISA"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(620 + (60 - Fsize.Width), topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "DIS%"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(680 + (40 - Fsize.Width), topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
         rptstr = "AMOUNT"
         Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         pt1 = New Point(720 + (75 - Fsize.Width), topmargin)
         e.Graphics.DrawString(rptstr, fnt, brush, pt1)
@@ -160,6 +170,8 @@ Partial Public Class DailyDiscountStatementForm
         ' on the previous page.
         For i As Integer = curRow To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
+            fnt.Dispose()
+            brush.Dispose()
             If repDr("tp") = "main" Then
 
                 fnt = New Font("Arial", 8, FontStyle.Bold Or FontStyle.Italic)
@@ -343,24 +355,28 @@ Partial Public Class DailyDiscountStatementForm
 
                 rptstr = Format(Val(repDr("gramount")), "0." & New String("0", Setting.Deci))
                 Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 pt1 = New Point(600 + (70 - Fsize.Width), topmargin)
                 e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
                 rptstr = Format(Val(repDr("DISCamo")), "0." & New String("0", Setting.Deci))
                 Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 pt1 = New Point(670 + (60 - Fsize.Width), topmargin)
                 e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
                 rptstr = Format(Val(repDr("discPER")), "0." & New String("0", Setting.Deci))
                 Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 pt1 = New Point(730 + (60 - Fsize.Width), topmargin)
                 e.Graphics.DrawString(rptstr, fnt, brush, pt1)
 
                 rptstr = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 pt1 = New Point(1005 + (90 - Fsize.Width), topmargin)
                 e.Graphics.DrawString(rptstr, fnt, brush, pt1)
@@ -378,6 +394,8 @@ Partial Public Class DailyDiscountStatementForm
                 Exit For
             End If
         Next
+        fnt.Dispose()
+        brush.Dispose()
 
         topmargin = topmargin + 25
         pt1 = New Point(50, topmargin)
@@ -439,7 +457,7 @@ Partial Public Class DailyDiscountStatementForm
             ' Overall discount is total discount over total gross, not an average of the row
             ' percentages; for example 150 discount on 1000 gross prints 15.00% with Deci set to
             ' 2.
-            rptstr = Format(((netD1 / netGr) * 100), "0." & New String("0", Setting.Deci)) & "%"
+            rptstr = Format(If(netGr <> 0, (netD1 / netGr) * 100, 0), "0." & New String("0", Setting.Deci)) & "%"
             Fsize = New SizeF(e.Graphics.MeasureString(rptstr, fnt))
             brush = New SolidBrush(Color.Black)
             pt1 = New Point(690 + (40 - Fsize.Width), topmargin)
