@@ -168,17 +168,17 @@ Partial Public Class DailyDiscountStatementForm
         WaitShadow.Refresh()
         Refresh()
 
-        ' The dd-MM-yyyy round trip drops the time part, so the range compares whole days.
-        repDateFrom = CDate(Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy"))
-        repDateTo = CDate(Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy"))
+        ' Taking only the date part drops the time part, so the range compares whole days.
+        repDateFrom = Convert.ToDateTime(txtDateFrom.Text).Date
+        repDateTo = Convert.ToDateTime(txtDateTo.Text).Date
 
 
         repNoFrom = txtNumberFrom.Text
         repNoTo = txtNumberTo.Text
 
-        ' Only the From box decides whether a range filter is built. An empty To then yields just
-        ' '0' plus whatever the loop produces.
-        If repNoFrom.ToString.Length > 0 Then
+        ' A range filter is built only when From is filled and To contains a digit. Otherwise no
+        ' range filter is used.
+        If repNoFrom.ToString.Length > 0 AndAlso repNoTo.ToString.IndexOfAny("0123456789".ToCharArray()) >= 0 Then
             repNoFromTO = GET_FromToNo(repNoFrom, repNoTo)
         Else
             repNoFromTO = String.Empty
