@@ -5,6 +5,7 @@ Partial Public Class DailyDiscountStatementForm
     Inherits Form
 
     Public Sub Report_ItemSummary(pp As String)
+        Dim con1 As New OleDbConnection
         Try
             Dim pd As New PrintDocument()
             Dim str As String = String.Empty
@@ -96,7 +97,6 @@ Partial Public Class DailyDiscountStatementForm
             ' grouping further down merges them again.
             str &= " group by m.code,m.flag,m.vdist1,m.vdist2 "
 
-            Dim con1 As New OleDbConnection
             con1.ConnectionString = connectionString
             con1.Open()
             Dim cmd As New OleDbCommand
@@ -375,8 +375,8 @@ Partial Public Class DailyDiscountStatementForm
                 findRowTot = row.grpname
 
                 ' img counts the rows already processed, so this is true only on the last row. It
-                ' writes the final group's subtotal, and only in Detail format.
-                If repFormat = "Detail" AndAlso sn.Count - 1 <= img Then
+                ' writes the final group's subtotal.
+                If sn.Count - 1 <= img Then
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
                     repDt.Rows.Add()
@@ -444,6 +444,7 @@ Partial Public Class DailyDiscountStatementForm
         Catch ex As Exception
             ' Every failure shows the full exception text and returns control to the start date.
             MsgBox(ex.ToString)
+            con1.Close()
             Me.Enabled = True
             txtDateFrom.Focus()
         End Try
