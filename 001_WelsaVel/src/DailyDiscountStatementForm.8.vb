@@ -15,10 +15,10 @@ Partial Public Class DailyDiscountStatementForm
     ''' according to pp.
     ''' </summary>
     Sub Report_PartySummary(ByVal pp As String)
+        Dim oDbEngine As OleDbConnection = Nothing
         Try
             Dim oPrintDocument As New PrintDocument
             Dim tSql As String = String.Empty
-            Dim oDbEngine As OleDbConnection
             Dim oCmd As OleDbCommand
             Dim oDs As DataSet
             Dim oDsGrp As DataSet
@@ -45,7 +45,7 @@ Partial Public Class DailyDiscountStatementForm
             ElseIf txtReportFor.Text = "SALE - S/R - S/W" Then
                 tSql = tSql & " and (m.flg='G' OR m.flg='R' or m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "SALE RETURN" Then
-                tSql = tSql & " and (m.flg='G'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
+                tSql = tSql & " and (m.flg='R'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "S/R SCRAPE WASTE" Then
                 tSql = tSql & " and (m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "REPLACEMENT" Then
@@ -498,6 +498,7 @@ Partial Public Class DailyDiscountStatementForm
             ' Any failure, including a failed lookup, ends the report with the full exception text
             ' and returns focus to the date field.
             MsgBox(ex.ToString)
+            If oDbEngine IsNot Nothing Then oDbEngine.Close()
             Me.Enabled = True
             txtDateFrom.Focus()
         End Try
