@@ -14,6 +14,7 @@ Partial Public Class DailyDiscountStatementForm
     ''' "email" also sending the exported report.
     ''' </summary>
     Sub Report_BillSummary(ByVal pp As String)
+        Dim cnnssr As OleDbConnection = Nothing
 
         Try
 
@@ -21,7 +22,6 @@ Partial Public Class DailyDiscountStatementForm
             Dim prtr As New PrintDocument
             Dim selectQry As String = String.Empty
             Dim cmd As OleDbCommand
-            Dim cnnssr As OleDbConnection
             Dim ds As DataSet
             Dim dt As DataTable
             Dim rw As DataRow
@@ -410,6 +410,7 @@ Partial Public Class DailyDiscountStatementForm
                 Me.txtDateFrom.Focus()
             End If
         Catch ex As Exception
+            If cnnssr IsNot Nothing Then cnnssr.Close()
             MsgBox(ex.ToString)
             MsgBox("No record found")
             Me.Enabled = True
