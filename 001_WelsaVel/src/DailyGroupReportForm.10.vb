@@ -18,6 +18,7 @@ Partial Public Class DailyGroupReportForm
     Inherits System.Windows.Forms.Form
 
     Sub Report_ProductWise(ByVal pp As String)
+        Dim con As New OleDbConnection
         Try
 
             Dim sqlstr As String
@@ -101,7 +102,6 @@ Partial Public Class DailyGroupReportForm
             End If
 
 
-            Dim con As New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
 
@@ -299,6 +299,8 @@ Partial Public Class DailyGroupReportForm
 
         Catch ee As Exception
             MsgBox(ee.ToString)
+        Finally
+            con.Close()
         End Try
 
     End Sub
