@@ -5,6 +5,7 @@ Partial Public Class DailyGroupReportForm
     Inherits System.Windows.Forms.Form
 
     Sub Report_ProductPartyStatement(ByVal pp As String)
+        Dim cn As New OleDbConnection
         Try
 
             'Party wise sale, sale return, purchase, purchase return
@@ -77,7 +78,6 @@ Partial Public Class DailyGroupReportForm
             Else
                 a = a & " order by i.billname,m.vcn "
             End If
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             Dim cmd As New OleDbCommand
@@ -221,6 +221,8 @@ Partial Public Class DailyGroupReportForm
             DGV.Focus()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Dispose()
         End Try
     End Sub
     Sub Report_ProductPartyStatementDgvAlign()
