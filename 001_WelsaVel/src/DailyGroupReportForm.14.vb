@@ -137,17 +137,19 @@ Partial Public Class DailyGroupReportForm
         For i As Integer = CInt(curRow) To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
             If repDr("tp") = "main" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 11, FontStyle.Italic Or FontStyle.Bold)
                 ln += 1
                 yPos += 18
                 ' Party headings are cut to their first 30 characters.
                 str = Mid(repDr("billname"), 1, 30)
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 newpt2 = New Point(120, yPos)
                 e.Graphics.DrawString(str, myfont, br, newpt2)
 
             ElseIf repDr("tp") = "item" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 8, FontStyle.Regular)
                 ln += 1
                 yPos += 15
@@ -159,17 +161,18 @@ Partial Public Class DailyGroupReportForm
                     Dim rect As New RectangleF(50, yPos - 2, 750, 15)
                     brrec = New SolidBrush(System.Drawing.ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(brrec, rect)
+                    brrec.Dispose()
                 End If
 
                 str = Mid(repDr("sno"), 1, 20)
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim sNoPt As New Point(50 + (40 - sizef.Width), yPos)
                 e.Graphics.DrawString(str, myfont, br, sNoPt)
 
                 str = Mid(repDr("vcn"), 1, 30)
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim vcPt As New Point(95, yPos)
                 e.Graphics.DrawString(str, myfont, br, vcPt)
 
@@ -177,25 +180,25 @@ Partial Public Class DailyGroupReportForm
                 ' drawing.
                 str = repDr("date") & String.Empty
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim dPt As New Point(170, yPos)
                 e.Graphics.DrawString(str, myfont, br, dPt)
 
                 str = repDr("billname") & String.Empty
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim billPt As New Point(250, yPos)
                 e.Graphics.DrawString(str, myfont, br, billPt)
 
                 str = repDr("qty")
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim qPtR As New Point(555 + (90 - sizef.Width), yPos)
                 e.Graphics.DrawString(str, myfont, br, qPtR)
 
                 str = repDr("rate")
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim ratePt As New Point(650 + (60 - sizef.Width), yPos)
                 e.Graphics.DrawString(str, myfont, br, ratePt)
 
@@ -203,7 +206,7 @@ Partial Public Class DailyGroupReportForm
                 ' prints as "12.50".
                 str = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci))
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim tPtR As New Point(710 + (80 - sizef.Width), yPos)
                 e.Graphics.DrawString(str, myfont, br, tPtR)
 
@@ -216,6 +219,7 @@ Partial Public Class DailyGroupReportForm
                 e.Graphics.DrawLine(pn, pt1, pt2)
 
             ElseIf repDr("tp") = "total" Then
+                myfont.Dispose()
                 myfont = New Font("Arial", 9, FontStyle.Regular)
                 ln += 1
                 ' A subtotal sits 5 below the rule drawn above it. The extra 13 afterwards leaves
@@ -224,13 +228,13 @@ Partial Public Class DailyGroupReportForm
 
                 str = repDr("qty")
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim qPtR As New Point(555 + (90 - sizef.Width), yPos)
                 e.Graphics.DrawString(str, myfont, br, qPtR)
 
                 str = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci))
                 sizef = New SizeF(e.Graphics.MeasureString(str, myfont))
-                br = New SolidBrush(Color.Black)
+                br = CType(Brushes.Black, SolidBrush)
                 Dim tPtR As New Point(710 + (80 - sizef.Width), yPos)
                 e.Graphics.DrawString(str, myfont, br, tPtR)
 
