@@ -188,27 +188,27 @@ Partial Public Class DailyGroupReportForm
                 noFont1 = New Font("Arial", 11, FontStyle.Bold Or FontStyle.Italic)
                 ix = ix + 1 : Y = Y + 18
                 ' sno is right-aligned to end at x = 100, and the name is cut to 30 characters.
-                str = Mid(repDr("sno"), 1, 20) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(50 + (50 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
-                str = Mid(repDr("lname"), 1, 30) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(120, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("sno"), 1, 20) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(50 + (50 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("lname"), 1, 30) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(120, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
             ElseIf repDr("tp") = "batch" Then
                 noFont1 = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Italic)
                 ix = ix + 1 : Y = Y + 18
-                str = Mid(repDr("sno"), 1, 20) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(50 + (50 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
-                str = Mid(repDr("lname"), 1, 30) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(120, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("sno"), 1, 20) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(50 + (50 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("lname"), 1, 30) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(120, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
             ElseIf repDr("tp") = "party" Then
                 noFont1 = New Font("Arial", 9, FontStyle.Regular)
                 ix = ix + 1 : Y = Y + 18
                 ' Party rows are indented 20 past main and batch rows, with sno right-aligned to
                 ' end at 120 and the name at 140.
-                str = Mid(repDr("sno"), 1, 20) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(70 + (50 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
-                str = Mid(repDr("lname"), 1, 30) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(140, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("sno"), 1, 20) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(70 + (50 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("lname"), 1, 30) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(140, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
                 ' Appending an empty string lets a missing city print as blank before Mid cuts it
                 ' to 10 characters.
-                str = Mid(repDr("city") & "", 1, 10) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(400, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Mid(repDr("city") & "", 1, 10) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(400, Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
                 ' The pattern has Setting.Deci zeros after the point. With Deci = 2 the pattern is
                 ' "0.00", and 12.5 prints as "12.50".
-                str = Format(Val(repDr("cash")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(505 + (140 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
-                str = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(705 + (90 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Format(Val(repDr("cash")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(505 + (140 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(705 + (90 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
             ElseIf repDr("tp") = "line" Then
                 ix = ix + 1 : Y = Y + 18
                 crPoint = New Point(450, Y)
@@ -219,10 +219,11 @@ Partial Public Class DailyGroupReportForm
                 ' Subtotal rows move down only 5 to sit close to the rule above, then add 13 after
                 ' drawing, 18 in all.
                 ix = ix + 1 : Y = Y + 5
-                str = Format(Val(repDr("cash")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(505 + (140 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
-                str = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : BlackBrush = New SolidBrush(System.Drawing.Color.Black) : crPoint = New Point(705 + (90 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Format(Val(repDr("cash")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(505 + (140 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
+                str = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci)) : noSize = New SizeF(e.Graphics.MeasureString(str, noFont1)) : crPoint = New Point(705 + (90 - noSize.Width), Y) : e.Graphics.DrawString(str, noFont1, BlackBrush, crPoint)
                 Y = Y + 13
             End If
+            If noFont1 IsNot Nothing Then noFont1.Dispose() : noFont1 = Nothing
             ' ix counts every row drawn, including rule lines and subtotal rows. When it reaches
             ' rowPerPage, curRow records the next 1-based row so the following PrintPage call
             ' resumes there.
@@ -247,6 +248,7 @@ Partial Public Class DailyGroupReportForm
             BlackBrush = New SolidBrush(System.Drawing.Color.Black)
             crPoint = New Point(50 + ((750 - noSize.Width)), Y)
             e.Graphics.DrawString(str, noFont, BlackBrush, crPoint)
+            noFont.Dispose() : mulFont.Dispose() : BlackBrush.Dispose() : ln.Dispose()
             Exit Sub
         End If
         Y = Y + 10
@@ -297,6 +299,7 @@ Partial Public Class DailyGroupReportForm
         End If
         ' Reset so the same document can be rendered again from the first row, for example when
         ' the preview prints or redraws.
+        noFont.Dispose() : mulFont.Dispose() : BlackBrush.Dispose() : ln.Dispose()
         curPage = 1 : curRow = 1
         e.HasMorePages = False
     End Sub
