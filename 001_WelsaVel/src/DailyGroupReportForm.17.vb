@@ -142,7 +142,7 @@ Partial Public Class DailyGroupReportForm
                     Col += 1
                     worksheet.Cells(rowNo, Col).Value = ""
                 End If
-                Col += 2 : worksheet.Cells(rowNo, Col).Value = ""
+                Col += 1 : worksheet.Cells(rowNo, Col).Value = ""
                 mg = "   Totals : "
                 Col += 1 : worksheet.Cells(rowNo, Col).Value = mg
                 ' The format string has Setting.Deci zeros after the point. For example, Deci = 2
