@@ -73,11 +73,14 @@ Partial Public Class DailyGroupReportForm
         End If
         strsql = strsql & " group by m.flag,i.billname,d.status "
         Dim clsCon As New OleDb.OleDbConnection
+        Dim clsCmd As New OleDb.OleDbCommand()
+        Dim clsDa As OleDb.OleDbDataAdapter = Nothing
+        Dim clsDs As New DataSet
+        Try
         clsCon.ConnectionString = CompanyModule.connectionString
         clsCon.Open()
 
 
-        Dim clsCmd As New OleDb.OleDbCommand()
         clsCmd.Connection = clsCon
         clsCmd.CommandText = strsql
         clsCmd.Parameters.AddWithValue("@df", repDateFrom)
@@ -88,11 +91,15 @@ Partial Public Class DailyGroupReportForm
         If Not (myPartyId Is Nothing) AndAlso myPartyId.Length > 0 Then
             clsCmd.Parameters.AddWithValue("@party", myPartyId)
         End If
-        Dim clsDa As New OleDb.OleDbDataAdapter(clsCmd)
-        Dim clsDs As New DataSet
+        clsDa = New OleDb.OleDbDataAdapter(clsCmd)
         clsDa.Fill(clsDs, "mdis")
 
+        Finally
         clsCon.Close()
+        If clsDa IsNot Nothing Then clsDa.Dispose()
+        clsCmd.Dispose()
+        clsCon.Dispose()
+        End Try
 
         Dim grp As New DataTable
         grp.Columns.Add("cashA", GetType(Double))
