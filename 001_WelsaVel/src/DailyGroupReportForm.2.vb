@@ -28,7 +28,7 @@ Partial Public Class DailyGroupReportForm
             ElseIf txtReportFor.Text = "SALE - S/R - S/W" Then
                 stk = stk & " and (m.flg='G' OR m.flg='R' or m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "SALE RETURN" Then
-                stk = stk & " and (m.flg='G'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
+                stk = stk & " and (m.flg='R'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "S/R SCRAPE WASTE" Then
                 stk = stk & " and (m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "REPLACEMENT" Then
@@ -85,6 +85,7 @@ Partial Public Class DailyGroupReportForm
         Dim pcn As New OleDb.OleDbConnection
         pcn.ConnectionString = connectionString
         pcn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = pcn
         cmd.CommandText = stk
@@ -109,8 +110,8 @@ Partial Public Class DailyGroupReportForm
                 ' Any failure here is swallowed. If it happens before dt2 is rebuilt, dt2 keeps no
                 ' rows and the report shows only the current period. If it happens later, dt2 may
                 ' hold only some groups.
+                Dim old As New OleDb.OleDbConnection
                 Try
-                    Dim old As New OleDb.OleDbConnection
                     ' The last-year database is reached by replacing every occurrence of compid in
                     ' the connection string with oldd. Any other part of the string that contains
                     ' compid is changed too.
@@ -217,7 +218,7 @@ Partial Public Class DailyGroupReportForm
                         End With
                     Next
                 Catch ex As Exception
-
+                    old.Close()
                 End Try
 
             End If
@@ -331,7 +332,7 @@ Partial Public Class DailyGroupReportForm
                         .Item("sno") = ""
                         .Item("sname") = "       ---->   Last Year"
 
-                        If pg.free > 0 Then .Item("qty") = row!qt & "+" & row!fr Else .Item("qty") = row!qt
+                        If Val(row!fr) > 0 Then .Item("qty") = row!qt & "+" & row!fr Else .Item("qty") = row!qt
                         .Item("qt") = row!qt
                         .Item("fr") = row!fr
                         .Item("cash") = Format(Val(row!cash), "0." & New String("0", setupmodule.Setting.Deci))
@@ -394,6 +395,9 @@ Partial Public Class DailyGroupReportForm
         panelShadow.Visible = False
         DGV.Enabled = True
         DGV.Focus()
+        Finally
+            pcn.Close()
+        End Try
 
     End Sub
 
