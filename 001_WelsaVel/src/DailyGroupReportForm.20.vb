@@ -104,8 +104,11 @@ Partial Public Class DailyGroupReportForm
             If myPartyId IsNot Nothing AndAlso myPartyId.Length > 0 Then MmCommand.Parameters.AddWithValue("@party", myPartyId)
             Dim da As New OleDbDataAdapter(MmCommand)
             Dim dsRep As New DataSet
-            da.Fill(dsRep, "mdis")
-            MmConn.Close()
+            Try
+                da.Fill(dsRep, "mdis")
+            Finally
+                MmConn.Close()
+            End Try
             'for report table start
             repDt = New DataTable
             repDt.Columns.Add("vcn", GetType(String))
@@ -288,6 +291,7 @@ Partial Public Class DailyGroupReportForm
             DGV.Enabled = True
             DGV.Focus()
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub Report_RateDiffDGVAlign()
