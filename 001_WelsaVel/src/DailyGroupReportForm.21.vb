@@ -169,6 +169,7 @@ Partial Public Class DailyGroupReportForm
                 rectangleF1 = New RectangleF(50, linecount - 3, 750, 18)
                 bg = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                 e.Graphics.FillRectangle(bg, rectangleF1)
+                bg.Dispose()
             End If
 
             ' Val reads the leading number of the text. Zero, negative or non-numeric differences
@@ -216,6 +217,7 @@ Partial Public Class DailyGroupReportForm
             mySize = e.Graphics.MeasureString(Printstring, myFont)
             pt = New System.Drawing.Point(740 + (60 - mySize.Width), linecount)
             e.Graphics.DrawString(Printstring, myFont, bsh, pt)
+            bsh.Dispose()
 
             ' When the page is full, the next start row is saved before leaving. If the table runs
             ' out first, curRow is left as it was.
