@@ -80,6 +80,7 @@ Partial Public Class DailyGroupReportForm
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
         cmd.Connection = con
         cmd.CommandText = strQuery
         ' OleDb binds "?" markers by position, not by name, so parameters must be added in the
@@ -99,7 +100,8 @@ Partial Public Class DailyGroupReportForm
         Try
             da.Fill(ds, "mdis")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
         Dim dtgroup As New DataTable
         Dim dtgroupprev As New DataTable
@@ -109,8 +111,8 @@ Partial Public Class DailyGroupReportForm
             Dim compLast As String = Get_PreviousAlfaNumericValue(compid)
             ' The last-year comparison is skipped when the third character of compLast is "0".
             If Mid(compLast, 3, 1) <> "0" Then
+                Dim conprev As New OleDbConnection
                 Try
-                    Dim conprev As New OleDbConnection
                     ' Replace swaps every occurrence of compid in the connection string, not only
                     ' the database name.
                     conprev.ConnectionString = Replace(connectionString, compid, compLast)
@@ -174,16 +176,23 @@ Partial Public Class DailyGroupReportForm
                                 End If
                                 ' This runs one lookup per row on conprev, so conprev must stay
                                 ' open until this loop ends.
-                                da = New OleDbDataAdapter("select s.sname,i.gcode from supportall as s,items as i where i.code=" & ds.Tables("old").Rows(e)("code") & " and s.code=i.gcode and s.sgcode='GROUP'", conprev)
+                                da = New OleDbDataAdapter("select s.sname,i.gcode,s.scode from supportall as s,items as i where i.code=" & ds.Tables("old").Rows(e)("code") & " and s.code=i.gcode and s.sgcode='GROUP'", conprev)
                                 Dim ds1 As New DataSet
                                 da.Fill(ds1, "group")
                                 If ds1.Tables("group").Rows.Count > 0 Then
-                                    .Item("sname") = ds1.Tables("group").Rows(0)("sname")
+                                    .Item("sname") = ""
+                                    If Val(ds1.Tables("group").Rows(0)("scode") & String.Empty) > 0 Then
+                                        Dim dr() As DataRow = dtSupportAll.Select("code='" & ds1.Tables("group").Rows(0)("scode") & "' and sgcode='GROUP'")
+                                        For q As Integer = 0 To dr.Length - 1
+                                            .Item("sname") = dr(q)("sname")
+                                        Next
+                                    End If
                                     .Item("gcode") = ds1.Tables("group").Rows(0)("gcode")
                                 Else
-                                    ' An item with no group gets this name. Its code is "0" here
+                                    ' An item with no group gets an empty name, as its main-group
+                                    ' name is for the current year. Its code is "0" here
                                     ' but "" for the current year.
-                                    .Item("sname") = "SUSPANCE A/C"
+                                    .Item("sname") = ""
                                     .Item("gcode") = "0"
                                 End If
                             End With
@@ -231,7 +240,7 @@ Partial Public Class DailyGroupReportForm
                     Next
 
                 Catch ex As Exception
-
+                    conprev.Close()
                 End Try
             End If
         End If
@@ -385,9 +394,9 @@ Partial Public Class DailyGroupReportForm
                     With repDt.Rows(repDt.Rows.Count - 1)
                         .Item("sno") = ""
                         .Item("sname") = "       ---->   Last Year"
-                        ' The current line's free quantity decides whether the last-year quantity
-                        ' shows a plus sign.
-                        If d.free > 0 Then
+                        ' The last-year free quantity decides whether its quantity shows a plus
+                        ' sign.
+                        If Val(dr(p)("fr")) > 0 Then
                             .Item("qty") = dr(p)("qt") & "+" & dr(p)("fr")
                         Else
                             .Item("qty") = dr(p)("qt")
@@ -550,6 +559,9 @@ Partial Public Class DailyGroupReportForm
         panelShadow.Visible = False
         DGV.Enabled = True
         DGV.Focus()
+        Finally
+            con.Close()
+        End Try
 
     End Sub
 
