@@ -116,7 +116,8 @@ Partial Public Class DailyGroupReportForm
 
     ''' <summary>
     ''' This draws one page: the header, the column titles, up to rowPerPage rows, and on the last
-    ''' page the grand totals. It returns HasMorePages until curPage reaches totalPage.
+    ''' page the grand totals. It returns HasMorePages while curPage is below totalPage and rows
+    ''' remain.
     ''' </summary>
     Public Sub report_SubGroupSummaryPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim printFont As Font
@@ -299,8 +300,8 @@ Partial Public Class DailyGroupReportForm
                 startPoint = New Point(505 + (90 - stringSize.Width), ySet)
                 e.Graphics.DrawString(text, printFont, mybrush, startPoint)
 
-                totCash = totCash + Val(repDr("cash"))
-                subCash = subCash + Val(repDr("cash"))
+                If repDr("tp") = "main" Then totCash = totCash + Val(repDr("cash"))
+                If repDr("tp") = "main" Then subCash = subCash + Val(repDr("cash"))
 
                 If Val(repDr("final")) <> 0 Then
                     text = Format(Val(repDr("final")), "0." & New String("0", Setting.Deci))
@@ -327,8 +328,8 @@ Partial Public Class DailyGroupReportForm
             End If
             ' The page break counts printed rows, not table rows, so rows skipped above do not use
             ' up page space. curRow keeps the next table row for the following PrintPage call.
+            curRow = rowCnt + 1
             If prtInt >= rowPerPage Then
-                curRow = rowCnt + 1
                 Exit For
             End If
         Next
@@ -338,9 +339,8 @@ Partial Public Class DailyGroupReportForm
         endPoint = New Point(800, ySet)
         e.Graphics.DrawLine(mypen, startPoint, endPoint)
 
-        ' Whether another page follows depends only on curPage against totalPage, not on whether
-        ' any rows remain.
-        If curPage < totalPage Then
+        ' Another page follows while curPage is below totalPage and table rows remain.
+        If curPage < totalPage AndAlso curRow <= repDt.Rows.Count Then
             e.HasMorePages = True
             curPage = curPage + 1
 
