@@ -39,7 +39,7 @@ Partial Public Class ComplainListForm
                 If kce = 27 Or kce = 13 Or kce = 18 Then  'escape / enter to be excluded
                     'don't do anything
                 Else
-                    x = Len(Trim(lblSearch.Text))
+                    x = Len(lblSearch.Text)
                     Dim found_flag = 0
                     For i = 0 To DGV.Rows.Count - 1
                         ' Mode "A" searches for the text anywhere in code, cname, fname, city and
@@ -262,10 +262,10 @@ Partial Public Class ComplainListForm
     Private Sub btnDeleteYes_Click(sender As Object, e As EventArgs) Handles btnDeleteYes.Click
         'delete and focus on the same index
         Dim cmd As New OleDbCommand
+        Dim conn As New OleDbConnection
         Try
             ' Only customer deletion is handled here. Any other myDelTask leaves the panel open.
             If myDelTask = "customer" Then
-                Dim conn As New OleDbConnection
                 conn.ConnectionString = connectionString
                 conn.Open()
                 cmd.Connection = conn
@@ -275,7 +275,7 @@ Partial Public Class ComplainListForm
                 cmd.ExecuteNonQuery()
                 conn.Close()
                 ' The grid row is removed only after the database delete succeeds. A failure jumps
-                ' to the Catch with the panel still open.
+                ' to the Catch, which shows it, with the panel still open.
                 DGV.Rows.RemoveAt(DGV.CurrentRow.Index)
 
                 panelDelete.Visible = False
@@ -283,12 +283,15 @@ Partial Public Class ComplainListForm
                 panelFooter.Enabled = True
                 DGV.Enabled = True
                 ' After the removal, the current row index points at the row that followed the
-                ' deleted one.
-                DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("cname")
+                ' deleted one. Removing the last row leaves no current row.
+                If DGV.CurrentRow IsNot Nothing Then DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index).Cells("cname")
                 DGV.Focus()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
             DGV.Focus()
+        Finally
+            conn.Close()
         End Try
     End Sub
 
@@ -307,6 +310,7 @@ Partial Public Class ComplainListForm
         pleasewaitform.Refresh()
 
         Dim conn As New OleDbConnection
+        Try
         conn.ConnectionString = connectionString
         conn.Open()
         Dim cmd1 As New OleDbCommand
@@ -339,9 +343,13 @@ Partial Public Class ComplainListForm
                 Create_PowerFromImport(OdT.Rows(0)("code"), OdTR1("gene1"), OdTR1("gene2"), OdTR1("gene3"))
             End If
         Next
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
         conn.Close()
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
 
         Load_Customers()
         Me.Enabled = True
@@ -353,8 +361,8 @@ Partial Public Class ComplainListForm
     ''' adds power data for the new cid.
     ''' </summary>
     Private Sub CreateCustomer_FromImport(ByVal gene1 As String, ByVal gene2 As String, ByVal gene3 As String)
+        Dim conn As New OleDbConnection
         Try
-            Dim conn As New OleDbConnection
             conn.ConnectionString = connectionString
             conn.Open()
             Dim cid As Double
@@ -422,6 +430,8 @@ Partial Public Class ComplainListForm
             anychangeindata = "yes"
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            conn.Close()
         End Try
     End Sub
 End Class
