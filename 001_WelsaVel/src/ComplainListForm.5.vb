@@ -4,8 +4,8 @@ Partial Public Class ComplainListForm
     Inherits System.Windows.Forms.Form
 
     Private Sub Create_PowerFromImport(ByVal ccode As Double, ByVal gene1 As String, ByVal gene2 As String, ByVal gene3 As String)
+        Dim cn As New OleDbConnection
         Try
-            Dim cn As New OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
 
@@ -141,9 +141,10 @@ Partial Public Class ComplainListForm
                 Next
             End If
 
-            cn.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Close()
         End Try
     End Sub
 
