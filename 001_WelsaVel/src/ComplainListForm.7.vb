@@ -178,6 +178,11 @@ Partial Class ComplainListForm
             ' Errors are only shown, not rethrown, so the wait forms below are still closed after
             ' a failure.
             MsgBox(ex.ToString)
+            If ExcelWb IsNot Nothing Then ExcelWb.Close(False)
+            ExcelApp.Quit()
+            releaseObject(ExcelWs)
+            releaseObject(ExcelWb)
+            releaseObject(ExcelApp)
         Finally
             ' References are cleared in Finally so they are dropped on the error path too.
             ExcelApp = Nothing
