@@ -377,6 +377,11 @@ Partial Public Class ComplainListForm
             ' The catch handles every exception, so control always reaches the wait-form cleanup
             ' below.
             MsgBox(ex.ToString)
+            If XcelWrkBk IsNot Nothing Then XcelWrkBk.Close(False)
+            XcelApp.Quit()
+            releaseObject(XcelWrkSht)
+            releaseObject(XcelWrkBk)
+            releaseObject(XcelApp)
         Finally
 
             XcelApp = Nothing
