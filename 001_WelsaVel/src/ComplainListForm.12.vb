@@ -154,6 +154,11 @@ Partial Public Class ComplainListForm
             ' Any failure shows the full exception text. The wait forms below still close
             ' afterward.
             MsgBox(ex.ToString)
+            If ExcelBook IsNot Nothing Then ExcelBook.Close(False)
+            ExcelApp.Quit()
+            releaseObject(ExcelSheet)
+            releaseObject(ExcelBook)
+            releaseObject(ExcelApp)
         Finally
             ExcelApp = Nothing
             ExcelBook = Nothing
