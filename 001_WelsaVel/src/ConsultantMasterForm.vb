@@ -18,13 +18,14 @@ Public Class ConsultantMasterForm
     meAdd_Edit = "add"
     panelDetail.Enabled = True
     ' MaskedTextBox is not a TextBox, so this loop leaves the date boxes alone. That is why txtDob
-    ' is cleared separately.
+    ' and txtAnnDate are cleared separately.
     For Each ctr In panelDetail.Controls
       If TypeOf (ctr) Is System.Windows.Forms.TextBox Then
         ctr.text = ""
       End If
     Next
     txtDob.Text = ""
+    txtAnnDate.Text = ""
     ' The loop also blanks the read-only fields, so their defaults are put back here.
     txtSex.Text = "Male"
 
@@ -362,12 +363,12 @@ Public Class ConsultantMasterForm
   Private Sub DGV_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV.SelectionChanged
     ' Errors are skipped line by line. If one assignment fails, for example because CurrentRow is
     ' Nothing or a cell holds DBNull, that field keeps its previous text and the remaining fields
-    ' still load.
+    ' still load. A DBNull date blanks its box instead, so Edit does not save the previous date.
     On Error Resume Next
 
     txtPatientName.Text = DGV.Item("name", DGV.CurrentRow.Index).Value
-    txtDob.Text = DGV.Item("dob", DGV.CurrentRow.Index).Value
-    txtAnnDate.Text = DGV.Item("doa", DGV.CurrentRow.Index).Value
+    If IsDBNull(DGV.Item("dob", DGV.CurrentRow.Index).Value) Then txtDob.Text = "" Else txtDob.Text = DGV.Item("dob", DGV.CurrentRow.Index).Value
+    If IsDBNull(DGV.Item("doa", DGV.CurrentRow.Index).Value) Then txtAnnDate.Text = "" Else txtAnnDate.Text = DGV.Item("doa", DGV.CurrentRow.Index).Value
     txtSex.Text = DGV.Item("sex", DGV.CurrentRow.Index).Value
     txtAddress.Text = DGV.Item("address", DGV.CurrentRow.Index).Value
     txtCity.Text = DGV.Item("city", DGV.CurrentRow.Index).Value
@@ -544,6 +545,7 @@ Public Class ConsultantMasterForm
         btnDelete.Enabled = True
         DGV.Enabled = True
         DGV.Focus()
+        btnSave.Enabled = False
       Else
         MsgBox("Name Blank Not Allowed")
         panelDetail.Enabled = False
@@ -564,6 +566,13 @@ Public Class ConsultantMasterForm
 
     Dim conDraft As New OleDbConnection
     conDraft.ConnectionString = connectionString
+
+    ' A date box of 6 characters is empty; any other text must read as a date (see @dob below).
+    Dim tmpDate As Date
+    If (txtDob.Text.Length <> 6 AndAlso Not Date.TryParse(txtDob.Text, tmpDate)) OrElse (txtAnnDate.Text.Length <> 6 AndAlso Not Date.TryParse(txtAnnDate.Text, tmpDate)) Then
+      MsgBox("Invalid Date")
+      Exit Sub
+    End If
 
     conDraft.Open()
 
