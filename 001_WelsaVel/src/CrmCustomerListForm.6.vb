@@ -236,6 +236,7 @@ L4:
     ''' labels keep their old values.
     ''' </summary>
     Public Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
+        Dim cn As OleDbConnection = Nothing
         Try
             If TabControl1.SelectedTab.Name = "tabDetail" Then
                 lblAdd1.Text = DGV.Item("add1", DGV.CurrentRow.Index).Value & String.Empty
@@ -267,7 +268,7 @@ L4:
                 lblQuery3.Text = DGV.Item("mf2", DGV.CurrentRow.Index).Value & String.Empty
 
             ElseIf TabControl1.SelectedTab.Name = "tabOptical" Then
-                Dim cn As New OleDbConnection
+                cn = New OleDbConnection
                 cn.ConnectionString = CompanyModule.connectionString
                 cn.Open()
 
@@ -338,6 +339,8 @@ L4:
 
         Catch ex As Exception
 
+        Finally
+            If Not cn Is Nothing Then cn.Close()
         End Try
     End Sub
 
@@ -369,7 +372,7 @@ L4:
             WaitShadow.Show()
 
             OpticalPowerDetailForm.myCusCode = DGV.Item("cid", DGV.CurrentRow.Index).Value
-            OpticalPowerDetailForm.myCustMobile = DGV.Item("mobile", DGV.CurrentRow.Index).Value
+            OpticalPowerDetailForm.myCustMobile = DGV.Item("mobile", DGV.CurrentRow.Index).Value & String.Empty
             OpticalPowerDetailForm.myCustName = DGV.Item("cname", DGV.CurrentRow.Index).Value
             OpticalPowerDetailForm.meLoadAs = "new"
             OpticalPowerDetailForm.meLoadFrom = Me.Name
@@ -381,7 +384,7 @@ L4:
             WaitShadow.Show()
 
             OpticalPowerDetailForm.myCusCode = DGV.Item("cid", DGV.CurrentRow.Index).Value
-            OpticalPowerDetailForm.myCustMobile = DGV.Item("mobile", DGV.CurrentRow.Index).Value
+            OpticalPowerDetailForm.myCustMobile = DGV.Item("mobile", DGV.CurrentRow.Index).Value & String.Empty
             OpticalPowerDetailForm.myCustName = DGV.Item("cname", DGV.CurrentRow.Index).Value
             OpticalPowerDetailForm.myVoucher = DGV_Power.Item("voucher", DGV_Power.CurrentRow.Index).Value
 
