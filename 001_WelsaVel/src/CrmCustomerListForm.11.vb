@@ -145,6 +145,8 @@ Partial Public Class CrmCustomerListForm
             releaseObject(ws)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If wb IsNot Nothing Then wb.Close(False)
+            appexcel.Quit()
         Finally
             appexcel = Nothing
             wb = Nothing
