@@ -135,6 +135,7 @@ Partial Public Class CrmCustomerListForm
             ' Right-aligns the serial so it ends at x = 100.
             pointF1 = New Point(50 + (50 - size.Width), F)
             e.Graphics.DrawString(itm, fnt, brush1, pointF1)
+            brush1.Dispose()
 
             ' Appending "" turns a DBNull name into an empty string. Mid then keeps at most the
             ' first 50 characters.
@@ -143,6 +144,7 @@ Partial Public Class CrmCustomerListForm
             brush1 = New SolidBrush(Color.Black)
             pointF1 = New Point(120, F)
             e.Graphics.DrawString(itm, fnt, brush1, pointF1)
+            brush1.Dispose()
 
 
             ' A missing or non-date DOB prints as blank instead of raising an error.
@@ -156,6 +158,7 @@ Partial Public Class CrmCustomerListForm
             brush1 = New SolidBrush(Color.Black)
             pointF1 = New Point(400, F)
             e.Graphics.DrawString(itm, fnt, brush1, pointF1)
+            brush1.Dispose()
 
 
             ' Joining with three spaces and trimming drops the separator when either number is
@@ -165,6 +168,8 @@ Partial Public Class CrmCustomerListForm
             brush1 = New SolidBrush(Color.Black)
             pointF1 = New Point(500, F)
             e.Graphics.DrawString(itm, fnt, brush1, pointF1)
+            brush1.Dispose()
+            fnt.Dispose()
 
 
             ' The next page resumes at the row after the last one drawn. If the loop ends without
@@ -341,11 +346,11 @@ Partial Public Class CrmCustomerListForm
                 itemC += 1
                 xlsheet.Cells(rowC, itemC).Value = txt
 
-                txt = r("mobile")
+                txt = r("mobile") & ""
                 itemC += 1
                 xlsheet.Cells(rowC, itemC).Value = txt
 
-                txt = r("phone")
+                txt = r("phone") & ""
                 itemC += 1
                 xlsheet.Cells(rowC, itemC).Value = txt
 
@@ -385,6 +390,8 @@ Partial Public Class CrmCustomerListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If xlbook IsNot Nothing Then xlbook.Close(False)
+            xlapp.Quit()
         Finally
             xlapp = Nothing
             xlbook = Nothing
