@@ -271,8 +271,8 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 repDt.Rows(repDt.Rows.Count - 1)("roff") = ""
             Else
                 ' Returns (R) and waste (W) are scaled by prMulti and all other types by slMulti.
-                ' When rfndexia is present, it is taken off cash. For example, cash 500 and
-                ' rfndexia 50 with a multiplier of 1 show 450.00 when Deci is 2.
+                ' When rfndexia is present, it is taken off cash and total. For example, cash 500,
+                ' rfndexia 50 and final 0 with a multiplier of 1 show 450.00 when Deci is 2.
                 If dr("type") = "R" Or dr("type") = "W" Then
                     If Not IsDBNull(dr("rfndexia")) Then
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format((dr("cash") - dr("rfndexia")) * prMulti, "0." & New String("0", setupmodule.Setting.Deci))
@@ -280,7 +280,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(dr("cash") * prMulti, "0." & New String("0", setupmodule.Setting.Deci))
                     End If
                     repDt.Rows(repDt.Rows.Count - 1)("final") = Format(dr("final") * prMulti, "0." & New String("0", setupmodule.Setting.Deci))
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format((dr("cash") + dr("final")) * prMulti, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format((dr("cash") - IIf(IsDBNull(dr("rfndexia")), 0, dr("rfndexia")) + dr("final")) * prMulti, "0." & New String("0", setupmodule.Setting.Deci))
                 Else
                     If Not IsDBNull(dr("rfndexia")) Then
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format((dr("cash") - dr("rfndexia")) * slMulti, "0." & New String("0", setupmodule.Setting.Deci))
@@ -288,7 +288,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(dr("cash") * slMulti, "0." & New String("0", setupmodule.Setting.Deci))
                     End If
                     repDt.Rows(repDt.Rows.Count - 1)("final") = Format(dr("final") * slMulti, "0." & New String("0", setupmodule.Setting.Deci))
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format((dr("cash") + dr("final")) * slMulti, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format((dr("cash") - IIf(IsDBNull(dr("rfndexia")), 0, dr("rfndexia")) + dr("final")) * slMulti, "0." & New String("0", setupmodule.Setting.Deci))
                 End If
                 ' Gross adds the discount back to the amounts. For example, amountt 900 and
                 ' discount 100 give a gross of 1000.
@@ -297,14 +297,16 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 repDt.Rows(repDt.Rows.Count - 1)("tax") = Format(dr("taxamo"), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("other") = Format(dr("othamt1") + dr("othamt2") + dr("othamt3"), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("roff") = Format(dr("round"), "0." & New String("0", setupmodule.Setting.Deci))
-                ' The running totals add the raw database values without prMulti or slMulti, and
-                ' cancelled bills never reach this point.
+                ' The running totals add the raw database values without prMulti or slMulti, but
+                ' cash and final of returns (R) and waste (W) are taken off, as their rows show
+                ' them. Cancelled bills never reach this point.
+                Dim sgn As Integer = If(dr("type") = "R" Or dr("type") = "W", -1, 1)
                 If Not IsDBNull(dr("rfndexia")) Then
-                    ct = ct + (dr("cash") - dr("rfndexia"))
+                    ct = ct + sgn * (dr("cash") - dr("rfndexia"))
                 Else
-                    ct = ct + dr("cash")
+                    ct = ct + sgn * dr("cash")
                 End If
-                ctf = ctf + dr("final")
+                ctf = ctf + sgn * dr("final")
                 ctg = ctg + dr("amountt") + dr("amountp") + dr("amounte") + dr("discount")
                 ctd = ctd + dr("discount")
                 ctt = ctt + dr("taxamo")
@@ -396,7 +398,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         tqty = 0
                         tfqty = 0
                     End If
-                ElseIf dr("date") <> repDs.Tables("mdis").Rows(i1 + 1)("date").ToString And repOrder = "Date" Or dr("codep") <> repDs.Tables("mdis").Rows(i1 + 1)("codep").ToString And repOrder = "Party" Or dr("city") & "" <> repDs.Tables("mdis").Rows(i1 + 1)("city").ToString & "" And repOrder = "Station" Or dr("status") <> repDs.Tables("mdis").Rows(i1 + 1)("status").ToString And repOrder = "Status" Then
+                ElseIf GroupDateKey(dr, meChallan) <> GroupDateKey(repDs.Tables("mdis").Rows(i1 + 1), repDs.Tables("mdis").Rows(i1 + 1)("account") = "N" Or (repDs.Tables("mdis").Rows(i1 + 1)("account") <> "Y" And meChallan)) And repOrder = "Date" Or dr("codep") <> repDs.Tables("mdis").Rows(i1 + 1)("codep").ToString And repOrder = "Party" Or dr("city") & "" <> repDs.Tables("mdis").Rows(i1 + 1)("city").ToString & "" And repOrder = "Station" Or dr("status") <> repDs.Tables("mdis").Rows(i1 + 1)("status").ToString And repOrder = "Status" Then
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("billname") = repOrder & " Total : "
                     repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(ct, "0." & New String("0", setupmodule.Setting.Deci))
@@ -472,5 +474,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             Me.txtDateFrom.Focus()
         End If
     End Sub
+
+    ''' <summary>
+    ''' The date a row is grouped under in Date order: chdate for a challan, date for a bill, as
+    ''' the group headers use.
+    ''' </summary>
+    Private Function GroupDateKey(row As DataRow, isChallan As Boolean) As String
+        If isChallan Then Return row("chdate").ToString
+        Return row("date").ToString
+    End Function
 
 End Class
