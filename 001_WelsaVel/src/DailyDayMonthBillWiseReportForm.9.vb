@@ -202,6 +202,8 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             MsgBox("No record found")
             Exit Sub
         End If
+        ' The comma after the last number is dropped, or the IN list below is not valid SQL.
+        noString = noString.Substring(0, noString.Length - 1)
         ' The optical layout groups by sph, cyl, axis and addd instead of batch.
         If InStr(comptype, "OPTICAL") > 0 Then
             query = "select d.code,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp" &
