@@ -34,11 +34,6 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         End If
         RowPerPage = 45
         sql = "select M.*,l.lname,l.id,l.city from mdis m,ledgername l where (m.date>=? AND m.Date<=?) and l.id=m.codep and m.account='Y'"
-        If mySeries IsNot Nothing Then
-            If mySeries.Length > 0 Then
-                sql += " AND mid(m.vcn,1," & Len(mySeries) & ")='" & Replace(mySeries, "'", "''") & "' "
-            End If
-        End If
         If myReportFor = "sale" Then
             If txtReportFor.Text = "SALE" Then sql += " and (m.type='S'" & IIf(txtOther.Text = "YES", " or m.type='L') ", ") ")
             If txtReportFor.Text = "SALE - S/R" Then sql += " and (m.type='S' OR m.type='R'" & IIf(txtOther.Text = "YES", " or m.type='L') ", ") ")
@@ -155,7 +150,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
 
         cmd = New OleDbCommand
         cmd.Connection = conn
-        cmd.CommandText = "select * from supportall where scode in (" & mySalesLedgerCodeList & ") and (sgcode='J61' or sgcode='J62') "
+        cmd.CommandText = "select * from supportall where scode in (" & IIf(String.IsNullOrEmpty(mySalesLedgerCodeList), "null", mySalesLedgerCodeList) & ") and (sgcode='J61' or sgcode='J62') "
         repDa = New OleDbDataAdapter(cmd)
         Dim dt As New DataTable
         repDa.Fill(dt)
@@ -197,8 +192,10 @@ Partial Public Class DailyDayMonthBillWiseReportForm
         repDt.Columns.Add("tp")
 
         'Head Sale Tax
-        sql = "select v.*,l.lname,l.city,l.stno from vouchers as v,ledgername as l where l.id=v.pcode and v.book='S' and v.pcode in(" & voucher & ") "
+        sql = "select v.*,l.lname,l.city,l.stno from vouchers as v,ledgername as l where l.id=v.pcode and v.book='S' and v.pcode in(" & IIf(voucher.Length > 0, voucher, "null") & ") "
         repDa = New OleDbDataAdapter(sql, conn)
+        ' The field starts as Nothing, which Fill refuses; each run fills a new table.
+        dtHead = New DataTable
         repDa.Fill(dtHead)
 
         For Each r As DataRow In dtHead.Rows
@@ -261,7 +258,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     Else : repDt.Rows(repDt.Rows.Count - 1).Item("cash") = Format(rDr("cash") * -1, "0." & New String("0", setting.Deci))
                     End If
                     repDt.Rows(repDt.Rows.Count - 1).Item("final") = Format(rDr("final") * -1, "0." & New String("0", setting.Deci))
-                    repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format((rDr("cash") + rDr("final")) * -1, "0." & New String("0", setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format((rDr("cash") - IIf(IsDBNull(rDr("rfndexia")), 0, rDr("rfndexia")) + rDr("final")) * -1, "0." & New String("0", setting.Deci))
                 Else
                     If Not IsDBNull(rDr("rfndexia")) Then
                         repDt.Rows(repDt.Rows.Count - 1).Item("cash") = Format(rDr("cash") - rDr("rfndexia"), "0." & New String("0", setting.Deci))
@@ -269,7 +266,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                     End If
 
                     repDt.Rows(repDt.Rows.Count - 1).Item("final") = Format(rDr("final"), "0." & New String("0", setting.Deci))
-                    repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(rDr("cash") + rDr("final"), "0." & New String("0", setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(rDr("cash") - IIf(IsDBNull(rDr("rfndexia")), 0, rDr("rfndexia")) + rDr("final"), "0." & New String("0", setting.Deci))
                 End If
 
                 sql = "select sum(ammmount) as amount,sum(sstaamo) as taxamo,tax,ssta from dis where voucher=" & rDr("voucher") & " group by tax,ssta "
@@ -288,12 +285,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                 repDt.Rows(repDt.Rows.Count - 1).Item("other") = Format(rDr("othamt1") + rDr("othamt2") + rDr("othamt3"), "0." & New String("0", setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1).Item("roff") = Format(rDr("round"), "0." & New String("0", setting.Deci))
 
+                ' Returns and waste count negative in the cash and final totals, as their rows show.
+                Dim sgn As Integer = If(rDr("type") = "R" Or rDr("type") = "W" Or rDr("type") = "B" Or rDr("type") = "Q", -1, 1)
                 If Not IsDBNull(rDr("rfndexia")) Then
-                    tcash += rDr("cash") - rDr("rfndexia")
-                Else : tcash += rDr("cash")
+                    tcash += sgn * (rDr("cash") - rDr("rfndexia"))
+                Else : tcash += sgn * rDr("cash")
                 End If
 
-                tfinal += rDr("final")
+                tfinal += sgn * rDr("final")
                 tgross += rDr("amountt") + rDr("amountp") + rDr("amounte")
                 tdisc += rDr("discount")
                 ttax += rDr("taxamo")
