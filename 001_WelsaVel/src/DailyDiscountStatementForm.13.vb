@@ -466,7 +466,7 @@ Partial Public Class DailyDiscountStatementForm
             cIndex += 1
             xlsht.Cells(rIndex, cIndex).Value = FINDSTR
             FormatRow(rIndex, cIndex, xlsht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-            FINDSTR = Format(netV2, "0." & New String("0", Setting.Deci))
+            FINDSTR = Format(netV1, "0." & New String("0", Setting.Deci))
             cIndex += 1
             xlsht.Cells(rIndex, cIndex).Value = FINDSTR
             FormatRow(rIndex, cIndex, xlsht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
@@ -503,9 +503,12 @@ Partial Public Class DailyDiscountStatementForm
                 wbook.SaveAs(ExcelFilename)
                 xlapp.Visible = True
             ElseIf Open = "pdf" Then
-                ' Only pages 1 to 10 are published, print areas are ignored, document properties
-                ' are included, and the PDF opens once it is written.
-                xlsht.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, ExcelFilename1, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                ' Every page is published, print areas are ignored, document properties are
+                ' included, and the PDF opens once it is written. The workbook is closed unsaved
+                ' and Excel quit.
+                xlsht.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, ExcelFilename1, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, Type.Missing, Type.Missing, True)
+                wbook.Close(False)
+                xlapp.Quit()
             Else
                 wbook.SaveAs(ExcelFilename)
                 xlapp.Quit()
@@ -519,6 +522,10 @@ Partial Public Class DailyDiscountStatementForm
             ' The Catch does not rethrow, so after an error the code below still runs and the wait
             ' forms are closed.
             MsgBox(ex.ToString)
+            If Not xlapp.Visible Then
+                If wbook IsNot Nothing Then wbook.Close(False)
+                xlapp.Quit()
+            End If
         Finally
             xlapp = Nothing
             wbook = Nothing
