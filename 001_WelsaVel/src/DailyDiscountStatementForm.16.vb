@@ -365,9 +365,12 @@ Partial Public Class DailyDiscountStatementForm
                 ' user.
                 xlappl.Visible = True
             ElseIf Open = "pdf" Then
-                ' Only pages 1 to 10 are published, print areas are ignored, and the PDF opens
-                ' once written. This branch does not save the .xls.
-                xlWorkSheet1.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, filename2, Excel.XlFixedFormatQuality.xlQualityMinimum, IncludeDocProperties:=True, IgnorePrintAreas:=True, From:=1, [To]:=10, OpenAfterPublish:=True)
+                ' Every page is published, print areas are ignored, and the PDF opens once
+                ' written. This branch does not save the .xls: the workbook is closed unsaved and
+                ' Excel quit.
+                xlWorkSheet1.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, filename2, Excel.XlFixedFormatQuality.xlQualityMinimum, IncludeDocProperties:=True, IgnorePrintAreas:=True, OpenAfterPublish:=True)
+                xlworkbooks.Close(False)
+                xlappl.Quit()
 
             Else
                 xlworkbooks.SaveAs(ExcelFilename)
@@ -381,6 +384,10 @@ Partial Public Class DailyDiscountStatementForm
             ' Any failure, including SaveAs or the PDF export, is shown in a message box and not
             ' rethrown, so the wait forms below are closed on both paths.
             MsgBox(ex.ToString)
+            If Not xlappl.Visible Then
+                If xlworkbooks IsNot Nothing Then xlworkbooks.Close(False)
+                xlappl.Quit()
+            End If
         Finally
             xlappl = Nothing
             xlworkbooks = Nothing
