@@ -165,7 +165,7 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("qty")), "0." & New String("0"c, Setting.DeciStock))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0." & New String("0"c, Setting.DeciStock)
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     st = row1("unit") & String.Empty
                     Colm += 1
@@ -174,7 +174,7 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("total")), "0." & New String("0"c, Setting.Deci))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0." & New String("0"c, Setting.Deci)
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                 ElseIf row1("tp") = "line" Then
@@ -191,7 +191,7 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("qty")), "0." & New String("0"c, Setting.DeciStock))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0." & New String("0"c, Setting.DeciStock)
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
 
                     ' Blank UNIT cell, so the amount subtotal lines up under AMOUNT.
@@ -203,7 +203,7 @@ Partial Public Class DailyGroupReportForm
                     st = Format(Val(row1("total")), "0." & New String("0"c, Setting.Deci))
                     Colm += 1
                     ExcelWorkSheet.Cells(Row, Colm).Value = st
-                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0"
+                    ExcelWorkSheet.Cells(Row, Colm).NumberFormat = "0." & New String("0"c, Setting.Deci)
                     SharedExport.FormatRow(Row, Colm, ExcelWorkSheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.TopHeading, Color.Black, Color.WhiteSmoke, 3)
                 End If
 
@@ -278,6 +278,8 @@ Partial Public Class DailyGroupReportForm
         Catch ex As Exception
             ' Errors are shown to the user and not rethrown, so the wait forms below still close.
             MsgBox(ex.ToString)
+            If ExcelWorkBook IsNot Nothing Then ExcelWorkBook.Close(False)
+            ExcelAplication.Quit()
         Finally
             ExcelAplication = Nothing
             ExcelWorkBook = Nothing
