@@ -146,7 +146,7 @@ Partial Public Class DailyGroupReportForm
                     amt = Format(Val(drw("qty")), "0." & New String("0", Setting.DeciStock))
                     column += 1
                     xlWorkSheet.Cells(Rowct, column).Value = amt
-                    xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
+                    xlWorkSheet.Cells(Rowct, column).NumberFormat = "0." & New String("0", Setting.DeciStock)
                     FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.White, 2)
                     amt = drw("rate") & String.Empty
                     column += 1
@@ -156,18 +156,18 @@ Partial Public Class DailyGroupReportForm
                     amt = Format(Val(drw("total")), "0." & New String("0", Setting.Deci))
                     column += 1
                     xlWorkSheet.Cells(Rowct, column).Value = amt
-                    xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
+                    xlWorkSheet.Cells(Rowct, column).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.White, 2)
                 ElseIf drw("tp") <> "line" Then
                     If drw("tp") = "total" Then
                         Rowct += 1
-                        ' With Itmcode "A", the quantity goes in column 5 and the amount in column
-                        ' 7. Otherwise they go in columns 4 and 6.
-                        If Setting.Itmcode = "A" Then column = 4 Else column = 3
+                        ' The quantity goes in column 5 and the amount in column 7, as in the
+                        ' detail rows.
+                        column = 4
                         amt = Format(Val(drw("qty")), "0." & New String("0", Setting.DeciStock))
                         column += 1
                         xlWorkSheet.Cells(Rowct, column).Value = amt
-                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
+                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0." & New String("0", Setting.DeciStock)
                         FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.WhiteSmoke, 3)
                         amt = String.Empty
                         column += 1
@@ -177,20 +177,18 @@ Partial Public Class DailyGroupReportForm
                         amt = Format(Val(drw("total")), "0." & New String("0", Setting.Deci))
                         column += 1
                         xlWorkSheet.Cells(Rowct, column).Value = amt
-                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0"
+                        xlWorkSheet.Cells(Rowct, column).NumberFormat = "0." & New String("0", Setting.Deci)
                         FormatRow(Rowct, column, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Drawing.Color.Black, Drawing.Color.WhiteSmoke, 3)
                     End If
                 End If
             Next
-            ' Grand totals row. With Itmcode "A", the label is in column 4, totSale in 5 and
-            ' totRetu in 7. Otherwise they are in columns 3, 4 and 6.
+            ' Grand totals row. The label is in column 4, totSale in 5 (QUANTITY) and totRetu in 7
+            ' (AMOUNT).
             Rowct += 1
             column = 0
-            If Setting.Itmcode = "A" Then
-                column += 1
-                xlWorkSheet.Cells(Rowct, column).Value = ""
-                FormatRow(Rowct, column, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.Silver, 2)
-            End If
+            column += 1
+            xlWorkSheet.Cells(Rowct, column).Value = ""
+            FormatRow(Rowct, column, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.Silver, 2)
             column += 2
             xlWorkSheet.Cells(Rowct, column).Value = ""
             FormatRow(Rowct, column, xlWorkSheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Drawing.Color.Blue, Drawing.Color.Silver, 2)
@@ -247,6 +245,8 @@ Partial Public Class DailyGroupReportForm
             ' Any failure shows the full exception text. Execution then continues to the lines
             ' after the Try.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
