@@ -174,6 +174,11 @@ Partial Public Class ComplainListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If oWB IsNot Nothing Then oWB.Close(False)
+            oXL.Quit()
+            releaseObject(oSheet)
+            releaseObject(oWB)
+            releaseObject(oXL)
         Finally
             oXL = Nothing
             oWB = Nothing
