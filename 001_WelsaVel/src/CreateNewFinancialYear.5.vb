@@ -354,6 +354,7 @@ Partial Friend Class CreateNewFinancialYear
                 toCon.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & carryTo & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
             End If
 
+            Try
             fromCon.Open()
             toCon.Open()
 
@@ -485,8 +486,10 @@ Partial Friend Class CreateNewFinancialYear
                 Process.Start(accrow)
             End If
 
-            fromCon.Close()
-            toCon.Close()
+            Finally
+                fromCon.Close()
+                toCon.Close()
+            End Try
 
         End If
         Return True
