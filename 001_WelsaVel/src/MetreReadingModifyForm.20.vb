@@ -166,7 +166,7 @@ Partial Public Class MetreReadingModifyForm
             myPoint = New Point(200, topM)
             e.Graphics.DrawString(ln, myFont, myBrush, myPoint)
         End If
-        If Setting.Askbatch = "Y" Then
+        If repItem = "Batch" Then
             If InStr(CompType, "OPTICAL") > 0 Then
                 ln = "Eye/Sph/Cyl/Axis/Add"
             Else
@@ -326,8 +326,7 @@ Partial Public Class MetreReadingModifyForm
                     myPoint = New Point(200, topM)
                     e.Graphics.DrawString(ln, myFontItem, myBrush, myPoint)
                 End If
-                ' The batch column follows repItem here, while its heading follows
-                ' Setting.Askbatch.
+                ' The batch column follows repItem, as its heading does.
                 If repItem = "Batch" Then
                     If InStr(CompType, "OPTICAL") > 0 Then
                         ln = repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
