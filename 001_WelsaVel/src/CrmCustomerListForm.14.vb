@@ -153,6 +153,8 @@ Partial Public Class CrmCustomerListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If xlWorkBk IsNot Nothing Then xlWorkBk.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             xlWorkBk = Nothing

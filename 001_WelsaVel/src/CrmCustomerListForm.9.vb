@@ -153,6 +153,8 @@ Partial Public Class CrmCustomerListForm
             releaseObject(XcelWs)
         Catch ex As Exception
             MsgBox(ex.ToString())
+            If XcelBk IsNot Nothing Then XcelBk.Close(False)
+            XcelApp.Quit()
 
         Finally
 
