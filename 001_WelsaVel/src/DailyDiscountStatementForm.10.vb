@@ -552,8 +552,10 @@ Partial Public Class DailyDiscountStatementForm
                 ' The arguments are type, file name, quality, include document properties, ignore
                 ' print areas, from page, to page and open after publish. All pages go into the
                 ' PDF, and it opens when done. The workbook itself is not saved in this
-                ' branch.
+                ' branch: it is closed unsaved and Excel quit.
                 wSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, tStr, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, Type.Missing, Type.Missing, True)
+                wBook.Close(False)
+                excel.Quit()
             Else
                 wBook.SaveAs(ExcelFilename)
                 ' Any Open value other than "excel" or "pdf" saves the workbook and then quits
@@ -570,6 +572,10 @@ Partial Public Class DailyDiscountStatementForm
             ' Any failure shows the full exception in a message box and is not rethrown. The wait
             ' forms below still close afterwards.
             MsgBox(ex.ToString)
+            If Not excel.Visible Then
+                If wBook IsNot Nothing Then wBook.Close(False)
+                excel.Quit()
+            End If
         Finally
             excel = Nothing : wBook = Nothing
             wSheet = Nothing

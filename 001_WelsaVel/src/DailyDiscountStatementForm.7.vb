@@ -269,9 +269,11 @@ Partial Public Class DailyDiscountStatementForm
                 wbXl.SaveAs(ExcelFilename)
                 appXL.Visible = True
             ElseIf Open = "pdf" Then
-                ' Exports pages 1 to 10 only and ignores print areas. The last argument asks Excel
-                ' to open the PDF once it is written.
-                shXL.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, v_rfld, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                ' Exports every page and ignores print areas. The last argument asks Excel to open
+                ' the PDF once it is written; the workbook is then closed unsaved and Excel quit.
+                shXL.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, v_rfld, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, Type.Missing, Type.Missing, True)
+                wbXl.Close(False)
+                appXL.Quit()
             Else
                 wbXl.SaveAs(ExcelFilename)
                 appXL.Quit()
@@ -285,6 +287,10 @@ Partial Public Class DailyDiscountStatementForm
             ' Errors are shown as a message box and not rethrown. The wait forms below still close
             ' because they sit after the Try block.
             MsgBox(ex.ToString)
+            If Not appXL.Visible Then
+                If wbXl IsNot Nothing Then wbXl.Close(False)
+                appXL.Quit()
+            End If
         Finally
             appXL = Nothing
             wbXl = Nothing

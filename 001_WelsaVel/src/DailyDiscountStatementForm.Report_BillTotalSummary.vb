@@ -12,6 +12,7 @@ Partial Public Class DailyDiscountStatementForm
     ''' export, and "email" also sends it.
     ''' </summary>
     Public Sub Report_BillTotalSummary(ByVal pp As String)
+        Dim cnn As OleDbConnection = Nothing
         Try
             Dim printDoc As New Printing.PrintDocument
             AddHandler printDoc.PrintPage, AddressOf Report_BillTotalSummaryPrint
@@ -64,7 +65,7 @@ Partial Public Class DailyDiscountStatementForm
             End If
             sqlStr = sqlStr + " group by m.code,m.codep,m.flag,m.vcn,m.date order by m.vcn "
 
-            Dim cnn As New OleDbConnection(connectionString)
+            cnn = New OleDbConnection(connectionString)
             cnn.Open()
             cmd.Connection = cnn
             cmd.CommandText = sqlStr
@@ -187,6 +188,7 @@ Partial Public Class DailyDiscountStatementForm
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If cnn IsNot Nothing Then cnn.Close()
             Me.Enabled = True
             txtDateFrom.Focus()
         End Try
