@@ -949,6 +949,30 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ' Master > C.R.M. > Customers, F10: birthdays from 15-08 to 10-09 list a 20 August and a 5 September birthday, and
+    ' the count says how many are listed.
+    <Fact>
+    Public Sub CrmCustomers_BirthdayRangeAcrossTwoMonths_ListsBoth()
+        ProgramHost.Run(Sub()
+                            JetTestDb.Run(connectionString, "insert into customer (status, cid, code, cname, city, dob, edate) values ('ACTIVE', ?, ?, ?, 'PUNE', ?, ?)", 99171, 99171, "W17 AUG BIRTHDAY", New Date(1990, 8, 20), Today)
+                            JetTestDb.Run(connectionString, "insert into customer (status, cid, code, cname, city, dob, edate) values ('ACTIVE', ?, ?, ?, 'PUNE', ?, ?)", 99172, 99172, "W17 SEP BIRTHDAY", New Date(1985, 9, 5), Today)
+                            Try
+                                ProgramHost.ClickMenu("menuCRM_Customers")
+                                Dim f = ProgramHost.Forms.CrmCustomerListForm
+                                ProgramHost.PressKey(f.DGV, Keys.F10)
+                                f.txtBirthDay.Text = "YES"
+                                f.txtBirthFrom.Text = "15-08" : f.txtBirthTo.Text = "10-09"
+                                f.btnFilterOk.PerformClick()
+                                Dim names = f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("cname").Value)).ToList()
+                                Assert.Contains("W17 AUG BIRTHDAY", names) : Assert.Contains("W17 SEP BIRTHDAY", names)
+                                Assert.Equal(CStr(names.Count), f.lblCount.Text)
+                                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from customer where cid in (99171, 99172)")
+                            End Try
+                        End Sub)
+    End Sub
+
     ' The student list's birthday report (View; "Only Print Records Have Birthdate": Yes) over one city's students
     ' (F7): 46 students of whom 23 have a birth date fill one page, "1 Of 1" (before the mend the pages were counted
     ' from all 46, and page 2 printed the 23 again); a city whose students have none says "No record found" (before,

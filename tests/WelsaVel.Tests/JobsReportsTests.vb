@@ -540,6 +540,42 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Daily Analysis > Bill Wise Sales Statement, Dispatch Summary: the day's sale lists its item with the quantity sold.
+    <Fact>
+    Public Sub L1_BillWiseDispatchSummary_ListsTheSaleItem()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuBillWiseSalesStatement")
+            Dim f = ProgramHost.Forms.DailyDayMonthBillWiseReportForm
+            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+            f.txtDateTo.Text = f.txtDateFrom.Text
+            f.txtFormatReport.Text = "Dispatch Summary"
+            f.btnPreviewReport.PerformClick()
+            Assert.Equal(4.0, Val(ReportTable(f).Select("billname='J SOAP'").Single()("qty")))
+            ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+            f.txtFormatReport.Text = "Summary"
+        End Sub)
+    End Sub
+
+    ' Daily Analysis > Group Sales Summary: the day's sale is under its group for SALE, and not for SALE RETURN.
+    <Fact>
+    Public Sub L1_GroupSummary_SaleReturnLeavesOutTheSale()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuGroupSalesSummary")
+            Dim f = ProgramHost.Forms.DailyGroupReportForm
+            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+            Dim shown = New Dictionary(Of String, Integer)
+            For Each reportFor In {"SALE", "SALE RETURN"}
+                f.txtReportFor.Text = reportFor
+                ProgramHost.PressKey(f.txtReportFor, Keys.PageDown)
+                shown(reportFor) = ReportTable(f).Select("sname='J GROUP'").Length
+                If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+            Next
+            f.btnCancelReort.PerformClick()
+            Assert.Equal(1, shown("SALE"))
+            Assert.Equal(0, shown("SALE RETURN"))
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L1_ProductSummary_ShowsQuantityAndAmount()
         Job(Sub()

@@ -111,7 +111,8 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
-    ' In a hospital company, a consultant and a diagnosis test master saved; a blank name is refused.
+    ' In a hospital company, a consultant and a diagnosis test master saved; a blank name is refused; a consultant saved
+    ' with Enter is not saved again by Save.
     <Fact>
     Public Sub Hospital_ConsultantAndTestMasterAreSaved()
         ProgramHost.Run(Sub()
@@ -126,6 +127,12 @@ Public Class JobsTradeModulesTests
                                     c.txtPatientName.Text = "w dr asha" : c.txtMobile.Text = "9800000172" : c.txtOpdAmount.Text = "300"
                                     c.btnSave.PerformClick()
                                     Assert.Equal(300.0, CDbl(Scalar("select opdAmount from consultant where cname=?", "W DR ASHA")))
+                                    ' Saved with Enter on the status box, then Save clicked: one record, not two.
+                                    c.btnAdd.PerformClick()
+                                    c.txtPatientName.Text = "w dr ravi" : c.txtMobile.Text = "9800000173"
+                                    ProgramHost.PressKey(c.txtStatus, Keys.Enter)
+                                    c.btnSave.PerformClick()
+                                    Assert.Equal(1, CInt(Scalar("select count(*) from consultant where cname=?", "W DR RAVI")))
                                     c.btnExit.PerformClick()
 
                                     ProgramHost.ClickMenu("menuDiagnosisTestMaster")

@@ -9,17 +9,22 @@ Imports WelsaVel
 <Collection("program")>
 Public Class JobsYearTests
 
+    ' An open purchase scrap challan stays in the old year only: the screen's Purchase scrap/waste keeps its default No.
     <Fact>
     Public Sub NewFinancialYear_CreatesTheNextYearWithTheClosingsAsOpenings()
         Job(Sub()
                 MakeData()
+                JetTestDb.Run(A01, "insert into mdis(voucher,vcn,challan,[type],[date],codep,account,canc,transfer) values(990001,'Q-1','Q-1','Q',?,'7401','N','N','')", New Date(2027, 3, 1))
                 Try
                     CreateA02()
                     Assert.Equal(1, CInt(JetTestDb.Scalar(connectionStringLogin, "select count(*) from company where id='A02' and type='ZZZZZYYYY' and compfrom='01-04-2027' and compto='31-03-2028'")))
                     Assert.True(File.Exists(Path.Combine(My.Application.Info.DirectoryPath, "DATA", "hms-A02.mdb")))
                     Assert.Equal("1000 Dr", Opening(A02))
+                    Assert.Equal(0, CInt(JetTestDb.Scalar(A02, "select count(*) from mdis where voucher=990001")))
+                    Assert.Equal(1, CInt(JetTestDb.Scalar(A01, "select count(*) from mdis where voucher=990001 and (transfer is null or transfer='')")))
                 Finally
                     RemoveA02()
+                    JetTestDb.Run(A01, "delete from mdis where voucher=990001")
                 End Try
             End Sub)
     End Sub
