@@ -220,7 +220,7 @@ Partial Public Class ComplainListForm
                 If txtDesc.Text = "IN START" Then
                     ' The dsc prefix is cut to the trimmed search length, so "ABC" compares the
                     ' first 3 characters.
-                    cmd.CommandText = cmd.CommandText + " AND mid(c.dsc,1," & Len(txtDescText.Text.Trim) & ")=? "
+                    cmd.CommandText = cmd.CommandText + " AND left(c.dsc," & Len(txtDescText.Text.Trim) & ")=? "
                     cmd.Parameters.AddWithValue("@dsc", txtDescText.Text.Trim)
                 ElseIf txtDesc.Text = "EXACT" Then
                     cmd.CommandText = cmd.CommandText + " AND c.dsc=? "

@@ -40,10 +40,10 @@ Partial Public Class PersonalDirectoryListForm
 
             If txtBirthDay.Text = "YES" Then
                 If txtBirthFrom.Text.Trim.Length = 5 Then
-                    MyCmd.CommandText = MyCmd.CommandText & " and day(dob)>=" & Val(Mid(txtBirthFrom.Text, 1, 2)) & " and month(dob)>=" & Val(Mid(txtBirthFrom.Text, 4, 2)) & " "
+                    MyCmd.CommandText = MyCmd.CommandText & " and (month(dob)*100+day(dob))>=" & (Val(Mid(txtBirthFrom.Text, 4, 2)) * 100 + Val(Mid(txtBirthFrom.Text, 1, 2))) & " "
                 End If
                 If txtBirthTo.Text.Trim.Length = 5 Then
-                    MyCmd.CommandText = MyCmd.CommandText & " and day(dob)<=" & Val(Mid(txtBirthTo.Text, 1, 2)) & " and month(dob)<=" & Val(Mid(txtBirthTo.Text, 4, 2)) & " "
+                    MyCmd.CommandText = MyCmd.CommandText & " and (month(dob)*100+day(dob))<=" & (Val(Mid(txtBirthTo.Text, 4, 2)) * 100 + Val(Mid(txtBirthTo.Text, 1, 2))) & " "
                 End If
             End If
 
@@ -55,16 +55,16 @@ Partial Public Class PersonalDirectoryListForm
 
             If txtAnniv.Text = "YES" Then
                 If txtAnnFrom.Text.Trim.Length = 5 Then
-                    MyCmd.CommandText = MyCmd.CommandText & " and day(anndate)>=" & Val(Mid(txtAnnFrom.Text, 1, 2)) & " and month(anndate)>=" & Val(Mid(txtAnnFrom.Text, 4, 2)) & " "
+                    MyCmd.CommandText = MyCmd.CommandText & " and (month(anndate)*100+day(anndate))>=" & (Val(Mid(txtAnnFrom.Text, 4, 2)) * 100 + Val(Mid(txtAnnFrom.Text, 1, 2))) & " "
                 End If
                 If txtAnnTo.Text.Trim.Length = 5 Then
-                    MyCmd.CommandText = MyCmd.CommandText & " and day(anndate)<=" & Val(Mid(txtAnnTo.Text, 1, 2)) & " and month(anndate)<=" & Val(Mid(txtAnnTo.Text, 4, 2)) & " "
+                    MyCmd.CommandText = MyCmd.CommandText & " and (month(anndate)*100+day(anndate))<=" & (Val(Mid(txtAnnTo.Text, 4, 2)) * 100 + Val(Mid(txtAnnTo.Text, 1, 2))) & " "
                 End If
             End If
 
             If txtDescText.Text.Trim.Length > 0 Then
                 If txtDesc.Text = "IN START" Then
-                    MyCmd.CommandText = MyCmd.CommandText & " AND mid(dsc,1," & Len(txtDescText.Text.Trim) & ")=? "
+                    MyCmd.CommandText = MyCmd.CommandText & " AND left(dsc," & Len(txtDescText.Text.Trim) & ")=? "
                     MyCmd.Parameters.AddWithValue("@dsc", txtDescText.Text.Trim)
                 ElseIf txtDesc.Text = "EXACT" Then
                     MyCmd.CommandText = MyCmd.CommandText + " AND dsc=? "

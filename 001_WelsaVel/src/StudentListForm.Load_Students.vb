@@ -40,10 +40,10 @@ Partial Friend Class StudentListForm
         If txtBirthDay.Text = "YES" Then
             ' dd/MM, as the customer list reads it.
             If txtBirthFrom.Text.Trim.Length = 5 Then
-                cm.CommandText &= " and day(s.dob)>=" & Val(Mid(txtBirthFrom.Text, 1, 2)) & " and month(s.dob)>=" & Val(Mid(txtBirthFrom.Text, 4, 2)) & " "
+                cm.CommandText &= " and (month(s.dob)*100+day(s.dob))>=" & (Val(Mid(txtBirthFrom.Text, 4, 2)) * 100 + Val(Mid(txtBirthFrom.Text, 1, 2))) & " "
             End If
             If txtBirthTo.Text.Trim.Length = 5 Then
-                cm.CommandText &= " and day(s.dob)<=" & Val(Mid(txtBirthTo.Text, 1, 2)) & " and month(s.dob)<=" & Val(Mid(txtBirthTo.Text, 4, 2)) & " "
+                cm.CommandText &= " and (month(s.dob)*100+day(s.dob))<=" & (Val(Mid(txtBirthTo.Text, 4, 2)) * 100 + Val(Mid(txtBirthTo.Text, 1, 2))) & " "
             End If
         End If
         If txtEntry.Text <> "ALL" AndAlso IsDate(txtEntryFrom.Text) Then
