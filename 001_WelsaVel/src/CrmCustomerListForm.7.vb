@@ -162,6 +162,7 @@ Partial Public Class CrmCustomerListForm
     Private Sub Import_FromJob_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         Dim con As New OleDbConnection
         con.ConnectionString = CompanyModule.connectionString
+        Try
         con.Open()
 
         Dim com As New OleDbCommand
@@ -191,8 +192,10 @@ Partial Public Class CrmCustomerListForm
             End If
         Next
         ' An exception inside the loop ends the import early. Customers and records already
-        ' created stay in place.
-        con.Close()
+        ' created stay in place, and the connection is closed.
+        Finally
+            con.Close()
+        End Try
     End Sub
     Public Sub Import_FromJob_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
         ' Runs on the UI thread when the import ends. It closes the wait windows, reloads the list
