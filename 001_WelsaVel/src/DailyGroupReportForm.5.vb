@@ -9,9 +9,9 @@ Partial Public Class DailyGroupReportForm
 #Region "Sales-Manwise Report"
 
     Sub Report_SalManWise(ByVal pp As String)
+        Dim cn As New OleDbConnection
         Try
             Dim myValue, ff As String
-            Dim cn As OleDbConnection
             Dim cmd_rep As OleDbCommand
             Dim ad_rep As OleDbDataAdapter
             Dim ds_rep As DataSet
@@ -67,7 +67,6 @@ Partial Public Class DailyGroupReportForm
                 End If
             End If
             myValue = myValue + " group by m.code,m.mr,m.flag "
-            cn = New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             cmd_rep = New OleDbCommand
@@ -209,6 +208,8 @@ Partial Public Class DailyGroupReportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Close()
         End Try
 
     End Sub
