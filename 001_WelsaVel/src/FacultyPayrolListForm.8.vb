@@ -4,7 +4,8 @@ Partial Public Class FacultyPayrolListForm
     ''' <summary>
     ''' Expands a document-number range into a comma-separated list of quoted numbers, each prefixed
     ''' by mySeries. Example: "INV008" to "INV011" gives '0','INV008','INV009','INV010','INV011'.
-    ''' Each number is assumed to contain at least one digit.
+    ''' The start number is assumed to contain at least one digit; an end number with none
+    ''' counts as 0.
     ''' </summary>
     Public Function GET_FromToNo(startno As String, endno As String) As String
         Dim str As String = String.Empty
@@ -49,6 +50,9 @@ Partial Public Class FacultyPayrolListForm
                 Exit For
             End If
         Next
+        If ctr(0) = 0 Then
+            ctr(0) = counter + 1
+        End If
         ' Val reads the digits from the first digit onward, so "INV011" gives 11.
         Dim endValue As Object = Val(Mid(Trim(s), ctr(0), counter - ctr(0) + 1))
         counter = Len(Mid(Trim(s), ctr(0), counter - ctr(0) + 1))

@@ -52,6 +52,9 @@ Partial Public Class MetreReadingModifyForm
         For c_I = 0 To 9
             If c_pos(c_I) > 0 Then c_pos(0) = c_pos(c_I) : Exit For
         Next
+        If c_pos(0) = 0 Then
+            c_pos(0) = c_Length + 1
+        End If
         ' take only the numeric part of the number
         c_str1 = Val(Mid$(Trim(c_with), c_pos(0), c_Length - c_pos(0) + 1))
         c_Length = Len(Mid$(Trim(c_with), c_pos(0), c_Length - c_pos(0) + 1))

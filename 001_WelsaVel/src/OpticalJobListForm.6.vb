@@ -218,13 +218,16 @@ Partial Public Class OpticalJobListForm
         Next i
 
         ' If the text has no digit, StartOrEndPos(0) stays 0, and Mid$ rejects a start position of
-        ' 0.
+        ' 0, so an end number with no digit counts as 0.
         For i = 0 To 9
             If StartOrEndPos(i) > 0 Then
                 StartOrEndPos(0) = StartOrEndPos(i)
                 Exit For
             End If
         Next i
+        If StartOrEndPos(0) = 0 Then
+            StartOrEndPos(0) = StartOrEndLen + 1
+        End If
 
         ' Everything from the first digit to the end is read as the number, so "AB12" gives 12.
         StartNumberTo = Val(Mid$(Trim(StartOrEnd), StartOrEndPos(0), StartOrEndLen - StartOrEndPos(0) + 1))

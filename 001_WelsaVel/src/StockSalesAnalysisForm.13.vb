@@ -243,8 +243,9 @@ Partial Public Class StockSalesAnalysisForm
         MyLen = Len(endno)
         myCol = endno
 
-        ' Each entry is the first position of that digit, or 0 if it is absent. Both numbers must
-        ' contain a digit, or Mat(0) stays 0 and Mid fails.
+        ' Each entry is the first position of that digit, or 0 if it is absent. The start number
+        ' must contain a digit, or Mat(0) stays 0 and Mid fails; an end number with none counts
+        ' as 0.
         Mat(0) = InStr(1, myCol, "0")
         Mat(1) = InStr(1, myCol, "1")
         Mat(2) = InStr(1, myCol, "2")
@@ -274,6 +275,9 @@ Partial Public Class StockSalesAnalysisForm
                 Exit For
             End If
         Next
+        If Mat(0) = 0 Then
+            Mat(0) = MyLen + 1
+        End If
         ' Val reads from the first digit and stops at the next non-digit, so "INV0101" gives 101.
         ' Despite its name, mstart holds the end value.
         mvalue = Val(Mid(Trim(myCol), Mat(0), (MyLen - Mat(0)) + 1))

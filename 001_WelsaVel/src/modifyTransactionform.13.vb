@@ -453,9 +453,12 @@ Partial Class modifyTransactionform
                 Exit For
             End If
         Next
+        If a(0) = 0 Then
+            a(0) = ln + 1
+        End If
         ' The numeric part runs from the first digit to the end. Val stops at the first non-digit,
-        ' so "A12B" gives 12. Both arguments need at least one digit, or a(0) stays 0 and Mid is
-        ' called with a start of 0.
+        ' so "A12B" gives 12. An end number with no digit counts as 0; startno needs a digit, or
+        ' a(0) stays 0 and Mid is called with a start of 0.
         i1 = Val(Mid(Trim(Ptr), a(0), ln - a(0) + 1))
         ln = Len(Mid(Trim(Ptr), a(0), ((ln - a(0)) + 1)))
         i1 = Val(i1)
