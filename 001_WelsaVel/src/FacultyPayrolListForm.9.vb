@@ -256,7 +256,7 @@ Partial Public Class FacultyPayrolListForm
                     repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(dr("cash"), "0." & New String("0", setupmodule.Setting.Deci))
                 End If
                 repDt.Rows(repDt.Rows.Count - 1)("final") = Format(dr("final"), "0." & New String("0", setupmodule.Setting.Deci))
-                repDt.Rows(repDt.Rows.Count - 1)("total") = Format(dr("cash") + dr("final"), "0." & New String("0", setupmodule.Setting.Deci))
+                repDt.Rows(repDt.Rows.Count - 1)("total") = Format(dr("cash") - IIf(IsDBNull(dr("rfndexia")), 0, dr("rfndexia")) + dr("final"), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("gross") = Format(dr("amountt") + dr("amountp") + dr("amounte"), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("disc") = Format(dr("discount"), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("tax") = Format(dr("taxamo"), "0." & New String("0", setupmodule.Setting.Deci))
