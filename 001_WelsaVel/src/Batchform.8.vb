@@ -43,10 +43,11 @@ Partial Friend Class Batchform
         If IsDate(txtDateFrom.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
         End If
         sender.BackColor = Color.LightYellow
         sender.ForeColor = Color.DarkGreen
@@ -55,10 +56,11 @@ Partial Friend Class Batchform
         If IsDate(txtDateTo.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
-        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
         End If
         sender.BackColor = Color.LightYellow
         sender.ForeColor = Color.DarkGreen

@@ -77,10 +77,11 @@ Public Class DailyItemListReportForm
         ElseIf Not IsDate(txtDateFrom.Text) Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
         End If
         ' txtDateFrom is not in the Handles list of txtReport_Leave, so its colours are reset
         ' here.

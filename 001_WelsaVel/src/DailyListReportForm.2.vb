@@ -49,13 +49,14 @@ Partial Public Class DailyListReportForm
                 MsgBox("PLEASE FEED A VALID DATE")
                 txtDateFrom.Focus()
             Else
-                ' A date outside the financial year keeps its first five characters (the day and
-                ' month) and takes the year of the opposite bound. For example, dd-mm before the
-                ' start becomes dd-mm of the closing year. The new value is not checked again.
-                If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-                    txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-                ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                    txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+                ' A date outside the financial year keeps its day and month and takes the year of
+                ' the opposite bound. For example, dd-mm before the start becomes dd-mm of the
+                ' closing year. A date still outside (two or more years out) is refused.
+                If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+                    Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+                    dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+                    txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+                    If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
                 End If
             End If
         End If

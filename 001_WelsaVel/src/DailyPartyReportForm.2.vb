@@ -81,14 +81,14 @@ Partial Public Class DailyPartyReportForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
         Else
-            ' A date outside the financial year keeps its "dd-MM" part and takes the other year of
-            ' the range. The first five characters are the day and month only because the text
-            ' follows the dd-MM-yyyy format. A day before the start gets the year of
-            ' financialyearto. A day after the end gets the year of financialyearfrom.
-            If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-                txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-            ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+            ' A date outside the financial year keeps its day and month and takes the other year of
+            ' the range. A day before the start gets the year of financialyearto. A day after the
+            ' end gets the year of financialyearfrom. A date still outside is refused.
+            If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+                Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+                dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+                If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
             End If
         End If
         sender.backColor = Color.PaleTurquoise
@@ -100,10 +100,11 @@ Partial Public Class DailyPartyReportForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         Else
-            If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-                txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-            ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-                txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+            If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+                Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+                dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+                If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
             End If
         End If
         sender.backColor = Color.PaleTurquoise

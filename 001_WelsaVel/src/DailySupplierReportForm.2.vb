@@ -52,14 +52,15 @@ Partial Public Class DailySupplierReportForm
     Private Sub txtDateFrom_Leave(sender As Object, e As EventArgs) Handles txtDateFrom.Leave
         If IsDate(txtDateFrom.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-            ' Before the financial year start, the day and month are kept and the end year is
-            ' used. For a year of 01-04-2023 to 31-03-2024, 15-02-2023 becomes 15-02 of 2024.
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            ' After the financial year end, the day and month are kept and the start year is used.
-            ' For example, 10-05-2024 becomes 10-05 of 2023.
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+            ' The day and month are kept and the year is swapped: before the year start the end
+            ' year is used, after the year end the start year. For a year of 01-04-2023 to
+            ' 31-03-2024, 15-02-2023 becomes 15-02-2024 and 10-05-2024 becomes 10-05-2023. A date
+            ' still outside (two or more years out) is refused.
+            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
         End If
         sender.backColor = Color.LightBlue
         sender.forecolor = Color.Navy
@@ -67,10 +68,11 @@ Partial Public Class DailySupplierReportForm
     Private Sub txtDateTo_Leave(sender As Object, e As EventArgs) Handles txtDateTo.Leave
         If IsDate(txtDateTo.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
-        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
         End If
         sender.backColor = Color.LightBlue
         sender.forecolor = Color.Navy

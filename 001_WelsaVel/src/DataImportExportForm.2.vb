@@ -30,13 +30,15 @@ Partial Class DataImportExportForm
         If IsDate(txtDateFrom.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-            ' Mid keeps the first five characters, the day and month. With a year running
-            ' 01/04/2023 to 31/03/2024, 15/01/2023 falls before the start and becomes 15/01/2024.
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            ' Same year swap the other way: 15/05/2024 falls after the end and becomes 15/05/2023.
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+            ' The day and month are kept and only the year is swapped. With a year running
+            ' 01-04-2023 to 31-03-2024, 15-01-2023 falls before the start and becomes 15-01-2024,
+            ' and 15-05-2024 falls after the end and becomes 15-05-2023. A date still outside (two
+            ' or more years out) is refused.
+            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy
@@ -50,11 +52,12 @@ Partial Class DataImportExportForm
         If IsDate(txtDateTo.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
-        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-            ' Example: 10/02/2023 before a 01/04/2023 start becomes 10/02/2024.
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+            ' Example: 10-02-2023 before a 01-04-2023 start becomes 10-02-2024.
+            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy

@@ -58,13 +58,14 @@ Public Class InterestForm
             MsgBox("PLEASE FEED A VALID DATE")
             ' Focus goes back to the field until it holds a parseable date.
             txtDateFrom.Focus()
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-            ' Keeps the "dd-MM" part from the mask and swaps in the other financial-year year. A
-            ' date before the year start takes the end year, one after the year end takes the
-            ' start year.
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+            ' Keeps the day and month and swaps in the other financial-year year. A date before the
+            ' year start takes the end year, one after the year end takes the start year. A date
+            ' still outside (two or more years out) is refused.
+            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy
@@ -75,10 +76,11 @@ Public Class InterestForm
         If Not IsDate(txtDateTo.Text) Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
-        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
         End If
 
         sender.backColor = Color.LightCyan

@@ -93,17 +93,18 @@ Public Class NarcoticsReportForm
     ''' <summary>
     ''' An unparsable date is reported and focus is sent back. A date outside the financial year
     ''' keeps its "dd-MM" part, and only the year is swapped. A date before the start takes the end
-    ''' year, and a date after the end takes the start year.
+    ''' year, and a date after the end takes the start year. A date still outside is refused.
     ''' </summary>
     Private Sub txtDateFrom_Leave(sender As Object, e As EventArgs) Handles txtDateFrom.Leave
         If Not IsDate(txtDateFrom.Text) Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
         Else
-            If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-                txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-            ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+            If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+                Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+                dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+                If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
             End If
         End If
         sender.backColor = Color.SeaShell
@@ -115,10 +116,11 @@ Public Class NarcoticsReportForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         Else
-            If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-                txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-            ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-                txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+            If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+                Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+                dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+                If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
             End If
         End If
         sender.backColor = Color.SeaShell

@@ -67,13 +67,14 @@ Partial Public Class PUCReportForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
         Else
-            ' Only the year is replaced. The first five characters keep the day and month from the
-            ' 00-00-0000 mask. A date before the financial year start takes the year of
-            ' financialyearto, and one after the end takes the year of financialyearfrom.
-            If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Then
-                txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
-            ElseIf Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
+            ' Only the year is replaced; the day and month are kept. A date before the financial
+            ' year start takes the year of financialyearto, and one after the end takes the year of
+            ' financialyearfrom. A date still outside (two or more years out) is refused.
+            If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
+                Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
+                dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
+                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
+                If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
             End If
         End If
         sender.backColor = Color.LightCyan
@@ -85,10 +86,11 @@ Partial Public Class PUCReportForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         Else
-            If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-                txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-            ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-                txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+            If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+                Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+                dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+                If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
             End If
         End If
         sender.backColor = Color.LightCyan

@@ -5,10 +5,11 @@ Partial Public Class SalePurchaseRegisterPrintForm
         If IsDate(txtDateTo.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
-        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearto)
-        ElseIf Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
+        ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
+            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
+            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
+            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
+            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy
