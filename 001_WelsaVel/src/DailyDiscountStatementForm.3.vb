@@ -21,17 +21,8 @@ Partial Public Class DailyDiscountStatementForm
             ' Only the day and month are kept and the year is swapped for
             ' the other year of the financial year. A date before the start takes the end year,
             ' and a date after the end takes the start year. A result still outside is rejected.
-            Dim dtFrom As Date = CDate(txtDateFrom.Text)
-            If dtFrom < financialyearfrom Then
-                dtFrom = DateSerial(Year(financialyearto), Month(dtFrom), dtFrom.Day)
-                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            ElseIf dtFrom > financialyearto Then
-                dtFrom = DateSerial(Year(financialyearfrom), Month(dtFrom), dtFrom.Day)
-                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            End If
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then
-                MsgBox("PLEASE FEED A VALID DATE")
-                txtDateFrom.Focus()
+            If CDate(txtDateFrom.Text) < financialyearfrom Or CDate(txtDateFrom.Text) > financialyearto Then
+                SwapDateIntoFinancialYear(txtDateFrom)
             End If
         End If
         ' This runs even when the date was rejected. sender is Object, so these colour calls are
@@ -48,17 +39,8 @@ Partial Public Class DailyDiscountStatementForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         Else
-            Dim dtTo As Date = CDate(txtDateTo.Text)
-            If dtTo < financialyearfrom Then
-                dtTo = DateSerial(Year(financialyearto), Month(dtTo), dtTo.Day)
-                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            ElseIf dtTo > financialyearto Then
-                dtTo = DateSerial(Year(financialyearfrom), Month(dtTo), dtTo.Day)
-                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            End If
-            If dtTo < financialyearfrom Or dtTo > financialyearto Then
-                MsgBox("PLEASE FEED A VALID DATE")
-                txtDateTo.Focus()
+            If CDate(txtDateTo.Text) < financialyearfrom Or CDate(txtDateTo.Text) > financialyearto Then
+                SwapDateIntoFinancialYear(txtDateTo)
             End If
         End If
         sender.backColor = Color.LightCyan

@@ -78,10 +78,7 @@ Public Class DailyItemListReportForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
         ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+            SwapDateIntoFinancialYear(txtDateFrom)
         End If
         ' txtDateFrom is not in the Handles list of txtReport_Leave, so its colours are reset
         ' here.

@@ -53,10 +53,7 @@ Partial Public Class DailyListReportForm
                 ' the opposite bound. For example, dd-mm before the start becomes dd-mm of the
                 ' closing year. A date still outside (two or more years out) is refused.
                 If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                    Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-                    dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-                    txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-                    If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+                    SwapDateIntoFinancialYear(txtDateFrom)
                 End If
             End If
         End If

@@ -57,10 +57,7 @@ Partial Public Class DailySupplierReportForm
             ' year is used, after the year end the start year. For a year of 01-04-2023 to
             ' 31-03-2024, 15-02-2023 becomes 15-02-2024 and 10-05-2024 becomes 10-05-2023. A date
             ' still outside (two or more years out) is refused.
-            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+            SwapDateIntoFinancialYear(txtDateFrom)
         End If
         sender.backColor = Color.LightBlue
         sender.forecolor = Color.Navy
@@ -69,10 +66,7 @@ Partial Public Class DailySupplierReportForm
         If IsDate(txtDateTo.Text) = False Then
             MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
         ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+            SwapDateIntoFinancialYear(txtDateTo)
         End If
         sender.backColor = Color.LightBlue
         sender.forecolor = Color.Navy

@@ -35,10 +35,7 @@ Partial Class DataImportExportForm
             ' 01-04-2023 to 31-03-2024, 15-01-2023 falls before the start and becomes 15-01-2024,
             ' and 15-05-2024 falls after the end and becomes 15-05-2023. A date still outside (two
             ' or more years out) is refused.
-            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+            SwapDateIntoFinancialYear(txtDateFrom)
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy
@@ -54,10 +51,7 @@ Partial Class DataImportExportForm
             txtDateTo.Focus()
         ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
             ' Example: 10-02-2023 before a 01-04-2023 start becomes 10-02-2024.
-            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+            SwapDateIntoFinancialYear(txtDateTo)
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy

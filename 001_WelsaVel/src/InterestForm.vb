@@ -62,10 +62,7 @@ Public Class InterestForm
             ' Keeps the day and month and swaps in the other financial-year year. A date before the
             ' year start takes the end year, one after the year end takes the start year. A date
             ' still outside (two or more years out) is refused.
-            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+            SwapDateIntoFinancialYear(txtDateFrom)
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy
@@ -77,10 +74,7 @@ Public Class InterestForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+            SwapDateIntoFinancialYear(txtDateTo)
         End If
 
         sender.backColor = Color.LightCyan

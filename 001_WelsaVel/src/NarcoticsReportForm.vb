@@ -101,10 +101,7 @@ Public Class NarcoticsReportForm
             txtDateFrom.Focus()
         Else
             If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-                dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-                If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+                SwapDateIntoFinancialYear(txtDateFrom)
             End If
         End If
         sender.backColor = Color.SeaShell
@@ -117,10 +114,7 @@ Public Class NarcoticsReportForm
             txtDateTo.Focus()
         Else
             If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-                Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-                dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-                If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+                SwapDateIntoFinancialYear(txtDateTo)
             End If
         End If
         sender.backColor = Color.SeaShell

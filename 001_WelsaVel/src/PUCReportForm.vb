@@ -71,10 +71,7 @@ Partial Public Class PUCReportForm
             ' year start takes the year of financialyearto, and one after the end takes the year of
             ' financialyearfrom. A date still outside (two or more years out) is refused.
             If Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-                Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-                dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-                txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-                If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+                SwapDateIntoFinancialYear(txtDateFrom)
             End If
         End If
         sender.backColor = Color.LightCyan
@@ -87,10 +84,7 @@ Partial Public Class PUCReportForm
             txtDateTo.Focus()
         Else
             If Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-                Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-                dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-                txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-                If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+                SwapDateIntoFinancialYear(txtDateTo)
             End If
         End If
         sender.backColor = Color.LightCyan

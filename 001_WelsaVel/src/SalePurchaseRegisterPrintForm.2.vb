@@ -28,10 +28,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             ' Keeps the day and month and swaps in the other year: with a 01-04-2023–31-03-2024
             ' year, "15-02-2023" becomes "15-02-2024" and "10-05-2024" becomes "10-05-2023". A date
             ' still outside (two or more years out) is refused.
-            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+            SwapDateIntoFinancialYear(txtDateFrom)
         End If
         ' These colours are reset even when the date was rejected.
         sender.backColor = Color.LightCyan

@@ -6,10 +6,7 @@ Partial Public Class SalePurchaseRegisterPrintForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+            SwapDateIntoFinancialYear(txtDateTo)
         End If
         sender.backColor = Color.LightCyan
         sender.forecolor = Color.Navy

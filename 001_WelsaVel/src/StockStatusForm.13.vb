@@ -194,10 +194,7 @@ Partial Public Class StockStatusForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateFrom.Focus()
         ElseIf Convert.ToDateTime(txtDateFrom.Text) < financialyearfrom Or Convert.ToDateTime(txtDateFrom.Text) > financialyearto Then
-            Dim dtFrom As Date = Convert.ToDateTime(txtDateFrom.Text)
-            dtFrom = DateSerial(Year(If(dtFrom < financialyearfrom, financialyearto, financialyearfrom)), Month(dtFrom), dtFrom.Day)
-            txtDateFrom.Text = Format(dtFrom, "dd-MM-yyyy")
-            If dtFrom < financialyearfrom Or dtFrom > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateFrom.Focus()
+            SwapDateIntoFinancialYear(txtDateFrom)
         End If
         sender.BackColor = Color.LightYellow
         sender.ForeColor = Color.DarkGreen
@@ -207,10 +204,7 @@ Partial Public Class StockStatusForm
             MsgBox("PLEASE FEED A VALID DATE")
             txtDateTo.Focus()
         ElseIf Convert.ToDateTime(txtDateTo.Text) < financialyearfrom Or Convert.ToDateTime(txtDateTo.Text) > financialyearto Then
-            Dim dtTo As Date = Convert.ToDateTime(txtDateTo.Text)
-            dtTo = DateSerial(Year(If(dtTo < financialyearfrom, financialyearto, financialyearfrom)), Month(dtTo), dtTo.Day)
-            txtDateTo.Text = Format(dtTo, "dd-MM-yyyy")
-            If dtTo < financialyearfrom Or dtTo > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : txtDateTo.Focus()
+            SwapDateIntoFinancialYear(txtDateTo)
         End If
         sender.BackColor = Color.LightYellow
         sender.ForeColor = Color.DarkGreen

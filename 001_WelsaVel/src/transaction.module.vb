@@ -131,6 +131,17 @@ Partial Module transactionmodule
         Return Convert.ToDateTime(newDdate)
     End Function
     ''' <summary>
+    ''' A report's date box holding a date outside the financial year keeps its day and month and takes the other
+    ''' year of the financial year: a date before the start takes the end year, a date after the end the start year.
+    ''' A date still outside (two or more years out) is refused, and the box takes the focus again.
+    ''' </summary>
+    Sub SwapDateIntoFinancialYear(ByVal box As Control)
+        Dim d As Date = Convert.ToDateTime(box.Text)
+        d = DateSerial(Year(If(d < financialyearfrom, financialyearto, financialyearfrom)), Month(d), d.Day)
+        box.Text = Format(d, "dd-MM-yyyy")
+        If d < financialyearfrom Or d > financialyearto Then MsgBox("PLEASE FEED A VALID DATE") : box.Focus()
+    End Sub
+    ''' <summary>
     ''' Moves a start date into the financial year. It first keeps the day and month in the
     ''' start year, then in the end year, and then falls back to the first day of the year. For
     ''' a year of 01-04-2023 to 31-03-2024, 15-06-2025 becomes 15-06-2023 and 10-02-2025 becomes
