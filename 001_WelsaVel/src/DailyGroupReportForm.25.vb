@@ -144,17 +144,22 @@ Partial Public Class DailyGroupReportForm
         ' A blank or whitespace-only gcode does nothing, so rows without a group code open no
         ' ledger.
         If Trim(DGV.Item("gcode", DGV.CurrentRow.Index).Value & String.Empty).Length > 0 Then
-            ' Nothing in this method enables the form again.
+            ' Only a failed date conversion below enables the form again.
             Me.Enabled = False
             ' Each call takes the next slot, so earlier ledger windows stay referenced in their
             ' own slots.
             silIndex = silIndex + 1
             newSingleItemLedgerForm(silIndex) = New SingleItemLedgerForm
 
-            ' If either date text does not parse, Convert.ToDateTime throws after the form is
-            ' disabled and the slot is taken.
-            newSingleItemLedgerForm(silIndex).myFromDate = Convert.ToDateTime(txtDateFrom.Text)
-            newSingleItemLedgerForm(silIndex).myToDate = Convert.ToDateTime(txtDateTo.Text)
+            ' If either date text does not parse, Convert.ToDateTime throws; the form is enabled
+            ' again before the exception goes on, and the slot stays taken.
+            Try
+                newSingleItemLedgerForm(silIndex).myFromDate = Convert.ToDateTime(txtDateFrom.Text)
+                newSingleItemLedgerForm(silIndex).myToDate = Convert.ToDateTime(txtDateTo.Text)
+            Catch
+                Me.Enabled = True
+                Throw
+            End Try
             newSingleItemLedgerForm(silIndex).myStore = ""
             newSingleItemLedgerForm(silIndex).myStoreName = ""
             newSingleItemLedgerForm(silIndex).meLoadForParty = "group"
