@@ -67,10 +67,14 @@ Partial Public Class DailyGroupReportForm
 
         rowPerPage = 45
         ' The quotient is rounded up to whole pages. For 100 rows at 45 per page, a page count of
-        ' 2 covers only 90 rows, so it becomes 3. Every row in repDt is counted here, not only the
-        ' "main" rows that get printed.
-        totalPage = repDt.Rows.Count / rowPerPage
-        If totalPage * rowPerPage < repDt.Rows.Count Then totalPage += 1
+        ' 2 covers only 90 rows, so it becomes 3. Only the "main" rows that get printed are
+        ' counted here, and at least one page is always counted.
+        Dim mainRows As Integer = 0
+        For Each r As DataRow In repDt.Rows
+            If r!tp = "main" Then mainRows += 1
+        Next
+        totalPage = mainRows / rowPerPage
+        If totalPage * rowPerPage < mainRows OrElse totalPage = 0 Then totalPage += 1
 
         ' subCash and subCr are not reset here, so they keep growing across runs.
         totCash = 0 : totCr = 0 : totQt = 0 : totFr = 0
