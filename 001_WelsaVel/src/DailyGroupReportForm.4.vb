@@ -268,6 +268,9 @@ Partial Public Class DailyGroupReportForm
             xlWs = Nothing
             cols = 0
             rws = 0
+            totCash = 0
+            totCr = 0
+            totqty = 0
             Cursor = Cursors.Default
 
         End Try
