@@ -235,63 +235,65 @@ Partial Public Class DailyGroupReportForm
             ' "line" separator, or a "total" subtotal. Rows with any other tp are skipped and do
             ' not count toward the page.
             If repDr("tp") = "main" Then
+                font.Dispose()
                 font = New Font("Arial", 11, FontStyle.Bold Or FontStyle.Italic)
                 rowCount = rowCount + 1
                 posTP = posTP + 18
                 spcLine1 = Mid(repDr("sno"), 1, 20)
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(50 + ((50 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 spcLine1 = Mid(repDr("lname"), 1, 30)
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(120, posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
             ElseIf repDr("tp") = "party" Then
+                font.Dispose()
                 font = New Font("Arial", 9, FontStyle.Regular)
                 rowCount = rowCount + 1
                 posTP = posTP + 18
                 spcLine1 = Mid(repDr("sno"), 1, 20)
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 ' Party rows are indented to the left of the group layout, with the serial ending
                 ' at x = 70 and the name at 80.
                 pos = New Point(20 + ((50 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 spcLine1 = Mid(repDr("lname"), 1, 30)
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(80, posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 ' Appending "" turns a null city into an empty string before Mid truncates it.
                 spcLine1 = Mid(repDr("city") & "", 1, 10)
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(350, posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'Qty-----------------------------------
                 spcLine1 = repDr("QTY") & String.Empty
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(480 + ((70 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'sale ---------------------------
                 spcLine1 = Format(Val(repDr("cash")), "0." & New String("0", Setting.Deci))
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(555 + ((80 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'return ---------------------------
                 spcLine1 = Format(Val(repDr("final")), "0." & New String("0", Setting.Deci))
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(645 + ((60 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'amount-------------------------------------
                 spcLine1 = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(715 + ((80 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
             ElseIf repDr("tp") = "line" Then
@@ -303,6 +305,7 @@ Partial Public Class DailyGroupReportForm
                 e.Graphics.DrawLine(p1, p1p1, p1p2)
 
             ElseIf repDr("tp") = "total" Then
+                font.Dispose()
                 font = New Font("Arial", 9, FontStyle.Regular)
                 rowCount = rowCount + 1
                 ' A subtotal moves only 5, so it sits just under the preceding separator. The
@@ -310,25 +313,25 @@ Partial Public Class DailyGroupReportForm
                 posTP = posTP + 5
                 spcLine1 = repDr("qty") & String.Empty
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(480 + ((70 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'sale ---------------------------
                 spcLine1 = Format(Val(repDr("cash")), "0." & New String("0", Setting.Deci))
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(555 + ((80 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'return ---------------------------
                 spcLine1 = Format(Val(repDr("final")), "0." & New String("0", Setting.Deci))
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(645 + ((60 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 'amount-------------------------------------
                 spcLine1 = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 strSize = e.Graphics.MeasureString(spcLine1, font)
-                bsh = New SolidBrush(Color.Black)
+                bsh.Color = Color.Black
                 pos = New Point(715 + ((80 - strSize.Width)), posTP)
                 e.Graphics.DrawString(spcLine1, font, bsh, pos)
                 posTP = posTP + 13
