@@ -194,7 +194,7 @@ Public Class DailyItemListReportForm
         End If
         pleasewaitform.Close()
         WaitShadow.Close()
-        Me.Enabled = True
+        If mePrint <> "view" Then Me.Enabled = True
         ' A group selection lasts for one run. After every preview or print, the filter returns to
         ' all groups.
         myGroupCodeList = String.Empty
@@ -425,22 +425,23 @@ Public Class DailyItemListReportForm
         Dim myDetailfont = New Font("Arial", 12, FontStyle.Bold)
         '=======================================================
         Dim n As Integer = 0
+        Dim myRowfont = New Font("Arial", 10, FontStyle.Regular)
         For row As Integer = CInt(curRow) To repDt.Rows.Count
             repDr = repDt.Rows(row - 1)
             If repDr("tp") = "item" Then
-                myfont = New Font("Arial", 10, FontStyle.Regular)
+                myfont = myRowfont
                 n = n + 1
                 repYT = repYT + 18
                 repText = repDr("sno")
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 ' The serial is right-aligned to x=100, so a 20-wide number starts at 80.
                 point1 = New Point(50 + (50 - mysize.Width), repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
                 If Setting.Itmcode = "A" Then
                     repText = Mid(repDr("name") & "", 1, 25)
                     mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                    mydrawbrush = New SolidBrush(Color.Black)
+                    mydrawbrush.Color = Color.Black
                     point1 = New Point(120, repYT)
                     e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
@@ -452,7 +453,7 @@ Public Class DailyItemListReportForm
                     ' to 35 characters.
                     repText = Mid(repText, 1, 35)
                     mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                    mydrawbrush = New SolidBrush(Color.Black)
+                    mydrawbrush.Color = Color.Black
                     point1 = New Point(300, repYT)
                     e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
                 Else
@@ -464,13 +465,13 @@ Public Class DailyItemListReportForm
                     End If
                     repText = Mid(repText, 1, 50)
                     mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                    mydrawbrush = New SolidBrush(Color.Black)
+                    mydrawbrush.Color = Color.Black
                     point1 = New Point(120, repYT)
                     e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
                 End If
                 repText = Mid(repDr("parnam") & "", 1, 25)
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 point1 = New Point(650, repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
@@ -821,15 +822,17 @@ Public Class DailyItemListReportForm
         ' row when a page fills. n counts every drawn row, including group headers and separator
         ' lines, so a page holds at most rowPerPage of them. This matches how totalPage was
         ' counted.
+        Dim myGroupfont = New Font("Arial", 11, FontStyle.Bold)
+        Dim myItemfont = New Font("Arial", 9, FontStyle.Regular)
         For row As Integer = CInt(curRow) To repDt.Rows.Count
             repDr = repDt.Rows(row - 1)
             If repDr("tp") = "group" Then
-                myfont = New Font("Arial", 11, FontStyle.Bold)
+                myfont = myGroupfont
                 n = n + 1
                 repYT = repYT + 18
                 repText = repDr("sno")
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 ' The group number is right-aligned to x=90, a little left of item serials, which
                 ' end at 100.
                 point1 = New Point(50 + (40 - mysize.Width), repYT)
@@ -837,25 +840,25 @@ Public Class DailyItemListReportForm
 
                 repText = Mid(repDr("parnam") & "", 1, 50)
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 point1 = New Point(120, repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
             ElseIf repDr("tp") = "item" Then
 
-                myfont = New Font("Arial", 9, FontStyle.Regular)
+                myfont = myItemfont
                 n = n + 1
                 repYT = repYT + 18
                 repText = repDr("sno")
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 point1 = New Point(50 + (50 - mysize.Width), repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
                 If Setting.Itmcode = "A" Then
                     repText = repDr("name") & String.Empty
                     repText = Mid(repText, 1, 25)
                     mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                    mydrawbrush = New SolidBrush(Color.Black)
+                    mydrawbrush.Color = Color.Black
                     point1 = New Point(120, repYT)
                     e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
@@ -869,7 +872,7 @@ Public Class DailyItemListReportForm
                     ' without the code column, to leave room for rate, MRP and tax.
                     repText = Mid(repText, 1, 30)
                     mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                    mydrawbrush = New SolidBrush(Color.Black)
+                    mydrawbrush.Color = Color.Black
                     point1 = New Point(300, repYT)
                     e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
                 Else
@@ -879,26 +882,26 @@ Public Class DailyItemListReportForm
                     End If
                     repText = Mid(repText, 1, 40)
                     mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                    mydrawbrush = New SolidBrush(Color.Black)
+                    mydrawbrush.Color = Color.Black
                     point1 = New Point(120, repYT)
                     e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
                 End If
 
                 repText = repDr("rate") & String.Empty
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 point1 = New Point(580 + (80 - mysize.Width), repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
                 repText = repDr("mrp") & String.Empty
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 point1 = New Point(665 + (80 - mysize.Width), repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
                 repText = repDr("tax") & String.Empty
                 mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-                mydrawbrush = New SolidBrush(Color.Black)
+                mydrawbrush.Color = Color.Black
                 point1 = New Point(750, repYT)
                 e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
             ElseIf repDr("tp") = "line" Then
@@ -1159,20 +1162,21 @@ Public Class DailyItemListReportForm
         Dim myDetailfont = New Font("Arial", 12, FontStyle.Bold)
         '=======================================================
         Dim n As Integer = 0
+        Dim myRowfont = New Font("Arial", 11, FontStyle.Regular)
         For row As Integer = CInt(curRow) To repDt.Rows.Count
             repDr = repDt.Rows(row - 1)
             ' Every row here is a group, so n equals the number of rows printed on this page.
-            myfont = New Font("Arial", 11, FontStyle.Regular)
+            myfont = myRowfont
             n = n + 1
             repYT = repYT + 18
             repText = repDr("sno")
             mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-            mydrawbrush = New SolidBrush(Color.Black)
+            mydrawbrush.Color = Color.Black
             point1 = New Point(50 + (40 - mysize.Width), repYT)
             e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
             repText = Mid(repDr("sname") & "", 1, 50)
             mysize = New SizeF(e.Graphics.MeasureString(repText, myfont))
-            mydrawbrush = New SolidBrush(Color.Black)
+            mydrawbrush.Color = Color.Black
             point1 = New Point(120, repYT)
             e.Graphics.DrawString(repText, myfont, mydrawbrush, point1)
 
