@@ -88,17 +88,21 @@ Partial Public Class DailyListReportForm
         Dim totRow, i As Integer
         Dim fontBills As Font = New Font("Arial", 12, FontStyle.Bold)
         totRow = 0
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim labelFont As New Font("Courier New", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' Rows are walked by a 1-based position carried across pages in curRow, so the DataTable
         ' index is i - 1.
         For i = curRow To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
             If repDr.Item("tp") = "group" Then
-                fb = New Font("Arial", 11, FontStyle.Bold)
+                fb = groupFont
                 totRow = totRow + 1
                 totamt = totamt + 18
                 strcp = repDr.Item("sno")
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 ' The serial number is right-aligned inside a 40-pixel column starting at x = 50
                 ' (50 pixels for ledger rows).
                 pp = New Point(50 + (40.0F - sfp.Width), totamt)
@@ -108,23 +112,23 @@ Partial Public Class DailyListReportForm
                 ' first 50 characters.
                 strcp = Mid(repDr.Item("parnam") & "", 1, 50)
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(120, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
             ElseIf repDr.Item("tp") = "ledger" Then
-                fb = New Font("Arial", 8, FontStyle.Regular)
+                fb = rowFont
                 totRow = totRow + 1
                 totamt = totamt + 18
                 strcp = repDr.Item("sno")
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(50 + (50.0F - sfp.Width), totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
                 strcp = Mid(repDr.Item("lname") & "", 1, 50)
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(120, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
@@ -132,62 +136,62 @@ Partial Public Class DailyListReportForm
                 ' x = 600.
                 strcp = Mid(repDr.Item("mobile") & "", 1, 11)
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(500, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
-                ' The four numbers are joined with three spaces, trimmed at both ends, then each
-                ' three-space gap becomes a comma. For example "111","222","333","444" gives "111,
+                ' The non-empty numbers among the four are trimmed and joined with a comma and a
+                ' space. For example "111","222","333","444" gives "111,
                 ' 222, 333, 444".
-                strcp = Replace(Trim(repDr.Item("office") & "   " & repDr.Item("office1") & "   " & repDr.Item("phone") & "   " & repDr.Item("phone1")), "   ", ", ", 1, -1)
+                strcp = JoinPhoneNumbers(repDr.Item("office"), repDr.Item("office1"), repDr.Item("phone"), repDr.Item("phone1"))
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(600, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
             ElseIf repDr.Item("tp") = "add" Then
-                fb = New Font("Arial", 8, FontStyle.Regular)
+                fb = rowFont
                 totRow = totRow + 1
                 totamt = totamt + 18
                 strcp = "Address : "
                 ' The labels use a monospaced font, and each is 10 characters wide, so their
                 ' colons line up across the address and city rows.
-                sfp = New SizeF(e.Graphics.MeasureString(strcp, New Font("Courier New", 8, FontStyle.Regular)))
-                sbp = New SolidBrush(Color.Black)
+                sfp = New SizeF(e.Graphics.MeasureString(strcp, labelFont))
+                sbp = rowBrush
                 pp = New Point(120, totamt)
-                e.Graphics.DrawString(strcp, New Font("Courier New", 8, FontStyle.Regular), sbp, pp)
+                e.Graphics.DrawString(strcp, labelFont, sbp, pp)
 
                 strcp = repDr.Item("add") & ""
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(200, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
             ElseIf repDr.Item("tp") = "add1" Then
-                fb = New Font("Arial", 8, FontStyle.Regular)
+                fb = rowFont
                 totRow = totRow + 1
                 totamt = totamt + 18
                 strcp = "        : "
-                sfp = New SizeF(e.Graphics.MeasureString(strcp, New Font("Courier New", 8, FontStyle.Regular)))
-                sbp = New SolidBrush(Color.Black)
+                sfp = New SizeF(e.Graphics.MeasureString(strcp, labelFont))
+                sbp = rowBrush
                 pp = New Point(120, totamt)
-                e.Graphics.DrawString(strcp, New Font("Courier New", 8, FontStyle.Regular), sbp, pp)
+                e.Graphics.DrawString(strcp, labelFont, sbp, pp)
 
                 strcp = repDr.Item("add1") & ""
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(200, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
             ElseIf repDr.Item("tp") = "city" Then
-                fb = New Font("Arial", 8, FontStyle.Regular)
+                fb = rowFont
                 totRow = totRow + 1
                 totamt = totamt + 18
                 strcp = "City    : "
-                sfp = New SizeF(e.Graphics.MeasureString(strcp, New Font("Courier New", 8, FontStyle.Regular)))
-                sbp = New SolidBrush(Color.Black)
+                sfp = New SizeF(e.Graphics.MeasureString(strcp, labelFont))
+                sbp = rowBrush
                 pp = New Point(120, totamt)
-                e.Graphics.DrawString(strcp, New Font("Courier New", 8, FontStyle.Regular), sbp, pp)
+                e.Graphics.DrawString(strcp, labelFont, sbp, pp)
 
                 strcp = repDr.Item("city") & ""
                 ' The state is appended in parentheses only when it is present and non-empty, for
@@ -198,7 +202,7 @@ Partial Public Class DailyListReportForm
                     End If
                 End If
                 sfp = New SizeF(e.Graphics.MeasureString(strcp, fb))
-                sbp = New SolidBrush(Color.Black)
+                sbp = rowBrush
                 pp = New Point(200, totamt)
                 e.Graphics.DrawString(strcp, fb, sbp, pp)
 
@@ -218,6 +222,10 @@ Partial Public Class DailyListReportForm
                 Exit For
             End If
         Next
+        groupFont.Dispose()
+        rowFont.Dispose()
+        labelFont.Dispose()
+        rowBrush.Dispose()
 
         totamt = totamt + 25
         p11 = New Point(50, totamt)
@@ -290,6 +298,17 @@ Partial Public Class DailyListReportForm
         End If
 
     End Sub
+    Private Function JoinPhoneNumbers(ByVal ParamArray parts() As Object) As String
+        Dim res As String = String.Empty
+        For Each o As Object In parts
+            Dim s As String = Trim(o & "")
+            If s.Length > 0 Then
+                If res.Length > 0 Then res = res & ", "
+                res = res & s
+            End If
+        Next
+        Return res
+    End Function
     Public Sub Report_AREA_SIMPLELIST(pp As String)
         Dim pd As New System.Drawing.Printing.PrintDocument
         Dim strcp As String = String.Empty
@@ -352,15 +371,18 @@ Partial Public Class DailyListReportForm
             cmdsetting.CommandText = cmdsetting.CommandText & " and l.area in(" & myAreaCodeList & ") "
         End If
         If myRoutCodeList IsNot Nothing AndAlso myRoutCodeList.Length > 0 Then
-            cmdsetting.CommandText = cmdsetting.CommandText & " and l.rout in(" & myRoutCodeList & ") "
+            cmdsetting.CommandText = cmdsetting.CommandText & " and l.id in(" & myRoutCodeList & ") "
         End If
         ' Grouping yields one row per area, however many ledgers share it, sorted by area name.
         cmdsetting.CommandText = cmdsetting.CommandText & " group by l.area,a.sname order by a.sname "
 
         Dim custda As New OleDb.OleDbDataAdapter(cmdsetting)
         Dim cds As New DataSet
-        custda.Fill(cds, "ledger")
-        cnsetting.Close()
+        Try
+            custda.Fill(cds, "ledger")
+        Finally
+            cnsetting.Close()
+        End Try
 
         Dim c As DataRow
 
