@@ -107,12 +107,15 @@ Partial Public Class DailyListReportForm
                 ' The serial is right-aligned in a 40-wide column ending at x = 90.
                 prnPoint = New Point(50 + (40 - prnSize.Width), xPos)
                 e.Graphics.DrawString(prnStr, prnFont, prnBrush, prnPoint)
+                prnBrush.Dispose()
 
                 prnStr = Mid(repDr("lname") & "", 1, 50)
                 prnSize = New SizeF(e.Graphics.MeasureString(prnStr, prnFont))
                 prnBrush = New SolidBrush(Color.Black)
                 prnPoint = New Point(120, xPos)
                 e.Graphics.DrawString(prnStr, prnFont, prnBrush, prnPoint)
+                prnBrush.Dispose()
+                prnFont.Dispose()
 
             End If
             ' Only rows of type "area" add to i. Once a page holds rowPerPage of them, curRow
@@ -283,8 +286,11 @@ Partial Public Class DailyListReportForm
 
         Dim Adp As New OleDbDataAdapter(cmd)
         Dim ds As New DataSet
-        Adp.Fill(ds, "ledger")
-        sc.Close()
+        Try
+            Adp.Fill(ds, "ledger")
+        Finally
+            sc.Close()
+        End Try
 
         Dim group As String
         group = String.Empty
