@@ -119,11 +119,14 @@ Partial Public Class DailyListReportForm
                 ' Group serial numbers are right-aligned to end at x = 90.
                 pt1 = New Point(50 + (40 - sg.Width), y)
                 e.Graphics.DrawString(s, frt, bg, pt1)
+                bg.Dispose()
                 s = Mid(repDr("parnam") & "", 1, 50)
                 sg = New SizeF(e.Graphics.MeasureString(s, frt))
                 bg = New SolidBrush(Color.Black)
                 pt1 = New Point(120, y)
                 e.Graphics.DrawString(s, frt, bg, pt1)
+                bg.Dispose()
+                frt.Dispose()
             ElseIf repDr("tp") = "ledger" Then
                 frt = New Font("Arial", 8, FontStyle.Regular)
                 j += 1
@@ -134,6 +137,7 @@ Partial Public Class DailyListReportForm
                 ' Ledger serial numbers are right-aligned to end at x = 100.
                 pt1 = New Point(50 + (50 - sg.Width), y)
                 e.Graphics.DrawString(s, frt, bg, pt1)
+                bg.Dispose()
                 ' The name is cut to 25 characters before the city is appended. The combined text
                 ' is then cut to 40 characters.
                 s = Mid(repDr("lname") & "", 1, 25)
@@ -145,20 +149,24 @@ Partial Public Class DailyListReportForm
                 bg = New SolidBrush(Color.Black)
                 pt1 = New Point(120, y)
                 e.Graphics.DrawString(s, frt, bg, pt1)
+                bg.Dispose()
 
                 s = repDr("mobile") & ""
                 sg = New SizeF(e.Graphics.MeasureString(s, frt))
                 bg = New SolidBrush(Color.Black)
                 pt1 = New Point(420, y)
                 e.Graphics.DrawString(s, frt, bg, pt1)
+                bg.Dispose()
 
-                ' The four numbers are joined with three spaces and trimmed, and each triple space
-                ' becomes ", ". For example, "1", "2", "3", "4" gives "1, 2, 3, 4".
-                s = Replace(Trim(repDr("office") & "   " & repDr("office1") & "   " & repDr("phone") & "   " & repDr("phone1")), "   ", ", ")
+                ' The non-empty numbers among the four are joined with ", ". For example, "1", "2",
+                ' "3", "4" gives "1, 2, 3, 4".
+                s = JoinPhoneNumbers(repDr("office"), repDr("office1"), repDr("phone"), repDr("phone1"))
                 sg = New SizeF(e.Graphics.MeasureString(s, frt))
                 bg = New SolidBrush(Color.Black)
                 pt1 = New Point(550, y)
                 e.Graphics.DrawString(s, frt, bg, pt1)
+                bg.Dispose()
+                frt.Dispose()
 
             ElseIf repDr("tp") = "line" Then
                 j += 1
