@@ -76,14 +76,17 @@ Partial Public Class DailyListReportForm
         If txtIndexOn.Text = "AREA" Then
             cmd.CommandText = cmd.CommandText & " ORDER by a.sname,l.lname"
         ElseIf txtIndexOn.Text = "LEDGER" Then
-            cmd.CommandText = cmd.CommandText & " ORDER by a.sname,l.lname"
+            cmd.CommandText = cmd.CommandText & " ORDER by l.lname"
         Else
             cmd.CommandText = cmd.CommandText & " ORDER by lname"
         End If
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd)
         Dim ds As DataSet = New DataSet
-        da.Fill(ds, "ledger")
-        con.Close()
+        Try
+            da.Fill(ds, "ledger")
+        Finally
+            con.Close()
+        End Try
 
         Dim lastpn As String = String.Empty
         Dim count As Double = 0.0
