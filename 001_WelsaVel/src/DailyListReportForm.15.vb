@@ -13,9 +13,9 @@ Partial Public Class DailyListReportForm
         Dim heading As String = String.Empty
 
         Dim myPen As Pen
-        Dim mySolidBrush As SolidBrush
+        Dim mySolidBrush As SolidBrush = Nothing
         Dim myPoint, myPoint2 As Point
-        Dim drawFont As Font
+        Dim drawFont As Font = Nothing
         Dim drawRectF As SizeF
 
         'Print Header from here
@@ -32,23 +32,28 @@ Partial Public Class DailyListReportForm
         End If
         StartYmargin = 30
         'company name
+        If drawFont IsNot Nothing Then drawFont.Dispose()
         drawFont = New Font("Times New Roman", 24, FontStyle.Bold)
         drawRectF = New SizeF(e.Graphics.MeasureString(CompanyModule.compname, drawFont))
+        If mySolidBrush IsNot Nothing Then mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Blue)
         myPoint = New Point(50 + (750 - drawRectF.Width) / 2, StartYmargin)
         e.Graphics.DrawString(CompanyModule.compname, drawFont, mySolidBrush, myPoint)
 
         'address
+        drawFont.Dispose()
         drawFont = New Font("Arial", 10, FontStyle.Regular)
         StartYmargin = StartYmargin + 40
 
         drawRectF = New SizeF(e.Graphics.MeasureString(CompanyModule.companyadd, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - drawRectF.Width) / 2, StartYmargin)
         e.Graphics.DrawString(CompanyModule.companyadd, drawFont, mySolidBrush, myPoint)
 
         StartYmargin = StartYmargin + 20
         drawRectF = New SizeF(e.Graphics.MeasureString(CompanyModule.companyAdd1, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - drawRectF.Width) / 2, StartYmargin)
         e.Graphics.DrawString(CompanyModule.companyAdd1, drawFont, mySolidBrush, myPoint)
@@ -57,6 +62,7 @@ Partial Public Class DailyListReportForm
         ' phone 
         StartYmargin = StartYmargin + 20
         drawRectF = New SizeF(e.Graphics.MeasureString(CompanyModule.compphon, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - drawRectF.Width) / 2, StartYmargin)
         e.Graphics.DrawString(CompanyModule.compphon, drawFont, mySolidBrush, myPoint)
@@ -65,8 +71,10 @@ Partial Public Class DailyListReportForm
         ' heading 
         StartYmargin = StartYmargin + 30
         pageNoStr = "LIST OF ROUT"
+        drawFont.Dispose()
         drawFont = New Font("Courier New", 14, FontStyle.Bold)
         drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - drawRectF.Width) / 2, StartYmargin)
         e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
@@ -80,15 +88,18 @@ Partial Public Class DailyListReportForm
         e.Graphics.DrawLine(myPen, myPoint, myPoint2)
 
         StartYmargin = StartYmargin + 10
+        drawFont.Dispose()
         drawFont = New Font("Courier New", 12, FontStyle.Bold)
         pageNoStr = "S.NO."
         drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50, StartYmargin)
         e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
 
         pageNoStr = "ROUT"
         drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(120, StartYmargin)
         e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
@@ -108,17 +119,20 @@ Partial Public Class DailyListReportForm
         For i As Integer = curRow To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
             If repDr!tp = "rout" Then
+                drawFont.Dispose()
                 drawFont = New Font("Arial", 11, FontStyle.Bold)
                 row = row + 1
                 StartYmargin = StartYmargin + 18
                 pageNoStr = repDr!sno
 
                 drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+                mySolidBrush.Dispose()
                 mySolidBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50 + (40 - drawRectF.Width), StartYmargin)
                 e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
                 pageNoStr = Mid(repDr!lname & "", 1, 50)
                 drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+                mySolidBrush.Dispose()
                 mySolidBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(120, StartYmargin)
                 e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
@@ -138,25 +152,34 @@ Partial Public Class DailyListReportForm
 
             curPage += 1
             StartYmargin = StartYmargin + 10
+            drawFont.Dispose()
             drawFont = New Font("Arial", 10, FontStyle.Regular)
             pageNoStr = "Continue on Page " & curPage
             drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+            mySolidBrush.Dispose()
             mySolidBrush = New SolidBrush(Color.Black)
             myPoint = New Point(50 + (750 - drawRectF.Width), StartYmargin)
             e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
 
+            drawFont.Dispose()
+            mySolidBrush.Dispose()
+            myPen.Dispose()
+            boldFont.Dispose()
             Exit Sub 'No further process until all pages are printed
         End If
         StartYmargin = StartYmargin + 10
+        drawFont.Dispose()
         drawFont = New Font("Arial", 10, FontStyle.Bold)
         If txtIndexOn.Text = "AC.GROUP" Then
             pageNoStr = "TOTAL GROUP : " & totalg
             drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+            mySolidBrush.Dispose()
             mySolidBrush = New SolidBrush(Color.Black)
             myPoint = New Point(50, StartYmargin)
             e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
             pageNoStr = "TOTAL LEDGER : " & totall
             drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+            mySolidBrush.Dispose()
             mySolidBrush = New SolidBrush(Color.Black)
             myPoint = New Point(400, StartYmargin)
             e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
@@ -170,9 +193,11 @@ Partial Public Class DailyListReportForm
 
 
         StartYmargin = StartYmargin + 1
+        drawFont.Dispose()
         drawFont = New Font("Arial", 7, FontStyle.Regular)
         pageNoStr = "**** End of document ****"
         drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+        mySolidBrush.Dispose()
         mySolidBrush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - drawRectF.Width), StartYmargin)
         e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
@@ -186,6 +211,7 @@ Partial Public Class DailyListReportForm
                 pageNoStr = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             drawRectF = New SizeF(e.Graphics.MeasureString(pageNoStr, drawFont))
+            mySolidBrush.Dispose()
             mySolidBrush = New SolidBrush(Color.Black)
             myPoint = New Point(50, StartYmargin)
             e.Graphics.DrawString(pageNoStr, drawFont, mySolidBrush, myPoint)
@@ -193,6 +219,10 @@ Partial Public Class DailyListReportForm
         curRow = 1
         curPage = 1
         e.HasMorePages = False
+        drawFont.Dispose()
+        mySolidBrush.Dispose()
+        myPen.Dispose()
+        boldFont.Dispose()
     End Sub
 
     Public Sub Report_ROUT_PHONEBOOK(ByVal pp As String)
@@ -281,8 +311,11 @@ Partial Public Class DailyListReportForm
         da = New OleDbDataAdapter(cmd)
 
         Dim ds As New DataSet
-        da.Fill(ds, "ledger")
-        connw.Close()
+        Try
+            da.Fill(ds, "ledger")
+        Finally
+            connw.Close()
+        End Try
         Dim newRout As String = String.Empty
         Dim mySno As Double = 0
         Dim myGSno As Double = 0
