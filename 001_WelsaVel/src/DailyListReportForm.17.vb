@@ -72,8 +72,11 @@ Partial Public Class DailyListReportForm
 
         Dim da As New OleDb.OleDbDataAdapter(cmd)
         Dim ds As New DataSet
-        da.Fill(ds, "ledger")
-        cn.Close()
+        Try
+            da.Fill(ds, "ledger")
+        Finally
+            cn.Close()
+        End Try
 
         Dim oldG As String = String.Empty
         Dim vSNO As Double = 0
