@@ -114,20 +114,24 @@ Partial Public Class DailyListReportForm
         tmp = tmp - 15
 
         Dim gfont = New Font("Arial", 12, FontStyle.Bold)
+        Dim labelFont As New Font("Courier New", 8, FontStyle.Regular)
         Dim br As Integer = 0
         Dim loopexit As Boolean = False
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' curRow is 1-based, so row i is read from index i - 1.
         For i As Integer = CInt(curRow) To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
             ' A row whose tp matches none of these branches draws nothing and does not count
             ' toward rowPerPage.
             If repDr.Item("tp") = "group" Then
-                font = New Font("Arial", 11, FontStyle.Bold)
+                font = groupFont
                 br = br + 1
                 tmp = tmp + 18
                 pt = CStr(repDr.Item("sno"))
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 ' Right-aligns the group serial number so it ends at x = 90. Ledger serial numbers
                 ' end at x = 100.
                 pagecenter = New Point(50 + (40 - pageMeasure.Width), tmp)
@@ -136,75 +140,75 @@ Partial Public Class DailyListReportForm
                 ' the MOBILE column at x = 500.
                 pt = Microsoft.VisualBasic.Mid(CStr(repDr.Item("parnam") & ""), 1, 50)
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(120, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
             ElseIf repDr.Item("tp") = "ledger" Then
-                font = New Font("Arial", 8, FontStyle.Regular)
+                font = rowFont
                 br = br + 1
                 tmp = tmp + 18
                 pt = CStr(repDr.Item("sno"))
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(50 + (50 - pageMeasure.Width), tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
                 pt = Microsoft.VisualBasic.Mid(CStr(repDr.Item("lname") & ""), 1, 50)
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(120, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
                 pt = Microsoft.VisualBasic.Mid(CStr(repDr.Item("mobile") & ""), 1, 11)
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(500, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
-                ' The four numbers are joined with three spaces, and those gaps become ", " after
-                ' trimming. For example, 111, 112, 222, 223 prints as "111, 112, 222, 223". When
-                ' phone1 is empty, the trim removes its trailing gap, giving "111, 112, 222".
-                pt = Microsoft.VisualBasic.Replace(Microsoft.VisualBasic.Trim(CStr(repDr.Item("office") & "   " & repDr.Item("office1") & "   " & repDr.Item("phone") & "   " & repDr.Item("phone1"))), "   ", ", ")
+                ' The non-empty numbers among the four are joined with ", ". For example, 111, 112,
+                ' 222, 223 prints as "111, 112, 222, 223". When phone1 is empty, it is skipped,
+                ' giving "111, 112, 222".
+                pt = String.Join(", ", Array.FindAll(New String() {Microsoft.VisualBasic.Trim(CStr(repDr.Item("office") & "")), Microsoft.VisualBasic.Trim(CStr(repDr.Item("office1") & "")), Microsoft.VisualBasic.Trim(CStr(repDr.Item("phone") & "")), Microsoft.VisualBasic.Trim(CStr(repDr.Item("phone1") & ""))}, Function(s As String) s.Length > 0))
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(600, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
             ElseIf repDr.Item("tp") = "add" Then
-                font = New Font("Arial", 8, FontStyle.Regular)
+                font = rowFont
                 br = br + 1
                 tmp = tmp + 18
                 pt = "Address : "
                 ' Each label is ten characters and is set in fixed-width Courier New, so the
                 ' colons of the address, second address and city rows line up.
-                pageMeasure = New SizeF(e.Graphics.MeasureString(pt, New Font("Courier New", 8, FontStyle.Regular)))
-                BrushBlue = New SolidBrush(Color.Black)
+                pageMeasure = New SizeF(e.Graphics.MeasureString(pt, labelFont))
+                BrushBlue = rowBrush
                 pagecenter = New Point(120, tmp)
-                e.Graphics.DrawString(pt, New Font("Courier New", 8, FontStyle.Regular), BrushBlue, pagecenter)
+                e.Graphics.DrawString(pt, labelFont, BrushBlue, pagecenter)
                 pt = CStr(repDr.Item("add") & "")
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(200, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
             ElseIf repDr.Item("tp") = "add1" Then
-                font = New Font("Arial", 8, FontStyle.Regular)
+                font = rowFont
                 br = br + 1
                 tmp = tmp + 18
                 pt = "        : "
-                pageMeasure = New SizeF(e.Graphics.MeasureString(pt, New Font("Courier New", 8, FontStyle.Regular)))
-                BrushBlue = New SolidBrush(Color.Black)
+                pageMeasure = New SizeF(e.Graphics.MeasureString(pt, labelFont))
+                BrushBlue = rowBrush
                 pagecenter = New Point(120, tmp)
-                e.Graphics.DrawString(pt, New Font("Courier New", 8, FontStyle.Regular), BrushBlue, pagecenter)
+                e.Graphics.DrawString(pt, labelFont, BrushBlue, pagecenter)
                 pt = CStr(repDr.Item("add1") & "")
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(200, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
             ElseIf repDr.Item("tp") = "city" Then
-                font = New Font("Arial", 8, FontStyle.Regular)
+                font = rowFont
                 br = br + 1
                 tmp = tmp + 18
                 pt = "City    : "
-                pageMeasure = New SizeF(e.Graphics.MeasureString(pt, New Font("Courier New", 8, FontStyle.Regular)))
-                BrushBlue = New SolidBrush(Color.Black)
+                pageMeasure = New SizeF(e.Graphics.MeasureString(pt, labelFont))
+                BrushBlue = rowBrush
                 pagecenter = New Point(120, tmp)
-                e.Graphics.DrawString(pt, New Font("Courier New", 8, FontStyle.Regular), BrushBlue, pagecenter)
+                e.Graphics.DrawString(pt, labelFont, BrushBlue, pagecenter)
                 pt = CStr(repDr.Item("city") & "")
                 ' The state is added only when it is neither DBNull nor empty, and the city is
                 ' trimmed only in that case.
@@ -214,7 +218,7 @@ Partial Public Class DailyListReportForm
                     End If
                 End If
                 pageMeasure = New SizeF(e.Graphics.MeasureString(pt, font))
-                BrushBlue = New SolidBrush(Color.Black)
+                BrushBlue = rowBrush
                 pagecenter = New Point(200, tmp)
                 e.Graphics.DrawString(pt, font, BrushBlue, pagecenter)
             ElseIf repDr.Item("tp") = "line" Then
@@ -233,6 +237,10 @@ Partial Public Class DailyListReportForm
                 Exit For
             End If
         Next
+        groupFont.Dispose()
+        rowFont.Dispose()
+        rowBrush.Dispose()
+        labelFont.Dispose()
         tmp = tmp + 25
         point = New Point(50, tmp)
         point1 = New Point(800, tmp)
