@@ -90,7 +90,7 @@ Partial Public Class DailyListReportForm
         e.Graphics.DrawString(str, f1, sb, p1a)
 
         If txtTin.Text <> "NO" Then
-            If txtTin.Text = "TIN ONLY" Then
+            If txtTin.Text = "BOTH" Or txtTin.Text = "TIN ONLY" Then
                 str = "TIN NO."
                 sizf = e.Graphics.MeasureString(str, f1)
                 sb = New SolidBrush(Color.Black)
@@ -389,9 +389,11 @@ Partial Public Class DailyListReportForm
 
         Dim da As New OleDbDataAdapter(cmd)
         Dim ds0 As New DataSet
-        da.Fill(ds0, "ledger")
-
-        con1.Close()
+        Try
+            da.Fill(ds0, "ledger")
+        Finally
+            con1.Close()
+        End Try
 
         Dim prev_parnam As String = ""
         Dim sno As Double = 0, sno1 As Double = 0
