@@ -141,12 +141,15 @@ Partial Public Class DailyListReportForm
                 ' Right-aligns the group number within a 40-unit column. Ledger numbers use 50.
                 pt = New Point(50 + (40 - stringSize.Width), Y)
                 e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                myBrush1.Dispose()
 
                 str1 = Mid(repDr("parnam") & "", 1, 50)
                 stringSize = New SizeF(e.Graphics.MeasureString(str1, textFont))
                 myBrush1 = New SolidBrush(Color.Black)
                 pt = New Point(120, Y)
                 e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                myBrush1.Dispose()
+                textFont.Dispose()
 
             ElseIf repDr("tp") = "ledger" Then
 
@@ -161,6 +164,7 @@ Partial Public Class DailyListReportForm
                     Dim alterArea As New RectangleF(50, Y - 2, 750, 15)
                     myBrush11 = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(myBrush11, alterArea)
+                    myBrush11.Dispose()
                 End If
 
                 str1 = repDr("sno")
@@ -168,6 +172,7 @@ Partial Public Class DailyListReportForm
                 myBrush1 = New SolidBrush(Color.Black)
                 pt = New Point(50 + (50 - stringSize.Width), Y)
                 e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                myBrush1.Dispose()
 
                 ' The name is cut to 25 characters before the city is appended, and the combined
                 ' text to 40. A 30-character name with a city therefore keeps only its first 25
@@ -183,6 +188,7 @@ Partial Public Class DailyListReportForm
                 myBrush1 = New SolidBrush(Color.Black)
                 pt = New Point(120, Y)
                 e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                myBrush1.Dispose()
 
                 leftPos = 420
                 If txtTin.Text <> "NO" AndAlso (txtTin.Text = "BOTH" Or txtTin.Text = "TIN ONLY") Then
@@ -192,6 +198,7 @@ Partial Public Class DailyListReportForm
                     myBrush1 = New SolidBrush(Color.Black)
                     pt = New Point(leftPos, Y)
                     e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                    myBrush1.Dispose()
                     leftPos = leftPos + 100
                 End If
 
@@ -200,16 +207,18 @@ Partial Public Class DailyListReportForm
                 myBrush1 = New SolidBrush(Color.Black)
                 pt = New Point(leftPos, Y)
                 e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                myBrush1.Dispose()
                 leftPos = leftPos + 100
 
-                ' The four numbers are joined with triple spaces. Trim drops blanks left by empty
-                ' fields at either end, and each remaining triple space becomes ", ". Office "A",
-                ' office1 empty and phone "B" gives "A, , B".
-                str1 = Replace(Trim(repDr("office") & "   " & repDr("office1") & "   " & repDr("phone") & "   " & repDr("phone1")), "   ", ", ")
+                ' The non-empty numbers among the four are joined with ", ". Office "A", office1
+                ' empty and phone "B" gives "A, B".
+                str1 = JoinPhoneNumbers(repDr("office"), repDr("office1"), repDr("phone"), repDr("phone1"))
                 stringSize = New SizeF(e.Graphics.MeasureString(str1, textFont))
                 myBrush1 = New SolidBrush(Color.Black)
                 pt = New Point(leftPos, Y)
                 e.Graphics.DrawString(str1, textFont, myBrush1, pt)
+                myBrush1.Dispose()
+                textFont.Dispose()
 
             ElseIf repDr("tp") = "line" Then
                 lcnt = lcnt + 1
@@ -379,8 +388,11 @@ Partial Public Class DailyListReportForm
         End If
         da = New OleDbDataAdapter(cmd)
         ds = New DataSet
-        da.Fill(ds, "ledger")
-        con.Close()
+        Try
+            da.Fill(ds, "ledger")
+        Finally
+            con.Close()
+        End Try
         Dim ac As String = String.Empty
         Dim cnt, scnt As Double
         cnt = 0
