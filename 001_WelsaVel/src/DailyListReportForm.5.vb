@@ -145,6 +145,10 @@ Partial Public Class DailyListReportForm
 
         ' Rows used on this page. This count is compared with rowPerPage.
         Dim ppline As Integer = 0
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim ledgerFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
+        Dim shadeBrush As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
 
 
         ' curRow is 1-based, so row i is read from index i - 1. The loop resumes at the first row
@@ -153,22 +157,22 @@ Partial Public Class DailyListReportForm
             repDr = repDt.Rows(i - 1)
 
             If repDr.Item("tp") = "group" Then
-                drawFont = New Font("Arial", 11, FontStyle.Bold)
+                drawFont = groupFont
                 ppline += 1
                 pY += 18
                 str = repDr.Item("sno")
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(50 + ((40 - textSize.Width)), pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
 
                 str = Mid(repDr.Item("parnam") & "", 1, 50)
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(120, pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
             ElseIf repDr.Item("tp") = "ledger" Then
-                drawFont = New Font("Arial", 8, FontStyle.Regular)
+                drawFont = ledgerFont
                 ppline += 1
                 pY += 18
                 totAmt += 1
@@ -177,13 +181,13 @@ Partial Public Class DailyListReportForm
                 ' 18-unit row step.
                 If totAmt Mod 2 = 0 Then
                     Dim fillRect As New RectangleF(50, pY - 2, 750, 15)
-                    Dim backBrush As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
+                    Dim backBrush As Brush = shadeBrush
                     e.Graphics.FillRectangle(backBrush, fillRect)
                 End If
 
                 str = repDr.Item("sno")
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(50 + ((50 - textSize.Width)), pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
 
@@ -195,7 +199,7 @@ Partial Public Class DailyListReportForm
                 End If
                 str = Mid(str, 1, 40)
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(120, pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
 
@@ -206,7 +210,7 @@ Partial Public Class DailyListReportForm
                 If txtTin.Text <> "NO" AndAlso (txtTin.Text = "BOTH" Or txtTin.Text = "TIN ONLY") Then
                     str = repDr.Item("tin") & ""
                     textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                    silverBrush = New SolidBrush(Color.Black)
+                    silverBrush = rowBrush
                     startPoint = New Point(pt, pY)
                     e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
 
@@ -220,7 +224,7 @@ Partial Public Class DailyListReportForm
                     str = String.Empty
                 End If
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(pt + (95 - textSize.Width), pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
                 pt += 70
@@ -232,7 +236,7 @@ Partial Public Class DailyListReportForm
                     str = String.Empty
                 End If
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(pt + (95 - textSize.Width), pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
                 pt += 70
@@ -244,7 +248,7 @@ Partial Public Class DailyListReportForm
                     str = String.Empty
                 End If
                 textSize = New SizeF(e.Graphics.MeasureString(str, drawFont))
-                silverBrush = New SolidBrush(Color.Black)
+                silverBrush = rowBrush
                 startPoint = New Point(pt + (95 - textSize.Width), pY)
                 e.Graphics.DrawString(str, drawFont, silverBrush, startPoint)
 
@@ -264,6 +268,10 @@ Partial Public Class DailyListReportForm
                 Exit For
             End If
         Next
+        groupFont.Dispose()
+        ledgerFont.Dispose()
+        rowBrush.Dispose()
+        shadeBrush.Dispose()
 
         pY = pY + 25
         startPoint = New Point(50, pY)
@@ -337,6 +345,7 @@ Partial Public Class DailyListReportForm
             curPage = 1
             e.HasMorePages = False
         End If
+        linePen.Dispose()
     End Sub
 
 End Class
