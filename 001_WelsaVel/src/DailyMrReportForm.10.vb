@@ -122,6 +122,9 @@ Partial Public Class DailyMrReportForm
         curY = curY - 10
 
         Dim newFontBold As Font = New Font("Arial", 12, FontStyle.Bold)
+        Dim rowBrush As New SolidBrush(Color.Black)
+        Dim rowFont As New Font("Arial", 10, FontStyle.Bold)
+        Dim itemFont As New Font("Arial", 9, FontStyle.Regular)
         Dim nr As Integer = 0
         ' curRow is 1-based, which is why the row index is i - 1 and the loop runs up to
         ' Rows.Count inclusive.
@@ -130,30 +133,30 @@ Partial Public Class DailyMrReportForm
             ' "mr" rows are salesman headings, "main" rows are items and "total" rows are salesman
             ' subtotals. Any other tp draws nothing and does not count toward nr.
             If repDr("tp") = "mr" Then
-                newFont = New Font("Arial", 10, FontStyle.Bold)
+                newFont = rowFont
 
                 nr = nr + 1
                 curY = curY + 18
                 ' Text is cut to a fixed length so it stays inside its column.
                 Str = Mid(repDr("lname"), 1, 30)
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(50, curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
                 Str = Mid(repDr("city"), 1, 20)
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(250, curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
             ElseIf repDr("tp") = "main" Then
-                newFont = New Font("Arial", 9, FontStyle.Regular)
+                newFont = itemFont
 
                 nr = nr + 1
                 curY = curY + 18
                 Str = Mid(repDr("sno"), 1, 20)
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(50 + (50 - cSize.Width), curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
@@ -162,38 +165,38 @@ Partial Public Class DailyMrReportForm
                 If Setting.Itmcode = "A" Then
                     Str = Mid(repDr("code"), 1, 30)
                     cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                    sbrush = New SolidBrush(Color.Black)
+                    sbrush = rowBrush
                     newPoint = New Point(120, curY)
                     e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
                     Str = Mid(repDr("lname"), 1, 30)
                     cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                    sbrush = New SolidBrush(Color.Black)
+                    sbrush = rowBrush
                     newPoint = New Point(220, curY)
                     e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
                 Else
                     Str = Mid(repDr("lname"), 1, 30)
                     cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                    sbrush = New SolidBrush(Color.Black)
+                    sbrush = rowBrush
                     newPoint = New Point(120, curY)
                     e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
                 End If
 
                 Str = Mid(repDr("packing"), 1, 30)
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(450, curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
                 Str = repDr("qty")
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(550 + (100 - cSize.Width), curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
                 Str = Mid(repDr("unit"), 1, 30)
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(660, curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
@@ -201,7 +204,7 @@ Partial Public Class DailyMrReportForm
                 ' "0.00", and 1234.5 prints as "1234.50".
                 Str = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(705 + (90 - cSize.Width), curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
@@ -209,7 +212,7 @@ Partial Public Class DailyMrReportForm
                 ' counted twice.
                 totCash += repDr("total")
             ElseIf repDr("tp") = "total" Then
-                newFontBold = New Font("Arial", 10, FontStyle.Bold)
+                newFontBold = rowFont
 
                 nr = nr + 1
                 curY = curY + 19
@@ -220,19 +223,19 @@ Partial Public Class DailyMrReportForm
 
                 Str = "Sal.Man Total  "
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFontBold))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(350, curY)
                 e.Graphics.DrawString(Str, newFontBold, sbrush, newPoint)
 
                 Str = repDr("qty")
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(550 + (100 - cSize.Width), curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
 
                 Str = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 cSize = New SizeF(e.Graphics.MeasureString(Str, newFont))
-                sbrush = New SolidBrush(Color.Black)
+                sbrush = rowBrush
                 newPoint = New Point(705 + (90 - cSize.Width), curY)
                 e.Graphics.DrawString(Str, newFont, sbrush, newPoint)
             End If
@@ -244,6 +247,9 @@ Partial Public Class DailyMrReportForm
                 Exit For
             End If
         Next
+        rowBrush.Dispose()
+        rowFont.Dispose()
+        itemFont.Dispose()
 
         curY = curY + 25
         newPoint = New Point(50, curY)
