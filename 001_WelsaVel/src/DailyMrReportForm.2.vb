@@ -96,12 +96,12 @@ Partial Public Class DailyMrReportForm
         pleasewaitform.lblMsg1.Text = "Generating Report"
         pleasewaitform.Refresh()
         Me.Refresh()
-        ' The time part is dropped by round-tripping through dd-MM-yyyy, leaving whole days for
+        ' The time part is dropped by taking the date part only, leaving whole days for
         ' the range.
-        repDateFrom = CDate(Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy"))
-        repDateTo = CDate(Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy"))
+        repDateFrom = Convert.ToDateTime(txtDateFrom.Text).Date
+        repDateTo = Convert.ToDateTime(txtDateTo.Text).Date
         ' Any operator but "All" is looked up by name. Zero stands for no operator filter.
-        If txtOperator.Text <> "All" Then
+        If Not String.Equals(txtOperator.Text, "All", StringComparison.OrdinalIgnoreCase) Then
             myUserId = GetUserId_NameWise(txtOperator.Text)
         Else
             myUserId = 0
