@@ -41,6 +41,7 @@ Partial Public Class DailyMrReportForm
         Dim conn As New OleDbConnection()
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
 
         mstr = "select lname,id,city from ledgername where id in (" & myMrId & ")  ORDER by lname"
         Dim mycomm As New OleDbDataAdapter(mstr, conn)
@@ -68,10 +69,11 @@ Partial Public Class DailyMrReportForm
 
             If mySeries IsNot Nothing AndAlso mySeries.Length > 0 Then
                 If Module1.DataFrom = "server" Then
-                    mstr = mstr & " AND substring(m.vcn,1," & Microsoft.VisualBasic.Len(mySeries) & ")=? "
+                    mstr = mstr & " AND (substring(m.vcn,1," & Microsoft.VisualBasic.Len(mySeries) & ")=? or substring(m.challan,1," & Microsoft.VisualBasic.Len(mySeries) & ")=?) "
                 Else
-                    mstr = mstr & " AND mid(m.vcn,1," & Microsoft.VisualBasic.Len(mySeries) & ")=? "
+                    mstr = mstr & " AND (mid(m.vcn,1," & Microsoft.VisualBasic.Len(mySeries) & ")=? or mid(m.challan,1," & Microsoft.VisualBasic.Len(mySeries) & ")=?) "
                 End If
+                queryParams.Add(mySeries)
                 queryParams.Add(mySeries)
             End If
 
@@ -243,7 +245,9 @@ Partial Public Class DailyMrReportForm
             Me.repDt.Rows(Me.repDt.Rows.Count - 1)("total") = Format(lcash + lcr, "0." & New String("0", Setting.Deci))
             Me.repDt.Rows(Me.repDt.Rows.Count - 1)("bills") = Format(totRecord, "0")
         Next
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         totalPage = CLng(repDt.Rows.Count / rowPerPage)
         If totalPage * rowPerPage < repDt.Rows.Count Then
             totalPage = totalPage + 1
