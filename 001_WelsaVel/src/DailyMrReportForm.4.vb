@@ -198,13 +198,14 @@ Partial Public Class DailyMrReportForm
             ' "item" a product line under it and "total" a salesman subtotal. Rows print in table
             ' order.
             If repDr("tp") = "mr" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 11, FontStyle.Bold)
                 recordCount += 1
                 amt += 18
 
                 msg = repDr("lname")
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(50, amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
@@ -212,18 +213,19 @@ Partial Public Class DailyMrReportForm
                 ' Appending "" turns a null city into an empty string before drawing.
                 msg = repDr("city") & ""
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(350, amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
             ElseIf repDr("tp") = "main" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 9, FontStyle.Bold)
                 recordCount += 1
                 amt += 18
 
                 msg = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yy")
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(50, amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
@@ -231,13 +233,13 @@ Partial Public Class DailyMrReportForm
                 ' column: 20 for the number, 30 for the party and 12 for the station.
                 msg = Microsoft.VisualBasic.Mid(repDr("challan"), 1, 20)
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(50 + 60, amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
                 msg = Microsoft.VisualBasic.Mid(repDr("lname"), 1, 30)
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(50 + 170, amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
@@ -248,7 +250,7 @@ Partial Public Class DailyMrReportForm
                     msg = ""
                 End If
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(50 + 440, amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
@@ -260,7 +262,7 @@ Partial Public Class DailyMrReportForm
                     msg = "-"
                 End If
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(605 + (90 - textSize.Width), amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
                 ' totCash keeps growing across pages and is reset only on the last page, so the
@@ -283,24 +285,25 @@ Partial Public Class DailyMrReportForm
                     subCr += Val(repDr("final"))
                 End If
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(705 + (90 - textSize.Width), amt)
                 e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
             ElseIf repDr("tp") = "item" Then
                 If txtItem.Text = "YES" Then
+                    printFont.Dispose()
                     printFont = New Font("Arial", 8, FontStyle.Italic)
                     recordCount += 1
                     amt += 18
                     msg = Microsoft.VisualBasic.Mid(repDr("billname"), 1, 20)
                     textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                    textBrush = New SolidBrush(System.Drawing.Color.Black)
+                    textBrush.Color = System.Drawing.Color.Black
                     drawPoint = New Point(50 + 30, amt)
                     e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
                     msg = repDr("batch")
                     textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                    textBrush = New SolidBrush(System.Drawing.Color.Black)
+                    textBrush.Color = System.Drawing.Color.Black
                     drawPoint = New Point(50 + 330, amt)
                     e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
@@ -309,7 +312,7 @@ Partial Public Class DailyMrReportForm
                         ' with pack 12 gives 2 packs here and 1 loose unit below.
                         msg = Int(Val(repDr("qty")) / repDr("pack"))
                         textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                        textBrush = New SolidBrush(System.Drawing.Color.Black)
+                        textBrush.Color = System.Drawing.Color.Black
                         drawPoint = New Point(500 + (60 - textSize.Width), amt)
                         e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
                     End If
@@ -322,25 +325,26 @@ Partial Public Class DailyMrReportForm
                         msg = Format(Val(repDr("qty")), "0." & New String("0", Setting.Deci))
                     End If
                     textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                    textBrush = New SolidBrush(System.Drawing.Color.Black)
+                    textBrush.Color = System.Drawing.Color.Black
                     drawPoint = New Point(540 + (60 - textSize.Width), amt)
                     e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
                     msg = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
                     textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                    textBrush = New SolidBrush(System.Drawing.Color.Black)
+                    textBrush.Color = System.Drawing.Color.Black
                     drawPoint = New Point(595 + (100 - textSize.Width), amt)
                     e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
 
                     msg = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
                     textSize = New SizeF(e.Graphics.MeasureString(msg, printFont))
-                    textBrush = New SolidBrush(System.Drawing.Color.Black)
+                    textBrush.Color = System.Drawing.Color.Black
                     drawPoint = New Point(695 + (100 - textSize.Width), amt)
                     e.Graphics.DrawString(msg, printFont, textBrush, drawPoint)
                 End If
 
             ElseIf repDr("tp") = "total" Then
 
+                printFontN.Dispose()
                 printFontN = New Font("Arial", 10, FontStyle.Bold)
                 recordCount += 1
                 amt += 19
@@ -353,25 +357,25 @@ Partial Public Class DailyMrReportForm
                 ' not from the running sums kept here.
                 msg = "Sal.Man Total      Count " & repDr("bills")
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFontN))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(150, amt)
                 e.Graphics.DrawString(msg, printFontN, textBrush, drawPoint)
 
                 msg = repDr("total")
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFontN))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(495 + (100 - textSize.Width), amt)
                 e.Graphics.DrawString(msg, printFontN, textBrush, drawPoint)
 
                 msg = repDr("cash")
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFontN))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(595 + (100 - textSize.Width), amt)
                 e.Graphics.DrawString(msg, printFontN, textBrush, drawPoint)
 
                 msg = repDr("final")
                 textSize = New SizeF(e.Graphics.MeasureString(msg, printFontN))
-                textBrush = New SolidBrush(System.Drawing.Color.Black)
+                textBrush.Color = System.Drawing.Color.Black
                 drawPoint = New Point(695 + (100 - textSize.Width), amt)
                 e.Graphics.DrawString(msg, printFontN, textBrush, drawPoint)
 
@@ -455,6 +459,10 @@ Partial Public Class DailyMrReportForm
             curPage = 1
             e.HasMorePages = False
         End If
+        p.Dispose()
+        printFont.Dispose()
+        printFontN.Dispose()
+        textBrush.Dispose()
 
     End Sub
 
