@@ -14,6 +14,7 @@ Partial Public Class DailyMrReportForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         rowPerPage = 45
         strSq = "select sum(M.cash) as cash,sum(m.final) as final,m.mr,m.type " & _
@@ -21,10 +22,11 @@ Partial Public Class DailyMrReportForm
                 "and m.account<>'C' and m.canc='N'"
         If Not mySeries Is Nothing AndAlso mySeries.Length > 0 Then
             If Module1.DataFrom = "server" Then
-                strSq &= " AND substring(m.vcn,1," & Len(mySeries) & ")=? "
+                strSq &= " AND (substring(m.vcn,1," & Len(mySeries) & ")=? or substring(m.challan,1," & Len(mySeries) & ")=?) "
             Else
-                strSq &= " AND mid(m.vcn,1," & Len(mySeries) & ")=? "
+                strSq &= " AND (mid(m.vcn,1," & Len(mySeries) & ")=? or mid(m.challan,1," & Len(mySeries) & ")=?) "
             End If
+            sqlParams.Add(mySeries)
             sqlParams.Add(mySeries)
         End If
         If txtReportFor.Text = "SALE" Then
@@ -114,7 +116,6 @@ Partial Public Class DailyMrReportForm
             Next
         End If
 
-        cn.Close()
         repDt = New DataTable
         repDt.Columns.Add("sno")
         repDt.Columns.Add("lname")
@@ -134,7 +135,7 @@ Partial Public Class DailyMrReportForm
                       Select lname, city, cash = g.Sum(Function(p) p.Field(Of Double)("cash")), final = g.Sum(Function(p) p.Field(Of Double)("final"))
         For Each r In qSaleMr
             repDt.Rows.Add()
-            repDt.Rows(repDt.Rows.Count - 1).Item("sno") = i + 1
+            repDt.Rows(repDt.Rows.Count - 1).Item("sno") = totRecord + 1
             repDt.Rows(repDt.Rows.Count - 1).Item("lname") = r.lname & ""
             repDt.Rows(repDt.Rows.Count - 1).Item("city") = r.city & ""
             repDt.Rows(repDt.Rows.Count - 1).Item("cash") = Format(r.cash, "0." & New String("0", Setting.Deci))
@@ -145,6 +146,9 @@ Partial Public Class DailyMrReportForm
             repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "main"
             totRecord += 1
         Next
+        Finally
+            cn.Close()
+        End Try
         totalPage = CLng(repDt.Rows.Count / rowPerPage)
         If totalPage * rowPerPage < repDt.Rows.Count Then totalPage += 1
         totCash = 0
