@@ -143,12 +143,14 @@ Partial Public Class DailyMrReportForm
                 ' Right-aligns the serial number to end at x = 100.
                 sf.X = 50 + (50 - mySize.Width) : sf.Y = y
                 e.Graphics.DrawString(billHead, curFont, sb, sf)
+                sb.Dispose()
 
                 billHead = Mid(repDr.Item("lname"), 1, 30)
                 mySize = e.Graphics.MeasureString(billHead, curFont)
                 sb = New SolidBrush(Color.Black)
                 sf.X = 120 : sf.Y = y
                 e.Graphics.DrawString(billHead, curFont, sb, sf)
+                sb.Dispose()
 
                 ' A null city prints as blank instead of failing in Mid.
                 If IsDBNull(repDr.Item("city")) = False Then
@@ -160,6 +162,7 @@ Partial Public Class DailyMrReportForm
                 sb = New SolidBrush(Color.Black)
                 sf.X = 400 : sf.Y = y
                 e.Graphics.DrawString(billHead, curFont, sb, sf)
+                sb.Dispose()
 
                 ' Val gives 0 for empty or non-numeric values, and zero amounts show as "-". The
                 ' total column always prints a number.
@@ -174,6 +177,7 @@ Partial Public Class DailyMrReportForm
                 sb = New SolidBrush(Color.Black)
                 sf.X = 505 + (90 - mySize.Width) : sf.Y = y
                 e.Graphics.DrawString(billHead, curFont, sb, sf)
+                sb.Dispose()
 
                 totCash += Val(repDr.Item("cash"))
                 subCash += Val(repDr.Item("cash"))
@@ -187,15 +191,18 @@ Partial Public Class DailyMrReportForm
                 sb = New SolidBrush(Color.Black)
                 sf.X = 605 + (90 - mySize.Width) : sf.Y = y
                 e.Graphics.DrawString(billHead, curFont, sb, sf)
+                sb.Dispose()
 
                 billHead = Format(Val(repDr.Item("cash")) + Val(repDr.Item("final")), "0." & New String("0", Setting.Deci))
                 mySize = e.Graphics.MeasureString(billHead, curFont)
                 sb = New SolidBrush(Color.Black)
                 sf.X = 705 + (90 - mySize.Width) : sf.Y = y
                 e.Graphics.DrawString(billHead, curFont, sb, sf)
+                sb.Dispose()
 
                 totCr += Val(repDr.Item("final"))
                 subCr += Val(repDr.Item("final"))
+                curFont.Dispose()
 
             End If
             ' Once a page holds rowPerPage printed rows, the next call starts at the following
