@@ -23,6 +23,7 @@ Partial Public Class DailyMrReportForm
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
 
         sql = "select lname,id,city from ledgername where id in (" & myMrId & ")  ORDER by lname"
         Dim cmd As New OleDbDataAdapter(sql, con)
@@ -37,10 +38,12 @@ Partial Public Class DailyMrReportForm
         End If
 
         Dim totMain As Double
+        Dim srNo As Integer = 0
         For Each r1 As DataRow In ds.Tables("mr").Rows
             repDt.Rows.Add()
 
-            repDt.Rows(repDt.Rows.Count - 1).Item("sno") = i + 1
+            srNo += 1
+            repDt.Rows(repDt.Rows.Count - 1).Item("sno") = srNo
             repDt.Rows(repDt.Rows.Count - 1).Item("lname") = r1!lname
             repDt.Rows(repDt.Rows.Count - 1).Item("city") = r1!city
             repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "mr"
@@ -61,7 +64,7 @@ Partial Public Class DailyMrReportForm
             ElseIf txtReportFor.Text = "SALE - S/R - S/W" Then
                 sql = sql & " and (m.flg='G' OR m.flg='R' or m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "SALE RETURN" Then
-                sql = sql & " and (m.flg='G'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
+                sql = sql & " and (m.flg='R'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "S/R SCRAPE WASTE" Then
                 sql = sql & " and (m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
             ElseIf txtReportFor.Text = "REPLACEMENT" Then
@@ -145,9 +148,11 @@ Partial Public Class DailyMrReportForm
                        Group By grpname = p.Field(Of String)("grpname") Into g = Group
                        Order By grpname
                        Select grpname, amount = g.Sum(Function(p) p.Field(Of Double)("amount"))
+            Dim grpNo As Integer = 0
             For Each r2 In m
                 repDt.Rows.Add()
-                repDt.Rows(repDt.Rows.Count - 1).Item("sno") = i + 1
+                grpNo += 1
+                repDt.Rows(repDt.Rows.Count - 1).Item("sno") = grpNo
                 repDt.Rows(repDt.Rows.Count - 1).Item("lname") = r2.grpname
                 repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(r2.amount, "0." & New String("0", Setting.Deci))
                 totCash = totCash + r2.amount
@@ -164,7 +169,9 @@ Partial Public Class DailyMrReportForm
             repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "total"
 
         Next
-        con.Close()
+        Finally
+            con.Close()
+        End Try
         totalPage = repDt.Rows.Count / rowPerPage
         If totalPage * rowPerPage < repDt.Rows.Count Then
             totalPage += 1
