@@ -124,12 +124,15 @@ Partial Public Class DailyMrReportForm
                 brush = New SolidBrush(Color.Black)
                 pointP = New Point(50, line)
                 e.Graphics.DrawString(msg, printFont1, brush, pointP)
+                brush.Dispose()
 
                 msg = Mid(repDr("city"), 1, 20)
                 stringSize = New SizeF(e.Graphics.MeasureString(msg, printFont1))
                 brush = New SolidBrush(Color.Black)
                 pointP = New Point(250, line)
                 e.Graphics.DrawString(msg, printFont1, brush, pointP)
+                brush.Dispose()
+                printFont1.Dispose()
 
             ElseIf repDr("tp") = "main" Then
                 printFont1 = New Font("Arial", 9, FontStyle.Regular)
@@ -142,12 +145,14 @@ Partial Public Class DailyMrReportForm
                 ' column at 120.
                 pointP = New Point(50 + (50.0F - stringSize.Width), line)
                 e.Graphics.DrawString(msg, printFont1, brush, pointP)
+                brush.Dispose()
 
                 msg = Mid(repDr("lname"), 1, 30)
                 stringSize = New SizeF(e.Graphics.MeasureString(msg, printFont1))
                 brush = New SolidBrush(Color.Black)
                 pointP = New Point(120, line)
                 e.Graphics.DrawString(msg, printFont1, brush, pointP)
+                brush.Dispose()
 
                 ' Setting.Deci sets the number of decimals. With Deci = 2 the format is "0.00", so
                 ' 1234.5 prints as 1234.50.
@@ -156,6 +161,8 @@ Partial Public Class DailyMrReportForm
                 brush = New SolidBrush(Color.Black)
                 pointP = New Point(705 + (90.0F - stringSize.Width), line)
                 e.Graphics.DrawString(msg, printFont1, brush, pointP)
+                brush.Dispose()
+                printFont1.Dispose()
                 ' Only "main" rows add to the grand total. It builds up across pages, and the
                 ' "total" subtotal rows are never added, so nothing is counted twice.
                 totCash += repDr("total")
@@ -175,12 +182,15 @@ Partial Public Class DailyMrReportForm
                 brush = New SolidBrush(Color.Black)
                 pointP = New Point(550, line)
                 e.Graphics.DrawString(msg, printFont0, brush, pointP)
+                brush.Dispose()
 
                 msg = repDr("total")
                 stringSize = New SizeF(e.Graphics.MeasureString(msg, printFont0))
                 brush = New SolidBrush(Color.Black)
                 pointP = New Point(695 + (100.0F - stringSize.Width), line)
                 e.Graphics.DrawString(msg, printFont0, brush, pointP)
+                brush.Dispose()
+                printFont0.Dispose()
 
             End If
 
@@ -212,6 +222,7 @@ Partial Public Class DailyMrReportForm
             brush = New SolidBrush(Color.Black)
             pointP = New Point(50 + (750.0F - stringSize.Width), line)
             e.Graphics.DrawString(msg, printFont, brush, pointP)
+            p.Dispose()
             ' Leaving here keeps the grand total and end marker for the last page only.
             Exit Sub
 
@@ -240,6 +251,7 @@ Partial Public Class DailyMrReportForm
             pointP = New Point(50, line)
             pointP1 = New Point(800, line)
             e.Graphics.DrawLine(p, pointP, pointP1)
+            p.Dispose()
 
             'end of report
             line += 1
