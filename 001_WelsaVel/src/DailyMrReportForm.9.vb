@@ -26,6 +26,7 @@ Partial Public Class DailyMrReportForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         str = "select lname,id,city from ledgername where id in (" & myMrId & ")  ORDER by lname"
         Dim mrDa As New OleDbDataAdapter(str, cn)
@@ -53,21 +54,6 @@ Partial Public Class DailyMrReportForm
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "mr"
             str = "select sum(M.rate_qty_dis) as amount,sum(qty) as qty,sum(free) as free,m.mr,m.flag,m.code from dis m where m.date>=? AND m.Date<=?  and m.mfritem<>'DELETE' and m.mfritem<>'CANCEL'"
 
-            If mySeries IsNot Nothing AndAlso mySeries.Length > 0 Then
-                Dim xx As String = "mid"
-                If datafrom = "server" Then
-                    xx = "substring"
-                End If
-                Dim ar() As String
-                ar = Split(mySeries, ",")
-                str &= " and ("
-                For i As Integer = 0 To ar.Length - 1
-                    str &= " " & xx & "(m.vcn,1," & Len(ar(i)) - 2 & ")=" & ar(i) & " or"
-                Next
-                str = Mid(str, 1, Len(str) - 2) & ")"
-
-            End If
-
 
             If txtReportFor.Text = "SALE" Then
                 str &= " and (m.flg='G'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
@@ -79,7 +65,7 @@ Partial Public Class DailyMrReportForm
                 str &= " and (m.flg='G' OR m.flg='R' or m.flg='W'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
 
             ElseIf txtReportFor.Text = "SALE RETURN" Then
-                str &= " and (m.flg='G'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
+                str &= " and (m.flg='R'" & IIf(txtOther.Text = "YES", " or m.flg='L') ", ") ")
 
 
             ElseIf txtReportFor.Text = "S/R SCRAPE WASTE" Then
@@ -112,7 +98,7 @@ Partial Public Class DailyMrReportForm
 
             If mySeries IsNot Nothing AndAlso mySeries.Length > 0 Then
                 If datafrom = "server" Then
-                    str &= " AND substring(m.vcn,1," & Len(mySeries) & ")=" & mySeries & "' "
+                    str &= " AND substring(m.vcn,1," & Len(mySeries) & ")='" & mySeries & "' "
 
                 Else
                     str &= " AND mid(m.vcn,1," & Len(mySeries) & ")='" & mySeries & "' "
@@ -211,7 +197,7 @@ Partial Public Class DailyMrReportForm
             For Each rd In groupedByLname
 
                 repDt.Rows.Add()
-                repDt.Rows(repDt.Rows.Count - 1)("sno") = i + 1
+                repDt.Rows(repDt.Rows.Count - 1)("sno") = totRecord + 1
                 repDt.Rows(repDt.Rows.Count - 1)("code") = If(rd.code, "")
                 repDt.Rows(repDt.Rows.Count - 1)("lname") = rd.itemname
                 repDt.Rows(repDt.Rows.Count - 1)("packing") = If(rd.packing, "")
@@ -244,7 +230,9 @@ Partial Public Class DailyMrReportForm
 
         Next
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         totalPage = repDt.Rows.Count / rowPerPage
 
