@@ -26,6 +26,7 @@ Partial Public Class DailyPartyCashAnalysisForm
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = ConnectionString
         con.Open()
+        Try
         qry = "select lname,id,city from ledgername where id in (" & myPartyId & ") ORDER by lname"
         Dim da5 As New OleDb.OleDbDataAdapter(qry, con)
         Dim ledgerDs As New DataSet
@@ -36,7 +37,6 @@ Partial Public Class DailyPartyCashAnalysisForm
             ledgerDs.Tables("ledger").Rows(ledgerDs.Tables("ledger").Rows.Count - 1)("city") = ""
             ledgerDs.Tables("ledger").Rows(ledgerDs.Tables("ledger").Rows.Count - 1)("ID") = ""
         End If
-        Try
 
             For Each r As DataRow In ledgerDs.Tables("ledger").Rows
 
@@ -152,6 +152,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                           Order By grpname
                           Select grpname, amount = g.Sum(Function(p) p.Field(Of Double)("amount")), qty = g.Sum(Function(p) p.Field(Of Double)("qty")), free = g.Sum(Function(p) p.Field(Of Double)("free")), totqty = g.Sum(Function(p) p.Field(Of Double)("totqty"))
 
+                totRecord = 0
                 For Each s As Object In qr3
                     totRecord = totRecord + 1
                 Next
@@ -202,7 +203,10 @@ Partial Public Class DailyPartyCashAnalysisForm
                 End If
             Next
         Catch ex As Exception
-            ex.ToString()
+            con.Close()
+            tq = 0 : tf = 0 : tqf = 0
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
         con.Close()
         totalPage = repDt.Rows.Count / rowPerPage
