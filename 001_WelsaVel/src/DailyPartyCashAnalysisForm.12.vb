@@ -57,6 +57,7 @@ Partial Public Class DailyPartyCashAnalysisForm
         Dim conn11 As OleDbConnection = New OleDbConnection()
         conn11.ConnectionString = connectionString
         conn11.Open()
+        Try
 
         ' myPartyId is inserted as SQL text, so it must already be a comma-separated list of ids.
         str12 = "select lname,id,city from ledgername where id in (" & myPartyId & ") ORDER by lname"
@@ -370,6 +371,9 @@ Partial Public Class DailyPartyCashAnalysisForm
                 MsgBox(ex.ToString)
             End Try
         Next
+        Finally
+            conn11.Close()
+        End Try
 
         ' With an integer page count, the check adds a page when the division rounds down. For
         ' example, 100 rows give 100/45 ≈ 2.22, which becomes 2 pages covering only 90 rows, so it
