@@ -34,7 +34,7 @@ Partial Public Class DailyPartyCashAnalysisForm
             prnText = "Page : " & curPage & " of " & totalPage
             prnFont = New Font("Courier New", 10, FontStyle.Regular)
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             ' Right-aligns to the right edge at 800. Example: text 150 wide starts at 650. Point
             ' takes whole numbers, so the fractional start is rounded.
             prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width), 10)
@@ -42,58 +42,62 @@ Partial Public Class DailyPartyCashAnalysisForm
         End If
 
         H = 30
+        If prnFont IsNot Nothing Then prnFont.Dispose()
         prnFont = New Font("Times New Roman", 24, FontStyle.Bold)
         prnTextSize = e.Graphics.MeasureString(compname, prnFont)
-        prnBrush = New SolidBrush(Color.Blue)
+        prnBrush = Brushes.Blue
         ' Centres the text between the margins 50 and 800. Example: text 300 wide starts at 50 +
         ' 450 / 2 = 275.
         prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width) / 2, H)
         e.Graphics.DrawString(compname, prnFont, prnBrush, prnLoc)
+        prnFont.Dispose()
         prnFont = New Font("Arial", 10, FontStyle.Regular)
 
         H = H + 40
         prnTextSize = e.Graphics.MeasureString(companyadd, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width) / 2, H)
         e.Graphics.DrawString(companyadd, prnFont, prnBrush, prnLoc)
 
         H = H + 20
         prnTextSize = e.Graphics.MeasureString(companyAdd1, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width) / 2, H)
         e.Graphics.DrawString(companyAdd1, prnFont, prnBrush, prnLoc)
 
         H = H + 20
         prnTextSize = e.Graphics.MeasureString(compphon, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width) / 2, H)
         e.Graphics.DrawString(compphon, prnFont, prnBrush, prnLoc)
 
         H = H + 30
         prnText = "PARTY PRODUCT SUMMARY From " + Format(repDateFrom, "dd-MM-yyyy") + " To " + Format(repDateTo, "dd-MM-yyyy")
+        prnFont.Dispose()
         prnFont = New Font("Courier New", 14, FontStyle.Bold)
         prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width) / 2, H)
         e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
-        prnPen = New Pen(Color.Black, 1)
+        prnPen = Pens.Black
         H = H + 25
         fromP = New Point(50, H)
         toP = New Point(800, H)
         e.Graphics.DrawLine(prnPen, fromP, toP)
 
         H = H + 5
+        prnFont.Dispose()
         prnFont = New Font("Courier New", 12, FontStyle.Bold)
         prnText = "S.NO."
         prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(50, H)
         e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
         prnText = "DESCRIPTION"
         prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(120, H)
         e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -108,14 +112,14 @@ Partial Public Class DailyPartyCashAnalysisForm
         End If
 
         prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(450, H)
         e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
         If Setting.MultiUnitBill = "Y" Then
             prnText = Setting.Head2unit
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             ' Right-aligns inside a 60-wide column ending at 610. The second unit column ends at
             ' 670.
             prnLoc = New Point(550 + (60 - prnTextSize.Width), H)
@@ -123,20 +127,20 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             prnText = Setting.Head1unit
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             prnLoc = New Point(610 + (60 - prnTextSize.Width), H)
             e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
         Else
             prnText = "QUANTITY"
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             prnLoc = New Point(550 + (100 - prnTextSize.Width), H)
             e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
 
             prnText = "UNIT"
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             prnLoc = New Point(660, H)
             e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
         End If
@@ -144,7 +148,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
         prnText = "AMOUNT"
         prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-        prnBrush = New SolidBrush(Color.Black)
+        prnBrush = Brushes.Black
         prnLoc = New Point(705 + (90 - prnTextSize.Width), H)
         e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -170,13 +174,14 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             '-------------------Ledger Name
             If repDr("tp") = "ledger" Then
+                prnFont.Dispose()
                 prnFont = New Font("Arial", 10, FontStyle.Bold)
                 j = j + 1
                 H = H + 18
                 ' Clipped to 30 characters so the party name stays left of the city column at 450.
                 prnText = Mid(repDr("lname"), 1, 30)
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(50, H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -184,20 +189,21 @@ Partial Public Class DailyPartyCashAnalysisForm
                 ' city may be null in the data. Appending "" makes it an empty string before Mid.
                 prnText = Mid(repDr("city") & "", 1, 20)
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(450, H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
                 '-------------------Product Details
 
             ElseIf repDr("tp") = "main" Then
+                prnFont.Dispose()
                 prnFont = New Font("Arial", 9, FontStyle.Regular)
                 j = j + 1
                 H = H + 18
 
                 prnText = Mid(repDr("sno"), 1, 20)
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(50 + (50 - prnTextSize.Width), H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -207,20 +213,20 @@ Partial Public Class DailyPartyCashAnalysisForm
                 If Setting.Itmcode = "A" Then
                     prnText = Mid(repDr("code"), 1, 30)
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(120, H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
 
                     prnText = Mid(repDr("lname"), 1, 30)
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(220, H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
                 Else
                     prnText = Mid(repDr("lname"), 1, 30)
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(120, H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
                 End If
@@ -232,7 +238,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 End If
 
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(450, H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -242,7 +248,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                     ' with pack 12 prints 2 here and 1 in the next column. pack must be non-zero.
                     prnText = Int(Val(repDr("qty")) / repDr("pack"))
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(550 + (60 - prnTextSize.Width), H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -251,7 +257,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                     ' and 11.
                     prnText = Val(repDr("qty")) - (Int(Val(repDr("qty")) / repDr("pack")) * repDr("pack"))
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(610 + (60 - prnTextSize.Width), H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
                 Else
@@ -259,13 +265,13 @@ Partial Public Class DailyPartyCashAnalysisForm
                     ' "0.00", so 12.5 prints as 12.50.
                     prnText = Format(Val(repDr("qty")), "0." & New String("0"c, Setting.Deci))
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(550 + (100 - prnTextSize.Width), H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
                     prnText = Mid(repDr("unit"), 1, 30)
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(660, H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
                 End If
@@ -273,7 +279,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                 prnText = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci))
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(705 + (90 - prnTextSize.Width), H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -287,6 +293,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             ElseIf repDr("tp") = "total" Then
 
+                prnFont.Dispose()
                 prnFont = New Font("Arial", 9, FontStyle.Regular)
                 j = j + 1
                 ' One point more than an item row, so the rule sits just below the last item.
@@ -299,7 +306,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                 prnText = "Party Total"
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(450, H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -308,19 +315,19 @@ Partial Public Class DailyPartyCashAnalysisForm
                     ' derived from pack here.
                     prnText = repDr("qty1")
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(550 + (60 - prnTextSize.Width), H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
                     prnText = repDr("qty2")
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(610 + (60 - prnTextSize.Width), H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
                 Else
                     prnText = repDr("qty")
                     prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                    prnBrush = New SolidBrush(Color.Black)
+                    prnBrush = Brushes.Black
                     prnLoc = New Point(550 + (100 - prnTextSize.Width), H)
                     e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -328,7 +335,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                 prnText = Format(Val(repDr("total")), "0." & New String("0"c, Setting.Deci))
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(705 + (90 - prnTextSize.Width), H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -357,10 +364,11 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             H += 10
 
+            prnFont.Dispose()
             prnFont = New Font("Arial", 10, FontStyle.Regular)
             prnText = "Continue on Page " & curPage
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width), H)
             e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -368,10 +376,11 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             H += 10
 
+            prnFont.Dispose()
             prnFont = New Font("Arial", 10, FontStyle.Bold)
             prnText = "Totals : "
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             prnLoc = New Point(400, H)
             e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -379,14 +388,14 @@ Partial Public Class DailyPartyCashAnalysisForm
                 ' tq is printed as it stands. This handler only resets it.
                 prnText = tq
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(550 + (100 - prnTextSize.Width), H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
             End If
 
             prnText = Format(totCash, "0." & New String("0"c, Setting.Deci))
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             ' The grand total is right-aligned to 800, while the item and party amounts end at 795
             ' (705 + 90).
             prnLoc = New Point(700 + (100 - prnTextSize.Width), H)
@@ -404,10 +413,11 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             H = H + 1
 
+            prnFont.Dispose()
             prnFont = New Font("Arial", 7, FontStyle.Regular)
             prnText = "**** End of document ****"
             prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-            prnBrush = New SolidBrush(Color.Black)
+            prnBrush = Brushes.Black
             prnLoc = New Point(50 + (800 - 50 - prnTextSize.Width), H)
             e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
 
@@ -420,7 +430,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 End If
 
                 prnTextSize = e.Graphics.MeasureString(prnText, prnFont)
-                prnBrush = New SolidBrush(Color.Black)
+                prnBrush = Brushes.Black
                 prnLoc = New Point(50, H)
                 e.Graphics.DrawString(prnText, prnFont, prnBrush, prnLoc)
             End If
@@ -435,6 +445,9 @@ Partial Public Class DailyPartyCashAnalysisForm
             e.HasMorePages = False
 
         End If
+
+        prnFont.Dispose()
+        prnFont1.Dispose()
 
     End Sub
 
