@@ -23,9 +23,9 @@ Partial Public Class DailyPartyCashAnalysisForm
         repDt.Columns.Add("unit")
         repDt.Columns.Add("total")
         repDt.Columns.Add("tp")
+        Dim cn As New OleDbConnection
         Try
 
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             strQry = "select lname,id,city from ledgername where id in (" & myPartyId & ") ORDER by lname"
@@ -195,7 +195,14 @@ Partial Public Class DailyPartyCashAnalysisForm
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            totCash = 0.0
+            tq = 0
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
+        Finally
+            cn.Close()
         End Try
 
         totalPage = repDt.Rows.Count / rowPerPage
