@@ -181,8 +181,15 @@ Partial Public Class DailyPartyCashAnalysisForm
         Me.Refresh()
         ' Convert.ToDateTime throws FormatException when the masked text is not a valid date, so
         ' both boxes must hold complete dates before a report runs.
-        repDateFrom = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
-        repDateTo = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
+        Try
+            repDateFrom = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
+            repDateTo = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
+        Catch
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+            Throw
+        End Try
 
         ' An area of ALL is passed to the report as an empty string.
         If txtArea.Text = "ALL" Then repArea = ""
