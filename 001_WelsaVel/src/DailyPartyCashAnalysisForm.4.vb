@@ -278,8 +278,14 @@ Partial Public Class DailyPartyCashAnalysisForm
             Next
 
         Catch ex As Exception
-            ' Any error ends the loops, and the rows already collected are still reported.
-            ex.ToString()
+            ' Any error ends the loops, and no report is shown.
+            conn.Close()
+            totCash = 0
+            totCr = 0
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
         End Try
         conn.Close()
 
