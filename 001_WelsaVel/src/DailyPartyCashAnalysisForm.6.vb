@@ -44,6 +44,7 @@ Partial Public Class DailyPartyCashAnalysisForm
         Dim myConn As New OleDbConnection
         myConn.ConnectionString = CompanyModule.connectionString
         myConn.Open()
+        Try
 
         mCmd = "select lname,id,city from ledgername where id in (" & myPartyId & ") ORDER by lname"
         Dim mDaLed As New OleDbDataAdapter(mCmd, myConn)
@@ -61,6 +62,7 @@ Partial Public Class DailyPartyCashAnalysisForm
         Dim dr, drItem As DataRow
         Dim rowCount As Double = 0.0
         totRecord = 0
+        Dim partyNo As Integer = 0
 
         For Each dr In dsLed.Tables("ledger").Rows
             mCmd = "select M.*,l.lname,l.id,l.city from mdis m,ledgername l where ((m.date>=? AND m.Date<=?) or (m.chdate>=? AND m.chDate<=?)) and l.id=m.codep and m.account<>'C' and m.status='CREDIT' "
@@ -120,7 +122,8 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             If rowCount > 0 Then
                 repDt.Rows.Add()
-                repDt.Rows(repDt.Rows.Count - 1).Item("sno") = i + 1
+                partyNo += 1
+                repDt.Rows(repDt.Rows.Count - 1).Item("sno") = partyNo
                 repDt.Rows(repDt.Rows.Count - 1).Item("lname") = dr("lname")
                 repDt.Rows(repDt.Rows.Count - 1).Item("city") = dr("city")
                 repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "ledger"
@@ -237,7 +240,9 @@ Partial Public Class DailyPartyCashAnalysisForm
             totRecord = totRecord + rowCount
         Next
 
-        myConn.Close()
+        Finally
+            myConn.Close()
+        End Try
 
         totalPage = repDt.Rows.Count / rowPerPage
         If (totalPage * rowPerPage) < repDt.Rows.Count Then totalPage = totalPage + 1
