@@ -263,9 +263,8 @@ Partial Public Class DailyPartyCashAnalysisForm
                     ' Setting.Deci sets the number of decimals. With Deci = 2 the format is
                     ' "0.00", so 1234.5 prints as 1234.50.
                     Str = Format(Val(repDr("final")), "0." & New String("0", Setting.Deci))
-                    ' totCr feeds the net total. subCr feeds the page total but is cleared only
-                    ' after the last page, so each "Page Total" is the sum of all pages printed so
-                    ' far.
+                    ' totCr feeds the net total. subCr feeds the page total and is cleared after
+                    ' each page total is printed, so each "Page Total" covers only that page.
                     totCr = totCr + Val(repDr("final"))
                     subCr = subCr + Val(repDr("final"))
                 Else
@@ -408,6 +407,7 @@ Partial Public Class DailyPartyCashAnalysisForm
             fntSize = New SolidBrush(Color.Black)
             startPoint = New Point(505 + (90 - size.Width), ypos)
             e.Graphics.DrawString(Str, hfont, fntSize, startPoint)
+            subCr = 0
 
         Else
             ypos += 10
