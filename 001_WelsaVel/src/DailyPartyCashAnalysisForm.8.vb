@@ -157,7 +157,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 totRecord += 1
                 repDt.Rows.Add()
 
-                repDt.Rows(repDt.Rows.Count - 1)("sno") = i + 1
+                repDt.Rows(repDt.Rows.Count - 1)("sno") = totRecord
                 repDt.Rows(repDt.Rows.Count - 1)("lname") = row.lname
                 repDt.Rows(repDt.Rows.Count - 1)("city") = row.city
 
@@ -171,6 +171,11 @@ Partial Public Class DailyPartyCashAnalysisForm
             Next
         Catch ex As Exception
             ex.ToString()
+            mycn.Close()
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
         End Try
         mycn.Close()
 
