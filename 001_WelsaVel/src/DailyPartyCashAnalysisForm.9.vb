@@ -34,38 +34,46 @@ Partial Public Class DailyPartyCashAnalysisForm
         End If
 
         curY = 30
+        If fn IsNot Nothing Then fn.Dispose()
         fn = New Font("Times New Roman", 24, FontStyle.Bold)
         sz = New SizeF(e.Graphics.MeasureString(compname, fn))
+        If sb IsNot Nothing Then sb.Dispose()
         sb = New SolidBrush(Color.Blue)
         ' Centres text in the band from x = 50 to x = 800. For example, a width of 300 gives x =
         ' 50 + 225 = 275.
         p1 = New Point(CInt(50 + (750 - sz.Width) / 2), CInt(curY))
         e.Graphics.DrawString(compname, fn, sb, p1)
 
+        fn.Dispose()
         fn = New Font("Arial", 10, FontStyle.Regular)
 
         curY += 40
         sz = New SizeF(e.Graphics.MeasureString(companyadd, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(50 + (750 - sz.Width) / 2), CInt(curY))
         e.Graphics.DrawString(companyadd, fn, sb, p1)
 
         curY += 20
         sz = New SizeF(e.Graphics.MeasureString(companyAdd1, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(50 + (750 - sz.Width) / 2), CInt(curY))
         e.Graphics.DrawString(companyAdd1, fn, sb, p1)
 
         curY += 20
         sz = New SizeF(e.Graphics.MeasureString(compphon, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(50 + (750 - sz.Width) / 2), CInt(curY))
         e.Graphics.DrawString(compphon, fn, sb, p1)
 
         curY += 30
         tmpStr = "PARTY SUMMARY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        fn.Dispose()
         fn = New Font("Courier New", 14, FontStyle.Bold)
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(50 + (750 - sz.Width) / 2), CInt(curY))
         e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -78,27 +86,32 @@ Partial Public Class DailyPartyCashAnalysisForm
         e.Graphics.DrawLine(pn, p1, p2)
 
         curY += 5
+        fn.Dispose()
         fn = New Font("Courier New", 12, FontStyle.Bold)
         tmpStr = "S.NO."
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(50), CInt(curY))
         e.Graphics.DrawString(tmpStr, fn, sb, p1)
 
         tmpStr = "PARTY NAME"
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(120), CInt(curY))
         e.Graphics.DrawString(tmpStr, fn, sb, p1)
 
         tmpStr = "STATION"
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(400), CInt(curY))
         e.Graphics.DrawString(tmpStr, fn, sb, p1)
 
         tmpStr = "CASH"
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         ' Right-aligns each heading inside a 90-wide column ending at 595. The rows and the later
         ' headings use the same rule, so figures line up under their titles.
@@ -107,12 +120,14 @@ Partial Public Class DailyPartyCashAnalysisForm
 
         tmpStr = "CREDIT"
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(605 + (90 - sz.Width)), CInt(curY))
         e.Graphics.DrawString(tmpStr, fn, sb, p1)
 
         tmpStr = "TOTAL"
         sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+        sb.Dispose()
         sb = New SolidBrush(Color.Black)
         p1 = New Point(CInt(705 + (90 - sz.Width)), CInt(curY))
         e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -132,6 +147,7 @@ Partial Public Class DailyPartyCashAnalysisForm
         For i = curRow To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
             If repDr("tp") = "main" Then
+                fn.Dispose()
                 fn = New Font("Arial", 9, FontStyle.Regular)
                 ctr += 1
 
@@ -139,6 +155,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                 tmpStr = Mid(repDr("sno"), 1, 20)
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 ' S.NO. is right-aligned to end at x = 100.
                 p1 = New Point(CInt(50 + (50 - sz.Width)), CInt(curY))
@@ -146,6 +163,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                 tmpStr = Mid(repDr("lname"), 1, 30)
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(120), CInt(curY))
                 e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -154,6 +172,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 ' column.
                 If IsDBNull(repDr("city")) = False Then tmpStr = Mid(repDr("city"), 1, 12) Else tmpStr = ""
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(400), CInt(curY))
                 e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -162,6 +181,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 ' gives "0.00" and 12.5 prints as "12.50".
                 If Val(repDr("cash")) <> 0 Then tmpStr = Format(Val(repDr("cash")), "0." & New String("0", Setting.Deci)) Else tmpStr = "-"
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(505 + (90 - sz.Width)), CInt(curY))
                 e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -171,6 +191,7 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                 If Val(repDr("final")) <> 0 Then tmpStr = Format(Val(repDr("final")), "0." & New String("0", Setting.Deci)) Else tmpStr = "-"
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(605 + (90 - sz.Width)), CInt(curY))
                 e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -178,6 +199,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 ' The row total is always printed, even when it is zero.
                 tmpStr = Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(705 + (90 - sz.Width)), CInt(curY))
                 e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -201,23 +223,28 @@ Partial Public Class DailyPartyCashAnalysisForm
             e.HasMorePages = True
             curPage += 1
             curY += 10
+            fn.Dispose()
             fn = New Font("Arial", 10, FontStyle.Regular)
             tmpStr = "Continue on Page " & curPage
             sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+            sb.Dispose()
             sb = New SolidBrush(Color.Black)
             p1 = New Point(CInt(50 + (750 - sz.Width)), CInt(curY))
             e.Graphics.DrawString(tmpStr, fn, sb, p1)
         Else
             curY += 10
+            fn.Dispose()
             fn = New Font("Arial", 10, FontStyle.Bold)
             tmpStr = "Totals : "
             sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+            sb.Dispose()
             sb = New SolidBrush(Color.Black)
             p1 = New Point(CInt(400), CInt(curY))
             e.Graphics.DrawString(tmpStr, fn, sb, p1)
 
             tmpStr = Format(totCash, "0." & New String("0", Setting.Deci))
             sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+            sb.Dispose()
             sb = New SolidBrush(Color.Black)
             ' Grand totals right-align to 600, 700 and 800, which is 5 units right of the row
             ' figures.
@@ -226,12 +253,14 @@ Partial Public Class DailyPartyCashAnalysisForm
 
             tmpStr = Format(totCr, "0." & New String("0", Setting.Deci))
             sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+            sb.Dispose()
             sb = New SolidBrush(Color.Black)
             p1 = New Point(CInt(600 + (100 - sz.Width)), CInt(curY))
             e.Graphics.DrawString(tmpStr, fn, sb, p1)
 
             tmpStr = Format(totCash + totCr, "0." & New String("0", Setting.Deci))
             sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+            sb.Dispose()
             sb = New SolidBrush(Color.Black)
             p1 = New Point(CInt(700 + (100 - sz.Width)), CInt(curY))
             e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -244,9 +273,11 @@ Partial Public Class DailyPartyCashAnalysisForm
             e.Graphics.DrawLine(pn, p1, p2)
 
             curY += 1
+            fn.Dispose()
             fn = New Font("Arial", 7, FontStyle.Regular)
             tmpStr = "**** End of document ****"
             sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+            sb.Dispose()
             sb = New SolidBrush(Color.Black)
             p1 = New Point(CInt(50 + (750 - sz.Width)), CInt(curY))
             e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -260,6 +291,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                     tmpStr = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 sz = New SizeF(e.Graphics.MeasureString(tmpStr, fn))
+                sb.Dispose()
                 sb = New SolidBrush(Color.Black)
                 p1 = New Point(CInt(50), CInt(curY))
                 e.Graphics.DrawString(tmpStr, fn, sb, p1)
@@ -270,5 +302,9 @@ Partial Public Class DailyPartyCashAnalysisForm
             totCash = 0 : totCr = 0 : curRow = 1 : curPage = 1
             e.HasMorePages = False
         End If
+        fn1.Dispose()
+        fn.Dispose()
+        sb.Dispose()
+        pn.Dispose()
     End Sub
 End Class
