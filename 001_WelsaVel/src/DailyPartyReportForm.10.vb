@@ -168,7 +168,9 @@ Partial Public Class DailyPartyReportForm
 
             Next
         Catch ex As Exception
-            ex.ToString()
+            MsgBox(ex.Message)
+            connection.Close()
+            Exit Sub
         End Try
         connection.Close()
         'Report Print Code Start
