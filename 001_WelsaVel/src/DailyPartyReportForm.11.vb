@@ -20,6 +20,7 @@ Partial Public Class DailyPartyReportForm
             ' is more than one page.
             Dim print_Point As New Point(50 + CInt((750 - textSize.Width)), 10)
             e.Graphics.DrawString(stringPrintPage, print_Font, print_Brush, print_Point)
+            print_Font.Dispose() : print_Brush.Dispose()
         End If
 
 
@@ -33,30 +34,30 @@ Partial Public Class DailyPartyReportForm
         Dim sm_Point As New Point(50 + CInt((750 - sm_TextSize.Width) / 2), CInt(topOffset))
         e.Graphics.DrawString(compname, sm_Font, sm_Brush, sm_Point)
 
-        sm_Font = New Font("Arial", 10, FontStyle.Regular)
+        sm_Font.Dispose() : sm_Font = New Font("Arial", 10, FontStyle.Regular)
         topOffset += 40
         sm_TextSize = e.Graphics.MeasureString(companyadd, sm_Font)
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(50 + CInt((750 - sm_TextSize.Width) / 2), CInt(topOffset))
         e.Graphics.DrawString(companyadd, sm_Font, sm_Brush, sm_Point)
 
         topOffset += 20
         sm_TextSize = e.Graphics.MeasureString(companyAdd1, sm_Font)
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(50 + CInt((750 - sm_TextSize.Width) / 2), CInt(topOffset))
         e.Graphics.DrawString(companyAdd1, sm_Font, sm_Brush, sm_Point)
 
         topOffset += 20
         sm_TextSize = e.Graphics.MeasureString(compphon, sm_Font)
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(50 + CInt((750 - sm_TextSize.Width) / 2), CInt(topOffset))
         e.Graphics.DrawString(compphon, sm_Font, sm_Brush, sm_Point)
 
         topOffset += 30
         sLine = "PARTY SUMMARY " & "From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
-        sm_Font = New Font("Courier New", 14, FontStyle.Bold)
+        sm_Font.Dispose() : sm_Font = New Font("Courier New", 14, FontStyle.Bold)
         sm_TextSize = e.Graphics.MeasureString(sLine, sm_Font)
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(50 + CInt((750 - sm_TextSize.Width) / 2), CInt(topOffset))
         e.Graphics.DrawString(sLine, sm_Font, sm_Brush, sm_Point)
         Dim blackPen As New Pen(Color.Black, 1)
@@ -67,31 +68,31 @@ Partial Public Class DailyPartyReportForm
         topOffset += 5
 
 
-        sm_Font = New Font("Courier New", 12, FontStyle.Bold)
+        sm_Font.Dispose() : sm_Font = New Font("Courier New", 12, FontStyle.Bold)
         sLine = "S.NO."
         sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, sm_Font))
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(CInt(50), CInt(topOffset))
         e.Graphics.DrawString(sLine, sm_Font, sm_Brush, sm_Point)
 
 
         sLine = "PARTY NAME"
         sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, sm_Font))
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(CInt(120), CInt(topOffset))
         e.Graphics.DrawString(sLine, sm_Font, sm_Brush, sm_Point)
 
 
         sLine = "STATION"
         sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, sm_Font))
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(CInt(400), CInt(topOffset))
         e.Graphics.DrawString(sLine, sm_Font, sm_Brush, sm_Point)
 
 
         sLine = "CASH"
         sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, sm_Font))
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         ' The number columns are right-aligned: x = left + (box width - text width), so the text
         ' ends at left + 90. For example, a 40-wide "CASH" starts at 505 + 50 = 555 and ends at
         ' 595.
@@ -101,13 +102,13 @@ Partial Public Class DailyPartyReportForm
 
         sLine = "CREDIT"
         sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, sm_Font))
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(CInt(605 + (90 - sm_TextSize.Width)), CInt(topOffset))
         e.Graphics.DrawString(sLine, sm_Font, sm_Brush, sm_Point)
 
         sLine = "TOTAL"
         sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, sm_Font))
-        sm_Brush = New SolidBrush(Color.Black)
+        sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
         sm_Point = New Point(CInt(705 + (90 - sm_TextSize.Width)), CInt(topOffset))
         e.Graphics.DrawString(sLine, sm_Font, sm_Brush, sm_Point)
         topOffset += 20
@@ -135,13 +136,13 @@ Partial Public Class DailyPartyReportForm
                 ' This keeps each text inside its column.
                 sLine = Mid(CStr(repDr("sno")), 1, 20)
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, lg_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(CInt(50 + (50 - sm_TextSize.Width)), CInt(topOffset))
                 e.Graphics.DrawString(sLine, lg_Font, sm_Brush, sm_Point)
 
                 sLine = Mid(CStr(repDr("lname")), 1, 30)
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, lg_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(CInt(120), CInt(topOffset))
                 e.Graphics.DrawString(sLine, lg_Font, sm_Brush, sm_Point)
 
@@ -153,7 +154,7 @@ Partial Public Class DailyPartyReportForm
                     sLine = ""
                 End If
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, lg_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(CInt(400), CInt(topOffset))
                 e.Graphics.DrawString(sLine, lg_Font, sm_Brush, sm_Point)
 
@@ -166,7 +167,7 @@ Partial Public Class DailyPartyReportForm
                     sLine = "-"
                 End If
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, lg_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(CInt(505 + (90 - sm_TextSize.Width)), CInt(topOffset))
                 e.Graphics.DrawString(sLine, lg_Font, sm_Brush, sm_Point)
                 ' totCash and totCr grow across every page and are only drawn and cleared on the
@@ -181,7 +182,7 @@ Partial Public Class DailyPartyReportForm
                     sLine = "-"
                 End If
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, lg_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(CInt(605 + (90 - sm_TextSize.Width)), CInt(topOffset))
                 e.Graphics.DrawString(sLine, lg_Font, sm_Brush, sm_Point)
 
@@ -189,11 +190,12 @@ Partial Public Class DailyPartyReportForm
                 ' zero.
                 sLine = Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", CInt(Setting.Deci)))
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, lg_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(CInt(705 + (90 - sm_TextSize.Width)), CInt(topOffset))
                 e.Graphics.DrawString(sLine, lg_Font, sm_Brush, sm_Point)
                 totCr += Val(repDr("final"))
                 subCr += Val(repDr("final"))
+                lg_Font.Dispose()
             End If
             If rowCount >= rowPerPage Then
                 ' Save the next 1-based row to print, so the following PrintPage call starts after
@@ -212,38 +214,38 @@ Partial Public Class DailyPartyReportForm
             e.HasMorePages = True
             curPage += 1
             topOffset += 10
-            bl_Font = New Font("Arial", 10, FontStyle.Regular)
+            bl_Font.Dispose() : bl_Font = New Font("Arial", 10, FontStyle.Regular)
             sLine = "Continue on Page " & curPage
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-            sm_Brush = New SolidBrush(Color.Black)
+            sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
             sm_Point = New Point(CInt(50 + (750 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
         Else
             topOffset += 10
-            bl_Font = New Font("Arial", 10, FontStyle.Bold)
+            bl_Font.Dispose() : bl_Font = New Font("Arial", 10, FontStyle.Bold)
             sLine = "Totals : "
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-            sm_Brush = New SolidBrush(Color.Black)
+            sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
             sm_Point = New Point(CInt(400), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
 
 
             sLine = Format(totCash, "0." & New String("0", CInt(Setting.Deci)))
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-            sm_Brush = New SolidBrush(Color.Black)
+            sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
             ' Grand totals use a 100-wide box starting at 500/600/700, so they end at 600/700/800.
             sm_Point = New Point(CInt(500 + (100 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
 
             sLine = Format(totCr, "0." & New String("0", CInt(Setting.Deci)))
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-            sm_Brush = New SolidBrush(Color.Black)
+            sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
             sm_Point = New Point(CInt(600 + (100 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
 
             sLine = Format(totCash + totCr, "0." & New String("0", CInt(Setting.Deci)))
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-            sm_Brush = New SolidBrush(Color.Black)
+            sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
             sm_Point = New Point(CInt(700 + (100 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
             totCash = 0 : totCr = 0
@@ -252,10 +254,10 @@ Partial Public Class DailyPartyReportForm
             p2 = New Point(800, CInt(topOffset))
             e.Graphics.DrawLine(blackPen, p1, p2)
             topOffset += 1
-            bl_Font = New Font("Arial", 7, FontStyle.Regular)
+            bl_Font.Dispose() : bl_Font = New Font("Arial", 7, FontStyle.Regular)
             sLine = "**** End of document ****"
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-            sm_Brush = New SolidBrush(Color.Black)
+            sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
             sm_Point = New Point(CInt(50 + (750 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
             ' "N" prints no date. "D" prints the date only, and "T" prints the date and time.
@@ -266,7 +268,7 @@ Partial Public Class DailyPartyReportForm
                     sLine = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
-                sm_Brush = New SolidBrush(Color.Black)
+                sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
                 sm_Point = New Point(50, CInt(topOffset))
                 e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
             End If
@@ -276,5 +278,6 @@ Partial Public Class DailyPartyReportForm
             curRow = 1 : curPage = 1
             e.HasMorePages = False
         End If
+        sm_Font.Dispose() : sm_Brush.Dispose() : bl_Font.Dispose() : blackPen.Dispose()
     End Sub
 End Class
