@@ -35,7 +35,12 @@ Partial Public Class DailyPartyReportForm
         strSql = "select lname,id,city from ledgername where id in (" + myPartyId + ") ORDER by lname"
         Dim adpLed As New OleDbDataAdapter(strSql, cnLed)
         Dim dsLed As New DataSet
-        adpLed.Fill(dsLed, "ledger")
+        Try
+            adpLed.Fill(dsLed, "ledger")
+        Catch
+            cnLed.Close()
+            Throw
+        End Try
         If Microsoft.VisualBasic.Left(myPartyId, 2) = "''" Then
             dsLed.Tables("ledger").Rows.Add()
             dsLed.Tables("ledger").Rows(dsLed.Tables("ledger").Rows.Count - 1)("lname") = "SUSPANCEA/C"
@@ -157,6 +162,7 @@ Partial Public Class DailyPartyReportForm
                              Group p By grpname = p.Field(Of String)("GRPname") Into g = Group
                              Order By grpname
                              Select grpname, amount = g.Sum(Function(p) p.Field(Of Double)("amount")), qty = g.Sum(Function(p) p.Field(Of Double)("qty")), free = g.Sum(Function(p) p.Field(Of Double)("free")), totqty = g.Sum(Function(p) p.Field(Of Double)("totqty"))
+                totRecord = 0
                 For Each tm As Object In newQet
                     totRecord = totRecord + 1
                 Next
@@ -195,7 +201,7 @@ Partial Public Class DailyPartyReportForm
                     grpNo = grpNo + 1
                     Dim k As Integer = 1
                     If txtItem.Text = "YES" Then
-                        For Each qty As DataRow In dtgroup.Select("codep='" & row("id") & "' and grpname='" & tm.grpname & "'")
+                        For Each qty As DataRow In dtgroup.Select("codep='" & row("id") & "' and grpname='" & CStr(tm.grpname).Replace("'", "''") & "'")
                             repDt.Rows.Add()
                             repDt.Rows(repDt.Rows.Count - 1)("sno") = k
                             repDt.Rows(repDt.Rows.Count - 1)("lname") = qty("itemName")
@@ -222,7 +228,11 @@ Partial Public Class DailyPartyReportForm
                 newQet = Nothing
             Next
         Catch ex As Exception
-            ex.ToString()
+            cnLed.Close()
+            totCash = 0.0
+            tq = 0 : tf = 0 : tqf = 0
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
         cnLed.Close()
         totalPage = repDt.Rows.Count / rowPerPage
