@@ -27,6 +27,7 @@ Partial Public Class DailyPartyReportForm
         Dim billInvoice, pageNumInfo As String
         Dim p1, p2 As Point
         Dim line As String = String.Empty
+        Dim blackBrush As New SolidBrush(Color.Black)
 
         pageNumInfo = String.Empty
         ' The page number appears only when the report runs to more than one page.
@@ -34,11 +35,12 @@ Partial Public Class DailyPartyReportForm
             pageNumInfo = "Page : " & curPage & " of " & totalPage
             printFont = New Font("Courier New", 10, FontStyle.Regular)
             totalSizeF = New SizeF(e.Graphics.MeasureString(pageNumInfo, printFont))
-            Dim newBrush As Brush = New SolidBrush(Color.Black)
+            Dim newBrush As Brush = blackBrush
             ' Right-aligns the text to x = 800 within the 50 to 800 band. For example, a width of
             ' 150 gives x = 650.
             Dim point As New Point(50 + (750 - totalSizeF.Width), 10)
             e.Graphics.DrawString(pageNumInfo, printFont, newBrush, point)
+            printFont.Dispose()
         End If
 
         curY = 30
@@ -49,34 +51,35 @@ Partial Public Class DailyPartyReportForm
         ' 275.
         Dim point1 As New Point(50 + ((750 - totalSizeF.Width) / 2), curY)
         e.Graphics.DrawString(compname, printFont, newBrush1, point1)
+        newBrush1.Dispose()
 
-        printFont = New Font("Arial", 10, FontStyle.Regular)
+        printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Regular)
 
         curY = curY + 40
         totalSizeF = New SizeF(e.Graphics.MeasureString(companyadd, printFont))
-        Dim newBrush2 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush2 As Brush = blackBrush
         Dim point2 As New Point(50 + ((750 - totalSizeF.Width) / 2), curY)
         e.Graphics.DrawString(companyadd, printFont, newBrush2, point2)
 
 
         curY = curY + 20
         totalSizeF = New SizeF(e.Graphics.MeasureString(companyAdd1, printFont))
-        Dim newBrush3 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush3 As Brush = blackBrush
         Dim point3 As New Point(50 + ((750 - totalSizeF.Width) / 2), curY)
         e.Graphics.DrawString(companyAdd1, printFont, newBrush3, point3)
 
         curY = curY + 20
         totalSizeF = New SizeF(e.Graphics.MeasureString(compphon, printFont))
-        Dim newBrush4 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush4 As Brush = blackBrush
         Dim point4 As New Point(50 + ((750 - totalSizeF.Width) / 2), curY)
         e.Graphics.DrawString(compphon, printFont, newBrush4, point4)
 
 
         curY = curY + 30
         pageNumInfo = "PARTY GROUP SUMMARY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
-        printFont = New Font("Courier New", 14, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Courier New", 14, FontStyle.Bold)
         totalSizeF = New SizeF(e.Graphics.MeasureString(pageNumInfo, printFont))
-        Dim newBrush20 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush20 As Brush = blackBrush
         Dim point20 As New Point(50 + ((750 - totalSizeF.Width) / 2), curY)
         e.Graphics.DrawString(pageNumInfo, printFont, newBrush20, point20)
 
@@ -87,37 +90,37 @@ Partial Public Class DailyPartyReportForm
         e.Graphics.DrawLine(myPen, p1, p2)
 
         curY = curY + 5
-        printFont = New Font("Courier New", 12, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Courier New", 12, FontStyle.Bold)
         billInvoice = "S.NO."
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-        Dim newBrush11 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush11 As Brush = blackBrush
         Dim point11 As New Point(50, curY)
         e.Graphics.DrawString(billInvoice, printFont, newBrush11, point11)
 
         billInvoice = "GROUP NAME"
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-        Dim newBrush111 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush111 As Brush = blackBrush
         Dim point111 As New Point(120, curY)
         e.Graphics.DrawString(billInvoice, printFont, newBrush111, point111)
 
         If txtItem.Text = "TOTAL QTY" Then
             billInvoice = "QUANTITY"
             totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-            Dim newBrush1312 As Brush = New SolidBrush(Color.Black)
+            Dim newBrush1312 As Brush = blackBrush
             ' The quantity column is right-aligned to x = 600. A width of 60 gives x = 540.
             Dim point1312 As New Point(500 + (100 - totalSizeF.Width), curY)
             e.Graphics.DrawString(billInvoice, printFont, newBrush1312, point1312)
         ElseIf txtItem.Text = "QTY+FREE" Then
             billInvoice = "QTY+FREE"
             totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-            Dim newBrush13122 As Brush = New SolidBrush(Color.Black)
+            Dim newBrush13122 As Brush = blackBrush
             Dim point13122 As New Point(500 + (100 - totalSizeF.Width), curY)
             e.Graphics.DrawString(billInvoice, printFont, newBrush13122, point13122)
         End If
 
         billInvoice = "AMOUNT"
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-        Dim newBrush112 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush112 As Brush = blackBrush
         ' The amount column is right-aligned to x = 795, which is 705 + 90.
         Dim point112 As New Point(705 + (90 - totalSizeF.Width), curY)
         e.Graphics.DrawString(billInvoice, printFont, newBrush112, point112)
@@ -148,7 +151,7 @@ Partial Public Class DailyPartyReportForm
                 curY = curY + 18
                 billInvoice = Mid(repDr("lname"), 1, 30)
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush100 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush100 As Brush = blackBrush
                 Dim point100 As New Point(50, curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush100, point100)
 
@@ -156,7 +159,7 @@ Partial Public Class DailyPartyReportForm
                 ' 20 characters, and names are cut to 30.
                 billInvoice = Mid(repDr("city") & "", 1, 20)
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush10 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush10 As Brush = blackBrush
                 Dim point10 As New Point(450, curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush10, point10)
 
@@ -166,21 +169,21 @@ Partial Public Class DailyPartyReportForm
                 curY = curY + 18
                 billInvoice = Mid(repDr("sno"), 1, 20)
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush100 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush100 As Brush = blackBrush
                 ' Group serial numbers are centred in a 50-wide column.
                 Dim point100 As New Point(50 + ((50 - totalSizeF.Width) / 2), curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush100, point100)
 
                 billInvoice = Mid(repDr("lname"), 1, 30)
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush10 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush10 As Brush = blackBrush
                 Dim point10 As New Point(120, curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush10, point10)
 
                 If txtItem.Text = "TOTAL QTY" Then
                     billInvoice = repDr("totqty")
                     totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                    Dim newBrush1310 As Brush = New SolidBrush(Color.Black)
+                    Dim newBrush1310 As Brush = blackBrush
                     Dim point1310 As New Point(500 + (100 - totalSizeF.Width), curY)
                     e.Graphics.DrawString(billInvoice, printFont3, newBrush1310, point1310)
                 ElseIf txtItem.Text = "QTY+FREE" Or txtItem.Text = "YES" Then
@@ -188,7 +191,7 @@ Partial Public Class DailyPartyReportForm
                     ' free 2 prints "10+2", and qty 10 with free 0 prints "10".
                     billInvoice = repDr("qty") & IIf(repDr("free") <> 0, "+" & repDr("free"), "")
                     totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                    Dim newBrush13101 As Brush = New SolidBrush(Color.Black)
+                    Dim newBrush13101 As Brush = blackBrush
                     Dim point13101 As New Point(500 + (100 - totalSizeF.Width), curY)
                     e.Graphics.DrawString(billInvoice, printFont3, newBrush13101, point13101)
                 End If
@@ -197,7 +200,7 @@ Partial Public Class DailyPartyReportForm
                 ' 1234.5 prints as "1234.50".
                 billInvoice = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush101 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush101 As Brush = blackBrush
                 Dim point101 As New Point(705 + (90 - totalSizeF.Width), curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush101, point101)
 
@@ -212,34 +215,34 @@ Partial Public Class DailyPartyReportForm
                 curY = curY + 18
                 billInvoice = Mid(repDr("sno"), 1, 20)
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush100 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush100 As Brush = blackBrush
                 ' Item serial numbers are right-aligned to x = 100.
                 Dim point100 As New Point(50 + ((50 - totalSizeF.Width)), curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush100, point100)
 
                 billInvoice = Mid(repDr("lname"), 1, 30)
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush10 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush10 As Brush = blackBrush
                 Dim point10 As New Point(130, curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush10, point10)
 
                 If txtItem.Text = "TOTAL QTY" Then
                     billInvoice = repDr("totqty")
                     totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                    Dim newBrush1310 As Brush = New SolidBrush(Color.Black)
+                    Dim newBrush1310 As Brush = blackBrush
                     Dim point1310 As New Point(500 + (100 - totalSizeF.Width), curY)
                     e.Graphics.DrawString(billInvoice, printFont3, newBrush1310, point1310)
                 ElseIf txtItem.Text = "QTY+FREE" Or txtItem.Text = "YES" Then
                     billInvoice = repDr("qty") & IIf(repDr("free") <> 0, "+" & repDr("free"), "")
                     totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                    Dim newBrush13101 As Brush = New SolidBrush(Color.Black)
+                    Dim newBrush13101 As Brush = blackBrush
                     Dim point13101 As New Point(500 + (100 - totalSizeF.Width), curY)
                     e.Graphics.DrawString(billInvoice, printFont3, newBrush13101, point13101)
                 End If
 
                 billInvoice = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush101 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush101 As Brush = blackBrush
                 Dim point101 As New Point(705 + (90 - totalSizeF.Width), curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush101, point101)
 
@@ -254,14 +257,14 @@ Partial Public Class DailyPartyReportForm
                 curY = curY + 1
                 billInvoice = "Party Total"
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush100 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush100 As Brush = blackBrush
                 Dim point100 As New Point(150, curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush100, point100)
 
                 If txtItem.Text = "TOTAL QTY" Then
                     billInvoice = repDr("totqty")
                     totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                    Dim newBrush1310 As Brush = New SolidBrush(Color.Black)
+                    Dim newBrush1310 As Brush = blackBrush
                     Dim point1310 As New Point(500 + (100 - totalSizeF.Width), curY)
                     e.Graphics.DrawString(billInvoice, printFont3, newBrush1310, point1310)
                 ElseIf txtItem.Text = "QTY+FREE" Then
@@ -270,23 +273,24 @@ Partial Public Class DailyPartyReportForm
                     If repDr("free") <> 0 Then
                         billInvoice = repDr("totqty")
                         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                        Dim newBrush13101011 As Brush = New SolidBrush(Color.Black)
+                        Dim newBrush13101011 As Brush = blackBrush
                         Dim point13101011 As New Point(300 + (100 - totalSizeF.Width), curY)
                         e.Graphics.DrawString(billInvoice, printFont3, newBrush13101011, point13101011)
                     End If
                     billInvoice = repDr("qty") & IIf(repDr("free") <> 0, "+" & repDr("free"), "")
                     totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                    Dim newBrush131010 As Brush = New SolidBrush(Color.Black)
+                    Dim newBrush131010 As Brush = blackBrush
                     Dim point131010 As New Point(500 + (100 - totalSizeF.Width), curY)
                     e.Graphics.DrawString(billInvoice, printFont3, newBrush131010, point131010)
                 End If
 
                 billInvoice = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont3))
-                Dim newBrush1010 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush1010 As Brush = blackBrush
                 Dim point1010 As New Point(705 + (90 - totalSizeF.Width), curY)
                 e.Graphics.DrawString(billInvoice, printFont3, newBrush1010, point1010)
             End If
+            If printFont3 IsNot Nothing Then printFont3.Dispose()
 
             ' counter is local and starts at zero on each page, so each page holds at most
             ' rowPerPage rows of any type. The check runs after the row is drawn, so curRow is set
@@ -311,43 +315,44 @@ Partial Public Class DailyPartyReportForm
             e.HasMorePages = True
             curPage = curPage + 1
             curY = curY + 10
-            printFont = New Font("Arial", 10, FontStyle.Regular)
+            printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Regular)
             line = "Continue on Page " & curPage
             totalSizeF = New SizeF(e.Graphics.MeasureString(line, printFont))
-            Dim newBrush13 As Brush = New SolidBrush(Color.Black)
+            Dim newBrush13 As Brush = blackBrush
             Dim point13 As New Point(50 + (750 - totalSizeF.Width), curY)
             e.Graphics.DrawString(line, printFont, newBrush13, point13)
+            printFont.Dispose() : printFont4.Dispose() : blackBrush.Dispose() : myPen.Dispose()
             Exit Sub
         End If
 
         curY = curY + 10
-        printFont = New Font("Arial", 10, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Bold)
         billInvoice = "Totals : "
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-        Dim newBrush14 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush14 As Brush = blackBrush
         Dim point14 As New Point(150, curY)
         e.Graphics.DrawString(billInvoice, printFont, newBrush14, point14)
 
         If txtItem.Text = "TOTAL QTY" Then
             billInvoice = tqf
             totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-            Dim newBrush131 As Brush = New SolidBrush(Color.Black)
+            Dim newBrush131 As Brush = blackBrush
             Dim point131 As New Point(500 + (100 - totalSizeF.Width), curY)
             e.Graphics.DrawString(billInvoice, printFont, newBrush131, point131)
         ElseIf txtItem.Text = "QTY+FREE" Then
-            ' Shows the grand free total in the column ending at x = 400 only when it is non-zero.
-            ' This matches the party total rows.
+            ' Shows the grand total quantity in the column ending at x = 400 only when the free
+            ' total is non-zero. This matches the party total rows.
             If tf <> 0 Then
-                billInvoice = tf
+                billInvoice = tqf
                 totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-                Dim newBrush1310110 As Brush = New SolidBrush(Color.Black)
+                Dim newBrush1310110 As Brush = blackBrush
                 Dim point1310110 As New Point(300 + (100 - totalSizeF.Width), curY)
                 e.Graphics.DrawString(billInvoice, printFont, newBrush1310110, point1310110)
             End If
 
             billInvoice = tq & IIf(tf <> 0, "+" & tf, "")
             totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-            Dim newBrush1310 As Brush = New SolidBrush(Color.Black)
+            Dim newBrush1310 As Brush = blackBrush
             Dim point1310 As New Point(500 + (100 - totalSizeF.Width), curY)
             e.Graphics.DrawString(billInvoice, printFont, newBrush1310, point1310)
         End If
@@ -360,7 +365,7 @@ Partial Public Class DailyPartyReportForm
 
         billInvoice = Format(totCash, "0." & New String("0", Setting.Deci))
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-        Dim newBrush141 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush141 As Brush = blackBrush
         ' The grand amount is right-aligned to x = 800, which is 5 further right than the amount
         ' column.
         Dim point141 As New Point(700 + (100 - totalSizeF.Width), curY)
@@ -374,10 +379,10 @@ Partial Public Class DailyPartyReportForm
         e.Graphics.DrawLine(myPen, p1, p2)
 
         curY = curY + 1
-        printFont = New Font("Arial", 7, FontStyle.Regular)
+        printFont.Dispose() : printFont = New Font("Arial", 7, FontStyle.Regular)
         billInvoice = "**** End of document ****"
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-        Dim newBrush15 As Brush = New SolidBrush(Color.Black)
+        Dim newBrush15 As Brush = blackBrush
         Dim point15 As New Point(50 + (750 - totalSizeF.Width), curY)
         e.Graphics.DrawString(billInvoice, printFont, newBrush15, point15)
 
@@ -391,7 +396,7 @@ Partial Public Class DailyPartyReportForm
                 billInvoice = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
-            Dim newBrush7 As Brush = New SolidBrush(Color.Black)
+            Dim newBrush7 As Brush = blackBrush
             Dim point7 As New Point(50, curY)
             e.Graphics.DrawString(billInvoice, printFont, newBrush7, point7)
         End If
@@ -405,6 +410,7 @@ Partial Public Class DailyPartyReportForm
         curPage = 1
         e.HasMorePages = False
 
+        printFont.Dispose() : printFont4.Dispose() : blackBrush.Dispose() : myPen.Dispose()
     End Sub
 
 End Class
