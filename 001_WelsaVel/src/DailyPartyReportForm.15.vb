@@ -216,7 +216,7 @@ Partial Public Class DailyPartyReportForm
                 SharedExport.FormatRow(RowCount, C, worksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             ElseIf txtItem.Text = "QTY+FREE" Then
                 If tf <> 0 Then
-                    strname = tf
+                    strname = tqf
                     C = C + 1
                     worksheet.Cells(RowCount, C).Value = strname
                     SharedExport.FormatRow(RowCount, C, worksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
@@ -273,9 +273,13 @@ Partial Public Class DailyPartyReportForm
             releaseObject(workbook)
             releaseObject(worksheet)
         Catch ex As Exception
-            ' Any failure is only shown in a message box. The method then continues so the wait
-            ' forms are still closed.
+            ' Any failure is shown in a message box, and a hidden Excel is closed unsaved. The
+            ' method then continues so the wait forms are still closed.
             MsgBox(ex.ToString)
+            If Not excelApplication.Visible Then
+                If workbook IsNot Nothing Then workbook.Close(False)
+                excelApplication.Quit()
+            End If
         Finally
             excelApplication = Nothing
             workbook = Nothing
