@@ -12,6 +12,7 @@ Partial Public Class DailyPartyReportForm
 
     Public Function Data_ProductSummary() As DataTable
         Dim dt As New DataTable
+        Dim com As New OleDbConnection
         Try
             dt.Columns.Add("sno")
             dt.Columns.Add("code")
@@ -27,7 +28,6 @@ Partial Public Class DailyPartyReportForm
             dt.Columns.Add("total")
             dt.Columns.Add("tp")
 
-            Dim com As New OleDbConnection
             com.ConnectionString = connectionString
             com.Open()
             Dim sql As String = String.Empty
@@ -164,8 +164,13 @@ Partial Public Class DailyPartyReportForm
                                         .Item("batch") = ""
                                     End If
                                     ' Merges every grouped row of this party and item into one
-                                    ' output line, whatever its flag, pack or batch.
-                                    For Each dr2 As DataRow In btydt.Select("codep='" & dr("codep") & "' and code=" & dr1("code"), "billname,packing")
+                                    ' output line, whatever its flag or pack; in batch-wise mode
+                                    ' only rows of the same batch are merged.
+                                    Dim batchFilter As String = ""
+                                    If txtItem.Text = "BATCH WISE" Then
+                                        If IsDBNull(dr1("batch")) Then batchFilter = " and batch is null" Else batchFilter = " and batch='" & dr1("batch").ToString().Replace("'", "''") & "'"
+                                    End If
+                                    For Each dr2 As DataRow In btydt.Select("codep='" & dr("codep") & "' and code=" & dr1("code") & batchFilter, "billname,packing")
                                         If dr2("prt") = "NO" Then
                                             ' Flag "9" rows add to quantity and amount, and every
                                             ' other flag subtracts.
@@ -222,6 +227,8 @@ Partial Public Class DailyPartyReportForm
         Catch ex As Exception
             ' On any error the message is shown and the rows built so far are returned.
             MsgBox(ex.ToString)
+        Finally
+            com.Close()
         End Try
         Return dt
     End Function
