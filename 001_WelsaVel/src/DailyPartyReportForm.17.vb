@@ -32,6 +32,7 @@ Partial Public Class DailyPartyReportForm
         repDt.Columns.Add("total")
         repDt.Columns.Add("tp")
         Dim cn As New OleDbConnection
+        Dim partyNo As Integer = 0
 
         cn.ConnectionString = ConnectionString
         cn.Open()
@@ -262,7 +263,8 @@ Partial Public Class DailyPartyReportForm
                 Next
                 If totRecord > 0 Then
                     repDt.Rows.Add()
-                    repDt.Rows(repDt.Rows.Count - 1)("sno") = i + 1
+                    partyNo += 1
+                    repDt.Rows(repDt.Rows.Count - 1)("sno") = partyNo
                     repDt.Rows(repDt.Rows.Count - 1)("lname") = ledRow("lname")
                     repDt.Rows(repDt.Rows.Count - 1)("city") = ledRow("city")
 
