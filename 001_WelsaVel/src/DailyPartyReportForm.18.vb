@@ -145,6 +145,9 @@ Partial Public Class DailyPartyReportForm
 
         Dim fb As Font = New Font("Arial", 12, FontStyle.Bold)
         Dim cnt As Integer = 0
+        Dim ledgerFont As New Font("Arial", 10, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 9, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' curRow is 1-based, so Rows(i - 1) is read. Each page resumes at the row after the last
         ' one the previous page drew.
         For i As Integer = curRow To repDt.Rows.Count
@@ -153,12 +156,12 @@ Partial Public Class DailyPartyReportForm
             ' product line and "total" is the party subtotal. Rows with any other tp are skipped
             ' and do not count toward the page.
             If repDr("tp") = "ledger" Then
-                f = New Font("Arial", 10, FontStyle.Bold)
+                f = ledgerFont
                 cnt += 1
                 Y += 18
                 strtext = Mid(repDr("lname"), 1, 30)
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(50, Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
 
@@ -166,16 +169,16 @@ Partial Public Class DailyPartyReportForm
                 ' characters.
                 strtext = Mid(repDr("city") & "", 1, 20)
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(450, Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
             ElseIf repDr("tp") = "main" Then
-                f = New Font("Arial", 9, FontStyle.Regular)
+                f = rowFont
                 cnt += 1
                 Y += 18
                 strtext = Mid(repDr("sno"), 1, 20)
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(50 + (50 - sz.Width), Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
 
@@ -184,18 +187,18 @@ Partial Public Class DailyPartyReportForm
                 If Setting.Itmcode = "A" Then
                     strtext = Mid(repDr("code"), 1, 30)
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(120, Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                     strtext = Mid(repDr("lname"), 1, 30)
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(220, Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                 Else
                     strtext = Mid(repDr("lname"), 1, 30)
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(120, Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                 End If
@@ -208,7 +211,7 @@ Partial Public Class DailyPartyReportForm
                     strtext = Mid(repDr("packing"), 1, 15)
                 End If
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(420, Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
 
@@ -218,13 +221,13 @@ Partial Public Class DailyPartyReportForm
                     ' must be non-zero.
                     strtext = Int(Val(repDr("qty")) / repDr("pack"))
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(550 + (60 - sz.Width), Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
 
                     strtext = Val(repDr("qty")) - (Int(Val(repDr("qty")) / repDr("pack")) * repDr("pack"))
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(610 + (60 - sz.Width), Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                 Else
@@ -232,20 +235,20 @@ Partial Public Class DailyPartyReportForm
                     ' "0.00", so 12.5 prints as "12.50".
                     strtext = Format(Val(repDr("qty")), "0." & New String("0", Setting.Deci))
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(550 + (100 - sz.Width), Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
 
                     strtext = Mid(repDr("unit"), 1, 3)
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(660, Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                 End If
 
                 strtext = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(705 + (90 - sz.Width), Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
 
@@ -253,7 +256,7 @@ Partial Public Class DailyPartyReportForm
                 ' branch. For that reason it is added here and not reset per page.
                 totCash += repDr("total")
             ElseIf repDr("tp") = "total" Then
-                f = New Font("Arial", 9, FontStyle.Regular)
+                f = rowFont
                 cnt += 1
                 Y += 19
                 pt = New Point(450, Y)
@@ -263,7 +266,7 @@ Partial Public Class DailyPartyReportForm
                 Y += 1
                 strtext = "Party Total"
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(450, Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
 
@@ -272,26 +275,26 @@ Partial Public Class DailyPartyReportForm
                     ' with Setting.Deci.
                     strtext = repDr("qty1")
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(550 + (60 - sz.Width), Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
 
                     strtext = repDr("qty2")
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(610 + (60 - sz.Width), Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                 Else
                     strtext = repDr("qty")
                     sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     pt = New Point(550 + (100 - sz.Width), Y)
                     e.Graphics.DrawString(strtext, f, sb, pt)
                 End If
 
                 strtext = Format(Val(repDr("total")), "0." & New String("0", Setting.Deci))
                 sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 pt = New Point(705 + (90 - sz.Width), Y)
                 e.Graphics.DrawString(strtext, f, sb, pt)
             End If
@@ -303,6 +306,9 @@ Partial Public Class DailyPartyReportForm
                 Exit For
             End If
         Next
+        ledgerFont.Dispose()
+        rowFont.Dispose()
+        rowBrush.Dispose()
 
         Y += 25
         pt = New Point(50, Y)
@@ -356,7 +362,7 @@ Partial Public Class DailyPartyReportForm
             strtext = Format(totCash, "0." & New String("0", Setting.Deci))
             sz = New Drawing.SizeF(e.Graphics.MeasureString(strtext, f))
             sb = New SolidBrush(Color.Black)
-            pt = New Point(700 + (100 - sz.Width), Y)
+            pt = New Point(705 + (90 - sz.Width), Y)
             e.Graphics.DrawString(strtext, f, sb, pt)
 
             ' The totals are cleared after being drawn so that a later run starts from zero.
