@@ -26,8 +26,8 @@ Partial Public Class DailyPartyReportForm
 
         Dim totB As String = "m.ammmount+m.sgstt+m.cgstt+m.igstt"
         If setupmodule.Setting.ReportAmountBeforeAfterTax = "B" Then totB = "m.ammmount"
+        Dim connection As OleDb.OleDbConnection = New OleDb.OleDbConnection()
         Try
-            Dim connection As OleDb.OleDbConnection = New OleDb.OleDbConnection()
             connection.ConnectionString = CompanyModule.connectionString
             connection.Open()
             strSQL = "select lname,id,city from ledgername where id in (" & myPartyId & ") ORDER by lname"
@@ -125,7 +125,7 @@ Partial Public Class DailyPartyReportForm
                     If dr("flag") = 5 Then tFlg = -1 Else tFlg = 1
                     If setupmodule.Setting.MultiUnitBill = "Y" Then
                         If dr("free") <> 0 Then
-                            repDt.Rows(repDt.Rows.Count - 1)("qty") = Val(dr("qty")) + Val(dr("free")) * tFlg
+                            repDt.Rows(repDt.Rows.Count - 1)("qty") = (Val(dr("qty")) + Val(dr("free"))) * tFlg
                         Else
                             repDt.Rows(repDt.Rows.Count - 1)("qty") = dr("qty") * tFlg
                         End If
@@ -198,7 +198,9 @@ Partial Public Class DailyPartyReportForm
 
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+        Finally
+            connection.Close()
         End Try
         totalPage = repDt.Rows.Count / rowPerPage
         If (totalPage * rowPerPage) < repDt.Rows.Count Then totalPage += 1
