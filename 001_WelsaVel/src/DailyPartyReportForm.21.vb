@@ -162,6 +162,9 @@ Partial Public Class DailyPartyReportForm
         font = New Font("Arial", 12, FontStyle.Bold)
 
         Dim i As Integer = 0
+        Dim ledgerFont As New Font("Arial", 10, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 9, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' Rows are read 1-based (cnt - 1), so curRow must be at least 1. When the loop runs out of
         ' rows instead of filling a page, curRow is left unchanged.
         For cnt As Integer = CInt(curRow) To repDt.Rows.Count
@@ -169,12 +172,12 @@ Partial Public Class DailyPartyReportForm
 
             If repDr.Item("tp") = "ledger" Then
 
-                font = New Font("Arial", 10, FontStyle.Bold)
+                font = ledgerFont
                 i = i + 1
                 leftmargin = leftmargin + 18
                 PrintString1 = repDr.Item("SNO")
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 ' The serial number is right-aligned to end at x = 80.
                 point = New Point(CInt(50 + (30 - ss.Width)), CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
@@ -184,24 +187,24 @@ Partial Public Class DailyPartyReportForm
                 ' with an empty string first, so a DBNull there prints as blank.
                 PrintString1 = Mid(repDr.Item("lname"), 1, 30)
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(100, CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
                 PrintString1 = Mid(repDr.Item("city") & "", 1, 20)
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(450, CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
             ElseIf repDr.Item("tp") = "main" Then
 
-                font = New Font("Arial", 9, FontStyle.Regular)
+                font = rowFont
                 i = i + 1
                 leftmargin = leftmargin + 18
                 PrintString1 = Mid(repDr.Item("vcn") & String.Empty, 1, 20)
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(50, CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -210,7 +213,7 @@ Partial Public Class DailyPartyReportForm
                 If (repDr.Item("vcn") & String.Empty).ToString.Length > 0 Then
                     PrintString1 = Mid(repDr.Item("date"), 1, 20)
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(120, CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
                 End If
@@ -221,20 +224,20 @@ Partial Public Class DailyPartyReportForm
 
                     PrintString1 = Mid(repDr.Item("code"), 1, 30)
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(220, CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
                     PrintString1 = Mid(repDr.Item("lname"), 1, 30)
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(320, CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
                 Else
                     PrintString1 = Mid(repDr.Item("lname"), 1, 30)
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(220, CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
                 End If
@@ -245,7 +248,7 @@ Partial Public Class DailyPartyReportForm
                     PrintString1 = Mid(repDr.Item("packing"), 1, 15)
                 End If
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(450, CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -256,13 +259,13 @@ Partial Public Class DailyPartyReportForm
                     ' and 7. pack must be non-zero.
                     PrintString1 = Int((Val(repDr.Item("qty")) / repDr.Item("pack")))
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(550 + (60 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
                     PrintString1 = (Val(repDr.Item("qty")) - (Int((Val(repDr.Item("qty")) / repDr.Item("pack"))) * repDr.Item("pack")))
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(610 + (60 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -270,13 +273,13 @@ Partial Public Class DailyPartyReportForm
 
                     PrintString1 = repDr.Item("qty")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(550 + (100 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
                     PrintString1 = Mid(repDr.Item("unit"), 1, 30)
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(660, CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -286,7 +289,7 @@ Partial Public Class DailyPartyReportForm
                 ' as 1234.50.
                 PrintString1 = Format(Val(repDr.Item("total")), "0." & New String("0", CInt(Setting.Deci)))
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(CInt(705 + (90 - ss.Width)), CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
                 ' Only item rows add to the grand total. Party and bill total rows carry their own
@@ -295,7 +298,7 @@ Partial Public Class DailyPartyReportForm
                 totCash += repDr.Item("total")
 
             ElseIf repDr.Item("tp") = "total" Then
-                font = New Font("Arial", 9, FontStyle.Regular)
+                font = rowFont
                 i = i + 1
                 leftmargin = leftmargin + 19
                 ' This partial rule spans only the quantity and amount area, from x = 450 to 800.
@@ -306,7 +309,7 @@ Partial Public Class DailyPartyReportForm
 
                 PrintString1 = "Party Total"
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(450, CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -316,13 +319,13 @@ Partial Public Class DailyPartyReportForm
                     ' nothing is summed here.
                     PrintString1 = repDr.Item("qty1")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(550 + (60 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
                     PrintString1 = repDr.Item("qty2")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(610 + (60 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -330,7 +333,7 @@ Partial Public Class DailyPartyReportForm
 
                     PrintString1 = repDr.Item("qty")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(550 + (100 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -338,13 +341,13 @@ Partial Public Class DailyPartyReportForm
 
                 PrintString1 = Format(Val(repDr.Item("total")), "0." & New String("0", CInt(Setting.Deci)))
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(CInt(705 + (90 - ss.Width)), CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
 
             ElseIf repDr.Item("tp") = "billline" Then
-                font = New Font("Arial", 9, FontStyle.Regular)
+                font = rowFont
                 i = i + 1
                 leftmargin = leftmargin + 19
                 sPoint = New Point(450, CInt(leftmargin))
@@ -353,14 +356,14 @@ Partial Public Class DailyPartyReportForm
 
 
             ElseIf repDr.Item("tp") = "billtotal" Then
-                font = New Font("Arial", 9, FontStyle.Regular)
+                font = rowFont
                 i = i + 1
                 leftmargin = leftmargin + 19
 
 
                 PrintString1 = "Item Totals of Bill"
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(450, CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -369,13 +372,13 @@ Partial Public Class DailyPartyReportForm
 
                     PrintString1 = repDr.Item("qty1")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(550 + (60 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
                     PrintString1 = repDr.Item("qty2")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(610 + (60 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -383,7 +386,7 @@ Partial Public Class DailyPartyReportForm
 
                     PrintString1 = repDr.Item("qty")
                     ss = e.Graphics.MeasureString(PrintString1, font)
-                    brush = New SolidBrush(Color.Black)
+                    brush = rowBrush
                     point = New Point(CInt(550 + (100 - ss.Width)), CInt(leftmargin))
                     e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -391,7 +394,7 @@ Partial Public Class DailyPartyReportForm
 
                 PrintString1 = Format(Val(repDr.Item("total")), "0." & New String("0", CInt(Setting.Deci)))
                 ss = e.Graphics.MeasureString(PrintString1, font)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 point = New Point(CInt(705 + (90 - ss.Width)), CInt(leftmargin))
                 e.Graphics.DrawString(PrintString1, font, brush, point)
 
@@ -407,6 +410,9 @@ Partial Public Class DailyPartyReportForm
             End If
 
         Next
+        ledgerFont.Dispose()
+        rowFont.Dispose()
+        rowBrush.Dispose()
 
         leftmargin = leftmargin + 25
         sPoint = New Point(50, CInt(leftmargin))
@@ -462,7 +468,7 @@ Partial Public Class DailyPartyReportForm
             PrintString1 = Format(totCash, "0." & New String("0", CInt(Setting.Deci)))
             ss = e.Graphics.MeasureString(PrintString1, font)
             brush = New SolidBrush(Color.Black)
-            point = New Point(CInt(700 + (100 - ss.Width)), CInt(leftmargin))
+            point = New Point(CInt(705 + (90 - ss.Width)), CInt(leftmargin))
             e.Graphics.DrawString(PrintString1, font, brush, point)
             totCash = 0
             totCr = 0
