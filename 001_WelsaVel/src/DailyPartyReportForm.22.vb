@@ -65,6 +65,7 @@ Partial Public Class DailyPartyReportForm
             totCr = 0
             curRow = 1
             curPage = 1
+        End If
             If repDt.Rows.Count > 0 Then
                 If pp = "view" Then
                     Me.Enabled = False
@@ -101,10 +102,12 @@ Partial Public Class DailyPartyReportForm
                 Me.Enabled = True
                 Me.txtDateFrom.Focus()
             End If
-            ' Every mode ends here, closing the wait form and re-enabling this form.
+            ' Every mode ends here, closing the wait form; this form is re-enabled unless a
+            ' preview or mailer window is open.
             pleasewaitform.Close()
             WaitShadow.Close()
-            Me.Enabled = True
-        End If
+            If pp <> "view" AndAlso pp <> "email" Then
+                Me.Enabled = True
+            End If
     End Sub
 End Class
