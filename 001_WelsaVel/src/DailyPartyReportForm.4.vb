@@ -71,6 +71,8 @@ Partial Public Class DailyPartyReportForm
 
             rowTotal = 0
             totRecord = 0
+            ' totQty runs over every party: the last page prints it as the grand quantity.
+            totQty = 0
             For Each dr In ds.Tables("ledger").Rows
                 cmd = New OleDbCommand
                 cmd.Connection = dbCon
@@ -159,8 +161,6 @@ Partial Public Class DailyPartyReportForm
 
                 End If
 
-                ' totQty restarts for each party.
-                totQty = 0
                 Dim lCash, lFinal As Double
                 lCash = 0
                 lFinal = 0
@@ -285,8 +285,14 @@ Partial Public Class DailyPartyReportForm
 
             Next 'dr
         Catch ex As Exception
-            ' The exception is discarded. Rows built before a failure are still paged and output.
-            ex.ToString()
+            ' On a failure the error is shown and no partial report is paged or output.
+            dbCon.Close()
+            totCash = 0
+            totCr = 0
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
         End Try
         dbCon.Close()
         totalPage = repDt.Rows.Count / rowPerPage
