@@ -13,7 +13,7 @@ Partial Public Class DailyPartyReportForm
         Dim fnstr As String = String.Empty
         Dim top As Double = 0
         Dim pn1 As Pen
-        Dim brush1 As SolidBrush
+        Dim brush1 As New SolidBrush(Color.Black)
         Dim stringpoint As Point
         Dim script As String = String.Empty
         Dim printFont, printItemFont As Font
@@ -26,40 +26,41 @@ Partial Public Class DailyPartyReportForm
             script = "Page : " & curPage & " of " & totalPage
             printFont = New Font("Courier New", 10, FontStyle.Regular)
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(50 + (750 - size.Width), 10)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
+            printFont.Dispose()
         End If
         top = 30
         printFont = New Font("Times New Roman", 24, FontStyle.Bold)
         size = e.Graphics.MeasureString(compname, printFont)
-        brush1 = New SolidBrush(Color.Blue)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Blue)
         ' 50 + (750 - width) / 2 centres the text between the 50 and 800 margins. A 300-wide name
         ' starts at x 275.
         stringpoint = New Point(50 + (750 - size.Width) / 2, top)
         e.Graphics.DrawString(compname, printFont, brush1, stringpoint)
-        printFont = New Font("Arial", 10, FontStyle.Regular)
+        printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Regular)
         top = top + 40
         size = e.Graphics.MeasureString(companyadd, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50 + (750 - size.Width) / 2, top)
         e.Graphics.DrawString(companyadd, printFont, brush1, stringpoint)
         top = top + 20
         size = e.Graphics.MeasureString(companyAdd1, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50 + (750 - size.Width) / 2, top)
         e.Graphics.DrawString(companyAdd1, printFont, brush1, stringpoint)
         top = top + 20
         size = e.Graphics.MeasureString(compphon, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50 + (750 - size.Width) / 2, top)
         e.Graphics.DrawString(compphon, printFont, brush1, stringpoint)
 
         top = top + 30
         script = "PARTY STATEMENT From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
-        printFont = New Font("Courier New", 14, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Courier New", 14, FontStyle.Bold)
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50 + (750 - size.Width) / 2, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
@@ -70,44 +71,44 @@ Partial Public Class DailyPartyReportForm
         e.Graphics.DrawLine(pn1, stringpoint, endPoint)
         top += 10
 
-        printFont = New Font("Courier New", 12, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Courier New", 12, FontStyle.Bold)
         script = "S.NO."
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = "NUMBER"
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(120, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = "DATE"
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(250 + (100 - size.Width) / 2, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = "CASH"
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         ' Right-aligned in a 90-wide column ending at x 695. A 40-wide heading starts at x 655.
         stringpoint = New Point(605 + (90 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = "CREDIT"
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(705 + (90 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         If txtItem.Text = "YES" Then
             top += 20
-            printFont = New Font("Arial", 10, FontStyle.Italic)
+            printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Italic)
             script = "Product Description"
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(130, top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
@@ -119,25 +120,25 @@ Partial Public Class DailyPartyReportForm
                 script = Setting.BatchHeading
             End If
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(380, top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
             script = "Qty"
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(540 + (60 - size.Width), top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
             script = "Rate"
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(595 + (100 - size.Width), top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
             script = "Amount"
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(695 + (100 - size.Width), top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
         Else
@@ -160,46 +161,46 @@ Partial Public Class DailyPartyReportForm
             ' Each row's tp picks its layout: "ledger" is the party heading, "main" a bill, "item"
             ' a bill line, and "total" the party total.
             If repDr("tp") = "ledger" Then
-                printFont = New Font("Arial", 10, FontStyle.Bold)
+                printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Bold)
                 chkrec += 1
                 top += 18
                 ' Cut to 30 characters so the name stays clear of the city column at x 450.
                 script = Mid(repDr("lname"), 1, 30)
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(50, top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
                 ' Appending "" turns a null city into an empty string before Mid.
                 script = Mid(repDr("city") & "", 1, 20)
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(450, top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
 
             ElseIf repDr("tp") = "main" Then
-                printFont = New Font("Arial", 9, FontStyle.Bold)
+                printFont.Dispose() : printFont = New Font("Arial", 9, FontStyle.Bold)
                 chkrec += 1
 
                 top += 18
 
                 script = repDr("sno")
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 ' The serial number is right-aligned in a 50-wide column ending at x 100.
                 stringpoint = New Point(50 + (50 - size.Width), top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
                 script = Mid(repDr("challan"), 1, 20)
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(120, top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
                 script = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yyyy")
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(250 + (100 - size.Width) / 2, top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
@@ -213,7 +214,7 @@ Partial Public Class DailyPartyReportForm
                     script = "-"
                 End If
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(605 + (90 - size.Width), top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
                 ' totCash and totCr run across all pages and are cleared only after the grand
@@ -235,7 +236,7 @@ Partial Public Class DailyPartyReportForm
                     subCr += Val(repDr("final"))
                 End If
                 size = e.Graphics.MeasureString(script, printFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(705 + (90 - size.Width), top)
                 e.Graphics.DrawString(script, printFont, brush1, stringpoint)
             ElseIf repDr("tp") = "item" Then
@@ -249,13 +250,13 @@ Partial Public Class DailyPartyReportForm
 
                     script = Mid(repDr("billname"), 1, 20)
                     size = e.Graphics.MeasureString(script, printItemFont)
-                    brush1 = New SolidBrush(Color.Black)
+                    brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                     stringpoint = New Point(130, top)
                     e.Graphics.DrawString(script, printItemFont, brush1, stringpoint)
 
                     script = repDr("batch")
                     size = e.Graphics.MeasureString(script, printItemFont)
-                    brush1 = New SolidBrush(Color.Black)
+                    brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                     stringpoint = New Point(380, top)
                     e.Graphics.DrawString(script, printItemFont, brush1, stringpoint)
 
@@ -265,7 +266,7 @@ Partial Public Class DailyPartyReportForm
                         ' packs at x 500 and 1 unit at x 540.
                         script = Int(Val(repDr("qty")) / repDr("pack"))
                         size = e.Graphics.MeasureString(script, printItemFont)
-                        brush1 = New SolidBrush(Color.Black)
+                        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                         stringpoint = New Point(500 + (60 - size.Width), top)
                         e.Graphics.DrawString(script, printItemFont, brush1, stringpoint)
                     End If
@@ -278,26 +279,27 @@ Partial Public Class DailyPartyReportForm
                     End If
 
                     size = e.Graphics.MeasureString(script, printItemFont)
-                    brush1 = New SolidBrush(Color.Black)
+                    brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                     stringpoint = New Point(540 + (60 - size.Width), top)
                     e.Graphics.DrawString(script, printItemFont, brush1, stringpoint)
 
 
                     script = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
                     size = e.Graphics.MeasureString(script, printItemFont)
-                    brush1 = New SolidBrush(Color.Black)
+                    brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                     stringpoint = New Point(595 + (100 - size.Width), top)
                     e.Graphics.DrawString(script, printItemFont, brush1, stringpoint)
 
                     script = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
                     size = e.Graphics.MeasureString(script, printItemFont)
-                    brush1 = New SolidBrush(Color.Black)
+                    brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                     stringpoint = New Point(695 + (100 - size.Width), top)
                     e.Graphics.DrawString(script, printItemFont, brush1, stringpoint)
+                    printItemFont.Dispose()
                 End If
 
             ElseIf repDr("tp") = "total" Then
-                strFont = New Font("Arial", 10, FontStyle.Bold)
+                strFont.Dispose() : strFont = New Font("Arial", 10, FontStyle.Bold)
                 chkrec += 1
                 top += 19
                 stringpoint = New Point(150, top)
@@ -309,7 +311,7 @@ Partial Public Class DailyPartyReportForm
                 ' the party's count, and the values are drawn as they are.
                 script = "Party Total      Count   " & repDr("qty")
                 size = e.Graphics.MeasureString(script, strFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(150, top)
                 e.Graphics.DrawString(script, strFont, brush1, stringpoint)
 
@@ -317,20 +319,20 @@ Partial Public Class DailyPartyReportForm
                 ' Right-aligned so the text ends at x 550 (450 + 100).
                 script = repDr("total")
                 size = e.Graphics.MeasureString(script, strFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(450 + (100 - size.Width), top)
                 e.Graphics.DrawString(script, strFont, brush1, stringpoint)
 
                 script = repDr("cash")
                 size = e.Graphics.MeasureString(script, strFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(595 + (100 - size.Width), top)
                 e.Graphics.DrawString(script, strFont, brush1, stringpoint)
 
 
                 script = repDr("final")
                 size = e.Graphics.MeasureString(script, strFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
                 stringpoint = New Point(695 + (100 - size.Width), top)
                 e.Graphics.DrawString(script, strFont, brush1, stringpoint)
 
@@ -356,40 +358,41 @@ Partial Public Class DailyPartyReportForm
             e.HasMorePages = True
             curPage = curPage + 1
             top += 10
-            printFont = New Font("Arial", 10, FontStyle.Regular)
+            printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Regular)
             script = "Continue on Page " & curPage
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(50 + (750 - size.Width), top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
+            printFont.Dispose() : strFont.Dispose() : brush1.Dispose() : pn1.Dispose()
             Exit Sub
         End If
 
         top += 10
-        printFont = New Font("Arial", 10, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Arial", 10, FontStyle.Bold)
         script = "NO. OF BILLS : "
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         ' totRecord is only read here, so it must be set before printing starts.
         script = Format(totRecord, "0")
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(100 + (100 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = "   Totals : "
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(250, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
-        If txtItem.Text = "Yes" Then
+        If txtItem.Text = "YES" Then
             script = Format(totQty, "0." & New String("0", Setting.Deci))
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(500 + (100 - size.Width), top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
         End If
@@ -397,21 +400,21 @@ Partial Public Class DailyPartyReportForm
 
         script = Format(totCash, "0." & New String("0", Setting.Deci))
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(600 + (100 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = Format(totCr, "0." & New String("0", Setting.Deci))
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(700 + (100 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         top += 20
-        printFont = New Font("Arial", 12, FontStyle.Bold)
+        printFont.Dispose() : printFont = New Font("Arial", 12, FontStyle.Bold)
         script = " Net Total : "
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(450, top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
@@ -419,7 +422,7 @@ Partial Public Class DailyPartyReportForm
         ' bills only count toward it through their cash.
         script = Format(totCash + totCr, "0." & New String("0", Setting.Deci))
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(700 + (100 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
         ' Cleared here so the next print run starts from zero. This must stay after the totals
@@ -431,10 +434,10 @@ Partial Public Class DailyPartyReportForm
         endPoint = New Point(800, top)
         e.Graphics.DrawLine(pn1, stringpoint, endPoint)
         top += 1
-        printFont = New Font("Arial", 7, FontStyle.Regular)
+        printFont.Dispose() : printFont = New Font("Arial", 7, FontStyle.Regular)
         script = "**** End of document ****"
         size = e.Graphics.MeasureString(script, printFont)
-        brush1 = New SolidBrush(Color.Black)
+        brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
         stringpoint = New Point(50 + (750 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
@@ -449,7 +452,7 @@ Partial Public Class DailyPartyReportForm
                 script = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             size = e.Graphics.MeasureString(script, printFont)
-            brush1 = New SolidBrush(Color.Black)
+            brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
             stringpoint = New Point(50, top)
             e.Graphics.DrawString(script, printFont, brush1, stringpoint)
         End If
@@ -459,6 +462,7 @@ Partial Public Class DailyPartyReportForm
         ' row.
         curPage = 1
         e.HasMorePages = False
+        printFont.Dispose() : strFont.Dispose() : brush1.Dispose() : pn1.Dispose()
     End Sub
 
 
