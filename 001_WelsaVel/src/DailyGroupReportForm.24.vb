@@ -133,7 +133,7 @@ Partial Public Class DailyGroupReportForm
 
                     xlCol = xlCol + 1
                     xlWorkSheet.Cells(xlRow, xlCol).Value = data
-                    xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = "0"
+                    xlWorkSheet.Cells(xlRow, xlCol).NumberFormat = If(CInt(Setting.DeciStock) > 0, "0." & New String("0", CInt(Setting.DeciStock)), "0")
                     FormatRow(xlRow, xlCol, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, fcolor, Color.White, 2)
 
                     ' Only "main" rows add to the running totals. "smain" and "imain" rows are
@@ -259,15 +259,14 @@ Partial Public Class DailyGroupReportForm
                 ' Only pages 1 to 10 are published, and the PDF opens when done. The workbook
                 ' itself is not saved in this branch.
                 xlWorkSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, xlPDF, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                xlWorkBook.Close(False)
+                xlApp.Quit()
 
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
 
-                For Each pro As Process In System.Diagnostics.Process.GetProcesses
-                    If pro.ProcessName = "EXCEL" Then
-                        pro.Kill()
-                    End If
-                Next
+                xlWorkBook.Close(False)
+                xlApp.Quit()
 
 
             End If
@@ -276,7 +275,17 @@ Partial Public Class DailyGroupReportForm
             releaseObject(xlWorkSheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Try
+                If Not xlApp.Visible Then
+                    xlApp.DisplayAlerts = False
+                    xlApp.Quit()
+                End If
+            Catch
+            End Try
         Finally
+            totCash = 0
+            totCr = 0
+            totqty = 0
             xlApp = Nothing
             xlWorkBook = Nothing
             xlWorkSheet = Nothing
