@@ -153,17 +153,17 @@ Partial Public Class DailyGroupReportForm
                     myString = Format(Val(dr("cash")), "0." & New String("0", Setting.Deci))
                     col += 1
                     worksheet.Cells(row, col).Value = myString
-                    worksheet.Cells(row, col).NumberFormat = "0"
+                    worksheet.Cells(row, col).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     myString = Format(Val(dr("final")), "0." & New String("0", Setting.Deci))
                     col += 1
                     worksheet.Cells(row, col).Value = myString
-                    worksheet.Cells(row, col).NumberFormat = "0"
+                    worksheet.Cells(row, col).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     myString = Format(Val(dr("total")), "0." & New String("0", Setting.Deci))
                     col += 1
                     worksheet.Cells(row, col).Value = myString
-                    worksheet.Cells(row, col).NumberFormat = "0"
+                    worksheet.Cells(row, col).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                 ElseIf dr("tp") = "line" Then
@@ -177,17 +177,17 @@ Partial Public Class DailyGroupReportForm
                     myString = Format(Val(dr("cash")), "0." & New String("0", Setting.Deci))
                     col += 1
                     worksheet.Cells(row, col).Value = myString
-                    worksheet.Cells(row, col).NumberFormat = "0"
+                    worksheet.Cells(row, col).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     myString = Format(Val(dr("final")), "0." & New String("0", Setting.Deci))
                     col += 1
                     worksheet.Cells(row, col).Value = myString
-                    worksheet.Cells(row, col).NumberFormat = "0"
+                    worksheet.Cells(row, col).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
                     myString = Format(Val(dr("total")), "0." & New String("0", Setting.Deci))
                     col += 1
                     worksheet.Cells(row, col).Value = myString
-                    worksheet.Cells(row, col).NumberFormat = "0"
+                    worksheet.Cells(row, col).NumberFormat = "0." & New String("0", Setting.Deci)
                     FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Blue, Color.White, 2)
 
                 End If
