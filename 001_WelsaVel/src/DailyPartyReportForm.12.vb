@@ -212,6 +212,8 @@ Partial Public Class DailyPartyReportForm
                 ' The last two arguments are the From and To pages, so only pages 1 to 10 go into
                 ' the PDF. This branch never saves the .xls file.
                 xlWorkSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, myPdf, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10)
+                xlWorkBook.Close(False)
+                xlApp.Quit()
 
             Else
                 xlWorkBook.SaveAs(ExcelFilename)
@@ -224,8 +226,11 @@ Partial Public Class DailyPartyReportForm
 
         Catch ex As Exception
             ' The exception is shown rather than rethrown, so the cursor reset and the closing of
-            ' the wait forms below still run after a failure.
+            ' the wait forms below still run after a failure. The hidden workbook is closed
+            ' unsaved and Excel is quit.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing
