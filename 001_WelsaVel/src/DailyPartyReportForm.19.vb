@@ -19,6 +19,7 @@ Partial Public Class DailyPartyReportForm
         Dim sr As Integer = 1
         Dim filename As String
         Dim mypath As String
+        Dim nDone As Integer = 0
         d1 = String.Empty
         WaitShadow.Close()
         WaitShadow.Show()
@@ -232,7 +233,8 @@ Partial Public Class DailyPartyReportForm
                     sno = sno + 1
                     xlsheet.Cells(sr, sno).Value = d1
                 End If
-                myProgress.Report(i)
+                nDone = nDone + 1
+                myProgress.Report(nDone)
             Next
             sr = sr + 1
             sno = 0
@@ -293,6 +295,8 @@ Partial Public Class DailyPartyReportForm
                 ' Only pages 1 to 10 are exported, and the PDF opens after publishing. In this
                 ' mode the workbook is not saved.
                 xlsheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, mypath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                xlBook.Close(False)
+                XLapp.Quit()
             Else
                 xlBook.SaveAs(ExcelFilename)
                 XLapp.Quit()
@@ -303,8 +307,12 @@ Partial Public Class DailyPartyReportForm
             releaseObject(xlsheet)
         Catch ex As Exception
             ' The error is shown and not rethrown, so the wait forms below still close and the
-            ' caller gets no exception.
+            ' caller gets no exception. A hidden Excel is closed unsaved.
             MsgBox(ex.ToString)
+            If Not XLapp.Visible Then
+                If xlBook IsNot Nothing Then xlBook.Close(False)
+                XLapp.Quit()
+            End If
         Finally : XLapp = Nothing : xlBook = Nothing : xlsheet = Nothing : sno = Nothing : sr = Nothing : Me.Cursor = Cursors.Default
         End Try
         pleasewaitform.Close()
