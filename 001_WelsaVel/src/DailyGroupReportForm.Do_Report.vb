@@ -9,6 +9,9 @@ Partial Public Class DailyGroupReportForm
     ''' call it once the groups, items or party are picked).
     ''' </summary>
     Public Sub Do_Report()
+        ' Read before the form is disabled, so a date that does not convert leaves it usable.
+        repDateFrom = Convert.ToDateTime(txtDateFrom.Text)
+        repDateTo = Convert.ToDateTime(txtDateTo.Text)
         Me.Enabled = False
         Me.Refresh()
         My.Forms.WaitShadow.Show()
@@ -17,8 +20,6 @@ Partial Public Class DailyGroupReportForm
         My.Forms.pleasewaitform.lblMsg1.Text = "Generating Report"
         My.Forms.pleasewaitform.Refresh()
 
-        repDateFrom = Convert.ToDateTime(txtDateFrom.Text)
-        repDateTo = Convert.ToDateTime(txtDateTo.Text)
         If txtArea.Text = "ALL" Then repArea = ""
         If txtRout.Text = "ALL" Then repRout = ""
 
