@@ -121,6 +121,10 @@ Partial Public Class DailyListReportForm
         Dim myFont As New Font("Arial", 12, FontStyle.Bold)
 
         Dim pk As Integer = 0
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim labelFont As New Font("Courier New", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' curRow is 1-based and survives between PrintPage calls, so each page resumes at the
         ' first row the previous page did not draw. Row i is read at index i - 1.
         For i As Integer = curRow To repDt.Rows.Count
@@ -129,12 +133,12 @@ Partial Public Class DailyListReportForm
             ' The tp column picks the layout for each row. Rows with any other tp value draw
             ' nothing and do not count toward the page.
             If repDr("tp") = "group" Then
-                newFont = New Font("Arial", 11, FontStyle.Bold)
+                newFont = groupFont
                 pk += 1
                 stringLeftMargin += 18
                 mystr = repDr("sno")
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 ' Right-align the serial number so it ends at x = 90. A 20-wide number starts at x
                 ' = 70.
                 textPoint = New Point(50 + (40 - stringSize.Width), stringLeftMargin)
@@ -144,82 +148,82 @@ Partial Public Class DailyListReportForm
                 ' first 50 characters.
                 mystr = Mid(repDr("parnam") & "", 1, 50)
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(120, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
             ElseIf repDr("tp") = "ledger" Then
-                newFont = New Font("Arial", 8, FontStyle.Regular)
+                newFont = rowFont
                 pk += 1
                 stringLeftMargin += 18
                 mystr = repDr("sno")
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(50 + (50 - stringSize.Width), stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
                 mystr = Mid(repDr("lname") & "", 1, 50)
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(120, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
                 mystr = Mid(repDr("mobile") & "", 1, 11)
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(500, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
 
-                ' Fields are joined with triple spaces, outer blanks are trimmed, and each triple
-                ' space becomes ", ". Four filled fields 11, 22, 33, 44 print as "11, 22, 33, 44".
-                mystr = Replace(Trim(repDr("office") & "   " & repDr("office1") & "   " & repDr("phone") & "   " & repDr("phone1")), "   ", ", ")
+                ' The non-empty fields are joined with ", ". Four filled fields 11, 22, 33, 44 print
+                ' as "11, 22, 33, 44".
+                mystr = JoinPhoneNumbers(repDr("office"), repDr("office1"), repDr("phone"), repDr("phone1"))
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(600, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
             ElseIf repDr("tp") = "add" Then
-                newFont = New Font("Arial", 8, FontStyle.Regular)
+                newFont = rowFont
                 pk += 1
                 stringLeftMargin += 18
                 mystr = "Address : "
-                stringSize = e.Graphics.MeasureString(mystr, New Font("Courier New", 8, FontStyle.Regular))
-                brush1 = New SolidBrush(Color.Black)
+                stringSize = e.Graphics.MeasureString(mystr, labelFont)
+                brush1 = rowBrush
                 textPoint = New Point(120, stringLeftMargin)
-                e.Graphics.DrawString(mystr, New Font("Courier New", 8, FontStyle.Regular), brush1, textPoint)
+                e.Graphics.DrawString(mystr, labelFont, brush1, textPoint)
 
                 mystr = repDr("add") & ""
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(200, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
             ElseIf repDr("tp") = "add1" Then
-                newFont = New Font("Arial", 8, FontStyle.Regular)
+                newFont = rowFont
                 pk += 1
                 stringLeftMargin += 18
                 mystr = "        : "
-                stringSize = e.Graphics.MeasureString(mystr, New Font("Courier New", 8, FontStyle.Regular))
-                brush1 = New SolidBrush(Color.Black)
+                stringSize = e.Graphics.MeasureString(mystr, labelFont)
+                brush1 = rowBrush
                 textPoint = New Point(120, stringLeftMargin)
-                e.Graphics.DrawString(mystr, New Font("Courier New", 8, FontStyle.Regular), brush1, textPoint)
+                e.Graphics.DrawString(mystr, labelFont, brush1, textPoint)
 
                 mystr = repDr("add1") & ""
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(200, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
             ElseIf repDr("tp") = "city" Then
-                newFont = New Font("Arial", 8, FontStyle.Regular)
+                newFont = rowFont
                 pk += 1
                 stringLeftMargin += 18
                 mystr = "City    : "
-                stringSize = e.Graphics.MeasureString(mystr, New Font("Courier New", 8, FontStyle.Regular))
-                brush1 = New SolidBrush(Color.Black)
+                stringSize = e.Graphics.MeasureString(mystr, labelFont)
+                brush1 = rowBrush
                 textPoint = New Point(120, stringLeftMargin)
-                e.Graphics.DrawString(mystr, New Font("Courier New", 8, FontStyle.Regular), brush1, textPoint)
+                e.Graphics.DrawString(mystr, labelFont, brush1, textPoint)
 
                 mystr = repDr("city") & ""
                 ' The state is appended in brackets only when it is neither null nor empty.
@@ -228,7 +232,7 @@ Partial Public Class DailyListReportForm
                 End If
 
                 stringSize = e.Graphics.MeasureString(mystr, newFont)
-                brush1 = New SolidBrush(Color.Black)
+                brush1 = rowBrush
                 textPoint = New Point(200, stringLeftMargin)
                 e.Graphics.DrawString(mystr, newFont, brush1, textPoint)
 
@@ -246,6 +250,10 @@ Partial Public Class DailyListReportForm
                 Exit For
             End If
         Next
+        groupFont.Dispose()
+        rowFont.Dispose()
+        labelFont.Dispose()
+        rowBrush.Dispose()
 
         stringLeftMargin += 25
         p1 = New Point(50, stringLeftMargin)
@@ -365,13 +373,16 @@ Partial Public Class DailyListReportForm
         If myStationCodeList IsNot Nothing AndAlso myStationCodeList.Length > 0 Then cmd.CommandText += " and l.id in(" + myStationCodeList + ") "
         If myMrCodeList IsNot Nothing AndAlso myMrCodeList.Length > 0 Then cmd.CommandText += " and l.mr in(" + myMrCodeList + ") "
         If myAreaCodeList IsNot Nothing AndAlso myAreaCodeList.Length > 0 Then cmd.CommandText += " and l.area in(" + myAreaCodeList + ") "
-        If myRoutCodeList IsNot Nothing AndAlso myRoutCodeList.Length > 0 Then cmd.CommandText += " and l.rout in(" + myRoutCodeList + ") "
+        If myRoutCodeList IsNot Nothing AndAlso myRoutCodeList.Length > 0 Then cmd.CommandText += " and l.id in(" + myRoutCodeList + ") "
         ' Grouping yields one row per route, ordered by route name, however many ledgers share it.
         cmd.CommandText += " group by l.rout,a.sname  ORDER by a.sname"
         Dim DT As New OleDbDataAdapter(cmd)
         Dim ds As New DataSet()
-        DT.Fill(ds, "ledger")
-        cn.Close()
+        Try
+            DT.Fill(ds, "ledger")
+        Finally
+            cn.Close()
+        End Try
 
         Dim dr As DataRow
         Dim mastname As String = String.Empty

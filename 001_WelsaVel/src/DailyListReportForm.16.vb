@@ -101,31 +101,34 @@ Partial Public Class DailyListReportForm
         topMargin -= 15
         Dim printFont1 As New Font("Arial", 12, FontStyle.Bold)
         counter = 0
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' curRow is 1-based and survives between pages, hence Rows(I - 1). The Double is converted
         ' to Integer for the loop start.
         For I = curRow To repDt.Rows.Count
             repDr = repDt.Rows(I - 1)
             ' Rows whose tp is not group, ledger or line are neither drawn nor counted.
             If repDr("tp") = "group" Then
-                Font = New Font("Arial", 11, FontStyle.Bold)
+                Font = groupFont
                 counter += 1
                 topMargin += 18
                 text = repDr("sno") : size1 = e.Graphics.MeasureString(text, Font)
-                Brush = New SolidBrush(Color.Black)
+                Brush = rowBrush
                 ' Right-aligns the serial number so it ends at x = 90. Ledger rows below end at x
                 ' = 100.
                 point = New Point(CInt(50 + (40 - size1.Width)), CInt(topMargin))
                 e.Graphics.DrawString(text, Font, Brush, point)
                 text = Mid(repDr("parnam") & "", 1, 50) : size1 = e.Graphics.MeasureString(text, Font)
-                Brush = New SolidBrush(Color.Black)
+                Brush = rowBrush
                 point = New Point(120, CInt(topMargin))
                 e.Graphics.DrawString(text, Font, Brush, point)
             ElseIf repDr("tp") = "ledger" Then
-                Font = New Font("Arial", 8, FontStyle.Regular)
+                Font = rowFont
                 counter += 1
                 topMargin += 18
                 text = repDr("sno") : size1 = e.Graphics.MeasureString(text, Font)
-                Brush = New SolidBrush(Color.Black)
+                Brush = rowBrush
                 point = New Point(CInt(50 + (50 - size1.Width)), CInt(topMargin))
                 e.Graphics.DrawString(text, Font, Brush, point)
                 ' The name is cut to 25 characters before the city is appended, and the combined
@@ -135,18 +138,17 @@ Partial Public Class DailyListReportForm
                     text = Trim(text) & " (" & repDr("city") & ")"
                 End If
                 text = Mid(text, 1, 40) : size1 = e.Graphics.MeasureString(text, Font)
-                Brush = New SolidBrush(Color.Black)
+                Brush = rowBrush
                 point = New Point(120, CInt(topMargin))
                 e.Graphics.DrawString(text, Font, Brush, point)
                 text = repDr("mobile") & "" : size1 = e.Graphics.MeasureString(text, Font)
-                Brush = New SolidBrush(Color.Black)
+                Brush = rowBrush
                 point = New Point(420, CInt(topMargin))
                 e.Graphics.DrawString(text, Font, Brush, point)
-                ' The four numbers are joined with three spaces. Trim removes the outer padding,
-                ' and each remaining triple space becomes ", ". For example, "111   222" prints as
-                ' "111, 222".
-                text = Replace(Trim(repDr("office") & "   " & repDr("office1") & "   " & repDr("phone") & "   " & repDr("phone1")), "   ", ", ") : size1 = e.Graphics.MeasureString(text, Font)
-                Brush = New SolidBrush(Color.Black)
+                ' The non-empty numbers among the four are joined with ", ". For example, "111" and
+                ' "222" print as "111, 222".
+                text = JoinPhoneNumbers(repDr("office"), repDr("office1"), repDr("phone"), repDr("phone1")) : size1 = e.Graphics.MeasureString(text, Font)
+                Brush = rowBrush
                 point = New Point(550, CInt(topMargin))
                 e.Graphics.DrawString(text, Font, Brush, point)
             ElseIf repDr("tp") = "line" Then
@@ -162,6 +164,9 @@ Partial Public Class DailyListReportForm
                 curRow = I + 1 : Exit For
             End If
         Next
+        groupFont.Dispose()
+        rowFont.Dispose()
+        rowBrush.Dispose()
         topMargin += 25
         point = New Point(50, CInt(topMargin)) : pointto = New Point(800, CInt(topMargin))
         e.Graphics.DrawLine(pen, point, pointto)

@@ -86,8 +86,11 @@ Partial Public Class DailyListReportForm
         End If
 
         da = New OleDb.OleDbDataAdapter(cmd)
-        da.Fill(ds, "ledger")
-        conn.Close()
+        Try
+            da.Fill(ds, "ledger")
+        Finally
+            conn.Close()
+        End Try
         Dim gg As String = String.Empty
         Dim gno As Double = 0
         Dim nn As Double = 0

@@ -132,6 +132,11 @@ Partial Public Class DailyListReportForm
         Dim curx1 As Double = 0
         Dim totrows As Integer = 0
 
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim labelFont As New Font("Courier New", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
+        Dim shadeBrush As New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
         ' curRow is 1-based, so row i is read from index i - 1, and the loop runs to Count
         ' inclusive.
         For i As Integer = CInt(curRow) To repDt.Rows.Count
@@ -142,7 +147,7 @@ Partial Public Class DailyListReportForm
             ' toward rowPerPage.
             If repDr("tp") = "group" Then
 
-                Font = New Font("Arial", 11, FontStyle.Bold)
+                Font = groupFont
 
                 totrows += 1
 
@@ -150,7 +155,7 @@ Partial Public Class DailyListReportForm
 
                 printString = repDr("sno")
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 ' The serial number is right-aligned so its right edge sits at x = 90. Ledger rows
                 ' below use x = 100.
                 point = New Point(CInt(50 + (40 - size.Width)), CInt(curY))
@@ -161,14 +166,14 @@ Partial Public Class DailyListReportForm
                 ' column at x = 420.
                 printString = Mid(repDr("parnam") & "", 1, 50)
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(120, CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
 
             ElseIf repDr("tp") = "ledger" Then
 
-                Font = New Font("Arial", 8, FontStyle.Regular)
+                Font = rowFont
                 totrows += 1
                 curY += 18
 
@@ -181,20 +186,20 @@ Partial Public Class DailyListReportForm
                     ' inside the 18-point row step.
                     Dim myRectangle As New System.Drawing.RectangleF(50, CSng(curY - 2), 750, 15)
                     'Brush
-                    rctBgBrush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
+                    rctBgBrush = shadeBrush
                     e.Graphics.FillRectangle(rctBgBrush, myRectangle)
                 End If
 
                 printString = repDr("sno")
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(CInt(50 + (50 - size.Width)), CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
 
                 printString = Mid(repDr("lname") & "", 1, 50)
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(120, CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
@@ -205,7 +210,7 @@ Partial Public Class DailyListReportForm
                     ' 100-point columns.
                     printString = Mid(repDr("tin") & "", 1, 15)
                     size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                    brushs = New SolidBrush(Color.Black)
+                    brushs = rowBrush
                     point = New Point(CInt(curX), CInt(curY))
                     e.Graphics.DrawString(printString, Font, brushs, point)
                     curX += 100
@@ -213,18 +218,17 @@ Partial Public Class DailyListReportForm
 
                 printString = Mid(repDr("mobile") & "", 1, 11)
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(CInt(curX), CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
                 curX += 100
 
 
-                ' All four numbers are joined by three spaces, then every three-space run becomes
-                ' ", ". Example: "111", "", "222", "" gives "111, , 222". Null fields become empty
-                ' through the & operator.
-                printString = Replace(Trim(repDr("office") & "   " & repDr("office1") & "   " & repDr("phone") & "   " & repDr("phone1")), "   ", ", ", 1)
+                ' The non-empty numbers among the four are joined with ", ". Example: "111", "",
+                ' "222", "" gives "111, 222". Null fields count as empty.
+                printString = JoinPhoneNumbers(repDr("office"), repDr("office1"), repDr("phone"), repDr("phone1"))
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(CInt(curX), CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
@@ -232,59 +236,59 @@ Partial Public Class DailyListReportForm
             ElseIf repDr("tp") = "add" Then
 
 
-                Font = New Font("Arial", 8, FontStyle.Regular)
+                Font = rowFont
                 totrows += 1
 
                 curY += 18
 
                 'add print
                 printString = "Address : "
-                size = New SizeF(e.Graphics.MeasureString(printString, New Font("Courier New", 8, FontStyle.Regular)))
-                brushs = New SolidBrush(Color.Black)
+                size = New SizeF(e.Graphics.MeasureString(printString, labelFont))
+                brushs = rowBrush
                 point = New Point(120, CInt(curY))
-                e.Graphics.DrawString(printString, New Font("Courier New", 8, FontStyle.Regular), brushs, point)
+                e.Graphics.DrawString(printString, labelFont, brushs, point)
 
                 printString = repDr("add") & ""
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(200, CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
             ElseIf repDr("tp") = "add1" Then
 
 
-                Font = New Font("Arial", 8, FontStyle.Regular)
+                Font = rowFont
                 totrows += 1
 
                 curY += 18
 
                 'add print
                 printString = "        : "
-                size = New SizeF(e.Graphics.MeasureString(printString, New Font("Courier New", 8, FontStyle.Regular)))
-                brushs = New SolidBrush(Color.Black)
+                size = New SizeF(e.Graphics.MeasureString(printString, labelFont))
+                brushs = rowBrush
                 point = New Point(120, CInt(curY))
-                e.Graphics.DrawString(printString, New Font("Courier New", 8, FontStyle.Regular), brushs, point)
+                e.Graphics.DrawString(printString, labelFont, brushs, point)
 
                 printString = repDr("add1") & ""
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(200, CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
 
             ElseIf repDr("tp") = "city" Then
 
-                Font = New Font("Arial", 8, FontStyle.Regular)
+                Font = rowFont
                 totrows += 1
 
                 curY += 18
 
                 'city print
                 printString = "City    : "
-                size = New SizeF(e.Graphics.MeasureString(printString, New Font("Courier New", 8, FontStyle.Regular)))
-                brushs = New SolidBrush(Color.Black)
+                size = New SizeF(e.Graphics.MeasureString(printString, labelFont))
+                brushs = rowBrush
                 point = New Point(120, CInt(curY))
-                e.Graphics.DrawString(printString, New Font("Courier New", 8, FontStyle.Regular), brushs, point)
+                e.Graphics.DrawString(printString, labelFont, brushs, point)
 
 
                 printString = repDr("city") & ""
@@ -295,7 +299,7 @@ Partial Public Class DailyListReportForm
 
 
                 size = New SizeF(e.Graphics.MeasureString(printString, Font))
-                brushs = New SolidBrush(Color.Black)
+                brushs = rowBrush
                 point = New Point(200, CInt(curY))
                 e.Graphics.DrawString(printString, Font, brushs, point)
 
@@ -320,6 +324,11 @@ Partial Public Class DailyListReportForm
             End If
 
         Next
+        groupFont.Dispose()
+        rowFont.Dispose()
+        labelFont.Dispose()
+        rowBrush.Dispose()
+        shadeBrush.Dispose()
 
         curY += 25
         startP = New Point(50, CInt(curY))

@@ -324,8 +324,11 @@ Partial Public Class DailyListReportForm
 
         Dim Adpt As New OleDbDataAdapter(SqlCmd)
         Dim ds As New DataSet
-        Adpt.Fill(ds, "ledger")
-        cn.Close()
+        Try
+            Adpt.Fill(ds, "ledger")
+        Finally
+            cn.Close()
+        End Try
 
         ' rowNo supplies the serial column. totall counts ledgers, and totalg stays 0 because no
         ' group rows are added here.

@@ -118,6 +118,9 @@ Partial Public Class DailyListReportForm
         yPos = yPos - 15
         Dim myFont As New Font("Arial", 12, FontStyle.Bold)
         Dim printCount As Integer = 0
+        Dim groupFont As New Font("Arial", 11, FontStyle.Bold)
+        Dim rowFont As New Font("Arial", 8, FontStyle.Regular)
+        Dim rowBrush As New SolidBrush(Color.Black)
         ' curRow is 1-based, hence the i - 1 index. A page resumes at the row after the one that
         ' filled the previous page.
         For i As Integer = curRow To repDt.Rows.Count
@@ -126,12 +129,12 @@ Partial Public Class DailyListReportForm
             ' Only group, ledger and line rows draw and count toward rowPerPage. Rows with any
             ' other tp are passed over without using a slot.
             If repDr("tp") = "group" Then
-                fnt = New Font("Arial", 11, FontStyle.Bold)
+                fnt = groupFont
                 printCount = printCount + 1
                 yPos = yPos + 18
                 st = repDr("sno")
                 fntSize = e.Graphics.MeasureString(st, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 ' Serial numbers are right-aligned, ending at x = 90 for groups and x = 100 for
                 ' ledgers.
                 Ps = New Point(50 + (40 - fntSize.Width), yPos)
@@ -140,16 +143,16 @@ Partial Public Class DailyListReportForm
                 ' Appending "" turns a DBNull into an empty string before Mid.
                 st = Mid(repDr("parnam") & "", 1, 50)
                 fntSize = e.Graphics.MeasureString(st, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 Ps = New Point(120, yPos)
                 e.Graphics.DrawString(st, fnt, brush, Ps)
             ElseIf repDr("tp") = "ledger" Then
-                fnt = New Font("Arial", 8, FontStyle.Regular)
+                fnt = rowFont
                 printCount = printCount + 1
                 yPos = yPos + 18
                 st = repDr("sno")
                 fntSize = e.Graphics.MeasureString(st, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 Ps = New Point(50 + (50 - fntSize.Width), yPos)
                 e.Graphics.DrawString(st, fnt, brush, Ps)
 
@@ -161,24 +164,22 @@ Partial Public Class DailyListReportForm
                 End If
                 st = Mid(st, 1, 40)
                 fntSize = e.Graphics.MeasureString(st, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 Ps = New Point(120, yPos)
                 e.Graphics.DrawString(st, fnt, brush, Ps)
 
 
                 st = repDr("mobile") & ""
                 fntSize = e.Graphics.MeasureString(st, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 Ps = New Point(420, yPos)
                 e.Graphics.DrawString(st, fnt, brush, Ps)
 
-                ' Fields are joined with three spaces. Trim drops the separators left by an empty
-                ' first or last field, then each remaining triple space becomes ", ". For example,
-                ' "123" and "456" with empty office1 and phone1 give "123, , 456".
-                st = repDr("office") & "   " & repDr("office1") & "   " & repDr("phone") & "   " & repDr("phone1")
-                st = Replace(Trim(st), "   ", ", ")
+                ' The non-empty fields are joined with ", ". For example, "123" and "456" with
+                ' empty office1 and phone1 give "123, 456".
+                st = JoinPhoneNumbers(repDr("office"), repDr("office1"), repDr("phone"), repDr("phone1"))
                 fntSize = e.Graphics.MeasureString(st, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush = rowBrush
                 Ps = New Point(550, yPos)
                 e.Graphics.DrawString(st, fnt, brush, Ps)
 
@@ -197,6 +198,9 @@ Partial Public Class DailyListReportForm
                 Exit For
             End If
         Next
+        groupFont.Dispose()
+        rowFont.Dispose()
+        rowBrush.Dispose()
 
         'Line
         yPos = yPos + 25
@@ -331,8 +335,11 @@ Partial Public Class DailyListReportForm
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd)
 
         Dim ds As DataSet = New DataSet
-        da.Fill(ds, "ledger")
-        cn.Close()
+        Try
+            da.Fill(ds, "ledger")
+        Finally
+            cn.Close()
+        End Try
 
         Dim parnam As String = String.Empty
         Dim count As Double
