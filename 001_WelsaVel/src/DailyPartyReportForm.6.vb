@@ -395,7 +395,9 @@ Partial Public Class DailyPartyReportForm
             SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver)
 
             'Qty-Total-xlrowpos
-            If txtItem.Text = "Yes" Then
+            ' Without multi-unit bills the quantity total takes the one spacer column, under the
+            ' items' Qty, so the cash and credit totals stay under the bills' cash and credit.
+            If txtItem.Text = "YES" And Setting.MultiUnitBill <> "Y" Then
                 ExportStr = Format(totQty, "0." & New String("0", Setting.Deci))
                 xlColPos += 1
                 ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ExportStr
@@ -469,9 +471,11 @@ Partial Public Class DailyPartyReportForm
             releaseObject(ExcelWorkbook)
             releaseObject(ExcelWorksheet)
         Catch ex As Exception
-            ' Any failure shows the full exception text and leaves the workbook unsaved. The
-            ' cursor is still restored and the wait form closed after this.
+            ' Any failure shows the full exception text, closes the workbook unsaved and quits
+            ' Excel. The cursor is still restored and the wait form closed after this.
             MsgBox(ex.ToString)
+            If ExcelWorkbook IsNot Nothing Then ExcelWorkbook.Close(False)
+            ExcelApp.Quit()
         Finally
             ExcelApp = Nothing
             ExcelWorkbook = Nothing

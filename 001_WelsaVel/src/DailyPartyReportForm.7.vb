@@ -55,6 +55,7 @@ Partial Public Class DailyPartyReportForm
         End If
 
         totRecord = 0
+        totQty = 0
 
         For Each dr2 As DataRow In ds2.Tables("ledger").Rows
             str = "select M.*,l.lname,l.id,l.city from mdis m,ledgername l where ((m.date>=? AND m.Date<=?) or (m.chdate>=? AND m.chDate<=?)) and l.id=m.codep and m.account<>'C' and m.status='CREDIT' "
@@ -143,7 +144,6 @@ Partial Public Class DailyPartyReportForm
             Dim challan As String = String.Empty
             Dim lSeries As String = String.Empty
             Dim voucher As String = String.Empty
-            totQty = 0
             Dim tCash, tCr As Double
             tCash = 0
             tCr = 0

@@ -354,7 +354,9 @@ Partial Public Class DailyPartyReportForm
             appWorksheet.Cells(r, c).Value = subvno
             FormatRow(r, c, appWorksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
-            If txtItem.Text = "Yes" Then
+            ' Without multi-unit bills the quantity total takes the one spacer column, under the
+            ' items' Qty, so the cash and credit totals stay under the bills' cash and credit.
+            If txtItem.Text = "YES" And Setting.MultiUnitBill <> "Y" Then
                 subvno = Format(totQty, "0." & New String("0", Setting.Deci))
                 c += 1
                 appWorksheet.Cells(r, c).Value = subvno
@@ -434,6 +436,8 @@ Partial Public Class DailyPartyReportForm
             ' Any failure shows the full exception text and abandons the export. The Finally block
             ' still restores the cursor.
             MsgBox(ex.ToString)
+            If appWorkbook IsNot Nothing Then appWorkbook.Close(False)
+            appExcel.Quit()
         Finally
             appExcel = Nothing
             appWorkbook = Nothing

@@ -180,6 +180,8 @@ Partial Public Class DailyPartyReportForm
             releaseObject(xlsheet)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If xlBook IsNot Nothing Then xlBook.Close(False)
+            XLapp.Quit()
         Finally
             XLapp = Nothing : xlBook = Nothing : xlsheet = Nothing : Me.Cursor = Cursors.Default
         End Try
