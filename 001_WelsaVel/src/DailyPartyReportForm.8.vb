@@ -31,7 +31,7 @@ Partial Public Class DailyPartyReportForm
         Dim FB As Font
 
         Dim stringSize As SizeF
-        Dim PrintBrush As SolidBrush
+        Dim PrintBrush As New SolidBrush(Color.Black)
         Dim PrintPosition As Point
 
         Dim PrintPen As System.Drawing.Pen
@@ -46,49 +46,50 @@ Partial Public Class DailyPartyReportForm
             pstr = "Page : " & curPage & " of " & totalPage
             PrintFont = New Font("Courier New", 10, FontStyle.Regular)
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(System.Drawing.Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(System.Drawing.Color.Black)
             ' Right-aligns the caption so its right edge sits at 800, the right end of the rule
             ' lines.
             PrintPosition = New Point(50 + (750.0F - stringSize.Width), 10)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
+            PrintFont.Dispose()
 
         End If
         I = 30
 
         PrintFont = New Font("Times New Roman", 24, FontStyle.Bold)
         stringSize = New SizeF(e.Graphics.MeasureString(compname, PrintFont))
-        PrintBrush = New SolidBrush(System.Drawing.Color.Blue)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(System.Drawing.Color.Blue)
         ' Centres text in the 50 to 800 band. For example, a width of 350 gives x = 50 + 200 =
         ' 250.
         PrintPosition = New Point(50 + ((750.0F - stringSize.Width) / 2), I)
         e.Graphics.DrawString(compname, PrintFont, PrintBrush, PrintPosition)
 
-        PrintFont = New Font("Arial", 10, FontStyle.Regular)
+        PrintFont.Dispose() : PrintFont = New Font("Arial", 10, FontStyle.Regular)
         I = I + 40
         stringSize = New SizeF(e.Graphics.MeasureString(companyadd, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(50 + ((750.0F - stringSize.Width) / 2), I)
         e.Graphics.DrawString(companyadd, PrintFont, PrintBrush, PrintPosition)
 
 
         I = I + 20
         stringSize = New SizeF(e.Graphics.MeasureString(companyAdd1, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(50 + ((750.0F - stringSize.Width) / 2), I)
         e.Graphics.DrawString(companyAdd1, PrintFont, PrintBrush, PrintPosition)
 
         I = I + 20
         stringSize = New SizeF(e.Graphics.MeasureString(compphon, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(50 + ((750.0F - stringSize.Width) / 2), I)
         e.Graphics.DrawString(compphon, PrintFont, PrintBrush, PrintPosition)
 
         I = I + 30
 
         pstr = "PARTY STATEMENT From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
-        PrintFont = New Font("Courier New", 14, FontStyle.Bold)
+        PrintFont.Dispose() : PrintFont = New Font("Courier New", 14, FontStyle.Bold)
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(50 + ((750.0F - stringSize.Width) / 2), I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
@@ -100,41 +101,41 @@ Partial Public Class DailyPartyReportForm
         e.Graphics.DrawLine(PrintPen, FP1, FP2)
         I = I + 10
 
-        PrintFont = New Font("Courier New", 12, FontStyle.Bold)
+        PrintFont.Dispose() : PrintFont = New Font("Courier New", 12, FontStyle.Bold)
 
         pstr = "S.NO."
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(50, I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
         pstr = "NUMBER"
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(120, I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
         pstr = "DATE"
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(200 + ((100.0F - stringSize.Width) / 2), I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
         pstr = "VEHICLE"
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(300, I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
         pstr = "SLIP NO."
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(400, I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
         pstr = "AMOUNT"
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         ' Right-aligns in the amount column, whose right edge is 595. A width of 60 gives x = 535.
         ' Row values use the same formula so they line up under the heading.
         PrintPosition = New Point(505 + ((90.0F - stringSize.Width)), I)
@@ -142,7 +143,7 @@ Partial Public Class DailyPartyReportForm
 
         pstr = "DRIVER"
         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
         PrintPosition = New Point(620, I)
         e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
@@ -150,10 +151,10 @@ Partial Public Class DailyPartyReportForm
         ' without the item sub-heading.
         If txtItem.Text = "YES" Then
             I = I + 20
-            PrintFont = New Font("Arial", 10, FontStyle.Italic)
+            PrintFont.Dispose() : PrintFont = New Font("Arial", 10, FontStyle.Italic)
             pstr = "Product Description"
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(130, I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
@@ -165,25 +166,25 @@ Partial Public Class DailyPartyReportForm
                 pstr = Setting.BatchHeading
             End If
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(380, I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
             pstr = "Qty"
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(540 + ((60.0F - stringSize.Width)), I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
             pstr = "Rate"
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(595 + ((100.0F - stringSize.Width)), I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
             pstr = "Amount"
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(695 + ((100.0F - stringSize.Width)), I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
         Else
@@ -205,56 +206,56 @@ Partial Public Class DailyPartyReportForm
             repDr = repDt.Rows(rNo - 1)
 
             If repDr("tp") = "ledger" Then
-                PrintFont = New Font("Arial", 10, FontStyle.Bold)
+                PrintFont.Dispose() : PrintFont = New Font("Arial", 10, FontStyle.Bold)
                 rowCount = rowCount + 1
                 I = I + 18
                 ' Text is cut to a fixed length so it stays inside its column. Appending ""
                 ' elsewhere turns a null field into an empty string before Mid.
                 pstr = Mid(repDr("lname"), 1, 30)
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(50, I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
                 pstr = Mid(repDr("city") & "", 1, 20)
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(450, I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
             ElseIf repDr("tp") = "main" Then
-                PrintFont = New Font("Arial", 9, FontStyle.Bold)
+                PrintFont.Dispose() : PrintFont = New Font("Arial", 9, FontStyle.Bold)
                 rowCount = rowCount + 1
                 I = I + 18
                 pstr = repDr("sno")
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 ' Right-aligns the serial number within the 50 to 100 span.
                 PrintPosition = New Point(50 + ((50.0F - stringSize.Width)), I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
                 pstr = Mid(repDr("challan"), 1, 20)
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(120, I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
                 ' "date" must convert to a DateTime, or this line throws.
                 pstr = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yyyy")
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(200 + ((100.0F - stringSize.Width) / 2), I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
                 pstr = Mid(repDr("vehi") & String.Empty, 1, 12)
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(300, I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
                 pstr = repDr("slipno") & String.Empty
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(400, I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
@@ -272,13 +273,13 @@ Partial Public Class DailyPartyReportForm
                     pstr = "-"
                 End If
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(505 + ((90.0F - stringSize.Width)), I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
                 pstr = Mid(repDr("rem2") & String.Empty, 1, 20)
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(620, I)
                 e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
@@ -291,13 +292,13 @@ Partial Public Class DailyPartyReportForm
                     I = I + 18
                     pstr = Mid(repDr("billname"), 1, 20)
                     stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont8))
-                    PrintBrush = New SolidBrush(Color.Black)
+                    PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                     PrintPosition = New Point(130, I)
                     e.Graphics.DrawString(pstr, PrintFont8, PrintBrush, PrintPosition)
 
                     pstr = repDr("batch")
                     stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont8))
-                    PrintBrush = New SolidBrush(Color.Black)
+                    PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                     PrintPosition = New Point(380, I)
                     e.Graphics.DrawString(pstr, PrintFont8, PrintBrush, PrintPosition)
 
@@ -306,7 +307,7 @@ Partial Public Class DailyPartyReportForm
                         ' For example, qty 25 with pack 12 prints 2 here.
                         pstr = Int(Val(repDr("qty")) / repDr("pack"))
                         stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont8))
-                        PrintBrush = New SolidBrush(Color.Black)
+                        PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                         PrintPosition = New Point(500 + ((60.0F - stringSize.Width)), I)
                         e.Graphics.DrawString(pstr, PrintFont8, PrintBrush, PrintPosition)
                     End If
@@ -318,21 +319,22 @@ Partial Public Class DailyPartyReportForm
                         pstr = Format(Val(repDr("qty")), "0." & New String("0", Setting.Deci))
                     End If
                     stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont8))
-                    PrintBrush = New SolidBrush(Color.Black)
+                    PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                     PrintPosition = New Point(540 + ((60.0F - stringSize.Width)), I)
                     e.Graphics.DrawString(pstr, PrintFont8, PrintBrush, PrintPosition)
 
                     pstr = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
                     stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont8))
-                    PrintBrush = New SolidBrush(Color.Black)
+                    PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                     PrintPosition = New Point(595 + ((100.0F - stringSize.Width)), I)
                     e.Graphics.DrawString(pstr, PrintFont8, PrintBrush, PrintPosition)
 
                     pstr = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
                     stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont8))
-                    PrintBrush = New SolidBrush(Color.Black)
+                    PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                     PrintPosition = New Point(695 + ((100.0F - stringSize.Width)), I)
                     e.Graphics.DrawString(pstr, PrintFont8, PrintBrush, PrintPosition)
+                    PrintFont8.Dispose()
 
 
                 End If
@@ -350,15 +352,16 @@ Partial Public Class DailyPartyReportForm
                 I = I + 1
                 pstr = "Party Total      Count   " & repDr("qty")
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, FT))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(150, I)
                 e.Graphics.DrawString(pstr, FT, PrintBrush, PrintPosition)
 
                 pstr = repDr("total")
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, FT))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 PrintPosition = New Point(505 + ((90.0F - stringSize.Width)), I)
                 e.Graphics.DrawString(pstr, FT, PrintBrush, PrintPosition)
+                FT.Dispose()
 
 
             End If
@@ -384,41 +387,42 @@ Partial Public Class DailyPartyReportForm
             e.HasMorePages = True
             curPage = curPage + 1
             I = I + 10
-            PrintFont = New Font("Arial", 10, FontStyle.Regular)
+            PrintFont.Dispose() : PrintFont = New Font("Arial", 10, FontStyle.Regular)
             pstr = "Continue on Page " & curPage
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(50, I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
-            PrintFont = New Font("Arial", 12, FontStyle.Bold)
+            PrintFont.Dispose() : PrintFont = New Font("Arial", 12, FontStyle.Bold)
             pstr = "Page Total : "
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(250, I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
-            ' subCr is not cleared at a page break, so this figure includes every amount added
-            ' since the last reset.
             pstr = Format(subCr, "0." & New String("0", Setting.Deci))
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(505 + ((90.0F - stringSize.Width)), I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
+            ' Cleared after each page total, so each "Page Total" covers only its own page.
+            subCr = 0
 
+            PrintFont.Dispose() : FB.Dispose() : PrintBrush.Dispose() : PrintPen.Dispose()
             Exit Sub
         Else
             I = I + 10
-            PrintFont = New Font("Arial", 12, FontStyle.Bold)
+            PrintFont.Dispose() : PrintFont = New Font("Arial", 12, FontStyle.Bold)
             pstr = " Net Total : "
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(250, I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
 
             pstr = Format(totCr, "0." & New String("0", Setting.Deci))
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(505 + ((90.0F - stringSize.Width)), I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
             ' The totals and the cursor fields are reset only on the last page. This lets the next
@@ -431,10 +435,10 @@ Partial Public Class DailyPartyReportForm
             e.Graphics.DrawLine(PrintPen, FP1, FP2)
 
             I = I + 1
-            PrintFont = New Font("Arial", 7, FontStyle.Regular)
+            PrintFont.Dispose() : PrintFont = New Font("Arial", 7, FontStyle.Regular)
             pstr = "**** End of document ****"
             stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
             PrintPosition = New Point(50 + ((750.0F - stringSize.Width)), I)
             e.Graphics.DrawString(pstr, PrintFont, PrintBrush, PrintPosition)
             ' "N" suppresses the print date. "D" prints the date only and "T" prints the date and
@@ -446,7 +450,7 @@ Partial Public Class DailyPartyReportForm
                     pstr = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 stringSize = New SizeF(e.Graphics.MeasureString(pstr, PrintFont))
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Dispose() : PrintBrush = New SolidBrush(Color.Black)
                 ' Drawn at the same height as the end marker, but left-aligned so the two do not
                 ' overlap.
                 PrintPosition = New Point(50, I)
@@ -456,6 +460,7 @@ Partial Public Class DailyPartyReportForm
             curRow = 1
             curPage = 1
             e.HasMorePages = False
+            PrintFont.Dispose() : FB.Dispose() : PrintBrush.Dispose() : PrintPen.Dispose()
             Exit Sub
         End If
 
