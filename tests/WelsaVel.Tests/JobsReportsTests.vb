@@ -525,6 +525,24 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Daily Analysis > Party / Product Sales Summary on a day without sales, Enter on the picker's first party: "No record found" and the form usable again.
+    <Fact>
+    Public Sub L1_PartyProductSummary_EmptyPeriod_SaysNoRecord()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuPartyProductSalesSummary")
+            Dim f = ProgramHost.Forms.DailyPartyReportForm
+            f.txtDateFrom.Text = Format(financialyearfrom, "dd-MM-yyyy")
+            f.txtDateTo.Text = f.txtDateFrom.Text
+            Dim before = ProgramHost.Dialogs.Count, last = ReportTable(f)
+            f.btnPreviewReport.PerformClick()
+            ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+            ProgramHost.WaitFor(Function() ReportTable(f) IsNot last, "the report's data")
+            Assert.Contains("No record found", ProgramHost.Dialogs.Skip(before))
+            Assert.True(f.Enabled)
+            ProgramHost.PressKey(f.txtDateFrom, Keys.Escape)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L1_DaySummary_ShowsTheCreditSale()
         Job(Sub()
@@ -729,6 +747,27 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Reports > Other > Rout List, route A picked, SIMPLE LIST: the preview lists route A alone (the picked routes' ledger ids matched as ledger ids).
+    <Fact>
+    Public Sub L5_RoutList_SimpleListOfAPickedRouteListsOnlyIt()
+        Job(Sub()
+            RouteSales()
+            ProgramHost.ClickMenu("menuOtherRoutListReport")
+            Dim f = ProgramHost.Forms.DailyListReportForm
+            PickRouteA(f.txtRout)
+            Assert.Equal("SELECTED", f.txtRout.Text)
+            ProgramHost.PressKey(f.txtReportType, Keys.Add)
+            JobsMastersTests.SeekRow(ProgramHost.Forms.PopUpForm.DGV, "disp", "SIMPLE LIST")
+            ProgramHost.PressKey(ProgramHost.Forms.PopUpForm.DGV, Keys.Enter)
+            Assert.Equal("SIMPLE LIST", f.txtReportType.Text)
+            f.btnPreviewReport.PerformClick()
+            Dim listed = ReportTable(f).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("lname"))).ToArray()
+            If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+            f.btnCancelReort.PerformClick()
+            Assert.Equal({"J ROUTE A"}, listed)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L2_MrSummary_RouteTotalsOnlyItsParty()
         Job(Sub()
@@ -746,6 +785,28 @@ Public Class JobsReportsTests
             ProgramHost.PressKey(f.txtRout, Keys.PageDown)
             Assert.Equal(315.0, final())
             If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+        End Sub)
+    End Sub
+
+    ' Daily Analysis > SAL.MAN / GROUP wise Summary, bills without salesman: the day's sale is under its group for SALE, and not for SALE RETURN.
+    <Fact>
+    Public Sub L2_MrGroupSummary_SaleReturnLeavesOutTheSale()
+        Job(Sub()
+            ProgramHost.ClickMenu("menuMrSalesGroupSummary")
+            Dim f = ProgramHost.Forms.DailyMrReportForm
+            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+            Dim shown = New Dictionary(Of String, Integer)
+            For Each reportFor In {"SALE", "SALE RETURN"}
+                f.txtReportFor.Text = reportFor
+                ProgramHost.PressKey(f.txtReportFor, Keys.PageDown)
+                ' The salesman picker's Enter on its empty row (no salesman is kept) runs the report.
+                ProgramHost.PressKey(ProgramHost.Forms.SalesManForm.DGV, Keys.Enter)
+                shown(reportFor) = ReportTable(f).Select("tp='main' and lname='J GROUP'").Length
+                If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+            Next
+            ProgramHost.PressKey(f.txtReportFor, Keys.Escape)
+            Assert.Equal(1, shown("SALE"))
+            Assert.Equal(0, shown("SALE RETURN"))
         End Sub)
     End Sub
 
