@@ -46,7 +46,7 @@ Public Class JobsReportsTests
     ''' ledgers, InsertTransactionMdis writes header, line and vouchers in one transaction, and
     ''' update_StockDis_CodeWise restates the item's stock (as MainMdi.backgroundStock_DoWork does).
     ''' </summary>
-    Friend Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date, Optional item As Double = 0)
+    Friend Shared Sub SaveBill(type As String, partyCode As String, billNo As String, qty As Double, rate As Double, billDate As Date, Optional item As Double = 0, Optional batch As String = "")
         If item = 0 Then item = ItemCode
         Dim taxable = qty * rate, half = Math.Round(taxable * 0.025, 2), total = taxable + 2 * half
         Dim voucherNo = GetVoucherNo()
@@ -60,7 +60,7 @@ Public Class JobsReportsTests
         Dim d = BlankRow(disDt, billDate)
         d("flg") = If(type = "S", "G", "P") : d("flag") = If(type = "S", "9", "5") : d("code") = item : d("qty") = qty : d("rate") = rate
         d("tax") = "TES" : d("sgstp") = 2.5 : d("cgstp") = 2.5 : d("sgstt") = half : d("cgstt") = half
-        d("amount") = total : d("ammmount") = taxable : d("rate_qty_dis") = taxable : d("voucher") = voucherNo : d("vcn") = billNo : d("codep") = partyCode
+        d("amount") = total : d("ammmount") = taxable : d("rate_qty_dis") = taxable : d("voucher") = voucherNo : d("vcn") = billNo : d("codep") = partyCode : d("batch") = batch
         DataTable_Mdis()
         Dim posting = BillUpdate_Accounts(voucherNo, billNo, type, mdisDt, disDt, dtPayModes)
         ProgramHost.WaitFor(Function() posting.IsCompleted, "the bill's account posting")
@@ -72,7 +72,7 @@ Public Class JobsReportsTests
             .Salun = "LOCAL" : .Amountt = taxable : .Taxamo = 2 * half : .Sgstt = half : .Cgstt = half
         End With
         Dim line As New DisTransactionClass With {.Unid = unid, .Flg = d("flg"), .Flag = d("flag"), .Vcn = billNo, .Date = mdis.Date, .Voucher = voucherNo,
-            .Codep = partyCode, .Code = item, .Rate = rate, .Amount = total, .Ammmount = taxable, .Rate_qty_dis = taxable, .Rate_qty = taxable, .Misc1 = "1", .Uncheck = "N"}
+            .Codep = partyCode, .Code = item, .Rate = rate, .Amount = total, .Ammmount = taxable, .Rate_qty_dis = taxable, .Rate_qty = taxable, .Misc1 = "1", .Uncheck = "N", .Batch = batch}
         line.Quantity.Qty = qty
         With line.Taxes
             .Tax = "TES" : .Sgstp = 2.5 : .Cgstp = 2.5 : .Sgstt = half : .Cgstt = half
@@ -543,6 +543,35 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' Daily Analysis > Party / Product Sales Summary, BATCH WISE, a party's two sales of J SOAP in batches B1 (5) and B2 (3), on a copy of the company: a line for each batch with its own quantity.
+    <Fact>
+    Public Sub L1_PartyProductSummary_BatchWise_ListsEachBatch()
+        Job(Sub()
+            JobsUtilitiesTests.OnCopy("L1-batch", Sub()
+                ' Added from the ledger form, which marks it shown (misc 'NO'), as the party picker lists.
+                JobsMastersTests.AddLedger("J BATCH TRADERS", "SUNDRY DEBTORS")
+                Dim party = Table("select id from ledgername where lname=?", "J BATCH TRADERS").Rows(0)(0).ToString
+                SaveBill("S", party, "JB1", 5, 150, Today, batch:="B1")
+                SaveBill("S", party, "JB2", 3, 150, Today, batch:="B2")
+                ProgramHost.ClickMenu("menuPartyProductSalesSummary")
+                Dim f = ProgramHost.Forms.DailyPartyReportForm
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+                f.txtDateTo.Text = f.txtDateFrom.Text
+                ProgramHost.PressKey(f.txtItem, Keys.Space)
+                Assert.Equal("BATCH WISE", f.txtItem.Text)
+                Dim last = ReportTable(f)
+                f.btnPreviewReport.PerformClick()
+                JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "J BATCH TRADERS")
+                ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                ProgramHost.WaitFor(Function() ReportTable(f) IsNot last, "the report's data")
+                Dim lines = ReportTable(f).Select("tp='main'").Select(Function(r) r("batch") & " " & r("qty")).ToArray()
+                If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                ProgramHost.PressKey(f.txtDateFrom, Keys.Escape)
+                Assert.Equal({"B1 5", "B2 3"}, lines)
+            End Sub)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub L1_DaySummary_ShowsTheCreditSale()
         Job(Sub()
@@ -807,6 +836,38 @@ Public Class JobsReportsTests
             ProgramHost.PressKey(f.txtReportFor, Keys.Escape)
             Assert.Equal(1, shown("SALE"))
             Assert.Equal(0, shown("SALE RETURN"))
+        End Sub)
+    End Sub
+
+    ' Daily Analysis > M.R. Product Summary with sale series, series JS picked, bills without salesman: the day's sale JS1 lists J SOAP.
+    <Fact>
+    Public Sub L2_MrProductSummary_PickedSeriesListsItsSale()
+        Job(Sub()
+            If Table("select code from supportall where sgcode='SERIES' and parnam=?", "JS").Rows.Count = 0 Then
+                Exec("insert into supportall(code,sname,parnam,sgcode,tname) values(?,?,?,?,?)", "903", "J SALE SERIES", "JS", "SERIES", "")
+            End If
+            Dim seriesSale = Setting.Series_Sale
+            Setting.Series_Sale = "Y"
+            Try
+                ProgramHost.ClickMenu("menuMrSalesProductSummary")
+                Dim f = ProgramHost.Forms.DailyMrReportForm
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                ' PageDown opens the series picker; Enter on JS hands it back and opens the salesman picker.
+                ProgramHost.PressKey(f.txtReportFor, Keys.PageDown)
+                Dim s = ProgramHost.Forms.MultiSeriesForm
+                s.DGV.CurrentCell = RowOf(s.DGV, "parnam", "JS").Cells("parnam")
+                ProgramHost.PressKey(s.DGV, Keys.Enter)
+                ' The salesman picker's Enter on its empty row (no salesman is kept) runs the report.
+                Dim before = ProgramHost.Dialogs.Count
+                ProgramHost.PressKey(ProgramHost.Forms.SalesManForm.DGV, Keys.Enter)
+                Dim items = ReportTable(f).Select("tp='main'").Select(Function(r) CStr(r("lname"))).ToArray()
+                If ProgramHost.Forms.PrintPriviewForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                ProgramHost.PressKey(f.txtReportFor, Keys.Escape)
+                Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                Assert.Contains("J SOAP", items)
+            Finally
+                Setting.Series_Sale = seriesSale
+            End Try
         End Sub)
     End Sub
 
