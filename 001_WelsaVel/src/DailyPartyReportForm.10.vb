@@ -170,6 +170,7 @@ Partial Public Class DailyPartyReportForm
         Catch ex As Exception
             MsgBox(ex.Message)
             connection.Close()
+            Me.Enabled = True
             Exit Sub
         End Try
         connection.Close()

@@ -233,20 +233,20 @@ Partial Public Class DailyPartyReportForm
             sLine = Format(totCash, "0." & New String("0", CInt(Setting.Deci)))
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
             sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
-            ' Grand totals use a 100-wide box starting at 500/600/700, so they end at 600/700/800.
-            sm_Point = New Point(CInt(500 + (100 - sm_TextSize.Width)), CInt(topOffset))
+            ' Grand totals end at 595/695/795, under their columns.
+            sm_Point = New Point(CInt(505 + (90 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
 
             sLine = Format(totCr, "0." & New String("0", CInt(Setting.Deci)))
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
             sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
-            sm_Point = New Point(CInt(600 + (100 - sm_TextSize.Width)), CInt(topOffset))
+            sm_Point = New Point(CInt(605 + (90 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
 
             sLine = Format(totCash + totCr, "0." & New String("0", CInt(Setting.Deci)))
             sm_TextSize = New SizeF(e.Graphics.MeasureString(sLine, bl_Font))
             sm_Brush.Dispose() : sm_Brush = New SolidBrush(Color.Black)
-            sm_Point = New Point(CInt(700 + (100 - sm_TextSize.Width)), CInt(topOffset))
+            sm_Point = New Point(CInt(705 + (90 - sm_TextSize.Width)), CInt(topOffset))
             e.Graphics.DrawString(sLine, bl_Font, sm_Brush, sm_Point)
             totCash = 0 : totCr = 0
             topOffset += 19

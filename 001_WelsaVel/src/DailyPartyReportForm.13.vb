@@ -232,6 +232,7 @@ Partial Public Class DailyPartyReportForm
             totCash = 0.0
             tq = 0 : tf = 0 : tqf = 0
             MsgBox(ex.Message)
+            Me.Enabled = True
             Exit Sub
         End Try
         cnLed.Close()

@@ -366,9 +366,8 @@ Partial Public Class DailyPartyReportForm
         billInvoice = Format(totCash, "0." & New String("0", Setting.Deci))
         totalSizeF = New SizeF(e.Graphics.MeasureString(billInvoice, printFont))
         Dim newBrush141 As Brush = blackBrush
-        ' The grand amount is right-aligned to x = 800, which is 5 further right than the amount
-        ' column.
-        Dim point141 As New Point(700 + (100 - totalSizeF.Width), curY)
+        ' The grand amount is right-aligned to x = 795, the right edge of the amount column.
+        Dim point141 As New Point(705 + (90 - totalSizeF.Width), curY)
         e.Graphics.DrawString(billInvoice, printFont, newBrush141, point141)
         totCash = 0
         totCr = 0

@@ -44,8 +44,11 @@ Partial Public Class DailyPartyReportForm
         Dim qry = "select * from login"
         Dim dataadapter As New OleDb.OleDbDataAdapter(qry, conn)
         Dim ds As New DataSet
-        dataadapter.Fill(ds, "login")
-        conn.Close()
+        Try
+            dataadapter.Fill(ds, "login")
+        Finally
+            conn.Close()
+        End Try
         ' "All" is inserted before the login names, so the names start at index 1.
         txtOperator.Items.Add("All")
         For Each row As DataRow In ds.Tables("login").Rows

@@ -263,35 +263,35 @@ Partial Public Class DailyPartyReportForm
             repRout = ""
         End If
 
-        ' Each branch closes the wait window and enables the form again once its report routine
-        ' returns.
+        ' Each branch closes the wait window once its report routine returns. The form is enabled
+        ' again unless a preview or mailer is open; those enable it when they close.
         If myReportType = "statement" Then
             Report_Statement(mePrint)
             pleasewaitform.Close()
             WaitShadow.Close()
-            Me.Enabled = True
+            If mePrint <> "view" AndAlso mePrint <> "email" Then Me.Enabled = True
         ElseIf myReportType = "statement2" Then
             Report_Statement2(mePrint)
             pleasewaitform.Close()
             WaitShadow.Close()
-            Me.Enabled = True
+            If mePrint <> "view" AndAlso mePrint <> "email" Then Me.Enabled = True
         ElseIf myReportType = "summary" Then
             Report_Summary(mePrint)
             pleasewaitform.Close()
             WaitShadow.Close()
-            Me.Enabled = True
+            If mePrint <> "view" AndAlso mePrint <> "email" Then Me.Enabled = True
         ElseIf myReportType = "groupwise" Then
             Report_GroupSummary(mePrint)
             pleasewaitform.Close()
             WaitShadow.Close()
-            Me.Enabled = True
+            If mePrint <> "view" AndAlso mePrint <> "email" Then Me.Enabled = True
         ElseIf myReportType = "productwise" Then
             Report_ProductSummary(mePrint)
         ElseIf myReportType = "productwisestatement" Then
             Report_ProductStatement(mePrint)
             pleasewaitform.Close()
             WaitShadow.Close()
-            Me.Enabled = True
+            If mePrint <> "view" AndAlso mePrint <> "email" Then Me.Enabled = True
         End If
 
         ' The selections are reset so the next run does not reuse the salesperson, area, route or

@@ -401,13 +401,13 @@ Partial Public Class DailyPartyReportForm
         script = Format(totCash, "0." & New String("0", Setting.Deci))
         size = e.Graphics.MeasureString(script, printFont)
         brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
-        stringpoint = New Point(600 + (100 - size.Width), top)
+        stringpoint = New Point(605 + (90 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         script = Format(totCr, "0." & New String("0", Setting.Deci))
         size = e.Graphics.MeasureString(script, printFont)
         brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
-        stringpoint = New Point(700 + (100 - size.Width), top)
+        stringpoint = New Point(705 + (90 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
 
         top += 20
@@ -423,7 +423,7 @@ Partial Public Class DailyPartyReportForm
         script = Format(totCash + totCr, "0." & New String("0", Setting.Deci))
         size = e.Graphics.MeasureString(script, printFont)
         brush1.Dispose() : brush1 = New SolidBrush(Color.Black)
-        stringpoint = New Point(700 + (100 - size.Width), top)
+        stringpoint = New Point(705 + (90 - size.Width), top)
         e.Graphics.DrawString(script, printFont, brush1, stringpoint)
         ' Cleared here so the next print run starts from zero. This must stay after the totals
         ' above are drawn.

@@ -41,6 +41,7 @@ Partial Public Class DailyPartyReportForm
         conn = New OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
 
         str = "select lname,id,city from ledgername where id in (" & myPartyId & ") ORDER by lname"
         Dim da2 As OleDbDataAdapter = New OleDbDataAdapter(str, conn)
@@ -254,7 +255,9 @@ Partial Public Class DailyPartyReportForm
             totRecord = totRecord + totRec
         Next
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
         totalPage = repDt.Rows.Count / rowPerPage
         If (totalPage * rowPerPage) < (repDt.Rows.Count) Then
