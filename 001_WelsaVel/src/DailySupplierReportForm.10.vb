@@ -355,7 +355,7 @@ Partial Public Class DailySupplierReportForm
         vStr = Format(totCash, "0." + New String("0", Setting.Deci))
         sz = New SizeF(e.Graphics.MeasureString(vStr, fnt))
         br = New SolidBrush(Color.Black)
-        pt1 = New Point(700 + (100 - sz.Width), tm)
+        pt1 = New Point(705 + (90 - sz.Width), tm)
         e.Graphics.DrawString(vStr, fnt, br, pt1)
         totCash = 0
         totCr = 0

@@ -38,7 +38,11 @@ Partial Public Class DailySupplierReportForm
 
         Dim da As New OleDbDataAdapter(strSql, con)
         Dim dsLedger As New DataSet
-        da.Fill(dsLedger, "ledger")
+        Try
+            da.Fill(dsLedger, "ledger")
+        Finally
+            con.Close()
+        End Try
         If Microsoft.VisualBasic.Left(myPartyId, 2) = "''" Then
             dsLedger.Tables("ledger").Rows.Add()
             dsLedger.Tables("ledger").Rows(dsLedger.Tables("ledger").Rows.Count - 1).Item("lname") = "SUSPANCEA/C"

@@ -360,7 +360,7 @@ Partial Public Class DailySupplierReportForm
             ss = Format(totCash, "0." & StrDup(Setting.Deci, "0"))
             sizef = New SizeF(e.Graphics.MeasureString(ss, printFont))
             brush = New SolidBrush(Color.Black)
-            point = New Point(700 + (100 - sizef.Width), ypos2)
+            point = New Point(705 + (90 - sizef.Width), ypos2)
             e.Graphics.DrawString(ss, printFont, brush, point)
             ' The grand totals are cleared once printed, so a following run does not add onto
             ' them.

@@ -74,7 +74,8 @@ Partial Public Class DailySupplierReportForm
 
         My.Forms.pleasewaitform.Close()
         My.Forms.WaitShadow.Close()
-        Me.Enabled = True
+        ' An open preview keeps this form disabled and re-enables it when it closes.
+        If mePrint <> "view" Then Me.Enabled = True
 
         ' Filters and selections are reset after every report, so the next run starts from ALL
         ' unless the user picks again.

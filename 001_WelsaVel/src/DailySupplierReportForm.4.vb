@@ -66,6 +66,7 @@ Partial Public Class DailySupplierReportForm
 
             rowCount = 0
             totRecord = 0
+            TOTQTY = 0
             For Each r As DataRow In myDs.Tables("ledger").Rows
                 myQry = "select M.*,l.lname,l.id,l.city from mdis m,ledgername l where ((m.date>=? AND m.Date<=?) or (m.chdate>=? AND m.chDate<=?)) and l.id=m.codep and m.account<>'C'"
 
@@ -143,7 +144,6 @@ Partial Public Class DailySupplierReportForm
                 Dim chdate As String = String.Empty
                 Dim chno As String = String.Empty
 
-                TOTQTY = 0
                 Dim totPartyCash As Double = 0
                 Dim totPartyfinal As Double = 0
 
@@ -257,7 +257,13 @@ Partial Public Class DailySupplierReportForm
             Next
 
         Catch ex As Exception
-            ex.ToString()
+            oleDbCon.Close()
+            totCash = 0
+            totCr = 0
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
         End Try
 
         oleDbCon.Close()

@@ -352,7 +352,7 @@ Partial Public Class DailySupplierReportForm
             p = New Point(250, ypos)
             e.Graphics.DrawString(msg, ft, br, p)
 
-            If txtItem.Text = "Yes" Then
+            If txtItem.Text = "YES" Then
                 msg = Format(TOTQTY, "0." & New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(msg, ft))
                 br = New SolidBrush(Color.Black)
@@ -363,13 +363,13 @@ Partial Public Class DailySupplierReportForm
             msg = Format(totCash, "0." & New String("0", Setting.Deci))
             sz = New SizeF(e.Graphics.MeasureString(msg, ft))
             br = New SolidBrush(Color.Black)
-            p = New Point(600 + (100 - sz.Width), ypos)
+            p = New Point(605 + (90 - sz.Width), ypos)
             e.Graphics.DrawString(msg, ft, br, p)
 
             msg = Format(totCr, "0." & New String("0", Setting.Deci))
             sz = New SizeF(e.Graphics.MeasureString(msg, ft))
             br = New SolidBrush(Color.Black)
-            p = New Point(700 + (100 - sz.Width), ypos)
+            p = New Point(705 + (90 - sz.Width), ypos)
             e.Graphics.DrawString(msg, ft, br, p)
 
             ypos += 20
@@ -385,7 +385,7 @@ Partial Public Class DailySupplierReportForm
             msg = Format(totCash + totCr, "0." & New String("0", Setting.Deci))
             sz = New SizeF(e.Graphics.MeasureString(msg, ft))
             br = New SolidBrush(Color.Black)
-            p = New Point(700 + (100 - sz.Width), ypos)
+            p = New Point(705 + (90 - sz.Width), ypos)
             e.Graphics.DrawString(msg, ft, br, p)
             ' The grand totals build up across all pages. They are cleared here so that a reprint
             ' or preview starts again from zero.

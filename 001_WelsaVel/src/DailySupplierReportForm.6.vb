@@ -151,7 +151,12 @@ Partial Public Class DailySupplierReportForm
             Next
 
         Catch ex As Exception
-            ex.ToString()
+            cn.Close()
+            totCash = 0 : totCr = 0
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
         End Try
         cn.Close()
 

@@ -230,21 +230,20 @@ Partial Public Class DailySupplierReportForm
         datStr = Format(totCash, "0." & New String("0", setting.Deci))
         size14 = New SizeF(e.Graphics.MeasureString(datStr, f14))
         b12 = New SolidBrush(Color.Black)
-        ' Grand totals are right-aligned to 600, 700 and 800, five units further right than the
-        ' row columns.
-        p12 = New Point(500 + (100 - size14.Width), yPos)
+        ' Grand totals end at 595, 695 and 795, under the row columns.
+        p12 = New Point(505 + (90 - size14.Width), yPos)
         e.Graphics.DrawString(datStr, f14, b12, p12)
 
         datStr = Format(totCr, "0." & New String("0", setting.Deci))
         size14 = New SizeF(e.Graphics.MeasureString(datStr, f14))
         b12 = New SolidBrush(Color.Black)
-        p12 = New Point(600 + (100 - size14.Width), yPos)
+        p12 = New Point(605 + (90 - size14.Width), yPos)
         e.Graphics.DrawString(datStr, f14, b12, p12)
 
         datStr = Format(totCash + totCr, "0." & New String("0", setting.Deci))
         size14 = New SizeF(e.Graphics.MeasureString(datStr, f14))
         b12 = New SolidBrush(Color.Black)
-        p12 = New Point(700 + (100 - size14.Width), yPos)
+        p12 = New Point(705 + (90 - size14.Width), yPos)
         e.Graphics.DrawString(datStr, f14, b12, p12)
 
 

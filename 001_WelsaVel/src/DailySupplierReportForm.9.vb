@@ -43,7 +43,12 @@ Partial Public Class DailySupplierReportForm
         dam = New OleDbDataAdapter(ssql, cn)
         Dim msds As DataSet
         msds = New DataSet
-        dam.Fill(msds, "ledger")
+        Try
+            dam.Fill(msds, "ledger")
+        Catch
+            cn.Close()
+            Throw
+        End Try
         If Strings.Left(myPartyId, 2) = "''" Then
             msds.Tables("ledger").Rows.Add()
             msds.Tables("ledger").Rows(msds.Tables("ledger").Rows.Count - 1)("lname") = "SUSPANCEA/C"
@@ -173,6 +178,7 @@ Partial Public Class DailySupplierReportForm
 
                 Dim c As Object
                 c = grpData
+                totRecord = 0
                 For Each x In c
                     totRecord += 1
                 Next
@@ -243,7 +249,13 @@ Partial Public Class DailySupplierReportForm
                 End If
             Next
         Catch ex As Exception
-            ex.ToString()
+            cn.Close()
+            totCash = 0
+            tq = 0 : tf = 0 : tqf = 0
+            MsgBox(ex.Message)
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
         End Try
 
         cn.Close()
