@@ -286,7 +286,7 @@ Partial Public Class DoctorReportForm
         s = Format(totCash, "0." & StrDup(Setting.Deci, "0"))
         stringSize = e.Graphics.MeasureString(s, f)
         sbrush = New SolidBrush(Color.Black)
-        sp1 = New Point(CInt(700.0F + (100.0F - stringSize.Width)), pn)
+        sp1 = New Point(CInt(705.0F + (90.0F - stringSize.Width)), pn)
         e.Graphics.DrawString(s, f, sbrush, sp1)
 
         totCash = 0

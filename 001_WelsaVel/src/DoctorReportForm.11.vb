@@ -294,9 +294,11 @@ Partial Public Class DoctorReportForm
             releaseObject(ExcelWkSht)
 
         Catch exp As Exception
-            ' Any failure shows the full exception text. The wait forms are still closed after the
-            ' Try block.
+            ' Any failure shows the full exception text, closes the workbook unsaved and quits
+            ' Excel. The wait forms are still closed after the Try block.
             MsgBox(exp.ToString)
+            If ExcelWkBk IsNot Nothing Then ExcelWkBk.Close(False)
+            ExcelApp.Quit()
         Finally
             ExcelApp = Nothing
             ExcelWkBk = Nothing

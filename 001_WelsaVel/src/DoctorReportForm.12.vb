@@ -36,6 +36,7 @@ Partial Public Class DoctorReportForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         For Each r As DataRow In dtDoctPat.Rows
             If txtItem.Text = "BATCH WISE" Then
@@ -95,7 +96,11 @@ Partial Public Class DoctorReportForm
             Try
                 da.Fill(ds, "mdis")
             Catch ex As Exception
-
+                MsgBox(ex.Message)
+                tq = 0
+                Me.Enabled = True
+                txtDateFrom.Focus()
+                Exit Sub
             End Try
 
             __TempConnection_For_Reports()
@@ -222,7 +227,9 @@ Partial Public Class DoctorReportForm
                 repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "total"
             End If
         Next
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         TotalPage = repDt.Rows.Count / rowPerPage
         If TotalPage * rowPerPage < repDt.Rows.Count Then TotalPage += 1
 

@@ -334,7 +334,7 @@ Partial Public Class DoctorReportForm
             str = Format(totCash, "0." & New String("0", Setting.Deci))
             textDimension = e.Graphics.MeasureString(str, fontf)
             brush = New SolidBrush(Color.Black)
-            pt = New Point(700 + (100 - textDimension.Width), yPos)
+            pt = New Point(705 + (90 - textDimension.Width), yPos)
             e.Graphics.DrawString(str, fontf, brush, pt)
 
             ' The totals are cleared after printing so the next print starts from zero.

@@ -399,9 +399,12 @@ Partial Public Class DoctorReportForm
             releaseObject(xlWorkSheet1)
 
         Catch ex As Exception
-            ' The exception is only shown, not rethrown. Execution then continues, so the wait
-            ' form below is still closed after a failure.
+            ' The exception is only shown, not rethrown, and the workbook is closed unsaved and
+            ' Excel quit. Execution then continues, so the wait form below is still closed after a
+            ' failure.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             xlWorkBook = Nothing

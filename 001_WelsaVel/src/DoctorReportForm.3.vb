@@ -51,9 +51,12 @@ Partial Public Class DoctorReportForm
 
         Dim rowCount As Double = 0
         totRecord = 0
+        ' totQty runs over every person: the last page prints it as the grand quantity.
+        totQty = 0
         Dim oCon As New OleDbConnection
         oCon.ConnectionString = connectionString
         oCon.Open()
+        Try
         ' One query runs per person in dtDoctPat, all on the single connection opened here. str1
         ' is rebuilt from scratch on each pass, so its reuse for the item query does no harm.
         For Each r As DataRow In dtDoctPat.Rows
@@ -124,7 +127,6 @@ Partial Public Class DoctorReportForm
                 repDt.Rows(repDt.Rows.Count - 1)("city") = r("city")
                 repDt.Rows(repDt.Rows.Count - 1)("tp") = "ledger"
             End If
-            totQty = 0
             Dim lnameCash As Double = 0, lnameFinal As Double = 0
             For y = 0 To DS1.Tables("mdis").Rows.Count - 1
                 Dim oDr1 = DS1.Tables("mdis").Rows(y)
@@ -243,7 +245,9 @@ Partial Public Class DoctorReportForm
             End If
             totRecord += rowCount
         Next
-        oCon.Close()
+        Finally
+            oCon.Close()
+        End Try
 
         ' Assigning a Double to an Integer rounds to nearest, which can round down. For example,
         ' 100 / 45 = 2.22 becomes 2, so the next line adds a page to make 3. For 70 / 45 = 1.56

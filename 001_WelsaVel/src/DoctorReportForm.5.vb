@@ -354,7 +354,9 @@ Partial Public Class DoctorReportForm
             colIndex += 1
             xlWs.Cells(rowIndex, colIndex).Value = strRow
             FormatRow(rowIndex, colIndex, xlWs, StyleExcel.TopHeading, StyleExcel.TopHeading, System.Drawing.Color.Blue, System.Drawing.Color.Silver, 2)
-            If txtItem.Text = "Yes" Then
+            ' Without multi-unit bills the quantity total takes the one spacer column, under the
+            ' items' Qty, so the cash and credit totals stay under the bills' cash and credit.
+            If txtItem.Text = "YES" And setting.MultiUnitBill <> "Y" Then
                 strRow = Format(totQty, "0." & New String("0", setting.Deci))
                 colIndex += 1
                 xlWs.Cells(rowIndex, colIndex).Value = strRow
@@ -421,9 +423,12 @@ Partial Public Class DoctorReportForm
             releaseObject(xlWb)
             releaseObject(xlWs)
         Catch ex As Exception
-            ' Any failure above shows the full exception text. The Finally block still restores
-            ' the cursor, and the wait form still closes after it.
+            ' Any failure above shows the full exception text, closes the workbook unsaved and
+            ' quits Excel. The Finally block still restores the cursor, and the wait form still
+            ' closes after it.
             MsgBox(ex.ToString)
+            If xlWb IsNot Nothing Then xlWb.Close(False)
+            xlApp.Quit()
 
         Finally
             xlApp = Nothing

@@ -29,6 +29,7 @@ Partial Public Class DoctorReportForm
         rptCon = New OleDb.OleDbConnection
         rptCon.ConnectionString = connectionString
         rptCon.Open()
+        Try
 
         rowPerPage = 45
         'Master Qury
@@ -178,7 +179,9 @@ Partial Public Class DoctorReportForm
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "main"
 
         Next
-        rptCon.Close()
+        Finally
+            rptCon.Close()
+        End Try
 
         ' Assigning to an Integer rounds rather than truncates. For 100 rows, 100/45 gives 2, 2*45
         ' < 100, so the count becomes 3. For 70 rows it rounds up to 2, which already covers them.

@@ -247,21 +247,20 @@ Partial Public Class DoctorReportForm
             ss1 = Format(totCash, "0." & New String("0", Setting.Deci))
             stringSize1 = e.Graphics.MeasureString(ss1, font)
             tbrush2 = New SolidBrush(Color.Black)
-            ' The totals line uses 100-wide right-aligned columns ending at 600, 700 and 800.
-            ' These sit slightly right of the row amounts, which end at 595, 695 and 795.
-            tLocation2 = New Point(500 + ((100 - stringSize1.Width) / 1), yPosition)
+            ' The totals end at 595, 695 and 795, under the row amounts.
+            tLocation2 = New Point(505 + ((90 - stringSize1.Width) / 1), yPosition)
             e.Graphics.DrawString(ss1, font, tbrush2, tLocation2)
 
             ss1 = Format(totCr, "0." & New String("0", Setting.Deci))
             stringSize1 = e.Graphics.MeasureString(ss1, font)
             tbrush2 = New SolidBrush(Color.Black)
-            tLocation2 = New Point(600 + ((100 - stringSize1.Width) / 1), yPosition)
+            tLocation2 = New Point(605 + ((90 - stringSize1.Width) / 1), yPosition)
             e.Graphics.DrawString(ss1, font, tbrush2, tLocation2)
 
             ss1 = Format(totCash + totCr, "0." & New String("0", Setting.Deci))
             stringSize1 = e.Graphics.MeasureString(ss1, font)
             tbrush2 = New SolidBrush(Color.Black)
-            tLocation2 = New Point(700 + ((100 - stringSize1.Width) / 1), yPosition)
+            tLocation2 = New Point(705 + ((90 - stringSize1.Width) / 1), yPosition)
             e.Graphics.DrawString(ss1, font, tbrush2, tLocation2)
 
 

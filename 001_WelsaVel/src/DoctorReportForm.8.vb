@@ -230,6 +230,8 @@ Partial Public Class DoctorReportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If exbook IsNot Nothing Then exbook.Close(False)
+            exapp.Quit()
         Finally
 
             ' These references are cleared in Finally, so they are dropped even when the export

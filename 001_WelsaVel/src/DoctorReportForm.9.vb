@@ -35,6 +35,7 @@ Partial Public Class DoctorReportForm
         Dim con As New OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
 
         For Each drn As DataRow In dtDoctPat.Rows
             ' The ? placeholders are bound by position, not by name, so parameters must be added
@@ -213,7 +214,9 @@ Partial Public Class DoctorReportForm
                 repDt.Rows(repDt.Rows.Count - 1)("totqty") = totTpcs
             End If
         Next
-        con.Close()
+        Finally
+            con.Close()
+        End Try
 
         ' The Double result is rounded on assignment, and the check below makes it a ceiling. 100
         ' rows gives 2.22, rounded to 2, and 2*45 < 100 raises it to 3. 70 rows gives 1.56,

@@ -29,6 +29,7 @@ Partial Public Class DoctorReportForm
 
         My.Forms.pleasewaitform.Close()
         My.Forms.WaitShadow.Close()
-        Me.Enabled = True
+        ' A preview or mailer window re-enables this form when it closes.
+        If mePrint <> "view" AndAlso mePrint <> "email" Then Me.Enabled = True
     End Sub
 End Class

@@ -439,13 +439,13 @@ Partial Class DoctorReportForm
         str = Format(totCash, "0." & New String("0", setupmodule.Setting.Deci))
         sizes = e.Graphics.MeasureString(str, myFont)
         myBrush = New SolidBrush(Color.Black)
-        pt1 = New Point(600 + (100 - sizes.Width), nortMargin)
+        pt1 = New Point(605 + (90 - sizes.Width), nortMargin)
         e.Graphics.DrawString(str, myFont, myBrush, pt1)
 
         str = Format(totCr, "0." & New String("0", setupmodule.Setting.Deci))
         sizes = e.Graphics.MeasureString(str, myFont)
         myBrush = New SolidBrush(Color.Black)
-        pt1 = New Point(700 + (100 - sizes.Width), nortMargin)
+        pt1 = New Point(705 + (90 - sizes.Width), nortMargin)
         e.Graphics.DrawString(str, myFont, myBrush, pt1)
 
 
@@ -461,7 +461,7 @@ Partial Class DoctorReportForm
         str = Format(totCash + totCr, "0." & New String("0", setupmodule.Setting.Deci))
         sizes = e.Graphics.MeasureString(str, myFont)
         myBrush = New SolidBrush(Color.Black)
-        pt1 = New Point(700 + (100 - sizes.Width), nortMargin)
+        pt1 = New Point(705 + (90 - sizes.Width), nortMargin)
         e.Graphics.DrawString(str, myFont, myBrush, pt1)
 
         ' Grand totals are cleared only after the last page has printed them, so the next run
