@@ -116,12 +116,7 @@ Public Class CustomerDisplayForm
 
                 If ImageFromServer Then
                     Try
-                        Using httpClient As New HttpClient()
-                            Dim image = Await httpClient.GetByteArrayAsync(imagePaths(currentImageIndex))
-                            Using ms As New MemoryStream(image)
-                                oldImage = System.Drawing.Image.FromStream(ms)
-                            End Using
-                        End Using
+                        oldImage = Await DownloadImage(imagePaths(currentImageIndex))
                     Catch ex As Exception
                     End Try
                 Else
@@ -158,12 +153,7 @@ Public Class CustomerDisplayForm
 
         If ImageFromServer Then
             Try
-                Using httpClient As New HttpClient()
-                    Dim image = Await httpClient.GetByteArrayAsync(imagePaths(currentImageIndex))
-                    Using ms As New MemoryStream(image)
-                        newImage = System.Drawing.Image.FromStream(ms)
-                    End Using
-                End Using
+                newImage = Await DownloadImage(imagePaths(currentImageIndex))
 
             Catch ex As Exception
                 currentImageIndex += 1
@@ -227,6 +217,16 @@ Public Class CustomerDisplayForm
             End Using
         End If
     End Sub
+
+    ''' <summary>The slideshow's image at a server address, read whole and decoded.</summary>
+    Private Shared Async Function DownloadImage(url As String) As Task(Of Image)
+        Using httpClient As New HttpClient()
+            Dim bytes = Await httpClient.GetByteArrayAsync(url)
+            Using ms As New MemoryStream(bytes)
+                Return System.Drawing.Image.FromStream(ms)
+            End Using
+        End Using
+    End Function
 
     ''' <summary>
     ''' This matches PictureBoxSizeMode.Zoom, so the blended frame lines up with the normal one. For

@@ -194,11 +194,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
             dr = repDs.Tables("mdis").Rows(i1)
             ' "Y" rows are bills keyed by vcn and date, and "N" rows are challans keyed by challan
             ' and chdate. Any other value keeps meChallan as it was for the previous row.
-            If dr("account") = "Y" Then
-                meChallan = False
-            ElseIf dr("account") = "N" Then
-                meChallan = True
-            End If
+            meChallan = IsChallanRow(dr, meChallan)
             If repFormat = "Register" Then
                 If repOrder = "Date" Then
                     If meChallan Then
@@ -398,7 +394,7 @@ Partial Public Class DailyDayMonthBillWiseReportForm
                         tqty = 0
                         tfqty = 0
                     End If
-                ElseIf GroupDateKey(dr, meChallan) <> GroupDateKey(repDs.Tables("mdis").Rows(i1 + 1), repDs.Tables("mdis").Rows(i1 + 1)("account") = "N" Or (repDs.Tables("mdis").Rows(i1 + 1)("account") <> "Y" And meChallan)) And repOrder = "Date" Or dr("codep") <> repDs.Tables("mdis").Rows(i1 + 1)("codep").ToString And repOrder = "Party" Or dr("city") & "" <> repDs.Tables("mdis").Rows(i1 + 1)("city").ToString & "" And repOrder = "Station" Or dr("status") <> repDs.Tables("mdis").Rows(i1 + 1)("status").ToString And repOrder = "Status" Then
+                ElseIf GroupDateKey(dr, meChallan) <> GroupDateKey(repDs.Tables("mdis").Rows(i1 + 1), IsChallanRow(repDs.Tables("mdis").Rows(i1 + 1), meChallan)) And repOrder = "Date" Or dr("codep") <> repDs.Tables("mdis").Rows(i1 + 1)("codep").ToString And repOrder = "Party" Or dr("city") & "" <> repDs.Tables("mdis").Rows(i1 + 1)("city").ToString & "" And repOrder = "Station" Or dr("status") <> repDs.Tables("mdis").Rows(i1 + 1)("status").ToString And repOrder = "Status" Then
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("billname") = repOrder & " Total : "
                     repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(ct, "0." & New String("0", setupmodule.Setting.Deci))
@@ -482,6 +478,14 @@ Partial Public Class DailyDayMonthBillWiseReportForm
     Private Function GroupDateKey(row As DataRow, isChallan As Boolean) As String
         If isChallan Then Return row("chdate").ToString
         Return row("date").ToString
+    End Function
+
+    ''' <summary>
+    ''' Whether a row is a challan: account "N" is a challan, "Y" a bill, and any other value keeps
+    ''' the kind of the row before (prevChallan).
+    ''' </summary>
+    Private Function IsChallanRow(row As DataRow, prevChallan As Boolean) As Boolean
+        Return row("account") = "N" Or (row("account") <> "Y" And prevChallan)
     End Function
 
 End Class
