@@ -259,8 +259,8 @@ Partial Public Class DailySupplierReportForm
                     e.Graphics.DrawString(vStr, fnt, br, pt1)
 
                 ElseIf txtItem.Text = "QTY+FREE" Then
-                    ' The free total is shown in a separate column ending at x 400 only when there
-                    ' is free quantity, next to the combined qty+free figure.
+                    ' The total quantity (qty plus free) is shown in a separate column ending at
+                    ' x 400 only when there is free quantity, next to the qty+free figure.
                     If repDr("free") <> 0 Then
                         vStr = repDr("totqty")
                         sz = New SizeF(e.Graphics.MeasureString(vStr, fnt))
@@ -333,8 +333,9 @@ Partial Public Class DailySupplierReportForm
             e.Graphics.DrawString(vStr, fnt, br, pt1)
 
         ElseIf txtItem.Text = "QTY+FREE" Then
+            ' The grand total quantity goes in the party totals' x 400 column.
             If tf <> 0 Then
-                vStr = tf
+                vStr = tqf
                 sz = New SizeF(e.Graphics.MeasureString(vStr, fnt))
                 br = New SolidBrush(Color.Black)
                 pt1 = New Point(300 + (100 - sz.Width), tm)
