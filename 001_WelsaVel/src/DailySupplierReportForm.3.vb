@@ -47,6 +47,12 @@ Partial Public Class DailySupplierReportForm
     Sub Do_Report()
         ' The form is disabled and each window refreshed by hand so the wait notice paints before
         ' the report routine runs on this same thread.
+        Dim dFrom As DateTime, dTo As DateTime
+        If Not DateTime.TryParse(txtDateFrom.Text, dFrom) OrElse Not DateTime.TryParse(txtDateTo.Text, dTo) Then
+            Me.Enabled = True
+            txtDateFrom.Focus()
+            Exit Sub
+        End If
         Me.Enabled = False
         Me.Refresh()
         My.Forms.WaitShadow.Show()
@@ -56,8 +62,8 @@ Partial Public Class DailySupplierReportForm
         My.Forms.pleasewaitform.Refresh()
         Me.Refresh()
 
-        repDateFrom = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
-        repDateTo = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
+        repDateFrom = Format(dFrom, "dd-MM-yyyy")
+        repDateTo = Format(dTo, "dd-MM-yyyy")
 
         If txtArea.Text = "ALL" Then repArea = ""
         If txtRout.Text = "ALL" Then repRout = ""
