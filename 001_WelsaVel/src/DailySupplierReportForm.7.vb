@@ -20,6 +20,7 @@ Partial Public Class DailySupplierReportForm
             ' 650.
             Dim p18 As Point = New Point(50 + (750 - size18.Width), 10)
             e.Graphics.DrawString(strTot, f18, b18, p18)
+            f18.Dispose()
         End If
         Dim yPos As Double = 30
         Dim f0 As New Font("Times New Roman", 24, FontStyle.Bold)
@@ -28,6 +29,7 @@ Partial Public Class DailySupplierReportForm
         ' Centres the text between x = 50 and 800; a 300-wide name starts at 50 + 225 = 275.
         Dim p0 As Point = New Point(50 + (750 - size0.Width) / 2, yPos)
         e.Graphics.DrawString(compname, f0, b0, p0)
+        f0.Dispose()
 
         Dim f01 As New Font("Arial", 10, FontStyle.Regular)
         yPos += 40
@@ -48,6 +50,7 @@ Partial Public Class DailySupplierReportForm
         b01 = New SolidBrush(Color.Black)
         p01 = New Point(50 + (750 - size01.Width) / 2, yPos)
         e.Graphics.DrawString(compphon, f01, b01, p01)
+        f01.Dispose()
 
         yPos += 30
         Dim f13 As Font
@@ -71,6 +74,7 @@ Partial Public Class DailySupplierReportForm
         e.Graphics.DrawLine(pen3, p3, p4)
 
         yPos += 5
+        f13.Dispose()
         f13 = New Font("Arial", 12, FontStyle.Bold)
         datStr = "S.NO."
         size3 = New SizeF(e.Graphics.MeasureString(datStr, f13))
@@ -108,6 +112,7 @@ Partial Public Class DailySupplierReportForm
         b3 = New SolidBrush(Color.Black)
         p3 = New Point(705 + (90 - size3.Width), yPos)
         e.Graphics.DrawString(datStr, f13, b3, p3)
+        f13.Dispose()
 
         yPos += 20
         p3 = New Point(50, yPos)
@@ -136,6 +141,7 @@ Partial Public Class DailySupplierReportForm
                 ' The serial number is right-aligned to end at x = 100.
                 p12 = New Point(50 + (50 - size15.Width), yPos)
                 e.Graphics.DrawString(datStr, f15, b12, p12)
+                b12.Dispose()
 
                 ' Name and station are cut to 30 and 12 characters so they stay inside their
                 ' columns.
@@ -144,6 +150,7 @@ Partial Public Class DailySupplierReportForm
                 b12 = New SolidBrush(Color.Black)
                 p12 = New Point(120, yPos)
                 e.Graphics.DrawString(datStr, f15, b12, p12)
+                b12.Dispose()
 
                 If Not IsDBNull(repDr("city")) Then
                     datStr = Mid(repDr("city"), 1, 12)
@@ -155,6 +162,7 @@ Partial Public Class DailySupplierReportForm
                 b12 = New SolidBrush(Color.Black)
                 p12 = New Point(400, yPos)
                 e.Graphics.DrawString(datStr, f15, b12, p12)
+                b12.Dispose()
 
                 ' A zero amount prints as "-". Val also yields 0 for text that is not numeric.
                 If Val(repDr("cash")) <> 0 Then
@@ -167,6 +175,7 @@ Partial Public Class DailySupplierReportForm
                 b12 = New SolidBrush(Color.Black)
                 p12 = New Point(505 + (90 - size15.Width), yPos)
                 e.Graphics.DrawString(datStr, f15, b12, p12)
+                b12.Dispose()
                 totCash += Val(repDr("cash"))
                 subCash += Val(repDr("cash"))
                 If Val(repDr("final")) <> 0 Then
@@ -178,6 +187,7 @@ Partial Public Class DailySupplierReportForm
                 b12 = New SolidBrush(Color.Black)
                 p12 = New Point(605 + (90 - size15.Width), yPos)
                 e.Graphics.DrawString(datStr, f15, b12, p12)
+                b12.Dispose()
 
                 ' The row total is always printed, even when both amounts are zero.
                 datStr = Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setting.Deci))
@@ -185,8 +195,10 @@ Partial Public Class DailySupplierReportForm
                 b12 = New SolidBrush(Color.Black)
                 p12 = New Point(705 + (90 - size15.Width), yPos)
                 e.Graphics.DrawString(datStr, f15, b12, p12)
+                b12.Dispose()
                 totCr += Val(repDr("final"))
                 subCr += Val(repDr("final"))
+                f15.Dispose()
             End If
             ' Once the page holds rowPerPage supplier rows, the next page resumes at the following
             ' row.
@@ -208,6 +220,7 @@ Partial Public Class DailySupplierReportForm
             curPage += 1
 
             yPos += 10
+            f14.Dispose()
             f14 = New Font("Arial", 10, FontStyle.Regular)
             ' curPage has already been advanced, so this names the next page.
             datStr = "Continue on Page " & curPage
@@ -215,11 +228,14 @@ Partial Public Class DailySupplierReportForm
             b12 = New SolidBrush(Color.Black)
             p12 = New Point(50 + (750 - size14.Width), yPos)
             e.Graphics.DrawString(datStr, f14, b12, p12)
+            f14.Dispose()
+            pen3.Dispose()
             Exit Sub
         End If
 
         yPos += 10
 
+        f14.Dispose()
         f14 = New Font("Arial", 10, FontStyle.Bold)
         datStr = "Totals : "
         size14 = New SizeF(e.Graphics.MeasureString(datStr, f14))
@@ -288,6 +304,9 @@ Partial Public Class DailySupplierReportForm
         ' first row.
         curRow = 1
         curPage = 1
+        f14.Dispose()
+        f19.Dispose()
+        pen3.Dispose()
         e.HasMorePages = False
     End Sub
 End Class
