@@ -35,6 +35,7 @@ Partial Public Class DataImportExportForm
 
       Dim TransfName As String = String.Empty
       Dim cmd As New OleDbCommand
+      Dim cn As New OleDbConnection
       Try
          FileSystemObject = CreateObject("Scripting.FileSystemObject")
          ' blk.dll is copied as the blank target database. The connection below opens the copy
@@ -49,7 +50,6 @@ Partial Public Class DataImportExportForm
             End If
          Catch ex As Exception
          End Try
-         Dim cn As New OleDbConnection
          cn.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & MyExcelFilename & ";Persist Security Info=False;"
          cn.Open()
 
@@ -467,7 +467,7 @@ Partial Public Class DataImportExportForm
                ' Sales, purchase, return and other-issue vouchers are marked before their detail,
                ' item and batch rows are copied. If an exception happens after this point, they
                ' stay marked even though no export file is written.
-               cmd.CommandText = "update mdis set transfer='A' where voucher<>0 and (account='Y') and voucher in(" & Vouchers & ") "
+               cmd.CommandText = "update mdis set transfer='A' where voucher<>0 and (account='Y' or (account='N' and type='L')) and voucher in(" & Vouchers & ") "
                cnExo.Open()
                cmd.ExecuteNonQuery()
                cnExo.Close()
@@ -594,7 +594,7 @@ Partial Public Class DataImportExportForm
                         cmd.CommandText += "  and b.batchno in(" & StBatchNo & ") "
                      End If
                   Else
-                     cmd.CommandText = "SELECT b.* into tempbatch in '" & MyExcelFilename & "' FROM probat as b  "
+                     cmd.CommandText = "SELECT b.* FROM probat as b  "
                   End If
 
                   da = New OleDbDataAdapter(cmd)
@@ -931,6 +931,12 @@ Partial Public Class DataImportExportForm
 
          MsgBox("Data Export Completed Successfully")
       Catch ex As Exception
+         If cmd.Connection IsNot Nothing Then cmd.Connection.Close()
+         cn.Dispose()
+         Try
+            If IO.File.Exists(MyExcelFilename) Then IO.File.Delete(MyExcelFilename)
+         Catch
+         End Try
          ' The error form receives fixed text only. The exception details are not passed to it.
          ErrorInfoForm.lblLineNo.Text = "0"
          ErrorInfoForm.lblOnPage.Text = "Transaction"
