@@ -137,8 +137,11 @@ Partial Public Class DataImportExportForm
         mssqlcmd.Parameters.AddWithValue("@pcode", If(MyPartyCode, String.Empty))
         Dim msAdapter As OleDbDataAdapter = New OleDbDataAdapter(mssqlcmd)
         Dim msdataset As DataTable = New DataTable
-        msAdapter.Fill(msdataset)
-        msconnection.Close()
+        Try
+            msAdapter.Fill(msdataset)
+        Finally
+            msconnection.Close()
+        End Try
 
         ' If several rows come back, the last one wins. With no row, Tax stays empty and every
         ' rate stays zero.
