@@ -21,6 +21,7 @@ Partial Public Class DataImportExportForm
         browsefile = openfile.FileName 'File location
         Dim ran As New Random
         Dim temp_newloc As String = My.Application.Info.DirectoryPath & "\Temp\tmp" & ran.Next() & ".mdb" 'copy location
+        Dim tempconn As New OleDbConnection
         If browsefile.ToString.Length > 0 Then
             Try
                 Me.Enabled = False
@@ -43,7 +44,6 @@ Partial Public Class DataImportExportForm
                 FileSystemObject = CreateObject("Scripting.FileSystemObject")
                 FileSystemObject.copyfile(browsefile, temp_newloc)
 
-                Dim tempconn As New OleDbConnection
                 tempconn.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;data source=" & temp_newloc & ";Persist Security Info=False;"
                 tempconn.Open()
 
@@ -494,6 +494,7 @@ Partial Public Class DataImportExportForm
                                 ' outside the transaction. A failure there leaves the bill and its
                                 ' lines already saved.
                                 dbTrans.Commit()
+                                dbTrans = Nothing
                                 connection.Close()
 
                                 'Accounts
@@ -528,7 +529,10 @@ todel1:
                             Catch ex As Exception
                                 ' A failure on one bill shows its message, and the loop moves on
                                 ' to the next bill.
-                                dbTrans.Rollback()
+                                If dbTrans IsNot Nothing Then
+                                    dbTrans.Rollback()
+                                    dbTrans = Nothing
+                                End If
                                 connection.Close()
                                 MsgBox(ex.Message)
                             End Try
@@ -540,6 +544,14 @@ todel1:
                     End If
                 Catch ex As Exception
                     ' Shown for any exception in the inventory phase, not only for missing data.
+                    If inventorydt2 IsNot Nothing Then
+                        For Each inventorydt2row In inventorydt2.Rows
+                            For Each tdydt_row As DataRow In accountsdt.Select("voucher=" & inventorydt2row.Item("voucher"))
+                                tdydt_row("ORDNO1") = "Y"
+                            Next
+                        Next
+                    End If
+                    connection.Close()
                     MsgBox("Inventory Not Found")
                 End Try
 
@@ -649,8 +661,11 @@ todel1:
                                         End If
                                     Next
                                     connection.Open()
-                                    tempcmd.ExecuteNonQuery()
-                                    connection.Close()
+                                    Try
+                                        tempcmd.ExecuteNonQuery()
+                                    Finally
+                                        connection.Close()
+                                    End Try
                                     ' Marks the row done so later entries in rowsarray for the
                                     ' same voucher are skipped.
                                     tdydt_row("ordno1") = "Y"
@@ -669,6 +684,12 @@ todel1:
                 panelImport.Visible = True
             Catch EX As Exception
                 MsgBox(EX.ToString)
+            End Try
+
+            tempconn.Close()
+            Try
+                If File.Exists(temp_newloc) Then File.Delete(temp_newloc)
+            Catch ioex As IOException
             End Try
 
             ' Runs after success or after the error message, so the form is always re-enabled.
