@@ -46,6 +46,7 @@ Partial Module DataTransferAll
         con4.ConnectionString = connectionString
         con4.Open()
         Dim recordCount As Integer
+        Dim failCount As Integer = 0
         Dim cm As System.Data.OleDb.OleDbCommand
         Try
             dax4.Fill(d45, "led")
@@ -96,7 +97,7 @@ Partial Module DataTransferAll
                             Dim d14 As New DataSet
                             Dim da14 As New System.Data.OleDb.OleDbDataAdapter(Query1, con4)
                             da14.Fill(d14, "ledger")
-                            If d14.Tables(0).Rows.Count > 0 Then
+                            If d14.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(d14.Tables(0).Rows(0)("ID")) Then
                                 X = d14.Tables("ledger").Rows(0)("ID").ToString
                                 X = Val(X) + 1
                             Else
@@ -197,6 +198,7 @@ Partial Module DataTransferAll
                     ' A failing row is skipped and the loop goes on, and the count below still
                     ' advances so the bar reaches its maximum.
                     Dim rr = ex
+                    failCount = failCount + 1
                 End Try
                 recordCount = recordCount + 1
 
@@ -210,7 +212,7 @@ Partial Module DataTransferAll
                 End With
 
             Next
-            MessageBox.Show("The import is complete!")
+            MessageBox.Show("The import is complete!" & If(failCount > 0, vbCrLf & failCount & " ledger(s) could not be imported.", ""))
 
 
 
