@@ -49,7 +49,12 @@ Partial Module DataTransferAll
         conCus.ConnectionString = connectionString
         ' Both connections open before the Try, so a failure to open either one leaves this method
         ' as an exception instead of a message box.
-        conCus.Open()
+        Try
+            conCus.Open()
+        Catch
+            conSql.Close()
+            Throw
+        End Try
         Try
             da.Fill(ds, "pro")
             IndexUpdateForm.ProgressBar1.Maximum = ds.Tables("pro").Rows.Count
@@ -432,8 +437,9 @@ Partial Module DataTransferAll
             ' batches added before the error stay in the target database.
             MsgBox(ex.ToString)
         End Try
-        ' conCus is closed after both a completed run and a caught error.
+        ' conCus and conSql are closed after both a completed run and a caught error.
         conCus.Close()
+        conSql.Close()
     End Sub
 
 End Module
