@@ -23,7 +23,7 @@ Partial Module DataTransferAll
                     ' the values below must be added in the column order of this WHERE clause.
                     ' add1 is matched against column add, add2 against add1, and acgrp against
                     ' ordno.
-                    dscmd.CommandText = "SELECT id from ledgername where lname=? and add=? and add1=? and ordno=? "
+                    dscmd.CommandText = "SELECT id from ledgername where lname=? and [add]=? and add1=? and ordno=? "
                     dscmd.Parameters.AddWithValue("@lname", UCase(lname))
                     dscmd.Parameters.AddWithValue("@add1", add1)
                     dscmd.Parameters.AddWithValue("@add2", add2)
@@ -47,9 +47,8 @@ Partial Module DataTransferAll
                 Else
                     If DataFrom = "server" Then
                         ' Only the server path uses MAX, and an aggregate with no GROUP BY always
-                        ' returns one row, with NULL on an empty table. That NULL becomes an empty
-                        ' string, Val gives 0, and the first code is 1. The 3001 fallback is
-                        ' reached only through the TOP 1 path.
+                        ' returns one row, with NULL on an empty table. That NULL row takes the
+                        ' 3001 fallback below, as the empty TOP 1 result does.
                         SQL2 = "SELECT max(cast(iD as int)) AS ID FROM ledgername "
                     Else
                         ' This path sorts by val(ID) so the order is numeric. As text, "999" would
@@ -61,7 +60,7 @@ Partial Module DataTransferAll
                     ' Fill opens and closes a closed connection by itself, so no Open is needed
                     ' around it.
                     DA1.Fill(DS1, "ledger")
-                    If DS1.Tables(0).Rows.Count > 0 Then
+                    If DS1.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(DS1.Tables(0).Rows(0)("ID")) Then
                         X = DS1.Tables("ledger").Rows(0).Item("ID").ToString
                         ' The highest code plus one, for example "3000" becomes 3001. CShort
                         ' throws above 32767, and the Catch below then reports the error with
@@ -150,8 +149,10 @@ Partial Module DataTransferAll
                 Lid = ""
             End If
         Catch ex As Exception
-            ' The error is shown and not rethrown, so the caller carries on. Lid keeps whatever
-            ' value it held when the error occurred.
+            ' The error is shown and not rethrown, so the caller carries on. Lid is cleared so
+            ' that no code of an unwritten ledger is passed on.
+            Lid = ""
+            dbcon.Close()
             MsgBox(ex.ToString)
         End Try
 
@@ -182,8 +183,8 @@ Partial Module DataTransferAll
             Else
                 If DataFrom = "server" Then
                     ' Codes are numbered separately for each sgcode, so each type has its own
-                    ' sequence. With MAX, an empty type still returns one NULL row and gets code
-                    ' 1, not the fallback 2.
+                    ' sequence. With MAX, an empty type still returns one NULL row, which takes
+                    ' the fallback 2 below.
                     SQL1 = "SELECT max(cast(code as int)) AS code FROM supportall where  sgcode=?  "
                 Else
                     SQL1 = "SELECT TOP 1 code FROM supportall WHERE sgcode=? ORDER BY val(code) DESC"
@@ -193,11 +194,11 @@ Partial Module DataTransferAll
                 DS = New DataSet
                 DA = New OleDbDataAdapter(maxCmd)
                 DA.Fill(DS, "rout")
-                If DS.Tables(0).Rows.Count > 0 Then
+                If DS.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(DS.Tables(0).Rows(0)("code")) Then
                     X = DS.Tables("rout").Rows(0).Item("code").ToString
                     X = CShort(Val(X) + 1)
                 Else
-                    ' First code given to a type when the TOP 1 query returns no row.
+                    ' First code given to a type that has no code yet.
                     X = CStr("2")
                 End If
                 routId = X.ToString
@@ -400,6 +401,7 @@ Partial Module DataTransferAll
             End If
 
         Catch ex As Exception
+            dbcon.Close()
             MsgBox(ex.ToString)
 
         End Try
