@@ -180,6 +180,8 @@ Partial Module DataTransferAll
             ' Errors are shown to the user and not rethrown, so the caller cannot tell whether the
             ' batch was created.
             MsgBox(ex.ToString)
+        Finally
+            con.Close()
         End Try
     End Sub
     ''' <summary>
@@ -261,6 +263,8 @@ Partial Module DataTransferAll
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ' An empty code is returned, not the code of an earlier call or of a row never written.
+            gcode = ""
         End Try
         con.Close()
         Return gcode
@@ -271,7 +275,7 @@ Partial Module DataTransferAll
     ''' "42".
     ''' </summary>
     Function CreateHsnSacCode(ByVal hsncode As String, ByVal details As String, ByVal gst As Double) As String
-        ' If the lookup throws before nid is assigned, the message is shown and 1 is returned.
+        ' If the lookup or the insert throws, the message is shown and an empty string is returned.
         Dim nid As Double = 1
         Dim con As New OleDbConnection
         Dim da As OleDbDataAdapter
@@ -325,9 +329,9 @@ Partial Module DataTransferAll
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            con.Close()
+            Return ""
         End Try
-        ' This close also runs after a caught error, because the Catch does not leave the
-        ' function.
         con.Close()
         Return nid
     End Function
