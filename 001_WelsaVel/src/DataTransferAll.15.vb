@@ -88,14 +88,17 @@ Partial Module DataTransferAll
                     cmd1S.Parameters.AddWithValue("@iper", 0)
                     cmd1S.ExecuteNonQuery()
                 End If
-                IndexUpdateForm.ProgressBar1.Value = min - 1
-                IndexUpdateForm.lblCentre.Text = CStr(Math.Round((CDbl(min - 1) / CDbl(IndexUpdateForm.ProgressBar1.Maximum)) * 100, 0)) & " %"
-                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (min - 1)
+                IndexUpdateForm.ProgressBar1.Value = min
+                IndexUpdateForm.lblCentre.Text = CStr(Math.Round((CDbl(min) / CDbl(IndexUpdateForm.ProgressBar1.Maximum)) * 100, 0)) & " %"
+                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (min)
                 IndexUpdateForm.Refresh()
                 min = min + 1
             Next
         Catch ex As Exception
-            MsgBox("Error found at Item Group Transfer")
+            MsgBox("Error found at Item Group Transfer" & vbCrLf & ex.ToString)
+            Database.Close()
+            DbFrom.Close()
+            Exit Sub
         End Try
         IndexUpdateForm.lblTop.TextAlign = ContentAlignment.TopLeft
         IndexUpdateForm.lblTop.Font = New Font("Courier New", 14, FontStyle.Regular)
@@ -159,7 +162,7 @@ Partial Module DataTransferAll
                     cmd.Parameters.AddWithValue("@minimum", 0)
                     cmd.Parameters.AddWithValue("@maximum", 0)
                     cmd.Parameters.AddWithValue("@pack", itmrow("pdboxsize"))
-                    If itmrow("pdstxcode") = "S14" Then
+                    If itmrow("pdstxcode").ToString = "S14" Then
                         cmd.Parameters.AddWithValue("@taxl", "Taxable")
                         cmd.Parameters.AddWithValue("@saltax", 14)
                         cmd.Parameters.AddWithValue("@salinex", "Exclusive S/R")
@@ -276,14 +279,17 @@ Partial Module DataTransferAll
                     cmd.Parameters.AddWithValue("@stof_o", 0)
                     cmd.ExecuteNonQuery()
                 End If
+                nitm = nitm + 1
                 IndexUpdateForm.ProgressBar1.Value = nitm
                 IndexUpdateForm.lblCentre.Text = CStr(Math.Round((CDbl(nitm) / CDbl(IndexUpdateForm.ProgressBar1.Maximum)) * 100, 0)) & " %"
                 IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (nitm)
                 IndexUpdateForm.Refresh()
-                nitm = nitm + 1
             Next
         Catch ex As Exception
-            MsgBox("Error found at Item Transfer")
+            MsgBox("Error found at Item Transfer" & vbCrLf & ex.ToString)
+            Database.Close()
+            DbFrom.Close()
+            Exit Sub
         End Try
         IndexUpdateForm.lblTop.TextAlign = ContentAlignment.TopLeft
         IndexUpdateForm.lblTop.Font = New Font("Courier New", 14, FontStyle.Regular)
@@ -407,26 +413,30 @@ Partial Module DataTransferAll
 
                     MsgBox(ex.ToString)
                 End Try
+                nitm1 = nitm1 + 1
                 IndexUpdateForm.ProgressBar1.Value = nitm1
                 IndexUpdateForm.lblCentre.Text = CStr(Math.Round((CDbl(nitm1) / CDbl(IndexUpdateForm.ProgressBar1.Maximum)) * 100, 0)) & " %"
                 IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (nitm1)
                 IndexUpdateForm.Refresh()
-                nitm1 = nitm1 + 1
             Next
         Catch ex As Exception
-            MsgBox("Error found at Batch Transfer")
+            MsgBox("Error found at Batch Transfer" & vbCrLf & ex.ToString)
         End Try
 
-        Dim cmd3 = New OleDbCommand()
-        cmd3.Connection = Database
-        cmd3.CommandText = "UPDATE items, SUPPORTall SET [items].[gcode]=SUPPORTall.CODE WHERE(([SUPPORTall].[form] = [items].[GCODE] and supportall.sgcode='GROUP'))"
-        cmd3.ExecuteNonQuery()
+        Try
+            Dim cmd3 = New OleDbCommand()
+            cmd3.Connection = Database
+            cmd3.CommandText = "UPDATE items, SUPPORTall SET [items].[gcode]=SUPPORTall.CODE WHERE(([SUPPORTall].[form] = [items].[GCODE] and supportall.sgcode='GROUP'))"
+            cmd3.ExecuteNonQuery()
 
-        Dim cmd4 = New OleDbCommand()
-        cmd4.Connection = Database
-        cmd4.CommandText = "UPDATE items, probat SET [probat].[code]=items.CODE,probat.taxl=items.taxl,probat.saltax=items.saltax,probat.salinex=items.salinex,probat.taxc=items.taxc,probat.purtax=items.purtax,probat.purinex=items.purinex WHERE(([probat].[name] = [items].[name] ))"
-        cmd4.ExecuteNonQuery()
-        Database.Close()
+            Dim cmd4 = New OleDbCommand()
+            cmd4.Connection = Database
+            cmd4.CommandText = "UPDATE items, probat SET [probat].[code]=items.CODE,probat.taxl=items.taxl,probat.saltax=items.saltax,probat.salinex=items.salinex,probat.taxc=items.taxc,probat.purtax=items.purtax,probat.purinex=items.purinex WHERE(([probat].[name] = [items].[name] ))"
+            cmd4.ExecuteNonQuery()
+        Finally
+            Database.Close()
+            DbFrom.Close()
+        End Try
     End Sub
 
 End Module
