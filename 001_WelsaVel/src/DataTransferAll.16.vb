@@ -118,11 +118,12 @@ Partial Module DataTransferAll
                     ' Maps the old group code to a ledger group. Any code not listed here,
                     ' including null or empty, falls to "K". The same chain is repeated for
                     ' ordnoid, so both must change together.
-                    com.Parameters.AddWithValue("@ordno", IIf(dr.Item("acagcode") = "BANKA", "C1", IIf(dr.Item("acagcode") = "BANKO", "C1", IIf(dr.Item("acagcode") = "CAPAC", "B", IIf(dr.Item("acagcode") = "CASHB", "C2", IIf(dr.Item("acagcode") = "DIREX", "J11", IIf(dr.Item("acagcode") = "INDEX", "J12", IIf(dr.Item("acagcode") = "TAXLB", "D1", IIf(dr.Item("acagcode") = "DEPAS", "C3", IIf(dr.Item("acagcode") = "FIXAS", "E", IIf(dr.Item("acagcode") = "INDIN", "J4", IIf(dr.Item("acagcode") = "INVST", "F", IIf(dr.Item("acagcode") = "LOANA", "C4", IIf(dr.Item("acagcode") = "PURAC", "J52", IIf(dr.Item("acagcode") = "SALAC", "J62", IIf(dr.Item("acagcode") = "SECLN", "G2", IIf(dr.Item("acagcode") = "USECL", "G3", IIf(dr.Item("acagcode") = "SDBTR", "C6", IIf(dr.Item("acagcode") = "SCRTR", "D31", "K")))))))))))))))))))
+                    Dim agcode As String = dr.Item("acagcode").ToString()
+                    com.Parameters.AddWithValue("@ordno", IIf(agcode = "BANKA", "C1", IIf(agcode = "BANKO", "C1", IIf(agcode = "CAPAC", "B", IIf(agcode = "CASHB", "C2", IIf(agcode = "DIREX", "J11", IIf(agcode = "INDEX", "J12", IIf(agcode = "TAXLB", "D1", IIf(agcode = "DEPAS", "C3", IIf(agcode = "FIXAS", "E", IIf(agcode = "INDIN", "J4", IIf(agcode = "INVST", "F", IIf(agcode = "LOANA", "C4", IIf(agcode = "PURAC", "J52", IIf(agcode = "SALAC", "J62", IIf(agcode = "SECLN", "G2", IIf(agcode = "USECL", "G3", IIf(agcode = "SDBTR", "C6", IIf(agcode = "SCRTR", "D31", "K")))))))))))))))))))
                     com.Parameters.AddWithValue("@id", Lid)
                     ' ordnoid is the group code followed by the ledger ID. Example: SDBTR with ID
                     ' 2151 gives "C62151".
-                    com.Parameters.AddWithValue("@ordnoid", IIf(dr.Item("acagcode") = "BANKA", "C1", IIf(dr.Item("acagcode") = "BANKO", "C1", IIf(dr.Item("acagcode") = "CAPAC", "B", IIf(dr.Item("acagcode") = "CASHB", "C2", IIf(dr.Item("acagcode") = "DIREX", "J11", IIf(dr.Item("acagcode") = "INDEX", "J12", IIf(dr.Item("acagcode") = "TAXLB", "D1", IIf(dr.Item("acagcode") = "DEPAS", "C3", IIf(dr.Item("acagcode") = "FIXAS", "E", IIf(dr.Item("acagcode") = "INDIN", "J4", IIf(dr.Item("acagcode") = "INVST", "F", IIf(dr.Item("acagcode") = "LOANA", "C4", IIf(dr.Item("acagcode") = "PURAC", "J52", IIf(dr.Item("acagcode") = "SALAC", "J62", IIf(dr.Item("acagcode") = "SECLN", "G2", IIf(dr.Item("acagcode") = "USECL", "G3", IIf(dr.Item("acagcode") = "SDBTR", "C6", IIf(dr.Item("acagcode") = "SCRTR", "D31", "K")))))))))))))))))) & Lid)
+                    com.Parameters.AddWithValue("@ordnoid", IIf(agcode = "BANKA", "C1", IIf(agcode = "BANKO", "C1", IIf(agcode = "CAPAC", "B", IIf(agcode = "CASHB", "C2", IIf(agcode = "DIREX", "J11", IIf(agcode = "INDEX", "J12", IIf(agcode = "TAXLB", "D1", IIf(agcode = "DEPAS", "C3", IIf(agcode = "FIXAS", "E", IIf(agcode = "INDIN", "J4", IIf(agcode = "INVST", "F", IIf(agcode = "LOANA", "C4", IIf(agcode = "PURAC", "J52", IIf(agcode = "SALAC", "J62", IIf(agcode = "SECLN", "G2", IIf(agcode = "USECL", "G3", IIf(agcode = "SDBTR", "C6", IIf(agcode = "SCRTR", "D31", "K")))))))))))))))))) & Lid)
                     com.Parameters.AddWithValue("@scode", dr.Item("accode"))
                     com.Parameters.AddWithValue("@lname", UCase(dr.Item("acname")))
                     com.Parameters.AddWithValue("@ref", "O")
@@ -194,12 +195,12 @@ Partial Module DataTransferAll
                     com.ExecuteNonQuery()
                 End If
 
-                ' The bar is set to the loop index, so the last row shows (n-1)/n. Example: 50
-                ' rows end at 49, or 98 %. With no rows the loop never runs and nothing is
+                ' The bar is set to the count of rows done, so the last row shows n/n. Example: 50
+                ' rows end at 50, or 100 %. With no rows the loop never runs and nothing is
                 ' divided.
-                IndexUpdateForm.ProgressBar1.Value = i
-                IndexUpdateForm.lblCentre.Text = Math.Round((i / IndexUpdateForm.ProgressBar1.Maximum) * 100, 0) & " %"
-                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & i
+                IndexUpdateForm.ProgressBar1.Value = i + 1
+                IndexUpdateForm.lblCentre.Text = Math.Round(((i + 1) / IndexUpdateForm.ProgressBar1.Maximum) * 100, 0) & " %"
+                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (i + 1)
                 IndexUpdateForm.Refresh()
             Next
         Catch ex As Exception
@@ -264,9 +265,10 @@ Partial Module DataTransferAll
                     ' Party groups have only two outcomes. SDBTR goes to C6 with Dr, and every
                     ' other code goes to D31 with Cr. Opening balances are not carried over for
                     ' parties.
-                    com.Parameters.AddWithValue("@ordno", IIf(dr.Item("cuagcode") = "SDBTR", "C6", "D31"))
+                    Dim cugcode As String = dr.Item("cuagcode").ToString()
+                    com.Parameters.AddWithValue("@ordno", IIf(cugcode = "SDBTR", "C6", "D31"))
                     com.Parameters.AddWithValue("@id", Lid)
-                    com.Parameters.AddWithValue("@ordnoid", IIf(dr.Item("cuagcode") = "SDBTR", "C6", "D31") & Lid)
+                    com.Parameters.AddWithValue("@ordnoid", IIf(cugcode = "SDBTR", "C6", "D31") & Lid)
                     com.Parameters.AddWithValue("@scode", dr.Item("cucode"))
                     com.Parameters.AddWithValue("@lname", UCase(dr.Item("cuname")))
                     com.Parameters.AddWithValue("@ref", "O")
@@ -289,12 +291,12 @@ Partial Module DataTransferAll
                     com.Parameters.AddWithValue("@cstno", dr.Item("cucstno"))
                     com.Parameters.AddWithValue("@dlhed", "D.L. No.")
                     com.Parameters.AddWithValue("@dlno", "")
-                    com.Parameters.AddWithValue("@optype", IIf(dr.Item("cuagcode") = "SDBTR", "Dr", "Cr"))
+                    com.Parameters.AddWithValue("@optype", IIf(cugcode = "SDBTR", "Dr", "Cr"))
                     com.Parameters.AddWithValue("@opening", 0)
                     com.Parameters.AddWithValue("@debit", 0)
                     com.Parameters.AddWithValue("@credit", 0)
                     com.Parameters.AddWithValue("@balance", 0)
-                    com.Parameters.AddWithValue("@baltype", IIf(dr.Item("cuagcode") = "SDBTR", "Dr", "Cr"))
+                    com.Parameters.AddWithValue("@baltype", IIf(cugcode = "SDBTR", "Dr", "Cr"))
                     com.Parameters.AddWithValue("@group", "")
                     com.Parameters.AddWithValue("@image", "")
                     com.Parameters.AddWithValue("@trans", dr.Item("cutrans"))
@@ -330,9 +332,9 @@ Partial Module DataTransferAll
                     com.Parameters.AddWithValue("@edt", Now.Date)
                     com.ExecuteNonQuery()
                 End If
-                IndexUpdateForm.ProgressBar1.Value = i
-                IndexUpdateForm.lblCentre.Text = Math.Round((i / IndexUpdateForm.ProgressBar1.Maximum) * 100, 0) & " %"
-                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & i
+                IndexUpdateForm.ProgressBar1.Value = i + 1
+                IndexUpdateForm.lblCentre.Text = Math.Round(((i + 1) / IndexUpdateForm.ProgressBar1.Maximum) * 100, 0) & " %"
+                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (i + 1)
                 IndexUpdateForm.Refresh()
             Next
         Catch ex As Exception
@@ -340,6 +342,7 @@ Partial Module DataTransferAll
         End Try
         ' Closes the ledger connection after both passes, whether or not the party pass failed.
         db.Close()
+        DbFrom.Close()
     End Sub
 
 End Module
