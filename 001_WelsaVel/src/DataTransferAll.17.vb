@@ -25,6 +25,7 @@ Partial Module DataTransferAll
             Dim n As Integer
             n = 1
 
+            DbFrom.Close()
             DbFrom = New OleDbConnection()
 
             DbFrom.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\DATA\" & ";Extended Properties=dBASE IV;User ID=Admin;Password=;"
@@ -73,6 +74,7 @@ Partial Module DataTransferAll
                     ' the progress count below.
                     If ds4.Tables("ledger").Rows.Count = 0 Then
 
+                        Dim headerOk As Boolean = False
                         Try
                             Dim cmd4 As New OleDbCommand
                             cmd4.Connection = connectionGOD
@@ -94,7 +96,7 @@ Partial Module DataTransferAll
                             cmd4.Parameters.AddWithValue("@ccode", r5("sicucode"))
                             ' The voucher number is taken before the insert and kept in ino for
                             ' the line items. If the header insert fails, the items below are
-                            ' still inserted with this number.
+                            ' skipped.
                             ino = GetVoucherNo()
                             cmd4.Parameters.AddWithValue("@voucher", ino)
                             cmd4.Parameters.AddWithValue("@godwon", r5("sissr"))
@@ -230,12 +232,14 @@ Partial Module DataTransferAll
                             cmd4.Parameters.AddWithValue("@vcn", pathFromExt + "-" & r5("sibillno"))
 
                             cmd4.ExecuteNonQuery()
+                            headerOk = True
 
                         Catch ex As Exception
                             MsgBox(ex.ToString)
                         End Try
-                        ' Line items are fetched and inserted even when the header insert above
-                        ' failed, since that catch does not leave the loop.
+                        ' Line items are fetched and inserted only when the header insert above
+                        ' succeeded.
+                        If headerOk Then
                         Try
 
                             Dim newcmd2 As OleDbCommand
@@ -351,6 +355,7 @@ Partial Module DataTransferAll
                             MsgBox("Error found at Bill's Items Transfer")
 
                         End Try
+                        End If
                     End If
                     IndexUpdateForm.ProgressBar1.Value = m
                     ' Percent done, e.g. record 3 of 12 shows 25 %.
@@ -370,30 +375,35 @@ Partial Module DataTransferAll
 
 
             ' Must run before batch is blanked, since batch is the only link to the item.
-            newcmd1.CommandText = "UPDATE items, dis SET [dis].[code]=items.CODE WHERE(([dis].[batch] = [items].[name] ))"
+            newcmd1.CommandText = "UPDATE items, dis SET [dis].[code]=items.CODE WHERE(([dis].[batch] = [items].[name] ) AND ([dis].[vcn] LIKE ?))"
+            newcmd1.Parameters.AddWithValue("@vcn", pathFromExt + "-%")
             newcmd1.ExecuteNonQuery()
 
             newcmd1 = New OleDbCommand
             newcmd1.Connection = connectionGOD
 
 
-            ' These clean-up updates touch every row in the table, not only rows added in this
-            ' run.
-            newcmd1.CommandText = "UPDATE dis SET batch=''"
+            ' These clean-up updates touch only imported rows, found by the pathFromExt prefix
+            ' of vcn.
+            newcmd1.CommandText = "UPDATE dis SET batch='' WHERE vcn LIKE ?"
+            newcmd1.Parameters.AddWithValue("@vcn", pathFromExt + "-%")
             newcmd1.ExecuteNonQuery()
 
             newcmd1 = New OleDbCommand
             newcmd1.Connection = connectionGOD
 
 
-            newcmd1.CommandText = "UPDATE mdis, ledgername SET [mdis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [mdis].[ccode] ))"
+            ' The party links below also touch only imported rows, and skip ledgers with no scode.
+            newcmd1.CommandText = "UPDATE mdis, ledgername SET [mdis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [mdis].[ccode] ) AND [ledgername].[scode] <> '' AND [mdis].[type]='S' AND [mdis].[vcn] LIKE ?)"
+            newcmd1.Parameters.AddWithValue("@vcn", pathFromExt + "-%")
             newcmd1.ExecuteNonQuery()
 
             newcmd1 = New OleDbCommand
             newcmd1.Connection = connectionGOD
 
 
-            newcmd1.CommandText = "UPDATE dis, ledgername SET [dis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [dis].[misc4] ))"
+            newcmd1.CommandText = "UPDATE dis, ledgername SET [dis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [dis].[misc4] ) AND [ledgername].[scode] <> '' AND [dis].[vcn] LIKE ?)"
+            newcmd1.Parameters.AddWithValue("@vcn", pathFromExt + "-%")
             newcmd1.ExecuteNonQuery()
 
             newcmd1 = New OleDbCommand
@@ -401,7 +411,8 @@ Partial Module DataTransferAll
 
 
             ' Runs after the codep link above, which needs ccode.
-            newcmd1.CommandText = "UPDATE mdis SET ccode=''"
+            newcmd1.CommandText = "UPDATE mdis SET ccode='' WHERE type='S' AND vcn LIKE ?"
+            newcmd1.Parameters.AddWithValue("@vcn", pathFromExt + "-%")
             newcmd1.ExecuteNonQuery()
 
 
@@ -409,17 +420,20 @@ Partial Module DataTransferAll
             newcmd1.Connection = connectionGOD
 
 
-            newcmd1.CommandText = "UPDATE dis set misc4=''"
+            newcmd1.CommandText = "UPDATE dis set misc4='' WHERE vcn LIKE ?"
+            newcmd1.Parameters.AddWithValue("@vcn", pathFromExt + "-%")
             newcmd1.ExecuteNonQuery()
 
         Catch ex As Exception
 
-            ' Any error outside the inner handlers, including the linking updates, shows this
-            ' message without the exception details.
+            ' Any error outside the inner handlers, including the linking updates, shows the
+            ' error followed by this message.
+            MsgBox(ex.ToString)
             MsgBox("Data on selected path, not found")
         End Try
         ' Reached after success and after a caught error, since the catch above does not rethrow.
         connectionGOD.Close()
+        If DbFrom IsNot Nothing Then DbFrom.Close()
     End Sub
 
 End Module
