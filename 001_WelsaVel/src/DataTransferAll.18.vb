@@ -29,6 +29,7 @@ Partial Module DataTransferAll
             DbFrom.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\DATA\;Extended Properties=dBASE IV;User ID=Admin;Password=;"
             DbFrom.Open()
             i = 1
+            DbFrom.Close()
             DbFrom = New OleDbConnection
             DbFrom.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\DATA\;Extended Properties=dBASE IV;User ID=Admin;Password=;"
             DbFrom.Open()
@@ -63,6 +64,7 @@ Partial Module DataTransferAll
                     Dim da5 As New OleDbDataAdapter(cmd1)
                     da5.Fill(dset, "ledger")
                     If dset.Tables("ledger").Rows.Count = 0 Then
+                        Dim billSaved As Boolean = True
                         Try
                             cmd1 = New OleDbCommand
                             cmd1.Connection = conn
@@ -194,9 +196,11 @@ Partial Module DataTransferAll
                             cmd1.Parameters.AddWithValue("@vcn", pathFromExt & "-" & drow7.Item("sibillno"))
                             cmd1.ExecuteNonQuery()
                         Catch ex As Exception
+                            billSaved = False
                             MsgBox(ex.ToString)
                         End Try
                         Try
+                            If Not billSaved Then Exit Try
                             ' Items are matched on the store (stssr) and the source bill's
                             ' internal number sino, not on sibillno, and only rows with stsr 'SR'
                             ' are taken.
@@ -307,48 +311,56 @@ Partial Module DataTransferAll
             End Try
             Dim cmd2 As New OleDbCommand
             cmd2.Connection = conn
-            ' This must run before batch is cleared. It and the following updates apply to every
-            ' row of dis or mdis, not only rows imported in this run.
-            cmd2.CommandText = "UPDATE items, dis SET [dis].[code]=items.CODE WHERE(([dis].[batch] = [items].[name] ))"
+            ' This must run before batch is cleared. It and the following updates apply only to
+            ' imported rows, found by the pathFromExt prefix of vcn.
+            cmd2.CommandText = "UPDATE items, dis SET [dis].[code]=items.CODE WHERE(([dis].[batch] = [items].[name] ) AND ([dis].[vcn] LIKE ?))"
+            cmd2.Parameters.AddWithValue("@vcn", pathFromExt & "-%")
             cmd2.ExecuteNonQuery()
 
             cmd2 = New OleDbCommand
             cmd2.Connection = conn
             ' After this, batch no longer holds the source item code, so the item mapping above
             ' cannot be repeated.
-            cmd2.CommandText = "UPDATE dis SET batch=''"
+            cmd2.CommandText = "UPDATE dis SET batch='' WHERE vcn LIKE ?"
+            cmd2.Parameters.AddWithValue("@vcn", pathFromExt & "-%")
             cmd2.ExecuteNonQuery()
 
             cmd2 = New OleDbCommand
             cmd2.Connection = conn
             ' The customer code kept in ccode is replaced in codep by the ledger id. Bills with no
-            ' matching scode keep the source code in codep.
-            cmd2.CommandText = "UPDATE mdis, ledgername SET [mdis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [mdis].[ccode] ))"
+            ' matching non-empty scode keep the source code in codep.
+            cmd2.CommandText = "UPDATE mdis, ledgername SET [mdis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [mdis].[ccode] ) AND [ledgername].[scode] <> '' AND [mdis].[type]='R' AND [mdis].[vcn] LIKE ?)"
+            cmd2.Parameters.AddWithValue("@vcn", pathFromExt & "-%")
             cmd2.ExecuteNonQuery()
 
             cmd2 = New OleDbCommand
             cmd2.Connection = conn
             ' Line items are mapped through the customer code kept in misc4, so this must run
             ' before misc4 is cleared.
-            cmd2.CommandText = "UPDATE dis, ledgername SET [dis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [dis].[misc4] ))"
+            cmd2.CommandText = "UPDATE dis, ledgername SET [dis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [dis].[misc4] ) AND [ledgername].[scode] <> '' AND [dis].[vcn] LIKE ?)"
+            cmd2.Parameters.AddWithValue("@vcn", pathFromExt & "-%")
             cmd2.ExecuteNonQuery()
 
             cmd2 = New OleDbCommand
             cmd2.Connection = conn
-            cmd2.CommandText = "UPDATE mdis SET ccode=''"
+            cmd2.CommandText = "UPDATE mdis SET ccode='' WHERE type='R' AND vcn LIKE ?"
+            cmd2.Parameters.AddWithValue("@vcn", pathFromExt & "-%")
             cmd2.ExecuteNonQuery()
 
             cmd2 = New OleDbCommand
             cmd2.Connection = conn
-            cmd2.CommandText = "UPDATE dis set misc4=''"
+            cmd2.CommandText = "UPDATE dis set misc4='' WHERE vcn LIKE ?"
+            cmd2.Parameters.AddWithValue("@vcn", pathFromExt & "-%")
             cmd2.ExecuteNonQuery()
 
 
         Catch ex As Exception
             ' Any failure not caught inside, including the Jet connection or the mapping updates,
-            ' shows this same message.
+            ' shows the error followed by this same message.
+            MsgBox(ex.ToString)
             MsgBox("Data on selected path, not found")
         End Try
+        If DbFrom IsNot Nothing Then DbFrom.Close()
         conn.Close()
 
     End Sub
