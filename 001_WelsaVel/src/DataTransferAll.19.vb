@@ -1,8 +1,10 @@
+Imports System.Collections.Generic
+
 Partial Module DataTransferAll
     ''' <summary>
     ''' Imports purchase bills from the dBASE "purch" table into mdis and their item lines from
     ''' "dis" into dis, skipping bills whose number already exists, then relinks item and party
-    ''' codes across the whole dis and mdis tables.
+    ''' codes on the rows of the bills imported in this run.
     ''' </summary>
     Public Sub TeamEntry_Purch()
         Dim con As New OleDb.OleDbConnection
@@ -23,6 +25,7 @@ Partial Module DataTransferAll
             DbFrom.Open()
             Dim t As Integer = 1
             'Main Transfer Part BILL
+            DbFrom.Close()
             DbFrom = New OleDb.OleDbConnection
 
             DbFrom.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & My.Application.Info.DirectoryPath & "\DATA\;Extended Properties=dBASE IV;User ID=Admin;Password=;"
@@ -35,6 +38,7 @@ Partial Module DataTransferAll
 
             IndexUpdateForm.ProgressBar1.Value = 0
             Dim vno As Double = 0
+            Dim importedVouchers As New List(Of Double)
             Try
 
                 Dim cmd2 As New OleDb.OleDbCommand
@@ -65,6 +69,7 @@ Partial Module DataTransferAll
 
                     da1.Fill(ds1, "ledger")
                     If ds1.Tables("ledger").Rows.Count = 0 Then
+                        Dim headerOk As Boolean = False
                         Try
                             Dim cmd6 As OleDb.OleDbCommand = New OleDb.OleDbCommand
                             cmd6.Connection = con
@@ -77,8 +82,7 @@ Partial Module DataTransferAll
                             ' ccode.
                             cmd6.Parameters.AddWithValue("@ccode", row12.Item("sicucode"))
                             ' vno is taken before the insert and reused for every item line of
-                            ' this bill. If the insert fails, the lines are still written under
-                            ' this vno.
+                            ' this bill. If the insert fails, the lines are skipped.
                             vno = GetVoucherNo()
                             cmd6.Parameters.AddWithValue("@voucher", vno)
                             cmd6.Parameters.AddWithValue("@godwon", row12.Item("sissr"))
@@ -194,13 +198,16 @@ Partial Module DataTransferAll
 
                             cmd6.Parameters.AddWithValue("@vcn", row12.Item("sibillno"))
                             cmd6.ExecuteNonQuery()
+                            headerOk = True
+                            importedVouchers.Add(vno)
                         Catch ex As Exception
                             ' A failed header insert is reported and the item lines below are
-                            ' still attempted.
+                            ' skipped.
                             MsgBox(ex.ToString)
                         End Try
 
                         Try
+                            If Not headerOk Then Exit Try
 
                             Dim qu As String
                             ' Item lines belong to the bill when their stssr and stno match the
@@ -326,51 +333,60 @@ Partial Module DataTransferAll
             End Try
 
 
-            statement = New OleDb.OleDbCommand
-            statement.Connection = con
-            ' This runs over the whole dis table, not only the rows just imported. Any row whose
-            ' batch equals an item name gets that item's code.
-            statement.CommandText = "UPDATE items, dis SET [dis].[code]=items.CODE WHERE(([dis].[batch] = [items].[name] ))"
-            statement.ExecuteNonQuery()
+            ' The relinks below touch only the rows of the bills imported in this run, found by
+            ' their voucher numbers, and run bill by bill in this order.
+            For Each importedVno As Double In importedVouchers
+                statement = New OleDb.OleDbCommand
+                statement.Connection = con
+                ' A line whose batch equals an item name gets that item's code.
+                statement.CommandText = "UPDATE items, dis SET [dis].[code]=items.CODE WHERE(([dis].[batch] = [items].[name] ) AND [dis].[voucher]=? AND [dis].[flg]='P')"
+                statement.Parameters.AddWithValue("@voucher", importedVno)
+                statement.ExecuteNonQuery()
 
-            statement = New OleDb.OleDbCommand
-            statement.Connection = con
-            ' This must run after 288 because it erases the match key. It clears batch on every
-            ' dis row.
-            statement.CommandText = "UPDATE dis SET batch=''"
-            statement.ExecuteNonQuery()
+                statement = New OleDb.OleDbCommand
+                statement.Connection = con
+                ' This must run after the item link above because it erases the match key.
+                statement.CommandText = "UPDATE dis SET batch='' WHERE voucher=? AND flg='P'"
+                statement.Parameters.AddWithValue("@voucher", importedVno)
+                statement.ExecuteNonQuery()
 
-            statement = New OleDb.OleDbCommand
-            statement.Connection = con
-            ' mdis.codep becomes the ledger id wherever ledgername.scode equals ccode. Bills with
-            ' no matching ledger keep the legacy code.
-            statement.CommandText = "UPDATE mdis, ledgername SET [mdis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [mdis].[ccode] ))"
-            statement.ExecuteNonQuery()
+                statement = New OleDb.OleDbCommand
+                statement.Connection = con
+                ' mdis.codep becomes the ledger id wherever a non-empty ledgername.scode equals
+                ' ccode. Bills with no matching ledger keep the legacy code.
+                statement.CommandText = "UPDATE mdis, ledgername SET [mdis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [mdis].[ccode] ) AND [ledgername].[scode] <> '' AND [mdis].[voucher]=? AND [mdis].[type]='P')"
+                statement.Parameters.AddWithValue("@voucher", importedVno)
+                statement.ExecuteNonQuery()
 
-            statement = New OleDb.OleDbCommand
-            statement.Connection = con
-            ' This must run before 314 clears misc4, since misc4 is its match key.
-            statement.CommandText = "UPDATE dis, ledgername SET [dis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [dis].[misc4] ))"
-            statement.ExecuteNonQuery()
+                statement = New OleDb.OleDbCommand
+                statement.Connection = con
+                ' This must run before misc4 is cleared below, since misc4 is its match key.
+                statement.CommandText = "UPDATE dis, ledgername SET [dis].[codep]=ledgername.id WHERE(([ledgername].[scode] = [dis].[misc4] ) AND [ledgername].[scode] <> '' AND [dis].[voucher]=? AND [dis].[flg]='P')"
+                statement.Parameters.AddWithValue("@voucher", importedVno)
+                statement.ExecuteNonQuery()
 
-            statement = New OleDb.OleDbCommand
-            statement.Connection = con
-            ' This must stay after 298. It blanks ccode on every mdis row.
-            statement.CommandText = "UPDATE mdis SET ccode=''"
-            statement.ExecuteNonQuery()
+                statement = New OleDb.OleDbCommand
+                statement.Connection = con
+                ' This must stay after the mdis link above. It blanks ccode on this bill only.
+                statement.CommandText = "UPDATE mdis SET ccode='' WHERE voucher=? AND type='P'"
+                statement.Parameters.AddWithValue("@voucher", importedVno)
+                statement.ExecuteNonQuery()
 
-
-            statement = New OleDb.OleDbCommand
-            statement.Connection = con
-            statement.CommandText = "UPDATE dis set misc4=''"
-            statement.ExecuteNonQuery()
+                statement = New OleDb.OleDbCommand
+                statement.Connection = con
+                statement.CommandText = "UPDATE dis set misc4='' WHERE voucher=? AND flg='P'"
+                statement.Parameters.AddWithValue("@voucher", importedVno)
+                statement.ExecuteNonQuery()
+            Next
 
 
         Catch ex As Exception
             ' Any error outside the inner handlers, including opening the DATA folder or the
-            ' relink updates, is reported with this one message.
+            ' relink updates, is reported with its details and this message.
+            MsgBox(ex.ToString)
             MsgBox("Data on selected path, not found")
         End Try
+        If DbFrom IsNot Nothing Then DbFrom.Close()
         ' This runs after errors too, because the outer Try catches them. A failure of con.Open at
         ' 14 is outside the Try, so it propagates and this line is never reached.
         con.Close()
