@@ -81,7 +81,7 @@ Partial Module DataTransferAll
                 SQL_Command.Parameters.AddWithValue("@sname", dRow.Item("sname"))
                 SQL_Command.Parameters.AddWithValue("@parnam", dRow.Item("parnam"))
                 SQL_Command.Parameters.AddWithValue("@sgcode", "GROUP")
-                If IsDBNull(dRow.Item("tgcode").ToString) = True Then
+                If IsDBNull(dRow.Item("tgcode")) = True Then
                     SQL_Command.Parameters.AddWithValue("@tgcode", "")
                     SQL_Command.Parameters.AddWithValue("@tname", "")
                 Else
@@ -147,7 +147,7 @@ Partial Module DataTransferAll
                 SQL_Command2.Parameters.AddWithValue("@sname", dRow.Item("sname"))
                 SQL_Command2.Parameters.AddWithValue("@parnam", dRow.Item("parnam"))
                 SQL_Command2.Parameters.AddWithValue("@sgcode", "SALT")
-                If IsDBNull(dRow.Item("tgcode").ToString) = True Then
+                If IsDBNull(dRow.Item("tgcode")) = True Then
                     SQL_Command2.Parameters.AddWithValue("@tgcode", "")
                     SQL_Command2.Parameters.AddWithValue("@tname", "")
                 Else
@@ -205,7 +205,7 @@ Partial Module DataTransferAll
                 ' Categories are stored with sgcode "CATEG", although the source value is
                 ' "CATEGO"; the category update below matches on "CATEG".
                 SQL_Command2.Parameters.AddWithValue("@sgcode", "CATEG")
-                If IsDBNull(dRow.Item("tgcode").ToString) = True Then
+                If IsDBNull(dRow.Item("tgcode")) = True Then
                     SQL_Command2.Parameters.AddWithValue("@tgcode", "")
                     SQL_Command2.Parameters.AddWithValue("@tname", "")
                 Else
@@ -333,22 +333,22 @@ Partial Module DataTransferAll
                 End If
 
                 SQL_Command2.Parameters.AddWithValue("@gcode", dRow.Item("gcode"))
-                If IsDBNull(dRow.Item("gcode2").ToString) = True Then
+                If IsDBNull(dRow.Item("gcode2")) = True Then
                     SQL_Command2.Parameters.AddWithValue("@gcode2", "")
                 Else
                     SQL_Command2.Parameters.AddWithValue("@gcode2", dRow.Item("gcode2"))
                 End If
-                If IsDBNull(dRow.Item("gcode3").ToString) = True Then
+                If IsDBNull(dRow.Item("gcode3")) = True Then
                     SQL_Command2.Parameters.AddWithValue("@gcode3", "")
                 Else
                     SQL_Command2.Parameters.AddWithValue("@gcode3", dRow.Item("gcode3"))
                 End If
-                If IsDBNull(dRow.Item("gcode4").ToString) = True Then
+                If IsDBNull(dRow.Item("gcode4")) = True Then
                     SQL_Command2.Parameters.AddWithValue("@gcode4", "")
                 Else
                     SQL_Command2.Parameters.AddWithValue("@gcode4", dRow.Item("gcode4"))
                 End If
-                If IsDBNull(dRow.Item("gcode5").ToString) = True Then
+                If IsDBNull(dRow.Item("gcode5")) = True Then
                     SQL_Command2.Parameters.AddWithValue("@gcode5", "")
                 Else
                     SQL_Command2.Parameters.AddWithValue("@gcode5", dRow.Item("gcode5"))
@@ -470,6 +470,7 @@ Partial Module DataTransferAll
         Command4.ExecuteNonQuery()
 
         Targetconnection.Close()
+        DbFrom.Close()
 
 
     End Sub
