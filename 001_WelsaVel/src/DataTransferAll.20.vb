@@ -23,15 +23,21 @@ Partial Module DataTransferAll
 
         Try
             Dim oDataSetXML As DataSet = New DataSet
-            Dim reader As Xml.XmlReader
+            Dim reader As Xml.XmlReader = Nothing
             ' A failed first read is retried once with a new reader; a second failure goes to the
             ' outer handler and nothing is imported.
             Try
                 reader = Xml.XmlReader.Create(pathFromExt)
                 oDataSetXML.ReadXml(reader)
+                reader.Close()
             Catch ex As Exception
+                If reader IsNot Nothing Then reader.Close()
                 reader = Xml.XmlReader.Create(pathFromExt)
-                oDataSetXML.ReadXml(reader)
+                Try
+                    oDataSetXML.ReadXml(reader)
+                Finally
+                    reader.Close()
+                End Try
             End Try
 
             With IndexUpdateForm
@@ -56,6 +62,7 @@ Partial Module DataTransferAll
             ' Only receipt, payment, journal and contra vouchers that are not cancelled are read,
             ' so the row count used for the progress bar includes vouchers skipped later as
             ' existing.
+            Try
             For Each row As DataRow In oDataSetXML.Tables("VOUCHER").Select("(vchtype='Receipt' or vchtype='Payment' or vchtype='Journal' or vchtype='Contra') AND action<>'Cancel'")
                 Dim Book As String = String.Empty
                 Dim Type As String = String.Empty
@@ -117,7 +124,7 @@ Partial Module DataTransferAll
                     ' A voucher counts as existing when its number is already stored in the same
                     ' book; such vouchers are skipped without changes.
                     cmd.CommandText = "select VOUCHER from VOUCHERS where vchno=? and book='" & Book & "' " & IIf(Type.Length > 0, " and [type]='" & Type & "' ", "")
-                    cmd.Parameters.AddWithValue("@vchno", row("vouchernumber"))
+                    cmd.Parameters.AddWithValue("@vchno", IIf(Trim(row("vouchernumber") & String.Empty).Length > 0, row("vouchernumber"), row("voucher_id")))
 
                     adp = New OleDb.OleDbDataAdapter(cmd)
                     dsx = New DataSet
@@ -154,7 +161,7 @@ Partial Module DataTransferAll
                         newVchForm(VFindex).meAutoResave = "yes"
                         ' The export date is read as yyyyMMdd: characters 7-8 are the day, 5-6 the
                         ' month, 1-4 the year, rebuilt as dd-MM-yyyy.
-                        newVchForm(VFindex).txtDate.Text = Format(Convert.ToDateTime(Mid(row("date"), 7, 2) + "-" + Mid(row("date"), 5, 2) + "-" + Mid(row("date"), 1, 4)), "dd-MM-yyyy")
+                        newVchForm(VFindex).txtDate.Text = Format(DateTime.ParseExact(Mid(row("date"), 7, 2) + "-" + Mid(row("date"), 5, 2) + "-" + Mid(row("date"), 1, 4), "dd-MM-yyyy", System.Globalization.CultureInfo.InvariantCulture), "dd-MM-yyyy")
                         ' An empty voucher number falls back to the export's voucher_id.
                         If Trim(row("vouchernumber") & String.Empty).Length > 0 Then newVchForm(VFindex).txtVchNo.Text = row("vouchernumber") Else newVchForm(VFindex).txtVchNo.Text = row("voucher_id")
                         newVchForm(VFindex).myVchChange = True
@@ -208,17 +215,18 @@ Partial Module DataTransferAll
 
                     End If
                 End If
+                I += 1
                 With IndexUpdateForm
                     .ProgressBar1.Value = I
                     .lblCentre.Text = CStr(Math.Round(((I) / .ProgressBar1.Maximum) * 100, 0)) + " %"
                     .lblRight.Text = "Records Update" + vbCrLf + CStr(I)
                     .Refresh()
                 End With
-                I += 1
             Next
-
-            newVchForm(VFindex).Close()
-            VFindex -= 1
+            Finally
+                newVchForm(VFindex).Close()
+                VFindex -= 1
+            End Try
 
             MessageBox.Show("Accounts import is complete!")
 
