@@ -34,10 +34,12 @@ Partial Module DataTransferAll
             myreader = XmlReader.Create(pathFrom)
             ds.ReadXml(myreader)
         Catch ex As Exception
+            If myreader IsNot Nothing Then myreader.Close()
             myreader = XmlReader.Create(pathFrom)
             ds.ReadXml(myreader)
 
         End Try
+        myreader.Close()
         Try
             ' The groups file sits beside the master file. "PartyMaster.xml" becomes
             ' "PartygroupS.xml". Replace is case-sensitive here, so a name without the exact text
@@ -45,6 +47,7 @@ Partial Module DataTransferAll
             myreader = XmlReader.Create(Replace(pathFrom, "Master.xml", "groupS.xml"))
             ds2.ReadXml(myreader)
         Catch ex1 As Exception
+            If myreader IsNot Nothing Then myreader.Close()
             myreader = XmlReader.Create(Replace(pathFrom, "Master.xml", "groupS.xml"))
             ds2.ReadXml(myreader)
 
@@ -64,8 +67,8 @@ Partial Module DataTransferAll
 
 
         Try
-            ' Value is set to i, so the bar stops one short of Maximum. With 10 rows the last
-            ' display is 9 and 90 %. With no rows the loop never runs.
+            ' Value is set to the count of rows done, so the bar reaches Maximum. With 10 rows the
+            ' last display is 10 and 100 %. With no rows the loop never runs.
             IndexUpdateForm.ProgressBar1.Maximum = ds.Tables("ledger").Rows.Count
             IndexUpdateForm.lblLeft.Text = "Total Records " & vbCrLf & ds.Tables("ledger").Rows.Count
             anychangeindata = "Yes"
@@ -184,9 +187,9 @@ Partial Module DataTransferAll
                         addledgerform.NameKey = 27
                     End If
                 End If
-                IndexUpdateForm.ProgressBar1.Value = i
-                IndexUpdateForm.lblCentre.Text = Math.Round(((i) / IndexUpdateForm.ProgressBar1.Maximum * 100), 0) & " %"
-                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & i
+                IndexUpdateForm.ProgressBar1.Value = i + 1
+                IndexUpdateForm.lblCentre.Text = Math.Round(((i + 1) / IndexUpdateForm.ProgressBar1.Maximum * 100), 0) & " %"
+                IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (i + 1)
                 IndexUpdateForm.Refresh()
             Next
             addledgerform.Close()
@@ -195,6 +198,8 @@ Partial Module DataTransferAll
             ' Any error ends the whole import at that row. Accounts saved before it remain in the
             ' ledger.
             MsgBox(ex.ToString)
+            addledgerform.Close()
+            ShadowForm1.Close()
         End Try
 
 
@@ -215,13 +220,16 @@ Partial Module DataTransferAll
             myreader = XmlReader.Create(Replace(pathFrom, "Master.xml", "groupS.xml"))
             ds2.ReadXml(myreader)
         Catch ex1 As Exception
+            If myreader IsNot Nothing Then myreader.Close()
             myreader = XmlReader.Create(Replace(pathFrom, "Master.xml", "groupS.xml"))
             ds2.ReadXml(myreader)
 
         End Try
+        myreader.Close()
         Dim conntemp As New OleDbConnection
         conntemp.ConnectionString = connectionString
         conntemp.Open()
+        Try
         Dim cmd1 As New OleDbCommand
         cmd1 = New OleDbCommand()
         cmd1.Connection = conntemp
@@ -237,13 +245,15 @@ Partial Module DataTransferAll
             Dim pg As String = String.Empty
             ' If several rows match, the last one's parent wins. If none match, pg stays empty and
             ' the group is created under an empty parent code.
-            For Each dtr As DataRow In ds2.Tables("LEDGER").Select("name='" & Replace(gname, "'", "''") & "'", "")
+            For Each dtr As DataRow In ds2.Tables("Group").Select("name='" & Replace(gname, "'", "''") & "'", "")
                 pg = Create_GroupParent(dtr("parent"))
             Next
             Create_GroupFrom_Taly = Create_Group_Final(pg, gname)
 
         End If
-        conntemp.Close()
+        Finally
+            conntemp.Close()
+        End Try
     End Function
 
     Function Create_GroupParent(ByVal gname As String) As String
@@ -260,10 +270,12 @@ Partial Module DataTransferAll
             myreader = XmlReader.Create(Replace(pathFrom, "Master.xml", "groupS.xml"))
             ds2.ReadXml(myreader)
         Catch ex1 As Exception
+            If myreader IsNot Nothing Then myreader.Close()
             myreader = XmlReader.Create(Replace(pathFrom, "Master.xml", "groupS.xml"))
             ds2.ReadXml(myreader)
 
         End Try
+        myreader.Close()
         Dim cmd1 As New OleDbCommand
         Dim conntemp As New OleDbConnection
         conntemp.ConnectionString = connectionString
@@ -288,15 +300,24 @@ Partial Module DataTransferAll
                     Exit Do
                 End If
             Else
+                Dim found As Boolean = False
                 For Each dtr As DataRow In ds2.Tables("Group").Select("name='" & Replace(pnm(i), "'", "''") & "'", "")
                     i = i + 1
                     pnm(i) = dtr("parent")
+                    found = True
                 Next
-                ' An empty parent means the top of the chain was reached without a match, and "K"
-                ' is returned.
+                ' A name missing from the groups file is the top of the chain, like an empty
+                ' parent, and is not created itself.
+                If Not found Then pnm(i) = String.Empty
+                ' An empty parent means the top of the chain was reached without a match, so the
+                ' pending groups are created downward from "K", or "K" is returned if none remain.
                 If Not pnm(i).Length > 0 Then
-                    mygroup = "K"
-                    Exit Do
+                    i = i - 1
+                    If i < 0 Then
+                        mygroup = "K"
+                        Exit Do
+                    End If
+                    mygroup = Create_Group_Final("K", pnm(i))
                 End If
             End If
 
@@ -309,7 +330,7 @@ Partial Module DataTransferAll
         Dim conntemp1 As New OleDbConnection
         conntemp1.ConnectionString = connectionString
         conntemp1.Open()
-        Dim cmd1 As String = "select * from acgroup where [group]=? order by ordno"
+        Dim cmd1 As String = "select * from acgroup where [group]=? order by len(ordno), ordno"
         Dim da As New OleDbDataAdapter(cmd1, conntemp1)
         da.SelectCommand.Parameters.AddWithValue("@group", Trim(ord))
         Dim ds As New DataSet
