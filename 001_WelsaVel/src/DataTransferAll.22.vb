@@ -30,15 +30,18 @@ Partial Module DataTransferAll
             ' rejects it. It is stripped before parsing.
             My.Computer.FileSystem.WriteAllText(pathToXml, My.Computer.FileSystem.ReadAllText(pathToXml).Replace("&#4;", ""), False)
 
-            Dim reader As Xml.XmlReader
+            Dim reader As Xml.XmlReader = Nothing
             ' The file is parsed a second time if the first attempt fails. A second failure is not
             ' caught here and leaves the method.
             Try
                 reader = Xml.XmlReader.Create(pathToXml)
                 ds.ReadXml(reader)
             Catch ex As Exception
+                If reader IsNot Nothing Then reader.Close()
                 reader = Xml.XmlReader.Create(pathToXml)
                 ds.ReadXml(reader)
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             IndexUpdateForm.panelIndex.Visible = True
             IndexUpdateForm.lblTop.TextAlign = ContentAlignment.TopLeft
@@ -92,7 +95,7 @@ Partial Module DataTransferAll
                             itemeditform.txtBarcode.Text = String.Empty
                             itemeditform.txtItemName.Text = UCase(dr("name") & String.Empty)
                             itemeditform.txtPacking.Text = dr("baseunits") & String.Empty
-                            itemeditform.txtUnit.Text = dr("baseunits")
+                            itemeditform.txtUnit.Text = dr("baseunits") & String.Empty
                             itemeditform.txtConversion.Text = "0"
                             ' When GstApply is "N", only the VAT fields are filled. Otherwise only
                             ' the GST fields are filled.
@@ -118,7 +121,7 @@ Partial Module DataTransferAll
                             Else
                                 Try
                                     If Val(dr("basicrateofexcise") & String.Empty) > 0 Then
-                                        itemeditform.txtIGSt.Text = dr("basicrateofexcise") + dr("basicrateofexcise")
+                                        itemeditform.txtIGSt.Text = Val(dr("basicrateofexcise") & String.Empty) + Val(dr("basicrateofexcise") & String.Empty)
                                         itemeditform.txtSgst.Text = dr("basicrateofexcise")
                                         itemeditform.txtCgst.Text = dr("basicrateofexcise")
 
@@ -173,18 +176,20 @@ Partial Module DataTransferAll
                             itemeditform.Refresh()
                         End If
                     End If
-                    IndexUpdateForm.ProgressBar1.Value = ij6
-                    ' Example: at row 50 of 200 this shows 25 %. The last row shows (n-1)/n, so
-                    ' the display never reaches 100 %.
-                    IndexUpdateForm.lblCentre.Text = Math.Round((ij6 / IndexUpdateForm.ProgressBar1.Maximum) * 100, 0) & " %"
-                    IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & ij6
+                    IndexUpdateForm.ProgressBar1.Value = ij6 + 1
+                    ' Example: at row 50 of 200 this shows 25 %. The last row shows n/n, so
+                    ' the display reaches 100 %.
+                    IndexUpdateForm.lblCentre.Text = Math.Round(((ij6 + 1) / IndexUpdateForm.ProgressBar1.Maximum) * 100, 0) & " %"
+                    IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & (ij6 + 1)
                     IndexUpdateForm.Refresh()
                 Next
-                ' These forms are closed only when the loop finishes without an exception.
+                ' These forms are closed when the loop finishes, and also after an exception.
                 itemeditform.Close()
                 ShadowForm.Close()
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                itemeditform.Close()
+                ShadowForm.Close()
 
             End Try
             con.Close()
