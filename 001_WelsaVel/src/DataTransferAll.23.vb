@@ -15,18 +15,22 @@ Partial Module DataTransferAll
 
         con.ConnectionString = connectionString
         con.Open()
+        Dim vchFormOpened As Boolean = False
 
 
         Try
 
             Dim ds As New DataSet
-            Dim xtr As Xml.XmlReader
+            Dim xtr As Xml.XmlReader = Nothing
             Try
                 xtr = Xml.XmlReader.Create(pathFromExt)
                 ds.ReadXml(xtr)
             Catch ex As Exception
+                If xtr IsNot Nothing Then xtr.Close()
                 xtr = Xml.XmlReader.Create(pathFromExt)
                 ds.ReadXml(xtr)
+            Finally
+                If xtr IsNot Nothing Then xtr.Close()
             End Try
             IndexUpdateForm.ProgressBar1.Maximum = ds.Tables("VOUCHER").Rows.Count
             IndexUpdateForm.lblLeft.Text = "Total Records " & vbCrLf & ds.Tables("VOUCHER").Rows.Count
@@ -35,6 +39,7 @@ Partial Module DataTransferAll
             Dim RecordCount As Integer = 0
 
             VFindex = VFindex + 1
+            vchFormOpened = True
             newVchForm(VFindex) = New VoucherEntryForm
             newVchForm(VFindex).meCallFrom = mainform
             newVchForm(VFindex).meFocusTo = mainform
@@ -81,9 +86,10 @@ Partial Module DataTransferAll
                         Next
                     End Try
                 ElseIf vchBook = "S" Then
-                    isGoodToImport = True
+                    ' A sales voucher with no ledger entries stays skipped; one with entries is
+                    ' skipped when any entry carries tax data.
+                    isGoodToImport = ds.Tables("allledgerEntries.List").Select("voucher_id='" & dr.Item("voucher_id") & "'").Length = 0
                     For Each dl As DataRow In ds.Tables("allledgerEntries.List").Select("voucher_id='" & dr.Item("voucher_id") & "'")
-                        isGoodToImport = False
                         Try
                             If Trim(dl.Item("taxClassificationName") & String.Empty).Length > 0 Or Val(dl.Item("vatAssessableValue") & String.Empty) <> 0 Then
                                 isGoodToImport = True
@@ -129,7 +135,7 @@ Partial Module DataTransferAll
                         newVchForm(VFindex).myDt = Outstanding_Adjust_TableStructure.Clone
                         newVchForm(VFindex).meAutoResave = "yes"
 
-                        newVchForm(VFindex).txtDate.Text = Format(Convert.ToDateTime(Mid(dr.Item("date"), 7, 2) & "-" & Mid(dr.Item("date"), 5, 2) & "-" & Mid(dr.Item("date"), 1, 4)), "dd-MM-yyyy")
+                        newVchForm(VFindex).txtDate.Text = Format(DateTime.ParseExact(Mid(dr.Item("date"), 1, 8), "yyyyMMdd", Globalization.CultureInfo.InvariantCulture), "dd-MM-yyyy")
                         newVchForm(VFindex).txtVchNo.Text = vchno
                         newVchForm(VFindex).myVchChange = True
                         newVchForm(VFindex).txtDate.Focus()
@@ -177,20 +183,25 @@ Partial Module DataTransferAll
 
                     End If
                 End If
+                RecordCount = RecordCount + 1
                 IndexUpdateForm.ProgressBar1.Value = RecordCount
                 IndexUpdateForm.lblCentre.Text = Math.Round((RecordCount) / IndexUpdateForm.ProgressBar1.Maximum * 100, 0) & " %"
                 IndexUpdateForm.lblRight.Text = "Records Update" & vbCrLf & RecordCount
                 IndexUpdateForm.Refresh()
-                RecordCount = RecordCount + 1
             Next
 
             newVchForm(VFindex).Close()
             VFindex = VFindex - 1
+            vchFormOpened = False
             MessageBox.Show("Accounts import is complete!")
 
         Catch ex As Exception
             MsgBox(ex.ToString)
             MsgBox("Error found at Voucher Transfer")
+            If vchFormOpened Then
+                If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                VFindex = VFindex - 1
+            End If
         End Try
 
         con.Close()
