@@ -39,24 +39,32 @@ Partial Module DataTransferAll
         cmdData = New DataTable
         Dim adapter As OleDbDataAdapter
         adapter = New OleDbDataAdapter(cmd1)
-        adapter.Fill(cmdData)
 
 
         Dim SqlConn As OleDbConnection
         SqlConn = New OleDbConnection
 
         SqlConn.ConnectionString = connectionString
-        SqlConn.Open()
+        Try
+            adapter.Fill(cmdData)
+            SqlConn.Open()
+        Catch
+            oleconnection.Close()
+            Throw
+        End Try
+        Dim slotTaken As Boolean = False
 
         Try
             ' An empty source table shows no form and no completion message.
             If cmdData.Rows.Count > 0 Then
+                IndexUpdateForm.ProgressBar1.Value = 0
                 IndexUpdateForm.ProgressBar1.Maximum = cmdData.Rows.Count
                 IndexUpdateForm.lblLeft.Text = "Total Records " & vbCrLf & cmdData.Rows.Count
                 IndexUpdateForm.Enabled = False
                 ' One entry form is opened for the whole batch in the next VFindex slot, and it is
                 ' reused for every voucher. The slot is released after the loop.
                 VFindex = VFindex + 1
+                slotTaken = True
                 newVchForm(VFindex) = New VoucherEntryForm
                 newVchForm(VFindex).meCallFrom = mainform
                 newVchForm(VFindex).meFocusTo = mainform
@@ -65,6 +73,9 @@ Partial Module DataTransferAll
                 newVchForm(VFindex).meVoucherBook = "RECEIPT"
                 newVchForm(VFindex).Show()
                 For Each dtrow As DataRow In cmdData.Rows
+                    IndexUpdateForm.ProgressBar1.Value = IndexUpdateForm.ProgressBar1.Value + 1
+                    IndexUpdateForm.lblCentre.Text = CInt(IndexUpdateForm.ProgressBar1.Value * 100 / IndexUpdateForm.ProgressBar1.Maximum) & " %"
+                    IndexUpdateForm.Refresh()
                     'Open one form for receipt and bank and then enter same location settings
                     'look either receipt or payment is there
                     mysql = "select VCHNO from vouchers where vchno=?"
@@ -167,8 +178,8 @@ Partial Module DataTransferAll
 
                         newVchForm(VFindex).txtDate.Text = Format(Convert.ToDateTime(dtrow("date")), "dd-MM-yyyy")
                         newVchForm(VFindex).txtDate.Focus()
-                        newVchForm(VFindex).txtRemark1.Text = dtrow("tranDetail")
-                        newVchForm(VFindex).txtRemark2.Text = dtrow("vehNo")
+                        newVchForm(VFindex).txtRemark1.Text = Convert.ToString(dtrow("tranDetail"))
+                        newVchForm(VFindex).txtRemark2.Text = Convert.ToString(dtrow("vehNo"))
                         ' Saving goes through the Save button handler, so the same path as a
                         ' manual save is used.
                         newVchForm(VFindex).btnSaveYes_Click(newVchForm(VFindex).btnSaveYes, New System.EventArgs)
@@ -176,12 +187,18 @@ Partial Module DataTransferAll
                 Next
                 newVchForm(VFindex).Close()
                 VFindex = VFindex - 1
+                slotTaken = False
                 pleasewaitform.Close()
                 WaitShadow.Close()
                 MessageBox.Show("The import is complete!")
             End If
 
         Catch ex As Exception
+            If slotTaken Then
+                If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                VFindex = VFindex - 1
+                slotTaken = False
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
@@ -192,16 +209,18 @@ Partial Module DataTransferAll
         ' order.
         cmd1.CommandText = "select * from journal1 where vchType='JV' order by vchno,srno,id"
 
-        cmdData = New DataTable
-        adapter = New OleDbDataAdapter(cmd1)
-        adapter.Fill(cmdData)
-
         Try
+            cmdData = New DataTable
+            adapter = New OleDbDataAdapter(cmd1)
+            adapter.Fill(cmdData)
+
             If cmdData.Rows.Count > 0 Then
+                IndexUpdateForm.ProgressBar1.Value = 0
                 IndexUpdateForm.ProgressBar1.Maximum = cmdData.Rows.Count
                 IndexUpdateForm.lblLeft.Text = "Total Records " & vbCrLf & cmdData.Rows.Count
                 IndexUpdateForm.Enabled = False
                 VFindex = VFindex + 1
+                slotTaken = True
                 newVchForm(VFindex) = New VoucherEntryForm
                 newVchForm(VFindex).meCallFrom = mainform
                 newVchForm(VFindex).meFocusTo = mainform
@@ -210,6 +229,9 @@ Partial Module DataTransferAll
                 newVchForm(VFindex).meVoucherBook = "RECEIPT"
                 newVchForm(VFindex).Show()
                 For Each dtrow As DataRow In cmdData.Rows
+                    IndexUpdateForm.ProgressBar1.Value = IndexUpdateForm.ProgressBar1.Value + 1
+                    IndexUpdateForm.lblCentre.Text = CInt(IndexUpdateForm.ProgressBar1.Value * 100 / IndexUpdateForm.ProgressBar1.Maximum) & " %"
+                    IndexUpdateForm.Refresh()
                     mysql = "select VCHNO from vouchers where vchno=?"
                     Dim dsCount As DataSet = New DataSet()
                     Dim adapCount As OleDbDataAdapter = New OleDbDataAdapter(mysql, SqlConn)
@@ -275,8 +297,8 @@ Partial Module DataTransferAll
                             End If
 
                             ' Remarks are set for each line, not once per voucher.
-                            newVchForm(VFindex).txtRemark1.Text = foundrow("tranDetail")
-                            newVchForm(VFindex).txtRemark2.Text = foundrow("vehNo")
+                            newVchForm(VFindex).txtRemark1.Text = Convert.ToString(foundrow("tranDetail"))
+                            newVchForm(VFindex).txtRemark2.Text = Convert.ToString(foundrow("vehNo"))
 
                             newVchForm(VFindex).funUpdate()
                             newVchForm(VFindex).Refresh()
@@ -290,16 +312,23 @@ Partial Module DataTransferAll
                 Next
                 newVchForm(VFindex).Close()
                 VFindex = VFindex - 1
+                slotTaken = False
                 pleasewaitform.Close()
                 WaitShadow.Close()
                 MessageBox.Show("The import is complete!")
             End If
         Catch ex As Exception
+            If slotTaken Then
+                If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                VFindex = VFindex - 1
+                slotTaken = False
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
 
         SqlConn.Close()
+        oleconnection.Close()
 
 
     End Sub
