@@ -43,13 +43,19 @@ Partial Module DataTransferAll
         cmd.CommandText = "select d.*,v.voucher_no,v.voucher_date,v.voucher_refno,a.ac_name from (VOUCHER_tran as v left JOIN VOUCHER_detail as d on d.voudet_voucher=v.voucher_idno) left join account_master as a on a.ac_idno=d.voudet_account  where v.VOUCHER_type=31 order by d.voudet_voucher,d.voudet_serialno desc"
         Dim dtExcel As New DataTable
         Dim daExcel As OleDbDataAdapter = New OleDbDataAdapter(cmd)
-        daExcel.Fill(dtExcel)
 
         Dim con As OleDbConnection = New OleDbConnection
         con.ConnectionString = CompanyModule.connectionString
-        con.Open()
+        Try
+            daExcel.Fill(dtExcel)
+            con.Open()
+        Catch
+            con_exl.Close()
+            Throw
+        End Try
         Dim Sql1 As String : Sql1 = ""
         Dim rowIndex, i As Integer
+        Dim slotTaken As Boolean = False
 
         Try
             If dtExcel.Rows.Count > 0 Then
@@ -60,7 +66,7 @@ Partial Module DataTransferAll
 
                 ' One entry form is opened in a new slot and reused for every voucher. The slot is
                 ' released after the loop.
-                VFindex = VFindex + 1
+                VFindex = VFindex + 1 : slotTaken = True
                 newVchForm(VFindex) = New VoucherEntryForm
 
                 newVchForm(VFindex).meCallFrom = mainform
@@ -151,7 +157,7 @@ Partial Module DataTransferAll
                             Next
                         End With
                         ''Narration
-                        newVchForm(VFindex).txtRemark1.Text = dr("voucher_refno")
+                        newVchForm(VFindex).txtRemark1.Text = dr("voucher_refno").ToString()
                         newVchForm(VFindex).txtRemark2.Text = ""
                         ' The save handler is called directly, so each voucher goes through the
                         ' same save path as a manual entry.
@@ -159,12 +165,16 @@ Partial Module DataTransferAll
                     End If
                 Next
                 newVchForm(VFindex).Close()
-                VFindex = VFindex - 1
+                VFindex = VFindex - 1 : slotTaken = False
                 pleasewaitform.Close() : WaitShadow.Close()
                 MessageBox.Show("The import is complete!")
             End If
 
         Catch ex As Exception
+            If slotTaken Then
+                If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                VFindex = VFindex - 1 : slotTaken = False
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
@@ -177,16 +187,16 @@ Partial Module DataTransferAll
         cmd.CommandText = "select * from journal1 where vchType='JV' order by vchno,srno,id"
         dtExcel = New DataTable
         daExcel = New OleDbDataAdapter(cmd)
-        daExcel.Fill(dtExcel)
 
         ' The journal import has its own Try, so a failure in the receipt import does not stop it.
         Try
+            daExcel.Fill(dtExcel)
             If dtExcel.Rows.Count > 0 Then
                 IndexUpdateForm.ProgressBar1.Maximum = dtExcel.Rows.Count
                 IndexUpdateForm.lblLeft.Text = "Total Records " & vbNewLine & CType(dtExcel.Rows.Count, String)
                 IndexUpdateForm.Enabled = False
 
-                VFindex = VFindex + 1
+                VFindex = VFindex + 1 : slotTaken = True
                 newVchForm(VFindex) = New VoucherEntryForm
 
                 newVchForm(VFindex).meCallFrom = mainform
@@ -254,8 +264,8 @@ Partial Module DataTransferAll
                                     .txtCredit.Focus()
                                 End If
                                 ''Narration
-                                .txtRemark1.Text = dr2("tranDetail")
-                                .txtRemark2.Text = CType(dr2("vehNo"), String)
+                                .txtRemark1.Text = dr2("tranDetail").ToString()
+                                .txtRemark2.Text = dr2("vehNo").ToString()
                                 .funUpdate() : .Refresh()
                                 i += 1
                             Next
@@ -269,18 +279,23 @@ Partial Module DataTransferAll
                 newVchForm(VFindex).Close()
 
 
-                VFindex = VFindex - 1
+                VFindex = VFindex - 1 : slotTaken = False
                 pleasewaitform.Close() : WaitShadow.Close()
                 MessageBox.Show("The import is complete!")
             End If
 
 
         Catch ex As Exception
+            If slotTaken Then
+                If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                VFindex = VFindex - 1 : slotTaken = False
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
 
         con.Close()
+        con_exl.Close()
     End Sub
     ''' <summary>
     ''' This returns True only when st has at least one letter A to Z, in either case, since it is
