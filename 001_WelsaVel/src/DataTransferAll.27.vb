@@ -39,6 +39,11 @@ Partial Module DataTransferAll
         ' as 32-bit for this connection to open.
         con.ConnectionString = "provider=microsoft.jet.OLEDB.4.0;" & "data source=" & pathFromExt & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
         con.Open()
+        Dim conPend As New OleDbConnection
+        conPend.ConnectionString = CompanyModule.connectionString
+        ' The Try starts here so that a failing read of the source tables also reaches the closes
+        ' at the end.
+        Try
         cmd = New OleDbCommand
         cmd.Connection = con
         ' Both date bounds are inclusive. The parameters are positional, so the from date must be
@@ -85,13 +90,6 @@ Partial Module DataTransferAll
         Dim daTran As New OleDbDataAdapter(cmd)
         daTran.Fill(dtTran)
 
-        Dim conPend As New OleDbConnection
-        conPend.ConnectionString = CompanyModule.connectionString
-
-
-
-
-        Try
             If dtCase.Rows.Count > 0 Then
                 ' The progress bar counts cases here and is reset to count receipts later.
                 IndexUpdateForm.ProgressBar1.Maximum = dtCase.Rows.Count
@@ -556,7 +554,7 @@ Partial Module DataTransferAll
                     cmd = New OleDbCommand
                     cmd.Connection = conPend
                     cmd.CommandText = "insert into vouchers(e_date,vchno,voucher,pcode,ordno,pcode1,book,type,cd,remark,remark1,chqno,bankn,bankb,eno,e_no,ceby,cdt,cmby,mdt,debit,credit,syncs,pdc,gene1,ccode,no5) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-                    cmd.Parameters.AddWithValue("@e_date", Convert.ToDateTime(dr12("date")))
+                    cmd.Parameters.AddWithValue("@e_date", Convert.ToDateTime(drR("date")))
                     cmd.Parameters.AddWithValue("@vchno", "")
                     cmd.Parameters.AddWithValue("@voucher", drR("voucherid"))
                     cmd.Parameters.AddWithValue("@pcode", Ord)
@@ -653,8 +651,8 @@ Partial Module DataTransferAll
             conPend.Open()
             da3.Fill(ds)
             conPend.Close()
-            ' If vouchers or pend has no rows, Rows(0) throws. Control then goes to the Catch
-            ' block and slipno is left unchanged.
+            ' If vouchers or pend has no rows, slipno is left unchanged.
+            If dt.Rows.Count > 0 AndAlso ds.Rows.Count > 0 Then
             Dim vvoucher As Double = dt.Rows(0)("voucher")
             Dim vsvoucher As Double = ds.Rows(0)("svoucher")
 
@@ -667,14 +665,16 @@ Partial Module DataTransferAll
             conPend.Open()
             cmd.ExecuteNonQuery()
             conPend.Close()
+            End If
 
         Catch Ex As Exception
-
+            MsgBox("Import stopped before completion: " & Ex.Message)
         End Try
 
         ' Closing here also covers the exception path, where a Close inside the Try may have been
         ' skipped.
         conPend.Close()
+        con.Close()
     End Sub
 
 
