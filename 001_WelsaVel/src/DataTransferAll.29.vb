@@ -60,6 +60,7 @@ Partial Module DataTransferAll
                 myExcelConnStr = "SELECT 'NO' as myFld,* FROM [" & oleExcelSchema.Rows(0)("TABLE_NAME") & "] "
                 Dim oledbExlAdp1 As New OleDbDataAdapter(myExcelConnStr, exlConn)
                 dtExcelSchema = New DataTable
+                Dim VchOpen As Boolean = False
                 Try
                     oledbExlAdp1.Fill(dtExcelSchema)
                     exlConn.Close()
@@ -70,8 +71,9 @@ Partial Module DataTransferAll
                     Dim RowCntr As Integer = 0
                     Dim LastBhNo As String = String.Empty
                     ' One voucher form is shared by every voucher in the file. Its slot is
-                    ' released after the loop.
+                    ' released after the loop, or when the import fails.
                     VFindex += 1
+                    VchOpen = True
                     newVchForm(VFindex) = New VoucherEntryForm
                     newVchForm(VFindex).meCallFrom = mainform
                     newVchForm(VFindex).meFocusTo = mainform
@@ -110,7 +112,8 @@ Partial Module DataTransferAll
 
 
                             Dim mybook As String = String.Empty
-                            ' Any flag other than the four known codes is looked up in book R.
+                            ' Any flag other than the four known codes is saved as a PAYMENT below,
+                            ' so it is looked up in book P.
                             If (Trim(arr("BH_FLAG")) = "Rcpt") Then
                                 mybook = "R"
                             ElseIf (Trim(arr("BH_FLAG")) = "Pymt") Then
@@ -120,7 +123,7 @@ Partial Module DataTransferAll
                             ElseIf (Trim(arr("BH_FLAG")) = "Ctra") Then
                                 mybook = "C"
                             Else
-                                mybook = "R"
+                                mybook = "P"
                             End If
 
 
@@ -182,7 +185,7 @@ Partial Module DataTransferAll
                                 ' All sheet rows sharing this row's BH_VCHNO value become the
                                 ' lines of one voucher. Each one is marked YES so that the outer
                                 ' loop does not import it again.
-                                For Each rowBi As DataRow In dtExcelSchema.Select("myFld='NO' and " & VouNo & "='" & arr("BH_VCHNO") & "' ")
+                                For Each rowBi As DataRow In dtExcelSchema.Select("myFld='NO' and [" & VouNo.Replace("\", "\\").Replace("]", "\]") & "]='" & Replace(arr("BH_VCHNO") & String.Empty, "'", "''") & "' ")
                                     For Each rowMst As DataRow In dt21.Rows
                                         arr(rowMst("vari")) = rowBi.Item(Asc(rowMst("coln")) - 64) & String.Empty
                                         If rowMst("vari") = "BH_NO" Then
@@ -294,8 +297,13 @@ Partial Module DataTransferAll
 
                     newVchForm(VFindex).Close()
                     VFindex -= 1
+                    VchOpen = False
                     MessageBox.Show("The import is complete!")
                 Catch ex As Exception
+                    If VchOpen Then
+                        If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                        VFindex -= 1
+                    End If
                     MsgBox(ex.ToString)
                     MessageBox.Show("Import Failed, Please Select a Valid file")
                 End Try
