@@ -212,6 +212,7 @@ Partial Module DataTransferAll
             MsgBox("Error found at Ledger Transfer")
         End Try
         DBTo.Close()
+        DbFrom.Close()
     End Sub
 
 End Module
