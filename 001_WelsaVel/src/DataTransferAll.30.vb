@@ -105,10 +105,10 @@ Partial Module DataTransferAll
                 PUCForm.Close()
                 MessageBox.Show("The import is complete!")
             Catch ex As Exception
+                CN.Close()
                 MsgBox(ex.ToString)
                 MessageBox.Show("Import Failed, Please Select a Valid file")
-                newTranForm(TFindex).Close()
-                TFindex = TFindex - 1
+                PUCForm.Close()
             End Try
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -248,10 +248,10 @@ Partial Module DataTransferAll
                 PUCForm.Close()
                 MessageBox.Show("The import is complete!")
             Catch ex As Exception
+                CN.Close()
                 MsgBox(ex.ToString)
                 MessageBox.Show("Import Failed, Please Select a Valid file")
-                newTranForm(TFindex).Close()
-                TFindex = TFindex - 1
+                PUCForm.Close()
             End Try
         Catch ex As Exception
             MsgBox(ex.ToString)
