@@ -34,9 +34,11 @@ Partial Module DataTransferAll
         record = New ADODB.Recordset
         record.Open(pathFrom & "\itemas.dbf", DbFromAdodb)
         While (Not record.EOF)
-            MsgBox(record.Fields("name").Value)
+            System.Diagnostics.Debug.WriteLine(record.Fields("name").Value)
             record.MoveNext()
         End While
+        record.Close()
+        DbFromAdodb.Close()
 
         Dim cst As String = ""
 
@@ -92,7 +94,7 @@ Partial Module DataTransferAll
                 DbCmd.Parameters.AddWithValue("@sname", DRow.Item("sname"))
                 DbCmd.Parameters.AddWithValue("@parnam", DRow.Item("parnam"))
                 DbCmd.Parameters.AddWithValue("@sgcode", "GROUP")
-                If IsDBNull(DRow.Item("tgcode").ToString) Then
+                If IsDBNull(DRow.Item("tgcode")) Then
                     DbCmd.Parameters.AddWithValue("@tgcode", "")
                     DbCmd.Parameters.AddWithValue("@tname", "")
                 Else
@@ -156,7 +158,7 @@ Partial Module DataTransferAll
                 ' This stored sgcode must equal the literal the salt link update filters on.
                 ' Changing either side breaks the link.
                 DbCmd.Parameters.AddWithValue("@sgcode", "SALT")
-                If IsDBNull(DRow.Item("tgcode").ToString) Then
+                If IsDBNull(DRow.Item("tgcode")) Then
                     DbCmd.Parameters.AddWithValue("@tgcode", "")
                     DbCmd.Parameters.AddWithValue("@tname", "")
                 Else
@@ -219,7 +221,7 @@ Partial Module DataTransferAll
                 DbCmd.Parameters.AddWithValue("@sname", DRow.Item("sname"))
                 DbCmd.Parameters.AddWithValue("@parnam", DRow.Item("parnam"))
                 DbCmd.Parameters.AddWithValue("@sgcode", "CATEG")
-                If IsDBNull(DRow.Item("tgcode").ToString) Then
+                If IsDBNull(DRow.Item("tgcode")) Then
                     DbCmd.Parameters.AddWithValue("@tgcode", "")
                     DbCmd.Parameters.AddWithValue("@tname", "")
                 Else
@@ -381,22 +383,22 @@ Partial Module DataTransferAll
                 End If
 
                 AccessDBFrom.Parameters.AddWithValue("@gcode", DRow.Item("gcode"))
-                If IsDBNull(DRow.Item("gcode2").ToString) Then
+                If IsDBNull(DRow.Item("gcode2")) Then
                     AccessDBFrom.Parameters.AddWithValue("@gcode2", "")
                 Else
                     AccessDBFrom.Parameters.AddWithValue("@gcode2", DRow.Item("gcode2"))
                 End If
-                If IsDBNull(DRow.Item("gcode3").ToString) Then
+                If IsDBNull(DRow.Item("gcode3")) Then
                     AccessDBFrom.Parameters.AddWithValue("@gcode3", "")
                 Else
                     AccessDBFrom.Parameters.AddWithValue("@gcode3", DRow.Item("gcode3"))
                 End If
-                If IsDBNull(DRow.Item("gcode4").ToString) Then
+                If IsDBNull(DRow.Item("gcode4")) Then
                     AccessDBFrom.Parameters.AddWithValue("@gcode4", "")
                 Else
                     AccessDBFrom.Parameters.AddWithValue("@gcode4", DRow.Item("gcode4"))
                 End If
-                If IsDBNull(DRow.Item("gcode5").ToString) Then
+                If IsDBNull(DRow.Item("gcode5")) Then
                     AccessDBFrom.Parameters.AddWithValue("@gcode5", "")
                 Else
                     AccessDBFrom.Parameters.AddWithValue("@gcode5", DRow.Item("gcode5"))
@@ -497,6 +499,7 @@ Partial Module DataTransferAll
         End Try
         ' The link updates run even when a pass above hit its Catch. They then work on whatever
         ' rows reached SUPPORTALL and items before the error.
+        Try
         AccessDBFrom = New OleDbCommand
         AccessDBFrom.Connection = RsSrc
         ' Before this update, gcode holds the legacy group code. It is replaced by the code of the
@@ -526,7 +529,9 @@ Partial Module DataTransferAll
         ' from gcode5, so clearing gcode5 earlier would leave every gcode2 unmatched.
         AccessDBFrom.CommandText = "UPDATE items SET gcode4='',gcode5=''"
         AccessDBFrom.ExecuteNonQuery()
+        Finally
         RsSrc.Close()
+        End Try
 
 
     End Sub

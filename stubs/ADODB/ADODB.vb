@@ -28,6 +28,11 @@ Namespace Global.ADODB
             End If
             Throw New COMException("[Microsoft][ODBC Driver Manager] Data source name not found and no default driver specified", &H80004005)
         End Sub
+
+        ''' <summary>Closes an open connection; a closed one (all here) refuses, as ADO does.</summary>
+        Public Sub Close()
+            If State <> ObjectStateEnum.adStateOpen Then Throw New COMException("Operation is not allowed when the object is closed.", &H800A0E78)
+        End Sub
     End Class
 
     Public Class Recordset
@@ -59,6 +64,11 @@ Namespace Global.ADODB
         Public Sub MoveNext()
             If EOF Then Throw New COMException("Either BOF or EOF is True, or the current record has been deleted.", &H800A0BCD)
             position += 1
+        End Sub
+
+        ''' <summary>Closes the recordset; Open never leaves one open here, so this refuses, as ADO does on a closed recordset.</summary>
+        Public Sub Close()
+            Throw New COMException("Operation is not allowed when the object is closed.", &H800A0E78)
         End Sub
     End Class
 
