@@ -36,6 +36,7 @@ Partial Module DataTransferAll
         Dim da1 As OleDbDataAdapter
         Dim con As OleDbConnection
         Dim cmd1 As OleDbCommand
+        Dim tr As OleDbTransaction = Nothing
         Dim dr As DataRow
         con = New OleDbConnection
         con.ConnectionString = CompanyModule.connectionString
@@ -57,10 +58,11 @@ Partial Module DataTransferAll
             ds = New DataSet
             da.Fill(ds, "table_acgr")
 
-            ' The delete is not in a transaction with the inserts. A failure partway through
-            ' leaves ledgername empty or only partly filled.
+            ' The delete runs in one transaction with the inserts and updates. A failure partway
+            ' through rolls back, so ledgername keeps its previous rows.
+            tr = con.BeginTransaction()
             sqlquery = "DELETE from ledgername "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             With IndexUpdateForm
                 .ProgressBar1.Maximum = ds.Tables("table_acgr").Rows.Count
@@ -75,6 +77,7 @@ Partial Module DataTransferAll
                 dr = ds.Tables("table_acgr").Rows(i)
                 cmd = New OleDbCommand
                 cmd.Connection = con
+                cmd.Transaction = tr
                 cmd.CommandText = "INSERT INTO ledgername(ordno,ID,scode,ordnoid,lname,[Add],add1,Add2,city,phone,phone1,mobile,office,confir,desi,sthed,stno,csthed,cstno,dlhed,dlno,optype,opening,debit,credit,balance,baltype,[Group],[Image])VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
 
                 ' The ledger's ordno takes the source scode, and its scode takes the source ordno,
@@ -165,55 +168,59 @@ Partial Module DataTransferAll
             ' with 0 compares in binary mode, which makes the match case-sensitive ('STACgo' must
             ' match exactly). A code with no matching row changes nothing.
             sqlquery = "UPDATE ledgername set ID='2001',ordnoid='C22001' WHERE strcomp(scode,'STACO3',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID='101',ordnoid='C5101' where strcomp(scode,'STAC14',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID='102',ordnoid='J11102' where strcomp(scode,'STAC23',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID='121',ordnoid='J12121' where strcomp(scode,'STAC21',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID='161',ordnoid='J11161' where strcomp(scode,'STAC17',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID ='162',ordnoid='D13162' where strcomp(scode,'STAC15',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID ='163',ordnoid='D13163' where strcomp(scode,'SZTZEX',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "update ledgername set ID ='164',ordnoid='D13164' where strcomp(scode,'SZHZCX',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='165',ordnoid='J11165' WHERE strcomp(scode,'STACgo',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='166',ordnoid='J6166' WHERE strcomp(scode,'ST#12',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='167',ordnoid='I167' WHERE strcomp(scode,'STAC20',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='168',ordnoid='J11168' WHERE strcomp(scode,'STACAC',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='169',ordnoid='J11169' WHERE strcomp(scode,'STACD2',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='170',ordnoid='J12170' WHERE strcomp(scode,'STAVP1',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
             sqlquery = "UPDATE ledgername set ID='171',ordnoid='J11171' WHERE strcomp(scode,'STAVP2',0)=0  "
-            cmd1 = New OleDbCommand(sqlquery, con)
+            cmd1 = New OleDbCommand(sqlquery, con, tr)
             cmd1.ExecuteNonQuery()
+            tr.Commit()
 
         Catch ex As Exception
-            ' Any failure in reading, deleting, inserting or updating skips all remaining steps
-            ' and shows this message without detail. The connection is still closed afterwards.
-            MsgBox("Error found at Ledger Transfer")
+            ' Any failure in reading, deleting, inserting or updating skips all remaining steps,
+            ' rolls back the ledger changes, closes the connection and passes the error on.
+            If tr IsNot Nothing Then tr.Rollback()
+            MsgBox("Error found at Ledger Transfer" & vbNewLine & ex.Message)
+            con.Close()
+            Throw
         End Try
 
         con.Close()
