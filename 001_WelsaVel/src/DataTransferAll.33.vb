@@ -28,12 +28,17 @@ Partial Module DataTransferAll
         IndexUpdateForm.ProgressBar1.Value = 0
         Dim Conn1 As New OleDb.OleDbConnection
         Conn1.ConnectionString = CompanyModule.connectionString
-        Conn1.Open()
+        Try
+            Conn1.Open()
+        Catch
+            Conn.Close()
+            Throw
+        End Try
 
         Try
             ' The address comes from a left join, so a party without an address row still arrives,
             ' with DBNull address and phone fields.
-            sql = "SELECT A.ACNT_NAME,A.GST_NO,G.AGRP_NAME,G.AGRP_CLASS,D.ACNT_ADD1,D.ACNT_ADD2,D.ACNT_PHON1,D.ACNT_PHON2,D.ACNT_MOBILE FROM (ACNT_NAME AS A RIGHT JOIN AGRP_NAME AS G ON(G.AGRP_CODE=A.AGRP_CODE AND (G.AGRP_CODE=29 OR G.AGRP_CODE=21 OR G.AGRP_CLASS=29))) LEFT JOIN ACNT_ADDR AS D ON(D.ACNT_CODE=A.ACNT_CODE) WHERE A.ACNT_NAME<>'' OR A.ACNT_NAME IS NOT NULL ORDER BY A.ACNT_NAME"
+            sql = "SELECT A.ACNT_NAME,A.GST_NO,G.AGRP_NAME,G.AGRP_CLASS,D.ACNT_ADD1,D.ACNT_ADD2,D.ACNT_PHON1,D.ACNT_PHON2,D.ACNT_MOBILE FROM (ACNT_NAME AS A RIGHT JOIN AGRP_NAME AS G ON(G.AGRP_CODE=A.AGRP_CODE AND (G.AGRP_CODE=29 OR G.AGRP_CODE=21 OR G.AGRP_CLASS=29))) LEFT JOIN ACNT_ADDR AS D ON(D.ACNT_CODE=A.ACNT_CODE) WHERE A.ACNT_NAME<>'' AND A.ACNT_NAME IS NOT NULL ORDER BY A.ACNT_NAME"
             da = New OleDb.OleDbDataAdapter(sql, Conn)
             ds1 = New DataSet
             da.Fill(ds1, "table_acgr")
@@ -74,13 +79,13 @@ Partial Module DataTransferAll
                     Dim rs = New DataSet
                     Dim dr = New OleDb.OleDbDataAdapter(ark, Conn1)
                     dr.Fill(rs, "ledger")
-                    If rs.Tables(0).Rows.Count > 0 Then
+                    If rs.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(rs.Tables("ledger").Rows(0)("ID")) Then
                         ' CShort keeps the ID within the Short range. A larger value throws, and
                         ' the Catch ends the whole import.
                         X = CShort(rs.Tables("ledger").Rows(0)("ID").ToString())
                         X = Val(X) + 1
                     Else
-                        ' With no row returned, numbering starts at 3001.
+                        ' With no row or no ID returned, numbering starts at 3001.
                         X = CShort("3001")
                     End If
 
@@ -201,6 +206,7 @@ Partial Module DataTransferAll
             ' runs on its own.
             MsgBox(ex.Message)
         End Try
+        Conn.Close()
         Conn1.Close()
 
     End Sub
