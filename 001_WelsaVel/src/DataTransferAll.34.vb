@@ -39,7 +39,12 @@ Partial Module DataTransferAll
         '''''''''''''''''''''''PRODUCT SETUP'''''''''''''''''''''''''''
         Dim mycon1 As New OleDbConnection
         mycon1.ConnectionString = connectionString
-        mycon1.Open()
+        Try
+            mycon1.Open()
+        Catch
+            mycon.Close()
+            Throw
+        End Try
         IndexUpdateForm.lblTop.TextAlign = ContentAlignment.TopLeft
         IndexUpdateForm.lblTop.Font = New Font("Courier New", 14, FontStyle.Regular)
         IndexUpdateForm.lblTop.Text = "Transfer  : ITEM MASTER" & vbCrLf &
@@ -54,7 +59,7 @@ Partial Module DataTransferAll
         Try
 
             '-----------------------------------------------------------------------------------
-            sql = "SELECT A.ACNT_NAME,G.AGRP_NAME,G.AGRP_CLASS,a.HSN_SAC,A.GST_RATE,(A.CONV_BTON/1000)AS CONV FROM ACNT_NAME AS A RIGHT JOIN AGRP_NAME AS G ON(G.AGRP_CODE=A.AGRP_CODE AND (G.AGRP_CODE=30 OR G.AGRP_CLASS=30)) WHERE A.ACNT_NAME<>'' OR A.ACNT_NAME IS NOT NULL ORDER BY A.ACNT_NAME"
+            sql = "SELECT A.ACNT_NAME,G.AGRP_NAME,G.AGRP_CLASS,a.HSN_SAC,A.GST_RATE,(A.CONV_BTON/1000)AS CONV FROM ACNT_NAME AS A RIGHT JOIN AGRP_NAME AS G ON(G.AGRP_CODE=A.AGRP_CODE AND (G.AGRP_CODE=30 OR G.AGRP_CLASS=30)) WHERE A.ACNT_NAME<>'' AND A.ACNT_NAME IS NOT NULL ORDER BY A.ACNT_NAME"
             adapter = New OleDbDataAdapter(sql, mycon)
             myset = New DataSet
             adapter.Fill(myset, "PRO")
@@ -275,7 +280,8 @@ Partial Module DataTransferAll
             MsgBox("Error found at Item Transfer")
 
         End Try
-        ' Only the target connection is closed here. It is reached whether or not the loop failed.
+        ' Both connections are closed here. This is reached whether or not the loop failed.
         mycon1.Close()
+        mycon.Close()
     End Sub
 End Module
