@@ -69,7 +69,7 @@ Partial Module DataTransferAll 'Import Export
                 command.Parameters.AddWithValue("@parnam", dr("parnam"))
                 command.Parameters.AddWithValue("@sgcode", "GROUP")
 
-                If IsDBNull(dr("tgcode").ToString) = True Then
+                If IsDBNull(dr("tgcode")) = True Then
                     command.Parameters.AddWithValue("@tgcode", "")
                     command.Parameters.AddWithValue("@tname", "")
                 Else
@@ -138,7 +138,7 @@ Partial Module DataTransferAll 'Import Export
                 ' The first Try set dtgr, so an error there also shows up here as a failed Select
                 ' or as no rows.
                 command.Parameters.AddWithValue("@sgcode", "SALT")
-                If IsDBNull(dr("tgcode").ToString) = True Then
+                If IsDBNull(dr("tgcode")) = True Then
                     command.Parameters.AddWithValue("@tgcode", "")
                     command.Parameters.AddWithValue("@tname", "")
                 Else
@@ -201,7 +201,7 @@ Partial Module DataTransferAll 'Import Export
                 ' The export marks categories CATEGO, but they are stored as CATEG, the value the
                 ' gcode2 link update filters on.
                 command.Parameters.AddWithValue("@sgcode", "CATEG")
-                If IsDBNull(dr("tgcode").ToString) = True Then
+                If IsDBNull(dr("tgcode")) = True Then
                     command.Parameters.AddWithValue("@tgcode", "")
                     command.Parameters.AddWithValue("@tname", "")
                 Else
@@ -371,25 +371,25 @@ Partial Module DataTransferAll 'Import Export
                 ' gcode through gcode5 hold the export's raw codes for now. The updates after the
                 ' loop replace some of them with SUPPORTALL codes and clear the rest.
                 command.Parameters.AddWithValue("@gcode", dr("gcode"))
-                If IsDBNull(dr("gcode2").ToString) = True Then
+                If IsDBNull(dr("gcode2")) = True Then
                     command.Parameters.AddWithValue("@gcode2", "")
                 Else
                     command.Parameters.AddWithValue("@gcode2", dr("gcode2"))
                 End If
 
-                If IsDBNull(dr("gcode3").ToString) = True Then
+                If IsDBNull(dr("gcode3")) = True Then
                     command.Parameters.AddWithValue("@gcode3", "")
                 Else
                     command.Parameters.AddWithValue("@gcode3", dr("gcode3"))
                 End If
 
-                If IsDBNull(dr("gcode4").ToString) = True Then
+                If IsDBNull(dr("gcode4")) = True Then
                     command.Parameters.AddWithValue("@gcode4", "")
                 Else
                     command.Parameters.AddWithValue("@gcode4", dr("gcode4"))
                 End If
 
-                If IsDBNull(dr("gcode5").ToString) = True Then
+                If IsDBNull(dr("gcode5")) = True Then
                     command.Parameters.AddWithValue("@gcode5", "")
                 Else
                     command.Parameters.AddWithValue("@gcode5", dr("gcode5"))
@@ -497,9 +497,10 @@ Partial Module DataTransferAll 'Import Export
             MsgBox("Error found at Item Transfer")
 
         End Try
-        ' These updates run outside any Try, after the item step, whether or not it succeeded.
+        ' These updates have no Catch of their own and run after the item step, whether or not it succeeded.
         ' gcode changes from the export's group code to the SUPPORTALL code of the matching GROUP
         ' row. StrComp with 0 compares in binary, so case must match.
+        Try
         Dim Command3 As OleDbCommand = New OleDbCommand
         Command3.Connection = connectionIN
         Command3.CommandText = "UPDATE items as i, SUPPORTall as s SET i.gcode=S.CODE WHERE strcomp(s.[form],i.GCODE,0)=0 and s.sgcode='GROUP' "
@@ -528,7 +529,9 @@ Partial Module DataTransferAll 'Import Export
         Command6.CommandText = "UPDATE items SET gcode4='',gcode5=''"
         Command6.ExecuteNonQuery()
 
-        connectionIN.Close()
+        Finally
+            connectionIN.Close()
+        End Try
     End Sub
 
 End Module
