@@ -19,6 +19,7 @@ Partial Module DataTransferAll
         Dim cmd, cmd1 As New OleDbCommand
         Dim da As New OleDbDataAdapter
         Dim dt As New Data.DataSet
+        Dim tr As OleDbTransaction = Nothing
         WelsaVel.mainform.Refresh()
         IndexUpdateForm.lblCentre.Text = "0 %"
         IndexUpdateForm.ProgressBar1.Value = 0
@@ -35,10 +36,11 @@ Partial Module DataTransferAll
         Try
             Dim dt1 As New DataTable
             dt1 = csvToDatatable_2(pathFrom & "\order.csv", Chr(44))
-            ' This delete is committed on its own. If a later insert throws, the table keeps only
-            ' the rows inserted before the failure.
+            ' The delete runs in one transaction with the inserts and updates. A failure partway
+            ' through rolls back, so ledgername keeps its previous rows.
+            tr = dbcon.BeginTransaction()
             querry = "DELETE from ledgername "
-            cmd1 = New OleDbCommand(querry, dbcon)
+            cmd1 = New OleDbCommand(querry, dbcon, tr)
             cmd1.ExecuteNonQuery()
             ' The maximum counts every CSV row, including the rows the filter below skips.
             IndexUpdateForm.ProgressBar1.Maximum = dt1.Rows.Count
@@ -48,11 +50,13 @@ Partial Module DataTransferAll
             ' The counter is incremented before its first use, so imported rows get IDs 3001, 3002
             ' and so on. This stays above the fixed IDs 101 to 2001 assigned at the end.
             Dim q = 3000
+            Dim i As Integer = 0
             ' Rows with an empty ordno or parnam are skipped, so fewer rows may be inserted than
             ' the row count.
             For Each dr In dt1.Select("ordno<>'' and parnam<>''", "")
                 cmd = New OleDbCommand
                 cmd.Connection = dbcon
+                cmd.Transaction = tr
                 cmd.CommandText = "INSERT INTO ledgername(ordno,ID,scode,ordnoid,lname,[Add],add1,Add2,city,phone,phone1,mobile,office,confir,desi,gsthead,gstno,sthed,stno,csthed,cstno,dlhed,dlno,optype,opening,debit,credit,balance,baltype,[Group],[Image])" &
             "VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
 
@@ -61,9 +65,10 @@ Partial Module DataTransferAll
                 ' ordno and the CSV ordno goes into scode.
                 cmd.Parameters.AddWithValue("@ordno", dr("scode"))
                 q = q + 1
+                i = i + 1
                 cmd.Parameters.AddWithValue("@id", q)
                 cmd.Parameters.AddWithValue("@scode", dr("ordno"))
-                cmd.Parameters.AddWithValue("@ordnoid", Trim(dr("scode")) & (q + i))
+                cmd.Parameters.AddWithValue("@ordnoid", Trim(dr("scode")) & q)
                 ' The mailing name is used when it is present and not blank. Otherwise the party
                 ' name is used. Either name is stored in upper case.
                 If Not IsDBNull(dr("mailnam")) Then
@@ -149,55 +154,61 @@ Partial Module DataTransferAll
             ' They match on scode, which holds the CSV ordno. StrComp with mode 0 is a binary
             ' comparison, so the match is exact and case-sensitive.
             querry = "UPDATE ledgername set ID='2001',ordnoid='C22001' WHERE strcomp(scode,'STACO3',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID='101',ordnoid='C5101' where strcomp(scode,'STAC14',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID='102',ordnoid='J11102' where strcomp(scode,'STAC23',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID='121',ordnoid='J12121' where strcomp(scode,'STAC21',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID='161',ordnoid='J11161' where strcomp(scode,'STAC17',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID ='162',ordnoid='D13162' where strcomp(scode,'STAC15',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID ='163',ordnoid='D13163' where strcomp(scode,'SZTZEX',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "update ledgername set ID ='164',ordnoid='D13164' where strcomp(scode,'SZHZCX',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='165',ordnoid='J11165' WHERE strcomp(scode,'STACgo',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='166',ordnoid='J6166' WHERE strcomp(scode,'ST#12',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='167',ordnoid='I167' WHERE strcomp(scode,'STAC20',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='168',ordnoid='J11168' WHERE strcomp(scode,'STACAC',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='169',ordnoid='J11169' WHERE strcomp(scode,'STACD2',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='170',ordnoid='J12170' WHERE strcomp(scode,'STAVP1',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
             querry = "UPDATE ledgername set ID='171',ordnoid='J11171' WHERE strcomp(scode,'STAVP2',0)=0  "
-            cmd = New OleDbCommand(querry, dbcon)
+            cmd = New OleDbCommand(querry, dbcon, tr)
             cmd.ExecuteNonQuery()
+            tr.Commit()
         Catch ex As Exception
-            MsgBox("Error found at Ledger Transfer")
+            ' Any failure rolls back the ledger changes, closes the connection and passes the
+            ' error on.
+            If tr IsNot Nothing Then tr.Rollback()
+            MsgBox("Error found at Ledger Transfer" & vbNewLine & ex.Message)
+            dbcon.Close()
+            Throw
         End Try
-        ' The connection is closed after both success and a caught error. A failure in Open
-        ' happens before the Try, so it is not caught here.
+        ' The connection is closed here after success; the Catch closes it itself. A failure in
+        ' Open happens before the Try, so it is not caught here.
         dbcon.Close()
     End Sub
 
