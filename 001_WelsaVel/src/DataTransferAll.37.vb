@@ -8,6 +8,7 @@ Partial Module DataTransferAll
     ''' section reads source bills from mdis, so the bill section runs before it.
     ''' </summary>
     Public Sub MargEntry_ImportCSV()
+        Dim CCon As New OleDbConnection
         Try
             Dim query As String
             Dim Da As OleDbDataAdapter
@@ -34,7 +35,6 @@ Partial Module DataTransferAll
             mainform.Refresh()
             IndexUpdateForm.Refresh()
             IndexUpdateForm.ProgressBar1.Value = 0
-            Dim CCon As New OleDbConnection
             CCon.ConnectionString = CompanyModule.connectionString
             CCon.Open()
             Try
@@ -673,6 +673,8 @@ Partial Module DataTransferAll
                 End While
             Catch ex As Exception
                 MsgBox("Error found at Main Bill Transfer")
+            Finally
+                If drd IsNot Nothing Then drd.Close()
             End Try
             IndexUpdateForm.lblTop.TextAlign = Drawing.ContentAlignment.TopLeft
             IndexUpdateForm.lblTop.Font = New System.Drawing.Font("Courier New", 14, System.Drawing.FontStyle.Regular)
@@ -729,7 +731,7 @@ Partial Module DataTransferAll
                         ' 0. Both this branch and the ElseIf do that. The first branch only
                         ' differs in that disc1 is zeroed further down when rate and amount are
                         ' both non-zero.
-                        If Val(drw("rate")) <> 0 And Val(drw("ammmount")) <> 0 And Val(drw("qty")) = 0 And Val(drw("free")) = 0 Then
+                        If Val(drw("rate") & String.Empty) <> 0 And Val(drw("ammmount") & String.Empty) <> 0 And Val(drw("qty") & String.Empty) = 0 And Val(drw("free") & String.Empty) = 0 Then
                             dgcmd.Parameters.AddWithValue("@qty", 1)
                             dgcmd.Parameters.AddWithValue("@free", 0)
                         ElseIf Val(drw("qty") & String.Empty) = 0 And Val(drw("free") & String.Empty) = 0 Then
@@ -742,7 +744,7 @@ Partial Module DataTransferAll
 
                         dgcmd.Parameters.AddWithValue("@mrp", drw("mrp"))
                         dgcmd.Parameters.AddWithValue("@rate", drw("Rate"))
-                        If Val(drw("rate")) <> 0 And Val(drw("ammmount")) <> 0 And Val(drw("qty")) = 0 And Val(drw("free")) = 0 Then
+                        If Val(drw("rate") & String.Empty) <> 0 And Val(drw("ammmount") & String.Empty) <> 0 And Val(drw("qty") & String.Empty) = 0 And Val(drw("free") & String.Empty) = 0 Then
                             dgcmd.Parameters.AddWithValue("@disc1", 0)
                         Else
                             dgcmd.Parameters.AddWithValue("@disc1", drw("disc1"))
@@ -866,6 +868,7 @@ Partial Module DataTransferAll
             ' reading slipno.csv, opening CCon, or opening the DATA folder. It ends the rest of
             ' the import.
             MsgBox("Data on selected path, not found")
+            CCon.Close()
         End Try
     End Sub
 End Module
