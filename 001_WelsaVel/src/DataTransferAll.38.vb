@@ -159,6 +159,10 @@ Partial Module DataTransferAll
         Dim OleDbCommand2 As OleDbCommand
         Dim DataSet2 As DataSet
         Dim DRDr5 As DataRow
+        ' Each ledger runs eight separate updates. New values carry a leading mark until the
+        ' loop ends, so a later ledger's scode cannot match values already written. The marks
+        ' are taken off in Finally, also when the loop fails part-way.
+        Dim idMark As String = ChrW(1)
         Try
             ' The ledgers are read from the target connection, not from DbFrom.
             strsql2 = "select * from ledgername"
@@ -170,62 +174,60 @@ Partial Module DataTransferAll
             Dim rowCount = DataSet2.Tables("ledgername").Rows.Count
             IndexUpdateForm.lblLeft.Text = "Total Records " + vbNewLine & rowCount
 
-            ' Each ledger runs eight separate updates. If one ledger's id equals a later ledger's
-            ' scode, the values already written are rewritten again.
             For Each DRDr5 In DataSet2.Tables("ledgername").Rows
                 strsql2 = "update vouchers set pcode = ? where strcomp(pcode,?,0)=0  "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                ' The first "?" is the new value (id) and the second is the code to match (scode).
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                ' The first "?" is the new value (marked id) and the second is the code to match (scode).
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update vouchers set pcode1 = ? where strcomp(pcode1,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update mdis set codep = ? where strcomp(codep,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
 
                 strsql2 = "update mdis set othcode1=? where strcomp(othcode1,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update mdis set othcode2=? where strcomp(othcode2,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update mdis set othcode3=? where strcomp(othcode3,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update mdis set salun=? where strcomp(salun,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update mdis set taxun=? where strcomp(taxun,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
                 strsql2 = "update dis set codep = ? where strcomp(codep,?,0)=0 "
                 OleDbCommand2 = New OleDbCommand(strsql2, ConnI)
-                OleDbCommand2.Parameters.AddWithValue("@id", DRDr5("id").ToString)
+                OleDbCommand2.Parameters.AddWithValue("@id", idMark & DRDr5("id").ToString)
                 OleDbCommand2.Parameters.AddWithValue("@scode", DRDr5("scode").ToString)
                 OleDbCommand2.ExecuteNonQuery()
 
@@ -238,6 +240,16 @@ Partial Module DataTransferAll
 
         Catch ex As Exception
             MsgBox("Error found at Party Update In All Files")
+        Finally
+            ClearMark(ConnI, "vouchers", "pcode")
+            ClearMark(ConnI, "vouchers", "pcode1")
+            ClearMark(ConnI, "mdis", "codep")
+            ClearMark(ConnI, "mdis", "othcode1")
+            ClearMark(ConnI, "mdis", "othcode2")
+            ClearMark(ConnI, "mdis", "othcode3")
+            ClearMark(ConnI, "mdis", "salun")
+            ClearMark(ConnI, "mdis", "taxun")
+            ClearMark(ConnI, "dis", "codep")
         End Try
         ConnI.Close()
 
