@@ -223,6 +223,9 @@ Partial Module DataTransferAll
         Catch ex As Exception
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
+        Finally
+            conw.Close()
+            conSql.Close()
         End Try
 
     End Sub
@@ -382,6 +385,8 @@ Partial Module DataTransferAll
             ' on, and because the header now exists, the remaining rows of the invoice are skipped
             ' by the mdis check.
             MsgBox(ex.ToString)
+        Finally
+            conw.Close()
         End Try
     End Sub
 
