@@ -517,6 +517,7 @@ Partial Module DataTransferAll
             anychangeindata = "Yes"
 
             Dim j As Integer = 1
+            DbFrom.Close()
             DbFrom = New OleDbConnection
             DbFrom.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + My.Application.Info.DirectoryPath + "\DATA\;Extended Properties=dBASE IV;User ID=Admin;Password=;"
             DbFrom.Open()
@@ -634,7 +635,7 @@ WastageTransfer:
                             Else
                                 cmd1.Parameters.AddWithValue("@account", "N")
                             End If
-                        ElseIf dr.Item("account") = "V" Then
+                        ElseIf dr.Item("account").ToString() = "V" Then
                             cmd1.Parameters.AddWithValue("@account", "C")
                         Else
                             cmd1.Parameters.AddWithValue("@account", "N")
@@ -709,7 +710,7 @@ WastageTransfer:
                         cmd1.Parameters.AddWithValue("@remodate", dr.Item("remodate"))
                         ' canc is "Y" only when the source account is "C". This is separate from
                         ' the account column set above.
-                        If dr.Item("account") = "C" Then
+                        If dr.Item("account").ToString() = "C" Then
                             cmd1.Parameters.AddWithValue("@canc", "Y")
                         Else
                             cmd1.Parameters.AddWithValue("@canc", "N")
@@ -729,6 +730,7 @@ WastageTransfer:
                     IndexUpdateForm.Refresh()
                     j = j + 1
                 End While
+                dr.Close()
             Catch ex As Exception
                 MsgBox("Error found at Main Bill Transfer")
             End Try
@@ -843,7 +845,7 @@ WastageTransfer:
                         cmd1.Parameters.AddWithValue("@ammmount", (Val(dr.Item("ammmount") & String.Empty) - Val(dr.Item("abcsamo") & String.Empty) + Val(dr.Item("sstaamo") & String.Empty)))
                         cmd1.Parameters.AddWithValue("@misc1", dr.Item("dsm"))
                         cmd1.Parameters.AddWithValue("@misc4", dr.Item("misc4"))
-                        If dr.Item("account") = "C" Then
+                        If dr.Item("account").ToString() = "C" Then
                             cmd1.Parameters.AddWithValue("@mfritem", "CANCEL")
                         Else
                             cmd1.Parameters.AddWithValue("@mfritem", "A")
@@ -916,6 +918,7 @@ WastageTransfer:
             End Try
             ' Reached only when the outer Try completes.
             cn.Close()
+            DbFrom.Close()
         Catch ex As Exception
             ' Any failure outside the stage handlers lands here, with this message whatever the
             ' cause.
