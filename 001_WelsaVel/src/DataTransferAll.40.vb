@@ -264,7 +264,7 @@ Partial Module DataTransferAll
 
                     ' The batch group is chosen by item_code, while the item itself was found by
                     ' item_name.
-                    For Each drr As DataRow In dt.Select("item_code='" & dr("item_code") & "'")
+                    For Each drr As DataRow In dt.Select("item_code='" & Replace(dr("item_code") & String.Empty, "'", "''") & "'")
                         cmd2 = New OleDbCommand
                         cmd2.Connection = cn
                         ' A batch number already stored under this item is skipped, so re-running
@@ -374,8 +374,8 @@ Partial Module DataTransferAll
 
                             End Try
                             BatchInsertFunction(bz)
-                            ' The mark goes on the outer row dr, not on the batch row drr.
-                            dr("prn") = "YES"
+                            ' The mark goes on the batch row drr, so later rows of the group are passed over.
+                            drr("prn") = "YES"
                         End If
                     Next
                 End If
