@@ -51,9 +51,8 @@ Partial Module DataTransferAll
                 IndexUpdateForm.ProgressBar1.Value = 0
                 IndexUpdateForm.Refresh()
 
-                ' The Jet 4.0 provider is 32-bit only, so the process must run as 32-bit for this
-                ' connection to open.
-                Dim strConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + pathFrom + ";Extended Properties=Excel 3.0;"
+                ' ACE 12.0 reads both workbook types the dialog offers, .xls and .xlsx.
+                Dim strConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + pathFrom + ";Extended Properties=Excel 12.0;"
                 newConnectionExcel = New System.Data.OleDb.OleDbConnection(strConnectionString)
 
                 newConnectionExcel.Open()
@@ -80,7 +79,7 @@ Partial Module DataTransferAll
                     Dim RecUpdate As Integer = 0
                     Dim MyParty As String = String.Empty
                     ' A single receipt voucher form is reused for every row. The matching close
-                    ' and decrement come after the loop, and an exception skips them.
+                    ' and decrement come after the loop, and run even when an exception occurs.
                     VFindex = VFindex + 1
                     newVchForm(VFindex) = New VoucherEntryForm
                     newVchForm(VFindex).meCallFrom = mainform
@@ -89,6 +88,7 @@ Partial Module DataTransferAll
                     newVchForm(VFindex).meLoadAs = "MainForm"
                     newVchForm(VFindex).meVoucherBook = "RECEIPT"
                     newVchForm(VFindex).Show()
+                    Try
 
                     ' Select returns an array of rows, so setting myFld to "YES" later does not
                     ' change which rows this loop visits.
@@ -122,7 +122,7 @@ Partial Module DataTransferAll
                             ' The ledger is matched by exact name after trimming. A name that
                             ' differs in any other way creates a new ledger.
                             newCmd.CommandText = "select id from ledgername WHERE lname=?  "
-                            newCmd.Parameters.AddWithValue("@a", Trim(row("party")))
+                            newCmd.Parameters.AddWithValue("@a", Trim(row("party") & String.Empty))
                             newDa = New OleDbDataAdapter(newCmd)
                             Dim objds As New DataSet
                             newDa.Fill(objds, "ledger")
@@ -179,7 +179,7 @@ Partial Module DataTransferAll
                             newCmd = New OleDbCommand
                             newCmd.Connection = newConnection
                             newCmd.CommandText = "select id from ledgername WHERE lname=?  "
-                            newCmd.Parameters.AddWithValue("@a", Trim(row("bank name")))
+                            newCmd.Parameters.AddWithValue("@a", Trim(row("bank name") & String.Empty))
                             newDa = New OleDbDataAdapter(newCmd)
                             objds = New DataSet
                             newDa.Fill(objds, "ledger")
@@ -225,17 +225,17 @@ Partial Module DataTransferAll
                             newVchForm(VFindex).txtCredit.Visible = False
                             newVchForm(VFindex).txtDebit.Focus()
                             newVchForm(VFindex).Refresh()
-                            ' An empty cell in this column or in cheque number cannot become Text
-                            ' and ends the import.
-                            newVchForm(VFindex).txtBankName.Text = row("PARTY BANK NAME")
-                            newVchForm(VFindex).txtCheque.Text = row("cheque number")
+                            ' An empty cell in this column or in cheque number becomes an empty
+                            ' string.
+                            newVchForm(VFindex).txtBankName.Text = row("PARTY BANK NAME") & String.Empty
+                            newVchForm(VFindex).txtCheque.Text = row("cheque number") & String.Empty
                             newVchForm(VFindex).funUpdate()
                             newVchForm(VFindex).Refresh()
 
                             ' This changes only the in-memory table; the sheet itself is never
                             ' updated.
                             row("myFld") = "YES"
-                            newVchForm(VFindex).txtRemark1.Text = row("naration")
+                            newVchForm(VFindex).txtRemark1.Text = row("naration") & String.Empty
                             newVchForm(VFindex).txtRemark2.Text = ""
 
                             ' The save handler is called directly to post this row's voucher
@@ -255,8 +255,10 @@ Partial Module DataTransferAll
 
                     Next
 
+                    Finally
                     newVchForm(VFindex).Close()
                     VFindex = VFindex - 1
+                    End Try
 
                     MessageBox.Show("The import is complete!")
                 Catch ex As Exception
