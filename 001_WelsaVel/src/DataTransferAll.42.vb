@@ -39,7 +39,7 @@ Partial Module DataTransferAll
                 End With
 
                 Dim excelConnectionString As String
-                excelConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & pathFrom & ";Extended Properties=Excel 3.0;"
+                excelConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pathFrom & ";Extended Properties=Excel 12.0;"
                 eConnect_excelupd = New OleDbConnection(excelConnectionString)
                 eConnect_excelupd.Open()
                 Dim dtSheetUpd As DataTable
@@ -49,6 +49,7 @@ Partial Module DataTransferAll
                 ' Only the first table the Excel schema lists is read.
                 excelConnectionString = "SELECT 'NO' as myFld,* FROM [" & dtSheetUpd.Rows(0)("TABLE_NAME") & "] "
                 Dim da_excel As OleDbDataAdapter = New OleDbDataAdapter(excelConnectionString, eConnect_excelupd)
+                Dim formOpened As Boolean = False
                 dtExcelWorkSheetUpd = New DataTable
 
 
@@ -68,6 +69,7 @@ Partial Module DataTransferAll
                     ' One voucher form in a new VFindex slot is reused for every row. The slot is
                     ' released again after the loop.
                     VFindex += 1
+                    formOpened = True
                     newVchForm(VFindex) = New VoucherEntryForm
                     newVchForm(VFindex).meCallFrom = mainform
                     newVchForm(VFindex).meFocusTo = mainform
@@ -209,8 +211,8 @@ Partial Module DataTransferAll
                             newVchForm(VFindex).txtCredit.Visible = True
                             newVchForm(VFindex).txtCredit.Focus()
                             newVchForm(VFindex).Refresh()
-                            newVchForm(VFindex).txtBankName.Text = row1("PARTY BANK NAME")
-                            newVchForm(VFindex).txtCheque.Text = row1("cheque number")
+                            newVchForm(VFindex).txtBankName.Text = row1("PARTY BANK NAME") & String.Empty
+                            newVchForm(VFindex).txtCheque.Text = row1("cheque number") & String.Empty
 
                             newVchForm(VFindex).funUpdate()
                             newVchForm(VFindex).Refresh()
@@ -218,7 +220,7 @@ Partial Module DataTransferAll
                             ' The row is marked as posted before the voucher is saved.
                             row1("myFld") = "YES"
 
-                            newVchForm(VFindex).txtRemark1.Text = row1("naration")
+                            newVchForm(VFindex).txtRemark1.Text = row1("naration") & String.Empty
                             newVchForm(VFindex).txtRemark2.Text = ""
                             ' The voucher is saved by calling the Save button handler directly,
                             ' the same path a user click takes.
@@ -238,11 +240,16 @@ Partial Module DataTransferAll
                     Next
                     newVchForm(VFindex).Close()
                     VFindex -= 1
+                    formOpened = False
 
                     MessageBox.Show("The import is complete!")
                 Catch ex As Exception
                     ' This Catch covers reading the rows and posting them. The outer Catch covers
                     ' opening the connections and reading the sheet list.
+                    If formOpened Then
+                        If newVchForm(VFindex) IsNot Nothing Then newVchForm(VFindex).Close()
+                        VFindex -= 1
+                    End If
                     MsgBox(ex.ToString())
                     MessageBox.Show("Import Failed, Please Select a Valid file")
                 End Try
