@@ -39,8 +39,8 @@ Partial Module DataTransferAll
 
                 ' Columns are addressed by their header names ("date", "dr party", "cr party",
                 ' "amount", "naration"), so the sheet's first row must hold those headers.
-                Dim connString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" &
-                                           pathFrom & ";Extended Properties=Excel 3.0;"
+                Dim connString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" &
+                                           pathFrom & ";Extended Properties=""" & If(pathFrom.ToLower().EndsWith(".xlsx"), "Excel 12.0 Xml", "Excel 8.0") & ";HDR=YES"";"
                 cn5 = New OleDbConnection(connString)
                 cn5.Open()
                 Dim dt As DataTable = cn5.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
@@ -75,6 +75,7 @@ Partial Module DataTransferAll
                     newVchForm(VFindex).meLoadAs = "MainForm"
                     newVchForm(VFindex).meVoucherBook = "JOURNAL"
                     newVchForm(VFindex).Show()
+                    Try
 
                     ' Select returns a fixed array of rows, so marking a row "YES" inside the loop
                     ' does not change which rows are visited.
@@ -105,7 +106,7 @@ Partial Module DataTransferAll
                             ' The name is matched after trimming. If several ledgers share it,
                             ' only the first id is used.
                             tcmd.CommandText = "select id from ledgername WHERE lname=?  "
-                            tcmd.Parameters.AddWithValue("@a", Trim(dr5("dr party")))
+                            tcmd.Parameters.AddWithValue("@a", Trim(dr5("dr party") & String.Empty))
                             taDR = New OleDbDataAdapter(tcmd)
                             Dim ds1 As New DataSet
                             taDR.Fill(ds1, "ledger")
@@ -164,7 +165,7 @@ Partial Module DataTransferAll
                             tcmd = New OleDbCommand
                             tcmd.Connection = cn6
                             tcmd.CommandText = "select id from ledgername WHERE lname=?  "
-                            tcmd.Parameters.AddWithValue("@a", Trim(dr5("cr party")))
+                            tcmd.Parameters.AddWithValue("@a", Trim(dr5("cr party") & String.Empty))
                             taDR = New OleDbDataAdapter(tcmd)
                             ds1 = New DataSet
                             taDR.Fill(ds1, "ledger")
@@ -212,7 +213,7 @@ Partial Module DataTransferAll
 
                             ' The row is marked before its voucher is saved.
                             dr5("myFld") = "YES"
-                            newVchForm(VFindex).txtRemark1.Text = Trim(dr5("naration"))
+                            newVchForm(VFindex).txtRemark1.Text = Trim(dr5("naration") & String.Empty)
                             newVchForm(VFindex).txtRemark2.Text = ""
                             newVchForm(VFindex).btnSaveYes_Click(newVchForm(VFindex).btnSaveYes, New EventArgs)
 
@@ -227,8 +228,10 @@ Partial Module DataTransferAll
                         IndexUpdateForm.Refresh()
 
                     Next
+                    Finally
                     newVchForm(VFindex).Close()
                     VFindex -= 1
+                    End Try
 
                     MessageBox.Show("The import is complete!")
                 Catch ex As Exception
