@@ -52,18 +52,28 @@ Partial Module DataTransferAll
         My.Computer.FileSystem.WriteAllText(pathFromExt, My.Computer.FileSystem.ReadAllText(pathFromExt).Replace("&amp;", ""), False)
         My.Computer.FileSystem.WriteAllText(pathFromExt, My.Computer.FileSystem.ReadAllText(pathFromExt).Replace("&#4;", ""), False)
 
-        Dim xr As System.Xml.XmlReader
+        Dim xr As System.Xml.XmlReader = Nothing
         Try
             xr = System.Xml.XmlReader.Create(pathFromExt)
 
             ds.ReadXml(xr)
+            xr.Close()
 
         Catch ex As Exception
-            ' Tries the read once more with a fresh reader. A failure here is outside the Try
-            ' below, so the message handling there does not cover it.
-            xr = System.Xml.XmlReader.Create(pathFromExt)
+            ' Tries the read once more with a fresh reader. If that also fails, the import stops
+            ' here with a message.
+            If xr IsNot Nothing Then xr.Close()
+            Try
+                xr = System.Xml.XmlReader.Create(pathFromExt)
 
-            ds.ReadXml(xr)
+                ds.ReadXml(xr)
+            Catch ex2 As Exception
+                MessageBox.Show("Import Failed, Please Select a Valid file")
+                Econ.Close()
+                Exit Sub
+            Finally
+                If xr IsNot Nothing Then xr.Close()
+            End Try
 
         End Try
 
@@ -91,12 +101,15 @@ Partial Module DataTransferAll
                     Next
 
                 Catch ex As Exception
+                    Try
+                        Dim Rows1() As DataRow = ds.Tables("LedgerEntries.List").Select("isPartyLedger='NO' and VATexpAmount is null ", "LedgerEntries.List_id")
+                        For Each rows12 As DataRow In Rows1
+                            vattypecheck = "VATexpAmount"
+                            Exit For
+                        Next
+                    Catch ex2 As Exception
 
-                    Dim Rows1() As DataRow = ds.Tables("LedgerEntries.List").Select("isPartyLedger='NO' and VATexpAmount is null ", "LedgerEntries.List_id")
-                    For Each rows12 As DataRow In Rows1
-                        vattypecheck = "VATexpAmount"
-                        Exit For
-                    Next
+                    End Try
                 End Try
                 Try
                     Dim Rows1() As DataRow = ds.Tables("allLedgerEntries.List").Select(" isPartyLedger='NO' and vatasseSsableValue is null ", "allLedgerEntries.List_id")
@@ -110,8 +123,11 @@ Partial Module DataTransferAll
                 End Try
                 If vattypecheck.Length = 0 Then
                     MsgBox("New Tax Type Found")
+                    newTranForm(TFindex).Close()
+                    TFindex = TFindex - 1
                     Exit Sub
                 End If
+                VatF = vattypecheck
             End If
 
 
@@ -516,6 +532,8 @@ Partial Module DataTransferAll
             ' imported.
             newTranForm(TFindex).Close()
             TFindex = TFindex - 1
+        Finally
+            Econ.Close()
         End Try
 
     End Sub
