@@ -47,11 +47,13 @@ Partial Module DataTransferAll
         Dim dtv As New DataTable
         Dim dav As New OleDbDataAdapter(SqlAccCmdv)
         dav.Fill(dtv)
+        SqlAccConn2.Close()
 
         Dim cn1 As New OleDbConnection
         cn1.ConnectionString = connectionString
         cn1.Open()
 
+        Dim oldTFindex As Integer = TFindex
         Try
             ' With no matching vouchers nothing is imported and no completion message is shown.
             If dtm.Rows.Count > 0 Then
@@ -156,6 +158,10 @@ SkipVoucher:
                 MessageBox.Show("The import is complete!")
             End If
         Catch ex As Exception
+            If TFindex > oldTFindex Then
+                If newTranForm(TFindex) IsNot Nothing AndAlso Not newTranForm(TFindex).IsDisposed Then newTranForm(TFindex).Close()
+                TFindex = oldTFindex
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
