@@ -58,7 +58,7 @@ Partial Module DataTransferAll
                 'Execute query.
                 Dim detaildtck As DataTable
                 ' The Jet 4.0 provider is only available to 32-bit processes.
-                Dim conpath As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & pathFrom & ";Extended Properties=Excel 3.0;"
+                Dim conpath As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & pathFrom & ";Extended Properties=Excel 8.0;"
                 cn = New OleDbConnection(conpath)
                 cn.Open()
                 'get columns of exelsheet and adding ECODE -NO column
@@ -193,9 +193,9 @@ Partial Module DataTransferAll
                             Else
                                 Dim bill As New DataView()
                                 If Trim(arr("BH_NO") + String.Empty).Length > 0 Then
-                                    bill = New DataView(dtEx, "vcn='" & arr("BH_NO") & "' AND [date]='" & Format(Convert.ToDateTime(arr("BH_DT")), "dd-MM-yyyy") & "' AND type='" & arr("BH_FLAG") + "'", "", DataViewRowState.CurrentRows)
+                                    bill = New DataView(dtEx, "vcn='" & Replace(arr("BH_NO") & String.Empty, "'", "''") & "' AND [date]='" & Format(Convert.ToDateTime(arr("BH_DT")), "dd-MM-yyyy") & "' AND type='" & arr("BH_FLAG") + "'", "", DataViewRowState.CurrentRows)
                                 Else
-                                    bill = New DataView(dtEx, "CHALLAN='" & arr("BI_CHALLAN") & "'  AND chdate='" & arr("BI_CHALLANDATE") & "' AND type='" & arr("BH_FLAG") + "'", "", DataViewRowState.CurrentRows)
+                                    bill = New DataView(dtEx, "CHALLAN='" & Replace(arr("BI_CHALLAN") & String.Empty, "'", "''") & "'  AND chdate='" & arr("BI_CHALLANDATE") & "' AND type='" & arr("BH_FLAG") + "'", "", DataViewRowState.CurrentRows)
                                 End If
 
                                 If (bill.Count = 0) Then
@@ -231,9 +231,9 @@ Partial Module DataTransferAll
                                     addledgerform.txtAdd1.Text = arr("BH_PARTYA1") + String.Empty
                                     addledgerform.txtAdd2.Text = arr("BH_PARTYA2") + String.Empty
                                     addledgerform.txtLstNo.Text = arr("BH_PARTYTIN") + String.Empty
-                                    ' The ledger group is chosen from BI_FLAG of the current row:
+                                    ' The ledger group is chosen from BH_FLAG of the current bill:
                                     ' P goes to suppliers, anything else to debtors.
-                                    If arr("BI_FLAG") = "P" Then
+                                    If arr("BH_FLAG") = "P" Then
                                         addledgerform.MyOrdno = "D31"
                                         addledgerform.txtAcGroup.Text = "SUNDRY CREDITORS (SUPPLIERS)"
                                     Else
@@ -358,8 +358,8 @@ Partial Module DataTransferAll
                                 ' same party name. The filter uses the sheet header names captured
                                 ' above, so it only works when BH_NO or BI_CHALLAN, BH_FLAG and
                                 ' BH_PARTYN are all mapped.
-                                p1 = detaildtck.Select("myFld='NO' " & IIf(Trim(arr("BH_NO") + String.Empty).Length > 0, " and " & tBno & "='" & arr("BH_NO") & "' ", " and " & tBChallan & "='" & arr("BI_CHALLAN") & "'") & " AND " &
-                                    tFlag & "='" & arr("BH_FLAG") & "' AND " & tBPartyN & "='" & arr("BH_PARTYN") & "'")
+                                p1 = detaildtck.Select("myFld='NO' " & IIf(Trim(arr("BH_NO") + String.Empty).Length > 0, " and [" & tBno & "]='" & Replace(arr("BH_NO") & String.Empty, "'", "''") & "' ", " and [" & tBChallan & "]='" & Replace(arr("BI_CHALLAN") & String.Empty, "'", "''") & "'") & " AND [" &
+                                    tFlag & "]='" & Replace(arr("BH_FLAG") & String.Empty, "'", "''") & "' AND [" & tBPartyN & "]='" & Replace(arr("BH_PARTYN") & String.Empty, "'", "''") & "'")
 
 
                                 For ik = 0 To p1.Length - 1
@@ -578,6 +578,7 @@ Partial Module DataTransferAll
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        cn.Close()
         cn1.Close()
     End Sub
 
