@@ -52,6 +52,7 @@ Partial Module DataTransferAll
         conn.ConnectionString = connectionString
         conn.Open()
 
+        Dim tranFormOpen As Boolean = False
         Try
             Dim prnlines() As String
 
@@ -59,6 +60,7 @@ Partial Module DataTransferAll
             IndexUpdateForm.lblLeft.Text = "Total Records " + vbNewLine + CStr(0)
             IndexUpdateForm.Enabled = False
             TFindex = TFindex + 1
+            tranFormOpen = True
             mdistype(TFindex) = "S"
             disType1(TFindex) = "G"
             disType2(TFindex) = "9"
@@ -91,7 +93,7 @@ Partial Module DataTransferAll
                         ' 123" with prefix "A" gives bill "A-00123".
                         lastpartyname = pathFromExt + "-" + Format(Val(Mid(line, Val(InStr(line, "Inv No")) + 9, 6)), "00000")
                     Else
-                        lastpartyname = Format(Val(Mid(line, Val(InStr(line, "Inv No")) + 6, 9)), "00000")
+                        lastpartyname = Format(Val(Mid(line, Val(InStr(line, "Inv No")) + 9, 6)), "00000")
                     End If
                     prnpartycode = ""
                     ' Quotes are doubled for the DataTable filter. With no match the party code
@@ -167,10 +169,16 @@ nextprnline:
             importReader.Close()
             newtranform(TFindex).Close()
             TFindex = TFindex - 1
+            tranFormOpen = False
             pleasewaitform.Close()
             WaitShadow.Close()
             MessageBox.Show("The import is complete!")
         Catch ex As Exception
+            importReader.Close()
+            If tranFormOpen Then
+                If newtranform(TFindex) IsNot Nothing Then newtranform(TFindex).Close()
+                TFindex = TFindex - 1
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
