@@ -29,11 +29,13 @@ Partial Module DataTransferAll
         oCon.ConnectionString = connectionString
         oCon.Open()
 
+        Dim tranFormOpen As Boolean = False
         Try
             IndexUpdateForm.ProgressBar1.Maximum = 0
             IndexUpdateForm.lblLeft.Text = "Total Records " & vbCrLf & 0
             IndexUpdateForm.Enabled = False
             TFindex += 1
+            tranFormOpen = True
             mdistype(TFindex) = "P"
             disType1(TFindex) = "P"
             disType2(TFindex) = "5"
@@ -124,14 +126,14 @@ Partial Module DataTransferAll
                     newTranForm(TFindex).txtItemBatch.Text = Trim(Mid(strLineOfText, 47, 8))
 
 
-                    ' A quantity like "10+2" gives qty 10 and free 2. Without "+", only 10
+                    ' A quantity like "10+2" gives qty 10 and free 2. Without "+", all 11
                     ' characters are read.
                     If InStr(Mid(strLineOfText, 55, 11), "+") > 0 Then
 
                         newTranForm(TFindex).txtItemQty.Text = Val(Split(Mid(strLineOfText, 55, 11), "+")(0))
                         newTranForm(TFindex).txtItemQtyFree.Text = Val(Split(Mid(strLineOfText, 55, 11), "+")(1))
                     Else
-                        newTranForm(TFindex).txtItemQty.Text = Val(Mid(strLineOfText, 55, 10))
+                        newTranForm(TFindex).txtItemQty.Text = Val(Mid(strLineOfText, 55, 11))
                     End If
                     newTranForm(TFindex).txtItemRate.Text = Val(Mid(strLineOfText, 67, 8))
                     newTranForm(TFindex).txtItemDis1.Text = Val(Mid(strLineOfText, 76, 5))
@@ -153,12 +155,18 @@ Partial Module DataTransferAll
             sr.Close()
             newTranForm(TFindex).Close()
             TFindex -= 1
+            tranFormOpen = False
             pleasewaitform.Close()
             WaitShadow.Close()
 
             MessageBox.Show("The import is complete!")
 
         Catch ex As Exception
+            sr.Close()
+            If tranFormOpen Then
+                If newTranForm(TFindex) IsNot Nothing Then newTranForm(TFindex).Close()
+                TFindex -= 1
+            End If
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
