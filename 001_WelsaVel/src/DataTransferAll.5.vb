@@ -147,49 +147,49 @@ Partial Module DataTransferAll
                 ' code is replaced.
                 sql1 = "update vouchers set pcode = ? where strcomp(pcode,?,0)=0  "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 sql1 = "update vouchers set pcode1 = ? where strcomp(pcode1,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
 
                 sql1 = "update mdis set codep = ? where strcomp(codep,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 sql1 = "update mdis set othcode1=? where strcomp(othcode1,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 sql1 = "update mdis set othcode2=? where strcomp(othcode2,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
 
                 sql1 = "update mdis set othcode3=? where strcomp(othcode3,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 sql1 = "update mdis set salun=? where strcomp(salun,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 sql1 = "update mdis set taxun=? where strcomp(taxun,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 sql1 = "update dis set codep = ? where strcomp(codep,?,0)=0 "
                 exe = New OleDbCommand(sql1, iCon)
-                exe.Parameters.AddWithValue("@id", r("id").ToString)
+                exe.Parameters.AddWithValue("@id", Chr(1) & r("id").ToString)
                 exe.Parameters.AddWithValue("@scode", r("scode").ToString)
                 exe.ExecuteNonQuery()
                 IndexUpdateForm.ProgressBar1.Value = lctr
@@ -201,6 +201,16 @@ Partial Module DataTransferAll
 
         Catch ex As Exception
             MsgBox("Error found at Party Update In All Files")
+        Finally
+            ClearMark(iCon, "vouchers", "pcode")
+            ClearMark(iCon, "vouchers", "pcode1")
+            ClearMark(iCon, "mdis", "codep")
+            ClearMark(iCon, "mdis", "othcode1")
+            ClearMark(iCon, "mdis", "othcode2")
+            ClearMark(iCon, "mdis", "othcode3")
+            ClearMark(iCon, "mdis", "salun")
+            ClearMark(iCon, "mdis", "taxun")
+            ClearMark(iCon, "dis", "codep")
         End Try
         iCon.Close()
     End Sub
@@ -244,7 +254,7 @@ Partial Module DataTransferAll
             i = 0
             For Each r As DataRow In dataSet.Tables("sheet1").Rows
                 ' Skips the sheet's totals row.
-                If Trim(r.Item("Bill Number")) <> "Totals" Then
+                If Not IsDBNull(r.Item("Bill Number")) AndAlso Trim(r.Item("Bill Number")) <> "Totals" Then
                     connectionString = "SELECT vcn from mdis where vcn=?"
                     Dim ds1 As New DataSet
 
@@ -336,6 +346,12 @@ Partial Module DataTransferAll
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
         acCon.Close()
+    End Sub
+
+    Private Sub ClearMark(ByVal con As OleDbConnection, ByVal tbl As String, ByVal col As String)
+        Dim c As New OleDbCommand("update " & tbl & " set " & col & " = mid(" & col & ",2) where left(" & col & ",1)=?", con)
+        c.Parameters.AddWithValue("@m", Chr(1))
+        c.ExecuteNonQuery()
     End Sub
 
 End Module
