@@ -328,6 +328,7 @@ Partial Module DataTransferAll
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
         conDataBase.Close()
+        conSql.Close()
     End Sub
 
 End Module
