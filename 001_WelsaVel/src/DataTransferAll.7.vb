@@ -34,13 +34,13 @@ Partial Module DataTransferAll
                 ' 12. A rate under 0.5 rounds to 0 and the line counts as exempt (E).
                 tax = Math.Round(rows("taxper"), 0)
                 taxType = IIf(Val(tax) > 0, "T", "E")
-                iDis = iDis + disc1amo
+                iDis = iDis + Val(rows("salinvschamt")) + Val(rows("salinvdistamt"))
                 If taxType = "T" Then
-                    amountT = amountT + Val(rate_qty_dis)
+                    amountT = amountT + Val(rows("jnjsalinvrate") * rows("salinvqty") - rows("salinvschamt") - rows("salinvdistamt"))
                     amountE = amountE + 0
                 Else
                     amountT = amountT + 0
-                    amountE = amountE + Val(rate_qty_dis)
+                    amountE = amountE + Val(rows("jnjsalinvrate") * rows("salinvqty") - rows("salinvschamt") - rows("salinvdistamt"))
                 End If
                 ' itmCode is read after this call as the line's code and as the batch's item, so
                 ' CreateItem must run before the insert and CreateBatch.
@@ -316,6 +316,7 @@ Partial Module DataTransferAll
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
         conn.Close()
+        conSql.Close()
     End Sub
 #End Region
 
