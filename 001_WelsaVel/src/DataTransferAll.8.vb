@@ -38,13 +38,13 @@ Partial Module DataTransferAll
                 ' "E".
                 tax = Math.Round(dsrow("taxper"), 0)
                 taxType = IIf(Val(tax) > 0, "T", "E")
-                iDis = iDis + disc1amo
+                iDis = iDis + Val(dsrow("srschdis"))
                 If taxType = "T" Then
-                    amountT = amountT + Val(rate_qty_dis)
+                    amountT = amountT + Val((dsrow("srrate") * dsrow("srqty")) - dsrow("srschdis"))
                     amountE = amountE + 0
                 Else
                     amountT = amountT + 0
-                    amountE = amountE + Val(rate_qty_dis)
+                    amountE = amountE + Val((dsrow("srrate") * dsrow("srqty")) - dsrow("srschdis"))
                 End If
 
                 ' Runs once per return line, before itmCode is read for @code and for CreateBatch.
@@ -377,6 +377,7 @@ Partial Module DataTransferAll
         End Try
 
         constr.Close()
+        conSql.Close()
 
     End Sub
 
