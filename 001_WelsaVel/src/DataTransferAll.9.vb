@@ -36,13 +36,13 @@ Partial Module DataTransferAll
                 ' exempt. Math.Round rounds half to even, so 12.5 becomes 12 and 13.5 becomes 14.
                 tax = Math.Round(dtrow4.Item("taxper"), 0)
                 taxType = IIf(Val(tax) > 0, "T", "E")
-                iDis = iDis + disc1amo
+                iDis = iDis + 0
                 If taxType = "T" Then
-                    amountT = amountT + Val(rate_qty_dis)
+                    amountT = amountT + Val(dtrow4.Item("grnPrdRate") * dtrow4.Item("grnQtyRcv"))
                     amountE = amountE + 0
                 Else
                     amountT = amountT + 0
-                    amountE = amountE + Val(rate_qty_dis)
+                    amountE = amountE + Val(dtrow4.Item("grnPrdRate") * dtrow4.Item("grnQtyRcv"))
                 End If
                 ' Runs before the insert so the item exists when the row is written. The insert's
                 ' @code takes the module-level itmCode, not a column of dtrow4.
@@ -149,9 +149,9 @@ Partial Module DataTransferAll
             MsgBox(ex.ToString)
         End Try
 
-        ' Unlike the paid query, there is no tax join and no ordering, so free rows are inserted
+        ' Unlike the paid query, there is no ordering, so free rows are inserted
         ' in whatever order the source returns them.
-        strsql = "select p.prdnm,p.prdccde,b.prdbatdsc,b.prdmaxrpr,b.prdpurrte,b.prdselrte,d.* from ((GRNproductfree as d left join product as p on p.prdid=d.prdid )LEFT join productbatch as b on b.prdid=d.prdid and b.prdbatid =d.prdbatid ) where d.GrnKeyNo=? "
+        strsql = "select p.prdnm,p.prdccde,b.prdbatdsc,b.prdmaxrpr,b.prdpurrte,b.prdselrte,isnull(f.taxPercent,0) as taxper,d.* from ((GRNproductfree as d left join product as p on p.prdid=d.prdid )LEFT join productbatch as b on b.prdid=d.prdid and b.prdbatid =d.prdbatid )left join GRNproductTax as f on f.GrnKeyNo=d.GrnKeyNo and f.prdid=d.prdid and f.prdbatid=d.prdbatid where d.GrnKeyNo=? "
         adapter4 = New OleDbDataAdapter(strsql, conSql)
         adapter4.SelectCommand.Parameters.AddWithValue("@keyno", If(keyno, ""))
         dataSet4 = New DataSet
@@ -162,8 +162,10 @@ Partial Module DataTransferAll
             iDis = 0
 
             For Each dtrow As DataRow In dataSet4.Tables("dis").Rows
-                ' The free line has no tax of its own. It passes the module-level taxType and tax
-                ' left over from the last paid line, or from an earlier call if there were none.
+                ' The free line takes its own tax from the tax join, counted as exempt when it
+                ' has no tax row.
+                tax = Math.Round(dtrow.Item("taxper"), 0)
+                taxType = IIf(Val(tax) > 0, "T", "E")
                 CreateItem(dtrow.Item("prdnm"), dtrow.Item("prdCcde"), Val(dtrow.Item("prdmaxrpr")), Val(dtrow.Item("prdselrte")), Val(dtrow.Item("prdpurrte")), taxType, tax, "RECKITT", "")
 
                 Dim insertDis As New OleDbCommand
