@@ -10,6 +10,10 @@ Public Class DebtorCreditorsGraphsUserControl
     ''' </summary>
     Dim chartDt As New DataTable
     ''' <summary>
+    ''' Set by GetData_Graph when loading fails, so the completion handler skips drawing.
+    ''' </summary>
+    Private chartError As Exception
+    ''' <summary>
     ''' The database work runs on a worker thread. The completion handler draws the charts on the
     ''' thread that started the worker.
     ''' </summary>
@@ -21,6 +25,7 @@ Public Class DebtorCreditorsGraphsUserControl
     End Sub
 
     Sub GetData_Graph()
+        chartError = Nothing
         Try
             Dim opn As Double = 0
             Dim noMn As Integer = DateDiff(DateInterval.Month, financialyearfrom, financialyearto)
@@ -79,7 +84,7 @@ Public Class DebtorCreditorsGraphsUserControl
                 mnth = mnth + 1
             Next
 
-            Dim oNewCnn As New OleDb.OleDbConnection
+            Using oNewCnn As New OleDb.OleDbConnection
             oNewCnn.ConnectionString = connectionString
             oNewCnn.Open()
             Dim old_slma As New OleDb.OleDbCommand
@@ -182,7 +187,9 @@ Public Class DebtorCreditorsGraphsUserControl
                 End If
             End If
             oNewCnn.Close()
+            End Using
         Catch ex As Exception
+            chartError = ex
 
         End Try
         
@@ -302,6 +309,10 @@ Public Class DebtorCreditorsGraphsUserControl
 
     End Sub
     Private Sub BgwDesigns_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+        If chartError IsNot Nothing Then
+            MessageBox.Show(chartError.Message)
+            Return
+        End If
         Design_Graph()
     End Sub
 End Class
