@@ -104,7 +104,7 @@ Public Class myTextBox
         MyBase.Font = New Font("Courier New", 13, FontStyle.Bold)
         MyBase.BorderStyle = Windows.Forms.BorderStyle.None
         MyBase.ForeColor = Color.Blue
-        MyBase.BackColor = Color.White
+        MyBase.BackColor = backColor
     End Sub
 
 End Class
