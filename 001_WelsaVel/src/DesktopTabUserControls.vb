@@ -40,9 +40,10 @@ Public Class DesktopTabUserControls
 
     Private Sub PbShare_Click(sender As Object, e As EventArgs) Handles PbShare.Click
         Me.Enabled = False
+        Try
         WaitShadow.Show()
-        ' The control stays disabled until the message is sent, so a second click cannot start
-        ' another send.
+        ' The control stays disabled until the send finishes or fails, so a second click cannot
+        ' start another send.
         WaitShadow.ShadoAlign(pleasewaitform)
         pleasewaitform.lblMsg1.Text = "Please Relaxe"
         pleasewaitform.lblMsg2.Text = "Sending"
@@ -58,9 +59,13 @@ Public Class DesktopTabUserControls
         ' The server's share text is URL-encoded before it is passed on as the message body.
         body = System.Web.HttpUtility.UrlEncode(subject)
         SendWhatsAppMessage("", body, "", "", "", "")
-        pleasewaitform.Close()
-        WaitShadow.Close()
-        Me.Enabled = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+        End Try
     End Sub
 
 
