@@ -17,6 +17,8 @@ Public Class DiagnosisSubLabMasterForm
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         ' Add_Consultant inserts only when this is "add"; any other value takes the update path.
         meAdd_Edit = "add"
+        myLabId = 0
+        myAcId = ""
         panelDetail.Enabled = True
         Dim txtControl As Object
         For Each txtControl In panelDetail.Controls
@@ -34,6 +36,7 @@ Public Class DiagnosisSubLabMasterForm
         btnSave.Enabled = True
     End Sub
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         meAdd_Edit = "edit"
         ' Disabling the grid also keeps the current row fixed, so the update in Add_Consultant
         ' targets the row chosen here.
@@ -55,12 +58,13 @@ Public Class DiagnosisSubLabMasterForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         Dim SQLstring As String = String.Empty
 
         SQLstring = "select pname from opd WHERE doctCode=? or refCode=?"
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, cn)
-        da.SelectCommand.Parameters.AddWithValue("@doctCode", DGV.Item("code", DGV.CurrentRow.Index).Value)
-        da.SelectCommand.Parameters.AddWithValue("@refCode", DGV.Item("code", DGV.CurrentRow.Index).Value)
+        da.SelectCommand.Parameters.AddWithValue("@doctCode", DGV.Item("id", DGV.CurrentRow.Index).Value)
+        da.SelectCommand.Parameters.AddWithValue("@refCode", DGV.Item("id", DGV.CurrentRow.Index).Value)
         Dim ds As New DataSet
         da.Fill(ds, "cons")
         ' The entry is deleted only when no opd row uses this code as doctCode or refCode.
@@ -68,15 +72,17 @@ Public Class DiagnosisSubLabMasterForm
         If ds.Tables("cons").Rows.Count = 0 Then
             Dim comm As New OleDbCommand
             comm.Connection = cn
-            comm.CommandText = "delete from consultant where id=?"
-            comm.Parameters.AddWithValue("@id", DGV.Item("code", DGV.CurrentRow.Index).Value)
+            comm.CommandText = "delete from sublabmst where id=?"
+            comm.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value)
             comm.ExecuteNonQuery()
             fill_DGV()
         Else
-            MsgBox(DGV.Item("name", DGV.CurrentRow.Index).Value & " is Used in OPD/IPD")
+            MsgBox(DGV.Item("lname", DGV.CurrentRow.Index).Value & " is Used in OPD/IPD")
             DGV.Focus()
         End If
+        Finally
         cn.Close()
+        End Try
     End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' On a blank name the entry is not saved, and the form still returns to browse mode.
@@ -365,6 +371,7 @@ Public Class DiagnosisSubLabMasterForm
                     btnDelete.Enabled = True
                     DGV.Enabled = True
                     DGV.Focus()
+                    btnSave.Enabled = False
                 End If
             Else
                 MsgBox("Name Blank Not Allowed")
@@ -387,6 +394,7 @@ Public Class DiagnosisSubLabMasterForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         If meAdd_Edit = "add" Then
 
             ' The new id is the highest stored id plus one, or 1 when the table is empty. For
@@ -438,7 +446,9 @@ Public Class DiagnosisSubLabMasterForm
             comm.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value)
             comm.ExecuteNonQuery()
         End If
+        Finally
         cn.Close()
+        End Try
     End Sub
 
 End Class
