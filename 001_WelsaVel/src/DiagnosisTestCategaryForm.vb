@@ -31,6 +31,7 @@ Public Class DiagnosisTestCategaryForm
     '-----------------------------------------------------------------------------------TOOL BUTTONS 
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
         meAdd_Edit = "add"
+        myLabId = 0
 
         panelDetail.Enabled = True
         For Each ctrl In panelDetail.Controls
@@ -65,9 +66,11 @@ Public Class DiagnosisTestCategaryForm
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
 
 
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim cn As OleDbConnection = New OleDb.OleDbConnection()
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         Dim strg As String = String.Empty
         strg = "select lid from sublabmst WHERE lid=?"
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(strg, cn)
@@ -83,18 +86,20 @@ Public Class DiagnosisTestCategaryForm
             Dim delcmd As OleDbCommand = New OleDbCommand()
             delcmd.Connection = cn
             delcmd.CommandText = "delete from " & myTableName & " where id=?"
-            delcmd.Parameters.AddWithValue("@id", DGV.Item("code", DGV.CurrentRow.Index).Value)
+            delcmd.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value)
 
             delcmd.ExecuteNonQuery()
 
             Call fill_DGV()
 
         Else
-            MsgBox(DGV.Item("name", DGV.CurrentRow.Index).Value & " is Used in Consultant Master")
+            MsgBox(DGV.Item("lname", DGV.CurrentRow.Index).Value & " is Used in Consultant Master")
             DGV.Focus()
 
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
@@ -247,12 +252,13 @@ Public Class DiagnosisTestCategaryForm
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
 
 
-        ' Each assignment that fails, e.g. on a null prn or when there is no current row, is
+        ' Each assignment that fails, e.g. when there is no current row, is
         ' skipped alone and that text box keeps its old value.
         On Error Resume Next
         txtLabName.Text = DGV.Item("Lname", DGV.CurrentRow.Index).Value
         txtSpeciality.Text = DGV.Item("sname", DGV.CurrentRow.Index).Value
-        txtPrint.Text = DGV.Item("prn", DGV.CurrentRow.Index).Value
+        txtPrint.Text = DGV.Item("prn", DGV.CurrentRow.Index).Value.ToString
+        myLabId = Val(DGV.Item("lid", DGV.CurrentRow.Index).Value.ToString)
     End Sub
 
     Private Sub txtAll_Enter(sender As Object, e As EventArgs) Handles txtPrint.Enter, txtLabName.Enter, txtSpeciality.Enter
@@ -345,9 +351,11 @@ Public Class DiagnosisTestCategaryForm
 
     Sub Add_Lab()
         Dim mySql As String
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Exit Sub
         Dim cn As OleDbConnection = New OleDb.OleDbConnection()
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         If meAdd_Edit = "add" Then
             mySql = "select id from " & myTableName & " WHERE " & myFieldName & "=?"
@@ -397,7 +405,7 @@ Public Class DiagnosisTestCategaryForm
             mySql = "select id from " & myTableName & " WHERE " & myFieldName & "=? and id<>?"
             Dim da As OleDbDataAdapter = New OleDbDataAdapter(mySql, cn)
             da.SelectCommand.Parameters.AddWithValue("@lname", txtLabName.Text)
-            da.SelectCommand.Parameters.AddWithValue("@id", DGV.Item("code", DGV.CurrentRow.Index).Value)
+            da.SelectCommand.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value)
             Dim ds As DataSet = New DataSet
             da.Fill(ds, "cons")
             If ds.Tables("cons").Rows.Count = 0 Then
@@ -412,14 +420,16 @@ Public Class DiagnosisTestCategaryForm
                 cmd0.Parameters.AddWithValue("@prn", txtPrint.Text)
                 cmd0.Parameters.AddWithValue("@cebd", EncryptDecrypt.EncryptData(currentuserNAME))
                 cmd0.Parameters.AddWithValue("@ceby", EncryptDecrypt.EncryptData(Now.Date))
-                cmd0.Parameters.AddWithValue("@id", DGV.Item("code", DGV.CurrentRow.Index).Value)
+                cmd0.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value)
                 cmd0.ExecuteNonQuery()
             Else
                 MsgBox(txtLabName.Text & " Allready Exist")
                 txtLabName.Text = ""
             End If
         End If
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
     End Sub
 
