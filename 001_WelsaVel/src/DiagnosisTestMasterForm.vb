@@ -28,6 +28,7 @@ Public Class DiagnosisTestMasterForm
 
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
         meAdd_Edit = "add"
+        myLabId = 0
         panelDetail.Enabled = True
         For Each ctrl In panelDetail.Controls
             If TypeOf (ctrl) Is TextBox Then
@@ -67,6 +68,7 @@ Public Class DiagnosisTestMasterForm
         Dim con1 As New OleDbConnection
         con1.ConnectionString = CompanyModule.connectionString
         con1.Open()
+        Try
 
         sql = "select lid from sublabmst WHERE lid=" & DGV.Item("id", DGV.CurrentRow.Index).Value
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(sql, con1)
@@ -77,16 +79,20 @@ Public Class DiagnosisTestMasterForm
         If ds.Tables("cons").Rows.Count = 0 Then
             cmd = New OleDb.OleDbCommand
             cmd.Connection = con1
-            cmd.CommandText = "delete from " & myTableName & " where id=" & DGV.Item("code", DGV.CurrentRow.Index).Value
+            cmd.CommandText = "delete from " & myTableName & " where id=" & DGV.Item("id", DGV.CurrentRow.Index).Value
 
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "delete from testMstSub where id=" & DGV.Item("id", DGV.CurrentRow.Index).Value
             cmd.ExecuteNonQuery()
             fill_DGV()
 
         Else
-            MsgBox(DGV.Item("name", DGV.CurrentRow.Index).Value & " is Used in Consultant Master")
+            MsgBox(DGV.Item("lname", DGV.CurrentRow.Index).Value & " is Used in Consultant Master")
             DGV.Focus()
         End If
-        con1.Close()
+        Finally
+            con1.Close()
+        End Try
     End Sub
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         ' The test name is the only required field. A blank name shows the message, saves nothing,
@@ -448,9 +454,11 @@ Public Class DiagnosisTestMasterForm
     Sub Add_Lab()
         Dim consDt As DataTable
         Dim sql As String = String.Empty
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Exit Sub
         Dim con1 As New OleDbConnection
         con1.ConnectionString = CompanyModule.connectionString
         con1.Open()
+        Try
 
         Dim cmd As OleDbCommand
         Dim da As OleDbDataAdapter
@@ -496,7 +504,7 @@ Public Class DiagnosisTestMasterForm
                 cmd.Parameters.AddWithValue("@unit", txtUnit.Text)
                 cmd.Parameters.AddWithValue("@rate", txtRate.Text)
                 cmd.Parameters.AddWithValue("@rateedit", txtRateEdit.Text)
-                cmd.Parameters.AddWithValue("@disc", Val(txtDisc.Text))
+                cmd.Parameters.AddWithValue("@disc", txtDisc.Text)
                 cmd.Parameters.AddWithValue("@colhead", txtColHead.Text)
                 cmd.Parameters.AddWithValue("@prn", Val(txtPRn.Text))
                 cmd.Parameters.AddWithValue("@days", Val(txtDays.Text))
@@ -559,7 +567,7 @@ Public Class DiagnosisTestMasterForm
                 cmd.Parameters.AddWithValue("@unit", txtUnit.Text)
                 cmd.Parameters.AddWithValue("@rate", txtRate.Text)
                 cmd.Parameters.AddWithValue("@rateedit", txtRateEdit.Text)
-                cmd.Parameters.AddWithValue("@disc", Val(txtDisc.Text))
+                cmd.Parameters.AddWithValue("@disc", txtDisc.Text)
                 cmd.Parameters.AddWithValue("@colhead", txtColHead.Text)
                 cmd.Parameters.AddWithValue("@prn", Val(txtPRn.Text))
                 cmd.Parameters.AddWithValue("@days", Val(txtDays.Text))
@@ -599,7 +607,9 @@ Public Class DiagnosisTestMasterForm
             End If
         End If
 
-        con1.Close()
+        Finally
+            con1.Close()
+        End Try
 
     End Sub
 
