@@ -155,6 +155,8 @@ Public Class DirectCommandForm
 
                 End Try
                 myConNew.ConnectionString = connectionStringLogin
+                meAsSql = "no"
+                ImportCon.Close()
                 MsgBox("Selected")
             Else
 
@@ -178,7 +180,7 @@ Public Class DirectCommandForm
         End If
         ''KEY DOWN
         If e.KeyCode = Keys.Down And DGV.Rows.Count > 0 Then
-            If si = 0 Then
+            If si = 0 And DGV.Rows.Count > 1 Then
                 txtCommand.Text = DGV.Rows(1).Cells("command").Value
                 si = 1
             Else
@@ -283,6 +285,7 @@ Public Class DirectCommandForm
         Dim myConn As New OleDbConnection
         myConn.ConnectionString = connectionString
         myConn.Open()
+        Try
         ''
         Dim dt As New DataTable()
         Dim da As New OleDbDataAdapter()
@@ -330,6 +333,9 @@ Public Class DirectCommandForm
             cmd.Parameters.AddWithValue("@voucher", r("voucher"))
             cmd.ExecuteNonQuery()
         Next
+        Finally
+            myConn.Close()
+        End Try
 
 
     End Sub
@@ -346,6 +352,7 @@ Public Class DirectCommandForm
                 myServerUserPass = LineInput(16)
                 FileClose(16)
 
+                ImportCon.Close()
                 ImportCon = New OleDbConnection
 
                 ImportCon.ConnectionString = "Provider=SQLOLEDB;" + "Data Source=" + myServerPath + ";Initial Catalog=" + myServerDataBase + ";uid=" + myServerUserId + ";password=" + myServerUserPass
@@ -359,6 +366,11 @@ Public Class DirectCommandForm
             End If
 
         Catch ex As Exception
+            Try
+                FileClose(16)
+            Catch fex As Exception
+
+            End Try
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -371,6 +383,26 @@ Public Class DirectCommandForm
 
     End Sub
 
+
+    Private Sub DirectCommandForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        ImportCon.Close()
+    End Sub
+
+    Private Sub StopDownload(tr As OleDbTransaction, CompCon As OleDbConnection, ServCon As OleDbConnection, ex As Exception)
+        Try
+            tr.Rollback()
+        Catch rex As Exception
+
+        End Try
+        DGV.Item("command", DGV.Rows.Count - 1).Value += "FAILED"
+        MsgBox(ex.ToString())
+        CompCon.Close()
+        Try
+            ServCon.Close()
+        Catch cex As Exception
+
+        End Try
+    End Sub
 
     Private Sub DownloadFromServer()
         Get_ServerDetails()
@@ -386,7 +418,7 @@ Public Class DirectCommandForm
             ServCon.Open()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
             Exit Sub
         End Try
 
@@ -398,12 +430,15 @@ Public Class DirectCommandForm
         Dim cmd As New OleDbCommand
         Dim dt As New DataTable
         Dim dr As DataRow
+        Dim tr As OleDbTransaction = Nothing
         DGV.Rows.Add()
         DGV.Item("command", DGV.Rows.Count - 1).Value = "SLIPNO STARTED....."
         Try
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from slipno "
             cmd.ExecuteNonQuery()
 
@@ -429,6 +464,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into slipno(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -445,8 +481,10 @@ Public Class DirectCommandForm
 
 
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -457,6 +495,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from mdoc "
             cmd.ExecuteNonQuery()
 
@@ -482,6 +522,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into mdoc(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -498,8 +539,10 @@ Public Class DirectCommandForm
 
 
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -511,6 +554,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from items "
             cmd.ExecuteNonQuery()
 
@@ -536,6 +581,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into items(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -552,8 +598,10 @@ Public Class DirectCommandForm
 
 
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -564,6 +612,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from probat "
             cmd.ExecuteNonQuery()
 
@@ -589,6 +639,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into probat(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -605,8 +656,10 @@ Public Class DirectCommandForm
 
 
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -618,6 +671,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from supportall "
             cmd.ExecuteNonQuery()
 
@@ -643,6 +698,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into supportall(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -656,8 +712,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
 
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
@@ -669,6 +727,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from hsnmst "
             cmd.ExecuteNonQuery()
 
@@ -696,6 +756,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into hsnmst(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -709,8 +770,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -722,6 +785,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from ledgername "
             cmd.ExecuteNonQuery()
 
@@ -748,6 +813,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into ledgername(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -762,8 +828,10 @@ Public Class DirectCommandForm
                 cmd.ExecuteNonQuery()
             Next
 
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -776,6 +844,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from customer "
             cmd.ExecuteNonQuery()
 
@@ -802,6 +872,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into customer(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -815,8 +886,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
 
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
@@ -828,6 +901,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from mdis "
             cmd.ExecuteNonQuery()
 
@@ -853,6 +928,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into mdis(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -866,8 +942,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -878,6 +956,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from dis "
             cmd.ExecuteNonQuery()
 
@@ -905,6 +985,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into dis(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -918,8 +999,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -932,6 +1015,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from vouchers "
             cmd.ExecuteNonQuery()
 
@@ -957,6 +1042,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into vouchers(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -970,8 +1056,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -982,6 +1070,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from pend "
             cmd.ExecuteNonQuery()
 
@@ -1007,6 +1097,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into pend(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -1020,8 +1111,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
@@ -1033,6 +1126,8 @@ Public Class DirectCommandForm
             cmd = New OleDbCommand()
             cmd.Connection = CompCon
 
+            tr = CompCon.BeginTransaction()
+            cmd.Transaction = tr
             cmd.CommandText = "delete from pendings "
             cmd.ExecuteNonQuery()
 
@@ -1058,6 +1153,7 @@ Public Class DirectCommandForm
                 cmd = New OleDbCommand
                 cmd.Connection = CompCon
                 cmd.CommandText = "insert into pendings(" & cols & ") Values(" & params & ")"
+                cmd.Transaction = tr
                 For Each c As DataColumn In dt.Columns
                     If IsDBNull(dr(c.ColumnName)) Then
                         cmd.Parameters.AddWithValue("@" & c.ColumnName, DBNull.Value)
@@ -1070,8 +1166,10 @@ Public Class DirectCommandForm
                 Next
                 cmd.ExecuteNonQuery()
             Next
+            tr.Commit()
         Catch ex As Exception
-            MsgBox(ex.ToString())
+            StopDownload(tr, CompCon, ServCon, ex)
+            Exit Sub
         End Try
         DGV.Item("command", DGV.Rows.Count - 1).Value += "COMPLETED"
 
