@@ -53,6 +53,8 @@ Public Class DoctorCreateForm
         txtPhAsist.Text = ""
         txtRemark.Text = ""
         txtNote.Text = ""
+        txtEmail.Text = ""
+        CheckBox1.CheckState = CheckState.Unchecked
         imgLedger.Image = My.Resources.nophotoicon
     End Sub
 
@@ -114,6 +116,7 @@ Public Class DoctorCreateForm
                     ' Any other caller keeps this form open for the next doctor, with a freshly
                     ' proposed code.
                     myId = 0
+                    MyImagePath = String.Empty
                     SetDefaultText()
                     txtCode.Focus()
                 End If
@@ -215,11 +218,9 @@ Public Class DoctorCreateForm
 
     Public Sub Add_Doctor()
         ' In modify mode the record is replaced rather than updated. The row with myId is deleted,
-        ' then a new row is inserted under the same id. The delete and the insert run on separate
-        ' connections.
-        If meLoadAs = "modify" Then
-            Delete_Doctor()
-        Else
+        ' then a new row is inserted under the same id. The delete and the insert run in one
+        ' transaction on one connection.
+        If meLoadAs <> "modify" Then
             myId = Get_NewId()
         End If
         ' This sends an empty string for the images column when no photo was chosen.
@@ -233,9 +234,17 @@ Public Class DoctorCreateForm
         myConnection = New OleDbConnection
         myConnection.ConnectionString = connectionString
         myConnection.Open()
+        Try
+            Dim myTransaction As OleDbTransaction = myConnection.BeginTransaction()
+            If meLoadAs = "modify" Then
+                Dim delCommand As New OleDbCommand("delete from dname where id=? ", myConnection, myTransaction)
+                delCommand.Parameters.AddWithValue("@id", myId)
+                delCommand.ExecuteNonQuery()
+            End If
         myCommand = New OleDbCommand
 
         myCommand.Connection = myConnection
+            myCommand.Transaction = myTransaction
 
         ' OleDb binds "?" placeholders by position, not by name, so the AddWithValue calls below
         ' must stay in the same order as this column list. The "@..." names are ignored.
@@ -268,7 +277,10 @@ Public Class DoctorCreateForm
         myCommand.Parameters.AddWithValue("@images", MyImagePath)
 
         myCommand.ExecuteNonQuery()
-        myConnection.Close()
+            myTransaction.Commit()
+        Finally
+            myConnection.Close()
+        End Try
         myChanges = True
     End Sub
 
@@ -329,7 +341,9 @@ Public Class DoctorCreateForm
             If MyImagePath.Length = 0 Then
                 imgLedger.Image = My.Resources.nophotoicon
             Else
-                imgLedger.Image = Image.FromFile(MyImagePath)
+                Using img As Image = Image.FromFile(MyImagePath)
+                    imgLedger.Image = New Bitmap(img)
+                End Using
             End If
         End If
     End Sub
