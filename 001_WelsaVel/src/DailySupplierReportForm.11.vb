@@ -264,7 +264,7 @@ Partial Public Class DailySupplierReportForm
                     Else
                         repDt.Rows(repDt.Rows.Count - 1).Item("qty") = Format(totqty, "0")
                     End If
-                    repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(itemRate, "0")
+                    repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(itemRate, "0." & New String("0", Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "total"
                 End If
             Catch ex As Exception
