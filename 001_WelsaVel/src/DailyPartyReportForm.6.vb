@@ -395,8 +395,9 @@ Partial Public Class DailyPartyReportForm
             SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver)
 
             'Qty-Total-xlrowpos
-            ' Without multi-unit bills the quantity total takes the one spacer column, under the
-            ' items' Qty, so the cash and credit totals stay under the bills' cash and credit.
+            ' Without multi-unit bills the one spacer column takes the quantity total, under the
+            ' items' Qty, or stays blank when items are not shown, so the cash and credit totals
+            ' stay under the bills' cash and credit.
             If txtItem.Text = "YES" And Setting.MultiUnitBill <> "Y" Then
                 ExportStr = Format(totQty, "0." & New String("0", Setting.Deci))
                 xlColPos += 1
@@ -408,6 +409,10 @@ Partial Public Class DailyPartyReportForm
                 ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ""
                 SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver)
 
+                xlColPos += 1
+                ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ""
+                SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver)
+            ElseIf txtItem.Text <> "YES" Then
                 xlColPos += 1
                 ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ""
                 SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver)
@@ -459,8 +464,10 @@ Partial Public Class DailyPartyReportForm
             ElseIf Open = "pdf" Then
                 ' The arguments export only pages 1 to 10 at minimum quality, ignore any print
                 ' areas, keep document properties, and open the PDF once written. The workbook
-                ' itself is never saved on this path.
+                ' itself is never saved on this path: it is closed unsaved and Excel quits.
                 CType(ExcelWorksheet, Microsoft.Office.Interop.Excel._Worksheet).ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, destinationFileName, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                ExcelWorkbook.Close(False)
+                ExcelApp.Quit()
             Else
                 ExcelWorkbook.SaveAs(ExcelFilename)
 
