@@ -354,8 +354,9 @@ Partial Public Class DailyPartyReportForm
             appWorksheet.Cells(r, c).Value = subvno
             FormatRow(r, c, appWorksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
 
-            ' Without multi-unit bills the quantity total takes the one spacer column, under the
-            ' items' Qty, so the cash and credit totals stay under the bills' cash and credit.
+            ' Without multi-unit bills the one spacer column takes the quantity total, under the
+            ' items' Qty, or stays blank when items are not shown, so the cash and credit totals
+            ' stay under the bills' cash and credit.
             If txtItem.Text = "YES" And Setting.MultiUnitBill <> "Y" Then
                 subvno = Format(totQty, "0." & New String("0", Setting.Deci))
                 c += 1
@@ -368,6 +369,10 @@ Partial Public Class DailyPartyReportForm
                 c += 1
                 appWorksheet.Cells(r, c).Value = ""
                 FormatRow(r, c, appWorksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+                c += 1
+                appWorksheet.Cells(r, c).Value = ""
+                FormatRow(r, c, appWorksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+            ElseIf txtItem.Text <> "YES" Then
                 c += 1
                 appWorksheet.Cells(r, c).Value = ""
                 FormatRow(r, c, appWorksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
@@ -421,8 +426,11 @@ Partial Public Class DailyPartyReportForm
                 appExcel.Visible = True
             ElseIf Open = "pdf" Then
                 ' Minimum quality, document properties included, print areas ignored, pages 1 to
-                ' 10 only, and the PDF opens after publishing.
+                ' 10 only, and the PDF opens after publishing. The workbook is closed unsaved and
+                ' Excel quits.
                 appWorksheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, pdfFilename, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                appWorkbook.Close(False)
+                appExcel.Quit()
             Else
                 appWorkbook.SaveAs(ExcelFilename)
                 appExcel.Quit()
