@@ -241,7 +241,7 @@ Partial Public Class DailySupplierReportForm
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
                     repDt.Rows.Add()
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gTotal, "0")
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gTotal, "0." & New String("0", Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = gqty
                     repDt.Rows(repDt.Rows.Count - 1)("free") = gfree
