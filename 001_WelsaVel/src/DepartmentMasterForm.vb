@@ -67,6 +67,7 @@ Public Class DepartmentMasterForm
         Dim conn As New OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim da As New OleDb.OleDbDataAdapter(query, conn)
         ' OLE DB binds "?" markers by position, so the "@code" name is ignored. The hidden "code"
         ' column holds the row's id.
@@ -84,7 +85,9 @@ Public Class DepartmentMasterForm
             MsgBox(DGV.Item("name", DGV.CurrentRow.Index).Value & " is Used in Consultant Master")
             DGV.Focus()
         End If
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
     End Sub
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         ' Only an empty name is refused here. Duplicates are caught inside Add_Consultant.
@@ -271,10 +274,15 @@ Public Class DepartmentMasterForm
         End If
     End Sub
     Public Sub Add_Consultant()
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then
+            MsgBox("No Record Selected")
+            Exit Sub
+        End If
         Dim query As String = String.Empty
         Dim conn As New OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         If meAdd_Edit = "add" Then
             ' On add, the name must not already exist anywhere in the table.
             query = "select id from " + myTableName + " WHERE " + myFieldName + "=?"
@@ -336,6 +344,8 @@ Public Class DepartmentMasterForm
                 txtPatientName.Text = ""
             End If
         End If
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
     End Sub
 End Class
