@@ -43,6 +43,7 @@ Public Class DiagnosisLabMasterForm
         Dim myCon As New OleDbConnection
         myCon.ConnectionString = connectionString
         myCon.Open()
+        Try
         myGetStr = "select lid from sublabmst WHERE lid=?"
         Dim oleDbDataAdapter As New OleDbDataAdapter(myGetStr, myCon)
         ' The hidden "code" cell of the current row holds the lab's id; a current row must exist.
@@ -61,7 +62,9 @@ Public Class DiagnosisLabMasterForm
             MsgBox(DGV.Item("name", DGV.CurrentRow.Index).Value & " is Used in Consultant Master")
             DGV.Focus()
         End If
-        myCon.Close()
+        Finally
+            myCon.Close()
+        End Try
     End Sub
 
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
@@ -235,9 +238,11 @@ Public Class DiagnosisLabMasterForm
     End Sub
     Sub Add_Lab()
         Dim myGetStr As String = String.Empty
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Exit Sub
         Dim myCon As New OleDbConnection
         myCon.ConnectionString = connectionString
         myCon.Open()
+        Try
         ' Any value other than "add", including an unset one, takes the edit branch below.
         If meAdd_Edit = "add" Then
             myGetStr = "select id from " & myTableName & " WHERE " & myFieldName & "=?"
@@ -306,7 +311,9 @@ Public Class DiagnosisLabMasterForm
                 txtLabName.Text = ""
             End If
         End If
-        myCon.Close()
+        Finally
+            myCon.Close()
+        End Try
     End Sub
 
 
