@@ -240,6 +240,11 @@ Partial Public Class DailyPartyReportForm
     End Sub
 
     Sub Do_Report()
+        Dim dFrom As DateTime, dTo As DateTime
+        If Not DateTime.TryParse(txtDateFrom.Text, dFrom) OrElse Not DateTime.TryParse(txtDateTo.Text, dTo) Then
+            txtDateFrom.Focus()
+            Exit Sub
+        End If
         ' The report runs on the UI thread, and Refresh forces an immediate repaint. Without it
         ' the wait message would not appear until the work had finished.
         Me.Enabled = False
@@ -253,8 +258,8 @@ Partial Public Class DailyPartyReportForm
 
         ' Format returns a string, which is converted back to Date on assignment, so only the day
         ' part is kept.
-        repDateFrom = Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy")
-        repDateTo = Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy")
+        repDateFrom = Format(dFrom, "dd-MM-yyyy")
+        repDateTo = Format(dTo, "dd-MM-yyyy")
         ' ALL is stored as an empty string.
         If txtArea.Text = "ALL" Then
             repArea = ""
