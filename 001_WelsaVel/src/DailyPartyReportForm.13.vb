@@ -218,7 +218,7 @@ Partial Public Class DailyPartyReportForm
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
                     repDt.Rows.Add()
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(namount, "0")
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(namount, "0." + New String("0", Setting.Deci))
 
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = namount1

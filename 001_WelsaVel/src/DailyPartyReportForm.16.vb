@@ -219,7 +219,7 @@ Partial Public Class DailyPartyReportForm
                             dt.Rows(dt.Rows.Count - 1)("qty") = Format(bottle, "0")
                         End If
                         ' Format with "0" rounds the party total to a whole number.
-                        dt.Rows(dt.Rows.Count - 1)("total") = Format(Total, "0")
+                        dt.Rows(dt.Rows.Count - 1)("total") = Format(Total, "0." & New String("0", Setting.Deci))
                         dt.Rows(dt.Rows.Count - 1)("tp") = "total"
                     End If
                 Next

@@ -340,7 +340,7 @@ Partial Public Class DailyPartyReportForm
 
                     End If
 
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(partyAmount, "0")
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(partyAmount, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
                 End If
 

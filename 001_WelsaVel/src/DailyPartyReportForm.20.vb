@@ -108,7 +108,7 @@ Partial Public Class DailyPartyReportForm
                             Else
                                 repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(totQty, "0")
                             End If
-                            repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gtotAmt, "0")
+                            repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gtotAmt, "0." & New String("0"c, setupmodule.Setting.Deci))
                             repDt.Rows(repDt.Rows.Count - 1)("tp") = "billtotal"
                             gtotAmt = 0
                             totQty1 = 0 : totQty2 = 0 : totQty = 0 : billRows = 0
@@ -178,7 +178,7 @@ Partial Public Class DailyPartyReportForm
                     Else
                         repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(totQty, "0")
                     End If
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gtotAmt, "0")
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gtotAmt, "0." & New String("0"c, setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "billtotal"
                     gtotAmt = 0
                     totQty1 = 0 : totQty2 = 0 : totQty = 0
@@ -192,7 +192,7 @@ Partial Public Class DailyPartyReportForm
                     Else
                         repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(gtotQty, "0")
                     End If
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gtotPamt, "0")
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(gtotPamt, "0." & New String("0"c, setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
                 End If
 
