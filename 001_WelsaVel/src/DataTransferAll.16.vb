@@ -91,10 +91,9 @@ Partial Module DataTransferAll
                     ' order.
                     da9.Fill(cast1, "ledger")
 
-                    ' MAX on an empty table still returns one row with a null ID. That null
-                    ' becomes "", Val gives 0, and the new ID is 1. Only the TOP 1 form returns no
-                    ' rows and falls back to 3001 (5001 when row 0 is new).
-                    If cast1.Tables(0).Rows.Count > 0 Then
+                    ' MAX on an empty table still returns one row with a null ID, which takes the
+                    ' fallback 3001 (5001 when row 0 is new), as the empty TOP 1 result does.
+                    If cast1.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(cast1.Tables(0).Rows(0)("ID")) Then
                         X = cast1.Tables("ledger").Rows(0).Item("ID").ToString
                         X = Val(X) + 1
                     Else
@@ -248,7 +247,7 @@ Partial Module DataTransferAll
                     Dim da9 As New OleDbDataAdapter(Id1, db)
                     da9.Fill(cast1, "ledger")
 
-                    If cast1.Tables(0).Rows.Count > 0 Then
+                    If cast1.Tables(0).Rows.Count > 0 AndAlso Not IsDBNull(cast1.Tables(0).Rows(0)("ID")) Then
                         X = cast1.Tables("ledger").Rows(0).Item("ID").ToString
                         X = Val(X) + 1
                     Else
