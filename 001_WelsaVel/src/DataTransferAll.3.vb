@@ -33,6 +33,7 @@ Partial Module DataTransferAll
 
         DBTo.ConnectionString = CompanyModule.connectionString
         DBTo.Open()
+        Dim tr As OleDbTransaction = Nothing
 
         IndexUpdateForm.lblTop.TextAlign = ContentAlignment.TopLeft
         IndexUpdateForm.lblTop.Font = New Font("Courier New", 14, FontStyle.Regular)
@@ -49,10 +50,11 @@ Partial Module DataTransferAll
             dsGodown = New DataSet
             daGodown.Fill(dsGodown, "table_acgr")
             ' Runs only after the source has been read, so a failed read leaves ledgername
-            ' untouched. There is no transaction, so an error during the inserts leaves the table
-            ' cleared but only partly filled.
+            ' untouched. The delete, inserts and updates run in one transaction, so an error
+            ' rolls them back and the table keeps its rows.
+            tr = DBTo.BeginTransaction()
             sql = "DELETE from ledgername "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             IndexUpdateForm.ProgressBar1.Maximum = dsGodown.Tables("table_acgr").Rows.Count
             IndexUpdateForm.lblLeft.Text = "Total Records " + vbCr + vbLf & dsGodown.Tables("table_acgr").Rows.Count
@@ -66,6 +68,7 @@ Partial Module DataTransferAll
                 row = dsGodown.Tables("table_acgr").Rows(i)
                 cmdto = New OleDbCommand
                 cmdto.Connection = DBTo
+                cmdto.Transaction = tr
                 ' The OLE DB ? placeholders are bound by position, not by name, so the
                 ' AddWithValue calls must stay in the same order as this column list.
                 cmdto.CommandText = "INSERT INTO ledgername(ordno,ID,scode,ordnoid,lname,[Add],add1,Add2,city,phone,phone1,mobile,office,confir,desi,sthed,stno,csthed,cstno,dlhed,dlno,optype,opening,debit,credit,balance,baltype,[Group],[Image])VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -163,52 +166,53 @@ Partial Module DataTransferAll
             ' StrComp with 0 compares binary, so scode must match exactly, including case. An
             ' UPDATE that finds no row changes nothing.
             sql = "UPDATE ledgername set ID='2001',ordnoid='C22001' WHERE strcomp(scode,'STACO3',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID='101',ordnoid='C5101' where strcomp(scode,'STAC14',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID='102',ordnoid='J11102' where strcomp(scode,'STAC23',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID='121',ordnoid='J12121' where strcomp(scode,'STAC21',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID='161',ordnoid='J11161' where strcomp(scode,'STAC17',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID ='162',ordnoid='D13162' where strcomp(scode,'STAC15',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID ='163',ordnoid='D13163' where strcomp(scode,'SZTZEX',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "update ledgername set ID ='164',ordnoid='D13164' where strcomp(scode,'SZHZCX',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='165',ordnoid='J11165' WHERE strcomp(scode,'STACgo',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='166',ordnoid='J6166' WHERE strcomp(scode,'ST#12',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='167',ordnoid='I167' WHERE strcomp(scode,'STAC20',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='168',ordnoid='J11168' WHERE strcomp(scode,'STACAC',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='169',ordnoid='J11169' WHERE strcomp(scode,'STACD2',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='170',ordnoid='J12170' WHERE strcomp(scode,'STAVP1',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
             sql = "UPDATE ledgername set ID='171',ordnoid='J11171' WHERE strcomp(scode,'STAVP2',0)=0  "
-            cmdto = New OleDb.OleDbCommand(sql, DBTo)
+            cmdto = New OleDb.OleDbCommand(sql, DBTo, tr)
             cmdto.ExecuteNonQuery()
-
+            tr.Commit()
         Catch oExcept As Exception
+            If tr IsNot Nothing Then tr.Rollback()
             MsgBox("Error found at Ledger Transfer")
         End Try
         DBTo.Close()
