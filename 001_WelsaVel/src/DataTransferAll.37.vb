@@ -581,7 +581,7 @@ Partial Module DataTransferAll
                                 dgcmd.Parameters.AddWithValue("@account", "N")
                             End If
                         Else
-                            If drd("account") = "V" Then
+                            If drd("account").ToString() = "V" Then
                                 dgcmd.Parameters.AddWithValue("@account", "C")
                             Else
                                 dgcmd.Parameters.AddWithValue("@account", "N")
@@ -654,7 +654,7 @@ Partial Module DataTransferAll
                         dgcmd.Parameters.AddWithValue("@remodate", drd("remodate"))
                         ' Here a source account of "C" marks the bill as cancelled. The dis
                         ' section reads the same mdis field to write CANCEL into mfritem.
-                        If drd("account") = "C" Then
+                        If drd("account").ToString() = "C" Then
                             dgcmd.Parameters.AddWithValue("@canc", "Y")
                         Else
                             dgcmd.Parameters.AddWithValue("@canc", "N")
@@ -784,7 +784,7 @@ Partial Module DataTransferAll
                         dgcmd.Parameters.AddWithValue("@ammmount", (Val(drw("ammmount") & String.Empty) - Val(drw("abcsamo") & String.Empty) + Val(drw("sstaamo") & String.Empty)))
                         dgcmd.Parameters.AddWithValue("@misc1", drw("dsm"))
                         dgcmd.Parameters.AddWithValue("@misc4", drw("misc4"))
-                        If drw("account") = "C" Then
+                        If drw("account").ToString() = "C" Then
                             dgcmd.Parameters.AddWithValue("@mfritem", "CANCEL")
                         Else
                             dgcmd.Parameters.AddWithValue("@mfritem", "A")
