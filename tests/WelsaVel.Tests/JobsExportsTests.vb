@@ -73,6 +73,33 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
+    ' Daily Analysis > Party Statement, items NO, Excel on a party's credit sale of 4 at 150 (a party the picker lists, on a copy of the company): the grand totals, cash 0 and credit 630, sit under the CASH and CREDIT headings.
+    <Fact>
+    Public Sub M2_PartyStatement_ExportsTheGrandTotalsUnderCashAndCredit()
+        Job(Sub()
+            JobsUtilitiesTests.OnCopy("M2-statement", Sub()
+                JobsUtilitiesTests.PartyWithBill("M2 DEBTOR", "M2S1", JobsReportsTests.ItemCode, 4)
+                Dim reports = Path.Combine(Folder, "Reports")
+                Dim before = Directory.GetFiles(reports)
+                ProgramHost.ClickMenu("menuPartySalesStatement")
+                Dim f = ProgramHost.Forms.DailyPartyReportForm
+                f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy")
+                f.txtDateTo.Text = f.txtDateFrom.Text
+                Assert.Equal("NO", f.txtItem.Text)
+                f.btnExport.PerformClick()
+                JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "M2 DEBTOR")
+                ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                Using pkg As New ExcelPackage(New FileInfo(NewFiles(reports, "PartyStament_*.xls", before).Single()))
+                    Dim sheet = pkg.Workbook.Worksheets(1)
+                    Dim at = Function(text As String) sheet.Cells.First(Function(c) Trim(CStr(c.Value)) = text).Start
+                    Dim totals = at("Totals :").Row
+                    Assert.Equal(630.0, CDbl(sheet.Cells(totals, at("CREDIT").Column).Value))
+                    Assert.Equal(0.0, CDbl(sheet.Cells(totals, at("CASH").Column).Value))
+                End Using
+            End Sub)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub J2_Gstr3bTemplate_UnpacksGstNewZip()
         Job(Sub()

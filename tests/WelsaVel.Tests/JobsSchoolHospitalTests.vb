@@ -301,6 +301,37 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
+    ' Diagnostics > Master in a hospital (its updation makes the lab tables): a test saved with its YES/NO box at YES
+    ' stores YES (before the mend, 0); a sub-speciality X5 HAEMATOLOGY added with its lab and account picked, selected
+    ' and deleted is gone from sublabmst and the grid (before the mend Delete read a 'code' column the grid lacks and threw).
+    <Fact>
+    Public Sub Lab_TestKeepsYes_SubSpecialityIsDeleted()
+        ProgramHost.Run(Sub()
+            JobsTradeModulesTests.AsCompanyType("HOSPITAL",
+                Sub()
+                    ProgramHost.ClickMenu("menuDiagnosisLabMaster")
+                    Dim m = ProgramHost.Forms.DiagnosisLabMasterForm
+                    m.btnAdd.PerformClick() : m.txtLabName.Text = "X5 PATH LAB" : m.btnSave.PerformClick() : m.btnExit.PerformClick()
+                    ProgramHost.ClickMenu("menuDiagnosisTestMaster")
+                    Dim t = ProgramHost.Forms.DiagnosisTestMasterForm
+                    t.btnAdd.PerformClick() : t.txtTestName.Text = "X5 ESR" : t.btnSave.PerformClick() : t.btnExit.PerformClick()
+                    Assert.Equal("YES", CStr(Scalar("select disc from testMst where lname=?", "X5 ESR")))
+
+                    ProgramHost.ClickMenu("menuDiagnosisSubSpecialityMaster")
+                    Dim s = ProgramHost.Forms.DiagnosisSubLabMasterForm
+                    s.btnAdd.PerformClick() : s.txtLabname.Text = "X5 HAEMATOLOGY"
+                    Pick(s.txtLabMst, "X5 PATH LAB")
+                    ProgramHost.PressKey(s.txtAcName, Keys.A) : ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                    s.btnSave.PerformClick()
+                    JobsMastersTests.SeekRow(s.DGV, "lname", "X5 HAEMATOLOGY")
+                    s.btnDelete.PerformClick()
+                    Assert.Equal(0, CInt(Scalar("select count(*) from sublabmst where lname=?", "X5 HAEMATOLOGY")))
+                    Assert.DoesNotContain(s.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("lname").Value) = "X5 HAEMATOLOGY")
+                    s.btnExit.PerformClick()
+                End Sub)
+        End Sub)
+    End Sub
+
     ''' <summary>A key in a picked box opens its list; the named row is chosen with Enter.</summary>
     Private Shared Sub Pick(box As TextBox, name As String)
         ProgramHost.PressKey(box, Keys.A)

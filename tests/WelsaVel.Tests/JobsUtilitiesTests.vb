@@ -59,7 +59,8 @@ Public Class JobsUtilitiesTests
         JetTestDb.Run(cs, sql, values)
     End Sub
 
-    ' Direct Command runs the typed SQL on the company and lists a SELECT's rows.
+    ' Direct Command runs the typed SQL on the company and lists a SELECT's rows; with that one command
+    ' in the history, Down in the emptied command box brings it back (row 0, not a missing row 1).
     <Fact>
     Public Sub DirectCommand_RunsTheTypedSqlOnTheCompany()
         ProgramHost.Run(Sub()
@@ -70,6 +71,10 @@ Public Class JobsUtilitiesTests
                             Dim dt = CType(f.DGV1.DataSource, DataTable)
                             Assert.Equal(1, dt.Rows.Count)
                             Assert.Equal("SELECT parnam FROM acgroup WHERE parnam='SUNDRY DEBTORS'", f.DGV.Item("command", 0).Value)
+                            ProgramHost.PressKey(f.DGV1, Keys.Escape)
+                            f.txtCommand.Text = ""
+                            ProgramHost.PressKey(f.txtCommand, Keys.Down)
+                            Assert.Equal("SELECT parnam FROM acgroup WHERE parnam='SUNDRY DEBTORS'", f.txtCommand.Text)
                             ProgramHost.PressKey(f.txtCommand, Keys.Escape)
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
                             Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
@@ -345,6 +350,33 @@ Public Class JobsUtilitiesTests
                             Assert.True(ProgramHost.Forms.mainform.Enabled)
                             Assert.True(ProgramHost.Forms.MainMdi.Enabled, "MainMdi")
                         End Sub)
+    End Sub
+
+    ' Data Transfer to HO With Opening Bala. YES, batches kept, a sale bill of the day (on a copy of
+    ' the company): the export ends with its own message only (no error box from the batches' table).
+    <Fact>
+    Public Sub TransferToHO_WithOpeningsAndBatches_ExportsWithoutAnErrorBox()
+        ProgramHost.RunDayFirst(Sub()
+                                    OnCopy("S-export-ho", Sub()
+                                        Execute(connectionString, "INSERT INTO mdis (voucher, vcn, [date], type, account) VALUES (?, ?, ?, 'S', 'Y')", 9301, "S9301", Today)
+                                        Dim was = setupmodule.Setting.Askbatch
+                                        setupmodule.Setting.Askbatch = "Y"
+                                        Try
+                                            ProgramHost.Dialogs.Clear()
+                                            ProgramHost.ClickMenu("menuExportHO")
+                                            Dim f = ProgramHost.Forms.DataImportExportForm
+                                            f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                                            f.txtOpening.Text = "YES"
+                                            JobsSyncTests.AnswerInputBox("S-HO")
+                                            f.btnExport.PerformClick()
+                                            Assert.Equal({"Data Export Completed Successfully"}, ProgramHost.Dialogs)
+                                            f.btnCancelReort.PerformClick()
+                                        Finally
+                                            setupmodule.Setting.Askbatch = was
+                                        End Try
+                                        Assert.True(ProgramHost.Forms.mainform.Enabled)
+                                    End Sub)
+                                End Sub)
     End Sub
 
     ' Updation of Accounts recalculates and runs ProcessForm's loaders again, which end in the
