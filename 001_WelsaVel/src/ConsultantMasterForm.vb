@@ -563,6 +563,7 @@ Public Class ConsultantMasterForm
   End Sub
 
   Sub Add_Consultant()
+    If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Exit Sub
 
     Dim conDraft As New OleDbConnection
     conDraft.ConnectionString = connectionString

@@ -63,6 +63,7 @@ Public Class HospitalChargesForm
     End Sub
 
     Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Dim Str As String = String.Empty
         Dim Sql_Connection As New Data.OleDb.OleDbConnection
         Sql_Connection.ConnectionString = CompanyModule.connectionString
@@ -419,6 +420,7 @@ Public Class HospitalChargesForm
         If e.KeyCode = Keys.Enter Then btnRateAdd.Focus()
     End Sub
     Public Sub Add_Charges()
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Exit Sub
         Dim str As String = String.Empty
         Dim dtSet As DataSet
         Dim sql_connection As New OleDbConnection

@@ -284,6 +284,7 @@ Public Class HospitalChargesGroupMasterForm
         End If
     End Sub
     Sub Add_ChargesGroup()
+        If meAdd_Edit <> "add" AndAlso DGV.CurrentRow Is Nothing Then Exit Sub
         Dim sqlst As String = String.Empty
         Dim cmd As OleDbCommand
         Dim cons As New OleDbConnection
