@@ -17,12 +17,17 @@ Public Class CashBankGraphUserControl
     End Sub
 
     Dim chartDt As New DataTable
+    ''' <summary>
+    ''' Set by GetData_Graph when loading fails, so the completion handler skips drawing.
+    ''' </summary>
+    Private chartError As Exception
 
     ''' <summary>
     ''' Fills chartDt from dtLedger, dtSupportAll and the vouchers table. Any exception ends loading
-    ''' silently, and months not yet filled stay at zero.
+    ''' and is kept in chartError.
     ''' </summary>
     Public Sub GetData_Graph()
+        chartError = Nothing
         Try
             ' One chart row per month from financialyearfrom to financialyearto, inclusive. April
             ' 2023 to March 2024 gives DateDiff = 11, so the loop runs 12 times.
@@ -361,7 +366,7 @@ Public Class CashBankGraphUserControl
             cnt.Close()
             End Using
         Catch ex As Exception
-
+            chartError = ex
         End Try
     End Sub
 
@@ -538,6 +543,10 @@ Public Class CashBankGraphUserControl
     Private Sub BgwDesigns_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
         ' Runs only after GetData_Graph has returned, so chartDt is complete before any point is
         ' plotted.
+        If chartError IsNot Nothing Then
+            MessageBox.Show(chartError.Message)
+            Return
+        End If
         Design_Graph()
     End Sub
 
