@@ -241,15 +241,7 @@ Partial Module DataTransferAll
         Catch ex As Exception
             MsgBox("Error found at Party Update In All Files")
         Finally
-            ClearMark(ConnI, "vouchers", "pcode")
-            ClearMark(ConnI, "vouchers", "pcode1")
-            ClearMark(ConnI, "mdis", "codep")
-            ClearMark(ConnI, "mdis", "othcode1")
-            ClearMark(ConnI, "mdis", "othcode2")
-            ClearMark(ConnI, "mdis", "othcode3")
-            ClearMark(ConnI, "mdis", "salun")
-            ClearMark(ConnI, "mdis", "taxun")
-            ClearMark(ConnI, "dis", "codep")
+            ClearMarks(ConnI)
         End Try
         ConnI.Close()
 

@@ -202,15 +202,7 @@ Partial Module DataTransferAll
         Catch ex As Exception
             MsgBox("Error found at Party Update In All Files")
         Finally
-            ClearMark(iCon, "vouchers", "pcode")
-            ClearMark(iCon, "vouchers", "pcode1")
-            ClearMark(iCon, "mdis", "codep")
-            ClearMark(iCon, "mdis", "othcode1")
-            ClearMark(iCon, "mdis", "othcode2")
-            ClearMark(iCon, "mdis", "othcode3")
-            ClearMark(iCon, "mdis", "salun")
-            ClearMark(iCon, "mdis", "taxun")
-            ClearMark(iCon, "dis", "codep")
+            ClearMarks(iCon)
         End Try
         iCon.Close()
     End Sub
@@ -348,10 +340,17 @@ Partial Module DataTransferAll
         acCon.Close()
     End Sub
 
-    Private Sub ClearMark(ByVal con As OleDbConnection, ByVal tbl As String, ByVal col As String)
-        Dim c As New OleDbCommand("update " & tbl & " set " & col & " = mid(" & col & ",2) where left(" & col & ",1)=?", con)
-        c.Parameters.AddWithValue("@m", Chr(1))
-        c.ExecuteNonQuery()
+    ''' <summary>
+    ''' Takes the leading Chr(1) mark off the party codes that the party remaps (Marg_Account here,
+    ''' and DataTransferAll.38) write, once their loop has ended or failed.
+    ''' </summary>
+    Private Sub ClearMarks(ByVal con As OleDbConnection)
+        For Each tc As String In {"vouchers.pcode", "vouchers.pcode1", "mdis.codep", "mdis.othcode1", "mdis.othcode2", "mdis.othcode3", "mdis.salun", "mdis.taxun", "dis.codep"}
+            Dim part = tc.Split("."c), tbl = part(0), col = part(1)
+            Dim c As New OleDbCommand("update " & tbl & " set " & col & " = mid(" & col & ",2) where left(" & col & ",1)=?", con)
+            c.Parameters.AddWithValue("@m", Chr(1))
+            c.ExecuteNonQuery()
+        Next
     End Sub
 
 End Module
