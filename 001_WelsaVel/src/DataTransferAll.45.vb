@@ -44,7 +44,7 @@ Partial Module DataTransferAll
             conn.ConnectionString = CompanyModule.connectionString
             conn.Open()
 
-            Dim tranFormOpen As Boolean = False
+            Dim oldTFindex As Integer = TFindex
             Try
                 If transM.Rows.Count <= 0 Then Exit Try
                 With IndexUpdateForm
@@ -55,7 +55,6 @@ Partial Module DataTransferAll
 
 
                 TFindex = TFindex + 1
-                tranFormOpen = True
                 mdistype(TFindex) = "S"
                 disType1(TFindex) = "G"
                 disType2(TFindex) = "9"
@@ -150,17 +149,13 @@ Partial Module DataTransferAll
                 Next
                 newTranForm(TFindex).Close()
                 TFindex = TFindex - 1
-                tranFormOpen = False
 
                 pleasewaitform.Close()
                 WaitShadow.Close()
 
                 MessageBox.Show("The import is complete!")
             Catch ex As Exception
-                If tranFormOpen Then
-                    If newTranForm(TFindex) IsNot Nothing Then newTranForm(TFindex).Close()
-                    TFindex = TFindex - 1
-                End If
+                ReleaseTranForm(oldTFindex)
                 MsgBox(ex.ToString)
                 MessageBox.Show("Import Failed, Please Select a Valid file")
             End Try

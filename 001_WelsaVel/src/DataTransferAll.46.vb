@@ -158,14 +158,23 @@ SkipVoucher:
                 MessageBox.Show("The import is complete!")
             End If
         Catch ex As Exception
-            If TFindex > oldTFindex Then
-                If newTranForm(TFindex) IsNot Nothing AndAlso Not newTranForm(TFindex).IsDisposed Then newTranForm(TFindex).Close()
-                TFindex = oldTFindex
-            End If
+            ReleaseTranForm(oldTFindex)
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try
         cn1.Close()
+    End Sub
+
+    ''' <summary>
+    ''' After a failed import, closes the bill form that the import opened above startIndex (its
+    ''' TFindex when it began) and gives the slot back. An import that failed before opening one, or
+    ''' after closing it, leaves TFindex as it is.
+    ''' </summary>
+    Sub ReleaseTranForm(ByVal startIndex As Integer)
+        If TFindex > startIndex Then
+            If newTranForm(TFindex) IsNot Nothing AndAlso Not newTranForm(TFindex).IsDisposed Then newTranForm(TFindex).Close()
+            TFindex = startIndex
+        End If
     End Sub
 
 

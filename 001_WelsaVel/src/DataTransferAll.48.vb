@@ -52,7 +52,7 @@ Partial Module DataTransferAll
         conn.ConnectionString = connectionString
         conn.Open()
 
-        Dim tranFormOpen As Boolean = False
+        Dim oldTFindex As Integer = TFindex
         Try
             Dim prnlines() As String
 
@@ -60,7 +60,6 @@ Partial Module DataTransferAll
             IndexUpdateForm.lblLeft.Text = "Total Records " + vbNewLine + CStr(0)
             IndexUpdateForm.Enabled = False
             TFindex = TFindex + 1
-            tranFormOpen = True
             mdistype(TFindex) = "S"
             disType1(TFindex) = "G"
             disType2(TFindex) = "9"
@@ -169,16 +168,12 @@ nextprnline:
             importReader.Close()
             newtranform(TFindex).Close()
             TFindex = TFindex - 1
-            tranFormOpen = False
             pleasewaitform.Close()
             WaitShadow.Close()
             MessageBox.Show("The import is complete!")
         Catch ex As Exception
             importReader.Close()
-            If tranFormOpen Then
-                If newtranform(TFindex) IsNot Nothing Then newtranform(TFindex).Close()
-                TFindex = TFindex - 1
-            End If
+            ReleaseTranForm(oldTFindex)
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try

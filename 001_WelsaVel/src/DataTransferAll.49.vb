@@ -29,13 +29,12 @@ Partial Module DataTransferAll
         oCon.ConnectionString = connectionString
         oCon.Open()
 
-        Dim tranFormOpen As Boolean = False
+        Dim oldTFindex As Integer = TFindex
         Try
             IndexUpdateForm.ProgressBar1.Maximum = 0
             IndexUpdateForm.lblLeft.Text = "Total Records " & vbCrLf & 0
             IndexUpdateForm.Enabled = False
             TFindex += 1
-            tranFormOpen = True
             mdistype(TFindex) = "P"
             disType1(TFindex) = "P"
             disType2(TFindex) = "5"
@@ -155,7 +154,6 @@ Partial Module DataTransferAll
             sr.Close()
             newTranForm(TFindex).Close()
             TFindex -= 1
-            tranFormOpen = False
             pleasewaitform.Close()
             WaitShadow.Close()
 
@@ -163,10 +161,7 @@ Partial Module DataTransferAll
 
         Catch ex As Exception
             sr.Close()
-            If tranFormOpen Then
-                If newTranForm(TFindex) IsNot Nothing Then newTranForm(TFindex).Close()
-                TFindex -= 1
-            End If
+            ReleaseTranForm(oldTFindex)
             MsgBox(ex.ToString)
             MessageBox.Show("Import Failed, Please Select a Valid file")
         End Try

@@ -50,7 +50,7 @@ Partial Module DataTransferAll
             connectionString = "SELECT  l.name,l.printname, t.* from tran1 as t, master1 as l  where t.vchtype=9 and l.code=t.mastercode1 order by t.vchno "
             Dim adp As New OleDbDataAdapter(connectionString, con)
             dt1 = New DataTable
-            Dim tfAdded As Boolean = False
+            Dim oldTFindex As Integer = TFindex
             Try
                 adp.Fill(dt1)
 
@@ -81,7 +81,6 @@ Partial Module DataTransferAll
                 ' A single transaction form is created for the whole run and reused for every
                 ' bill. The Catch block closes it and decrements TFindex to undo this step.
                 TFindex = TFindex + 1
-                tfAdded = True
 
                 newTranForm(TFindex) = New transactionform()
 
@@ -250,10 +249,7 @@ Partial Module DataTransferAll
             Catch ex As Exception
                 MsgBox(ex.ToString())
                 MessageBox.Show("Import Failed, Please Select a Valid file")
-                If tfAdded Then
-                    If newTranForm(TFindex) IsNot Nothing Then newTranForm(TFindex).Close()
-                    TFindex = TFindex - 1
-                End If
+                ReleaseTranForm(oldTFindex)
 
             Finally
                 con.Close()
