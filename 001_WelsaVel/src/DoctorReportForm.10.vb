@@ -114,6 +114,7 @@ Partial Public Class DoctorReportForm
             ' Rows whose tp is none of ledger, main or total draw nothing and do not count toward
             ' the page limit.
             If repDr("tp") = "ledger" Then
+                f.Dispose()
                 f = New System.Drawing.Font("Arial", 10, FontStyle.Bold)
                 p = p + 1
                 pn += 18
@@ -123,6 +124,7 @@ Partial Public Class DoctorReportForm
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(50), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
 
                 ' Appending "" turns a null city into an empty string before it is cut to 20
                 ' characters.
@@ -131,8 +133,10 @@ Partial Public Class DoctorReportForm
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(450), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
 
             ElseIf repDr("tp") = "main" Then
+                f.Dispose()
                 f = New System.Drawing.Font("Arial", 9, FontStyle.Regular)
                 p = p + 1
                 pn += 18
@@ -141,12 +145,14 @@ Partial Public Class DoctorReportForm
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(50.0F + (50.0F - stringSize.Width)), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
 
                 s = Mid(CStr(repDr("lname")), 1, 30)
                 stringSize = e.Graphics.MeasureString(s, f)
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(120), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
 
                 If txtItem.Text = "TOTAL QTY" Then
                     s = CStr(repDr("totqty"))
@@ -154,6 +160,7 @@ Partial Public Class DoctorReportForm
                     sbrush = New SolidBrush(Color.Black)
                     sp1 = New Point(CInt(500.0F + (100.0F - stringSize.Width)), pn)
                     e.Graphics.DrawString(s, f, sbrush, sp1)
+                    sbrush.Dispose()
                 ElseIf txtItem.Text = "QTY+FREE" Then
                     ' Free goods are appended only when non-zero, e.g. qty 10 with free 2 shows
                     ' "10+2", and with free 0 it shows "10".
@@ -162,6 +169,7 @@ Partial Public Class DoctorReportForm
                     sbrush = New SolidBrush(Color.Black)
                     sp1 = New Point(CInt(500.0F + (100.0F - stringSize.Width)), pn)
                     e.Graphics.DrawString(s, f, sbrush, sp1)
+                    sbrush.Dispose()
                 End If
 
                 ' Setting.Deci sets the number of decimal places, e.g. Deci = 2 gives format
@@ -171,10 +179,12 @@ Partial Public Class DoctorReportForm
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(705.0F + (90.0F - stringSize.Width)), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
                 ' Only main rows add to totCash. The sum lives in a field so it carries across
                 ' pages and is printed as the grand total on the last page.
                 totCash = totCash + repDr("total")
             ElseIf repDr("tp") = "total" Then
+                f.Dispose()
                 f = New System.Drawing.Font("Arial", 9, FontStyle.Regular)
                 p = p + 1
                 pn += 19
@@ -188,6 +198,7 @@ Partial Public Class DoctorReportForm
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(150), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
 
                 If txtItem.Text = "TOTAL QTY" Then
                     s = CStr(repDr("totqty"))
@@ -195,6 +206,7 @@ Partial Public Class DoctorReportForm
                     sbrush = New SolidBrush(Color.Black)
                     sp1 = New Point(CInt(500.0F + (100.0F - stringSize.Width)), pn)
                     e.Graphics.DrawString(s, f, sbrush, sp1)
+                    sbrush.Dispose()
                 ElseIf txtItem.Text = "QTY+FREE" Then
                     If repDr("free") <> 0 Then
                         s = CStr(repDr("totqty"))
@@ -204,18 +216,21 @@ Partial Public Class DoctorReportForm
                         ' 400) only when the party has free goods.
                         sp1 = New Point(CInt(300.0F + (100.0F - stringSize.Width)), pn)
                         e.Graphics.DrawString(s, f, sbrush, sp1)
+                        sbrush.Dispose()
                     End If
                     s = CStr(repDr("qty") & IIf(repDr("free") <> 0, "+" & repDr("free"), ""))
                     stringSize = e.Graphics.MeasureString(s, f)
                     sbrush = New SolidBrush(Color.Black)
                     sp1 = New Point(CInt(500.0F + (100.0F - stringSize.Width)), pn)
                     e.Graphics.DrawString(s, f, sbrush, sp1)
+                    sbrush.Dispose()
                 End If
                 s = Format(Val(repDr("total")), "0." & StrDup(Setting.Deci, "0"))
                 stringSize = e.Graphics.MeasureString(s, f)
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(705.0F + (90.0F - stringSize.Width)), pn)
                 e.Graphics.DrawString(s, f, sbrush, sp1)
+                sbrush.Dispose()
             End If
             ' p counts every ledger, main and total row drawn on this page. Once it reaches
             ' rowPerPage, curRow is moved to the next row so the following PrintPage call resumes
@@ -248,6 +263,7 @@ Partial Public Class DoctorReportForm
 
             ' Pages that are not the last leave here, so the grand totals and the counter reset
             ' run only once, on the final page.
+            gPen.Dispose()
             Exit Sub
         End If
         pn += 10
@@ -267,7 +283,7 @@ Partial Public Class DoctorReportForm
             e.Graphics.DrawString(s, f, sbrush, sp1)
         ElseIf txtItem.Text = "QTY+FREE" Then
             If tf <> 0 Then
-                s = tf
+                s = tqf
                 stringSize = e.Graphics.MeasureString(s, f)
                 sbrush = New SolidBrush(Color.Black)
                 sp1 = New Point(CInt(300.0F + (100.0F - stringSize.Width)), pn)
@@ -321,6 +337,7 @@ Partial Public Class DoctorReportForm
         ' Resetting the cursors lets the next print job begin again at the first row and page 1.
         curRow = 1
         curPage = 1
+        gPen.Dispose()
         e.HasMorePages = False
 
     End Sub
