@@ -25,9 +25,9 @@ Partial Public Class DoctorReportForm
         pleasewaitform.Refresh()
         ExcelApp = New Excel.Application
 
-        ' Now.Date and the time parts are turned into text with the current culture, so the shape
-        ' of the file name depends on regional settings.
-        Dim FNAME As String = "Summary_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        ' The date is written as dd-MM-yyyy and the time parts as plain numbers, so the shape
+        ' of the file name does not depend on regional settings.
+        Dim FNAME As String = "Summary_" & Format(Now.Date, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & FNAME & ".xls"
         ' The PDF uses the same base name as the workbook, so the two outputs of one run match.
         Dim PDFFILENAME As String = My.Application.Info.DirectoryPath & "\reports\" & FNAME
@@ -233,7 +233,7 @@ Partial Public Class DoctorReportForm
                 FormatRow(ExcelRowIndex, ExcelColumnIndex, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             ElseIf txtItem.Text = "QTY+FREE" Then
                 If tf <> 0 Then
-                    tmpJan = tf
+                    tmpJan = tqf
                     ExcelColumnIndex += 1
                     ExcelWkSht.Cells(ExcelRowIndex, ExcelColumnIndex).Value = tmpJan
                     FormatRow(ExcelRowIndex, ExcelColumnIndex, ExcelWkSht, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
