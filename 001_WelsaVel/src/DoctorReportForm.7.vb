@@ -158,6 +158,7 @@ Partial Public Class DoctorReportForm
 
                 fname = Mid(repDr("lname"), 1, 30)
                 stringSize1 = e.Graphics.MeasureString(fname, textFont)
+                tbrushx2.Dispose()
                 tbrushx2 = New SolidBrush(Color.Black)
                 tLocation2x = New Point(120, yPosition)
                 e.Graphics.DrawString(fname, textFont, tbrushx2, tLocation2x)
@@ -165,6 +166,7 @@ Partial Public Class DoctorReportForm
                 ' A null city prints blank instead of failing in Mid.
                 fname = If(IsDBNull(repDr("city")) = False, Mid(repDr("city"), 1, 12), "")
                 stringSize1 = e.Graphics.MeasureString(fname, textFont)
+                tbrushx2.Dispose()
                 tbrushx2 = New SolidBrush(Color.Black)
                 tLocation2x = New Point(400, yPosition)
                 e.Graphics.DrawString(fname, textFont, tbrushx2, tLocation2x)
@@ -173,6 +175,7 @@ Partial Public Class DoctorReportForm
                 ' The format uses Setting.Deci decimal places, so Deci = 2 gives "0.00".
                 fname = If((Val(repDr("cash")) = 0), "-", Format(Val(repDr("cash")), "0." & New String("0", Setting.Deci)))
                 stringSize1 = e.Graphics.MeasureString(fname, textFont)
+                tbrushx2.Dispose()
                 tbrushx2 = New SolidBrush(Color.Black)
                 tLocation2x = New Point(505 + ((90 - stringSize1.Width) / 1), yPosition)
                 e.Graphics.DrawString(fname, textFont, tbrushx2, tLocation2x)
@@ -182,6 +185,7 @@ Partial Public Class DoctorReportForm
 
                 fname = If((Val(repDr("final")) = 0), "-", Format(Val(repDr("final")), "0." & New String("0", Setting.Deci)))
                 stringSize1 = e.Graphics.MeasureString(fname, textFont)
+                tbrushx2.Dispose()
                 tbrushx2 = New SolidBrush(Color.Black)
                 tLocation2x = New Point(605 + ((90 - stringSize1.Width) / 1), yPosition)
                 e.Graphics.DrawString(fname, textFont, tbrushx2, tLocation2x)
@@ -190,9 +194,12 @@ Partial Public Class DoctorReportForm
 
                 fname = Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci))
                 stringSize1 = e.Graphics.MeasureString(fname, textFont)
+                tbrushx2.Dispose()
                 tbrushx2 = New SolidBrush(Color.Black)
                 tLocation2x = New Point(705 + ((90 - stringSize1.Width) / 1), yPosition)
                 e.Graphics.DrawString(fname, textFont, tbrushx2, tLocation2x)
+                tbrushx2.Dispose()
+                textFont.Dispose()
 
                 totCr += Val(repDr("final"))
                 subCr += Val(repDr("final"))
