@@ -37,6 +37,7 @@ Partial Public Class DoctorReportForm
         con.Open()
         Try
 
+        Dim personNo As Integer = 0
         For Each drn As DataRow In dtDoctPat.Rows
             ' The ? placeholders are bound by position, not by name, so parameters must be added
             ' in the order they appear: date from, date to, series (only when set), then name.
@@ -163,7 +164,8 @@ Partial Public Class DoctorReportForm
             ' A person with no matching rows gets no block at all: no header and no subtotal.
             If totRecord > 0 Then
                 repDt.Rows.Add()
-                repDt.Rows(repDt.Rows.Count - 1)("sno") = i + 1
+                personNo += 1
+                repDt.Rows(repDt.Rows.Count - 1)("sno") = personNo
                 repDt.Rows(repDt.Rows.Count - 1)("lname") = drn("lname")
                 repDt.Rows(repDt.Rows.Count - 1)("city") = drn("city")
                 repDt.Rows(repDt.Rows.Count - 1)("tp") = "ledger"
