@@ -25,6 +25,7 @@ Module DownloadFilesModule
                 FileOpen(11, LatestVersionDownladedFilePath_Str, OpenMode.Input)
                 If DownloadClassOBj.MyVerCheckforUpdate = LineInput(11) Then
                     DownloadClassOBj.InstallNewVersion = True
+                    FileClose(11)
                 Else
                     FileClose(11)
                     File.Delete(LatestVersionDownladedFilePath_Str)
