@@ -9,8 +9,11 @@ Module DynamicQuery
         Str = "select * from " & TableName
         Dim da1 As New System.Data.OleDb.OleDbDataAdapter(Str, connection)
         Dim ds1 As New System.Data.DataSet
-        da1.Fill(ds1, "TempTable")
-        connection.Close()
+        Try
+            da1.Fill(ds1, "TempTable")
+        Finally
+            connection.Close()
+        End Try
         For Each col As System.Data.DataColumn In ds1.Tables("TempTable").Columns
             strFieldName += ",[" & col.ColumnName & "]"
         Next
@@ -31,6 +34,8 @@ Module DynamicQuery
                 strFieldValue += ",'" & Replace(DR.Item(i).ToString, "'", "''") & "'"
             ElseIf DR.Item(i).GetType = GetType(Date) Then
                 strFieldValue += ",'" & Format(DR.Item(i), "dd-MM-yyyy") & "'"
+            ElseIf IsNumeric(DR.Item(i)) Then
+                strFieldValue += "," & DR.Item(i).ToString
             Else
                 MsgBox("DATA tYPE not found ")
             End If
