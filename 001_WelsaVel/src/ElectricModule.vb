@@ -77,9 +77,12 @@ Module ElectricModule
         ' A Nothing entry is bound as an empty string, so it only matches rows whose vcn is empty.
         cmd.Parameters.AddWithValue("@vcn", If(entry, ""))
 
-        ' The connection is closed only after the update succeeds.
-        cmd.ExecuteNonQuery()
-        cnSale.Close()
+        ' The connection is closed whether or not the update succeeds.
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cnSale.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -91,10 +94,10 @@ Module ElectricModule
         Dim drjh As DataRow
         Dim drjh1 As DataRow
         Dim drjh2 As DataRow
+        Dim cn As New OleDb.OleDbConnection
 
         Try
 
-            Dim cn As New OleDb.OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             Dim strsql As String = "select * from mdis" & _
@@ -371,6 +374,8 @@ Module ElectricModule
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Close()
         End Try
 
 
