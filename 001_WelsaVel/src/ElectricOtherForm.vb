@@ -100,36 +100,35 @@ Public Class ElectricOtherForm
         Dim ds As New DataSet
         da.Fill(ds, "mdis")
         con.Close()
-        ' From here on, any row value that fails to convert is skipped and the matching field
-        ' keeps the value it already held.
+        ' From here on, errors are skipped; a null column loads as an empty field.
         On Error Resume Next
         If ds.Tables("mdis").Rows.Count > 0 Then
             With ds.Tables("mdis").Rows(0)
-                eltSerNo = !eltSerNo
-                eltSerDate = !eltSerDate
-                eltType = !eltType
-                eltModel = !eltModel
-                eltHP = !eltHP
-                eltStage = !eltStage
-                eltSlNo = !eltSlNo
-                eltInvNo = !eltInvNo
-                eltInvDate = !eltInvDate
-                eltDealer = !eltDealer
-                eltPlace = !eltPlace
-                eltWarnt = !eltWarnt
-                eltMotOnly = !eltMotOnly
-                eltFault = !eltFault
-                eltSupVolt = !eltSupVolt
-                eltRunVolt = !eltRunVolt
-                eltCurAmp = !eltCurAmp
-                eltDropVolt = !eltDropVolt
-                eltRemark = !eltRemark
-                eltTpt = !eltTpt
-                eltLrno = !eltLrno
-                eltLrDate = !eltLrDate
-                eltCopy = !eltCopy
-                eltCoupen = !eltCoupen
-                eltPad = !eltPad
+                eltSerNo = If(IsDBNull(!eltSerNo), "", !eltSerNo)
+                eltSerDate = If(IsDBNull(!eltSerDate), "", !eltSerDate)
+                eltType = If(IsDBNull(!eltType), "", !eltType)
+                eltModel = If(IsDBNull(!eltModel), "", !eltModel)
+                eltHP = If(IsDBNull(!eltHP), "", !eltHP)
+                eltStage = If(IsDBNull(!eltStage), "", !eltStage)
+                eltSlNo = If(IsDBNull(!eltSlNo), "", !eltSlNo)
+                eltInvNo = If(IsDBNull(!eltInvNo), "", !eltInvNo)
+                eltInvDate = If(IsDBNull(!eltInvDate), "", !eltInvDate)
+                eltDealer = If(IsDBNull(!eltDealer), "", !eltDealer)
+                eltPlace = If(IsDBNull(!eltPlace), "", !eltPlace)
+                eltWarnt = If(IsDBNull(!eltWarnt), "", !eltWarnt)
+                eltMotOnly = If(IsDBNull(!eltMotOnly), "", !eltMotOnly)
+                eltFault = If(IsDBNull(!eltFault), "", !eltFault)
+                eltSupVolt = If(IsDBNull(!eltSupVolt), "", !eltSupVolt)
+                eltRunVolt = If(IsDBNull(!eltRunVolt), "", !eltRunVolt)
+                eltCurAmp = If(IsDBNull(!eltCurAmp), "", !eltCurAmp)
+                eltDropVolt = If(IsDBNull(!eltDropVolt), "", !eltDropVolt)
+                eltRemark = If(IsDBNull(!eltRemark), "", !eltRemark)
+                eltTpt = If(IsDBNull(!eltTpt), "", !eltTpt)
+                eltLrno = If(IsDBNull(!eltLrno), "", !eltLrno)
+                eltLrDate = If(IsDBNull(!eltLrDate), "", !eltLrDate)
+                eltCopy = If(IsDBNull(!eltCopy), "", !eltCopy)
+                eltCoupen = If(IsDBNull(!eltCoupen), "", !eltCoupen)
+                eltPad = If(IsDBNull(!eltPad), "", !eltPad)
 
             End With
         End If
