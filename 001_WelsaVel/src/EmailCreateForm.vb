@@ -125,6 +125,14 @@ Public Class EmailCreateForm
                 SetDefaultText()
             ElseIf meLoadAs = "modify" Then
                 myChanges = True
+                If CheckBox1.Checked = True Then
+                    Dim cmd1 = New OleDbCommand With {
+                .Connection = con,
+                .CommandText = "update emailid set did=0 where ceby=?"
+            }
+                    cmd1.Parameters.AddWithValue("@ceby", EncryptData(currentuserNAME))
+                    cmd1.ExecuteNonQuery()
+                End If
                 Dim cmd2 = New OleDbCommand With {
                 .Connection = con,
                 .CommandText = "update emailid set email=?,pass=?,sign=?,smtpname=?,smtpport=?,did=? where id=?"
