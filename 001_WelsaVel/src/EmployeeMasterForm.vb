@@ -171,14 +171,16 @@ Public Class EmployeeMasterForm
         Dim dt As New DataTable
         Dim sqlConn As OleDbConnection
         Dim sqlComm As OleDbCommand
+        Dim sqlTrans As OleDbTransaction = Nothing
         Try
             sqlConn = New OleDbConnection
             sqlConn.ConnectionString = CompanyModule.connectionString
             sqlConn.Open()
+            sqlTrans = sqlConn.BeginTransaction()
             ' The old row is deleted before the insert, so saving replaces the record instead of
             ' adding a second row for the same empId.
             s = "delete from empSalMst where empId=?"
-            sqlComm = New OleDbCommand(s, sqlConn)
+            sqlComm = New OleDbCommand(s, sqlConn, sqlTrans)
             sqlComm.Parameters.AddWithValue("?", myEmpId)
             sqlComm.ExecuteNonQuery()
 
@@ -186,7 +188,7 @@ Public Class EmployeeMasterForm
             ' OleDb binds parameters by position, not by name, so the AddWithValue calls below
             ' must stay in the same order as this column list.
             s = "insert into empSalMst(empId,empName,father,desig,dept,elevel,ebranch,empHoliday,paymode,bankname,bankbranch,bankac,bankifsc,dateconf,datejoin,dateleave,pfreq,pfno,pfdate,epfno,pfuan) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
-            sqlComm = New OleDbCommand(s, sqlConn)
+            sqlComm = New OleDbCommand(s, sqlConn, sqlTrans)
             sqlComm.Parameters.AddWithValue("@empId", myEmpId)
             sqlComm.Parameters.AddWithValue("@NAME", txtName.Text)
             sqlComm.Parameters.AddWithValue("@father", txtFather.Text)
@@ -231,12 +233,12 @@ Public Class EmployeeMasterForm
             ' letter and value as they stand. codep ties the rows to empId, and scode records the
             ' employee code that the copy lookup searches on.
             s = "delete from salTemplate where codep=?"
-            sqlComm = New OleDbCommand(s, sqlConn)
+            sqlComm = New OleDbCommand(s, sqlConn, sqlTrans)
             sqlComm.Parameters.AddWithValue("?", myEmpId)
             sqlComm.ExecuteNonQuery()
             For Each dr As DataGridViewRow In DGV_SALARY.Rows
                 s = "insert into salTemplate(codep,scode,eno,echeck,etype,ehead,eformula,evalue) values(?,?,?,?,?,?,?,?)"
-                sqlComm = New OleDbCommand(s, sqlConn)
+                sqlComm = New OleDbCommand(s, sqlConn, sqlTrans)
                 sqlComm.Parameters.AddWithValue("@codep", myEmpId)
                 sqlComm.Parameters.AddWithValue("@scode", txtCode.Text)
                 sqlComm.Parameters.AddWithValue("@eno", dr.Cells("colSno").Value)
@@ -253,11 +255,15 @@ Public Class EmployeeMasterForm
                 sqlComm.Parameters.AddWithValue("@evalue", dr.Cells("colValue").Value)
                 sqlComm.ExecuteNonQuery()
             Next
+            sqlTrans.Commit()
             sqlConn.Close()
         Catch
             ' Errors are shown here and not passed on, so btnSave_Click closes the form whether or
             ' not every step ran.
+            If sqlTrans IsNot Nothing Then sqlTrans.Rollback()
             MessageBox.Show("Please enter proper Value", "Value  Required", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+        Finally
+            If sqlConn IsNot Nothing Then sqlConn.Close()
         End Try
     End Sub
 
@@ -279,6 +285,7 @@ Public Class EmployeeMasterForm
         Dim sqlConn As New OleDbConnection
         sqlConn.ConnectionString = connectionString
         sqlConn.Open()
+        Try
         Dim SqlComm As New OleDbCommand
         SqlComm.Connection = sqlConn
         ' The left join starts from ledgername, so an employee with no empSalMst row still loads
@@ -365,6 +372,9 @@ Public Class EmployeeMasterForm
                 End With
             Next
         End If
+        Finally
+            sqlConn.Close()
+        End Try
     End Sub
 
     Private Sub txtCopyCode_KeyDown(sender As Object, e As KeyEventArgs) Handles txtCopyCode.KeyDown
@@ -475,6 +485,7 @@ Public Class EmployeeMasterForm
             Dim sqlConn As New OleDbConnection
             sqlConn.ConnectionString = connectionString
             sqlConn.Open()
+            Try
             Dim SqlComm As New OleDbCommand
             SqlComm = New OleDbCommand
             SqlComm.Connection = sqlConn
@@ -507,6 +518,9 @@ Public Class EmployeeMasterForm
             End If
             txtCopyCode.Text = ""
             txtSalHead.Focus()
+            Finally
+                sqlConn.Close()
+            End Try
         End If
     End Sub
 
