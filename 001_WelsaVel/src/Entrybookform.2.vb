@@ -140,13 +140,6 @@ Partial Class Entrybookform
                 DGV.Columns("colVchno").Visible = False
             End If
 
-            ' City is added either here (hidden) or further down (visible). The two tests on
-            ' lblHedName.Width must stay exact opposites, or City is added twice or not at all.
-            If lblHedName.Width <= 200 Then
-                DGV.Columns.Add("City", "City")
-                DGV.Columns("City").Visible = False
-            End If
-
             DGV.Columns.Add("colID", "colID")
             DGV.Columns("colID").Visible = False
 
@@ -244,12 +237,11 @@ Partial Class Entrybookform
             ' A wide name slot gives City 150 px. For example, 500 px gives City 150 and colName
             ' 350.
             If lblHedName.Width > 200 Then
-                DGV.Columns.Add("City", "City")
-                DGV.Columns("City").Width = 150
+                DGV.Columns("city").Width = 150
                 dispindex = dispindex + 1
-                DGV.Columns("City").DisplayIndex = dispindex
+                DGV.Columns("city").DisplayIndex = dispindex
                 DGV.Columns("colName").Width = lblHedName.Width - 150
-                DGV.Columns("City").Visible = True
+                DGV.Columns("city").Visible = True
             End If
 
             dispindex = dispindex + 1
