@@ -124,6 +124,7 @@ Partial Friend Class Entrybookform
         ' The connection stays open until the end of the method, including after an error shown by
         ' the Catch.
         dbcon.Open()
+        Try
         '*************************************************************************
         Dim cm As New OleDbCommand
         cm.Connection = dbcon
@@ -151,7 +152,6 @@ Partial Friend Class Entrybookform
         EntryByList = "All"
         EntryByListEncrypted = "All"
         ''*************************************************************************
-        Try
             If myDt.Rows.Count > 0 Then
                 Dim Lastvoucher As Double = 0
                 Dim LastVchIsProper As Integer = 0
@@ -346,6 +346,7 @@ Partial Friend Class Entrybookform
     End Sub
     Private Sub DGV_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV.Click
         ' Each click on the grid toggles the tick of the current row.
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         If DGV("check", DGV.CurrentRow.Index).Value = True Then
             DGV("check", DGV.CurrentRow.Index).Value = False
         Else
