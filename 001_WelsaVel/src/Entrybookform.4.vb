@@ -257,15 +257,20 @@ Partial Friend Class Entrybookform
 
         ' Ctrl+letter key presses arrive as control characters: D=4, E=5, L=12, T=20. The listed
         ' values 4, 9, 21, 26 and 46 are the running totals of D, E, L, E, T, so they must stay in
-        ' step with the sequence. While the total sits on one of them, whatever key comes next is
-        ' added.
-        If mkey = 4 Or KeySave = 4 Or KeySave = 9 Or KeySave = 21 Or KeySave = 26 Or KeySave = 46 Then
+        ' step with the sequence. While the total sits on one of them, only the next key of the
+        ' sequence is added; any other key starts the total again.
+        If KeySave = 4 And mkey = 5 Or KeySave = 9 And mkey = 12 Or KeySave = 21 And mkey = 5 Or
+                KeySave = 26 And mkey = 20 Or KeySave = 46 And mkey = 5 Then
             KeySave = KeySave + mkey
-            ' 4+5+12+5+20+5 = 51 completes DELETE. This is the only place KeySave goes back to 0.
+            ' 4+5+12+5+20+5 = 51 completes DELETE.
             If KeySave = 51 Then  '' For D + E + L + E + T + E keys
                 KeySave = 0
                 _Delete()
             End If
+        ElseIf mkey = 4 Then
+            KeySave = 4
+        Else
+            KeySave = 0
         End If
     End Sub
 
