@@ -279,6 +279,9 @@ Partial Friend Class Entrybookform
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            SQLconn4.Close()
+            SQLconn4.Dispose()
         End Try
     End Sub
 
@@ -290,7 +293,7 @@ Partial Friend Class Entrybookform
         Dim aCol As Integer = 0
         Dim aRow As Integer = 0
 
-        Dim SaveFileName As String = Trim(ReplaceSpecialChar(compname)) & "_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim SaveFileName As String = Trim(ReplaceSpecialChar(compname)) & "_" & Now.Date.ToString("dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         Dim SaveFileNameFull = My.Application.Info.DirectoryPath & "\Exports\Bank_Payments_" & SaveFileName & ".xlsx"
         Dim path As String = String.Empty
 
@@ -325,7 +328,7 @@ Partial Friend Class Entrybookform
                             aRow = aRow + 1
                             aCol = 0
                             aCol = aCol + 1
-                            objWorkSheet.Cells(aRow, aCol).Value = 1
+                            objWorkSheet.Cells(aRow, aCol).Value = aRow
                             aCol = aCol + 1
                             ' The text format keeps leading zeros of the account number, which
                             ' Excel would otherwise drop as a number.
@@ -343,7 +346,7 @@ Partial Friend Class Entrybookform
                             objWorkSheet.Cells(aRow, aCol).NumberFormat = "#"
                             ' Commas are stripped because Val stops at the first character it
                             ' cannot read, so "1,500" would come out as 1.
-                            objWorkSheet.Cells(aRow, aCol).Value = Val(Replace(objrow.Cells("colDebit").Value, ",", "") + Replace(objrow.Cells("colCredit").Value, ",", ""))
+                            objWorkSheet.Cells(aRow, aCol).Value = Val(Replace(objrow.Cells("colDebit").Value, ",", "")) + Val(Replace(objrow.Cells("colCredit").Value, ",", ""))
 
                             aCol = aCol + 1
                             objWorkSheet.Cells(aRow, aCol).Value = rowLeg.Item("lname")
@@ -377,8 +380,8 @@ Partial Friend Class Entrybookform
             objWorkBook.SaveAs(SaveFileNameFull)
             ExcelApp.Visible = True
 
-            ' The COM objects are released only when the export succeeds. The Finally block still
-            ' clears the references and restores the cursor.
+            ' On success the COM objects are released here and Excel stays open. On failure the
+            ' Catch block closes Excel. The Finally block clears the references and restores the cursor.
             releaseObject(ExcelApp)
             releaseObject(objWorkBook)
             releaseObject(objWorkSheet)
@@ -386,6 +389,14 @@ Partial Friend Class Entrybookform
         Catch myerror As Exception
 
             MsgBox(myerror.ToString)
+            Try
+                If objWorkBook IsNot Nothing Then objWorkBook.Close(False)
+                ExcelApp.Quit()
+                releaseObject(objWorkSheet)
+                releaseObject(objWorkBook)
+                releaseObject(ExcelApp)
+            Catch
+            End Try
 
         Finally
 
