@@ -72,8 +72,11 @@ Partial Friend Class Entrybookform
             Dim dtmis As New OleDbDataAdapter(cmdmis)
 
             Dim dsmis As New DataSet
-            dtmis.Fill(dsmis, "mdis")
-            conmis.Close()
+            Try
+                dtmis.Fill(dsmis, "mdis")
+            Finally
+                conmis.Close()
+            End Try
 
             Chart1.ChartAreas(0).BackColor = colorMybaseBack
             Chart1.ForeColor = colorMybaseTextFore
