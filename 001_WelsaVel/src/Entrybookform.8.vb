@@ -69,6 +69,7 @@ Partial Friend Class Entrybookform
         Dim KeyAscii As Short = Asc(e.KeyChar)
         ChangeTextForAll(Me, KeyAscii, txtPaper, "A4,A4 Half,Thermal 3',DMP 6'")
         If KeyAscii = 13 Then btnView.Focus()
+        e.Handled = True
     End Sub
 
     Public Sub Report(pp As String)
