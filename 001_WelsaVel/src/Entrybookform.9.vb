@@ -182,26 +182,26 @@ Partial Friend Class Entrybookform
         Dim i As Integer
 
         For i = curRow To DGV.Rows.Count - 1
-            font = New Font("Arial", 9, FontStyle.Regular)
+            If i = curRow Then font = New Font("Arial", 9, FontStyle.Regular)
             srowcount = srowcount + 1
 
             ypos = ypos + 18
             mtext = Mid(DGV.Item("colDate", i).Value, 1, 20)
             stringSize = e.Graphics.MeasureString(mtext, font)
-            solidBrush = New SolidBrush(Color.Black)
+            solidBrush.Color = Color.Black
             PointA = New Point(50, ypos)
             e.Graphics.DrawString(mtext, font, solidBrush, PointA)
 
             mtext = Mid(DGV.Item("colType", i).Value, 1, 6)
             stringSize = e.Graphics.MeasureString(mtext, font)
-            solidBrush = New SolidBrush(Color.Black)
+            solidBrush.Color = Color.Black
             PointA = New Point(135, ypos)
             e.Graphics.DrawString(mtext, font, solidBrush, PointA)
 
             If txtPVch.Text = "Yes" Then
                 mtext = Mid(DGV.Item("colVchno", i).Value, 1, 20)
                 stringSize = e.Graphics.MeasureString(mtext, font)
-                solidBrush = New SolidBrush(Color.Black)
+                solidBrush.Color = Color.Black
                 PointA = New Point(180, ypos)
                 e.Graphics.DrawString(mtext, font, solidBrush, PointA)
             End If
@@ -214,7 +214,7 @@ Partial Friend Class Entrybookform
                 mtext = Mid(DGV.Item("colName", i).Value, 1, 20)
             End If
             stringSize = e.Graphics.MeasureString(mtext, font)
-            solidBrush = New SolidBrush(Color.Black)
+            solidBrush.Color = Color.Black
             If txtPVch.Text = "Yes" Then
                 PointA = New Point(270, ypos)
             Else
@@ -229,7 +229,7 @@ Partial Friend Class Entrybookform
 
                 mtext = Mid(DGV.Item("city", i).Value, 1, 10)
                 stringSize = e.Graphics.MeasureString(mtext, font)
-                solidBrush = New SolidBrush(Color.Black)
+                solidBrush.Color = Color.Black
 
                 If (txtStyle.Text = "With Narration" And txtNewLine.Text = "Yes") Or txtStyle.Text = "Without Narration" Then
                     PointA = New Point(450, ypos)
@@ -242,13 +242,13 @@ Partial Friend Class Entrybookform
 
             mtext = Mid(DGV.Item("colDebit", i).Value, 1, 20)
             stringSize = e.Graphics.MeasureString(mtext, font)
-            solidBrush = New SolidBrush(Color.Black)
+            solidBrush.Color = Color.Black
             PointA = New Point(560 + CInt((110 - stringSize.Width)), ypos)
             e.Graphics.DrawString(mtext, font, solidBrush, PointA)
 
             mtext = Mid(DGV.Item("colCredit", i).Value, 1, 20)
             stringSize = e.Graphics.MeasureString(mtext, font)
-            solidBrush = New SolidBrush(Color.Black)
+            solidBrush.Color = Color.Black
             PointA = New Point(670 + CInt((110 - stringSize.Width)), ypos)
             e.Graphics.DrawString(mtext, font, solidBrush, PointA)
 
@@ -264,13 +264,14 @@ Partial Friend Class Entrybookform
                         ypos = ypos + 18
                         mtext = Mid(DGV.Item("colRemark1", i).Value, 1, 60)
                         stringSize = e.Graphics.MeasureString(mtext, font1)
-                        solidBrush = New SolidBrush(Color.Black)
+                        solidBrush.Color = Color.Black
                         If txtPVch.Text = "Yes" Then
                             PointA = New Point(270, ypos)
                         Else
                             PointA = New Point(200, ypos)
                         End If
                         e.Graphics.DrawString(mtext, font1, solidBrush, PointA)
+                        font1.Dispose()
                     End If
                 Else
                     Dim font1 As Font
@@ -280,13 +281,14 @@ Partial Friend Class Entrybookform
                     ypos = ypos + 18
                     mtext = Mid(DGV.Item("colRemark1", i).Value, 1, 60)
                     stringSize = e.Graphics.MeasureString(mtext, font1)
-                    solidBrush = New SolidBrush(Color.Black)
+                    solidBrush.Color = Color.Black
                     If txtPVch.Text = "Yes" Then
                         PointA = New Point(270, ypos)
                     Else
                         PointA = New Point(200, ypos)
                     End If
                     e.Graphics.DrawString(mtext, font1, solidBrush, PointA)
+                    font1.Dispose()
 
                 End If
 
@@ -299,9 +301,10 @@ Partial Friend Class Entrybookform
                 ' and starts at 470, ahead of the debit column.
                 mtext = Mid(DGV.Item("colRemark1", i).Value, 1, 15)
                 stringSize = e.Graphics.MeasureString(mtext, font1)
-                solidBrush = New SolidBrush(Color.Black)
+                solidBrush.Color = Color.Black
                 PointA = New Point(470, ypos)
                 e.Graphics.DrawString(mtext, font1, solidBrush, PointA)
+                font1.Dispose()
             End If
 
             ' Val stops at the first comma, so the thousands separators are stripped first.
@@ -479,10 +482,11 @@ Partial Friend Class Entrybookform
 
     ''' <summary>
     ''' The form is disabled and a wait screen is shown while the message is sent. Both are restored
-    ''' only when the send call returns.
+    ''' when the send ends, whether or not it succeeds.
     ''' </summary>
     Private Sub PictureBox1_Click_1(sender As Object, e As EventArgs)
         Enabled = False
+        Try
         WaitShadow.Show()
         WaitShadow.ShadoAlign(pleasewaitform)
         pleasewaitform.lblMsg1.Text = "Please Relaxe"
@@ -515,9 +519,11 @@ Partial Friend Class Entrybookform
 
         WhatsAppModule.SendWhatsAppMessage(mobno, wtsMsg, "", "", "", "")
 
+        Finally
         pleasewaitform.Close()
         WaitShadow.Close()
         Enabled = True
+        End Try
     End Sub
 
     Private Sub LblOutstandingCmd_Click(sender As Object, e As EventArgs)
