@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports System.Globalization
 Imports System.IO
 Imports System.Net
 Imports System.Net.Http
@@ -308,6 +309,7 @@ Public Class EwayBillForm
                         .Cells("ShipTogstno").Value = dr.Item("sgstno")
                     End If
                     .Cells("ShipToState").Value = dr.Item("sstate")
+                    DGV.Columns("ShowShipToPartyName").Visible = True
                     HeadDGV.Columns("sname").Visible = True
                 Else
                     DGV.Columns("ShowShipToPartyName").Visible = False
@@ -316,9 +318,9 @@ Public Class EwayBillForm
 
                 .Cells("items").Value = dr.Item("cnt")
 
-                ' mode is a string here. Comparing it with 1 converts types, so "1" shows as
+                ' mode is a string here. It is compared with the text "1", so "1" shows as
                 ' "Road".
-                .Cells("vehicleDetails").Value = IIf(tptDetails.mode = 1, "Road", tptDetails.mode) & vbCrLf & tptDetails.dist & vbCrLf & tptDetails.vehno
+                .Cells("vehicleDetails").Value = IIf(tptDetails.mode = "1", "Road", tptDetails.mode) & vbCrLf & tptDetails.dist & vbCrLf & tptDetails.vehno
 
                 .Cells("transporter").Value = tptDetails.id & vbCrLf & tptDetails.docno & vbCrLf & tptDetails.docdate
 
@@ -431,7 +433,7 @@ Public Class EwayBillForm
     End Sub
     Private Sub LblTemplate_Click(sender As Object, e As EventArgs) Handles LblTemplate.Click
         ' GenerateEWB runs here on the UI thread. It closes the wait form and re-enables this form
-        ' after a row's response.
+        ' once the batch has ended.
         Me.Enabled = False
         pleasewaitform.lblMsg1.Text = "Generating E-Way Bill" & IIf(DGV.Rows.Count > 1, "s", "")
         WaitShadow.ShadoAlign(pleasewaitform)
@@ -540,8 +542,8 @@ Public Class EwayBillForm
                 objEWB.actFromStateCode = CInt(Split(myInfo.state, "-")(0))
             Catch ex As Exception
                 MsgBox("Please enter proper state in Company Details")
-                ' Exit Sub ends the whole batch, so no later rows are sent.
-                Exit Sub
+                ' Exit For ends the whole batch, so no later rows are sent.
+                Exit For
             End Try
             ' To
             objEWB.toGstin = dr.Cells("partygstin").Value
@@ -553,7 +555,7 @@ Public Class EwayBillForm
                 objEWB.toPincode = CInt(dr.Cells("Pincode").Value)
             Catch ex As Exception
                 MsgBox(dr.Cells("lname").Value & " Pincode Error")
-                Exit Sub
+                Exit For
             End Try
 
             Try
@@ -561,7 +563,7 @@ Public Class EwayBillForm
                 objEWB.actToStateCode = CInt(Split(dr.Cells("supplystate").Value, "-")(0))
             Catch ex As Exception
                 MsgBox("Error In Party State")
-                Exit Sub
+                Exit For
             End Try
 
             '<!--Optional - Below fields are available if the recepient is differrent from the 'To' GSTIN-->
@@ -615,14 +617,17 @@ Public Class EwayBillForm
                 myAdpB.Fill(myHsnDt)
                 myCon.Close()
             Catch ex As Exception
-                ' If this query fails, myHsnDt stays empty and the request is sent with no items.
+                ' If this query fails, the row is skipped and no request is sent for it.
                 myCon.Close()
+                MsgBox(dr.Cells("docno").Value & " Items Error " & ex.Message)
+                Continue For
             End Try
 
             For Each dj As DataRow In myHsnDt.Rows
                 Dim dI() As DataRow
                 ' i.hsn holds an hsnmst nid, and the code sent is hsnmst.code. A group with no
                 ' matching nid adds no item.
+                If IsDBNull(dj.Item("hsn")) OrElse Trim(dj.Item("hsn") & String.Empty).Length = 0 Then Continue For
                 dI = myDt.Select("nid=" & dj.Item("hsn"))
                 For Each dp As DataRow In dI
                     objEWB.itemList.Add(
@@ -663,8 +668,8 @@ Public Class EwayBillForm
                 ' "@a" name has no effect.
                 myQry.CommandText = "update mdis set ewaybill=?,ewaybillDate=? where voucher=?"
                 myQry.Parameters.AddWithValue("@a", resp.RespObj.ewayBillNo)
-                ' The returned date text is parsed with the current culture.
-                myQry.Parameters.AddWithValue("@a", Convert.ToDateTime(resp.RespObj.ewayBillDate))
+                ' The returned date text is day-first, so it is parsed with a day-first culture.
+                myQry.Parameters.AddWithValue("@a", Convert.ToDateTime(resp.RespObj.ewayBillDate, New CultureInfo("en-GB")))
                 myQry.Parameters.AddWithValue("@b", dr.Cells("voucher").Value)
                 myCon.Open()
                 myQry.ExecuteNonQuery()
@@ -677,22 +682,16 @@ Public Class EwayBillForm
                 Else
                     MsgBox(res1.TxnOutcome)
                 End If
-                ' These steps run after every row, so from the second row onward the form is
-                ' already enabled while requests continue.
-                pleasewaitform.Close()
-                WaitShadow.Close()
-
-                Me.Enabled = True
-                Me.Focus()
             Else
                 ' A failed row shows the outcome text in its bill-number cell instead of a number.
                 dr.Cells("ewbno").Value = resp.TxnOutcome
-                pleasewaitform.Close()
-                WaitShadow.Close()
-                Me.Enabled = True
-                Me.Focus()
             End If
         Next
+        ' These steps run once the whole batch has ended.
+        pleasewaitform.Close()
+        WaitShadow.Close()
+        Me.Enabled = True
+        Me.Focus()
     End Sub
 
     Private Async Sub PrintEWB()
