@@ -3,6 +3,7 @@ Public Class EwayBillUserSettingForm
     Public myUserId As Double
     Public myUserName As String
     Public meLoadFor As String
+    Private mySaved As Boolean
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
@@ -18,7 +19,7 @@ Public Class EwayBillUserSettingForm
         Me.Top = (mainheight2 - Me.Height) / 2
         If meLoadAs = "edit" Then
             txtName.Text = myUserName
-            txtRePass.Text = myUserName
+            txtRePass.Text = ""
         End If
     End Sub
     Private Sub txtName_Enter(sender As Object, e As EventArgs) Handles txtName.Enter, txtRePass.Enter, txtPassword.Enter
@@ -57,15 +58,16 @@ Public Class EwayBillUserSettingForm
         WaitShadow.Close()
     End Sub
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        ' btnQuit_Click runs whether or not New_User saved, so the form also closes after a
+        ' btnQuit_Click runs only when New_User saved, so the form stays open after a
         ' validation message.
         New_User()
-        btnQuit_Click(btnQuit, New EventArgs())
+        If mySaved Then btnQuit_Click(btnQuit, New EventArgs())
     End Sub
     Public Sub New_User()
         Dim cmd As New OleDb.OleDbCommand
         Dim constr As OleDb.OleDbConnection
         Dim cmd2 As OleDb.OleDbCommand
+        mySaved = False
         ' Saves only when both password boxes match and the name and password are not empty; the
         ' earlier login row is removed first, so at most one row per usertype stays.
         If txtPassword.Text = txtRePass.Text And txtName.Text.Length > 0 And txtPassword.Text.Length > 0 Then
@@ -73,6 +75,7 @@ Public Class EwayBillUserSettingForm
             cmd = New OleDb.OleDbCommand
             constr = New OleDb.OleDbConnection
             constr.ConnectionString = connectionString
+            Try
             constr.Open()
             cmd.Connection = constr
             ' The row is found by its encrypted usertype, so the old login is replaced only if
@@ -105,7 +108,13 @@ Public Class EwayBillUserSettingForm
             cmd2.Parameters.AddWithValue("@mf1", "")
             cmd2.Parameters.AddWithValue("@mf2", "")
             cmd2.ExecuteNonQuery()
-        ElseIf txtName.Text.Length = 0 And txtPassword.Text.Length = 0 Then
+            mySaved = True
+            Finally
+                cmd.Dispose()
+                If cmd2 IsNot Nothing Then cmd2.Dispose()
+                constr.Dispose()
+            End Try
+        ElseIf txtName.Text.Length = 0 Or txtPassword.Text.Length = 0 Then
             MsgBox("Any field blank not allowed")
             txtName.Text = ""
             txtPassword.Text = ""
