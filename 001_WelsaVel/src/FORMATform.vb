@@ -8,6 +8,7 @@ Imports System.Data.OleDb
 Friend Class FORMATform
     Dim TF As Boolean
     Dim CtrlK As Boolean = False
+    Dim SaveFailed As Boolean = False
     Private Sub FORMATform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         align()
@@ -50,8 +51,9 @@ Friend Class FORMATform
     Private Sub Update_format(ByRef typ As String)
 
 
+        SaveFailed = False
+        Dim DB As OleDbConnection = New OleDbConnection
         Try
-            Dim DB As OleDbConnection = New OleDbConnection
             DB.ConnectionString = connectionString
             DB.Open()
             Dim newline
@@ -123,7 +125,7 @@ Friend Class FORMATform
                 insObj.Parameters.AddWithValue("@formathead", formatHead & "LINEPOS")
                 insObj.Parameters.AddWithValue("@formatname", FormatName)
                 insObj.Parameters.AddWithValue("@x", 1)
-                insObj.Parameters.AddWithValue("@det", FormatDetail)
+                insObj.Parameters.AddWithValue("@det", FormatDetail & String.Empty)
                 insObj.Parameters.AddWithValue("@syncs", "N")
                 insObj.ExecuteNonQuery()
                 WaitShadow.Close()
@@ -173,6 +175,10 @@ Friend Class FORMATform
             MsgBox(ex.ToString)
             WaitShadow.Close()
             pleasewaitform.Close()
+            FileClose(10)
+            DB.Close()
+            Me.Enabled = True
+            SaveFailed = True
         End Try
     End Sub
 
@@ -215,6 +221,7 @@ Friend Class FORMATform
             RichTextBox1.SaveFile(My.Application.Info.DirectoryPath + "\frmt.TXT", RichTextBoxStreamType.PlainText) 'saves richtbox into file
 
             Update_format("format")
+            If SaveFailed Then Exit Sub
             DataTable_MDOC()
             Me.Close()
             CREATEFORMATform.Enabled = True
@@ -470,6 +477,7 @@ Friend Class FORMATform
 
         End If
 
+        If Not PrintPriviewForm.Visible Then Me.Enabled = True
         DB.Close()
     End Sub
 
