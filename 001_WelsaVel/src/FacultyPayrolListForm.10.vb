@@ -13,12 +13,12 @@ Partial Public Class FacultyPayrolListForm
         Dim strText As String = String.Empty
         Dim intVal As Double
         Dim pen As Pen
-        Dim brush As SolidBrush
+        Dim brush As SolidBrush = New SolidBrush(Color.Black)
         Dim point As Point
         Dim font As Font
-        Dim font1 As Font
+        Dim font1 As Font = Nothing
         Dim font2 As Font
-        Dim font3 As Font
+        Dim font3 As Font = Nothing
         Dim FontSize As SizeF
         Dim TextToPrint As String = String.Empty
         Dim pagesize As Double
@@ -32,7 +32,7 @@ Partial Public Class FacultyPayrolListForm
             TextToPrint = "Page : " & curPage & " of " & TotalPage
             font1 = New Font("Courier New", 10, FontStyle.Regular)
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             ' Right-aligns the page number to the right edge. Pages are only numbered when the
             ' report has more than one page.
             point = New Point(50 + CInt(pagesize - FontSize.Width), 10)
@@ -42,38 +42,41 @@ Partial Public Class FacultyPayrolListForm
         font = New Font("Times New Roman", 24, FontStyle.Bold)
         'set font size for string to display
         FontSize = e.Graphics.MeasureString(compname, font)
-        brush = New SolidBrush(Color.Blue)
+        brush.Color = Color.Blue
         ' Centring formula used for each letterhead line. For example, pagesize 750 and a text
         ' width of 200 give x = 50 + (800 - 200) / 2 = 350.
         point = New Point(CInt((50 + ((pagesize + 50) - FontSize.Width) / 2)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(compname, font, brush, point)
+        DisposeOf(font1)
         font1 = New Font("Arial", 10, FontStyle.Regular)
         intVal = intVal + 40
         FontSize = e.Graphics.MeasureString(companyadd, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt((50 + ((pagesize + 50) - FontSize.Width) / 2)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(companyadd, font1, brush, point)
         intVal = intVal + 20
         FontSize = e.Graphics.MeasureString(companyAdd1, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt((50 + ((pagesize + 50) - FontSize.Width) / 2)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(companyAdd1, font1, brush, point)
         intVal = intVal + 20
         FontSize = e.Graphics.MeasureString(compphon, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt((50 + ((pagesize + 50) - FontSize.Width) / 2)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(compphon, font1, brush, point)
+        DisposeOf(font1)
         font1 = New Font("Courier New", 12, FontStyle.Regular)
         intVal = intVal + 30
         TextToPrint = repFormat & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        DisposeOf(font)
         font = New Font("Courier New", 14, FontStyle.Bold)
         'set font size for string to display
         FontSize = e.Graphics.MeasureString(TextToPrint, font)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt((50 + ((pagesize + 50) - FontSize.Width) / 2)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(TextToPrint, font, brush, point)
@@ -83,35 +86,36 @@ Partial Public Class FacultyPayrolListForm
         Dim ch As Point = New Point(CInt(pagesize + 50), CInt(intVal))
         e.Graphics.DrawLine(pen, point, ch)
         intVal = intVal + 10
+        DisposeOf(font1)
         font1 = New Font("Courier New", 12, FontStyle.Bold)
         TextToPrint = "Number"
         FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt(50), CInt(intVal))
         'draw string
         e.Graphics.DrawString(TextToPrint, font1, brush, point)
         TextToPrint = "Date"
         FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         ' Centres "Date" in an 80-wide slot that starts at 125.
         point = New Point(CInt(125 + ((80 - FontSize.Width) / 2)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(TextToPrint, font1, brush, point)
         TextToPrint = "Party Name"
         FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt(210), CInt(intVal))
         'draw string
         e.Graphics.DrawString(TextToPrint, font1, brush, point)
         TextToPrint = "Station"
         FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt(490), CInt(intVal))
         'draw string
         e.Graphics.DrawString(TextToPrint, font1, brush, point)
         TextToPrint = "Cash"
         FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         ' Right-aligns the heading in a 90-wide slot ending at 695, so it sits over the
         ' right-aligned cash amounts. Credit uses the slot ending at 795.
         point = New Point(CInt(605 + (90 - FontSize.Width)), CInt(intVal))
@@ -119,7 +123,7 @@ Partial Public Class FacultyPayrolListForm
         e.Graphics.DrawString(TextToPrint, font1, brush, point)
         TextToPrint = "Credit"
         FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         point = New Point(CInt(705 + (90 - FontSize.Width)), CInt(intVal))
         'draw string
         e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -128,7 +132,7 @@ Partial Public Class FacultyPayrolListForm
         If txtRemarkCond.Text <> "Not Req." Then
             TextToPrint = "Remark"
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(800), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -137,27 +141,28 @@ Partial Public Class FacultyPayrolListForm
 
         If repItem = "Yes" Then
             intVal = intVal + 20
+            DisposeOf(font1)
             font1 = New Font("Arial", 10, FontStyle.Italic)
             ' Itmcode "A" adds a Code column at 50 and moves the description from 80 to 150. Item
             ' rows below follow the same split.
             If setupmodule.Setting.Itmcode = "A" Then
                 TextToPrint = "Code"
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(50), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
 
                 TextToPrint = "Product Description"
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(150), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
             Else
                 TextToPrint = "Product Description"
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(80), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -171,28 +176,28 @@ Partial Public Class FacultyPayrolListForm
                 TextToPrint = setupmodule.Setting.BatchHeading
             End If
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(380), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
 
             TextToPrint = "Qty"
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(540 + (60 - FontSize.Width)), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
 
             TextToPrint = "Rate"
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(595 + (100 - FontSize.Width)), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
 
             TextToPrint = "Amount"
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(695 + (100 - FontSize.Width)), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -219,6 +224,7 @@ Partial Public Class FacultyPayrolListForm
             ' The tp column marks each row as job, item or total. Any other value is skipped and
             ' does not count toward RowPerPage.
             If repDr("tp") = "job" Then
+                DisposeOf(font1)
                 font1 = New Font("Arial", 9, FontStyle.Bold)
                 rNo = rNo + 1
                 intVal = intVal + 18
@@ -234,7 +240,7 @@ Partial Public Class FacultyPayrolListForm
                     TextToPrint = Mid(repDr("challan"), 1, 20)
                 End If
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 ' Right-aligns the number within an 80-wide slot ending at x = 130.
                 point = New Point(CInt(50 + (80 - FontSize.Width)), CInt(intVal))
                 'draw string
@@ -244,14 +250,14 @@ Partial Public Class FacultyPayrolListForm
                 If Len(Trim(repDr("challan"))) > 12 Then
                     TextToPrint = Format(Convert.ToDateTime(repDr("date")), "dd-MMM")
                     FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(145), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font1, brush, point)
                 Else
                     TextToPrint = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yy")
                     FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(140), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -259,7 +265,7 @@ Partial Public Class FacultyPayrolListForm
 
                 TextToPrint = Mid(repDr("lname"), 1, 30)
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(210), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -270,7 +276,7 @@ Partial Public Class FacultyPayrolListForm
                     TextToPrint = ""
                 End If
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(490), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -283,7 +289,7 @@ Partial Public Class FacultyPayrolListForm
                     TextToPrint = "-"
                 End If
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(605 + (90 - FontSize.Width)), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -302,14 +308,14 @@ Partial Public Class FacultyPayrolListForm
                     TextToPrint = "-"
                 End If
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(705 + (90 - FontSize.Width)), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
                 If txtRemarkCond.Text <> "Not Req." Then
                     TextToPrint = repDr("remark")
                     FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(800), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -321,27 +327,28 @@ Partial Public Class FacultyPayrolListForm
                 ' Item rows are drawn and counted toward RowPerPage only when repItem is "Yes".
                 ' Otherwise they take no space on the page.
                 If repItem = "Yes" Then
+                    DisposeOf(font3)
                     font3 = New Font("Arial", 8, FontStyle.Italic)
                     rNo = rNo + 1
                     intVal = intVal + 18
                     If setupmodule.Setting.Itmcode = "A" Then
                         TextToPrint = Mid(repDr("name"), 1, 20)
                         FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                        brush = New SolidBrush(Color.Black)
+                        brush.Color = Color.Black
                         point = New Point(CInt(50), CInt(intVal))
                         'draw string
                         e.Graphics.DrawString(TextToPrint, font3, brush, point)
 
                         TextToPrint = Mid(repDr("billname"), 1, 30)
                         FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                        brush = New SolidBrush(Color.Black)
+                        brush.Color = Color.Black
                         point = New Point(CInt(150), CInt(intVal))
                         'draw string
                         e.Graphics.DrawString(TextToPrint, font3, brush, point)
                     Else
                         TextToPrint = Mid(repDr("billname"), 1, 20)
                         FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                        brush = New SolidBrush(Color.Black)
+                        brush.Color = Color.Black
                         point = New Point(CInt(80), CInt(intVal))
                         'draw string
                         e.Graphics.DrawString(TextToPrint, font3, brush, point)
@@ -353,7 +360,7 @@ Partial Public Class FacultyPayrolListForm
                         TextToPrint = repDr("batch") & String.Empty
                     End If
                     FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(380), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font3, brush, point)
@@ -364,7 +371,7 @@ Partial Public Class FacultyPayrolListForm
                         ' next column then gets 25 - 24 = 1 in the slot ending at 600.
                         TextToPrint = Int(Val(repDr("qty")) / repDr("pack"))
                         FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                        brush = New SolidBrush(Color.Black)
+                        brush.Color = Color.Black
                         point = New Point(CInt(500 + (60 - FontSize.Width)), CInt(intVal))
                         'draw string
                         e.Graphics.DrawString(TextToPrint, font3, brush, point)
@@ -377,21 +384,21 @@ Partial Public Class FacultyPayrolListForm
                         TextToPrint = Format(Val(repDr("qty")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     End If
                     FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(540 + (60 - FontSize.Width)), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font3, brush, point)
 
                     TextToPrint = Format(Val(repDr("rate")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(595 + (100 - FontSize.Width)), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font3, brush, point)
 
                     TextToPrint = Format(Val(repDr("amount")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     FontSize = e.Graphics.MeasureString(TextToPrint, font3)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(695 + (100 - FontSize.Width)), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font3, brush, point)
@@ -410,7 +417,7 @@ Partial Public Class FacultyPayrolListForm
 
                     TextToPrint = repDr("billname")
                     FontSize = e.Graphics.MeasureString(TextToPrint, font2)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(450), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font2, brush, point)
@@ -419,14 +426,14 @@ Partial Public Class FacultyPayrolListForm
                     ' and are not added to the grand totals.
                     TextToPrint = repDr("cash")
                     FontSize = e.Graphics.MeasureString(TextToPrint, font2)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(595 + (100 - FontSize.Width)), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font2, brush, point)
 
                     TextToPrint = repDr("final")
                     FontSize = e.Graphics.MeasureString(TextToPrint, font2)
-                    brush = New SolidBrush(Color.Black)
+                    brush.Color = Color.Black
                     point = New Point(CInt(695 + (100 - FontSize.Width)), CInt(intVal))
                     'draw string
                     e.Graphics.DrawString(TextToPrint, font2, brush, point)
@@ -452,10 +459,11 @@ Partial Public Class FacultyPayrolListForm
             e.HasMorePages = True
             curPage = curPage + 1
             intVal = intVal + 10
+            DisposeOf(font1)
             font1 = New Font("Arial", 10, FontStyle.Regular)
             TextToPrint = "Continue on Page " & curPage
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(50 + (pagesize - FontSize.Width)), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -464,14 +472,14 @@ Partial Public Class FacultyPayrolListForm
             intVal = intVal + 10
             TextToPrint = "Grand Totals : "
             FontSize = e.Graphics.MeasureString(TextToPrint, font2)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(450), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font2, brush, point)
 
             TextToPrint = Format(totCash, "0." & New String("0"c, setupmodule.Setting.Deci))
             FontSize = e.Graphics.MeasureString(TextToPrint, font2)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             ' The grand totals are right-aligned to edges at 700 and 800.
             point = New Point(CInt(600 + (100 - FontSize.Width)), CInt(intVal))
             'draw string
@@ -482,7 +490,7 @@ Partial Public Class FacultyPayrolListForm
 
             TextToPrint = Format(totCr, "0." & New String("0"c, setupmodule.Setting.Deci))
             FontSize = e.Graphics.MeasureString(TextToPrint, font2)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(700 + (100 - FontSize.Width)), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font2, brush, point)
@@ -493,10 +501,11 @@ Partial Public Class FacultyPayrolListForm
             ch = New Point(CInt(pagesize + 50), CInt(intVal))
             e.Graphics.DrawLine(pen, point, ch)
             intVal = intVal + 1
+            DisposeOf(font1)
             font1 = New Font("Arial", 7, FontStyle.Regular)
             TextToPrint = "**** End of document ****"
             FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             point = New Point(CInt(50 + (pagesize - FontSize.Width)), CInt(intVal))
             'draw string
             e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -509,7 +518,7 @@ Partial Public Class FacultyPayrolListForm
                     TextToPrint = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 FontSize = e.Graphics.MeasureString(TextToPrint, font1)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(CInt(50), CInt(intVal))
                 'draw string
                 e.Graphics.DrawString(TextToPrint, font1, brush, point)
@@ -517,6 +526,16 @@ Partial Public Class FacultyPayrolListForm
             ' Ends the print job after the last page.
             e.HasMorePages = False
         End If
+        DisposeOf(font)
+        DisposeOf(font1)
+        DisposeOf(font2)
+        DisposeOf(font3)
+        brush.Dispose()
+        pen.Dispose()
+    End Sub
+
+    Private Shared Sub DisposeOf(ByVal obj As IDisposable)
+        If obj IsNot Nothing Then obj.Dispose()
     End Sub
 
 
