@@ -1064,6 +1064,11 @@ Partial Public Class FacultyPayrolListForm
 
         End If
 
+        ' Release the drawing objects made for this page, including those no longer referenced.
+        p.Dispose() : sb.Dispose() : myfont.Dispose() : myfont1.Dispose()
+        If myfont2 IsNot Nothing Then myfont2.Dispose()
+        GC.Collect() : GC.WaitForPendingFinalizers()
+
     End Sub
 
 End Class
