@@ -301,6 +301,11 @@ Partial Public Class FacultyPayrolListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If xlWorkbook IsNot Nothing Then xlWorkbook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlWorksheet)
+            releaseObject(xlWorkbook)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlWorkbook = Nothing
