@@ -80,9 +80,9 @@ Partial Public Class FacultyPayrolListForm
         Dim r2, s2 As Double
         Dim PS1 As Integer = 0
         Dim j As Integer = 0
-        ' The invoice block is drawn only while part of noStringPrint is still unprinted. Pages
-        ' after the last chunk skip it and keep j = 0.
-        If pos < Len(noStringPrint) Then
+        ' The invoice block is drawn only while part of noStringPrint or its value line is still
+        ' unprinted. Pages after that skip it and keep j = 0.
+        If Len(noStringPrint) > 0 AndAlso pos <= Len(noStringPrint) + 1 Then
 
             Dim myPen As Pen = New Pen(Drawing.Color.Black, 1)
             startY = startY + 25
@@ -121,7 +121,7 @@ Partial Public Class FacultyPayrolListForm
 
                 ' pos moves past this chunk before the page-break check, so the next page resumes
                 ' with the following chunk.
-                pos = i + lng * lenOfNo
+                pos = Math.Min(i + lng * lenOfNo, Len(noStringPrint) + 1)
                 ' When the invoice lines fill the page, the page ends here with no item table.
                 ' curPage is advanced first, so the footer already names the next page.
                 If PS1 >= RowPerPage Then
@@ -157,6 +157,7 @@ Partial Public Class FacultyPayrolListForm
             ' j is the number of rows the invoice block used on this page. It shrinks each item
             ' column by that many rows and offsets the column switch below.
             j = PS1
+            pos = Len(noStringPrint) + 2
         End If
 
         Dim myPen1 As Pen = New Pen(Drawing.Color.Black, 1)
