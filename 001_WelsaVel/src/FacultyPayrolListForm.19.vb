@@ -67,7 +67,7 @@ Partial Public Class FacultyPayrolListForm
                                 y1 = Val(VARR(1)) + yyyy
                                 x2 = Val(VARR(2))
                                 y2 = Val(VARR(3))
-                                Dim Im As Image = Image.FromFile(My.Application.Info.DirectoryPath & "\reports\" & VARR(4))
+                                Using Im As Image = Image.FromFile(My.Application.Info.DirectoryPath & "\reports\" & VARR(4))
                                 LineSize = VARR(5)
                                 Dim kjj As Integer = VARR(6)
                                 R = VARR(7)
@@ -83,6 +83,7 @@ Partial Public Class FacultyPayrolListForm
                                 If LineSize > 0 Then e.Graphics.DrawRectangle(RctBoxClr, x1 - 5, y1 - 5, x2 + 5, y2 + 5)
                                 If kjj = 1 Then e.Graphics.FillRectangle(RctFAreaClr, x1, y1, x2, y2) 'To fill the rectangle
                                 e.Graphics.DrawImage(Im, x1, y1, x2, y2)
+                                End Using
                             End If
                         Next
                     Catch ex As Exception
@@ -277,6 +278,8 @@ Partial Public Class FacultyPayrolListForm
                                 Dim FDR As SolidBrush = New SolidBrush(ColorTranslator.FromOle(RGB(R, G, B)))
                                 Dim po As Point = New Point(x1 + txtAlign, y1)
                                 e.Graphics.DrawString(txt, f, FDR, po)
+                                FDR.Dispose()
+                                f.Dispose()
                             End If
                         Next
                     Catch exp As Exception
