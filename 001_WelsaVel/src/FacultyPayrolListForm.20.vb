@@ -15,8 +15,9 @@ Partial Public Class FacultyPayrolListForm
         For Each myRow In myDt.Select("voucher=" & voucher)
         Next
         ' From here on, a failing expression (a missing column, or DBNull passed to Trim) skips
-        ' its assignment, so Print_Text keeps the value it held before.
+        ' its assignment, so Print_Text stays empty.
         On Error Resume Next
+        Print_Text = ""
         Select Case Vari_Name
             Case "COMPNAME"
                 Print_Text = compname
@@ -235,9 +236,8 @@ Partial Public Class FacultyPayrolListForm
             DGV.Focus()
             Exit Sub
         Else
-            ' Only the top-row digits D0 to D9, Delete and Backspace pass. Numeric keypad digits
-            ' have other key codes and are marked handled.
-            If keyAsc < Keys.D0 Or keyAsc > Keys.D9 Then
+            ' Only the digits D0 to D9 and NumPad0 to NumPad9, Delete and Backspace pass.
+            If (keyAsc < Keys.D0 Or keyAsc > Keys.D9) And (keyAsc < Keys.NumPad0 Or keyAsc > Keys.NumPad9) Then
                 If keyAsc <> Keys.Delete Then
                     If keyAsc <> Keys.Back Then keyAsc = 0
                 End If
@@ -245,6 +245,7 @@ Partial Public Class FacultyPayrolListForm
         End If
         If keyAsc = 0 Then
             e.Handled = True
+            e.SuppressKeyPress = True
         End If
     End Sub
     Private Sub cmbMultiPrintFomat_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles cmbMultiPrintFomat.KeyDown
@@ -262,7 +263,7 @@ Partial Public Class FacultyPayrolListForm
             cmbMultiPrintFomat.DroppedDown = True
         End If
     End Sub
-    Private Sub btnMultiPrintOk_Enter(sender As Object, e As EventArgs) Handles btnMultiPrintCancel.Leave, btnMultiPrintOk.Enter
+    Private Sub btnMultiPrintOk_Enter(sender As Object, e As EventArgs) Handles btnMultiPrintCancel.Enter, btnMultiPrintOk.Enter
         sender.BackColor = Color.Blue
         sender.ForeColor = Color.White
     End Sub
