@@ -383,6 +383,7 @@ Partial Public Class FacultyPayrolListForm
             myConnection = New OleDbConnection
             myConnection.ConnectionString = connectionString
             myConnection.Open()
+            Try
 
             ' OleDb binds parameters by position, so the two values below must be added in the
             ' same order as the ? marks. The names given to them are ignored. Both ends of the
@@ -399,9 +400,11 @@ Partial Public Class FacultyPayrolListForm
             myDataAdapter = New OleDbDataAdapter(myCommand)
             myDt = New DataTable
             myDataAdapter.Fill(myDt)
+            Finally
+                myConnection.Close()
+            End Try
 
             Dim myDrow As DataRow
-            myConnection.Close()
 
             lblSearch.Text = ""
 
