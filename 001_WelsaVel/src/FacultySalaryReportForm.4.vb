@@ -14,7 +14,7 @@ Partial Public Class FacultySalaryReportForm
         yPos = 30
 
         Dim pen As Pen
-        Dim brush As SolidBrush
+        Dim brush As New SolidBrush(Color.Black)
         Dim pt1, pt2, pt As Point
         Dim fnt As Font
         Dim stringSize As SizeF
@@ -27,28 +27,30 @@ Partial Public Class FacultySalaryReportForm
             fnt = New Font("Courier New", 10, FontStyle.Regular)
             stringSize = New SizeF()
             stringSize = e.Graphics.MeasureString(str, fnt)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             pt.X = 50 + (750 - stringSize.Width)
             pt.Y = 10
             e.Graphics.DrawString(str, fnt, brush, pt)
         End If
 
+        If fnt IsNot Nothing Then fnt.Dispose()
         fnt = New Font("Times New Roman", 24, FontStyle.Bold)
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(compname, fnt)
-        brush = New SolidBrush(Color.Blue)
+        brush.Color = Color.Blue
         ' The printable band runs from x = 50 to 800 (750 wide). Centring puts text at 50 + (750 -
         ' width) / 2, so a 300-wide name starts at 275.
         pt.X = 50 + (750 - stringSize.Width) / 2
         pt.Y = yPos
         e.Graphics.DrawString(compname, fnt, brush, pt)
 
+        fnt.Dispose()
         fnt = New Font("Arial", 10, FontStyle.Regular)
         yPos = yPos + 40
 
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(companyadd, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 50 + (750 - stringSize.Width) / 2
         pt.Y = yPos
         e.Graphics.DrawString(companyadd, fnt, brush, pt)
@@ -56,7 +58,7 @@ Partial Public Class FacultySalaryReportForm
         yPos = yPos + 20
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(companyAdd1, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 50 + (750 - stringSize.Width) / 2
         pt.Y = yPos
         e.Graphics.DrawString(companyAdd1, fnt, brush, pt)
@@ -64,7 +66,7 @@ Partial Public Class FacultySalaryReportForm
         yPos = yPos + 20
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(compphon, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 50 + (750 - stringSize.Width) / 2
         pt.Y = yPos
         e.Graphics.DrawString(compphon, fnt, brush, pt)
@@ -72,17 +74,18 @@ Partial Public Class FacultySalaryReportForm
         yPos = yPos + 20
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(compemail, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 50 + (750 - stringSize.Width) / 2
         pt.Y = yPos
         e.Graphics.DrawString(compemail, fnt, brush, pt)
 
         yPos = yPos + 30
         str = "COURSE SALARY SUMMARY From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        fnt.Dispose()
         fnt = New Font("Courier New", 14, FontStyle.Bold)
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 50 + (750 - stringSize.Width) / 2
         pt.Y = yPos
         e.Graphics.DrawString(str, fnt, brush, pt)
@@ -97,11 +100,12 @@ Partial Public Class FacultySalaryReportForm
         e.Graphics.DrawLine(pen, pt1, pt2)
         yPos = yPos + 5
 
+        fnt.Dispose()
         fnt = New Font("Courier New", 12, FontStyle.Bold)
         str = "S.NO."
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 50
         pt.Y = yPos
         e.Graphics.DrawString(str, fnt, brush, pt)
@@ -109,7 +113,7 @@ Partial Public Class FacultySalaryReportForm
         str = "COURSE NAME"
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 120
         pt.Y = yPos
         e.Graphics.DrawString(str, fnt, brush, pt)
@@ -117,7 +121,7 @@ Partial Public Class FacultySalaryReportForm
         str = "SECTION"
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 400
         pt.Y = yPos
         e.Graphics.DrawString(str, fnt, brush, pt)
@@ -125,7 +129,7 @@ Partial Public Class FacultySalaryReportForm
         str = "UNIT"
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         ' Numeric columns are right-aligned inside 90-wide slots ending at 595, 695 and 795. A
         ' 40-wide string in the first slot starts at 555.
         pt.X = 505 + (90 - stringSize.Width)
@@ -135,7 +139,7 @@ Partial Public Class FacultySalaryReportForm
         str = "RATE"
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 605 + (90 - stringSize.Width)
         pt.Y = yPos
         e.Graphics.DrawString(str, fnt, brush, pt)
@@ -143,7 +147,7 @@ Partial Public Class FacultySalaryReportForm
         str = "AMOUNT"
         stringSize = New SizeF()
         stringSize = e.Graphics.MeasureString(str, fnt)
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         pt.X = 705 + (90 - stringSize.Width)
         pt.Y = yPos
         e.Graphics.DrawString(str, fnt, brush, pt)
@@ -157,6 +161,7 @@ Partial Public Class FacultySalaryReportForm
 
         ' This backs up 10 so the first row's +18 puts it 8 below the header line.
         yPos = yPos - 10
+        fnt.Dispose()
         fnt = New Font("Arial", 12, FontStyle.Bold)
 
         Dim i, c As Integer
@@ -167,6 +172,7 @@ Partial Public Class FacultySalaryReportForm
             repDr = repDt.Rows(i - 1)
 
             If repDr.Item("tp") = "main" Then
+                fnt.Dispose()
                 fnt = New Font("Arial", 9, FontStyle.Bold)
                 c = c + 1
                 yPos = yPos + 18
@@ -174,7 +180,7 @@ Partial Public Class FacultySalaryReportForm
                 str = repDr.Item("sno")
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 50 + (50 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -183,7 +189,7 @@ Partial Public Class FacultySalaryReportForm
                 str = Mid(repDr.Item("lname"), 1, 30)
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 120 'This will be same because it will be left aligned
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -196,7 +202,7 @@ Partial Public Class FacultySalaryReportForm
 
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 400
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -210,7 +216,7 @@ Partial Public Class FacultySalaryReportForm
 
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 505 + (90 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -224,7 +230,7 @@ Partial Public Class FacultySalaryReportForm
 
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 605 + (90 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -233,13 +239,14 @@ Partial Public Class FacultySalaryReportForm
                 str = repDr.Item("amount")
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 705 + (90 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
             ElseIf repDr.Item("tp") = "sub" Then
                 ' Sub rows use a smaller italic font and are shifted 10 right of main rows (60 and
                 ' 130 instead of 50 and 120).
+                fnt.Dispose()
                 fnt = New Font("Arial", 8, FontStyle.Italic)
                 c = c + 1
                 yPos = yPos + 18
@@ -247,7 +254,7 @@ Partial Public Class FacultySalaryReportForm
                 str = repDr.Item("sno")
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 60 + (50 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -256,7 +263,7 @@ Partial Public Class FacultySalaryReportForm
                 str = Mid(repDr.Item("lname"), 1, 30)
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 130 'This will be same because it will be left aligned
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -269,7 +276,7 @@ Partial Public Class FacultySalaryReportForm
 
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 400
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -282,7 +289,7 @@ Partial Public Class FacultySalaryReportForm
 
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 505 + (90 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -296,7 +303,7 @@ Partial Public Class FacultySalaryReportForm
 
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 605 + (90 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -305,7 +312,7 @@ Partial Public Class FacultySalaryReportForm
                 str = repDr.Item("amount")
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 705 + (90 - stringSize.Width)
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -338,22 +345,24 @@ Partial Public Class FacultySalaryReportForm
             curPage = curPage + 1
 
             yPos = yPos + 10
+            fnt.Dispose()
             fnt = New Font("Arial", 10, FontStyle.Regular)
             str = "Continue on Page " & curPage
             stringSize = New SizeF()
             stringSize = e.Graphics.MeasureString(str, fnt)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             pt.X = 50 + (750 - stringSize.Width)
             pt.Y = yPos
             e.Graphics.DrawString(str, fnt, brush, pt)
         Else
 
             yPos = yPos + 10
+            fnt.Dispose()
             fnt = New Font("Arial", 10, FontStyle.Bold)
             str = "Totals : "
             stringSize = New SizeF()
             stringSize = e.Graphics.MeasureString(str, fnt)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             pt.X = 400
             pt.Y = yPos
             e.Graphics.DrawString(str, fnt, brush, pt)
@@ -363,7 +372,7 @@ Partial Public Class FacultySalaryReportForm
             str = Format(totQty, "0." & New String("0"c, Setting.Deci))
             stringSize = New SizeF()
             stringSize = e.Graphics.MeasureString(str, fnt)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             ' The totals use 100-wide slots, so their right edges are 600 and 800, 5 past the
             ' column edges above.
             pt.X = 500 + (100 - stringSize.Width)
@@ -373,7 +382,7 @@ Partial Public Class FacultySalaryReportForm
             str = Format(totAmo, "0." & New String("0"c, Setting.Deci))
             stringSize = New SizeF()
             stringSize = e.Graphics.MeasureString(str, fnt)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             pt.X = 700 + (100 - stringSize.Width)
             pt.Y = yPos
             e.Graphics.DrawString(str, fnt, brush, pt)
@@ -386,11 +395,12 @@ Partial Public Class FacultySalaryReportForm
             e.Graphics.DrawLine(pen, pt1, pt2)
             yPos = yPos + 1
 
+            fnt.Dispose()
             fnt = New Font("Arial", 7, FontStyle.Regular)
             str = "**** End of document ****"
             stringSize = New SizeF()
             stringSize = e.Graphics.MeasureString(str, fnt)
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             pt.X = 50 + (750 - stringSize.Width)
             pt.Y = yPos
             e.Graphics.DrawString(str, fnt, brush, pt)
@@ -404,7 +414,7 @@ Partial Public Class FacultySalaryReportForm
                 End If
                 stringSize = New SizeF()
                 stringSize = e.Graphics.MeasureString(str, fnt)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt.X = 50
                 pt.Y = yPos
                 e.Graphics.DrawString(str, fnt, brush, pt)
@@ -416,6 +426,9 @@ Partial Public Class FacultySalaryReportForm
             curRow = 1
             curPage = 1
         End If
+        pen.Dispose()
+        fnt.Dispose()
+        brush.Dispose()
     End Sub
 
 End Class
