@@ -148,6 +148,7 @@ Partial Public Class FacultySalaryReportForm
                 ' move that box 10 to the right to indent.
                 mypoint = New System.Drawing.Point(CInt(50 + (50 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 ' Cuts the name to 30 characters and the city to 12 so the text stays clear of the
                 ' next column.
@@ -156,6 +157,7 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(120, CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 If IsDBNull(repDr("city")) = False Then
                     repTitl = Mid(repDr("city"), 1, 12)
@@ -166,6 +168,7 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(400, CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
 
                 ' A zero quantity prints as "-". Val also returns 0 for text that is not numeric,
@@ -180,6 +183,7 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(505 + (90 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 ' Main lines show "-" only when the rate is null, whereas detail lines show "-"
                 ' when the rate is zero.
@@ -192,6 +196,7 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(605 + (90 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
 
                 repTitl = repDr("amount")
@@ -199,6 +204,8 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(705 + (90 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
+                myfont.Dispose()
 
             ElseIf repDr("tp") = "sub" Then
                 myfont = New Font("Arial", 8, FontStyle.Italic)
@@ -209,30 +216,35 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(60 + (50 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 repTitl = Mid(repDr("lname"), 1, 30) & " (" & repDr("city") & ")"
                 Sizef = e.Graphics.MeasureString(repTitl, myfont)
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(130, CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 repTitl = repDr("edate")
                 Sizef = e.Graphics.MeasureString(repTitl, myfont)
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(350, CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 repTitl = repDr("qtyIn")
                 Sizef = e.Graphics.MeasureString(repTitl, myfont)
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(420, CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 repTitl = repDr("qtyOut")
                 Sizef = e.Graphics.MeasureString(repTitl, myfont)
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(480, CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 If Val(repDr("qty")) <> 0 Then
                     repTitl = repDr("qty")
@@ -243,6 +255,7 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(505 + (90 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 If Val(repDr("rate")) <> 0 Then
                     repTitl = repDr("rate")
@@ -253,12 +266,15 @@ Partial Public Class FacultySalaryReportForm
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(605 + (90 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
 
                 repTitl = repDr("amount")
                 Sizef = e.Graphics.MeasureString(repTitl, myfont)
                 mybrush = New SolidBrush(Color.Black)
                 mypoint = New System.Drawing.Point(CInt(705 + (90 - Sizef.Width)), CInt(p))
                 e.Graphics.DrawString(repTitl, myfont, mybrush, mypoint)
+                mybrush.Dispose()
+                myfont.Dispose()
 
             End If
             ' On a full page, the next call resumes at the row after the last one drawn. If the
