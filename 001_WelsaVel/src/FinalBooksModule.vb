@@ -54,7 +54,7 @@ Module FinalBooksModule
                 Else
                     optype = "Cr"
                 End If
-                s = "update acgroup set opning='" & opning & "',optype='" & optype & "' where ordno=?"
+                s = "update acgroup set opning='" & Math.Abs(opning).ToString(System.Globalization.CultureInfo.InvariantCulture) & "',optype='" & optype & "' where ordno=?"
                 Dim updatecmd As OleDbCommand = New OleDbCommand(s, constr)
                 updatecmd.Parameters.AddWithValue("@ordno", grouprow("ordno"))
                 updatecmd.ExecuteNonQuery()
@@ -77,7 +77,7 @@ Module FinalBooksModule
                 sumrow = ledgertable.Tables("ledger").Rows(0)
                 If IsDBNull(sumrow("sumdebit")) Then sumdebit = 0 Else sumdebit = sumrow("sumdebit")
                 If IsDBNull(sumrow("sumcredit")) Then sumcredit = 0 Else sumcredit = sumrow("sumcredit")
-                s = "update acgroup set debit=" & sumdebit & ",credit=" & sumcredit & " where ordno =?"
+                s = "update acgroup set debit=" & sumdebit.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",credit=" & sumcredit.ToString(System.Globalization.CultureInfo.InvariantCulture) & " where ordno =?"
                 Dim updatecmd As OleDbCommand = New OleDbCommand(s, constr)
                 updatecmd.Parameters.AddWithValue("@ordno", grouprow("ordno"))
                 updatecmd.ExecuteNonQuery()
@@ -108,7 +108,7 @@ Module FinalBooksModule
                 Else
                     optype = "Cr"
                 End If
-                s = "update acgroup set opning=" & opning & ",optype='" & optype & "' where ordno=?"
+                s = "update acgroup set opning=" & Math.Abs(opning).ToString(System.Globalization.CultureInfo.InvariantCulture) & ",optype='" & optype & "' where ordno=?"
                 Dim updatecmd As OleDbCommand = New OleDbCommand(s, constr)
                 updatecmd.Parameters.AddWithValue("@ordno", grouprow("ordno"))
                 updatecmd.ExecuteNonQuery()
@@ -127,7 +127,7 @@ Module FinalBooksModule
                 ledgertable = New DataSet
                 da1.Fill(ledgertable, "ledger")
                 sumrow = ledgertable.Tables("ledger").Rows(0)
-                s = "update acgroup set debit=" & sumrow("sumdebit") & ",credit=" & sumrow("sumcredit") & " where ordno =?"
+                s = "update acgroup set debit=" & CDbl(sumrow("sumdebit")).ToString(System.Globalization.CultureInfo.InvariantCulture) & ",credit=" & CDbl(sumrow("sumcredit")).ToString(System.Globalization.CultureInfo.InvariantCulture) & " where ordno =?"
                 Dim updatecmd As OleDbCommand = New OleDbCommand(s, constr)
                 updatecmd.Parameters.AddWithValue("@ordno", grouprow("ordno"))
                 updatecmd.ExecuteNonQuery()
@@ -149,7 +149,7 @@ Module FinalBooksModule
                     baltype = "Cr"
                 End If
                 balance = Math.Abs(balance)
-                s = "update acgroup set balance=" & balance & ",baltype='" & baltype & "' where ordno=?"
+                s = "update acgroup set balance=" & balance.ToString(System.Globalization.CultureInfo.InvariantCulture) & ",baltype='" & baltype & "' where ordno=?"
                 Dim updatecmd As OleDbCommand = New OleDbCommand(s, constr)
                 updatecmd.Parameters.AddWithValue("@ordno", grouprow("ordno"))
                 updatecmd.ExecuteNonQuery()
@@ -157,6 +157,8 @@ Module FinalBooksModule
             constr.Close()
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If constr IsNot Nothing Then constr.Close()
         End Try
     End Sub
     Public ordnoArrayBS(20) As String
