@@ -13,6 +13,8 @@ Friend Class FormatFieldListForm
     ''' directly and does not follow this field.
     ''' </summary>
     Dim fldName As String = "detail"
+    ' The type filter set from meLoadAs when the list is built; the search keeps to it.
+    Dim fil As String
 
     Public Sub New()
         InitializeComponent()
@@ -21,7 +23,6 @@ Friend Class FormatFieldListForm
     End Sub
 
     Private Sub Command_List()
-        Dim fil As String
         DGV.Columns.Clear()
         DGV.Rows.Clear()
         fil = String.Empty
@@ -32,7 +33,7 @@ Friend Class FormatFieldListForm
         If dtVariables.Columns.Count = 0 Then
             Variables_Rearange()
         End If
-        Dim dv = New DataView(dtVariables, "", fldName, DataViewRowState.CurrentRows)
+        Dim dv = New DataView(dtVariables, fil, fldName, DataViewRowState.CurrentRows)
         DGV.DataSource = dv
         ' dtVariables must hold the columns detail, fieldname, chr, length and decimal. Each is
         ' looked up by name.
@@ -240,6 +241,7 @@ Friend Class FormatFieldListForm
                 Else
                     varsearch = " (detail like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "'", "''")) & "%' OR fieldname like '%" & UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "'", "''")) & "%') "
                 End If
+                If fil IsNot Nothing AndAlso fil.Length > 0 Then varsearch = fil & " and (" & varsearch & ")"
                 dv = New DataView(dtVariables, varsearch, fldName, DataViewRowState.CurrentRows)
                 ' When nothing matches, the previous view stays and the last typed character is
                 ' dropped, so lblSearch keeps text that matched.
