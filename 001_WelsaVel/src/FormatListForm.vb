@@ -118,11 +118,11 @@ Public Class FormatListForm
     Public Sub Load_DGV()
 
         Dim sno As Integer
+        Dim con As New OleDb.OleDbConnection
 
         Try
             Create_ColumnDGV()
             DGV.Rows.Clear()
-            Dim con As New OleDb.OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
 
@@ -157,6 +157,8 @@ Public Class FormatListForm
             Next
 
         Catch ex As Exception
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -209,6 +211,7 @@ Public Class FormatListForm
 
             ' This form stays disabled while the layout editor is open; meCallFrom lets the editor
             ' find it again.
+            If DGV.CurrentRow Is Nothing Then Exit Sub
             Me.Enabled = False
             FormatName = Trim(DGV("fname", DGV.CurrentRow.Index).Value)
             ' Appending "" lets an empty description cell trim to an empty string.
@@ -244,6 +247,7 @@ Public Class FormatListForm
         ElseIf e.KeyCode = Keys.F3 Then
 
 
+            If DGV.CurrentRow Is Nothing Then Exit Sub
             meAs = "edit"
             DGV.Enabled = False
             panelShadow.Visible = True
@@ -424,6 +428,7 @@ Public Class FormatListForm
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
+        Try
         Dim cmd As New OleDb.OleDbCommand
         cmd.Connection = con
 
@@ -439,7 +444,9 @@ Public Class FormatListForm
 
 
         cmd.ExecuteNonQuery()
+        Finally
         con.Close()
+        End Try
 
     End Sub
 
