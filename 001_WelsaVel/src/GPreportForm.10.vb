@@ -25,11 +25,12 @@ Partial Public Class GPreportForm
             Dim GPP_Curr As Double
 
             Dim MyConn As OleDbConnection
-            Dim MyComm As OleDbCommand
+            Dim MyComm As OleDbCommand = Nothing
 
             MyConn = New OleDbConnection
             MyConn.ConnectionString = CompanyModule.connectionString
             MyConn.Open()
+            Try
 
             myStr = "Select sum(d.rate_qty_dis) as amount,sum(d.sstaamo) as taxamo,sum(d.lprate*(d.qty+d.free)) as cost,s.sname,i.gcode,d.pack,d.tax,d.flg from dis AS d,items as i, supportall as s,mdis as m where m.voucher=d.voucher and m.gene4=? and I.code=d.code and s.code=i.gcode AND s.sgcode='GROUP' and (d.flg='G' or d.flg='R' or d.flg='W') and d.date>=? and d.date<=?  AND d.mfritem='A' "
             If Setting.ProfitDontCalCostZero = "N" Then
@@ -46,12 +47,17 @@ Partial Public Class GPreportForm
             MyComm.Parameters.AddWithValue("@df", myFromDate)
             MyComm.Parameters.AddWithValue("@dt", myToDate)
 
-            Dim adp As New OleDbDataAdapter(MyComm)
+            Using adp As New OleDbDataAdapter(MyComm)
 
             myDTM = New DataTable
 
             adp.Fill(myDTM)
+            End Using
             MyConn.Close()
+            Finally
+                If MyComm IsNot Nothing Then MyComm.Dispose()
+                MyConn.Dispose()
+            End Try
             'exit for dont calculate product having cost zero
             For Each r As DataRow In myDTM.Rows
                 ' Continue only skips the pack and tax adjustments below; the row stays in myDTM
@@ -130,12 +136,12 @@ Partial Public Class GPreportForm
 
                         GPP_Curr += Val(r.amount) - Val(r.cost)
 
-                        ' The percent is profit over cost for this entry only, e.g. amount 150 and
-                        ' cost 100 give 50.00%. A later entry for the same row replaces it.
-                        If r.cost = 0 Then
+                        ' The percent is profit over cost for the row's combined values, e.g.
+                        ' amount 150 and cost 100 give 50.00%.
+                        If Val(.Cells("cost").Value & String.Empty) = 0 Then
                             .Cells("perc").Value = "-"
                         Else
-                            .Cells("perc").Value = Format((Val(r.amount) - Val(r.cost)) / Val(r.cost) * 100, "0." & New String("0", 2)) & "%"
+                            .Cells("perc").Value = Format(Val(.Cells("gp").Value & String.Empty) / Val(.Cells("cost").Value & String.Empty) * 100, "0." & New String("0", 2)) & "%"
                         End If
                     End With
                     prevName = r.sname & " "
@@ -159,14 +165,15 @@ Partial Public Class GPreportForm
                         Dim gcode As String = String.Empty
                         ' grpRes is a deferred LINQ query, so this loop runs the grouping over
                         ' myDTM again. It plots one point per sname, gcode and flg entry, not per
-                        ' grid row, and R and W entries plot their own profit without a sign
-                        ' change.
+                        ' grid row, and R and W entries plot their profit negated, as in the
+                        ' grid.
                         For Each d In grpRes
                             gcode = d.gcode
+                            Dim flgSign As Double = If(d.flg = "G", 1, -1)
                             If Not IsDBNull(d.amount) Then
                                 If Val(d.amount) - Val(d.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(pWhere, Val(d.amount) - Val(d.cost))
-                                    Chart1.Series("Debit").Points(pWhere - 1).Label = Format(Val(d.amount) - Val(d.cost), "0." & New String("0", Setting.Deci))
+                                    Chart1.Series("Debit").Points.AddXY(pWhere, flgSign * (Val(d.amount) - Val(d.cost)))
+                                    Chart1.Series("Debit").Points(pWhere - 1).Label = Format(flgSign * (Val(d.amount) - Val(d.cost)), "0." & New String("0", Setting.Deci))
                                     Chart1.Series("Debit").Points(pWhere - 1).AxisLabel = gcode
                                 Else
                                     Chart1.Series("Debit").Points.AddXY(pWhere, 0)
