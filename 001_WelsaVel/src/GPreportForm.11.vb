@@ -4,6 +4,9 @@ Partial Public Class GPreportForm
 
     Public Sub FillDGV_Daily_Doctor_COMPANY()
         Dim ds As New DataSet
+        Dim cn As OleDbConnection = Nothing
+        Dim cmd As OleDbCommand = Nothing
+        Dim da As OleDbDataAdapter = Nothing
         Try
             Call Shadow("wait")
             Dim SQLquery As String = String.Empty
@@ -13,10 +16,10 @@ Partial Public Class GPreportForm
             Call AlignHeader_Daily_Doctor_COMPANY()
             Call Align_DGV_Daily_Doctor_COMPANY()
 
-            Dim cn As New OleDbConnection
+            cn = New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
-            Dim cmd As New OleDbCommand
+            cmd = New OleDbCommand
             cmd.Connection = cn
 
             cmd.CommandText = "Select sum(D.rate_qty_dis) as amount,sum(D.sstaamo) as taxamo,sum(D.lprate*(D.qty+D.free)) as cost,d.pack,d.tax,i.code,i.billname,i.packing,d.flg from dis as d,items as i,mdis as m where m.voucher=d.voucher and m.gene4=? and i.code=d.code and (d.flg='G' or d.flg='R' or d.flg='W') and i.gcode=? and d.date>=? and d.date<=?  AND d.mfritem='A' "
@@ -29,7 +32,7 @@ Partial Public Class GPreportForm
             cmd.Parameters.AddWithValue("@a", myGcode)
             cmd.Parameters.AddWithValue("@df", myFromDate)
             cmd.Parameters.AddWithValue("@dt", myToDate)
-            Dim da As New OleDbDataAdapter(cmd)
+            da = New OleDbDataAdapter(cmd)
             myDTM = New Data.DataTable
             da.Fill(myDTM)
             cn.Close()
@@ -98,13 +101,13 @@ Partial Public Class GPreportForm
                         totgp2 -= Val(R.amount) - Val(R.cost)
                     End If
                     totgp += Val(R.amount) - Val(R.cost)
-                    ' The percentage is markup on cost for this group only, so the last group for
-                    ' a billname sets it. Example: amount 500 and cost 400 give 25.00%. Zero cost
-                    ' shows "-" rather than dividing by zero.
-                    If R.cost = 0 Then
+                    ' The percentage is markup on cost for the row's combined values. Example:
+                    ' amount 500 and cost 400 give 25.00%. Zero cost shows "-" rather than
+                    ' dividing by zero.
+                    If Val(row.Cells("cost").Value & String.Empty) = 0 Then
                         row.Cells("perc").Value = "-"
                     Else
-                        row.Cells("perc").Value = Format((Val(R.amount) - Val(R.cost)) / Val(R.cost) * 100, "0." & New String("0", 2)) & "%"
+                        row.Cells("perc").Value = Format(Val(row.Cells("gp").Value & String.Empty) / Val(row.Cells("cost").Value & String.Empty) * 100, "0." & New String("0", 2)) & "%"
                     End If
 
                     row = Nothing
@@ -136,7 +139,7 @@ Partial Public Class GPreportForm
                             ' added.
                             If Not IsDBNull(R.amount) Then
                                 If Val(R.amount) - Val(R.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(xin, Val(R.amount) - Val(R.cost))
+                                    Chart1.Series("Debit").Points.AddXY(xin, If(R.flg = "G", 1, -1) * (Val(R.amount) - Val(R.cost)))
                                     Chart1.Series("Debit").Points(xin - 1).AxisLabel = xv
                                 Else
                                     Chart1.Series("Debit").Points.AddXY(xin, 0)
@@ -185,6 +188,10 @@ Partial Public Class GPreportForm
         Catch ex As Exception
             MsgBox(ex.ToString)
             Exit Sub
+        Finally
+            If da IsNot Nothing Then da.Dispose()
+            If cmd IsNot Nothing Then cmd.Dispose()
+            If cn IsNot Nothing Then cn.Dispose()
         End Try
     End Sub
     Public Sub Align_DGV_Daily_Doctor_COMPANY()
