@@ -38,8 +38,11 @@ Partial Public Class GPreportForm
             sqlComm1.Parameters.AddWithValue("@dt", myToDate)
             Dim sqlDA1 As New OleDbDataAdapter(sqlComm1)
             myDTM = New DataTable
-            sqlDA1.Fill(myDTM)
-            SQLcon.Close()
+            Try
+                sqlDA1.Fill(myDTM)
+            Finally
+                SQLcon.Close()
+            End Try
 
             For Each dr As DataRow In myDTM.Rows
                 If Setting.ProfitDontCalCostZero = "N" And Val(dr("cost") & String.Empty) = 0 Then
@@ -134,13 +137,13 @@ Partial Public Class GPreportForm
                         End If
                         tpercent += Val(billRow.amount) - Val(billRow.cost)
                         ' Percent is gp over cost, not over sales. For example, amount 500 and
-                        ' cost 400 give 25.00%. It is computed per group, so on a merged row the
-                        ' last group written sets it. A zero cost shows "-" instead of dividing by
-                        ' zero.
-                        If billRow.cost = 0 Then
+                        ' cost 400 give 25.00%. It is computed on the row's combined values, so a
+                        ' merged row shows its own gp over its own cost. A zero cost shows "-"
+                        ' instead of dividing by zero.
+                        If Val(.Cells("cost").Value & String.Empty) = 0 Then
                             .Cells("perc").Value = "-"
                         Else
-                            .Cells("perc").Value = Format(((Val(billRow.amount) - Val(billRow.cost)) / Val(billRow.cost)) * 100, "0." & New String("0", 2)) & "%"
+                            .Cells("perc").Value = Format((Val(.Cells("gp").Value & String.Empty) / Val(.Cells("cost").Value & String.Empty)) * 100, "0." & New String("0", 2)) & "%"
                         End If
                     End With
                     g1 = billRow.voucher & " "
@@ -160,8 +163,8 @@ Partial Public Class GPreportForm
                         Chart1.Series.Add("Debit")
                         Chart1.Series("Debit").XValueType = DataVisualization.Charting.ChartValueType.String
 
-                        ' One point is added per LINQ group, not per grid row. The returns are not
-                        ' negated, so a point's index is z - 1.
+                        ' One point is added per LINQ group, not per grid row, so a point's index
+                        ' is z - 1. Returns plot their profit negated, as in the grid.
                         Dim z As Integer = 1
                         Dim sr1 As String = String.Empty
                         For Each r In linq
@@ -169,7 +172,7 @@ Partial Public Class GPreportForm
 
                             If Not IsDBNull(r.amount) Then
                                 If Val(r.amount) - Val(r.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(z, Val(r.amount) - Val(r.cost))
+                                    Chart1.Series("Debit").Points.AddXY(z, If(r.flg = "G", 1, -1) * (Val(r.amount) - Val(r.cost)))
                                     Chart1.Series("Debit").Points(z - 1).AxisLabel = sr1
                                 Else
 
