@@ -110,6 +110,7 @@ Partial Public Class GPreportForm
         Dim Opening As Double
         Dim s As String, p As String, u As String
         Dim upCode As String
+        Dim cn As New OleDbConnection
         Try
             DGV.Rows.Clear()
             upCode = String.Empty
@@ -126,7 +127,6 @@ Partial Public Class GPreportForm
                 u = "select tcode as scode from supportall where mid(tgcode,1,2)='D1'"
             End If
 
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             Dim a As New OleDbDataAdapter(u, cn)
@@ -180,6 +180,7 @@ Partial Public Class GPreportForm
                             End If
                         End With
                     End If
+                    If s = "Dr" Then Opening = -Opening
                     For Each rw As DataRow In ds.Tables("daily").Rows
                         DGV.Rows.Add()
                         With DGV.Rows(DGV.Rows.Count - 1)
@@ -215,6 +216,7 @@ Partial Public Class GPreportForm
             End If
             cn.Close()
         Catch ex As Exception
+            cn.Close()
             MsgBox(ex.ToString())
         End Try
         Try
