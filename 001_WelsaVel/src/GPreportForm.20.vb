@@ -31,6 +31,8 @@ Partial Public Class GPreportForm
             Dim brush As System.Drawing.SolidBrush = New SolidBrush(Color.Black)
             Dim str2Location As New Point(CInt(50 + (750 - textSize.Width)), 10)
             e.Graphics.DrawString(strPageNo, stringfont, brush, str2Location)
+            brush.Dispose()
+            stringfont.Dispose()
             '-----
         End If
 
@@ -45,6 +47,8 @@ Partial Public Class GPreportForm
         ' / 2 = 300.
         Dim stringlocation As New Point((50 + (800 - textSize.Width) / 2), Top)
         e.Graphics.DrawString(compname, textFont, brush37, stringlocation)
+        brush37.Dispose()
+        textFont.Dispose()
         ''------------------------
         '3 - Company Address 1 
         textFont = New Font("Arial", 10, FontStyle.Regular)
@@ -54,6 +58,7 @@ Partial Public Class GPreportForm
         Dim brush38 As System.Drawing.SolidBrush = New SolidBrush(Color.Black)
         Dim stringlocation2 As New Point((50 + (800 - textSize.Width) / 2), Top)
         e.Graphics.DrawString(companyadd, textFont, brush38, stringlocation2)
+        brush38.Dispose()
         ''------------------------
         ''4 - Company Address 2 
         Top = Top + 20
@@ -62,6 +67,7 @@ Partial Public Class GPreportForm
         Dim brush21total As System.Drawing.SolidBrush = New SolidBrush(Color.Black)
         Dim stringlocation21total As New Point((50 + (800 - textSize.Width) / 2), Top)
         e.Graphics.DrawString(companyAdd1, textFont, brush21total, stringlocation21total)
+        brush21total.Dispose()
         ''------------------------
         ''5 - Company Phone 
         Top = Top + 20
@@ -70,6 +76,8 @@ Partial Public Class GPreportForm
         Dim brush4 As System.Drawing.SolidBrush = New SolidBrush(Color.Black)
         Dim stringlocation4 As New Point((50 + (800 - textSize.Width) / 2), Top)
         e.Graphics.DrawString(compphon, textFont, brush4, stringlocation4)
+        brush4.Dispose()
+        textFont.Dispose()
         '-----
         strPageNo = lblTitle.Text
         ''8 - report Title
@@ -79,6 +87,8 @@ Partial Public Class GPreportForm
         Dim brushptpage As System.Drawing.SolidBrush = New SolidBrush(Color.Black)
         Dim str0psiocation As New Point((50 + (800 - textSize.Width) / 2), Top)
         e.Graphics.DrawString(strPageNo, stringfont, brushptpage, str0psiocation)
+        brushptpage.Dispose()
+        stringfont.Dispose()
 
         'tiltle PERIODETC
         Top += 23
@@ -88,6 +98,8 @@ Partial Public Class GPreportForm
         Dim brushptpageb As System.Drawing.SolidBrush = New SolidBrush(Color.Black)
         Dim str0psiocationb As New Point((50 + (800 - textSize.Width) / 2), Top)
         e.Graphics.DrawString(strPageNo, stringfont, brushptpageb, str0psiocationb)
+        brushptpageb.Dispose()
+        stringfont.Dispose()
         '--------
         ' start
         'line 1
@@ -104,6 +116,7 @@ Partial Public Class GPreportForm
         brush21total = New SolidBrush(Color.Black)
         Dim str122 As New Point((50), Top)
         e.Graphics.DrawString(str, textFont, brush21total, str122)
+        brush21total.Dispose()
         '-----------------------------------
         str = "Debit"
         textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
@@ -112,24 +125,28 @@ Partial Public Class GPreportForm
         ' below. The column right edges are 400, 530, 660 and 790.
         str122 = New Point((50 + 230 + (120 - textSize.Width)), Top)
         e.Graphics.DrawString(str, textFont, brush21total, str122)
+        brush21total.Dispose()
         '-------end--------
         str = "Credit"
         textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
         brush21total = New SolidBrush(Color.Black)
         str122 = New Point((50 + 360 + (120 - textSize.Width)), Top)
         e.Graphics.DrawString(str, textFont, brush21total, str122)
+        brush21total.Dispose()
         '-------------  
         str = "Balance"
         textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
         brush21total = New SolidBrush(Color.Black)
         str122 = New Point((50 + 490 + (120 - textSize.Width)), Top)
         e.Graphics.DrawString(str, textFont, brush21total, str122)
+        brush21total.Dispose()
         '-------------  
         str = "Monthly"
         textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
         brush21total = New SolidBrush(Color.Black)
         str122 = New Point((50 + 620 + (120 - textSize.Width)), Top)
         e.Graphics.DrawString(str, textFont, brush21total, str122)
+        brush21total.Dispose()
         Top += 25
         '--line 
         p7t = New Point(50, Top)
@@ -148,6 +165,7 @@ Partial Public Class GPreportForm
             brushptpage = New SolidBrush(Color.Black)
             stringlocation = New Point(50, Y)
             e.Graphics.DrawString(str, textFont, brushptpage, stringlocation)
+            brushptpage.Dispose()
             ' With Setting.Deci = 2 the format is "0.00", so 1234.5 prints as 1234.50. Val reads
             ' only a leading number, so a blank or non-numeric cell counts as zero and prints as a
             ' dash.
@@ -158,24 +176,28 @@ Partial Public Class GPreportForm
             ' = 400. The columns below do the same at 530, 660 and 790.
             stringlocation = New Point((280 + (120 - textSize.Width)), Y)
             e.Graphics.DrawString(str, textFont, brushptpage, stringlocation)
+            brushptpage.Dispose()
             '-----------------
             str = IIf(Val(DGV.Item("credit", i).Value) <> 0, Format(Val(DGV.Item("credit", i).Value), "0." & New String("0", CInt(Setting.Deci))), "-")
             textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
             brushptpage = New SolidBrush(Color.Black)
             stringlocation = New Point((410 + (120 - textSize.Width)), Y)
             e.Graphics.DrawString(str, textFont, brushptpage, stringlocation)
+            brushptpage.Dispose()
             '-----------------
             str = IIf(Val(DGV.Item("balance", i).Value) <> 0, Format(Val(DGV.Item("balance", i).Value), "0." & New String("0", CInt(Setting.Deci))), "-")
             textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
             brushptpage = New SolidBrush(Color.Black)
             stringlocation = New Point((540 + (120 - textSize.Width)), Y)
             e.Graphics.DrawString(str, textFont, brushptpage, stringlocation)
+            brushptpage.Dispose()
             '-----------------
             str = IIf(Val(DGV.Item("monthly", i).Value) <> 0, Format(Val(DGV.Item("monthly", i).Value), "0." & New String("0", CInt(Setting.Deci))), "-")
             textSize = New SizeF(e.Graphics.MeasureString(str, textFont))
             brushptpage = New SolidBrush(Color.Black)
             stringlocation = New Point((670 + (120 - textSize.Width)), Y)
             e.Graphics.DrawString(str, textFont, brushptpage, stringlocation)
+            brushptpage.Dispose()
             ' The totals build up across every page and are printed only on the last one. They
             ' must not be reset between pages.
             totDebit += Val(DGV.Item("debit", i).Value)
@@ -211,12 +233,14 @@ Partial Public Class GPreportForm
             curPage = curPage + 1 'increment by 1 
             'continue on page 
             Y2 = Y2 + 10
+            bmpFont.Dispose()
             bmpFont = New Font("Arial", 10, FontStyle.Regular)
             strPageNo = "Continue on Page " & curPage
             textSize = New SizeF(e.Graphics.MeasureString(strPageNo, bmpFont))
             brushptpage = New SolidBrush(Color.Black)
             str0psiocation = New Point(50 + (750 - textSize.Width), Y2)
             e.Graphics.DrawString(strPageNo, bmpFont, brushptpage, str0psiocation)
+            brushptpage.Dispose()
         Else
             'Grand totals : 
             Y2 = Y2 + 10
@@ -225,12 +249,14 @@ Partial Public Class GPreportForm
             brush21total = New SolidBrush(Color.Black)
             str122 = New Point(170, Y2)
             e.Graphics.DrawString(str, bmpFont, brush21total, str122)
+            brush21total.Dispose()
             '-----------------------------------
             str = IIf(totDebit > 0, Format(totDebit, "0." & New String("0", CInt(Setting.Deci))), "-")
             textSize = New SizeF(e.Graphics.MeasureString(str, bmpFont))
             brush21total = New SolidBrush(Color.Black)
             str122 = New Point((280 + (120 - textSize.Width)), Y2)
             e.Graphics.DrawString(str, bmpFont, brush21total, str122)
+            brush21total.Dispose()
             ' Each total is cleared once printed, so the next print of this form starts again from
             ' zero.
             totDebit = 0
@@ -240,20 +266,23 @@ Partial Public Class GPreportForm
             brush21total = New SolidBrush(Color.Black)
             str122 = New Point((410 + (120 - textSize.Width)), Y2)
             e.Graphics.DrawString(str, bmpFont, brush21total, str122)
+            brush21total.Dispose()
             totCredit = 0
             '-------------
-            str = IIf(totBal > 0, Format(totBal, "0." & New String("0", CInt(Setting.Deci))), "-")
+            str = IIf(totBal <> 0, Format(totBal, "0." & New String("0", CInt(Setting.Deci))), "-")
             textSize = New SizeF(e.Graphics.MeasureString(str, bmpFont))
             brush21total = New SolidBrush(Color.Black)
             str122 = New Point((540 + (120 - textSize.Width)), Y2)
             e.Graphics.DrawString(str, bmpFont, brush21total, str122)
+            brush21total.Dispose()
             totBal = 0
             '----- total monthly 
-            str = IIf(totMonthly > 0, Format(totMonthly, "0." & New String("0", CInt(Setting.Deci))), "-")
+            str = IIf(totMonthly <> 0, Format(totMonthly, "0." & New String("0", CInt(Setting.Deci))), "-")
             textSize = New SizeF(e.Graphics.MeasureString(str, bmpFont))
             brush21total = New SolidBrush(Color.Black)
             str122 = New Point((670 + (120 - textSize.Width)), Y2)
             e.Graphics.DrawString(str, bmpFont, brush21total, str122)
+            brush21total.Dispose()
             totMonthly = 0
             Y2 = Y2 + 19
             'line 
@@ -268,6 +297,7 @@ Partial Public Class GPreportForm
             brush21total = New SolidBrush(Color.Black)
             str122 = New Point((50 + (750 - textSize.Width)), Y2)
             e.Graphics.DrawString(str, drawFont, brush21total, str122)
+            brush21total.Dispose()
             ''--------------date and time
             If Setting.PrintReportDateTime <> "N" Then
                 If Setting.PrintReportDateTime = "D" Then
@@ -279,10 +309,15 @@ Partial Public Class GPreportForm
                 brush21total = New SolidBrush(Color.Black)
                 str122 = New Point(50, Y2)
                 e.Graphics.DrawString(str, drawFont, brush21total, str122)
+                brush21total.Dispose()
             End If
+            drawFont.Dispose()
             ' Ends the print job after the page that carries the grand totals.
             e.HasMorePages = False
         End If
+        textFont.Dispose()
+        bmpFont.Dispose()
+        myPen.Dispose()
     End Sub
     ''' <summary>
     ''' Shows the panel named by nm ("wait" or "select") with panelShadow behind it as a drop
