@@ -43,8 +43,11 @@ Partial Class GPreportForm
 
             Dim da As New OleDb.OleDbDataAdapter(myCMD)
             myDTM = New DataTable
-            da.Fill(myDTM)
-            myConn1.Close()
+            Try
+                da.Fill(myDTM)
+            Finally
+                myConn1.Close()
+            End Try
 
             ' These row edits happen before the LINQ grouping, so the grouped sums use the
             ' adjusted cost and amount.
@@ -124,13 +127,13 @@ skip:
 
                     SumOfGPPercentage = SumOfGPPercentage + (Val(rr.amount) - Val(rr.cost))
 
-                    ' The margin uses only this group's own amount and cost, so each later group
-                    ' for the month overwrites it. For example, an amount of 1200 on a cost of
-                    ' 1000 shows 20.00%.
-                    If rr.cost = 0 Then
+                    ' The margin uses the month's running net amount and cost held in the row, so
+                    ' the last group for the month leaves the net margin. For example, an amount of
+                    ' 1200 on a cost of 1000 shows 20.00%.
+                    If Val(dgvrow.Cells("cost").Value & String.Empty) = 0 Then
                         dgvrow.Cells("perc").Value = "-"
                     Else
-                        dgvrow.Cells("perc").Value = (Format(((Val(rr.amount) - Val(rr.cost)) / Val(rr.cost) * 100), "0." + New String("0", 2)) + "%")
+                        dgvrow.Cells("perc").Value = (Format(((Val(dgvrow.Cells("amount").Value & String.Empty) - Val(dgvrow.Cells("cost").Value & String.Empty)) / Val(dgvrow.Cells("cost").Value & String.Empty) * 100), "0." + New String("0", 2)) + "%")
                     End If
 
                     dgvrow = Nothing
@@ -154,18 +157,32 @@ skip:
 
                         Chart1.Series.Add("Debit")
                         Chart1.Series("Debit").XValueType = DataVisualization.Charting.ChartValueType.String
-                        ' One point is added per group, so j gives the 1-based X value and j - 1
+                        ' One point is added per month, so j gives the 1-based X value and j - 1
                         ' is the index of the point just added.
                         Dim j As Integer = 1
 
                         Dim lbl As String = String.Empty
+                        Dim chartKey As String = String.Empty
+                        Dim gpv As Double = 0
                         For Each rr In result
                             lbl = Mid(MonthName(rr.mth), 1, 3)
+                            If chartKey = rr.yr & " " & rr.mth Then
+                                j -= 1
+                                Chart1.Series("Debit").Points.RemoveAt(j - 1)
+                            Else
+                                gpv = 0
+                            End If
+                            If rr.flg = "G" Then
+                                gpv = gpv + (Val(rr.amount) - Val(rr.cost))
+                            Else
+                                gpv = gpv - (Val(rr.amount) - Val(rr.cost))
+                            End If
+                            chartKey = rr.yr & " " & rr.mth
 
                             If IsDBNull(rr.amount) = False Then
-                                If Val(rr.amount) - Val(rr.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(j, Val(rr.amount) - Val(rr.cost))
-                                    Chart1.Series("Debit").Points(j - 1).Label = Format((Val(rr.amount) - Val(rr.cost)), "0." + New String("0", Setting.Deci))
+                                If gpv <> 0 Then
+                                    Chart1.Series("Debit").Points.AddXY(j, gpv)
+                                    Chart1.Series("Debit").Points(j - 1).Label = Format(gpv, "0." + New String("0", Setting.Deci))
                                     Chart1.Series("Debit").Points(j - 1).AxisLabel = lbl
                                 Else
                                     Chart1.Series("Debit").Points.AddXY(j, 0)
@@ -214,6 +231,8 @@ skip:
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            panelWait.Visible = False
+            panelShadow.Visible = False
         End Try
 
     End Sub
