@@ -164,8 +164,11 @@ Partial Public Class GPreportForm
 
             Dim da As New OleDbDataAdapter(cmd)
             myDTM = New DataTable
-            da.Fill(myDTM)
-            cn.Close()
+            Try
+                da.Fill(myDTM)
+            Finally
+                cn.Close()
+            End Try
 
             'aramesh girdiye gore cost ve amounta nezaret edir
             For Each row As DataRow In myDTM.Rows
@@ -232,13 +235,13 @@ Partial Public Class GPreportForm
 
                         TotGP += Val(item.amount) - Val(item.cost)
 
-                        ' This is the markup on cost, worked out from the current item's figures
-                        ' alone. For example, 500 over 400 gives 25.00%. A zero cost shows "-" so
+                        ' This is the markup on cost, worked out from the row's net figures so
+                        ' far. For example, 500 over 400 gives 25.00%. A zero cost shows "-" so
                         ' there is no division by zero.
-                        If item.cost = 0 Then
+                        If Val(.Cells("cost").Value & String.Empty) = 0 Then
                             .Cells("perc").Value = "-"
                         Else
-                            .Cells("perc").Value = Format((Val(item.amount) - Val(item.cost)) / Val(item.cost) * 100, "0." + New String("0", 2)) & "%"
+                            .Cells("perc").Value = Format(Val(.Cells("gp").Value & String.Empty) / Val(.Cells("cost").Value & String.Empty) * 100, "0." + New String("0", 2)) & "%"
                         End If
                     End With
 
@@ -261,17 +264,24 @@ Partial Public Class GPreportForm
                         Chart1.Series.Add("Debit")
                         Chart1.Series("Debit").XValueType = DataVisualization.Charting.ChartValueType.String
 
-                        ' Each query item adds exactly one point, so idx - 1 is the index of the
-                        ' point just added. Points are per date and flag, and a return item is
-                        ' plotted as its own positive profit, not netted.
+                        ' One point is kept per date, so idx - 1 is the index of the point just
+                        ' added. A later flag of the same date replaces that point with the net.
                         Dim idx As Integer = 1
                         Dim LabelName As String = String.Empty
+                        Dim gpv As Double = 0
 
                         For Each d In query
+                            If LabelName = Format(d.date, "dd-MM-yy") Then
+                                idx -= 1
+                                Chart1.Series("Debit").Points.RemoveAt(idx - 1)
+                            Else
+                                gpv = 0
+                            End If
+                            gpv += If(d.flg = "G", 1, -1) * (Val(d.amount) - Val(d.cost))
                             LabelName = Format(d.date, "dd-MM-yy")
                             If Not IsDBNull(d.amount) Then
-                                If Val(d.amount) - Val(d.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(idx, Val(d.amount) - Val(d.cost))
+                                If gpv <> 0 Then
+                                    Chart1.Series("Debit").Points.AddXY(idx, gpv)
                                     Chart1.Series("Debit").Points(idx - 1).AxisLabel = LabelName
                                 Else
                                     Chart1.Series("Debit").Points.AddXY(idx, 0)
@@ -321,6 +331,8 @@ Partial Public Class GPreportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            panelWait.Visible = False
+            panelShadow.Visible = False
         End Try
     End Sub
 
