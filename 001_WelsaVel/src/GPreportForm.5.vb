@@ -11,13 +11,13 @@ Partial Public Class GPreportForm
         Dim sqlZCmd As String = String.Empty
 
         Dim amount_Gd, cost_Gd, GP_Gd, GPpercent_Gd As Double
+        Dim sqlConn As New OleDb.OleDbConnection
         Try
             sqlCmd = String.Empty
             sqlZCmd = String.Empty
             AlignHeader_BillWise()
             Align_DGV_BillWise()
 
-            Dim sqlConn As New OleDb.OleDbConnection
             sqlConn.ConnectionString = connectionString
             sqlConn.Open()
             Dim sqlCmmd3 As New OleDb.OleDbCommand
@@ -188,6 +188,8 @@ Partial Public Class GPreportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            sqlConn.Dispose()
         End Try
     End Sub
 
