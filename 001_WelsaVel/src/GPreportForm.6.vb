@@ -26,6 +26,7 @@ Partial Public Class GPreportForm
             myOleDbConnection = New OleDbConnection
             myOleDbConnection.ConnectionString = connectionString
             myOleDbConnection.Open()
+            Try
             SqlStr = "Select sum(d.rate_qty_dis) as amount,sum(d.sstaamo) as taxamo,sum(d.lprate*(d.qty+d.free)) as cost,s.sname,i.gcode,d.pack,d.tax,d.flg from " &
                 "dis AS d,items as i, supportall as s where I.code=d.code and s.code=i.gcode AND s.sgcode='GROUP' and " &
                 "(d.flg='G' or d.flg='R' or d.flg='W') and d.date>=? and d.date<=?  AND d.mfritem='A' "
@@ -48,7 +49,9 @@ Partial Public Class GPreportForm
             myAdapter5.Fill(myDTM)
 
 
-            myOleDbConnection.Close()
+            Finally
+                myOleDbConnection.Close()
+            End Try
 
             For Each myRow As DataRow In myDTM.Rows
                 ' Under setting "N", rows whose summed cost is still zero are left unadjusted.
@@ -117,13 +120,13 @@ Partial Public Class GPreportForm
 
                         gppercent += Val(myRow.amount) - Val(myRow.cost)
                         ' Zero cost shows "-" instead of dividing by zero.
-                        If myRow.cost = 0 Then
+                        If Val(.Cells("cost").Value & String.Empty) = 0 Then
                             .Cells("perc").Value = "-"
                         Else
-                            ' Markup on the entry's own cost, not on the row's net total, so the
-                            ' last entry written for the row is what shows. Example: amount 150,
-                            ' cost 100 gives 50.00%.
-                            .Cells("perc").Value = Format((Val(myRow.amount) - Val(myRow.cost)) / Val(myRow.cost) * 100, "0." & New String("0", 2)) & "%"
+                            ' Markup on the row's net cost so far, so the last entry written for
+                            ' the row leaves the net margin. Example: amount 150, cost 100 gives
+                            ' 50.00%.
+                            .Cells("perc").Value = Format(Val(.Cells("gp").Value & String.Empty) / Val(.Cells("cost").Value & String.Empty) * 100, "0." & New String("0", 2)) & "%"
                         End If
 
                     End With
@@ -150,15 +153,25 @@ Partial Public Class GPreportForm
                         Chart1.Series("Debit").XValueType = DataVisualization.Charting.ChartValueType.String
                         Dim Xloc As Integer = 1
                         Dim tdate As String = String.Empty
-                        ' Each pass adds exactly one point, which Points(Xloc - 1) then addresses.
-                        ' Each entry is plotted with its own amount minus cost, without the sign
-                        ' flip the grid gives R and W.
+                        Dim lastName As String = String.Empty
+                        Dim gpv As Double = 0
+                        ' One point is kept per grid row (sname), which Points(Xloc - 1) then
+                        ' addresses. A later flag of the same row replaces that point with the net,
+                        ' R and W taken off as in the grid.
                         For Each myRow In q
+                            If lastName = myRow.sname & " " Then
+                                Xloc -= 1
+                                Chart1.Series("Debit").Points.RemoveAt(Xloc - 1)
+                            Else
+                                gpv = 0
+                            End If
+                            gpv += If(myRow.flg = "G", 1, -1) * (Val(myRow.amount) - Val(myRow.cost))
+                            lastName = myRow.sname & " "
                             tdate = myRow.gcode
                             If Not IsDBNull(myRow.amount) Then
-                                If Val(myRow.amount) - Val(myRow.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(Xloc, Val(myRow.amount) - Val(myRow.cost))
-                                    Chart1.Series("Debit").Points(Xloc - 1).Label = Format(Val(myRow.amount) - Val(myRow.cost), "0." & New String("0", Setting.Deci))
+                                If gpv <> 0 Then
+                                    Chart1.Series("Debit").Points.AddXY(Xloc, gpv)
+                                    Chart1.Series("Debit").Points(Xloc - 1).Label = Format(gpv, "0." & New String("0", Setting.Deci))
                                     Chart1.Series("Debit").Points(Xloc - 1).AxisLabel = tdate
                                 Else
                                     Chart1.Series("Debit").Points.AddXY(Xloc, 0)
@@ -209,6 +222,8 @@ Partial Public Class GPreportForm
             DGV.Focus()
         Catch ex As Exception
             MsgBox(ex.ToString)
+            panelWait.Visible = False
+            panelShadow.Visible = False
         End Try
 
     End Sub
