@@ -15,7 +15,7 @@ Partial Public Class GPreportForm
             AlignHeader_Daily_COMPANY()
             Align_DGV_Daily_COMPANY()
 
-            Dim mycon As New OleDb.OleDbConnection
+            Using mycon As New OleDb.OleDbConnection
             mycon.ConnectionString = connectionString
             mycon.Open()
             Dim mycmd As New OleDb.OleDbCommand
@@ -41,6 +41,7 @@ Partial Public Class GPreportForm
             myDTM = New DataTable
             myDA.Fill(myDTM)
             mycon.Close()
+            End Using
 
             For Each MRow As DataRow In myDTM.Rows
                 ' Adjusts the fetched rows in place before they are regrouped. When the setting is
@@ -114,10 +115,10 @@ Partial Public Class GPreportForm
                     End If
                     TotalSUM = TotalSUM + (Val(Mrow.amount) - Val(Mrow.cost))
                     'Perc
-                    If Mrow.cost = 0 Then
+                    If Val(r.Cells("cost").Value & String.Empty) = 0 Then
                         r.Cells("perc").Value = "-"
                     Else
-                        r.Cells("perc").Value = Format((Val(Mrow.amount) - Val(Mrow.cost)) / Val(Mrow.cost) * 100, "0." & New String("0", 2)) & "%"
+                        r.Cells("perc").Value = Format(Val(r.Cells("gp").Value & String.Empty) / Val(r.Cells("cost").Value & String.Empty) * 100, "0." & New String("0", 2)) & "%"
                     End If
                     r = Nothing
                     aa = Mrow.billname & " "
@@ -136,14 +137,22 @@ Partial Public Class GPreportForm
                         Chart1.Series("Debit").XValueType = DataVisualization.Charting.ChartValueType.String
                         Dim TD As Integer = 1
                         Dim TDXX As String = String.Empty
+                        Dim gpv As Double = 0
 
-                        ' Enumerating the query again gives one chart point per flag group, not
-                        ' one per grid row.
+                        ' One chart point is kept per grid row (billname): a later flag group of
+                        ' the same name replaces it with the net, returns taken off.
                         For Each Mrow In Query
+                            If TD > 1 AndAlso TDXX = Mrow.billname Then
+                                TD -= 1
+                                Chart1.Series("Debit").Points.RemoveAt(TD - 1)
+                            Else
+                                gpv = 0
+                            End If
+                            gpv += If(Mrow.flg = "G", 1, -1) * (Val(Mrow.amount) - Val(Mrow.cost))
                             TDXX = Mrow.billname
                             If Not IsDBNull(Mrow.amount) Then
-                                If Val(Mrow.amount) - Val(Mrow.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(TD, Val(Mrow.amount) - Val(Mrow.cost))
+                                If gpv <> 0 Then
+                                    Chart1.Series("Debit").Points.AddXY(TD, gpv)
                                     ' TD - 1 is the index of the point just added, so each pass
                                     ' must add exactly one point or the later colour lines will
                                     ' style the wrong point.
@@ -191,6 +200,8 @@ Partial Public Class GPreportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            panelWait.Visible = False
+            panelShadow.Visible = False
         End Try
     End Sub
 
