@@ -38,8 +38,11 @@ Partial Public Class GPreportForm
             Dim myDa = New OleDb.OleDbDataAdapter(myCmd)
 
             myDTM = New DataTable
-            myDa.Fill(myDTM)
-            myCon.Close()
+            Try
+                myDa.Fill(myDTM)
+            Finally
+                myCon.Close()
+            End Try
             For Each myRow As DataRow In myDTM.Rows
                 ' Under this setting the query already drops lines with a zero rate. A row can
                 ' still cost 0 when qty plus free is 0, and its amount is zeroed so it adds sales
