@@ -17,15 +17,15 @@ Partial Public Class GPreportForm
         Dim pCostT As Double
         Dim pAmount As Double
         Dim pTax As Double
+        Dim cmdCompany As OleDbCommand = Nothing
+        Dim cnCompany As New OleDbConnection
+        Dim daCompany As OleDbDataAdapter = Nothing
         Try
             Shadow("wait")
             mySQL = String.Empty
             mySQL1 = String.Empty
             AlignHeader_Doctor()
             Align_DGV_Doctor()
-            Dim cmdCompany As OleDbCommand
-            Dim cnCompany As New OleDbConnection
-            Dim daCompany As OleDbDataAdapter
             Dim Row As DataRow
             cnCompany.ConnectionString = CompanyModule.connectionString
             cnCompany.Open()
@@ -119,12 +119,12 @@ Partial Public Class GPreportForm
                         End If
                         pTax = pTax + Val(i.amount) - Val(i.cost)
                         ' The percentage is profit over cost, not over amount. For example, amount
-                        ' 150 and cost 100 give 50.00%. It is written per item, so a row holding
-                        ' both G and a return shows the last one processed.
-                        If i.cost = 0 Then
+                        ' 150 and cost 100 give 50.00%. It is worked from the row's net figures,
+                        ' so a row holding both G and a return shows its net margin.
+                        If Val(.Cells("cost").Value & String.Empty) = 0 Then
                             .Cells("perc").Value = "-"
                         Else
-                            .Cells("perc").Value = Format((Val(i.amount) - Val(i.cost)) / Val(i.cost) * 100, "0." & New String("0", 2)) & "%"
+                            .Cells("perc").Value = Format(Val(.Cells("gp").Value & String.Empty) / Val(.Cells("cost").Value & String.Empty) * 100, "0." & New String("0", 2)) & "%"
                         End If
                     End With
                     mySTM = Trim(i.gene4 & String.Empty)
@@ -150,7 +150,13 @@ Partial Public Class GPreportForm
 
             DGV.Focus()
         Catch ex As Exception
+            panelWait.Visible = False
+            panelShadow.Visible = False
             MsgBox(ex.ToString)
+        Finally
+            If daCompany IsNot Nothing Then daCompany.Dispose()
+            If cmdCompany IsNot Nothing Then cmdCompany.Dispose()
+            cnCompany.Dispose()
         End Try
     End Sub
     ''' <summary>
