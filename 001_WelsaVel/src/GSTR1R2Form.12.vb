@@ -220,6 +220,7 @@ Partial Public Class GstR1R2Form
         Dim drRow As New DataGridViewRow
         For i As Integer = curRow To DGV.Rows.Count - 1
             drRow = DGV.Rows(i)
+            TF.Dispose()
             TF = New Font("Arial", 11, FontStyle.Bold)
             RowCounter += 1
             ty += 28
@@ -231,15 +232,18 @@ Partial Public Class GstR1R2Form
                 Dim r As New RectangleF(50, ty - 6, 1080, 28)
                 Dim brush As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                 e.Graphics.FillRectangle(brush, r)
+                brush.Dispose()
             End If
             str = drRow.Cells("sno").Value
             Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
+            PrintBrush.Dispose()
             PrintBrush = New SolidBrush(Color.Black)
             PrintPoint = New Point(50, ty)
             e.Graphics.DrawString(str, TF, PrintBrush, PrintPoint)
             str = drRow.Cells("descp").Value
             Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
             If InStr(drRow.Cells("descp").Value, "Total of") Then
+                PrintBrush.Dispose()
                 PrintBrush = New SolidBrush(Color.Blue)
                 PrintPoint = New Point(200, ty)
             Else
@@ -247,6 +251,7 @@ Partial Public Class GstR1R2Form
             End If
             e.Graphics.DrawString(str, TF, PrintBrush, PrintPoint)
             If InStr(drRow.Cells("nos").Value, "Number") > 0 Then
+                TF.Dispose()
                 TF = New Font("Arial", 09, FontStyle.Bold)
                 str = drRow.Cells("nos").Value
                 Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
@@ -260,6 +265,7 @@ Partial Public Class GstR1R2Form
             End If
 
 
+            TF.Dispose()
             TF = New Font("Arial", 11, FontStyle.Bold)
             str = drRow.Cells("taxable").Value
             Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
@@ -304,6 +310,8 @@ Partial Public Class GstR1R2Form
             e.HasMorePages = True
             curPage += 1
             ty += 10
+            TF.Dispose()
+            PrintBrush.Dispose()
             TF = New Font("Arial", 10, FontStyle.Regular)
             str = "Continue on Page " & curPage
             Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
@@ -312,6 +320,8 @@ Partial Public Class GstR1R2Form
             e.Graphics.DrawString(str, TF, PrintBrush, PrintPoint)
         Else
             ty += 1
+            TF.Dispose()
+            PrintBrush.Dispose()
             TF = New Font("Arial", 7, FontStyle.Regular)
             str = "**** End of document ****"
             Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
@@ -326,6 +336,7 @@ Partial Public Class GstR1R2Form
                     str = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 Fsize = New SizeF(e.Graphics.MeasureString(str, TF))
+                PrintBrush.Dispose()
                 PrintBrush = New SolidBrush(Color.Black)
                 PrintPoint = New Point(50, ty)
                 e.Graphics.DrawString(str, TF, PrintBrush, PrintPoint)
@@ -338,6 +349,11 @@ Partial Public Class GstR1R2Form
             e.HasMorePages = False
 
         End If
+        TF.Dispose()
+        PrintBrush.Dispose()
+        PenBlack.Dispose()
+        fotter_brush.Dispose()
+        fotter_font.Dispose()
     End Sub
 
 #End Region
