@@ -469,7 +469,9 @@ Partial Public Class GSTdetailsForm
                 ' Only a new voucher drops the tax rows gathered so far. A voucher being modified
                 ' keeps them.
                 If newVchForm(VFindex).meNewModify = "new" Then
-                    newVchForm(VFindex).dtGst.Rows.Clear()
+                    If newVchForm(VFindex).dtGst IsNot Nothing Then
+                        newVchForm(VFindex).dtGst.Rows.Clear()
+                    End If
                 End If
 
                 ' View-only books RC and RV return focus to the voucher number, the others to
