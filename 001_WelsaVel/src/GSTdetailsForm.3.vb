@@ -139,7 +139,7 @@ Partial Public Class GSTdetailsForm
     Private Sub txtAccount_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtAccount.KeyPress
         If AscW(e.KeyChar) = 13 Then ' Enter Key Pressed
             txtHsnSac.Focus()
-        Else
+        ElseIf AscW(e.KeyChar) <> 27 Then
             Me.Enabled = False
             real = "AE"
             ledIndex += 1
@@ -156,7 +156,7 @@ Partial Public Class GSTdetailsForm
     Private Sub txtHsnSac_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtHsnSac.KeyPress
         If AscW(e.KeyChar) = 13 Then ' Enter Key Pressed
             txtQty.Focus()
-        Else
+        ElseIf AscW(e.KeyChar) <> 27 Then
             Me.Enabled = False
 
             hsnIndex += 1
