@@ -81,6 +81,7 @@ Partial Public Class GSTdetailsForm
                     newHSNSACList(hsnIndex).DGV.Focus()
 
                 End If
+                e.Handled = True
             End If
         ElseIf e.KeyCode = Keys.End Then
             DGV.Enabled = False
