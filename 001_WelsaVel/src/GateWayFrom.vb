@@ -241,7 +241,7 @@ Friend Class GateWayFrom
             DGV.Rows(5).Selected = True
             DGV.CurrentCell = DGV.Rows(5).Cells("MENU")
             SendKeys.Send("{Enter}")
-        ElseIf kc = 71 Or kc = 103 Then
+        ElseIf (kc = 71 Or kc = 103) AndAlso DGV.Rows.Count > 6 AndAlso DGV.Rows(6).Cells("MENU").Value IsNot Nothing Then
             DGV.Rows(6).Selected = True
             DGV.CurrentCell = DGV.Rows(6).Cells("MENU")
             SendKeys.Send("{Enter}")
