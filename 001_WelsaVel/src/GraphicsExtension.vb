@@ -131,6 +131,7 @@ Module GraphicsExtension
         graphics.SmoothingMode = SmoothingMode.AntiAlias
         graphics.DrawPath(pen, graphicsPath)
         graphics.SmoothingMode = previousSmoothingMode
+        graphicsPath.Dispose()
 
     End Sub
 
@@ -170,6 +171,7 @@ Module GraphicsExtension
         graphics.SmoothingMode = SmoothingMode.AntiAlias
         graphics.FillPath(brush, graphicsPath)
         graphics.SmoothingMode = previousSmoothingMode
+        graphicsPath.Dispose()
 
     End Sub
 
