@@ -6,6 +6,7 @@ Partial Public Class GroupSummeryForm
     ''' groups first, then the ledgers posted directly under it, and totals both.
     ''' </summary>
     Public Sub load_accountGroupList()
+        Dim dbcon1 As New OleDb.OleDbConnection
         Try
             myPos = "ledger"
             Dim my_Debit As Double = 0
@@ -13,7 +14,6 @@ Partial Public Class GroupSummeryForm
 
             DGV_Design()
             Dim sql = String.Empty
-            Dim dbcon1 As New OleDb.OleDbConnection
             dbcon1.ConnectionString = CompanyModule.connectionString
             dbcon1.Open()
 
@@ -107,8 +107,8 @@ Partial Public Class GroupSummeryForm
                 Next
             End If
 
-            lblCreditTotal.Text = Format(my_Debit, "0." & New String("0", Setting.Deci))
-            lblDebitTotal.Text = Format(my_Credit, "0." & New String("0", Setting.Deci))
+            lblCreditTotal.Text = Format(my_Credit, "0." & New String("0", Setting.Deci))
+            lblDebitTotal.Text = Format(my_Debit, "0." & New String("0", Setting.Deci))
             dbcon1.Close()
 
             ' Runs the selection handler once so anything it updates reflects the freshly filled
@@ -116,6 +116,8 @@ Partial Public Class GroupSummeryForm
             Call DGV_SelectionChanged(DGV, New EventArgs())
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            dbcon1.Close()
         End Try
     End Sub
 
@@ -248,6 +250,7 @@ Partial Public Class GroupSummeryForm
         Dim dbcon1 As New OleDb.OleDbConnection
         dbcon1.ConnectionString = CompanyModule.connectionString
         dbcon1.Open()
+        Try
 
         sql = "select * from acgroup where TRIM(ordno) = 'A' OR TRIM(ordno) = 'B' OR TRIM(ordno) = 'C' OR TRIM(ordno) = 'D' OR TRIM(ordno) = 'E' OR TRIM(ordno) = 'F' OR TRIM(ordno) = 'G' OR TRIM(ordno) = 'H' OR TRIM(ordno) = 'I' OR TRIM(ordno) = 'K' order by parnam "
         Dim da As New OleDb.OleDbDataAdapter(sql, dbcon1)
@@ -286,10 +289,10 @@ Partial Public Class GroupSummeryForm
             i = i + 1
 
             ' Runs one query per top-level group on the same open connection. The group column is
-            ' trimmed in SQL, but the parameter is passed as read.
-            sql = "select * from acgroup where TRIM(group) = ?  order by parnam "
+            ' trimmed in SQL, and the parameter is trimmed too.
+            sql = "select * from acgroup where TRIM([group]) = ?  order by parnam "
             Dim da1 As New OleDb.OleDbDataAdapter(sql, dbcon1)
-            da1.SelectCommand.Parameters.AddWithValue("@group", r.Item("ordno").ToString())
+            da1.SelectCommand.Parameters.AddWithValue("@group", Trim(r.Item("ordno").ToString()))
             Dim ds1 As New DataSet
             da1.Fill(ds1, "acgroup")
 
@@ -321,7 +324,9 @@ Partial Public Class GroupSummeryForm
                 i = i + 1
             Next
         Next
-        dbcon1.Close()
+        Finally
+            dbcon1.Close()
+        End Try
     End Sub
 
 End Class
