@@ -24,6 +24,7 @@ Partial Public Class GroupSummeryForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         ' Each top group gets a fresh DataSet below, so the "ac" level tables never carry over
         ' from one top group to the next.
@@ -87,7 +88,7 @@ Partial Public Class GroupSummeryForm
             ' has none left.
             Do
                 If DataFrom = "server" Then
-                    sql = "select * from acgroup where (case when [group]=? then 0 else 1 end)=0 "
+                    sql = "select *,'NO' AS PRN from acgroup where (case when [group]=? then 0 else 1 end)=0 "
                 Else
                     ' PRN starts as 'NO' for every child and is set to "PRINT" once written, so a
                     ' later pass over the same level skips it.
@@ -178,7 +179,9 @@ Partial Public Class GroupSummeryForm
                 End If
             Loop Until str(i) = String.Empty
         Next
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
 
     End Sub
@@ -195,13 +198,13 @@ Partial Public Class GroupSummeryForm
 
     Private Sub DGV_Trial_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV_Trial.KeyDown
         Dim k As Short = e.KeyCode
-        ' Any failing statement is skipped silently and the handler goes on with the next line.
-        On Error Resume Next
+        ' Any failing statement stops the handler and its error is shown to the user.
+        On Error GoTo KeyError
         Dim chk As Integer = 0
         ' Up, Down, PageUp, PageDown, Home and End return early with e.Handled unset, so the grid
         ' still moves the selection.
         If k = 38 Or k = 40 Or k = 34 Or k = 33 Or k = 36 Or k = 35 Then Exit Sub
-        lindex = DGV.CurrentRow.Index
+        If DGV.CurrentRow IsNot Nothing Then lindex = DGV.CurrentRow.Index
         If k = 27 Then
             ' Escape closes this form only at the top summary entry, then hands focus back to the
             ' main form.
@@ -256,12 +259,14 @@ Partial Public Class GroupSummeryForm
             ' actions.
             e.Handled = True
         End If
-
+        Exit Sub
+KeyError:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub DGV_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGV.KeyDown
         Dim k As Short = e.KeyCode
-        On Error Resume Next
+        On Error GoTo KeyError
         Dim debit As String = String.Empty
         Dim myds As New DataSet
         Dim chk As Integer = 0
@@ -337,6 +342,9 @@ Partial Public Class GroupSummeryForm
             End If
             DGV.Focus()
         End If
+        Exit Sub
+KeyError:
+        MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
 End Class
