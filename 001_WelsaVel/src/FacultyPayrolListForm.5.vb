@@ -199,6 +199,7 @@ Partial Public Class FacultyPayrolListForm
     Private Sub DGV_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DGV.MouseWheel
         Dim x = DGV.FirstDisplayedScrollingRowIndex
         Dim NumberOfLinesToScroll As Integer = SystemInformation.MouseWheelScrollLines
+        If NumberOfLinesToScroll < 0 Then NumberOfLinesToScroll = DGV.DisplayedRowCount(False)
         ' When every row is already visible there is nothing to scroll, and the wheel is ignored.
         If DGV.DisplayedRowCount(True) < DGV.Rows.Count Then
             Select Case e.Delta
@@ -209,7 +210,7 @@ Partial Public Class FacultyPayrolListForm
             End Select
             ' Moving the current cell to the top visible row, then raising SelectionChanged by
             ' hand, keeps the detail labels on the row that is shown.
-            DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("lname")
+            DGV.CurrentCell = DGV.Rows(DGV.FirstDisplayedScrollingRowIndex).Cells("entryno")
             DGV.Focus()
             DGV_SelectionChanged(DGV, New System.EventArgs())
         End If
@@ -257,7 +258,7 @@ Partial Public Class FacultyPayrolListForm
             End If
             ' The entry form is kept in the newFacultySalaryEntryForm array at the incremented
             ' fsIndex. It is shown before Load_SalaryDetail runs.
-            If KCode = Keys.Enter Then
+            If KCode = Keys.Enter AndAlso DGV.CurrentRow IsNot Nothing Then
                 Me.Enabled = False
                 fsIndex += 1
                 newFacultySalaryEntryForm(fsIndex) = New FacultyPayrolForm
@@ -271,12 +272,12 @@ Partial Public Class FacultyPayrolListForm
                 e.Handled = True
             End If
 
-            If KCode = Keys.End Then
+            If KCode = Keys.End AndAlso DGV.Rows.Count > 0 Then
                 DGV.Rows(DGV.Rows.Count - 1).Selected = True
                 ' The last row ends up at the bottom of the view, e.g. 50 rows with 20 displayed
                 ' start the view at row 29.
-                DGV.FirstDisplayedScrollingRowIndex = DGV.Rows.Count - DGV.DisplayedRowCount(True) - 1
-                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
+                DGV.FirstDisplayedScrollingRowIndex = Max(0, DGV.Rows.Count - DGV.DisplayedRowCount(True) - 1)
+                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("entryno")
             End If
 
             If KCode = Keys.Home Then
