@@ -63,7 +63,7 @@ Partial Public Class FacultyPayrolListForm
 
     Private Sub txtRepDateFrom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtRepDateFrom.KeyDown
         If e.KeyCode = Keys.Enter Then
-            ' dateValidated is set only by txtRepDateTo's Validated handler, so it must be cleared
+            ' dateValidated is set by the date boxes' Validated handlers, so it must be cleared
             ' before focus moves on.
             dateValidated = False
             txtRepDateTo.Focus()
@@ -378,18 +378,7 @@ Partial Public Class FacultyPayrolListForm
     Private Sub txtRemark_KeyDown(sender As Object, e As KeyEventArgs) Handles txtRemark.KeyDown
 
         If e.KeyCode = Keys.Enter Then
-            If txtMrReport.Text = "Selected" Then
-                ShadowForm3.Close()
-                ShadowForm3.Show()
-                SalesManForm.meLoadAs = "multiselect"
-                ' This meLoadFrom has no "Report" suffix, unlike the one set from txtMrReport.
-                SalesManForm.meLoadFrom = Me.Name.ToString
-                ShadowForm3.ShadoAlign(SalesManForm)
-                SalesManForm.DGV.Focus()
-                Me.Enabled = False
-            Else
-                btnPreviewReport.Focus()
-            End If
+            btnPreviewReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then
             txtRemarkCond.Focus()
@@ -435,6 +424,7 @@ Partial Public Class FacultyPayrolListForm
 
     Private Sub pbDetail_Click(sender As Object, e As EventArgs) Handles pbDetail.Click
 
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         Me.Focus()
         ' This form stays disabled while the detail form is open; nothing shown here enables it
         ' again.
@@ -466,7 +456,7 @@ Partial Public Class FacultyPayrolListForm
 
     Private Sub btnCancelReort_KeyDown(sender As Object, e As KeyEventArgs) Handles btnCancelReort.KeyDown, btnExportReport.KeyDown, btnPrintReport.KeyDown, btnPreviewReport.KeyDown
 
-        Call btnCancelReort_Click(btnCancelReort, New System.EventArgs())
+        If e.KeyCode = Keys.Escape Then Call btnCancelReort_Click(btnCancelReort, New System.EventArgs())
 
     End Sub
 
