@@ -36,6 +36,7 @@ Partial Public Class FacultyPayrolListForm
         If Not txtRemarkCond.Text = "Not Req." Then RowPerPage = 28 Else RowPerPage = 45
         Dim cn As New OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString : cn.Open()
+        Try
         Dim cm As New OleDbCommand
         Dim ds As DataSet
         cm.Connection = cn
@@ -337,7 +338,7 @@ Partial Public Class FacultyPayrolListForm
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
                     FinalTCash = 0 : FinalRcvAmt = 0 : FinalTotal = 0 : disc = 0 : tax = 0
                     other = 0 : roff = 0
-                ElseIf (dr("date") <> repDs.Tables("mdis").Rows(r + 1)("date").ToString And repOrder = "Date") Or (dr("codep") <> repDs.Tables("mdis").Rows(r + 1)("codep").ToString And repOrder = "Party") Or (dr("city") & String.Empty <> repDs.Tables("mdis").Rows(r + 1)("city").ToString And repOrder = "Station") Or (dr("status") <> repDs.Tables("mdis").Rows(r + 1)("status").ToString And repOrder = "Status") Then
+                ElseIf (dr(If(meChallan, "chdate", "date")) <> repDs.Tables("mdis").Rows(r + 1)(If(meChallan, "chdate", "date")).ToString And repOrder = "Date") Or (dr("codep") <> repDs.Tables("mdis").Rows(r + 1)("codep").ToString And repOrder = "Party") Or (dr("city") & String.Empty <> repDs.Tables("mdis").Rows(r + 1)("city").ToString And repOrder = "Station") Or (dr("status") <> repDs.Tables("mdis").Rows(r + 1)("status").ToString And repOrder = "Status") Then
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("billname") = repOrder & " Total : "
                     repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(FinalTCash, "0." & New String("0", setupmodule.Setting.Deci))
@@ -354,13 +355,15 @@ Partial Public Class FacultyPayrolListForm
                 End If
             End If
         Next
-        cn.Close()
         ' CInt rounds to the nearest whole number, so the next line adds a page when rounding went
         ' down. 60 rows at 28 per page gives CInt(2.14) = 2, and 56 < 60, so there are 3 pages.
         ' 100 rows gives CInt(3.57) = 4 with no increment.
         TotalPage = CInt(repDt.Rows.Count / RowPerPage)
         If TotalPage * RowPerPage < repDt.Rows.Count Then TotalPage += 1
         FinalTCash = 0 : FinalRcvAmt = 0
+        Finally
+            cn.Close()
+        End Try
         ' The PrintPage handlers start from row 1 on page 1.
         curRow = 1 : curPage = 1
         ' Header and total rows only follow a voucher, so a count of zero means no voucher
