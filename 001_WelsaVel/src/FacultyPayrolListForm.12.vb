@@ -190,6 +190,8 @@ Partial Public Class FacultyPayrolListForm
             ' Any failure while writing is shown with the full exception text and is not rethrown,
             ' so the caller carries on.
             MsgBox(ex.ToString())
+            If excelBk IsNot Nothing Then excelBk.Close(False)
+            excelApp.Quit()
         Finally
             excelApp = Nothing
             excelBk = Nothing
