@@ -166,6 +166,8 @@ Partial Public Class FacultyPayrolListForm
         Dim ConSale As New OleDbConnection
         ConSale.ConnectionString = connectionString
         ConSale.Open()
+        Dim DTSal As New DataTable
+        Try
         Dim cmdSale As New OleDbCommand
         cmdSale.Connection = ConSale
 
@@ -174,9 +176,10 @@ Partial Public Class FacultyPayrolListForm
         cmdSale.CommandText = "select subVoucher from facSalaryDis where voucher=?"
         cmdSale.Parameters.AddWithValue("?", myVoucher)
         Dim DASal As New OleDbDataAdapter(cmdSale)
-        Dim DTSal As New DataTable
         DASal.Fill(DTSal)
-        ConSale.Close()
+        Finally
+            ConSale.Close()
+        End Try
 
         ' Both delete calls run once per sub-voucher row. If no rows are found, neither runs.
         For Each drSal As DataRow In DTSal.Rows
