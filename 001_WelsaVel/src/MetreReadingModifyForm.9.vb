@@ -204,17 +204,7 @@ Partial Public Class MetreReadingModifyForm
     End Sub
     Private Sub txtRemark_KeyDown(sender As Object, e As KeyEventArgs) Handles txtRemark.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If txtMrReport.Text = "Selected" Then
-                ShadowForm3.Close()
-                ShadowForm3.Show()
-                SalesManForm.meLoadAs = "multiselect"
-                SalesManForm.meLoadFrom = Name.ToString()
-                ShadowForm3.ShadoAlign(SalesManForm)
-                SalesManForm.DGV.Focus()
-                Me.Enabled = False
-            Else
-                btnPreviewReport.Focus()
-            End If
+            btnPreviewReport.Focus()
         End If
         If e.KeyCode = Keys.Up Then
             txtRemarkCond.Focus()
@@ -279,7 +269,7 @@ Partial Public Class MetreReadingModifyForm
         transaction_OtherDetailform.btnModify.Focus()
     End Sub
     Private Sub btnCancelReort_KeyDown(sender As Object, e As KeyEventArgs) Handles btnCancelReort.KeyDown, btnPreviewReport.KeyDown, btnPrintReport.KeyDown, btnExportReport.KeyDown
-        btnCancelReort_Click(btnCancelReort, New System.EventArgs)
+        If e.KeyCode = Keys.Escape Then btnCancelReort_Click(btnCancelReort, New System.EventArgs)
     End Sub
     Private Sub btnPreviewReport_Click(sender As Object, e As EventArgs) Handles btnPreviewReport.Click
         Do_Report("view")

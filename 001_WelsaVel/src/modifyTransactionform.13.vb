@@ -281,19 +281,7 @@ Partial Class modifyTransactionform
     End Sub
     Private Sub txtRemark_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtRemark.KeyDown
         If e.KeyCode = Keys.Enter Then
-            ' When salesmen are filtered as "Selected", Enter reopens the salesman list instead of
-            ' going to Preview.
-            If txtMrReport.Text = "Selected" Then
-                ShadowForm3.Close()
-                ShadowForm3.Show()
-                SalesManForm.meLoadAs = "multiselect"
-                SalesManForm.meLoadFrom = Me.Name.ToString()
-                ShadowForm3.ShadoAlign(SalesManForm)
-                SalesManForm.DGV.Focus()
-                Me.Enabled = False
-            Else
-                btnPreviewReport.Focus()
-            End If
+            btnPreviewReport.Focus()
 
         End If
         If e.KeyCode = Keys.Up Then txtRemarkCond.Focus()
@@ -372,7 +360,7 @@ Partial Class modifyTransactionform
     ''' Cancel.
     ''' </summary>
     Private Sub btnCancelReort_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles btnCancelReort.KeyDown, btnPrintReport.KeyDown, btnPreviewReport.KeyDown, btnExportReport.KeyDown
-        btnCancelReort_Click(btnCancelReort, New System.EventArgs)
+        If e.KeyCode = Keys.Escape Then btnCancelReort_Click(btnCancelReort, New System.EventArgs)
     End Sub
     Private Sub btnPreviewReport_Click(sender As Object, e As EventArgs) Handles btnPreviewReport.Click
         Do_Report("view")
