@@ -282,7 +282,7 @@ Partial Public Class FacultyPayrolListForm
 
             If KCode = Keys.Home Then
                 DGV.Rows(0).Selected = True
-                DGV.CurrentCell = DGV.Rows(0).Cells("lname")
+                DGV.CurrentCell = DGV.Rows(0).Cells("entryno")
                 DGV.FirstDisplayedScrollingRowIndex = 0
             End If
 

@@ -376,7 +376,7 @@ Partial Public Class FacultyPayrolListForm
             panelFooterLeft.Enabled = True
             cmbGraphStyle.Enabled = True
             ' On a non-empty result the last row becomes current.
-            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
+            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("entryno")
             DGV.Enabled = True
             DGV.Focus()
         Else
