@@ -109,7 +109,7 @@ Public Class EmailListForm
         End If
         DGV.Refresh()
         If DGV.RowCount > 0 Then
-            DGV.CurrentCell = DGV.Rows(0).Cells("email")
+            DGV.CurrentCell = DGV.Rows(0).Cells(If(loadFor = "selectgroup", "check", "email"))
             ' Label4 shows the closing bracket and the row count; 12 accounts show "] 12".
             Label4.Text = "] " & DGV.Rows.Count
         End If
@@ -157,10 +157,10 @@ Public Class EmailListForm
                 WavesMailerForm.Enabled = True
                 WavesMailerForm.txtFrom.Text = DGV.Item("email", DGV.CurrentRow.Index).Value
                 WavesMailerForm.myEmailId = DGV.Item("email", DGV.CurrentRow.Index).Value
-                WavesMailerForm.myEmailPass = DGV.Item("pass", DGV.CurrentRow.Index).Value
-                WavesMailerForm.myEmailSignature = DGV.Item("sign", DGV.CurrentRow.Index).Value
-                WavesMailerForm.myEmailSmtpName = DGV.Item("smtpname", DGV.CurrentRow.Index).Value
-                WavesMailerForm.myEmailSmtpPort = DGV.Item("smtpport", DGV.CurrentRow.Index).Value
+                WavesMailerForm.myEmailPass = Convert.ToString(DGV.Item("pass", DGV.CurrentRow.Index).Value)
+                WavesMailerForm.myEmailSignature = Convert.ToString(DGV.Item("sign", DGV.CurrentRow.Index).Value)
+                WavesMailerForm.myEmailSmtpName = Convert.ToString(DGV.Item("smtpname", DGV.CurrentRow.Index).Value)
+                WavesMailerForm.myEmailSmtpPort = Convert.ToString(DGV.Item("smtpport", DGV.CurrentRow.Index).Value)
                 WavesMailerForm.txtTo.Focus()
                 ' This form closes first, then the shadow at the current IndexShadow. The index is
                 ' lowered only after that, so the matching layer is the one closed.
@@ -559,14 +559,14 @@ Public Class EmailListForm
                     ' search.
                     For i = 0 To DGV.Rows.Count - 1
                         X = Len(Trim(lblSearch.Text))
-                        If Not (Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X) = Trim(lblSearch.Text) And X > 0) Then
+                        If Not (UCase(Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X)) = Trim(lblSearch.Text) And X > 0) Then
                             DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Blue
                         End If
                     Next i
                     If kk <> 27 And kk <> 13 And kk <> 18 Then
                         X = Len(Trim(lblSearch.Text))
                         For i = 0 To DGV.Rows.Count - 1
-                            If Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X) = Trim(lblSearch.Text) And kkk = 0 Then
+                            If UCase(Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X)) = Trim(lblSearch.Text) And kkk = 0 Then
                                 DGV.Rows(i).Selected = True
                                 DGV.CurrentCell = DGV.Rows(i).Cells("email")
                                 ' Scrolls so that the match sits below up to 7 rows; a match at
@@ -575,7 +575,7 @@ Public Class EmailListForm
                                 If X > 0 Then DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Red
                                 kkk = 1
                             End If
-                            If Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X) = Trim(lblSearch.Text) And X > 0 Then
+                            If UCase(Microsoft.VisualBasic.Left(DGV.Item("email", i).Value, X)) = Trim(lblSearch.Text) And X > 0 Then
                                 DGV.Rows(i).DefaultCellStyle.ForeColor = Color.Red
                             End If
                         Next i
@@ -606,8 +606,11 @@ Public Class EmailListForm
             sql.Connection = cn
             sql.CommandText = "delete from emailid where id=?"
             sql.Parameters.AddWithValue("@id", DGV.Item("id", DGV.CurrentRow.Index).Value)
-            sql.ExecuteNonQuery()
-            cn.Close()
+            Try
+                sql.ExecuteNonQuery()
+            Finally
+                cn.Close()
+            End Try
             DGV.Rows.RemoveAt(DGV.CurrentRow.Index)
         End If
     End Sub
