@@ -20,16 +20,19 @@ Partial Class Entrybookform
         Dim myfilecount As Integer = 0
         Dim myfile, myfileonly As String
         Dim myadd As String = String.Empty
-        ' Picks the first free file number. The count only rises when a file equals book_<current
-        ' count>.xls, in the order the files are listed. For example, book_0.xls then book_1.xls
-        ' gives 2, so book_2.xls is written. Files in subfolders are listed but never match the
-        ' full path.
+        ' Picks the first free file number. In the loop the count only rises when a file equals
+        ' book_<current count>.xls, in the order the files are listed. For example, book_0.xls then
+        ' book_1.xls gives 2, so book_2.xls is written. Files in subfolders are listed but never
+        ' match the full path. Any number still taken after the loop is then skipped.
         For Each foundFile As String In My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath + "\reports", Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "book_*.xls")
             If Trim(UCase(foundFile)) = UCase(My.Application.Info.DirectoryPath + "\REPORTS\book_" & myfilecount & ".XLS") Then
                 myfilecount = myfilecount + 1
             End If
 
         Next
+        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath + "\reports\book_" & myfilecount & ".xls")
+            myfilecount = myfilecount + 1
+        Loop
         ' This keeps the .xls extension for SaveAs. The next path has none and is used only for
         ' the PDF export.
         myfile = My.Application.Info.DirectoryPath + "\reports\book_" & myfilecount & ".xls"
@@ -109,7 +112,7 @@ Partial Class Entrybookform
                 exSheet.Cells(rw, cl).NumberFormat = "@"
                 ' The party name is cut to 20 characters and the city to 10, joined by a space.
                 ' That gives at most 31 characters.
-                exSheet.Cells(rw, cl).Value = Microsoft.VisualBasic.Left(DGV("colName", k).Value, 20) + " " + Microsoft.VisualBasic.Left(DGV("City", k).Value, 10)
+                exSheet.Cells(rw, cl).Value = Microsoft.VisualBasic.Left(DGV("colName", k).Value, 20) + " " + Microsoft.VisualBasic.Left(DGV("city", k).Value, 10)
                 FormatRow(rw, cl, exSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Drawing.Color.Black, Drawing.Color.White)
                 cl = cl + 1
                 exSheet.Cells(rw, cl).NumberFormat = "@"
