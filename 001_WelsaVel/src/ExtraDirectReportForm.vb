@@ -159,10 +159,10 @@ Public Class ExtraDirectReportForm
 
             Dim cnt As Integer = 1
             For Each rt As DataRow In ds.Tables("led").Rows
-                ' Rows are kept when the ledger balance differs from the absolute outstanding
-                ' total, so bal 500 with outst -500 is dropped. The diff below uses the signed
-                ' outst, so bal 500 with outst -300 is kept and shows 800.
-                If rt("bal") <> Math.Abs(rt("outst")) Then
+                ' Rows are kept when the ledger balance differs from the signed outstanding
+                ' total, that is when the diff below is not zero. For example, bal 500 with
+                ' outst -300 is kept and shows 800.
+                If rt("bal") <> rt("outst") Then
                     repDt.Rows.Add()
                     With repDt.Rows(repDt.Rows.Count - 1)
                         ' The serial number counts only kept rows, so it runs 1..n without gaps.
@@ -224,6 +224,8 @@ Public Class ExtraDirectReportForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Me.Enabled = True
+            btnCancelReort.Focus()
         End Try
 
 
@@ -491,7 +493,7 @@ Public Class ExtraDirectReportForm
 
         ' The name carries the date, hour, minute and second of the export, so repeated exports
         ' get separate files.
-        Dim filex As String = "DiffrenceList" & "_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim filex As String = "DiffrenceList" & "_" & Format(Now, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         Dim filen As String
         ' Kept in a field because Email_send attaches this path after the export. filen has no
         ' extension and is used only for the PDF branch.
@@ -571,7 +573,7 @@ Public Class ExtraDirectReportForm
                 FormatRow(ren, rn, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
                 'City
                 rn += 1
-                mStr0 = rt("city")
+                mStr0 = rt("city") & String.Empty
                 xlWorkSheet.Cells(ren, rn).Value = mStr0
                 FormatRow(ren, rn, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
                 'Open Balance
@@ -621,6 +623,14 @@ Public Class ExtraDirectReportForm
             releaseObject(xlWorkSheet)
 
         Catch ex As Exception
+            If Not xlApp.Visible Then
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+            End If
+            releaseObject(xlWorkSheet)
+            releaseObject(xlWorkBook)
+            releaseObject(xlApp)
+            If Open = "email" Then Throw
             MsgBox(ex.ToString)
         Finally
             xlApp = Nothing
