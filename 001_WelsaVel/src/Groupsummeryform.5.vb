@@ -141,8 +141,8 @@ Partial Public Class GroupSummeryForm
     ''' parnam is null.
     ''' </summary>
     Private Sub getundergroup()
+        Dim ConnectionSt As New OleDb.OleDbConnection()
         Try
-            Dim ConnectionSt As New OleDb.OleDbConnection()
             ConnectionSt.ConnectionString = connectionString
             ConnectionSt.Open()
             Dim SQLString As String = String.Empty
@@ -172,6 +172,8 @@ Partial Public Class GroupSummeryForm
             End If
         Catch ex As Exception
 
+        Finally
+            ConnectionSt.Close()
         End Try
     End Sub
 
