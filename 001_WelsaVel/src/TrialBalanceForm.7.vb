@@ -173,10 +173,10 @@ l1:
     End Sub
 
     Private Sub getundergroup()
+        Dim con As New OleDb.OleDbConnection
         Try
 
             Dim sql As String = String.Empty
-            Dim con As New OleDb.OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             Dim da As OleDb.OleDbDataAdapter, ds As DataSet
@@ -215,6 +215,8 @@ l1:
 
             End If
         Catch ex As Exception
+        Finally
+            con.Close()
         End Try
     End Sub
     Private Sub getdetail()
