@@ -69,6 +69,7 @@ Partial Public Class GroupSummeryForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         dtrs = tmdt.Select(cdt & cndt, "parnam")
         For Each dr In dtrs
             prnDt.Rows.Add()
@@ -249,7 +250,9 @@ lab:
                 GoTo lab
             End If
         Next
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         If myPos = "group" Then
             prnDt.Rows.Add()
             With prnDt.Rows(prnDt.Rows.Count - 1)

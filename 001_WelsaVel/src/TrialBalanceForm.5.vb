@@ -47,6 +47,7 @@ Partial Public Class TrialBalanceForm
         If ordnoArrayTB(arrnoTB) <> "trailbalance" Then prnWhere = "[group]='" & ordnoArrayTB(arrnoTB) & "' " : dtGroupDetail = dtAcGroup
         pleasewaitform.pgBar.Maximum = dtGroupDetail.Rows.Count
         Dim con As New OleDbConnection : con.ConnectionString = connectionString : con.Open()
+        Try
         For Each dr As DataRow In dtGroupDetail.Select(prnWhere, "parnam")
             ' Only top-level rows feed the totals; nested groups and ledgers are display only. A
             ' baltype other than Dr or Cr adds to neither total.
@@ -175,7 +176,9 @@ Partial Public Class TrialBalanceForm
             End If
             count += 1 : pleasewaitform.pgBar.Value = count : pleasewaitform.Refresh() : pleasewaitform.pgBar.Refresh()
         Next
-        con.Close()
+        Finally
+            con.Close()
+        End Try
         lblCreditTotal.Text = Format(Credit, "0." & New String("0", Setting.Deci)) : lblDebitTotal.Text = Format(Debit, "0." & New String("0", Setting.Deci))
 
         ' The label shows only at the root with opening balances on. The difference is rounded to
