@@ -21,7 +21,7 @@ Partial Public Class FacultyPayrolListForm
             If meChallan Then
                 cmd += " and mid(m.challan,1," & Len(mySeries) & ")=? "
             Else
-                cmd += " and mid(m.challan,1," & Len(mySeries) & ")=? "
+                cmd += " and mid(m.vcn,1," & Len(mySeries) & ")=? "
             End If
         End If
         Dim noFilter As New System.Collections.Generic.List(Of String)
@@ -71,8 +71,10 @@ Partial Public Class FacultyPayrolListForm
         End If
 
         Dim conn As New OleDbConnection
+        Dim ds As New DataSet
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim cmd1 As New OleDbCommand()
         cmd1.Connection = conn
         cmd1.CommandText = cmd
@@ -136,6 +138,10 @@ Partial Public Class FacultyPayrolListForm
 
         ' Detail rows are matched on d.vcn against whichever number column was selected above,
         ' with one placeholder per fetched bill.
+        If billNos.Count = 0 Then
+            MsgBox("No record found")
+            Exit Sub
+        End If
         Dim billMarks As String = String.Join(",", billNos.ConvertAll(Function(x) "?").ToArray())
         If InStr(comptype, "OPTICAL") > 0 Then
             cmd = "select d.code,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing from dis d,items i where d.vcn in (" & billMarks & ") and i.code=d.code and mfritem<>'DELETE' and mfritem<>'CANCEL' group by d.code,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing order by i.billname"
@@ -147,9 +153,10 @@ Partial Public Class FacultyPayrolListForm
             cmd2.Parameters.AddWithValue("@vcn" & n, billNos(n))
         Next
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd2)
-        Dim ds As New DataSet
         da.Fill(ds, "dis")
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         countItem = ds.Tables("dis").Rows.Count
         countQty = 0
         For Each Row As DataRow In ds.Tables("dis").Rows
