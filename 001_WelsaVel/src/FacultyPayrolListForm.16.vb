@@ -280,6 +280,11 @@ Partial Public Class FacultyPayrolListForm
             ' Any failure, including one from Excel, is reported with the full exception text, and
             ' the export stops at that point.
             MsgBox(ex.ToString)
+            If xlwb IsNot Nothing Then xlwb.Close(False)
+            xlApp.Quit()
+            releaseObject(xlWs)
+            releaseObject(xlwb)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlwb = Nothing
