@@ -196,7 +196,7 @@ Partial Public Class FacultyPayrolListForm
         Try
 
 
-            If myDt.Rows.Count > 0 And myDt.Rows.Count = 0 Then
+            If myDt.Rows.Count > 0 Then
                 ' Drops the last four characters of the heading before adding " GRAPH", so "SALE
                 ' LIST" becomes "SALE GRAPH". A heading under four characters gives Mid a negative
                 ' length, and the Catch below reports that error.
