@@ -125,6 +125,7 @@ Partial Public Class FacultySalaryReportForm
         For r As Integer = curRow To repDt.Rows.Count
             repDr = repDt.Rows(r - 1)
             If repDr.Item("tp") = "main" Then
+                reportfont.Dispose()
                 reportfont = New Font("Arial", 9, FontStyle.Bold)
                 prn = prn + 1
                 top = top + 18
@@ -132,7 +133,7 @@ Partial Public Class FacultySalaryReportForm
                 ' x = 100.
                 s = Mid(repDr.Item("sno"), 1, 20)
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(50 + (50 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -140,7 +141,7 @@ Partial Public Class FacultySalaryReportForm
                 ' x = 400.
                 s = Mid(repDr.Item("lname"), 1, 30)
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(120, top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -150,7 +151,7 @@ Partial Public Class FacultySalaryReportForm
                     s = ""
                 End If
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(400, top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -162,7 +163,7 @@ Partial Public Class FacultySalaryReportForm
                     s = "-"
                 End If
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(505 + (90 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -174,31 +175,32 @@ Partial Public Class FacultySalaryReportForm
                     s = "-"
                 End If
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(605 + (90 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
                 s = repDr.Item("amount")
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(705 + (90 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
             ElseIf repDr.Item("tp") = "sub" Then
                 ' Sub rows use a smaller italic font and are indented by 10 units to set them
                 ' apart from their main row.
+                reportfont.Dispose()
                 reportfont = New Font("Arial", 8, FontStyle.Italic)
                 prn = prn + 1
                 top = top + 18
                 s = repDr.Item("sno")
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(50 + (50 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
                 s = Mid(repDr.Item("lname"), 1, 30)
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(130, top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -208,7 +210,7 @@ Partial Public Class FacultySalaryReportForm
                     s = ""
                 End If
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(400, top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -218,7 +220,7 @@ Partial Public Class FacultySalaryReportForm
                     s = "-"
                 End If
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(505 + (90 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
@@ -228,13 +230,13 @@ Partial Public Class FacultySalaryReportForm
                     s = "-"
                 End If
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(605 + (90 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 
                 s = repDr.Item("amount")
                 size = e.Graphics.MeasureString(s, reportfont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 pt = New Point(705 + (90 - size.Width), top)
                 e.Graphics.DrawString(s, reportfont, brush, pt)
 

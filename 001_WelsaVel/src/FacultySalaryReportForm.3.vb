@@ -131,6 +131,7 @@ Partial Public Class FacultySalaryReportForm
             repDr = repDt.Rows(i - 1)
 
             If repDr("tp") = "main" Then
+                headerFont.Dispose()
                 headerFont = New Font("Arial", 9, FontStyle.Bold)
                 Rowcnt = Rowcnt + 1
 
@@ -139,13 +140,13 @@ Partial Public Class FacultySalaryReportForm
                 ' starting at position 1.
                 strVal = Microsoft.VisualBasic.Mid(repDr("sno"), 1, 20)
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(50 + (50 - drawSizef.Width), cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
                 strVal = Microsoft.VisualBasic.Mid(repDr("lname"), 1, 30)
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(120, cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
@@ -156,7 +157,7 @@ Partial Public Class FacultySalaryReportForm
                     strVal = ""
                 End If
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(400, cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
@@ -167,7 +168,7 @@ Partial Public Class FacultySalaryReportForm
                     strVal = "-"
                 End If
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 ' 505 + (90 - width) right-aligns the value to x = 595. The rate column ends at
                 ' 695 and the amount column at 795.
                 point = New Point(505 + (90 - drawSizef.Width), cw)
@@ -175,43 +176,44 @@ Partial Public Class FacultySalaryReportForm
 
                 strVal = repDr("amount")
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(705 + (90 - drawSizef.Width), cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
             ElseIf repDr("tp") = "sub" Then
 
+                headerFont.Dispose()
                 headerFont = New Font("Arial", 8, FontStyle.Italic)
                 Rowcnt = Rowcnt + 1
 
                 cw = cw + 18
                 strVal = repDr("sno")
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(60 + (50 - drawSizef.Width), cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
                 ' The city is added in brackets without the null check used for summary rows.
                 strVal = Microsoft.VisualBasic.Mid(repDr("lname"), 1, 30) & " (" & repDr("city") & ")"
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(130, cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
                 strVal = repDr("edate")
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(350, cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
                 strVal = repDr("qtyIn")
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(420, cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
                 strVal = repDr("qtyOut")
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(480, cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
@@ -221,7 +223,7 @@ Partial Public Class FacultySalaryReportForm
                     strVal = "-"
                 End If
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(505 + (90 - drawSizef.Width), cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
@@ -231,13 +233,13 @@ Partial Public Class FacultySalaryReportForm
                     strVal = "-"
                 End If
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(605 + (90 - drawSizef.Width), cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
                 strVal = repDr("amount")
                 drawSizef = e.Graphics.MeasureString(strVal, headerFont)
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 point = New Point(705 + (90 - drawSizef.Width), cw)
                 e.Graphics.DrawString(strVal, headerFont, brush, point)
 
