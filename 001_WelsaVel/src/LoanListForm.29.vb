@@ -17,8 +17,9 @@ Partial Public Class LoanListForm
         For Each row In myDt.Select("voucher=" & voucher)
         Next row
         ' From here a failing statement is skipped, so when a column is missing or a Trim meets
-        ' DBNull, Print_Text keeps the value it had before this call.
+        ' DBNull, Print_Text stays empty.
         On Error Resume Next
+        Print_Text = ""
         Select Case Vari_Name
             Case "COMPNAME"
                 Print_Text = compname

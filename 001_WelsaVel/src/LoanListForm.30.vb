@@ -19,7 +19,7 @@ Partial Public Class LoanListForm
         ChangeTextForAll(Me, Asc(e.KeyChar), Me.txtFormatName, Me.formatString)
     End Sub
 
-    Private Sub btnMultiPrintOk_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMultiPrintCancel.Leave, btnMultiPrintOk.Enter
+    Private Sub btnMultiPrintOk_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMultiPrintCancel.Enter, btnMultiPrintOk.Enter
         sender.BackColor = Color.Blue
         sender.ForeColor = Color.White
     End Sub

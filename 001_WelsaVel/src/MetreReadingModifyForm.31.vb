@@ -16,6 +16,7 @@ Partial Public Class MetreReadingModifyForm
         Next
 
         On Error Resume Next
+        Print_Text = ""
         Select Case Vari_Name
             Case "COMPNAME"
                 Print_Text = compname

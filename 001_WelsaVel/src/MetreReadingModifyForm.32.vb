@@ -15,7 +15,7 @@ Partial Public Class MetreReadingModifyForm
         Call ChangeTextForAll(Me, Asc(e.KeyChar), txtFormatName, formatString)
     End Sub
 
-    Private Sub btnMultiPrintOk_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMultiPrintOk.Enter, btnMultiPrintCancel.Leave
+    Private Sub btnMultiPrintOk_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnMultiPrintOk.Enter, btnMultiPrintCancel.Enter
         sender.BackColor = Color.Blue
         sender.ForeColor = Color.White
     End Sub
