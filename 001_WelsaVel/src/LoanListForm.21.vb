@@ -94,9 +94,9 @@ Partial Public Class LoanListForm
         jj = 0
 
         ' pos is a 1-based character index into noStringPrint that survives between pages. Once
-        ' the invoice numbers are all printed this block is skipped and jj stays 0, so later pages
-        ' give both columns the full RowPerPage rows.
-        If pos < Len(noStringPrint) Then
+        ' the invoice numbers and their value line are printed this block is skipped and jj stays
+        ' 0, so later pages give both columns the full RowPerPage rows.
+        If Len(noStringPrint) > 0 AndAlso pos <= Len(noStringPrint) + 1 Then
 
             penColor = New Pen(Color.Black, 1)
             curPos = curPos + 25
@@ -130,7 +130,7 @@ Partial Public Class LoanListForm
                 e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                 ' Saved before the page-break check so the next page carries on with the following
                 ' chunk instead of repeating this one.
-                pos = i + (lng * lenOfNo)
+                pos = Math.Min(i + (lng * lenOfNo), Len(noStringPrint) + 1)
                 ' If the invoice numbers alone fill the page, it ends here without column headings
                 ' or item rows. Those start on a later page, after the remaining invoice numbers
                 ' and the value line.
@@ -164,6 +164,7 @@ Partial Public Class LoanListForm
             ' rule and period, one per invoice line and one for the value line, so two invoice
             ' lines give 4.
             jj = RowsCount
+            pos = Len(noStringPrint) + 2
 
         End If
         penColor = New Pen(Color.Black, 1)

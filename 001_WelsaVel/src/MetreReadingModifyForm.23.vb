@@ -81,10 +81,10 @@ Partial Public Class MetreReadingModifyForm
         Dim TotalPageHeight As Double
         Dim totalRowCount As Integer = 0
 
-        ' The invoice block prints only while pos is inside noStringPrint. Once the loop finishes,
-        ' pos ends past the string's length, so later pages skip straight to the item grid. An
-        ' empty string skips the block.
-        If pos < Len(noStringPrint) Then
+        ' The invoice block prints while part of noStringPrint or its value line is still
+        ' unprinted. After the value line, later pages skip straight to the item grid. An empty
+        ' string skips the block.
+        If Len(noStringPrint) > 0 AndAlso pos <= Len(noStringPrint) + 1 Then
             '-- line and column heading
             pn = New System.Drawing.Pen(Color.Black, 1)
             yPos += 25
@@ -122,7 +122,7 @@ Partial Public Class MetreReadingModifyForm
 
                 ' pos is saved before the page-full check, so the next page resumes at the
                 ' following chunk rather than repeating this one.
-                pos = i + lng * lenOfNo
+                pos = Math.Min(i + lng * lenOfNo, Len(noStringPrint) + 1)
 
                 ' If invoice lines fill the page, it ends before any grid is drawn. The next call
                 ' redraws the header and continues from pos.
@@ -160,6 +160,7 @@ Partial Public Class MetreReadingModifyForm
             ' Records how many page rows the summary used, so the item columns get only the
             ' remainder.
             summaryCount = p1
+            pos = Len(noStringPrint) + 2
         End If
 
         '-- line and column heading
