@@ -264,6 +264,11 @@ Partial Public Class LoanListForm
             ' On failure the workbook is never made visible, and the message shows the full
             ' exception text.
             MsgBox(ex.ToString)
+            If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+            If xlApp IsNot Nothing Then xlApp.Quit()
+            releaseObject(xlWorkSheet)
+            releaseObject(xlWorkBook)
+            releaseObject(xlApp)
         Finally
             ' This runs on success and failure alike, so the wait cursor is always restored.
             xlApp = Nothing : xlWorkBook = Nothing : xlWorkSheet = Nothing : s = 0

@@ -282,6 +282,11 @@ Partial Public Class MetreReadingModifyForm
         Catch ex As Exception
             ' Any exception is shown as its full text, and the method returns without rethrowing.
             MsgBox(ex.ToString)
+            If xlBook IsNot Nothing Then xlBook.Close(False)
+            xlapp.Quit()
+            releaseObject(xlsheet)
+            releaseObject(xlBook)
+            releaseObject(xlapp)
         Finally
             ' This runs on both paths: it drops the local references and resets the counters.
             xlapp = Nothing

@@ -166,6 +166,11 @@ Partial Class modifyTransactionform
             ' Any failure shows the full exception text. The Finally block still restores the
             ' cursor.
             MsgBox(ex.ToString)
+            If xlBook IsNot Nothing Then xlBook.Close(False)
+            xlApp.Quit()
+            releaseObject(xlSheet)
+            releaseObject(xlBook)
+            releaseObject(xlApp)
         Finally
             xlApp = Nothing
             xlBook = Nothing
