@@ -62,7 +62,7 @@ Partial Public Class LoanListForm
                                 y2 = (Val(FixWord1(3)))
                                 ' The picture file is read from the reports folder under the
                                 ' application directory.
-                                Dim picture As Image = Image.FromFile(My.Application.Info.DirectoryPath & "\reports\" & FixWord1(4))
+                                Using picture As Image = Image.FromFile(My.Application.Info.DirectoryPath & "\reports\" & FixWord1(4))
                                 LineSize = CShort(FixWord1(5))
                                 Dim FillBox As Integer = FixWord1(6)
                                 R = FixWord1(7) : G = FixWord1(8) : B = FixWord1(9)
@@ -85,6 +85,7 @@ Partial Public Class LoanListForm
                                 ' The image is drawn last, so it lies on top of the fill and the
                                 ' outline.
                                 e.Graphics.DrawImage(picture, x1, y1, x2, y2)
+                                End Using
                             End If
                         Next
                     Catch ex As Exception

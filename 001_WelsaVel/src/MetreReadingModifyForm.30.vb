@@ -70,7 +70,7 @@ Partial Public Class MetreReadingModifyForm
                                 y1 = Val(Replace_line(1)) + yyyy
                                 x2 = Val(Replace_line(2))
                                 y2 = Val(Replace_line(3))
-                                Dim img As Image = Drawing.Bitmap.FromFile(My.Application.Info.DirectoryPath & "\reports\" & Replace_line(4))
+                                Using img As Image = Drawing.Bitmap.FromFile(My.Application.Info.DirectoryPath & "\reports\" & Replace_line(4))
                                 ' These fields are Short, so a value above 32767 overflows and is
                                 ' reported as a syntax error.
                                 LineSize = Replace_line(5)
@@ -87,6 +87,7 @@ Partial Public Class MetreReadingModifyForm
                                 If LineSize > 0 Then e.Graphics.DrawRectangle(myPen, x1 - 5, y1 - 5, x2 + 5, y2 + 5)
                                 If f = 1 Then e.Graphics.FillRectangle(myBackBrush, CInt(x1), CInt(y1), CInt(x2), CInt(y2))
                                 e.Graphics.DrawImage(img, CInt(x1), CInt(y1), CInt(x2), CInt(y2))
+                                End Using
                             End If
                         Next
                     Catch ex As Exception
