@@ -33,7 +33,7 @@ Partial Public Class GPreportForm
         For Each foundFile As String In My.Computer.FileSystem.GetFiles(My.Application.Info.DirectoryPath & "\reports", FileIO.SearchOption.SearchAllSubDirectories, meLoadAs & "register_*.xls")
             If Trim(UCase(foundFile)) = UCase(My.Application.Info.DirectoryPath & "\REPORTS\" & meLoadAs & "register_" & intmaxids & ".XLS") Then intmaxids += 1
         Next
-        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & intmaxids & ".xls") : intmaxids += 1 : Loop
+        Do While My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & intmaxids & ".xls") OrElse My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & intmaxids & ".pdf") : intmaxids += 1 : Loop
 
         Dim strexcelname As String = My.Application.Info.DirectoryPath & "\reports\" & meLoadAs & "register_" & intmaxids & ".xls"
         ' Uses the same number as the workbook name but has no extension, so the PDF name is built
@@ -181,6 +181,8 @@ Partial Public Class GPreportForm
                 ' Arguments give minimum quality, include document properties, ignore print areas,
                 ' pages 1 to 10 only, and open the PDF once it is written.
                 ExcelSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, strpdfname, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                ExcelBook.Close(False)
+                ExcelApp.Quit()
             Else
                 ' Any value other than "excel" or "pdf" ends every running process named EXCEL on
                 ' the machine, not only the instance started here.
