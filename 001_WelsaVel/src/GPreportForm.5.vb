@@ -106,12 +106,12 @@ Partial Public Class GPreportForm
                         End If
 
                         GPpercent_Gd = GPpercent_Gd + (Val(q.amount) - Val(q.cost))
-                        ' Margin is on cost for this group alone, e.g. amount 1000 and cost 800
+                        ' Margin is on cost for the row's combined values, e.g. amount 1000 and cost 800
                         ' give 25.00%. Zero cost shows "-" rather than dividing by zero.
-                        If q.cost = 0 Then
+                        If Val(.Cells("cost").Value & String.Empty) = 0 Then
                             .Cells("perc").Value = "-"
                         Else
-                            .Cells("perc").Value = Format((Val(q.amount) - Val(q.cost)) / Val(q.cost) * 100, "0." & New String("0", 2)) & "%"
+                            .Cells("perc").Value = Format(Val(.Cells("gp").Value & String.Empty) / Val(.Cells("cost").Value & String.Empty) * 100, "0." & New String("0", 2)) & "%"
                         End If
 
                     End With
@@ -135,8 +135,8 @@ Partial Public Class GPreportForm
                         Dim i As Integer = 1
                         Dim FgNo As String = String.Empty
 
-                        ' The chart has one point per group, not per grid row. A return is plotted
-                        ' as amount minus cost, without the sign change used in the grid.
+                        ' The chart has one point per group, not per grid row. A return plots its
+                        ' profit negated, as in the grid.
                         For Each q In query
 
                             FgNo = q.vcn.ToString
@@ -144,7 +144,7 @@ Partial Public Class GPreportForm
                             If IsDBNull(q.amount) = False Then
 
                                 If Val(q.amount) - Val(q.cost) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(CDbl(i), Val(q.amount) - Val(q.cost))
+                                    Chart1.Series("Debit").Points.AddXY(CDbl(i), If(q.flg = "G", 1, -1) * (Val(q.amount) - Val(q.cost)))
                                     Chart1.Series("Debit").Points(i - 1).AxisLabel = FgNo
                                 Else
                                     Chart1.Series("Debit").Points.AddXY(CDbl(i), CDbl(0))

@@ -119,12 +119,12 @@ Partial Public Class GPreportForm
                     totamo += Val(MyR.amount) - Val(MyR.cost)
 
                     ' A zero cost shows "-" instead of dividing by zero.
-                    If MyR.cost = 0 Then
+                    If Val(myRow.Cells("cost").Value & String.Empty) = 0 Then
                         myRow.Cells("perc").Value = "-"
                     Else
-                        ' This is profit over cost for this result alone. For example, amount 120
-                        ' and cost 100 give 20.00%.
-                        myRow.Cells("perc").Value = Format((Val(MyR.amount) - Val(MyR.cost)) / Val(MyR.cost) * 100, "0." + New String("0", 2)) + "%"
+                        ' This is profit over cost for the row's combined values. For example,
+                        ' amount 120 and cost 100 give 20.00%.
+                        myRow.Cells("perc").Value = Format(Val(myRow.Cells("gp").Value & String.Empty) / Val(myRow.Cells("cost").Value & String.Empty) * 100, "0." + New String("0", 2)) + "%"
                     End If
 
                     myRow = Nothing
@@ -155,7 +155,7 @@ Partial Public Class GPreportForm
                             namelast = (myRow1.vcn).ToString
                             If Not IsDBNull(myRow1.amount) Then
                                 If (Val(myRow1.amount) - Val(myRow1.cost)) <> 0 Then
-                                    Chart1.Series("Debit").Points.AddXY(XC, (Val(myRow1.amount) - Val(myRow1.cost)))
+                                    Chart1.Series("Debit").Points.AddXY(XC, If(myRow1.flg = "G", 1, -1) * (Val(myRow1.amount) - Val(myRow1.cost)))
                                     ' Points(XC - 1) addresses the point just added, so XC must
                                     ' rise by exactly one per point added.
                                     Chart1.Series("Debit").Points(XC - 1).AxisLabel = namelast
