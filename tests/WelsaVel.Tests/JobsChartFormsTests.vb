@@ -171,6 +171,8 @@ Public Class JobsChartFormsTests
                     Assert.True(f.DGV.Visible)
                     Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("glname").Value).Trim() = "I4 DEBTOR")
                     Assert.Equal("315.00", row.Cells("debit").Value)
+                    ' The debit total under the list is the sum of its debit column.
+                    Assert.Equal(f.DGV.Rows.Cast(Of DataGridViewRow).Sum(Function(r) Val(r.Cells("debit").Value)), Val(f.lblDebitTotal.Text), 2)
                     ProgramHost.PressKey(f.DGV, Keys.Escape)
                     ProgramHost.PressKey(f.DGV_Trial, Keys.Escape)
                     Assert.True(ProgramHost.Forms.mainform.Enabled)

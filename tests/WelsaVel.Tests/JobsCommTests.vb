@@ -180,6 +180,9 @@ Public Class JobsCommTests
                 a.btnSaveEmail.PerformClick()
                 a.btnQuit.PerformClick()
                 Dim list = ProgramHost.Forms.EmailListForm.DGV
+                ' Typing "q.s" in the list finds the lower-case address (the search text is upper-cased).
+                For Each k As Char In "q.s" : ProgramHost.TypeKey(list, k) : Next
+                Assert.Equal({"Q.S", "q.shop@localhost"}, {ProgramHost.Forms.EmailListForm.lblSearch.Text, CStr(list.CurrentRow.Cells("email").Value)})
                 list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("email").Value) = "q.shop@localhost").Cells("email")
                 ProgramHost.PressKey(list, Keys.Enter)
                 w.btnSend.PerformClick()

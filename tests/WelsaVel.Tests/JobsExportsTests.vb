@@ -231,6 +231,33 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
+    Public Sub N2b_EwayBill_ByRail_ListsTheBill()
+        Job(Sub()
+            Dim gstin = CompGSTno, einv = Setting.EInvoiceRequired
+            CompGSTno = "27AAACT1234A1Z1" : Setting.EInvoiceRequired = "N"
+            Try
+                Dim l = SaleListWithJS1()
+                ' An e-way screen an earlier test left behind goes, so this one loads afresh.
+                ProgramHost.Forms.EwayBillForm = Nothing
+                EwayAction(l, "A")
+                ' The transport box's mode stepped by Space from Road to Air, then Rail; then OK.
+                Dim t = l.Controls.OfType(Of Panel).Where(Function(p) p.Visible).SelectMany(Function(p) p.Controls.OfType(Of EWayBillUserControl)).First()
+                ProgramHost.TypeKey(t.TxtMode.TextBox1, " "c) : ProgramHost.TypeKey(t.TxtMode.TextBox1, " "c)
+                Assert.Equal("Rail", t.TxtMode.Texts)
+                Transport(l)
+                Dim f = ProgramHost.Forms.EwayBillForm
+                Assert.Equal("JS1", CStr(f.DGV.Rows(0).Cells("docno").Value))
+                Assert.StartsWith("Rail", CStr(f.DGV.Rows(0).Cells("vehicleDetails").Value))
+                ProgramHost.WaitFor(Function() f.EWBSession.EwbApiLoginDetails.EwbAuthToken IsNot Nothing, "the portal's token")
+                ProgramHost.Raise(f.LblBack, "OnClick", EventArgs.Empty)
+                CloseList(l)
+            Finally
+                CompGSTno = gstin : Setting.EInvoiceRequired = einv
+            End Try
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub N3_EInvoice_RequestIsBuiltForTheBill()
         Job(Sub()
             Dim einv = Setting.EInvoiceRequired

@@ -1047,12 +1047,13 @@ Public Class JobsTransactionTests
     ''' <summary>
     ''' A sale bill with a doctor, SetUps asking the patient and the doctor on it: Enter past the
     ''' patient's box to the doctor's, F2 there makes the doctor (name, city, Save), then the lines.
+    ''' Another entry (menu, type) types the doctor a sale has made.
     ''' </summary>
-    Private Shared Sub KeyDoctorBill(party As String, doctor As String, qty As String, item As String)
+    Private Shared Sub KeyDoctorBill(party As String, doctor As String, qty As String, item As String, Optional menu As String = "newsalesmenu", Optional type As String = "S")
         Dim old = {Setting.AskPatient, Setting.AskDoctor}
         Setting.AskPatient = "Y" : Setting.AskDoctor = "Y"
         Try
-            Dim f = KeyParty("newsalesmenu", "S", party, "")
+            Dim f = KeyParty(menu, type, party, "")
             Dim seen As New List(Of String)
             Do Until Focused() Is f.txtGeneral4 OrElse seen.Count > 8
                 Dim c = Focused()
@@ -1062,10 +1063,14 @@ Public Class JobsTransactionTests
                 If Focused() Is c Then ProgramHost.TypeKey(c, ChrW(13))
             Loop
             Assert.True(Focused() Is f.txtGeneral4, String.Join(",", seen))
-            ProgramHost.PressKey(f.txtGeneral4, Keys.F2)
-            Dim d = ProgramHost.Forms.DoctorCreateForm
-            d.txtName.Text = doctor : d.txtCity.Text = "PUNE"
-            d.btnSaveEmail.PerformClick()
+            If type = "S" Then
+                ProgramHost.PressKey(f.txtGeneral4, Keys.F2)
+                Dim d = ProgramHost.Forms.DoctorCreateForm
+                d.txtName.Text = doctor : d.txtCity.Text = "PUNE"
+                d.btnSaveEmail.PerformClick()
+            Else
+                f.txtGeneral4.Text = doctor
+            End If
             Assert.Equal(doctor, f.txtGeneral4.Text)
             EnterToGrid(f, "")
             QuitEntry(KeyLines(f, qty, item))
@@ -1118,6 +1123,38 @@ Public Class JobsTransactionTests
                                         End Try
                                         Assert.True(g.IsDisposed, menu)
                                     Next
+                                End Sub)
+    End Sub
+
+    ' L3's purchase and doctor sale, then 1 L3R TONIC taken back on another party's sale return
+    ' with the same doctor. Doctor GP, Enter on the doctor: the group's row nets 450, 300 and 150, and the chart
+    ' plots the sale's profit 200 and the return's as -50, as the row takes it off.
+    <Fact>
+    Public Sub L3R_DoctorGrossProfit_ReturnPlotsAsALoss()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    CreateItem("L3R TONIC", "L3R TONIC", 200, 150, 100, "T", 5, "L3R GROUP", "3004")
+                                    JetTestDb.Run(connectionString, "update items set schh='No', narco='No', schh1='No' where billname=?", "L3R TONIC")
+                                    DataTable_Items(0, "")
+                                    JobsMastersTests.AddLedger("L3R VIJAY STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    JobsMastersTests.AddLedger("L3R SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    JobsMastersTests.AddLedger("L3R ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    QuitEntry(KeyBill("newPurchaseMenu", "P", "L3R SUPPLIERS", "L3RP1", "10", "L3R TONIC"))
+                                    KeyDoctorBill("L3R VIJAY STORES", "L3R DR JOSHI", "4", "L3R TONIC")
+                                    KeyDoctorBill("L3R ANAND STORES", "L3R DR JOSHI", "1", "L3R TONIC", "newSalesReturnMenu", "R")
+                                    ProgramHost.ClickMenu("DailyAnalysisDoctorGPreportMenu")
+                                    Dim g = ProgramHost.Forms.GPreportForm
+                                    Try
+                                        newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                                        GpFigures(g, "month", "L3R DR JOSHI")
+                                        ProgramHost.PressKey(g.DGV, Keys.Enter)
+                                        Assert.Equal("450.00 300.00 150.00", GpFigures(g, "month", "L3R GROUP"))
+                                        Assert.Equal({200.0, -50.0}, g.Chart1.Series("Debit").Points.Select(Function(p) p.YValues(0)))
+                                    Finally
+                                        For i = 1 To 3
+                                            If Not g.IsDisposed Then ProgramHost.PressKey(g.DGV, Keys.Escape)
+                                        Next
+                                    End Try
                                 End Sub)
     End Sub
 
