@@ -36,6 +36,7 @@ Partial Public Class DoctorReportForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Dim ledgerNo As Integer = 0
         Try
 
         For Each r As DataRow In dtDoctPat.Rows
@@ -168,7 +169,8 @@ Partial Public Class DoctorReportForm
 
             If totRecord > 0 Then
                 repDt.Rows.Add()
-                repDt.Rows(repDt.Rows.Count - 1).Item("sno") = i + 1
+                ledgerNo += 1
+                repDt.Rows(repDt.Rows.Count - 1).Item("sno") = ledgerNo
                 repDt.Rows(repDt.Rows.Count - 1).Item("lname") = r("lname")
                 repDt.Rows(repDt.Rows.Count - 1).Item("city") = r("city")
                 repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "ledger"
