@@ -31,7 +31,7 @@ Partial Public Class DoctorReportForm
         Dim row As Integer = 1
         ' The name ends in hour, minute and second, so two exports in the same second get the same
         ' file name.
-        Dim fileNm As String = "PartyProductSummary_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim fileNm As String = "PartyProductSummary_" & Format(Now, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & fileNm & ".xls"
         ' The PDF export gets the path without an extension, and Excel adds the PDF extension
         ' itself.
