@@ -56,6 +56,7 @@ Partial Public Class DoctorReportForm
         Dim oCon As New OleDbConnection
         oCon.ConnectionString = connectionString
         oCon.Open()
+        Dim ledgerNo As Integer = 0
         Try
         ' One query runs per person in dtDoctPat, all on the single connection opened here. str1
         ' is rebuilt from scratch on each pass, so its reuse for the item query does no harm.
@@ -122,7 +123,8 @@ Partial Public Class DoctorReportForm
             If rowCount > 0 Then
 
                 repDt.Rows.Add()
-                repDt.Rows(repDt.Rows.Count - 1)("sno") = i + 1
+                ledgerNo += 1
+                repDt.Rows(repDt.Rows.Count - 1)("sno") = ledgerNo
                 repDt.Rows(repDt.Rows.Count - 1)("lname") = r("lname")
                 repDt.Rows(repDt.Rows.Count - 1)("city") = r("city")
                 repDt.Rows(repDt.Rows.Count - 1)("tp") = "ledger"
