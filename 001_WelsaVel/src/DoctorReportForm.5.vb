@@ -33,7 +33,7 @@ Partial Public Class DoctorReportForm
         Dim rowIndex = 1
         ' The name changes only once per second, so two exports in the same second get the same
         ' file name.
-        Dim reportFileName = "Stament_" & Now.Date() & "_" & Now.Hour() & "_" & Now.Minute() & "_" & Now.Second()
+        Dim reportFileName = "Stament_" & Format(Now, "dd-MM-yyyy") & "_" & Now.Hour() & "_" & Now.Minute() & "_" & Now.Second()
         ' Stored in the form-level field rather than a local, so the .xls path is still available
         ' after this method returns.
         ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & reportFileName & ".xls"
@@ -200,8 +200,8 @@ Partial Public Class DoctorReportForm
 
                     strRow = DR("challan")
                     colIndex += 1
-                    xlWs.Cells(rowIndex, colIndex).Value = strRow
                     xlWs.Cells(rowIndex, colIndex).NumberFormat = "@"
+                    xlWs.Cells(rowIndex, colIndex).Value = strRow
 
                     FormatRow(rowIndex, colIndex, xlWs, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.Blue, System.Drawing.Color.White, 2)
                     strRow = Format(Convert.ToDateTime(DR("date")), "dd-MM-yyyy")
@@ -354,8 +354,9 @@ Partial Public Class DoctorReportForm
             colIndex += 1
             xlWs.Cells(rowIndex, colIndex).Value = strRow
             FormatRow(rowIndex, colIndex, xlWs, StyleExcel.TopHeading, StyleExcel.TopHeading, System.Drawing.Color.Blue, System.Drawing.Color.Silver, 2)
-            ' Without multi-unit bills the quantity total takes the one spacer column, under the
-            ' items' Qty, so the cash and credit totals stay under the bills' cash and credit.
+            ' Without multi-unit bills the one spacer column takes the quantity total, under the
+            ' items' Qty, or stays blank when items are not shown, so the cash and credit totals
+            ' stay under the bills' cash and credit.
             If txtItem.Text = "YES" And setting.MultiUnitBill <> "Y" Then
                 strRow = Format(totQty, "0." & New String("0", setting.Deci))
                 colIndex += 1
@@ -367,6 +368,10 @@ Partial Public Class DoctorReportForm
                 xlWs.Cells(rowIndex, colIndex).Value = ""
                 FormatRow(rowIndex, colIndex, xlWs, StyleExcel.TopHeading, StyleExcel.TopHeading, System.Drawing.Color.Blue, System.Drawing.Color.Silver, 2)
 
+                colIndex += 1
+                xlWs.Cells(rowIndex, colIndex).Value = ""
+                FormatRow(rowIndex, colIndex, xlWs, StyleExcel.TopHeading, StyleExcel.TopHeading, System.Drawing.Color.Blue, System.Drawing.Color.Silver, 2)
+            ElseIf txtItem.Text <> "YES" Then
                 colIndex += 1
                 xlWs.Cells(rowIndex, colIndex).Value = ""
                 FormatRow(rowIndex, colIndex, xlWs, StyleExcel.TopHeading, StyleExcel.TopHeading, System.Drawing.Color.Blue, System.Drawing.Color.Silver, 2)
