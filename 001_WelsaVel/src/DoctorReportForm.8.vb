@@ -33,7 +33,7 @@ Partial Public Class DoctorReportForm
         Dim ExcelFilePath As String
         ' The name uses the date plus unpadded hour, minute and second, so a run at 14:05:09 ends
         ' in "_14_5_9". Two runs in the same second get the same name.
-        Dim ReportName As String = "Summary_" & DateAndTime.Now.Date _
+        Dim ReportName As String = "Summary_" & Format(DateAndTime.Now, "dd-MM-yyyy") _
                                    & "_" & DateAndTime.Now.Hour _
                                    & "_" & DateAndTime.Now.Minute _
                                    & "_" & DateAndTime.Now.Second
