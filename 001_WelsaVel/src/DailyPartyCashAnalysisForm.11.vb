@@ -257,7 +257,7 @@ Partial Public Class DailyPartyCashAnalysisForm
                 e.Graphics.DrawString(printstring, pFont, pBrush, p1)
             ElseIf txtItem.Text = "QTY+FREE" Then
                 If tf <> 0 Then
-                    printstring = tf
+                    printstring = tqf
                     tsize = e.Graphics.MeasureString(printstring, pFont)
                     pBrush = New SolidBrush(Color.Black)
                     p1 = New Point(CInt(300 + ((100 - tsize.Width))), CInt(lineheight))

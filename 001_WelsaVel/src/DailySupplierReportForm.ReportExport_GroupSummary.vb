@@ -216,7 +216,7 @@ Partial Class DailySupplierReportForm
                 SharedExport.FormatRow(RowCount, C, worksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
             ElseIf txtItem.Text = "QTY+FREE" Then
                 If tf <> 0 Then
-                    strname = tf
+                    strname = tqf
                     C = C + 1
                     worksheet.Cells(RowCount, C).Value = strname
                     SharedExport.FormatRow(RowCount, C, worksheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
