@@ -229,8 +229,8 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                     ExportStr = repDr("challan")
                     xlColPos += 1
-                    ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ExportStr
                     ExcelWorksheet.Cells(xlRowPos, xlColPos).NumberFormat = "@"
+                    ExcelWorksheet.Cells(xlRowPos, xlColPos).Value = ExportStr
                     SharedExport.FormatRow(xlRowPos, xlColPos, ExcelWorksheet, SharedExport.StyleExcel.SubHeading, SharedExport.StyleExcel.SubHeading, Color.Blue, Color.White)
 
                     ExportStr = Format((Convert.ToDateTime(repDr("date"))), "dd-MM-yyyy")

@@ -190,8 +190,8 @@ Partial Public Class DailyPartyCashAnalysisForm
 
                     subvno = rowdt("challan")
                     c += 1
-                    appWorksheet.Cells(r, c).Value = subvno
                     appWorksheet.Cells(r, c).NumberFormat = "@"
+                    appWorksheet.Cells(r, c).Value = subvno
                     FormatRow(r, c, appWorksheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Blue, Color.White, 2)
 
 
