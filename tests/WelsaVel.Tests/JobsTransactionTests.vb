@@ -1186,6 +1186,38 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' The same kind of credit bill (2 F1 SOAP, 315); Doctor Sales Statement, items NO, Excel, the
+    ' doctor ticked: the grand totals, cash 0 and credit 315, sit under the CASH and CREDIT headings.
+    <Fact>
+    Public Sub W16_DoctorSalesStatement_ExportsTheGrandTotalsUnderCashAndCredit()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("W16S ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    KeyDoctorBill("W16S ANAND STORES", "W16S DR RAO", "2", "F1 SOAP")
+                                    Dim reports = IO.Path.Combine(My.Application.Info.DirectoryPath, "Reports")
+                                    Dim before = IO.Directory.GetFiles(reports)
+                                    ProgramHost.ClickMenu("DailyAnalysisDoctorSalesStatementMenu")
+                                    Dim r = ProgramHost.Forms.DoctorReportForm
+                                    Try
+                                        Assert.Equal("NO", r.txtItem.Text)
+                                        r.btnExport.PerformClick()
+                                        Dim dl = ProgramHost.Forms.DoctorListForm
+                                        JobsMastersTests.SeekRow(dl.DGV, "dname", "W16S DR RAO")
+                                        ProgramHost.PressKey(dl.DGV, Keys.Space)
+                                        ProgramHost.PressKey(dl.DGV, Keys.Enter)
+                                        Using pkg As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(IO.Directory.GetFiles(reports, "Stament_*.xls").Except(before).Single()))
+                                            Dim sheet = pkg.Workbook.Worksheets(1)
+                                            Dim at = Function(text As String) sheet.Cells.First(Function(c) Trim(CStr(c.Value)) = text).Start
+                                            Dim totals = at("Totals :").Row
+                                            Assert.Equal(315.0, CDbl(sheet.Cells(totals, at("CREDIT").Column).Value))
+                                            Assert.Equal(0.0, CDbl(sheet.Cells(totals, at("CASH").Column).Value))
+                                        End Using
+                                    Finally
+                                        ProgramHost.PressKey(r.txtDateFrom, Keys.Escape)
+                                    End Try
+                                End Sub)
+    End Sub
+
     ' Transaction > Vehicle Details, Add: a trip keyed box by box with Enter (1000 to 1250 km,
     ' 1500 of fuel for 12.5 litres), Save: the row keeps 250 km at 20.00 a litre; the vehicle's card
     ' and the list show it.
