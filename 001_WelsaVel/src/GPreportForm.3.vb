@@ -166,17 +166,7 @@ skip:
                         Dim gpv As Double = 0
                         For Each rr In result
                             lbl = Mid(MonthName(rr.mth), 1, 3)
-                            If chartKey = rr.yr & " " & rr.mth Then
-                                j -= 1
-                                Chart1.Series("Debit").Points.RemoveAt(j - 1)
-                            Else
-                                gpv = 0
-                            End If
-                            If rr.flg = "G" Then
-                                gpv = gpv + (Val(rr.amount) - Val(rr.cost))
-                            Else
-                                gpv = gpv - (Val(rr.amount) - Val(rr.cost))
-                            End If
+                            NetChartPoint(chartKey = rr.yr & " " & rr.mth, j, gpv, rr.flg, rr.amount, rr.cost)
                             chartKey = rr.yr & " " & rr.mth
 
                             If IsDBNull(rr.amount) = False Then
@@ -235,6 +225,22 @@ skip:
             panelShadow.Visible = False
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Keeps one chart point per grid row. When a group belongs to the row of the point added
+    ''' before it (sameRow), that point is taken off, x steps back to it, and the group's profit is
+    ''' added to the row's net gpv; otherwise gpv starts again. A return (R or W) is taken off, as
+    ''' in the grid. The caller then adds the point for gpv at x.
+    ''' </summary>
+    Private Sub NetChartPoint(sameRow As Boolean, ByRef x As Integer, ByRef gpv As Double, flg As String, amount As Object, cost As Object)
+        If sameRow Then
+            x -= 1
+            Chart1.Series("Debit").Points.RemoveAt(x - 1)
+        Else
+            gpv = 0
+        End If
+        gpv += If(flg = "G", 1, -1) * (Val(amount) - Val(cost))
     End Sub
 
 #End Region 'Methods

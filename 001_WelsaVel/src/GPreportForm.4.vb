@@ -271,13 +271,7 @@ Partial Public Class GPreportForm
                         Dim gpv As Double = 0
 
                         For Each d In query
-                            If LabelName = Format(d.date, "dd-MM-yy") Then
-                                idx -= 1
-                                Chart1.Series("Debit").Points.RemoveAt(idx - 1)
-                            Else
-                                gpv = 0
-                            End If
-                            gpv += If(d.flg = "G", 1, -1) * (Val(d.amount) - Val(d.cost))
+                            NetChartPoint(LabelName = Format(d.date, "dd-MM-yy"), idx, gpv, d.flg, d.amount, d.cost)
                             LabelName = Format(d.date, "dd-MM-yy")
                             If Not IsDBNull(d.amount) Then
                                 If gpv <> 0 Then

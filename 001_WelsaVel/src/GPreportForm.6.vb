@@ -159,13 +159,7 @@ Partial Public Class GPreportForm
                         ' addresses. A later flag of the same row replaces that point with the net,
                         ' R and W taken off as in the grid.
                         For Each myRow In q
-                            If lastName = myRow.sname & " " Then
-                                Xloc -= 1
-                                Chart1.Series("Debit").Points.RemoveAt(Xloc - 1)
-                            Else
-                                gpv = 0
-                            End If
-                            gpv += If(myRow.flg = "G", 1, -1) * (Val(myRow.amount) - Val(myRow.cost))
+                            NetChartPoint(lastName = myRow.sname & " ", Xloc, gpv, myRow.flg, myRow.amount, myRow.cost)
                             lastName = myRow.sname & " "
                             tdate = myRow.gcode
                             If Not IsDBNull(myRow.amount) Then

@@ -142,13 +142,7 @@ Partial Public Class GPreportForm
                         ' One chart point is kept per grid row (billname): a later flag group of
                         ' the same name replaces it with the net, returns taken off.
                         For Each Mrow In Query
-                            If TD > 1 AndAlso TDXX = Mrow.billname Then
-                                TD -= 1
-                                Chart1.Series("Debit").Points.RemoveAt(TD - 1)
-                            Else
-                                gpv = 0
-                            End If
-                            gpv += If(Mrow.flg = "G", 1, -1) * (Val(Mrow.amount) - Val(Mrow.cost))
+                            NetChartPoint(TD > 1 AndAlso TDXX = Mrow.billname, TD, gpv, Mrow.flg, Mrow.amount, Mrow.cost)
                             TDXX = Mrow.billname
                             If Not IsDBNull(Mrow.amount) Then
                                 If gpv <> 0 Then
