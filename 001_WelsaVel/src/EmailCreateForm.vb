@@ -86,21 +86,21 @@ Public Class EmailCreateForm
             con.Open()
             ' meLoadAs must be "new" or "modify". Any other value opens and closes the connection
             ' without saving anything.
+            If CheckBox1.Checked = True AndAlso (meLoadAs = "new" Or meLoadAs = "modify") Then
+                ' Clears the default flag on all of this user's accounts first, so the saved row
+                ' can be the only default. ceby holds the encrypted name, so this matches only
+                ' if EncryptData returns the same text for the same name as it did on insert.
+                Dim cmd1 = New OleDbCommand With {
+                .Connection = con,
+                .CommandText = "update emailid set did=0 where ceby=?"
+            }
+                cmd1.Parameters.AddWithValue("@ceby", EncryptData(currentuserNAME))
+                cmd1.ExecuteNonQuery()
+            End If
             If meLoadAs = "new" Then
                 ' Set so that Quit reloads the account list.
                 myChanges = True
                 cmd = New OleDbCommand
-                If CheckBox1.Checked = True Then
-                    ' Clears the default flag on all of this user's accounts first, so the new row
-                    ' can be the only default. ceby holds the encrypted name, so this matches only
-                    ' if EncryptData returns the same text for the same name as it did on insert.
-                    Dim cmd1 = New OleDbCommand With {
-                .Connection = con,
-                .CommandText = "update emailid set did=0 where ceby=?"
-            }
-                    cmd1.Parameters.AddWithValue("@ceby", EncryptData(currentuserNAME))
-                    cmd1.ExecuteNonQuery()
-                End If
 
                 Dim cmd2 = New OleDbCommand With {
                 .Connection = con,
@@ -125,14 +125,6 @@ Public Class EmailCreateForm
                 SetDefaultText()
             ElseIf meLoadAs = "modify" Then
                 myChanges = True
-                If CheckBox1.Checked = True Then
-                    Dim cmd1 = New OleDbCommand With {
-                .Connection = con,
-                .CommandText = "update emailid set did=0 where ceby=?"
-            }
-                    cmd1.Parameters.AddWithValue("@ceby", EncryptData(currentuserNAME))
-                    cmd1.ExecuteNonQuery()
-                End If
                 Dim cmd2 = New OleDbCommand With {
                 .Connection = con,
                 .CommandText = "update emailid set email=?,pass=?,sign=?,smtpname=?,smtpport=?,did=? where id=?"
