@@ -19,6 +19,10 @@ Partial Public Class GstR1R2Form
                 ' repeated exports for one month get different names.
                 Dim newFilePath As String = My.Application.Info.DirectoryPath & "\Exports\GSTR1_" & MonthName(DateAndTime.Month(Me.myDateFrom)) & rn.Next & ".xlsx"
                 Dim myWb As Excel.Workbook = Nothing
+                Dim excelIdsBefore As New List(Of Integer)
+                For Each excelProc As Process In Process.GetProcessesByName("EXCEL")
+                    excelIdsBefore.Add(excelProc.Id)
+                Next
                 Dim myAppl As New Excel.Application
                 Dim myWs As Excel.Worksheet = Nothing
 
@@ -51,7 +55,7 @@ Partial Public Class GstR1R2Form
                     Me.Cursor = Cursors.WaitCursor
                     Try
                         ' Each sheet has its own Try, so a missing sheet or column stops only that
-                        ' sheet. The first five sheets fail silently and the workbook is still
+                        ' sheet. A failure is shown to the user and the workbook is still
                         ' saved.
                         myWs = CType(myWb.Sheets("b2b"), Excel.Worksheet)
 
@@ -162,7 +166,7 @@ Partial Public Class GstR1R2Form
                         End Try
 
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
                     Try
                         myWs = CType(myWb.Sheets("b2cl"), Excel.Worksheet)
@@ -171,7 +175,7 @@ Partial Public Class GstR1R2Form
                         ' B2CL takes inter-state (salun CENTRAL) sales with no GST number whose
                         ' payment total exceeds 100000. B2CS takes the remaining unregistered
                         ' sales, so a sale of exactly 100000 goes to B2CS.
-                        myProgressMaxCount.Report(dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "vcn").Count)
+                        myProgressMaxCount.Report(dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "vcn").Count)
                         Dim myarr(DGV.Rows.Count, 7) As String
 
 
@@ -181,7 +185,7 @@ Partial Public Class GstR1R2Form
                         InvNa = 0
                         ' cnt restarts at -1 because this is a new worksheet.
                         cnt = -1
-                        For Each dr As DataRow In dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "vcn")
+                        For Each dr As DataRow In dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "vcn")
                             If myVoucher <> dr("voucher") Or Not (myTax = Val(dr("igstp") + dr("sgstp"))) Or InvNa = 0 Then
                                 cnt += 1
 
@@ -256,7 +260,7 @@ Partial Public Class GstR1R2Form
                         myWs.Columns.AutoFit()
 
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
 
 
@@ -268,7 +272,7 @@ Partial Public Class GstR1R2Form
                         myWs = CType(myWb.Sheets("b2cs"), Excel.Worksheet)
 
                         MyProgressName.Report("Generating B2CS")
-                        myProgressMaxCount.Report(dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
+                        myProgressMaxCount.Report(dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
                         Dim myarr(DGV.Rows.Count, 5) As String
                         myVoucher = 0
                         myTax = 0
@@ -279,7 +283,7 @@ Partial Public Class GstR1R2Form
 
                         ' Sorting by paradd, igstp and sgstp keeps each place-and-rate group
                         ' contiguous, since a group closes as soon as either value changes.
-                        For Each dr As DataRow In dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
+                        For Each dr As DataRow In dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
 
                             If myCondition <> Trim(dr("paradd") & String.Empty) Or Not myTax = Val(dr("igstp") + dr("sgstp")) Or InvNa = 0 Then
 
@@ -330,11 +334,11 @@ Partial Public Class GstR1R2Form
                         myCondition = String.Empty
                         myTax = 0
                         InvNa = 0
-                        myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
+                        myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
                         ' This query sorts by paradd only. Rows of one place with alternating
                         ' rates start a new object at each change, so the same place and rate can
                         ' appear on several sheet rows.
-                        For Each dr As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+                        For Each dr As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
                             If myCondition <> Trim(dr("paradd") & String.Empty) Or Not myTax = Val(dr("igstp") + dr("sgstp")) Or InvNa = 0 Then
 
                                 If InvNa <> 0 Then
@@ -381,7 +385,7 @@ Partial Public Class GstR1R2Form
                         Next
                         myWs.Columns.AutoFit()
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
 
 
@@ -514,7 +518,7 @@ Partial Public Class GstR1R2Form
 
                         myWs.Columns.AutoFit()
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
 
                     Try
@@ -626,7 +630,7 @@ Partial Public Class GstR1R2Form
 
                         myWs.Columns.AutoFit()
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
 
                     Try
@@ -744,7 +748,7 @@ Partial Public Class GstR1R2Form
                         myWs.Cells(8, 4).Value = "0.00"
                         myWs.Columns.AutoFit()
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
 
 
@@ -760,7 +764,7 @@ Partial Public Class GstR1R2Form
                         ' Sorting by code, details, unit and gst keeps each HSN line contiguous. A
                         ' new sheet row starts when the concatenated key changes.
                         For Each dr As DataRow In dtHsn.Select("", "code,details,unit,gst")
-                            If mykey <> dr("code") & dr("details") & Trim(dr("unit") & String.Empty) & Val(dr("gst")) Or InvNa = 0 Then
+                            If mykey <> Trim(dr("code") & String.Empty) & dr("details") & Trim(dr("unit") & String.Empty) & Val(dr("gst")) Or InvNa = 0 Then
                                 cnt += 1
                                 InvNa += 1
                                 myProgress.Report(InvNa)
@@ -897,8 +901,8 @@ Partial Public Class GstR1R2Form
 
                         myWs.Columns.AutoFit()
                     Catch ex As Exception
-                        ' Unlike the earlier sheets, a failure here is shown to the user. In
-                        ' either case the remaining sheets and the save still run.
+                        ' As on the earlier sheets, a failure here is shown to the user, and
+                        ' the remaining sheets and the save still run.
                         MsgBox(ex.ToString)
                     End Try
 
@@ -968,9 +972,11 @@ Partial Public Class GstR1R2Form
 
                         ' The last run is closed here with no subtraction, because no following
                         ' row was counted into it.
-                        myWs.Cells(5 + cnt, 3).Value = myVchNa
-                        myWs.Cells(5 + cnt, 4).Value = myFTot
-                        myWs.Cells(5 + cnt, 5).Value = myTCanc
+                        If myFTot > 0 Then
+                            myWs.Cells(5 + cnt, 3).Value = myVchNa
+                            myWs.Cells(5 + cnt, 4).Value = myFTot
+                            myWs.Cells(5 + cnt, 5).Value = myTCanc
+                        End If
 
                         myVchNa = String.Empty
                         InvNa = 0
@@ -1030,7 +1036,7 @@ Partial Public Class GstR1R2Form
                     End Try
 
                     ' The workbook is saved, closed and Excel quit before the COM objects are
-                    ' released. The copy in TEMP is left in place.
+                    ' released. The copy in TEMP is deleted once Excel has been closed.
                     myWb.SaveAs(newFilePath)
                     myWb.Close()
                     myAppl.Quit()
@@ -1042,11 +1048,16 @@ Partial Public Class GstR1R2Form
                     Try
                         Dim myp() As Process = Process.GetProcesses()
                         For Each p In myp
-                            If p.ProcessName = "EXCEL" Then
+                            If p.ProcessName = "EXCEL" AndAlso Not excelIdsBefore.Contains(p.Id) Then
                                 p.Kill()
                             End If
                         Next
 
+                    Catch ex As Exception
+
+                    End Try
+                    Try
+                        File.Delete(destinationFile)
                     Catch ex As Exception
 
                     End Try
@@ -1077,7 +1088,7 @@ Partial Public Class GstR1R2Form
                 gstr3b_NEW_Export("excel")
             End If
         Catch ex As Exception
-            _Status = True
+            _Status = False
             MsgBox(ex.ToString)
         End Try
         Return _Status
