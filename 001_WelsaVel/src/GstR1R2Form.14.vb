@@ -17,7 +17,7 @@ Partial Public Class GstR1R2Form
         Dim FileName, PDFFileName, DisplayName As String
         ' The name carries the time to the second, so exports made in the same second get the same
         ' file name.
-        DisplayName = Trim(Module1.ReplaceSpecialChar(CompanyModule.compname)) & "_" & Me.LblYear.Text & "_" & Me.LblPeriod.Text & "_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        DisplayName = Trim(Module1.ReplaceSpecialChar(CompanyModule.compname)) & "_" & Me.LblYear.Text & "_" & Me.LblPeriod.Text & "_" & Now.ToString("yyyy-MM-dd") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ' SaveAs needs the reports folder beside the executable to exist already. If it does not,
         ' the error is shown by the Catch below.
         FileName = My.Application.Info.DirectoryPath & "\reports\" & "GST_R1_" & DisplayName & ".xls"
@@ -104,23 +104,23 @@ Partial Public Class GstR1R2Form
                 ExcelApp.Visible = True
             Else
                 ExcelWBook.SaveAs(FileName)
-                For Each killProcess In Process.GetProcesses
-                    If killProcess.ProcessName = "EXCEL" Then
-                        killProcess.Kill()
-                    End If
-                Next
+                ExcelWBook.Close(False)
             End If
 
-            ' These releases run only when every step above succeeded. After an exception, Finally
-            ' only clears the local references.
-            transactionmodule.releaseObject(ExcelApp)
-            transactionmodule.releaseObject(ExcelWBook)
-            transactionmodule.releaseObject(ExcelWSheet)
         Catch ex As Exception
             ' Any failure, including a bad grid column or a failed save, is shown as the full
             ' exception text.
             MsgBox(ex.ToString)
         Finally
+            ' A hidden Excel instance (save-only or failed export) is closed here; a visible one stays
+            ' with the user. The references are released in every case.
+            If ExcelApp IsNot Nothing AndAlso Not ExcelApp.Visible Then
+                ExcelApp.DisplayAlerts = False
+                ExcelApp.Quit()
+            End If
+            transactionmodule.releaseObject(ExcelApp)
+            transactionmodule.releaseObject(ExcelWBook)
+            transactionmodule.releaseObject(ExcelWSheet)
             ExcelApp = Nothing : ExcelWBook = Nothing : ExcelWSheet = Nothing
             p = 0 : q = 0
             Me.Cursor = Cursors.Default
