@@ -27,6 +27,12 @@ Partial Public Class GstR1R2Form
             If IO.File.Exists(codeBase) = False Then
                 Dim objShell = CreateObject("Shell.Application")
                 objShell.NameSpace(My.Application.Info.DirectoryPath).CopyHere(objShell.NameSpace(Path.Combine(My.Application.Info.DirectoryPath, "GST_NEW.ZIP")).Items, 4)
+                ' CopyHere returns before the shell has written the file, so the copy below waits
+                ' for it, at most 30 seconds.
+                For w As Integer = 1 To 300
+                    If IO.File.Exists(codeBase) Then Exit For
+                    Threading.Thread.Sleep(100)
+                Next
             End If
             Dim rnd As New Random
             Dim exportPath As String = Path.Combine(My.Application.Info.DirectoryPath, "Exports")
@@ -165,7 +171,7 @@ Partial Public Class GstR1R2Form
                     t11 = 0
                 End If
 
-                worksheet.Cells(64, 12).Value = inpCess
+                worksheet.Cells(64, 12).Value = Math.Min(inpCess + CessD - RevCess, t4)
 
                 excelPackage.Save()
 
