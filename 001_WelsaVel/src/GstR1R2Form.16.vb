@@ -138,7 +138,7 @@ Partial Public Class GstR1R2Form
                                 If Trim(dr1("prn") & String.Empty) <> "YES" Then
                                     Dim myInoice As New GstR1Request.Invoice
                                     myInoice.inum = dr1("vcn") & String.Empty
-                                    myInoice.idt = Format(dr1("pdate"), "dd-MMM-yyyy")
+                                    myInoice.idt = Format(dr1("pdate"), "dd-MM-yyyy")
                                     myInoice.val = Convert.ToDecimal(dr1("pamount") & String.Empty)
                                     myInoice.pos = Mid(dr1("paradd"), 1, 2)
                                     myInoice.rchrg = "N"
@@ -179,7 +179,7 @@ Partial Public Class GstR1R2Form
 
                 Try
                     'B2CL
-                    myProgressMaxCount.Report(dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "vcn").Count)
+                    myProgressMaxCount.Report(dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "vcn").Count)
                     Try
                         dtB2B.Columns.Remove("prn")
                     Catch ex As Exception
@@ -191,12 +191,12 @@ Partial Public Class GstR1R2Form
                     ' B2CL entries are grouped by the full paradd value, while pos keeps only its
                     ' first two characters. Two paradd values with the same prefix therefore
                     ' produce two entries with the same pos.
-                    For Each dr As DataRow In dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "paradd")
+                    For Each dr As DataRow In dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "paradd")
                         If Trim(dr("prn") & String.Empty) <> "YES" Then
                             Dim myB2BTrans As New GstR1Request.B2CLTransaction
                             myB2BTrans.inv = New List(Of GstR1Request.B2CLInvoice)
                             myB2BTrans.pos = Mid(dr("paradd") & String.Empty, 1, 2) & String.Empty
-                            For Each dr1 As DataRow In dtB2B.Select("paradd='" & dr("paradd") & "' and type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "paradd")
+                            For Each dr1 As DataRow In dtB2B.Select("paradd='" & dr("paradd") & "' and type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "paradd")
                                 If Trim(dr1("prn") & String.Empty) <> "YES" Then
                                     Dim myInoice As New GstR1Request.B2CLInvoice
                                     myInoice.itms = New List(Of GstR1Request.B2CLItem)
@@ -206,7 +206,7 @@ Partial Public Class GstR1R2Form
                                     ' 150000.5 becomes "150000.50".
                                     myInoice.val = Format((Val(dr1("cash") & String.Empty) + Val(dr1("final") & String.Empty) + Val(dr1("amtCard1") & String.Empty) + Val(dr1("amtCard2") & String.Empty) + Val(dr1("amtCheque") & String.Empty)), "0.00")
                                     Dim myRowcount As Integer = 1
-                                    For Each dr2 As DataRow In dtB2B.Select("vcn='" & dr1("vcn") & "' AND paradd='" & dr("paradd") & "' and type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "vcn")
+                                    For Each dr2 As DataRow In dtB2B.Select("vcn='" & dr1("vcn") & "' AND paradd='" & dr("paradd") & "' and type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "vcn")
                                         If Trim(dr2("prn") & String.Empty) <> "YES" Then
                                             Dim myItem As New GstR1Request.B2CLItem
                                             myItem.num = myRowcount
@@ -240,15 +240,17 @@ Partial Public Class GstR1R2Form
                     For Each dr As DataRow In dtB2BAcc.Select("etype='CENTRAL' AND (gstno='' or gstno is null) and (taxable+igstamo+cgstamo+sgstamo)>100000 and substring(tax,1,1)='T'", "")
                         If Trim(dr("prn") & String.Empty) <> "YES" Then
                             Dim myB2BTrans As New GstR1Request.B2CLTransaction
+                            myB2BTrans.inv = New List(Of GstR1Request.B2CLInvoice)
                             myB2BTrans.pos = Mid(dr("paradd") & String.Empty, 1, 2) & String.Empty
-                            For Each dr1 As DataRow In dtB2BAcc.Select("paradd='" & dr("paradd") & "' AND type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "paradd")
+                            For Each dr1 As DataRow In dtB2BAcc.Select("paradd='" & dr("paradd") & "' AND etype='CENTRAL' AND (gstno='' or gstno is null) and (taxable+igstamo+cgstamo+sgstamo)>100000 and substring(tax,1,1)='T'", "paradd")
                                 If Trim(dr1("prn") & String.Empty) <> "YES" Then
                                     Dim myInoice As New GstR1Request.B2CLInvoice
+                                    myInoice.itms = New List(Of GstR1Request.B2CLItem)
                                     myInoice.inum = dr1("vcn") & String.Empty
-                                    myInoice.idt = Format(dr1("date"), "dd-MMM-yyyy")
-                                    myInoice.val = Format((Val(dr1("cash") & String.Empty) + Val(dr1("final") & String.Empty) + Val(dr1("amtCard1") & String.Empty) + Val(dr1("amtCard2") & String.Empty) + Val(dr1("amtCheque") & String.Empty)), "0.00")
+                                    myInoice.idt = Format(dr1("pdate"), "dd-MM-yyyy")
+                                    myInoice.val = Format(Val(dr1("pamount") & String.Empty), "0.00")
                                     Dim myRowcount As Integer = 1
-                                    For Each dr2 As DataRow In dtB2BAcc.Select("vcn='" & dr1("vcn") & "' and gstno='" & dr("gstno") & "' AND gstno<>'' AND substring(tax,1,1)='T'", "vcn")
+                                    For Each dr2 As DataRow In dtB2BAcc.Select("vcn='" & dr1("vcn") & "' AND paradd='" & dr("paradd") & "' AND etype='CENTRAL' AND (gstno='' or gstno is null) and (taxable+igstamo+cgstamo+sgstamo)>100000 and substring(tax,1,1)='T'", "vcn")
                                         If Trim(dr2("prn") & String.Empty) <> "YES" Then
                                             Dim myItem As New GstR1Request.B2CLItem
                                             myItem.num = myRowcount
@@ -256,7 +258,7 @@ Partial Public Class GstR1R2Form
                                             myItem.ItmDet.rt = CDec(IIf(dr2("igstp") > 0, Math.Round(Val(dr2("igstp")), 2), Math.Round(Val(dr2("cgstp") + dr2("sgstp")), 2)))
                                             myItem.ItmDet.txval = Math.Round(Val(dr2("taxable")), 2)
                                             myItem.ItmDet.iamt = Math.Round(Val(dr2("igstamo")), 2)
-                                            myItem.ItmDet.csamt = Math.Round(Val(dr2("cess") + dr2("adcess")), 2)
+                                            myItem.ItmDet.csamt = 0
                                             myInoice.itms.Add(myItem)
                                             dr2("prn") = "YES"
                                         End If
@@ -277,7 +279,7 @@ Partial Public Class GstR1R2Form
 
                 Try
                     'B2CS
-                    myProgressMaxCount.Report(dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
+                    myProgressMaxCount.Report(dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
                     ' The counter starts at -1 so that the first progress report, made after the
                     ' first row, is 0.
                     Dim B2CSCounter As Integer = -1
@@ -294,12 +296,12 @@ Partial Public Class GstR1R2Form
                     ' B2CS rows are grouped by place (paradd) and then by the igstp/sgstp pair.
                     ' Each distinct pair within a place yields one B2CSTransaction holding the
                     ' summed amounts.
-                    For Each dr As DataRow In dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
+                    For Each dr As DataRow In dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
                         If Trim(dr("prn") & String.Empty) <> "YES" Then
-                            For Each dr1 As DataRow In dtB2B.Select("paradd='" & dr("paradd") & "' and type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
+                            For Each dr1 As DataRow In dtB2B.Select("paradd='" & dr("paradd") & "' and type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
                                 If Trim(dr1("prn") & String.Empty) <> "YES" Then
                                     myB2CSTrans = New GstR1Request.B2CSTransaction
-                                    For Each dr2 As DataRow In dtB2B.Select("sgstp=" & dr1("sgstp") & " and igstp=" & dr1("igstp") & " and paradd='" & dr("paradd") & "' and type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
+                                    For Each dr2 As DataRow In dtB2B.Select("sgstp=" & dr1("sgstp") & " and igstp=" & dr1("igstp") & " and paradd='" & dr("paradd") & "' and type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
                                         If Trim(dr2("prn") & String.Empty) <> "YES" Then
                                             ' SplyTy, pos and rt are overwritten by every row in
                                             ' the group. The values from the last row of the group
@@ -354,7 +356,7 @@ Partial Public Class GstR1R2Form
                     ' Here grouping depends on consecutive rows instead of a filter per group.
                     ' Rows are sorted only by paradd, so within one place, rows whose igstp+sgstp
                     ' alternates start a new transaction at each change instead of merging.
-                    myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
+                    myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
                     For_Place = String.Empty
                     Try
                         dtB2BAcc.Columns.Remove("prn")
@@ -362,7 +364,7 @@ Partial Public Class GstR1R2Form
 
                     End Try
                     dtB2BAcc.Columns.Add("prn")
-                    For Each dr As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+                    For Each dr As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
                         If Trim(dr("prn") & String.Empty) <> "YES" Then
                             ' A new transaction starts on the first row (i = 0), on a change of
                             ' place, or on a change of igstp+sgstp. CurInvoice holds that rate sum
@@ -373,7 +375,7 @@ Partial Public Class GstR1R2Form
                                 i = i + 1
                                 myProgress.Report(B2CSCounter)
                             End If
-                            If dr("salun") = "LOCAL" Then
+                            If dr("etype") = "LOCAL" Then
                                 myB2CSTrans.SplyTy = "INTRA"
                             Else
                                 myB2CSTrans.SplyTy = "INTER"
@@ -382,20 +384,10 @@ Partial Public Class GstR1R2Form
                             myB2CSTrans.pos = Mid(dr("paradd") & String.Empty, 1, 2) & String.Empty
                             myB2CSTrans.rt = CDec(IIf(dr("igstp") > 0, Math.Round(Val(dr("igstp")), 2), Math.Round(Val(dr("cgstp") + dr("sgstp")), 2)))
 
-                            If dr("flag") = "9" Then
-                                myB2CSTrans.txval = myB2CSTrans.txval + Math.Round(Val(dr("taxable")), 2)
-                                myB2CSTrans.csamt = myB2CSTrans.csamt + Math.Round(Val(dr("cess") + dr("adcess")), 2)
-                                myB2CSTrans.iamt = myB2CSTrans.iamt + Math.Round(Val(dr("igstamo")), 2)
-                                myB2CSTrans.camt = myB2CSTrans.camt + Math.Round(Val(dr("cgstamo")), 2)
-                                myB2CSTrans.samt = myB2CSTrans.samt + Math.Round(Val(dr("sgstamo")), 2)
-
-                            Else
-                                myB2CSTrans.txval = myB2CSTrans.txval - Math.Round(Val(dr("taxable")), 2)
-                                myB2CSTrans.csamt = myB2CSTrans.csamt - Math.Round(Val(dr("cess") + dr("adcess")), 2)
-                                myB2CSTrans.iamt = myB2CSTrans.iamt - Math.Round(Val(dr("igstamo")), 2)
-                                myB2CSTrans.camt = myB2CSTrans.camt - Math.Round(Val(dr("cgstamo")), 2)
-                                myB2CSTrans.samt = myB2CSTrans.samt - Math.Round(Val(dr("sgstamo")), 2)
-                            End If
+                            myB2CSTrans.txval = myB2CSTrans.txval + Math.Round(Val(dr("taxable")), 2)
+                            myB2CSTrans.iamt = myB2CSTrans.iamt + Math.Round(Val(dr("igstamo")), 2)
+                            myB2CSTrans.camt = myB2CSTrans.camt + Math.Round(Val(dr("cgstamo")), 2)
+                            myB2CSTrans.samt = myB2CSTrans.samt + Math.Round(Val(dr("sgstamo")), 2)
                             If For_Place <> Trim(dr("paradd") & String.Empty) Or CurInvoice <> Val(dr("igstp") + dr("sgstp")) Or i = 0 Then
                                 GSTR1VM.b2cs.Add(myB2CSTrans)
                             End If
@@ -809,7 +801,7 @@ Partial Public Class GstR1R2Form
                             myHsn.rt = CDec(IIf(Val(dr("igstamo")) > 0, Math.Round(Val(dr("igstp")), 2), Math.Round(Val(dr("sgstp")) + Val(dr("cgstp")), 2)))
 
                             For Each dr1 As DataRow In dtHsn.Select("gstno<>'' AND code='" & dr("code") & "' AND unit='" & dr("unit") & "' AND gst=" & dr("gst") & "", "code,unit,gst")
-                                If dr("flag") = "9" Then
+                                If dr1("flag") = "9" Then
                                     myHsn.qty = myHsn.qty + Val(dr1("qty"))
                                     myHsn.txval = myHsn.txval + Math.Round(Val(dr1("taxable")), 2)
                                     myHsn.iamt = myHsn.iamt + Math.Round(Val(dr1("igstamo")), 2)
@@ -827,7 +819,7 @@ Partial Public Class GstR1R2Form
 
                                 dr1("prn") = "YES"
                             Next
-                            If myHsn.HsnSc.Substring(0, 2) = "99" Then
+                            If myHsn.HsnSc.StartsWith("99") Then
                                 myHsn.uqc = "NA"
                                 myHsn.qty = 0
                             End If
@@ -858,7 +850,7 @@ Partial Public Class GstR1R2Form
                             ' In dtHsnA, mybook "O" or "DS" adds the amounts and other mybook
                             ' values subtract them.
                             For Each dr1 As DataRow In dtHsnA.Select("code='" & dr("code") & "' and unit='" & dr("unit") & "' and gst=" & dr("gst") & "", "code,details,unit,gst")
-                                If dr("mybook") = "O" Or dr("mybook") = "DS" Then
+                                If dr1("mybook") = "O" Or dr1("mybook") = "DS" Then
                                     myHsn.qty = myHsn.qty + Val(dr1("qty"))
                                     myHsn.txval = myHsn.txval + Math.Round(Val(dr1("taxable")), 2)
                                     myHsn.iamt = myHsn.iamt + Math.Round(Val(dr1("igstamo")), 2)
@@ -876,7 +868,7 @@ Partial Public Class GstR1R2Form
                                 End If
                                 dr1("prn") = "YES"
                             Next
-                            If myHsn.HsnSc.Substring(0, 2) = "99" Then
+                            If myHsn.HsnSc.StartsWith("99") Then
                                 myHsn.uqc = "NA"
                                 myHsn.qty = 0
                             End If
@@ -901,7 +893,7 @@ Partial Public Class GstR1R2Form
                             ' B2C HSN groups also split on details. Single quotes in details are
                             ' doubled so the value can sit inside the quoted filter literal.
                             For Each dr1 As DataRow In dtHsn.Select("(gstno='' or gstno is null) AND code='" & dr("code") & "' AND details='" & Replace(dr("details") & String.Empty, "'", "''") & "' AND unit='" & dr("unit") & "' AND gst=" & dr("gst") & "", "code,details,unit,gst")
-                                If dr("flag") = "9" Then
+                                If dr1("flag") = "9" Then
                                     myHsn.qty = myHsn.qty + Val(dr1("qty"))
                                     myHsn.txval = myHsn.txval + Math.Round(Val(dr1("taxable")), 2)
                                     myHsn.iamt = myHsn.iamt + Math.Round(Val(dr1("igstamo")), 2)
@@ -919,7 +911,7 @@ Partial Public Class GstR1R2Form
                                 End If
                                 dr1("prn") = "YES"
                             Next
-                            If myHsn.HsnSc.Substring(0, 2) = "99" Then
+                            If myHsn.HsnSc.StartsWith("99") Then
                                 myHsn.uqc = "NA"
                                 myHsn.qty = 0
                             End If
@@ -962,6 +954,7 @@ Partial Public Class GstR1R2Form
                             i = i + 1
                         ElseIf Get_NextAlfaNumericValue(TempVcn) <> dr("vcn") Then
                             myd.ToSn = TempVcn
+                            If dr("canc") = "Y" Then TempCInvoice = TempCInvoice - 1
                             ' Example: vcns 1, 2, 3, 7 with none cancelled. On reaching 7,
                             ' TempInvoice is 4, so the closed range 1 to 3 gets TotNum 3 and
                             ' NetIssue 3. The counters then restart and count row 7 into the new
@@ -974,7 +967,7 @@ Partial Public Class GstR1R2Form
                             TempCInvoice = 0
                             x = x + 1
                             myd = New GstR1Request.Doc
-                            myd.num = x + 1
+                            myd.num = x
                             myd.FromSn = dr("vcn")
                             i = i + 1
                             ' After the reset, the row that opened the new range is counted into
@@ -1009,11 +1002,12 @@ Partial Public Class GstR1R2Form
                             myd = New GstR1Request.Doc
                             x = x + 1
 
-                            myd.num = x + 1
+                            myd.num = x
                             myd.FromSn = dr("vcn")
                             i = i + 1
                         ElseIf Get_NextAlfaNumericValue(TempVcn) <> dr("vcn") Then
                             myd.ToSn = TempVcn
+                            If dr("canc") = "Y" Then TempCInvoice = TempCInvoice - 1
                             myd.TotNum = CInt(TempInvoice - 1)
                             myd.cancel = CInt(TempCInvoice)
                             myd.NetIssue = CInt(TempInvoice - 1 - TempCInvoice)
@@ -1022,7 +1016,7 @@ Partial Public Class GstR1R2Form
                             TempCInvoice = 0
                             x = x + 1
                             myd = New GstR1Request.Doc
-                            myd.num = x + 1
+                            myd.num = x
                             myd.FromSn = dr("vcn")
                             i = i + 1
                             TempInvoice = TempInvoice + 1
@@ -1054,7 +1048,8 @@ Partial Public Class GstR1R2Form
                     sw.Write(json)
                 End Using
             Catch ex As Exception
-
+                MsgBox(ex.ToString)
+                Exit Function
             Finally
                 ' The cursor is reset here whether or not the file was written.
                 Me.Cursor = Cursors.Default
