@@ -315,9 +315,10 @@ Partial Public Class GstR1R2Form
             End If
 
 
-            ' Serialize throws when the output exceeds MaxJsonLength. With a large return this
-            ' lands in the Catch and gives an empty result.
+            ' MaxJsonLength is raised to its upper bound so a large return can still be
+            ' serialized.
             Dim js1 As New System.Web.Script.Serialization.JavaScriptSerializer()
+            js1.MaxJsonLength = Integer.MaxValue
             requestJson = js1.Serialize(gstr1JsonFinal).ToString()
         Catch ex As Exception
             MsgBox(ex.Message)
