@@ -174,7 +174,7 @@ Partial Public Class GstR1R2Form
             ' cash+final+amtcard1+amtcard2+amtCheque above 100000. Example: a 150000 CENTRAL sale
             ' lands here, while a 150000 LOCAL sale or an 80000 CENTRAL sale goes to B2C(Small). A
             ' sale above 100000 whose salun is neither value matches neither section.
-            For Each dr As DataRow In dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "vcn")
+            For Each dr As DataRow In dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "vcn")
                 If ps <> dr("voucher") Then
                     nos += 1
                     pc += 1
@@ -272,7 +272,7 @@ Partial Public Class GstR1R2Form
 
             ' Sorted by paradd rather than vcn, while nos still counts changes of voucher between
             ' adjacent rows.
-            For Each dr As DataRow In dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+            For Each dr As DataRow In dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd")
                 If ps <> dr("voucher") Then
                     nos += 1
                     pc += 1
@@ -293,9 +293,9 @@ Partial Public Class GstR1R2Form
                 ps = dr("voucher")
             Next
 
-            ' Account rows qualify with pamount up to 100000, or as LOCAL rows with pamount of
-            ' 250000 or more. A LOCAL row at 150000 matches neither clause.
-            For Each dr As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+            ' Account rows qualify with pamount up to 100000, or as LOCAL rows with pamount
+            ' above 100000.
+            For Each dr As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
                 If ps <> dr("voucher") Then
                     nos += 1
                     pc += 1
@@ -718,7 +718,7 @@ Partial Public Class GstR1R2Form
             Next
 
             ' dtHsnA amounts are added but never counted in nos. If no dtHsn row has a GSTIN, the
-            ' row below stays blank even when dtHsnA added amounts.
+            ' row below is still filled when dtHsnA has rows.
             For Each dr As DataRow In dtHsnA.Rows()
                 If dr("mybook") = "O" Or dr("mybook") = "DS" Then
                     tax += Val(dr("taxable"))
@@ -738,7 +738,7 @@ Partial Public Class GstR1R2Form
             With DGV.Rows(DGV.Rows.Count - 1)
                 .Cells("sno").Value = "7"
                 .Cells("descp").Value = "HSN-wise Summary of Outward Supplies - 12 (B2B)"
-                If nos > 0 Then
+                If nos > 0 Or dtHsnA.Rows.Count > 0 Then
                     .Cells("nos").Value = nos
                     .Cells("taxable").Value = Format(tax, currencyFormat)
                     If igstamo <> 0 Then
@@ -903,7 +903,7 @@ Partial Public Class GstR1R2Form
                         .Cells("igst").Value = lastBill
                         .Cells("cgst").Value = ""
                         .Cells("sgst").Value = ""
-                        .Cells("cess").Value = cancelCount
+                        .Cells("cess").Value = cancelCount - If(dr("canc") = "Y", 1, 0)
                         docCount = 0
                         cancelCount = 0
                     End With
@@ -975,7 +975,7 @@ Partial Public Class GstR1R2Form
                         .Cells("igst").Value = lastBill
                         .Cells("cgst").Value = ""
                         .Cells("sgst").Value = ""
-                        .Cells("cess").Value = cancelCount
+                        .Cells("cess").Value = cancelCount - If(dr("canc") = "Y", 1, 0)
                         docCount = 0
                         cancelCount = 0
                     End With
@@ -1043,7 +1043,7 @@ Partial Public Class GstR1R2Form
                         .Cells("igst").Value = lastBill
                         .Cells("cgst").Value = ""
                         .Cells("sgst").Value = ""
-                        .Cells("cess").Value = cancelCount
+                        .Cells("cess").Value = cancelCount - If(dr("canc") = "Y", 1, 0)
                         docCount = 0
                         cancelCount = 0
                     End With
