@@ -55,8 +55,8 @@ Partial Public Class GstR1R2Form
             ).
             Select(
                 Function(a) New With {
-                    .PartyName = a.a.b2b("lname").ToString(),
-                    .State = a.a.rawAdd
+                    Key .PartyName = a.a.b2b("lname").ToString(),
+                    Key .State = a.a.rawAdd
                 }
             ).
             Distinct().
@@ -107,8 +107,8 @@ Partial Public Class GstR1R2Form
             ).
             Select(
                 Function(a) New With {
-                    .HsnCode = a.a.hsn("code").ToString(),
-                    .Unit = a.a.rawUnit
+                    Key .HsnCode = a.a.hsn("code").ToString(),
+                    Key .Unit = a.a.rawUnit
                 }
             ).
             Distinct().
