@@ -9,9 +9,9 @@ Partial Public Class GstR1R2Form
     Function GstR1_GettingData() As Boolean
         GstR1_GettingData = False
         Dim str, brh As New System.Text.StringBuilder
+        Dim myCon As New OleDb.OleDbConnection
         Try
 
-            Dim myCon As New OleDb.OleDbConnection
             myCon.ConnectionString = connectionString
             myCon.Open()
 
@@ -243,6 +243,8 @@ Partial Public Class GstR1R2Form
             RunValidationsAsync()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            myCon.Dispose()
         End Try
     End Function
 End Class
