@@ -11,7 +11,7 @@ Partial Public Class GstR1R2Form
     Public Function GstR1_GettingData_Old() As Boolean   ''BACKUP
         Dim ss As Boolean = False
         Try
-            Dim scon As New OleDbConnection
+            Using scon As New OleDbConnection
             Dim scmd As OleDbCommand
             scon.ConnectionString = connectionString
             scon.Open()
@@ -174,6 +174,7 @@ Partial Public Class GstR1R2Form
 
             ' This is reached only after all seven tables have been filled.
             ss = True
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
