@@ -33,6 +33,7 @@ Partial Public Class GstR1R2Form
         Dim sno As Double, nos As Double, taxable As Double, igst As Double, cgst As Double, sgst As Double, total As Double
         Dim cess As Double
         cn.ConnectionString = connectionString
+        Try
         cn.Open()
 
         cmd = New OleDbCommand
@@ -668,6 +669,10 @@ Partial Public Class GstR1R2Form
                 .Cells("cess").Value = ""
             End If
         End With
+        Finally
+            cn.Close()
+            cn.Dispose()
+        End Try
 
     End Sub
 
