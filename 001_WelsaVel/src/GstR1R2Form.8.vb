@@ -154,6 +154,7 @@ Partial Public Class GstR1R2Form
                         myWorkSheet.Cells.AutoFitColumns()
 
                     Catch ex As Exception
+                        MsgBox(ex.ToString)
                     End Try
 
 #End Region
@@ -168,7 +169,7 @@ Partial Public Class GstR1R2Form
                         ' salun, plus LOCAL totals above it. A 150000 CENTRAL sale goes here,
                         ' while 150000 LOCAL and 90000 CENTRAL go to b2cs. Changing the limit
                         ' means changing both filters together.
-                        row = dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (cash+final+amtcard1+amtcard2+amtCheque)>100000 and substring(tax,1,1)='T'", "vcn")
+                        row = dtB2B.Select("type='S' and salun='CENTRAL' AND (gstno='' or gstno is null) and (ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and substring(tax,1,1)='T'", "vcn")
                         myProgressMaxCount.Report(row.Count)
                         ivoucher = 0
                         isgst = 0
@@ -256,7 +257,7 @@ Partial Public Class GstR1R2Form
                         Next
                         myWorkSheet.Cells.AutoFitColumns()
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
 
                     End Try
 
@@ -271,7 +272,7 @@ Partial Public Class GstR1R2Form
                         ' B2CS lines are first collected into mylist, one entry per run of equal
                         ' paradd and rate. The sort on "paradd,igstp,sgstp" keeps such lines
                         ' together, so each place and rate gives one entry.
-                        row = dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((cash+final+amtcard1+amtcard2+amtCheque)<=100000  or ((cash+final+amtcard1+amtcard2+amtCheque)>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
+                        row = dtB2B.Select("type='S' AND (gstno='' or gstno is null) and ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))<=100000  or ((ISNULL(cash,0)+ISNULL(final,0)+ISNULL(amtcard1,0)+ISNULL(amtcard2,0)+ISNULL(amtCheque,0))>100000 and salun='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
                         myProgressMaxCount.Report(row.Count)
                         ivoucher = 0
                         isgst = 0
@@ -317,9 +318,9 @@ Partial Public Class GstR1R2Form
                         DgvpreRowIndex = String.Empty
                         isgst = 0
                         blankrows = 0
-                        ' Sorted only by paradd, so account lines of one place at different rates
-                        ' merge only while they are consecutive.
-                        row = dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+                        ' Sorted by paradd and rate, so account lines of one place and rate are
+                        ' consecutive and merge.
+                        row = dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
                         myProgressMaxCount.Report(row.Count)
                         For Each json As DataRow In row
                             If DgvpreRowIndex <> Trim(json("paradd") & String.Empty) Or
@@ -364,7 +365,7 @@ Partial Public Class GstR1R2Form
                         myWorkSheet.Cells.AutoFitColumns()
 
                     Catch ex As Exception
-
+                        MsgBox(ex.ToString)
                     End Try
 
 #Region "CDNR"
@@ -490,6 +491,7 @@ Partial Public Class GstR1R2Form
                         Next
                         myWorkSheet.Cells.AutoFitColumns()
                     Catch ex As Exception
+                        MsgBox(ex.ToString)
                     End Try
 #End Region
 
@@ -592,6 +594,7 @@ Partial Public Class GstR1R2Form
 
                         myWorkSheet.Cells.AutoFitColumns()
                     Catch ex As Exception
+                        MsgBox(ex.ToString)
                     End Try
 #End Region
 
@@ -667,6 +670,7 @@ Partial Public Class GstR1R2Form
                         myWorkSheet.Cells(8, 4).Value = 0.0
                         myWorkSheet.Cells.AutoFitColumns()
                     Catch ex As Exception
+                        MsgBox(ex.ToString)
                     End Try
 #End Region
 
@@ -682,7 +686,7 @@ Partial Public Class GstR1R2Form
                         DgvRowIndex = -1
                         blankrows = 0
                         For Each json As DataRow In row
-                            If iMastercode <> json("code") & json("details") & Trim(json("unit") & String.Empty) & Val(json("gst")) Or blankrows = 0 Then
+                            If iMastercode <> Trim(json("code") & String.Empty) & json("details") & Trim(json("unit") & String.Empty) & Val(json("gst")) Or blankrows = 0 Then
                                 DgvRowIndex += 1
                                 blankrows += 1
                                 myProgress.Report(blankrows)
@@ -736,12 +740,12 @@ Partial Public Class GstR1R2Form
 
 #Region "HSN B2B ACCOUNT"
                         iMastercode = String.Empty
-                        DgvRowIndex = -1
+                        ' DgvRowIndex carries on below the last sales row on the same sheet.
                         blankrows = 0
                         For Each json As DataRow In dtHsnA.Rows
                             ' Account lines group on code and details only, and their column 11 is
                             ' always set to 0.
-                            If (iMastercode <> json("code") & json("details")) Or blankrows = 0 Then
+                            If (iMastercode <> Trim(json("code") & String.Empty) & json("details")) Or blankrows = 0 Then
                                 DgvRowIndex += 1
                                 blankrows += 1
                                 myProgress.Report(blankrows)
@@ -801,7 +805,7 @@ Partial Public Class GstR1R2Form
                         DgvRowIndex = -1
                         blankrows = 0
                         For Each json As DataRow In row
-                            If iMastercode <> json("code") & json("details") & Trim(json("unit") & String.Empty) & Val(json("gst")) Or blankrows = 0 Then
+                            If iMastercode <> Trim(json("code") & String.Empty) & json("details") & Trim(json("unit") & String.Empty) & Val(json("gst")) Or blankrows = 0 Then
                                 DgvRowIndex += 1
                                 blankrows += 1
                                 myProgress.Report(blankrows)
@@ -885,7 +889,7 @@ Partial Public Class GstR1R2Form
                                     ' run, so the closed run is c1 - 1. The counters then restart
                                     ' with the current number counted once.
                                     myWorkSheet.Cells(5 + myRow, 4).Value = c1 - 1
-                                    myWorkSheet.Cells(5 + myRow, 5).Value = c2
+                                    myWorkSheet.Cells(5 + myRow, 5).Value = c2 - IIf(json("canc") = "Y", 1, 0)
                                     c1 = 0
                                     c2 = 0
                                     myRow += 1
@@ -933,7 +937,7 @@ Partial Public Class GstR1R2Form
                                 If Get_NextAlfaNumericValue(iMastervcn) <> rowM("vcn") Then
                                     myWorkSheet.Cells(5 + myRow, 3).Value = iMastervcn
                                     myWorkSheet.Cells(5 + myRow, 4).Value = c1 - 1
-                                    myWorkSheet.Cells(5 + myRow, 5).Value = c2
+                                    myWorkSheet.Cells(5 + myRow, 5).Value = c2 - IIf(rowM("canc") = "Y", 1, 0)
                                     c1 = 0
                                     c2 = 0
                                     myRow += 1
