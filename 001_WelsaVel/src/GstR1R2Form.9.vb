@@ -16,15 +16,26 @@ Partial Public Class GstR1R2Form
                 ' The random number keeps each run's file name distinct, after GSTR1_ and the
                 ' month name of myDateFrom.
                 Dim fileName As String = My.Application.Info.DirectoryPath & "\Exports\" & "GSTR1_" & MonthName(DateAndTime.Month(myDateFrom)) & _com.Next & ".xlsx"
-                Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
                 Dim TmpFile As String = _com.Next & ".xlsx"
                 ' The template is copied to TEMP under a random name and only the copy is opened,
                 ' so the source file is not changed. File.Copy does not overwrite and throws if
                 ' the name exists. TEMP and Exports must exist; any such throw reaches the outer
                 ' Catch.
                 IO.File.Copy(My.Application.Info.DirectoryPath & "\LSKJgtrV2-8.DLL", My.Application.Info.DirectoryPath & "\TEMP\" & TmpFile)
+                Dim excelIdsBefore As New List(Of Integer)
+                For Each excelProc As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("EXCEL")
+                    excelIdsBefore.Add(excelProc.Id)
+                Next
+                Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
                 ' The path case differs from the copy above, which Windows file names ignore.
-                Dim ExcelWkBk As Microsoft.Office.Interop.Excel.Workbook = ExcelApp.Workbooks.Open(My.Application.Info.DirectoryPath & "\temp\" & TmpFile)
+                Dim ExcelWkBk As Microsoft.Office.Interop.Excel.Workbook = Nothing
+                Try
+                    ExcelWkBk = ExcelApp.Workbooks.Open(My.Application.Info.DirectoryPath & "\temp\" & TmpFile)
+                Catch
+                    ExcelApp.Quit()
+                    releaseObject(ExcelApp)
+                    Throw
+                End Try
                 Dim ExcelWkSht As Microsoft.Office.Interop.Excel.Worksheet = Nothing
                 ' Alerts are turned off so SaveAs and other calls do not stop on a prompt. Screen
                 ' updating and events are turned off while many single cells are written.
@@ -109,7 +120,6 @@ Partial Public Class GstR1R2Form
                         lastVoucher = 0.0
                         lastRate = 0.0
                         baseRow = 0
-                        SerialNo = -1
                         myProgressMaxCount.Report(dtB2BAcc.Select("(gstno<>'') and substring(tax,1,1)='T'", "").Count)
                         ' Account entries add taxable without a flag sign and always write cess as
                         ' 0.00. The bill value comes from pamount.
@@ -293,10 +303,10 @@ Partial Public Class GstR1R2Form
                         ' Resetting baseRow keeps the first row below from storing again the group
                         ' added just above, which b2bcsClass still holds.
                         baseRow = 0
-                        myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
+                        myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp").Count)
                         ' Only consecutive rows merge, and this selection is sorted by place
-                        ' alone.
-                        For Each myRow As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+                        ' and rate.
+                        For Each myRow As DataRow In dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd,igstp,sgstp")
                             If lastPlease <> Trim(myRow.Item("paradd") & String.Empty) Or lastRate <> Val(myRow.Item("igstp") + myRow.Item("sgstp")) Or baseRow = 0 Then
                                 If baseRow Then B2BcsList.Add(b2bcsClass)
                                 b2bcsClass = New GstReturnClass.MyGstR1Class.MyB2BcsClass
@@ -637,7 +647,7 @@ Partial Public Class GstR1R2Form
                             ' and the sort keeps equal keys together. The key always ends in a
                             ' number, so it is never empty. The first row therefore always opens a
                             ' row, even when baseRow is already nonzero from an earlier sheet.
-                            If lastHsn <> hsnRow.Item("code") & hsnRow.Item("details") & Trim(hsnRow.Item("unit") & String.Empty) & Val(hsnRow.Item("gst")) Or baseRow = 0 Then
+                            If lastHsn <> Trim(hsnRow.Item("code") & String.Empty) & hsnRow.Item("details") & Trim(hsnRow.Item("unit") & String.Empty) & Val(hsnRow.Item("gst")) Or baseRow = 0 Then
                                 SerialNo += 1
                                 baseRow += 1
                                 myProgress.Report(baseRow)
@@ -672,7 +682,6 @@ Partial Public Class GstR1R2Form
                         Next
 
                         lastHsn = String.Empty
-                        SerialNo = -1
                         baseRow = 0
                         For Each hsnRow As DataRow In dtHsnA.Rows
                             ' Here the key is code and details only, and rows are taken in table
@@ -803,7 +812,7 @@ Partial Public Class GstR1R2Form
                                 If Get_NextAlfaNumericValue(lastDoc) <> hsnRow.Item("vcn") Then
                                     ExcelWkSht.Cells(5 + SerialNo, 3).Value = lastDoc
                                     ExcelWkSht.Cells(5 + SerialNo, 4).Value = docCount - 1
-                                    ExcelWkSht.Cells(5 + SerialNo, 5).Value = cancCount
+                                    ExcelWkSht.Cells(5 + SerialNo, 5).Value = cancCount - IIf(hsnRow.Item("canc") = "Y", 1, 0)
                                     docCount = 0
                                     cancCount = 0
                                     SerialNo += 1
@@ -824,9 +833,11 @@ Partial Public Class GstR1R2Form
                         Next
                         ' The last range is closed after the loop without taking one off, because
                         ' its final row belongs to it.
-                        ExcelWkSht.Cells(5 + SerialNo, 3).Value = lastDoc
-                        ExcelWkSht.Cells(5 + SerialNo, 4).Value = docCount
-                        ExcelWkSht.Cells(5 + SerialNo, 5).Value = cancCount
+                        If docCount > 0 Then
+                            ExcelWkSht.Cells(5 + SerialNo, 3).Value = lastDoc
+                            ExcelWkSht.Cells(5 + SerialNo, 4).Value = docCount
+                            ExcelWkSht.Cells(5 + SerialNo, 5).Value = cancCount
+                        End If
                         lastDoc = String.Empty
                         baseRow = 0
                         docCount = 0
@@ -896,7 +907,7 @@ Partial Public Class GstR1R2Form
 
                     Try
                         For Each proc In System.Diagnostics.Process.GetProcesses
-                            If proc.ProcessName = "EXCEL" Then proc.Kill()
+                            If proc.ProcessName = "EXCEL" AndAlso Not excelIdsBefore.Contains(proc.Id) Then proc.Kill()
                         Next
                     Catch ex As Exception
 
@@ -908,6 +919,15 @@ Partial Public Class GstR1R2Form
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    Try
+                        ExcelWkBk.Close(False)
+                    Catch
+                    End Try
+                    Try
+                        ExcelApp.Quit()
+                        releaseObject(ExcelApp)
+                    Catch
+                    End Try
                 Finally
                     ExcelApp = Nothing
                     ExcelWkBk = Nothing
