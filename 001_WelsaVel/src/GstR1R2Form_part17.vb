@@ -4,7 +4,7 @@ Partial Public Class GstR1R2Form
 
     Function gstr3b_NEW_Export_ExcelInteroop(ByVal typ As String) As Boolean
         ' The function returns False unless every step inside the Try block completes, because
-        ' exceptions there are caught and dropped.
+        ' exceptions there are caught and reported.
         gstr3b_NEW_Export_ExcelInteroop = False
 
         ' The template is only unpacked from GST_NEW.ZIP when lskjgt.dll is missing. Shell option
@@ -17,6 +17,10 @@ Partial Public Class GstR1R2Form
             outputZipFile = objShell.NameSpace(My.Application.Info.DirectoryPath)
             inputZipFile = objShell.NameSpace(My.Application.Info.DirectoryPath & "\GST_NEW.ZIP")
             outputZipFile.CopyHere(inputZipFile.Items(), 4)
+            For w As Integer = 1 To 300
+                If IO.File.Exists(My.Application.Info.DirectoryPath & "\lskjgt.dll") Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
         End If
 
         Dim r As New Random
@@ -25,12 +29,12 @@ Partial Public Class GstR1R2Form
         ExcelFileName = My.Application.Info.DirectoryPath & "\Exports\GSTR3B_NEW_from_" & Format(myDateFrom, "dd-MM-yyyy") & "_to_" & Format(myDateTo, "dd-MM-yyyy") & "___" & r.Next() & "_.xls"
 
 
-        Dim excelapp As New Microsoft.Office.Interop.Excel.Application
         ' The template is copied to TEMP under a random .xls name, so filling the workbook never
         ' changes lskjgt.dll. A failure here happens outside the Try block and reaches the caller
         ' instead of returning False.
         Dim mypath As String = r.Next() & ".xls"
         System.IO.File.Copy(My.Application.Info.DirectoryPath & "\LSKJgt.DLL", My.Application.Info.DirectoryPath & "\TEMP\" & mypath)
+        Dim excelapp As New Microsoft.Office.Interop.Excel.Application
 
         Dim exc As Microsoft.Office.Interop.Excel.Workbook = excelapp.Workbooks.Open(My.Application.Info.DirectoryPath & "\temp\" & mypath)
         Dim wsk As Microsoft.Office.Interop.Excel.Worksheet = Nothing
@@ -167,7 +171,13 @@ Partial Public Class GstR1R2Form
                 IgstOP = 0
             End If
 
-            wsk.Cells(64, 12).Value = inpCess
+            Dim inpCessC As Double = inpCess + CessD - RevCess
+            Dim CessOP As Double = CessA + CessD
+            If inpCessC <= CessOP Then
+                wsk.Cells(64, 12).Value = inpCessC
+            Else
+                wsk.Cells(64, 12).Value = CessOP
+            End If
 
             ' The type is compared case-sensitively. Any value other than "excel" or "pdf" saves
             ' without showing Excel.
@@ -177,13 +187,12 @@ Partial Public Class GstR1R2Form
             ElseIf typ = "pdf" Then
                 ' The PDF covers pages 1 to 10, ignores print areas and opens after publishing.
                 wsk.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, path, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                exc.Close(False)
+                excelapp.Quit()
             Else
                 exc.SaveAs(ExcelFileName)
-                For Each exceltask As Process In Process.GetProcesses
-                    If exceltask.ProcessName = "EXCEL" Then
-                        exceltask.Kill()
-                    End If
-                Next
+                exc.Close(False)
+                excelapp.Quit()
             End If
 
             releaseObject(excelapp)
@@ -192,7 +201,17 @@ Partial Public Class GstR1R2Form
 
             gstr3b_NEW_Export_ExcelInteroop = True
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Try
+                exc.Close(False)
+                excelapp.Quit()
+            Catch
+            End Try
         Finally
+            Try
+                IO.File.Delete(My.Application.Info.DirectoryPath & "\TEMP\" & mypath)
+            Catch
+            End Try
 
             excelapp = Nothing
             exc = Nothing
