@@ -401,8 +401,8 @@ Public Class GstR1Request
     End Class
 
     ''' <summary>
-    ''' This one type serves both cdnur and cdnura in GSTR1Data, so it has no fields beyond those of
-    ''' an unamended note.
+    ''' Serves cdnur in GSTR1Data and has no fields beyond those of an unamended note. cdnura entries
+    ''' use AmendedCdnurTransaction, which adds ont_num and ont_dt.
     ''' </summary>
     Public Class CdnurTransaction
         <JsonProperty("typ")>
@@ -440,6 +440,19 @@ Public Class GstR1Request
 
         <JsonProperty("itms")>
         Public Property itms As New List(Of Item)()
+    End Class
+
+    ''' <summary>
+    ''' Adds ont_num and ont_dt to every CdnurTransaction property, for entries in cdnura.
+    ''' </summary>
+    Public Class AmendedCdnurTransaction
+        Inherits CdnurTransaction
+
+        <JsonProperty("ont_num")>
+        Public Property ont_num As String = String.Empty
+
+        <JsonProperty("ont_dt")>
+        Public Property ont_dt As String = String.Empty
     End Class
 
     ''' <summary>
@@ -746,8 +759,8 @@ Public Class GstR1Request
         Public Property cdnur As New List(Of CdnurTransaction)()
 
         ''' <summary>
-        ''' Holds CdnurTransaction, the same type as cdnur, so these entries carry no ont_num or
-        ''' ont_dt.
+        ''' Declared with CdnurTransaction, the same type as cdnur. Entries added as
+        ''' AmendedCdnurTransaction carry ont_num and ont_dt.
         ''' </summary>
         <JsonProperty("cdnura")>
         Public Property cdnura As New List(Of CdnurTransaction)()
