@@ -73,8 +73,9 @@ Public Class HintTextBox
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
 
-        Dim pen As New Pen(Color.Black, 2) ' Set the border color and thickness (2 pixels)
-        ' A 100x20 client area gives a 95x15 rectangle from the origin.
-        e.Graphics.DrawRectangle(pen, 0, 0, Me.ClientSize.Width - 5, Me.ClientSize.Height - 5) ' Adjust the rectangle size for a thinner border
+        Using pen As New Pen(Color.Black, 2) ' Set the border color and thickness (2 pixels)
+            ' A 100x20 client area gives a 95x15 rectangle from the origin.
+            e.Graphics.DrawRectangle(pen, 0, 0, Me.ClientSize.Width - 5, Me.ClientSize.Height - 5) ' Adjust the rectangle size for a thinner border
+        End Using
     End Sub
 End Class
