@@ -40,7 +40,7 @@ Public Class HospitalCollectionRegisterForm
     Dim due As Double = 0
 #End Region
 
-    Private Sub CollectionRegisterForm_Load(sender As Object, e As EventArgs)
+    Private Sub CollectionRegisterForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         unloadframe()
         Width = 460
         Height = 320
@@ -95,9 +95,9 @@ Public Class HospitalCollectionRegisterForm
     End Sub
     Private Sub txtDateFrom_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDateFrom.Validating
         Dim dDDMMMYYYY As Date
-        Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dDDMMMYYYY)
+        Dim isValidDate As Boolean = Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dDDMMMYYYY)
 
-        If Not IsDate(dDDMMMYYYY) Then
+        If Not isValidDate Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateFrom.Focus()
@@ -108,15 +108,15 @@ Public Class HospitalCollectionRegisterForm
     End Sub
     Private Sub txtDateTo_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtDateTo.Validating
         Dim dDDMMMYYYY As Date
-        Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dDDMMMYYYY)
+        Dim isValidDate As Boolean = Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, DateTimeStyles.AdjustToUniversal, dDDMMMYYYY)
 
-        If Not IsDate(dDDMMMYYYY) Then
+        If Not isValidDate Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateTo.Focus()
             Exit Sub
         End If
-        dDDMMMYYYY = Check_DateToValidated(dDDMMMYYYY, Convert.ToDateTime(txtDateTo.Text))
+        dDDMMMYYYY = Check_DateToValidated(dDDMMMYYYY, dDDMMMYYYY)
         txtDateTo.Text = Format(dDDMMMYYYY, "dd-MM-yyyy")
     End Sub
     Private Sub txtDateFrom_KeyDown(sender As Object, e As KeyEventArgs) Handles txtDateFrom.KeyDown
@@ -209,8 +209,8 @@ Public Class HospitalCollectionRegisterForm
         pleasewaitform.Refresh() 'update pleasewaitform
         Me.Refresh()
 
-        repDateFrom = CDate(Format(Convert.ToDateTime(txtDateFrom.Text), "dd-MM-yyyy"))
-        repDateTo = CDate(Format(Convert.ToDateTime(txtDateTo.Text), "dd-MM-yyyy"))
+        repDateFrom = Date.ParseExact(txtDateFrom.Text, "dd-MM-yyyy", CultureInfo.InvariantCulture)
+        repDateTo = Date.ParseExact(txtDateTo.Text, "dd-MM-yyyy", CultureInfo.InvariantCulture)
         If txtOperator.Text = "ALL" Then repRout = ""
 
         Report_Collection(mePrint)
@@ -274,6 +274,7 @@ Public Class HospitalCollectionRegisterForm
         Oledbcon = New OleDbConnection
         Oledbcon.ConnectionString = connectionString
         Oledbcon.Open()
+        Try
 
         Oledbcmd = New OleDbCommand
         Oledbcmd.Connection = Oledbcon
@@ -333,7 +334,9 @@ Public Class HospitalCollectionRegisterForm
                 repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
             End If
         Next
-        Oledbcon.Close()
+        Finally
+            Oledbcon.Close()
+        End Try
 
         totalPage = repDt.Rows.Count / rowPerPage
         If totalPage * rowPerPage < repDt.Rows.Count Then totalPage += 1
@@ -453,64 +456,67 @@ Public Class HospitalCollectionRegisterForm
 
         Top -= 10
         Dim fntLine As New Font("Arial", 12, FontStyle.Bold)
+        Dim fntMain As New Font("Arial", 11, FontStyle.Bold)
+        Dim fntSub As New Font("Arial", 10, FontStyle.Italic)
+        Dim brRow As New SolidBrush(Color.Black)
         rowCount = 0
         For i As Integer = curRow To repDt.Rows.Count
 
             repDr = repDt.Rows(i - 1)
             If repDr("tp") = "main" Then
-                fnt = New Font("Arial", 11, FontStyle.Bold)
+                fnt = fntMain
                 rowCount += 1
                 Top += 18
                 desc = repDr("sno")
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(CInt(50 + (30 - ft.Width)), Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
                 desc = repDr("challan")
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(120, Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
                 desc = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yy")
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(250, Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
                 desc = repDr("lname") & "  (" & repDr("mobile") & ")"
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(400, Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
 
             ElseIf repDr("tp") = "sub" Then
-                fnt = New Font("Arial", 10, FontStyle.Italic)
+                fnt = fntSub
                 rowCount += 1
                 Top += 18
                 desc = repDr("sno")
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(CInt(50 + (50 - ft.Width)), Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
                 desc = Format(Convert.ToDateTime(repDr("chdate")), "dd-MM-yyyy")
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(150, Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
                 desc = Format(Val(repDr("amountp")), "0." & New String("0"c, Setting.Deci))
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(CInt(300 + (100 - ft.Width)), Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
 
                 desc = repDr("lname")
                 ft = New SizeF(e.Graphics.MeasureString(desc, fnt))
-                br = New SolidBrush(Color.Black)
+                br = brRow
                 pt = New Point(CInt(700 + (100 - ft.Width)), Top)
                 e.Graphics.DrawString(desc, fnt, br, pt)
                 amt += Val(repDr("amountp"))
@@ -529,6 +535,9 @@ Public Class HospitalCollectionRegisterForm
                 Exit For
             End If
         Next
+        brRow.Dispose()
+        fntMain.Dispose()
+        fntSub.Dispose()
 
         Top += 25
         pt = New Point(50, Top)
