@@ -150,10 +150,10 @@ Public Class HsnSacEntryForm
     End Sub
 
     ''' <summary>
-    ''' Returns the highest nid plus one, e.g. a top nid of 41 gives 42. If hsnmst is empty it
-    ''' returns 3.
+    ''' Returns the highest nid plus one in the database of constr, e.g. a top nid of 41 gives
+    ''' 42. If hsnmst is empty it returns 3.
     ''' </summary>
-    Function Get_NewId() As Double
+    Function Get_NewId(ByVal constr As String) As Double
 
         Dim conn As New OleDb.OleDbConnection
         Dim cmd As New OleDb.OleDbCommand
@@ -161,7 +161,7 @@ Public Class HsnSacEntryForm
         Dim dt As DataTable
         Dim NewId As Double = 3
 
-        conn.ConnectionString = connectionString
+        conn.ConnectionString = constr
         conn.Open()
 
         cmd = New OleDb.OleDbCommand
@@ -205,6 +205,11 @@ Public Class HsnSacEntryForm
             Dim SR() As DataRow
             SR = CompDT.Select(myFilter)
 
+            Dim newNid As Double = 3
+            For Each row As DataRow In SR
+                newNid = Math.Max(newNid, Get_NewId(If(DataFrom = "server", Replace(connectionString, "hms_" & compid, "hms_" & row("id")), Replace(connectionString, "hms-" & compid, "hms-" & row("id")))))
+            Next row
+
             For Each row As DataRow In SR
 
                 Dim myConstr As String
@@ -220,6 +225,7 @@ Public Class HsnSacEntryForm
                 conn = New OleDb.OleDbConnection
                 conn.ConnectionString = myConstr
                 conn.Open()
+                Try
 
                 cmd = New OleDb.OleDbCommand
                 Dim sqlstr1 As String
@@ -232,9 +238,9 @@ Public Class HsnSacEntryForm
                 cmd1.Connection = conn
                 cmd1.CommandText = sqlstr1
 
-                ' Get_NewId reads through connectionString, not myConstr, and runs once for each
-                ' company row.
-                cmd1.Parameters.AddWithValue("@nid", Get_NewId())
+                ' The same nid, one above the highest across all matched databases, is used for
+                ' each company row.
+                cmd1.Parameters.AddWithValue("@nid", newNid)
                 cmd1.Parameters.AddWithValue("@codetype", txtCodeType.Text)
                 cmd1.Parameters.AddWithValue("@code", txtCode.Text)
                 cmd1.Parameters.AddWithValue("@details", txtDetail.Text)
@@ -246,7 +252,9 @@ Public Class HsnSacEntryForm
                 cmd1.Parameters.AddWithValue("@cmby", "")
                 cmd1.Parameters.AddWithValue("@cmdt", "")
                 cmd1.ExecuteNonQuery()
-                conn.Close()
+                Finally
+                    conn.Close()
+                End Try
 
             Next row
 
@@ -296,6 +304,7 @@ Public Class HsnSacEntryForm
                 conn = New OleDb.OleDbConnection
                 conn.ConnectionString = myConstr
                 conn.Open()
+                Try
 
                 sqlstr = "update hsnmst set " & _
                                             "codetype=?," & _
@@ -319,7 +328,10 @@ Public Class HsnSacEntryForm
                 cmd.Parameters.AddWithValue("@cmdt", EncryptDecrypt.EncryptData(Today.Date))
                 cmd.Parameters.AddWithValue("@nid", myNid)
                 cmd.ExecuteNonQuery()
-                conn.Close()
+                Finally
+                    conn.Close()
+                End Try
+            Next row
 
                 'UserLogBook
                 Dim UlB As New UserLogBookClass
@@ -355,7 +367,6 @@ Public Class HsnSacEntryForm
                              .Misc2 = "", _
                              .Misc3 = "", _
                              .Misc4 = ""})
-            Next row
 
         End If
         ' btnQuit_Click reloads the calling list only when this flag is True.
