@@ -152,6 +152,10 @@ Public Class IOCLImportInTransactionForm
 
             DGV_LIST.Focus()
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            FileClose(41)
+            Connection.Close()
 
         End Try
     End Sub
@@ -211,18 +215,21 @@ Public Class IOCLImportInTransactionForm
             Dim cmd As OleDbCommand
             Dim Connection As New OleDbConnection
             Connection.ConnectionString = connectionString
-            Connection.Open()
-            cmd = New OleDbCommand
-            cmd.Connection = Connection
-            ' If any saved dis row carries this sale id in rem4, the sale belongs to another bill,
-            ' and vcn gives that bill's number for the message.
-            cmd.CommandText = "select vcn from dis where rem4=? "
-            cmd.Parameters.AddWithValue("@rem4", CStr(DGV_LIST("id", DGV_LIST.CurrentRow.Index).Value))
             Dim dt As New DataTable
-            Dim adapter As OleDbDataAdapter
-            adapter = New OleDbDataAdapter(cmd)
-            adapter.Fill(dt)
-            Connection.Close()
+            Try
+                Connection.Open()
+                cmd = New OleDbCommand
+                cmd.Connection = Connection
+                ' If any saved dis row carries this sale id in rem4, the sale belongs to another bill,
+                ' and vcn gives that bill's number for the message.
+                cmd.CommandText = "select vcn from dis where rem4=? "
+                cmd.Parameters.AddWithValue("@rem4", CStr(DGV_LIST("id", DGV_LIST.CurrentRow.Index).Value))
+                Dim adapter As OleDbDataAdapter
+                adapter = New OleDbDataAdapter(cmd)
+                adapter.Fill(dt)
+            Finally
+                Connection.Close()
+            End Try
             ' The sale is added only when no saved bill holds this id.
             If dt.Rows.Count = 0 Then
                 newTranForm(TFindex).Refresh()
