@@ -181,8 +181,10 @@ Public Class ImportFormatForm
         ElseIf e.KeyCode = Keys.Delete Then
             Dim ii As Integer = DGV_LEFT.CurrentRow.Index
             ' The same index is removed from both grids so the pairs stay aligned.
-            DGV_LEFT.Rows.RemoveAt(ii)
-            DGV_RIGHT.Rows.RemoveAt(ii)
+            If ii < DGV_LEFT.Rows.Count - 1 Then
+                DGV_LEFT.Rows.RemoveAt(ii)
+                DGV_RIGHT.Rows.RemoveAt(ii)
+            End If
         End If
     End Sub
     Private Sub DGV_LEFT_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DGV_LEFT.KeyPress
@@ -276,6 +278,9 @@ Public Class ImportFormatForm
         Dim mycmd As OleDbCommand
         mycmd = New OleDbCommand
         mycmd.Connection = mycon
+        Dim mytr As OleDbTransaction = mycon.BeginTransaction()
+        mycmd.Transaction = mytr
+        Try
         ' Saving replaces the whole format: every row for this code is deleted and then reinserted
         ' in grid order.
         mycmd.CommandText = "delete from imDet where code=?"
@@ -285,6 +290,7 @@ Public Class ImportFormatForm
         For i As Integer = 0 To DGV_LEFT.Rows.Count - 2
             mycmd = New OleDbCommand
             mycmd.Connection = mycon
+            mycmd.Transaction = mytr
             mycmd.CommandText = "insert into imDet(code,fname,ufor,vari,coln,dtype) values(?,?,?,?,?,?)"
             mycmd.Parameters.AddWithValue("@code", myFormatCode)
             mycmd.Parameters.AddWithValue("@fname", myFormatName)
@@ -294,6 +300,12 @@ Public Class ImportFormatForm
             mycmd.Parameters.AddWithValue("@dtype", DGV_RIGHT("dtype", i).Value)
             mycmd.ExecuteNonQuery()
         Next
+            mytr.Commit()
+        Catch
+            mytr.Rollback()
+            mycon.Close()
+            Throw
+        End Try
         mycon.Close()
     End Sub
 End Class
