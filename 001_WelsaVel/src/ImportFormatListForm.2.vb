@@ -141,8 +141,12 @@ Partial Public Class ImportFormatListForm
             ' searches for an empty ufor instead of passing Nothing.
             da.SelectCommand.Parameters.AddWithValue("@ufor", If(myFormatFor, ""))
             Dim dt As New DataTable
-            da.Fill(dt)
-            conTRN.Close()
+            Try
+                da.Fill(dt)
+            Finally
+                conTRN.Close()
+                conTRN.Dispose()
+            End Try
 
             If dt.Rows.Count > 0 Then
                 ' The serial number carries on into the built-in row, so that row is numbered
@@ -206,7 +210,7 @@ Partial Public Class ImportFormatListForm
                 End If
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
