@@ -242,6 +242,7 @@ Partial Public Class ImportFormatListForm
         Dim UCmd As OleDbCommand
         Dim ucn As OleDbConnection
         ucn = New OleDbConnection()
+        Try
         ucn.ConnectionString = CompanyModule.connectionString
         ucn.Open()
         UCmd = New OleDbCommand()
@@ -252,7 +253,11 @@ Partial Public Class ImportFormatListForm
         UCmd.Parameters.AddWithValue("@b", Trim(txtLineNo.Text))
         UCmd.Parameters.AddWithValue("@c", Val(myFormatCode))
         UCmd.ExecuteNonQuery()
-        ucn.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Update Format")
+        Finally
+            ucn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' The shadow panel copies the chosen panel's size, offset 15 pixels right and down. It is
