@@ -24,12 +24,15 @@ Partial Public Class ImportFormatListForm
             IndexUpdateForm.ProgressBar1.Value = 0
             IndexUpdateForm.Refresh()
 
-            Dim ConStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtPath.Text & ";Extended Properties=Excel 3.0;"
-            ExcelConnection = New OleDb.OleDbConnection(ConStr)
-            ExcelConnection.Open()
+            Dim dt As System.Data.DataTable = Nothing
+            If txtFileType.Text = "EXCEL" Then
+                Dim ConStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtPath.Text & ";Extended Properties=Excel 3.0;"
+                ExcelConnection = New OleDb.OleDbConnection(ConStr)
+                ExcelConnection.Open()
 
 
-            Dim dt As System.Data.DataTable = ExcelConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+                dt = ExcelConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+            End If
 
             Dim Query As String
             Dim oledb_da As OleDbDataAdapter
@@ -55,6 +58,7 @@ Partial Public Class ImportFormatListForm
 
                 Dim strPartyCode As String = String.Empty
                 Dim ledgerList As New List(Of LedgerClass)
+                Dim lastNewId As Double = 0
 
                 For Each dr As DataRow In dtEx.Rows
                     Command = New OleDb.OleDbCommand
@@ -90,8 +94,16 @@ Partial Public Class ImportFormatListForm
                         Dim dsccheck1 As New DataSet
                         Dim daccheck1 As New OleDbDataAdapter(ff_cmdi_1)
                         daccheck1.Fill(dsccheck1, "ledger")
+                        Dim pending As LedgerClass = Nothing
+                        If txtCheck.Text = "LEDGER NAME" Then
+                            pending = ledgerList.Find(Function(l) l.Lname = arr.Item("BH_PARTYN") AndAlso l.Address.Add1 = arr.Item("BH_PARTYA1") AndAlso l.Address.Add2 = arr.Item("BH_PARTYA2"))
+                        ElseIf txtCheck.Text = "LEDGER CODE" Then
+                            pending = ledgerList.Find(Function(l) l.Scode = arr.Item("BH_PARTYCODE"))
+                        End If
                         If dsccheck1.Tables("ledger").Rows.Count > 0 Then
                             ff_cd_1 = dsccheck1.Tables("ledger").Rows(0).Item("id").ToString()
+                        ElseIf pending IsNot Nothing Then
+                            ff_cd_1 = pending.ID.ToString
                         Else
                             If DataFrom = "server" Then
                                 Query = "SELECT max(cast(iD as int)) AS ID FROM ledgername "
@@ -112,6 +124,10 @@ Partial Public Class ImportFormatListForm
                             If Val(bb_ident_2) <= 3000 Then
                                 bb_ident_2 = "3001"
                             End If
+                            If bb_ident_2 <= lastNewId Then
+                                bb_ident_2 = lastNewId + 1
+                            End If
+                            lastNewId = bb_ident_2
 
                             ff_cd_1 = bb_ident_2.ToString()
 
