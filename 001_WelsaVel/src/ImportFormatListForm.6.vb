@@ -13,6 +13,7 @@ Partial Public Class ImportFormatListForm
 
     Private Sub Import_Ledger_WithGroupCode()
         Dim exlCon As New OleDbConnection
+        Dim sqlCon As New OleDbConnection
         Try
             Dim cmd As New OleDbCommand
 
@@ -28,17 +29,19 @@ Partial Public Class ImportFormatListForm
             IndexUpdateForm.ProgressBar1.Value = 0
             IndexUpdateForm.Refresh()
 
-            Dim conStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtPath.Text & ";Extended Properties=Excel 3.0;"
-            exlCon = New OleDbConnection(conStr)
-            exlCon.Open()
+            Dim userTables As DataTable = Nothing
+            If txtFileType.Text = "EXCEL" Then
+                Dim conStr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtPath.Text & ";Extended Properties=Excel 3.0;"
+                exlCon = New OleDbConnection(conStr)
+                exlCon.Open()
 
-            Dim userTables As DataTable = exlCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+                userTables = exlCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+            End If
 
             '==========================================   Connection String T o   t h e   D a t a b a s e   ======================================================
             Dim dtExcel As DataTable = New DataTable()
             Dim adpExcel As OleDbDataAdapter
 
-            Dim sqlCon As New OleDbConnection
             sqlCon.ConnectionString = connectionString
             sqlCon.Open()
 
@@ -118,7 +121,7 @@ Partial Public Class ImportFormatListForm
                             cmd.Parameters.AddWithValue("@lname", arr("BH_PARTYN"))
                             cmd.Parameters.AddWithValue("@add1", arr("BH_PARTYA1"))
                             cmd.Parameters.AddWithValue("@add2", arr("BH_PARTYA2"))
-                            cmd.Parameters.AddWithValue("@acgrp", "D31")
+                            cmd.Parameters.AddWithValue("@acgrp", arr("BH_PARTYACGR"))
                         ElseIf txtCheck.Text = "LEDGER CODE" Then
                             cmd.CommandText = cmd.CommandText & " where SCODE=? "
                             cmd.Parameters.AddWithValue("@scode", arr("BH_PARTYCODE"))
@@ -127,8 +130,16 @@ Partial Public Class ImportFormatListForm
                         dss = New DataSet
                         adp = New OleDbDataAdapter(cmd)
                         adp.Fill(dss, "ledger")
+                        Dim pending As ledgermodule.LedgerClass = Nothing
+                        If txtCheck.Text = "LEDGER NAME" Then
+                            pending = ledgerList.Find(Function(l) l.Lname = arr("BH_PARTYN") AndAlso l.Address.Add1 = arr("BH_PARTYA1") AndAlso l.Address.Add2 = arr("BH_PARTYA2") AndAlso l.Ordno = arr("BH_PARTYACGR"))
+                        ElseIf txtCheck.Text = "LEDGER CODE" Then
+                            pending = ledgerList.Find(Function(l) l.Scode = arr("BH_PARTYCODE"))
+                        End If
                         If dss.Tables("ledger").Rows.Count > 0 Then
                             ID = dss.Tables("ledger").Rows(0)("id").ToString
+                        ElseIf pending IsNot Nothing Then
+                            ID = pending.ID.ToString
                         Else
                             ID = IDNEW.ToString
 
@@ -269,6 +280,7 @@ Partial Public Class ImportFormatListForm
             MsgBox(ex.ToString)
         End Try
         exlCon.Close()
+        sqlCon.Close()
 
     End Sub
 
