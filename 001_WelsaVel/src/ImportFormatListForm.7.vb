@@ -32,9 +32,12 @@ Partial Public Class ImportFormatListForm
             sql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + txtPath.Text + ";Extended Properties='Excel 8.0;HDR=Yes;IMEX=2;';"
             ' Jet 4.0 with "Excel 8.0" reads .xls workbooks. HDR=Yes makes the first sheet row the
             ' column headings rather than data.
-            coni = New OleDb.OleDbConnection(sql)
-            coni.Open()
-            Dim dtSheet As DataTable = coni.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+            Dim dtSheet As DataTable = Nothing
+            If txtFileType.Text = "EXCEL" Then
+                coni = New OleDb.OleDbConnection(sql)
+                coni.Open()
+                dtSheet = coni.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+            End If
             Dim dt1 As New DataTable
 
 
