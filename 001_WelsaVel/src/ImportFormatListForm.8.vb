@@ -18,8 +18,8 @@ Partial Public Class ImportFormatListForm
         TextFileTable = Nothing
         While Not parser.EndOfData
             Try
-                ' Only this first readable line fixes how many columns the table gets, and it is
-                ' never added as a data row.
+                ' The file's first line is skipped. The next readable line fixes how many columns
+                ' the table gets, and it is kept as the first data row.
                 currentRow = parser.ReadFields()
                 currentRow = parser.ReadFields()
                 'If line is not nothing
@@ -45,6 +45,11 @@ Partial Public Class ImportFormatListForm
                             TextFileTable.Columns.Add(dc)
                         Next
                     End If
+                    dr = TextFileTable.NewRow
+                    For Column As Integer = 0 To UBound
+                        dr("Column" & Column) = currentRow(Column).ToString
+                    Next
+                    TextFileTable.Rows.Add(dr)
                     ' Stop after the first usable line so that the second loop reads only data
                     ' lines.
                     Exit While
