@@ -145,11 +145,14 @@ Public Class InterestForm
         IndexShadow = IndexShadow - 1
     End Sub
     Private Sub BtnOk_Click(sender As Object, e As EventArgs) Handles BtnOk.Click
+        Dim built As Boolean = False
+        Dim shown As Boolean = False
         Try
 
             ' The index is raised first so the new ledger view takes the next free slot.
             slIndex = slIndex + 1
             newSingleLedgerDisplayForm(slIndex) = New singleledgerform()
+            built = True
 
             newSingleLedgerDisplayForm(slIndex).myInterestDateFrom = Convert.ToDateTime(txtDateFrom.Text)
             newSingleLedgerDisplayForm(slIndex).myInterestDateTo = Convert.ToDateTime(txtDateTo.Text)
@@ -175,6 +178,7 @@ Public Class InterestForm
             newSingleLedgerDisplayForm(slIndex).loadVoucherOf_Single_ledger_Interest()
             Me.Enabled = False
             newSingleLedgerDisplayForm(slIndex).Show()
+            shown = True
             newSingleLedgerDisplayForm(slIndex).DGV.Focus()
 
             newInterestForm(intIndex).Close()
@@ -182,6 +186,14 @@ Public Class InterestForm
             newShadowForm(IndexShadow).Close()
             IndexShadow = IndexShadow - 1
         Catch ex As Exception
+            If Not shown Then
+                If built Then
+                    newSingleLedgerDisplayForm(slIndex).Dispose()
+                    newSingleLedgerDisplayForm(slIndex) = Nothing
+                End If
+                slIndex = slIndex - 1
+                Me.Enabled = True
+            End If
             MsgBox(ex.ToString)
         End Try
     End Sub
