@@ -150,6 +150,7 @@ Partial Public Class ItemOpeningBalanceForm
                 myPoint = New Point(50, linespace)
                 e.Graphics.DrawString(w, strFont, myBrush, myPoint)
             ElseIf dr("type") = "item" Then
+                strFont.Dispose()
                 strFont = New Font("Arial", 10, FontStyle.Regular)
                 linesPrinted += 1
                 linespace += 18
@@ -160,18 +161,21 @@ Partial Public Class ItemOpeningBalanceForm
                     myBrush = New SolidBrush(Color.Black)
                     myPoint = New Point(50, linespace)
                     e.Graphics.DrawString(itmcode, strFont, myBrush, myPoint)
+                    myBrush.Dispose()
 
                     Dim w As String = Mid(dr("itemname") & String.Empty, 1, 30)
                     sizef = e.Graphics.MeasureString(w, strFont)
                     myBrush = New SolidBrush(Color.Black)
                     myPoint = New Point(170, linespace)
                     e.Graphics.DrawString(w, strFont, myBrush, myPoint)
+                    myBrush.Dispose()
 
                     itmcode = Mid(dr("packing") & String.Empty, 1, 8)
                     sizef = e.Graphics.MeasureString(itmcode, strFont)
                     myBrush = New SolidBrush(Color.Black)
                     myPoint = New Point(450, linespace)
                     e.Graphics.DrawString(itmcode, strFont, myBrush, myPoint)
+                    myBrush.Dispose()
 
                 Else
                     Dim w As String = Mid(dr("itemname") & String.Empty, 1, 30)
@@ -179,12 +183,14 @@ Partial Public Class ItemOpeningBalanceForm
                     myBrush = New SolidBrush(Color.Black)
                     myPoint = New Point(50, linespace)
                     e.Graphics.DrawString(w, strFont, myBrush, myPoint)
+                    myBrush.Dispose()
 
                     Dim itmcode As String = Mid(dr("packing") & String.Empty, 1, 8)
                     sizef = e.Graphics.MeasureString(itmcode, strFont)
                     myBrush = New SolidBrush(Color.Black)
                     myPoint = New Point(350, linespace)
                     e.Graphics.DrawString(itmcode, strFont, myBrush, myPoint)
+                    myBrush.Dispose()
                 End If
 
                 ' The balance is printed as stored in the row, already formatted text such as "2 :
@@ -194,12 +200,14 @@ Partial Public Class ItemOpeningBalanceForm
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(550 + (160 - sizef.Width), linespace)
                 e.Graphics.DrawString(balanceString, strFont, myBrush, myPoint)
+                myBrush.Dispose()
 
                 Dim unit As String = dr("unit") & String.Empty
                 sizef = e.Graphics.MeasureString(unit, strFont)
                 myBrush = New SolidBrush(Color.Black)
                 myPoint = New Point(720, linespace)
                 e.Graphics.DrawString(unit, strFont, myBrush, myPoint)
+                myBrush.Dispose()
                 ' Only item rows add to the total, and they add the numeric avbalance, not the
                 ' formatted balance text. Val turns a blank or non-numeric value into 0.
                 carrDebit += Val(dr("avbalance"))
@@ -349,6 +357,7 @@ Partial Public Class ItemOpeningBalanceForm
             Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
+            Try
 
             Dim cm As OleDbCommand = New OleDbCommand()
             cm.Connection = cn
@@ -363,7 +372,9 @@ Partial Public Class ItemOpeningBalanceForm
             cm.Parameters.AddWithValue("@op", DGV("code", DGV.CurrentRow.Index).Value)
             cm.ExecuteNonQuery()
 
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
 
             ' Val gives 0 for an empty or non-numeric box, so such entries save 0 and show "-".
             Dim lp As Double = Val(DGV("pack", DGV.CurrentRow.Index).Value)
