@@ -32,7 +32,7 @@ Partial Public Class ItemOpeningBalanceForm
 
                 Dim BatchTempDt As DataTable
                 Dim command As OleDbCommand
-                Dim connection As OleDbConnection = New OleDbConnection
+                Using connection As OleDbConnection = New OleDbConnection
                 connection.ConnectionString = connectionString
                 connection.Open()
 
@@ -49,12 +49,18 @@ Partial Public Class ItemOpeningBalanceForm
                 adapter.Fill(BatchTempDt)
 
                 connection.Close()
+                End Using
 
                 ' These increments change only this local copy of probat. The database change is
                 ' made by BgwStock_DoWork.
                 Dim batchrows() As DataRow = BatchTempDt.Select("barcode='" & TxtBarcode.Text.Trim.Replace("'", "''") & "' or barcode2='" & TxtBarcode.Text.Trim.Replace("'", "''") & "' ")
+                If batchrows.Length = 0 Then
+                    MsgBox("Barcode not found.", vbExclamation, "WelsaVel")
+                    TxtBarcode.SelectAll()
+                    Exit Sub
+                End If
                 ' If several batch rows match, the last one sets MyCode and tempId. If none match,
-                ' both stay 0, so the lookups below and the background update use code 0.
+                ' the user is warned above and nothing is updated.
                 For Each itmrw As DataRow In batchrows
 
                     MyCode = CDbl(itmrw.Item("code"))
@@ -142,10 +148,16 @@ Partial Public Class ItemOpeningBalanceForm
                 ' In item mode the lookup uses the cached itemDt only, with no database query, and
                 ' tempId stays 0.
                 Dim RowsFind() As DataRow = item_module.itemDt.Select("barcode='" & TxtBarcode.Text.Trim.Replace("'", "''") & "' or barcode2='" & TxtBarcode.Text.Trim.Replace("'", "''") & "' ")
+                If RowsFind.Length = 0 Then
+                    MsgBox("Barcode not found.", vbExclamation, "WelsaVel")
+                    TxtBarcode.SelectAll()
+                    Exit Sub
+                End If
+                If RowsFind.Length > 1 Then RowsFind = New DataRow() {RowsFind(RowsFind.Length - 1)}
                 For Each rowFound As DataRow In RowsFind
-                    ' If several items share this barcode, each gets one unit here. MyCode ends as
-                    ' the last one, and only that code is updated in itemDtFind and in the
-                    ' database.
+                    ' If several items share this barcode, only the last one is kept above, so it
+                    ' alone gets one unit here and MyCode, itemDtFind and the database all use
+                    ' its code.
                     MyCode = CDbl(rowFound.Item("code"))
                     Dim ifFound As Boolean = False
 
@@ -247,13 +259,13 @@ Partial Public Class ItemOpeningBalanceForm
 
     ''' <summary>
     ''' Runs off the UI thread. It adds 1 to the item, and to the batch when enabled, using the code
-    ''' and tempid captured at scan time. Any exception is caught with no action.
+    ''' and tempid captured at scan time. Any exception is caught and shown to the user in a message box.
     ''' </summary>
     Public Sub BgwStock_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         Try
             Dim argsVar As ArgsType = CType(e.Argument, ArgsType)
 
-            Dim connection As OleDbConnection = New OleDbConnection
+            Using connection As OleDbConnection = New OleDbConnection
             connection.ConnectionString = connectionString
 
 
@@ -301,8 +313,9 @@ Partial Public Class ItemOpeningBalanceForm
             command.ExecuteNonQuery()
 
             connection.Close()
+            End Using
         Catch ex As Exception
-
+            MsgBox("Stock update failed: " & ex.Message, vbExclamation, "WelsaVel")
         End Try
     End Sub
     ''' <summary>
