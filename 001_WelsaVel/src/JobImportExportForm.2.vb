@@ -51,6 +51,7 @@ Partial Public Class JobImportExportForm
         myCon.ConnectionString = connectionString
 
         myCon.Open()
+        Try
         Dim s As String
         s = "select frmname from mdoc where frmtype='LABEL FOR ITEMS' group by frmname"
         Dim da As New OleDbDataAdapter(s, myCon)
@@ -71,7 +72,9 @@ Partial Public Class JobImportExportForm
             cmbFormatName.Items.Add("Not Found")
         End If
 
+        Finally
         myCon.Close()
+        End Try
     End Sub
 
     ''' <summary>
