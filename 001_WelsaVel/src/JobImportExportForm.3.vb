@@ -43,13 +43,13 @@ Partial Public Class JobImportExportForm
                 .Height = PageRow * 28
             End With
             FormatDataGridView(DGV, StyleGrid.Regular, colorMybaseBack, "Courier New", colorMybaseFore, colorMybaseSelectedBack, colorMybaseSelectedFore, 4)
-            ' The alternating rows use the base background darkened by 10 on each channel.
-            DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(colorMybaseBack.R - 10, colorMybaseBack.G - 10, colorMybaseBack.B - 10))
+            ' The alternating rows use the base background darkened by 10 on each channel, stopping at 0.
+            DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(Math.Max(0, colorMybaseBack.R - 10), Math.Max(0, colorMybaseBack.G - 10), Math.Max(0, colorMybaseBack.B - 10)))
             DGV.DataSource = Nothing
 
+            Dim mycon As New OleDbConnection
             Try
 
-                Dim mycon As New OleDbConnection
                 mycon.ConnectionString = connectionString
                 mycon.Open()
 
@@ -261,11 +261,11 @@ Partial Public Class JobImportExportForm
                 End If
 
 
-                If myDt.Rows.Count > 0 Then
+                If DGV.Rows.Count > 0 Then
 
                     ' This keeps the previously chosen row when JobInd is inside the range. Index
                     ' 0 or an index past the end selects the last row.
-                    If JobInd <= myDt.Rows.Count - 1 And JobInd > 0 Then
+                    If JobInd <= DGV.Rows.Count - 1 And JobInd > 0 Then
                         DGV.CurrentCell = DGV.Rows(JobInd).Cells("LNAME")
                     Else
                         DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("LNAME")
@@ -274,7 +274,9 @@ Partial Public Class JobImportExportForm
                 End If
 
             Catch ex As Exception
-
+                mycon.Close()
+                If ieConn IsNot Nothing Then ieConn.Close()
+                MsgBox(ex.ToString)
             End Try
 
 
@@ -300,6 +302,7 @@ Partial Public Class JobImportExportForm
     End Sub
 
     Private Sub DGV_Click(sender As Object, e As EventArgs) Handles DGV.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         If (DGV("colCheck", DGV.CurrentRow.Index).Value = True) Then
             DGV("colCheck", DGV.CurrentRow.Index).Value = False
         Else
@@ -485,7 +488,7 @@ next_y:
                             ' challan dated 05-03 of any year.
                             If Strings.Left(Format(DGV("chdate", io).Value, "ddMMyy"), il) = Trim(lblSearch.Text) And s = 0 Then
                                 DGV.Rows(io).Selected = True
-                                DGV.CurrentCell = DGV.Rows(io).Cells("date")
+                                DGV.CurrentCell = DGV.Rows(io).Cells("chdate")
 
                                 DGV.FirstDisplayedScrollingRowIndex = IIf(io > 7, io - 7, 0)
                                 DGV.Rows(io).DefaultCellStyle.ForeColor = ColorMybaseSelectedForeDGV
