@@ -20,8 +20,8 @@ Partial Public Class JobImportExportForm
                 My.Forms.mainform.Buttons.Button0.Focus()
                 KeyCode = 0
             Case System.Windows.Forms.Keys.Enter
-                ' The message shows only when the current row's voucher equals 0.
-                If Not (DGV("voucher", DGV.CurrentRow.Index).Value <> 0) Then
+                ' The message shows when there is no current row or the current row's voucher equals 0.
+                If DGV.CurrentRow Is Nothing OrElse Not (DGV("voucher", DGV.CurrentRow.Index).Value <> 0) Then
                     MsgBox("No record found to modify")
                 End If
                 KeyCode = 0
@@ -69,17 +69,23 @@ Partial Public Class JobImportExportForm
             Case System.Windows.Forms.Keys.F6
                 KeyCode = 0
             Case System.Windows.Forms.Keys.End
-                ' Needs at least one row; on an empty grid the index is -1.
-                DGV.Rows(DGV.Rows.Count - 1).Selected = True
-                DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
+                ' Moves only when the grid has at least one row.
+                If DGV.Rows.Count > 0 Then
+                    DGV.Rows(DGV.Rows.Count - 1).Selected = True
+                    DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
+                End If
                 KeyCode = 0
             Case System.Windows.Forms.Keys.Home
-                DGV.Rows(0).Selected = True
-                DGV.CurrentCell = DGV.Rows(0).Cells("lname")
+                If DGV.Rows.Count > 0 Then
+                    DGV.Rows(0).Selected = True
+                    DGV.CurrentCell = DGV.Rows(0).Cells("lname")
+                End If
                 KeyCode = 0
             Case System.Windows.Forms.Keys.Delete
                 reply = MsgBox("You want Delete this data from server?", MsgBoxStyle.YesNo)
-                If reply = vbYes Then
+                If reply = vbYes AndAlso DGV.CurrentRow Is Nothing Then
+                    MsgBox("No record found to modify")
+                ElseIf reply = vbYes Then
                     ' These types match on voucher and challan; receipt and payment match on
                     ' voucher alone.
                     If myDataType = "sale" Or myDataType = "purchase" Or myDataType = "mixImportUpload" Then
@@ -89,10 +95,10 @@ Partial Public Class JobImportExportForm
                             ' is already open throws; it is closed again after each row.
                             ieConn.Open()
                             Dim myCmd12 As New OleDbCommand
-                            ' AP rows remove only the header from ordervouchers; rows with account
+                            ' AP and AR rows remove only the header from ordervouchers; rows with account
                             ' "N" remove their lines from ordermdis and orderdis; any other row
                             ' deletes nothing.
-                            If svRow("mytype") = "AP" Or svRow("mytype") = "AP" Then
+                            If svRow("mytype") = "AP" Or svRow("mytype") = "AR" Then
                                 myCmd12 = New OleDbCommand
                                 myCmd12.Connection = ieConn
                                 ' ONLINE uses shared table names; otherwise each table is prefixed
@@ -266,7 +272,7 @@ Partial Public Class JobImportExportForm
 
     ''' <summary>
     ''' Opens ieConn against SQL Server with the stored, encrypted server details. It is left open
-    ''' on success; any error is ignored and ieConn is then not opened.
+    ''' on success; any error is shown and ieConn is then not opened.
     ''' </summary>
     Private Sub ImpoExpo_DataConnection()
         Try
@@ -284,7 +290,7 @@ Partial Public Class JobImportExportForm
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -385,6 +391,7 @@ Partial Public Class JobImportExportForm
         ' The tick handler is attached only while an auto state is set and detached when
         ' unchecked.
         If CheckAutoImport.CheckState = CheckState.Checked Or CheckAutoImport.CheckState = CheckState.Indeterminate Then
+            RemoveHandler Timer1.Tick, AddressOf Timer1_Tick
             AddHandler Timer1.Tick, AddressOf Timer1_Tick
         Else
             RemoveHandler Timer1.Tick, AddressOf Timer1_Tick
@@ -481,6 +488,7 @@ Partial Public Class JobImportExportForm
             Await Task.Delay(1)
             Return True
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
 
         End Try
