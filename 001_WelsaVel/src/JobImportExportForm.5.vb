@@ -1594,6 +1594,8 @@ Partial Public Class JobImportExportForm
                                     ' A failed write-back stops the whole import and returns
                                     ' False.
                                     MsgBox(ex.ToString)
+                                    ieConn.Close()
+                                    OpticalDetailForm.Close()
                                     Return False
                                 End Try
                                 OpticalDetailForm.Close()
