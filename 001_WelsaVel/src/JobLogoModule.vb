@@ -104,13 +104,13 @@ Module JobLogoModule
         If ftp_vert = 1 And ftp_horz = 1 Then
             noOfPage = Tq
         Else
-            ' Labels per page are columns (ftp_vert) times rows (ftp_horz), and the start slot is
-            ' added so the skipped slots on the first page count too. Math.Round rounds to even,
-            ' so the check below raises a rounded-down result to the ceiling. For example, 3×8
-            ' gives 24 per page; with Tq 50 and start 3, 53/24 is 2.21, which rounds to 2; since
-            ' 48 < 53, it becomes 3 pages.
-            noOfPage = Math.Round((Tq + myLabel) / (ftp_horz * ftp_vert))
-            If noOfPage * (ftp_horz * ftp_vert) < Tq + myLabel Then
+            ' Labels per page are columns (ftp_vert) times rows (ftp_horz), and the slots skipped
+            ' before the start slot are added so they count on the first page too. Math.Round rounds
+            ' to even, so the check below raises a rounded-down result to the ceiling. For example,
+            ' 3×8 gives 24 per page; with Tq 50 and start 3, 52/24 is 2.17, which rounds to 2; since
+            ' 48 < 52, it becomes 3 pages.
+            noOfPage = Math.Round((Tq + myLabel - 1) / (ftp_horz * ftp_vert))
+            If noOfPage * (ftp_horz * ftp_vert) < Tq + myLabel - 1 Then
                 noOfPage = noOfPage + 1
             End If
         End If
@@ -318,14 +318,14 @@ Module JobLogoModule
                 LabelNo = LabelNo + 1
                 LabelColNo = LabelColNo + 1
                 '=== For Row
-                If (LabelNo Mod Val(ftp_vert)) = 1 And LabelNo > Val(ftp_vert) Then
+                If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                     LabelRowNo = LabelRowNo + 1
                     yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                 Else
                     yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                 End If
                 '=== For Col
-                If (LabelNo Mod Val(ftp_vert)) = 1 And LabelNo > Val(ftp_vert) Then
+                If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                     LabelColNo = 1
                     xxxx = Val(ftp_LRightMargin) + Val(ftp_LabelColumn(LabelColNo))
                 Else
@@ -437,10 +437,10 @@ Module JobLogoModule
 
                 Try
                     Dim dt11 As DataRow()
-                    ' DrawText rows run for every label in sno order and are not filtered by the
-                    ' "**" prefix. A command with fewer than eleven comma fields throws, and the
+                    ' DrawText rows run for every label in sno order, skipping rows that start with
+                    ' "**". A command with fewer than eleven comma fields throws, and the
                     ' empty Catch then skips the remaining DrawText rows for this label.
-                    dt11 = fdt.Select("Field like '%DrawText%' AND TRIM(FRMhead) = 'B. HEADER'", "sno")
+                    dt11 = fdt.Select("Field like '%DrawText%' AND SUBSTRING(field,1,2)<>'**' AND TRIM(FRMhead) = 'B. HEADER'", "sno")
                     For Each r As DataRow In dt11
                         ' A length past the end returns the rest of the string, so this yields
                         ' everything after "DrawText(".
@@ -449,9 +449,9 @@ Module JobLogoModule
                             For L As Integer = 0 To 10 Step 1
                                 ftp_LabelBarcode(L) = Split(variabel, ",")(L)
                             Next
-                            ' The font name is the text inside the first pair of quotes in the
-                            ' whole command.
-                            ftp_LabelBarcode(4) = Split(variabel, "'")(1)
+                            ' The font name is the text inside the quotes of the fifth comma
+                            ' field.
+                            ftp_LabelBarcode(4) = Split(ftp_LabelBarcode(4), "'")(1)
                             s = ftp_LabelBarcode(3)
                             If InStr(1, s, "'") = 0 Then
                                 Vari_Name = Trim(s)
@@ -489,6 +489,7 @@ Module JobLogoModule
                             End If
                             Dim printPoint As New Point((x1 + font_x), y1)
                             e.Graphics.DrawString(s, Font, Brushes.Black, printPoint)
+                            Font.Dispose()
                         End If
                     Next
                 Catch ex As Exception
