@@ -170,7 +170,7 @@ Partial Public Class LBTReturnForm
                     MultiSeriesForm.meLoadAs = Me.Name
                     MultiSeriesForm.meLoadFrom = Me.Name
                     MultiSeriesForm.meCallTo = Me
-                    MultiSeriesForm.meFocusTo = txtDateFrom
+                    MultiSeriesForm.meFocusTo = txtPartyReport
                     ShadowForm3.ShadoAlign(MultiSeriesForm)
                     MultiSeriesForm.DGV.Focus()
                     ' Leaves before the focus moves to txtPartyReport, so the picker keeps focus.
