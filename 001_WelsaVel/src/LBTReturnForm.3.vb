@@ -110,6 +110,7 @@ Partial Public Class LBTReturnForm
         End If
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         cmd.CommandText = mySql
@@ -274,12 +275,14 @@ Partial Public Class LBTReturnForm
                 repDt.Rows(repDt.Rows.Count - 1)("other") = Format((dr("othamt1") + dr("othamt2") + dr("othamt3")), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("roff") = Format(dr("round"), "0." & New String("0", setupmodule.Setting.Deci))
 
+                Dim sgn As Double = 1
+                If dr("type") = "R" Or dr("type") = "W" Then sgn = -1
                 If Not IsDBNull(dr("rfndexia")) Then
-                    tcash += (dr("cash") - dr("rfndexia"))
+                    tcash += sgn * (dr("cash") - dr("rfndexia"))
                 Else
-                    tcash += (dr("cash"))
+                    tcash += sgn * (dr("cash"))
                 End If
-                tfinal += (dr("final"))
+                tfinal += sgn * (dr("final"))
                 tgross += (dr("amountt") + dr("amountp") + dr("amounte"))
                 tdisc += (dr("discount"))
                 ttax += (dr("taxamo"))
@@ -419,5 +422,8 @@ Partial Public Class LBTReturnForm
             Me.Enabled = True
             txtDateFrom.Focus()
         End If
+        Finally
+            cn.Close()
+        End Try
     End Sub
 End Class
