@@ -14,7 +14,7 @@ Partial Public Class LBTReturnForm
         Dim textPrint As String = String.Empty
         Dim mYPos As Double
         Dim mline As Pen
-        Dim mBrush As SolidBrush
+        Dim mBrush As Brush
         Dim mPoint As Point
         Dim mStartPoint As Point
         Dim mEndPoint As Point
@@ -34,10 +34,11 @@ Partial Public Class LBTReturnForm
             pageString = "Page : " & curPage & " of " & TotalPage
             mFont = New Font("Courier New", 10, FontStyle.Regular)
             MySizeF = e.Graphics.MeasureString(pageString, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             ' Right-aligns the text so it ends at x = 800.
             mPoint = New Point(50 + 750 - MySizeF.Width, 10)
             e.Graphics.DrawString(pageString, mFont, mBrush, mPoint)
+            mFont.Dispose()
 
         End If
 
@@ -45,41 +46,44 @@ Partial Public Class LBTReturnForm
         mYPos = 30
         mFont = New Font("Times New Roman", 24, FontStyle.Bold)
         MySizeF = e.Graphics.MeasureString(compname, mFont)
-        mBrush = New SolidBrush(Color.Blue)
+        mBrush = Brushes.Blue
         ' Centres the text in the 800-wide band that starts at x = 50. For example, a 300-wide
         ' name is drawn at 50 + (800 - 300) / 2 = 300.
         mPoint = New Point(50 + (800 - MySizeF.Width) / 2, mYPos)
         e.Graphics.DrawString(compname, mFont, mBrush, mPoint)
+        mFont.Dispose()
 
 
         mFont = New Font("Arial", 10, FontStyle.Regular)
 
         mYPos = mYPos + 40
         MySizeF = e.Graphics.MeasureString(companyadd, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(50 + (800 - MySizeF.Width) / 2, mYPos)
         e.Graphics.DrawString(companyadd, mFont, mBrush, mPoint)
 
 
         mYPos = mYPos + 20
         MySizeF = e.Graphics.MeasureString(companyAdd1, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(50 + (800 - MySizeF.Width) / 2, mYPos)
         e.Graphics.DrawString(companyAdd1, mFont, mBrush, mPoint)
 
         mYPos = mYPos + 20
         MySizeF = e.Graphics.MeasureString(compphon, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(50 + (800 - MySizeF.Width) / 2, mYPos)
         e.Graphics.DrawString(compphon, mFont, mBrush, mPoint)
 
 
+        mFont.Dispose()
         mFont = New Font("Courier New", 12, FontStyle.Regular)
         mYPos = mYPos + 30
         textPrint = repFormat & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
+        mFont.Dispose()
         mFont = New Font("Courier New", 14, FontStyle.Bold)
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(50 + (800 - MySizeF.Width) / 2, mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
@@ -90,35 +94,36 @@ Partial Public Class LBTReturnForm
         e.Graphics.DrawLine(mline, mStartPoint, mEndPoint)
         mYPos = mYPos + 10
 
+        mFont.Dispose()
         mFont = New Font("Courier New", 12, FontStyle.Bold)
         textPrint = "Number"
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(50, mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
         textPrint = "Date"
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(125 + (80 - MySizeF.Width) / 2, mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
         textPrint = "Party Name"
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(210, mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
         textPrint = "Station"
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(490, mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
 
         textPrint = "Cash"
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         ' Right-aligns the heading in the cash column, which ends at x = 695, to match the amounts
         ' drawn below it.
         mPoint = New Point(605 + (90 - MySizeF.Width), mYPos)
@@ -126,17 +131,18 @@ Partial Public Class LBTReturnForm
 
         textPrint = "Credit"
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(705 + (90 - MySizeF.Width), mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
         If repItem = "Yes" Then
 
             mYPos = mYPos + 20
+            mFont.Dispose()
             mFont = New Font("Arial", 10, FontStyle.Italic)
             textPrint = "Product Description"
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(80, mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
@@ -149,25 +155,25 @@ Partial Public Class LBTReturnForm
             End If
 
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(380, mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
             textPrint = "Qty"
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(540 + (60 - MySizeF.Width), mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
             textPrint = "Rate"
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(595 + (100 - MySizeF.Width), mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
             textPrint = "Amount"
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(695 + (100 - MySizeF.Width), mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
         Else
@@ -181,6 +187,7 @@ Partial Public Class LBTReturnForm
         ' Steps back 10 because every row adds its height before it is drawn, so the first row
         ' lands 8 below the rule.
         mYPos = mYPos - 10
+        mFont.Dispose()
         mFont1 = New Font("Arial", 12, FontStyle.Bold)
 
         Dim rowcnt As Integer = 0
@@ -202,7 +209,7 @@ Partial Public Class LBTReturnForm
                     textPrint = Mid(repDr("challan"), 1, 20)
                 End If
                 MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                mBrush = New SolidBrush(Color.Black)
+                mBrush = Brushes.Black
                 mPoint = New Point(50, mYPos)
                 e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
@@ -211,14 +218,14 @@ Partial Public Class LBTReturnForm
                 If Len(Trim(repDr("challan"))) > 12 Then
                     textPrint = Format(Convert.ToDateTime(repDr("date")), "dd-MMM")
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(145, mYPos)
                     e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
                 Else
                     textPrint = Format(Convert.ToDateTime(repDr("date")), "dd-MM-yy")
 
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(140, mYPos)
                     e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
                 End If
@@ -226,7 +233,7 @@ Partial Public Class LBTReturnForm
 
                 textPrint = Mid(repDr("lname"), 1, 30)
                 MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                mBrush = New SolidBrush(Color.Black)
+                mBrush = Brushes.Black
                 mPoint = New Point(210, mYPos)
                 e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
@@ -238,7 +245,7 @@ Partial Public Class LBTReturnForm
                     textPrint = ""
                 End If
                 MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                mBrush = New SolidBrush(Color.Black)
+                mBrush = Brushes.Black
                 mPoint = New Point(490, mYPos)
                 e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
@@ -250,7 +257,7 @@ Partial Public Class LBTReturnForm
                     textPrint = "-"
                 End If
                 MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                mBrush = New SolidBrush(Color.Black)
+                mBrush = Brushes.Black
                 mPoint = New Point(605 + (90 - MySizeF.Width), mYPos)
                 e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
                 ' Only job rows feed the grand totals. Total rows are printed as stored, so
@@ -267,11 +274,12 @@ Partial Public Class LBTReturnForm
                 End If
 
                 MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-                mBrush = New SolidBrush(Color.Black)
+                mBrush = Brushes.Black
                 mPoint = New Point(705 + (90 - MySizeF.Width), mYPos)
                 e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
                 totCr = totCr + Val(repDr("final"))
                 SubCr = SubCr + Val(repDr("final"))
+                mFont.Dispose()
 
             ElseIf repDr("tp") = "item" Then
                 If repItem = "Yes" Then
@@ -281,14 +289,14 @@ Partial Public Class LBTReturnForm
                     mYPos = mYPos + 18
                     textPrint = Mid(repDr("billname"), 1, 20)
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont2)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(80, mYPos)
                     e.Graphics.DrawString(textPrint, mFont2, mBrush, mPoint)
                     ' The detail line always joins batch and the lens fields, whatever heading was
                     ' printed above.
                     textPrint = repDr("batch") & " / " & repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont2)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
 
                     mPoint = New Point(380, mYPos)
                     e.Graphics.DrawString(textPrint, mFont2, mBrush, mPoint)
@@ -299,7 +307,7 @@ Partial Public Class LBTReturnForm
                         ' loose unit below.
                         textPrint = Int(Val(repDr("qty")) / repDr("pack"))
                         MySizeF = e.Graphics.MeasureString(textPrint, mFont2)
-                        mBrush = New SolidBrush(Color.Black)
+                        mBrush = Brushes.Black
                         mPoint = New Point(500 + (60 - MySizeF.Width), mYPos)
                         e.Graphics.DrawString(textPrint, mFont2, mBrush, mPoint)
                     End If
@@ -312,22 +320,23 @@ Partial Public Class LBTReturnForm
                     End If
 
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont2)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(540 + (60 - MySizeF.Width), mYPos)
                     e.Graphics.DrawString(textPrint, mFont2, mBrush, mPoint)
 
 
                     textPrint = Format(Val(repDr("rate")), "0." + New String("0"c, Setting.Deci))
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont2)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(595 + (100 - MySizeF.Width), mYPos)
                     e.Graphics.DrawString(textPrint, mFont2, mBrush, mPoint)
 
                     textPrint = Format(Val(repDr("amount")), "0." + New String("0"c, Setting.Deci))
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont2)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(695 + (100 - MySizeF.Width), mYPos)
                     e.Graphics.DrawString(textPrint, mFont2, mBrush, mPoint)
+                    mFont2.Dispose()
 
                 End If
 
@@ -347,19 +356,19 @@ Partial Public Class LBTReturnForm
                     ' Deci formatting.
                     textPrint = repDr("billname")
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont1)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(450, mYPos)
                     e.Graphics.DrawString(textPrint, mFont1, mBrush, mPoint)
 
                     textPrint = repDr("cash")
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont1)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(595 + (100 - MySizeF.Width), mYPos)
                     e.Graphics.DrawString(textPrint, mFont1, mBrush, mPoint)
 
                     textPrint = repDr("final")
                     MySizeF = e.Graphics.MeasureString(textPrint, mFont1)
-                    mBrush = New SolidBrush(Color.Black)
+                    mBrush = Brushes.Black
                     mPoint = New Point(695 + (100 - MySizeF.Width), mYPos)
                     e.Graphics.DrawString(textPrint, mFont1, mBrush, mPoint)
                 End If
@@ -389,9 +398,12 @@ Partial Public Class LBTReturnForm
             mFont = New Font("Arial", 10, FontStyle.Regular)
             textPrint = "Continue on Page " & curPage
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(50 + 750 - MySizeF.Width, mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
+            mFont.Dispose()
+            mFont1.Dispose()
+            mline.Dispose()
             ' Leaving here keeps totCash and totCr running into the next page.
             Return
         End If
@@ -401,13 +413,13 @@ Partial Public Class LBTReturnForm
         mYPos = mYPos + 10
         textPrint = "Grand Totals : "
         MySizeF = e.Graphics.MeasureString(textPrint, mFont1)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(450, mYPos)
         e.Graphics.DrawString(textPrint, mFont1, mBrush, mPoint)
 
         textPrint = Format(totCash, "0." + New String("0"c, Setting.Deci))
         MySizeF = e.Graphics.MeasureString(textPrint, mFont1)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(600 + (100 - MySizeF.Width), mYPos)
         e.Graphics.DrawString(textPrint, mFont1, mBrush, mPoint)
         ' Cleared after printing so a later print run starts again from zero.
@@ -415,7 +427,7 @@ Partial Public Class LBTReturnForm
 
         textPrint = Format(totCr, "0." + New String("0"c, Setting.Deci))
         MySizeF = e.Graphics.MeasureString(textPrint, mFont1)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(700 + (100 - MySizeF.Width), mYPos)
         e.Graphics.DrawString(textPrint, mFont1, mBrush, mPoint)
         totCr = 0
@@ -430,7 +442,7 @@ Partial Public Class LBTReturnForm
         textPrint = "**** End of document ****"
 
         MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-        mBrush = New SolidBrush(Color.Black)
+        mBrush = Brushes.Black
         mPoint = New Point(50 + 750 - MySizeF.Width, mYPos)
         e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
@@ -443,11 +455,14 @@ Partial Public Class LBTReturnForm
                 textPrint = "Print On : " + Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             MySizeF = e.Graphics.MeasureString(textPrint, mFont)
-            mBrush = New SolidBrush(Color.Black)
+            mBrush = Brushes.Black
             mPoint = New Point(50, mYPos)
             e.Graphics.DrawString(textPrint, mFont, mBrush, mPoint)
 
         End If
+        mFont.Dispose()
+        mFont1.Dispose()
+        mline.Dispose()
         ' Ends the print job after the last page.
         e.HasMorePages = False
 
