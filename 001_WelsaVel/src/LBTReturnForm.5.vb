@@ -22,7 +22,7 @@ Partial Public Class LBTReturnForm
         Dim upper As String = String.Empty
         Dim topMargin As Double
         Dim drawPen As Pen
-        Dim drawbrush As SolidBrush
+        Dim drawbrush As Brush
         Dim drawPoint As Point, drawPointFrom As Point, drawPointTo As Point
         Dim drawFont As Font, drawFontTot As Font, drawFontTax As Font
         Dim t As SizeF
@@ -33,37 +33,39 @@ Partial Public Class LBTReturnForm
             pPrintString = "Page : " & curPage & " of " & TotalPage
             drawFont = New Font("Courier New", 10, FontStyle.Regular)
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50 + (750 - t.Width), 10)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
+            drawFont.Dispose()
         End If
         ' topMargin is the running y position. Every block below adds its own spacing to it, so
         ' changing one increment shifts everything drawn after it.
         topMargin = 30
         drawFont = New Font("Times New Roman", 24, FontStyle.Bold)
         t = New SizeF(e.Graphics.MeasureString(compname, drawFont))
-        drawbrush = New SolidBrush(Color.Blue)
+        drawbrush = Brushes.Blue
         ' The text is placed by adding half of the space left in 800 to the 50 margin. For
         ' example, a 300-wide name starts at 50 + (800 - 300) / 2 = 300.
         drawPoint = New Point(50 + (800 - t.Width) / 2, topMargin)
         e.Graphics.DrawString(compname, drawFont, drawbrush, drawPoint)
 
+        drawFont.Dispose()
         drawFont = New Font("Arial", 10, FontStyle.Regular)
         topMargin += 40
         t = New SizeF(e.Graphics.MeasureString(companyadd, drawFont))
-        drawbrush = New SolidBrush(Color.Black)
+        drawbrush = Brushes.Black
         drawPoint = New Point(50 + (800 - t.Width) / 2, topMargin)
         e.Graphics.DrawString(companyadd, drawFont, drawbrush, drawPoint)
 
         topMargin += 20
         t = New SizeF(e.Graphics.MeasureString(companyAdd1, drawFont))
-        drawbrush = New SolidBrush(Color.Black)
+        drawbrush = Brushes.Black
         drawPoint = New Point(50 + (800 - t.Width) / 2, topMargin)
         e.Graphics.DrawString(companyAdd1, drawFont, drawbrush, drawPoint)
 
         topMargin += 20
         t = New SizeF(e.Graphics.MeasureString(compphon, drawFont))
-        drawbrush = New SolidBrush(Color.Black)
+        drawbrush = Brushes.Black
         drawPoint = New Point(50 + (800 - t.Width) / 2, topMargin)
         e.Graphics.DrawString(compphon, drawFont, drawbrush, drawPoint)
 
@@ -72,9 +74,10 @@ Partial Public Class LBTReturnForm
         pPrintString = "SALE " & UCase(repFormat) & " From " & Format(repDateFrom, "dd-MM-yyyy") & " To " & Format(repDateTo, "dd-MM-yyyy")
         drawFont = New Font("Courier New", 14, FontStyle.Bold)
         t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-        drawbrush = New SolidBrush(Color.Black)
+        drawbrush = Brushes.Black
         drawPoint = New Point(50 + (800 - t.Width) / 2, topMargin)
         e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
+        drawFont.Dispose()
 
         ' This one pen draws every rule on the page, including the subtotal and grand-total lines.
         drawPen = New Pen(Color.Black, 1)
@@ -92,54 +95,54 @@ Partial Public Class LBTReturnForm
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
             pPrintString = "Date"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             topMargin += 15
             pPrintString = "Number"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Party Name"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(130, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Station"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(300, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Gross"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             ' For example, a heading 40 wide starts at 370 + (90 - 40) = 420, so it ends at 460.
             drawPoint = New Point(370 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Disc."
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(460 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Tax"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(520 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Oth+-"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(580 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "R.Off"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(640 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Total"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(705 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
         ElseIf repOrder = "Party" Then
@@ -147,53 +150,53 @@ Partial Public Class LBTReturnForm
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
             pPrintString = "Party Name"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Station"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(350, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             topMargin += 15
             pPrintString = "Number"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Date"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(130, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Gross"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(370 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Disc."
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(460 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Tax"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(520 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Oth+-"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(580 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "R.Off"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(640 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Total"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(705 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
         ElseIf repOrder = "Station" Then
@@ -201,53 +204,53 @@ Partial Public Class LBTReturnForm
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
             pPrintString = "Station"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             topMargin += 15
             pPrintString = "Number"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Date"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(130, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Party Name"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(210, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Gross"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(370 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Disc."
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(460 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Tax"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(520 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Oth+-"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(580 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "R.Off"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(640 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Total"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(705 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
         ElseIf repOrder = "Status" Then
@@ -255,53 +258,53 @@ Partial Public Class LBTReturnForm
             drawFont = New Font("Courier New", 10, FontStyle.Bold)
             pPrintString = "Status"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             topMargin += 15
             pPrintString = "Number"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Date"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(130, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Party Name"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(210, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Gross"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(370 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Disc."
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(460 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Tax"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(520 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Oth+-"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(580 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "R.Off"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(640 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Total"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(705 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
         End If
@@ -309,10 +312,11 @@ Partial Public Class LBTReturnForm
         ' Amount right edges (600, 695, 795) match the item rows.
         If repItem = "Yes" Then
             topMargin += 15
+            drawFont.Dispose()
             drawFont = New Font("Arial", 10, FontStyle.Italic)
             pPrintString = "Product Description"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(80, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             ' Companies whose type contains OPTICAL get the lens-field heading. All others get the
@@ -320,22 +324,22 @@ Partial Public Class LBTReturnForm
             ' case.
             If InStr(comptype, "OPTICAL") > 0 Then pPrintString = "Eye/Sph/Cyl/Axis/Add" Else pPrintString = Setting.BatchHeading
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(380, topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Qty"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(540 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Rate"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(595 + (100 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             pPrintString = "Amount"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(695 + (100 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
         Else
@@ -352,6 +356,7 @@ Partial Public Class LBTReturnForm
         ' rule.
         topMargin -= 10
 
+        drawFont.Dispose()
         ' This bold 8-point font is shared by the subtotal rows and the grand-total line.
         drawFontTot = New Font("Arial", 8, FontStyle.Bold)
         Dim Rctr, vCtr As Integer
@@ -370,7 +375,7 @@ Partial Public Class LBTReturnForm
                 If repOrder = "Date" Then
                     pPrintString = repDr("date")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
                 ElseIf repOrder = "Party" Then
@@ -378,26 +383,26 @@ Partial Public Class LBTReturnForm
                     ' rows.
                     pPrintString = Mid(repDr("lname"), 1, 45)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     ' Appending "" lets a null city print as blank.
                     pPrintString = Mid(repDr("city") & "", 1, 30)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(350, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
                 ElseIf repOrder = "Station" Then
                     pPrintString = Mid(repDr("city") & "", 1, 30)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
                 ElseIf repOrder = "Status" Then
                     pPrintString = Mid(repDr("status"), 1, 12)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
                 End If
@@ -406,53 +411,55 @@ Partial Public Class LBTReturnForm
                 vCtr = vCtr + 1
                 topMargin = topMargin + 18
                 If repOrder = "Date" Then
-                    ' In Date order, a star follows the bill number when account is "N".
-                    pPrintString = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") = "N", " *", "")
+                    ' In Date order, a star follows the bill number when account is anything other than "N".
+                    pPrintString = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = Mid(repDr("lname"), 1, 20)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(130, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     ' The station prints in a 6-point font, cut to 12 characters, so it fits the
                     ' 70-wide gap before the Gross column.
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 6, FontStyle.Regular)
                     pPrintString = Mid(repDr("city") & "", 1, 12)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(300, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 8, FontStyle.Regular)
                     ' Amount columns print "-" for zero or negative values. The value is formatted
                     ' with Setting.Deci decimals: with Deci = 2 the format is "0.00", so 12.5
                     ' prints as "12.50".
                     pPrintString = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
@@ -460,14 +467,14 @@ Partial Public Class LBTReturnForm
                     ' only when positive.
                     pPrintString = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     ' The bill total is cash plus final. The same sum feeds totTotal below.
                     pPrintString = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
@@ -482,54 +489,55 @@ Partial Public Class LBTReturnForm
                 ElseIf repOrder = "Party" Then
                     ' In this layout the amounts keep the 9-point bold font, because it is not
                     ' switched to 8-point as in Date order.
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 9, FontStyle.Bold)
                     ' Here the star follows the bill number when account is anything other than
                     ' "N".
                     pPrintString = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = repDr("date")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(130, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
@@ -540,58 +548,59 @@ Partial Public Class LBTReturnForm
                     totRoff = totRoff + Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 ElseIf repOrder = "Station" Then
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 9, FontStyle.Bold)
                     pPrintString = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = repDr("date")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(130, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = Mid(repDr("lname"), 1, 20)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(210, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
@@ -602,58 +611,59 @@ Partial Public Class LBTReturnForm
                     totRoff = totRoff + Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 ElseIf repOrder = "Status" Then
+                    drawFont.Dispose()
                     drawFont = New Font("Arial", 9, FontStyle.Bold)
                     pPrintString = Mid(repDr("challan"), 1, 20) & IIf(repDr("account") <> "N", " *", "")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(50, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = repDr("date")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(130, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = Mid(repDr("lname"), 1, 20)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(210, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
@@ -673,14 +683,14 @@ Partial Public Class LBTReturnForm
                     topMargin = topMargin + 18
                     pPrintString = Mid(repDr("billname"), 1, 20)
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTax))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(80, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTax, drawbrush, drawPoint)
                     ' The batch and the four lens fields are always joined with slashes, whatever
                     ' the company type.
                     pPrintString = repDr("batch") & " / " & repDr("sph") & "/" & repDr("cyl") & "/" & repDr("axis") & "/" & repDr("addi")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTax))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(380, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTax, drawbrush, drawPoint)
                     ' With multi-unit billing, qty is split into whole packs, printed in a column
@@ -688,7 +698,7 @@ Partial Public Class LBTReturnForm
                     If Setting.MultiUnitBill = "Y" Then
                         pPrintString = Int(Val(repDr("qty")) / repDr("pack"))
                         t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTax))
-                        drawbrush = New SolidBrush(Color.Black)
+                        drawbrush = Brushes.Black
                         drawPoint = New Point(500 + (60 - t.Width), topMargin)
                         e.Graphics.DrawString(pPrintString, drawFontTax, drawbrush, drawPoint)
                     End If
@@ -697,21 +707,22 @@ Partial Public Class LBTReturnForm
                     ' Setting.Deci decimals.
                     If Setting.MultiUnitBill = "Y" Then pPrintString = repDr("qty") - (Int(Val(repDr("qty")) / repDr("pack")) * repDr("pack")) Else pPrintString = Format(Val(repDr("qty")), "0." & New String("0", Setting.Deci))
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTax))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(540 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTax, drawbrush, drawPoint)
 
                     pPrintString = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTax))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(595 + (100 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTax, drawbrush, drawPoint)
 
                     pPrintString = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTax))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(695 + (100 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTax, drawbrush, drawPoint)
+                    drawFontTax.Dispose()
                 End If
             ElseIf repDr("tp") = "total" Then
                 ' Subtotal rows are drawn only when group totals are requested. Like item rows,
@@ -729,37 +740,37 @@ Partial Public Class LBTReturnForm
                     ' rule starts.
                     pPrintString = repDr("billname")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(270, topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(370 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(460 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(520 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(580 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
                     pPrintString = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(640 + (60 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
@@ -767,11 +778,12 @@ Partial Public Class LBTReturnForm
                     ' is cash plus final.
                     pPrintString = IIf(Val(repDr("total")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", Setting.Deci)), "-")
                     t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-                    drawbrush = New SolidBrush(Color.Black)
+                    drawbrush = Brushes.Black
                     drawPoint = New Point(705 + (90 - t.Width), topMargin)
                     e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
                 End If
             End If
+            drawFont.Dispose()
             ' Once RowPerPage rows are counted, the next page starts at the following row. Rows
             ' that draw nothing are not counted.
             If vCtr >= RowPerPage Then
@@ -797,9 +809,12 @@ Partial Public Class LBTReturnForm
             drawFont = New Font("Arial", 10, FontStyle.Regular)
             pPrintString = "Continue on Page " & curPage
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50 + (750 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
+            drawFont.Dispose()
+            drawFontTot.Dispose()
+            drawPen.Dispose()
             Exit Sub
         Else
             ' Grand totals are printed only on the last page. They cover every bill row summed on
@@ -807,13 +822,13 @@ Partial Public Class LBTReturnForm
             topMargin = topMargin + 10
             pPrintString = "Grand Totals : "
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(270, topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
 
             pPrintString = IIf(totGross > 0, Format(totGross, "0." & New String("0", Setting.Deci)), "-")
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(370 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
             ' Each accumulator is cleared right after it is printed, so a later print starts from
@@ -822,21 +837,21 @@ Partial Public Class LBTReturnForm
 
             pPrintString = IIf(totDisc > 0, Format(totDisc, "0." & New String("0", Setting.Deci)), "-")
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(460 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
             totDisc = 0
 
             pPrintString = IIf(totTax > 0, Format(totTax, "0." & New String("0", Setting.Deci)), "-")
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(520 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
             totTax = 0
 
             pPrintString = IIf(totOther > 0, Format(totOther, "0." & New String("0", Setting.Deci)), "-")
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(580 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
             totOther = 0
@@ -845,14 +860,14 @@ Partial Public Class LBTReturnForm
             ' positive.
             pPrintString = IIf(totRoff <> 0, Format(totRoff, "0." & New String("0", Setting.Deci)), "-")
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(640 + (60 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
             totRoff = 0
 
             pPrintString = IIf(totTotal > 0, Format(totTotal, "0." & New String("0", Setting.Deci)), "-")
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFontTot))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(705 + (90 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFontTot, drawbrush, drawPoint)
             totTotal = 0
@@ -867,7 +882,7 @@ Partial Public Class LBTReturnForm
             drawFont = New Font("Arial", 7, FontStyle.Regular)
             pPrintString = "**** End of document ****"
             t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-            drawbrush = New SolidBrush(Color.Black)
+            drawbrush = Brushes.Black
             drawPoint = New Point(50 + (750 - t.Width), topMargin)
             e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
 
@@ -880,10 +895,13 @@ Partial Public Class LBTReturnForm
                     pPrintString = "Print On : " + Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 t = New SizeF(e.Graphics.MeasureString(pPrintString, drawFont))
-                drawbrush = New SolidBrush(Color.Black)
+                drawbrush = Brushes.Black
                 drawPoint = New Point(50, topMargin)
                 e.Graphics.DrawString(pPrintString, drawFont, drawbrush, drawPoint)
             End If
+            drawFont.Dispose()
+            drawFontTot.Dispose()
+            drawPen.Dispose()
 
             ' Returning with no more pages ends the print job.
             e.HasMorePages = False
