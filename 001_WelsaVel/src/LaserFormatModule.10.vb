@@ -37,15 +37,11 @@ Partial Module LaserFormatModule
                     vdisT1 = vdisT1 + Val(r("qty") * r("svdis"))
                 ElseIf r("vdisT1") = "L" Then
                     vdisT1 = vdisT1 + Val(r("svdis"))
-                Else
-                    vdisT1 = 0
                 End If
                 If r("vdisT2") = "U" Then
                     vdisT2 = vdisT2 + Val(r("qty") * r("svdis1"))
                 ElseIf r("vdisT2") = "L" Then
                     vdisT2 = vdisT2 + Val(r("svdis1"))
-                Else
-                    vdisT2 = 0
                 End If
             Next
             Select Case Vari_Name
@@ -112,6 +108,7 @@ Partial Module LaserFormatModule
                     Print_Text = ""
             End Select
         Catch ex As Exception
+            Print_Text = ""
             MsgBox(ex.ToString)
         End Try
 
