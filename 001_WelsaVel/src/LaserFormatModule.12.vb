@@ -151,8 +151,11 @@ Partial Module LaserFormatModule
         ' replaced here.
         Dim disDs As DataSet
         disDs = New DataSet
-        disDa.Fill(disDs, "mdis")
-        conn.Close()
+        Try
+            disDa.Fill(disDs, "mdis")
+        Finally
+            conn.Close()
+        End Try
         Dim dr As DataRow
         If disDs.Tables("mdis").Rows.Count > 0 Then
             ' If several rows match, the last one wins. Appending String.Empty turns a null
