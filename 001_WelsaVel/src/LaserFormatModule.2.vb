@@ -19,6 +19,7 @@ Partial Module LaserFormatModule
         Dim linebreak As Integer
         Dim chkOutName As Boolean
         Dim dRow As DataRow
+        Dim daC As OleDbConnection = Nothing
 
         Try
             ' Both tables must be non-null for the Rows.Count tests below. An empty one means
@@ -59,7 +60,7 @@ Partial Module LaserFormatModule
 
             laserPrintDocument = New PrintDocument()
 
-            Dim daC As New OleDbConnection
+            daC = New OleDbConnection
             daC.ConnectionString = connectionString
             daC.Open()
 
@@ -118,7 +119,7 @@ Partial Module LaserFormatModule
                 chkOutName = True
                 ' fType comes from frmtype for a named format but from misc2 for a default
                 ' one.
-                If formatN.Length > 0 Then
+                If formatN.Length > 0 And formatN <> "DEFAULT" Then
                     fType = rowMdoc("frmtype")
                 Else
                     fType = rowMdoc("misc2")
@@ -578,7 +579,7 @@ Partial Module LaserFormatModule
                                     Next
 
                                 ElseIf Val(bit("cyl")) > 0 Then
-                                    For cyl As Double = baseCyl To baseCyl + 1 Step 0.25
+                                    For cyl As Double = baseCyl + 0.25 To baseCyl + 1 Step 0.25
                                         srtChk += " cyl='" & Format(Val(cyl), "+0.00") & "' or"
                                     Next
                                 ElseIf Val(bit("cyl")) = 0 Then
@@ -596,7 +597,7 @@ Partial Module LaserFormatModule
                                         srtChk += " sph='" & IIf(sph = 0, Format(Val(sph), "+0.00"), Format(Val(sph), "0.00")) & "' or"
                                     Next
                                 ElseIf Val(bit("sph")) > 0 Then
-                                    For sph As Double = baseSph To baseSph + 1 Step 0.25
+                                    For sph As Double = baseSph + 0.25 To baseSph + 1 Step 0.25
                                         srtChk += " sph='" & Format(Val(sph), "+0.00") & "' or"
                                     Next
                                 ElseIf Val(bit("sph")) = 0 Then
@@ -1313,8 +1314,9 @@ Partial Module LaserFormatModule
                     AddHandler laserPrintDocument.BeginPrint, AddressOf Print_BeginPage
                     AddHandler laserPrintDocument.PrintPage, AddressOf Print_LaserPage
                     AddHandler laserPrintDocument.QueryPageSettings, AddressOf Print_QueryPageSettings
+                    Dim triedDefault As Boolean = False
 ' If applying the printer settings fails, a message is shown, the default printer and setup are
-' loaded, and the block runs again.
+' loaded, and the block runs again once.
 Retry:
                     Call Get_Printer_Setting_Name(ftp_PrinterPort)
                     Try
@@ -1393,9 +1395,12 @@ Retry:
 
                     Catch ex As Exception
                         MsgBox(ftp_PrinterName & vbCrLf & "Printer not found")
-                        Call getDefaultPrinter(ftp_PrinterPort)
-                        Call DataTable_PrnSetup()
-                        GoTo Retry
+                        If Not triedDefault Then
+                            triedDefault = True
+                            Call getDefaultPrinter(ftp_PrinterPort)
+                            Call DataTable_PrnSetup()
+                            GoTo Retry
+                        End If
                     End Try
                     ' DocumentName is the name shown in the print queue.
                     laserPrintDocument.DocumentName = "WelsaVel-" & myBill
@@ -1414,6 +1419,8 @@ Retry:
             MsgBox(ex.Message)
             ' After an error the messages are shown and laserPrintDocument is still returned.
             printDocument = laserPrintDocument
+        Finally
+            If daC IsNot Nothing Then daC.Close()
         End Try
         Return printDocument
     End Function
