@@ -29,8 +29,10 @@ Partial Module LaserFormatModule
             Dim myTrow5 As DataRow
             ' The party ledger row must exist before anything prints, so a miss reloads
             ' ledgermodule.dtLedger through dataTable_Ledgers and searches again. The loop ends
-            ' only when a row whose id matches codep is found. Rows(0) throws on an empty ledger
+            ' when a row whose id matches codep is found; if it is still missing after one reload,
+            ' an exception is raised. Rows(0) throws on an empty ledger
             ' table, which the Catch reports at level 0.
+            Dim LedgerReloaded As Boolean = False
             Do
                 myTrow5 = ledgermodule.dtLedger.Rows(0)
                 RowPrinted = False
@@ -42,9 +44,13 @@ Partial Module LaserFormatModule
                 If RowPrinted = True Then
                     Exit Do
                 End If
+                If LedgerReloaded = True Then
+                    Throw New Exception("Party ledger " & myTrow6.Item("codep").ToString & " not found")
+                End If
 
 
                 ledgermodule.dataTable_Ledgers()
+                LedgerReloaded = True
             Loop
 
             Dim ConsigneeRowPrinted As Boolean = False
@@ -871,12 +877,12 @@ Partial Module LaserFormatModule
             End If
             variAble.Add("BH_MCHALLAN", myTrow6("chlno").ToString)   'Batch Code
             variAble.Add("BH_REMARKALL", Trim(myTrow6("remark1") & " " & myTrow6("remark2") & " " & myTrow6("remark3") & " " & myTrow6("remark4")))   'Batch Code
-            variAble.Add("BH_REMARK1", Trim(myTrow6("remark1")))   'Batch Code
-            variAble.Add("BH_REMARK2", Trim(myTrow6("remark2")))   'Batch Code
-            variAble.Add("BH_REMARK3", Trim(myTrow6("remark3")))   'Batch Code
-            variAble.Add("BH_REMARK4", Trim(myTrow6("remark4")))   'Batch Code
-            variAble.Add("BH_ISUETM", Trim(myTrow6("isuedate")) & String.Empty)   'Batch Code
-            variAble.Add("BH_REMTIME", Trim(myTrow6("remodate")) & String.Empty)   'Batch Code
+            variAble.Add("BH_REMARK1", Trim(myTrow6("remark1") & String.Empty))   'Batch Code
+            variAble.Add("BH_REMARK2", Trim(myTrow6("remark2") & String.Empty))   'Batch Code
+            variAble.Add("BH_REMARK3", Trim(myTrow6("remark3") & String.Empty))   'Batch Code
+            variAble.Add("BH_REMARK4", Trim(myTrow6("remark4") & String.Empty))   'Batch Code
+            variAble.Add("BH_ISUETM", Trim(myTrow6("isuedate") & String.Empty))   'Batch Code
+            variAble.Add("BH_REMTIME", Trim(myTrow6("remodate") & String.Empty))   'Batch Code
             variAble.Add("BH_CRINVNO", Trim(myTrow6("salinvno") & String.Empty))   'Batch Code
             If Not IsDBNull(myTrow6("salinvdt")) AndAlso IsDate(myTrow6("salinvdt")) Then
                 variAble.Add("BH_CRINVDT", Format(myTrow6("salinvdt"), "dd-MM-yyyy"))    'Batch Code
@@ -951,7 +957,7 @@ Partial Module LaserFormatModule
 
                 ElseIf drDist("flag") = myISflag_Ret Then
 
-                    myNetRate = myNetRate - (Val(drDist("rate_qty")) - Val(drDist("sstaamo")))
+                    myNetRate = myNetRate - (Val(drDist("rate_qty")) - myTaxamount)
                     If myTrow6("ltype") = "P" Then
                         If Mid(drDist("tax"), 2, 2) = "IS" Then
                             myTax = myTax - (Val(drDist("rate_qty")) - myTaxamount)
