@@ -109,10 +109,12 @@ Partial Module LaserFormatModule
                     ' Items with no matching code or hsn row keep a null hsncode and group
                     ' together. If several hsn rows match, the last one wins.
                     For Each item As DataRow In itemDt.Select("code=" & right_Item("code"))
-                        For Each hsn As DataRow In hsnDt.Select("nid=" & item("hsn"))
-                            ' Example: code "30049099" with 4 digits becomes "3004".
-                            right_Item("hsncode") = Left(hsn("code"), HsnDigit)
-                        Next
+                        If Not IsDBNull(item("hsn")) AndAlso item("hsn").ToString().Trim() <> "" Then
+                            For Each hsn As DataRow In hsnDt.Select("nid=" & item("hsn"))
+                                ' Example: code "30049099" with 4 digits becomes "3004".
+                                right_Item("hsncode") = Left(hsn("code"), HsnDigit)
+                            Next
+                        End If
 
                     Next
                 Next
