@@ -29,12 +29,14 @@ Partial Module LaserFormatModule
 
             tmpConn.ConnectionString = connectionString
             Dim CheckItem As Boolean
+            Dim LookupPass As Integer = 0
             ' Finds the item master row for this line's code. When no row matches, the item table
             ' is reloaded with DataTable_Items(0, "") and the lookup runs again. The loop ends
-            ' only once a matching row is found, and exceptions inside it are swallowed so the
-            ' next pass runs.
+            ' once a matching row is found or after the second pass, and exceptions inside it
+            ' are swallowed so the next pass runs.
             Do
                 CheckItem = False
+                LookupPass = LookupPass + 1
                 Try
                     ' This gives item a value before the filter runs. The For Each then replaces
                     ' it with the first row matching the code.
@@ -54,7 +56,10 @@ Partial Module LaserFormatModule
 
                 End Try
 
-            Loop
+            Loop Until LookupPass >= 2
+            If CheckItem = False Then
+                item = Nothing
+            End If
 
             ' In ITEM merge mode the volume discount columns are not read, so vdis and vdis1 stay
             ' 0. The amount fields then subtract no volume discount.
@@ -195,7 +200,7 @@ Partial Module LaserFormatModule
 
                 Case "BI_PHOTO"
                     ' Prints the images value from where "PHOTO" first occurs to the end.
-                    If Trim(item("images") & String.Empty).Length > 0 Then
+                    If InStr(Trim(item("images") & String.Empty), "PHOTO") > 0 Then
                         Print_Text = Mid(Trim(item("images") & String.Empty), InStr(Trim(item("images") & String.Empty), "PHOTO"), Len(Trim(item("images") & String.Empty)))
                     Else
                         Print_Text = String.Empty
@@ -1061,7 +1066,7 @@ Partial Module LaserFormatModule
                     If Not IsDBNull(.Item("exp")) Then
                         If IsDBNull(.Item("exp")) Then
                             If Vari_Length = 15 Then
-                                Print_Text = Format(Convert.ToDateTime(.Item("exp").ToString()), "dd-MM-yyyy HH:MM")
+                                Print_Text = Format(Convert.ToDateTime(.Item("exp").ToString()), "dd-MM-yyyy HH:mm")
 
                             ElseIf Vari_Length = 10 Then
                                 Print_Text = Format(Convert.ToDateTime(.Item("exp").ToString()), "dd-MM-yyyy")
@@ -1081,7 +1086,7 @@ Partial Module LaserFormatModule
                             ' The format is chosen by the field width Vari_Length. A width other
                             ' than 15, 10, 11, 8, 6 or 5 leaves Print_Text unchanged.
                             If Vari_Length = 15 Then
-                                Print_Text = Format(Convert.ToDateTime(.Item("exp").ToString()), "dd-MM-yyyy HH:MM")
+                                Print_Text = Format(Convert.ToDateTime(.Item("exp").ToString()), "dd-MM-yyyy HH:mm")
 
                             ElseIf Vari_Length = 10 Then
                                 Print_Text = Format(Convert.ToDateTime(.Item("exp").ToString()), "dd-MM-yyyy")
@@ -1108,7 +1113,7 @@ Partial Module LaserFormatModule
                         ' 6 and 5 print MMM-yy and MM-yy.
                         If IsDBNull(.Item("mfd")) Then
                             If Vari_Length = 15 Then
-                                Print_Text = Format(Convert.ToDateTime(.Item("mfd").ToString()), "dd-MM-yyyy HH:MM")
+                                Print_Text = Format(Convert.ToDateTime(.Item("mfd").ToString()), "dd-MM-yyyy HH:mm")
 
                             ElseIf Vari_Length = 10 Then
                                 Print_Text = Format(Convert.ToDateTime(.Item("mfd").ToString()), "dd-MM-yyyy")
@@ -1126,7 +1131,7 @@ Partial Module LaserFormatModule
                             End If
                         Else
                             If Vari_Length = 15 Then
-                                Print_Text = Format(Convert.ToDateTime(.Item("mfd").ToString()), "dd-MM-yyyy HH:MM")
+                                Print_Text = Format(Convert.ToDateTime(.Item("mfd").ToString()), "dd-MM-yyyy HH:mm")
 
                             ElseIf Vari_Length = 10 Then
                                 Print_Text = Format(Convert.ToDateTime(.Item("mfd").ToString()), "dd-MM-yyyy")
