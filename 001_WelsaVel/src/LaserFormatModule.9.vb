@@ -48,8 +48,7 @@ Partial Module LaserFormatModule
                 Else
                     cmd.CommandText = "select b.mrp,b.ratea,b.rateb,b.ratec,b.rated,b.ratee,b.ratef,b.rateg,b.rateh,b.ratei,b.prate,b.lprate from probat as b where b.code=" & myItemCode & " and b.batchno=? " & IIf(Setting.SizeStockMRPwise = "Y", " and b.mrp=? ", "") & " "
 
-                    cmd.CommandText = cmd.CommandText & " order by i.billname "
-                    cmd.Parameters.AddWithValue("@bil", myItemBatch & String.Empty)
+                    cmd.CommandText = cmd.CommandText & " order by b.batchno "
                     cmd.Parameters.AddWithValue("@bat", myItemBatch & String.Empty)
                     If Setting.SizeStockMRPwise = "Y" Then
                         cmd.Parameters.AddWithValue("@mrp", Val(myItemBatchMrp))
@@ -57,6 +56,7 @@ Partial Module LaserFormatModule
                 End If
             End If
         End If
+        If cmd.CommandText = "" Then Exit Function
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd)
         Dim ds As DataTable = New DataTable
         da.Fill(ds)
@@ -121,6 +121,7 @@ Partial Module LaserFormatModule
                     Print_Text = ""
             End Select
         Catch ex As Exception
+            Print_Text = ""
             MsgBox(ex.ToString)
         End Try
 
@@ -168,6 +169,7 @@ Partial Module LaserFormatModule
                     Print_Text = ""
             End Select
         Catch ex As Exception
+            Print_Text = ""
             MsgBox(ex.ToString)
         End Try
     End Sub
