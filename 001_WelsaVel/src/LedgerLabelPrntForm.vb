@@ -182,10 +182,10 @@ Public Class LedgerLabelPrntForm
         Dim strSVRowIndex As String = String.Empty
         Dim ds As New DataSet
         DGV.Columns.Clear()
+        Dim oG_Con As New OleDb.OleDbConnection
 
         Try
             Dim da As OleDb.OleDbDataAdapter
-            Dim oG_Con As New OleDb.OleDbConnection
             oG_Con.ConnectionString = connectionString
             oG_Con.Open()
             Dim oG_Cmd As New OleDb.OleDbCommand
@@ -299,6 +299,7 @@ Public Class LedgerLabelPrntForm
 
 
         Catch ex As Exception
+            oG_Con.Close()
             MsgBox(ex.ToString)
         End Try
 
@@ -376,7 +377,7 @@ Public Class LedgerLabelPrntForm
             constr = CompanyModule.connectionString
             ocnnLABLE.ConnectionString = constr
             ocnnLABLE.Open()
-            Str = "select * from mdoc where frmtype = 'LABEL FOR ITEMS' and frmname = ? and frmhead = 'SETTING' order by sno"
+            Str = "select * from mdoc where frmtype = 'LABEL FOR LEDGERS' and frmname = ? and frmhead = 'SETTING' order by sno"
             SdaLABLE = New OleDb.OleDbDataAdapter(Str, ocnnLABLE)
             SdaLABLE.SelectCommand.Parameters.AddWithValue("@frmname", Trim(txtFormat.Text))
             Dim dsLABLE As New DataSet
@@ -715,7 +716,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                     ' acts as the label count across. Example with ftp_vert 3: LabelNo 4 moves to
                     ' the next row and column 1. Labels on the first row of a sheet keep the
                     ' LabelRowNo set at page start.
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         LabelRowNo = LabelRowNo + 1
                         ' xxxx and yyyy are the origin of the current label (margin plus that
                         ' row's or column's offset). Every drawing command below adds its own
@@ -724,7 +725,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                     Else
                         yyyy = Val(ftp_LTopMargin) + Val(CInt(ftp_LabelRow(LabelRowNo)))
                     End If
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         LabelColNo = 1
                         xxxx = Val(ftp_LRightMargin) + Val(CInt(ftp_LabelColumn(LabelColNo)))
                     Else
@@ -774,6 +775,9 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                                     e.Graphics.FillRectangle(Brushheader, x1, y1, x2, y2)
                                 End If
                                 e.Graphics.DrawImage(Imageheader, x1, y1, x2, y2)
+                                Imageheader.Dispose()
+                                pensubheader.Dispose()
+                                Brushheader.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -806,6 +810,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                                 B = varib(7)
                                 Brushheader = New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 e.Graphics.FillRectangle(Brushheader, x1, y1, x2, y2)
+                                Brushheader.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -835,6 +840,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                                 B = varib(7)
                                 penbox = New Pen(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))), LineSize)
                                 e.Graphics.DrawRectangle(penbox, x1, y1, x2, y2)
+                                penbox.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -867,6 +873,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                                 Dim p1 As New Point(x2, y2)
                                 Dim p2 As New Point(x1, y1)
                                 e.Graphics.DrawLine(pensubheader, p1, p2)
+                                pensubheader.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -1047,6 +1054,8 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                                 Else
                                     e.Graphics.DrawString(printText, fontheader, Brushheader, p)
                                 End If
+                                fontheader.Dispose()
+                                Brushheader.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -1224,7 +1233,17 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
 
                 Illegal = Trim(Mid(hin, ind + 1, Len(hin) - (ind) - 1))
                 For J = 0 To 5
-                    If InStr(wr, ">") > 0 Then
+                    If InStr(wr, ">=") > 0 Then
+                        a = Split(wr, ">=")(0)
+                        rightVal = Split(wr, ">=")(1)
+                        A1 = ">="
+                        Exit For
+                    ElseIf InStr(wr, "<=") > 0 Then
+                        a = Split(wr, "<=")(0)
+                        rightVal = Split(wr, "<=")(1)
+                        A1 = "<="
+                        Exit For
+                    ElseIf InStr(wr, ">") > 0 Then
                         a = Split(wr, ">")(0)
                         rightVal = Split(wr, ">")(1)
                         A1 = ">"
@@ -1243,16 +1262,6 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                         a = Split(wr, "#")(0)
                         rightVal = Split(wr, "#")(1)
                         A1 = "#"
-                        Exit For
-                    ElseIf InStr(wr, ">=") > 0 Then
-                        a = Split(wr, ">=")(0)
-                        rightVal = Split(wr, ">=")(1)
-                        A1 = ">="
-                        Exit For
-                    ElseIf InStr(wr, "<=") > 0 Then
-                        a = Split(wr, "<=")(0)
-                        rightVal = Split(wr, "<=")(1)
-                        A1 = "<="
                         Exit For
                     End If
                 Next
@@ -1456,7 +1465,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
             End If
             lblSearch.Text = ""
         ElseIf e.KeyCode = Keys.F8 Then
-            lindex = DGV.CurrentRow.Index
+            If DGV.CurrentRow IsNot Nothing Then lindex = DGV.CurrentRow.Index
 
             ShadowForm3.Close()
             ShadowForm3.Show()
@@ -1466,7 +1475,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
             StationForm.DGV.Focus()
             Me.Enabled = False
         ElseIf e.KeyCode = Keys.F9 Then
-            lindex = DGV.CurrentRow.Index + 0
+            If DGV.CurrentRow IsNot Nothing Then lindex = DGV.CurrentRow.Index + 0
             Me.Enabled = False
             ShadowForm2.Close()
             ShadowForm2.Show()
@@ -1483,7 +1492,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
     End Sub
     Private Sub DGV_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DGV.KeyPress
         Dim AscW As Integer = Asc(e.KeyChar)
-        If AscW = 43 Then 'for + '
+        If AscW = 43 And DGV.CurrentRow IsNot Nothing Then 'for + '
             DGV("check", DGV.CurrentRow.Index).Value = True
             DGV("qty", DGV.CurrentRow.Index).Value = "1"
             If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
@@ -1492,7 +1501,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
             End If
             Timer1_Tick()
         End If
-        If AscW = 45 Then 'for - '
+        If AscW = 45 And DGV.CurrentRow IsNot Nothing Then 'for - '
             DGV("check", DGV.CurrentRow.Index).Value = False
             DGV("qty", DGV.CurrentRow.Index).Value = "0"
             If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
@@ -1539,7 +1548,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
         End If
         ' Enter opens txtQty for this row. The grid and panel stay disabled until Enter or Escape
         ' is pressed there.
-        If AscW = Keys.Enter Then 'Then this block for enter key
+        If AscW = Keys.Enter And DGV.CurrentRow IsNot Nothing Then 'Then this block for enter key
             myRow = DGV.CurrentRow.Index
             DGV.Enabled = False
             panelBarcodePrint.Enabled = False
@@ -1568,7 +1577,7 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
         If AscW = Keys.Up Or AscW = Keys.Down Or AscW = Keys.PageDown Or AscW = Keys.PageUp Or (lblSearch.Text.Trim.Length = 0 And AscW = 16) Then
             GoTo checkPrint
         End If
-        If AscW = 13 Or AscW = 27 Then ' Enter, ESC
+        If AscW = 13 Or AscW = 27 Or AscW = 43 Or AscW = 45 Or AscW = 42 Or AscW = 47 Then ' Enter, ESC, + - * /
             GoTo theend
         ElseIf AscW = 8 Then 'backspace
             Dim lenOfText As Integer = Len(lblSearch.Text)
@@ -1637,6 +1646,7 @@ checkPrint:
     ''' edited in place.
     ''' </summary>
     Private Sub DGV_Click(sender As Object, e As EventArgs) Handles DGV.Click
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         If DGV("check", DGV.CurrentRow.Index).Value = True Then
             DGV("check", DGV.CurrentRow.Index).Value = False
         Else
