@@ -12,6 +12,8 @@ Public Class LiftingReportForm
     End Sub
     Public myYearList As String = String.Empty
     Dim ListOfIds As New List(Of LiftingModel.CompIdandBranchNames)
+    Private fromDateText As String = String.Empty
+    Private toDateText As String = String.Empty
     Private Sub LiftingReportForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
@@ -40,8 +42,8 @@ Public Class LiftingReportForm
                 .F = itm.Id
                 .BranchName = itm.BranchName
                 .dtype = "ONLINE"
-                .fromDate = DateFromToUserControl1.txtDateFrom.Text
-                .toDate = DateFromToUserControl1.txtDateTo.Text
+                .fromDate = fromDateText
+                .toDate = toDateText
                 .ledid = "192"
                 .Usermobile = UserPower.UserMobileNo
             End With
@@ -98,6 +100,7 @@ Public Class LiftingReportForm
         pleasewaitform.lblMsg1.Text = "Getting Data"
         pleasewaitform.Refresh()
         WaitShadow.Refresh()
+        Try
 
         MainContainer.Controls.Clear()
         ' The default is one "id;name" entry for the current company, used when no branches were
@@ -121,6 +124,8 @@ Public Class LiftingReportForm
         Next
         ' The web call runs on a pool thread so the UI keeps painting; Await resumes on the UI
         ' thread before controls are added.
+        fromDateText = DateFromToUserControl1.txtDateFrom.Text
+        toDateText = DateFromToUserControl1.txtDateTo.Text
         Dim MyTask = New Task(Of String)(Function() GetData(ListOfIds))
         MyTask.Start()
         Dim MyData As String = String.Empty
@@ -141,8 +146,12 @@ Public Class LiftingReportForm
             DataTable.Height = MainContainer.Height - 20
             MainContainer.Controls.Add(DataTable)
         End If
-        pleasewaitform.Close()
-        WaitShadow.Close()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            pleasewaitform.Close()
+            WaitShadow.Close()
+        End Try
 
 
     End Sub
