@@ -9,9 +9,10 @@ Partial Public Class LoanCreateForm
     Private Sub btnCalculate_Click(sender As Object, e As EventArgs) Handles btnCalculate.Click
 
         btnCalculate.Enabled = False
+        Try
 
         DGV.Rows.Clear()
-        txtEMInumber.Text = Val(txtYear.Text) * Val(txtEMIperYear.Text)
+        txtEMInumber.Text = If(txtPeriodType.Text = "Day" Or (txtPeriodType.Text = "Month" And txtIntType.Text = "Reducing"), Val(txtYear.Text), Val(txtYear.Text) * Val(txtEMIperYear.Text))
         txtActEmiNumner.Text = Val(txtYear.Text) * Val(txtEMIperYear.Text)
         ' Used only for the opening balance, which is shown with no decimal places.
         Dim formatstring As String = "##,##,##,##,##,##0"
@@ -39,8 +40,8 @@ Partial Public Class LoanCreateForm
                     DGV.Rows.Add()
                     With DGV.Rows(DGV.Rows.Count - 1)
                         .Cells("sno").Value = EMIno
-                        ' Every branch steps whole months from the start date, so row 1 falls one
-                        ' month after it.
+                        ' The Year and Month branches step whole months from the start date (the Day
+                        ' branches whole days), so row 1 falls one period after it.
                         .Cells("pdate").Value = Format(DateAdd(DateInterval.Month, EMIno, Convert.ToDateTime(txtFromDate.Text)), "dd-MMM-yyyy")
                         ' The opening balance is stored as formatted text; the other amount cells
                         ' hold numbers.
@@ -68,11 +69,12 @@ Partial Public Class LoanCreateForm
                         .Cells("principal").Value = Val(.Cells("totpymt").Value) - intr_pymt
                         ' This closes the loan when the balance is within this row's principal
                         ' plus the accumulated rounding, e.g. Abs(Round(0.12 × 12)) = 1 at row 12.
-                        ' The cells are then overwritten, but the running total still adds
-                        ' intr_pymt, not the new interest cell.
+                        ' The cells are then overwritten with the balance as principal and
+                        ' intr_pymt as interest, which the running total also adds.
                         If rem_amnt <= ((Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)) - intr_pymt + Math.Abs(Math.Round(err_amt * EMIno, 0))) Then
                             .Cells("principal").Value = rem_amnt
-                            .Cells("interest").Value = Val(txtEmiAmount.Text) - rem_amnt
+                            .Cells("interest").Value = intr_pymt
+                            .Cells("totpymt").Value = rem_amnt + intr_pymt
                             .Cells("endbal").Value = 0
                             intr_tot = intr_tot + intr_pymt
                             .Cells("intcom").Value = intr_tot
@@ -116,7 +118,7 @@ Partial Public Class LoanCreateForm
                         ' remainder close in this row.
                         If (rem_amnt <= ((Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)) - intr_pymt) + Math.Abs(Math.Round(err_amt * EMIno, 0)) + 10) Then
                             .Cells("principal").Value = rem_amnt
-                            .Cells("interest").Value = Val(txtEmiAmount.Text) - rem_amnt
+                            .Cells("totpymt").Value = rem_amnt + intr_pymt
                             .Cells("endbal").Value = 0
                             intr_tot = intr_tot + intr_pymt
                             .Cells("intcom").Value = intr_tot
@@ -157,9 +159,11 @@ Partial Public Class LoanCreateForm
                         intr_pymt = Math.Round(rem_amnt * ((Val(txtIntRate.Text) / 100) / Val(txtEMIperYear.Text)), 0)
                         .Cells("interest").Value = intr_pymt
                         .Cells("principal").Value = Val(.Cells("totpymt").Value) - intr_pymt
-                        ' This test has no rounding allowance, and the principal and interest
-                        ' cells of the last row keep their computed values.
+                        ' This test has no rounding allowance; the last row keeps its computed
+                        ' interest and its principal becomes the remaining balance.
                         If (rem_amnt <= ((Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)))) Then
+                            .Cells("principal").Value = rem_amnt
+                            .Cells("totpymt").Value = rem_amnt + intr_pymt
                             .Cells("endbal").Value = 0
                             intr_tot = intr_tot + intr_pymt
                             .Cells("intcom").Value = intr_tot
@@ -205,7 +209,7 @@ Partial Public Class LoanCreateForm
                         .Cells("principal").Value = Val(.Cells("totpymt").Value) - intr_pymt
                         If rem_amnt <= (Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)) - intr_pymt + Math.Abs(Math.Round(err_amt * EMIno, 0)) + 10 Then
                             .Cells("principal").Value = rem_amnt
-                            .Cells("interest").Value = Val(txtEmiAmount.Text) - rem_amnt
+                            .Cells("totpymt").Value = rem_amnt + intr_pymt
                             .Cells("endbal").Value = 0
                             intr_tot = intr_tot + intr_pymt
                             .Cells("intcom").Value = intr_tot
@@ -232,7 +236,7 @@ Partial Public Class LoanCreateForm
                     DGV.Rows.Add()
                     With DGV.Rows(DGV.Rows.Count - 1)
                         .Cells("sno").Value = EMIno
-                        .Cells("pdate").Value = Format(DateAdd(DateInterval.Month, EMIno, Convert.ToDateTime(txtFromDate.Text)), "dd-MMM-yyyy")
+                        .Cells("pdate").Value = Format(DateAdd(DateInterval.Day, EMIno, Convert.ToDateTime(txtFromDate.Text)), "dd-MMM-yyyy")
                         .Cells("begbal").Value = Format(rem_amnt, formatstring)
                         .Cells("schpymt").Value = Val(txtEmiAmount.Text)
                         If rem_amnt <= (Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)) And Val(txtExtraPayment.Text) > 0 Then
@@ -246,6 +250,8 @@ Partial Public Class LoanCreateForm
                         .Cells("interest").Value = intr_pymt
                         .Cells("principal").Value = Val(.Cells("totpymt").Value) - intr_pymt
                         If (rem_amnt <= (Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text))) Then
+                            .Cells("principal").Value = rem_amnt
+                            .Cells("totpymt").Value = rem_amnt + intr_pymt
                             .Cells("endbal").Value = 0
                             intr_tot = intr_tot + intr_pymt
                             .Cells("intcom").Value = intr_tot
@@ -269,7 +275,7 @@ Partial Public Class LoanCreateForm
                     DGV.Rows.Add()
                     With DGV.Rows(DGV.Rows.Count - 1)
                         .Cells("sno").Value = EMIno
-                        .Cells("pdate").Value = Format(DateAdd(DateInterval.Month, EMIno, Convert.ToDateTime(txtFromDate.Text)), "dd-MMM-yyyy")
+                        .Cells("pdate").Value = Format(DateAdd(DateInterval.Day, EMIno, Convert.ToDateTime(txtFromDate.Text)), "dd-MMM-yyyy")
                         .Cells("begbal").Value = Format(rem_amnt, formatstring)
                         .Cells("schpymt").Value = Val(txtEmiAmount.Text)
                         If rem_amnt <= (Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)) And Val(txtExtraPayment.Text) > 0 Then
@@ -286,7 +292,7 @@ Partial Public Class LoanCreateForm
                         .Cells("principal").Value = Val(.Cells("totpymt").Value) - intr_pymt
                         If (rem_amnt <= ((Val(txtEmiAmount.Text) + Val(txtExtraPayment.Text)) - intr_pymt) + Math.Abs(Math.Round(err_amt * EMIno, 0)) + 10) Then
                             .Cells("principal").Value = rem_amnt
-                            .Cells("interest").Value = Val(txtEmiAmount.Text) - rem_amnt
+                            .Cells("totpymt").Value = rem_amnt + intr_pymt
                             .Cells("endbal").Value = 0
                             intr_tot = intr_tot + intr_pymt
                             .Cells("intcom").Value = intr_tot
@@ -305,14 +311,15 @@ Partial Public Class LoanCreateForm
 
         End If
         createEMI_pendings = True
-        ' The total interest is the sum of intr_pymt for each row, not the overwritten interest
-        ' cells of the last row.
+        ' The total interest is the sum of intr_pymt for each row, as the interest cells show.
         txtTotalInt.Text = intr_tot
         ' EMIno is one past the last row added, so this gives the number of rows, and 0 when none
         ' were added.
         txtActEmiNumner.Text = EMIno - 1
         DGV.Focus()
-        btnCalculate.Enabled = True
+        Finally
+            btnCalculate.Enabled = True
+        End Try
     End Sub
 
 
