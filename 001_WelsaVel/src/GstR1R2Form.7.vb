@@ -13,8 +13,10 @@ Partial Public Class GstR1R2Form
         ' now or not at all until the end.
         pleasewaitform.Refresh()
 
-        ' Input stays blocked until the grid is complete. It is re-enabled at 764.
+        ' Input stays blocked until the grid is complete. The Finally at the end re-enables it,
+        ' also when a query fails.
         Me.Enabled = False
+        Try
         LblTitle.Text = "GST-R-3B"
         ' Each run replaces the grid contents rather than appending to them.
         DGV.Rows.Clear()
@@ -24,6 +26,7 @@ Partial Public Class GstR1R2Form
         cn = New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         If DataFrom = "server" Then
             ' Both branches send the same text, so a change to one must be copied to the other.
@@ -263,7 +266,9 @@ Partial Public Class GstR1R2Form
             End If
         Next
         ' All figures are in memory from here on, so the connection is no longer needed.
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
         DGV.Rows.Add()
         Dim dr2 = DGV.Rows(DGV.Rows.Count - 1)
@@ -806,9 +811,11 @@ Partial Public Class GstR1R2Form
 
         ' Restores input and closes the wait forms opened at the start, then leaves focus on the
         ' result grid.
-        Me.Enabled = True
-        pleasewaitform.Close()
-        WaitShadow.Close()
+        Finally
+            Me.Enabled = True
+            pleasewaitform.Close()
+            WaitShadow.Close()
+        End Try
         DGV.Focus()
 
     End Sub
