@@ -125,7 +125,6 @@ Partial Public Class GstR1R2Form
                         voucherTotal = 0
                         tmpTaxPer = 0
                         voucherCount = 0
-                        rowIndex = -1
                         myProgressMaxCount.Report(dtB2BAcc.Select("(gstno<>'') and substring(tax,1,1)='T'", "").Count)
                         mydtRowsII = dtB2BAcc.Select("(gstno<>'') and substring(tax,1,1)='T'", "")
                         For Each mydtrow In mydtRowsII
@@ -299,8 +298,8 @@ Partial Public Class GstR1R2Form
                         ' a new group without storing the current object again, since it was
                         ' already added at 224.
                         voucherCount = 0
-                        myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
-                        mydtRows = dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=100000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
+                        myProgressMaxCount.Report(dtB2BAcc.Select("(gstno='' or gstno is null) and ((taxable+igstamo+cgstamo+sgstamo)<=100000 OR ((taxable+igstamo+cgstamo+sgstamo)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count)
+                        mydtRows = dtB2BAcc.Select("(gstno='' or gstno is null) and ((taxable+igstamo+cgstamo+sgstamo)<=100000 OR ((taxable+igstamo+cgstamo+sgstamo)>100000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd")
                         For Each mydtrow In mydtRows
                             If Not myPleaceOfSupplyCurrent = Trim(mydtrow("paradd") & String.Empty) Or Not tmpTaxPer = Val(mydtrow("igstp") + mydtrow("sgstp")) Or voucherCount = 0 Then
                                 If voucherCount <> 0 Then
@@ -670,7 +669,6 @@ Partial Public Class GstR1R2Form
                             mygroup = Trim(mydtrow("code") & String.Empty) & mydtrow("details") & Trim(mydtrow("unit") & String.Empty) & Val(mydtrow("gst"))
                         Next
                         mygroup = String.Empty
-                        rowIndex = -1
                         voucherCount = 0
                         ' dtHsnA is read in its own row order with no sort applied here, so only
                         ' adjacent rows with the same code and details merge.
@@ -805,7 +803,7 @@ Partial Public Class GstR1R2Form
                                 ' range, so one is taken off the closing range's total and 686
                                 ' counts it again for the new range.
                                 myWorkSheet.Cells(5 + rowIndex, 4).Value = myVoucherRegularTotal - 1
-                                myWorkSheet.Cells(5 + rowIndex, 5).Value = myVoucherRegularCount
+                                myWorkSheet.Cells(5 + rowIndex, 5).Value = myVoucherRegularCount - IIf(mydtrow("canc") = "Y", 1, 0)
                                 myVoucherRegularTotal = 0
                                 myVoucherRegularCount = 0
                                 'MIN VOCHER NUMBER
@@ -823,12 +821,14 @@ Partial Public Class GstR1R2Form
                             myVoucherRegular = mydtrow("vcn")
                             myProgress.Report(rowIndex)
                         Next
+                        If myVoucherRegularTotal > 0 Then
                         'MAX VOCHER NUMBER
                         myWorkSheet.Cells(5 + rowIndex, 3).Value = myVoucherRegular
                         ' After the loop the last open range is closed. Its total is not reduced
                         ' here, because no later line was counted into it.
                         myWorkSheet.Cells(5 + rowIndex, 4).Value = myVoucherRegularTotal
                         myWorkSheet.Cells(5 + rowIndex, 5).Value = myVoucherRegularCount
+                        End If
 
 
                         myVoucherRegular = String.Empty
@@ -902,6 +902,18 @@ Partial Public Class GstR1R2Form
                     GstR1_JsonGenerating = True
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    Try
+                        myWorkBook.Close(False)
+                    Catch
+                    End Try
+                    Try
+                        myApp.Quit()
+                    Catch
+                    End Try
+                    Try
+                        IO.File.Delete(My.Application.Info.DirectoryPath + "\TEMP\" & fileName)
+                    Catch
+                    End Try
                 Finally
                     ' The Finally block runs whether or not the export failed, and it restores the
                     ' cursor set at 38.
