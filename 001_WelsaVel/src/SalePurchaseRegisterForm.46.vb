@@ -151,9 +151,7 @@ Partial Class SalePurchaseRegisterForm
                 IgstA = 0
             End If
 
-            ' Cess credit goes in uncapped and CessA is not reduced, unlike the three offsets
-            ' above.
-            xlsSheet.Cells(64, 12).Value = inpCess
+            xlsSheet.Cells(64, 12).Value = Math.Min(inpCess, CessA)
 
             If typ = "excel" Then
                 xlsBook.SaveAs(ExcelFileName)

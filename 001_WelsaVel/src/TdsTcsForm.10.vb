@@ -175,9 +175,7 @@ Partial Public Class TdsTcsForm
                 ExcelSheet1.Cells(61, 6).Value = igstL
                 igstL = 0
             End If
-            ' Cess credit is written as input cess alone, without the cap used for the other
-            ' heads.
-            ExcelSheet1.Cells(64, 12).Value = inpCess
+            ExcelSheet1.Cells(64, 12).Value = Math.Min(inpCess + CessD - RevCess, CessA + CessD)
 
 
             ' "excel" saves and shows Excel. "pdf" exports without saving the workbook. Any other
