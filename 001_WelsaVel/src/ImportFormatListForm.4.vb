@@ -33,12 +33,15 @@ Partial Public Class ImportFormatListForm
             Dim cmdString As String
             ' Jet 4.0 is a 32-bit provider, and by default it takes the first sheet row as column
             ' names. DataTable row 0 is therefore the sheet's second row.
-            cmdString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtPath.Text & ";Extended Properties=Excel 3.0;"
-            MyConn = New OleDbConnection(cmdString)
-            MyConn.Open()
+            Dim dtSheet As DataTable = Nothing
+            If txtFileType.Text = "EXCEL" Then
+                cmdString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & txtPath.Text & ";Extended Properties=Excel 3.0;"
+                MyConn = New OleDbConnection(cmdString)
+                MyConn.Open()
 
 
-            Dim dtSheet As DataTable = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+                dtSheet = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
+            End If
             'Connection with Form Table
             Dim MyDataTable As DataTable = New DataTable
             Dim MyCon As OleDbConnection = New OleDbConnection()
