@@ -138,9 +138,9 @@ Public Class ItemWiseCompanyForm
         Else
             myQuery &= " order by i.billname"
         End If
+        Dim mycon As New OleDb.OleDbConnection
         Try
 
-            Dim mycon As New OleDb.OleDbConnection
             mycon.ConnectionString = connectionString
             mycon.Open()
             Dim da As New OleDb.OleDbDataAdapter(myQuery, mycon)
@@ -202,11 +202,13 @@ Public Class ItemWiseCompanyForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            mycon.Close()
         End Try
 
         DGV.Refresh()
         If DGV.RowCount > 0 Then
-            DGV.CurrentCell = DGV.Rows(0).Cells(myIndexOn)
+            DGV.CurrentCell = DGV.Rows(0).Cells(If(DGV.Columns(myIndexOn).Visible, myIndexOn, "billname"))
             DGV_SelectionChanged(DGV, New System.EventArgs())
         End If
         lblCount.Text = DGV.Rows.Count
@@ -343,7 +345,7 @@ Public Class ItemWiseCompanyForm
             ' Resets the colour of rows that no longer match the current prefix.
             For k As Integer = 0 To DGV.Rows.Count - 1
                 X = Len(Trim(lblSearch.Text))
-                If Not (Strings.Left(DGV.Item(myIndexOn, k).Value, X) = Trim(lblSearch.Text) And X > 0) Then DGV.Rows(k).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
+                If Not (Strings.Left(Convert.ToString(DGV.Item(myIndexOn, k).Value), X) = Trim(lblSearch.Text) And X > 0) Then DGV.Rows(k).DefaultCellStyle.ForeColor = myColor.colorMybaseTextFore
             Next
 
             If KeyAscii = 27 Or KeyAscii = 13 Or KeyAscii = 18 Then
@@ -355,14 +357,14 @@ Public Class ItemWiseCompanyForm
                 For i As Integer = 0 To DGV.Rows.Count - 1
                     ' col marks the first match. That row becomes current and is scrolled to leave
                     ' up to three rows above it; for example, a match at row 10 shows row 7 first.
-                    If Strings.Left(DGV.Item(myIndexOn, i).Value, X) = Trim(lblSearch.Text) And col = 0 Then
+                    If Strings.Left(Convert.ToString(DGV.Item(myIndexOn, i).Value), X) = Trim(lblSearch.Text) And col = 0 Then
                         DGV.Rows(i).Selected = True
-                        DGV.CurrentCell = DGV.Rows(i).Cells(myIndexOn)
+                        DGV.CurrentCell = DGV.Rows(i).Cells(If(DGV.Columns(myIndexOn).Visible, myIndexOn, "billname"))
                         DGV.FirstDisplayedScrollingRowIndex = IIf((i > 3), i - 3, 0)
                         If X > 0 Then DGV.Rows(i).DefaultCellStyle.ForeColor = myColor.ColorMybaseSelectedForeDGV
                         col = 1
                     End If
-                    If Strings.Left(DGV.Item(myIndexOn, i).Value, X) = Trim(lblSearch.Text) And X > 0 Then DGV.Rows(i).DefaultCellStyle.ForeColor = myColor.ColorMybaseSelectedForeDGV
+                    If Strings.Left(Convert.ToString(DGV.Item(myIndexOn, i).Value), X) = Trim(lblSearch.Text) And X > 0 Then DGV.Rows(i).DefaultCellStyle.ForeColor = myColor.ColorMybaseSelectedForeDGV
                 Next
                 ' When nothing matches, the last character is dropped, so the search returns to
                 ' the last prefix that did match.
@@ -426,8 +428,8 @@ Public Class ItemWiseCompanyForm
     ''' stops the loop, and databases already done keep the change.
     ''' </summary>
     Public Sub Update_GroupName()
+        Dim con As New OleDb.OleDbConnection
         Try
-            Dim con As New OleDb.OleDbConnection
             Dim cmdUpdate As New OleDb.OleDbCommand
             Dim whereclause As String = String.Empty
             If commonDatabase = True Then
@@ -489,17 +491,19 @@ Public Class ItemWiseCompanyForm
                 DGV.Item("grpName", DGV.CurrentRow.Index).Value = myGroupName
             End If
 
-            If DGV.CurrentRow.Index < DGV.Rows.Count Then
+            If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                 DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("billname")
             End If
 
 
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+        Finally
+            con.Close()
         End Try
     End Sub
     ''' <summary>
-    ''' Same as Update_GroupName but writes gcode2. This method has no Try block, so a failed open
+    ''' Same as Update_GroupName but writes gcode2. This method catches nothing, so a failed open
     ''' or update reaches the caller. Databases already updated keep the change, and the grid is
     ''' left as it was.
     ''' </summary>
@@ -527,6 +531,7 @@ Public Class ItemWiseCompanyForm
             con = New OleDb.OleDbConnection
             con.ConnectionString = strcon
             con.Open()
+            Try
 
             Dim str As String = DGV.Item("code", DGV.CurrentRow.Index).Value
             If updateAllItemsRateInList = "yes" Then
@@ -545,7 +550,9 @@ Public Class ItemWiseCompanyForm
             cmdUpdate.Parameters.AddWithValue("@gcode2", myGroupCode)
             cmdUpdate.ExecuteNonQuery()
 
-            con.Close()
+            Finally
+                con.Close()
+            End Try
         Next
 
         If updateAllItemsRateInList = "yes" Then
