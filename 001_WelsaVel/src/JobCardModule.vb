@@ -189,6 +189,7 @@ Module JobCardModule
             jobPrintDocument.DocumentName = "WAVES - JOBCARD "
 
         End If
+        cn.Close()
         ' Both counters at 1 print a single page.
         PageNo = 1
         noOfPage = 1
@@ -582,9 +583,8 @@ Module JobCardModule
                         For k = 0 To 9
                             ary(k) = Split(variabel, ",")(k)
                         Next
-                        ' The font is taken as the first single-quoted text anywhere in the entry,
-                        ' so no quoted text may come before the font field.
-                        ary(3) = Split(variabel, "'")(1)
+                        ' The font name is the text inside the quotes of the font field.
+                        ary(3) = Split(ary(3), "'")(1)
                         If InStr(1, ary(2), "'") = 0 Then
                             Vari_Name = Trim(ary(2))
                             If InStr(1, Vari_Name, "[") <> 0 Then
@@ -598,7 +598,7 @@ Module JobCardModule
                             End If
                             FieldString = Print_Text
                         Else
-                            FieldString = Split(ary(3), "'")(1)
+                            FieldString = Split(ary(2), "'")(1)
                         End If
                         x1 = CShort(ary(0))
                         ' Item rows take y from the line grid, not from the entry. With
@@ -758,7 +758,7 @@ Module JobCardModule
                     If (drl("mobile") & String.Empty).ToString.Trim.Length > 0 Then
                         Print_Text = Left("Mobile : " & drl("mobile").ToString, Vari_Length)
                     Else
-                        Print_Text = Left("Mobile : " & drl("mobile").ToString, Vari_Length)
+                        Print_Text = ""
                     End If
 
                 Case "BH_PARTYEMAIL"
