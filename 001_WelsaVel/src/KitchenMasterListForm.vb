@@ -131,6 +131,7 @@ Public Class KitchenMasterListForm
             Dim sortField As String = "parnam"
             Dim dvfilter As New DataView()
             dvfilter = New DataView(dtSupportAll, condition, sortField, DataViewRowState.CurrentRows)
+            If meLoadAs = "transaction" Then dvfilter = New DataView(dvfilter.ToTable())
 
             ' With no kitchen rows the grid is not bound and nothing gets focus.
             If dvfilter.Count > 0 Then
@@ -145,9 +146,11 @@ Public Class KitchenMasterListForm
                 DGV.RowTemplate.Height = 25
 
                 If meLoadAs = "multi" Then
-                    Dim checkColumn As DataGridViewColumn = New DataGridViewCheckBoxColumn()
-                    checkColumn.Name = "check"
-                    DGV.Columns.Add(checkColumn)
+                    If Not DGV.Columns.Contains("check") Then
+                        Dim checkColumn As DataGridViewColumn = New DataGridViewCheckBoxColumn()
+                        checkColumn.Name = "check"
+                        DGV.Columns.Add(checkColumn)
+                    End If
                     DGV.Columns("check").Visible = True
                     DGV.Columns("check").DisplayIndex = 0
                     DGV.Columns("check").Width = 40
