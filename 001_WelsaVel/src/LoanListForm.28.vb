@@ -22,15 +22,15 @@ Partial Public Class LoanListForm
                     LabelNo += 1
                     LabelColNo += 1
                     ' A new grid row starts on the first label after each full row. With ftp_vert
-                    ' = 3, labels 4, 7, 10 give Mod 1 and move down one row. Label 1 also gives
-                    ' Mod 1, but the second test keeps it on the first row.
-                    If LabelNo Mod Val(ftp_vert) = 1 AndAlso LabelNo > Val(ftp_vert) Then
+                    ' = 3, labels 4, 7, 10 move down one row; with 1 across, every label after the
+                    ' first does. The second test keeps label 1 on the first row.
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 AndAlso LabelNo > Val(ftp_vert) Then
                         LabelRowNo += 1
                         yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                     Else
                         yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                     End If
-                    If LabelNo Mod Val(ftp_vert) = 1 AndAlso LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 AndAlso LabelNo > Val(ftp_vert) Then
                         LabelColNo = 1
                         xxxx = Val(ftp_LRightMargin) + Val(ftp_LabelColumn(LabelColNo))
                     Else

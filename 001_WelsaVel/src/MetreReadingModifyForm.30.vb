@@ -23,7 +23,7 @@ Partial Public Class MetreReadingModifyForm
 
                     '-----LOGIC IS----BUT  ON LAST HORIZONTAL COLUMN Rather than Logic sent LabelRowNo = ( LabelNo MOD Val(ftp_vert))
                     '-----Bcoz its difficult in LABEL when last label cell is deleted 
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         ' Each sheet row holds ftp_vert labels. With ftp_vert = 3, labels 4, 7 and
                         ' 10 move down a row; label 1 does not, because it is not greater than
                         ' ftp_vert.
@@ -34,7 +34,7 @@ Partial Public Class MetreReadingModifyForm
                         yyyy = Val(ftp_LTopMargin) + Val(ftp_LabelRow(LabelRowNo))
                     End If
 
-                    If LabelNo Mod Val(ftp_vert) = 1 And LabelNo > Val(ftp_vert) Then
+                    If (LabelNo - 1) Mod Val(ftp_vert) = 0 And LabelNo > Val(ftp_vert) Then
                         ' The column is reset to the first cell of the new row. Otherwise the
                         ' position keeps counting on from the previous row.
                         LabelColNo = 1
