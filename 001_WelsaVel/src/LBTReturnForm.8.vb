@@ -29,24 +29,24 @@ Partial Public Class LBTReturnForm
             ' Rows 1 to 4 hold the company name, two address lines and the period; column
             ' headings start in row 5.
             colNo = 1 : rowNo = 1
-            esheet.Cells(rowNo, 7 + scnt).MergeCells = True
+            esheet.Cells(rowNo, 6 + 2 * scnt).MergeCells = True
             esheet.Cells(rowNo, 2).Value = CompanyModule.compname
-            FormatRow(rowNo, 7 + scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 13)
+            FormatRow(rowNo, 6 + 2 * scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 13)
 
             rowNo = rowNo + 1
-            esheet.Cells(rowNo, 7 + scnt).MergeCells = True
+            esheet.Cells(rowNo, 6 + 2 * scnt).MergeCells = True
             esheet.Cells(rowNo, 2).Value = CompanyModule.companyadd
-            FormatRow(rowNo, 7 + scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            FormatRow(rowNo, 6 + 2 * scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
 
             rowNo = rowNo + 1
-            esheet.Cells(rowNo, 7 + scnt).MergeCells = True
+            esheet.Cells(rowNo, 6 + 2 * scnt).MergeCells = True
             esheet.Cells(rowNo, 2).Value = CompanyModule.companyAdd1 & " " & CompanyModule.companyAdd2
-            FormatRow(rowNo, 7 + scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            FormatRow(rowNo, 6 + 2 * scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
 
             rowNo = rowNo + 1
-            esheet.Cells(rowNo, 7 + scnt).MergeCells = True
+            esheet.Cells(rowNo, 6 + 2 * scnt).MergeCells = True
             esheet.Cells(rowNo, 2).Value = "Report From " & repDateFrom & " To " & repDateTo
-            FormatRow(rowNo, 7 + scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
+            FormatRow(rowNo, 6 + 2 * scnt, esheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
             esheet.Range(esheet.Cells(rowNo, colNo), esheet.Cells(rowNo, 1)).EntireColumn.AutoFit()
 
             colNo = 0
