@@ -1004,7 +1004,17 @@ Module SchoolModule
                 ' Operators are tried in this order and the first one present wins; # means not
                 ' equal. Both loops run at most once and use Exit For as a break.
                 For i = 0 To 5
-                    If InStr(condi, ">") > 0 Then
+                    If InStr(condi, ">=") > 0 Then
+                        cond2 = Split(condi, ">=")(0)
+                        cond3 = Split(condi, ">=")(1)
+                        symbol = ">="
+                        Exit For
+                    ElseIf InStr(condi, "<=") > 0 Then
+                        cond2 = Split(condi, "<=")(0)
+                        cond3 = Split(condi, "<=")(1)
+                        symbol = "<="
+                        Exit For
+                    ElseIf InStr(condi, ">") > 0 Then
                         cond2 = Split(condi, ">")(0)
                         cond3 = Split(condi, ">")(1)
                         symbol = ">"
@@ -1023,16 +1033,6 @@ Module SchoolModule
                         cond2 = Split(condi, "#")(0)
                         cond3 = Split(condi, "#")(1)
                         symbol = "#"
-                        Exit For
-                    ElseIf InStr(condi, ">=") > 0 Then
-                        cond2 = Split(condi, ">=")(0)
-                        cond3 = Split(condi, ">=")(1)
-                        symbol = ">="
-                        Exit For
-                    ElseIf InStr(condi, "<=") > 0 Then
-                        cond2 = Split(condi, "<=")(0)
-                        cond3 = Split(condi, "<=")(1)
-                        symbol = "<="
                         Exit For
                     End If
                 Next
