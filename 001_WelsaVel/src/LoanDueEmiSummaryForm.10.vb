@@ -16,14 +16,17 @@ Partial Public Class LoanDueEmiSummaryForm
         Dim i As Integer = 1
         Dim Message As String = String.Empty
         Try
+            Dim addressText As String = CStr(Me.Invoke(New Func(Of String)(Function() txtAddress.Text)))
+            Dim lastRecText As String = CStr(Me.Invoke(New Func(Of String)(Function() txtLastRec.Text)))
+            Dim dateToText As String = CStr(Me.Invoke(New Func(Of String)(Function() txtDateTo.Text)))
             ' There are 16 base columns, plus 8 for the address, vehicle and guarantor columns and
             ' 2 for the last receipt. For example, with both options set the sheet has 26 columns.
             Dim fullColCount As Integer = 16
             ' The comparison is exact and case-sensitive, so "Yes" or "yes" does not add the
             ' columns.
-            If txtAddress.Text = "YES" Then fullColCount = fullColCount + 8
-            If txtLastRec.Text = "YES" Then fullColCount = fullColCount + 2
-            Me.Cursor = Cursors.WaitCursor
+            If addressText = "YES" Then fullColCount = fullColCount + 8
+            If lastRecText = "YES" Then fullColCount = fullColCount + 2
+            Me.Invoke(New Action(Sub() Me.Cursor = Cursors.WaitCursor))
             ExcelBook = ExcelApp.Workbooks.Add
             ExcelSheet = ExcelBook.ActiveSheet
             col = 1
@@ -44,7 +47,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
             i = i + 1
             ExcelSheet.Cells(i, fullColCount).MergeCells = True
-            ExcelSheet.Cells(i, 2).Value = "Due Emi Summary As On " & txtDateTo.Text
+            ExcelSheet.Cells(i, 2).Value = "Due Emi Summary As On " & dateToText
             SharedExport.FormatRow(i, fullColCount, ExcelSheet, SharedExport.StyleExcel.Merge, SharedExport.StyleExcel.Ledger, Color.Navy, Color.White, 2)
 
             ExcelSheet.Range(ExcelSheet.Cells(i, col), ExcelSheet.Cells(i, 1)).EntireColumn.AutoFit()
@@ -115,7 +118,7 @@ Partial Public Class LoanDueEmiSummaryForm
             ExcelSheet.Cells(i, col).Value = "Phone 2"
             SharedExport.FormatRow(i, col, ExcelSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
 
-            If txtAddress.Text = "YES" Then
+            If addressText = "YES" Then
                 col = col + 1
                 ExcelSheet.Cells(i, col).Value = "Address 1"
                 SharedExport.FormatRow(i, col, ExcelSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -150,7 +153,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
             End If
 
-            If txtLastRec.Text = "YES" Then
+            If lastRecText = "YES" Then
                 col = col + 1
                 ExcelSheet.Cells(i, col).Value = "Last Rec Date"
                 SharedExport.FormatRow(i, col, ExcelSheet, SharedExport.StyleExcel.TopHeading, SharedExport.StyleExcel.TopHeading, Color.Blue, Color.WhiteSmoke, 4)
@@ -260,7 +263,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ElseIf dr("row") = "rec" Then
                     ' The last receipt columns follow the address block when it is present (16 + 8
                     ' + 1 = 25). Otherwise they start right after Phone 2, at column 17.
-                    If txtAddress.Text = "YES" Then
+                    If addressText = "YES" Then
                         col = 25
                     Else
                         col = 17
@@ -284,9 +287,14 @@ Partial Public Class LoanDueEmiSummaryForm
             releaseObject(ExcelApp)
             releaseObject(ExcelBook)
             releaseObject(ExcelSheet)
-            System.Diagnostics.Process.Start(ExcelFilename)
+            e.Result = True
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If ExcelBook IsNot Nothing Then ExcelBook.Close(False)
+            ExcelApp.Quit()
+            releaseObject(ExcelSheet)
+            releaseObject(ExcelBook)
+            releaseObject(ExcelApp)
         Finally
             ExcelApp = Nothing
             ExcelBook = Nothing
@@ -294,20 +302,20 @@ Partial Public Class LoanDueEmiSummaryForm
             col = 0
             i = 0
             ' Running in Finally, this restores the cursor on both success and failure.
-            Me.Cursor = System.Windows.Forms.Cursors.Default
+            Me.Invoke(New Action(Sub() Me.Cursor = System.Windows.Forms.Cursors.Default))
         End Try
     End Sub
     ''' <summary>
     ''' Closes the wait forms and re-enables the form and buttons once DoWork has returned, whether
-    ''' or not the export succeeded.
+    ''' or not the export succeeded; the saved file is opened only when it did.
     ''' </summary>
     Public Sub Report_ExportEMISummary_Number_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        System.Diagnostics.Process.Start(ExcelFilename)
         pleasewaitform.Close()
         WaitShadow.Close()
         Me.Enabled = True
         panelButton.Enabled = True
         DGV.Focus()
+        If e.Error Is Nothing AndAlso e.Result IsNot Nothing Then System.Diagnostics.Process.Start(ExcelFilename)
     End Sub
     Public Sub Report_ExportEMISummary_Number_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs)
         ' The value is always in the range 0 to 99, because the percentage is taken before the row
