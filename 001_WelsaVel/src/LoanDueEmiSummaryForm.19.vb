@@ -294,8 +294,8 @@ Partial Public Class LoanDueEmiSummaryForm
                 Next
             End If
 
-            ' These calls run only when nothing above throws. After an exception, Finally only
-            ' drops the references.
+            ' These calls run only when nothing above throws. After an exception, Catch closes the
+            ' workbook and quits Excel.
             releaseObject(xlApp)
             releaseObject(xlWorkBooks)
             releaseObject(xlWorkSheet)
@@ -303,6 +303,8 @@ Partial Public Class LoanDueEmiSummaryForm
             ' The full exception text, stack trace included, goes to the user, and the method
             ' returns normally.
             MsgBox(ex.ToString)
+            If xlWorkBooks IsNot Nothing Then xlWorkBooks.Close(False)
+            xlApp.Quit()
         Finally
             xlApp = Nothing
             xlWorkBooks = Nothing

@@ -252,6 +252,8 @@ Partial Public Class LoanDueEmiSummaryForm
             ' A failure at any step, including the save or the export, shows the full exception
             ' text. The Finally block still restores the cursor.
             MsgBox(ex.ToString)
+            If ExcelWorkBook IsNot Nothing Then ExcelWorkBook.Close(False)
+            ExcelApp.Quit()
         Finally
             ExcelApp = Nothing
             ExcelWorkBook = Nothing
