@@ -569,6 +569,41 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
+    ' An OUTPUT GST voucher to J RAM TRADERS of taxable 1,000 under the HSN of the sale JS1's item: the template's
+    ' hsn(b2b) sheet keeps JS1's line (taxable 600) on row 5 and puts the voucher's on the row below it,
+    ' not over JS1's row with the two taxables added.
+    <Fact>
+    Public Sub J2_Gstr1Template_PutsTheAccountHsnBelowTheSales()
+        Job(Sub()
+            If CInt(JetTestDb.Scalar(connectionString, "select count(*) from hsnmst where nid=9401")) = 0 Then
+                JetTestDb.Run(connectionString, "insert into hsnmst (id, nid, code, details, codetype, gst) values (9401, 9401, '3401', 'SOAP', 'HSN', '5')")
+            End If
+            JetTestDb.Run(connectionString, "update items set hsn='9401' where billname=?", "J SOAP")
+            Dim party = JobsReportsTests.PartyCode
+            JetTestDb.Run(connectionString, "insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, 'Dr', 1050, 0, 1, 1, 'O', 'K', 'JHA1')", 990061, party, Today)
+            JetTestDb.Run(connectionString, "insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                          990061, "", "JHA1", "JHA1", party, Today, "LOCAL", 9401, "Taxable", 0, 2.5, 2.5, 1, "Pcs", 1050, 1000, 0, 25, 25, 1, "O", "K", "J RAM TRADERS", "3401", 1050, "JHA1", Format(Today, "dd-MM-yyyy"))
+            Try
+                Dim exports = Path.Combine(Folder, "Exports")
+                Dim before = Directory.GetFiles(exports)
+                OpenGstReturn("GST-R1")
+                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
+                Dim g = ProgramHost.Forms.GstR1R2Form
+                ProgramHost.TypeKey(g.DGV, ChrW(20))
+                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's template", 60)
+                Using pkg As New ExcelPackage(New FileInfo(NewFiles(exports, "GSTR1_*.xlsx", before).Single()))
+                    ' Column 7: the taxable value.
+                    Dim hsn = pkg.Workbook.Worksheets("hsn(b2b)")
+                    Assert.Equal({600.0, 1000.0}, {5, 6}.Select(Function(r) CDbl(hsn.Cells(r, 7).Value)))
+                End Using
+                ProgramHost.PressKey(g.DGV, Keys.Escape)
+            Finally
+                JetTestDb.Run(connectionString, "delete from gstdetail where voucher=990061")
+                JetTestDb.Run(connectionString, "delete from vouchers where voucher=990061")
+            End Try
+        End Sub)
+    End Sub
+
     ''' <summary>
     ''' Raj VAT's return: Final Books > Vat Forms, Rajasthan, a form by its letter on the VAT list, TIN "BOTH" (space
     ''' twice), Generate for the day, Export. The workbook is filled from the template that VAT_NEW.ZIP ships (its
