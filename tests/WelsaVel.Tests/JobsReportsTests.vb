@@ -292,6 +292,36 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' An OUTPUT GST voucher, intra-state (LOCAL), to a party with no GSTIN, its value 1,77,000 (above 1,00,000 and
+    ' below 2,50,000), is a B2C Small supply: GST-R1's JSON (Ctrl+J) carries its taxable 1,50,000 and CGST 13,500 in b2cs.
+    <Fact>
+    Public Sub J2_Gstr1_Json_LocalAccountSaleAboveOneLakh_IsB2CSmall()
+        Job(Sub()
+            Dim party = Table("select id from ledgername where lname=?", "J SHYAM SUPPLIERS").Rows(0)(0).ToString
+            Exec("insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, 'Dr', 177000, 0, 1, 1, 'O', 'K', 'JCS1')", 990062, party, Today)
+            Exec("insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
+                 990062, "", "JCS1", "JCS1", party, Today, "LOCAL", 0, "Taxable", 0, 9, 9, 1, "Pcs", 177000, 150000, 0, 13500, 13500, 1, "O", "K", "J SOAP", "3401", 177000, "JCS1", Format(Today, "dd-MM-yyyy"))
+            Try
+                GstFormFor("GST-R1")
+                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
+                Dim g = ProgramHost.Forms.GstR1R2Form
+                Dim shown = ProgramHost.Dialogs.Count
+                ProgramHost.TypeKey(g.DGV, ChrW(10))
+                ProgramHost.WaitFor(Function() ProgramHost.Dialogs.Skip(shown).Any(Function(d) d.StartsWith("File Save at ")), "GSTR-1's JSON", 30)
+                Dim saved = ProgramHost.Dialogs.Skip(shown).First(Function(d) d.StartsWith("File Save at ")).Substring(13)
+                ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "the JSON's end", 30)
+                Dim json = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(saved))
+                Dim b2cs = json.SelectToken("b2cs[?(@.txval==150000)]")
+                Assert.NotNull(b2cs)
+                Assert.Equal("INTRA", CStr(b2cs("sply_ty")))
+                Assert.Equal(13500.0, CDbl(b2cs("camt")))
+            Finally
+                JetTestDb.Run(connectionString, "delete from gstdetail where voucher=990062")
+                JetTestDb.Run(connectionString, "delete from vouchers where voucher=990062")
+            End Try
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub J2_Gstr1_ShowsTheSaleAsB2B()
         Job(Sub()
