@@ -334,4 +334,39 @@ Public Class JobsImportTests
         End Try
     End Sub
 
+    ' Import > Party Master > DEBTOR LEDGER MASTER, file type DATABASE (a table of the company's data): a saved format maps
+    ' column A to the party's name and B to its city. A party on the first and third rows is saved once, beside the other.
+    <Fact>
+    Public Sub S7_APartyOnTwoRowsOfTheFileIsSavedOnce()
+        ProgramHost.Run(Sub()
+                            JetTestDb.Run(connectionString, "create table S7SRC (pname text, city text)")
+                            For Each p In {"S7 FIRST TRADERS", "S7 SECOND TRADERS", "S7 FIRST TRADERS"}
+                                JetTestDb.Run(connectionString, "insert into S7SRC (pname, city) values (?, ?)", p, "PUNE")
+                            Next
+                            JetTestDb.Run(connectionString, "insert into imMst (code, fname, [lineno], ufor) values (?, ?, ?, ?)", 9701, "S7 DEBTORS", 0, "LEDGER")
+                            JetTestDb.Run(connectionString, "insert into imDet (code, fname, ufor, vari, coln, dtype) values (?, ?, ?, ?, ?, ?)", 9701, "S7 DEBTORS", "LEDGER", "BH_PARTYN", "A", "Text")
+                            JetTestDb.Run(connectionString, "insert into imDet (code, fname, ufor, vari, coln, dtype) values (?, ?, ?, ?, ?, ?)", 9701, "S7 DEBTORS", "LEDGER", "BH_PARTYCT", "B", "Text")
+                            ProgramHost.ClickMenu("menuImportPartyMaster")
+                            Dim m = ProgramHost.Forms.ImportItemMasterMenuForm
+                            m.DGV.CurrentCell = m.DGV.Rows(1).Cells("mnu")
+                            ProgramHost.PressKey(m.DGV, Keys.Enter)
+                            Dim l = ProgramHost.Forms.ImportFormatListForm
+                            JobsMastersTests.SeekRow(l.DGV, "fname", "S7 DEBTORS")
+                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                            l.txtPath.Text = "S7SRC"
+                            l.txtFileType.Text = "DATABASE"
+                            l.txtCheck.Text = "LEDGER NAME"
+                            ProgramHost.Dialogs.Clear()
+                            l.btnImport.PerformClick()
+                            Assert.Equal({"The import is complete!"}, ProgramHost.Dialogs)
+                            Dim saved = Rows("select lname, city, ordno from ledgername where lname like 'S7 %' order by lname")
+                            Assert.Equal({"S7 FIRST TRADERS", "S7 SECOND TRADERS"}, saved.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("lname"))).ToArray())
+                            Assert.Equal({"PUNE", "PUNE"}, saved.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("city"))).ToArray())
+                            Assert.Equal({"D31", "D31"}, saved.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ordno"))).ToArray())
+                            ProgramHost.PressKey(l.DGV, Keys.Escape)
+                            ProgramHost.PressKey(ProgramHost.Forms.ImportItemMasterMenuForm.DGV, Keys.Escape)
+                            Assert.True(ProgramHost.Forms.mainform.Enabled)
+                        End Sub)
+    End Sub
+
 End Class
