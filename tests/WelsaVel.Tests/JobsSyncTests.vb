@@ -728,4 +728,25 @@ Public Class JobsSyncTests
              End Sub)
     End Sub
 
+    ' Wine > Import and Upload lists the app's receipts beside its bills (mytype AR); Delete on one, answered Yes,
+    ' takes the receipt off the licence's server database.
+    <Fact>
+    Public Sub S3_AnAppReceiptIsDeletedFromTheServerByTheImportList()
+        Sync(Sub(f) f.txtInventory.Focus(),
+             Sub()
+                 LorbeVik.LedgerModule.DataTable_Ledgers()
+                 Dim party = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "W30 SYNC PARTY").ToString()
+                 Dim cash = JetTestDb.Scalar(connectionString, "select id from ledgername where lname=?", "CASH").ToString()
+                 Dim line = "insert into " & Pre() & "ordervouchers (voucher, eno, book, e_date, vchno, pcode, cd, debit, credit, syncs, remark, remark1) values (9701, {0}, 'R', '" & Format(AppDay(), "yyyy-MM-dd") & " 00:00:00', 'S3APP', '{1}', '{2}', {3}, {4}, 'N', 'S3 FROM APP', '')"
+                 AppSends(String.Format(line, 1, party, "Cr", 0, 300) & ";;del;;" & String.Format(line, 2, cash, "Dr", 300, 0))
+                 ProgramHost.ClickMenu("menuImportUploadWineStore")
+                 Dim f = ProgramHost.Forms.JobImportExportForm
+                 JobsMastersTests.SeekRow(f.DGV, "challan", "S3APP")
+                 ProgramHost.PressKey(f.DGV, Keys.Delete)
+                 Assert.Equal(0, CInt(JetTestDb.Scalar(Server, "select count(*) from " & Pre() & "ordervouchers where voucher=9701")))
+                 f.btnExit.PerformClick()
+                 Assert.True(ProgramHost.Forms.mainform.Enabled)
+             End Sub)
+    End Sub
+
 End Class
