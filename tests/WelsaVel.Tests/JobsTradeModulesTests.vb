@@ -542,6 +542,30 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
+    ' A daily loan: 30000 at 3% flat (the type the screen opens on) with the period type stepped to Day, over 30
+    ' days, gives 30 instalments of 1030, due day by day from the start date (not month by month).
+    <Fact>
+    Public Sub Loan_DailyInstalments_AreDueDayByDay()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+                                         JobsMastersTests.AddLedger("W7 DAILY PARTY", "SUNDRY DEBTORS")
+                                         ProgramHost.ClickMenu("menuCreateALoan")
+                                         Dim list = newLedgerForm(ledIndex)
+                                         JobsMastersTests.SeekRow(list.DGV, "lname", "W7 DAILY PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim f = ProgramHost.Forms.LoanCreateForm
+                                         f.txtLoanAmount.Text = "30000" : f.txtIntRate.Text = "3"
+                                         For i = 1 To 3 : ProgramHost.PressKey(f.txtPeriodType, Keys.Space) : Next
+                                         f.txtYear.Text = "30" : f.txtEMIperYear.Text = "1" : f.txtFromDate.Text = "01-04-2026"
+                                         Assert.Equal("Flat|Day", f.txtIntType.Text & "|" & f.txtPeriodType.Text)
+                                         f.btnCalculate.PerformClick()
+                                         Assert.Equal("1030", f.txtEmiAmount.Text)
+                                         Assert.Equal(30, f.DGV.Rows.Count)
+                                         Assert.Equal({New Date(2026, 4, 2), New Date(2026, 5, 1)},
+                                                      {Convert.ToDateTime(f.DGV.Rows(0).Cells("pdate").Value), Convert.ToDateTime(f.DGV.Rows(29).Cells("pdate").Value)})
+                                         ProgramHost.PressKey(f.txtLoanAmount, Keys.Escape)
+                                     End Sub))
+    End Sub
+
     ''' <summary>The ids of the jobs CUPS lists as completed.</summary>
     Private Shared Function PrintedJobs() As String()
         Dim psi As New Diagnostics.ProcessStartInfo("lpstat", "-W completed -o") With {.UseShellExecute = False, .RedirectStandardOutput = True}
