@@ -143,7 +143,7 @@ Partial Public Class ImportFormatListForm
                             led_1.Ordnoid = "D31" & ff_cd_1
                             led_1.Scode = arr.Item("BH_PARTYCODE")
                             led_1.Lname = arr.Item("BH_PARTYN")
-                            led_1.Mailnam = Replace(ReplaceSpecialCharWithBlank(arr.Item("BH_PARTYCODE") & arr.Item("BH_PARTYN") & arr.Item("BH_PARTYCT") & arr.Item("BH_PARTYPHM") & arr.Item("BH_PARTYcont") & arr.Item("BH_PARTYGSTIN")), " ", "")
+                            led_1.Mailnam = Replace(ReplaceSpecialCharWithBlank(arr.Item("BH_PARTYCODE") & arr.Item("BH_PARTYN") & arr.Item("BH_PARTYCT") & arr.Item("BH_PARTYPHM") & arr.Item("BH_PARTYCONT") & arr.Item("BH_PARTYGSTIN")), " ", "")
 
                             led_1.Ref = "O"
                             led_1.Address.Add1 = arr.Item("BH_PARTYA1")
