@@ -39,6 +39,9 @@ Public Class HospitalChargesForm
         txtDisAllow.Text = "No"
         txtMaxDis.Text = "0.00"
         txtRoomRate.Text = "0.00"
+        For i = 0 To RateDGV.Rows.Count - 1
+            RateDGV.Rows(i).Cells("rate").Value = "0.00"
+        Next
         txtChName.Focus()
         ' Locking the grid keeps the selection fixed, so SelectionChanged cannot overwrite the
         ' fields being typed.
@@ -125,8 +128,8 @@ Public Class HospitalChargesForm
 
     Private Sub ConsultantMasterForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call AlignMe()
-        Call fill_DGV()
         Call fill_RateDGV()
+        Call fill_DGV()
     End Sub
     Public Sub AlignMe()
         Me.Left = 0
