@@ -358,10 +358,10 @@ Public Class HsnSacListForm
             Me.Enabled = False
         ElseIf KeyCode = 35 Then 'end
             DGV.Rows(DGV.Rows.Count - 1).Selected = True
-            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("email")
+            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("code")
             DGV.Focus()
         ElseIf KeyCode = 36 Then 'home
-            DGV.CurrentCell = DGV.Rows(0).Cells("email")
+            DGV.CurrentCell = DGV.Rows(0).Cells("code")
             DGV.Focus()
         ElseIf KeyCode = 46 Then 'DEL FOR DELETE
             Call Delete_Id()
@@ -470,6 +470,7 @@ Public Class HsnSacListForm
                 Dim itmDelete As OleDbConnection = New OleDbConnection
                 itmDelete.ConnectionString = connectionString
                 itmDelete.Open()
+                Try
                 Dim cmdDelete As New OleDbCommand()
                 With cmdDelete
                     .Connection = itmDelete
@@ -477,7 +478,9 @@ Public Class HsnSacListForm
                     .Parameters.AddWithValue("@nid", DGV.Item("nid", DGV.CurrentRow.Index).Value)
                     .ExecuteNonQuery()
                 End With
-                itmDelete.Close()
+                Finally
+                    itmDelete.Close()
+                End Try
                 load_HSNLIST()
             End If
         End If
