@@ -696,12 +696,12 @@ Partial Friend Class ItemGroupListForm
             DGV.CurrentCell = DGV.Rows(0).Cells("sname")
             DGV.Focus()
         End If
-        EventArgs.Handled = False
+        If KeyCode <> System.Windows.Forms.Keys.Enter Then EventArgs.Handled = False
 
     End Sub
 
     Private Sub DGV_Click(sender As Object, e As EventArgs) Handles DGV.Click
-        If loadFor = "selectgroup" Then
+        If loadFor = "selectgroup" AndAlso DGV.CurrentRow IsNot Nothing Then
             For Each dRow As DataRow In myDt.Select("code='" & DGV("code", DGV.CurrentRow.Index).Value & "'")
                 If IsDBNull(dRow!check) Then
                     dRow!check = True
@@ -723,6 +723,7 @@ Partial Friend Class ItemGroupListForm
 
     Private Sub selectGroupAll()
         GroupCodeList = String.Empty
+        GroupNameList = String.Empty
         For Each dRow As DataRow In myDt.Select("check=True")
             GroupCodeList = GroupCodeList & "'" & dRow.Item("code") & "',"
             GroupNameList = GroupNameList & "," & dRow.Item("sname")
@@ -1174,7 +1175,7 @@ Partial Friend Class ItemGroupListForm
             End If
         End If
         If loadFor = "selectgroup" Then
-            If KeyAscii = 43 Then
+            If KeyAscii = 43 AndAlso DGV.CurrentRow IsNot Nothing Then
                 For Each dRow As DataRow In myDt.Select("code='" & DGV("code", DGV.CurrentRow.Index).Value & "'")
                     dRow!check = True
                 Next
@@ -1184,7 +1185,7 @@ Partial Friend Class ItemGroupListForm
                 End If
             End If
 
-            If KeyAscii = 45 Then
+            If KeyAscii = 45 AndAlso DGV.CurrentRow IsNot Nothing Then
                 For Each dRow As DataRow In myDt.Select("code='" & DGV("code", DGV.CurrentRow.Index).Value & "'")
                     dRow!check = False
                 Next
@@ -1195,7 +1196,7 @@ Partial Friend Class ItemGroupListForm
                 End If
 
             End If
-            If KeyAscii = 32 Then
+            If KeyAscii = 32 AndAlso DGV.CurrentRow IsNot Nothing Then
                 For Each dRow As DataRow In myDt.Select("code='" & DGV("code", DGV.CurrentRow.Index).Value & "'")
                     If IsDBNull(dRow!check) Then
                         dRow!check = True
