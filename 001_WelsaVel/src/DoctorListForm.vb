@@ -226,10 +226,10 @@ Public Class DoctorListForm
             DoctorCreateForm.txtReg.Focus()
         ElseIf KeyCode = 35 Then
             DGV.Rows(DGV.Rows.Count - 1).Selected = True
-            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("email")
+            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("dname")
             DGV.Focus()
         ElseIf KeyCode = 36 Then
-            DGV.CurrentCell = DGV.Rows(0).Cells("email")
+            DGV.CurrentCell = DGV.Rows(0).Cells("dname")
             DGV.Focus()
         ElseIf KeyCode = 46 Then
             Call Delete_Id()
