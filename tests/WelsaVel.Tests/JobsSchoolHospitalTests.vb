@@ -271,6 +271,30 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
+    ' Hospital > Charges Master: a charge whose room-type rate (room type 7, column ch7) is 500, current as the form
+    ' opens, keeps 500 after Edit and Save (before the mend the rate grid was filled after the charge was shown, read
+    ' 0.00 and Save wrote 0); a charge then added starts at 0 for that room type, not the rate shown before Add.
+    <Fact>
+    Public Sub Hospital_ChargeKeepsItsRoomRates()
+        ProgramHost.Run(Sub()
+            JobsTradeModulesTests.AsCompanyType("HOSPITAL",
+                Sub()
+                    JetTestDb.Run(connectionString, "insert into chargesGroup(id,edate,gname) values(?,?,?)", 9701.0, Today, "X7 WARD")
+                    JetTestDb.Run(connectionString, "insert into roomtype(id,edate,rtname) values(?,?,?)", 7.0, Today, "X7 GENERAL")
+                    JetTestDb.Run(connectionString, "insert into charges(id,edate,cname,gcode,redit,rate,dis,dismax,ch1,ch2,ch3,ch4,ch5,ch6,ch7,ch8,ch9,ch10) values(?,?,?,?,?,?,?,?,0,0,0,0,0,0,?,0,0,0)",
+                                  9701.0, Today, "ZX7 ICU VISIT", 9701.0, "Yes", 100.0, "No", 0.0, 500.0)
+                    ProgramHost.ClickMenu("menuHospitalChargesMaster")
+                    Dim f = ProgramHost.Forms.HospitalChargesForm
+                    Assert.Equal("ZX7 ICU VISIT", CStr(f.DGV.CurrentRow.Cells("name").Value))
+                    f.btnEdit.PerformClick() : f.btnSave.PerformClick()
+                    Assert.Equal(500.0, CDbl(Scalar("select ch7 from charges where cname=?", "ZX7 ICU VISIT")))
+                    f.btnAdd.PerformClick() : f.txtChName.Text = "ZX7 DRESSING" : f.btnSave.PerformClick()
+                    Assert.Equal(0.0, CDbl(Scalar("select ch7 from charges where cname=?", "ZX7 DRESSING")))
+                    f.btnExit.PerformClick()
+                End Sub)
+        End Sub)
+    End Sub
+
     ' A lab and a test master made, then a lab registration of the test.
     <Fact>
     Public Sub Lab_RegistrationIsSaved()
