@@ -19,10 +19,6 @@ Partial Public Class GstR1R2Form
                 ' repeated exports for one month get different names.
                 Dim newFilePath As String = My.Application.Info.DirectoryPath & "\Exports\GSTR1_" & MonthName(DateAndTime.Month(Me.myDateFrom)) & rn.Next & ".xlsx"
                 Dim myWb As Excel.Workbook = Nothing
-                Dim excelIdsBefore As New List(Of Integer)
-                For Each excelProc As Process In Process.GetProcessesByName("EXCEL")
-                    excelIdsBefore.Add(excelProc.Id)
-                Next
                 Dim myAppl As New Excel.Application
                 Dim myWs As Excel.Worksheet = Nothing
 
@@ -1045,17 +1041,6 @@ Partial Public Class GstR1R2Form
                     releaseObject(myWs)
                     MsgBox("File Save at " & newFilePath)
 
-                    Try
-                        Dim myp() As Process = Process.GetProcesses()
-                        For Each p In myp
-                            If p.ProcessName = "EXCEL" AndAlso Not excelIdsBefore.Contains(p.Id) Then
-                                p.Kill()
-                            End If
-                        Next
-
-                    Catch ex As Exception
-
-                    End Try
                     Try
                         File.Delete(destinationFile)
                     Catch ex As Exception

@@ -22,10 +22,6 @@ Partial Public Class GstR1R2Form
                 ' the name exists. TEMP and Exports must exist; any such throw reaches the outer
                 ' Catch.
                 IO.File.Copy(My.Application.Info.DirectoryPath & "\LSKJgtrV2-8.DLL", My.Application.Info.DirectoryPath & "\TEMP\" & TmpFile)
-                Dim excelIdsBefore As New List(Of Integer)
-                For Each excelProc As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("EXCEL")
-                    excelIdsBefore.Add(excelProc.Id)
-                Next
                 Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
                 ' The path case differs from the copy above, which Windows file names ignore.
                 Dim ExcelWkBk As Microsoft.Office.Interop.Excel.Workbook = Nothing
@@ -904,14 +900,6 @@ Partial Public Class GstR1R2Form
                     releaseObject(ExcelWkBk)
                     releaseObject(ExcelWkSht)
                     MsgBox("File Save at " & fileName)
-
-                    Try
-                        For Each proc In System.Diagnostics.Process.GetProcesses
-                            If proc.ProcessName = "EXCEL" AndAlso Not excelIdsBefore.Contains(proc.Id) Then proc.Kill()
-                        Next
-                    Catch ex As Exception
-
-                    End Try
 
                     ' Opens the saved file with the program Windows associates with .xlsx.
                     System.Diagnostics.Process.Start(fileName)
