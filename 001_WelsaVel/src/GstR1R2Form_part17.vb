@@ -171,13 +171,7 @@ Partial Public Class GstR1R2Form
                 IgstOP = 0
             End If
 
-            Dim inpCessC As Double = inpCess + CessD - RevCess
-            Dim CessOP As Double = CessA + CessD
-            If inpCessC <= CessOP Then
-                wsk.Cells(64, 12).Value = inpCessC
-            Else
-                wsk.Cells(64, 12).Value = CessOP
-            End If
+            wsk.Cells(64, 12).Value = Math.Min(inpCess + CessD - RevCess, CessA + CessD)
 
             ' The type is compared case-sensitively. Any value other than "excel" or "pdf" saves
             ' without showing Excel.
