@@ -43,8 +43,8 @@ Partial Public Class JobImportExportForm
                 .Height = PageRow * 28
             End With
             FormatDataGridView(DGV, StyleGrid.Regular, colorMybaseBack, "Courier New", colorMybaseFore, colorMybaseSelectedBack, colorMybaseSelectedFore, 4)
-            ' The alternating rows use the base background darkened by 10 on each channel, stopping at 0.
-            DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(Math.Max(0, colorMybaseBack.R - 10), Math.Max(0, colorMybaseBack.G - 10), Math.Max(0, colorMybaseBack.B - 10)))
+            ' The alternating rows use the base background darkened by 10 on each channel.
+            DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(colorMybaseBack.R - 10, colorMybaseBack.G - 10, colorMybaseBack.B - 10))
             DGV.DataSource = Nothing
 
             Dim mycon As New OleDbConnection
