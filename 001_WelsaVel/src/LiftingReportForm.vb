@@ -12,8 +12,6 @@ Public Class LiftingReportForm
     End Sub
     Public myYearList As String = String.Empty
     Dim ListOfIds As New List(Of LiftingModel.CompIdandBranchNames)
-    Private fromDateText As String = String.Empty
-    Private toDateText As String = String.Empty
     Private Sub LiftingReportForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
@@ -27,7 +25,7 @@ Public Class LiftingReportForm
     ''' Builds one request entry per branch, all with the same date range, then serialises the list
     ''' to JSON and returns the service's reply string as is.
     ''' </summary>
-    Private Function GetData(ByVal compids As List(Of LiftingModel.CompIdandBranchNames)) As String
+    Private Function GetData(ByVal compids As List(Of LiftingModel.CompIdandBranchNames), ByVal fromDateText As String, ByVal toDateText As String) As String
         Dim jsonlist As New List(Of JsonList)
         For Each itm As LiftingModel.CompIdandBranchNames In compids
             Dim itemList As New JsonList()
@@ -124,9 +122,9 @@ Public Class LiftingReportForm
         Next
         ' The web call runs on a pool thread so the UI keeps painting; Await resumes on the UI
         ' thread before controls are added.
-        fromDateText = DateFromToUserControl1.txtDateFrom.Text
-        toDateText = DateFromToUserControl1.txtDateTo.Text
-        Dim MyTask = New Task(Of String)(Function() GetData(ListOfIds))
+        Dim fromDateText As String = DateFromToUserControl1.txtDateFrom.Text
+        Dim toDateText As String = DateFromToUserControl1.txtDateTo.Text
+        Dim MyTask = New Task(Of String)(Function() GetData(ListOfIds, fromDateText, toDateText))
         MyTask.Start()
         Dim MyData As String = String.Empty
         MyData = Await MyTask
