@@ -201,7 +201,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 sngTopMargin += 18
                 str = dr("lname") & ""
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Blue)
+                brush.Color = Color.Blue
                 Point = New Point(60, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
             ElseIf dr("row") = "main" Then
@@ -216,16 +216,17 @@ Partial Public Class LoanDueEmiSummaryForm
                     Dim rect1 As New RectangleF(50, sngTopMargin - 3, 750, 36)
                     Dim backColorBrush As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(backColorBrush, rect1)
+                    backColorBrush.Dispose()
                 End If
                 str = dr("sno")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(30 + (40 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = dr("lname") & " (" & dr("city") & ") Phone: " & dr("phone")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(80, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
             ElseIf dr("row") = "add" Then
@@ -239,7 +240,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     str = dr("lname") & " " & dr("add") & ""
                 End If
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(50, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
             ElseIf dr("row") = "rec" Then
@@ -248,14 +249,14 @@ Partial Public Class LoanDueEmiSummaryForm
                 sngTopMargin += 18
                 str = dr("city") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(50, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 ' Centred in the 150-230 band.
                 str = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(150 + (80 - size.Width) / 2, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
@@ -263,7 +264,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' rows allow 25 characters.
                 str = Mid(dr("vcn"), 1, 15)
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(250, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
@@ -272,13 +273,13 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' field, and text with no number gives 0.
                 str = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(450 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = dr("duedays")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(740 + (50 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
             ElseIf dr("row") = "sub" Then
@@ -287,53 +288,53 @@ Partial Public Class LoanDueEmiSummaryForm
                 sngTopMargin += 18
                 str = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(50 + (80 - size.Width) / 2, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
                 str = Mid(dr("vcn"), 1, 25)
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(150, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
                 ' The amount is right-aligned under "Emi Amount", ending at x = 300.
                 str = Format(Val(dr("emiAmount")), "0." & New String("0", Setting.Deci))
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(200 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
                 str = dr("totalemi")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(300 + (50 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
                 str = dr("dueemi")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(350 + (50 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 ' "balance" is printed under "Due Amount", ending at x = 500.
                 str = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(400 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
                 '===
                 str = dr("overDueEmi") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(500 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = dr("overDueEmiAmount") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(600 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = dr("recemi") & String.Empty
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(740 + (50 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
             ElseIf dr("row") = "subi" Then
@@ -345,35 +346,36 @@ Partial Public Class LoanDueEmiSummaryForm
                     Dim rect1 As New RectangleF(50, sngTopMargin - 3, 750, 18)
                     Dim backColorBrush As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(backColorBrush, rect1)
+                    backColorBrush.Dispose()
                 End If
 
                 str = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(50 + (80 - size.Width) / 2, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = Mid(dr("vcn"), 1, 25)
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(150, sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = Format(Val(dr("final")), "0." & New String("0", Setting.Deci))
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(420 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = dr("duedate")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(660 + (80 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
 
                 str = dr("duedays")
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 Point = New Point(740 + (50 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
             ElseIf dr("row") = "line" Then
@@ -398,7 +400,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                 str = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 size = New SizeF(e.Graphics.MeasureString(str, font))
-                brush = New SolidBrush(Color.Black)
+                brush.Color = Color.Black
                 ' Right-aligned to x = 650.
                 Point = New Point(550 + (100 - size.Width), sngTopMargin)
                 e.Graphics.DrawString(str, font, brush, Point)
@@ -408,6 +410,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     sngTopMargin += 15
                 End If
             End If
+            font.Dispose()
             ' The page is full once rowPerPage rows have been counted, including "line" and
             ' "total" rows. The next call then resumes at the row after this one.
             If intrec >= rowPerPage Then
@@ -417,6 +420,7 @@ Partial Public Class LoanDueEmiSummaryForm
             ' After the last row, curRow equals dt.Rows.Count.
             curRow = rowIndex + 1
         Next
+        fnt.Dispose()
         '=============================================
         sngTopMargin += 25
         PointA = New Point(50, sngTopMargin)
@@ -430,9 +434,12 @@ Partial Public Class LoanDueEmiSummaryForm
             font = New System.Drawing.Font("Arial", 10, FontStyle.Regular)
             str = "Continue on Page " & curPage
             size = New SizeF(e.Graphics.MeasureString(str, font))
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             Point = New Point(50 + (750 - size.Width), sngTopMargin)
             e.Graphics.DrawString(str, font, brush, Point)
+            font.Dispose()
+            brush.Dispose()
+            pn1.Dispose()
             ' Returns early so the end marker and the reset below are drawn and done only on the
             ' last page.
             Exit Sub
@@ -444,7 +451,7 @@ Partial Public Class LoanDueEmiSummaryForm
         font = New System.Drawing.Font("Arial", 7, FontStyle.Regular)
         str = "**** End of document ****"
         size = New SizeF(e.Graphics.MeasureString(str, font))
-        brush = New SolidBrush(Color.Black)
+        brush.Color = Color.Black
         Point = New Point(50 + (750 - size.Width), sngTopMargin)
         e.Graphics.DrawString(str, font, brush, Point)
         ' "D" prints the date only and "T" prints the date with the time. "N" prints neither.
@@ -455,7 +462,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 str = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
             End If
             size = New SizeF(e.Graphics.MeasureString(str, font))
-            brush = New SolidBrush(Color.Black)
+            brush.Color = Color.Black
             Point = New Point(50, sngTopMargin)
             e.Graphics.DrawString(str, font, brush, Point)
         End If
@@ -463,5 +470,8 @@ Partial Public Class LoanDueEmiSummaryForm
         curPage = 1
         curRow = 0
         e.HasMorePages = False
+        font.Dispose()
+        brush.Dispose()
+        pn1.Dispose()
     End Sub
 End Class
