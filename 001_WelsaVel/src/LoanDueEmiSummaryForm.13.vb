@@ -146,6 +146,7 @@ Partial Public Class LoanDueEmiSummaryForm
             Dim dr As DataRow = dt.Rows(J)
             If dr("row") = "index" Then
 
+                lfont.Dispose()
                 lfont = New Font("Arial", 11, FontStyle.Italic)
                 I = I + 1
                 LineGap = LineGap + 18
@@ -156,9 +157,11 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Blue)
                 Dim drawPoint = New Point(60, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
             ElseIf dr("row") = "main" Then
 
+                lfont.Dispose()
                 lfont = New Font("Arial", 10, FontStyle.Bold)
                 I = I + 1
                 LineGap = LineGap + 18
@@ -169,8 +172,10 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Black)
                 Dim drawPoint = New Point(50, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
             ElseIf dr("row") = "add" Then
+                lfont.Dispose()
                 lfont = New Font("Arial", 10, FontStyle.Bold)
                 I = I + 1
                 LineGap = LineGap + 18
@@ -180,8 +185,10 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Black)
                 Dim drawPoint = New Point(50, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
             ElseIf dr("row") = "rec" Then
+                lfont.Dispose()
                 lfont = New Font("Arial", 10, FontStyle.Italic)
                 I = I + 1
                 LineGap = LineGap + 18
@@ -191,6 +198,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Black)
                 Dim drawPoint = New Point(50, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                 dateSize = New SizeF
@@ -198,6 +206,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(150 + (80 - dateSize.Width) / 2, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 ' Truncates to 15 characters so the reference stays within its column. Sub rows
                 ' allow 25.
@@ -207,6 +216,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(250, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Format(Val(dr("balance")), "0." & New String("0", CInt(Setting.Deci)))
 
@@ -217,6 +227,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' heading, not under BALANCE.
                 drawPoint = New Point(450 + (100 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 ' Days overdue is counted from the due date to today. It is negative when the due
                 ' date is still in the future.
@@ -227,8 +238,10 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(740 + (50 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
             ElseIf dr("row") = "sub" Then
 
+                lfont.Dispose()
                 lfont = New Font("Arial", 10, FontStyle.Regular)
                 I = I + 1
                 LineGap = LineGap + 18
@@ -239,6 +252,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     Dim recRF As New System.Drawing.RectangleF(50, LineGap - 3, 750, 18)
                     Dim recEE = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(recEE, recRF)
+                    recEE.Dispose()
                 End If
                 pname = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                 Dim dateSize As New SizeF
@@ -246,6 +260,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Black)
                 Dim drawPoint = New Point(50 + (80 - dateSize.Width) / 2, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Mid(dr("vcn"), 1, 25)
 
@@ -254,6 +269,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(150, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Format(Val(dr("final")), "0." & New String("0", CInt(Setting.Deci)))
 
@@ -262,6 +278,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(250 + (100 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
                 If Val(dr("final")) - Val(dr("balance") + Val(dr("pdless"))) <> 0 Then
                     ' The receipt is shown as |final| - |balance| - pdless. With final 1000,
                     ' balance 400 and pdless 100 it prints 500, as "500.00" when Setting.Deci is
@@ -273,6 +290,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     drawBrush = New SolidBrush(Color.Black)
                     drawPoint = New Point(350 + (100 - dateSize.Width), LineGap)
                     e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                    drawBrush.Dispose()
                 End If
                 If Val(dr("pdless")) <> 0 Then
                     pname = Format(Val(dr("pdless")), "0." & New String("0", CInt(Setting.Deci)))
@@ -282,6 +300,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     drawBrush = New SolidBrush(Color.Black)
                     drawPoint = New Point(450 + (100 - dateSize.Width), LineGap)
                     e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                    drawBrush.Dispose()
                 End If
 
                 pname = Format(Val(dr("balance")), "0." & New String("0", CInt(Setting.Deci)))
@@ -291,6 +310,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(550 + (100 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Format(Convert.ToDateTime(dr("duedate")), "dd-MM-yyyy")
 
@@ -301,6 +321,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' 660–740 slot.
                 drawPoint = New Point(660 + (80 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = DateDiff(DateInterval.Day, dr("duedate"), Today.Date)
 
@@ -309,8 +330,10 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(740 + (50 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
             ElseIf dr("row") = "subi" Then
+                lfont.Dispose()
                 lfont = New Font("Arial", 8, FontStyle.Italic)
                 I = I + 1
                 LineGap = LineGap + 18
@@ -318,6 +341,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     Dim recRF As New System.Drawing.RectangleF(50, LineGap - 3, 750, 18)
                     Dim recEE = New System.Drawing.SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(recEE, recRF)
+                    recEE.Dispose()
                 End If
                 pname = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
                 Dim dateSize As New SizeF
@@ -325,6 +349,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Black)
                 Dim drawPoint = New Point(50 + (80 - dateSize.Width) / 2, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Mid(dr("vcn"), 1, 25)
 
@@ -333,6 +358,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 drawBrush = New SolidBrush(Color.Black)
                 drawPoint = New Point(150, LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
                 pname = Format(Val(dr("final")), "0." & New String("0", CInt(Setting.Deci)))
 
@@ -343,6 +369,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' columns.
                 drawPoint = New Point(420 + (100 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
 
 
             ElseIf dr("row") = "line" Then
@@ -354,6 +381,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 e.Graphics.DrawLine(pn20, p1, p2)
 
             ElseIf dr("row") = "total" Then
+                lfont.Dispose()
                 lfont = New Font("Arial", 10, FontStyle.Bold)
                 I = I + 1
                 ' Each total row advances 18 in all, the same as other rows. When it is the first
@@ -371,6 +399,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 Dim drawBrush = New SolidBrush(Color.Black)
                 Dim drawPoint = New Point(550 + (100 - dateSize.Width), LineGap)
                 e.Graphics.DrawString(pname, lfont, drawBrush, drawPoint)
+                drawBrush.Dispose()
                 If I = 1 Then
                     LineGap = LineGap + 3
                 Else
