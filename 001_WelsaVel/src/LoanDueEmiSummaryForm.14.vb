@@ -126,13 +126,14 @@ Partial Public Class LoanDueEmiSummaryForm
             With dt.Rows(x)
                 ' The "row" column picks the layout. A value matching none of these draws nothing
                 ' and does not count toward i.
+                font1.Dispose()
                 If .Item("row") = "index" Then
                     font1 = New Font("Arial", 11, FontStyle.Italic)
                     i = i + 1
                     h = h + 18
                     m_strText = !lname & ""
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Blue)
+                    br.Color = Color.Blue
                     pt = New Point(10 + 50, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                 ElseIf .Item("row") = "main" Then
@@ -141,7 +142,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     h = h + 18
                     m_strText = !lname & " (" & !city & ") Phone: " & !phone
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(0 + 50, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                 ElseIf .Item("row") = "add" Then
@@ -150,7 +151,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     h = h + 18
                     m_strText = !lname & " " & !add & ""
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(0 + 50, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                 ElseIf .Item("row") = "rec" Then
@@ -159,32 +160,32 @@ Partial Public Class LoanDueEmiSummaryForm
                     h = h + 18
                     m_strText = !city & String.Empty
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(0 + 50, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     m_strText = Format(Convert.ToDateTime(!ddate), "dd-MM-yyyy")
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(100 + 50 + (80 - sizef.Width) / 2, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     ' Invoice numbers are cut to 15 characters to stay inside their column.
                     m_strText = Mid(!vcn, 1, 15)
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(200 + 50, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     ' The format gets setting.Deci zeros after the point. With Deci = 2 the format
                     ' is "0.00", so 12.5 prints as "12.50".
                     m_strText = Format(Val(!balance), "0." & New String("0", setting.Deci))
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(400 + 50 + (100 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     ' Days from the due date to today's date. The value is negative for
                     ' instalments not yet due.
                     m_strText = DateDiff(DateInterval.Day, CDate(!duedate), Today.Date)
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(740 + (50 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                 ElseIf .Item("row") = "sub" Then
@@ -197,20 +198,21 @@ Partial Public Class LoanDueEmiSummaryForm
                         Dim bg0 As New RectangleF(50, h - 3, 750, 18)
                         Dim br0 As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                         e.Graphics.FillRectangle(br0, bg0)
+                        br0.Dispose()
                     End If
                     m_strText = Format(Convert.ToDateTime(!ddate), "dd-MM-yyyy")
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(50 + (80 - sizef.Width) / 2, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     m_strText = Mid(!vcn, 1, 15)
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(150 + 0, h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     m_strText = Format(Val(!final), "0." & New String("0", setting.Deci))
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(290 + 50 + (100 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     ' Receipt is the amount less the balance. For example, final 1000 and balance
@@ -219,24 +221,24 @@ Partial Public Class LoanDueEmiSummaryForm
                     If Val(!final) - Val(!balance) <> 0 Then
                         m_strText = Format(Val(!final) - Val(!balance), "0." & New String("0", setting.Deci))
                         sizef = e.Graphics.MeasureString(m_strText, font1)
-                        br = New SolidBrush(Color.Black)
+                        br.Color = Color.Black
                         pt = New Point(390 + 50 + (100 - sizef.Width), h)
                         e.Graphics.DrawString(m_strText, font1, br, pt)
                     End If
                     m_strText = Format(Val(!balance), "0." & New String("0", setting.Deci))
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(490 + 50 + (100 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     ' Counted against today's date, not the "as on" date in the heading.
                     m_strText = DateDiff(DateInterval.Day, CDate(!duedate), Today.Date)
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(590 + 50 + (50 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     m_strText = Format(Val(!comulative), "0." & New String("0", setting.Deci))
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(640 + 50 + (100 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                 ElseIf .Item("row") = "line" Then
@@ -257,7 +259,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     End If
                     m_strText = Format(Val(!balance), "0." & New String("0", setting.Deci))
                     sizef = e.Graphics.MeasureString(m_strText, font1)
-                    br = New SolidBrush(Color.Black)
+                    br.Color = Color.Black
                     pt = New Point(490 + 50 + (100 - sizef.Width), h)
                     e.Graphics.DrawString(m_strText, font1, br, pt)
                     If i = 1 Then
