@@ -425,8 +425,9 @@ Partial Public Class LoanDueEmiSummaryForm
                         printtext = rowreader("lname") & " " & rowreader("add") & ""
                     End If
 
-                    ' The thresholds match the left column, but the text here is not cut to a
-                    ' maximum length first.
+                    ' As in the left column, the address line is capped at 90 characters before
+                    ' the font is chosen from its length.
+                    printtext = Mid(printtext, 1, 90)
                     If printtext.Length > 75 Then
                         font = New System.Drawing.Font("Arial Narrow", 6, FontStyle.Bold)
                     ElseIf printtext.Length > 60 Then
