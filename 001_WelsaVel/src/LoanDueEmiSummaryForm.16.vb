@@ -200,7 +200,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     vTop = vTop + 18
                     vText = dtr("lname") & ""
                     drawSize = New SizeF(e.Graphics.MeasureString(vText, drawFont))
-                    myBrush = New SolidBrush(Color.Blue)
+                    myBrush.Color = Color.Blue
                     drawPoint = New Point(55, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                 ElseIf dtr("row") = "main" Then
@@ -208,6 +208,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     row = row + 1
                     vTop = vTop + 18
                     vText = dtr("lname") & " (" & dtr("city") & ") Phone: " & dtr("phone")
+                    drawFont.Dispose()
                     ' Long name lines shrink to 7 pt above 60 characters and to 6 pt above 75
                     ' characters, so they stay inside one column about 370 units wide.
                     If vText.Length > 75 Then
@@ -218,13 +219,14 @@ Partial Public Class LoanDueEmiSummaryForm
                         drawFont = New Font("Arial Narrow", 8, FontStyle.Bold)
                     End If
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(50, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                 ElseIf dtr("row") = "add" Then
                     row = row + 1
                     vTop = vTop + 18
                     vText = dtr("lname") & " " & dtr("add") & ""
+                    vText = Mid(vText, 1, 90)
                     If vText.Length > 75 Then
                         drawFont = New Font("Arial Narrow", 6, FontStyle.Bold)
                     ElseIf vText.Length > 60 Then
@@ -233,7 +235,7 @@ Partial Public Class LoanDueEmiSummaryForm
                         drawFont = New Font("Arial Narrow", 8, FontStyle.Bold)
                     End If
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(50, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                 ElseIf dtr("row") = "rec" Then
@@ -242,13 +244,13 @@ Partial Public Class LoanDueEmiSummaryForm
                     vTop = vTop + 18
                     vText = dtr("city") & String.Empty
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(50, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Convert.ToDateTime(dtr("ddate")), "dd-MM-yyyy")
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(80, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -256,20 +258,20 @@ Partial Public Class LoanDueEmiSummaryForm
                     ' column.
                     vText = Mid(dtr("vcn"), 1, 15)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(150, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(220 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     ' Counted to today's date, as in sub rows.
                     vText = DateDiff(DateInterval.Day, CDate(dtr("duedate")), Today.Date)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(280 + (20 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -288,16 +290,17 @@ Partial Public Class LoanDueEmiSummaryForm
                         Dim rect As RectangleF = New RectangleF(50, vTop - 3, 370, 18)
                         shade = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                         e.Graphics.FillRectangle(shade, rect)
+                        shade.Dispose()
                     End If
                     vText = Format(Convert.ToDateTime(dtr("ddate")), "dd-MM-yy")
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(50, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Mid(dtr("vcn"), 1, 15)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(100, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -305,7 +308,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     ' pattern is "0.00", and 1234.5 prints as 1234.50.
                     vText = Format(Val(dtr("final")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(160 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -315,13 +318,13 @@ Partial Public Class LoanDueEmiSummaryForm
                     If Val(dtr("final")) - Val(dtr("balance")) <> 0 Then
                         vText = Format(Val(dtr("final")) - Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                         drawSize = e.Graphics.MeasureString(vText, drawFont)
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush.Color = Color.Black
                         drawPoint = New Point(220 + (60 - drawSize.Width), vTop)
                         e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                     End If
                     vText = Format(Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(280 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -329,13 +332,13 @@ Partial Public Class LoanDueEmiSummaryForm
                     ' the heading. A due date later than today gives a negative count.
                     vText = DateDiff(DateInterval.Day, CDate(dtr("duedate")), Today.Date)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(340 + (20 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Val(dtr("comulative")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(360 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -359,7 +362,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     End If
                     vText = Format(Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(280 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                     If row = 1 Then
@@ -379,7 +382,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     vTop = vTop + 18
                     vText = dtr("lname") & ""
                     drawSize = New SizeF(e.Graphics.MeasureString(vText, drawFont))
-                    myBrush = New SolidBrush(Color.Blue)
+                    myBrush.Color = Color.Blue
                     drawPoint = New Point(435, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                 ElseIf dtr("row") = "main" Then
@@ -387,6 +390,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     row = row + 1
                     vTop = vTop + 18
                     vText = dtr("lname") & " (" & dtr("city") & ") Phone: " & dtr("phone")
+                    drawFont.Dispose()
                     If vText.Length > 75 Then
                         drawFont = New Font("Arial Narrow", 6, FontStyle.Bold)
                     ElseIf vText.Length > 60 Then
@@ -395,13 +399,14 @@ Partial Public Class LoanDueEmiSummaryForm
                         drawFont = New Font("Arial Narrow", 8, FontStyle.Bold)
                     End If
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(430, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                 ElseIf dtr("row") = "add" Then
                     row = row + 1
                     vTop = vTop + 18
                     vText = dtr("lname") & " " & dtr("add") & ""
+                    vText = Mid(vText, 1, 90)
                     If vText.Length > 75 Then
                         drawFont = New Font("Arial Narrow", 6, FontStyle.Bold)
                     ElseIf vText.Length > 60 Then
@@ -410,7 +415,7 @@ Partial Public Class LoanDueEmiSummaryForm
                         drawFont = New Font("Arial Narrow", 8, FontStyle.Bold)
                     End If
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(430, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                 ElseIf dtr("row") = "rec" Then
@@ -419,31 +424,31 @@ Partial Public Class LoanDueEmiSummaryForm
                     vTop = vTop + 18
                     vText = dtr("city") & String.Empty
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(430, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Convert.ToDateTime(dtr("ddate")), "dd-MM-yyyy")
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(460, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Mid(dtr("vcn"), 1, 15)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(540, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(610 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = DateDiff(DateInterval.Day, CDate(dtr("duedate")), Today.Date)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(670 + (20 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -459,47 +464,48 @@ Partial Public Class LoanDueEmiSummaryForm
                         Dim rect As RectangleF = New RectangleF(430, vTop - 3, 370, 18)
                         shade = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                         e.Graphics.FillRectangle(shade, rect)
+                        shade.Dispose()
                     End If
                     vText = Format(Convert.ToDateTime(dtr("ddate")), "dd-MM-yy")
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(430, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Mid(dtr("vcn"), 1, 15)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(480, vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Val(dtr("final")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(540 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     If Val(dtr("final")) - Val(dtr("balance")) <> 0 Then
                         vText = Format(Val(dtr("final")) - Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                         drawSize = e.Graphics.MeasureString(vText, drawFont)
-                        myBrush = New SolidBrush(Color.Black)
+                        myBrush.Color = Color.Black
                         drawPoint = New Point(600 + (60 - drawSize.Width), vTop)
                         e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                     End If
                     vText = Format(Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(660 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = DateDiff(DateInterval.Day, CDate(dtr("duedate")), Today.Date)
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(720 + (20 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
                     vText = Format(Val(dtr("comulative")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(740 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
 
@@ -521,7 +527,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     End If
                     vText = Format(Val(dtr("balance")), "0." & New String("0"c, setupmodule.Setting.Deci))
                     drawSize = e.Graphics.MeasureString(vText, drawFont)
-                    myBrush = New SolidBrush(Color.Black)
+                    myBrush.Color = Color.Black
                     drawPoint = New Point(660 + (60 - drawSize.Width), vTop)
                     e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
                     If row = 49 Then
@@ -533,6 +539,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 End If
             End If
 
+            drawFont.Dispose()
             ' After rowPerPage counted rows the left column is full. ly keeps its bottom for the
             ' closing rule and the divider, and vTop moves back up so the right column starts
             ' level with the left. With sr at 0 and rowPerPage 48, vTop rises by 48 * 18 = 864.
@@ -581,6 +588,7 @@ Partial Public Class LoanDueEmiSummaryForm
             myBrush = New SolidBrush(Color.Black)
             drawPoint = New Point(50 + (750 - drawSize.Width), vTop)
             e.Graphics.DrawString(vText, drawFont, myBrush, drawPoint)
+            myPen.Dispose()
             Exit Sub
         End If
 
@@ -611,6 +619,7 @@ Partial Public Class LoanDueEmiSummaryForm
         curPage = 1
         curRow = 0
         e.HasMorePages = False
+        myPen.Dispose()
 
     End Sub
 
