@@ -138,50 +138,50 @@ Partial Public Class LoanDueEmiSummaryForm
         ' column rule.
         ytopmargin = ytopmargin - 10
 
-        fnt = New Font("Arial", 12, FontStyle.Bold)
+        fnt.Dispose() : fnt = New Font("Arial", 12, FontStyle.Bold)
         Dim Pcount As Integer = 0 ' per page count 
         For i As Integer = curRow To dt.Rows.Count - 1
             Dim row As DataRow = dt.Rows(i)
             If row("row") = "main" Then
-                fnt = New Font("Arial", 10, FontStyle.Bold)
+                fnt.Dispose() : fnt = New Font("Arial", 10, FontStyle.Bold)
                 Pcount = Pcount + 1
                 ytopmargin = ytopmargin + 18
                 Str = row("lname") & " (" & row("city") & ") Phone: " & row("phone")
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(50, ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
             ElseIf row("row") = "add" Then
-                fnt = New Font("Arial", 10, FontStyle.Bold)
+                fnt.Dispose() : fnt = New Font("Arial", 10, FontStyle.Bold)
                 Pcount = Pcount + 1
                 ytopmargin = ytopmargin + 18
                 Str = row("lname") & " " & row("add") & ""
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(50, ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
             ElseIf row("row") = "rec" Then
-                fnt = New Font("Arial", 10, FontStyle.Italic)
+                fnt.Dispose() : fnt = New Font("Arial", 10, FontStyle.Italic)
                 Pcount = Pcount + 1
                 ytopmargin = ytopmargin + 18
                 Str = row("city") & String.Empty
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(50, ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
                 Str = Format(Convert.ToDateTime(row("ddate")), "dd-MM-yyyy")
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(150 + ((80 - siz.Width) / 2), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
                 ' Cut to 15 characters to fit before the balance column.
                 Str = Mid(row("vcn"), 1, 15)
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(250, ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -189,7 +189,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' 1234.5 prints as "1234.50".
                 Str = Format(Val(row("balance")), "0." & New String("0", Setting.Deci))
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(450 + (100 - siz.Width), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -198,7 +198,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' 10. A due date still ahead gives a negative number.
                 Str = DateDiff(DateInterval.Day, row("duedate"), Today.Date)
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(740 + (50 - siz.Width), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
             ElseIf row("row") = "sub" Then
@@ -212,23 +212,23 @@ Partial Public Class LoanDueEmiSummaryForm
                     Dim rec2 As New RectangleF(50, ytopmargin - 3, 750, 18)
                     ' RGB gives an OLE colour value, which FromOle turns into a Color.
                     newPageBrush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
-                    e.Graphics.FillRectangle(newPageBrush, rec2)
+                    e.Graphics.FillRectangle(newPageBrush, rec2) : newPageBrush.Dispose()
 
                 End If
 
                 Str = row("lname") & " (" & row("city") & ")"
-                fnt = New Font("Arial Narrow", 8, FontStyle.Regular)
+                fnt.Dispose() : fnt = New Font("Arial Narrow", 8, FontStyle.Regular)
                 ' Mid is 1-based; 45 characters keep the name clear of the NET DUES column at 310.
                 Str = Mid(Str, 1, 45)
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(50, ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
-                fnt = New Font("Arial Narrow", 9, FontStyle.Regular)
+                fnt.Dispose() : fnt = New Font("Arial Narrow", 9, FontStyle.Regular)
                 Str = Format(Val(row("balance")), "0." & New String("0", Setting.Deci))
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(310 + ((80 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -239,7 +239,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 End If
 
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(390 + ((80 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -249,7 +249,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 End If
 
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(470 + ((80 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -260,7 +260,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 End If
 
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(550 + ((80 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -271,7 +271,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 End If
 
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(630 + ((80 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -281,7 +281,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 End If
 
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 loc = New Point(710 + ((80 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
 
@@ -295,7 +295,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 e.Graphics.DrawLine(pn, loc, locto)
 
             ElseIf row("row") = "total" Then
-                fnt = New Font("Arial", 10, FontStyle.Bold)
+                fnt.Dispose() : fnt = New Font("Arial", 10, FontStyle.Bold)
                 Pcount = Pcount + 1
                 ' Only 3 is added before drawing and 15 after, so the total sits close under the
                 ' preceding "line" row. The total step is 18, the same as other rows.
@@ -303,7 +303,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                 Str = Format(Val(row("balance")), "0." & New String("0", Setting.Deci))
                 siz = New SizeF(e.Graphics.MeasureString(Str, fnt))
-                sbr = New SolidBrush(Color.Black)
+                sbr.Dispose() : sbr = New SolidBrush(Color.Black)
                 ' The total ends at x = 640.
                 loc = New Point(540 + ((100 - siz.Width)), ytopmargin)
                 e.Graphics.DrawString(Str, fnt, sbr, loc)
