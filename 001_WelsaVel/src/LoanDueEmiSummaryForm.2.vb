@@ -214,7 +214,7 @@ Partial Public Class LoanDueEmiSummaryForm
             PartyList = "'0'"
 
             For Each dr In dt_temp.Rows
-                If InStr(PartyList, dr!ord) = 0 Then
+                If InStr(PartyList, "'" & Replace(dr!ord & "", "'", "''") & "'") = 0 Then
                     PartyList = PartyList + ",'" & Replace(dr!ord & "", "'", "''") & "'"
                 End If
             Next
@@ -329,6 +329,8 @@ Partial Public Class LoanDueEmiSummaryForm
                             adapt.Fill(myDtPend)
                         Catch ex As Exception
 
+                        Finally
+                            cn2.Close()
                         End Try
                     Next
                 End If
@@ -390,6 +392,8 @@ Partial Public Class LoanDueEmiSummaryForm
 
         Catch ex As Exception
 
+        Finally
+            If cn1 IsNot Nothing Then cn1.Close()
         End Try
         Return dt_temp
     End Function
