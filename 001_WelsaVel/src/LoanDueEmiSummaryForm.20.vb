@@ -34,7 +34,7 @@ Partial Public Class LoanDueEmiSummaryForm
             ElseIf meLoadAs = "single" Then
                 in1 += " and P.ord=" & InPlaceholders(myPartyCodeList, filterValues) & " "
             ElseIf meLoadAs = "debparty" Or meLoadAs = "creparty" Then
-                in1 += " and P.ord=" & InPlaceholders(myPartyCodeList, filterValues) & " "
+                in1 += " and P.ord in(" & InPlaceholders(myPartyCodeList, filterValues) & ") "
             ElseIf meLoadAs = "area" Then
                 ' In VB, comparing a string with Nothing also treats an empty string as Nothing.
                 ' So an empty list adds no filter and every party is included.
@@ -52,7 +52,7 @@ Partial Public Class LoanDueEmiSummaryForm
             End If
             in1 += " ORDER BY year(P.ddate),month(P.ddate),day(P.ddate)"
 
-            Dim cn1 As New OleDbConnection
+            Using cn1 As New OleDbConnection
             cn1.ConnectionString = connectionString
             cn1.Open()
             Dim cmd1 As New OleDbCommand
@@ -68,7 +68,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
             Dim da1 As New OleDbDataAdapter(cmd1)
             Dim ds1 As New DataSet
-            da1.Fill(ds1, "pend")
+            da1.Fill(ds1, "mdis")
             cn1.Close()
 
             Chart1.ChartAreas(0).BackColor = Me.BackColor
@@ -114,6 +114,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     Chart1.Series(1).Points(m - 1).LabelForeColor = Color.White
                 Next
             End If
+            End Using
         Catch ex As Exception : MsgBox(ex.ToString)
         End Try
     End Sub
