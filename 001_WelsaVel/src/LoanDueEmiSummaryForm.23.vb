@@ -11,6 +11,7 @@ Partial Public Class LoanDueEmiSummaryForm
     Inherits System.Windows.Forms.Form
 
     Public Async Sub LoadOutStanding()
+        Dim cn As New OleDb.OleDbConnection
         Try
             Me.align_Header()
             WaitShadow.Close()
@@ -152,7 +153,6 @@ Partial Public Class LoanDueEmiSummaryForm
             If Trim(Me.txtDateFrom.Text) <> "-  -" Then myFromDate = Convert.ToDateTime(Me.txtDateFrom.Text)
 
             myToDate = Convert.ToDateTime(txtDateTo.Text)
-            Dim cn As New OleDb.OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
             Dim ToDate1 As String
@@ -295,6 +295,7 @@ Partial Public Class LoanDueEmiSummaryForm
             WaitShadow.Close()
         Catch ex As Exception
             ' Any failure shows the full exception text and still closes both wait forms.
+            cn.Close()
             MsgBox(ex.ToString)
             pleasewaitform.Close()
             WaitShadow.Close()
