@@ -224,12 +224,12 @@ Partial Public Class LoanDueEmiSummaryForm
         DGV.Enabled = True
         panelButton.Enabled = True
 
-        If pp = "print" Then
+        If LCase(pp) = "print" Then
             pleasewaitform.Close()
             WaitShadow.Close()
             Me.Enabled = True
             DGV.Focus()
-        ElseIf pp = "view" Then
+        ElseIf LCase(pp) = "view" Then
             pleasewaitform.Close()
             WaitShadow.Close()
         End If
