@@ -121,8 +121,8 @@ Partial Public Class LoanDueEmiSummaryForm
 
                 ' Group headings are checked only at a ledger change, so a heading always comes
                 ' before a ledger's main row.
-                If (txtIndexOnPrint.Text = "AREA" And myOldInAreaCode <> dr1("areaName")) _
-                    Or (txtIndexOnPrint.Text = "ROUT" And myOldInAreaCode <> dr1("routName")) _
+                If (txtIndexOnPrint.Text = "AREA" And myOldInAreaCode <> dr1("areaName") & String.Empty) _
+                    Or (txtIndexOnPrint.Text = "ROUT" And myOldInAreaCode <> dr1("routName") & String.Empty) _
                              Or (txtIndexOnPrint.Text = "CITY" And myOldInAreaCode <> dr1("city") & String.Empty) Then
                     'index row
                     dt.Rows.Add()
@@ -235,7 +235,7 @@ Partial Public Class LoanDueEmiSummaryForm
                 Else
                     .Item("balance") = Math.Abs(dr1("balance")) - dr1("pdless")
                     .Item("pdless") = dr1("pdless")
-                    subTotal = subTotal + dr1("balance") - dr1("pdless")
+                    subTotal = subTotal + Math.Abs(dr1("balance")) - dr1("pdless")
                     total = total + Math.Abs(dr1("balance")) - dr1("pdless")
                 End If
 
@@ -299,6 +299,20 @@ Partial Public Class LoanDueEmiSummaryForm
 
 nextRecord:
         Next
+
+        ' Closes the last ledger when its total was not written inside the loop.
+        If total <> 0 Then
+            dt.Rows.Add()
+            dt.Rows(dt.Rows.Count - 1).Item("row") = "line"
+
+            dt.Rows.Add()
+            With dt.Rows(dt.Rows.Count - 1)
+                .Item("balance") = total
+                .Item("row") = "total"
+            End With
+
+            total = 0
+        End If
 
         '*****************print after visible properties
 
