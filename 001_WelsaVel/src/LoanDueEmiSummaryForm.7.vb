@@ -102,7 +102,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                     ' indexStr starts empty, so the first group gets a heading unless its own
                     ' value is empty.
-                    If (txtIndexOnPrint.Text = "AREA" And indexStr <> r("areaName")) Or (txtIndexOnPrint.Text = "ROUT" And indexStr <> r("routName")) Or (txtIndexOnPrint.Text = "CITY" And indexStr <> r("city") & String.Empty) Then
+                    If (txtIndexOnPrint.Text = "AREA" And indexStr <> r("areaName") & String.Empty) Or (txtIndexOnPrint.Text = "ROUT" And indexStr <> r("routName") & String.Empty) Or (txtIndexOnPrint.Text = "CITY" And indexStr <> r("city") & String.Empty) Then
                         dt.Rows.Add()
                         drA = dt.Rows(dt.Rows.Count - 1)
                         If txtIndexOnPrint.Text = "AREA" Then
@@ -198,7 +198,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     Else
                         .Item("balance") = Math.Abs(r.Item("balance")) - r.Item("pdless")
                         .Item("pdless") = r("pdless")
-                        subBalance = subBalance + r("balance") - r("pdless")
+                        subBalance = subBalance + Math.Abs(r.Item("balance")) - r.Item("pdless")
                         balance = balance + Math.Abs(r.Item("balance")) - r.Item("pdless")
                     End If
 
@@ -256,6 +256,16 @@ Partial Public Class LoanDueEmiSummaryForm
             End If
 
         Next
+        If balance <> 0 Then
+            dt.Rows.Add()
+            dt.Rows(dt.Rows.Count - 1)("row") = "line"
+            dt.Rows.Add()
+            With dt.Rows(dt.Rows.Count - 1)
+                .Item("balance") = balance
+                .Item("row") = "total"
+                balance = 0
+            End With
+        End If
 
         If pp = "VIEW" Or pp = "PRINT" Then
             If txtPage.Text = "FULL PAGE" Then
