@@ -83,7 +83,7 @@ Partial Public Class LoanDueEmiSummaryForm
             If ledName <> Trim(r("lname") & r("city") & String.Empty) Then
                 ind = 1
                 ' A closing line and total row are written only for a nonzero balance, and
-                ' carrCumu is reset only along with them.
+                ' carrCumu is reset for every new borrower.
                 If carrBalance <> 0 Then
                     dt.Rows.Add()
 
@@ -98,11 +98,12 @@ Partial Public Class LoanDueEmiSummaryForm
                     carrBalance = 0
                     carrCumu = 0
                 End If
+                carrCumu = 0
 
                 ' areaName holds the previous row's value, so a heading is written only when the
                 ' group value changes between borrowers.
-                If (txtIndexOnPrint.Text = "AREA" And areaName <> r("areaName")) Or
-                        (txtIndexOnPrint.Text = "ROUT" And areaName <> r("routName")) Or
+                If (txtIndexOnPrint.Text = "AREA" And areaName <> r("areaName") & String.Empty) Or
+                        (txtIndexOnPrint.Text = "ROUT" And areaName <> r("routName") & String.Empty) Or
                         (txtIndexOnPrint.Text = "CITY" And areaName <> r("city") & String.Empty) Then
 
                     dt.Rows.Add()
@@ -208,12 +209,11 @@ Partial Public Class LoanDueEmiSummaryForm
                         carrCumu = carrCumu + r("balance")
                         carrBalance = carrBalance + (r("balance"))
                     Else
-                        ' Without PDC the row shows |balance| - pdless, but the cumulative uses
-                        ' the signed balance. For balance -500 and pdless 200 the row shows 300
-                        ' while carrCumu drops by 700.
+                        ' Without PDC the row, the cumulative and the total all take
+                        ' |balance| - pdless. For balance -500 and pdless 200 each adds 300.
                         .Item("balance") = Math.Abs(r("balance")) - r("pdless")
                         .Item("pdless") = r("pdless")
-                        carrCumu = carrCumu + r("balance") - r("pdless")
+                        carrCumu = carrCumu + Math.Abs(r("balance")) - r("pdless")
                         carrBalance = carrBalance + Math.Abs(r("balance")) - r("pdless")
                     End If
 
