@@ -42,6 +42,7 @@ Partial Public Class LoanDueEmiSummaryForm
         dt.Columns.Add("gphmob")
         dt.Columns.Add("gphoff")
         dt.Columns.Add("area")
+        dt.Columns.Add("final")
         Dim pd As New Printing.PrintDocument
         Dim myIndex As String = String.Empty
         rowPerPage = 48
@@ -80,7 +81,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
                 ' A heading row for area, route or city is added only when a new borrower also
                 ' starts. areaIndex is updated after every loan.
-                If (txtIndexOnPrint.Text = "AREA" And areaIndex <> row1("areaName")) Or (txtIndexOnPrint.Text = "ROUT" And areaIndex <> row1("routName")) Or (txtIndexOnPrint.Text = "CITY" And areaIndex <> row1("city") & String.Empty) Then
+                If (txtIndexOnPrint.Text = "AREA" And areaIndex <> row1("areaName") & String.Empty) Or (txtIndexOnPrint.Text = "ROUT" And areaIndex <> row1("routName") & String.Empty) Or (txtIndexOnPrint.Text = "CITY" And areaIndex <> row1("city") & String.Empty) Then
                     dt.Rows.Add()
                     With dt.Rows(dt.Rows.Count - 1)
                         If txtIndexOnPrint.Text = "AREA" Then
