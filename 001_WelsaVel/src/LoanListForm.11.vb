@@ -49,6 +49,7 @@ Partial Public Class LoanListForm
         Dim conn As New OleDb.OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim com As New OleDb.OleDbCommand
         com.Connection = conn
         If meChallan = False Then
@@ -312,7 +313,7 @@ Partial Public Class LoanListForm
                     repDt.Rows(repDt.Rows.Count - 1).Item("final") = Format(row.Item("final"), "0." & New String("0", Setting.Deci))
                 End If
 
-                repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(row.Item("cash") + row.Item("final"), "0." & New String("0", Setting.Deci))
+                repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(row.Item("cash") - Val(row.Item("rfndexia") & String.Empty) + row.Item("final"), "0." & New String("0", Setting.Deci))
 
                 repDt.Rows(repDt.Rows.Count - 1).Item("card1") = Format(Val(row.Item("amtCard1") & String.Empty), "0." & New String("0", Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1).Item("card2") = Format(Val(row.Item("amtCard2") & String.Empty), "0." & New String("0", Setting.Deci))
@@ -434,7 +435,7 @@ Partial Public Class LoanListForm
                     tRound = 0
                     tQTy = 0
 
-                ElseIf row.Item("date") <> repDs.Tables("mdis").Rows(i + 1).Item("date").ToString And repOrder = "Date" _
+                ElseIf row.Item(If(meChallan, "chdate", "date")) <> repDs.Tables("mdis").Rows(i + 1).Item(If(meChallan, "chdate", "date")).ToString And repOrder = "Date" _
                         Or row.Item("codep") <> repDs.Tables("mdis").Rows(i + 1).Item("codep").ToString And repOrder = "Party" _
                         Or row.Item("city") & String.Empty <> repDs.Tables("mdis").Rows(i + 1).Item("city").ToString And repOrder = "Station" _
                         Or row.Item("status") <> repDs.Tables("mdis").Rows(i + 1).Item("status").ToString And repOrder = "Status" Then
@@ -518,6 +519,9 @@ Partial Public Class LoanListForm
         Else
             MsgBox("No record found")
         End If
+        Finally
+            conn.Close()
+        End Try
 
 
 
