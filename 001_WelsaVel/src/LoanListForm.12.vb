@@ -469,7 +469,7 @@ Partial Public Class LoanListForm
                     Br1 = New SolidBrush(Color.Black)
                     Pt1 = New Point(695 + (90 - s1.Width), oldY)
                     e.Graphics.DrawString(strValue, f2, Br1, Pt1)
-                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" AndAlso (txtRemarkCond.Text = "Not Req." Or txtRemarkCond.Text = "Item Rem") Then
                         If Val(repDr("Card1")) <> 0 Then
                             strValue = Format(Val(repDr("Card1")), "0." & New String("0", setupmodule.Setting.Deci))
                         Else
@@ -536,17 +536,17 @@ Partial Public Class LoanListForm
             strValue = Format(totCr, "0." & New String("0", setupmodule.Setting.Deci))
             s1 = New SizeF(e.Graphics.MeasureString(strValue, f2))
             Br1 = New SolidBrush(Color.Black)
-            Pt1 = New Point(696 + (90 - s1.Width), oldY)
+            Pt1 = New Point(695 + (90 - s1.Width), oldY)
             e.Graphics.DrawString(strValue, f2, Br1, Pt1)
             totCr = 0
-            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" AndAlso (txtRemarkCond.Text = "Not Req." Or txtRemarkCond.Text = "Item Rem") Then
                 ' Card totals print "-" when zero, like the entry rows.
                 If totCard1Net <> 0 Then
                     strValue = Format(totCard1Net, "0." & New String("0", setupmodule.Setting.Deci))
                 Else
                     strValue = "-"
                 End If
-                s1 = New SizeF(e.Graphics.MeasureString(strValue, ff))
+                s1 = New SizeF(e.Graphics.MeasureString(strValue, f2))
                 Br1 = New SolidBrush(Color.Black)
                 Pt1 = New Point(795 + (90 - s1.Width), oldY)
                 e.Graphics.DrawString(strValue, f2, Br1, Pt1)
@@ -556,7 +556,7 @@ Partial Public Class LoanListForm
                 Else
                     strValue = "-"
                 End If
-                s1 = New SizeF(e.Graphics.MeasureString(strValue, ff))
+                s1 = New SizeF(e.Graphics.MeasureString(strValue, f2))
                 Br1 = New SolidBrush(Color.Black)
                 Pt1 = New Point(895 + (90 - s1.Width), oldY)
                 e.Graphics.DrawString(strValue, f2, Br1, Pt1)
