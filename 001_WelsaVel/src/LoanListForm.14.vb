@@ -248,6 +248,14 @@ Partial Public Class LoanListForm
             ' Any failure, including an unset repDt, is reported in a message box with the full
             ' exception text instead of being rethrown.
             MsgBox(ex.ToString)
+            Try
+                If workbook IsNot Nothing Then workbook.Close(False)
+                excel.Quit()
+            Catch
+            End Try
+            releaseObject(worksheet)
+            releaseObject(workbook)
+            releaseObject(excel)
             Exit Sub
         Finally
             excel = Nothing
