@@ -229,6 +229,7 @@ Partial Public Class LoanListForm
                 drawBrush = New System.Drawing.SolidBrush(Drawing.Color.Black)
                 pdef = New System.Drawing.Point(50, yPosition)
                 e.Graphics.DrawString(repString, dFont, drawBrush, pdef)
+                drawBrush.Dispose()
 
                 ' Mid cannot take a DBNull, so a missing city prints blank instead.
                 If Not IsDBNull(repDr("city")) Then
@@ -241,6 +242,7 @@ Partial Public Class LoanListForm
                 drawBrush = New System.Drawing.SolidBrush(Drawing.Color.Black)
                 pdef = New System.Drawing.Point(430, yPosition)
                 e.Graphics.DrawString(repString, dFont, drawBrush, pdef)
+                drawBrush.Dispose()
 
                 ' Zero or negative cash prints as "-", yet the raw value is still added to totCash
                 ' and subCash below, so a negative amount lowers the totals without showing on its
@@ -256,6 +258,7 @@ Partial Public Class LoanListForm
                 drawBrush = New System.Drawing.SolidBrush(Drawing.Color.Black)
                 pdef = New System.Drawing.Point(605 + (90 - stringSize.Width), yPosition)
                 e.Graphics.DrawString(repString, dFont, drawBrush, pdef)
+                drawBrush.Dispose()
                 totCash = totCash + Val(repDr("cash"))
                 subCash = subCash + Val(repDr("cash"))
 
@@ -275,14 +278,17 @@ Partial Public Class LoanListForm
                 drawBrush = New System.Drawing.SolidBrush(Drawing.Color.Black)
                 pdef = New System.Drawing.Point(705 + (90 - stringSize.Width), yPosition)
                 e.Graphics.DrawString(repString, dFont, drawBrush, pdef)
+                drawBrush.Dispose()
 
                 If txtRemarkCond.Text <> "Not Req." Then
-                    repString = repDr("remark")
+                    repString = repDr("remark") & String.Empty
                     stringSize = New SizeF(e.Graphics.MeasureString(repString, dFont))
                     drawBrush = New System.Drawing.SolidBrush(Drawing.Color.Black)
                     pdef = New System.Drawing.Point(800, yPosition)
                     e.Graphics.DrawString(repString, dFont, drawBrush, pdef)
+                    drawBrush.Dispose()
                 End If
+                dFont.Dispose()
 
                 pfrom = New Drawing.Point(50, yPosition + 15)
                 pTo = New Drawing.Point(leftMargin + 50, yPosition + 15)
