@@ -238,6 +238,10 @@ Partial Public Class LoanListForm
       Dim printFontN As Font
 
       printFontN = New Font("Arial", 12, FontStyle.Bold)
+      Dim rowBrush As New SolidBrush(Color.Black)
+      Dim jobFont As New Font("Arial", 9, FontStyle.Bold)
+      Dim itemFont As New Font("Arial", 8, FontStyle.Italic)
+      Dim narrowFont As New Font("Arial Narrow", 6)
 
       ' curRow is 1-based, so the table row is i - 1. Each page starts where the previous page
       ' stopped.
@@ -248,12 +252,12 @@ Partial Public Class LoanListForm
          ' counted, and total rows only when repTotal is "Yes". Rows with any other tp value take
          ' no space and are not counted.
          If repDr("tp") = "job" Then
-            p1 = New Font("Arial", 9, FontStyle.Bold)
+            p1 = jobFont
             p9 += 1
             curX += 18
             strTmp = Mid(repDr("lname"), 1, 30)
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p1))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
 
 
             p = New Point(50, curX)
@@ -267,7 +271,7 @@ Partial Public Class LoanListForm
             End If
 
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p1))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
 
             p = New Point(330, curX)
             e.Graphics.DrawString(strTmp, p1, b1, p)
@@ -280,7 +284,7 @@ Partial Public Class LoanListForm
             End If
 
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p1))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
             p = New Point(605 + (90 - s1.Width), curX)
             e.Graphics.DrawString(strTmp, p1, b1, p)
 
@@ -300,7 +304,7 @@ Partial Public Class LoanListForm
             End If
 
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p1))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
             p = New Point(705 + (90 - s1.Width), curX)
             e.Graphics.DrawString(strTmp, p1, b1, p)
 
@@ -308,7 +312,7 @@ Partial Public Class LoanListForm
             If txtRemarkCond.Text <> "Not Req." Then
                strTmp = repDr("remark")
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, p1))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(800, curX)
                e.Graphics.DrawString(strTmp, p1, b1, p)
             End If
@@ -323,7 +327,7 @@ Partial Public Class LoanListForm
 
          ElseIf repDr("tp") = "item" Then
 
-            p3 = New Font("Arial", 8, FontStyle.Italic)
+            p3 = itemFont
             p9 += 1
             curX += 18
 
@@ -331,14 +335,14 @@ Partial Public Class LoanListForm
             ' Mid call.
             strTmp = Mid(repDr("challan") & String.Empty, 1, 20)
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
 
             p = New Point(50, curX)
             e.Graphics.DrawString(strTmp, p3, b1, p)
 
             strTmp = Mid(repDr("date") & String.Empty, 1, 20)
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
 
             p = New Point(130, curX)
             e.Graphics.DrawString(strTmp, p3, b1, p)
@@ -346,13 +350,13 @@ Partial Public Class LoanListForm
             If Setting.Itmcode = "A" Then
                strTmp = Mid(repDr("name"), 1, 20)
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(200, curX)
                e.Graphics.DrawString(strTmp, p3, b1, p)
 
                strTmp = Mid(repDr("billname"), 1, 30)
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(250, curX)
                e.Graphics.DrawString(strTmp, p3, b1, p)
 
@@ -360,7 +364,7 @@ Partial Public Class LoanListForm
             Else
                strTmp = Mid(repDr("billname"), 1, 20)
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(200, curX)
                e.Graphics.DrawString(strTmp, p3, b1, p)
             End If
@@ -373,10 +377,10 @@ Partial Public Class LoanListForm
                End If
 
 
-               s1 = New SizeF(e.Graphics.MeasureString(strTmp, New Font("Arial Narrow", 6)))
-               b1 = New SolidBrush(Color.Black)
+               s1 = New SizeF(e.Graphics.MeasureString(strTmp, narrowFont))
+               b1 = rowBrush
                p = New Point(450, curX)
-               e.Graphics.DrawString(strTmp, New Font("Arial Narrow", 6), b1, p)
+               e.Graphics.DrawString(strTmp, narrowFont, b1, p)
             End If
 
             If Setting.MultiUnitBill = "Y" Then
@@ -385,7 +389,7 @@ Partial Public Class LoanListForm
                ' non-zero.
                strTmp = Int((Val(repDr("qty")) / repDr("pack")))
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(500 + (60 - s1.Width), curX)
                e.Graphics.DrawString(strTmp, p3, b1, p)
 
@@ -400,7 +404,7 @@ Partial Public Class LoanListForm
             End If
 
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
 
             p = New Point(540 + (60 - s1.Width), curX)
             e.Graphics.DrawString(strTmp, p3, b1, p)
@@ -408,13 +412,13 @@ Partial Public Class LoanListForm
 
             strTmp = Format(Val(repDr("rate")), "0." & New String("0", Setting.Deci))
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
             p = New Point(595 + (100 - s1.Width), curX)
             e.Graphics.DrawString(strTmp, p3, b1, p)
 
             strTmp = Format(Val(repDr("amount")), "0." & New String("0", Setting.Deci))
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, p3))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
 
 
             p = New Point(695 + (100 - s1.Width), curX)
@@ -435,7 +439,7 @@ Partial Public Class LoanListForm
 
                strTmp = repDr("billname")
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, printFontN))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
 
 
                p = New Point(450, curX)
@@ -444,14 +448,14 @@ Partial Public Class LoanListForm
 
                strTmp = repDr("cash")
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, printFontN))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(595 + (100 - s1.Width), curX)
                e.Graphics.DrawString(strTmp, printFontN, b1, p)
 
 
                strTmp = repDr("final")
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, printFontN))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
                p = New Point(695 + (100 - s1.Width), curX)
                e.Graphics.DrawString(strTmp, printFontN, b1, p)
 
@@ -468,7 +472,7 @@ Partial Public Class LoanListForm
             If Setting.MultiUnitBill = "Y" Then
                strTmp = Int(Val(repDr("qty")) / repDr("pack"))
                s1 = New SizeF(e.Graphics.MeasureString(strTmp, printFontN))
-               b1 = New SolidBrush(Color.Black)
+               b1 = rowBrush
 
                p = New Point(500 + (60 - s1.Width), curX)
                e.Graphics.DrawString(strTmp, printFontN, b1, p)
@@ -481,7 +485,7 @@ Partial Public Class LoanListForm
                strTmp = Format(Val(repDr("qty")), "0." & New String("0", Setting.Deci))
             End If
             s1 = New SizeF(e.Graphics.MeasureString(strTmp, printFontN))
-            b1 = New SolidBrush(Color.Black)
+            b1 = rowBrush
             p = New Point(540 + (60 - s1.Width), curX)
             e.Graphics.DrawString(strTmp, printFontN, b1, p)
 
@@ -495,6 +499,11 @@ Partial Public Class LoanListForm
          End If
 
       Next
+      rowBrush.Dispose()
+      jobFont.Dispose()
+      itemFont.Dispose()
+      narrowFont.Dispose()
+      p6.Dispose()
 
       curX += 25
       p7 = New Point(50, curX)
@@ -516,6 +525,7 @@ Partial Public Class LoanListForm
          b1 = New SolidBrush(Color.Black)
          p = New Point(50 + (leftMarginNew - s1.Width), curX)
          e.Graphics.DrawString(strTmp, p1, b1, p)
+         p4.Dispose()
          Exit Sub
       End If
 
@@ -578,6 +588,7 @@ Partial Public Class LoanListForm
       ' Resets the paging state so the next print job starts at the first row and page 1.
       curRow = 1
       curPage = 1
+      p4.Dispose()
       e.HasMorePages = False
 
    End Sub
