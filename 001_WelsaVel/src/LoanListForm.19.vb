@@ -163,6 +163,10 @@ Partial Public Class LoanListForm
         ' rule.
         ypos -= 10 : f10 = New Font("Arial", 12, FontStyle.Bold)
         Dim Row As Integer = 0
+        Dim rowBrush As New SolidBrush(Color.Black)
+        Dim jobFont As New Font("Arial", 9, FontStyle.Bold)
+        Dim itemFont As New Font("Arial", 8, FontStyle.Italic)
+        Dim cashFont As New Font("Arial", 8, FontStyle.Bold)
         ' curRow is 1-based, hence Rows(i - 1). Each page resumes at the row where the previous
         ' page stopped.
         For i As Integer = curRow To repDt.Rows.Count
@@ -170,9 +174,9 @@ Partial Public Class LoanListForm
             ' The tp column selects the layout. Only job, item, itemTotal and (when repTotal is
             ' "Yes") total rows count toward Row. Other rows draw nothing and take no space.
             If repDr("tp") = "job" Then
-                f9 = New Font("Arial", 9, FontStyle.Bold)
+                f9 = jobFont
                 Row += 1 : ypos += 18 : prnStr = Mid(repDr("lname"), 1, 30) : sz = New SizeF(e.Graphics.MeasureString(prnStr, f9))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(50, ypos)
                 e.Graphics.DrawString(prnStr, f9, sb, tl)
 
@@ -182,7 +186,7 @@ Partial Public Class LoanListForm
                     prnStr = ""
                 End If
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f9))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(330, ypos)
                 e.Graphics.DrawString(prnStr, f9, sb, tl)
 
@@ -194,7 +198,7 @@ Partial Public Class LoanListForm
                     prnStr = "-"
                 End If
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f9))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(605 + (90 - sz.Width), ypos)
                 e.Graphics.DrawString(prnStr, f9, sb, tl)
                 totCash += Val(repDr("cash")) : subCash += Val(repDr("cash"))
@@ -211,14 +215,14 @@ Partial Public Class LoanListForm
                     End If
                 End If
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f9))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(705 + (90 - sz.Width), ypos)
                 e.Graphics.DrawString(prnStr, f9, sb, tl)
 
                 If txtRemarkCond.Text <> "Not Req." Then
-                    prnStr = repDr("remark")
+                    prnStr = repDr("remark") & String.Empty
                     sz = New SizeF(e.Graphics.MeasureString(prnStr, f9))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(800, ypos)
                     e.Graphics.DrawString(prnStr, f9, sb, tl)
                 End If
@@ -228,39 +232,39 @@ Partial Public Class LoanListForm
                 e.Graphics.DrawLine(sn, p1, p2)
                 totCr += Val(repDr("final")) : SubCr += Val(repDr("final"))
             ElseIf repDr("tp") = "item" Then
-                f11 = New Font("Arial", 8, FontStyle.Italic)
+                f11 = itemFont
                 ' Appending String.Empty turns a DBNull field into "". Mid then caps the text at
                 ' 20 characters.
                 Row += 1 : ypos += 18 : prnStr = Mid(repDr("challan") & String.Empty, 1, 20) : sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(50, ypos)
                 e.Graphics.DrawString(prnStr, f11, sb, tl)
 
                 prnStr = Mid(repDr("date") & String.Empty, 1, 20) : sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(110, ypos)
                 e.Graphics.DrawString(prnStr, f11, sb, tl)
 
                 prnStr = Mid(repDr("gene1") & String.Empty, 1, 20) : sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(200, ypos)
                 e.Graphics.DrawString(prnStr, f11, sb, tl)
 
                 If Setting.Itmcode = "A" Then
                     prnStr = Mid(repDr("name"), 1, 20)
                     sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(300, ypos)
                     e.Graphics.DrawString(prnStr, f11, sb, tl)
 
                     prnStr = Mid(repDr("billname"), 1, 30) : sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(350, ypos)
                     e.Graphics.DrawString(prnStr, f11, sb, tl)
                 Else
                     prnStr = Mid(repDr("billname"), 1, 20)
                     sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(300, ypos)
                     e.Graphics.DrawString(prnStr, f11, sb, tl)
                 End If
@@ -270,7 +274,7 @@ Partial Public Class LoanListForm
                 If Setting.MultiUnitBill = "Y" Then
                     prnStr = Int(Val(repDr("qty")) / repDr("pack"))
                     sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(500 + (60 - sz.Width), ypos)
                     e.Graphics.DrawString(prnStr, f11, sb, tl)
                 End If
@@ -281,19 +285,19 @@ Partial Public Class LoanListForm
                     prnStr = Format(Val(repDr("qty")), "0." + New String("0", Setting.Deci))
                 End If
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(450 + (60 - sz.Width), ypos)
                 e.Graphics.DrawString(prnStr, f11, sb, tl)
 
                 prnStr = Format(Val(repDr("rate")), "0." + New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(510 + (90 - sz.Width), ypos)
                 e.Graphics.DrawString(prnStr, f11, sb, tl)
 
                 prnStr = Format(Val(repDr("amount")), "0." + New String("0", Setting.Deci))
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f11))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(610 + (90 - sz.Width), ypos)
                 e.Graphics.DrawString(prnStr, f11, sb, tl)
 
@@ -303,10 +307,10 @@ Partial Public Class LoanListForm
                 Else
                     prnStr = Format(Val(repDr("othCash") & String.Empty), "0." + New String("0", Setting.Deci))
                 End If
-                sz = New SizeF(e.Graphics.MeasureString(prnStr, New Font("Arial", 8, FontStyle.Bold)))
-                sb = New SolidBrush(Color.Black)
+                sz = New SizeF(e.Graphics.MeasureString(prnStr, cashFont))
+                sb = rowBrush
                 tl = New Point(700 + (90 - sz.Width), ypos)
-                e.Graphics.DrawString(prnStr, New Font("Arial", 8, FontStyle.Bold), sb, tl)
+                e.Graphics.DrawString(prnStr, cashFont, sb, tl)
             ElseIf repDr("tp") = "total" Then
                 ' Total rows print the cash and final values as stored, without Deci formatting.
                 ' When repTotal is not "Yes" they are skipped entirely and take no row space.
@@ -316,17 +320,17 @@ Partial Public Class LoanListForm
                     Row += 1 : ypos += 19 : p1 = New Point(450, ypos) : p2 = New Point(800, ypos)
                     e.Graphics.DrawLine(pn, p1, p2) : ypos += 1
                     prnStr = repDr("billname") : sz = New SizeF(e.Graphics.MeasureString(prnStr, f10))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(450, ypos)
                     e.Graphics.DrawString(prnStr, f10, sb, tl)
 
                     prnStr = repDr("cash") : sz = New SizeF(e.Graphics.MeasureString(prnStr, f10))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(595 + (100 - sz.Width), ypos)
                     e.Graphics.DrawString(prnStr, f10, sb, tl)
 
                     prnStr = repDr("final") : sz = New SizeF(e.Graphics.MeasureString(prnStr, f10))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(695 + (100 - sz.Width), ypos)
                     e.Graphics.DrawString(prnStr, f10, sb, tl)
                 End If
@@ -338,7 +342,7 @@ Partial Public Class LoanListForm
                 If Setting.MultiUnitBill = "Y" Then
                     prnStr = Int(Val(repDr("qty")) / repDr("pack"))
                     sz = New SizeF(e.Graphics.MeasureString(prnStr, f10))
-                    sb = New SolidBrush(Color.Black)
+                    sb = rowBrush
                     tl = New Point(400 + (60 - sz.Width), ypos)
                     e.Graphics.DrawString(prnStr, f10, sb, tl)
                 End If
@@ -349,7 +353,7 @@ Partial Public Class LoanListForm
                     prnStr = Format(Val(repDr("qty")), "0." + New String("0", Setting.Deci))
                 End If
                 sz = New SizeF(e.Graphics.MeasureString(prnStr, f10))
-                sb = New SolidBrush(Color.Black)
+                sb = rowBrush
                 tl = New Point(450 + (60 - sz.Width), ypos)
                 e.Graphics.DrawString(prnStr, f10, sb, tl)
             End If
@@ -360,6 +364,11 @@ Partial Public Class LoanListForm
                 curRow = i + 1 : Exit For
             End If
         Next
+        rowBrush.Dispose()
+        jobFont.Dispose()
+        itemFont.Dispose()
+        cashFont.Dispose()
+        sn.Dispose()
 
         ypos += 25 : p1 = New Point(50, ypos) : p2 = New Point(lrMargin + 50, ypos)
         e.Graphics.DrawLine(pn, p1, p2)
@@ -415,5 +424,6 @@ Partial Public Class LoanListForm
             ' Restores the starting state so the next Print call begins at row 1, page 1.
             curRow = 1 : curPage = 1 : e.HasMorePages = False
         End If
+        pn.Dispose()
     End Sub
 End Class
