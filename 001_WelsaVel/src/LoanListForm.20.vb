@@ -132,6 +132,7 @@ Partial Public Class LoanListForm
         Dim con1 As New OleDb.OleDbConnection
         con1.ConnectionString = connectionString
         con1.Open()
+        Try
         Dim cmdL As New OleDb.OleDbCommand
         cmdL.Connection = con1
         cmdL.CommandText = myqry
@@ -247,6 +248,11 @@ Partial Public Class LoanListForm
             noMarks = Mid(noMarks, 1, Len(noMarks) - 1)
         End If
 
+        If voucherValues.Count = 0 Then
+            MsgBox("No record found")
+            Exit Sub
+        End If
+
 
         repDt = New DataTable
         repDt.Columns.Add("name")
@@ -276,14 +282,14 @@ Partial Public Class LoanListForm
         End If
 
         If InStr(comptype, "OPTICAL") > 0 Then
-            myqry = "select d.flag,d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing,s.sname " &
+            myqry = "select d.flag,d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd," & IIf(myMrCodeListReport.Length > 0, "d.mr,", "") & "i.billname,i.name,i.packing,s.sname " &
             "from dis d,items i,supportall as s where d.voucher in (" & voucherMarks & ") and d.vcn in (" & noMarks & ") and i.code=d.code and s.code=i.gcode and s.sgcode='GROUP' and mfritem<>'DELETE' and mfritem<>'CANCEL'  "
 
             If myGroupCodeListReport.Length > 0 Then
                 myqry += " and i.gcode in(" & myGroupCodeListReport & ") "
             End If
 
-            myqry += "  group by d.flag,d.code,d.batch,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing,s.sname "
+            myqry += "  group by d.flag,d.code,d.batch,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing,s.sname " & IIf(myMrCodeListReport.Length > 0, ",d.mr", "")
 
             If txtOrderReport.Text = "COMPANY" Then
                 myqry += " order by " & fstring & ", s.sname,i.billname"
@@ -396,13 +402,23 @@ Partial Public Class LoanListForm
                 Dim cVal As Double = totQtyP / Val(dr1("pack"))
                 If Setting.StockInUnit = "M" Then
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = Int(cVal) & " : " & Format(totQtyP - (Int(cVal) * dr1("pack")), "0.000")
-                    countQty2 += Int(cVal)
-                    countQty1 = (countQty1 + totQtyP) - (Int(cVal) * dr1("pack"))
+                    If Val(dr1("flag")) = myFlag Then
+                        countQty2 += Int(cVal)
+                        countQty1 = (countQty1 + totQtyP) - (Int(cVal) * dr1("pack"))
+                    Else
+                        countQty2R += Int(cVal)
+                        countQty1R = (countQty1R + totQtyP) - (Int(cVal) * dr1("pack"))
+                    End If
 
                 ElseIf Setting.StockInUnit = "B" Then
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = Int(cVal) & " : " & Format(totQtyP, "0.000")
-                    countQty2 += Int(cVal)
-                    countQty1 = countQty1 + totQtyP
+                    If Val(dr1("flag")) = myFlag Then
+                        countQty2 += Int(cVal)
+                        countQty1 = countQty1 + totQtyP
+                    Else
+                        countQty2R += Int(cVal)
+                        countQty1R = countQty1R + totQtyP
+                    End If
                 End If
 
             ElseIf dr1("fqty") > 0 Then
@@ -465,7 +481,7 @@ Partial Public Class LoanListForm
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "line"
             repDt.Rows.Add()
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
-            If countQty1 <> 0 Then
+            If countQty1R <> 0 Then
                 repDt.Rows(repDt.Rows.Count - 1)("qty") = countQty2R & " : " & countQty1R
             Else
                 repDt.Rows(repDt.Rows.Count - 1)("qty") = countQtyR
@@ -520,6 +536,9 @@ Partial Public Class LoanListForm
         Else
             MsgBox("No record found")
         End If
+        Finally
+            con1.Close()
+        End Try
 
     End Sub
 
