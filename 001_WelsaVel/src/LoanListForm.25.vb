@@ -490,7 +490,7 @@ Partial Public Class LoanListForm
                     p1 = New Point(695 + (90 - mysize.Width), ys)
                     e.Graphics.DrawString(Ptest, tf1, mybrush, p1)
 
-                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" And Not ((txtRemarkCond.Text <> "Not Req.") And (txtRemarkCond.Text <> "Item Rem")) Then
                         If Val(repDr("Card1")) <> 0 Then
                             Ptest = Format(Val(repDr("Card1")), "0." & New String("0", setupmodule.Setting.Deci))
                         Else
@@ -564,13 +564,13 @@ Partial Public Class LoanListForm
             e.Graphics.DrawString(Ptest, tf1, mybrush, p1)
             totCr = 0
 
-            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" And Not ((txtRemarkCond.Text <> "Not Req.") And (txtRemarkCond.Text <> "Item Rem")) Then
                 If totCard1Net <> 0 Then
                     Ptest = Format(totCard1Net, "0." & New String("0", setupmodule.Setting.Deci))
                 Else
                     Ptest = "-"
                 End If
-                mysize = New SizeF(e.Graphics.MeasureString(Ptest, tf))
+                mysize = New SizeF(e.Graphics.MeasureString(Ptest, tf1))
                 mybrush = New SolidBrush(Color.Black)
                 p1 = New Point(795 + (90 - mysize.Width), ys)
                 e.Graphics.DrawString(Ptest, tf1, mybrush, p1)
@@ -581,7 +581,7 @@ Partial Public Class LoanListForm
                 Else
                     Ptest = "-"
                 End If
-                mysize = New SizeF(e.Graphics.MeasureString(Ptest, tf))
+                mysize = New SizeF(e.Graphics.MeasureString(Ptest, tf1))
                 mybrush = New SolidBrush(Color.Black)
                 p1 = New Point(895 + (90 - mysize.Width), ys)
                 e.Graphics.DrawString(Ptest, tf1, mybrush, p1)
