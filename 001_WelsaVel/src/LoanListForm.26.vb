@@ -263,9 +263,9 @@ Partial Public Class LoanListForm
     Private Sub txtFiltDateFrom_Validating(sender As Object, e As CancelEventArgs) Handles txtFiltDateFrom.Validating
         Dim dateVal As Date
         ' The field is read only in dd-MM-yyyy form.
-        Date.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
+        Dim validDate As Boolean = Date.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
 
-        If Not IsDate(dateVal) Then
+        If Not validDate Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtFiltDateFrom.Focus()
@@ -292,8 +292,8 @@ Partial Public Class LoanListForm
     Private Sub txtFiltDateTo_Validating(sender As Object, e As CancelEventArgs) Handles txtFiltDateTo.Validating
         Dim dateVal As Date
 
-        Date.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
-        If Not IsDate(dateVal) Then
+        Dim validDate As Boolean = Date.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
+        If Not validDate Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtFiltDateTo.Focus()
@@ -317,9 +317,9 @@ Partial Public Class LoanListForm
 
     Private Sub txtDateFrom_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateFrom.Validating
         Dim dateVal As Date
-        Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
+        Dim validDate As Boolean = Date.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
 
-        If Not IsDate(dateVal) Then
+        If Not validDate Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateFrom.Focus()
@@ -347,8 +347,8 @@ Partial Public Class LoanListForm
     Private Sub txtDateTo_Validating1(sender As Object, e As CancelEventArgs) Handles txtDateTo.Validating
         Dim dateVal As Date
 
-        Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
-        If Not IsDate(dateVal) Then
+        Dim validDate As Boolean = Date.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, dateVal)
+        If Not validDate Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtDateTo.Focus()
