@@ -403,7 +403,7 @@ Partial Public Class LoanListForm
 
         DGV_OTHER.Columns("colValue").DefaultCellStyle.Font = New Font("Verdana", 12, FontStyle.Regular)
         DGV_OTHER.Columns("colValue").DefaultCellStyle.ForeColor = Color.Blue
-        DGV_OTHER.Columns("colValue").Width = DGV_TOTAL.Width - 120
+        DGV_OTHER.Columns("colValue").Width = DGV_OTHER.Width - 120
         DGV_OTHER.RowTemplate.Height = 23
 
     End Sub
