@@ -73,15 +73,16 @@ Partial Public Class LoanListForm
                 SQL = SQL + " order by l.vcn"
             End If
 
-            Dim MyCon As New OleDb.OleDbConnection()
-            MyCon.ConnectionString = connectionString
-            MyCon.Open()
-            Dim SqlCmd As New OleDb.OleDbCommand
-            SqlCmd.Connection = MyCon
-            SqlCmd.CommandText = SQL
-            Dim SqlDataAd As New OleDb.OleDbDataAdapter(SqlCmd)
-            myDt = New DataTable()
-            SqlDataAd.Fill(myDt)
+            Using MyCon As New OleDb.OleDbConnection()
+                MyCon.ConnectionString = connectionString
+                MyCon.Open()
+                Dim SqlCmd As New OleDb.OleDbCommand
+                SqlCmd.Connection = MyCon
+                SqlCmd.CommandText = SQL
+                Dim SqlDataAd As New OleDb.OleDbDataAdapter(SqlCmd)
+                myDt = New DataTable()
+                SqlDataAd.Fill(myDt)
+            End Using
 
             lblHeading.Text = "LIST OF LOANS"
             lblSearch.Text = ""
