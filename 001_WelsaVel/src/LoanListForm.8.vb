@@ -8,11 +8,19 @@ Partial Public Class LoanListForm
         Dim dat1 As Date
 
         Try
-            ' A cancelled voucher leaves before the grids are cleared. The totals, other details
-            ' and address labels of the previously shown row stay on screen beside the cancel
-            ' label.
+            ' A cancelled voucher clears the grids and address labels and leaves, so only the
+            ' cancel label is shown for it.
             If DGV.Item("canc", DGV.CurrentRow.Index).Value = "Y" Then
                 lblCancel.Visible = True
+                DGV_TOTAL.Rows.Clear()
+                DGV_OTHER.Rows.Clear()
+                lblAdd1.Text = ""
+                lblAdd2.Text = ""
+                lblAdd3.Text = ""
+                lblContact.Text = ""
+                lblPhone.Text = ""
+                lblTin.Text = ""
+                lblState.Text = ""
                 Exit Sub
             End If
 
@@ -259,9 +267,11 @@ Partial Public Class LoanListForm
                 End If
             End If
 
-            ' With no paradd, lblState keeps the text of the row shown before.
+            ' With no paradd, lblState is cleared.
             If IsDBNull(DGV.Item("paradd", DGV.CurrentRow.Index).Value) = False Then
                 lblState.Text = Trim(DGV.Item("paradd", DGV.CurrentRow.Index).Value)
+            Else
+                lblState.Text = ""
             End If
 
         Catch ex As Exception
@@ -368,7 +378,7 @@ Partial Public Class LoanListForm
             ' Only single wheel notches of +120 or -120 scroll. Any other delta is ignored.
             Select Case e.Delta
                 Case Is = -120
-                    DGV.FirstDisplayedScrollingRowIndex = (myIndex + linesToScroll)
+                    DGV.FirstDisplayedScrollingRowIndex = System.Math.Min(DGV.Rows.Count - 1, myIndex + linesToScroll)
                 Case Is = 120
                     DGV.FirstDisplayedScrollingRowIndex = System.Math.Max(0, myIndex - linesToScroll)
             End Select
