@@ -22,6 +22,7 @@ Partial Public Class LoanListForm
                 mainform.Activate()
                 mainform.Buttons.Button0.Focus()
             Case Keys.Enter
+                If DGV.CurrentRow Is Nothing Then Exit Select
                 ' Foreclosure and penalty lists have no edit action, so Enter does nothing there.
                 If meLoadAs <> "foreclosure" And meLoadAs <> "penalty" Then
                     ' This form is disabled before the edit form is shown, so it receives no keys
@@ -41,6 +42,7 @@ Partial Public Class LoanListForm
                 End If
             Case Keys.F6
                 '------ SHOW OUTSTANDING ------------------------------------
+                If DGV.CurrentRow Is Nothing Then Exit Select
                 Me.Enabled = False
                 ' Each F6 press creates a fresh OutStandingForm in the next slot instead of
                 ' reusing an earlier one.
