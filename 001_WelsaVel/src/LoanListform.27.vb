@@ -24,7 +24,7 @@ Partial Public Class LoanListForm
 
         WavesMailerForm.txtTo.Text = DGV.CurrentRow.Cells("email").Value
         WavesMailerForm.txtSubject.Text = subj
-        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.CurrentRow.Cells("cont").Value & String.Empty).Length > 0, Trim(DGV.CurrentRow.Cells("cont").Value), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
+        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.CurrentRow.Cells("cont").Value & String.Empty).Length > 0, Trim(DGV.CurrentRow.Cells("cont").Value & String.Empty), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
         WavesMailerForm.DGV.Rows.Add()
         WavesMailerForm.DGV.Rows(0).Cells("note").Value = body
         ShadowForm2.ShadoAlign(WavesMailerForm)
@@ -53,7 +53,7 @@ Partial Public Class LoanListForm
 
         WavesMailerForm.txtTo.Text = DGV.CurrentRow.Cells("email").Value
         WavesMailerForm.txtSubject.Text = subj
-        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.CurrentRow.Cells("cont").Value & String.Empty).Length > 0, Trim(DGV.CurrentRow.Cells("cont").Value), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
+        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.CurrentRow.Cells("cont").Value & String.Empty).Length > 0, Trim(DGV.CurrentRow.Cells("cont").Value & String.Empty), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
         WavesMailerForm.DGV.Rows.Add()
         WavesMailerForm.DGV.Rows(0).Cells("note").Value = fname
         ShadowForm2.ShadoAlign(WavesMailerForm)
