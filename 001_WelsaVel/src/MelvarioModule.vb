@@ -45,7 +45,7 @@ Module MelvarioModule
             End Try
 
         Catch ex As Exception
-
+            MelvarioResponce = ex.ToString()
         End Try
     End Sub
 
