@@ -616,6 +616,8 @@ Public Class MetreReadingForm
 
 
         Next
+        lblEntryNo.Text = Val(lblEntryNo.Text) + 1
+        myLastVoucher = myVoucher
         pleasewaitform.Close()
         WaitShadow.Close()
         Me.Enabled = True
@@ -671,8 +673,8 @@ Public Class MetreReadingForm
             ' UpdateMetre changes.
             myMtrId = DGV.Item("mid", DGV.CurrentRow.Index).Value
             txtMetre.Text = DGV.Item("mname", DGV.CurrentRow.Index).Value
-            txtItem.Text = DGV.Item("lname", DGV.CurrentRow.Index).Value
-            myNewItemCode = DGV.Item("code", DGV.CurrentRow.Index).Value
+            txtItem.Text = DGV.Item("lname", DGV.CurrentRow.Index).Value & ""
+            myNewItemCode = Val(DGV.Item("code", DGV.CurrentRow.Index).Value & "")
             txtOpening.Text = DGV.Item("opred", DGV.CurrentRow.Index).Value
             Shadow("meter")
             txtMetre.Focus()
@@ -687,7 +689,7 @@ Public Class MetreReadingForm
         ' the dispensed recalculation. Dispensed is end minus start, rounded to 2 places. For
         ' example, start 1200.5 and end 1350.75 gives 150.25.
         If DGV.CurrentCell.ColumnIndex = "3" Then
-            DGV.Item("disp", DGV.CurrentRow.Index).Value = Math.Round((DGV.Item("cls", DGV.CurrentRow.Index).Value - DGV.Item("opn", DGV.CurrentRow.Index).Value), 2)
+            DGV.Item("disp", DGV.CurrentRow.Index).Value = Math.Round((Val(DGV.Item("cls", DGV.CurrentRow.Index).Value & "") - Val(DGV.Item("opn", DGV.CurrentRow.Index).Value & "")), 2)
 
         End If
         Dim mydisp As Double = 0
@@ -705,7 +707,7 @@ Public Class MetreReadingForm
         For Each r As DataGridViewRow In DGV2.Rows
             If r.Cells("code").Value.ToString <> "" Then
                 For Each r1 As DataGridViewRow In DGV.Rows
-                    If r1.Cells("code").Value = r.Cells("code").Value Then
+                    If r1.Cells("code").Value & "" = r.Cells("code").Value & "" Then
                         mydisp = mydisp + Val(r1.Cells("disp").Value & "")
                         mytest = mytest + Val(r1.Cells("test").Value & "")
 
