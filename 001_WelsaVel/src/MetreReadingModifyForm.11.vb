@@ -36,6 +36,7 @@ Partial Public Class MetreReadingModifyForm
         mcon = New OleDbConnection()
         mcon.ConnectionString = connectionString
         mcon.Open()
+        Try
         Dim mcmd As OleDbCommand
         mcmd = New OleDbCommand
         mcmd.Connection = mcon
@@ -253,7 +254,7 @@ Partial Public Class MetreReadingModifyForm
                 Else
                     repDt.Rows(repDt.Rows.Count - 1)("final") = Format(dr("final"), "0." & New String("0", Setting.Deci))
                 End If
-                repDt.Rows(repDt.Rows.Count - 1)("total") = Format(dr("cash") + dr("final"), "0." & New String("0", Setting.Deci))
+                repDt.Rows(repDt.Rows.Count - 1)("total") = Format(dr("cash") - Val(dr("rfndexia") & String.Empty) + dr("final"), "0." & New String("0", Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("card1") = Format(Val(dr("amtCard1") & String.Empty), "0." & New String("0", Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("card2") = Format(Val(dr("amtCard2") & String.Empty), "0." & New String("0", Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("cheque") = Format(Val(dr("amtCheque") & String.Empty), "0." & New String("0", Setting.Deci))
@@ -349,7 +350,7 @@ Partial Public Class MetreReadingModifyForm
                     pother = 0
                     proff = 0
                     yFQty = 0
-                ElseIf dr("date") <> repDs.Tables("mdis").Rows(i + 1)("date").ToString And repOrder = "Date" Or dr("codep") <> repDs.Tables("mdis").Rows(i + 1)("codep").ToString And repOrder = "Party" Or dr("city") & String.Empty <> repDs.Tables("mdis").Rows(i + 1)("city").ToString And repOrder = "Station" Or dr("status") <> repDs.Tables("mdis").Rows(i + 1)("status").ToString And repOrder = "Status" Then
+                ElseIf dr(If(meChallan, "chdate", "date")) <> repDs.Tables("mdis").Rows(i + 1)(If(meChallan, "chdate", "date")).ToString And repOrder = "Date" Or dr("codep") <> repDs.Tables("mdis").Rows(i + 1)("codep").ToString And repOrder = "Party" Or dr("city") & String.Empty <> repDs.Tables("mdis").Rows(i + 1)("city").ToString And repOrder = "Station" Or dr("status") <> repDs.Tables("mdis").Rows(i + 1)("status").ToString And repOrder = "Status" Then
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1)("billname") = repOrder & " Total : "
                     repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(yFQty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
@@ -412,5 +413,8 @@ Partial Public Class MetreReadingModifyForm
         Else
             MsgBox("No record found")
         End If
+        Finally
+            mcon.Close()
+        End Try
     End Sub
 End Class
