@@ -544,10 +544,9 @@ Partial Public Class MetreReadingModifyForm
                     totGross += Val(repDr("gross"))
                     totDisc += Val(repDr("disc"))
                     totTax += Val(repDr("tax"))
-                    ' totOther always sums the other field, whichever field Setting.Excise shows
-                    ' in the fourth column of the entry rows. The grand total prints this sum
-                    ' under that column.
-                    totOther += Val(repDr("other"))
+                    ' totOther sums the field that Setting.Excise shows in the fourth column of
+                    ' the entry rows. The grand total prints this sum under that column.
+                    totOther += Val(repDr(If(Setting.Excise = "Y", "exise", "other")))
                     totRoff += Val(repDr("roff"))
                     ' The Total column and its sum are cash plus final. For cash 0 and final 1180
                     ' with Deci = 2 the row shows 1180.00.
@@ -616,7 +615,7 @@ Partial Public Class MetreReadingModifyForm
                     totGross += Val(repDr("gross"))
                     totDisc += Val(repDr("disc"))
                     totTax += Val(repDr("tax"))
-                    totOther += Val(repDr("other"))
+                    totOther += Val(repDr(If(Setting.Excise = "Y", "exise", "other")))
                     totRoff += Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 ElseIf repOrder = "Station" Then
@@ -688,7 +687,7 @@ Partial Public Class MetreReadingModifyForm
                     totGross += Val(repDr("gross"))
                     totDisc += Val(repDr("disc"))
                     totTax += Val(repDr("tax"))
-                    totOther += Val(repDr("other"))
+                    totOther += Val(repDr(If(Setting.Excise = "Y", "exise", "other")))
                     totRoff += Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 ElseIf repOrder = "Status" Then
@@ -760,7 +759,7 @@ Partial Public Class MetreReadingModifyForm
                     totGross += Val(repDr("gross"))
                     totDisc += Val(repDr("disc"))
                     totTax += Val(repDr("tax"))
-                    totOther += Val(repDr("other"))
+                    totOther += Val(repDr(If(Setting.Excise = "Y", "exise", "other")))
                     totRoff += Val(repDr("roff"))
                     totTotal = totTotal + Val(repDr("cash")) + Val(repDr("final"))
                 End If
@@ -970,9 +969,9 @@ Partial Public Class MetreReadingModifyForm
             e.Graphics.DrawString(str, font2, brush, myPoint)
             totOther = 0
 
-            ' The grand round-off is printed only when the sum is positive; a net negative
-            ' round-off shows "-".
-            str = IIf(totRoff > 0, Format(totRoff, "0." + New String("0", Setting.Deci)), "-")
+            ' The grand round-off is printed whenever the sum is non-zero, like the entry rows;
+            ' a zero sum shows "-".
+            str = IIf(totRoff <> 0, Format(totRoff, "0." + New String("0", Setting.Deci)), "-")
             size = e.Graphics.MeasureString(str, font2)
             brush = New SolidBrush(Color.Black)
             myPoint = New Point(640 + (60 - size.Width), i)
