@@ -270,7 +270,7 @@ Partial Public Class MetreReadingModifyForm
 
 
                 If txtRemarkCond.Text <> "Not Req." Then
-                    ln = repDr("remark")
+                    ln = repDr("remark") & String.Empty
                     strsz = e.Graphics.MeasureString(ln, myFontBlodded)
                     myBrush = New SolidBrush(Color.Black)
                     myPoint = New Point(800, topM)
