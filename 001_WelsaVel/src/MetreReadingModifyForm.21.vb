@@ -266,7 +266,7 @@ Partial Public Class MetreReadingModifyForm
                 e.Graphics.DrawString(leftText, f1, br, pt1)
 
                 If txtRemarkCond.Text <> "Not Req." Then
-                    leftText = repDr("remark")
+                    leftText = repDr("remark") & String.Empty
                     sizef = New SizeF(e.Graphics.MeasureString(leftText, f1))
                     br = New SolidBrush(Color.Black)
                     pt1 = New Point(800, ypos)
