@@ -83,7 +83,7 @@ Partial Public Class MetreReadingModifyForm
             sql = sql & ",m.vcn"
         End If
 
-        Dim cn = New OleDbConnection
+        Using cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
         Dim cmd = New OleDbCommand
@@ -173,6 +173,10 @@ Partial Public Class MetreReadingModifyForm
         End If
         If billString.Length > 0 Then
             billString = Mid(billString, 1, Len(billString) - 1)
+        End If
+        If noValues.Count = 0 Then
+            MsgBox("No record found")
+            Exit Sub
         End If
         repDt = New DataTable
         repDt.Columns.Add("name")
@@ -357,7 +361,7 @@ Partial Public Class MetreReadingModifyForm
             repDt.Rows.Add()
             repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
             If countQty1 <> 0 Then
-                repDt.Rows(repDt.Rows.Count - 1)("qty") = countQty2R & " : " & countQty1R
+                repDt.Rows(repDt.Rows.Count - 1)("qty") = countQty2 & " : " & countQty1
             Else
                 repDt.Rows(repDt.Rows.Count - 1)("qty") = countQtyR
             End If
@@ -400,6 +404,7 @@ Partial Public Class MetreReadingModifyForm
         Else
             MsgBox("No record found")
         End If
+        End Using
     End Sub
 
 
