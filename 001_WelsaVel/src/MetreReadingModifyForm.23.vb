@@ -291,6 +291,7 @@ Partial Public Class MetreReadingModifyForm
         ' line. Line rows subtract 10 again and use only 8 px of height while still counting as a
         ' row.
         yPos -= 10
+        Dim firstRowY As Double = yPos
         Dim rowId As Integer
         Dim leftRight As Integer = 1
         Dim totHeight As Double
@@ -532,7 +533,7 @@ Partial Public Class MetreReadingModifyForm
                             pt1 = New Point(735 + (55 - sz.Width), yPos)
                             e.Graphics.DrawString(tStr, repFont, sb, pt1)
                         Else
-                            tStr = Format((repDr("mrp")), "0." & New String("0", Setting.Deci))
+                            tStr = Format(Val(repDr("mrp")), "0." & New String("0", Setting.Deci))
                             sz = New SizeF(e.Graphics.MeasureString(tStr, repFont))
                             sb = New SolidBrush(Color.Black)
                             pt1 = New Point(665 + (70 - sz.Width), yPos)
@@ -548,7 +549,7 @@ Partial Public Class MetreReadingModifyForm
                         End If
 
                     Else
-                        tStr = Format((repDr("mrp")), "0." & New String("0", Setting.Deci))
+                        tStr = Format(Val(repDr("mrp")), "0." & New String("0", Setting.Deci))
                         sz = New SizeF(e.Graphics.MeasureString(tStr, repFont))
                         sb = New SolidBrush(Color.Black)
                         pt1 = New Point(715 + (80 - sz.Width), yPos)
@@ -559,12 +560,12 @@ Partial Public Class MetreReadingModifyForm
 
                 ' When the left column is full, the rest of this page goes into the right half.
                 ' totHeight keeps the left column's bottom plus 25 for the closing line. yPos
-                ' moves back up 18 px per grid row, e.g. (40 - 5) * 18 = 630 px, so right rows
+                ' moves back to where the first grid row started, so right rows
                 ' start level with the left ones.
                 If p1 >= RowPerPage And leftRight = 1 Then
                     totHeight = yPos + 25
                     leftRight = 2
-                    yPos -= (RowPerPage - summaryCount) * 18
+                    yPos = firstRowY
                 End If
                 ' Both columns hold RowPerPage - summaryCount rows, because p1 already includes
                 ' the summary rows. With RowPerPage = 40 and summaryCount = 5, the left column
