@@ -166,32 +166,32 @@ Partial Public Class MetreReadingModifyForm
                     col = col + 1
                     ' The pattern is "0." followed by Deci zeros. With Deci = 2 it is "0.00", so
                     ' 1234.5 is shown as "1234.50". Zero and negative values are shown as "-".
-                    xlsheet.Cells(row, col).Value = IIf(Val(repDr.Item("gross")) > 0, Format(Val(repDr.Item("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
+                    xlsheet.Cells(row, col).Value = IIf(Val(r.Item("gross")) > 0, Format(Val(r.Item("gross")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
-                    xlsheet.Cells(row, col).Value = IIf(Val(repDr.Item("disc")) > 0, Format(Val(repDr.Item("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
+                    xlsheet.Cells(row, col).Value = IIf(Val(r.Item("disc")) > 0, Format(Val(r.Item("disc")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
-                    xlsheet.Cells(row, col).Value = IIf(Val(repDr.Item("tax")) > 0, Format(Val(repDr.Item("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
+                    xlsheet.Cells(row, col).Value = IIf(Val(r.Item("tax")) > 0, Format(Val(r.Item("tax")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
-                    xlsheet.Cells(row, col).Value = IIf(Val(repDr.Item("other")) > 0, Format(Val(repDr.Item("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
+                    xlsheet.Cells(row, col).Value = IIf(Val(r.Item("other")) > 0, Format(Val(r.Item("other")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
                     ' Round-off is tested with <> 0 rather than > 0 because it can be negative.
                     ' For example, -0.40 is shown with its sign, while the other columns show "-"
                     ' for anything not above zero.
-                    xlsheet.Cells(row, col).Value = IIf(Val(repDr.Item("roff")) <> 0, Format(Val(repDr.Item("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
+                    xlsheet.Cells(row, col).Value = IIf(Val(r.Item("roff")) <> 0, Format(Val(r.Item("roff")), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     col = col + 1
                     ' Net amount is cash plus final. For example, cash 500 and final 1200 give
                     ' "1700.00" when Deci = 2.
-                    xlsheet.Cells(row, col).Value = IIf((Val(repDr.Item("cash")) + Val(repDr.Item("final"))) > 0, Format((Val(repDr.Item("cash")) + Val(repDr.Item("final"))), "0." & New String("0", setupmodule.Setting.Deci)), "-")
+                    xlsheet.Cells(row, col).Value = IIf((Val(r.Item("cash")) + Val(r.Item("final"))) > 0, Format((Val(r.Item("cash")) + Val(r.Item("final"))), "0." & New String("0", setupmodule.Setting.Deci)), "-")
                     FormatRow(row, col, xlsheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                     ' These running totals are never reset in this method, so they add onto
