@@ -4,7 +4,7 @@ Partial Public Class LoanDueEmiSummaryForm
 
     ''' <summary>
     ''' Builds the ageing sheet from the rows in dt. Open picks the output: "EXCEL" saves an .xls
-    ''' and shows Excel, "pdf" exports a PDF, and any other value ends every process named EXCEL.
+    ''' and shows Excel, "pdf" exports a PDF, and any other value closes this Excel instance unsaved.
     ''' Both tests are case-sensitive, so "Excel" or "PDF" takes the last branch.
     ''' </summary>
     Sub ReportExport_Ageing(ByVal Open As String)
@@ -286,12 +286,11 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' Only pages 1 to 10 are exported, at minimum quality. The final True opens the
                 ' PDF once it is written.
                 xlWorkSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, tempfile, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                xlWorkBooks.Close(False)
+                xlApp.Quit()
             Else
-                For Each P As Process In Process.GetProcesses
-                    If P.ProcessName = "EXCEL" Then
-                        P.Kill()
-                    End If
-                Next
+                xlWorkBooks.Close(False)
+                xlApp.Quit()
             End If
 
             ' These calls run only when nothing above throws. After an exception, Catch closes the
