@@ -236,13 +236,12 @@ Partial Public Class LoanDueEmiSummaryForm
                 ' areas, export pages 1 to 10 only, and open the PDF afterwards. A sheet longer
                 ' than ten pages is cut off.
                 ExcelWorkSheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, pdffilepath, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                ExcelWorkBook.Close(False)
+                ExcelApp.Quit()
             Else
-
-                For Each P In Process.GetProcesses
-                    If P.ProcessName = "EXCEL" Then
-                        P.Kill()
-                    End If
-                Next
+                ' Any other value closes this Excel instance unsaved.
+                ExcelWorkBook.Close(False)
+                ExcelApp.Quit()
             End If
             releaseObject(ExcelApp)
             releaseObject(ExcelWorkBook)
