@@ -306,6 +306,13 @@ Partial Public Class LoanListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            If Not excel.Visible Then
+                If wb IsNot Nothing Then wb.Close(False)
+                excel.Quit()
+                releaseObject(ws)
+                releaseObject(wb)
+                releaseObject(excel)
+            End If
         Finally
             excel = Nothing
             wb = Nothing
