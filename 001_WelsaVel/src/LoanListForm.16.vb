@@ -45,6 +45,7 @@ Partial Public Class LoanListForm
         Dim myConn As New OleDbConnection
         myConn.ConnectionString = connectionString
         myConn.Open()
+        Try
 
         Dim myCommand As New OleDbCommand
         myCommand.Connection = myConn
@@ -255,7 +256,7 @@ Partial Public Class LoanListForm
                         ff = -1
                     End If
                     repDt.Rows.Add()
-                    If lastVcn <> dr1("vcn") Then
+                    If repFormat = "Party Register" AndAlso lastVcn <> dr1("vcn") Then
                         If repFormat = "Party Register" Then
                             repDt.Rows(repDt.Rows.Count - 1)("challan") = dr1("vcn")
                             If Trim(dr1("challan") & String.Empty).Length > 0 Then
@@ -290,7 +291,7 @@ Partial Public Class LoanListForm
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "item"
                     itemTotal = itemTotal + (dr1("qty") * ff)
                     FreeItemTot = FreeItemTot + (dr1("free") * ff)
-                    lastVcn = dr1("vcn")
+                    If repFormat = "Party Register" Then lastVcn = dr1("vcn")
                 Next
 
                 If itemTotal <> 0 Or FreeItemTot <> 0 Then
@@ -323,7 +324,9 @@ Partial Public Class LoanListForm
                 End If
             End If
         Next
-        myConn.Close()
+        Finally
+            myConn.Close()
+        End Try
         TotalPage = repDt.Rows.Count / RowPerPage
         If TotalPage * RowPerPage < repDt.Rows.Count Then TotalPage += 1
 
