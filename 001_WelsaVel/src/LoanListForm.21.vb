@@ -361,6 +361,7 @@ Partial Public Class LoanListForm
                     e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                 End If
             ElseIf repDr("tp") = "item" Or repDr("tp") = "itemR" Then
+                fnt.Dispose()
                 fnt = New Font("Arial", 8, FontStyle.Regular)
                 RowsCount = RowsCount + 1
                 If row = 1 Then
@@ -376,10 +377,11 @@ Partial Public Class LoanListForm
                         Dim rec1 As New RectangleF(Left_Offset, curPos - 3, 375, 18)
                         tempBrush1 = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                         e.Graphics.FillRectangle(tempBrush1, rec1)
+                        tempBrush1.Dispose()
                     End If
                     seekstr = repDr("qty")
                     SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                    BrushColor = New SolidBrush(Color.Black)
+                    BrushColor.Color = Color.Black
                     NewPosition = New Point(Left_Offset + (60 - SizeF.Width), curPos)
                     e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     If Setting.Askbatch = "A" Then
@@ -388,19 +390,19 @@ Partial Public Class LoanListForm
                         ' DBNull name print as empty.
                         seekstr = Mid(repDr("name") & "", 1, 12)
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(120, curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
 
                         seekstr = Mid(repDr("billname"), 1, 25)
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(170, curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     Else
                         seekstr = Mid(repDr("billname"), 1, 35)
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(120, curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     End If
@@ -411,19 +413,19 @@ Partial Public Class LoanListForm
                             ' cut to 8 characters.
                             seekstr = Mid(repDr("batch") & "", 1, 8)
                             SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                            BrushColor = New SolidBrush(Color.Black)
+                            BrushColor.Color = Color.Black
                             NewPosition = New Point(365 + (55 - SizeF.Width), curPos)
                             e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                         Else
                             seekstr = Format(Val(repDr("mrp")), "0." & New String("0", Setting.Deci))
                             SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                            BrushColor = New SolidBrush(Color.Black)
+                            BrushColor.Color = Color.Black
                             NewPosition = New Point(290 + (70 - SizeF.Width), curPos)
                             e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
 
                             seekstr = Mid(repDr("batch") & "", 1, 8)
                             SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                            BrushColor = New SolidBrush(Color.Black)
+                            BrushColor.Color = Color.Black
                             NewPosition = New Point(365, curPos)
                             e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
 
@@ -431,7 +433,7 @@ Partial Public Class LoanListForm
                     Else
                         seekstr = Format(Val(repDr("mrp")), "0." & New String("0", Setting.Deci))
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(340 + (80 - SizeF.Width), curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     End If
@@ -443,28 +445,29 @@ Partial Public Class LoanListForm
                         Dim rec1 As New RectangleF(425, curPos - 3, 375, 18)
                         tempBrush1 = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                         e.Graphics.FillRectangle(tempBrush1, rec1)
+                        tempBrush1.Dispose()
                     End If
                     seekstr = repDr("qty")
                     SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                    BrushColor = New SolidBrush(Color.Black)
+                    BrushColor.Color = Color.Black
                     NewPosition = New Point(430 + (60 - SizeF.Width), curPos)
                     e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     If Setting.Askbatch = "A" Then
                         seekstr = Mid(repDr("name") & "", 1, 12)
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(500, curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
 
                         seekstr = Mid(repDr("billname"), 1, 25)
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(550, curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     Else
                         seekstr = Mid(repDr("billname"), 1, 35)
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(500, curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     End If
@@ -473,19 +476,19 @@ Partial Public Class LoanListForm
                         If Setting.Withitemintransaction = "M" Then
                             seekstr = Mid(repDr("batch") & "", 1, 8)
                             SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                            BrushColor = New SolidBrush(Color.Black)
+                            BrushColor.Color = Color.Black
                             NewPosition = New Point(735 + (55 - SizeF.Width), curPos)
                             e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                         Else
                             seekstr = Format(repDr("mrp"), "0." & New String("0", Setting.Deci))
                             SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                            BrushColor = New SolidBrush(Color.Black)
+                            BrushColor.Color = Color.Black
                             NewPosition = New Point(665 + (70 - SizeF.Width), curPos)
                             e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
 
                             seekstr = Mid(repDr("batch") & "", 1, 8)
                             SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                            BrushColor = New SolidBrush(Color.Black)
+                            BrushColor.Color = Color.Black
                             NewPosition = New Point(735, curPos)
                             e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
 
@@ -493,7 +496,7 @@ Partial Public Class LoanListForm
                     Else
                         seekstr = Format(repDr("mrp"), "0." & New String("0", Setting.Deci))
                         SizeF = e.Graphics.MeasureString(seekstr, fnt)
-                        BrushColor = New SolidBrush(Color.Black)
+                        BrushColor.Color = Color.Black
                         NewPosition = New Point(715 + (80 - SizeF.Width), curPos)
                         e.Graphics.DrawString(seekstr, fnt, BrushColor, NewPosition)
                     End If
