@@ -159,35 +159,35 @@ Partial Public Class LoanListForm
                     s += 1
                     ' Amounts are formatted to setting.Deci decimals, e.g. Deci = 2 gives "0.00"
                     ' and 12.5 shows as "12.50"; zero or negative shows "-".
-                    xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setting.Deci)), "-")
+                    xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("gross")) > 0, Format(Val(dr("gross")), "0." & New String("0", setting.Deci)), "-")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
                     s += 1
-                    xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setting.Deci)), "-")
+                    xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("disc")) > 0, Format(Val(dr("disc")), "0." & New String("0", setting.Deci)), "-")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
                     s += 1
-                    xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setting.Deci)), "-")
+                    xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("tax")) > 0, Format(Val(dr("tax")), "0." & New String("0", setting.Deci)), "-")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
                     s += 1
-                    xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setting.Deci)), "-")
+                    xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("other")) > 0, Format(Val(dr("other")), "0." & New String("0", setting.Deci)), "-")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
                     s += 1
                     ' Round-off tests <> 0, not > 0, so a negative round-off is printed; the other
                     ' amounts show "-" when zero or negative.
-                    xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setting.Deci)), "-")
+                    xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("roff")) <> 0, Format(Val(dr("roff")), "0." & New String("0", setting.Deci)), "-")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
                     s += 1
                     ' Net amount is cash plus final, e.g. cash 100 and final 250.5 give 350.5.
-                    xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setting.Deci)), "-")
+                    xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("cash")) + Val(dr("final")) > 0, Format(Val(dr("cash")) + Val(dr("final")), "0." & New String("0", setting.Deci)), "-")
                     FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
 
-                    totGross += Val(repDr("gross")) : totDisc += Val(repDr("disc"))
-                    totTax += Val(repDr("tax")) : totOther += Val(repDr("other"))
-                    totRoff += Val(repDr("roff")) : totTotal += (Val(repDr("cash")) + Val(repDr("final")))
+                    totGross += Val(dr("gross")) : totDisc += Val(dr("disc"))
+                    totTax += Val(dr("tax")) : totOther += Val(dr("other"))
+                    totRoff += Val(dr("roff")) : totTotal += (Val(dr("cash")) + Val(dr("final")))
                 ElseIf dr.Item("tp") = "item" Then
                     If repItem = "Yes" Then
                         t += 1
@@ -233,23 +233,23 @@ Partial Public Class LoanListForm
                         xlWorkSheet.Cells(t, s).value = dr.Item("billname")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.SubHeading, System.Drawing.Color.DarkMagenta, System.Drawing.Color.Yellow, 2)
                         s += 1
-                        xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("gross")) > 0, Format(Val(repDr("gross")), "0." & New String("0", setting.Deci)), "-")
+                        xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("gross")) > 0, Format(Val(dr("gross")), "0." & New String("0", setting.Deci)), "-")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         s += 1
 
-                        xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("disc")) > 0, Format(Val(repDr("disc")), "0." & New String("0", setting.Deci)), "-")
+                        xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("disc")) > 0, Format(Val(dr("disc")), "0." & New String("0", setting.Deci)), "-")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         s += 1
-                        xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("tax")) > 0, Format(Val(repDr("tax")), "0." & New String("0", setting.Deci)), "-")
+                        xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("tax")) > 0, Format(Val(dr("tax")), "0." & New String("0", setting.Deci)), "-")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         s += 1
-                        xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("other")) > 0, Format(Val(repDr("other")), "0." & New String("0", setting.Deci)), "-")
+                        xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("other")) > 0, Format(Val(dr("other")), "0." & New String("0", setting.Deci)), "-")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         s += 1
-                        xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("roff")) <> 0, Format(Val(repDr("roff")), "0." & New String("0", setting.Deci)), "-")
+                        xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("roff")) <> 0, Format(Val(dr("roff")), "0." & New String("0", setting.Deci)), "-")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                         s += 1
-                        xlWorkSheet.Cells(t, s).Value = IIf(Val(repDr("cash")) + Val(repDr("final")) > 0, Format(Val(repDr("cash")) + Val(repDr("final")), "0." & New String("0", setting.Deci)), "-")
+                        xlWorkSheet.Cells(t, s).Value = IIf(Val(dr("cash")) + Val(dr("final")) > 0, Format(Val(dr("cash")) + Val(dr("final")), "0." & New String("0", setting.Deci)), "-")
                         FormatRow(t, s, xlWorkSheet, StyleExcel.SubHeading, StyleExcel.TopHeading, System.Drawing.Color.Black, System.Drawing.Color.White, 0)
                     End If
                 End If
