@@ -56,6 +56,7 @@ Partial Public Class LoanListForm
         conmdis = New OleDbConnection
         conmdis.ConnectionString = connectionString
         conmdis.Open()
+        Try
 
         cmdmdis = New OleDbCommand
         cmdmdis.Connection = conmdis
@@ -475,7 +476,7 @@ Partial Public Class LoanListForm
                     ' are only right when the ORDER BY above sorts by the same key. VB evaluates
                     ' And before Or, so each key comparison counts only when repOrder names that
                     ' key.
-                    If rmdis("date") <> repDs.Tables("mdis").Rows(k + 1)("date").ToString And repOrder = "Date" _
+                    If rmdis(If(meChallan, "chdate", "date")) <> repDs.Tables("mdis").Rows(k + 1)(If(meChallan, "chdate", "date")).ToString And repOrder = "Date" _
                     Or rmdis("codep") <> repDs.Tables("mdis").Rows(k + 1)("codep").ToString And repOrder = "Party" _
                     Or rmdis("city") & String.Empty <> repDs.Tables("mdis").Rows(k + 1)("city").ToString And repOrder = "Station" _
                     Or rmdis("status") <> repDs.Tables("mdis").Rows(k + 1)("status").ToString And repOrder = "Status" Then
@@ -514,7 +515,9 @@ Partial Public Class LoanListForm
             End If
         Next
 
-        conmdis.Close()
+        Finally
+            conmdis.Close()
+        End Try
         'TOTAL PAGES
         TotalPage = repDt.Rows.Count / RowPerPage
         ' When rows / RowPerPage was rounded down to a whole number, this adds a page for the
