@@ -46,7 +46,7 @@ Partial Public Class LoanListForm
                                 variabel = IF_Condition_PrintText(pRowMid.Item("field"), pRowMid.Item("frmhead"))
                                 ' Drops the first 12 characters and the last one, leaving the
                                 ' comma list.
-                                variabel = Mid(variabel, 13, Len(variabel) - 13)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 13, Len(variabel) - 13)
                             Else
                                 variabel = Mid(pRowMid.Item("Field").ToString(), 13, Len(pRowMid.Item("Field").ToString()) - 13)
                             End If
@@ -96,7 +96,7 @@ Partial Public Class LoanListForm
                         For Each pRowMid As DataRow In fdt.Select("Field like '%PaintBox%' AND SUBSTRING(field,1,2)<>'**' AND FRMhead='B. HEADER'")
                             If InStr(pRowMid.Item("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(pRowMid.Item("field"), pRowMid.Item("frmhead"))
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(pRowMid.Item("Field").ToString(), 10, Len(pRowMid.Item("Field").ToString()) - 10)
                             End If
@@ -125,7 +125,7 @@ Partial Public Class LoanListForm
                         For Each pRowMid As DataRow In fdt.Select("Field like '%DrawBox%' AND SUBSTRING(field,1,2)<>'**' AND FRMhead='B. HEADER'")
                             If InStr(pRowMid.Item("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(pRowMid.Item("field"), pRowMid.Item("frmhead"))
-                                variabel = Mid(variabel, 9, Len(variabel) - 9)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 9, Len(variabel) - 9)
                             Else
                                 ' Trimmed first, so spaces around the command do not shift the
                                 ' 8-character cut.
@@ -153,7 +153,7 @@ Partial Public Class LoanListForm
                         For Each pRowMid As DataRow In fdt.Select("Field like '%DrawLine%' AND SUBSTRING(field,1,2)<>'**' and FRMhead='B. HEADER'")
                             If InStr(pRowMid.Item("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(pRowMid.Item("field"), pRowMid.Item("frmhead"))
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(pRowMid.Item("Field").ToString(), 10, Len(pRowMid.Item("Field").ToString()) - 10)
                             End If
@@ -285,6 +285,7 @@ Partial Public Class LoanListForm
                                 Dim myBrush As New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 Dim gg As System.Drawing.Point = New Point(x1 + Fpos, y1)
                                 e.Graphics.DrawString(FixWord, NewFont, myBrush, gg)
+                                NewFont.Dispose() : myBrush.Dispose()
 
                             End If
                         Next
