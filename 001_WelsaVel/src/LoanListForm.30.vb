@@ -112,6 +112,7 @@ Partial Public Class LoanListForm
 
             ' The form stays disabled while printing and is enabled again after the loop.
             Me.Enabled = False
+            Try
             WaitShadow.Close()
             WaitShadow.Show()
             WaitShadow.ShadoAlign(pleasewaitform)
@@ -131,7 +132,7 @@ Partial Public Class LoanListForm
                 End If
             Next
 
-            Dim connection As New OleDbConnection
+            Using connection As New OleDbConnection
             connection.ConnectionString = connectionString
             connection.Open()
             Dim command As New OleDbCommand
@@ -317,6 +318,8 @@ Partial Public Class LoanListForm
                     printDtMdis = Nothing
                 Next
             End If
+            End Using
+            Finally
             ' Puts the screen back as the Cancel button does: the grid and search enabled, the
             ' overlay panels hidden, and focus on the grid.
             pleasewaitform.Close()
@@ -329,6 +332,7 @@ Partial Public Class LoanListForm
             Me.panelShadow.Visible = False
             panelMultiPrint.Visible = False
             DGV.Focus()
+            End Try
         End If
     End Sub
 
