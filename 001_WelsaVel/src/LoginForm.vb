@@ -229,9 +229,9 @@ Partial Friend Class LoginForm
     ''' starts with a password equal to its name.
     ''' </summary>
     Sub CreatePassword()
+        Dim cn = New OleDbConnection
         Try
             Dim loginDt = New DataTable
-            Dim cn = New OleDbConnection
             cn.ConnectionString = connectionStringLogin
             cn.Open()
             Dim sql As String = "select * from login WHERE id=1 or id=2"
@@ -280,9 +280,10 @@ Partial Friend Class LoginForm
                                        })
 
             End If
-            cn.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            cn.Close()
         End Try
     End Sub
     Private Sub Text_Leave(sender As Object, e As EventArgs) Handles TxtInput.Leave
