@@ -133,6 +133,7 @@ Partial Public Class MetreReadingModifyForm
         panelControlReport.Visible = False
         panelShadow.Visible = False
         Me.Refresh()
+        Try
         WaitShadow.Show() : WaitShadow.ShadoAlign(pleasewaitform) : pleasewaitform.lblMsg1.Text = "Generating Report" : pleasewaitform.Refresh()
         WaitShadow.Refresh()
         Me.Refresh()
@@ -179,13 +180,15 @@ Partial Public Class MetreReadingModifyForm
         txtRoutReport.Text = "All" : myRoutCodeListReport = ""
         txtMrReport.Text = "All" : myMrCodeListReport = ""
 
-        ' The wait forms close only after the report has run, and then the grid and search are
+        Finally
+        ' The wait forms close once the report has run or failed, and then the grid and search are
         ' enabled again.
         pleasewaitform.Close()
         WaitShadow.Close()
         DGV.Enabled = True
         panelSearch.Enabled = True
         DGV.Focus()
+        End Try
     End Sub
 
 #End Region
