@@ -523,7 +523,7 @@ Partial Public Class MetreReadingModifyForm
             Else
                 pgNo = "-"
             End If
-            val1 = e.Graphics.MeasureString(pgNo, topLabel)
+            val1 = e.Graphics.MeasureString(pgNo, topLabelFont)
             bnk = New SolidBrush(Drawing.Color.Black)
             topLabel1 = New Point(795 + ((90 - val1.Width)), mLeft)
             e.Graphics.DrawString(pgNo, topLabelFont, bnk, topLabel1)
@@ -533,7 +533,7 @@ Partial Public Class MetreReadingModifyForm
             Else
                 pgNo = "-"
             End If
-            val1 = e.Graphics.MeasureString(pgNo, topLabel)
+            val1 = e.Graphics.MeasureString(pgNo, topLabelFont)
             bnk = New SolidBrush(Drawing.Color.Black)
             topLabel1 = New Point(895 + ((90 - val1.Width)), mLeft)
             e.Graphics.DrawString(pgNo, topLabelFont, bnk, topLabel1)
