@@ -305,6 +305,11 @@ Partial Public Class MetreReadingModifyForm
         Catch ex As Exception
             ' Any failure is shown in full in a message box, and the method then returns normally.
             MsgBox(ex.ToString)
+            If exbook IsNot Nothing Then exbook.Close(False)
+            exapp.Quit()
+            releaseObject(exsheet)
+            releaseObject(exbook)
+            releaseObject(exapp)
         Finally
             exapp = Nothing
             exbook = Nothing
