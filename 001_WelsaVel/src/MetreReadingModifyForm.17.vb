@@ -251,6 +251,11 @@ Partial Public Class MetreReadingModifyForm
 
             ' Any failure is shown to the user and not rethrown.
             MsgBox(ex.ToString)
+            If oWB IsNot Nothing Then oWB.Close(False)
+            oXL.Quit()
+            releaseObject(oSheet)
+            releaseObject(oWB)
+            releaseObject(oXL)
 
         Finally
 
