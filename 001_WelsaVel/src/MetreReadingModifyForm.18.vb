@@ -22,6 +22,7 @@ Partial Public Class MetreReadingModifyForm
         Dim r As Integer = 1
         Dim strfilename = My.Application.Info.DirectoryPath & "\Exports\Summery.xls"
         Dim Data As String = String.Empty
+        Dim grpExise As Double = 0
         Try
             ' Set inside the Try so the Finally block always restores the cursor, even when Excel
             ' fails to start a workbook.
@@ -186,6 +187,7 @@ Partial Public Class MetreReadingModifyForm
                     c = c + 1
                     If Setting.Excise = "Y" Then
                         worksheet.Cells(r, c).Value = IIf(Val(dr("exise")) > 0, Format(Val(dr("exise")), "0." & New String("0", Setting.Deci)), "-")
+                        grpExise += Val(dr("exise"))
                     Else
                         worksheet.Cells(r, c).Value = IIf(Val(dr("other")) > 0, Format(Val(dr("other")), "0." & New String("0", Setting.Deci)), "-")
                     End If
@@ -270,7 +272,14 @@ Partial Public Class MetreReadingModifyForm
                         SharedExport.FormatRow(r, c, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         c = c + 1
-                        worksheet.Cells(r, c).Value = IIf(Val(dr("other")) > 0, Format(Val(dr("other")), "0." & New String("0", Setting.Deci)), "-")
+                        ' Under "S.Tax" the total is the excise of the job rows above it, which
+                        ' the total row itself does not carry.
+                        If Setting.Excise = "Y" Then
+                            worksheet.Cells(r, c).Value = IIf(grpExise > 0, Format(grpExise, "0." & New String("0", Setting.Deci)), "-")
+                        Else
+                            worksheet.Cells(r, c).Value = IIf(Val(dr("other")) > 0, Format(Val(dr("other")), "0." & New String("0", Setting.Deci)), "-")
+                        End If
+                        grpExise = 0
                         SharedExport.FormatRow(r, c, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White, 0)
 
                         c = c + 1
@@ -293,14 +302,19 @@ Partial Public Class MetreReadingModifyForm
             excel.Visible = True
 
 
-            ' This runs only when no exception occurred. On an error the Finally block just clears
-            ' the variables.
+            ' This runs only when no exception occurred. On an error the Catch block closes the
+            ' workbook and quits Excel.
             releaseObject(excel)
             releaseObject(workbook)
             releaseObject(worksheet)
         Catch ex As Exception
             ' The exception is reported and not rethrown, so the caller never sees a failure.
             MsgBox(ex.ToString)
+            If workbook IsNot Nothing Then workbook.Close(False)
+            excel.Quit()
+            releaseObject(worksheet)
+            releaseObject(workbook)
+            releaseObject(excel)
         Finally
             excel = Nothing
             workbook = Nothing
