@@ -42,6 +42,7 @@ Partial Public Class MetreReadingModifyForm
         Dim mPCon As New OleDb.OleDbConnection
         mPCon.ConnectionString = connectionString
         mPCon.Open()
+        Try
         Dim mPcom As New OleDb.OleDbCommand
         mPcom.Connection = mPCon
         If meChallan = False Then
@@ -234,7 +235,7 @@ Partial Public Class MetreReadingModifyForm
                         myf = -1
                     End If
                     repDt.Rows.Add()
-                    If prevVcn <> vls("vcn") Then
+                    If repFormat = "Party Register" AndAlso prevVcn <> vls("vcn") Then
                         If repFormat = "Party Register" Then
                             repDt.Rows(repDt.Rows.Count - 1)("challan") = vls("vcn")
                             If Trim(vls("challan") & "").Length > 0 Then
@@ -267,7 +268,7 @@ Partial Public Class MetreReadingModifyForm
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "item"
                     qtyTot = qtyTot + vls("qty") * myf
                     freeTot = freeTot + vls("free") * myf
-                    prevVcn = vls("vcn")
+                    If repFormat = "Party Register" Then prevVcn = vls("vcn")
                 Next
                 If qtyTot <> 0 Or freeTot <> 0 Then
                     repDt.Rows.Add()
@@ -328,6 +329,9 @@ Partial Public Class MetreReadingModifyForm
 
             MsgBox("No record found")
         End If
+        Finally
+            mPCon.Close()
+        End Try
     End Sub
 
 End Class
