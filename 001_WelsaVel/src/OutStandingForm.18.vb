@@ -440,6 +440,7 @@ Partial Public Class OutStandingForm
                     Else
                         str = row.Item("lname") & " " & row.Item("add") & ""
                     End If
+                    str = Mid(str, 1, 90)
 
                     If str.Length > 75 Then
                         oFont1 = New Font("Arial Narrow", 6, FontStyle.Bold)

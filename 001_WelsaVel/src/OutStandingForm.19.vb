@@ -242,6 +242,7 @@ Partial Public Class OutStandingForm
                     blFSO = blFSO + 1
                     topMargin = topMargin + 18
                     sTitle = Row("lname") & " " & Row("add") & ""
+                    sTitle = Mid(sTitle, 1, 90)
                     If sTitle.Length > 75 Then
                         printFont = New System.Drawing.Font("Arial Narrow", 6, System.Drawing.FontStyle.Bold)
                     ElseIf sTitle.Length > 60 Then
@@ -445,6 +446,7 @@ Partial Public Class OutStandingForm
                     blFSO = blFSO + 1
                     topMargin = topMargin + 18
                     sTitle = Row("lname") & " " & Row("add") & ""
+                    sTitle = Mid(sTitle, 1, 90)
                     If sTitle.Length > 75 Then
                         printFont = New System.Drawing.Font("Arial Narrow", 6, System.Drawing.FontStyle.Bold)
                     ElseIf sTitle.Length > 60 Then
