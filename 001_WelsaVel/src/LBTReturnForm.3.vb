@@ -259,7 +259,7 @@ Partial Public Class LBTReturnForm
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format(dr("cash") * -1, "0." & New String("0", setupmodule.Setting.Deci))
                     End If
                     repDt.Rows(repDt.Rows.Count - 1)("final") = Format(dr("final") * -1, "0." & New String("0", setupmodule.Setting.Deci))
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format((dr("cash") + dr("final")) * -1, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format((dr("cash") - Val(dr("rfndexia") & String.Empty) + dr("final")) * -1, "0." & New String("0", setupmodule.Setting.Deci))
                 Else
                     If Not IsDBNull(dr("rfndexia")) Then
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format((dr("cash") - dr("rfndexia")), "0." & New String("0", setupmodule.Setting.Deci))
@@ -267,7 +267,7 @@ Partial Public Class LBTReturnForm
                         repDt.Rows(repDt.Rows.Count - 1)("cash") = Format((dr("cash")), "0." & New String("0", setupmodule.Setting.Deci))
                     End If
                     repDt.Rows(repDt.Rows.Count - 1)("final") = Format((dr("final")), "0." & New String("0", setupmodule.Setting.Deci))
-                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(dr("cash") + dr("final"), "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1)("total") = Format(dr("cash") - Val(dr("rfndexia") & String.Empty) + dr("final"), "0." & New String("0", setupmodule.Setting.Deci))
                 End If
                 repDt.Rows(repDt.Rows.Count - 1)("gross") = Format((dr("amountt") + dr("amountp") + dr("amounte")), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1)("disc") = Format(dr("discount"), "0." & New String("0", setupmodule.Setting.Deci))

@@ -43,6 +43,7 @@ Partial Public Class MetreReadingModifyForm
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
         Dim cmd As New OleDbCommand
         cmd.Connection = cn
         Dim ds As DataSet
@@ -286,7 +287,7 @@ Partial Public Class MetreReadingModifyForm
                 Else
                     repDt.Rows(repDt.Rows.Count - 1).Item("final") = Format(drw.Item("final"), "0." & New String("0", setupmodule.Setting.Deci))
                 End If
-                repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(drw.Item("cash") + drw.Item("final"), "0." & New String("0", setupmodule.Setting.Deci))
+                repDt.Rows(repDt.Rows.Count - 1).Item("total") = Format(drw.Item("cash") - Val(drw.Item("rfndexia") & String.Empty) + drw.Item("final"), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1).Item("card1") = Format(Val(drw.Item("amtCard1") & String.Empty), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1).Item("card2") = Format(Val(drw.Item("amtCard2") & String.Empty), "0." & New String("0", setupmodule.Setting.Deci))
                 repDt.Rows(repDt.Rows.Count - 1).Item("cheque") = Format(Val(drw.Item("amtCheque") & String.Empty), "0." & New String("0", setupmodule.Setting.Deci))
@@ -382,7 +383,7 @@ Partial Public Class MetreReadingModifyForm
                     grandRoundAmt = 0
                     grandQty = 0
                     grandFree = 0
-                ElseIf drw.Item("date") <> repDs.Tables("mdis").Rows(i + 1).Item("date").ToString And repOrder = "Date" Or drw.Item("codep") <> repDs.Tables("mdis").Rows(i + 1).Item("codep").ToString And repOrder = "Party" Or drw.Item("city") & String.Empty <> repDs.Tables("mdis").Rows(i + 1).Item("city").ToString And repOrder = "Station" Or drw.Item("status") <> repDs.Tables("mdis").Rows(i + 1).Item("status").ToString And repOrder = "Status" Then
+                ElseIf drw.Item(If(meChallan, "chdate", "date")) <> repDs.Tables("mdis").Rows(i + 1).Item(If(meChallan, "chdate", "date")).ToString And repOrder = "Date" Or drw.Item("codep") <> repDs.Tables("mdis").Rows(i + 1).Item("codep").ToString And repOrder = "Party" Or drw.Item("city") & String.Empty <> repDs.Tables("mdis").Rows(i + 1).Item("city").ToString And repOrder = "Station" Or drw.Item("status") <> repDs.Tables("mdis").Rows(i + 1).Item("status").ToString And repOrder = "Status" Then
                     repDt.Rows.Add()
                     repDt.Rows(repDt.Rows.Count - 1).Item("billname") = repOrder & " Total : "
                     repDt.Rows(repDt.Rows.Count - 1).Item("qty") = Format(grandQty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
@@ -442,6 +443,9 @@ Partial Public Class MetreReadingModifyForm
         Else
             MsgBox("No record found")
         End If
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
 

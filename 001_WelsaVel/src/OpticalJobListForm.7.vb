@@ -240,7 +240,7 @@ Partial Public Class OpticalJobListForm
                     gttax = 0
                     gtother = 0
                     gtround = 0
-                ElseIf (myDRow("date") & "" <> repDs.Tables("mdis").Rows(i + 1)("date").ToString And repOrder = "Date") Or _
+                ElseIf (myDRow("chdate") & "" <> repDs.Tables("mdis").Rows(i + 1)("chdate").ToString And repOrder = "Date") Or _
                     (myDRow("codep") <> repDs.Tables("mdis").Rows(i + 1)("codep").ToString And repOrder = "Party") Or _
                     (myDRow("city") <> repDs.Tables("mdis").Rows(i + 1)("city").ToString And repOrder = "Station") Or _
                     (myDRow("status") <> repDs.Tables("mdis").Rows(i + 1)("status").ToString And repOrder = "Status") Then
