@@ -384,7 +384,7 @@ Partial Friend Class modifyTransactionform
                     billNet = 0
                     mrowqty = 0
                     mrowfree = 0
-                ElseIf mdisrow("date") <> repDs.Tables("mdis").Rows(n + 1)("date").ToString() And repOrder = "Date" Or _
+                ElseIf mdisrow(If(meChallan, "chdate", "date")) <> repDs.Tables("mdis").Rows(n + 1)(If(meChallan, "chdate", "date")).ToString() And repOrder = "Date" Or _
                 mdisrow("codep") <> repDs.Tables("mdis").Rows(n + 1)("codep").ToString() And repOrder = "Party" Or _
                 mdisrow("city") & String.Empty <> repDs.Tables("mdis").Rows(n + 1)("city").ToString() And repOrder = "Station" Or
                 mdisrow("status") <> repDs.Tables("mdis").Rows(n + 1)("status").ToString() And repOrder = "Status" Then
