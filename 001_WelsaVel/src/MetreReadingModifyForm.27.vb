@@ -504,9 +504,9 @@ Partial Public Class MetreReadingModifyForm
                     e.Graphics.DrawString(str, Fontbill, colorbrush, ndatapoint)
 
 
-                    ' On total rows the cash-received columns depend only on the setting, not on
-                    ' the remark choice.
-                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+                    ' On total rows the cash-received columns take the remark column's place, as on
+                    ' the entry rows.
+                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" And Not ((txtRemarkCond.Text <> "Not Req.") And (txtRemarkCond.Text <> "Item Rem")) Then
 
 
                         If Val(repDr.Item("Card1")) <> 0 Then
@@ -586,7 +586,7 @@ Partial Public Class MetreReadingModifyForm
             e.Graphics.DrawString(str, Fontbill, colorbrush, ndatapoint)
             totCr = 0
 
-            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" And Not ((txtRemarkCond.Text <> "Not Req.") And (txtRemarkCond.Text <> "Item Rem")) Then
                 'last line  total
 
                 If totCard1Net <> 0 Then
@@ -594,7 +594,7 @@ Partial Public Class MetreReadingModifyForm
                 Else
                     str = "-"
                 End If
-                textboxsize = New SizeF(e.Graphics.MeasureString(str, datafont))
+                textboxsize = New SizeF(e.Graphics.MeasureString(str, Fontbill))
                 colorbrush = New SolidBrush(Drawing.Color.Black)
                 ndatapoint = New Point(795 + ((90 - textboxsize.Width)), para_y)
                 e.Graphics.DrawString(str, Fontbill, colorbrush, ndatapoint)
@@ -605,7 +605,7 @@ Partial Public Class MetreReadingModifyForm
                 Else
                     str = "-"
                 End If
-                textboxsize = New SizeF(e.Graphics.MeasureString(str, datafont))
+                textboxsize = New SizeF(e.Graphics.MeasureString(str, Fontbill))
                 colorbrush = New SolidBrush(Drawing.Color.Black)
                 ndatapoint = New Point(895 + ((90 - textboxsize.Width)), para_y)
                 e.Graphics.DrawString(str, Fontbill, colorbrush, ndatapoint)

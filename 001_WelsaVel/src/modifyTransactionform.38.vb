@@ -347,7 +347,7 @@ Partial Friend Class modifyTransactionform
                         P = New Point(CInt(795 + ((90 - TS.Width))), nY)
                         e.Graphics.DrawString(temp, T, SB, P)
                         ' Card totals grow only while the card columns replace the remark column.
-                        ' The grand totals print them whenever MultiAdjustmentCashReceived is "Y".
+                        ' The grand totals print them under the same condition.
                         totCard1Net = totCard1Net + Val(repDr.Item("Card1"))
 
 
@@ -504,7 +504,7 @@ Partial Friend Class modifyTransactionform
                     P = New Point(CInt(695 + ((90 - TS.Width))), nY)
                     e.Graphics.DrawString(temp, T2, SB, P)
 
-                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+                    If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" And Not ((txtRemarkCond.Text <> "Not Req.") And (txtRemarkCond.Text <> "Item Rem")) Then
                         ''Card Recd
                         If Val(repDr.Item("Card1")) <> 0 Then
                             temp = Format(Val(repDr.Item("Card1")), "0." + New String("0", setupmodule.Setting.Deci))
@@ -580,7 +580,7 @@ Partial Friend Class modifyTransactionform
             e.Graphics.DrawString(temp, T2, SB, P)
             totCr = 0
 
-            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" Then
+            If setupmodule.Setting.MultiAdjustmentCashReceived = "Y" And Not ((txtRemarkCond.Text <> "Not Req.") And (txtRemarkCond.Text <> "Item Rem")) Then
                 ''Card Recd
                 If totCard1Net <> 0 Then
                     temp = Format(totCard1Net, "0." + New String("0", setupmodule.Setting.Deci))
