@@ -257,8 +257,7 @@ Partial Public Class MetreReadingModifyForm
     Private Sub txtFiltDateFrom_Validating(sender As Object, e As CancelEventArgs) Handles txtFiltDateFrom.Validating
         Dim vDate As Date
         ' The text must match dd-MM-yyyy exactly. Other layouts fail to parse.
-        Date.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate)
-        If Not IsDate(vDate) Then
+        If Not Date.TryParseExact(txtFiltDateFrom.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             ' Cancelling keeps the focus in the box, and Validated does not run until the date is
             ' accepted.
@@ -280,8 +279,7 @@ Partial Public Class MetreReadingModifyForm
 
     Private Sub txtFiltDateTo_Validating(sender As Object, e As CancelEventArgs) Handles txtFiltDateTo.Validating
         Dim vDate As Date
-        Date.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate)
-        If Not IsDate(vDate) Then
+        If Not Date.TryParseExact(txtFiltDateTo.Text, "dd-MM-yyyy", Nothing, Globalization.DateTimeStyles.AdjustToUniversal, vDate) Then
             MsgBox("PLEASE FEED A VALID DATE")
             e.Cancel = True
             txtFiltDateTo.Focus()
