@@ -22,7 +22,7 @@ Partial Public Class MetreReadingModifyForm
         WavesMailerForm.txtTo.Text = DGV.Item("email", DGV.CurrentRow.Index).Value
         WavesMailerForm.txtSubject.Text = remarrk
         ' Falls back to "Sir" when the contact cell is blank.
-        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
+        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
         WavesMailerForm.DGV.Rows.Add()
         ' The CSV mail attaches nothing, so the note row stays empty.
         WavesMailerForm.DGV.Rows(0).Cells("note").Value = emsg
@@ -44,7 +44,7 @@ Partial Public Class MetreReadingModifyForm
         WavesMailerForm.meFocusTo = DGV
         WavesMailerForm.txtTo.Text = DGV.Item("email", DGV.CurrentRow.Index).Value
         WavesMailerForm.txtSubject.Text = remarrk
-        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
+        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty), "Sir") & "," & vbCrLf & "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
         WavesMailerForm.DGV.Rows.Add()
         ' The note row carries the exported file name so the mailer can attach it.
         WavesMailerForm.DGV.Rows(0).Cells("note").Value = filename

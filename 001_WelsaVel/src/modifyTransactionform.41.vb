@@ -117,7 +117,7 @@ Partial Friend Class modifyTransactionform
         WavesMailerForm.txtSubject.Text = subject
         ' Appending String.Empty turns an empty cell into "", so a blank contact falls back to
         ' "Sir".
-        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value), "Sir") & "," & vbCrLf &
+        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty), "Sir") & "," & vbCrLf &
             "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
         WavesMailerForm.DGV.Rows.Add()
         ' Assumes the mailer grid was empty, so the row just added is row 0. On the CSV path the
@@ -142,7 +142,7 @@ Partial Friend Class modifyTransactionform
         WavesMailerForm.meFocusTo = DGV
         WavesMailerForm.txtTo.Text = DGV.Item("email", DGV.CurrentRow.Index).Value
         WavesMailerForm.txtSubject.Text = subject
-        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value), "Sir") & "," & vbCrLf &
+        WavesMailerForm.txtMessage.Text = "Dear " & IIf(Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty).Length > 0, Trim(DGV.Item("cont", DGV.CurrentRow.Index).Value & String.Empty), "Sir") & "," & vbCrLf &
             "Please find herewith your Transaction Document in Soft format." & vbCrLf & vbCrLf & "Thanks"
         WavesMailerForm.DGV.Rows.Add()
         WavesMailerForm.DGV.Rows(0).Cells("note").Value = text
