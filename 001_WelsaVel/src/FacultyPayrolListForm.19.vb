@@ -49,7 +49,7 @@ Partial Public Class FacultyPayrolListForm
                                 ' Drops the 12 characters "DrawPicture(" and the closing ")". The
                                 ' other commands skip their own name length plus one in the same
                                 ' way.
-                                variabel = Mid(variabel, 13, Len(variabel) - 13)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 13, Len(variabel) - 13)
                             Else
                                 variabel = Mid(dr("Field").ToString, 13, Len(dr("Field").ToString) - 13)
                             End If
@@ -95,7 +95,7 @@ Partial Public Class FacultyPayrolListForm
                         For Each dr As DataRow In fdt.Select("Field like '%PaintBox%' AND SUBSTRING(field,1,2)<>'**' AND FRMhead='B. HEADER'")
                             If InStr(dr("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(dr("Field").ToString, 10, Len(dr("Field").ToString) - 10)
                             End If
@@ -124,7 +124,7 @@ Partial Public Class FacultyPayrolListForm
                         For Each dr As DataRow In fdt.Select("Field like '%DrawBox%' AND SUBSTRING(field,1,2)<>'**' AND FRMhead='B. HEADER'")
                             If InStr(dr("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                                variabel = Mid(variabel, 9, Len(variabel) - 9)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 9, Len(variabel) - 9)
                             Else
                                 variabel = Mid(Trim(dr("Field").ToString), 9, Len(Trim(dr("Field").ToString)) - 9)
                             End If
@@ -153,7 +153,7 @@ Partial Public Class FacultyPayrolListForm
                         For Each dr As DataRow In fdt.Select("Field like '%DrawLine%' AND SUBSTRING(field,1,2)<>'**' and FRMhead='B. HEADER'")
                             If InStr(dr("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(dr("Field").ToString, 10, Len(dr("Field").ToString) - 10)
                             End If

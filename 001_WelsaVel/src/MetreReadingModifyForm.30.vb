@@ -53,7 +53,7 @@ Partial Public Class MetreReadingModifyForm
                                 ' Mid from character 13 with length Len - 13 drops the
                                 ' 12-character prefix "DrawPicture(" and the final ")". For
                                 ' "DrawPicture(1,2)", length 16, this leaves "1,2".
-                                variabel = Mid(variabel, 13, Len(variabel) - 13)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 13, Len(variabel) - 13)
                             Else
                                 variabel = Mid(ff_rows("Field").ToString, 13, Len(ff_rows("Field").ToString) - 13)
                             End If
@@ -102,7 +102,7 @@ Partial Public Class MetreReadingModifyForm
                                 variabel = IF_Condition_PrintText(ff_rows("field"), ff_rows("frmhead"))
                                 ' "PaintBox(" is 9 characters, so Mid starts at 10 and the last
                                 ' character is dropped.
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(ff_rows("Field").ToString, 10, Len(ff_rows("Field").ToString) - 10)
                             End If
@@ -133,7 +133,7 @@ Partial Public Class MetreReadingModifyForm
                                 variabel = IF_Condition_PrintText(ff_rows("field"), ff_rows("frmhead"))
                                 ' "DrawBox(" is 8 characters, so Mid starts at 9 and the closing
                                 ' bracket is dropped.
-                                variabel = Mid(variabel, 9, Len(variabel) - 9)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 9, Len(variabel) - 9)
                             Else
                                 variabel = Mid(Trim(ff_rows("Field").ToString), 9, Len(Trim(ff_rows("Field").ToString)) - 9)
                             End If
@@ -163,7 +163,7 @@ Partial Public Class MetreReadingModifyForm
                             '-----Call Value Replacement Module For Line
                             If InStr(ff_rows("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(ff_rows("field"), ff_rows("frmhead"))
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(ff_rows("Field").ToString, 10, Len(ff_rows("Field").ToString) - 10)
                             End If
@@ -295,6 +295,7 @@ Partial Public Class MetreReadingModifyForm
                                 Dim myBackBrush As New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 Dim pPoint As New Point(CInt(x1 + alignment), CInt(y1))
                                 e.Graphics.DrawString(ft_str, b_font, myBackBrush, pPoint)
+                                b_font.Dispose() : myBackBrush.Dispose()
                             End If
                         Next
                     Catch ex As Exception

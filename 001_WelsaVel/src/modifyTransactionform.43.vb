@@ -48,7 +48,7 @@ Partial Friend Class modifyTransactionform
                                 ' Drops the first 12 characters and the last one, so the field
                                 ' must start with the 12-character command name and its opening
                                 ' bracket and end with a closing bracket.
-                                variabel = Mid(variabel, 13, Len(variabel) - 13)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 13, Len(variabel) - 13)
                             Else
                                 variabel = Mid(dr("Field").ToString, 13, Len(dr("Field").ToString) - 13)
                             End If
@@ -104,7 +104,7 @@ Partial Friend Class modifyTransactionform
                                 variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                                 ' Skips the 9-character command name and bracket and drops the
                                 ' last character.
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(dr("Field").ToString, 10, Len(dr("Field").ToString) - 10)
                             End If
@@ -141,7 +141,7 @@ Partial Friend Class modifyTransactionform
                                 variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
                                 ' Skips the 8-character command name and bracket and drops the
                                 ' last character.
-                                variabel = Mid(variabel, 9, Len(variabel) - 9)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 9, Len(variabel) - 9)
                             Else
                                 variabel = Mid(Trim(dr("Field").ToString), 9, Len(Trim(dr("Field").ToString)) - 9)
                             End If
@@ -174,7 +174,7 @@ Partial Friend Class modifyTransactionform
                         For Each dr As DataRow In fdt.Select("Field like '%DrawLine%' AND SUBSTRING(field,1,2)<>'**' and FRMhead='B. HEADER'")
                             If InStr(dr("field"), "IIF(") > 0 Then
                                 variabel = IF_Condition_PrintText(dr("field"), dr("frmhead"))
-                                variabel = Mid(variabel, 10, Len(variabel) - 10)
+                                If Len(variabel) > 0 Then variabel = Mid(variabel, 10, Len(variabel) - 10)
                             Else
                                 variabel = Mid(dr("Field").ToString, 10, Len(dr("Field").ToString) - 10)
                             End If
