@@ -98,6 +98,7 @@ Partial Public Class FacultyPayrolListForm
             ' The form stays disabled for the whole loop and is only re-enabled after the last
             ' row.
             Me.Enabled = False
+            Try
             WaitShadow.Close() : WaitShadow.ShadoAlign(pleasewaitform)
             pleasewaitform.lblMsg1.Text = "Printing"
             pleasewaitform.Refresh()
@@ -133,8 +134,10 @@ Partial Public Class FacultyPayrolListForm
 
                 End If
             Next
+            Finally
             pleasewaitform.Close() : WaitShadow.Close() : Me.Enabled = True
             DGV.Enabled = True : panelSearch.Enabled = True : panelShadow.Visible = False : panelMultiPrint.Visible = False : DGV.Focus()
+            End Try
 
         End If
 

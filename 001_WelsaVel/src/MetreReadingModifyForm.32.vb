@@ -97,6 +97,7 @@ Partial Public Class MetreReadingModifyForm
             load_fromat_Setups(aL_Fname, aL_Pname, formatType)
             ' The form stays disabled until every copy of every voucher has been sent.
             Me.Enabled = False
+            Try
             WaitShadow.Close()
             WaitShadow.Show()
             WaitShadow.ShadoAlign(pleasewaitform)
@@ -114,7 +115,7 @@ Partial Public Class MetreReadingModifyForm
                     vcns = vcns & "," & R.Cells("voucher").Value
                 End If
             Next
-            Dim cnMP As New OleDbConnection
+            Using cnMP As New OleDbConnection
             cnMP.ConnectionString = connectionString
             cnMP.Open()
             Dim cmdMP As New OleDbCommand
@@ -284,6 +285,8 @@ Partial Public Class MetreReadingModifyForm
                     printDtMdis = Nothing
                 Next
             End If
+            End Using
+            Finally
             pleasewaitform.Close()
             WaitShadow.Close()
             Me.Enabled = True
@@ -292,6 +295,7 @@ Partial Public Class MetreReadingModifyForm
             panelShadow.Visible = False
             panelMultiPrint.Visible = False
             DGV.Focus()
+            End Try
         End If
     End Sub
     ''' <summary>

@@ -147,6 +147,7 @@ Partial Class modifyTransactionform
             fileName = "" : folderPath = ""
             load_fromat_Setups(fileName, folderPath, FormatNo)
             Me.Enabled = False
+            Try
             WaitShadow.Close() : WaitShadow.Show() : WaitShadow.ShadoAlign(pleasewaitform)
             pleasewaitform.lblMsg1.Text = "Printing"
             pleasewaitform.Refresh()
@@ -359,6 +360,7 @@ Partial Class modifyTransactionform
                 Next
             End If
             End Using
+            Finally
 
             ' Restores the screen the same way Cancel does.
             pleasewaitform.Close()
@@ -369,6 +371,7 @@ Partial Class modifyTransactionform
             panelShadow.Visible = False
             panelMultiPrint.Visible = False
             DGV.Focus()
+            End Try
         End If
     End Sub
     ''' <summary>
