@@ -107,6 +107,7 @@ Partial Public Class FacultyPayrolListForm
         panelShadow.Visible = False
         ' Repaints the form so the hidden panels disappear before the wait notice is drawn.
         Refresh()
+        Try
         WaitShadow.Show()
         WaitShadow.ShadoAlign(pleasewaitform)
         pleasewaitform.lblMsg1.Text = "Generating Report"
@@ -151,11 +152,13 @@ Partial Public Class FacultyPayrolListForm
         txtMrReport.Text = "All"
         myMrCodeListReport = ""
 
+        Finally
         pleasewaitform.Close()
         WaitShadow.Close()
         DGV.Enabled = True
         panelSearch.Enabled = True
         DGV.Focus()
+        End Try
     End Sub
 
 End Class

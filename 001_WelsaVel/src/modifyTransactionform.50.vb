@@ -192,6 +192,7 @@ repEnd:
         Me.panelShadow.Visible = False
 
         Me.Refresh()
+        Try
 
         WaitShadow.Show()
         WaitShadow.ShadoAlign(pleasewaitform)
@@ -248,11 +249,13 @@ repEnd:
         Me.txtMrReport.Text = "All"
         myMrCodeListReport = ""
 
+        Finally
         pleasewaitform.Close()
         WaitShadow.Close()
         DGV.Enabled = True
         panelSearch.Enabled = True
         DGV.Focus()
+        End Try
     End Sub
 
 End Class
