@@ -255,11 +255,11 @@ Partial Friend Class modifyTransactionform
             OrderFlag = " d.flag "
         End If
         If InStr(comptype, "OPTICAL") > 0 Then
-            stBill = "select d.flag,d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing,s.sname from dis d,items i,supportall as s where d.voucher in (" & strVcn & ") and d.vcn in (" & noString & ") and i.code=d.code and s.code=i.gcode and s.sgcode='GROUP' and mfritem<>'DELETE' and mfritem<>'CANCEL'  "
+            stBill = "select d.flag,d.code,d.batch,sum(d.qty) as qty,sum(d.free)as fqty,sum(d.qty+d.free) as totqty,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd," & IIf(myMrCodeListReport.Length > 0, "d.mr,", "") & "i.billname,i.name,i.packing,s.sname from dis d,items i,supportall as s where d.voucher in (" & strVcn & ") and d.vcn in (" & noString & ") and i.code=d.code and s.code=i.gcode and s.sgcode='GROUP' and mfritem<>'DELETE' and mfritem<>'CANCEL'  "
             If myGroupCodeListReport.Length > 0 Then
                 stBill = stBill & " and i.gcode in(" & myGroupCodeListReport & ") "
             End If
-            stBill = stBill & "  group by d.flag,d.code,d.batch,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing,s.sname "
+            stBill = stBill & "  group by d.flag,d.code,d.batch,d.pack,d.mrp,d.sph,d.cyl,d.axis,d.addd,i.billname,i.name,i.packing,s.sname " & IIf(myMrCodeListReport.Length > 0, ",d.mr", "")
 
             If txtOrderReport.Text = "COMPANY" Then
 
