@@ -358,7 +358,7 @@ Partial Public Class FacultyPayrolListForm
                         drawPoint = New Point(735 + (55 - drawSize.Width), CInt(startY))
                         e.Graphics.DrawString(tmp, drawFont, drawBrush, drawPoint)
                     Else
-                        tmp = Format(repDr("mrp"), "0." + New String("0", Setting.Deci))
+                        tmp = Format(Val(repDr("mrp")), "0." + New String("0", Setting.Deci))
                         drawSize = New SizeF(e.Graphics.MeasureString(tmp, drawFont))
                         drawBrush = New SolidBrush(Color.Black)
                         drawPoint = New Point(665 + (70 - drawSize.Width), CInt(startY))
@@ -371,7 +371,7 @@ Partial Public Class FacultyPayrolListForm
                         e.Graphics.DrawString(tmp, drawFont, drawBrush, drawPoint)
                     End If
                 Else
-                    tmp = Format(repDr("mrp"), "0." + New String("0", Setting.Deci))
+                    tmp = Format(Val(repDr("mrp")), "0." + New String("0", Setting.Deci))
                     drawSize = New SizeF(e.Graphics.MeasureString(tmp, drawFont))
                     drawBrush = New SolidBrush(Color.Black)
                     drawPoint = New Point(715 + (80 - drawSize.Width), CInt(startY))
