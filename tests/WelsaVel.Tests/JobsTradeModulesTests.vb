@@ -743,4 +743,38 @@ Public Class JobsTradeModulesTests
         End Sub))
     End Sub
 
+    ' Due EMI Summary with a loan listed; its Print panel's View previews the summary, and the "Generating Report"
+    ' wait form and its shadow are closed (the panel passes "VIEW", which the closing step once compared with
+    ' "view" only, so both stayed over the screen).
+    <Fact>
+    Public Sub LoanDueEmiSummary_View_ClosesTheWaitForm()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+                                         JobsMastersTests.AddLedger("W7 VIEW PARTY", "SUNDRY DEBTORS")
+                                         ProgramHost.ClickMenu("menuCreateALoan")
+                                         Dim list = newLedgerForm(ledIndex)
+                                         JobsMastersTests.SeekRow(list.DGV, "lname", "W7 VIEW PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim f = ProgramHost.Forms.LoanCreateForm
+                                         f.txtLoanAmount.Text = "12000" : f.txtIntRate.Text = "12"
+                                         ProgramHost.PressKey(f.txtPeriodType, Keys.Space)
+                                         f.txtYear.Text = "1" : f.txtEMIperYear.Text = "12" : f.txtFromDate.Text = "01-04-2026"
+                                         f.btnCalculate.PerformClick()
+                                         f.txtLoanNumber.Text = "W7002" : f.txtEntryDate.Text = "01-04-2026"
+                                         ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                         f.btnSaveYes.PerformClick()
+                                         f.Close()
+                                         ProgramHost.ClickMenu("MenuLoanDueEmiSummaryList")
+                                         Dim d = ProgramHost.Forms.LoanDueEmiSummaryForm
+                                         d.btnOk.PerformClick()
+                                         ProgramHost.WaitFor(Function() d.DGV.Columns.Contains("vcn") AndAlso d.DGV.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("vcn").Value) = "W7002"), "the due EMIs")
+                                         ProgramHost.Raise(d.pbPrint, "OnClick", EventArgs.Empty)
+                                         d.btnView.PerformClick()
+                                         ProgramHost.WaitFor(Function() ProgramHost.Forms.PrintPriviewForm.Visible, "the preview")
+                                         Assert.False(ProgramHost.Forms.pleasewaitform.Visible)
+                                         Assert.False(ProgramHost.Forms.WaitShadow.Visible)
+                                         ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                         ProgramHost.PressKey(d.DGV, Keys.Escape)
+                                     End Sub))
+    End Sub
+
 End Class
