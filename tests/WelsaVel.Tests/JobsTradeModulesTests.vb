@@ -777,4 +777,22 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
+    ' In a finance company, the ceased-loan list with no ceased loan: Enter (open the loan) and F6 (its dues) on the
+    ' empty list do nothing and leave the list usable. Before the mend each key disabled the list and then threw on
+    ' the grid's missing current row, so the list stayed disabled.
+    <Fact>
+    Public Sub LoanList_EnterAndF6OnAnEmptyList_LeaveItUsable()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+                                         ProgramHost.ClickMenu("MenuCeasedLoanList")
+                                         Dim l = ProgramHost.Forms.LoanListForm
+                                         Assert.Equal(0, l.DGV.Rows.Count)
+                                         For Each k In {Keys.Enter, Keys.F6}
+                                             ProgramHost.PressKey(l.DGV, k)
+                                             Assert.True(l.Enabled, k.ToString())
+                                         Next
+                                         l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                                         ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                     End Sub))
+    End Sub
+
 End Class
