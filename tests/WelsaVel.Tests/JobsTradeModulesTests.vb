@@ -795,4 +795,23 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
+    ' The list of loans' report in the Dispatch Summary format, for a day with no bill: "No record found", as the
+    ' other formats say. Before the mend it went on with empty bill lists (an "in ()" that Jet refuses) and stopped
+    ' on an overflow (70 / the number length 0).
+    <Fact>
+    Public Sub LoanList_DispatchSummaryOfNoBill_SaysNoRecord()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+            ProgramHost.ClickMenu("menuListofLoans")
+            Dim l = ProgramHost.Forms.LoanListForm
+            ProgramHost.Raise(l.pbReport, "OnClick", EventArgs.Empty)
+            l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+            l.txtFormatReport.Text = "Dispatch Summary"
+            ProgramHost.Dialogs.Clear()
+            l.btnPreviewReport.PerformClick()
+            Assert.Equal({"No record found"}, ProgramHost.Dialogs)
+            l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+            ProgramHost.PressKey(l.DGV, Keys.Escape)
+        End Sub))
+    End Sub
+
 End Class
