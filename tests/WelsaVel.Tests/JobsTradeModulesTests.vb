@@ -814,4 +814,51 @@ Public Class JobsTradeModulesTests
         End Sub))
     End Sub
 
+    ' A loan list's label (LABEL FOR LEDGERS, one across and one down) whose header draws a line only when BH_W7 is Y:
+    ' the value is not there, so the IIF gives '' and the label is previewed without the line and without a box. Before
+    ' the mend the empty text went to Mid with a negative length: "Syntax is wrong in DrawLine command" on each label.
+    <Fact>
+    Public Sub Loan_LabelLineOnAnUnmetCondition_IsLeftOutWithoutAnError()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+                                         JobsMastersTests.AddLedger("W7 LABEL PARTY", "SUNDRY DEBTORS")
+                                         ProgramHost.ClickMenu("menuCreateALoan")
+                                         Dim list = newLedgerForm(ledIndex)
+                                         JobsMastersTests.SeekRow(list.DGV, "lname", "W7 LABEL PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim f = ProgramHost.Forms.LoanCreateForm
+                                         f.txtLoanAmount.Text = "12000" : f.txtIntRate.Text = "12" : f.txtYear.Text = "1"
+                                         f.txtEMIperYear.Text = "12" : f.txtFromDate.Text = "01-04-2026"
+                                         f.btnCalculate.PerformClick()
+                                         f.txtLoanNumber.Text = "W7L01" : f.txtEntryDate.Text = "01-04-2026"
+                                         ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                         f.btnSaveYes.PerformClick()
+                                         f.Close()
+                                         Dim c = JobsExportsTests.NewFormat(Keys.F, "W7 LOAN LABEL")
+                                         JobsExportsTests.PageSettings(c, New Dictionary(Of Integer, String) From {{1, "1"}, {2, "1"}}, New Dictionary(Of Integer, String()) From {{1, {"10"}}, {2, {"10"}}})
+                                         Dim ed = JobsExportsTests.PartLines(c, "B", {"IIF(BH_W7='Y';'DrawLine(10,10,200,10,1,0,0,0)';'')"})
+                                         ProgramHost.TypeKey(ed.RichTextBox1, ChrW(19))
+                                         JobsExportsTests.CloseFormats(c)
+                                         ' All files (F7 twice), the loan ticked; Print (Ctrl+P), Print Label: the format from label 1, View.
+                                         ProgramHost.ClickMenu("menuListofLoans")
+                                         Dim l = ProgramHost.Forms.LoanListForm
+                                         ProgramHost.PressKey(l.DGV, Keys.F7)
+                                         ProgramHost.PressKey(l.DGV, Keys.F7)
+                                         JobsMastersTests.SeekRow(l.DGV, "vcn", "W7L01")
+                                         l.DGV.CurrentRow.Cells("check").Value = True
+                                         ProgramHost.Raise(l.pbPrint, "OnClick", EventArgs.Empty)
+                                         l.btnPrintLabel.PerformClick()
+                                         l.txtLabelFormatName.Text = "W7 LOAN LABEL" : l.txtLabelNo.Text = "1"
+                                         Dim before = ProgramHost.Dialogs.Count
+                                         l.btnLabelView.PerformClick()
+                                         Dim pv = ProgramHost.Forms.PrintPriviewForm
+                                         Dim doc = pv.PrintPreviewControl1.Document, ended = False
+                                         AddHandler doc.EndPrint, Sub(s, e) ended = True
+                                         ProgramHost.WaitFor(Function() ended, "the preview's page", 20)
+                                         Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                                         pv.btnClose.PerformClick()
+                                         l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                                         ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                     End Sub))
+    End Sub
+
 End Class
