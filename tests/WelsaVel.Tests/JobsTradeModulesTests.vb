@@ -861,4 +861,37 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
+    ' Two shift entries made one after the other on the open metre-reading screen: the second comes under the next
+    ' entry number and starts at the first's end reading (2150), not at the metre's opening (2000).
+    <Fact>
+    Public Sub MetreReading_SecondShiftStartsAtTheFirstsEndReading()
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim keep = Setting.MetreReadingDailyOrShifts
+                                    Setting.MetreReadingDailyOrShifts = "S"
+                                    Try
+                                        ProgramHost.ClickMenu("menuNewMeterReading")
+                                        Dim f = ProgramHost.Forms.MetreReadingForm
+                                        f.btnAddNozel.PerformClick()
+                                        f.txtMetre.Text = "W NOZZLE 2" : f.txtOpening.Text = "2000"
+                                        f.btnOkMetre.PerformClick()
+                                        f.btnCancelMetre.PerformClick()
+                                        Dim entry = Val(f.lblEntryNo.Text)
+                                        ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                        Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("mname").Value & "") = "W NOZZLE 2")
+                                        row.Cells("cls").Value = "2150"
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        f.btnSaveQuit.PerformClick()
+                                        ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                        row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("mname").Value & "") = "W NOZZLE 2")
+                                        Assert.Equal((entry + 1).ToString(), f.lblEntryNo.Text)
+                                        Assert.Equal("2150", CStr(row.Cells("opn").Value & ""))
+                                        ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                        ProgramHost.PressKey(f.txtBillDate, Keys.Escape)
+                                    Finally
+                                        Setting.MetreReadingDailyOrShifts = keep
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
