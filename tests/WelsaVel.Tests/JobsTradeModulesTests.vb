@@ -894,4 +894,39 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
+    ' A metre linked to an item beside one with no item: the end reading typed for the first gives the item's
+    ' dispensed total (100), and F3 opens the second for editing, with a blank item.
+    <Fact>
+    Public Sub MetreReading_MetreWithoutItemKeepsTotalsAndF3Working()
+        ProgramHost.RunDayFirst(Sub()
+                                    CreateItem("W14 DIESEL", "W14 DIESEL", 90, 90, 80, "E", 0, "W14 FUEL", "2710")
+                                    DataTable_Items(0, "")
+                                    ProgramHost.ClickMenu("menuNewMeterReading")
+                                    Dim f = ProgramHost.Forms.MetreReadingForm
+                                    f.btnAddNozel.PerformClick()
+                                    f.txtMetre.Text = "W NOZZLE 3"
+                                    ProgramHost.PressKey(f.txtItem, Keys.Space)
+                                    Dim il = newItemListForm(ifIndex)
+                                    JobsMastersTests.SeekRow(il.DGV, "billname", "W14 DIESEL")
+                                    ProgramHost.PressKey(il.DGV, Keys.Enter)
+                                    f.txtOpening.Text = "3000"
+                                    f.btnOkMetre.PerformClick()
+                                    f.txtMetre.Text = "W NOZZLE 4" : f.txtOpening.Text = "500"
+                                    f.btnOkMetre.PerformClick()
+                                    f.btnCancelMetre.PerformClick()
+                                    ProgramHost.PressKey(f.txtBillDate, Keys.Enter)
+                                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("mname").Value & "") = "W NOZZLE 3")
+                                    f.DGV.CurrentCell = row.Cells("cls")
+                                    row.Cells("cls").Value = "3100"
+                                    ProgramHost.Raise(f.DGV, "OnCellEndEdit", New DataGridViewCellEventArgs(row.Cells("cls").ColumnIndex, row.Index))
+                                    Assert.Equal("100", CStr(f.DGV2.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value & "") = "W14 DIESEL").Cells("disp").Value))
+                                    f.DGV.CurrentCell = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("mname").Value & "") = "W NOZZLE 4").Cells("cls")
+                                    ProgramHost.PressKey(f.DGV, Keys.F3)
+                                    Assert.Equal("W NOZZLE 4||500", f.txtMetre.Text & "|" & f.txtItem.Text & "|" & f.txtOpening.Text)
+                                    f.btnCancelMetre.PerformClick()
+                                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                    ProgramHost.PressKey(f.txtBillDate, Keys.Escape)
+                                End Sub)
+    End Sub
+
 End Class
