@@ -929,4 +929,27 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
+    ' The metre-reading list (Modify Meter Reading), its Report command: Dispatch Summary on a day without bills
+    ' says "No record found" and gives the form back. Before the mend the empty bill lists went on into the item
+    ' query ("in ()", which Jet refuses) and the page count (70 / a number length of 0), and the report failed.
+    ' (The list itself is not loaded: under Mono its column lookups, spelt in lower case, miss the query's
+    ' upper-case columns; the report reads the bills on its own.)
+    <Fact>
+    Public Sub MetreReadingList_DispatchSummaryOnADayWithoutBills_SaysNoRecord()
+        ProgramHost.RunDayFirst(Sub()
+            Dim empty = If(Today = financialyearto, financialyearfrom, financialyearto)
+            ProgramHost.ClickMenu("menuModifyMeterReading")
+            Dim f = ProgramHost.Forms.MetreReadingModifyForm
+            f.txtDateFrom.Text = Format(empty, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+            ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
+            f.txtFormatReport.Text = "Dispatch Summary"
+            Dim before = ProgramHost.Dialogs.Count
+            f.btnPreviewReport.PerformClick()
+            Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
+            Assert.True(f.DGV.Enabled)
+            f.AutoValidate = AutoValidate.Disable
+            f.btnCancel.PerformClick()
+        End Sub)
+    End Sub
+
 End Class
