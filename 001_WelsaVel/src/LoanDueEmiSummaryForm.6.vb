@@ -39,8 +39,6 @@ Partial Public Class LoanDueEmiSummaryForm
 
         Dim tempLedger As String = String.Empty
         Dim total As Double = 0
-        Dim subTotal As Double = 0
-        Dim index As Double = 0
 
         Dim myOldInAreaCode As String = String.Empty
         Dim myLoanDt As New DataTable
@@ -84,8 +82,7 @@ Partial Public Class LoanDueEmiSummaryForm
             Dim pdFlag As Boolean = False
             'is partial in pending then skip from print if full payement
             If myChoice = "nonstarter" Then
-                ' For nonstarter, a record with any pending row on the same ord is skipped and not
-                ' counted in index.
+                ' For nonstarter, a record with any pending row on the same ord is skipped.
                 Dim pd1 As DataRow() = myDtPend.Select("ord='" & dr1("ord") & "'")
                 For Each dr2 As DataRow In pd1
                     pdFlag = True
@@ -95,8 +92,6 @@ Partial Public Class LoanDueEmiSummaryForm
 
             If pdFlag = True Then
                 GoTo nextRecord
-            Else
-                index = index + 1
             End If
 
 
@@ -116,7 +111,6 @@ Partial Public Class LoanDueEmiSummaryForm
                     End With
 
                     total = 0
-                    subTotal = 0
                 End If
 
                 ' Group headings are checked only at a ledger change, so a heading always comes
@@ -229,19 +223,17 @@ Partial Public Class LoanDueEmiSummaryForm
                 If txtCheque.Text = "WITH PDC" Then
                     .Item("balance") = dr1("balance")
                     .Item("pdless") = dr1("pdless")
-                    subTotal = subTotal + dr1("balance")
                     total = total + dr1("balance")
 
                 Else
                     .Item("balance") = Math.Abs(dr1("balance")) - dr1("pdless")
                     .Item("pdless") = dr1("pdless")
-                    subTotal = subTotal + Math.Abs(dr1("balance")) - dr1("pdless")
                     total = total + Math.Abs(dr1("balance")) - dr1("pdless")
                 End If
 
                 ' A running figure within the current ledger, restarted when the ledger total is
                 ' written.
-                .Item("comulative") = subTotal
+                .Item("comulative") = total
                 .Item("duedate") = Format(dr1("duedate"), "dd-MM-yy")
                 .Item("duedays") = DateDiff(DateInterval.Day, dr1("duedate"), Today.Date)
                 .Item("row") = "sub"
@@ -283,24 +275,11 @@ Partial Public Class LoanDueEmiSummaryForm
             ElseIf txtIndexOnPrint.Text = "CITY" Then
                 myOldInAreaCode = dr1("city") & String.Empty
             End If
-            ''**************Total * lines for every branch
-            If index = myDt.Rows.Count AndAlso total <> 0 Then
-                dt.Rows.Add()
-                dt.Rows(dt.Rows.Count - 1).Item("row") = "line"
-
-                dt.Rows.Add()
-                With dt.Rows(dt.Rows.Count - 1)
-                    .Item("balance") = total
-                    .Item("row") = "total"
-                End With
-
-                total = 0
-            End If
 
 nextRecord:
         Next
 
-        ' Closes the last ledger when its total was not written inside the loop.
+        ' The last ledger's line and total rows, once every record has been read.
         If total <> 0 Then
             dt.Rows.Add()
             dt.Rows(dt.Rows.Count - 1).Item("row") = "line"

@@ -29,8 +29,6 @@ Partial Public Class LoanDueEmiSummaryForm
         rowPerPage = 48
         Dim last As String = String.Empty
         Dim balance As Double = 0
-        Dim subBalance As Double = 0
-        Dim totalCount As Double = 0
         Dim indexStr As String = String.Empty
         Dim dtLoan As New DataTable
 
@@ -78,7 +76,6 @@ Partial Public Class LoanDueEmiSummaryForm
             ' other sign passes nobody, and a non-numeric count reads as 0.
             If txtNoDuesSign.Text = ">=" And cnt >= Val(txtNoDues.Text) Or txtNoDuesSign.Text = "<=" And cnt <= Val(txtNoDues.Text) Then
 
-                totalCount += 1
                 Dim drA, drB As DataRow
 
 
@@ -97,7 +94,6 @@ Partial Public Class LoanDueEmiSummaryForm
                             .Item("row") = "total"
                         End With
                         balance = 0
-                        subBalance = 0
                     End If
 
                     ' indexStr starts empty, so the first group gets a heading unless its own
@@ -193,17 +189,15 @@ Partial Public Class LoanDueEmiSummaryForm
                     If txtCheque.Text = "WITH PDC" Then
                         .Item("balance") = r("balance")
                         .Item("pdless") = r("pdless")
-                        subBalance = subBalance + r("balance")
                         balance = balance + r("balance")
                     Else
                         .Item("balance") = Math.Abs(r.Item("balance")) - r.Item("pdless")
                         .Item("pdless") = r("pdless")
-                        subBalance = subBalance + Math.Abs(r.Item("balance")) - r.Item("pdless")
                         balance = balance + Math.Abs(r.Item("balance")) - r.Item("pdless")
                     End If
 
                     ' The running figure restarts only after a total row is written.
-                    .Item("comulative") = subBalance
+                    .Item("comulative") = balance
                     .Item("duedate") = Format(r("duedate"), "dd-MM-yy")
                     .Item("duedays") = DateDiff(DateInterval.Day, r("duedate"), Today.Date)
                     .Item("row") = "sub"
@@ -242,16 +236,6 @@ Partial Public Class LoanDueEmiSummaryForm
                     indexStr = r("routNAme") & String.Empty
                 ElseIf txtIndexOnPrint.Text = "CITY" Then
                     indexStr = r("city") & String.Empty
-                End If
-                If totalCount = myDt.Rows.Count AndAlso balance <> 0 Then
-                    dt.Rows.Add()
-                    dt.Rows(dt.Rows.Count - 1)("row") = "line"
-                    dt.Rows.Add()
-                    With dt.Rows(dt.Rows.Count - 1)
-                        .Item("balance") = balance
-                        .Item("row") = "total"
-                        balance = 0
-                    End With
                 End If
             End If
 

@@ -37,7 +37,6 @@ Partial Public Class LoanDueEmiSummaryForm
         ' This local hides the class field of the same name. The field is only reset at the end,
         ' through Me.carrBalance.
         Dim carrBalance As Double = 0
-        Dim carrCumu As Double = 0
         Dim trNo As Double = 0
         Dim areaName As String = String.Empty
         Dim dtWadd As New DataTable
@@ -82,8 +81,7 @@ Partial Public Class LoanDueEmiSummaryForm
             ' two groups.
             If ledName <> Trim(r("lname") & r("city") & String.Empty) Then
                 ind = 1
-                ' A closing line and total row are written only for a nonzero balance, and
-                ' carrCumu is reset for every new borrower.
+                ' A closing line and total row are written only for a nonzero balance.
                 If carrBalance <> 0 Then
                     dt.Rows.Add()
 
@@ -96,9 +94,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     End With
 
                     carrBalance = 0
-                    carrCumu = 0
                 End If
-                carrCumu = 0
 
                 ' areaName holds the previous row's value, so a heading is written only when the
                 ' group value changes between borrowers.
@@ -206,18 +202,17 @@ Partial Public Class LoanDueEmiSummaryForm
                     If txtCheque.Text = "WITH PDC" Then
                         .Item("balance") = (r("balance"))
                         .Item("pdless") = r("pdless")
-                        carrCumu = carrCumu + r("balance")
                         carrBalance = carrBalance + (r("balance"))
                     Else
-                        ' Without PDC the row, the cumulative and the total all take
+                        ' Without PDC the row and the running balance both take
                         ' |balance| - pdless. For balance -500 and pdless 200 each adds 300.
                         .Item("balance") = Math.Abs(r("balance")) - r("pdless")
                         .Item("pdless") = r("pdless")
-                        carrCumu = carrCumu + Math.Abs(r("balance")) - r("pdless")
                         carrBalance = carrBalance + Math.Abs(r("balance")) - r("pdless")
                     End If
 
-                    .Item("comulative") = carrCumu
+                    ' The cumulative column is the borrower's running balance.
+                    .Item("comulative") = carrBalance
                     .Item("duedate") = Format(r("duedate"), "dd-MM-yy")
                     .Item("duedays") = DateDiff(DateInterval.Day, CDate(r("duedate")), Today.Date)
 
