@@ -257,15 +257,13 @@ Partial Public Class LoanListForm
                     End If
                     repDt.Rows.Add()
                     If repFormat = "Party Register" AndAlso lastVcn <> dr1("vcn") Then
-                        If repFormat = "Party Register" Then
-                            repDt.Rows(repDt.Rows.Count - 1)("challan") = dr1("vcn")
-                            If Trim(dr1("challan") & String.Empty).Length > 0 Then
-                                repDt.Rows(repDt.Rows.Count - 1)("date") = dr1("challan")
-                            Else
-                                repDt.Rows(repDt.Rows.Count - 1)("date") = Format(dr1("date"), "dd-MM-yy")
-                            End If
-
+                        repDt.Rows(repDt.Rows.Count - 1)("challan") = dr1("vcn")
+                        If Trim(dr1("challan") & String.Empty).Length > 0 Then
+                            repDt.Rows(repDt.Rows.Count - 1)("date") = dr1("challan")
+                        Else
+                            repDt.Rows(repDt.Rows.Count - 1)("date") = Format(dr1("date"), "dd-MM-yy")
                         End If
+
                         repDt.Rows(repDt.Rows.Count - 1)("othCash") = dr1("othamt1")
                         repDt.Rows(repDt.Rows.Count - 1)("gene1") = dr1("gene1")
                     End If

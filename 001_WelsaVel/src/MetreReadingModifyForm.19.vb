@@ -236,13 +236,11 @@ Partial Public Class MetreReadingModifyForm
                     End If
                     repDt.Rows.Add()
                     If repFormat = "Party Register" AndAlso prevVcn <> vls("vcn") Then
-                        If repFormat = "Party Register" Then
-                            repDt.Rows(repDt.Rows.Count - 1)("challan") = vls("vcn")
-                            If Trim(vls("challan") & "").Length > 0 Then
-                                repDt.Rows(repDt.Rows.Count - 1)("date") = vls("challan")
-                            Else
-                                repDt.Rows(repDt.Rows.Count - 1)("date") = Format(vls("date"), "dd-MM-yy")
-                            End If
+                        repDt.Rows(repDt.Rows.Count - 1)("challan") = vls("vcn")
+                        If Trim(vls("challan") & "").Length > 0 Then
+                            repDt.Rows(repDt.Rows.Count - 1)("date") = vls("challan")
+                        Else
+                            repDt.Rows(repDt.Rows.Count - 1)("date") = Format(vls("date"), "dd-MM-yy")
                         End If
                         repDt.Rows(repDt.Rows.Count - 1)("othCash") = vls("othamt1")
                         repDt.Rows(repDt.Rows.Count - 1)("gene1") = vls("gene1")
