@@ -4,6 +4,8 @@ Imports System.Drawing.Printing
 Partial Public Class MetreReadingModifyForm
     Inherits Form
 
+    Private mySettingLoaded As Boolean
+
 #Region "Checked Details"
 #End Region
 
@@ -268,6 +270,10 @@ Partial Public Class MetreReadingModifyForm
 
         Label = myLabel
         format_LabelGetSetting()
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
         Dim TotalCount As Integer = 0
         For row As Integer = 0 To DGV.Rows.Count - 1
             ' Only the exact texts "ALL" and "SELECTED" count rows. Any other text gives
@@ -316,7 +322,8 @@ Partial Public Class MetreReadingModifyForm
     Private Sub format_LabelGetSetting()
         Dim LabLineString(0 To 7) As Short
         ' With On Error Resume Next, a missing row or a value that won't convert skips only that
-        ' assignment. Whatever was already in that setting stays.
+        ' assignment. Whatever was already in that setting stays. A format with fewer than the 10
+        ' SETTING rows read below is not read at all, and format_Label stops.
         On Error Resume Next
         LineString = ""
         Dim con As New OleDbConnection
@@ -335,6 +342,9 @@ Partial Public Class MetreReadingModifyForm
         fdt = New DataTable
         da1.Fill(fdt)
         con.Close()
+        mySettingLoaded = False
+        mySettingLoaded = (ds.Tables("mdoc1_table").Rows.Count >= 10)
+        If Not mySettingLoaded Then Exit Sub
 
         ' The SETTING rows are read by position in sno order. Row 0 gives ftp_vert and the column
         ' list, row 1 gives ftp_horz and the row list, rows 2 to 7 give line, total, margins and
