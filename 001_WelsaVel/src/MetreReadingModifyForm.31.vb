@@ -46,9 +46,9 @@ Partial Public Class MetreReadingModifyForm
             Case "BH_PARTYA2"
                 Print_Text = Trim(mydatarow("Add2")) & ""
             Case "BH_PARTYA23"
-                Print_Text = Microsoft.VisualBasic.Left(mydatarow("add2") & "" & mydatarow("add3"), Vari_Length)
+                Print_Text = Microsoft.VisualBasic.Left(mydatarow("add2") & " " & mydatarow("add3"), Vari_Length)
             Case "BH_PARADDALL"
-                Print_Text = Microsoft.VisualBasic.Left(mydatarow("add1") & "" & mydatarow("add2") & "" & mydatarow("add3"), Vari_Length)
+                Print_Text = Microsoft.VisualBasic.Left(mydatarow("add1") & " " & mydatarow("add2") & " " & mydatarow("add3"), Vari_Length)
             Case "BH_PARTYCT"
                 Print_Text = Microsoft.VisualBasic.Left(mydatarow("lcity").ToString, Vari_Length)
             Case "BH_PARTYCONT"
