@@ -62,7 +62,11 @@ Partial Public Class MetreReadingModifyForm
         Next
         daSelect1 = New OleDb.OleDbDataAdapter(cmdSelect1)
         dt = New DataTable
-        daSelect1.Fill(dt)
+        Try
+            daSelect1.Fill(dt)
+        Finally
+            cnSelect1.Close()
+        End Try
         If dt.Rows.Count > 0 Then
             _IsF8 = True
         End If
@@ -171,6 +175,7 @@ Partial Public Class MetreReadingModifyForm
         If e.KeyCode = Keys.Escape Then
 
             ePanel.Visible = False
+            Me.BeginInvoke(New MethodInvoker(AddressOf ePanel.Dispose))
             panelShadow.Visible = False
             DGV.Enabled = True
             DGV.Focus()
@@ -180,16 +185,18 @@ Partial Public Class MetreReadingModifyForm
                 ' before the call.
                 meAsEway = "eway"
                 ePanel.Visible = False
+                Me.BeginInvoke(New MethodInvoker(AddressOf ePanel.Dispose))
                 panelShadow.Visible = False
                 Design_EwayTextBoxes()
             ElseIf Mid(eDGV.Item("cmd", eDGV.CurrentRow.Index).Value, 1, 1) = "B" Then
                 meAsEway = "ceway"
                 ePanel.Visible = False
+                Me.BeginInvoke(New MethodInvoker(AddressOf ePanel.Dispose))
                 panelShadow.Visible = False
                 Design_EwayTextBoxes()
             ElseIf Mid(eDGV.Item("cmd", eDGV.CurrentRow.Index).Value, 1, 1) = "C" Then
                 ' The whole form is disabled while the file dialog and import run. Any exception
-                ' is swallowed, so the form is always re-enabled afterwards.
+                ' is reported, and the form is always re-enabled afterwards.
                 Me.Enabled = False
                 Try
                     Dim openFileDialog1 As New OpenFileDialog()
@@ -203,7 +210,7 @@ Partial Public Class MetreReadingModifyForm
                         ImportInvoiceEWAYbillNo(FileToLoad)
                     End If
                 Catch ex As Exception
-
+                    MsgBox(ex.Message)
                 End Try
                 Me.Enabled = True
             End If
@@ -212,8 +219,8 @@ Partial Public Class MetreReadingModifyForm
 
     Sub Design_EwayTextBoxes()
 
-        ' The menu panel was hidden but still belongs to the form. Only the ePanel reference moves
-        ' to the new panel.
+        ' The menu panel was hidden and is disposed once its key event completes. The ePanel
+        ' reference moves to the new panel.
         ePanel = New Panel
 
         ePanel.Parent = Me
