@@ -45,7 +45,7 @@ Partial Class MetreReadingModifyForm
                 ' If the file already exists, nothing is written, but the existing file is still
                 ' opened below.
                 If Not System.IO.File.Exists(strFilePath) Then
-                    Dim FSW = System.IO.File.CreateText(strFilePath)
+                    Using FSW = System.IO.File.CreateText(strFilePath)
                     FSW.WriteLine("{")
 
                     FSW.WriteLine("""version"":""1.0.0501"",")
@@ -155,7 +155,7 @@ Partial Class MetreReadingModifyForm
                                 FSW.WriteLine(Space(33) + """sgstRate"":" & drj.sgstp & ",")
                                 FSW.WriteLine(Space(33) + """cgstRate"":" & drj.cgstp & ",")
                                 FSW.WriteLine(Space(33) + """igstRate"":" & drj.igstp & ",")
-                                FSW.WriteLine(Space(33) + """cessRate"":" & drj.bedp & ",")
+                                FSW.WriteLine(Space(33) + """cessRate"":" & drj.bedp)
                                 dre("prt") = "YES"
                                 is1 = 1
                                 sls = sls + 1
@@ -181,6 +181,7 @@ Partial Class MetreReadingModifyForm
                     FSW.WriteLine("}")
                     FSW.Flush()
                     FSW.Close()
+                    End Using
                 End If
                 System.Diagnostics.Process.Start(filepatheway)
 
@@ -238,7 +239,7 @@ Partial Class MetreReadingModifyForm
                             End If
 
                             ' The permit number is written without quotes, as a JSON number.
-                            FSW.WriteLine(Space(38) + """ewbno"":" & drc("ewaybill") & ",")
+                            FSW.WriteLine(Space(38) + """ewbno"":" & drc("ewaybill"))
                             drc("prt") = "YES"
                         End If
                         ix = 1
