@@ -36,6 +36,7 @@ Partial Public Class MetreReadingModifyForm
         Dim objConn As New OleDbConnection()
         objConn = New OleDbConnection(sConnectionString)
         objConn.Open()
+        Try
 
         Dim dt As DataTable = objConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
         Dim dbDataSet As New DataTable()
@@ -56,9 +57,15 @@ Partial Public Class MetreReadingModifyForm
             sqlCmd.Parameters.AddWithValue("@a", ro("doc no"))
 
             connection.Open()
-            sqlCmd.ExecuteNonQuery()
-            connection.Close()
+            Try
+                sqlCmd.ExecuteNonQuery()
+            Finally
+                connection.Close()
+            End Try
         Next
+        Finally
+            objConn.Close()
+        End Try
         MsgBox("Updated Succefully")
     End Sub
 
