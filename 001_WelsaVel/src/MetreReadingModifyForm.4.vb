@@ -304,7 +304,7 @@ Partial Public Class MetreReadingModifyForm
         DGV_OTHER.Columns("colValue").DefaultCellStyle.Font = New System.Drawing.Font("Verdana", 12, FontStyle.Regular)
         DGV_OTHER.Columns("colValue").DefaultCellStyle.ForeColor = Color.Blue
 
-        DGV_OTHER.Columns("colValue").Width = DGV_TOTAL.Width - 120
+        DGV_OTHER.Columns("colValue").Width = DGV_OTHER.Width - 120
         DGV_OTHER.RowTemplate.Height = 23
 
     End Sub
