@@ -59,9 +59,13 @@ Partial Public Class MetreReadingModifyForm
 
             Dim addapter As New OleDb.OleDbDataAdapter(CustomersCommand)
             myDt = New DataTable
-            CustomersConnection.Open()
-            addapter.Fill(myDt)
-            CustomersConnection.Close()
+            Try
+                CustomersConnection.Open()
+                addapter.Fill(myDt)
+            Finally
+                CustomersConnection.Close()
+                CustomersConnection.Dispose()
+            End Try
 
             lblHeading.Text = "METRE READING" & " (" & Format(modDateFrom, "dd-MMM-yy") & " to " & Format(modDateTo, "dd-MMM-yy") & ")"
             lblSearch.Text = ""
