@@ -9,10 +9,14 @@ Partial Public Class MetreReadingModifyForm
     Public Sub GetBillDetail()
         Try
 
-            ' A cancelled bill only shows lblCancel. The totals grids and customer labels keep
-            ' whatever the previous bill put there.
+            ' A cancelled bill only shows lblCancel. The totals grids and customer labels are
+            ' emptied.
             If DGV.Item("canc", DGV.CurrentRow.Index).Value = "Y" Then
                 lblCancel.Visible = True
+                DGV_TOTAL.Rows.Clear()
+                DGV_OTHER.Rows.Clear()
+                lblAdd1.Text = "" : lblAdd2.Text = "" : lblAdd3.Text = "" : lblContact.Text = ""
+                lblPhone.Text = "" : lblTin.Text = "" : lblState.Text = ""
                 Exit Sub
             End If
             Dim BtDt As Date
@@ -207,10 +211,11 @@ Partial Public Class MetreReadingModifyForm
                     lblTin.Text = ""
                 End If
             End If
-            ' Unlike the other labels, lblState has no Else branch, so a null paradd leaves the
-            ' text already shown.
+            ' A null paradd empties lblState, like the other labels.
             If Not IsDBNull(DGV.Item("paradd", DGV.CurrentRow.Index).Value) Then
                 lblState.Text = Trim(DGV.Item("paradd", DGV.CurrentRow.Index).Value)
+            Else
+                lblState.Text = ""
             End If
 
 
@@ -360,7 +365,7 @@ Partial Public Class MetreReadingModifyForm
         flt = String.Empty
         ' The search text is upper-cased and its single quotes are doubled, so a quote in the text
         ' stays inside the LIKE literal. The match is a substring anywhere in searchtext.
-        flt = " (" & "searchtext" & " like '%" & Replace(UCase(lblSearch.Text), "'", "''") & "%') "
+        flt = " (" & "searchtext" & " like '%" & BankImportForm.EscapeLikeValue(UCase(lblSearch.Text)) & "%') "
         ' Each search filters the full myDt, not the previous view, and sorts by vcnname.
         Dim dv As DataView = New DataView(myDt, flt, vcnname, DataViewRowState.CurrentRows)
         DGV.DataSource = dv
