@@ -11,6 +11,7 @@ Imports System.Drawing.Text
 Module Module5
 
     Public MyFontCollection As New PrivateFontCollection
+    Private MyFontPointers As New List(Of IntPtr)
 
     Function GetCeDate() As String
         Return Format(Now, "dd-MM-yyyy hh:mm:ss")
@@ -365,6 +366,7 @@ Module Module5
             Next J
         Next I
         Dim Word As String = MainUnit + " "
+        Dim EmptyWord As String = Word
         Dim Num As String = Format(curAmount, "000000000.00")
         Dim ValCrore As Short = Val(Microsoft.VisualBasic.Left(Num, 2)) & " "
 
@@ -378,7 +380,7 @@ Module Module5
         Dim ValRest As Short = Val(Mid(Num, 8, 2))
         If ValRest <> 0 Then Word = Word + Units(ValRest) + " "
 
-        If Word = "" Then Word = Units(0) + " "
+        If Word = EmptyWord Then Word = Word + Units(0) + " "
         If Val(Microsoft.VisualBasic.Right(Num, 2)) > 0 Then
             Word = Word & FirstUnit & " And " + Units(Microsoft.VisualBasic.Right(Num, 2)) & lastUnit 'Paisa
         Else
@@ -404,8 +406,8 @@ Err_Renamed:
             ' Now add this allocated memory font to the MyFontCollection 
             MyFontCollection.AddMemoryFont(pointerToFont, fontmemory.Length)
 
-            ' Free the memory after adding it to myFontCollection
-            Runtime.InteropServices.Marshal.FreeCoTaskMem(pointerToFont)
+            ' Keep the memory alive while myFontCollection uses it
+            MyFontPointers.Add(pointerToFont)
         Next
     End Sub
 
@@ -417,13 +419,13 @@ Err_Renamed:
     End Sub
 
     Public Sub update_BalanceofLedgers(id As String)
+        Dim conn As OleDbConnection = Nothing
         Try
             Dim bal As Double
             Dim dbcr As String = String.Empty
             Dim sbresult As String
             sbresult = String.Empty
 
-            Dim conn As OleDbConnection
             conn = New OleDbConnection()
             conn.ConnectionString = connectionString
             conn.Open()
@@ -463,12 +465,15 @@ Err_Renamed:
             conn.Close()
         Catch iex As Exception
             MsgBox(iex.ToString)
+        Finally
+            If conn IsNot Nothing Then conn.Close()
         End Try
     End Sub
 
     Public Sub SaveFileNames(filename As String, msg As String)
         Dim con = New OleDbConnection() With {.ConnectionString = connectionString}
         Dim cmd As OleDbCommand = New OleDbCommand()
+        Dim retried As Boolean = False
 
 again_save:
         Try
@@ -481,9 +486,12 @@ again_save:
             cmd.ExecuteNonQuery()
             con.Close()
         Catch ex As Exception
-            WavesSelfDoctor.CreateTable_myFiles()
             con.Close()
-            GoTo again_save
+            If Not retried Then
+                retried = True
+                WavesSelfDoctor.CreateTable_myFiles()
+                GoTo again_save
+            End If
         End Try
     End Sub
 
