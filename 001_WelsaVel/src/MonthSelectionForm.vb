@@ -96,7 +96,7 @@ Public Class MonthSelectionForm
             DGV.Left = 5
             DGV.Top = 5
             DGV.Width = Me.Width - 10
-            DGV.Height = Int(panelMain.Height - 40) / 28 * 28
+            DGV.Height = Int((panelMain.Height - 40) / 28) * 28
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -224,7 +224,7 @@ Public Class MonthSelectionForm
 
             ' Codes 13 and 27 are Enter and Escape, which DGV_KeyDown acts on, so they never reach
             ' the search text.
-            If keyAscii <> 13 And keyAscii <> 27 And keyAscii <> 113 And keyAscii <> 114 Then
+            If keyAscii <> 13 And keyAscii <> 27 Then
 
                 If keyAscii = 8 Then
                     textLength = Len(lblSearch.Text)
@@ -377,6 +377,7 @@ Public Class MonthSelectionForm
     ''' 'January','March'. With nothing ticked it uses the current row's month alone.
     ''' </summary>
     Private Sub selectStation()
+        CityList = String.Empty
         For i = 0 To DGV.Rows.Count - 1
             If DGV.Item("check", i).Value = True Then CityList = CityList & "'" & DGV.Item("mth", i).Value & "',"
         Next
