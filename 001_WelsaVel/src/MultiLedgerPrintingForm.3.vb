@@ -213,19 +213,29 @@ Partial Public Class MultiLedgerPrintingForm
         End If
         Dim mydatetest As DateTime
 
-        DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest)
+        If Not DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest) Then
+            MsgBox("PLEASE FEED A VALID DATE")
+            e.Cancel = True
+            txtDateFrom.Focus()
+            Exit Sub
+        End If
 
         ' A date outside the financial year keeps its "dd-MM-" part and takes the other boundary's
         ' year, then is parsed again. For a year running from April of N to March of N+1, a day in
         ' May of N+1 becomes May of N, and a day in February of N becomes February of N+1. The
-        ' loop ends only once the parsed date lies inside the range.
+        ' loop ends once the parsed date lies inside the range, or cancels if the text no longer parses.
         While (mydatetest < financialyearfrom) Or (mydatetest > financialyearto)
             If mydatetest < financialyearfrom Then
                 txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearto)
             ElseIf mydatetest > financialyearto Then
                 txtDateFrom.Text = Mid(txtDateFrom.Text, 1, 5) & Year(financialyearfrom)
             End If
-            DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest)
+            If Not DateTime.TryParseExact(txtDateFrom.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest) Then
+                MsgBox("PLEASE FEED A VALID DATE")
+                e.Cancel = True
+                txtDateFrom.Focus()
+                Exit Sub
+            End If
         End While
 
     End Sub
@@ -251,7 +261,12 @@ Partial Public Class MultiLedgerPrintingForm
 
         ' The check above uses DateCulture, but this parse uses the fixed "dd-MM-yyyy" pattern
         ' that the range loop below edits by position.
-        DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest)
+        If Not DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest) Then
+            MsgBox("PLEASE FEED A VALID DATE")
+            e.Cancel = True
+            txtDateTo.Focus()
+            Exit Sub
+        End If
 
         While (mydatetest < financialyearfrom) Or (mydatetest > financialyearto)
             If mydatetest < financialyearfrom Then
@@ -259,7 +274,12 @@ Partial Public Class MultiLedgerPrintingForm
             ElseIf mydatetest > financialyearto Then
                 txtDateTo.Text = Mid(txtDateTo.Text, 1, 5) & Year(financialyearfrom)
             End If
-            DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest)
+            If Not DateTime.TryParseExact(txtDateTo.Text, "dd-MM-yyyy", Nothing, System.Globalization.DateTimeStyles.AdjustToUniversal, mydatetest) Then
+                MsgBox("PLEASE FEED A VALID DATE")
+                e.Cancel = True
+                txtDateTo.Focus()
+                Exit Sub
+            End If
         End While
 
     End Sub
@@ -272,6 +292,7 @@ Partial Public Class MultiLedgerPrintingForm
 
         mycon.ConnectionString = connectionString
         mycon.Open()
+        Try
         Dim mygroup As String
         ' The group is looked up by trimmed ordno. Rows(0) assumes the query returns at least one
         ' row.
@@ -288,9 +309,11 @@ Partial Public Class MultiLedgerPrintingForm
             Dim dadacgroup1 As New OleDbDataAdapter(gstr, mycon)
             dadacgroup1.SelectCommand.Parameters.AddWithValue("@ordno", Trim(mygroup))
             Dim dsacgroup1 As New DataSet
-            dadacgroup.Fill(dsacgroup, "acgroup1_table")
+            dadacgroup1.Fill(dsacgroup1, "acgroup1_table")
         End If
+        Finally
         mycon.Close()
+        End Try
     End Sub
 
 
@@ -309,11 +332,11 @@ Partial Public Class MultiLedgerPrintingForm
         lblSearch.Text = ""
         ' The row index and ledger ID are stored before the period panel opens, so they record the
         ' row the statement will be built for.
-        AllLedgerIDX = DGV.CurrentRow.Index
-        Single_ledgerid = DGV.Item("colID", DGV.CurrentRow.Index).Value
         If DGV.Rows.Count = 0 Then
             MsgBox("Please select any record then press enter", MsgBoxStyle.Critical)
         Else
+            AllLedgerIDX = DGV.CurrentRow.Index
+            Single_ledgerid = DGV.Item("colID", DGV.CurrentRow.Index).Value
             ' Disabling the grid marks the period-entry state. txtDate_Enter checks this state
             ' before sending Home.
             DGV.Enabled = False
