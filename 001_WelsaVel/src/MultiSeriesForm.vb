@@ -515,7 +515,7 @@ Public Class MultiSeriesForm
         ElseIf e.KeyCode = Keys.Delete Then
             ' After a confirmed delete the list is reloaded from the database.
             reply = MsgBox("Delete Series", MsgBoxStyle.YesNo)
-            If reply = vbYes Then
+            If reply = vbYes AndAlso DGV.CurrentRow IsNot Nothing Then
                 mySeriesCode = DGV("code", DGV.CurrentRow.Index).Value
                 DeleteSeries()
                 Load_Series()
