@@ -9,9 +9,9 @@ Module MultiSeriesModule
     ''' </summary>
     Public Function GetSeriesByCode(ByVal series As String, ByVal seriesCode As String, ByVal seriesUsedFor As String) As SeriesClass
         Dim _SeriesClass As New SeriesClass
+        Dim connSup As OleDbConnection
+        connSup = New OleDbConnection
         Try
-            Dim connSup As OleDbConnection
-            connSup = New OleDbConnection
             connSup.ConnectionString = connectionString
             connSup.Open()
             Dim CmsSup As OleDbCommand
@@ -73,6 +73,8 @@ Module MultiSeriesModule
                 Exit For
             Next
         Catch ex As Exception
+        Finally
+            connSup.Close()
         End Try
 
         Return _SeriesClass
@@ -99,7 +101,7 @@ Module MultiSeriesModule
             _seriesCode = String.Empty
             _seriesName = String.Empty
             _series = String.Empty
-            _sgcode = "SEIRES"
+            _sgcode = "SERIES"
             _cashCreditStatus = String.Empty
             _calculation = String.Empty
             _printFormat = String.Empty
