@@ -539,6 +539,7 @@ Public Class NarcoticsReportForm
         ' rl is 1-based. It is printed as the serial number, and the table index is rl - 1.
         For rl As Integer = curRow To repDt.Rows.Count
             repDr = repDt.Rows(rl - 1)
+            pf.Dispose()
             pf = New Font("Arial", 9, FontStyle.Regular)
             itemLine = itemLine + 1
 
@@ -546,20 +547,20 @@ Public Class NarcoticsReportForm
 
             printString = rl
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             ' Right-aligns the serial number in a 40-wide column, so it ends at x = 90.
             StartPoint = New Point(50 + (40 - SizeF2.Width), ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = Format(repDr("date"), "dd-MM-yy")
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(100, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = repDr("vcn")
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(170, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
@@ -567,25 +568,25 @@ Public Class NarcoticsReportForm
             ' one starts at 420.
             printString = Mid(repDr("gene1") & String.Empty, 1, 20)
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(250, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = Mid(repDr("gene4") & String.Empty, 1, 20)
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(420, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = Mid(repDr("gene6") & String.Empty, 1, 20)
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(590, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = Mid(repDr("billname") & String.Empty, 1, 20)
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(760, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
@@ -594,20 +595,20 @@ Public Class NarcoticsReportForm
             ' quantity column.
             printString = Mid(repDr("batch") & String.Empty, 1, 12)
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(960, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = repDr("qty") & String.Empty
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             ' Right-aligns the quantity so it ends at x = 1090, with the unit starting at 1095.
             StartPoint = New Point(1050 + (40 - SizeF2.Width), ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
             printString = repDr("unit") & String.Empty
             SizeF2 = New SizeF(e.Graphics.MeasureString(printString, pf))
-            myBrush = New SolidBrush(Color.Black)
+            myBrush.Color = Color.Black
             StartPoint = New Point(1095, ptf)
             e.Graphics.DrawString(printString, pf, myBrush, StartPoint)
 
@@ -710,7 +711,7 @@ Public Class NarcoticsReportForm
                 rc += 1
 
                 .Cells(rc, 10).MergeCells = True
-                .Cells(rc, 2).Value = "STOCK REGISTER DATE WISE" & " " & "from " & txtDateFrom.Text & " to " & txtDateTo.Text
+                .Cells(rc, 2).Value = myReportType & " DRUG REGISTER" & " " & "from " & txtDateFrom.Text & " to " & txtDateTo.Text
                 FormatRow(rc, 10, xlworksheet, StyleExcel.Merge, StyleExcel.Ledger, Color.Navy, Color.White, 2)
                 cc = 0
                 rc = rc + 1
@@ -829,13 +830,13 @@ Public Class NarcoticsReportForm
                     End If
                 Next
             End If
-            releaseObject(xlapp)
-            releaseObject(xlworkbook)
-            releaseObject(xlworksheet)
         Catch ex As Exception
             ' Any failure in building or saving the sheet is shown with the full exception text.
             MsgBox(ex.ToString)
         Finally
+            releaseObject(xlapp)
+            If xlworkbook IsNot Nothing Then releaseObject(xlworkbook)
+            If xlworksheet IsNot Nothing Then releaseObject(xlworksheet)
             xlapp = Nothing
             xlworkbook = Nothing
             xlworksheet = Nothing
