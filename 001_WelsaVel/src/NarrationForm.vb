@@ -222,6 +222,7 @@ Public Class NarrationForm
             End If
             Exit Sub
         ElseIf e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9 Then
+            If DGV.RowCount = 0 OrElse DGV.FirstDisplayedScrollingRowIndex + (e.KeyCode - 96) >= DGV.RowCount Then e.Handled = True : Exit Sub
             If meCallFrom = "VoucherEntryForm" Then
                 ' NumPad0..NumPad9 have key codes 96..105, so subtracting 96 gives the digit,
                 ' counted from the top visible row to match the 0-9 labels beside the grid. For
@@ -302,7 +303,7 @@ Public Class NarrationForm
                 Next
 
                 If typ <> 1 And X > 0 Then
-                    If Val(Strings.Right(lblSearch.Text, 1)) >= 0 And Val(Strings.Right(lblSearch.Text, 1)) <= 9 Then
+                    If Strings.Right(lblSearch.Text, 1) Like "[0-9]" Then
                         ' DisplayedRowCount(True) counts partly shown rows too, so the chosen
                         ' digit must fall inside the rows on screen.
                         If DGV.DisplayedRowCount(True) >= Val(Strings.Right(lblSearch.Text, 1)) + 1 Then
