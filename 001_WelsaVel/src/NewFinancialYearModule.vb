@@ -84,9 +84,9 @@ Module NewFinancialYearModule
     ''' &lt;ServerDataBase&gt;_hms_&lt;year id&gt;.
     ''' </summary>
     Public Sub CreateNewDatabase_sqlServer()
+        Dim con As New SqlClient.SqlConnection
         Try
             filename = My.Application.Info.DirectoryPath & "\reports\backupfornewyear_" & oldYearId & ".bak"
-            Dim con As New SqlClient.SqlConnection
             Dim comm As New SqlClient.SqlCommand
             con.ConnectionString = "Data Source=" & ServerPath & ";Initial Catalog=master;uid=" & ServerUserId & ";password=" & ServerUserPass
             con.Open()
@@ -123,7 +123,9 @@ Module NewFinancialYearModule
             End If
             con.Close()
         Catch ex As Exception
-
+            Throw
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -158,13 +160,17 @@ Module NewFinancialYearModule
             Dim cmd As New OleDbCommand(SQL, cn)
             cmd.Parameters.AddWithValue("?", compid)
             cmd.ExecuteNonQuery()
+            If Err.Number = 0 Then
+                MsgBox("Company Deleted Succesfuly")
+            Else
+                MsgBox(Err.Description)
+            End If
 
             filename = My.Application.Info.DirectoryPath & "\DATA\hms-" & compid & ".mdb"
 
             FileSystemObject = CreateObject("Scripting.FileSystemObject")
             FileSystemObject.deletefile(filename, True)
 
-            MsgBox("Company Deleted Succesfuly")
         Else
             MsgBox("Single company not deleted")
         End If
@@ -315,6 +321,7 @@ Module NewFinancialYearModule
         End If
 
         cn.Close()
+        co.Close()
 
     End Sub
 
