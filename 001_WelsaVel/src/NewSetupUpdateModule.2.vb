@@ -29,6 +29,7 @@ Partial Module NewSetupUpdateModule
         Dim UnCn As New OleDbConnection()
         UnCn.ConnectionString = CompanyModule.connectionString
         UnCn.Open()
+        Try
 
         ' Rows come back sorted by sno, which the inner loop's starting index depends on.
         Scn = "select * from mdoc WHERE FRMTYPE=? AND FRMNAME=? AND frmhead = 'SETTING' order by sno"
@@ -92,6 +93,7 @@ Partial Module NewSetupUpdateModule
                                     .Parameters.AddWithValue("@d", Val(setup_serial(K1)))
                                     .ExecuteNonQuery()
                                 End With
+                                foundSetup = True
                                 Exit For
                             End If
                         Else
@@ -109,6 +111,7 @@ Partial Module NewSetupUpdateModule
                                 .Parameters.AddWithValue("@d", Val(setup_serial(K1)))
                                 .ExecuteNonQuery()
                             End With
+                            foundSetup = True
                             Exit For
                         End If
 
@@ -149,8 +152,9 @@ Partial Module NewSetupUpdateModule
             End If
         Next K1
 
-
-        UnCn.Close()
+        Finally
+            UnCn.Close()
+        End Try
 
     End Sub
 
