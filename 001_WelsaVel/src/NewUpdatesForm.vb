@@ -346,9 +346,10 @@ Public Class NewUpdatesForm
 
 
         ' Filtering runs only when the search box has text, so an empty search leaves every row
-        ' visible. Matching is a case-insensitive substring test on the Latest text only, applied
-        ' while txtWhere reads exactly "Anywhere". For example, a search for "excel" keeps rows
-        ' containing "EXCEL" or "Excel" and hides the rest.
+        ' visible. Matching is a case-insensitive test on the Latest text only: a substring test
+        ' while txtWhere reads exactly "Anywhere", and a prefix test while it reads "In Start".
+        ' For example, a search for "excel" keeps rows containing "EXCEL" or "Excel" and hides
+        ' the rest.
         If Me.txtSearch.Text.Length > 0 Then
             For i = 0 To DGV.Rows.Count - 1
                 If txtWhere.Text = "Anywhere" Then
@@ -357,11 +358,13 @@ Public Class NewUpdatesForm
                     Else
                         DGV.Rows(i).Visible = False
                     End If
+                ElseIf txtWhere.Text = "In Start" Then
+                    DGV.Rows(i).Visible = (InStr(UCase(DGV.Rows(i).Cells("updates").Value), UCase(txtSearch.Text)) = 1)
                 End If
             Next
         End If
         If DGV.DisplayedRowCount(True) > 1 Then
-            DGV.CurrentCell = DGV.Rows(0).Cells("updates")
+            DGV.CurrentCell = DGV.Rows(DGV.Rows.GetFirstRow(DataGridViewElementStates.Visible)).Cells("updates")
         End If
 
 
