@@ -121,6 +121,7 @@ Public Class NewUserForm
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = connectionStringLogin
         con.Open()
+        Try
         Dim quer = "select * from login order by name"
         Dim da As New OleDb.OleDbDataAdapter(quer, con)
         ' dtL is rebuilt here and reused on save to turn combo names into ids and to find the next
@@ -147,7 +148,7 @@ Public Class NewUserForm
             For Each row As DataRow In foundgroups
                 CmbGroup.Items.Add(row("name"))
             Next
-            CmbGroup.SelectedIndex = 0
+            If CmbGroup.Items.Count > 0 Then CmbGroup.SelectedIndex = 0
 
             If meLoadAs = "edit" Then
                 ' Group and senior are stored as ids. Here they are turned back into names so the
@@ -172,7 +173,9 @@ Public Class NewUserForm
 
         End If
 
-        con.Close()
+        Finally
+            con.Close()
+        End Try
 
     End Sub
 
@@ -479,6 +482,7 @@ Public Class NewUserForm
             WaitShadow.Close()
 
         ElseIf txtName.Text.Length = 0 Then
+            Me.Enabled = True
             MsgBox("Any field blank not allowed")
             txtName.Text = ""
             txtPassword.Text = ""
@@ -647,12 +651,14 @@ Public Class NewUserForm
             WaitShadow.Close()
 
         ElseIf (txtName.Text.Length = 0 And txtPassword.Text.Length = 0) Then
+            Me.Enabled = True
             MsgBox("Any field blank not allowed")
             txtName.Text = ""
             txtPassword.Text = ""
             txtRePass.Text = ""
             txtName.Focus()
         Else
+            Me.Enabled = True
             MsgBox("Re-Type User Name and Password")
             txtRePass.Text = ""
             txtName.Focus()
