@@ -57,7 +57,7 @@ Public Class NoEnterColumn
         End Get
         Set
             ' Nothing is passed through unchecked.
-            If value IsNot Nothing AndAlso Not value.[GetType]().IsAssignableFrom(GetType(NoEnterCell)) Then
+            If value IsNot Nothing AndAlso Not GetType(NoEnterCell).IsAssignableFrom(value.[GetType]()) Then
                 Throw New InvalidCastException("Must be a NoEnterCell")
             End If
             MyBase.CellTemplate = value
