@@ -39,6 +39,7 @@ Public Class NumberSummaryUserControl
         Dim da As New OleDbDataAdapter(command)
         ldt = New DataTable
         connection.Open()
+        Try
         ' Later Fill calls add rows to this table rather than replacing it. The table is created
         ' fresh only once, above.
         da.Fill(ldt)
@@ -78,7 +79,9 @@ Public Class NumberSummaryUserControl
         command.Parameters.AddWithValue("@b", DateAdd(DateInterval.Day, -8, Today.Date))
         Dim da4 As New OleDbDataAdapter(command)
         da4.Fill(ldt)
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -477,6 +480,10 @@ Public Class NumberSummaryUserControl
     ''' picture box changes are made from the UI thread.
     ''' </summary>
     Private Sub BgwDesigns_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            MessageBox.Show(e.Error.Message)
+            Return
+        End If
         Design_Analysis()
     End Sub
 
