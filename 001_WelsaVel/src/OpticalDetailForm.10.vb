@@ -108,7 +108,11 @@ Partial Friend Class OpticalDetailForm
         sms_ItemValue = String.Empty
         Select Case var
             Case "BI_PROD"
-                sms_ItemValue = txtItemNameR.Text
+                If txtItemNameR.Text.Trim.Length > 0 Then
+                    sms_ItemValue = txtItemNameR.Text
+                ElseIf txtItemNameL.Text.Trim.Length > 0 Then
+                    sms_ItemValue = txtItemNameL.Text
+                End If
                 If lng.Length > 0 Then sms_ItemValue = Mid(sms_ItemValue, 1, Val(lng))
             Case "BI_PRODR"
                 sms_ItemValue = txtItemNameR.Text
