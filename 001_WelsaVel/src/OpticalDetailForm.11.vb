@@ -36,8 +36,11 @@ Partial Class OpticalDetailForm
             End If
             Da = New OleDbDataAdapter(Cmd)
             DaTa = New DataTable
-            Da.Fill(DaTa)
-            Cn.Close()
+            Try
+                Da.Fill(DaTa)
+            Finally
+                Cn.Close()
+            End Try
 
             ' Only the first matching row is used. Further customers with the same mobile are
             ' ignored.
@@ -85,7 +88,7 @@ Partial Class OpticalDetailForm
                 CrmCustomerNewForm.txtCname.Focus()
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub MODIFY_BILL_BUTTONS()
@@ -289,7 +292,7 @@ Partial Class OpticalDetailForm
             WaitShadow.Show()
             StopForm.meLoadFrom = Me
             ' This only picks the message text. Whether to block was already decided above.
-            If Val(myPeriod) = 0 Or UserPower.TransactionMenu.SaleBillModify = "N" Or UserPower.TransactionMenu.SaleBillModify = "H" Then
+            If Val(myPeriod) = 0 Or myToolBar = "N" Or myToolBar = "H" Then
                 StopForm.lblMsg1.Text = "You Dont have permission"
             Else
                 ' The cut-off is the last transaction date minus the period. Example: period 7
