@@ -35,8 +35,8 @@ Partial Class OpticalDetailForm
             unloadframe()
 
             ' Each opening of this form reserves the next slot in the shared newItemListForm
-            ' array. The Escape path in modify mode closes that item list and steps ifIndex back
-            ' before closing this form.
+            ' array. The Escape path closes that item list and steps ifIndex back before closing
+            ' this form.
             ifIndex += 1
             newItemListForm(ifIndex) = New itemform
 
@@ -178,6 +178,8 @@ Partial Class OpticalDetailForm
                     ifIndex -= 1
                     Me.Close()
                 Else
+                    newItemListForm(ifIndex).Close()
+                    ifIndex -= 1
                     ShadowForm.Close()
                     Me.Close()
                     loadframe()
@@ -254,6 +256,8 @@ Partial Class OpticalDetailForm
                 ifIndex -= 1
                 Me.Close()
             Else
+                newItemListForm(ifIndex).Close()
+                ifIndex -= 1
                 ShadowForm.Close()
                 Me.Close()
                 loadframe()
@@ -507,7 +511,7 @@ Partial Class OpticalDetailForm
             End If
         End If
 
-        If (KeyAscii = 32 And txtPatName.Text.Trim.Length = 0) Or KeyAscii = Keys.F3 Then
+        If KeyAscii = 32 And txtPatName.Text.Trim.Length = 0 Then
 
             Me.Enabled = False
             CrmCustomerListForm.meLoadFrom = Me.Name
