@@ -655,7 +655,7 @@ Partial Class OpticalDetailForm
 
         If KeyAscii = 13 Then
             txtF_rate.Text = Format(Val(txtF_rate.Text), "0.00")
-            lblF_amount.Text = Format(Val(txtF_rate.Text), "0.00")
+            lblF_amount.Text = Format(Val(txtF_qty.Text) * Val(txtF_rate.Text), "0.00")
             txtF_rate.Focus()
         End If
 
@@ -673,7 +673,7 @@ Partial Class OpticalDetailForm
 
         If KeyAscii = 13 Then
             txtF_rate.Text = Format(Val(txtF_rate.Text), "0.00")
-            lblF_amount.Text = Format(Val(txtF_rate.Text), "0.00")
+            lblF_amount.Text = Format(Val(txtF_qty.Text) * Val(txtF_rate.Text), "0.00")
             txtRemark.Focus()
         End If
 
