@@ -19,15 +19,18 @@ Partial Friend Class OpticalDetailForm
 
         pcon.Open()
 
-        Dim rsta As New OleDbDataAdapter(sqlstring, pcon)
-        ' This is the only positional placeholder, the party code in the special-rate subquery. A
-        ' null party code is sent as an empty string.
-        rsta.SelectCommand.Parameters.AddWithValue("?", If(myPartyCode, String.Empty))
         Dim dsta As New DataSet
-        rsta.Fill(dsta, "item_table")
-        ' The connection is closed once the DataSet is filled. All later reads use the in-memory
-        ' copy.
-        pcon.Close()
+        Try
+            Dim rsta As New OleDbDataAdapter(sqlstring, pcon)
+            ' This is the only positional placeholder, the party code in the special-rate subquery. A
+            ' null party code is sent as an empty string.
+            rsta.SelectCommand.Parameters.AddWithValue("?", If(myPartyCode, String.Empty))
+            rsta.Fill(dsta, "item_table")
+        Finally
+            ' The connection is closed once the DataSet is filled. All later reads use the in-memory
+            ' copy.
+            pcon.Close()
+        End Try
 
 
         ' With no matching item row, no field or name box is touched and the earlier values
@@ -185,8 +188,10 @@ Partial Friend Class OpticalDetailForm
             ' are updated because the left rate box is refilled here too.
             If myItemR_Code <> myOldItemR_Code Then
                 txtR_rate.Text = Format(myItemR_SRate, "0.00")
-                txtL_rate.Text = Format(myItemL_SRate, "0.00")
                 myOldItemR_Code = myItemR_Code
+            End If
+            If myItemL_Code <> myOldItemL_Code Then
+                txtL_rate.Text = Format(myItemL_SRate, "0.00")
                 myOldItemL_Code = myItemL_Code
             End If
             If txtDiaR.Visible = True Then
@@ -208,10 +213,13 @@ Partial Friend Class OpticalDetailForm
         pcon.Open()
 
         Dim sqlstring As String = "select code,Name,billname,packing,unit,taxl,saltax,salinex,mrp,ratea,pack,  gsttype,sgst,cgst,igst,sgstinex,pgstinex  from items WHERE code=" & itemFrameCode & " order by code"
-        Dim rsta As New OleDbDataAdapter(sqlstring, pcon)
         Dim dsta As New DataSet
-        rsta.Fill(dsta, "item_table")
-        pcon.Close()
+        Try
+            Dim rsta As New OleDbDataAdapter(sqlstring, pcon)
+            rsta.Fill(dsta, "item_table")
+        Finally
+            pcon.Close()
+        End Try
 
 
         ' Details apply only when exactly one item row matches. Otherwise the earlier frame values
