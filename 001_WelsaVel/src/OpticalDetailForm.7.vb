@@ -66,6 +66,7 @@ Partial Friend Class OpticalDetailForm
 
         mycon.ConnectionString = CompanyModule.connectionString
         mycon.Open()
+        Try
         ' A new order gets a fresh voucher number. A bill number is drawn only when the user has
         ' not changed it and this is not an auto-save. Otherwise the text already in txtEntryNo is
         ' saved as the bill number.
@@ -77,13 +78,17 @@ Partial Friend Class OpticalDetailForm
                 ' The flag is cleared so the next new order draws its own bill number.
                 MyTransNo_Change = False
             End If
-        Else
+        End If
+        ' Begun after GetVoucherNo and GetNewBillNo, which take their own connections and
+        ' transactions.
+        Dim tran As OleDbTransaction = mycon.BeginTransaction()
+        If meLoadAs <> "new" Then
             ' On edit, the old header and lines for this voucher are deleted and then inserted
-            ' again under the same MyVoucherNo. The deletes run before the Try, on the same
-            ' connection, with no transaction around them.
-            cmdstring = "DELETE FROM MDIS WHERE voucher=" & Val("" & MyVoucherNo): sqlcmd = New OleDbCommand(cmdstring, mycon)
+            ' again under the same MyVoucherNo. The deletes run before the header Try, on the same
+            ' connection, inside the same transaction as the inserts.
+            cmdstring = "DELETE FROM MDIS WHERE voucher=" & Val("" & MyVoucherNo): sqlcmd = New OleDbCommand(cmdstring, mycon, tran)
             sqlcmd.ExecuteNonQuery()
-            cmdstring = "DELETE FROM DIS WHERE voucher=" & Val("" & MyVoucherNo): sqlcmd = New OleDbCommand(cmdstring, mycon)
+            cmdstring = "DELETE FROM DIS WHERE voucher=" & Val("" & MyVoucherNo): sqlcmd = New OleDbCommand(cmdstring, mycon, tran)
             sqlcmd.ExecuteNonQuery()
         End If
 
@@ -94,6 +99,7 @@ Partial Friend Class OpticalDetailForm
             sqlcmd = New OleDbCommand
             With sqlcmd
                 .Connection = mycon
+                .Transaction = tran
                 ' OLE DB binds "?" placeholders by position, not by name, so the AddWithValue
                 ' calls below must follow this column list one for one. The "@" names are only
                 ' labels, and a label that differs from its column (for example "@accout",
@@ -240,6 +246,7 @@ Partial Friend Class OpticalDetailForm
             ErrorInfoForm.lblOnPage.Text = "Job"
             ErrorInfoForm.lblDetail.Text = "Saving Job"
             ErrorInfoForm.ShowDialog()
+            Exit Sub
         End Try
 
         ' The discount is a percentage of quantity times rate. For example, qty 2, rate 500 and
@@ -253,6 +260,7 @@ Partial Friend Class OpticalDetailForm
         sqlcmd = New OleDbCommand
         With sqlcmd
             .Connection = mycon
+            .Transaction = tran
             ' Same positional binding as the header insert. The three line inserts share this
             ' column list, so a column added here must be added to all three, in the same place in
             ' each parameter list.
@@ -327,6 +335,7 @@ Partial Friend Class OpticalDetailForm
         sqlcmd = New OleDbCommand
         With sqlcmd
             .Connection = mycon
+            .Transaction = tran
             .CommandText = "INSERT INTO dis(voucher,flg,flag,vcn,[date],mfd,codep,code,pack,sph,cyl,axis,addd,dia,qty,free,mrp,rate,disc1,discamo1,disc2,discamo2,addis,bddis,addisamo,bddisamo,abcsamo,svdis,svdis1,vdist1,vdist2,batch,mfrmisc1,tax,ssta,sstaamo, igstp,igstt, cgstp,cgstt, sgstp,sgstt,rate_qty,rate_qty_dis,amount,misc1,misc2,misc3,misc5,mfritem,godwon) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
             .Parameters.AddWithValue("@voucher", MyVoucherNo)     '1
             .Parameters.AddWithValue("@flg", "J")     '1
@@ -389,7 +398,7 @@ Partial Friend Class OpticalDetailForm
         If itemFrametaxie = Nothing Then itemFrametaxie = myItemR_TaxIE
         If itemFramepack = Nothing Then itemFramepack = 1
 
-        itemdisamo1 = Val(lblF_amount.Text) * Val(txtDisAmo.Text) / 100
+        itemdisamo1 = Val(lblF_amount.Text) * Val(txtDisPer.Text) / 100
         ' Uses the same inclusive/exclusive split as the lens lines, applied to the frame amount
         ' after its discount.
         itemtaxamo = IIf(Trim(itemFrametaxie) = "Inclusive S/R", (Val(lblF_amount.Text) - itemdisamo1) * Val(itemFrametax) / (100 + Val(itemFrametax)), (Val(lblF_amount.Text) - itemdisamo1) / 100 * Val(itemFrametax))
@@ -397,6 +406,7 @@ Partial Friend Class OpticalDetailForm
         sqlcmd = New OleDbCommand
         With sqlcmd
             .Connection = mycon
+            .Transaction = tran
             .CommandText = "INSERT INTO dis(voucher,flg,flag,vcn,[date],mfd,codep,code,pack,sph,cyl,axis,addd,dia,qty,free,mrp,rate,disc1,discamo1,disc2,discamo2,addis,bddis,addisamo,bddisamo,abcsamo,svdis,svdis1,vdist1,vdist2,batch,mfrmisc1,tax,ssta,sstaamo, igstp,igstt, cgstp,cgstt, sgstp,sgstt,rate_qty,rate_qty_dis,amount,misc1,misc2,misc3,misc5,mfritem,godwon) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
             .Parameters.AddWithValue("@voucher", MyVoucherNo)     '1
             .Parameters.AddWithValue("@flg", "J")     '1
@@ -451,7 +461,10 @@ Partial Friend Class OpticalDetailForm
             .Parameters.AddWithValue("@godwon", "A")
             .ExecuteNonQuery()
         End With
+        tran.Commit()
+        Finally
         mycon.Close()
+        End Try
         meModifyOrNot = True
     End Sub
 End Class
