@@ -10,7 +10,7 @@ Partial Friend Class OpticalDetailForm
     ''' </summary>
     Public Sub myDoctor_LoadinTransactio(auto As Boolean)
         Try
-            Dim con = New OleDbConnection
+            Using con = New OleDbConnection
             con.ConnectionString = connectionString
             con.Open()
             Dim cmd = New OleDbCommand
@@ -33,6 +33,7 @@ Partial Friend Class OpticalDetailForm
                 Me.txtDoctName.Text = ds.Rows(0)("dname") & String.Empty
                 txtAddDoct.Text = ds.Rows(0)("city") & String.Empty
             End If
+            End Using
         Catch ex As Exception
         End Try
     End Sub
@@ -349,7 +350,7 @@ Partial Friend Class OpticalDetailForm
     ''' its own, so a failure in the second leaves the first applied.
     ''' </summary>
     Public Sub Delete_Job(vch As Double, chl As String)
-        Dim cn As OleDbConnection = New OleDbConnection
+        Using cn As OleDbConnection = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
         Dim cmd As New OleDbCommand
@@ -364,6 +365,7 @@ Partial Friend Class OpticalDetailForm
         cmd.Parameters.AddWithValue("?", vch)
         cmd.ExecuteNonQuery()
         cn.Close()
+        End Using
     End Sub
 
     ''' <summary>
@@ -371,7 +373,7 @@ Partial Friend Class OpticalDetailForm
     ''' mfritem 'CANCEL'. Each update takes effect on its own.
     ''' </summary>
     Public Sub Cancel_Job(vch As Double, chl As String)
-        Dim cn As OleDbConnection = New OleDbConnection
+        Using cn As OleDbConnection = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
         Dim cmd As New OleDbCommand
@@ -386,6 +388,7 @@ Partial Friend Class OpticalDetailForm
         cmd.Parameters.AddWithValue("?", vch)
         cmd.ExecuteNonQuery()
         cn.Close()
+        End Using
     End Sub
 
 End Class
