@@ -156,7 +156,7 @@ Partial Class OpticalDetailForm
             ' so every occurrence of the same placeholder in HdValue is replaced at once.
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng - enPOS)
+                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng + 1)
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim cols As Integer = 0
                 ' Counts the dots in the name. "[A.B]" sets b_Column to B, and "[A.B.C]" also sets
@@ -206,7 +206,7 @@ Partial Class OpticalDetailForm
                 fld = Trim(MsgDetail)
                 stPOS = InStr(enPOS + 1, fld, "[")
                 If stPOS > 0 Then
-                    enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng - enPOS)
+                    enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng + 1)
                     Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                     Dim cols As Integer = 0
                     For j As Integer = 1 To Len(Vari_Name)
@@ -245,7 +245,7 @@ Partial Class OpticalDetailForm
             fld = Trim(MsgFoot)
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng - enPOS)
+                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng + 1)
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim cols As Integer = 0
                 For j As Integer = 1 To Len(Vari_Name)
