@@ -71,6 +71,7 @@ Partial Public Class OpticalJobListForm
         ' The vertical divider at x = 425 runs from this rule down to max, splitting the page into
         ' a left band 50–425 and a right band 430–800.
         min = top
+        max = 0
 
         ' Each order prints the same headings in both columns: the group field on the first line
         ' and the detail fields on the second. The x positions must match the ones used for the
