@@ -216,13 +216,13 @@ Partial Public Class OpticalJobListForm
             FormatRow_Merge(C, 1, exSheet, StyleExcel.Merge, StyleExcel.SubHeading, Color.Blue, Color.White, 0, 3)
             ' The workbook is shown to the user and never saved here.
             exApp.Visible = True
-            releaseObject(exApp) : releaseObject(exBook) : releaseObject(exSheet)
 
         Catch ex As Exception
             ' Any failure while building the sheet shows the full exception text.
             MsgBox(ex.ToString)
 
         Finally
+            releaseObject(exApp) : releaseObject(exBook) : releaseObject(exSheet)
             exApp = Nothing
             exBook = Nothing
             exSheet = Nothing
