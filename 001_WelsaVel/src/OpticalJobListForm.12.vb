@@ -131,6 +131,7 @@ Partial Public Class OpticalJobListForm
             Dim ds As New DataSet
             conn.ConnectionString = connectionString
             conn.Open()
+            Try
             ' The item code is numeric through Val; the four power values are bound to the ? marks
             ' by position, so the AddWithValue order must match.
             currentDir1 = "select * from probat where code=" & Val(itmCode) & " AND sph=? AND cyl=? AND axis=? AND addd=? and balance>0"
@@ -140,7 +141,9 @@ Partial Public Class OpticalJobListForm
             da6.SelectCommand.Parameters.AddWithValue("@axis", axis & String.Empty)
             da6.SelectCommand.Parameters.AddWithValue("@addd", addd & String.Empty)
             da6.Fill(ds, "probat_table")
+            Finally
             conn.Close()
+            End Try
             ' The warning appears only when at least one batch of this combination has a positive
             ' balance.
             If ds.Tables("probat_table").Rows.Count > 0 Then
@@ -181,9 +184,9 @@ Partial Public Class OpticalJobListForm
         ImpoExpo_DataConnection()
         Try
             ' If the server connection is not open, no row is updated online or locally.
-            If ieConn.State = ConnectionState.Open Then
+            If ieConn IsNot Nothing AndAlso ieConn.State = ConnectionState.Open Then
                 Dim cmd As New OleDbCommand
-                Dim cn As New OleDbConnection
+                Using cn As New OleDbConnection
                 cn.ConnectionString = connectionString : cn.Open()
                 ' Each checked row is updated online first, then locally. An exception stops the
                 ' loop, so earlier rows stay updated and the failing row is left unmarked.
@@ -217,12 +220,15 @@ Partial Public Class OpticalJobListForm
                     End If
                 Next
                 cn.Close()
+                End Using
+            Else
+                MsgBox("Server connection not available. Status was not updated.", MsgBoxStyle.OkOnly)
             End If
 
         Catch ex As Exception
-
+            MsgBox("Status update failed: " & ex.Message, MsgBoxStyle.OkOnly)
         End Try
-        ' Runs whether or not the update succeeded, because the Catch above swallows errors.
+        ' Runs whether or not the update succeeded, because the Catch above handles errors.
         WaitShadow.Close() : pleasewaitform.Close() : Me.Enabled = True : DGV.Focus()
         If ieConn IsNot Nothing Then ieConn.Close()
     End Sub
