@@ -70,6 +70,7 @@ Partial Public Class OpticalJobListForm
         dataCon = New OleDbConnection
         dataCon.ConnectionString = CompanyModule.connectionString
         dataCon.Open()
+        Try
 
         Dim SQL As String
         SQL = "select frmname from mdoc where frmtype='LABEL FOR ITEMS' group by frmname"
@@ -106,7 +107,9 @@ Partial Public Class OpticalJobListForm
             myFormatName = "Not Found"
             txtLabelFormat.Text = "Not Found"
         End If
-        dataCon.Close()
+        Finally
+            dataCon.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -117,6 +120,7 @@ Partial Public Class OpticalJobListForm
         dataCon = New OleDbConnection
         dataCon.ConnectionString = CompanyModule.connectionString
         dataCon.Open()
+        Try
 
         Dim SQL As String
         SQL = "select frmname from mdoc where frmtype='JOB CARD' group by frmname"
@@ -150,7 +154,9 @@ Partial Public Class OpticalJobListForm
             myFormatNameJOB = "Not Found"
             txtFormatNameJOB.Text = "Not Found"
         End If
-        dataCon.Close()
+        Finally
+            dataCon.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Headings are placed in a fixed order. Left columns run left to right from 35. Status, LP,
