@@ -12,7 +12,7 @@ Partial Public Class OpticalJobListForm
         Dim sql As String
         ' OleDb parameters are positional. Values must be added here in the same order as their ?
         ' marks appear in sql.
-        Dim sqlParams As New List(Of String)
+        Dim sqlParams As New List(Of Object)
 
         Try
             shado("wait")
@@ -81,7 +81,9 @@ Partial Public Class OpticalJobListForm
                     sql = "select (mdis.vcn & mdis.challan & l.lname & l.city & l.mobile & l.confir & mdis.gene1 & mdis.gene2 & (mdis.cash+mdis.final) & mdis.status & mdis.transport) as searchtext,'' as salesman,mdis.prtno,mdis.vcn,mdis.codep,mdis.type,mdis.challan,mdis.chdate,mdis.misc2,mdis.misc3,mdis.voucher,mdis.account,mdis.gene1,mdis.gene2,mdis.gene3,mdis.gene4,mdis.gene5,mdis.gene6,mdis.form,mdis.formno,mdis.orn,mdis.form31no,mdis.odate,mdis.cash,mdis.final,mdis.uncheck,mdis.isuedate,L.lname,L.[add],L.add1,L.add2,l.city,L.confir,L.mobile,(mdis.final+mdis.cash) as amt,mdis.amountt,mdis.amounte,mdis.amountp,mdis.mr from mdis,ledgername as L where mdis.type='J' AND mdis.vcn is null  and L.id=mdis.codep "
                 End If
                 ' Both date bounds are inclusive.
-                sql = sql & " and mdis.chdate >=#" & filtDateFrom & "# AND mdis.chDate<=#" & filtDateTo & "# "
+                sql = sql & " and mdis.chdate >=? AND mdis.chDate<=? "
+                sqlParams.Add(CDate(filtDateFrom))
+                sqlParams.Add(CDate(filtDateTo))
                 If filtFor = "PENDING" Then sql = sql & " and mdis.account='N' "
 
                 ' repNoFromTO is a comma list. Each entry is trimmed of spaces and single quotes
@@ -142,8 +144,9 @@ Partial Public Class OpticalJobListForm
             cn.ConnectionString = connectionString
             cn.Open()
             da = New OleDb.OleDbDataAdapter(sql, cn)
-            For Each paramValue As String In sqlParams
-                da.SelectCommand.Parameters.AddWithValue("?", paramValue)
+            For Each paramValue As Object In sqlParams
+                Dim param As OleDb.OleDbParameter = da.SelectCommand.Parameters.AddWithValue("?", paramValue)
+                If TypeOf paramValue Is Date Then param.OleDbType = OleDb.OleDbType.Date
             Next
             myDt = New DataTable
 
@@ -260,6 +263,7 @@ Partial Public Class OpticalJobListForm
 
         Catch ex As Exception
             ' The wait and shadow panels below are hidden whether or not the load failed.
+            If cn IsNot Nothing Then cn.Dispose()
             MsgBox(ex.ToString)
         End Try
 
@@ -317,9 +321,9 @@ Partial Public Class OpticalJobListForm
             ' the ledger address and contact.
             If comptype = "OPTICALS RETAILER" Then
                 lblInfo1.Text = DGV("gene1", DGV.CurrentRow.Index).Value & " " & DGV("gene3", DGV.CurrentRow.Index).Value
-                lblInfo2.Text = DGV("gene2", DGV.CurrentRow.Index).Value
+                lblInfo2.Text = DGV("gene2", DGV.CurrentRow.Index).Value & String.Empty
                 lblInfo3.Text = DGV("gene4", DGV.CurrentRow.Index).Value & " " & DGV("gene6", DGV.CurrentRow.Index).Value
-                lblInfo4.Text = DGV("gene5", DGV.CurrentRow.Index).Value
+                lblInfo4.Text = DGV("gene5", DGV.CurrentRow.Index).Value & String.Empty
             Else
                 ' Concatenating String.Empty turns a DBNull cell into an empty string.
                 lblInfo1.Text = DGV("add", DGV.CurrentRow.Index).Value & String.Empty
@@ -334,7 +338,7 @@ Partial Public Class OpticalJobListForm
             lblAdvAmount.Text = Format((DGV("cash", DGV.CurrentRow.Index).Value), "0." & New String("0"c, CInt(Setting.Deci)))
             lblDueAmount.Text = Format((DGV("final", DGV.CurrentRow.Index).Value), "0." & New String("0"c, CInt(Setting.Deci)))
             lblDelvDate.Text = Format((DGV("odate", DGV.CurrentRow.Index).Value), "dd-MM-yyyy")
-            lblBookedTime.Text = DGV("isueDate", DGV.CurrentRow.Index).Value
+            lblBookedTime.Text = DGV("isueDate", DGV.CurrentRow.Index).Value & String.Empty
 
         Catch ex As Exception
         End Try
