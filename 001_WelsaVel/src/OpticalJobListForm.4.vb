@@ -8,21 +8,21 @@ Partial Public Class OpticalJobListForm
         ' typed into the search and are acted on near the end of this handler.
         If keyAscii = 16 Or keyAscii = 4 Or keyAscii = 6 Then
         ElseIf keyAscii = 43 Or keyAscii = 45 Or keyAscii = 32 Or keyAscii = 42 Or keyAscii = 47 Then
-            If keyAscii = 43 Then
+            If keyAscii = 43 AndAlso DGV.CurrentRow IsNot Nothing Then
                 DGV.Item("colCheck", DGV.CurrentRow.Index).Value = True
                 If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("colCheck")
                     DGV.Focus()
                 End If
             End If
-            If keyAscii = 45 Then
+            If keyAscii = 45 AndAlso DGV.CurrentRow IsNot Nothing Then
                 DGV.Item("colCheck", DGV.CurrentRow.Index).Value = False
                 If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                     DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("colCheck")
                     DGV.Focus()
                 End If
             End If
-            If keyAscii = 32 Then
+            If keyAscii = 32 AndAlso DGV.CurrentRow IsNot Nothing Then
                 If DGV.Item("colCheck", DGV.CurrentRow.Index).Value = True Then
                     DGV.Item("colCheck", DGV.CurrentRow.Index).Value = False
                 Else
@@ -191,7 +191,7 @@ Partial Public Class OpticalJobListForm
             End If
             ' Enter opens the tool calculation in "Tool" mode and the detail form otherwise. A
             ' voucher of 0 or an account of "S" blocks editing.
-            If keycode = 13 And meLoadAs = "Tool" Then
+            If keycode = 13 AndAlso DGV.CurrentRow IsNot Nothing AndAlso meLoadAs = "Tool" Then
                 JobInd = DGV.CurrentRow.Index
                 If DGV.Item("voucher", DGV.CurrentRow.Index).Value <> 0 Then
                     If DGV.Item("account", DGV.CurrentRow.Index).Value <> "S" Then
@@ -215,7 +215,7 @@ Partial Public Class OpticalJobListForm
                 Else
                     MsgBox("No record found to modify")
                 End If
-            ElseIf keycode = 13 Then
+            ElseIf keycode = 13 AndAlso DGV.CurrentRow IsNot Nothing Then
                 JobInd = DGV.CurrentRow.Index
                 If DGV.Item("voucher", DGV.CurrentRow.Index).Value <> 0 Then
                     If DGV.Item("account", DGV.CurrentRow.Index).Value <> "S" Then
@@ -254,11 +254,11 @@ Partial Public Class OpticalJobListForm
                 Update_StatusOnline()
             End If
 
-            If keycode = System.Windows.Forms.Keys.End Then
+            If keycode = System.Windows.Forms.Keys.End AndAlso DGV.Rows.Count > 0 Then
                 DGV.Rows(DGV.Rows.Count - 1).Selected = True
                 DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("lname")
             End If
-            If keycode = System.Windows.Forms.Keys.Home Then
+            If keycode = System.Windows.Forms.Keys.Home AndAlso DGV.Rows.Count > 0 Then
                 DGV.Rows(0).Selected = True
                 DGV.CurrentCell = DGV.Rows(0).Cells("lname")
             End If
