@@ -13,6 +13,7 @@ Partial Public Class OpticalJobListForm
         ' until every copy is sent.
         Me.Enabled = False
 
+        Try
         ' PageNo is shared with the formatting code and must start at 1 for each run.
         PageNo = 1
         ' A selected grid row is required even when check boxes choose the rows to print.
@@ -72,7 +73,11 @@ Partial Public Class OpticalJobListForm
         Else
             MsgBox("Plese select any record from list")
         End If
-        Me.Enabled = True
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
+            Me.Enabled = True
+        End Try
         DGV.Focus()
     End Sub
 
@@ -229,8 +234,11 @@ Partial Public Class OpticalJobListForm
             Dim ad As New OleDbDataAdapter(modb, con)
             ad.SelectCommand.Parameters.AddWithValue("@frmname", Trim(txtLabelFormat.Text))
             Dim ds As New DataSet
-            ad.Fill(ds, "mdoc")
-            con.Close()
+            Try
+                ad.Fill(ds, "mdoc")
+            Finally
+                con.Close()
+            End Try
             ' If no setting row matches, FormatName and FormatDetail keep their earlier values,
             ' and the editor below opens with those.
             If ds.Tables("mdoc").Rows.Count > 0 Then
