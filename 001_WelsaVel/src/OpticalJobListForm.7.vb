@@ -78,6 +78,7 @@ Partial Public Class OpticalJobListForm
         Dim prCn As New OleDb.OleDbConnection
         prCn.ConnectionString = connectionString
         prCn.Open()
+        Try
 
         repDa = New OleDb.OleDbDataAdapter(sqry, prCn)
         For Each inValue As Object In inValues
@@ -312,6 +313,9 @@ Partial Public Class OpticalJobListForm
             MsgBox("No record found")
         End If
 
+        Finally
+            prCn.Close()
+        End Try
 
     End Sub
 
