@@ -163,13 +163,16 @@ Partial Public Class OpticalJobListForm
         ypos = ypos - 10
 
         Dim headBoldFont As New Font("Arial", 12, FontStyle.Bold)
+        Dim rowBrush As New SolidBrush(Drawing.Color.Black)
+        Dim jobFont As New Font("Arial", 10, FontStyle.Regular)
+        Dim itemFont As New Font("Arial", 10, FontStyle.Italic)
         sx = 0
         ' curRow is 1-based and must be at least 1, hence Rows(i - 1). Printing starts at 1 and
         ' the last page sets it back to 1.
         For i = curRow To repDt.Rows.Count
             repDr = repDt.Rows(i - 1)
             If repDr.Item("tp") = "job" Then
-                myfont = New Font("Arial", 10, FontStyle.Regular)
+                myfont = jobFont
                 sx = sx + 1
                 ypos = ypos + 18
                 ' Any account value other than "N" marks the job number with a trailing " *".
@@ -179,19 +182,19 @@ Partial Public Class OpticalJobListForm
                     msg = Mid(repDr.Item("challan"), 1, 20)
                 End If
                 tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                myBrush = New SolidBrush(Drawing.Color.Black)
+                myBrush = rowBrush
                 Pt1 = New Point(50, ypos)
                 e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
                 msg = repDr.Item("date")
                 tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                myBrush = New SolidBrush(Drawing.Color.Black)
+                myBrush = rowBrush
                 Pt1 = New Point(125, ypos)
                 e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
                 msg = Mid(repDr.Item("lname"), 1, 30)
                 tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                myBrush = New SolidBrush(Drawing.Color.Black)
+                myBrush = rowBrush
                 Pt1 = New Point(210, ypos)
                 e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
@@ -203,7 +206,7 @@ Partial Public Class OpticalJobListForm
                     msg = ""
                 End If
                 tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                myBrush = New SolidBrush(Drawing.Color.Black)
+                myBrush = rowBrush
                 Pt1 = New Point(490, ypos)
                 e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
@@ -215,7 +218,7 @@ Partial Public Class OpticalJobListForm
                     msg = "-"
                 End If
                 tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                myBrush = New SolidBrush(Drawing.Color.Black)
+                myBrush = rowBrush
                 ' Right-aligns the value to x = 695: a 40-wide string starts at 605 + (90 - 40) =
                 ' 655.
                 Pt1 = New Point(605 + (90 - tsize.Width), ypos)
@@ -231,7 +234,7 @@ Partial Public Class OpticalJobListForm
                     msg = "-"
                 End If
                 tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                myBrush = New SolidBrush(Drawing.Color.Black)
+                myBrush = rowBrush
                 Pt1 = New Point(705 + (90 - tsize.Width), ypos)
                 e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
@@ -239,19 +242,19 @@ Partial Public Class OpticalJobListForm
                 SubCr = SubCr + Val(repDr.Item("final"))
             ElseIf repDr.Item("tp") = "item" Then
                 If repItem = "Yes" Then
-                    myfont = New Font("Arial", 10, FontStyle.Italic)
+                    myfont = itemFont
                     sx = sx + 1
                     ypos = ypos + 18
                     msg = Mid(repDr.Item("billname"), 1, 20)
                     tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(80, ypos)
                     e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
 
                     msg = (repDr.Item("batch") & " / " & repDr.Item("sph") & "/" & repDr.Item("cyl") & "/" & repDr.Item("axis") & "/" & repDr.Item("addi"))
                     tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(380, ypos)
                     e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
@@ -260,21 +263,21 @@ Partial Public Class OpticalJobListForm
                     ' use Deci.
                     msg = Format(Val(repDr.Item("qty")), "0." & New String("0", Val(Setting.DeciStock)))
                     tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(540 + (60 - tsize.Width), ypos)
                     e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
 
                     msg = Format(Val(repDr.Item("rate")), "0." & New String("0", Setting.Deci))
                     tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(595 + (100 - tsize.Width), ypos)
                     e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
 
 
                     msg = Format(Val(repDr.Item("amount")), "0." & New String("0", Setting.Deci))
                     tsize = New SizeF(e.Graphics.MeasureString(msg, myfont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(695 + (100 - tsize.Width), ypos)
                     e.Graphics.DrawString(msg, myfont, myBrush, Pt1)
                 End If
@@ -291,19 +294,19 @@ Partial Public Class OpticalJobListForm
                     ypos += 1
                     msg = repDr.Item("billname")
                     tsize = New SizeF(e.Graphics.MeasureString(msg, headBoldFont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(450, ypos)
                     e.Graphics.DrawString(msg, headBoldFont, myBrush, Pt1)
 
                     msg = repDr.Item("cash")
                     tsize = New SizeF(e.Graphics.MeasureString(msg, headBoldFont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(595 + (100 - tsize.Width), ypos)
                     e.Graphics.DrawString(msg, headBoldFont, myBrush, Pt1)
 
                     msg = repDr.Item("final")
                     tsize = New SizeF(e.Graphics.MeasureString(msg, headBoldFont))
-                    myBrush = New SolidBrush(Drawing.Color.Black)
+                    myBrush = rowBrush
                     Pt1 = New Point(695 + (100 - tsize.Width), ypos)
                     e.Graphics.DrawString(msg, headBoldFont, myBrush, Pt1)
 
@@ -319,6 +322,9 @@ Partial Public Class OpticalJobListForm
                 Exit For
             End If
         Next
+        rowBrush.Dispose()
+        jobFont.Dispose()
+        itemFont.Dispose()
 
         ' FOOTER PART
         ypos += 25
@@ -402,6 +408,7 @@ Partial Public Class OpticalJobListForm
             e.HasMorePages = False
 
         End If
+        headBoldFont.Dispose()
 
     End Sub
 
