@@ -121,6 +121,7 @@ Partial Public Class OpticalMatirxForm
         Dim conn As New OleDbConnection()
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim cmd As OleDbCommand = New OleDbCommand
         cmd.Connection = conn
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd)
@@ -215,7 +216,7 @@ Partial Public Class OpticalMatirxForm
                     cmd.Parameters.AddWithValue("@saltax", itemRow!saltax)
                     cmd.Parameters.AddWithValue("@salinex", itemRow!salinex)
                     cmd.Parameters.AddWithValue("@taxc", itemRow!taxc)
-                    cmd.Parameters.AddWithValue("@purtax", itemRow!saltax)
+                    cmd.Parameters.AddWithValue("@purtax", itemRow!purtax)
                     cmd.Parameters.AddWithValue("@purinex", itemRow!purinex)
                     cmd.Parameters.AddWithValue("@prate", itemRow!prate)
                     cmd.Parameters.AddWithValue("@lprate", itemRow!lprate)
@@ -321,7 +322,9 @@ Partial Public Class OpticalMatirxForm
 
         Next
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         ' Returns True on every path that completes; database errors are not caught here.
         Return True
     End Function
@@ -333,6 +336,7 @@ Partial Public Class OpticalMatirxForm
         Dim conn As New OleDbConnection()
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
         Dim cmd As OleDbCommand = New OleDbCommand
 
         cmd = New OleDbCommand
@@ -363,7 +367,9 @@ Partial Public Class OpticalMatirxForm
                 cmd.ExecuteNonQuery()
             End If
         Next
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
 
     End Sub
