@@ -13,6 +13,7 @@ Partial Public Class OpticalMatirxForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim cmd As OleDb.OleDbCommand
         cmd = New OleDb.OleDbCommand
@@ -55,7 +56,9 @@ Partial Public Class OpticalMatirxForm
 
             cmd.ExecuteNonQuery()
         Next
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
 
@@ -65,6 +68,7 @@ Partial Public Class OpticalMatirxForm
         cn = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim cmd As New OleDb.OleDbCommand
 
@@ -92,7 +96,9 @@ Partial Public Class OpticalMatirxForm
             cmd.ExecuteNonQuery()
         Next
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
     End Sub
 
