@@ -35,6 +35,10 @@ Public Class OpticalPowerDetailForm
 
         End If
     End Sub
+    Private Sub OpticalPowerDetailForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        newItemListForm(ifIndex).Close()
+        ifIndex -= 1
+    End Sub
     Public Sub New()
         '            THIS CALL IS REQUIRED BY THE DESIGNER.
         InitializeComponent()
@@ -404,11 +408,13 @@ Public Class OpticalPowerDetailForm
         txtR_sph.Focus()
     End Sub
     ''' <summary>
-    ''' After either save the print panel replaces the save panel. meLoadAs is not changed here.
+    ''' After either save the print panel replaces the save panel. After a new save meLoadAs becomes "modify".
     ''' </summary>
     Private Sub btnSaveYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveYes.Click
+        Try
         If meLoadAs = "new" Then
             Call Add_Power()
+            meLoadAs = "modify"
             Call shado("print")
             btnPrint.Focus()
         ElseIf meLoadAs = "modify" Then
@@ -416,6 +422,9 @@ Public Class OpticalPowerDetailForm
             Call shado("print")
             btnPrint.Focus()
         End If
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
@@ -428,6 +437,7 @@ Public Class OpticalPowerDetailForm
         Dim cn As OleDbConnection = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim cmd As OleDbCommand = New OleDbCommand
 
@@ -510,7 +520,9 @@ Public Class OpticalPowerDetailForm
         cmd.Parameters.AddWithValue("@cmdt", EncryptData(""))
         cmd.ExecuteNonQuery()
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -521,6 +533,7 @@ Public Class OpticalPowerDetailForm
         Dim cn As OleDbConnection = New OleDbConnection
         cn.ConnectionString = connectionString
         cn.Open()
+        Try
 
         Dim cmd As OleDbCommand = New OleDbCommand
 
@@ -598,7 +611,9 @@ Public Class OpticalPowerDetailForm
         cmd.Parameters.AddWithValue("@whereVoucher", myVoucher)
         cmd.ExecuteNonQuery()
 
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
 
 
     End Sub
