@@ -11,6 +11,7 @@ Partial Public Class OpticalToolCalcForm
         Dim vConnection As New OleDbConnection
         vConnection.ConnectionString = connectionString
         vConnection.Open()
+        Try
 
         Dim vCommand As OleDbCommand = New OleDbCommand
 
@@ -49,7 +50,9 @@ Partial Public Class OpticalToolCalcForm
             lblDuplicate.Text = String.Empty
         End If
 
+        Finally
         vConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
