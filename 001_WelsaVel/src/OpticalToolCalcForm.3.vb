@@ -34,7 +34,7 @@ Partial Public Class OpticalToolCalcForm
             Job_NameIndex = 0
             Call unloadframe()
             ' Each opening takes the next slot in newItemListForm. This one itemform serves every
-            ' lens and blank lookup on the screen, and the modify-mode Escape closes it and frees
+            ' lens and blank lookup on the screen, and Escape closes it and frees
             ' the slot.
             ifIndex = ifIndex + 1
             newItemListForm(ifIndex) = New itemform
@@ -141,8 +141,8 @@ Partial Public Class OpticalToolCalcForm
             Case Keys.Enter
                 txtDelDate.Focus()
             Case Keys.Escape
-                ' In modify mode control returns to the job list and the item list slot taken on
-                ' load is released. Otherwise the main form is enabled again.
+                ' The item list slot taken on load is released. In modify mode control returns to
+                ' the job list; otherwise the main form is enabled again.
                 If meLoadAs = "modify" Then
                     OpticalJobListForm.Enabled = True
                     OpticalJobListForm.DGV.Focus()
@@ -151,6 +151,8 @@ Partial Public Class OpticalToolCalcForm
                     Me.Close()
                 Else
                     ShadowForm.Close()
+                    newItemListForm(ifIndex).Close()
+                    ifIndex = ifIndex - 1
                     Me.Close()
                     Call loadframe()
                     mainform.Enabled = True
@@ -211,6 +213,8 @@ Partial Public Class OpticalToolCalcForm
                 Me.Close()
             Else
                 ShadowForm.Close()
+                newItemListForm(ifIndex).Close()
+                ifIndex = ifIndex - 1
                 Me.Close()
                 Call loadframe()
                 mainform.Enabled = True
@@ -448,7 +452,6 @@ Partial Public Class OpticalToolCalcForm
             ' and always takes the first branch. Example: 7.78 Mod 0.25 leaves about 0.03, under
             ' 0.06, so the base snaps down to 7.75.
             num = (num2 Mod 0.25)
-            num = num Mod 0.12
 
             If num < 0.06 Then
                 num2 = Math.Round(num2 - num, 2)
@@ -479,7 +482,6 @@ Partial Public Class OpticalToolCalcForm
             ' The remainder is taken of the absolute value, so the first branch lowers the value
             ' even when the cross is negative.
             num3 = Math.Abs(Val(LblRCrossTool.Text) Mod 0.25)
-            num3 = num3 Mod 0.12
 
             If num3 < 0.06 Then
                 num4 = Math.Round(Val(LblRCrossTool.Text) - num3, 2)
