@@ -80,6 +80,8 @@ Partial Public Class OpticalToolCalcForm
         If TxtLIndexBlank.Text = "1.56" Then
             SagR = 0
             SagR = Math.Round(560 / CurvR, 2)
+            CrossToolR = CurverToolL - (Val(txtL_sph.Text) + Val(txtL_cyl.Text))
+            LblLCrossTool.Text = CrossToolR
         Else
             SagR = 0
             SagR = Math.Round(498 / CurvR, 2)
@@ -92,8 +94,8 @@ Partial Public Class OpticalToolCalcForm
 
         '-----------------------CrossTool-------------------------------
         baseTempR = Val(LblLCrossTool.Text) Mod 0.25
-        ' Applies the same step rounding as the base. For index 1.56 the label was not rewritten
-        ' above, so this acts on whatever text it already held.
+        ' Applies the same step rounding as the base. Both index branches write the label above,
+        ' so this acts on the cross tool just computed.
         If baseTempR <= 0.06 Then
             LblLCrossTool.Text = Format(Val(LblLCrossTool.Text) - baseTempR, "0.00")
         ElseIf baseTempR <= 0.12 Then
