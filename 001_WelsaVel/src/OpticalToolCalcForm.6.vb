@@ -40,9 +40,10 @@ Partial Public Class OpticalToolCalcForm
         Dim strsql, jsql As String, cmd1, cmd2 As OleDbCommand
         Dim newcn1 As New OleDbConnection
         newcn1.ConnectionString = connectionString
-        ' This single connection is used by every delete and insert below and is closed only after
-        ' the frame row.
+        ' This single connection and its transaction are used by every delete and insert below.
+        ' The transaction is committed after the frame row, and the connection is always closed.
         newcn1.Open()
+        Dim tr As OleDbTransaction
 
         If meLoadAs = "new" Then
             MyVoucherNo = GetVoucherNo()
@@ -53,15 +54,16 @@ Partial Public Class OpticalToolCalcForm
                 txtEntryNo.Text = MyTransNo
                 MyTransNo_Change = False
             End If
-
+            tr = newcn1.BeginTransaction()
         Else
+            tr = newcn1.BeginTransaction()
             ' Editing relies on MyVoucherNo still holding the loaded order's voucher. Val turns it
             ' into a number, and non-numeric text becomes 0.
             strsql = "DELETE FROM MDIS WHERE voucher=" & Val(MyVoucherNo)
-            cmd1 = New OleDbCommand(strsql, newcn1)
+            cmd1 = New OleDbCommand(strsql, newcn1, tr)
             cmd1.ExecuteNonQuery()
             strsql = "DELETE FROM DIS WHERE voucher=" & Val(MyVoucherNo)
-            cmd1 = New OleDbCommand(strsql, newcn1)
+            cmd1 = New OleDbCommand(strsql, newcn1, tr)
             cmd1.ExecuteNonQuery()
         End If
         If mySalManId Is Nothing Then mySalManId = String.Empty
@@ -73,6 +75,7 @@ Partial Public Class OpticalToolCalcForm
             jsql = "Insert into mdis(type,codep,ccode,dcode,voucher,godwon,godwonto,amountp,amounte,amountt,ceby,cedt,cmby,cmdt,taxamo,igstt,cgstt,sgstt,itemdis,addis,bddis,addisamo,bddisamo,discount,othcode1,othamt1,otheffect1,othcode2,othamt2,otheffect2,othcode3,othamt3,otheffect3,round,cash,final,ltype,account,status,mr,area,rout,duedays,transport,lrno,lrda,nocs,pm,book,orn,odate,remark1,remark2,remark3,remark4,isuedate,gene1,gene2,gene3,gene4,gene5,gene6,salun,taxun,tax,rfndexia,bedonp,assval,bedhed,bedp,beda,ecesshed,ecessp,ecessa,hecesshed,hecessp,hecessa,canc,uncheck,amtRcv,amtRtn,PrtNo,syncs,entryno,chlno,chdate,challan)  values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
             cmd1 = New OleDbCommand()
             cmd1.Connection = newcn1
+            cmd1.Transaction = tr
             cmd1.CommandText = jsql
             cmd1.Parameters.AddWithValue("@type", "J")
             cmd1.Parameters.AddWithValue("@codep", Trim(myPartyCode))
@@ -135,7 +138,7 @@ Partial Public Class OpticalToolCalcForm
             cmd1.Parameters.AddWithValue("@transport", "")
             cmd1.Parameters.AddWithValue("@lrno", "")
             ' Convert.ToDateTime throws if the date text cannot be parsed. Inside this Try, that
-            ' is reported by the error dialog, and the detail rows below are still written.
+            ' is reported by the error dialog, and no detail rows are written.
             cmd1.Parameters.AddWithValue("@lrda", Convert.ToDateTime(txtEntryDate.Text))
             cmd1.Parameters.AddWithValue("@nocs", 0)
             cmd1.Parameters.AddWithValue("@pm", "")
@@ -218,13 +221,18 @@ Partial Public Class OpticalToolCalcForm
             ErrorInfoForm.lblOnPage.Text = "Job"
             ErrorInfoForm.lblDetail.Text = "Saving Job"
             ErrorInfoForm.ShowDialog()
+            tr.Rollback()
+            newcn1.Close()
+            Exit Sub
         End Try
 
+        Try
         'save R
         itemdisamo1 = 0
         itemtaxamo = 0
         cmd1 = New OleDbCommand()
         cmd1.Connection = newcn1
+        cmd1.Transaction = tr
 
         strsql = "INSERT INTO dis(voucher,flg,flag,vcn,[date],mfd,codep,code,pack,sph,cyl,axis,addd,dia,qty,free,mrp,rate,disc1,discamo1,disc2,discamo2,addis,bddis,addisamo,bddisamo,abcsamo,svdis,svdis1,vdist1,vdist2,batch,mfrmisc1,tax,ssta,sstaamo, igstp,igstt, cgstp,cgstt, sgstp,sgstt,rate_qty,rate_qty_dis,amount,misc1,misc2,misc3,misc5,mfritem,godwon) " & _
            "values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -297,6 +305,7 @@ Partial Public Class OpticalToolCalcForm
         itemtaxamo = 0
         cmd2 = New OleDbCommand()
         cmd2.Connection = newcn1
+        cmd2.Transaction = tr
         strsql = "INSERT INTO dis(voucher,flg,flag,vcn,[date],mfd,codep,code,pack,sph,cyl,axis,addd,dia,qty,free,mrp,rate,disc1,discamo1,disc2,discamo2,addis,bddis,addisamo,bddisamo,abcsamo,svdis,svdis1,vdist1,vdist2,batch,mfrmisc1,tax,ssta,sstaamo, igstp,igstt, cgstp,cgstt, sgstp,sgstt,rate_qty,rate_qty_dis,amount,misc1,misc2,misc3,misc5,mfritem,godwon) " & _
            "values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
 
@@ -370,6 +379,7 @@ Partial Public Class OpticalToolCalcForm
         itemtaxamo = 0
         cmd2 = New OleDbCommand()
         cmd2.Connection = newcn1
+        cmd2.Transaction = tr
 
         strsql = "INSERT INTO dis(voucher,flg,flag,vcn,[date],mfd,codep,code,pack,sph,cyl,axis,addd,dia,qty,free,mrp,rate,disc1,discamo1,disc2,discamo2,addis,bddis,addisamo,bddisamo,abcsamo,svdis,svdis1,vdist1,vdist2,batch,mfrmisc1,tax,ssta,sstaamo, igstp,igstt, cgstp,cgstt, sgstp,sgstt,rate_qty,rate_qty_dis,amount,misc1,misc2,misc3,misc5,mfritem,godwon) " & _
         "values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -434,7 +444,10 @@ Partial Public Class OpticalToolCalcForm
 
         cmd2.ExecuteNonQuery()
 
+        tr.Commit()
+        Finally
         newcn1.Close()
+        End Try
 
         ' This is set only after all four inserts have run.
         meModifyOrNot = True
