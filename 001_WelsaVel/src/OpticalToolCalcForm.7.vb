@@ -132,7 +132,7 @@ Partial Public Class OpticalToolCalcForm
             ' characters "Party.Name".
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), (LineLng - enPOS))
+                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), (Len(fld) + 1))
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim DotCnt As Integer = 0
                 For Dcnt = 1 To Len(Vari_Name)
@@ -181,7 +181,7 @@ CheckNextItem:
             fld = Trim(mySplitStr_2)
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), (LineLng - enPOS))
+                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), (Len(fld) + 1))
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim DotCnt As Integer = 0
                 For Dcnt = 1 To Len(Vari_Name)
@@ -221,7 +221,7 @@ CheckNextItem:
             fld = Trim(mySplitStr_3)
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), (LineLng - enPOS))
+                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), (Len(fld) + 1))
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim DotCnt As Integer = 0
                 For Dcnt = 1 To Len(Vari_Name)
