@@ -236,7 +236,7 @@ Partial Public Class OpticalToolCalcForm
             WaitShadow.Close()
             WaitShadow.Show()
             StopForm.meLoadFrom = Me
-            If Val(Val1) = 0 Or UserPower.TransactionMenu.SaleBillModify = "N" Or UserPower.TransactionMenu.SaleBillModify = "H" Then
+            If Val(Val1) = 0 Or powermodify = "N" Or powermodify = "H" Then
                 StopForm.lblMsg1.Text = "You Dont have permission"
             Else
                 ' With a limit of 30, the message shows the date 30 days before
