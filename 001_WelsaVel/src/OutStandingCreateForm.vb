@@ -202,6 +202,10 @@ Public Class OutStandingCreateForm
         DGV.Columns.Add("svoucher", "")
         DGV.Columns.Add("sno", "")
         DGV.Columns.Add("type", "")
+        DGV.Columns.Add("date", "")
+        DGV.Columns.Add("amount", "")
+        DGV.Columns.Add("amtType", "")
+        DGV.Columns.Add("duedate", "")
 
         DGV.Columns("task").Visible = True
         DGV.Columns("task").DisplayIndex = 0
@@ -233,6 +237,10 @@ Public Class OutStandingCreateForm
         DGV.Columns("svoucher").Visible = False
         DGV.Columns("sno").Visible = False
         DGV.Columns("type").Visible = False
+        DGV.Columns("date").Visible = False
+        DGV.Columns("amount").Visible = False
+        DGV.Columns("amtType").Visible = False
+        DGV.Columns("duedate").Visible = False
     End Sub
     ''' <summary>
     ''' The grid is rebuilt each time from a copy of the caller's table, so this form never edits
@@ -430,6 +438,7 @@ Public Class OutStandingCreateForm
 
     Private Sub DGV_SelectionChanged(sender As Object, e As EventArgs) Handles DGV.SelectionChanged
 
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         lblInvoiceNoDispl.Text = DGV("no", DGV.CurrentRow.Index).Value & String.Empty
     End Sub
     ''' <summary>
