@@ -53,12 +53,7 @@ Public Class OutStandingEditForm
 
     Private Sub txtMethod_KeyDown(sender As Object, e As KeyEventArgs) Handles txtMethod.KeyDown
         If e.KeyCode = Keys.Escape Then
-            Me.Close()
-            ShadowForm1.Close()
-            mainform.Enabled = True
-            loadframe()
-            mainform.Activate()
-            mainform.Buttons.Button0.Focus()
+            ExitMe(e.KeyCode)
             Exit Sub
         End If
         If e.KeyCode = Keys.Enter Then
@@ -176,10 +171,13 @@ Public Class OutStandingEditForm
         Next
     End Sub
     ''' <summary>
-    ''' If DoWork throws, the remaining parties are skipped, and this handler still runs and closes
-    ''' the wait form and the dialog.
+    ''' If DoWork throws, the remaining parties are skipped, and this handler shows the error and
+    ''' still closes the wait form and the dialog.
     ''' </summary>
     Private Sub BgwAdjustment_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.ToString)
+        End If
         WaitShadow.Close()
         pleasewaitform.Close()
         ExitMe(0)
@@ -286,10 +284,10 @@ Public Class OutStandingEditForm
         Else
             myFilter2 = "credit"
         End If
-        ' Nothing in this method runs in a transaction. On an error the message is shown, and pend
-        ' rows already inserted stay.
+        ' Nothing in this method runs in a transaction. On an error the connection is closed and the
+        ' error is shown, and pend rows already inserted stay.
+        Dim newconnection As New OleDb.OleDbConnection
         Try
-            Dim newconnection As New OleDb.OleDbConnection
             newconnection.ConnectionString = connectionString
             newconnection.Open()
             Dim newcmd As New OleDb.OleDbCommand
@@ -321,6 +319,10 @@ Public Class OutStandingEditForm
                 ' MyOpeningDT and is never written back here.
                 Do While J < myDt.Rows.Count And (Drt!final - Drt!itemope) <> 0
                     Dim Dr3 As DataRow = myDt.Rows(J)
+                    If Dr3!type & String.Empty = "N" Then
+                        J = J + 1
+                        Continue Do
+                    End If
                     Dim aModelClass As New PendClass
                     aModelClass.Ord = Dr3!ord & String.Empty
                     aModelClass.Ddate = Format(Drt!ddate, "dd-MM-yyyy")
@@ -339,7 +341,7 @@ Public Class OutStandingEditForm
                         If Dr3!invtype = "O" Then
                             myTemp2 = System.Math.Abs(Dr3!final - Dr3!itemope - Val(Dr3!advance & String.Empty))
                         Else
-                            myTemp2 = System.Math.Abs(Dr3!final - Val(Dr3!advance & String.Empty))
+                            myTemp2 = System.Math.Abs(Dr3!final + Val(Dr3!advance & String.Empty))
                         End If
                         ' Dr3!advance gathers everything applied to a bill, first by openings and
                         ' later by vouchers. The passes below read it as the adjusted part.
@@ -350,9 +352,9 @@ Public Class OutStandingEditForm
                         Dr3!advance = myTemp
                     Else
                         If Dr3!invtype = "O" Then
-                            myTemp2 = (Dr3!final - Dr3!itemope) + Val(Dr3!advance & String.Empty)
+                            myTemp2 = (Dr3!final - Dr3!itemope) - Val(Dr3!advance & String.Empty)
                         Else
-                            myTemp2 = (Dr3!final) + Val(Dr3!advance & String.Empty)
+                            myTemp2 = (Dr3!final) - Val(Dr3!advance & String.Empty)
                         End If
                         myTemp = Val(Dr3!advance & String.Empty) + IIf(myTemp2 >= System.Math.Abs(myTemp3), System.Math.Abs(myTemp3), myTemp2)
                         Dr3!cd = "Cr"
@@ -377,9 +379,9 @@ Public Class OutStandingEditForm
                     aModelClass.Pdc = "N"
                     PendingList.Add(aModelClass)
                 Loop
-                ' An opening amount left after all bills becomes a new in-memory row of type N, so
-                ' the voucher pass below can adjust it like a bill. It is not inserted into
-                ' pendings here.
+                ' An opening amount left after all bills becomes a new in-memory row of type N. It is
+                ' an advance, not a bill, so the walks above and below skip it. It is not inserted
+                ' into pendings here.
                 If (Drt!final - Drt!itemope) <> 0 Then
                     myDt.Rows.Add()
                     With myDt.Rows(myDt.Rows.Count - 1)
@@ -440,6 +442,10 @@ Public Class OutStandingEditForm
                 Dim J As Integer = 0
                 Do While J < myDt.Rows.Count And Drt2(myFilter2) <> 0
                     Dim Dr3 As DataRow = myDt.Rows(J)
+                    If Dr3!type & String.Empty = "N" Then
+                        J = J + 1
+                        Continue Do
+                    End If
                     Dim aModelClass As New PendClass
                     aModelClass.Ord = Dr3!ord & String.Empty
                     aModelClass.Ddate = Format(Drt2!e_date, "dd-MM-yyyy")
@@ -578,9 +584,8 @@ Public Class OutStandingEditForm
                 newcmd.Connection = newconnection
                 newcmd.CommandText = "insert into pend(ord,ddate,vcn,final,voucher,duedays,adjvoucher,type,svoucher,mr,rout,area,remark,syncs) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?) "
                 newcmd.Parameters.AddWithValue("@ord", Pend.Ord)
-                ' Ddate was formatted as dd-MM-yyyy text and is parsed back with the current
-                ' culture. The date survives only where that culture reads the day first.
-                newcmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(Pend.Ddate))
+                ' Ddate was formatted as dd-MM-yyyy text and is parsed back with that exact format.
+                newcmd.Parameters.AddWithValue("@ddate", DateTime.ParseExact(Pend.Ddate, "dd-MM-yyyy", Globalization.CultureInfo.InvariantCulture))
                 newcmd.Parameters.AddWithValue("@vcn", Pend.Vcn)
                 newcmd.Parameters.AddWithValue("@final", Pend.Final)
                 newcmd.Parameters.AddWithValue("@voucher", Pend.Voucher)
@@ -597,7 +602,9 @@ Public Class OutStandingEditForm
             Next
             newconnection.Close()
         Catch myex As Exception
+            newconnection.Close()
             MsgBox("KIRAN 1")
+            MsgBox(myex.ToString)
         End Try
     End Sub
     '<--------------------------------------------------------------------->
