@@ -34,7 +34,6 @@ Partial Public Class OutStandingForm
         Dim mypc As String = String.Empty
         Dim ctotal As Double = 0
         Dim carrtotal As Double = 0
-        Dim idx As Double = 0
         Dim indexName As String = String.Empty
         Dim group As Integer, myname As String
         Dim sno As Integer
@@ -76,8 +75,7 @@ Partial Public Class OutStandingForm
         ' order.
         For Each r As DataRow In myDt.Select(SqlFilter, Filters)
             Dim exist As Boolean = False
-            ' For "nonstarter", any entry whose ord appears in myDtPend is skipped and not counted
-            ' in idx.
+            ' For "nonstarter", any entry whose ord appears in myDtPend is skipped.
             If myChoice = "nonstarter" Then
                 For Each rr As DataRow In myDtPend.Select("ord='" & r("ord") & "'")
                     exist = True
@@ -85,7 +83,6 @@ Partial Public Class OutStandingForm
                 Next
             End If
             If exist = False Then
-                idx = idx + 1
                 ' Ledgers are told apart by name and city together. A change closes the previous
                 ' ledger's block.
                 If mypc <> Trim(r("lname") & r("city") & String.Empty) Then
@@ -107,8 +104,8 @@ Partial Public Class OutStandingForm
                     End If
                     ' indexName starts empty, so the first row always gets a heading. After that,
                     ' a heading is added only when the area, route or city changes.
-                    If (txtIndexOnPrint.Text = "AREA" AndAlso indexName <> r("areaName")) _
-                    Or (txtIndexOnPrint.Text = "ROUT" AndAlso indexName <> r("routName")) _
+                    If (txtIndexOnPrint.Text = "AREA" AndAlso indexName <> (r("areaName") & String.Empty)) _
+                    Or (txtIndexOnPrint.Text = "ROUT" AndAlso indexName <> (r("routName") & String.Empty)) _
                     Or (txtIndexOnPrint.Text = "CITY" AndAlso indexName <> (r("city") & String.Empty)) Then
                         dt.Rows.Add()
                         With dt.Rows(dt.Rows.Count - 1)
@@ -274,26 +271,21 @@ Partial Public Class OutStandingForm
                 ElseIf txtIndexOnPrint.Text = "CITY" Then
                     indexName = r("city") & String.Empty
                 End If
-                ' The last group's total is written here, because no later ledger change triggers
-                ' it.
-                If idx = myDt.Select(SqlFilter, Filters).Count Then
-                    If ctotal <> 0 Then
-                        dt.Rows.Add()
-                        dt.Rows(dt.Rows.Count - 1)("row") = "line"
-
-                        dt.Rows.Add()
-                        With dt.Rows(dt.Rows.Count - 1)
-                            .Item("lname") = myname
-                            .Item("balance") = ctotal
-                            .Item("row") = "total"
-                        End With
-                        ctotal = 0
-                        myname = String.Empty
-
-                    End If
-                End If
             End If
         Next
+        If ctotal <> 0 Then
+            dt.Rows.Add()
+            dt.Rows(dt.Rows.Count - 1)("row") = "line"
+
+            dt.Rows.Add()
+            With dt.Rows(dt.Rows.Count - 1)
+                .Item("lname") = myname
+                .Item("balance") = ctotal
+                .Item("row") = "total"
+            End With
+            ctotal = 0
+            myname = String.Empty
+        End If
         If pp = "VIEW" Or pp = "PRINT" Then
             If txtPage.Text = "FULL PAGE" Then
                 AddHandler PD.PrintPage, AddressOf Print_FullPage
