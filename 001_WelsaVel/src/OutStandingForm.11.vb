@@ -103,7 +103,7 @@ Partial Public Class OutStandingForm
                     End If
                     ' The group header is only checked when the customer changes. It is written
                     ' when the area, route or city differs from the previous customer's.
-                    If (txtIndexOnPrint.Text = "AREA" And area <> r("areaName")) Or (txtIndexOnPrint.Text = "ROUT" And area <> r("routName")) Or (txtIndexOnPrint.Text = "CITY" And area <> r("city") & String.Empty) Then
+                    If (txtIndexOnPrint.Text = "AREA" AndAlso area <> r("areaName") & String.Empty) Or (txtIndexOnPrint.Text = "ROUT" AndAlso area <> r("routName") & String.Empty) Or (txtIndexOnPrint.Text = "CITY" AndAlso area <> r("city") & String.Empty) Then
                         dt.Rows.Add()
                         With dt.Rows(dt.Rows.Count - 1)
                             If txtIndexOnPrint.Text = "AREA" Then
