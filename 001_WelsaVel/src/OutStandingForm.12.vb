@@ -61,7 +61,8 @@ Partial Public Class OutStandingForm
         Dim cnt1 As Integer = 0
         Dim cnt2 As Integer = 1
 
-        For Each ro As DataRow In myDt.Select(SqlFilter, indexName)
+        Dim selRows As DataRow() = myDt.Select(SqlFilter, indexName)
+        For Each ro As DataRow In selRows
             curRow1 += 1
             ' A new party starts whenever the trimmed name plus city changes, so the sort order
             ' must keep a party's bills together. Two parties with the same name and city are
@@ -82,7 +83,7 @@ Partial Public Class OutStandingForm
                 End If
                 ' A heading row is added when the area, route or city changes from the previous
                 ' row. printName is updated further down.
-                If (CStr(txtIndexOnPrint.Text) = "AREA" And printName <> ro("areaName")) Or (CStr(txtIndexOnPrint.Text) = "ROUT" And printName <> ro("routName")) Or (CStr(txtIndexOnPrint.Text) = "CITY" And printName <> ro("city") & String.Empty) Then
+                If (CStr(txtIndexOnPrint.Text) = "AREA" AndAlso printName <> ro("areaName") & String.Empty) OrElse (CStr(txtIndexOnPrint.Text) = "ROUT" AndAlso printName <> ro("routName") & String.Empty) OrElse (CStr(txtIndexOnPrint.Text) = "CITY" AndAlso printName <> ro("city") & String.Empty) Then
                     dt.Rows.Add()
                     With dt.Rows(dt.Rows.Count - 1)
                         If CStr(txtIndexOnPrint.Text) = "AREA" Then
@@ -219,7 +220,7 @@ Partial Public Class OutStandingForm
             End If
             ' Closes the subtotal after the last row, because no later name change will trigger
             ' the break above.
-            If curRow1 = myDt.Rows.Count AndAlso nameTotal <> 0 Then
+            If curRow1 = selRows.Length AndAlso nameTotal <> 0 Then
                 dt.Rows.Add()
                 dt.Rows(dt.Rows.Count - 1)("row") = "line"
                 dt.Rows.Add()
