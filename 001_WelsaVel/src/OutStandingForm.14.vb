@@ -33,6 +33,8 @@ Partial Public Class OutStandingForm
             ' 680.
             sp1 = New Point(50 + (750 - slen.Width), 10)
             e.Graphics.DrawString(s, sf, scb, sp1)
+            scb.Dispose()
+            sf.Dispose()
         End If
 
         xps = 30
@@ -43,13 +45,16 @@ Partial Public Class OutStandingForm
         ' 250 = 300.
         sp1 = New Point(50 + (800 - slen.Width) / 2, xps)
         e.Graphics.DrawString(compname, sf, scb, sp1)
+        scb.Dispose()
 
+        sf.Dispose()
         sf = New Font("Courier New", 14, FontStyle.Regular)
         xps = xps + 30
         slen = e.Graphics.MeasureString(companyadd, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (800 - slen.Width) / 2, xps)
         e.Graphics.DrawString(companyadd, sf, scb, sp1)
+        scb.Dispose()
 
 
         xps = xps + 20
@@ -58,6 +63,7 @@ Partial Public Class OutStandingForm
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (800 - slen.Width) / 2, xps)
         e.Graphics.DrawString(companyAdd1, sf, scb, sp1)
+        scb.Dispose()
 
 
         xps = xps + 20
@@ -66,6 +72,7 @@ Partial Public Class OutStandingForm
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (800 - slen.Width) / 2, xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         xps = xps + 20
 
@@ -75,16 +82,19 @@ Partial Public Class OutStandingForm
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (800 - slen.Width) / 2, xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
 
         xps = xps + 25
 
         s = "OUTSTANDING AS ON " & Format(myLastTransactionDateAccounts, "dd-MMM-yyyy")
+        sf.Dispose()
         sf = New Font("Courier New", 10, FontStyle.Regular)
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (800 - slen.Width) / 2, xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         XPen = New Pen(Color.Black, 1)
 
@@ -97,6 +107,7 @@ Partial Public Class OutStandingForm
         xps = xps + 10
 
 
+        sf.Dispose()
         sf = New Font("Arial", 10, FontStyle.Bold)
 
         s = "Date"
@@ -104,78 +115,91 @@ Partial Public Class OutStandingForm
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (80 - slen.Width) / 2, xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "File No."
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(140, xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Emi"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(250 + (100 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Amount"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(250 + (100 - slen.Width), xps + 15)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Emi"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(350 + (50 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Due"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(350 + (50 - slen.Width), xps + 15)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Due"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(400 + (100 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Amount"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(400 + (100 - slen.Width), xps + 15)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Total"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(500 + (50 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Emi"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(500 + (50 - slen.Width), xps + 15)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Emi Start"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(550 + (100 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "Date"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(550 + (100 - slen.Width), xps + 15)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         s = "O/D"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(740 + (50 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         xps = xps + 45
 
@@ -187,6 +211,7 @@ Partial Public Class OutStandingForm
         ' Pulls back so that the first row's +18 step lands 8 units below the heading rule.
         xps = xps - 10
 
+        sf.Dispose()
         sf = New Font("Arial", 12, FontStyle.Bold)
 
         Dim z As Integer = 0
@@ -195,6 +220,7 @@ Partial Public Class OutStandingForm
         For i As Integer = curRow To dt.Rows.Count - 1
 
             Dim dr As DataRow = dt.Rows(i)
+            sf.Dispose()
 
             ' The "row" column selects the layout. A value matching no branch draws nothing and
             ' does not count toward z, but curRow still moves past it.
@@ -210,6 +236,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Blue)
                 sp1 = New Point(60, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
             ElseIf dr("row") = "main" Then
                 sf = New Font("Arial", 10, FontStyle.Regular)
@@ -223,6 +250,7 @@ Partial Public Class OutStandingForm
                     Dim bg As Brush
                     bg = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(bg, rec)
+                    bg.Dispose()
                 End If
 
                 s = dr("sno")
@@ -230,12 +258,14 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(30 + (40 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("lname") & " (" & dr("city") & ") Phone: " & dr("phone")
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(80, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
             ElseIf dr("row") = "add" Then
                 sf = New Font("Arial", 10, FontStyle.Bold)
@@ -253,6 +283,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(50, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
             ElseIf dr("row") = "rec" Then
                 sf = New Font("Arial", 10, FontStyle.Italic)
@@ -265,6 +296,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(50, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
 
                 ' The field must convert to a date. Convert.ToDateTime throws on DBNull or
@@ -274,6 +306,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(150 + (80 - slen.Width) / 2, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 ' Cut to 15 characters so the value stays clear of the balance column.
                 s = Mid(dr("vcn"), 1, 15)
@@ -281,6 +314,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(250, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 ' Setting.Deci sets the decimal places. With Deci = 2 the format is "0.00", so
                 ' 1234.5 prints as 1234.50. Val yields 0 for text that is not numeric.
@@ -289,12 +323,14 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(450 + (100 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("duedays")
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(740 + (50 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
 
             ElseIf dr("row") = "sub" Then
@@ -307,6 +343,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(50 + (80 - slen.Width) / 2, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 ' Cut to 25 characters before the amount column at 250.
                 s = Mid(dr("vcn"), 1, 25)
@@ -314,42 +351,49 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(150, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = Format(Val(dr("final")), "0." & New String("0", Setting.Deci))
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(250 + (100 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("emis")
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(350 + (50 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(400 + (100 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("emistotal") & ""
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(500 + (50 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("emistart") & ""
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(550 + (100 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("duedays")
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(740 + (50 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
             ElseIf dr("row") = "subi" Then
                 sf = New Font("Arial", 8, FontStyle.Italic)
@@ -362,6 +406,7 @@ Partial Public Class OutStandingForm
                     Dim bg As Brush
                     bg = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(bg, rec)
+                    bg.Dispose()
                 End If
 
                 s = Format(Convert.ToDateTime(dr("ddate")), "dd-MM-yyyy")
@@ -369,24 +414,28 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(50 + (80 - slen.Width) / 2, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = Mid(dr("vcn"), 1, 25)
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(150, xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = Format(Val(dr("final")), "0." & New String("0", Setting.Deci))
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(420 + (100 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 s = dr("duedate")
                 slen = e.Graphics.MeasureString(s, sf)
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(660 + (80 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
 
                 s = dr("duedays")
@@ -394,6 +443,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(740 + (50 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
 
             ElseIf dr("row") = "line" Then
@@ -420,6 +470,7 @@ Partial Public Class OutStandingForm
                 scb = New SolidBrush(Color.Black)
                 sp1 = New Point(550 + (100 - slen.Width), xps)
                 e.Graphics.DrawString(s, sf, scb, sp1)
+                scb.Dispose()
 
                 If z = 1 Then
                     xps = xps + 3
@@ -453,24 +504,29 @@ Partial Public Class OutStandingForm
             ' Advanced before the footer so that "Continue on Page" shows the next page's number.
             curPage = curPage + 1
             xps = xps + 10
+            sf.Dispose()
             sf = New Font("Arial", 10, FontStyle.Regular)
             s = "Continue on Page " & curPage
             slen = e.Graphics.MeasureString(s, sf)
             scb = New SolidBrush(Color.Black)
             sp1 = New Point(50 + (750 - slen.Width), xps)
             e.Graphics.DrawString(s, sf, scb, sp1)
+            scb.Dispose()
+            sf.Dispose()
             Exit Sub
 
         End If
         xps = xps + 10
         xps = xps + 4
 
+        sf.Dispose()
         sf = New Font("Arial", 7, FontStyle.Regular)
         s = "**** End of document ****"
         slen = e.Graphics.MeasureString(s, sf)
         scb = New SolidBrush(Color.Black)
         sp1 = New Point(50 + (750 - slen.Width), xps)
         e.Graphics.DrawString(s, sf, scb, sp1)
+        scb.Dispose()
 
         ' "N" prints no stamp. "D" prints the date and "T" prints date and time. Any other value
         ' leaves s unchanged, so the end-of-document text is drawn again at the left margin.
@@ -485,7 +541,9 @@ Partial Public Class OutStandingForm
             scb = New SolidBrush(Color.Black)
             sp1 = New Point(50, xps)
             e.Graphics.DrawString(s, sf, scb, sp1)
+            scb.Dispose()
         End If
+        sf.Dispose()
 
         ' Reset after the last page so that a later print or preview run starts from page 1, row
         ' 0.
