@@ -95,7 +95,7 @@ Partial Public Class OutStandingForm
 
                     ' Group headings are checked only on a customer change, and only for the AREA,
                     ' ROUT and CITY orders.
-                    If (txtIndexOnPrint.Text = "AREA" And str1 <> dRowS("areaName")) Or (txtIndexOnPrint.Text = "ROUT" And str1 <> dRowS("routName")) Or (txtIndexOnPrint.Text = "CITY" And str1 <> dRowS("city") & String.Empty) Then
+                    If (txtIndexOnPrint.Text = "AREA" And str1 <> dRowS("areaName") & String.Empty) Or (txtIndexOnPrint.Text = "ROUT" And str1 <> dRowS("routName") & String.Empty) Or (txtIndexOnPrint.Text = "CITY" And str1 <> dRowS("city") & String.Empty) Then
                         dt.Rows.Add()
                         Dim drow1 As DataRow = dt.Rows(dt.Rows.Count - 1)
                         If txtIndexOnPrint.Text = "AREA" Then
