@@ -199,7 +199,7 @@ Partial Public Class MetreReadingModifyForm
 
         End If
         If e.KeyCode = Keys.Up Then
-            txtMrReport.Focus()
+            txtCompReport.Focus()
         End If
     End Sub
     Private Sub txtRemark_KeyDown(sender As Object, e As KeyEventArgs) Handles txtRemark.KeyDown
