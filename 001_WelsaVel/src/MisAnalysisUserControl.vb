@@ -36,7 +36,7 @@ Public Class MisAnalysisUserControl
     ''' its configured number of days.
     ''' </summary>
     Sub GetData_MIS()
-        Dim cnn As New OleDbConnection
+        Using cnn As New OleDbConnection
         cnn.ConnectionString = connectionString
         cnn.Open()
         Dim dct As Date
@@ -108,6 +108,7 @@ Public Class MisAnalysisUserControl
         dtNonReceiptParty = New DataTable
         Dim adpr As New OleDbDataAdapter(cmd)
         adpr.Fill(dtNonReceiptParty)
+        End Using
     End Sub
     Sub Design_MIS()
         ' Each call adds another subscription. Design_MIS runs once, from the load worker's
@@ -673,8 +674,9 @@ Public Class MisAnalysisUserControl
         Dim FilterStringPlus As String = String.Empty
         Dim SortString As String = String.Empty
         Dim dv As New DataView
-        ' Single quotes are doubled so the search text stays inside the RowFilter string literal.
-        Dim SearchText As String = Replace(SearchMIS.TxtSearch.Texts, "'", "''")
+        ' Single quotes are doubled so the search text stays inside the RowFilter string literal,
+        ' and [ ] * % are bracketed so LIKE reads them as plain characters.
+        Dim SearchText As String = BankImportForm.EscapeLikeValue(SearchMIS.TxtSearch.Texts)
         If BtnMisExport.Tag = "NonMovingItems" Then
             If SearchMIS.TxtSearch.Texts.Trim.Length > 0 Then
                 FilterStringPlus = " and (billname like '%" & SearchText & "%' or unit like '%" & SearchText & "%')"
@@ -695,7 +697,7 @@ Public Class MisAnalysisUserControl
             If SearchMIS.TxtSearch.Texts.Trim.Length > 0 Then
                 FilterStringPlus = " and (lname like '%" & SearchText & "%' or city like '%" & SearchText & "%')"
             End If
-            SortString = DGV_MIS.SortedColumn.Name & " " & IIf(DGV_MIS.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.Descending, "desc", "")
+            SortString = If(DGV_MIS.SortedColumn Is Nothing, CType(DGV_MIS.DataSource, DataView).Sort, DGV_MIS.SortedColumn.Name & " " & IIf(DGV_MIS.SortedColumn.HeaderCell.SortGlyphDirection = SortOrder.Descending, "desc", ""))
             dv = New DataView(dtNonMovingParty, "cnt=0 and balance>0" & FilterStringPlus, SortString, DataViewRowState.CurrentRows)
         ElseIf BtnMisExport.Tag = "NonMovingPartyWithoutBalance" Then
             If SearchMIS.TxtSearch.Texts.Trim.Length > 0 Then
@@ -747,9 +749,8 @@ Public Class MisAnalysisUserControl
                 Else
                     Exit Sub
                 End If
-            ElseIf Not (kascii = 27 Or kascii = 13 Or kascii = 37 Or kascii = 18 Or kascii = 91) Then
-                ' Any code not excluded above is appended to the search text as typed. % and [
-                ' stay out, as the search box's LIKE filter reads them as pattern characters.
+            ElseIf Not (kascii = 27 Or kascii = 13 Or kascii = 18) Then
+                ' Any code not excluded above is appended to the search text as typed.
                 SearchMIS.TxtSearch.Texts = SearchMIS.TxtSearch.Texts & Chr(kascii)
             Else
                 Exit Sub
