@@ -455,12 +455,12 @@ Public Class MultiStoreForm
         If e.KeyCode = Keys.Escape Then
             If meLoadAs = "multi" Then
                 Multi_Exit()
-            ElseIf meLoadAs = "transactionFrom" Then
+            ElseIf meLoadAs = "transactionFrom" Or meLoadAs = "transactionFromItem" Then
                 meCallTo.Enabled = True
                 meFocusTo.focus()
                 Me.Close()
                 ShadowForm3.Close()
-            ElseIf meLoadAs = "transactionTo" Then
+            ElseIf meLoadAs = "transactionTo" Or meLoadAs = "transactionToItem" Then
                 meCallTo.Enabled = True
                 meFocusTo.focus()
                 Me.Close()
@@ -739,6 +739,7 @@ Public Class MultiStoreForm
                 ElseIf meAs = "edit" Then
                     updateStore()
                 End If
+                dataTable_SupportAll()
                 panelCreateSeries.Visible = False
                 ' Cleared so the next F2 starts empty.
                 txtStore.Text = ""
@@ -804,7 +805,7 @@ Public Class MultiStoreForm
         ' The server and the local database differ in both the ALTER keyword and the column type.
         ' The two If blocks must stay in step with DataFrom.
         If DataFrom = "server" Then
-            TypeDb = "numeric(18,18)"
+            TypeDb = "float"
         Else
             TypeDb = "double"
         End If
