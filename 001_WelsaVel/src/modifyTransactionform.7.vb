@@ -289,7 +289,11 @@ Partial Friend Class modifyTransactionform
 
         myDt = New DataTable
 
-        dr.Fill(myDt)
+        Try
+            dr.Fill(myDt)
+        Finally
+            connection.Close()
+        End Try
 
         If myDt.Rows.Count > 0 Then
             If myOrderNumberTrack IsNot Nothing Then
