@@ -43,6 +43,7 @@ Partial Friend Class modifyTransactionform
         Dim objCmdSelect As New OleDb.OleDbDataAdapter(sConnectionString, objConn)
         dbDataSet = New DataTable()
         objCmdSelect.Fill(dbDataSet)
+        objConn.Close()
         For Each ro As DataRow In dbDataSet.Rows
             Dim sqlCmd As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand()
             sqlCmd.Connection = connection
@@ -55,8 +56,11 @@ Partial Friend Class modifyTransactionform
             sqlCmd.Parameters.AddWithValue("@a", ro("doc no"))
 
             connection.Open()
-            sqlCmd.ExecuteNonQuery()
-            connection.Close()
+            Try
+                sqlCmd.ExecuteNonQuery()
+            Finally
+                connection.Close()
+            End Try
         Next
         MsgBox("Updated Succefully")
     End Sub
