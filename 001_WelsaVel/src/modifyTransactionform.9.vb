@@ -3,9 +3,8 @@ Partial Class modifyTransactionform
 
 
     ''' <summary>
-    ''' Fills the three detail grids from the current row of DGV. A cancelled bill only shows
-    ''' lblCancel; the grids are neither cleared nor refilled for it, so they keep what the previous
-    ''' selection put there.
+    ''' Fills the three detail grids from the current row of DGV. A cancelled bill shows lblCancel
+    ''' over the totals grids and empties the party grid.
     ''' </summary>
     Public Sub GetBillDetail()
         Try
@@ -14,6 +13,7 @@ Partial Class modifyTransactionform
 
             If DGV.Item("canc", DGV.CurrentRow.Index).Value = "Y" Then
                 lblCancel.Visible = True
+                DGV_PARTY.Rows.Clear()
             Else
                 Dim tDate As Date
 
