@@ -98,9 +98,8 @@ Partial Public Class StockStatusForm
                                 End If
                             Else
                                 If uset_ItemIndex = "C" Then
-                                    ' Code mode matches a prefix of name. Only quotes are escaped
-                                    ' here.
-                                    search = " (name like '" + UCase(Replace(lblSearch.Text, "'", "''")) + "%') "
+                                    ' Code mode matches a prefix of name.
+                                    search = " (name like '" + UCase(Replace(Replace(lblSearch.Text, "*", "[*]"), "'", "''")) + "%') "
                                 Else
                                     ' Anywhere mode. Several words each match inside billname. A
                                     ' single word matches billname or product.
