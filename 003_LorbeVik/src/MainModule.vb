@@ -1040,7 +1040,7 @@ Module MainModule
         If intAmtHund Then strAmount = strAmount & strLetters(intAmtHund) & " " & "Hundred" & " "
         intAmtTen = (Val(Mid(strXAmount, 8, 2)))
         If intAmtTen Then strAmount = strAmount & strLetters(intAmtTen) & " "
-        If strAmount = "" Then strAmount = strLetters(0) & " "
+        If strAmount = strDName0 & " " Then strAmount = strAmount & strLetters(0) & " "
 
         strAmount = strAmount & strDName1 & " And " & strLetters(Right(strXAmount, 2)) & strDName2
         RupeesinWords = strAmount           ' Function returns amount in words
