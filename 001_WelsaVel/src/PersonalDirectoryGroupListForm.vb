@@ -88,7 +88,7 @@ Public Class PersonalDirectoryGroupListForm
             DGV.Top = 5
 
             DGV.Width = Me.Width - 10
-            DGV.Height = Int(panelMain.Height - 40) / 40 * 40
+            DGV.Height = Int((panelMain.Height - 40) / 40) * 40
             DGV.RowTemplate.Height = 40
         Catch ex As Exception
             MsgBox(ex.ToString)

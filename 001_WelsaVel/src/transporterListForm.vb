@@ -72,8 +72,8 @@ Public Class TransporterListForm
             DGV.Left = 5 : DGV.Top = 5
             DGV.Width = Me.Width - 10
             ' With the 450 form height, the 29 search panel and the 33 title, panelDgv is 390 high
-            ' and the grid is 390 - 40 = 350.
-            DGV.Height = Int(panelDgv.Height - 40) / 28 * 28
+            ' and the grid is 390 - 40 = 350, cut to whole 28-pixel rows: 336.
+            DGV.Height = Int((panelDgv.Height - 40) / 28) * 28
 
             panelCreate.Visible = False : panelShadow.Visible = False
         Catch ex As Exception
