@@ -133,14 +133,11 @@ Partial Public Class OpticalMatirxForm
             compDetailPoint = New Point(cl * 40 + 50 + (40 - compDetailSize.Width), h + 3)
             e.Graphics.DrawString(compDetailHead, companyDetailFont, companyDetailBrush, compDetailPoint)
             cl += 1
-            ' The leading defCol columns are drawn again on every page, and curCol moves past them
-            ' before the band columns are drawn.
-            curCol += 1
         Next
 
 
         ' printing mid header
-        For ic = curCol + 1 To totalCol   'Main Loop For Header Row
+        For ic = curCol + defCol + 1 To totalCol   'Main Loop For Header Row
             If cl = 0 Then
                 p = New Pen(Color.Black, 1)
                 e.Graphics.DrawRectangle(p, cl * 40 + 30, h, 60, 25)
@@ -157,7 +154,7 @@ Partial Public Class OpticalMatirxForm
             compDetailPoint = New Point(cl * 40 + 50 + (40 - compDetailSize.Width), h + 3)
             e.Graphics.DrawString(compDetailHead, companyDetailFont, companyDetailBrush, compDetailPoint)
             cl += 1
-            If cl > colPerPage * curHoriPage Then Exit For
+            If cl > colPerPage Then Exit For
         Next
 
         i = 0
@@ -188,7 +185,7 @@ Partial Public Class OpticalMatirxForm
             Next
             ' printing mid row
             j = defCol
-            For c1 = curCol + 1 To totalCol
+            For c1 = curCol + defCol + 1 To totalCol
                 p = New Pen(Color.Black, 1)
                 e.Graphics.DrawRectangle(p, j * 40 + 50, h, 40, 25)
                 companyDetailFont = New Font("Arial", 8, FontStyle.Regular)
@@ -201,7 +198,7 @@ Partial Public Class OpticalMatirxForm
                 compDetailPoint = New Point(j * 40 + 50 + (40 - compDetailSize.Width) / 2, h + 3)
                 e.Graphics.DrawString(compDetailHead, companyDetailFont, companyDetailBrush, compDetailPoint)
                 j = j + 1
-                If j > colPerPage * curHoriPage Then Exit For
+                If j > colPerPage Then Exit For
             Next
 
             ' x counts the data rows drawn on this page. curRow keeps the last row drawn so the
@@ -214,10 +211,10 @@ Partial Public Class OpticalMatirxForm
         Next
 
         ' Pages run down the rows first. After every vertPage pages the next horizontal band
-        ' starts: rows go back to the top and curCol jumps to the end of the previous band
-        ' (colPerPage 10, curHoriPage 1 gives curCol 9).
+        ' starts: rows go back to the top and curCol moves past the colPerPage + 1 - defCol columns
+        ' of the band just printed (colPerPage 17, defCol 3 gives 15).
         If (curPage Mod vertPage) = 0 Then
-            curCol = (colPerPage * curHoriPage) - 1
+            curCol += colPerPage + 1 - defCol
             curRow = 0
             curHoriPage += 1
         End If
@@ -447,6 +444,11 @@ Partial Public Class OpticalMatirxForm
             ' Any failure is reported in a message box and not rethrown. Finally still restores
             ' the cursor.
             MsgBox(ex.ToString)
+            If oBook IsNot Nothing Then oBook.Close(False)
+            oExcel.Quit()
+            releaseObject(oSheet)
+            releaseObject(oBook)
+            releaseObject(oExcel)
         Finally
             oExcel = Nothing
             oBook = Nothing
