@@ -64,7 +64,7 @@ Partial Friend Class VoucherEntryForm
             ' copy. Replacing by token text rather than position keeps the scan offsets valid.
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), LineLng - enPOS)
+                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), LineLng + 1)
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
 
                 Dim CntDot As Integer = 0
@@ -118,7 +118,7 @@ Partial Friend Class VoucherEntryForm
                 fld = Trim(Itemtext)
                 stPOS = InStr(enPOS + 1, fld, "[")
                 If stPOS > 0 Then
-                    enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), LineLng - enPOS)
+                    enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), LineLng + 1)
                     Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
 
                     Dim CntDot As Integer = 0
@@ -163,7 +163,7 @@ Partial Friend Class VoucherEntryForm
             fld = Trim(foottext)
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), LineLng - enPOS)
+                enPOS = IIf(InStr(stPOS, fld, "]") <> 0, InStr(stPOS, fld, "]"), LineLng + 1)
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
 
                 Dim CntDot As Integer = 0

@@ -201,7 +201,7 @@ Partial Friend Class transactionform
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
                 ' InStr returns a non-zero position when "]" is found, which IIf treats as True.
-                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng - enPOS)
+                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng + 1)
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim FmtLevels As Integer = 0
                 ' Counts the dots in the placeholder name so the split below knows how many format
@@ -255,7 +255,7 @@ Partial Friend Class transactionform
                 fld = Trim(ItemTemplate)
                 stPOS = InStr(enPOS + 1, fld, "[")
                 If stPOS > 0 Then
-                    enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng - enPOS)
+                    enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng + 1)
                     Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                     Dim FmtLevels As Integer = 0
                     For iii = 1 To Len(Vari_Name)
@@ -291,7 +291,7 @@ Partial Friend Class transactionform
             fld = Trim(ExtraTemplate)
             stPOS = InStr(enPOS + 1, fld, "[")
             If stPOS > 0 Then
-                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng - enPOS)
+                enPOS = IIf(InStr(stPOS, fld, "]"), InStr(stPOS, fld, "]"), LineLng + 1)
                 Vari_Name = Mid(fld, stPOS + 1, enPOS - stPOS - 1)
                 Dim FmtLevels As Integer = 0
                 For ii = 1 To Len(Vari_Name)
