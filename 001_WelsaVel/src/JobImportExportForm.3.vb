@@ -356,7 +356,7 @@ Partial Public Class JobImportExportForm
             ' '+' ticks and '-' unticks the current row, and space toggles it; each then moves to
             ' the next row. '*' ticks every row and '/' unticks every row.
             If kasc = 43 Or kasc = 45 Or kasc = System.Windows.Forms.Keys.Space Or kasc = 42 Or kasc = 47 Then
-                If kasc = 43 Then
+                If kasc = 43 AndAlso DGV.CurrentRow IsNot Nothing Then
                     DGV("colCheck", DGV.CurrentRow.Index).Value = True
                     ' On the last row the tick changes but the cursor stays where it is.
                     If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
@@ -365,7 +365,7 @@ Partial Public Class JobImportExportForm
                     End If
                 End If
 
-                If kasc = 45 Then
+                If kasc = 45 AndAlso DGV.CurrentRow IsNot Nothing Then
                     DGV("colCheck", DGV.CurrentRow.Index).Value = False
                     If DGV.CurrentRow.Index < DGV.Rows.Count - 1 Then
                         DGV.CurrentCell = DGV.Rows(DGV.CurrentRow.Index + 1).Cells("colCheck")
@@ -373,7 +373,7 @@ Partial Public Class JobImportExportForm
                     End If
                 End If
 
-                If kasc = System.Windows.Forms.Keys.Space Then
+                If kasc = System.Windows.Forms.Keys.Space AndAlso DGV.CurrentRow IsNot Nothing Then
                     If (DGV("colCheck", DGV.CurrentRow.Index).Value = True) Then
                         DGV("colCheck", DGV.CurrentRow.Index).Value = False
                     Else
