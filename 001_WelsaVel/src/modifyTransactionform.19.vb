@@ -285,14 +285,14 @@ Partial Friend Class modifyTransactionform
             ' for the user. Nothing is saved or closed here.
             appXcel.Visible = True
 
-            releaseObject(appXcel)
-            releaseObject(bkWorkBook)
-            releaseObject(shWorkSheet)
         Catch ex As Exception
             ' Any failure while building the sheet is shown to the user instead of being raised to
             ' the caller.
             MsgBox(ex.ToString)
         Finally
+            releaseObject(appXcel)
+            releaseObject(bkWorkBook)
+            releaseObject(shWorkSheet)
             appXcel = Nothing
             bkWorkBook = Nothing
             shWorkSheet = Nothing

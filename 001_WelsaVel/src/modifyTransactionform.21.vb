@@ -264,15 +264,15 @@ Partial Friend Class modifyTransactionform
             ' Quit is never called, so Excel stays open and visible for the user to view or save
             ' the workbook.
             xlApp.Visible = True
-            releaseObject(xlApp)
-            releaseObject(xlWorkBook)
-            releaseObject(xlWorkSheet)
             Return True
 
         Catch ex As Exception
             ' After the message the function ends without a Return, so it gives False.
             MsgBox(ex.ToString)
         Finally
+            releaseObject(xlApp)
+            releaseObject(xlWorkBook)
+            releaseObject(xlWorkSheet)
             xlApp = Nothing
             xlWorkBook = Nothing
             xlWorkSheet = Nothing

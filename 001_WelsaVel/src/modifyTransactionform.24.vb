@@ -286,18 +286,16 @@ Partial Class modifyTransactionform
             ' The workbook is shown but never saved, so the user decides whether to keep it.
             oExcel.Visible = True
 
-            ' Excel is already visible, so releasing these references leaves the open window with
-            ' the user.
+
+        Catch ex As Exception
+            ' On failure the full exception text is shown. Excel has not been made visible.
+            MsgBox(ex.ToString)
+        Finally
+            ' After a success Excel is already visible, so releasing these references leaves the
+            ' open window with the user; after a failure the hidden Excel is let go.
             releaseObject(oExcel)
             releaseObject(oBook)
             releaseObject(oSheet)
-
-
-        Catch ex As Exception
-            ' On failure the full exception text is shown. Excel has not been made visible and
-            ' releaseObject has not run; the Finally only clears local variables.
-            MsgBox(ex.ToString)
-        Finally
             oExcel = Nothing
             oBook = Nothing
             oSheet = Nothing

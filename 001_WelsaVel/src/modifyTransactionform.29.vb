@@ -227,13 +227,13 @@ Partial Friend Class modifyTransactionform
             XlSheet.Columns.AutoFit()
             ' The workbook is left open for the user to look at or save.
             XlsApp.Visible = True
-            releaseObject(XlsApp)
-            releaseObject(XlsWb)
-            releaseObject(XlSheet)
         Catch ex As Exception
             ' This shows the full exception text, including the stack trace.
             MsgBox(ex.ToString)
         Finally
+            releaseObject(XlsApp)
+            releaseObject(XlsWb)
+            releaseObject(XlSheet)
             XlsApp = Nothing
             XlsWb = Nothing
             XlSheet = Nothing
