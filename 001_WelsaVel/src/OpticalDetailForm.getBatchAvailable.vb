@@ -9,7 +9,7 @@ Partial Class OpticalDetailForm
         cmd.CommandText = "select * from probat where code=? and sph in(?,?,?) and cyl in(?,?,?) and addd in(?,?,?) and balance>0 and batchno='' "
         cmd.Parameters.AddWithValue("@code", itmCode)
         For Each pw As String In {sph, cyl, addd}
-            Dim fmt As String = IIf(Val(pw) < 0, "0.00", "+0.00")
+            Dim fmt As String = "+0.00;-0.00"
             cmd.Parameters.AddWithValue("@p1", Format(Val(pw) - 0.25, fmt))
             cmd.Parameters.AddWithValue("@p2", Format(Val(pw), fmt))
             cmd.Parameters.AddWithValue("@p3", Format(Val(pw) + 0.25, fmt))
