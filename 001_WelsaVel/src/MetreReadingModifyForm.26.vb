@@ -369,7 +369,7 @@ Partial Public Class MetreReadingModifyForm
                     repDt.Rows(repDt.Rows.Count - 1).Item("other") = Format(grandOtherAmt, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1).Item("roff") = Format(grandRoundAmt, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "total"
-                    repDt.Rows(repDt.Rows.Count - 1).Item("qty") = Format(grandQty, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1).Item("qty") = Format(grandQty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
                     repDt.Rows(repDt.Rows.Count - 1).Item("free") = Format(grandFree, "0." & New String("0", setupmodule.Setting.Deci))
                     totalCash = 0
                     totalFinal = 0
@@ -399,7 +399,7 @@ Partial Public Class MetreReadingModifyForm
                     repDt.Rows(repDt.Rows.Count - 1).Item("other") = Format(grandOtherAmt, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1).Item("roff") = Format(grandRoundAmt, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1).Item("tp") = "total"
-                    repDt.Rows(repDt.Rows.Count - 1).Item("qty") = Format(grandQty, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1).Item("qty") = Format(grandQty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
                     repDt.Rows(repDt.Rows.Count - 1).Item("free") = Format(grandFree, "0." & New String("0", setupmodule.Setting.Deci))
                     totalCash = 0
                     totalFinal = 0
