@@ -233,6 +233,7 @@ Partial Public Class MetreReadingModifyForm
                     Dim recttt As RectangleF = New Drawing.RectangleF(50, para_y - 3, totEndCol, 18)
                     Dim br As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(br, recttt)
+                    br.Dispose()
                 End If
 
                 ' With meChallan on, bills whose account is not "N" get a trailing " *".
@@ -343,7 +344,7 @@ Partial Public Class MetreReadingModifyForm
                     ndatapoint = New Point(795 + ((90 - textboxsize.Width)), para_y)
                     e.Graphics.DrawString(str, datafont, colorbrush, ndatapoint)
                     ' The cash-received totals grow only while the remark column is off. The grand
-                    ' total line below prints them whenever the setting is "Y".
+                    ' total line below prints them only in that same case.
                     totCard1Net += Val(repDr.Item("Card1"))
 
                     If Val(repDr.Item("Card2")) <> 0 Then
