@@ -87,6 +87,7 @@ Partial Public Class MetreReadingModifyForm
                                 If LineSize > 0 Then e.Graphics.DrawRectangle(myPen, x1 - 5, y1 - 5, x2 + 5, y2 + 5)
                                 If f = 1 Then e.Graphics.FillRectangle(myBackBrush, CInt(x1), CInt(y1), CInt(x2), CInt(y2))
                                 e.Graphics.DrawImage(img, CInt(x1), CInt(y1), CInt(x2), CInt(y2))
+                                myPen.Dispose() : myBackBrush.Dispose()
                                 End Using
                             End If
                         Next
@@ -120,6 +121,7 @@ Partial Public Class MetreReadingModifyForm
                                 B = Replace_shape(7)
                                 Dim myBackBrush As New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 e.Graphics.FillRectangle(myBackBrush, CInt(x1), CInt(y1), CInt(x2), CInt(y2))
+                                myBackBrush.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -151,6 +153,7 @@ Partial Public Class MetreReadingModifyForm
                                 B = Replace_shape(7)
                                 Dim myPen As New Pen(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))), LineSize)
                                 e.Graphics.DrawRectangle(myPen, CInt(x1), CInt(y1), CInt(x2), CInt(y2))
+                                myPen.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -186,6 +189,7 @@ Partial Public Class MetreReadingModifyForm
                                 Dim p_fromPoint As New Point(CInt(x2), CInt(y2))
                                 Dim P_toPoint As New Point(CInt(x1), CInt(y1))
                                 e.Graphics.DrawLine(myPen, p_fromPoint, P_toPoint)
+                                myPen.Dispose()
                             End If
                         Next
                     Catch ex As Exception
