@@ -455,9 +455,8 @@ Partial Public Class LoanListForm
                     repDt.Rows(repDt.Rows.Count - 1)("roff") = Format(t_round, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
 
-                    ' This second assignment replaces the qty written above, so the subtotal qty
-                    ' and free use Deci places, not DeciStock.
-                    repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(myFooterQty, "0." & New String("0", setupmodule.Setting.Deci))
+                    ' The subtotal qty keeps DeciStock places; free uses Deci places.
+                    repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(myFooterQty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
                     repDt.Rows(repDt.Rows.Count - 1)("free") = Format(myFreeQty, "0." & New String("0", setupmodule.Setting.Deci))
                     t_cash = 0
                     t_final = 0
@@ -496,7 +495,7 @@ Partial Public Class LoanListForm
                         repDt.Rows(repDt.Rows.Count - 1)("roff") = Format(t_round, "0." & New String("0", setupmodule.Setting.Deci))
                         repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
 
-                        repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(myFooterQty, "0." & New String("0", setupmodule.Setting.Deci))
+                        repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(myFooterQty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
                         repDt.Rows(repDt.Rows.Count - 1)("free") = Format(myFreeQty, "0." & New String("0", setupmodule.Setting.Deci))
                         t_cash = 0
                         t_final = 0

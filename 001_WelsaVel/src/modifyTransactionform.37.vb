@@ -369,7 +369,7 @@ Partial Friend Class modifyTransactionform
                     repDt.Rows(repDt.Rows.Count - 1)("other") = Format(billOther, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("roff") = Format(billNet, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
-                    repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(mrowqty, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(mrowqty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
                     repDt.Rows(repDt.Rows.Count - 1)("free") = Format(mrowfree, "0." & New String("0", setupmodule.Setting.Deci))
 
                     total1 = 0
@@ -403,7 +403,7 @@ Partial Friend Class modifyTransactionform
                     repDt.Rows(repDt.Rows.Count - 1)("other") = Format(billOther, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("roff") = Format(billNet, "0." & New String("0", setupmodule.Setting.Deci))
                     repDt.Rows(repDt.Rows.Count - 1)("tp") = "total"
-                    repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(mrowqty, "0." & New String("0", setupmodule.Setting.Deci))
+                    repDt.Rows(repDt.Rows.Count - 1)("qty") = Format(mrowqty, "0." & New String("0", Val(setupmodule.Setting.DeciStock)))
                     repDt.Rows(repDt.Rows.Count - 1)("free") = Format(mrowfree, "0." & New String("0", setupmodule.Setting.Deci))
 
                     total1 = 0
