@@ -240,6 +240,7 @@ Partial Public Class LoanListForm
                     Dim rect = New RectangleF(50, ys - 3, dw, 18)
                     Dim br = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(br, rect)
+                    br.Dispose()
                 End If
                 If meChallan Then
                     ' The trailing "*" marks rows whose account is not "N", and it appears only

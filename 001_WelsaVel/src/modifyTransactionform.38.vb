@@ -234,6 +234,7 @@ Partial Friend Class modifyTransactionform
                     Dim rectHead As New RectangleF(50, nY - 3, PLen, 18)
                     Dim brushHead As Brush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(brushHead, rectHead)
+                    brushHead.Dispose()
                 End If
 
                 ' When meChallan is set, bills whose account is not "N" get a trailing " *" after
