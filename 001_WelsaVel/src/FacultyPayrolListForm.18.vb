@@ -2,6 +2,7 @@ Imports System.Data.OleDb
 Partial Public Class FacultyPayrolListForm
     Inherits System.Windows.Forms.Form
 
+    Private mySettingLoaded As Boolean
     Public LabelNo, LabelColNo As Object
 
     Public Sub format_Label(ByRef myLabel As Short, ByVal prn As String)
@@ -11,6 +12,10 @@ Partial Public Class FacultyPayrolListForm
         Label = myLabel
         ' This must run before the page count, because it loads ftp_horz and ftp_vert.
         Call format_LabelGetSetting()
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
 
         Dim i As Integer
         Dim tlabel As Integer
@@ -83,6 +88,9 @@ Partial Public Class FacultyPayrolListForm
         fdt = New DataTable
         mAdapter.Fill(fdt)
         cn.Close()
+        mySettingLoaded = False
+        mySettingLoaded = (mDs1.Tables("mdoc1_table").Rows.Count >= 10)
+        If Not mySettingLoaded Then Exit Sub
 
         ftp_vert = mDs1.Tables("mdoc1_table").Rows(0).Item("misc").ToString
 

@@ -409,6 +409,10 @@ Partial Friend Class modifyTransactionform
         Label = myLabel
         ' Loads the ftp_ settings first, because the page count below depends on them.
         format_LabelGetSetting()
+        If Not mySettingLoaded Then
+            MsgBox("Layout settings not found.")
+            Exit Sub
+        End If
         Dim X As Integer = 0
         Dim Y As Integer = 0
         Dim InvoiceToPrint As Integer = 0

@@ -3,6 +3,8 @@ Imports System.Data.OleDb
 Partial Friend Class modifyTransactionform
     Inherits System.Windows.Forms.Form
 
+    Private mySettingLoaded As Boolean
+
     ''' <summary>
     ''' Loads the SETTING rows of the named label format into setupmodule, then works out the row
     ''' and column where label number Label starts.
@@ -39,6 +41,9 @@ Partial Friend Class modifyTransactionform
 
         ' The filled tables stay readable after the connection closes.
         cn.Close()
+        mySettingLoaded = False
+        mySettingLoaded = (dt.Tables("mdoc1_table").Rows.Count >= 10)
+        If Not mySettingLoaded Then Exit Sub
         setupmodule.ftp_vert = dt.Tables("mdoc1_table").Rows(0).Item("misc").ToString
         Dim commacount2 As Short = 0
         For stringlength = 1 To Len(dt.Tables("mdoc1_table").Rows(0).Item("misc1").ToString)
