@@ -83,6 +83,7 @@ Partial Public Class FacultyPayrolListForm
                                 If LineSize > 0 Then e.Graphics.DrawRectangle(RctBoxClr, x1 - 5, y1 - 5, x2 + 5, y2 + 5)
                                 If kjj = 1 Then e.Graphics.FillRectangle(RctFAreaClr, x1, y1, x2, y2) 'To fill the rectangle
                                 e.Graphics.DrawImage(Im, x1, y1, x2, y2)
+                                RctBoxClr.Dispose() : RctFAreaClr.Dispose()
                                 End Using
                             End If
                         Next
@@ -113,6 +114,7 @@ Partial Public Class FacultyPayrolListForm
                                 B = iMgEr(7)
                                 Dim RctFAreaClr As New SolidBrush((ColorTranslator.FromOle(RGB(R, G, B))))
                                 e.Graphics.FillRectangle(RctFAreaClr, x1, y1, x2, y2) 'To fill the rectangle
+                                RctFAreaClr.Dispose()
                             End If
                         Next
                     Catch exp As Exception
@@ -142,6 +144,7 @@ Partial Public Class FacultyPayrolListForm
                                 B = iMgEr(7)
                                 Dim RctBoxClr As New Pen((ColorTranslator.FromOle(RGB(R, G, B))), LineSize)
                                 e.Graphics.DrawRectangle(RctBoxClr, x1, y1, x2, y2)
+                                RctBoxClr.Dispose()
                             End If
                         Next
                     Catch exp As Exception
@@ -173,6 +176,7 @@ Partial Public Class FacultyPayrolListForm
                                 Dim Pp1 As New Point(x2, y2)
                                 Dim Pp2 As New Point(x1, y1)
                                 e.Graphics.DrawLine(LineClr, Pp1, Pp2)
+                                LineClr.Dispose()
                             End If
                         Next
                     Catch exp As Exception

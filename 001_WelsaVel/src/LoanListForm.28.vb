@@ -85,6 +85,7 @@ Partial Public Class LoanListForm
                                 ' The image is drawn last, so it lies on top of the fill and the
                                 ' outline.
                                 e.Graphics.DrawImage(picture, x1, y1, x2, y2)
+                                myPen.Dispose() : myBrush.Dispose()
                                 End Using
                             End If
                         Next
@@ -114,6 +115,7 @@ Partial Public Class LoanListForm
                                 LineSize = Word(4) : R = Word(5) : G = Word(6) : B = Word(7)
                                 Dim myBrush As New SolidBrush(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))))
                                 e.Graphics.FillRectangle(myBrush, x1, y1, x2, y2)
+                                myBrush.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -143,6 +145,7 @@ Partial Public Class LoanListForm
                                 LineSize = Word(4) : R = Word(5) : G = Word(6) : B = Word(7)
                                 Dim myPen As New Pen(ColorTranslator.FromOle(RGB(Val(R), Val(G), Val(B))), LineSize)
                                 e.Graphics.DrawRectangle(myPen, x1, y1, x2, y2)
+                                myPen.Dispose()
                             End If
                         Next
                     Catch ex As Exception
@@ -174,6 +177,7 @@ Partial Public Class LoanListForm
                                 Dim myPenEndPoint As New Point(x1, y1)
 
                                 e.Graphics.DrawLine(myPen, myPenStartPoint, myPenEndPoint)
+                                myPen.Dispose()
                             End If
                         Next
                     Catch ex As Exception
