@@ -47,9 +47,9 @@ Partial Public Class FacultyPayrolListForm
             Case "BH_PARTYA2"
                 Print_Text = Trim(myRow("Add2")) & ""
             Case "BH_PARTYA23"
-                Print_Text = Microsoft.VisualBasic.Left((myRow("add2") & "" & myRow("add3")), Vari_Length)
+                Print_Text = Microsoft.VisualBasic.Left((myRow("add2") & " " & myRow("add3")), Vari_Length)
             Case "BH_PARADDALL"
-                Print_Text = Microsoft.VisualBasic.Left((myRow("add1") & "" & myRow("add2") & "" & myRow("add3")), Vari_Length)
+                Print_Text = Microsoft.VisualBasic.Left((myRow("add1") & " " & myRow("add2") & " " & myRow("add3")), Vari_Length)
             Case "BH_PARTYCT"
                 Print_Text = Microsoft.VisualBasic.Left(myRow("lcity").ToString, Vari_Length)
             Case "BH_PARTYCONT"

@@ -502,10 +502,10 @@ Partial Module LaserFormatModule
             variAble.Add("BH_PARTYA1", myTrow5("add") & String.Empty)
             variAble.Add("BH_PARTYA2", myTrow5("Add1") & String.Empty)
             variAble.Add("BH_PARTYA3", myTrow5("Add2") & String.Empty)
-            ' The address parts are joined with no separator. Example: "Street" and "Town" print
-            ' as "StreetTown".
-            variAble.Add("BH_PARTYA23", myTrow5("add1") & "" & myTrow5("add2") & String.Empty)
-            variAble.Add("BH_PARADDALL", myTrow5("add") & "" & myTrow5("add1") & "" & myTrow5("add2") & String.Empty)
+            ' The address parts are joined with a space. Example: "Street" and "Town" print as
+            ' "Street Town".
+            variAble.Add("BH_PARTYA23", myTrow5("add1") & " " & myTrow5("add2") & String.Empty)
+            variAble.Add("BH_PARADDALL", myTrow5("add") & " " & myTrow5("add1") & " " & myTrow5("add2") & String.Empty)
             variAble.Add("BH_PARTYCT", myTrow5("city") & String.Empty)
             variAble.Add("BH_PARTYSTATE", myTrow5("paradd") & String.Empty)
             variAble.Add("BH_PARTYSTATECODE", myTrow5("paradd") & String.Empty)
@@ -623,8 +623,8 @@ Partial Module LaserFormatModule
                 variAble.Add("BH_PARTYA1F", ConsigneeTrow("add") & String.Empty)
                 variAble.Add("BH_PARTYA2F", ConsigneeTrow("Add1") & String.Empty)
                 variAble.Add("BH_PARTYA3F", ConsigneeTrow("Add2") & String.Empty)
-                variAble.Add("BH_PARTYA23F", ConsigneeTrow("add1") & "" & ConsigneeTrow("add2") & String.Empty)
-                variAble.Add("BH_PARADDALLF", ConsigneeTrow("add") & "" & ConsigneeTrow("add1") & "" & ConsigneeTrow("add2") & String.Empty)
+                variAble.Add("BH_PARTYA23F", ConsigneeTrow("add1") & " " & ConsigneeTrow("add2") & String.Empty)
+                variAble.Add("BH_PARADDALLF", ConsigneeTrow("add") & " " & ConsigneeTrow("add1") & " " & ConsigneeTrow("add2") & String.Empty)
                 variAble.Add("BH_PARTYCTF", ConsigneeTrow("city") & String.Empty)
                 variAble.Add("BH_PARTYSTATEF", ConsigneeTrow("paradd") & String.Empty)
                 variAble.Add("BH_PARTYSTATECODEF", ConsigneeTrow("paradd") & String.Empty)
@@ -677,8 +677,8 @@ Partial Module LaserFormatModule
                 variAble.Add("BH_PARTYA1T", BuyerTrow("add") & String.Empty)
                 variAble.Add("BH_PARTYA2T", BuyerTrow("Add1") & String.Empty)
                 variAble.Add("BH_PARTYA3T", BuyerTrow("Add2") & String.Empty)
-                variAble.Add("BH_PARTYA23T", BuyerTrow("add1") & "" & BuyerTrow("add2") & String.Empty)
-                variAble.Add("BH_PARADDALLT", BuyerTrow("add") & "" & BuyerTrow("add1") & "" & BuyerTrow("add2") & String.Empty)
+                variAble.Add("BH_PARTYA23T", BuyerTrow("add1") & " " & BuyerTrow("add2") & String.Empty)
+                variAble.Add("BH_PARADDALLT", BuyerTrow("add") & " " & BuyerTrow("add1") & " " & BuyerTrow("add2") & String.Empty)
                 variAble.Add("BH_PARTYCTT", BuyerTrow("city") & String.Empty)
                 variAble.Add("BH_PARTYSTATET", BuyerTrow("paradd") & String.Empty)
                 variAble.Add("BH_PARTYSTATECODET", BuyerTrow("paradd") & String.Empty)

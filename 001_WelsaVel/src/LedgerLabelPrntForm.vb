@@ -1158,10 +1158,10 @@ Handles btnView.Enter, btnQuit.Enter, btnPrintNo.Enter, btnPrint.Enter
                     Print_Text = Trim(sqr.Item("Add1")) & ""
 
                 Case "BH_PARTYA23"
-                    Print_Text = Microsoft.VisualBasic.Left(sqr.Item("add2") & "" & sqr.Item("add3"), Vari_Length)
+                    Print_Text = Microsoft.VisualBasic.Left(sqr.Item("add2") & " " & sqr.Item("add3"), Vari_Length)
 
                 Case "BH_PARADDALL"
-                    Print_Text = Microsoft.VisualBasic.Left(sqr.Item("add1") & "" & sqr.Item("add2") & "" & sqr.Item("add3"), Vari_Length)
+                    Print_Text = Microsoft.VisualBasic.Left(sqr.Item("add1") & " " & sqr.Item("add2") & " " & sqr.Item("add3"), Vari_Length)
 
                 Case "BH_PARTYCT"
                     Print_Text = Microsoft.VisualBasic.Left(sqr.Item("city").ToString, Vari_Length)

@@ -62,11 +62,11 @@ Partial Public Class LoanListForm
                 Print_Text = Trim(row("Add2")) & ""
 
             Case "BH_PARTYA23"
-                ' The parts are joined with no separator before being cut to Vari_Length.
-                Print_Text = Strings.Left(row("add2") & "" & row("add3"), Vari_Length)
+                ' The parts are joined with a space before being cut to Vari_Length.
+                Print_Text = Strings.Left(row("add2") & " " & row("add3"), Vari_Length)
 
             Case "BH_PARADDALL"
-                Print_Text = Strings.Left(row("add1") & "" & row("add2") & "" & row("add3"), Vari_Length)
+                Print_Text = Strings.Left(row("add1") & " " & row("add2") & " " & row("add3"), Vari_Length)
 
             Case "BH_PARTYCT"
                 Print_Text = Strings.Left(row("lcity").ToString, Vari_Length)

@@ -49,8 +49,8 @@ Partial Module VoucherPrintingModule
             variAble.Add("BH_PARTYA1", dr("add") & String.Empty)
             variAble.Add("BH_PARTYA2", dr("Add1") & String.Empty)
             variAble.Add("BH_PARTYA3", dr("Add2") & String.Empty)
-            variAble.Add("BH_PARTYA23", dr("add1") & "" & dr("add2"))
-            variAble.Add("BH_PARADDALL", dr("add") & "" & dr("add1") & "" & dr("add2"))
+            variAble.Add("BH_PARTYA23", dr("add1") & " " & dr("add2"))
+            variAble.Add("BH_PARADDALL", dr("add") & " " & dr("add1") & " " & dr("add2"))
             variAble.Add("BH_PARTYCT", dr("city") & String.Empty)
 
             variAble.Add("BH_PARTYTIN", dr("sthed") & " : " & dr("stno"))

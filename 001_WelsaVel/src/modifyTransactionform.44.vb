@@ -51,8 +51,8 @@ Partial Friend Class modifyTransactionform
             Case "BH_PARTYA2"
                 Dim a = Convert.ToString(row1("add2"))
                 Print_Text = a.Substring(0, Math.Min(Vari_Length, a.Length))
-            Case "BH_PARTYA23" : Print_Text = Strings.Left(row1("add2") & "" & row1("add3"), Vari_Length)
-            Case "BH_PARADDALL" : Print_Text = Strings.Left(row1("add1") & "" & row1("add2") & "" & row1("add3"), Vari_Length)
+            Case "BH_PARTYA23" : Print_Text = Strings.Left(row1("add2") & " " & row1("add3"), Vari_Length)
+            Case "BH_PARADDALL" : Print_Text = Strings.Left(row1("add1") & " " & row1("add2") & " " & row1("add3"), Vari_Length)
             Case "BH_PARTYCT" : Print_Text = Strings.Left(row1("lcity").ToString, Vari_Length)
             Case "BH_PARTYPINCODE"
                 Dim a = Convert.ToString(row1("paradd2"))

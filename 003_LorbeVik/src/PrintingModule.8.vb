@@ -463,10 +463,10 @@ Partial Module PrintingModule
             variAble.Add("BH_PARTYA1", rowLedP("add") & String.Empty)
             variAble.Add("BH_PARTYA2", rowLedP("Add1") & String.Empty)
             variAble.Add("BH_PARTYA3", rowLedP("Add2") & String.Empty)
-            ' The parts are joined with no separator. Example: "Street" and "Town" give
-            ' "StreetTown".
-            variAble.Add("BH_PARTYA23", rowLedP("add1") & "" & rowLedP("add2"))
-            variAble.Add("BH_PARADDALL", rowLedP("add") & "" & rowLedP("add1") & "" & rowLedP("add2"))
+            ' The parts are joined with a space. Example: "Street" and "Town" give
+            ' "Street Town".
+            variAble.Add("BH_PARTYA23", rowLedP("add1") & " " & rowLedP("add2"))
+            variAble.Add("BH_PARADDALL", rowLedP("add") & " " & rowLedP("add1") & " " & rowLedP("add2"))
             variAble.Add("BH_PARTYCT", rowLedP("city") & String.Empty)
             ' The state and the state code both come from paradd, so they print the same value.
             variAble.Add("BH_PARTYSTATE", rowLedP("paradd") & String.Empty)
@@ -614,8 +614,8 @@ Partial Module PrintingModule
                 variAble.Add("BH_PARTYA1F", rowLedT1("add") & String.Empty)
                 variAble.Add("BH_PARTYA2F", rowLedT1("Add1") & String.Empty)
                 variAble.Add("BH_PARTYA3F", rowLedT1("Add2") & String.Empty)
-                variAble.Add("BH_PARTYA23F", rowLedT1("add1") & "" & rowLedT1("add2"))
-                variAble.Add("BH_PARADDALLF", rowLedT1("add") & "" & rowLedT1("add1") & "" & rowLedT1("add2"))
+                variAble.Add("BH_PARTYA23F", rowLedT1("add1") & " " & rowLedT1("add2"))
+                variAble.Add("BH_PARADDALLF", rowLedT1("add") & " " & rowLedT1("add1") & " " & rowLedT1("add2"))
                 variAble.Add("BH_PARTYCTF", rowLedT1("city") & String.Empty)
                 variAble.Add("BH_PARTYSTATEF", rowLedT1("paradd") & String.Empty)
                 variAble.Add("BH_PARTYSTATECODEF", rowLedT1("paradd") & String.Empty)
@@ -684,8 +684,8 @@ Partial Module PrintingModule
                 variAble.Add("BH_PARTYA1T", rowLedT2("add") & String.Empty)
                 variAble.Add("BH_PARTYA2T", rowLedT2("Add1") & String.Empty)
                 variAble.Add("BH_PARTYA3T", rowLedT2("Add2") & String.Empty)
-                variAble.Add("BH_PARTYA23T", rowLedT2("add1") & "" & rowLedT2("add2"))
-                variAble.Add("BH_PARADDALLT", rowLedT2("add") & "" & rowLedT2("add1") & "" & rowLedT2("add2"))
+                variAble.Add("BH_PARTYA23T", rowLedT2("add1") & " " & rowLedT2("add2"))
+                variAble.Add("BH_PARADDALLT", rowLedT2("add") & " " & rowLedT2("add1") & " " & rowLedT2("add2"))
                 variAble.Add("BH_PARTYCTT", rowLedT2("city") & String.Empty)
                 variAble.Add("BH_PARTYSTATET", rowLedT2("paradd") & String.Empty)
                 variAble.Add("BH_PARTYSTATECODET", rowLedT2("paradd") & String.Empty)
