@@ -107,6 +107,8 @@ Partial Friend Class OpticalDetailForm
             ifIndex = ifIndex - 1
             Me.Close()
         Else
+            newItemListForm(ifIndex).Close()
+            ifIndex = ifIndex - 1
             ShadowForm.Close()
             Me.Close()
             Call loadframe()

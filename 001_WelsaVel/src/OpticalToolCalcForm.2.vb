@@ -115,6 +115,8 @@ Partial Public Class OpticalToolCalcForm
             ifIndex = ifIndex - 1
             Me.Close()
         Else
+            newItemListForm(ifIndex).Close()
+            ifIndex = ifIndex - 1
             ShadowForm.Close()
             Me.Close()
             loadframe()
