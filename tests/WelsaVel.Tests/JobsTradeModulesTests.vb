@@ -952,4 +952,27 @@ Public Class JobsTradeModulesTests
         End Sub)
     End Sub
 
+    ' The metre-reading list, Label Print with a label format that has no SETTING rows (the company has no
+    ' "LABEL FOR LEDGERS" format, so the name reads "Not Found"): View says "Layout settings not found." and prints
+    ' nothing. Before the mend the skipped settings left ftp_horz * ftp_vert at 0 (or at another format's values)
+    ' and the page count divided by it.
+    <Fact>
+    Public Sub MetreReadingList_LabelViewWithoutLayoutSettings_SaysNotFound()
+        ProgramHost.RunDayFirst(Sub() JobsUtilitiesTests.OnCopy("MRL-label", Sub()
+            ' Another test of the run may have left a label format in the company: this copy has none.
+            JetTestDb.Run(connectionString, "delete from mdoc where frmtype=?", "LABEL FOR LEDGERS")
+            ProgramHost.ClickMenu("menuModifyMeterReading")
+            Dim f = ProgramHost.Forms.MetreReadingModifyForm
+            ProgramHost.Raise(f.btnPrintLabel, "OnClick", EventArgs.Empty)
+            Assert.Equal("Not Found", f.txtLabelFormatName.Text)
+            f.txtLabelNo.Text = "1"
+            Dim before = ProgramHost.Dialogs.Count
+            ProgramHost.Raise(f.btnLabelView, "OnClick", EventArgs.Empty)
+            Assert.Equal({"Layout settings not found."}, ProgramHost.Dialogs.Skip(before))
+            ProgramHost.Raise(f.btnLabelCancel, "OnClick", EventArgs.Empty)
+            f.AutoValidate = AutoValidate.Disable
+            f.btnCancel.PerformClick()
+        End Sub))
+    End Sub
+
 End Class
