@@ -446,6 +446,40 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Debtors > Whole Party with Over Days 20 and Print EMI 5: a party's bill of 40 days back is listed and its bill of
+    ' today is not (it stays in the loaded table), so the previewed list must still close the last party with its total.
+    <Fact>
+    Public Sub C12_PrintEmiNumber_OverDaysFilter_ClosesTheLastPartysTotal()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("C12-emi", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("C12 DEBTOR", "C12T", JobsReportsTests.ItemCode, 2)
+                    JobsReportsTests.SaveBill("S", party, "C12O", 2, 150, Today.AddDays(-40))
+                    Update_Bill_Ledger(party, "")
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    f.txtODday.Text = "20"
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Assert.Equal({"C12O"}, Texts(f.DGV, "No").Where(Function(n) n.StartsWith("C12")).ToArray())
+                    f.TxtPrintEmi.Text = "5"
+                    f._Do("VIEW")
+                    Dim rows = CType(GetType(OutStandingForm).GetField("dt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).ToList()
+                    Assert.Contains("C12O", rows.Select(Function(r) Convert.ToString(r("vcn"))))
+                    Assert.Equal("total", Convert.ToString(rows.Last()("row")))
+                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                    f.Enabled = True
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    ProgramHost.Forms.mainform.Enabled = True
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Final Books > Vat Forms, Enter on the company's state (Maharashtra): C (VAT - SALE REGISTER), A (DATE WISE
     ' REGISTER) previewed on the day lists the sale JS1; back on the VAT list, H (L.B.T. Detail) previewed on the day
     ' (PURCHASE) lists the purchase JP1.
