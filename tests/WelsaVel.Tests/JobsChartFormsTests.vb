@@ -156,6 +156,59 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' A debtor's credit bill of 315 and two opening advances of 200 each; Edit O/s Debtors
+    ' ("UPDATE OUTSTANDING") spends the advances on the bill first-in-first-out: 200 and then the
+    ' 115 still open, so the bill's adjustments in pend total 315. Before the mend the second
+    ' advance took the bill's open part as 315 plus the 200 already applied and adjusted 400.
+    <Fact>
+    Public Sub H5_ReAdjustedOutstanding_TwoOpeningAdvancesAdjustNoMoreThanTheBill()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-openings", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 ADVANCE DEBTOR", "H5A1", JobsReportsTests.ItemCode, 2)
+                    For Each op In {New With {.Vcn = "OP1", .Voucher = 990001}, New With {.Vcn = "OP2", .Voucher = 990002}}
+                        JetTestDb.Run(connectionString, "insert into pendings(ord,ddate,vcn,invtype,final,balance,acgroup,voucher,duedays,duedate,pdless,svoucher,itemiss,itemope,syncs,pdc) values(?,?,?,'O',-200,-200,'C6',?,0,?,0,?,0,0,'N','')",
+                                      party, financialyearfrom, op.Vcn, op.Voucher, financialyearfrom, op.Voucher)
+                    Next
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    Dim bill = JetTestDb.Table(connectionString, "select voucher from pendings where ord=? and invtype='I' and vcn='H5A1'", party).Rows(0)(0)
+                    Dim adjusted = JetTestDb.Table(connectionString, "select final from pend where ord=? and type='A' and voucher=? and adjvoucher in (990001, 990002)", party, bill).Rows.Cast(Of DataRow).Sum(Function(r) CDbl(r(0)))
+                    Assert.Equal(315.0, adjusted)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' A debtor's credit bill of 315, an opening advance of 400 and a later receipt of 100: Edit
+    ' O/s Debtors spends 315 of the advance on the bill, and the receipt, with no bill left open,
+    ' stays an advance of 100. Before the mend the advance's leftover row (invtype unset) stopped
+    ' the party's rebuild on the receipt ("KIRAN 1"), and no row was written for the receipt.
+    <Fact>
+    Public Sub H5_ReAdjustedOutstanding_ReceiptAfterALeftoverAdvanceStaysItsOwnAdvance()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-receipt", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 RECEIPT DEBTOR", "H5R1", JobsReportsTests.ItemCode, 2)
+                    JetTestDb.Run(connectionString, "insert into pendings(ord,ddate,vcn,invtype,final,balance,acgroup,voucher,duedays,duedate,pdless,svoucher,itemiss,itemope,syncs,pdc) values(?,?,'OP1','O',-400,-400,'C6',990011,0,?,0,990011,0,0,'N','')", party, financialyearfrom, financialyearfrom)
+                    JetTestDb.Run(connectionString, "insert into vouchers(pcode,debit,credit,pdc,e_date,remark,vchno,voucher,mr,remark1,unid) values(?,0,100,'',?,'RC1','RC1',990013,'','','u990013')", party, Today)
+                    Dim before = ProgramHost.Dialogs.Count
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                    Dim receipt = JetTestDb.Table(connectionString, "select final from pendings where ord=? and voucher=990013", party)
+                    Assert.Equal({-100.0}, receipt.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))).ToArray())
+                    Dim bill = JetTestDb.Table(connectionString, "select voucher from pendings where ord=? and invtype='I' and vcn='H5R1'", party).Rows(0)(0)
+                    Assert.Equal(315.0, JetTestDb.Table(connectionString, "select final from pend where ord=? and type='A' and voucher=?", party, bill).Rows.Cast(Of DataRow).Sum(Function(r) CDbl(r(0))))
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
     ' a party's credit bill shows as its debit balance.
     <Fact>
