@@ -357,6 +357,19 @@ Public Class JobsTradeModulesTests
                                      End Sub)
     End Sub
 
+    ' An optical job's frame: two frames at 500, Enter on the frame rate, make a frame amount of 1000.00.
+    <Fact>
+    Public Sub OpticalJob_FrameAmountIsQuantityTimesRate()
+        ProgramHost.RunDayFirst(Sub()
+                                         ProgramHost.ClickMenu("jobEntryMenu")
+                                         Dim f = ProgramHost.Forms.OpticalDetailForm
+                                         f.txtF_qty.Text = "2" : f.txtF_rate.Text = "500"
+                                         ProgramHost.TypeKey(f.txtF_rate, ChrW(13))
+                                         Assert.Equal("1000.00", f.lblF_amount.Text)
+                                         f.btnExitMain.PerformClick()
+                                     End Sub)
+    End Sub
+
     ' An employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()

@@ -255,6 +255,29 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' Operators, F2 (a new user): the passwords typed, then the name cleared (as the taken-name check clears it) and
+    ' Save: the notice shows and the form stays usable.
+    <Fact>
+    Public Sub NewOperator_SaveWithABlankName_LeavesTheFormUsable()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("oper_name")
+                            Dim l = ProgramHost.Forms.userlistform
+                            ProgramHost.PressKey(l.DGV, Keys.F2)
+                            Dim n = ProgramHost.Forms.NewUserForm
+                            Try
+                                n.txtName.Text = "W5 BLANK NAME" : n.txtPassword.Text = "W5PASS" : n.txtRePass.Text = "W5PASS"
+                                n.txtName.Text = ""
+                                n.btnSave.PerformClick()
+                                Assert.Contains("Any field blank not allowed", ProgramHost.Dialogs)
+                                Assert.True(n.Enabled)
+                            Finally
+                                n.Enabled = True
+                                n.btnQuit.PerformClick()
+                                l.BtnCLose.PerformClick()
+                            End Try
+                        End Sub)
+    End Sub
+
     ' A new group with Purchase Bill New refused, made in Operators with its powers, and a new
     ' user in it: the user logs in, and the purchase bill and Software Controls stay closed to him.
     <Fact>
