@@ -370,6 +370,31 @@ Public Class JobsTradeModulesTests
                                      End Sub)
     End Sub
 
+    ' The job list's filter (F1) for one day, dates read day first: a job of the 5th is found, not looked for on
+    ' the day whose month is 5.
+    <Fact>
+    Public Sub OpticalJobList_FilterFindsTheJobOfItsDay()
+        ProgramHost.RunDayFirst(Sub()
+                                         Dim day = New Date(Today.Year, Today.Month, If(Today.Month = 5, 6, 5))
+                                         Dim party = Scalar("select id from ledgername where lname=?", "CASH")
+                                         JetTestDb.Run(connectionString, "insert into mdis(type,codep,voucher,challan,chdate,account,status,cash,final) values('J',?,?,?,?,'N','CASH',0,100)", party, 990501, "W FLT 1", day)
+                                         Try
+                                             ProgramHost.ClickMenu("jobModifyMenu")
+                                             Dim l = ProgramHost.Forms.OpticalJobListForm
+                                             ProgramHost.PressKey(l.DGV, Keys.F1)
+                                             l.txtFilterDateFrom.Text = Format(day, "dd-MM-yyyy")
+                                             l.txtFilterDateTo.Text = Format(day, "dd-MM-yyyy")
+                                             ProgramHost.Dialogs.Clear()
+                                             l.btnFilterOk.PerformClick()
+                                             Assert.DoesNotContain("Not found", ProgramHost.Dialogs)
+                                             Assert.Contains("W FLT 1", l.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("challan").Value & "")))
+                                             ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                         Finally
+                                             JetTestDb.Run(connectionString, "delete from mdis where voucher=?", 990501)
+                                         End Try
+                                     End Sub)
+    End Sub
+
     ' An employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
