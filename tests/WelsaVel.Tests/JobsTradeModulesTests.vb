@@ -395,6 +395,46 @@ Public Class JobsTradeModulesTests
                                      End Sub)
     End Sub
 
+    ' The tool calculation of a saved job (Enter on it in the job list): a 1.56 blank of base 7.95 with no sphere
+    ' snaps the base tool to the quarter, 8.00, and the cross (cylinder -0.25) to 8.25.
+    <Fact>
+    Public Sub OpticalToolCalc_SnapsTheBaseToTheQuarter()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("W TOOL PARTY", "SUNDRY DEBTORS")
+                                    ProgramHost.ClickMenu("jobEntryMenu")
+                                    Dim f = ProgramHost.Forms.OpticalDetailForm
+                                    f.txtPartyName.Text = "W TOOL PARTY" : f.txtPatName.Text = "W TOOL PATIENT"
+                                    f.txtItemNameR.Text = "W LENS" : f.txtR_qty.Text = "1" : f.txtR_rate.Text = "800"
+                                    f.txtStatus.Text = "CASH"
+                                    Dim keepGst = Setting.GstApplyFromDate
+                                    Setting.GstApplyFromDate = "01-07-2017"
+                                    Try
+                                        f.btnSave.PerformClick()
+                                    Finally
+                                        Setting.GstApplyFromDate = keepGst
+                                    End Try
+                                    Dim job = f.txtEntryNo.Text
+                                    f.btnExitPrint.PerformClick()
+                                    f.btnExitMain.PerformClick()
+                                    ' The party as the customer list sets it: its ledger id.
+                                    JetTestDb.Run(connectionString, "update mdis set codep=(select id from ledgername where lname=?) where type='J' and challan=?", "W TOOL PARTY", job)
+
+                                    ProgramHost.ClickMenu("MenuToolCalculationOptical")
+                                    Dim l = ProgramHost.Forms.OpticalJobListForm
+                                    JobsMastersTests.SeekRow(l.DGV, "challan", job)
+                                    ProgramHost.PressKey(l.DGV, Keys.Enter)
+                                    Dim t = ProgramHost.Forms.OpticalToolCalcForm
+                                    Assert.True(t.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                                    t.TxtRIndexBlank.Text = "1.56" : t.TxtRBaseBlank.Text = "7.95" : t.TxtRSagBlank.Text = "2.136"
+                                    t.txtR_sph.Text = "" : t.txtR_cyl.Text = "-0.25" : t.txtR_axis.Text = "90"
+                                    ProgramHost.TypeKey(t.TxtRSagBlank, ChrW(13))
+                                    Assert.Equal("8.00", t.LblRBaseTool.Text)
+                                    Assert.Equal("8.25", t.LblRCrossTool.Text)
+                                    t.btnExitMain.PerformClick()
+                                    ProgramHost.PressKey(l.DGV, Keys.Escape)
+                                End Sub)
+    End Sub
+
     ' An employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
