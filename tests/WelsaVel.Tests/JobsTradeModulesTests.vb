@@ -435,6 +435,51 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
+    ' A job with a lens and a 1000 frame at 10% off, the frame's item taxed 12% on top: its line's tax is 12% of
+    ' the discounted 900, not of the frame less the whole job's discount amount (180).
+    <Fact>
+    Public Sub OpticalJob_FrameTaxIsOnItsDiscountedAmount()
+        ProgramHost.RunDayFirst(Sub()
+                                    ProgramHost.ClickMenu("jobEntryMenu")
+                                    Dim f = ProgramHost.Forms.OpticalDetailForm
+                                    f.txtPartyName.Text = "W OPTICAL PARTY" : f.txtPatName.Text = "W OPTICAL FRAME"
+                                    f.txtItemNameR.Text = "W LENS" : f.txtR_qty.Text = "1" : f.txtR_rate.Text = "800"
+                                    f.txtF_name.Text = "W FRAME" : f.itemFrametax = "12" : f.itemFrametaxie = "Exclusive S/R"
+                                    f.txtF_rate.Text = "1000" : f.txtF_qty.Text = "1"
+                                    ProgramHost.Raise(f.txtF_qty, "OnLeave", EventArgs.Empty)
+                                    f.txtDisPer.Text = "10"
+                                    ProgramHost.TypeKey(f.txtDisPer, ChrW(13))
+                                    Assert.Equal("180.00", f.txtDisAmo.Text)
+                                    f.txtStatus.Text = "CASH"
+                                    Dim keepGst = Setting.GstApplyFromDate
+                                    Setting.GstApplyFromDate = "01-07-2017"
+                                    Try
+                                        f.btnSave.PerformClick()
+                                    Finally
+                                        Setting.GstApplyFromDate = keepGst
+                                    End Try
+                                    Assert.Equal(108.0, CDbl(Scalar("select sstaamo from dis where flg='J' and vcn=? and batch='F'", f.txtEntryNo.Text)), 2)
+                                    f.btnExitPrint.PerformClick()
+                                    f.btnExitMain.PerformClick()
+                                End Sub)
+    End Sub
+
+    ' A lower-case "r" (the F3 key's code) typed into the patient's name is typed: the job stays usable and no
+    ' customer list opens. Leaving the new job frees the item-list slot its opening took.
+    <Fact>
+    Public Sub OpticalJob_PatientNameTakesTheLetterR()
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim before = ifIndex
+                                    ProgramHost.ClickMenu("jobEntryMenu")
+                                    Dim f = ProgramHost.Forms.OpticalDetailForm
+                                    ProgramHost.TypeKey(f.txtPatName, "r"c)
+                                    Assert.True(f.Enabled)
+                                    Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(o) o.Name = "CrmCustomerListForm" AndAlso o.Visible)
+                                    f.btnExitMain.PerformClick()
+                                    Assert.Equal(before, ifIndex)
+                                End Sub)
+    End Sub
+
     ' An employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
