@@ -149,23 +149,11 @@ Partial Public Class OpticalToolCalcForm
 
     Private Sub getBatchAvailable(ByVal itmCode As Double, ByVal sph As String, ByVal cyl As String, ByVal axis As String, ByVal addd As String)
         Dim strQuery As String = String.Empty
-        ' Each entry of the ±0.25 list takes its format from its own sign. Values of zero and above carry a plus sign, so they match power text
-        ' stored as "+1.50". For example, -1.00 gives '-1.25','-1.00','-0.75'.
-        If Val(sph) < 0 Then
-            sph = "'" & Format(Val(sph) - 0.25, "+0.00;-0.00") & "','" & Format(Val(sph), "+0.00;-0.00") & "','" & Format(Val(sph) + 0.25, "+0.00;-0.00") & "'"
-        Else
-            sph = "'" & Format(Val(sph) - 0.25, "+0.00;-0.00") & "','" & Format(Val(sph), "+0.00;-0.00") & "','" & Format(Val(sph) + 0.25, "+0.00;-0.00") & "'"
-        End If
-        If Val(cyl) < 0 Then
-            cyl = "'" & Format(Val(cyl) - 0.25, "+0.00;-0.00") & "','" & Format(Val(cyl), "+0.00;-0.00") & "','" & Format(Val(cyl) + 0.25, "+0.00;-0.00") & "'"
-        Else
-            cyl = "'" & Format(Val(cyl) - 0.25, "+0.00;-0.00") & "','" & Format(Val(cyl), "+0.00;-0.00") & "','" & Format(Val(cyl) + 0.25, "+0.00;-0.00") & "'"
-        End If
-        If Val(addd) < 0 Then
-            addd = "'" & Format(Val(addd) - 0.25, "+0.00;-0.00") & "','" & Format(Val(addd), "+0.00;-0.00") & "','" & Format(Val(addd) + 0.25, "+0.00;-0.00") & "'"
-        Else
-            addd = "'" & Format(Val(addd) - 0.25, "+0.00;-0.00") & "','" & Format(Val(addd), "+0.00;-0.00") & "','" & Format(Val(addd) + 0.25, "+0.00;-0.00") & "'"
-        End If
+        ' Each entry of the ±0.25 list takes its format from its own sign. Values of zero and above
+        ' carry a plus sign, so they match power text stored as "+1.50". For example, -1.00 gives '-1.25','-1.00','-0.75'.
+        sph = "'" & Format(Val(sph) - 0.25, "+0.00;-0.00") & "','" & Format(Val(sph), "+0.00;-0.00") & "','" & Format(Val(sph) + 0.25, "+0.00;-0.00") & "'"
+        cyl = "'" & Format(Val(cyl) - 0.25, "+0.00;-0.00") & "','" & Format(Val(cyl), "+0.00;-0.00") & "','" & Format(Val(cyl) + 0.25, "+0.00;-0.00") & "'"
+        addd = "'" & Format(Val(addd) - 0.25, "+0.00;-0.00") & "','" & Format(Val(addd), "+0.00;-0.00") & "','" & Format(Val(addd) + 0.25, "+0.00;-0.00") & "'"
 
         ' The lookup runs only for optical company types with the power setting on. Otherwise no
         ' query is made and nothing is shown.
