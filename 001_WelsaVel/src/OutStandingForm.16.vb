@@ -143,55 +143,55 @@ Partial Public Class OutStandingForm
             ' The "row" column picks the layout: index, main, add, rec, sub, subi, line or total.
             ' Any other value is skipped silently.
             If dRow("row") = "index" Then
-                myFont = New Font("Arial", 11, FontStyle.Italic)
+                myFont.Dispose() : myFont = New Font("Arial", 11, FontStyle.Italic)
                 i = i + 1
                 sngTop = sngTop + 18
                 ' The & "" turns a DBNull name into an empty string instead of failing.
                 cTitle = dRow("lname") & ""
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Blue)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Blue)
                 myPoint = New Point(60, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
             ElseIf dRow("row") = "main" Then
-                myFont = New Font("Arial", 10, FontStyle.Bold)
+                myFont.Dispose() : myFont = New Font("Arial", 10, FontStyle.Bold)
                 i = i + 1
                 sngTop = sngTop + 18
                 cTitle = dRow("lname") & " (" & dRow("city") & ") Phone: " & dRow("phone")
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
             ElseIf dRow("row") = "add" Then
-                myFont = New Font("Arial", 10, FontStyle.Bold)
+                myFont.Dispose() : myFont = New Font("Arial", 10, FontStyle.Bold)
                 i = i + 1
                 sngTop = sngTop + 18
                 cTitle = dRow("lname") & " " & dRow("add") & ""
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
             ElseIf dRow("row") = "rec" Then
-                myFont = New Font("Arial", 10, FontStyle.Italic)
+                myFont.Dispose() : myFont = New Font("Arial", 10, FontStyle.Italic)
                 i = i + 1
                 sngTop = sngTop + 18
                 cTitle = dRow("city") & String.Empty
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
                 cTitle = Format(CDate(dRow("ddate")), "dd-MM-yyyy")
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(150 + (80 - fsize.Width) / 2, sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
                 ' The voucher text is cut to 15 characters here (25 in sub rows) so it stays
                 ' inside its column.
                 cTitle = Mid(dRow("vcn"), 1, 15) : fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(250, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
@@ -199,7 +199,7 @@ Partial Public Class OutStandingForm
                 ' "0.00", and 1234.5 prints as 1234.50.
                 cTitle = Format(Val(dRow("balance")), "0." & New String("0", Setting.Deci)) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(450 + (100 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
@@ -208,11 +208,11 @@ Partial Public Class OutStandingForm
                 ' number.
                 cTitle = DateDiff(DateInterval.Day, dRow("duedate"), Today.Date) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(740 + (50 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
             ElseIf dRow("row") = "sub" Then
-                myFont = New Font("Arial", 10, FontStyle.Regular)
+                myFont.Dispose() : myFont = New Font("Arial", 10, FontStyle.Regular)
                 i = i + 1
                 sngTop = sngTop + 18
                 ' Shading follows the table index r, not i. The banding stays tied to row position
@@ -225,23 +225,24 @@ Partial Public Class OutStandingForm
                     Dim FillRect As RectangleF = New RectangleF(50, sngTop - 3, 750, 18)
                     FillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(FillBrush, FillRect)
+                    FillBrush.Dispose()
                 End If
 
                 cTitle = Format(CDate(dRow("ddate")), "dd-MM-yyyy")
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(50 + (80 - fsize.Width) / 2, sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
                 cTitle = Mid(dRow("vcn"), 1, 25) : fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(150, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
                 cTitle = Format(Val(dRow("final")), "0." & New String("0", Setting.Deci)) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(250 + (100 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
@@ -251,21 +252,21 @@ Partial Public Class OutStandingForm
                     ' 400 and pdless 100 give 500.
                     cTitle = Format(System.Math.Abs(Val(dRow("final"))) - System.Math.Abs(Val(dRow("balance"))) - Val(dRow("pdless")), "0." & New String("0", Setting.Deci)) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                     myPointF = New Point(350 + (100 - fsize.Width), sngTop)
-                    mybrush = New SolidBrush(Color.Black)
+                    mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                     myPoint = New Point(myPointF.X, myPointF.Y)
                     e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
                 End If
                 If Val(dRow("pdless")) <> 0 Then
                     cTitle = Format(Val(dRow("pdless")), "0." & New String("0", Setting.Deci)) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                     myPointF = New Point(450 + (100 - fsize.Width), sngTop)
-                    mybrush = New SolidBrush(Color.Black)
+                    mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                     myPoint = New Point(myPointF.X, myPointF.Y)
                     e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
                 End If
 
                 cTitle = Format(Val(dRow("balance")), "0." & New String("0", Setting.Deci)) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(550 + (100 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
@@ -273,17 +274,17 @@ Partial Public Class OutStandingForm
                 ' In detail rows the due date is right-aligned to 740, while the header text is
                 ' centred over the same column.
                 myPointF = New Point(660 + (80 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
                 cTitle = DateDiff(DateInterval.Day, dRow("duedate"), Today.Date) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(740 + (50 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
             ElseIf dRow("row") = "subi" Then
-                myFont = New Font("Arial", 8, FontStyle.Italic)
+                myFont.Dispose() : myFont = New Font("Arial", 8, FontStyle.Italic)
                 i = i + 1
                 sngTop = sngTop + 18
                 If r Mod 2 = 0 Then
@@ -291,17 +292,18 @@ Partial Public Class OutStandingForm
                     Dim FillRect As RectangleF = New RectangleF(50, sngTop - 3, 750, 18)
                     FillBrush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(FillBrush, FillRect)
+                    FillBrush.Dispose()
                 End If
 
                 cTitle = Format(CDate(dRow("ddate")), "dd-MM-yyyy")
                 fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(50 + (80 - fsize.Width) / 2, sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
                 cTitle = Mid(dRow("vcn"), 1, 25) : fsize = e.Graphics.MeasureString(cTitle, myFont)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(150, sngTop)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
 
@@ -309,7 +311,7 @@ Partial Public Class OutStandingForm
                 ' Subi amounts end at x 520, indented between the amount and receipt columns
                 ' rather than aligned to the amount column.
                 myPointF = New Point(420 + (100 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
             ElseIf dRow("row") = "line" Then
@@ -320,14 +322,14 @@ Partial Public Class OutStandingForm
                 myPoint = New Point(350, sngTop) : secPoint = New Point(800, sngTop)
                 e.Graphics.DrawLine(myPen, myPoint, secPoint)
             ElseIf dRow("row") = "total" Then
-                myFont = New Font("Arial", 10, FontStyle.Bold)
+                myFont.Dispose() : myFont = New Font("Arial", 10, FontStyle.Bold)
                 i = i + 1
                 ' The first row on a page gets 15 above it and 3 below. Otherwise it gets 3 above
                 ' and 15 below, so the total sits close under the preceding "line" rule.
                 If i = 1 Then sngTop = sngTop + 15 Else sngTop = sngTop + 3
                 cTitle = Format(Val(dRow("balance")), "0." & New String("0", Setting.Deci)) : fsize = e.Graphics.MeasureString(cTitle, myFont)
                 myPointF = New Point(550 + (100 - fsize.Width), sngTop)
-                mybrush = New SolidBrush(Color.Black)
+                mybrush.Dispose() : mybrush = New SolidBrush(Color.Black)
                 myPoint = New Point(myPointF.X, myPointF.Y)
                 e.Graphics.DrawString(cTitle, myFont, mybrush, myPoint)
                 If i = 1 Then sngTop = sngTop + 3 Else sngTop = sngTop + 15
@@ -344,6 +346,7 @@ Partial Public Class OutStandingForm
 
         sngTop = sngTop + 25 : myPoint = New Point(50, sngTop) : secPoint = New Point(800, sngTop)
         e.Graphics.DrawLine(myPen, myPoint, secPoint)
+        myPen.Dispose()
         ' Whether another page follows depends only on curPage against totalPage, not on rows left
         ' in dt. totalPage must therefore match the number of pages that rowPerPage produces, or
         ' rows get cut off or blank pages are printed.
