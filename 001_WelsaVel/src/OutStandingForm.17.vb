@@ -34,48 +34,52 @@ Partial Public Class OutStandingForm
 
         End If
         lasty = 30
+        If printFont IsNot Nothing Then printFont.Dispose()
         printFont = New Font("Times New Roman", 20, FontStyle.Bold)
         s = e.Graphics.MeasureString(compname, printFont)
 
+        If PrintBrush IsNot Nothing Then PrintBrush.Dispose()
         PrintBrush = New SolidBrush(Color.Blue)
         ' Centres within an 800-wide band starting at 50, so the centre is x = 450. A 300-wide
         ' name starts at 300.
         pnCenter = New Point(50 + CInt((800 - s.Width) / 2), lasty)
         e.Graphics.DrawString(compname, printFont, PrintBrush, pnCenter)
 
+        printFont.Dispose()
         printFont = New Font("Courier New", 14, FontStyle.Regular)
         lasty += 30
 
         s = e.Graphics.MeasureString(companyadd, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(50 + CInt((800 - s.Width) / 2), lasty)
         e.Graphics.DrawString(companyadd, printFont, PrintBrush, pnCenter)
 
         lasty += 20
         s = e.Graphics.MeasureString(companyAdd1, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(50 + CInt((800 - s.Width) / 2), lasty)
         e.Graphics.DrawString(companyAdd1, printFont, PrintBrush, pnCenter)
         lasty += 20
 
         l_Str = Trim$(compphon)
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(50 + CInt((800 - s.Width) / 2), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
         lasty += 20
         l_Str = Trim$(compemail)
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(50 + CInt((800 - s.Width) / 2), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
         lasty += 25
         l_Str = "OUTSTANDING AS ON " & Format(myLastTransactionDateAccounts, "dd-MMM-yyyy")
+        printFont.Dispose()
         printFont = New Font("Courier New", 10, FontStyle.Regular)
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(50 + CInt((800 - s.Width) / 2), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -88,23 +92,24 @@ Partial Public Class OutStandingForm
         e.Graphics.DrawLine(p1, p1st, p2nd)
 
         lasty += 10
+        printFont.Dispose()
         printFont = New Font("Courier New", 12, FontStyle.Bold)
         l_Str = "DATE"
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(50 + CInt((80 - s.Width) / 2), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
 
         l_Str = "INVOICE"
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(140, lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
         l_Str = "AMOUNT"
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         ' Numeric headings and values are right-aligned in 100-wide columns. AMOUNT ends at 440,
         ' RECEIPT at 540, BALANCE at 640 and COMUL. at 790. O/D uses a 50-wide column ending at
         ' 690.
@@ -113,25 +118,25 @@ Partial Public Class OutStandingForm
 
         l_Str = "RECEIPT"
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(440 + CInt((100 - s.Width)), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
         l_Str = "BALANCE"
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(540 + CInt((100 - s.Width)), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
         l_Str = "O/D"
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(640 + CInt((50 - s.Width)), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
         l_Str = "COMUL."
         s = e.Graphics.MeasureString(l_Str, printFont)
-        PrintBrush = New SolidBrush(Color.Black)
+        PrintBrush.Color = Color.Black
         pnCenter = New Point(690 + CInt((100 - s.Width)), lasty)
         e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
         lasty += 25
@@ -142,6 +147,7 @@ Partial Public Class OutStandingForm
         ' Moves back up because every row adds 18 before it draws. The first row therefore lands 8
         ' below the heading rule.
         lasty -= 10
+        printFont.Dispose()
         printFont = New Font("Arial", 12, FontStyle.Bold)
         Dim blCounter As Integer = 0
 
@@ -151,41 +157,45 @@ Partial Public Class OutStandingForm
             ' Rows are dispatched by the "row" column. A row with any other value draws nothing
             ' and adds nothing to blCounter, but curRow still moves past it.
             If dr("row") = "index" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 11, FontStyle.Italic)
                 blCounter += 1
                 lasty = lasty + 18
                 l_Str = dr("lname") & ""
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Blue)
+                PrintBrush.Color = Color.Blue
                 pnCenter = New Point(60, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
             ElseIf dr("row") = "main" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 10, FontStyle.Bold)
                 blCounter += 1
                 lasty = lasty + 18
                 l_Str = dr("lname") & " (" & dr("city") & ") Phone: " & dr("phone")
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(50, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
             ElseIf dr("row") = "add" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 10, FontStyle.Bold)
                 blCounter += 1
                 lasty = lasty + 18
                 l_Str = dr("lname") & " " & dr("add") & ""
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(50, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
             ElseIf dr("row") = "rec" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 10, FontStyle.Italic)
                 blCounter += 1
                 lasty = lasty + 18
                 l_Str = dr("city") & String.Empty
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(50, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -194,7 +204,7 @@ Partial Public Class OutStandingForm
                 ' ends at 790.
                 l_Str = Format(Convert.ToDateTime(dr.Item("ddate")), "dd-MM-yyyy")
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(150 + CInt((80 - s.Width) / 2), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -202,7 +212,7 @@ Partial Public Class OutStandingForm
                 ' inside its column.
                 l_Str = Mid(dr.Item("vcn"), 1, 15)
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(250, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -210,7 +220,7 @@ Partial Public Class OutStandingForm
                 ' prints as 1234.50.
                 l_Str = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(450 + CInt((100 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -218,11 +228,12 @@ Partial Public Class OutStandingForm
                 ' days ago gives 10, and a future due date gives a negative number.
                 l_Str = DateAndTime.DateDiff(DateInterval.Day, dr("duedate"), Today.Date)
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(740 + CInt((50 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
             ElseIf dr("row") = "sub" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 10, FontStyle.Regular)
                 blCounter += 1
                 lasty = lasty + 18
@@ -235,22 +246,23 @@ Partial Public Class OutStandingForm
                     ' ColorTranslator.FromOle before it can be used as a Color.
                     whiteBrush = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(whiteBrush, p3rd)
+                    whiteBrush.Dispose()
                 End If
                 l_Str = Format(Convert.ToDateTime(dr.Item("ddate")), "dd-MM-yyyy")
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(50 + CInt((80 - s.Width) / 2), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
                 l_Str = Mid(dr.Item("vcn"), 1, 15)
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(150, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
                 l_Str = Format(Val(dr("final")), "0." & New String("0", Setting.Deci))
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(340 + CInt((100 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -259,7 +271,7 @@ Partial Public Class OutStandingForm
                 If Val(dr("final")) - Val(dr("balance")) <> 0 Then
                     l_Str = Format(Val(dr("final")) - Val(dr("balance")), "0." & New String("0", Setting.Deci))
                     s = e.Graphics.MeasureString(l_Str, printFont)
-                    PrintBrush = New SolidBrush(Color.Black)
+                    PrintBrush.Color = Color.Black
                     pnCenter = New Point(440 + CInt((100 - s.Width)), lasty)
                     e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -267,19 +279,19 @@ Partial Public Class OutStandingForm
 
                 l_Str = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(540 + CInt((100 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
                 l_Str = DateAndTime.DateDiff(DateInterval.Day, dr("duedate"), Today.Date)
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(640 + CInt((50 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
                 l_Str = Format(Val(dr("comulative")), "0." & New String("0", Setting.Deci))
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(690 + CInt((100 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -292,6 +304,7 @@ Partial Public Class OutStandingForm
                 e.Graphics.DrawLine(p1, p1st, p2nd)
 
             ElseIf dr("row") = "total" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 10, FontStyle.Bold)
                 blCounter += 1
                 ' A total row adds 18 in all. If it is the first row on the page, 15 goes above
@@ -305,7 +318,7 @@ Partial Public Class OutStandingForm
 
                 l_Str = Format(Val(dr("balance")), "0." & New String("0", Setting.Deci))
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(540 + CInt((100 - s.Width)), lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -338,10 +351,11 @@ Partial Public Class OutStandingForm
             curPage += 1
 
             lasty = lasty + 10
+            printFont.Dispose()
             printFont = New Font("Arial", 10, FontStyle.Regular)
             l_Str = "Continue on Page " & curPage
             s = e.Graphics.MeasureString(l_Str, printFont)
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Color = Color.Black
             pnCenter = New Point(50 + ((750 - s.Width)) + 0, lasty)
             e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -349,10 +363,11 @@ Partial Public Class OutStandingForm
             lasty = lasty + 10
 
             lasty = lasty + 4
+            printFont.Dispose()
             printFont = New Font("Arial", 7, FontStyle.Regular)
             l_Str = "**** End of document ****"
             s = e.Graphics.MeasureString(l_Str, printFont)
-            PrintBrush = New SolidBrush(Color.Black)
+            PrintBrush.Color = Color.Black
             pnCenter = New Point(50 + ((750 - s.Width)) + 0, lasty)
             e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
 
@@ -365,7 +380,7 @@ Partial Public Class OutStandingForm
                     l_Str = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 s = e.Graphics.MeasureString(l_Str, printFont)
-                PrintBrush = New SolidBrush(Color.Black)
+                PrintBrush.Color = Color.Black
                 pnCenter = New Point(50, lasty)
                 e.Graphics.DrawString(l_Str, printFont, PrintBrush, pnCenter)
             End If
@@ -374,6 +389,9 @@ Partial Public Class OutStandingForm
             curRow = 0
             e.HasMorePages = False
         End If
+        printFont.Dispose()
+        PrintBrush.Dispose()
+        p1.Dispose()
 
 
     End Sub
