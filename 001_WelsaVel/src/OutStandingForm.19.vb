@@ -703,6 +703,12 @@ Partial Public Class OutStandingForm
             e.HasMorePages = False
         End If
 
+        ' Release the fonts, brushes and pens created while drawing this page.
+        printFont.Dispose()
+        printFont4.Dispose()
+        textBrush.Dispose()
+        pline.Dispose()
+
     End Sub
 
 End Class
