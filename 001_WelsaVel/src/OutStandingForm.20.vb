@@ -33,7 +33,8 @@ Partial Public Class OutStandingForm
         For Each row In row2
             ' A "sub" header row starts each party. The totals below always go into the last row
             ' added to dt.
-            If row("xxxTemp") = "NO" Then
+            Dim newParty As Boolean = (row("xxxTemp") = "NO")
+            If newParty Then
                 dt.Rows.Add()
                 With dt.Rows(dt.Rows.Count - 1)
                     .Item("lname") = row("lname")
@@ -73,7 +74,7 @@ Partial Public Class OutStandingForm
                 End With
                 dr("xxxTemp") = "YES"
             Next
-            If row("xxxTemp") = "NO" Then
+            If newParty Then
                 If txtAddress.Text = "YES" Then
                     dt.Rows.Add()
                     With dt.Rows(dt.Rows.Count - 1)
