@@ -223,6 +223,7 @@ Partial Public Class OutStandingForm
                     Dim rectangle1 As New RectangleF(50, mLine - 3, 750, 18)
                     color = New SolidBrush(ColorTranslator.FromOle(RGB(240, 240, 230)))
                     e.Graphics.FillRectangle(color, rectangle1)
+                    color.Dispose()
                 End If
 
                 Header = dk("lname") & " (" & dk("city") & ")"
@@ -236,11 +237,13 @@ Partial Public Class OutStandingForm
                 headerloc = New Point(50, mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
 
+                phead.Dispose()
                 phead = New Font("Arial Narrow", 9, FontStyle.Regular)
 
                 Header = Format(Val(dk("balance")), "0." & New String("0", Setting.Deci))
 
                 FmtSize = e.Graphics.MeasureString((Header), phead)
+                headerbrush.Dispose()
                 headerbrush = New SolidBrush(Color.Black)
                 headerloc = New Point(310 + (80 - FmtSize.Width), mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
@@ -253,6 +256,7 @@ Partial Public Class OutStandingForm
                     Header = ""
                 End If
                 FmtSize = e.Graphics.MeasureString((Header), phead)
+                headerbrush.Dispose()
                 headerbrush = New SolidBrush(Color.Black)
                 headerloc = New Point(390 + (80 - FmtSize.Width), mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
@@ -264,6 +268,7 @@ Partial Public Class OutStandingForm
                 End If
 
                 FmtSize = e.Graphics.MeasureString((Header), phead)
+                headerbrush.Dispose()
                 headerbrush = New SolidBrush(Color.Black)
                 headerloc = New Point(470 + (80 - FmtSize.Width), mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
@@ -275,6 +280,7 @@ Partial Public Class OutStandingForm
                 End If
 
                 FmtSize = e.Graphics.MeasureString((Header), phead)
+                headerbrush.Dispose()
                 headerbrush = New SolidBrush(Color.Black)
                 headerloc = New Point(550 + (80 - FmtSize.Width), mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
@@ -285,6 +291,7 @@ Partial Public Class OutStandingForm
                     Header = ""
                 End If
                 FmtSize = e.Graphics.MeasureString((Header), phead)
+                headerbrush.Dispose()
                 headerbrush = New SolidBrush(Color.Black)
                 headerloc = New Point(630 + (80 - FmtSize.Width), mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
@@ -296,9 +303,12 @@ Partial Public Class OutStandingForm
                     Header = ""
                 End If
                 FmtSize = e.Graphics.MeasureString((Header), phead)
+                headerbrush.Dispose()
                 headerbrush = New SolidBrush(Color.Black)
                 headerloc = New Point(710 + (80 - FmtSize.Width), mLine)
                 e.Graphics.DrawString(Header, phead, headerbrush, headerloc)
+                headerbrush.Dispose()
+                phead.Dispose()
 
             ElseIf dk("row") = "line" Then
                 cnt = cnt + 1
