@@ -9,7 +9,7 @@ Partial Public Class OutStandingForm
         Dim Row As Integer = 1
         ' The name carries the time to the second, so exports made in different seconds do not
         ' overwrite each other.
-        Dim refno As String = "OutStanding_" & CDate(Now.Date) & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim refno As String = "OutStanding_" & Format(Now.Date, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         Dim ExcelNAme As String = My.Application.Info.DirectoryPath & "\reports\Ledger_" & refno & ".xls"
         ' Same stem as ExcelNAme but without an extension; it is used only for the PDF export.
         Dim ExportFile = My.Application.Info.DirectoryPath & "\reports\Ledger_" & refno
