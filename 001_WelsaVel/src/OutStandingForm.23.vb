@@ -85,8 +85,11 @@ Partial Public Class OutStandingForm
             da = New  _
             OleDbDataAdapter(cmd)
             dt = New DataSet
-            da.Fill(dt, "pend")
-            cn.Close()
+            Try
+                da.Fill(dt, "mdis")
+            Finally
+                cn.Close()
+            End Try
             Chart1.ChartAreas(0).BackColor = BackColor
             If dt.Tables.Item("mdis").Rows.Count > 0 Then
                 Chart1.Legends.Add("Legend1")
