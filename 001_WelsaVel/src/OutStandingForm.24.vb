@@ -14,7 +14,7 @@ Partial Class OutStandingForm
         Dim TRow As Int32 = 1
         ' The name carries the date and time to the second, so exports in different seconds get
         ' different files.
-        Dim dstr As String = "OutStanding_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim dstr As String = "OutStanding_" & Format(Now.Date, "dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         Dim fname As String = My.Application.Info.DirectoryPath & "\reports\" & "Ledger_" & dstr & ".xls"
         Dim fname_without_ext As String = My.Application.Info.DirectoryPath & "\reports\" & "Ledger_" & dstr
         Dim Str As String = String.Empty
@@ -201,9 +201,11 @@ Partial Class OutStandingForm
                 wb.SaveAs(fname)
                 app.Visible = True
             ElseIf Open = "pdf" Then
-                ' The arguments export pages 1 to 10 only and open the PDF once it is written;
+                ' The arguments export every page and open the PDF once it is written;
                 ' Excel adds the .pdf extension to fname_without_ext.
-                ws.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, fname_without_ext, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                ws.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, fname_without_ext, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, , , True)
+                wb.Close(False)
+                app.Quit()
             Else
                 ' Any Open value other than "EXCEL" or "pdf" skips saving and ends every running
                 ' process named EXCEL, including ones this method did not start.
@@ -223,6 +225,11 @@ Partial Class OutStandingForm
         Catch ex As Exception
             ' Any failure is shown in full to the user and no file is produced past that point.
             MsgBox(ex.ToString)
+            Try
+                If wb IsNot Nothing Then wb.Close(False)
+                app.Quit()
+            Catch
+            End Try
         Finally
             app = Nothing
             wb = Nothing
