@@ -329,6 +329,8 @@ Partial Public Class OutStandingForm
                             MyDaPrevious.Fill(myDtPend)
 
                         Catch ex As Exception
+                        Finally
+                            MyCon1.Dispose()
                         End Try
 
                     Next
@@ -663,6 +665,8 @@ Partial Public Class OutStandingForm
 
         Catch ex As Exception
 
+        Finally
+            If MyCon IsNot Nothing Then MyCon.Dispose()
         End Try
         ' If any step throws, the rows built up to that point are returned.
         Return my_list
