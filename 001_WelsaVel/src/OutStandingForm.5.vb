@@ -57,6 +57,8 @@ Partial Public Class OutStandingForm
 
                 If Filt.TxtFrom = "BILL DATE" AndAlso Trim(Filt.TxtFromDate) <> "-  -" Then
                     sqar.Append(" AND P.dDate>=? AND P.dDate<=? ")
+                ElseIf Filt.TxtFrom = "BILL DATE" Then
+                    sqar.Append(" AND P.dDate<=? ")
                 ElseIf Filt.TxtFrom = "DUE DATE" AndAlso IsDate(Filt.TxtFromDate) Then
                     sqar.Append(" AND P.dueDate>=? AND P.dueDate<=? ")
                 ElseIf Filt.TxtFrom = "DUE DATE" AndAlso Not IsDate(Filt.TxtFromDate) Then
@@ -69,6 +71,8 @@ Partial Public Class OutStandingForm
                     ' mirror the date conditions above exactly, adding @fd before @td.
                     If Filt.TxtFrom = "BILL DATE" AndAlso Trim(Filt.TxtFromDate) <> "-  -" Then
                         cmp.Parameters.AddWithValue("@fd", myFromDate)
+                        cmp.Parameters.AddWithValue("@td", myToDate)
+                    ElseIf Filt.TxtFrom = "BILL DATE" Then
                         cmp.Parameters.AddWithValue("@td", myToDate)
                     ElseIf Filt.TxtFrom = "DUE DATE" AndAlso IsDate(Filt.TxtFromDate) Then
                         cmp.Parameters.AddWithValue("@fd", myFromDate)
@@ -94,7 +98,7 @@ Partial Public Class OutStandingForm
                     ' vamount is debit plus credit of the voucher line, joined only for e_no 1 or
                     ' 2.
                     Dim strPend As String = "SELECT 'NO' as xxxTemp, " &
-                                "P.ord, P.ddate, P.vcn, P.final, P.voucher, P.svoucher, P.duedays, P.mr, P.rout, P.area, P.remark, P.pdc, P.unid, P.adjvoucher, P.syncs, " &
+                                "P.ord, P.ddate, P.vcn, P.final, P.voucher, P.svoucher, P.duedays, P.mr, P.rout, P.area, P.remark, P.pdc, P.unid, P.adjvoucher, P.type, P.syncs, " &
                                 "(v.debit+v.credit) as vamount, v.e_date, v.vchno, v.book, v.type AS vtype, v.unid as vunid " &
                                 "FROM pend as p LEFT JOIN vouchers as v ON (v.voucher=p.voucher and v.pcode=p.ord AND v.e_no IN (1,2)) " &
                                 "WHERE p.type='A' "
@@ -193,7 +197,7 @@ Partial Public Class OutStandingForm
                     'TAKE ONLY SELECTED SUVOUCHER
                     If InStr(comptype, "FINANCE") > 0 Then
                         Dim mSVoucher As Integer = Convert.ToInt32(mrow("svoucher"))
-                        SelList = SelList.Where(Function(r) Convert.ToInt32(r("adjSvoucher")) = mSVoucher).ToList
+                        SelList = SelList.Where(Function(r) Convert.ToInt32(r("svoucher")) = mSVoucher).ToList
                     End If
                     'Jo bhi settle kra hai unko mark kr do
                     For Each mSel As DataRow In SelList
@@ -262,7 +266,7 @@ Partial Public Class OutStandingForm
                         ' This reads the control directly rather than Filt, so the method must run
                         ' on the UI thread.
                         If txtCheque.Text = "WITH PDC" Then 'Use this option for giving primary but its value is PDC
-                            .Receive = IIf(Math.Abs(SelFinal) - mBalance = 0, "-", Format(Math.Abs(SelFinal) - Math.Abs(mBalance), "0." & New String("0", setting.Deci)))
+                            .Receive = IIf(Math.Abs(SelFinal) - Math.Abs(mBalance) = 0, "-", Format(Math.Abs(SelFinal) - Math.Abs(mBalance), "0." & New String("0", setting.Deci)))
                             .Balance = Format(mBalance, "0." & New String("0", setting.Deci))
                         Else
                             ' PDC amounts count as received. For example, final 1000, balance 600
