@@ -30,6 +30,8 @@ Partial Public Class OutStandingForm
 
                         'This following commands insert data in the table
                         Dim voucherCmd As OleDbCommand
+                        loadConn.Open()
+                        Try
                         For Each nr As DataGridViewRow In DGV.Rows
                             If nr.Cells("check").Value = True Then
                                 ' Val gives 0 for blank or non-numeric text, so ticked rows with
@@ -41,9 +43,11 @@ Partial Public Class OutStandingForm
                                     ' links penalty, pendings and pend.
                                     No = GetVoucherNo()
                                     lastsale = GetVoucherNo_Pend()
+                                    Dim rowTrans As OleDbTransaction = loadConn.BeginTransaction()
                                     voucherCmd = New OleDb.OleDbCommand
 
                                     voucherCmd.Connection = loadConn
+                                    voucherCmd.Transaction = rowTrans
                                     ' OLE DB binds the ? placeholders by position, not by name, so
                                     ' the AddWithValue calls must stay in the same order as the
                                     ' column list. The "@" names are ignored, which is why "@cdt"
@@ -70,16 +74,14 @@ Partial Public Class OutStandingForm
                                     voucherCmd.Parameters.AddWithValue("@cdt", EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
                                     voucherCmd.Parameters.AddWithValue("@cmby", EncryptDecrypt.EncryptData(""))
                                     voucherCmd.Parameters.AddWithValue("@mdt", EncryptDecrypt.EncryptData(""))
-                                    ' Each insert opens and closes the connection on its own, so
-                                    ' every row written so far is already stored when the next
-                                    ' insert starts.
-                                    loadConn.Open()
+                                    ' The five inserts for a row share one open connection and
+                                    ' one transaction, so a row is stored whole or not at all.
                                     voucherCmd.ExecuteNonQuery()
-                                    loadConn.Close()
 
                                     voucherCmd = New OleDb.OleDbCommand
 
                                     voucherCmd.Connection = loadConn
+                                    voucherCmd.Transaction = rowTrans
                                     ' This is the debit half of a balanced journal pair under
                                     ' voucher number No. The party in codep is debited the
                                     ' penalty, and the credit half below credits account "187"
@@ -113,13 +115,12 @@ Partial Public Class OutStandingForm
                                     voucherCmd.Parameters.AddWithValue("@GENE1", "")
                                     voucherCmd.Parameters.AddWithValue("@ccode", "")
                                     voucherCmd.Parameters.AddWithValue("@no5", 0)
-                                    loadConn.Open()
                                     voucherCmd.ExecuteNonQuery()
-                                    loadConn.Close()
 
                                     voucherCmd = New OleDb.OleDbCommand
 
                                     voucherCmd.Connection = loadConn
+                                    voucherCmd.Transaction = rowTrans
                                     voucherCmd.CommandText = "insert into vouchers(e_date,vchno,voucher,pcode,ordno,pcode1,book,type,cd,remark,remark1,chqno,bankn,bankb,eno,e_no,ceby,cdt,cmby,mdt,debit,credit,syncs,pdc,gene1,ccode,no5) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                                     voucherCmd.Parameters.AddWithValue("@e_date", Convert.ToDateTime(vDate, DateCulture))
                                     voucherCmd.Parameters.AddWithValue("@vchno", "")
@@ -153,20 +154,19 @@ Partial Public Class OutStandingForm
                                     voucherCmd.Parameters.AddWithValue("@GENE1", "")
                                     voucherCmd.Parameters.AddWithValue("@ccode", "")
                                     voucherCmd.Parameters.AddWithValue("@no5", 0)
-                                    loadConn.Open()
                                     voucherCmd.ExecuteNonQuery()
-                                    loadConn.Close()
 
                                     voucherCmd = New OleDb.OleDbCommand
 
                                     voucherCmd.Connection = loadConn
+                                    voucherCmd.Transaction = rowTrans
                                     ' This adds a new outstanding due for the penalty. final and
                                     ' balance both start at the full pdc amount, and duedays is 0
                                     ' with duedate equal to the voucher date, so the due is
                                     ' payable from the voucher date onward.
                                     voucherCmd.CommandText = "insert into pendings(ord,ddate,vcn,invtype,final,balance,acgroup,voucher,duedays,duedate,pdless,svoucher,mr,rout,area,itemiss,itemope,readydate,syncs,gene1,rough) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?) "
                                     voucherCmd.Parameters.AddWithValue("@ord", nr.Cells("codep").Value)
-                                    voucherCmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(vDate))
+                                    voucherCmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(vDate, DateCulture))
                                     voucherCmd.Parameters.AddWithValue("@vcn", nr.Cells("no").Value)
                                     voucherCmd.Parameters.AddWithValue("@invtype", "I")
                                     voucherCmd.Parameters.AddWithValue("@final", Val(nr.Cells("pdc").Value))
@@ -174,7 +174,7 @@ Partial Public Class OutStandingForm
                                     voucherCmd.Parameters.AddWithValue("@acgroup", "C6")
                                     voucherCmd.Parameters.AddWithValue("@voucher", No)
                                     voucherCmd.Parameters.AddWithValue("@duedays", 0)
-                                    voucherCmd.Parameters.AddWithValue("@duedate", Convert.ToDateTime(vDate))
+                                    voucherCmd.Parameters.AddWithValue("@duedate", Convert.ToDateTime(vDate, DateCulture))
                                     voucherCmd.Parameters.AddWithValue("@pdless", 0)
                                     voucherCmd.Parameters.AddWithValue("@svoucher", lastsale)
                                     voucherCmd.Parameters.AddWithValue("@mr", "")
@@ -182,22 +182,21 @@ Partial Public Class OutStandingForm
                                     voucherCmd.Parameters.AddWithValue("@area", "")
                                     voucherCmd.Parameters.AddWithValue("@itemiss", 0)
                                     voucherCmd.Parameters.AddWithValue("@itemope", 0)
-                                    voucherCmd.Parameters.AddWithValue("@readydate", Convert.ToDateTime(vDate))
+                                    voucherCmd.Parameters.AddWithValue("@readydate", Convert.ToDateTime(vDate, DateCulture))
                                     voucherCmd.Parameters.AddWithValue("@syncs", "N")
                                     voucherCmd.Parameters.AddWithValue("@gene1", "")
                                     voucherCmd.Parameters.AddWithValue("@rough", 0)
-                                    loadConn.Open()
                                     voucherCmd.ExecuteNonQuery()
-                                    loadConn.Close()
 
                                     voucherCmd = New OleDb.OleDbCommand
 
                                     voucherCmd.Connection = loadConn
+                                    voucherCmd.Transaction = rowTrans
                                     ' This second due record carries No as both voucher and
                                     ' adjvoucher.
                                     voucherCmd.CommandText = "insert into pend(ord,ddate,vcn,final,voucher,duedays,adjvoucher,type,svoucher,mr,rout,area,syncs,gene1) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?) "
                                     voucherCmd.Parameters.AddWithValue("@ord", nr.Cells("codep").Value)
-                                    voucherCmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(vDate))
+                                    voucherCmd.Parameters.AddWithValue("@ddate", Convert.ToDateTime(vDate, DateCulture))
                                     voucherCmd.Parameters.AddWithValue("@vcn", nr.Cells("no").Value)
                                     voucherCmd.Parameters.AddWithValue("@final", Val(nr.Cells("pdc").Value))
                                     voucherCmd.Parameters.AddWithValue("@voucher", No)
@@ -210,14 +209,16 @@ Partial Public Class OutStandingForm
                                     voucherCmd.Parameters.AddWithValue("@area", "")
                                     voucherCmd.Parameters.AddWithValue("@syncs", "N")
                                     voucherCmd.Parameters.AddWithValue("@gene1", "")
-                                    loadConn.Open()
                                     voucherCmd.ExecuteNonQuery()
-                                    loadConn.Close()
+                                    rowTrans.Commit()
 
 
                                 End If
                             End If
                         Next
+                        Finally
+                            loadConn.Close()
+                        End Try
                         WaitShadow.Close()
                         pleasewaitform.Close()
                     End If
