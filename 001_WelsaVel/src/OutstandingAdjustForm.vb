@@ -283,9 +283,9 @@ Public Class OutstandingAdjustForm
             Dim myDR() As DataRow = myDt.Select("ord='" & myPartyCode & "' and entVch=" & entVch & "", "ddate,vcn")
             For Each ro As DataRow In myDR
                 ' A row is listed if it still has a balance or belongs to the voucher being
-                ' entered. Rows of type "N" are never listed; the pending remainder appears as the
-                ' NEW REF row below.
-                If (ro.Item("balance") <> 0 Or ro.Item("voucher") = entVch) And ro.Item("type") <> "N" Then
+                ' entered. Rows of type "N" are listed only when they belong to the voucher being
+                ' entered; the pending remainder appears as the NEW REF row below.
+                If (ro.Item("balance") <> 0 Or ro.Item("voucher") = entVch) And (ro.Item("type") <> "N" Or ro.Item("voucher") = entVch) Then
                     DGV.Rows.Add()
                     With DGV.Rows(DGV.Rows.Count - 1)
                         .Cells("no").Value = ro.Item("vcn")
@@ -842,8 +842,9 @@ Public Class OutstandingAdjustForm
             End If
         ElseIf meLoadFrom = "AccountSingleEntryForm" Then
             If myRef = "new" Then
-                ' For this caller the match also requires entVch. A new row is appended even when
-                ' matching rows were rewritten above.
+                Dim myFlag As Boolean = False
+                ' For this caller the match also requires entVch. A new row is appended only when
+                ' no matching row was rewritten above.
                 Dim myDR() As DataRow = newAcSEForm(SEindex).myDt.Select("voucher=" & Val(DGV("voucher", DGV.CurrentRow.Index).Value & String.Empty) & " and svoucher=" & Val(DGV("svoucher", DGV.CurrentRow.Index).Value & String.Empty) & " and entVch=" & entVch)
                 For Each r As DataRow In myDR
                     r("ord") = myPartyCode
@@ -869,7 +870,9 @@ Public Class OutstandingAdjustForm
                     r("rout") = myPartyRout
                     r("cd") = myDrCr
                     r("entVch") = newAcSEForm(SEindex).myVoucherNo
+                    myFlag = True
                 Next
+                If myFlag = False Then
                 newAcSEForm(SEindex).myDt.Rows.Add()
                 With newAcSEForm(SEindex).myDt.Rows(newAcSEForm(SEindex).myDt.Rows.Count - 1)
                     .Item("ord") = myPartyCode
@@ -896,6 +899,7 @@ Public Class OutstandingAdjustForm
                     .Item("cd") = myDrCr
                     .Item("entVch") = newAcSEForm(SEindex).myVoucherNo
                 End With
+                End If
             Else
                 Try
                     Dim myDR() As DataRow = newAcSEForm(SEindex).myDt.Select("voucher=" & newAcSEForm(SEindex).myVoucherNo, "")
@@ -1136,15 +1140,16 @@ Public Class OutstandingAdjustForm
     End Sub
 
     ''' <summary>
-    ''' On exit with a remainder, the caller's voucher rows are replaced by one new reference for
-    ''' the pending amount. It uses the caller's number and date and 0 due days. With pending 150
+    ''' On exit with a remainder, the caller's voucher rows other than its new references (type
+    ''' "N", already counted in pending) are replaced by one new reference for the pending amount.
+    ''' It uses the caller's number and date and 0 due days. With pending 150
     ''' and myDrCr "Cr", final and balance are -150.
     ''' </summary>
     Private Sub CheckFor_NewRefOnExit()
         If Val(lblPending.Text) <> 0 Then
             If meLoadFrom = "VoucherEntryForm" Then
                 Try
-                    Dim myDR() As DataRow = newVchForm(VFindex).myDt.Select("voucher=" & newVchForm(VFindex).myVoucherNo, "")
+                    Dim myDR() As DataRow = newVchForm(VFindex).myDt.Select("voucher=" & newVchForm(VFindex).myVoucherNo & " and type<>'N'", "")
                     For Each r As DataRow In myDR
                         r.Delete()
                     Next
@@ -1180,7 +1185,7 @@ Public Class OutstandingAdjustForm
                 End With
             ElseIf meLoadFrom = "AccountSingleEntryForm" Then
                 Try
-                    Dim myDR() As DataRow = newAcSEForm(SEindex).myDt.Select("voucher=" & newAcSEForm(SEindex).myVoucherNo, "")
+                    Dim myDR() As DataRow = newAcSEForm(SEindex).myDt.Select("voucher=" & newAcSEForm(SEindex).myVoucherNo & " and type<>'N'", "")
                     For Each r As DataRow In myDR
                         r.Delete()
                     Next
@@ -1214,7 +1219,7 @@ Public Class OutstandingAdjustForm
                 End With
             ElseIf meLoadFrom = "transactionform" Then
                 Try
-                    Dim myDR() As DataRow = newTranForm(TFindex).myOutDt.Select("voucher=" & newTranForm(TFindex).MyVoucherNo, "")
+                    Dim myDR() As DataRow = newTranForm(TFindex).myOutDt.Select("voucher=" & newTranForm(TFindex).MyVoucherNo & " and type<>'N'", "")
                     For Each r As DataRow In myDR
                         r.Delete()
                     Next
