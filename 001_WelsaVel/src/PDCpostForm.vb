@@ -69,6 +69,7 @@ Public Class PDCpostForm
     Public myVchContinueDr, myVchContinueCr As String
     Public mySeriesCr, mySeriesDr As String
     Dim vchValidate As Boolean
+    Dim recordsSaved As Boolean
     Dim myVchKey As Integer
     Dim rowPerPage As Integer
     Dim curPage As Integer
@@ -536,9 +537,12 @@ Public Class PDCpostForm
     ''' <summary>
     ''' Posts every ticked cheque as a deposit dated txtDateDeposite under slip txtEntryNo.
     ''' txtDateDeposite must hold a date Convert.ToDateTime can parse, or the first ticked row
-    ''' throws and the catch only shows the message.
+    ''' throws and the catch restores the form and shows the message.
     ''' </summary>
     Public Sub Save_Records()
+        Dim myConn As New OleDbConnection
+        Dim myTrans As OleDbTransaction = Nothing
+        recordsSaved = False
         Try
             Me.Enabled = False
             WaitShadow.Show()
@@ -548,7 +552,6 @@ Public Class PDCpostForm
             pleasewaitform.Refresh()
             Me.Refresh()
             Dim myCmd As New OleDbCommand
-            Dim myConn As New OleDbConnection
             myConn.ConnectionString = connectionString
             myConn.Open()
             For i As Integer = 0 To DGV.Rows.Count - 1
@@ -562,8 +565,10 @@ Public Class PDCpostForm
                         myLastTransactionDateAccounts = Convert.ToDateTime(txtDateDeposite.Text)
                     End If
 
+                    myTrans = myConn.BeginTransaction()
                     myCmd = New OleDbCommand
                     myCmd.Connection = myConn
+                    myCmd.Transaction = myTrans
                     ' The voucher's post-dated rows are deleted first because the inserts below
                     ' reuse the same voucher number. The pdc='Y' filter keeps any already posted
                     ' rows of that voucher.
@@ -574,6 +579,7 @@ Public Class PDCpostForm
                     'Dynamic Debit Part
                     myCmd = New OleDbCommand
                     myCmd.Connection = myConn
+                    myCmd.Transaction = myTrans
                     ' Party line (eno 1, e_no 0). It carries the cheque amount plus the short
                     ' amount, so it balances the bank line and the optional short line together.
                     ' Example: amount 10000 and short 200 give 10200 here, 10000 on the bank line
@@ -638,6 +644,7 @@ Public Class PDCpostForm
                     'Dynamic Credit Part
                     myCmd = New OleDbCommand
                     myCmd.Connection = myConn
+                    myCmd.Transaction = myTrans
                     ' Bank line (eno 2, e_no 1) for the account in myCBcode, carrying the cheque
                     ' amount only.
                     myCmd.CommandText = "insert into vouchers(e_date,vchno,voucher,pcode,pcode1,book,type,remark,remark1,eno,e_no,ceby,cdt,cmby,mdt,cd,debit,credit,syncs,pdc,slip,entrySno,mr,no5,chqno,bankn,bankb) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -683,6 +690,7 @@ Public Class PDCpostForm
                     If Val(DGV.Item("no1", i).Value) > 0 Then
                         myCmd = New OleDbCommand
                         myCmd.Connection = myConn
+                        myCmd.Transaction = myTrans
                         myCmd.CommandText = "insert into vouchers(e_date,vchno,voucher,pcode,pcode1,book,type,remark,remark1,eno,e_no,ceby,cdt,cmby,mdt,cd,debit,credit,syncs,pdc,slip,entrySno,mr,no5,chqno,bankn,bankb) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                         myCmd.Parameters.AddWithValue("@e_date", Convert.ToDateTime(txtDateDeposite.Text))
                         myCmd.Parameters.AddWithValue("@vchno", DGV.Item("vchno", i).Value)
@@ -729,15 +737,19 @@ Public Class PDCpostForm
                     ' this cheque's adjustments would be left out of the recomputed balances.
                     myCmd = New OleDbCommand
                     myCmd.Connection = myConn
+                    myCmd.Transaction = myTrans
                     myCmd.CommandText = "update pendings set pdc='' where voucher=? and pdc='Y' "
                     myCmd.Parameters.AddWithValue("@voucher", Val(DGV.Item("voucher", i).Value))
                     myCmd.ExecuteNonQuery()
 
                     myCmd = New OleDbCommand
                     myCmd.Connection = myConn
+                    myCmd.Transaction = myTrans
                     myCmd.CommandText = "update pend set pdc='' where voucher=? and pdc='Y' "
                     myCmd.Parameters.AddWithValue("@voucher", Val(DGV.Item("voucher", i).Value))
                     myCmd.ExecuteNonQuery()
+                    myTrans.Commit()
+                    myTrans = Nothing
 
                     ' Runs once per posted cheque, each call on its own connection, after the flag
                     ' updates above have executed.
@@ -755,7 +767,13 @@ Public Class PDCpostForm
             pleasewaitform.Close()
             WaitShadow.Close()
             Me.Enabled = True
+            recordsSaved = True
         Catch ex As Exception
+            If myTrans IsNot Nothing Then myTrans.Rollback()
+            myConn.Close()
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -926,12 +944,12 @@ Public Class PDCpostForm
     ''' dated exactly on the given date, optionally for one slip.
     ''' </summary>
     Public Sub VoucherModify_GridUpdate()
+        Dim myConn As OleDbConnection = Nothing
 
         Try
             Dim myCmd As New OleDb.OleDbCommand
             Dim myDS As New DataSet
             Dim myDA As OleDbDataAdapter
-            Dim myConn As OleDbConnection
             myConn = New OleDbConnection
             myConn.ConnectionString = connectionString
             myConn.Open()
@@ -947,7 +965,7 @@ Public Class PDCpostForm
                 myCmd.Parameters.AddWithValue("@book", meVoucherBook & String.Empty)
             Else
                 myCmd.CommandText = "Select v.*,l.lname,l.city from vouchers v,ledgername l where v.e_date=? and l.id=v.pcode and v.eno=1 and v.book=? " & IIf(txtEntryNo.Text.Trim.Length > 0, " and v.slip=? ", "") & " and pcode1=? order by v.entryno,v.entrysno"
-                myCmd.Parameters.AddWithValue("@a", Convert.ToDateTime(txtDateUpto.Text))
+                myCmd.Parameters.AddWithValue("@a", Convert.ToDateTime(txtDateDeposite.Text))
                 myCmd.Parameters.AddWithValue("@book", meVoucherBook & String.Empty)
                 ' OleDb parameters are positional, so the slip parameter is added exactly when its
                 ' placeholder is in the text, and between book and pcode1.
@@ -1017,6 +1035,7 @@ Public Class PDCpostForm
             lblTotalSelected.Text = "Selected Total : " & Format(Val(ctot + dtot), "0.00")
 
         Catch ex As Exception
+            If myConn IsNot Nothing Then myConn.Close()
             MsgBox(ex.ToString)
         End Try
 
@@ -1158,10 +1177,17 @@ Public Class PDCpostForm
     Private Sub btnSaveYes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveYes.Click
         panelSave.Visible = False
         panelShadow.Visible = False
-        ' Saving is followed straight by the print dialog.
+        ' A successful save is followed straight by the print dialog; a failed one reloads the
+        ' pending cheques and returns to the grid.
         Save_Records()
-        Shadow("print")
-        btnPrint.Focus()
+        If recordsSaved Then
+            Shadow("print")
+            btnPrint.Focus()
+        Else
+            VoucherModify_GridUpdate()
+            DGV.Enabled = True
+            DGV.Focus()
+        End If
     End Sub
 
     Private Sub btnExitNo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExitNo.Click
@@ -1205,7 +1231,7 @@ Public Class PDCpostForm
     End Sub
 
     Private Sub DGV_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGV.CellClick
-        If e.ColumnIndex = 0 Then
+        If e.ColumnIndex = DGV.Columns("check").Index AndAlso e.RowIndex >= 0 Then
             If DGV.Item("check", DGV.CurrentRow.Index).Value = True Then
                 DGV.Item("check", DGV.CurrentRow.Index).Value = False
             Else
@@ -1499,28 +1525,33 @@ Public Class PDCpostForm
         currentLine = currentLine - 10
 
         Drawfont = New System.Drawing.Font("Arial", 8, FontStyle.Bold)
-        Dim rowsPrinted As Integer = 0
+        ' Pages after the first keep one row free, matching the row per page break counted in Report.
+        Dim rowsPrinted As Integer = If(curPage > 1, 1, 0)
         For r As Integer = curRow To DGV.Rows.Count - 1
             If DGV.Item("check", r).Value = True Then
 
+                Drawfont.Dispose()
                 Drawfont = New System.Drawing.Font("Arial", 8, FontStyle.Regular)
                 rowsPrinted = rowsPrinted + 1
                 currentLine = currentLine + 15
                 sno += 1
                 textLetter = sno
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(50 + (25 - SizeF.Width), currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
 
                 textLetter = DGV.Item("chqno", r).Value & String.Empty
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(80, currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
 
                 textLetter = DGV.Item("e_date", r).Value & String.Empty
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(180, currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
@@ -1529,12 +1560,14 @@ Public Class PDCpostForm
                 ' between the fixed column positions.
                 textLetter = Mid(DGV.Item("bankn", r).Value & String.Empty, 1, 15)
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(280, currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
 
                 textLetter = Mid(DGV.Item("bankb", r).Value & String.Empty, 1, 13)
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(400, currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
@@ -1542,13 +1575,16 @@ Public Class PDCpostForm
 
                 textLetter = Mid(DGV.Item("pname", r).Value & String.Empty, 1, 25)
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(500, currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
 
 
                 textLetter = DGV.Item("debit", r).Value & String.Empty
+                carrDebit = carrDebit + Val(textLetter)
                 SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
+                DrawBrush.Dispose()
                 DrawBrush = New SolidBrush(Color.Black)
                 drawloc = New Point(680 + (80 - SizeF.Width), currentLine)
                 e.Graphics.DrawString(textLetter, Drawfont, DrawBrush, drawloc)
@@ -1576,7 +1612,7 @@ Public Class PDCpostForm
             e.HasMorePages = True
             curPage = curPage + 1
             currentLine = currentLine + 4
-            textLetter = "Totals Carried Over : "
+            textLetter = "Totals Carried Over : " & Format(carrDebit, "0.00")
             SizeF = e.Graphics.MeasureString(textLetter, Drawfont)
             DrawBrush = New SolidBrush(Color.Black)
             drawloc = New Point(150, currentLine)
