@@ -150,7 +150,7 @@ Public Class PUCForm
         ' A cancelled dialog returns an empty FileName, which resets the photo and both paths.
         If imageFL.Length > 0 Then
             Dim myRnd As New Random
-            PictureBox1.Image = Image.FromFile(imageFL)
+            ShowPhoto(imageFL)
             ' The file name is the vehicle number with spaces turned into underscores, followed by
             ' a random non-negative integer. This keeps several photos of one vehicle from sharing
             ' a name, e.g. "AB 12" becomes "AB_12" & 4711 & ".JPG".
@@ -162,7 +162,7 @@ Public Class PUCForm
             CompressAndSaveImage(PictureBox1.Image, myImagePath, 30L)
             ' Reloads the compressed copy from disk so the preview and the printout show what was
             ' actually stored.
-            PictureBox1.Image = Image.FromFile(myImagePath)
+            ShowPhoto(myImagePath)
         Else
             PictureBox1.Image = My.Resources.nophotoicon
             myImagePath = ""
@@ -170,6 +170,14 @@ Public Class PUCForm
             Exit Sub
         End If
 
+    End Sub
+
+    Private Sub ShowPhoto(ByVal path As String)
+        Dim oldImage As Image = PictureBox1.Image
+        Using img As Image = Image.FromFile(path)
+            PictureBox1.Image = New Bitmap(img)
+        End Using
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
@@ -220,6 +228,7 @@ Public Class PUCForm
         Dim dstcid As New DataTable
         Dim dsrcid As New OleDb.OleDbDataAdapter(selectCmd)
         dsrcid.Fill(dstcid)
+        conn.Close()
         If dstcid.Rows.Count > 0 Then
             ' Takes the highest existing pucno for this fuel group, zero-padded to Setting.Deci
             ' digits. When the group has no rows yet, it starts from a string of Setting.Deci
@@ -243,6 +252,7 @@ Public Class PUCForm
         Dim conn As New OleDb.OleDbConnection
         conn.ConnectionString = connectionString
         conn.Open()
+        Try
 
         'Insert Commands
         Dim insertCmd As New OleDb.OleDbCommand
@@ -292,7 +302,11 @@ Public Class PUCForm
             insertCmd.CommandText = "insert into pucDetail(pucSeries, pucno , puctext , vehicleno , serno , info1 , info2 , info3 , info4 , info5 ) values(? ,  ? ,  ? ,  ? ,  ? ,  ? ,  ? ,  ? ,  ? ,  ? )"
             With insertCmd.Parameters
 
-                .AddWithValue("@a", companyMdlno)
+                If myType = "DIESEL" Then
+                    .AddWithValue("@a", companyMdlno)
+                Else
+                    .AddWithValue("@a", companydlno)
+                End If
                 .AddWithValue("@b", myNewNo)
                 .AddWithValue("@c", txtPucNo.Text)
                 .AddWithValue("@d", txtVehicleNo.Text)
@@ -307,6 +321,9 @@ Public Class PUCForm
             End With
             insertCmd.ExecuteNonQuery()
         Next
+        Finally
+            conn.Close()
+        End Try
         ' The message is sent only after the main and detail rows are inserted. It quotes myNewNo
         ' without its prefix, not the full txtPucNo text.
         If Setting.SmsInPUC = "Y" Then
@@ -351,6 +368,7 @@ Public Class PUCForm
             Dim dt As New DataTable
             Dim adr As New OleDb.OleDbDataAdapter(selectcmd)
             adr.Fill(dt)
+            conn.Close()
             ' Only the first match is used. The query has no ORDER BY, so which earlier entry
             ' supplies the details is not fixed.
             If dt.Rows.Count > 0 Then
@@ -366,7 +384,7 @@ Public Class PUCForm
                     If Trim(.Item("imagepath") & String.Empty).Length > 0 Then
                         myImagePath = My.Application.Info.DirectoryPath & "\PHOTO\" & .Item("imagepath")
                         myImageServerPath = .Item("imagepath")
-                        PictureBox1.Image = Image.FromFile(myImagePath)
+                        ShowPhoto(myImagePath)
                     End If
                 End With
             End If
@@ -386,6 +404,7 @@ Public Class PUCForm
             Dim dt As New DataTable
             Dim adr As New OleDb.OleDbDataAdapter(selectcmd)
             adr.Fill(dt)
+            conn.Close()
             If dt.Rows.Count > 0 Then
                 With dt.Rows(0)
                     txtMake.Text = .Item("make") & String.Empty
@@ -395,7 +414,7 @@ Public Class PUCForm
                     If Trim(.Item("imagepath") & String.Empty).Length > 0 Then
                         myImagePath = My.Application.Info.DirectoryPath & "\PHOTO\" & .Item("imagepath")
                         myImageServerPath = .Item("imagepath")
-                        PictureBox1.Image = Image.FromFile(myImagePath)
+                        ShowPhoto(myImagePath)
                     End If
                 End With
             End If
@@ -419,6 +438,7 @@ Public Class PUCForm
             Dim dt As New DataTable
             Dim adr As New OleDb.OleDbDataAdapter(selectcmd)
             adr.Fill(dt)
+            conn.Close()
             If dt.Rows.Count > 0 Then
                 For i As Integer = 0 To dt.Rows.Count - 1
                     With dt.Rows(i)
