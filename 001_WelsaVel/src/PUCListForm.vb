@@ -19,6 +19,7 @@ Public Class PUCListForm
     End Sub
     Private Sub LoadList()
         Dim cn As New OleDbConnection
+        Try
         cn.ConnectionString = connectionString
         cn.Open()
         Dim cmd As New OleDbCommand
@@ -60,6 +61,9 @@ Public Class PUCListForm
         DGV.Columns("cmobile").HeaderText = "MOBILE"
         DGV.Columns("cmobile").Width = 150
         DGV.Focus()
+        Finally
+            cn.Dispose()
+        End Try
     End Sub
     Private Sub btnExit_Click(sender As Object, e As EventArgs) Handles btnExit.Click
         ' Only "edit" and "template" are handled; with any other value Exit leaves this form open.
