@@ -198,7 +198,7 @@ Partial Public Class PUCReportForm
         End If
         pleasewaitform.Close()
         WaitShadow.Close()
-        Me.Enabled = True
+        If Not (pp = "view" AndAlso myReportType = "daily" AndAlso repDt.Rows.Count > 0) Then Me.Enabled = True
         ' Focus goes back to the start date only after print or export. Preview returns focus
         ' through FromFormFocus.
         If pp = "print" Or pp = "excel" Then
@@ -249,6 +249,7 @@ Partial Public Class PUCReportForm
         dt = New DataTable
         da = New OleDb.OleDbDataAdapter(cmd)
         da.Fill(dt)
+        cn.Close()
         repDt = New DataTable
         ' The result is kept in a form-level table because the preview draws its pages after this
         ' method has returned. The print handler and the export both read repDt.
@@ -439,6 +440,7 @@ Partial Public Class PUCReportForm
         ' continues where the previous page stopped.
         For d As Integer = curRow To repDt.Rows.Count
             repDr = repDt.Rows(d - 1)
+            PrintFont.Dispose()
             PrintFont = New Font("Arial Narrow", 8.0, FontStyle.Regular)
             rowCount += 1
 
@@ -448,6 +450,7 @@ Partial Public Class PUCReportForm
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(50, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             ' 12-hour clock with AM or PM.
             mystring = Format(Convert.ToDateTime(repDr.Item("times")), "hh:mm tt")
@@ -455,24 +458,28 @@ Partial Public Class PUCReportForm
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(180, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             mystring = repDr.Item("vehicleno")
             prntTextSize = New SizeF(e.Graphics.MeasureString(mystring, PrintFont))
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(250, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             mystring = repDr.Item("make")
             prntTextSize = New SizeF(e.Graphics.MeasureString(mystring, PrintFont))
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(350, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             mystring = repDr.Item("model")
             prntTextSize = New SizeF(e.Graphics.MeasureString(mystring, PrintFont))
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(450, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             ' Concatenating with String.Empty turns a null field into an empty string. Category is
             ' cut to 15 characters and fuel to 10 so they fit before the next column.
@@ -481,18 +488,21 @@ Partial Public Class PUCReportForm
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(520, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             mystring = repDr.Item("years") & String.Empty
             prntTextSize = New SizeF(e.Graphics.MeasureString(mystring, PrintFont))
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(600, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             mystring = Mid(repDr.Item("fueltype") & String.Empty, 1, 10)
             prntTextSize = New SizeF(e.Graphics.MeasureString(mystring, PrintFont))
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(665, xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             ' Val reads the leading number of the text and gives 0 for empty or non-numeric fees.
             ' Such rows print 0.00 and add nothing to the total.
@@ -501,6 +511,7 @@ Partial Public Class PUCReportForm
             printbrush = New SolidBrush(Color.Black)
             printPoint = New Point(710 + (70 - prntTextSize.Width), xcor)
             e.Graphics.DrawString(mystring, PrintFont, printbrush, printPoint)
+            printbrush.Dispose()
 
             totcashSale += Val(repDr.Item("fees") & String.Empty)
             ' After RowPerPage rows the next starting row is saved and the loop ends, so the
