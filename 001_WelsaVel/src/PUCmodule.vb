@@ -95,6 +95,8 @@ Module PUCmodule
             End If
         Catch ex As Exception
 
+        Finally
+            myConn.Close()
         End Try
 
     End Sub
