@@ -243,10 +243,10 @@ Public Class PartyHistoryForm
     End Sub
 
     Sub DesignChart()
+        Dim cn1 As New OleDbConnection
         Try
             Chart1.Series.Clear()
             Chart1.Legends.Clear()
-            Dim cn1 As New OleDbConnection
             cn1.ConnectionString = connectionString
             cn1.Open()
             Dim cmd2 As New OleDbCommand()
@@ -341,13 +341,14 @@ Public Class PartyHistoryForm
 
 
         Catch ex As Exception
+            cn1.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
 
     Sub DesignOutStanding()
+        Dim cn1 As New OleDbConnection
         Try
-            Dim cn1 As New OleDbConnection
             cn1.ConnectionString = connectionString
             cn1.Open()
             Dim cmd2 As New OleDbCommand()
@@ -399,6 +400,7 @@ Public Class PartyHistoryForm
             DGV.Enabled = False
 
         Catch ex As Exception
+            cn1.Close()
             MsgBox(ex.ToString)
         End Try
     End Sub
