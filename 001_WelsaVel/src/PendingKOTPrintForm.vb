@@ -16,6 +16,7 @@ Public Class PendingKOTPrintForm
         ' countdown label refreshes often while the pass check stays on one thread.
         Dim MyTimer As New Timer
         AddHandler MyTimer.Tick, AddressOf AutoTimer_Tick
+        AddHandler Me.FormClosed, Sub() MyTimer.Dispose()
         MyTimer.Enabled = True
         MyTimer.Start()
     End Sub
@@ -56,7 +57,7 @@ Public Class PendingKOTPrintForm
         BgwPrint.ReportProgress(1)
         load_fromat_Setups(lbpfilename, iType, Ft_ls_format)
 
-        Dim con As New OleDb.OleDbConnection
+        Using con As New OleDb.OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
         Dim cmd As New OleDb.OleDbCommand
@@ -241,6 +242,7 @@ Public Class PendingKOTPrintForm
                 bg1.RunWorkerAsync(Argu)
             Next
         End If
+        End Using
 
     End Sub
 
@@ -257,7 +259,7 @@ Public Class PendingKOTPrintForm
     Private Sub BgwPrint_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BgwPrint.RunWorkerCompleted
         LblStatus.Text = "Waiting"
         LblProgress.Text = ""
-        LblMessage.Text = ""
+        LblMessage.Text = If(e.Error IsNot Nothing, e.Error.Message, "")
         MyTimerReunningStatus = False
     End Sub
 
