@@ -152,7 +152,7 @@ Partial Public Class PersonalDirectoryCreateForm
             txtDOB.Text = ""
         End If
 
-        txtMarried.Text = myDr("married")
+        txtMarried.Text = myDr("married") & String.Empty
         If Not IsDBNull(myDr("anndate")) Then
             txtAnnDate.Text = Format(myDr("anndate"), "dd-MM-yyyy")
         Else
