@@ -212,7 +212,7 @@ Partial Public Class PersonalDirectoryCreateForm
             ' 101 is the first key when the table is empty. Otherwise the key is the highest
             ' existing cid plus one, so a top cid of 250 gives 251.
             cid = 101
-            Dim cn2 As New OleDbConnection
+            Using cn2 As New OleDbConnection
             cn2.ConnectionString = connectionString
             cn2.Open()
             Dim smSql1 As String = "select top 1 cid from members order by cid desc"
@@ -294,6 +294,7 @@ Partial Public Class PersonalDirectoryCreateForm
             cm.Parameters.AddWithValue("@mf10", String.Empty)
             cm.ExecuteNonQuery()
             cn2.Close()
+            End Using
             ' These flags are set only after ExecuteNonQuery returns without throwing.
             anychangeindata = "yes"
             meAddNew = "yes"
@@ -316,7 +317,7 @@ Partial Public Class PersonalDirectoryCreateForm
             If myMrCode Is Nothing Then
                 myMrCode = String.Empty
             End If
-            Dim cn2 As New OleDbConnection
+            Using cn2 As New OleDbConnection
             cn2.ConnectionString = connectionString
             cn2.Open()
             Dim cm As New OleDbCommand
@@ -387,6 +388,7 @@ Partial Public Class PersonalDirectoryCreateForm
             cm.Parameters.AddWithValue("@cid", cid)
             cm.ExecuteNonQuery()
             cn2.Close()
+            End Using
             anychangeindata = "yes"
             meAddNew = "yes"
         Catch ex As Exception
