@@ -214,37 +214,40 @@ Partial Public Class PersonalDirectoryCreateForm
         e.Graphics.DrawString(strFormat, myFont, pfillBrush, startPoint)
 
         yPos = 30
+        myFont.Dispose()
         myFont = New Font("Times New Roman", 12, FontStyle.Bold)
         pgSize = e.Graphics.MeasureString(compshort, myFont)
-        pfillBrush = New SolidBrush(Color.Blue)
+        pfillBrush.Color = Color.Blue
         ' The printable band runs from x=50 to x=800 (750 wide). Centring uses 50 + (750 - width)
         ' / 2. For example, a 150-wide title starts at 50 + 300 = 350.
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(compshort, myFont, pfillBrush, startPoint)
         yPos += 20
+        myFont.Dispose()
         myFont = New Font("Times New Roman", 24, FontStyle.Bold)
         pgSize = e.Graphics.MeasureString(compname, myFont)
-        pfillBrush = New SolidBrush(Color.Blue)
+        pfillBrush.Color = Color.Blue
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(compname, myFont, pfillBrush, startPoint)
 
+        myFont.Dispose()
         myFont = New Font("Arial", 10, FontStyle.Regular)
 
         yPos += 40
         '*****ROW-3 ADDRESS
         pgSize = e.Graphics.MeasureString(companyadd, myFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(companyadd, myFont, pfillBrush, startPoint)
         yPos += 20
         '*****ROW-3 ADDRESS
         pgSize = e.Graphics.MeasureString(companyAdd1, myFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(companyAdd1, myFont, pfillBrush, startPoint)
         yPos += 20
         pgSize = e.Graphics.MeasureString(compphon, myFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(compphon, myFont, pfillBrush, startPoint)
         yPos += 30
@@ -253,7 +256,7 @@ Partial Public Class PersonalDirectoryCreateForm
 
         ChrFont = New Font("Courier New", 14, FontStyle.Bold)
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -265,46 +268,47 @@ Partial Public Class PersonalDirectoryCreateForm
         e.Graphics.DrawLine(pVideBrush, startPoint, endPoint)
         yPos += 25
 
+        ChrFont.Dispose()
         ChrFont = New Font("Courier New", 12, FontStyle.Bold)
         ' Courier New is monospaced, so the padding spaces before each colon keep all the colons
         ' in one column. Keep the label padding when adding fields.
         strprint = "Name          :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Mobile        :................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         strprint = "Phone    :............................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(400, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "E-Mail        :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Father Name   :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Address       :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -312,46 +316,46 @@ Partial Public Class PersonalDirectoryCreateForm
         yPos += 30
         strprint = "City          :................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         strprint = "State  :.........."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(400, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         strprint = "Country :..........."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(600, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
         yPos += 30
         strprint = "Date of Birth :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Married       :  Yes/No"
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Ann.Date      :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Feedback      :.........................................................."
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -364,7 +368,7 @@ Partial Public Class PersonalDirectoryCreateForm
         strprint = "Office Use Only"
 
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -378,14 +382,14 @@ Partial Public Class PersonalDirectoryCreateForm
         ' monospaced Courier New the colon lines up with the "Notes" row below.
         strprint = (IIf(comptype = "SCHOOL", "STUDENT ", "CUSTOMER")) & " Code  :........................................................"
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
         yPos += 30
         strprint = "Notes          :........................................................"
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         startPoint = New Point(50, yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -401,7 +405,7 @@ Partial Public Class PersonalDirectoryCreateForm
             yPos += 30
             strprint = "POWER DETAIL"
             pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-            pfillBrush = New SolidBrush(Color.Black)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(50 + ((750 - pgSize.Width) / 2), yPos)
             e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -418,65 +422,69 @@ Partial Public Class PersonalDirectoryCreateForm
             ' The 15 offset places the text inside the 50-high cells. Headings start at startY+15,
             ' RE at startY+65 and LE at startY+115.
             yPos += 15
+            Dim headFont As New Font("Arial", 15, FontStyle.Bold)
+            Dim cellFont As New Font("Arial", 15)
             strprint = "SPH"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             ' Each heading is centred in its 100-wide cell: the cell's left edge plus (100 -
             ' width) / 2.
             startPoint = New Point(250 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
 
             strprint = "CYL"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(350 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
 
             strprint = "AXIS"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(450 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
 
             strprint = "ADD"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(550 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
 
             strprint = "VISION"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(650 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
 
             yPos += 50
             strprint = "RE"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(150 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
 
             yPos += 50
             strprint = "LE"
-            pgSize = e.Graphics.MeasureString(strprint, New Font("Arial", 15, FontStyle.Bold))
-            pfillBrush = New SolidBrush(Color.Black)
+            pgSize = e.Graphics.MeasureString(strprint, headFont)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(150 + (100 - pgSize.Width) / 2, yPos)
-            e.Graphics.DrawString(strprint, New Font("Arial", 15), pfillBrush, startPoint)
+            e.Graphics.DrawString(strprint, cellFont, pfillBrush, startPoint)
+            headFont.Dispose()
+            cellFont.Dispose()
 
             ' The grid ends at startY+150, and this puts the lens line at startY+195, leaving
             ' clear space below the table.
             yPos += 80
             strprint = "Lense Type     :........................................................"
             pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-            pfillBrush = New SolidBrush(Color.Black)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(50, yPos)
             e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
             yPos += 30
             strprint = "Frame Type     :........................................................"
             pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-            pfillBrush = New SolidBrush(Color.Black)
+            pfillBrush.Color = Color.Black
             startPoint = New Point(50, yPos)
             e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
 
@@ -493,10 +501,15 @@ Partial Public Class PersonalDirectoryCreateForm
         yPos += 5
         strprint = "**** End of Document ****"
         pgSize = e.Graphics.MeasureString(strprint, ChrFont)
-        pfillBrush = New SolidBrush(Color.Black)
+        pfillBrush.Color = Color.Black
         ' This right-aligns the closing line to x=800 like the page counter.
         startPoint = New Point(50 + ((750 - pgSize.Width)), yPos)
         e.Graphics.DrawString(strprint, ChrFont, pfillBrush, startPoint)
+
+        myFont.Dispose()
+        ChrFont.Dispose()
+        pfillBrush.Dispose()
+        pVideBrush.Dispose()
 
         ' The form is always exactly one page.
         e.HasMorePages = False
