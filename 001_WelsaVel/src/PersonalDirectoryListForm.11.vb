@@ -51,7 +51,7 @@ Partial Public Class PersonalDirectoryListForm
         curRow = 1
         curPage = 1
 
-        If myDt.Rows.Count > 0 Then
+        If repDt.Rows.Count > 0 Then
             If pp = "view" Then
                 ' This path disables the form and does not re-enable it here.
                 Me.Enabled = False
@@ -205,6 +205,7 @@ Partial Public Class PersonalDirectoryListForm
             drawBrush = New SolidBrush(Color.Black)
             drawPoint = New Point(50 + (50 - size.Width), Hpos)
             e.Graphics.DrawString(str, f, drawBrush, drawPoint)
+            drawBrush.Dispose()
 
             ' Appending "" turns DBNull into an empty string before Mid cuts it to 50 characters.
             str = Mid(ro.Item("Cname") & "", 1, 50)
@@ -212,6 +213,7 @@ Partial Public Class PersonalDirectoryListForm
             drawBrush = New SolidBrush(Color.Black)
             drawPoint = New Point(120, Hpos)
             e.Graphics.DrawString(str, f, drawBrush, drawPoint)
+            drawBrush.Dispose()
 
             If IsDate(ro.Item("anndate")) = True Then
                 str = Format(Convert.ToDateTime(ro.Item("anndate")), "dd-MMM-yyyy")
@@ -223,6 +225,7 @@ Partial Public Class PersonalDirectoryListForm
             drawBrush = New SolidBrush(Color.Black)
             drawPoint = New Point(400, Hpos)
             e.Graphics.DrawString(str, f, drawBrush, drawPoint)
+            drawBrush.Dispose()
 
             ' If either number is empty, Trim drops the three-space joiner. If both are present,
             ' the joiner becomes ", ". Any triple space inside a number is also replaced.
@@ -231,6 +234,8 @@ Partial Public Class PersonalDirectoryListForm
             drawBrush = New SolidBrush(Color.Black)
             drawPoint = New Point(500, Hpos)
             e.Graphics.DrawString(str, f, drawBrush, drawPoint)
+            drawBrush.Dispose()
+            f.Dispose()
 
             ' Stop after rowPerPage rows and remember where the next page starts.
             If j >= rowPerPage Then
