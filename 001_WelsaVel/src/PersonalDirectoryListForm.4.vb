@@ -35,6 +35,7 @@ Partial Public Class PersonalDirectoryListForm
             Label3.Text = "Delete Member"
 
         ElseIf e.KeyCode = Keys.F3 Or (meLoadFrom = "mainform" And e.KeyCode = Keys.Enter) Then
+            If DGV.CurrentRow Is Nothing Then Exit Sub
             ' Nothing in this handler re-enables this form once the edit form is shown.
             Me.Enabled = False
             ' Needs a current row. The cid is joined into the filter unquoted, so it must be
