@@ -166,13 +166,13 @@ Partial Public Class PersonalDirectoryListForm
                 Else
                     lblDOB.Text = Format(Convert.ToDateTime(DGV.Item("dob", DGV.CurrentRow.Index).Value), "dd-MMM-yyyy")
                 End If
-                lblMarStat.Text = DGV.Item("married", DGV.CurrentRow.Index).Value
+                lblMarStat.Text = DGV.Item("married", DGV.CurrentRow.Index).Value & String.Empty
                 If IsDBNull(DGV.Item("anndate", DGV.CurrentRow.Index).Value) Then
                     lblAnnDate.Text = String.Empty
                 Else
                     lblAnnDate.Text = Format(Convert.ToDateTime(DGV.Item("anndate", DGV.CurrentRow.Index).Value), "dd-MMM-yyyy")
                 End If
-                lblStatus.Text = DGV.Item("status", DGV.CurrentRow.Index).Value
+                lblStatus.Text = DGV.Item("status", DGV.CurrentRow.Index).Value & String.Empty
                 If IsDBNull(DGV.Item("edate", DGV.CurrentRow.Index).Value) Then
                     lblDateAdd.Text = String.Empty
                 Else
@@ -185,6 +185,9 @@ Partial Public Class PersonalDirectoryListForm
             ElseIf TabControl1.SelectedTab.Name = "tabGroups" Then
                 Dim cn As New OleDbConnection
                 cn.ConnectionString = connectionString
+                Dim dt As DataTable
+                dt = New DataTable
+                Try
                 cn.Open()
                 Dim cmd As New OleDbCommand
                 cmd.Connection = cn
@@ -193,10 +196,10 @@ Partial Public Class PersonalDirectoryListForm
                 cmd.Parameters.AddWithValue("@a", Val(DGV.Item("cid", DGV.CurrentRow.Index).Value))
                 Dim adapt As OleDbDataAdapter
                 adapt = New OleDbDataAdapter(cmd)
-                Dim dt As DataTable
-                dt = New DataTable
                 adapt.Fill(dt)
-                cn.Close()
+                Finally
+                    cn.Close()
+                End Try
                 DGV_Power.Rows.Clear()
                 Dim srno As Integer = 1
                 Dim rm As String
@@ -356,8 +359,8 @@ Partial Public Class PersonalDirectoryListForm
     ''' </summary>
     Private Sub btnDeleteYes_Click(sender As Object, e As EventArgs) Handles btnDeleteYes.Click
         Dim CMDe As New OleDbCommand
+        Dim cn As New OleDbConnection
         Try
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
             If myDelTask = "customer" Then
@@ -375,8 +378,9 @@ Partial Public Class PersonalDirectoryListForm
             ElseIf myDelTask = "power" Then
                 CMDe = New OleDbCommand
                 CMDe.Connection = cn
-                CMDe.CommandText = "delete from Opower where voucher=?"
-                CMDe.Parameters.AddWithValue("@voucher", DGV_Power.Item("voucher", DGV_Power.CurrentRow.Index).Value)
+                CMDe.CommandText = "delete from memberMapping where mcode=? and gcode=?"
+                CMDe.Parameters.AddWithValue("@mcode", DGV.Item("cid", DGV.CurrentRow.Index).Value)
+                CMDe.Parameters.AddWithValue("@gcode", DGV_Power.Item("voucher", DGV_Power.CurrentRow.Index).Value)
                 CMDe.ExecuteNonQuery()
                 panelDelete.Visible = False
                 panelShadow.Visible = False
@@ -389,6 +393,7 @@ Partial Public Class PersonalDirectoryListForm
             End If
             cn.Close()
         Catch ex As Exception
+            cn.Close()
             DGV.Focus()
         End Try
     End Sub
@@ -408,12 +413,16 @@ Partial Public Class PersonalDirectoryListForm
         Dim CMDu As New OleDbCommand
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
+        Dim tr As OleDbTransaction = Nothing
+        Try
         cn.Open()
+        tr = cn.BeginTransaction()
         If myGroupMember <> "unmapped" Then
             pleasewaitform.lblMsg1.Text = "Deleting Old Records"
             pleasewaitform.Refresh()
             Dim CMDe As New OleDbCommand With {
                 .Connection = cn,
+                .Transaction = tr,
                 .CommandText = "delete from memberMapping where gcode=? "
             }
             CMDe.Parameters.AddWithValue("@gcode", myGroupCode)
@@ -425,6 +434,7 @@ Partial Public Class PersonalDirectoryListForm
             If row.Cells("check").Value = True Then
                 Dim CMDi As New OleDbCommand With {
                     .Connection = cn,
+                    .Transaction = tr,
                     .CommandText = "insert into memberMapping(mcode,gcode) values(?,?) "
                 }
                 CMDi.Parameters.AddWithValue("@mcode", row.Cells("cid").Value)
@@ -432,9 +442,15 @@ Partial Public Class PersonalDirectoryListForm
                 CMDi.ExecuteNonQuery()
             End If
         Next
+        tr.Commit()
+        Catch
+            If tr IsNot Nothing Then tr.Rollback()
+            Throw
+        Finally
         cn.Close()
         pleasewaitform.Close()
         WaitShadow.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Reads each distinct name, mobile and third value from mdis rows with an empty ccode. A
@@ -456,6 +472,7 @@ Partial Public Class PersonalDirectoryListForm
         Dim cn As New OleDbConnection With {
             .ConnectionString = connectionString
         }
+        Try
         cn.Open()
         Dim cmd As New OleDbCommand With {
             .Connection = cn
@@ -488,6 +505,13 @@ Partial Public Class PersonalDirectoryListForm
             End If
 
         Next
+        Catch
+            cn.Close()
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            Me.Enabled = True
+            Throw
+        End Try
         cn.Close()
         pleasewaitform.Close()
         WaitShadow.Close()
