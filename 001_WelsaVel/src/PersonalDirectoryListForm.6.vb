@@ -144,6 +144,8 @@ Partial Public Class PersonalDirectoryListForm
             ' width.
             myPoint = New Point(50 + (750 - mySize.Width), 10)
             ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
+            printFont.Dispose()
+            brush.Dispose()
         End If
 
         ypos = 30
@@ -156,27 +158,33 @@ Partial Public Class PersonalDirectoryListForm
         ev.Graphics.DrawString(compname, printFont, brush, myPoint)
 
 
+        printFont.Dispose()
         printFont = New Font("Arial", 10, FontStyle.Regular)
         ypos = ypos + 40
         mySize = ev.Graphics.MeasureString(companyadd, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - mySize.Width) / 2, ypos)
         ev.Graphics.DrawString(companyadd, printFont, brush, myPoint)
         ypos = ypos + 20
         mySize = ev.Graphics.MeasureString(companyAdd1, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - mySize.Width) / 2, ypos)
         ev.Graphics.DrawString(companyAdd1, printFont, brush, myPoint)
         ypos = ypos + 20
         mySize = ev.Graphics.MeasureString(compphon, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - mySize.Width) / 2, ypos)
         ev.Graphics.DrawString(compphon, printFont, brush, myPoint)
 
         ypos = ypos + 30
         pageNo = "PHONE BOOK OF " & IIf(comptype = "SCHOOL", "STUDENT", "CUSTOMER")
+        printFont.Dispose()
         printFont = New Font("Courier New", 14, FontStyle.Bold)
         mySize = ev.Graphics.MeasureString(pageNo, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(50 + (750 - mySize.Width) / 2, ypos)
         ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
@@ -188,9 +196,11 @@ Partial Public Class PersonalDirectoryListForm
         ev.Graphics.DrawLine(Pen, myPoint, myPoint2)
         ypos = ypos + 10
         Dim cnt As Integer = 0
+        printFont.Dispose()
         printFont = New Font("Courier New", 12, FontStyle.Bold)
         pageNo = "S.NO."
         mySize = ev.Graphics.MeasureString(pageNo, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
 
         myPoint = New Point(50, ypos)
@@ -198,18 +208,21 @@ Partial Public Class PersonalDirectoryListForm
 
         pageNo = "NAME"
         mySize = ev.Graphics.MeasureString(pageNo, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(120, ypos)
         ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
 
         pageNo = "MOBILE"
         mySize = ev.Graphics.MeasureString(pageNo, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(420, ypos)
         ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
 
         pageNo = "PHONE"
         mySize = ev.Graphics.MeasureString(pageNo, printFont)
+        brush.Dispose()
         brush = New SolidBrush(Color.Black)
         myPoint = New Point(550, ypos)
         ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
@@ -223,6 +236,7 @@ Partial Public Class PersonalDirectoryListForm
         ' below the column rule.
         ypos = ypos - 15
 
+        printFont.Dispose()
         printFont = New Font("Arial", 12, FontStyle.Bold)
         Dim lsum As Double = 0, tsum As Double = 0, rowCnt As Integer = 0
         Dim i As Integer = 0
@@ -232,16 +246,19 @@ Partial Public Class PersonalDirectoryListForm
             Dim dRow As DataRow = phDt.Rows(i - 1)
 
             If dRow("mf10") & String.Empty = "date" Then
+                printFont.Dispose()
                 printFont = New Font("Arial", 11, FontStyle.Italic)
                 rowCnt = rowCnt + 1
 
                 ypos = ypos + 18
                 pageNo = Format(Convert.ToDateTime(dRow("edate")), "dd-MMM-yyyy")
                 mySize = ev.Graphics.MeasureString(pageNo, printFont)
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, ypos)
                 ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
             Else
+                printFont.Dispose()
                 printFont = New Font("Arial", 8, FontStyle.Regular)
                 rowCnt = rowCnt + 1
 
@@ -250,6 +267,7 @@ Partial Public Class PersonalDirectoryListForm
                 ' The serial is the row's position in phDt, so heading rows also use up numbers.
                 pageNo = i
                 mySize = ev.Graphics.MeasureString(pageNo, printFont)
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 ' This right-aligns the serial so that it ends at x = 100.
                 myPoint = New Point(50 + (50 - mySize.Width), ypos)
@@ -259,18 +277,21 @@ Partial Public Class PersonalDirectoryListForm
                 pageNo = Mid(dRow("Cname") & "", 1, 25)
                 pageNo = Mid(pageNo, 1, 40)
                 mySize = ev.Graphics.MeasureString(pageNo, printFont)
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 myPoint = New Point(120, ypos)
                 ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
 
                 pageNo = dRow("mobile") & ""
                 mySize = ev.Graphics.MeasureString(pageNo, printFont)
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 myPoint = New Point(420, ypos)
                 ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
 
                 pageNo = dRow("phone") & ""
                 mySize = ev.Graphics.MeasureString(pageNo, printFont)
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 myPoint = New Point(550, ypos)
                 ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
@@ -296,19 +317,24 @@ Partial Public Class PersonalDirectoryListForm
             curPage = curPage + 1
 
             ypos = ypos + 10
+            printFont.Dispose()
             printFont = New Font("Arial", 10, FontStyle.Regular)
             pageNo = "Continue on Page " & curPage
             mySize = ev.Graphics.MeasureString(pageNo, printFont)
+            brush.Dispose()
             brush = New SolidBrush(Color.Black)
             myPoint = New Point(50 + (750 - mySize.Width), ypos)
             ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
         Else
             ypos = ypos + 10
+            printFont.Dispose()
             printFont = New Font("Arial", 10, FontStyle.Bold)
             ypos = ypos + 1
+            printFont.Dispose()
             printFont = New Font("Arial", 7, FontStyle.Regular)
             pageNo = "**** End of document ****"
             mySize = ev.Graphics.MeasureString(pageNo, printFont)
+            brush.Dispose()
             brush = New SolidBrush(Color.Black)
             myPoint = New Point(50 + (750 - mySize.Width), ypos)
             ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
@@ -322,6 +348,7 @@ Partial Public Class PersonalDirectoryListForm
                     pageNo = "Print On : " & Format(Now, "dd-MMM-yyyy HH:mm:ss")
                 End If
                 mySize = ev.Graphics.MeasureString(pageNo, printFont)
+                brush.Dispose()
                 brush = New SolidBrush(Color.Black)
                 myPoint = New Point(50, ypos)
                 ev.Graphics.DrawString(pageNo, printFont, brush, myPoint)
@@ -333,5 +360,8 @@ Partial Public Class PersonalDirectoryListForm
             curRow = 1
             curPage = 1
         End If
+        printFont.Dispose()
+        brush.Dispose()
+        Pen.Dispose()
     End Sub
 End Class
