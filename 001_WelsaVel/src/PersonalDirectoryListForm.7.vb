@@ -24,7 +24,7 @@ Partial Public Class PersonalDirectoryListForm
         Dim ExcelWorkSheet As Excel.Worksheet = Nothing
         Dim c As Integer = 0
         Dim r As Integer = 1
-        Dim fname As String = "PhoneBook_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim fname As String = "PhoneBook_" & Now.ToString("dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = My.Application.Info.DirectoryPath + "\reports\" + fname + ".xls"
         Dim fpath As String = My.Application.Info.DirectoryPath + "\reports\" + fname
         Dim print_report As String = String.Empty
@@ -101,12 +101,12 @@ Partial Public Class PersonalDirectoryListForm
                     ExcelWorkSheet.Cells(r, c).Value = str
                     '----------
                     '----------END
-                    str = dr.Item("mobile")
+                    str = dr.Item("mobile") & String.Empty
                     c += 1
                     ExcelWorkSheet.Cells(r, c).Value = str
                     '----------
                     '----------END
-                    str = dr.Item("phone")
+                    str = dr.Item("phone") & String.Empty
                     c += 1
                     ExcelWorkSheet.Cells(r, c).Value = str
                     sn += 1
