@@ -49,6 +49,7 @@ Public Class PosMachineList
             If reply = MsgBoxResult.Yes Then
                 If DeleteData(DGV.Item("id", DGV.CurrentRow.Index).Value) Then
                     WavesMessageBox.Show("Deleted Successfuly!", "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ShowData()
                 Else
                     WavesMessageBox.Show("Not Deleted", "Information", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
@@ -60,6 +61,8 @@ Public Class PosMachineList
     Private Sub BtnAddNew_Click(sender As Object, e As EventArgs) Handles BtnAddNew.Click
         ' A fresh panel is built on every click, and its Save and Cancel handlers are attached to
         ' that new instance only.
+        Me.Controls.Remove(NewMachine)
+        NewMachine.Dispose()
         NewMachine = New NewPosMachine
         AddHandler NewMachine.BtnCancel.Click, AddressOf BtnCancel_Click
         AddHandler NewMachine.BtnSave.Click, AddressOf BtnSave_Click
@@ -143,7 +146,7 @@ Public Class PosMachineList
             Command.ExecuteNonQuery()
             Success = True
         Catch ex As Exception
-
+            WavesMessageBox.Show(ex.Message)
         End Try
         con.Close()
         Return Success
@@ -208,7 +211,12 @@ Public Class PosMachineList
         ' UI thread.
         Dim GetTask As New Task(Of Boolean)(Function() GetData())
         GetTask.Start()
-        Dim ss = Await GetTask
+        Dim ss As Boolean = False
+        Try
+            ss = Await GetTask
+        Catch ex As Exception
+            WavesMessageBox.Show(ex.Message)
+        End Try
         If ss = True Then
             DGV.DataSource = dt
             DGV.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
@@ -282,7 +290,12 @@ Public Class PosMachineList
 
         Dim InsertTask As New Task(Of Boolean)(Function() Insert_PosMAchine(SaveMachine))
         InsertTask.Start()
-        Dim ss = Await InsertTask
+        Dim ss As Boolean = False
+        Try
+            ss = Await InsertTask
+        Catch ex As Exception
+            WavesMessageBox.Show(ex.Message)
+        End Try
 
         ' Insert_PosMAchine has already shown the error on failure, so only success reloads the
         ' grid.
