@@ -63,7 +63,12 @@ Public Class PosMachinesMapping
     ''' The grid area stays disabled until Cancel or Save turns it back on.
     ''' </summary>
     Private Sub BtnAddNew_Click(sender As Object, e As EventArgs) Handles BtnAddNew.Click
+        Me.Controls.Remove(NewMachine)
+        NewMachine.Dispose()
         NewMachine = New AddMappingForm
+        MyLedId = String.Empty
+        MySerialNo = String.Empty
+        MyLedgername = String.Empty
         AddHandler NewMachine.BtnCancle.Click, AddressOf BtnCancel_Click
         AddHandler NewMachine.BtnSave.Click, AddressOf BtnSave_Click
         AddHandler NewMachine.BtnLedger.Click, AddressOf BtnLedger_Click
@@ -168,6 +173,10 @@ Public Class PosMachinesMapping
     ''' finished.
     ''' </summary>
     Private Sub BtnSave_Click(sender As Object, e As EventArgs)
+        If MyLedId = String.Empty OrElse MySerialNo = String.Empty Then
+            WavesMessageBox.Show("Select a ledger and a machine.")
+            Return
+        End If
         Save_PosMapping()
         NewMachine.Visible = False
         TableMain.Enabled = True
@@ -178,10 +187,10 @@ Public Class PosMachinesMapping
         Insert_PosMapping = False
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
-        cn.Open()
         dt = New DataTable
         Dim cmd As New OleDbCommand
         Try
+            cn.Open()
             cmd = New OleDbCommand
             With cmd
                 .Connection = cn
@@ -211,10 +220,10 @@ Public Class PosMachinesMapping
         Delete_PosMapping = False
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
-        cn.Open()
         dt = New DataTable
         Dim cmd As New OleDbCommand
         Try
+            cn.Open()
             cmd = New OleDbCommand
             With cmd
                 .Connection = cn
@@ -293,15 +302,16 @@ Public Class PosMachinesMapping
     End Sub
 
     ''' <summary>
-    ''' All three checks must pass before anything is deleted. Exceptions are swallowed, so a failed
-    ''' delete shows nothing here.
+    ''' All three checks must pass before anything is deleted. Exceptions reaching this Sub are
+    ''' swallowed.
     ''' </summary>
     Private Async Sub Delete_PosMapping()
         Try
             If DGV.Columns.Count > 0 Then
                 If DGV.Rows.Count > 0 Then
                     If DGV.CurrentRow IsNot Nothing Then
-                        If Await Task.Run(Function() Delete_PosMapping(DGV("id", DGV.CurrentRow.Index).Value)) = True Then
+                        Dim id As Double = DGV("id", DGV.CurrentRow.Index).Value
+                        If Await Task.Run(Function() Delete_PosMapping(id)) = True Then
                             ShowData()
                         End If
                     End If
