@@ -152,11 +152,11 @@ Public Class PowerForm
     ''' myUserId; without one, the empty catch below leaves the grid with columns only.
     ''' </summary>
     Sub Load_DGV()
+        Dim scon As OleDb.OleDbConnection = New OleDb.OleDbConnection
         Try
             Call DGV_Columns()
             Dim str As String = String.Empty
 
-            Dim scon As OleDb.OleDbConnection = New OleDb.OleDbConnection
             scon.ConnectionString = connectionStringLogin
             scon.Open()
             str = "select * from powers where userid=" + CStr(myUserId)
@@ -238,7 +238,7 @@ Public Class PowerForm
 
                     ' condition keeps the value as loaded, so later edits can be compared to it
                     ' and marked as changed or unchanged.
-                    .Cells("condition").Value = Mid(drP.Item(dr("fldname")), dr("position"), dr("length"))
+                    .Cells("condition").Value = .Cells("choice").Value
                     .Cells("wocond").Value = String.Empty
                     .Cells("serial").Value = dr("serial")
                     ' For this setting the allowed answers are the store codes, joined with
@@ -292,6 +292,7 @@ Public Class PowerForm
             Next
         Catch ex As Exception
         End Try
+        scon.Close()
         ' The search panel is hidden even when the load failed.
         panelSearch.Visible = False
         panelShadow.Visible = False
@@ -361,7 +362,7 @@ Public Class PowerForm
         ' current cell still moves to the top shown row.
         Select Case e.Delta
             Case Is = -120
-                DGV.FirstDisplayedScrollingRowIndex = CurrentFirstDisplayedScrollingRowIndex + MouseWheelScrollLines
+                DGV.FirstDisplayedScrollingRowIndex = Math.Min(DGV.Rows.Count - 1, CurrentFirstDisplayedScrollingRowIndex + MouseWheelScrollLines)
             Case Is = 120
                 DGV.FirstDisplayedScrollingRowIndex = Math.Max(0, (CurrentFirstDisplayedScrollingRowIndex - MouseWheelScrollLines))
         End Select
@@ -372,7 +373,7 @@ Public Class PowerForm
 
     Private Sub txtEdit_KeyDown(sender As Object, e As KeyEventArgs) Handles txtEdit.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If DGV("choice", DGV.CurrentRow.Index).Tag <> txtEdit.Text Then
+            If DGV("choice", DGV.CurrentRow.Index).Value <> txtEdit.Text Then
                 ' wocond becomes "yes" when the entry differs from the loaded value and "no" when
                 ' it matches. DGV_RowPostPaint colours rows from it.
                 If DGV("condition", DGV.CurrentRow.Index).Value <> txtEdit.Text Then
@@ -413,8 +414,8 @@ Public Class PowerForm
         Dim pos, lng As Integer
         Dim inputstring, fldname As String
         Dim fld As Object
+        Dim scon As OleDb.OleDbConnection = New OleDb.OleDbConnection
         Try
-            Dim scon As OleDb.OleDbConnection = New OleDb.OleDbConnection
             scon.ConnectionString = connectionStringLogin
             scon.Open()
             Dim MyString1 As String = "select * from powers where userid=" + CStr(myUserId)
@@ -437,7 +438,7 @@ Public Class PowerForm
                     ' lookup uses the ConpanyCodeS set here. A code other than "0" is kept only if
                     ' some CompDT row of type 'ZZZZZ' has an id whose first character equals it;
                     ' otherwise "0" is saved.
-                    If Trim(DGV("srno", i).Value) = "174" And inputstring <> "0" Then
+                    If Trim(DGV("serial", i).Value) = "174" And inputstring <> "0" Then
                         Dim contmp As Boolean = False
                         Dim selects() As DataRow = CompDT.Select("type='ZZZZZ' and substring(id,1,1)='" + inputstring + "' ")
                         For j As Integer = 0 To selects.Length - 1
@@ -448,14 +449,14 @@ Public Class PowerForm
                             inputstring = "0"
                         End If
                         ConpanyCodeS = inputstring
-                    ElseIf Trim(DGV("srno", i).Value) = "174" Then
+                    ElseIf Trim(DGV("serial", i).Value) = "174" Then
                         ConpanyCodeS = inputstring
                     End If
                     ' The lookup id is the company code from row 174 followed by this value; for
                     ' example "2" and "05" give '205'. When no CompDT row of type 'ZZZZZYYYY' has
                     ' that id, "00" is saved. If row 174 is never reached, ConpanyCodeS is still
                     ' "0".
-                    If (Trim(DGV("srno", i).Value) = "175" And inputstring <> "00") Then
+                    If (Trim(DGV("serial", i).Value) = "175" And inputstring <> "00") Then
                         Dim contmp As Boolean = False
                         Dim selects() As DataRow = CompDT.Select("type='ZZZZZYYYY' and id='" + ConpanyCodeS + inputstring + "' ")
                         For j As Integer = 0 To selects.Length - 1
@@ -494,15 +495,15 @@ Public Class PowerForm
                 nextPowers.Misc5 = drP.Item("misc5") & String.Empty
                 nextPowers.Misc6 = drP.Item("misc6") & String.Empty
                 nextPowers.Misc7 = drP.Item("misc7") & String.Empty
-                nextPowers.Pow1 = Trim(drP.Item("pow1") & String.Empty)
-                nextPowers.Pow2 = Trim(drP.Item("pow2") & String.Empty)
-                nextPowers.Pow3 = Trim(drP.Item("pow3") & String.Empty)
-                nextPowers.Pow4 = Trim(drP.Item("pow4") & String.Empty)
-                nextPowers.Pow5 = Trim(drP.Item("pow5") & String.Empty)
-                nextPowers.Pow6 = Trim(drP.Item("pow6") & String.Empty)
-                nextPowers.Pow7 = Trim(drP.Item("pow7") & String.Empty)
-                nextPowers.Pow8 = Trim(drP.Item("pow8") & String.Empty)
-                nextPowers.Pow9 = Trim(drP.Item("pow9") & String.Empty)
+                nextPowers.Pow1 = RTrim(drP.Item("pow1") & String.Empty)
+                nextPowers.Pow2 = RTrim(drP.Item("pow2") & String.Empty)
+                nextPowers.Pow3 = RTrim(drP.Item("pow3") & String.Empty)
+                nextPowers.Pow4 = RTrim(drP.Item("pow4") & String.Empty)
+                nextPowers.Pow5 = RTrim(drP.Item("pow5") & String.Empty)
+                nextPowers.Pow6 = RTrim(drP.Item("pow6") & String.Empty)
+                nextPowers.Pow7 = RTrim(drP.Item("pow7") & String.Empty)
+                nextPowers.Pow8 = RTrim(drP.Item("pow8") & String.Empty)
+                nextPowers.Pow9 = RTrim(drP.Item("pow9") & String.Empty)
                 nextPowers.SbDay = Trim(drP.Item("SbDay") & String.Empty)
                 nextPowers.ScDay = Trim(drP.Item("ScDay") & String.Empty)
                 nextPowers.PbDay = Trim(drP.Item("PbDay") & String.Empty)
@@ -575,13 +576,15 @@ Public Class PowerForm
                             nextPowersLogin.Mainhot = gRowP("mainhot") & String.Empty
                             ' These slots of pow1, and Godwon below, keep the member's own values
                             ' instead of the edited user's. Pow1 was trimmed above, and Mid
-                            ' assignment never lengthens a string, so the copied Pow1 must be at
-                            ' least 147 characters long.
-                            Mid(nextPowersLogin.Pow1, 133, 2) = Mid(gRowP("pow1"), 133, 2)
-                            Mid(nextPowersLogin.Pow1, 137, 1) = Mid(gRowP("pow1"), 137, 1)
-                            Mid(nextPowersLogin.Pow1, 138, 4) = Mid(gRowP("pow1"), 138, 4)
-                            Mid(nextPowersLogin.Pow1, 145, 1) = Mid(gRowP("pow1"), 145, 1)
-                            Mid(nextPowersLogin.Pow1, 146, 2) = Mid(gRowP("pow1"), 146, 2)
+                            ' assignment never lengthens a string, so the copied Pow1 is first
+                            ' padded to 147 characters and trimmed again afterwards.
+                            nextPowersLogin.Pow1 = nextPowersLogin.Pow1.PadRight(147)
+                            Mid(nextPowersLogin.Pow1, 133, 2) = Mid(gRowP("pow1") & String.Empty, 133, 2)
+                            Mid(nextPowersLogin.Pow1, 137, 1) = Mid(gRowP("pow1") & String.Empty, 137, 1)
+                            Mid(nextPowersLogin.Pow1, 138, 4) = Mid(gRowP("pow1") & String.Empty, 138, 4)
+                            Mid(nextPowersLogin.Pow1, 145, 1) = Mid(gRowP("pow1") & String.Empty, 145, 1)
+                            Mid(nextPowersLogin.Pow1, 146, 2) = Mid(gRowP("pow1") & String.Empty, 146, 2)
+                            nextPowersLogin.Pow1 = RTrim(nextPowersLogin.Pow1)
                             nextPowersLogin.Godwon = Trim(gRowP("Godwon") & String.Empty)
                             myPowers.Add(nextPowersLogin)
                         Next
@@ -589,12 +592,13 @@ Public Class PowerForm
 
                 End If
                 ' One call writes this user and every copied member. Any exception before this
-                ' point is swallowed by the empty catch below, so nothing is written and no
-                ' message appears.
+                ' point is shown by the catch below, and nothing is written.
                 UpdateGroupedUserPowers(myPowers)
             Catch ex As Exception
+                MsgBox(ex.ToString())
             End Try
         Catch ex As Exception
+            scon.Close()
             MsgBox(ex.ToString())
         End Try
     End Sub
