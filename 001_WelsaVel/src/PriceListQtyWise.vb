@@ -113,6 +113,7 @@ Friend Class PriceListQtyWise
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString
         cn.Open()
+        Try
         Dim sq As String = String.Empty
         sq = "select r.srno,r.DateFrom,r.DateTo,r.ratea,r.edisc1,r.mrp,r.prate," _
         & "r.code,i.name,i.billname,i.barcode,i.packing from rate as r,items as i where " _
@@ -121,7 +122,9 @@ Friend Class PriceListQtyWise
         Dim adp As New OleDb.OleDbDataAdapter(sq, cn)
         dt = New DataTable
         adp.Fill(dt)
+        Finally
         cn.Close()
+        End Try
 
         'for serial no.
         dt.Columns.Add("sno")
@@ -270,10 +273,10 @@ Friend Class PriceListQtyWise
 
         If e.KeyCode = Keys.Home Then
             DGV.Rows(0).Selected = True
-            DGV.CurrentCell = DGV.Rows(0).Cells(myIndexOn)
+            DGV.CurrentCell = DGV.Rows(0).Cells("billname")
         ElseIf e.KeyCode = Keys.End Then
             DGV.Rows(DGV.Rows.Count - 1).Selected = True
-            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells(myIndexOn)
+            DGV.CurrentCell = DGV.Rows(DGV.Rows.Count - 1).Cells("billname")
         End If
 
         If e.KeyCode = Keys.Delete Then
@@ -286,6 +289,7 @@ Friend Class PriceListQtyWise
                     Dim dcnc As New OleDbConnection
                     dcnc.ConnectionString = CompanyModule.connectionString
                     dcnc.Open()
+                    Try
 
                     Dim cmd As New OleDbCommand
                     With cmd
@@ -296,7 +300,9 @@ Friend Class PriceListQtyWise
                         .Parameters.AddWithValue("@code", DGV("code", DGV.CurrentRow.Index).Value)
                         .ExecuteNonQuery()
                     End With
+                    Finally
                     dcnc.Close()
+                    End Try
                     Load_QtyWiseRates()
                 End If
             End If
@@ -408,7 +414,7 @@ Friend Class PriceListQtyWise
                         ' Above 10000 rows the loop stops there; below that, every match is also
                         ' recoloured.
                         DGV.Rows(row.Item("sno")).Selected = True
-                        DGV.CurrentCell = DGV.Rows(row.Item("sno")).Cells(myIndexOn)
+                        DGV.CurrentCell = DGV.Rows(row.Item("sno")).Cells("billname")
                         DGV.FirstDisplayedScrollingRowIndex = IIf(row.Item("sno") > 3, row.Item("sno") - 3, 0)
                         myFound = 1
                         If dt.Rows.Count > 10000 Then Exit For
@@ -536,6 +542,7 @@ Friend Class PriceListQtyWise
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString
         cn.Open()
+        Try
 
         Dim cmd As New OleDbCommand
 
@@ -543,7 +550,7 @@ Friend Class PriceListQtyWise
             .Connection = cn
             ' With a space prompt, an untouched date box trims down to just its two separators.
             ' The comparison expects those separators to show as "-".
-            If Trim(txtDF.Text) <> "-  -" And Trim(txtDT.Text) <> "-  -" Then
+            If Trim(txtDF.Text) <> "-  -" And Trim(txtDT.Text) <> "-  -" And IsDate(txtDF.Text) And IsDate(txtDT.Text) Then
                 DGV("datefrom", DGV.CurrentRow.Index).Value = Me.txtDF.Text
                 DGV("dateto", DGV.CurrentRow.Index).Value = Me.txtDT.Text
                 ' OleDb binds parameters by position, not by name. The rate and quantity
@@ -553,12 +560,12 @@ Friend Class PriceListQtyWise
                 & " where srno=" & Val(DGV("srno", DGV.CurrentRow.Index).Value)
                 .Parameters.AddWithValue("@datefrom", Convert.ToDateTime(txtDF.Text))
                 .Parameters.AddWithValue("@dateto", Convert.ToDateTime(txtDT.Text))
-            ElseIf Trim(txtDF.Text) <> "-  -" Then
+            ElseIf Trim(txtDF.Text) <> "-  -" And IsDate(txtDF.Text) Then
                 DGV("datefrom", DGV.CurrentRow.Index).Value = Me.txtDF.Text
                 .CommandText = "update rate set datefrom=@datefrom,ratea=@ratea,edisc1=@edisc1" _
                 & " where srno=" & Val(DGV("srno", DGV.CurrentRow.Index).Value)
                 .Parameters.AddWithValue("@datefrom", Convert.ToDateTime(txtDF.Text))
-            ElseIf Trim(txtDT.Text) <> "-  -" Then
+            ElseIf Trim(txtDT.Text) <> "-  -" And IsDate(txtDT.Text) Then
                 DGV("dateto", DGV.CurrentRow.Index).Value = Me.txtDT.Text
                 .CommandText = "update rate set dateto=@dateto,ratea=@ratea,edisc1=@edisc1" _
                 & " where srno=" & Val(DGV("srno", DGV.CurrentRow.Index).Value)
@@ -575,7 +582,9 @@ Friend Class PriceListQtyWise
             .Parameters.AddWithValue("@edisc1", Val(txtQty.Text))
             .ExecuteNonQuery()
         End With
+        Finally
         cn.Close()
+        End Try
     End Sub
 
 
@@ -584,6 +593,7 @@ Friend Class PriceListQtyWise
         Dim cn As New OleDb.OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString
         cn.Open()
+        Try
 
         ' The next srno is the highest existing srno plus one, or 1 when rate is empty. For
         ' example, a highest srno of 57 gives 58.
@@ -644,7 +654,9 @@ Friend Class PriceListQtyWise
             .Parameters.AddWithValue("@code", myItemCode)
             .ExecuteNonQuery()
         End With
+        Finally
         cn.Close()
+        End Try
         ' The reload re-sorts the list, renumbers sno and appends a fresh blank row, replacing the
         ' values just written into the grid.
         Load_QtyWiseRates()
