@@ -152,7 +152,7 @@ Public Class PrintPriviewForm
                     UpdateUserSetting(currentuserID, "mf1", 16, 3, sx)
                     uset_PrintPageZoom = sx
                 Case Keys.Subtract, Keys.OemMinus
-                    PrintPreviewControl1.Zoom -= 0.05
+                    If Math.Round(PrintPreviewControl1.Zoom - 0.05, 2) > 0 Then PrintPreviewControl1.Zoom -= 0.05
                     zoomPer.Text = Math.Round(PrintPreviewControl1.Zoom * 100, 0) & " %"
 
                     Dim sx As String = Format(Val(PrintPreviewControl1.Zoom * 100), "000")
@@ -192,7 +192,7 @@ Public Class PrintPriviewForm
             ' The high word of WParam is the signed wheel delta, and the arithmetic shift keeps
             ' its sign, so a WParam of &HFF880000 gives -120. A negative value means the wheel
             ' turned toward the user, which pages down.
-            Dim mm As Integer = m.WParam.ToInt32 >> 16
+            Dim mm As Integer = CInt(m.WParam.ToInt64 << 32 >> 48)
 
             If mm < 0 Then
                 SendMessage(PrintPreviewControl1.Handle, WM_VSCROLL, 3, IntPtr.Zero)
@@ -727,6 +727,13 @@ Public Class PrintPriviewForm
                 End Using
                 Setting.PrintToPDF = pDirectPrint.PrinterSettings.PrinterName
             End If
+        End If
+
+        If Setting.PrintToPDF = String.Empty Then
+            pleasewaitform.Close()
+            WaitShadow.Close()
+            PrintPreviewControl1.Focus()
+            Exit Sub
         End If
 
         ' Unlike the e-mail path, this one prints with whatever name is in Setting.PrintToPDF, not
