@@ -72,7 +72,7 @@ Module PrintSetup
             textbox.MaxLength = 4
             textbox.Text = "Selected"
         ElseIf KeyAscii = 114 Or KeyAscii = 65 Then
-            textbox.MaxLength = 6
+            textbox.MaxLength = 3
             textbox.Text = "All"
         End If
     End Sub
