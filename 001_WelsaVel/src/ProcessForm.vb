@@ -197,7 +197,7 @@ Public Class ProcessForm
         End If
         If Setting.AutoImportAutomation = "Y" Then
             Try
-                AutoImportSaleAutomation = "yes"
+                AutoImportSaleAutomation = "no"
                 ' The file must hold four lines in this order: server, database, user id,
                 ' password.
                 FileOpen(41, My.Application.Info.DirectoryPath & "\COMPDATA_AUTOMATION.TXT", OpenMode.Input)
@@ -211,9 +211,11 @@ Public Class ProcessForm
                 ' Catch and shows the not-started message.
                 connection.ConnectionString = "Provider=SQLOLEDB;Data Source=" & ServerPath & ";Initial Catalog=" & ServerDataBase & ";uid=" & ServerUserId & ";password=" & ServerUserPass
                 connection.Open()
+                connection.Close()
                 MsgBox("Automation is Succesfully Started")
                 AutoImportSaleAutomation = "yes"
             Catch ex As Exception
+                FileClose(41)
                 MsgBox("Automation is Not Started...., Please check Carefully")
             End Try
         Else
@@ -732,8 +734,9 @@ Public Class ProcessForm
 
         ' All errors, including a missing ERRORS folder, are swallowed. This worker adds nothing
         ' to the progress total, so startup never waits for it.
+        Dim mycon As New OleDb.OleDbConnection
+        Dim sw As IO.StreamWriter = Nothing
         Try
-            Dim mycon As New OleDb.OleDbConnection
             mycon.ConnectionString = connectionString
             mycon.Open()
             Dim mycom As New OleDb.OleDbCommand()
@@ -750,6 +753,7 @@ Public Class ProcessForm
             Dim dd As New OleDb.OleDbDataAdapter(mycom)
             Dim ds As New DataSet
             dd.Fill(ds, "mdis")
+            mycon.Close()
             Dim fileRandom As New Random
             ' "yyy" prints the full four-digit year. The random suffix gives each run a new file
             ' name, so the File.Exists test below is normally False.
@@ -757,7 +761,6 @@ Public Class ProcessForm
             If ds.Tables("mdis").Rows.Count > 0 Then
                 Dim Fname As String = filename
                 Dim ExistError As Boolean = False
-                Dim sw As IO.StreamWriter
                 If IO.File.Exists(Fname) = False Then
                     sw = IO.File.CreateText(Fname)
                     For Each ro As DataRow In ds.Tables("mdis").Select
@@ -780,7 +783,8 @@ Public Class ProcessForm
                 End If
             End If
         Catch ex As Exception
-
+            mycon.Close()
+            If sw IsNot Nothing Then sw.Close()
         End Try
     End Sub
     ''' <summary>
@@ -851,7 +855,7 @@ Public Class ProcessForm
                 pleasewaitform.lblMsg1.Text = "Checking for Pending Import"
                 Dim GetTable As New DataSet
                 GetTable = Await GetWelsaVel_Import()
-                If GetTable.Tables(0).Rows.Count > 0 Then
+                If GetTable.Tables.Count > 0 AndAlso GetTable.Tables(0).Rows.Count > 0 Then
                     If Trim(Setting.ShopCode).Length = 0 Then Setting.ShopCode = CuInfo.licNo
                     Me.Enabled = False
                     unloadframe()
