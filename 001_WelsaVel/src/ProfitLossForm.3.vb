@@ -254,6 +254,7 @@ Partial Class ProfitLossForm
         Dim cn As New OleDbConnection
         cn.ConnectionString = CompanyModule.connectionString
         cn.Open()
+        Try
         MainMdi.ssCommand.Text = " F3 - Balance Sheet,   F10 - Upto & Stock Update "
 
         ' Both branches select the same rows: ordno starting with 'J' or with 'C5'. "server" uses
@@ -290,8 +291,10 @@ Partial Class ProfitLossForm
         myDTGlMonth = New DataTable
         da2.Fill(myDTGlMonth)
 
-        ' Reached only if all three fills succeed.
-        cn.Close()
+        Finally
+            ' Runs whether or not the three fills succeed.
+            cn.Close()
+        End Try
     End Sub
 
 End Class
