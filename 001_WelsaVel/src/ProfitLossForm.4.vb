@@ -358,7 +358,7 @@ Partial Friend Class ProfitLossForm
             vSbalance = Math.Abs(vSbalance)
             lblNLhed.ForeColor = ColorTranslator.FromOle(RGB(200, 0, 0))
             lblNLamt.ForeColor = ColorTranslator.FromOle(RGB(200, 0, 0))
-            lblNLhed.Text = "Net Loss " & Format(vSPER, "0.00") & "%"
+            lblNLhed.Text = "Net Loss " & Format(Math.Abs(vSPER), "0.00") & "%"
             lblNLamt.Text = Format(vSbalance, setupmodule.currencyFormat)
             ' Only the net profit pair or the net loss pair is left visible.
             lblNPhed.Visible = False
