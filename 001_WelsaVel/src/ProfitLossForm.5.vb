@@ -187,7 +187,7 @@ Partial Friend Class ProfitLossForm
         End Try
     End Sub
     ''' <summary>
-    ''' There is no Try here, so a connection or query failure reaches the caller. The grid's
+    ''' There is no Catch here, so a connection or query failure reaches the caller. The grid's
     ''' columns are rebuilt before the query runs.
     ''' </summary>
     Public Sub Load_StockInHand(lcode As String)
@@ -195,14 +195,17 @@ Partial Friend Class ProfitLossForm
         Dim con As New OleDb.OleDbConnection
         con.ConnectionString = connectionString
         con.Open()
-        Dim mystring As String = "select * from glmonth where code=?" & " " & " order by rough1"
-        Dim dd As New OleDb.OleDbDataAdapter(mystring, con)
-        ' OleDb binds parameters by position, so only their order against the ? marks matters, not
-        ' the name.
-        dd.SelectCommand.Parameters.AddWithValue("@code", lcode)
         Dim ds As New DataSet
-        dd.Fill(ds, "month")
-        con.Close()
+        Try
+            Dim mystring As String = "select * from glmonth where code=?" & " " & " order by rough1"
+            Dim dd As New OleDb.OleDbDataAdapter(mystring, con)
+            ' OleDb binds parameters by position, so only their order against the ? marks matters, not
+            ' the name.
+            dd.SelectCommand.Parameters.AddWithValue("@code", lcode)
+            dd.Fill(ds, "month")
+        Finally
+            con.Close()
+        End Try
         DGV_Detail.Rows.Clear()
         For Each row As DataRow In ds.Tables("month").Rows
             DGV_Detail.Rows.Add()
