@@ -465,6 +465,7 @@ Partial Public Class OutStandingForm
             br = New SolidBrush(Color.Black)
             topor = New Point(50 + (750 - sizes.Width), ypoints)
             e.Graphics.DrawString(tstr, fnt, br, topor)
+            fnt.Dispose() : fntbold.Dispose() : br.Dispose() : pn.Dispose()
 
             Exit Sub
 
@@ -497,6 +498,7 @@ Partial Public Class OutStandingForm
             curPage = 1
             curRow = 0
             e.HasMorePages = False
+            fnt.Dispose() : fntbold.Dispose() : br.Dispose() : pn.Dispose()
             Exit Sub
         End If
 

@@ -641,6 +641,7 @@ Partial Public Class OutStandingForm
             ' Right-aligned to x 800 below the closing rule.
             pt1 = New Point(50 + (750 - size.Width), currHgt)
             e.Graphics.DrawString(str, oFont1, brush2, pt1)
+            oFont1.Dispose() : brush2.Dispose() : p1.Dispose()
             Exit Sub
         Else
             currHgt += 10
@@ -675,6 +676,7 @@ Partial Public Class OutStandingForm
             curPage = 1
             curRow = 0
             e.HasMorePages = False
+            oFont1.Dispose() : brush2.Dispose() : p1.Dispose()
             Exit Sub
         End If
 
