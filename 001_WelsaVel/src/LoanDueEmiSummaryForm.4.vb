@@ -99,6 +99,8 @@ Partial Public Class LoanDueEmiSummaryForm
 
                         ' Rows are posted one by one. A failure part way through leaves the rows
                         ' before it already written.
+                        SqlConnection1.Open()
+                        Try
                         For Each row As DataGridViewRow In DGV.Rows
                             If row.Cells("check").Value = True Then
                                 ' A ticked row with a zero, blank or non-numeric penalty is
@@ -110,9 +112,11 @@ Partial Public Class LoanDueEmiSummaryForm
                                     ' of that row share these two numbers.
                                     Dim novc As Double = GetVoucherNo()
                                     Dim novc_pend = GetVoucherNo_Pend()
+                                    Dim rowTrans As OleDb.OleDbTransaction = SqlConnection1.BeginTransaction()
 
                                     Dim cmdpnlty As New OleDb.OleDbCommand
                                     cmdpnlty.Connection = SqlConnection1
+                                    cmdpnlty.Transaction = rowTrans
                                     ' OleDb binds the ? placeholders by position, not by the names
                                     ' given to AddWithValue. The order of the parameter calls must
                                     ' match the column list exactly, and the names (for example
@@ -134,16 +138,14 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmdpnlty.Parameters.AddWithValue("@cdt", EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
                                     cmdpnlty.Parameters.AddWithValue("@cmby", EncryptData(""))
                                     cmdpnlty.Parameters.AddWithValue("@mdt", EncryptData(""))
-                                    ' The shared connection is opened just before each insert and
-                                    ' closed right after it. It must be closed before the next
-                                    ' Open, which fails on an already open connection.
-                                    SqlConnection1.Open()
+                                    ' The five inserts for a row share one open connection and
+                                    ' one transaction, so a row is stored whole or not at all.
                                     cmdpnlty.ExecuteNonQuery()
-                                    SqlConnection1.Close()
 
                                     Dim cmd_ As New OleDb.OleDbCommand
                                     Dim txt As String
                                     cmd_.Connection = SqlConnection1
+                                    cmd_.Transaction = rowTrans
                                     ' This is the debit line (eno 1) against the customer code,
                                     ' with "187" as the other side. With a penalty of 150.00, this
                                     ' line debits 150 and credits 0.
@@ -178,15 +180,14 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd_.Parameters.AddWithValue("@ccode", "")
 
                                     cmd_.Parameters.AddWithValue("@no5", 0)
-                                    SqlConnection1.Open()
                                     cmd_.ExecuteNonQuery()
-                                    SqlConnection1.Close()
 
                                     ' This is the matching credit line (eno 2), with pcode and
                                     ' pcode1 swapped from the debit line. With a penalty of
                                     ' 150.00, it credits 150, so the voucher balances.
                                     Dim cmd2 As New OleDb.OleDbCommand
                                     cmd2.Connection = SqlConnection1
+                                    cmd2.Transaction = rowTrans
                                     cmd2.CommandText = "insert into vouchers(e_date,vchno,voucher,pcode,ordno,pcode1,book,type,cd,remark,remark1,chqno,bankn,bankb,eno,e_no,ceby,cdt,cmby,mdt,debit,credit,syncs,pdc,gene1,ccode,no5) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
 
                                     cmd2.Parameters.AddWithValue("@e_date", Convert.ToDateTime(voucherDate, DateCulture))
@@ -217,19 +218,18 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd2.Parameters.AddWithValue("@ccode", "")
 
                                     cmd2.Parameters.AddWithValue("@no5", 0)
-                                    SqlConnection1.Open()
                                     cmd2.ExecuteNonQuery()
-                                    SqlConnection1.Close()
 
                                     Dim cmd1 As New OleDb.OleDbCommand
                                     cmd1.Connection = SqlConnection1
+                                    cmd1.Transaction = rowTrans
                                     ' The new outstanding record starts with final and balance
                                     ' both equal to the penalty, due on the voucher date with zero
                                     ' due days.
                                     cmd1.CommandText = "insert into pendings(ord,ddate,vcn,invtype,final,balance,acgroup,voucher,duedays,duedate,pdless,svoucher,mr,rout,area,itemiss,itemope,readydate,syncs,gene1,rough) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?) "
 
                                     cmd1.Parameters.AddWithValue("@ord", row.Cells("codep").Value)
-                                    cmd1.Parameters.AddWithValue("@ddate", Convert.ToDateTime(voucherDate))
+                                    cmd1.Parameters.AddWithValue("@ddate", Convert.ToDateTime(voucherDate, DateCulture))
                                     cmd1.Parameters.AddWithValue("@vcn", row.Cells("no").Value)
                                     cmd1.Parameters.AddWithValue("@invtype", "I")
                                     cmd1.Parameters.AddWithValue("@final", Val(row.Cells("pdc").Value))
@@ -237,7 +237,7 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd1.Parameters.AddWithValue("@acgroup", "C6")
                                     cmd1.Parameters.AddWithValue("@voucher", novc)
                                     cmd1.Parameters.AddWithValue("@duedays", 0)
-                                    cmd1.Parameters.AddWithValue("@duedate", Convert.ToDateTime(voucherDate))
+                                    cmd1.Parameters.AddWithValue("@duedate", Convert.ToDateTime(voucherDate, DateCulture))
                                     cmd1.Parameters.AddWithValue("@pdless", 0)
                                     cmd1.Parameters.AddWithValue("@svoucher", novc_pend)
                                     cmd1.Parameters.AddWithValue("@mr", "")
@@ -245,21 +245,20 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd1.Parameters.AddWithValue("@area", "")
                                     cmd1.Parameters.AddWithValue("@itemiss", 0)
                                     cmd1.Parameters.AddWithValue("@itemope", 0)
-                                    cmd1.Parameters.AddWithValue("@readydate", Convert.ToDateTime(voucherDate))
+                                    cmd1.Parameters.AddWithValue("@readydate", Convert.ToDateTime(voucherDate, DateCulture))
                                     cmd1.Parameters.AddWithValue("@syncs", "N")
                                     cmd1.Parameters.AddWithValue("@gene1", "")
 
                                     cmd1.Parameters.AddWithValue("@rough", 0)
-                                    SqlConnection1.Open()
                                     cmd1.ExecuteNonQuery()
-                                    SqlConnection1.Close()
 
                                     Dim cmd_pend As New OleDb.OleDbCommand
                                     cmd_pend.Connection = SqlConnection1
+                                    cmd_pend.Transaction = rowTrans
                                     ' Here adjvoucher is set to the same number as voucher.
                                     cmd_pend.CommandText = "insert into pend(ord,ddate,vcn,final,voucher,duedays,adjvoucher,type,svoucher,mr,rout,area,syncs,gene1) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?) "
                                     cmd_pend.Parameters.AddWithValue("@ord", row.Cells("codep").Value)
-                                    cmd_pend.Parameters.AddWithValue("@ddate", Convert.ToDateTime(voucherDate))
+                                    cmd_pend.Parameters.AddWithValue("@ddate", Convert.ToDateTime(voucherDate, DateCulture))
                                     cmd_pend.Parameters.AddWithValue("@vcn", row.Cells("no").Value)
                                     cmd_pend.Parameters.AddWithValue("@final", Val(row.Cells("pdc").Value))
                                     cmd_pend.Parameters.AddWithValue("@voucher", novc)
@@ -273,12 +272,14 @@ Partial Public Class LoanDueEmiSummaryForm
                                     cmd_pend.Parameters.AddWithValue("@syncs", "N")
                                     cmd_pend.Parameters.AddWithValue("@gene1", "")
 
-                                    SqlConnection1.Open()
                                     cmd_pend.ExecuteNonQuery()
-                                    SqlConnection1.Close()
+                                    rowTrans.Commit()
                                 End If
                             End If
                         Next
+                        Finally
+                            SqlConnection1.Close()
+                        End Try
                         ' Closed only after the last row is posted. An exception in the loop would
                         ' leave the overlay open.
                         WaitShadow.Close()
