@@ -74,6 +74,13 @@ Public Class PendingChallanBillForm
         DGV_CHALLAN.Columns.Add("amount", "")
         DGV_CHALLAN.Columns("amount").Visible = False
 
+        If meLoadAs = "multiselect" Then
+            Dim column As DataGridViewColumn = New DataGridViewCheckBoxColumn()
+            column.Name = "check"
+            DGV_CHALLAN.Columns.Add(column)
+            DGV_CHALLAN.Columns("check").Width = 17
+        End If
+
         ' In area-wise mode the screen opens on areas. Enter on an area drills into its ledgers,
         ' and Escape comes back.
         If setting.AreaWiseRestaurentBilling = "Y" Then
@@ -559,7 +566,8 @@ Public Class PendingChallanBillForm
             End If
             DGV_BILL.Refresh()
         Catch ex As Exception
-
+            If myBillDt Is Nothing Then myBillDt = New DataTable
+            MsgBox(ex.ToString)
         End Try
     End Sub
 
@@ -643,7 +651,7 @@ Public Class PendingChallanBillForm
                 DGV_CHALLAN.Focus()
                 DGV_BILL.Enabled = False
             End If
-        ElseIf e.KeyCode = Keys.F2 And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
+        ElseIf e.KeyCode = Keys.F2 AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
             ' The name is kept so that DirectSearch, run by the next list load, can reselect this
             ' table by name prefix. DirectSearch then clears it.
             myTableFindName = Trim(DGV_CHALLAN.Item("lname", DGV_CHALLAN.CurrentRow.Index).Value)
@@ -654,7 +662,7 @@ Public Class PendingChallanBillForm
             Else
                 Call_Bill()
             End If
-        ElseIf e.KeyCode = Keys.Enter And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
+        ElseIf e.KeyCode = Keys.Enter AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
             myTableFindName = Trim(DGV_CHALLAN.Item("lname", DGV_CHALLAN.CurrentRow.Index).Value)
             If setting.CounterSaleEnterWork = "Y" Then
                 Call_Bill()
@@ -662,7 +670,7 @@ Public Class PendingChallanBillForm
                 Call_Challan()
             End If
 
-        ElseIf e.KeyCode = Keys.F3 And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
+        ElseIf e.KeyCode = Keys.F3 AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
             lblSearch.Text = ""
             ' A permission of "N" or "H" shows StopForm instead of opening the entry.
             If UserPower.TransactionMenu.OtherIssueNew = "N" Or UserPower.TransactionMenu.OtherIssueNew = "H" Then
@@ -695,7 +703,7 @@ Public Class PendingChallanBillForm
                     SendKeys.Send("{Enter}")
                 End If
             End If
-        ElseIf e.KeyCode = Keys.F4 And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
+        ElseIf e.KeyCode = Keys.F4 AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
             ' Shifting needs a restaurant table with open orders. Otherwise F4 opens the ledger
             ' view.
             If InStr(comptype, "RESTAURANT") > 0 And Val(DGV_CHALLAN.Item("cnt", DGV_CHALLAN.CurrentRow.Index).Value) > 0 Then
@@ -723,7 +731,7 @@ Public Class PendingChallanBillForm
                     Call_Ledger()
                 End If
             End If
-        ElseIf e.KeyCode = Keys.F5 And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
+        ElseIf e.KeyCode = Keys.F5 AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
             ' Setting this makes the next SelectionChanged load items even in "R" mode.
             ' SelectionChanged clears it again after one load.
             refreshChallan = True
@@ -785,7 +793,7 @@ Public Class PendingChallanBillForm
                     modTranForm(mTFind).Direct_Search()
                 End If
             End If
-        ElseIf e.KeyCode = Keys.Insert And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
+        ElseIf e.KeyCode = Keys.Insert AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "ledger" Then
             If UserPower.TransactionMenu.SaleChallanModify = "N" Or UserPower.TransactionMenu.SaleChallanModify = "H" Then
                 Me.Enabled = False
                 WaitShadow.Close()
@@ -807,7 +815,7 @@ Public Class PendingChallanBillForm
                 modTranForm(mTFind).txtDateTo.Text = Format(financialyearto, "dd-MM-yyyy")
                 modTranForm(mTFind).btnAccept_Click(modTranForm(mTFind).btnAccept, New System.EventArgs)
             End If
-        ElseIf e.KeyCode = Keys.Enter And sender.Name = "DGV_CHALLAN" And DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "area" Then
+        ElseIf e.KeyCode = Keys.Enter AndAlso sender.Name = "DGV_CHALLAN" AndAlso DGV_CHALLAN.Item("tp", DGV_CHALLAN.CurrentRow.Index).Value = "area" Then
             ' Enter on an area stores its code and loads that area's ledgers.
             area = DGV_CHALLAN.Item("pcode", DGV_CHALLAN.CurrentRow.Index).Value
             LoadPending_Challan()
@@ -1105,6 +1113,7 @@ Public Class PendingChallanBillForm
 
 
                 myPcode = DGV_CHALLAN.Item("pcode", DGV_CHALLAN.CurrentRow.Index).Value
+                DGV_ITEM.Columns.Clear()
 
                 DGV_ITEM.Columns.Add("billname", "")
                 DGV_ITEM.Columns("billname").Visible = True
@@ -1129,19 +1138,19 @@ Public Class PendingChallanBillForm
                 DGV_ITEM.Columns("amount").DisplayIndex = 3
                 DGV_ITEM.Columns("amount").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
-                Dim cmd As OleDbConnection = New OleDbConnection
+                Dim totitemamount As Double = 0
+                Using cmd As OleDbConnection = New OleDbConnection
                 cmd.ConnectionString = connectionString
                 cmd.Open()
                 Dim da As OleDbDataAdapter
                 Dim dr As DataRow
                 ' For each open challan of the ledger, a header row is added, then its items, then
                 ' a blank separator row.
-                da = New OleDbDataAdapter("SELECT m.challan,m.final,m.cash,m.voucher,M.uncheck,M.chdate,m.isuedate from mdis as m where m.codep=? AND m.account='N' and m.type='S' order by m.challan", cmd)
+                da = New OleDbDataAdapter("SELECT m.challan,m.final,m.cash,m.voucher,M.uncheck,M.chdate,m.isuedate from mdis as m where m.codep=? AND m.account='N' and m.type='S' AND m.challan<>'' AND m.canc<>'Y' order by m.challan", cmd)
                 da.SelectCommand.Parameters.AddWithValue("@a", myPcode)
                 Dim dt As DataTable = New DataTable
                 da.Fill(dt)
                 DGV_ITEM.Rows.Clear()
-                Dim totitemamount As Double = 0
                 For Each dr In dt.Rows
                     Dim idr As DataRow
 
@@ -1202,6 +1211,7 @@ Public Class PendingChallanBillForm
                 Next dr
 
                 cmd.Close()
+                End Using
 
                 lblAmount.Height = 30
                 lblAmount.Font = New Font("Arial", 20, FontStyle.Bold)
@@ -1479,7 +1489,7 @@ Public Class PendingChallanBillForm
         i = Asc(e.KeyChar)
         ' Ctrl+R marks the token ready ('R'), sends an optional SMS, then announces the token
         ' aloud.
-        If i = 18 Then
+        If i = 18 And DGV_BILL.Columns.Contains("voucher") Then
 
             reply = MsgBox("Ready This Token", MsgBoxStyle.YesNo)
             If reply = vbYes Then
@@ -1507,6 +1517,7 @@ Public Class PendingChallanBillForm
 
                 Try
                     Dim synth As New Synthesis.SpeechSynthesizer()
+                    AddHandler synth.SpeakCompleted, Sub(s, a) synth.Dispose()
                     synth.SelectVoiceByHints(Synthesis.VoiceGender.Female, Synthesis.VoiceAge.Teen)
                     ' A rate of -2 is slightly slower than the default, and 100 is the maximum
                     ' volume.
@@ -1518,7 +1529,7 @@ Public Class PendingChallanBillForm
 
                 End Try
             End If
-        ElseIf i = 4 Then
+        ElseIf i = 4 And DGV_BILL.Columns.Contains("voucher") Then
 
             ' Ctrl+D marks the token delivered ('D').
             reply = MsgBox("Delevered This Token", MsgBoxStyle.YesNo)

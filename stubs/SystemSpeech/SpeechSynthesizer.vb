@@ -32,7 +32,20 @@ Namespace Global.System.Speech.Synthesis
         End Property
     End Class
 
+    Public Class SpeakCompletedEventArgs
+        Inherits ComponentModel.AsyncCompletedEventArgs
+
+        Friend Sub New()
+            MyBase.New(Nothing, False, Nothing)
+        End Sub
+    End Class
+
     Public Class SpeechSynthesizer
+        Implements IDisposable
+
+        ''' <summary>Raised when a SpeakAsync prompt's espeak-ng process ends.</summary>
+        Public Event SpeakCompleted As EventHandler(Of SpeakCompletedEventArgs)
+
         Private _rate As Integer
         Private _volume As Integer = 100
         Private voiceVariant As String = "m3"
@@ -87,9 +100,10 @@ Namespace Global.System.Speech.Synthesis
             If waveFile IsNot Nothing Then args &= " -w """ & waveFile & """"
             Dim psi As New Diagnostics.ProcessStartInfo("espeak-ng", args & " --stdin") With {
                 .UseShellExecute = False, .RedirectStandardInput = True, .CreateNoWindow = True}
-            Dim p As Diagnostics.Process
+            Dim p As New Diagnostics.Process With {.StartInfo = psi, .EnableRaisingEvents = True}
+            AddHandler p.Exited, Sub() RaiseEvent SpeakCompleted(Me, New SpeakCompletedEventArgs())
             Try
-                p = Diagnostics.Process.Start(psi)
+                p.Start()
             Catch ex As ComponentModel.Win32Exception
                 Throw New InvalidOperationException("No voice is installed (espeak-ng was not found).", ex)
             End Try
@@ -101,6 +115,10 @@ Namespace Global.System.Speech.Synthesis
         ''' <summary>Speaks and returns when done.</summary>
         Public Sub Speak(textToSpeak As String)
             SpeakAsync(textToSpeak).Process.WaitForExit()
+        End Sub
+
+        ''' <summary>Nothing is held between prompts: each one runs its own espeak-ng process.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
