@@ -9,6 +9,9 @@ Partial Friend Class ProfitLossForm
     ''' any other value saves the .xls quietly. Errors go to a message box.
     ''' </summary>
     Public Sub ReportExport(ByVal Open As String)
+        ' The EXCEL processes already running, so that the quiet mode below ends only the one
+        ' started here.
+        Dim excelBefore As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         Dim exapp As New Excel.Application
         Dim exbook As Excel.Workbook = Nothing
         Dim exsheet As Excel.Worksheet = Nothing
@@ -16,7 +19,7 @@ Partial Friend Class ProfitLossForm
         Dim rowno As Integer = 1
         ' The name comes from the current date and time without zero padding, so 14:05:09 ends in
         ' "_14_5_9". Two exports in the same second produce the same name.
-        Dim reportname As String = "ProfitLoss_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim reportname As String = "ProfitLoss_" & Now.Date.ToString("dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & reportname & ".xls"
         ' This path has no extension and is used only for the PDF export. ExcelFilename keeps
         ' ".xls" for SaveAs.
@@ -300,13 +303,14 @@ Partial Friend Class ProfitLossForm
                 ' properties included, print areas ignored, and the PDF opened after publishing.
                 ' The workbook itself is never saved in this branch.
                 exsheet.ExportAsFixedFormat(Excel.XlFixedFormatType.xlTypePDF, filename, Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
+                exbook.Close(False)
+                exapp.Quit()
             Else
                 exbook.SaveAs(ExcelFilename)
-                ' In this quiet mode every process named EXCEL is ended after saving, not only the
-                ' one started here.
+                ' In this quiet mode the EXCEL process started here is ended after saving.
                 Dim prs As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcesses
                 For Each prk As System.Diagnostics.Process In prs
-                    If prk.ProcessName = "EXCEL" Then
+                    If prk.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = prk.Id) Then
                         prk.Kill()
                     End If
                 Next
@@ -315,6 +319,10 @@ Partial Friend Class ProfitLossForm
             releaseObject(exbook)
             releaseObject(exsheet)
         Catch ex As Exception
+            If Not exapp.Visible Then
+                exapp.DisplayAlerts = False
+                exapp.Quit()
+            End If
             MsgBox(ex.ToString)
         Finally
             ' This runs on success and on error, so the wait cursor is always restored.
