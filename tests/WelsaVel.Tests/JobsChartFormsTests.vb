@@ -209,6 +209,69 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Debtors > Whole Party with Adjustment ALL: a debtor's credit bill of 315 and a receipt of 100
+    ' adjusted against it (its pend row of type A): the bill is listed with its balance of 215 and the
+    ' receipt under it. Before the mend the load read the adjustment's type, which the pend query did
+    ' not select, and stopped at the bill ("Error loading data").
+    <Fact>
+    Public Sub H5_WholeParty_AdjustmentAll_ListsTheReceiptUnderTheBill()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-adjall", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 ADJUSTED DEBTOR", "H5J1", JobsReportsTests.ItemCode, 2)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    Dim bill = JetTestDb.Table(connectionString, "select voucher from pendings where ord=? and vcn='H5J1'", party).Rows(0)(0)
+                    JetTestDb.Run(connectionString, "insert into vouchers(pcode,debit,credit,pdc,e_date,e_no,book,[type],remark,vchno,voucher,mr,remark1,unid) values(?,0,100,'',?,1,'R',' C','RC1','H5RC1',990021,'','','u990021')", party, Today)
+                    JetTestDb.Run(connectionString, "insert into pend(ord,ddate,vcn,final,voucher,duedays,adjvoucher,type,svoucher,syncs,pdc) values(?,?,'H5RC1',-100,990021,0,?,'A',0,'N','')", party, Today, bill)
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    f.txtAdjusment.Text = "ALL"
+                    Dim before = ProgramHost.Dialogs.Count
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5J1")
+                    Assert.Equal(215.0, Val(row.Cells("Balance").Value))
+                    Assert.Equal("H5RC1", CStr(f.DGV.Rows(row.Index + 1).Cells("No").Value).Trim())
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
+    ' Debtors > Whole Party by bill date, From left empty and To the day before today: a debtor's
+    ' bill of 40 days back is listed and its bill of today is not. Before the mend an empty From
+    ' left out the date condition, so bills after To were listed too.
+    <Fact>
+    Public Sub H5_WholeParty_BillDateToOnly_LeavesOutLaterBills()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-todate", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 TODATE DEBTOR", "H5T1", JobsReportsTests.ItemCode, 2)
+                    JobsReportsTests.SaveBill("S", party, "H5T0", 2, 150, Today.AddDays(-40))
+                    Update_Bill_Ledger(party, "")
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    Assert.Equal("BILL DATE", f.txtFrom.Text)
+                    f.txtDateTo.Text = Format(Today.AddDays(-1), "dd-MM-yyyy")
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Assert.Equal({"H5T0"}, Texts(f.DGV, "No").Where(Function(n) n.StartsWith("H5T")).ToArray())
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
     ' a party's credit bill shows as its debit balance.
     <Fact>
