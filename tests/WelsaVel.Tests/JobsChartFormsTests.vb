@@ -596,6 +596,39 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Debtors > Whole Party, Page AGEING with Address YES, previewed: the party's ageing row is followed by its
+    ' address row. Before the mend the bills' loop had already marked the party's row, so no address row was added.
+    <Fact>
+    Public Sub C12_Ageing_WithAddress_ListsThePartysAddressRow()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("C12-ageing", Sub()
+                    Dim party = JobsUtilitiesTests.PartyWithBill("C12 AGEING DEBTOR", "C12A", JobsReportsTests.ItemCode, 2)
+                    JetTestDb.Run(connectionString, "update ledgername set [add]='12 MG ROAD', add1='NEAR PARK' where id=?", party)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    f.txtPage.Text = "AGEING"
+                    f.txtAddress.Text = "YES"
+                    f._Do("VIEW")
+                    Dim rows = CType(GetType(OutStandingForm).GetField("dt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).ToList()
+                    Dim at = rows.FindIndex(Function(r) Convert.ToString(r("row")) = "sub" AndAlso Convert.ToString(r("lname")) = "C12 AGEING DEBTOR")
+                    Assert.Equal(315.0, Val(rows(at)("balance")))
+                    Assert.Equal({"add", "12 MG ROAD", "NEAR PARK"}, rows.Skip(at + 1).Select(Function(r) {"row", "lname", "add"}.Select(Function(c) Convert.ToString(r(c))).ToArray()).FirstOrDefault())
+                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                    f.Enabled = True
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    ProgramHost.Forms.mainform.Enabled = True
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Final Books > Vat Forms, Enter on the company's state (Maharashtra): C (VAT - SALE REGISTER), A (DATE WISE
     ' REGISTER) previewed on the day lists the sale JS1; back on the VAT list, H (L.B.T. Detail) previewed on the day
     ' (PURCHASE) lists the purchase JP1.
