@@ -825,6 +825,46 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' A sales return of the oil (189) whose amount is booked as a new reference on the outstanding list (Enter on its NEW REF.
+    ' row, the proposed 189 taken): nothing is left pending, the list closes and the return is pending once, -189 (before the
+    ' mend the new reference was neither listed nor counted, so the list stayed open with 189 still pending).
+    <Fact>
+    Public Sub F5_SalesReturn_NewReferenceForTheAmount_LeavesNothingPending()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("F5 NEWREF STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
+                                    QuitEntry(KeyBill("newsalesmenu", "S", "F5 NEWREF STORES", "", "2", "F1 SOAP", "F1 OIL"))
+                                    Dim f = KeyParty("newSalesReturnMenu", "R", "F5 NEWREF STORES", "")
+                                    Dim oldEdit = UserPower.EditItemAfterEntry
+                                    Dim a As OutstandingAdjustForm = Nothing
+                                    Try
+                                        EnterToGrid(f, "")
+                                        UserPower.EditItemAfterEntry = "Y"
+                                        JobsMastersTests.SeekRow(f.DGV, "billname", "F1 SOAP")
+                                        ProgramHost.PressKey(f.DGV, Keys.Delete)
+                                        ProgramHost.TypeKey(f.DGV, ChrW(19))
+                                        f.btnSaveBill.PerformClick()
+                                        a = ProgramHost.Forms.OutstandingAdjustForm
+                                        ProgramHost.WaitFor(Function() a.Visible, "the bills to adjust")
+                                        Dim last = a.DGV.Rows(a.DGV.Rows.Count - 1)
+                                        Assert.Equal("NEW REF.", last.Cells("no").Value)
+                                        a.DGV.CurrentCell = last.Cells("no")
+                                        ProgramHost.PressKey(a.DGV, Keys.Enter)
+                                        Assert.Equal(189.0, Val(a.txtInvAMt.Text))
+                                        ProgramHost.PressKey(a.txtDays, Keys.Enter)
+                                        Assert.True(a.IsDisposed, "still pending: " & a.lblPending.Text & " " & String.Join(" | ", ProgramHost.Dialogs))
+                                        ProgramHost.WaitFor(Function() f.IsDisposed OrElse (f.Enabled AndAlso Not ProgramHost.Forms.pleasewaitform.Visible), "the save")
+                                        Dim m = Bill("R", "F5 NEWREF STORES")
+                                        ProgramHost.WaitFor(Function() Rows("select final from pendings where voucher=?", m.Rows(0)("voucher")).Rows.Count > 0, "the new reference")
+                                        Assert.Equal({"-189"}, Lines(Rows("select final from pendings where voucher=?", m.Rows(0)("voucher"))))
+                                    Finally
+                                        UserPower.EditItemAfterEntry = oldEdit
+                                        If a IsNot Nothing AndAlso Not a.IsDisposed AndAlso a.Visible Then ProgramHost.PressKey(a.DGV, Keys.Escape)
+                                        If Not f.IsDisposed Then QuitEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
     ' A purchase of 2 F1 SOAP and 2 F1 OIL (336) and a debit note returning the oil (126), adjusted against it with +. The
     ' purchase reopened from Modify Purchase Bills, its supplier changed on the modify bar and changed back: its open
     ' balance is 336 less 126 (before the mend the re-save took the note's 126 off the purchase's -336 the wrong way: -462).
