@@ -386,6 +386,62 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
+    ''' A post-dated cheque deposited on a day before today (the slip: its deposit date, only this cheque ticked, Ctrl+S,
+    ''' Yes, no print); Cheque Receipt Deposit Report on the bank lists it for the deposit date typed.
+    ''' </summary>
+    <Fact>
+    Public Sub G3_DepositReport_ListsTheChequesOfTheDateTyped()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Dim day = Format(If(Today > financialyearfrom, Today.AddDays(-1), Today.AddDays(1)), "dd-MM-yyyy")
+                      Try
+                          ProgramHost.ClickMenu("menuPDCReceipt")
+                          Dim f = newAcSEForm(SEindex)
+                          ProgramHost.PressKey(f.txtCD, Keys.C)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G RAM TRADERS", "C6", "SUNDRY DEBTORS")
+                          f.txtDate.Text = day
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtDebit.Text = "640"
+                          ProgramHost.TypeKey(f.txtDebit, ChrW(13))
+                          f.txtRemark1.Text = "G3D CHQ 654321"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          ProgramHost.ClickMenu("menuChequeReceiptDepositeSlip")
+                          PickLedger("G BANK", "C1", "BANK ACCOUNTS")
+                          Dim slip = newPDCpostForm(pdcIndexPost)
+                          slip.txtDateDeposite.Text = day
+                          ProgramHost.PressKey(slip.txtDateDeposite, Keys.Enter)
+                          ProgramHost.PressKey(slip.txtDateUpto, Keys.Enter)
+                          ProgramHost.TypeKey(slip.DGV, "/"c)
+                          slip.DGV.CurrentCell = slip.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("remark").Value) = "G3D CHQ 654321").Cells("pname")
+                          ProgramHost.TypeKey(slip.DGV, " "c)
+                          ProgramHost.TypeKey(slip.DGV, ChrW(19))
+                          slip.btnSaveYes.PerformClick()
+                          Assert.True(slip.panelPrint.Visible)
+                          slip.btnPrintNo.PerformClick()
+                          Dim before = ProgramHost.Dialogs.Count
+                          ProgramHost.ClickMenu("menuChequeReceiptDepositeReport")
+                          PickLedger("G BANK", "C1", "BANK ACCOUNTS")
+                          Dim rep = newPDCpostForm(pdcIndexPost)
+                          rep.txtDateDeposite.Text = day
+                          ProgramHost.PressKey(rep.txtDateDeposite, Keys.Enter)
+                          Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                          Assert.Equal({"G RAM TRADERS|640.00"}, rep.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("pname").Value) & "|" & CStr(x.Cells("debit").Value)).ToArray())
+                          rep.Close()
+                          pdcIndexPost -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' A bank payment: the bank's line opens the cheque box with the next cheque number; Enter takes it into the
     ''' narration as the cheque box is left (its Validating), the bank name and branch follow, and the voucher saves the cheque.
     ''' </summary>
