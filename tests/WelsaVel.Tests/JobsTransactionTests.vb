@@ -998,6 +998,34 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' Challan To Bill: Right arrow to the bill list, each pending bill marked delivered (Ctrl+D, Yes)
+    ' until the list shows "No Pending Bill"; Ctrl+R (token ready) and Ctrl+D there ask nothing and
+    ' throw nothing.
+    <Fact>
+    Public Sub ChallanToBill_TokenKeysOnTheEmptyBillList_DoNothing()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    ProgramHost.ClickMenu("menuChallanToBill")
+                                    Dim p = newPendingChallanBillForm(pcbIndex)
+                                    Try
+                                        ProgramHost.PressKey(p.DGV_CHALLAN, Keys.Right)
+                                        For n = 1 To 100
+                                            If Not p.DGV_BILL.Columns.Contains("voucher") Then Exit For
+                                            ProgramHost.TypeKey(p.DGV_BILL, ChrW(4))
+                                        Next
+                                        Assert.Equal("No Pending Bill", p.DGV_BILL.Rows(0).Cells("lname").Value & "")
+                                        ProgramHost.Dialogs.Clear()
+                                        ProgramHost.TypeKey(p.DGV_BILL, ChrW(18))
+                                        ProgramHost.TypeKey(p.DGV_BILL, ChrW(4))
+                                        Assert.Empty(ProgramHost.Dialogs)
+                                        ProgramHost.PressKey(p.DGV_BILL, Keys.Left)
+                                    Finally
+                                        ProgramHost.PressKey(p.DGV_CHALLAN, Keys.Escape)
+                                        p.btnExitWOsaveYES.PerformClick()
+                                    End Try
+                                End Sub)
+    End Sub
+
     ' An entry without a party: Escape in the ledger list clears the party and sends the user back
     ' to the date, and Enter there opens the list again, so no line can be keyed.
     <Fact>
