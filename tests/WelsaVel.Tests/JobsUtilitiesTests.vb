@@ -338,6 +338,36 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' A new group's powers opened in Operators and saved with no change: every stored power stays
+    ' as it was (the company and year checks look at those two settings, not at whichever rows
+    ' stand 174th and 175th in the list).
+    <Fact>
+    Public Sub GroupPowersSavedUnchanged_KeepEveryStoredPower()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("oper_name")
+                            Dim l = ProgramHost.Forms.userlistform
+                            ProgramHost.PressKey(l.DGV, Keys.F4)
+                            Dim n = ProgramHost.Forms.NewUserForm
+                            n.txtName.Text = "V3 KEEPERS"
+                            n.btnSave.PerformClick()
+                            JobsMastersTests.SeekRow(l.DGV, "username", "V3 KEEPERS")
+                            Dim id = Val(l.DGV("userid", l.DGV.CurrentRow.Index).Value)
+                            Dim fields = {"pow1", "pow2", "pow3", "pow4", "pow5", "pow6", "pow7", "pow8", "pow9"}
+                            Dim before = fields.Select(Function(f) RTrim(JetTestDb.Scalar(connectionStringLogin, "select " & f & " from powers where userid=?", id) & "")).ToList()
+                            ProgramHost.PressKey(l.DGV, Keys.Enter)
+                            Dim p = ProgramHost.Forms.PowerForm
+                            ProgramHost.PressKey(p.txtSearch, Keys.Enter)
+                            ProgramHost.PressKey(p.txtWhere, Keys.Enter)
+                            Assert.True(p.DGV.Rows.Count > 176)
+                            ProgramHost.PressKey(p.DGV, Keys.Escape)
+                            Dim after = fields.Select(Function(f) RTrim(JetTestDb.Scalar(connectionStringLogin, "select " & f & " from powers where userid=?", id) & "")).ToList()
+                            l.BtnCLose.PerformClick()
+                            For i = 0 To fields.Length - 1
+                                Assert.Equal(before(i), after(i))
+                            Next
+                        End Sub)
+    End Sub
+
     ''' <summary>What a restart runs for the open year (getcompYear, Registration: ProcessForm's loaders up to the refusing licence check), then what its pass runs.</summary>
     Private Shared Sub ReopenYear()
         ProgramHost.Dialogs.Clear()
