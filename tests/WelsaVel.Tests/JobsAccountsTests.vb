@@ -577,6 +577,35 @@ Public Class JobsAccountsTests
                   End Sub)
     End Sub
 
+    ' The P&L's preview (Ctrl+P, View) at 25 %, then "-" six times: the zoom stops at 5 %, as the
+    ' preview control refuses a zoom of 0 or less.
+    <Fact>
+    Public Sub ProfitAndLoss_Preview_ZoomOutStopsAt5Percent()
+        ProgramHost.RunDayFirst(Sub()
+                      ProgramHost.ClickMenu("menuPandL")
+                      Dim pl = newProfitLossForm(plInd)
+                      ProgramHost.TypeKey(pl.DGV_GP, ChrW(16))
+                      pl.btnView.PerformClick()
+                      Dim pv = ProgramHost.Forms.PrintPriviewForm
+                      Assert.True(pv.Visible)
+                      Dim zoom = uset_PrintPageZoom
+                      Try
+                          pv.zoom25.PerformClick()
+                          For i = 1 To 6
+                              GetType(PrintPriviewForm).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pv, {New Message(), Keys.Subtract})
+                          Next
+                          Assert.Equal("5 %", pv.zoomPer.Text)
+                          Assert.True(pv.PrintPreviewControl1.Zoom > 0)
+                      Finally
+                          UpdateUserSetting(currentuserID, "mf1", 16, 3, Left(zoom & "   ", 3))
+                          uset_PrintPageZoom = zoom
+                      End Try
+                      pv.btnClose.PerformClick()
+                      pl.Close()
+                      ProgramHost.Forms.mainform.Enabled = True
+                  End Sub)
+    End Sub
+
     <Fact>
     Public Sub I2_ProfitAndLoss_ShorterPeriod_GivesTheSmallerSales()
         ProgramHost.RunDayFirst(Sub()

@@ -892,6 +892,36 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ' A rate edited in the quantity-wise price list with its From date only half typed: the new
+    ' rate is saved (the half date is left out, as the insert leaves it out).
+    <Fact>
+    Public Sub E3_QtyWisePriceList_RateEditedWithAHalfDate_IsSaved()
+        ProgramHost.RunDayFirst(Sub()
+                            CreateItem("E3 QTY SOAP", "E3 QTY SOAP", 60, 50, 40, "T", 5, "E3 GROUP")
+                            Dim code = CDbl(Scalar("select code from items where billname=?", "E3 QTY SOAP"))
+                            JetTestDb.Run(connectionString, "insert into rate(srno,code,ratea,edisc1,prate) values(?,?,?,?,?)", 9301, code, 55, 10, 40)
+                            Try
+                                Grant(13)
+                                ProgramHost.ClickMenu("QtyWisePriceListMenu")
+                                Dim f = ProgramHost.Forms.PriceListQtyWise
+                                Dim rate = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) Val(r.Cells("srno").Value & "") = 9301).Cells("billname")
+                                f.DGV.CurrentCell = rate
+                                ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                ' Mono's grid moves to the next row after the handled Enter (.NET does not): back to the rate's row.
+                                f.DGV.CurrentCell = rate
+                                Assert.True(f.txtRate.Visible)
+                                f.txtDF.Text = "1205"
+                                f.txtRate.Text = "66"
+                                ProgramHost.PressKey(f.txtRate, Keys.Enter)
+                                Assert.Equal(66.0, CDbl(Scalar("select ratea from rate where srno=?", 9301)))
+                                f.Close()
+                                ProgramHost.Forms.mainform.Enabled = True
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from rate where srno=?", 9301)
+                            End Try
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub E4_FormulaList_IsShown()
         ProgramHost.Run(Sub()
