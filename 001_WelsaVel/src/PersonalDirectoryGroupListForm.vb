@@ -96,10 +96,10 @@ Public Class PersonalDirectoryGroupListForm
     End Sub
 
     Sub Load_Group()
+        Dim cn As New OleDbConnection
         Try
             If myWhereCondition Is Nothing Then myWhereCondition = String.Empty
             If myExtraFieldName Is Nothing Then myExtraFieldName = String.Empty
-            Dim cn As New OleDbConnection
             cn.ConnectionString = connectionString
             cn.Open()
 
@@ -141,7 +141,7 @@ Public Class PersonalDirectoryGroupListForm
                     DGV.Columns("gname").Width = DGV.Width - 150
                     DGV.Columns("gname").Visible = True
                     DGV.Columns("gname").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
-                    DGV.Columns("cnt").DisplayIndex = 1
+                    DGV.Columns("cnt").DisplayIndex = 2
                     DGV.Columns("cnt").Width = 100
                     DGV.Columns("cnt").Visible = True
                     DGV.Columns("cnt").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
@@ -161,6 +161,8 @@ Public Class PersonalDirectoryGroupListForm
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            cn.Dispose()
         End Try
     End Sub
 
