@@ -24,8 +24,9 @@ Partial Public Class PersonalDirectoryListForm
         pleasewaitform.Refresh()
         WaitShadow.Refresh()
         Refresh()
+        Dim MyCon As New OleDbConnection
+        Dim createShown As Boolean
         Try
-            Dim MyCon As New OleDbConnection
             MyCon.ConnectionString = connectionString
             MyCon.Open()
             Dim MyCmd As New OleDbCommand
@@ -167,7 +168,9 @@ Partial Public Class PersonalDirectoryListForm
             FormatDataGridView(DGV, StyleGrid.Bold, Me.BackColor, "Courier New", Color.Blue, Color.Blue, Color.White, 4)
             DGV.AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromOle(RGB(BackColor.R + 5, BackColor.G + 5, BackColor.B + 5))
             If myDt.Rows.Count = 0 Then
+                DGV.DataSource = myDt
                 Enabled = False
+                createShown = True
                 PersonalDirectoryCreateForm.meLoadAs = "new"
                 PersonalDirectoryCreateForm.meLoadFrom = Name
                 PersonalDirectoryCreateForm.Show()
@@ -215,11 +218,12 @@ Partial Public Class PersonalDirectoryListForm
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+            MyCon.Close()
 
         End Try
         pleasewaitform.Close()
         WaitShadow.Close()
-        Enabled = True
+        Enabled = Not createShown
         DGV.Focus()
     End Sub
 #End Region
@@ -245,14 +249,14 @@ Partial Public Class PersonalDirectoryListForm
         sender.DefaultCellStyle.SelectionBackColor = Color.Blue
         sender.DefaultCellStyle.SelectionForeColor = Color.White
         MainMdi.ssCommand.Text = "F2-Create Power   F3-Edit Power"
-        DGV.Rows(DGV.CurrentRow.Index).DefaultCellStyle.SelectionForeColor = Color.Red
+        If DGV.CurrentRow IsNot Nothing Then DGV.Rows(DGV.CurrentRow.Index).DefaultCellStyle.SelectionForeColor = Color.Red
     End Sub
 
     Private Sub DGV_Power_Leave(sender As Object, e As EventArgs) Handles DGV_Power.Leave
         sender.DefaultCellStyle.SelectionBackColor = BackColor
         sender.DefaultCellStyle.SelectionForeColor = Color.Red
         MainMdi.ssCommand.Text = ""
-        DGV.Rows(DGV.CurrentRow.Index).DefaultCellStyle.SelectionForeColor = Color.White
+        If DGV.CurrentRow IsNot Nothing Then DGV.Rows(DGV.CurrentRow.Index).DefaultCellStyle.SelectionForeColor = Color.White
     End Sub
 
 End Class
