@@ -20,7 +20,7 @@ Partial Public Class PersonalDirectoryListForm
         Dim WS As Microsoft.Office.Interop.Excel.Worksheet = Nothing
         Dim iRow As Integer = 0
         Dim iCol As Integer = 1
-        Dim sfile As String = "AddressBook_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim sfile As String = "AddressBook_" & Now.Date.ToString("dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = Application.StartupPath & "\reports\" & sfile & ".xls"
         Dim pdffile As String = Application.StartupPath & "\reports\" & sfile
         Try
