@@ -237,7 +237,7 @@ Partial Public Class PersonalDirectoryListForm
 
 
         ' The time to the second keeps exports made in different seconds from sharing a file name.
-        Dim fileName = "Birthdays_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim fileName = "Birthdays_" & Format(Now, "dd-MMM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" & fileName & ".xls"
         Dim pdfFile As String = My.Application.Info.DirectoryPath & "\reports\" & fileName
         Dim FullRowReport As String = String.Empty
@@ -369,6 +369,14 @@ Partial Public Class PersonalDirectoryListForm
             MsgBox(ex.ToString)
         Finally
             ' This runs on success and failure alike, so the COM references are always released.
+            ' A hidden Excel instance is closed here; a shown one stays open for the user.
+            Try
+                If Not xlsApp.Visible Then
+                    If xlsBook IsNot Nothing Then xlsBook.Close(False)
+                    xlsApp.Quit()
+                End If
+            Catch
+            End Try
             releaseObject(xlsApp)
             releaseObject(xlsBook)
             releaseObject(xlsSheet)
