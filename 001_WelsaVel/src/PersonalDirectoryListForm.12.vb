@@ -34,7 +34,7 @@ Partial Public Class PersonalDirectoryListForm
         Dim worksheet As Excel.Worksheet = Nothing
         Dim C As Integer = 0
         Dim R As Integer = 1
-        Dim Title As String = "Anniversaries_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+        Dim Title As String = "Anniversaries_" & Now.ToString("dd-MM-yyyy") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ' Kept in a field because Email_send attaches whatever path the last export left here.
         ExcelFilename = My.Application.Info.DirectoryPath & "\reports\" + Title + ".xls"
         Dim PDFFilename As String = My.Application.Info.DirectoryPath & "\reports\" + Title
