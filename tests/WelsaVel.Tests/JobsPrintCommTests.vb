@@ -154,6 +154,55 @@ Public Class JobsPrintCommTests
                         End Sub)
     End Sub
 
+    ' A filter that no member meets empties the list and its count (the earlier rows stayed on screen), and the
+    ' list stays disabled while the new-member form that it opens is shown; Escape there gives the list back.
+    <Fact>
+    Public Sub DirectoryMembers_FilterMatchingNone_EmptiesTheList()
+        ProgramHost.Run(Sub()
+                            NewMember("M HARI OM", "9811100004")
+                            ProgramHost.ClickMenu("menuMembers")
+                            Dim f = ProgramHost.Forms.PersonalDirectoryListForm
+                            Assert.NotEqual("0", f.lblCount.Text)
+                            ProgramHost.PressKey(f.DGV, Keys.F10)
+                            For n = 1 To 3
+                                ProgramHost.TypeKey(f.txtDesc, " "c)
+                            Next
+                            Assert.Equal("EXACT", f.txtDesc.Text)
+                            f.txtDescText.Text = "M NO SUCH DESCRIPTION"
+                            f.btnFilterOk.PerformClick()
+                            Assert.Equal("0", f.lblCount.Text)
+                            Assert.Equal(0, f.DGV.Rows.Count)
+                            Dim c = ProgramHost.Forms.PersonalDirectoryCreateForm
+                            Assert.True(c.Visible)
+                            Assert.False(f.Enabled)
+                            ProgramHost.PressKey(c.txtCname, Keys.Escape)
+                            Assert.True(f.Enabled)
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
+    ' The telephone book to Excel from the list's print menu: the workbook is saved, with the member in it (the
+    ' short date in its name put slashes in the path, so the save failed).
+    <Fact>
+    Public Sub DirectoryPhoneBook_ExportedToExcel_IsSaved()
+        ProgramHost.Run(Sub()
+                            NewMember("M JAI PRAKASH", "9811100005")
+                            ProgramHost.ClickMenu("menuMembers")
+                            Dim f = ProgramHost.Forms.PersonalDirectoryListForm
+                            ProgramHost.Raise(f.pbPrint, "OnClick", EventArgs.Empty)
+                            f.btnRptTelephoneBook.PerformClick()
+                            ProgramHost.Answers.Enqueue(DialogResult.No)
+                            Dim before = ProgramHost.Dialogs.Count
+                            f.btnRptExcel.PerformClick()
+                            Assert.Equal({"Entry Date Wise Report"}, ProgramHost.Dialogs.Skip(before))
+                            Dim book = CStr(f.GetType().GetField("ExcelFilename", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                            Using pkg As New OfficeOpenXml.ExcelPackage(New FileInfo(book))
+                                Assert.Contains("M JAI PRAKASH", pkg.Workbook.Worksheets(1).Cells.Select(Function(c) CStr(c.Value)))
+                            End Using
+                            ProgramHost.PressKey(f.DGV, Keys.Escape)
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub MemberSms_And_WhatsApp_ReachTheGateways()
         ProgramHost.Run(Sub()
