@@ -69,7 +69,6 @@ Public Class PDCpostForm
     Public myVchContinueDr, myVchContinueCr As String
     Public mySeriesCr, mySeriesDr As String
     Dim vchValidate As Boolean
-    Dim recordsSaved As Boolean
     Dim myVchKey As Integer
     Dim rowPerPage As Integer
     Dim curPage As Integer
@@ -537,12 +536,12 @@ Public Class PDCpostForm
     ''' <summary>
     ''' Posts every ticked cheque as a deposit dated txtDateDeposite under slip txtEntryNo.
     ''' txtDateDeposite must hold a date Convert.ToDateTime can parse, or the first ticked row
-    ''' throws and the catch restores the form and shows the message.
+    ''' throws and the catch restores the form and shows the message. Returns whether every
+    ''' ticked cheque was posted.
     ''' </summary>
-    Public Sub Save_Records()
+    Public Function Save_Records() As Boolean
         Dim myConn As New OleDbConnection
         Dim myTrans As OleDbTransaction = Nothing
-        recordsSaved = False
         Try
             Me.Enabled = False
             WaitShadow.Show()
@@ -767,7 +766,7 @@ Public Class PDCpostForm
             pleasewaitform.Close()
             WaitShadow.Close()
             Me.Enabled = True
-            recordsSaved = True
+            Return True
         Catch ex As Exception
             If myTrans IsNot Nothing Then myTrans.Rollback()
             myConn.Close()
@@ -775,8 +774,9 @@ Public Class PDCpostForm
             WaitShadow.Close()
             Me.Enabled = True
             MsgBox(ex.ToString)
+            Return False
         End Try
-    End Sub
+    End Function
     ''' <summary>
     ''' Recomputes the balance of every voucher that vchnoOut adjusts (its pend rows of type 'A').
     ''' Only adjustments for party ord that are no longer post-dated are counted.
@@ -1179,8 +1179,7 @@ Public Class PDCpostForm
         panelShadow.Visible = False
         ' A successful save is followed straight by the print dialog; a failed one reloads the
         ' pending cheques and returns to the grid.
-        Save_Records()
-        If recordsSaved Then
+        If Save_Records() Then
             Shadow("print")
             btnPrint.Focus()
         Else
