@@ -285,7 +285,7 @@ Public Class JobsAccountsTests
     ''' remarks) and saved; each is a voucher of its own against CASH, and the cash book lists them.
     ''' </summary>
     <Fact>
-    Public Sub G2_SingleEntryCashBook_SavesReceiptsAndPayment()
+    Public Sub SingleEntryCashBook_SavesReceiptsAndPayment()
         ProgramHost.RunDayFirst(Sub()
                       ' SetUps > Accounts: single entry asks the date and the remarks on each line.
                       Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
@@ -346,7 +346,7 @@ Public Class JobsAccountsTests
     ''' post-dated line (no bank yet); Cheque Receipt Deposit Slip on a bank lists it up to today.
     ''' </summary>
     <Fact>
-    Public Sub G3_PostDatedChequeReceipt_IsListedOnTheDepositSlip()
+    Public Sub PostDatedChequeReceipt_IsListedOnTheDepositSlip()
         ProgramHost.RunDayFirst(Sub()
                       Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
                       Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
@@ -390,7 +390,7 @@ Public Class JobsAccountsTests
     ''' Yes, no print); Cheque Receipt Deposit Report on the bank lists it for the deposit date typed.
     ''' </summary>
     <Fact>
-    Public Sub G3_DepositReport_ListsTheChequesOfTheDateTyped()
+    Public Sub DepositReport_ListsTheChequesOfTheDateTyped()
         ProgramHost.RunDayFirst(Sub()
                       Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
                       Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
@@ -607,7 +607,7 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
-    Public Sub I2_ProfitAndLoss_ShorterPeriod_GivesTheSmallerSales()
+    Public Sub ProfitAndLoss_ShorterPeriod_GivesTheSmallerSales()
         ProgramHost.RunDayFirst(Sub()
                       SaveJournal("500", "G COUNTER SALES", "J62", "SALES (LOCAL)")
                       ProgramHost.ClickMenu("menuPandL")
@@ -635,7 +635,7 @@ Public Class JobsAccountsTests
     ' P&L from after the year's start with the opening rolled forward: a sale cancelled before that
     ' start (3 at purchase rate 100) leaves the closing stock as it was, as the period itself leaves it out.
     <Fact>
-    Public Sub I2_ProfitAndLoss_LaterStart_OpeningLeavesOutACancelledSale()
+    Public Sub ProfitAndLoss_LaterStart_OpeningLeavesOutACancelledSale()
         ProgramHost.RunDayFirst(Sub()
                       CreateItem("I2 CANCEL SOAP", "I2 CANCEL SOAP", 200, 150, 100, "T", 5, "I2 GROUP")
                       Dim item = CDbl(Query("select code from items where billname=?", "I2 CANCEL SOAP").Rows(0)(0))
@@ -750,7 +750,7 @@ Public Class JobsAccountsTests
     End Sub
 
     <Fact>
-    Public Sub H1_DebtorsLedgers_PrintPanel_PreviewsTheList()
+    Public Sub DebtorsLedgers_PrintPanel_PreviewsTheList()
         ProgramHost.RunDayFirst(Sub()
                       SaveJournal("100")
                       ProgramHost.ClickMenu("menuDebtorsLedgers")
@@ -854,7 +854,7 @@ Public Class JobsAccountsTests
     ''' voucher holds the new amount, no second one is made.
     ''' </summary>
     <Fact>
-    Public Sub G2_SingleEntryReceipt_ReopenedFromTheCashBook_IsModified()
+    Public Sub SingleEntryReceipt_ReopenedFromTheCashBook_IsModified()
         ProgramHost.RunDayFirst(Sub()
                       ' Receipts may be modified up to 999 days back (the user's receipt days, as the powers give them; a new
                       ' user's are blank, and Modify then says "You Dont have permission").
@@ -927,7 +927,7 @@ Public Class JobsAccountsTests
     ''' workbook to the mail stand-in.
     ''' </summary>
     <Fact>
-    Public Sub J1_VatSaleRegister_PrintForm_PreviewsExportsAndMails()
+    Public Sub VatSaleRegister_PrintForm_PreviewsExportsAndMails()
         ProgramHost.RunDayFirst(Sub()
                       JobsReportsTests.MakeData()
                       ' A GST forms list an earlier job left open is left as its user leaves it (Escape): the menu then loads its own list.
@@ -981,7 +981,7 @@ Public Class JobsAccountsTests
     ''' total show the return negative: -105, -100 and the two taxes' -5 under others.
     ''' </summary>
     <Fact>
-    Public Sub J1_VatSaleRegister_CreditNoteOfTwoOtherLines_ShowsThemNegativeInItsRowAndTotal()
+    Public Sub VatSaleRegister_CreditNoteOfTwoOtherLines_ShowsThemNegativeInItsRowAndTotal()
         ProgramHost.RunDayFirst(Sub()
                       For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
                           ProgramHost.PressKey(open.DGV, Keys.Escape)
@@ -1032,7 +1032,7 @@ Public Class JobsAccountsTests
     ''' second's once (Cr 80). Under each party's name its CREDIT heading, then its bill with the ledger's whole amount.
     ''' </summary>
     <Fact>
-    Public Sub J1_VatSaleRegister_PartyWise_SumsALedgerPostedTwice_AndHeadsEachPartysStatus()
+    Public Sub VatSaleRegister_PartyWise_SumsALedgerPostedTwice_AndHeadsEachPartysStatus()
         ProgramHost.RunDayFirst(Sub()
                       For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
                           ProgramHost.PressKey(open.DGV, Keys.Escape)
@@ -1088,7 +1088,7 @@ Public Class JobsAccountsTests
     ''' the supplier of a journal, Ctrl+P opens the multi-print panel, Enter through its boxes, View: both ledgers previewed.
     ''' </summary>
     <Fact>
-    Public Sub H3_MultiLedgerPrinting_PreviewsTwoTickedLedgers()
+    Public Sub MultiLedgerPrinting_PreviewsTwoTickedLedgers()
         ProgramHost.RunDayFirst(Sub()
                       Dim no = SaveJournal("70")
                       ProgramHost.ClickMenu("menuMultiPrintingLedger")

@@ -132,7 +132,7 @@ Public Class JobsChartFormsTests
     ' re-adjust screen, "UPDATE OUTSTANDING") makes them, and Debtors > Whole Party then lists the
     ' unpaid bill with its balance.
     <Fact>
-    Public Sub H5_ReAdjustedOutstanding_ListsTheUnpaidCreditBill()
+    Public Sub ReAdjustedOutstanding_ListsTheUnpaidCreditBill()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-outstanding", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("H5 DEBTOR", "H5S1", JobsReportsTests.ItemCode, 2)
@@ -161,7 +161,7 @@ Public Class JobsChartFormsTests
     ' 115 still open, so the bill's adjustments in pend total 315. Before the mend the second
     ' advance took the bill's open part as 315 plus the 200 already applied and adjusted 400.
     <Fact>
-    Public Sub H5_ReAdjustedOutstanding_TwoOpeningAdvancesAdjustNoMoreThanTheBill()
+    Public Sub ReAdjustedOutstanding_TwoOpeningAdvancesAdjustNoMoreThanTheBill()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-openings", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("H5 ADVANCE DEBTOR", "H5A1", JobsReportsTests.ItemCode, 2)
@@ -187,7 +187,7 @@ Public Class JobsChartFormsTests
     ' stays an advance of 100. Before the mend the advance's leftover row (invtype unset) stopped
     ' the party's rebuild on the receipt ("KIRAN 1"), and no row was written for the receipt.
     <Fact>
-    Public Sub H5_ReAdjustedOutstanding_ReceiptAfterALeftoverAdvanceStaysItsOwnAdvance()
+    Public Sub ReAdjustedOutstanding_ReceiptAfterALeftoverAdvanceStaysItsOwnAdvance()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-receipt", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("H5 RECEIPT DEBTOR", "H5R1", JobsReportsTests.ItemCode, 2)
@@ -214,7 +214,7 @@ Public Class JobsChartFormsTests
     ' receipt under it. Before the mend the load read the adjustment's type, which the pend query did
     ' not select, and stopped at the bill ("Error loading data").
     <Fact>
-    Public Sub H5_WholeParty_AdjustmentAll_ListsTheReceiptUnderTheBill()
+    Public Sub WholeParty_AdjustmentAll_ListsTheReceiptUnderTheBill()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-adjall", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("H5 ADJUSTED DEBTOR", "H5J1", JobsReportsTests.ItemCode, 2)
@@ -247,7 +247,7 @@ Public Class JobsChartFormsTests
     ' bill of 40 days back is listed and its bill of today is not. Before the mend an empty From
     ' left out the date condition, so bills after To were listed too.
     <Fact>
-    Public Sub H5_WholeParty_BillDateToOnly_LeavesOutLaterBills()
+    Public Sub WholeParty_BillDateToOnly_LeavesOutLaterBills()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-todate", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("H5 TODATE DEBTOR", "H5T1", JobsReportsTests.ItemCode, 2)
@@ -275,7 +275,7 @@ Public Class JobsChartFormsTests
     ' Group Summary lists the account groups; Enter on Sundry Debtors opens its ledgers, where
     ' a party's credit bill shows as its debit balance.
     <Fact>
-    Public Sub I4_GroupSummary_OpensSundryDebtorsWithTheParty()
+    Public Sub GroupSummary_OpensSundryDebtorsWithTheParty()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("I4-groups", Sub()
                     JobsUtilitiesTests.PartyWithBill("I4 DEBTOR", "I4S1", JobsReportsTests.ItemCode, 2)
@@ -299,7 +299,7 @@ Public Class JobsChartFormsTests
     ' SetUps > Misc. Reports > Missing Bills: sale bills J5001 to J5003 saved and J5002 deleted;
     ' the preview's list holds J5002 (on a copy of the company whose only sale bills these are).
     <Fact>
-    Public Sub J5_MissingBills_ListsTheDeletedBillsNumber()
+    Public Sub MissingBills_ListsTheDeletedBillsNumber()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("J5-missing", Sub()
                     JetTestDb.Run(connectionString, "delete from mdis where type='S'")
@@ -325,7 +325,7 @@ Public Class JobsChartFormsTests
     ' SetUps > Misc. Reports > Duplicate Bills: sale bills J6001 and J6002 saved on the year's first day and J6001
     ' again on the next; the preview's list holds the two J6001 (on a copy of the company whose only sale bills these are).
     <Fact>
-    Public Sub J6_DuplicateBills_ListsANumberReusedOnAnotherDay()
+    Public Sub DuplicateBills_ListsANumberReusedOnAnotherDay()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("J6-duplicate", Sub()
                     JetTestDb.Run(connectionString, "delete from mdis where type='S'")
@@ -349,7 +349,7 @@ Public Class JobsChartFormsTests
     ' Reports > Other > Ledger List: "+" on the list type offers the types, PHONE BOOK is
     ' picked, and the preview's list holds the company's ledgers with their group.
     <Fact>
-    Public Sub L5_LedgerList_PhoneBookPreviewListsTheLedgers()
+    Public Sub LedgerList_PhoneBookPreviewListsTheLedgers()
         Job(Sub()
                 ProgramHost.ClickMenu("menuOtherLedgerListReport")
                 Dim f = ProgramHost.Forms.DailyListReportForm
@@ -374,7 +374,7 @@ Public Class JobsChartFormsTests
     ' Daily Analysis > Today's Purchase-Sale (the stock and sales analysis on the last bill's
     ' day): the item's purchase of 10, sale of 4 and closing 6 in the preview's list (all stores: Z).
     <Fact>
-    Public Sub K3_TodaysPurchaseSale_ShowsTheDaysReceiptAndIssue()
+    Public Sub TodaysPurchaseSale_ShowsTheDaysReceiptAndIssue()
         Job(Sub()
                 ProgramHost.ClickMenu("menuTodayPurSaleStock")
                 Dim f = ProgramHost.Forms.StockSalesAnalysisForm
@@ -394,7 +394,7 @@ Public Class JobsChartFormsTests
     ' Daily Working > Stock & Sales Analysis, Size Wise YES picked with "+": the purchase of 10 and sale of 4 are one
     ' batch (no batch given); the mend takes each batch once (before it, each of its rows re-added the batch: 20, 8, 12).
     <Fact>
-    Public Sub L4_StockSalesAnalysis_SizeWiseCountsTheBatchOnce()
+    Public Sub StockSalesAnalysis_SizeWiseCountsTheBatchOnce()
         Job(Sub()
                 ProgramHost.ClickMenu("menuStockSalesAnalysys")
                 Dim f = ProgramHost.Forms.StockSalesAnalysisForm
@@ -415,7 +415,7 @@ Public Class JobsChartFormsTests
     ' Daily Analysis > Narcotics/Schedule report, NARCOTICS picked with "+": the day's sale of
     ' an item marked narcotic (as the item master marks it; on a copy of the company) is listed.
     <Fact>
-    Public Sub K3_NarcoticsReport_ListsTheMarkedItemsSale()
+    Public Sub NarcoticsReport_ListsTheMarkedItemsSale()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("K3-narcotics", Sub()
                     JetTestDb.Run(connectionString, "update items set narco='Yes' where billname=?", "J SOAP")
@@ -441,7 +441,7 @@ Public Class JobsChartFormsTests
     ' A batch of the item given in Stock Opening with an expiry next month (on a copy of the
     ' company); Daily Analysis > Near Expiry, on its default three months, lists it with its stock.
     <Fact>
-    Public Sub K3_NearExpiry_ListsTheBatchExpiringInThePeriod()
+    Public Sub NearExpiry_ListsTheBatchExpiringInThePeriod()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("K3-expiry", Sub()
                     Dim expiry = Format(Today.AddMonths(1), "dd-MM-yyyy")
@@ -479,7 +479,7 @@ Public Class JobsChartFormsTests
     ' period, Enter on one cheque's row and its clearing date confirmed with Enter save the date and add the
     ' cheque to the reconciled figures; the other cheque stays unreconciled.
     <Fact>
-    Public Sub H4_BankReconciliation_SavesTheClearingDateOfOneCheque()
+    Public Sub BankReconciliation_SavesTheClearingDateOfOneCheque()
         ProgramHost.RunDayFirst(Sub()
                 JobsMastersTests.AddLedger("H4 BANK", "BANK ACCOUNTS")
                 Dim pay = Function(chq As String, amount As String) As String
@@ -536,7 +536,7 @@ Public Class JobsChartFormsTests
     ' Dues/Outstanding > Debtors > Single Party: PageDown on the filter opens the debtors' list, Enter on the
     ' party lists its unpaid credit bill (its open-bill rows made by the re-adjust screen, as in the whole-party run).
     <Fact>
-    Public Sub H5_SingleParty_ListsThePartysUnpaidCreditBill()
+    Public Sub SingleParty_ListsThePartysUnpaidCreditBill()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-single", Sub()
                     JobsUtilitiesTests.PartyWithBill("H5 SINGLE DEBTOR", "H5S2", JobsReportsTests.ItemCode, 2)
@@ -565,7 +565,7 @@ Public Class JobsChartFormsTests
     ' Debtors > Whole Party with Over Days 20 and Print EMI 5: a party's bill of 40 days back is listed and its bill of
     ' today is not (it stays in the loaded table), so the previewed list must still close the last party with its total.
     <Fact>
-    Public Sub C12_PrintEmiNumber_OverDaysFilter_ClosesTheLastPartysTotal()
+    Public Sub PrintEmiNumber_OverDaysFilter_ClosesTheLastPartysTotal()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("C12-emi", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("C12 DEBTOR", "C12T", JobsReportsTests.ItemCode, 2)
@@ -599,7 +599,7 @@ Public Class JobsChartFormsTests
     ' Debtors > Whole Party, Page AGEING with Address YES, previewed: the party's ageing row is followed by its
     ' address row. Before the mend the bills' loop had already marked the party's row, so no address row was added.
     <Fact>
-    Public Sub C12_Ageing_WithAddress_ListsThePartysAddressRow()
+    Public Sub Ageing_WithAddress_ListsThePartysAddressRow()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("C12-ageing", Sub()
                     Dim party = JobsUtilitiesTests.PartyWithBill("C12 AGEING DEBTOR", "C12A", JobsReportsTests.ItemCode, 2)
@@ -633,7 +633,7 @@ Public Class JobsChartFormsTests
     ' REGISTER) previewed on the day lists the sale JS1; back on the VAT list, H (L.B.T. Detail) previewed on the day
     ' (PURCHASE) lists the purchase JP1.
     <Fact>
-    Public Sub J3_VatForms_SaleRegisterAndLbtDetailListTheDaysBills()
+    Public Sub VatForms_SaleRegisterAndLbtDetailListTheDaysBills()
         Job(Sub()
                 Dim listed = Function(f As Form) CType(f.GetType().GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).Select(Function(x) x("vcn") & "").ToList()
                 ProgramHost.ClickMenu("menuVATFORMS")
@@ -664,7 +664,7 @@ Public Class JobsChartFormsTests
     ' Final Books > Form Issuable/Receivable: the purchase JP1 given form C number C77 (as its other details, Ctrl+T,
     ' save them; on a copy of the company), Accept on the year: the list holds the purchase with its form.
     <Fact>
-    Public Sub J3_FormIssuable_ListsThePurchaseWithItsForm()
+    Public Sub FormIssuable_ListsThePurchaseWithItsForm()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("J3-cform", Sub()
                     JetTestDb.Run(connectionString, "update mdis set form='C', formno='C77' where type='P' and vcn='JP1'")
@@ -684,7 +684,7 @@ Public Class JobsChartFormsTests
     ' only): the default printer, CUPS's PDF printer, writes the list into ~/PDF (under the document's name, written over
     ' each time), and the file holds the ledgers' rows.
     <Fact>
-    Public Sub L5_LedgerList_PrintedPhoneBookFileHoldsTheLedgers()
+    Public Sub LedgerList_PrintedPhoneBookFileHoldsTheLedgers()
         Job(Sub()
                 Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "PDF")
                 Dim start = Now.AddSeconds(-1)

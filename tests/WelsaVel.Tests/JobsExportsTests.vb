@@ -39,7 +39,7 @@ Public Class JobsExportsTests
     End Function
 
     <Fact>
-    Public Sub M2_PartySummary_ExportsAWorkbookWithItsRows()
+    Public Sub PartySummary_ExportsAWorkbookWithItsRows()
         Job(Sub()
             Dim reports = Path.Combine(Folder, "Reports")
             Dim before = Directory.GetFiles(reports)
@@ -57,7 +57,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub M3_PartySummary_ExportsAPdf()
+    Public Sub PartySummary_ExportsAPdf()
         Job(Sub()
             Dim reports = Path.Combine(Folder, "Reports")
             Dim before = Directory.GetFiles(reports)
@@ -75,7 +75,7 @@ Public Class JobsExportsTests
 
     ' Daily Analysis > Party Statement, items NO, Excel on a party's credit sale of 4 at 150 (a party the picker lists, on a copy of the company): the grand totals, cash 0 and credit 630, sit under the CASH and CREDIT headings.
     <Fact>
-    Public Sub M2_PartyStatement_ExportsTheGrandTotalsUnderCashAndCredit()
+    Public Sub PartyStatement_ExportsTheGrandTotalsUnderCashAndCredit()
         Job(Sub()
             JobsUtilitiesTests.OnCopy("M2-statement", Sub()
                 JobsUtilitiesTests.PartyWithBill("M2 DEBTOR", "M2S1", JobsReportsTests.ItemCode, 4)
@@ -101,7 +101,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr3bTemplate_UnpacksGstNewZip()
+    Public Sub Gstr3bTemplate_UnpacksGstNewZip()
         Job(Sub()
             ' The template LSKJgt.DLL is unpacked from the GST_NEW.ZIP that ships beside the program.
             Dim template = Path.Combine(Folder, "LSKJgt.DLL")
@@ -176,7 +176,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub N2_EwayBill_IsGeneratedAndItsJsonWritten()
+    Public Sub EwayBill_IsGeneratedAndItsJsonWritten()
         Job(Sub()
             ' The company's GSTIN, as its master holds it (the test company has none); e-invoices not
             ' required (SetUps: the e-way menu then offers A. direct generation, B. the JSON).
@@ -231,7 +231,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub N2b_EwayBill_ByRail_ListsTheBill()
+    Public Sub EwayBill_ByRail_ListsTheBill()
         Job(Sub()
             Dim gstin = CompGSTno, einv = Setting.EInvoiceRequired
             CompGSTno = "27AAACT1234A1Z1" : Setting.EInvoiceRequired = "N"
@@ -258,7 +258,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub N3_EInvoice_RequestIsBuiltForTheBill()
+    Public Sub EInvoice_RequestIsBuiltForTheBill()
         Job(Sub()
             Dim einv = Setting.EInvoiceRequired
             Setting.EInvoiceRequired = "Y"
@@ -286,7 +286,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub N3_EInvoiceCredits_AreAskedOfTheService()
+    Public Sub EInvoiceCredits_AreAskedOfTheService()
         ProgramHost.Run(Sub()
                             ' The only e-invoice call the program makes (no code sends the request): SetUps > GST LOGIN
                             ' SETUPS > Check Credit Status asks the web service (the appLoginSer stand-in) for the API balance.
@@ -390,7 +390,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub M4_NewDmpFormat_PreviewsTheBill()
+    Public Sub NewDmpFormat_PreviewsTheBill()
         Job(Sub()
             ' SetUps > Formats, A (INVOICE), F2: "M DMP BILL", printed as D.M.P. (page setting 33), its
             ' items part two columns; F2 in the layout editor previews bill JS1 in it.
@@ -416,7 +416,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub M5_NewLabelFormat_PrintsLabelsOfTwoItems()
+    Public Sub NewLabelFormat_PrintsLabelsOfTwoItems()
         Job(Sub()
             ' A second item beside the bills' J SOAP, by the item import's writer.
             If CInt(JetTestDb.Scalar(connectionString, "select count(*) from items where billname=?", "M OIL")) = 0 Then
@@ -454,7 +454,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub M5_LedgerLabelsOneAcross_PreviewsTwoTickedBillsDownTheSheet()
+    Public Sub LedgerLabelsOneAcross_PreviewsTwoTickedBillsDownTheSheet()
         Job(Sub()
             ' A second sale of today beside JS1: one J SOAP to a new party, keyed and saved.
             JobsMastersTests.AddLedger("M LABEL STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -492,7 +492,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub J4_GstNewForms_ScansTheBillPicture()
+    Public Sub GstNewForms_ScansTheBillPicture()
         ' The bill picture, drawn by ImageMagick, where the menu reads i:\BILLPIC3.jpeg: under MONO_IOMAP the folder
         ' "i:" of the current folder. The Form Recognizer stand-in (built with the tests) reads it with tesseract.
         Dim drive = Path.Combine(Directory.GetCurrentDirectory(), "i:"), picture = Path.Combine(Folder, "BILLPIC3.jpeg")
@@ -533,7 +533,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub T1_UploadDataToServer_StopsAtTheAddOnCheck()
+    Public Sub UploadDataToServer_StopsAtTheAddOnCheck()
         ProgramHost.Run(Sub()
                             ' The syncApp add-on check asks the web service, whose stand-in refuses (no add-on bought):
                             ' the menu opens the app settings instead of the upload screen.
@@ -547,7 +547,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr1Template_FillsTheShippedWorkbook()
+    Public Sub Gstr1Template_FillsTheShippedWorkbook()
         Job(Sub()
             ' The template LSKJgtrV2-8.DLL is unpacked from the GST_NEW.ZIP that ships beside the program.
             File.Delete(Path.Combine(Folder, "LSKJgtrV2-8.DLL"))
@@ -573,7 +573,7 @@ Public Class JobsExportsTests
     ' hsn(b2b) sheet keeps JS1's line (taxable 600) on row 5 and puts the voucher's on the row below it,
     ' not over JS1's row with the two taxables added.
     <Fact>
-    Public Sub J2_Gstr1Template_PutsTheAccountHsnBelowTheSales()
+    Public Sub Gstr1Template_PutsTheAccountHsnBelowTheSales()
         Job(Sub()
             If CInt(JetTestDb.Scalar(connectionString, "select count(*) from hsnmst where nid=9401")) = 0 Then
                 JetTestDb.Run(connectionString, "insert into hsnmst (id, nid, code, details, codetype, gst) values (9401, 9401, '3401', 'SOAP', 'HSN', '5')")
@@ -632,7 +632,7 @@ Public Class JobsExportsTests
     End Function
 
     <Fact>
-    Public Sub J3_RajVat_FormsExportTheDaysSaleAndPurchase()
+    Public Sub RajVat_FormsExportTheDaysSaleAndPurchase()
         Job(Sub()
             ' A GST forms list an earlier job left open is left as its user leaves it (Escape): the menu then loads its own list.
             For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
@@ -650,7 +650,7 @@ Public Class JobsExportsTests
     ' VAT Form 07 A NEW's PART-III (inter-state purchases): a central purchase of 1000 and 25 tax from a party, posted to a
     ' J51 purchase type's ledgers, is listed at its amount 1000 (the ledgers' lines, not the party's, less the tax) and 25.
     <Fact>
-    Public Sub J3_RajVat07A_CentralPurchaseIsListedAtItsAmountLessTax()
+    Public Sub RajVat07A_CentralPurchaseIsListedAtItsAmountLessTax()
         Job(Sub()
             For Each open In Application.OpenForms.OfType(Of VatAndSTListForm)().ToList()
                 ProgramHost.PressKey(open.DGV, Keys.Escape)
@@ -718,7 +718,7 @@ Public Class JobsExportsTests
     End Function
 
     <Fact>
-    Public Sub J2_Gstr2B2bCsv_WritesThePurchaseUnderTheShippedHeader()
+    Public Sub Gstr2B2bCsv_WritesThePurchaseUnderTheShippedHeader()
         Job(Sub()
             ' The template GSTR1CSV\b2b.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
             File.Delete(Path.Combine(Folder, "GSTR1CSV", "b2b.csv"))
@@ -740,7 +740,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr1CdnrCsv_WritesTheCreditNoteUnderTheShippedHeader()
+    Public Sub Gstr1CdnrCsv_WritesTheCreditNoteUnderTheShippedHeader()
         Job(Sub()
             ' The template GSTR1CSV\cdnr.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
             File.Delete(Path.Combine(Folder, "GSTR1CSV", "cdnr.csv"))
@@ -765,7 +765,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr1B2clCsv_WritesTheLargeInterStateSaleUnderTheShippedHeader()
+    Public Sub Gstr1B2clCsv_WritesTheLargeInterStateSaleUnderTheShippedHeader()
         Job(Sub()
             ' The template GSTR1CSV\b2cl.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
             File.Delete(Path.Combine(Folder, "GSTR1CSV", "b2cl.csv"))
@@ -793,7 +793,7 @@ Public Class JobsExportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr2CdnrCsv_WritesTheDebitNoteUnderTheShippedHeader()
+    Public Sub Gstr2CdnrCsv_WritesTheDebitNoteUnderTheShippedHeader()
         Job(Sub()
             ' The template GSTR1CSV\cdnr.csv is unpacked from the GST_NEW.ZIP that ships beside the program.
             File.Delete(Path.Combine(Folder, "GSTR1CSV", "cdnr.csv"))

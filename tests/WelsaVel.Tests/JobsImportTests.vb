@@ -32,7 +32,7 @@ Public Class JobsImportTests
     ' Sales Order > Import Sale Order. An order the app placed (the service's "CART" list, whose
     ' "city" field carries the order date as the form reads it) is listed, marked, and Enter saves it as a sale order.
     <Fact>
-    Public Sub S1_AnAppOrderIsImportedAsASaleOrder()
+    Public Sub AnAppOrderIsImportedAsASaleOrder()
         Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s1-appLoginSer")
         Dim service As Diagnostics.Process = Nothing
         Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
@@ -82,7 +82,7 @@ Public Class JobsImportTests
     ' names (a SQL Server catalog of the OleDb stand-in): the period's invoice is listed, marked, its party and
     ' item mapped (ledger and item lists, Enter), the salesman left unmapped, and the sale bill is written.
     <Fact>
-    Public Sub S3_ADistributorSaleIsImportedAsABill()
+    Public Sub ADistributorSaleIsImportedAsABill()
         Dim setting = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATAORDER.TXT")
         Try
             ProgramHost.RunDayFirst(
@@ -149,7 +149,7 @@ Public Class JobsImportTests
     ' SetUps > Data Transfer (ImportDataForm), CSV entries from a folder whose slipno.csv is empty: the
     ' routine's read of its first row fails and it says "Data on selected path, not found".
     <Fact>
-    Public Sub S5_AnEmptyFileIsReportedAsNoDataOnThePath()
+    Public Sub AnEmptyFileIsReportedAsNoDataOnThePath()
         ProgramHost.Run(Sub()
                             Dim folder = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s5-empty")
                             Directory.CreateDirectory(folder)
@@ -184,7 +184,7 @@ Public Class JobsImportTests
     ' Utilities > Import Accounts > Receipts, Payments and Journals from workbooks in their
     ' column layout: each row becomes a voucher (new parties made under their groups), on a copy of the company.
     <Fact>
-    Public Sub G4_ReceiptsPaymentsAndJournalsFromWorkbooksBecomeVouchers()
+    Public Sub ReceiptsPaymentsAndJournalsFromWorkbooksBecomeVouchers()
         ProgramHost.RunDayFirst(
             Sub()
                 JobsUtilitiesTests.OnCopy("G4-import", Sub()
@@ -210,7 +210,7 @@ Public Class JobsImportTests
     ' the OleDb stand-in, laid out as WavesSelfDoctor makes suppItems) and the pictures in the image host's folder (the
     ' web-service stand-in's images/). Nothing in the programs puts them there. Both are listed, marked (*) and imported.
     <Fact>
-    Public Sub D6_ASuppliersTwoItemsAreImportedAsItems()
+    Public Sub ASuppliersTwoItemsAreImportedAsItems()
         Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "d6-appLoginSer")
         Dim service As Diagnostics.Process = Nothing
         Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
@@ -271,7 +271,7 @@ Public Class JobsImportTests
     ' taken through Wine Reports > Import Price List: IEMS, where the shop code is typed and the brand mapped to the shop's
     ' item; the item's stock is its batch opening. The comparison of the item's group lists both figures and the difference.
     <Fact>
-    Public Sub K4_StockComparisonIems_ListsTheStockBesideTheIemsClosing()
+    Public Sub StockComparisonIems_ListsTheStockBesideTheIemsClosing()
         Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "k4-appLoginSer")
         Dim askBatch = setupmodule.Setting.Askbatch
         Dim service As Diagnostics.Process = Nothing
@@ -337,7 +337,7 @@ Public Class JobsImportTests
     ' Import > Party Master > DEBTOR LEDGER MASTER, file type DATABASE (a table of the company's data): a saved format maps
     ' column A to the party's name and B to its city. A party on the first and third rows is saved once, beside the other.
     <Fact>
-    Public Sub S7_APartyOnTwoRowsOfTheFileIsSavedOnce()
+    Public Sub APartyOnTwoRowsOfTheFileIsSavedOnce()
         ProgramHost.Run(Sub()
                             JetTestDb.Run(connectionString, "create table S7SRC (pname text, city text)")
                             For Each p In {"S7 FIRST TRADERS", "S7 SECOND TRADERS", "S7 FIRST TRADERS"}

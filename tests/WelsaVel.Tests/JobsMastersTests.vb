@@ -49,7 +49,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C1_LedgerAdd_WithGstNumber_IsSaved()
+    Public Sub LedgerAdd_WithGstNumber_IsSaved()
         ProgramHost.Run(Sub()
                             AddLedger("C1 RAM TRADERS", "SUNDRY DEBTORS", Sub(f)
                                                                               f.txtCity.Text = "PUNE"
@@ -63,7 +63,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C1_LedgerAdd_RefusesAnEmptyName()
+    Public Sub LedgerAdd_RefusesAnEmptyName()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("ledadd")
                             Dim f = ProgramHost.Forms.addledgerform
@@ -76,7 +76,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C1_LedgerAdd_GroupListFindsAGroupTypedInLowerCase()
+    Public Sub LedgerAdd_GroupListFindsAGroupTypedInLowerCase()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("ledadd")
                             Dim f = ProgramHost.Forms.addledgerform
@@ -94,7 +94,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C1_LedgerEdit_SavesTheChangedCity()
+    Public Sub LedgerEdit_SavesTheChangedCity()
         ProgramHost.Run(Sub()
                             AddLedger("C1 EDIT TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
                             ProgramHost.ClickMenu("lededit")
@@ -129,7 +129,7 @@ Public Class JobsMastersTests
     End Function
 
     <Fact>
-    Public Sub C1_LedgerList_TypingFindsALedgerAndItsCommandsRunTheirKeys()
+    Public Sub LedgerList_TypingFindsALedgerAndItsCommandsRunTheirKeys()
         ProgramHost.Run(Sub()
                             AddLedger("C1 LIST TRADERS", "SUNDRY DEBTORS", Sub(f) f.txtCity.Text = "PUNE")
                             ProgramHost.ClickMenu("lededit")
@@ -159,7 +159,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C1_LedgerList_CityPickerFindsACityTypedInLowerCase()
+    Public Sub LedgerList_CityPickerFindsACityTypedInLowerCase()
         ProgramHost.Run(Sub()
                             AddLedger("C1 RAIPUR TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "RAIPUR")
                             Try
@@ -183,7 +183,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C1_LedgerPicture_ChosenInItsFileDialogIsSavedAndShownOnTheList()
+    Public Sub LedgerPicture_ChosenInItsFileDialogIsSavedAndShownOnTheList()
         ProgramHost.Run(Sub()
                             ' A 40 x 30 picture on the user's disk.
                             Dim picture = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "C1PHOTO.png")
@@ -225,7 +225,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C4_LedgerOpenings_AreSavedAndListed()
+    Public Sub LedgerOpenings_AreSavedAndListed()
         ProgramHost.Run(Sub()
                             AddLedger("C4 OPENING TRADERS", "SUNDRY DEBTORS", Sub(a)
                                                                                   a.txtGstin.Text = "27AAACO1234A1Z5"
@@ -279,7 +279,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C4_LedgerOpening_AFinanceCompanysBillTakesTheInterestAndDateBoxes()
+    Public Sub LedgerOpening_AFinanceCompanysBillTakesTheInterestAndDateBoxes()
         ProgramHost.Run(Sub()
                             JobsTradeModulesTests.AsCompanyType("FINANCE COMPANY",
                                 Sub()
@@ -316,7 +316,7 @@ Public Class JobsMastersTests
     ' Ledger Opening in a company without openings (a second company, made as the sync tests make it): F10 lists
     ' the ledgers with an opening, none; F10 again lists them all, and Escape on the empty list closes the screen.
     <Fact>
-    Public Sub C4_LedgerOpening_NoOpenings_F10ListsNoneAndEscapeCloses()
+    Public Sub LedgerOpening_NoOpenings_F10ListsNoneAndEscapeCloses()
         ProgramHost.Run(Sub()
                             JobsSyncTests.MakeHeadOffice()
                             JobsSyncTests.OpenCompany(JobsSyncTests.hoId)
@@ -369,7 +369,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D2_ItemGroupAdd_IsSaved()
+    Public Sub ItemGroupAdd_IsSaved()
         ProgramHost.Run(Sub()
                             AddItemGroup("D2 SWEETS")
                             Assert.Equal(1, CInt(Scalar("select count(*) from supportall where sgcode='GROUP' and sname=?", "D2 SWEETS")))
@@ -377,7 +377,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D1_ItemAdd_IsSavedUnderItsGroup()
+    Public Sub ItemAdd_IsSavedUnderItsGroup()
         ProgramHost.Run(Sub()
                             AddItemGroup("D1 GROCERY")
                             AddItem("D1 SUGAR 1KG", "D1 GROCERY", "45")
@@ -388,7 +388,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D1_ItemList_LoadsInTheBackgroundAndFindsAndFiltersItems()
+    Public Sub ItemList_LoadsInTheBackgroundAndFindsAndFiltersItems()
         ProgramHost.Run(Sub()
                             AddItemGroup("D1 LIST GROUP")
                             AddItem("D1 LIST TEA", "D1 LIST GROUP", "50")
@@ -418,7 +418,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E1_PriceList_IsShownAndExported()
+    Public Sub PriceList_IsShownAndExported()
         ProgramHost.RunDayFirst(Sub()
                                     AddItemGroup("E1 BEVERAGES")
                                     AddItem("E1 TEA 250G", "E1 BEVERAGES", "120")
@@ -446,7 +446,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E1_PriceList_RatesOfTwoItemsAreSaved()
+    Public Sub PriceList_RatesOfTwoItemsAreSaved()
         ProgramHost.Run(Sub()
                             AddItemGroup("E1 RATES GROUP")
                             AddItem("E1 RATE SOAP", "E1 RATES GROUP", "30")
@@ -538,7 +538,7 @@ Public Class JobsMastersTests
     End Function
 
     <Fact>
-    Public Sub K1_OpticalMatrix_ShowsTheStockOfTwoPowers()
+    Public Sub OpticalMatrix_ShowsTheStockOfTwoPowers()
         ProgramHost.Run(Sub()
                             OpticalMatrix("K1", Sub(m)
                                                     Assert.Equal(3.0, CDbl(MatrixCell(m, "-1.00", "R", "-0.50")))
@@ -559,7 +559,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub K1_OpticalMatrix_ImportsTheQuantitiesOfAWorkbook()
+    Public Sub OpticalMatrix_ImportsTheQuantitiesOfAWorkbook()
         ProgramHost.Run(Sub()
                             ' A workbook laid out as the matrix: sph, eye, then the cylinders across, one row an eye.
                             Dim book = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "K1MATRIX.xls")
@@ -584,7 +584,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub K1_TotalStock_InsertSetsTheBalanceAndKeepsPurchasesAndSales()
+    Public Sub TotalStock_InsertSetsTheBalanceAndKeepsPurchasesAndSales()
         ProgramHost.Run(Sub()
                             AddItemGroup("K1 INS GROUP")
                             AddItem("K1 INS RICE", "K1 INS GROUP", "60")
@@ -617,7 +617,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub M5_OrderForm_LabelsOfTheLensesInTheRangesArePrinted()
+    Public Sub OrderForm_LabelsOfTheLensesInTheRangesArePrinted()
         ProgramHost.Run(Sub()
                             AddItemGroup("M5 LENSES")
                             AddItem("M5 LENS SV", "M5 LENSES", "400")
@@ -627,7 +627,7 @@ Public Class JobsMastersTests
                                 JetTestDb.Run(connectionString, "insert into probat(code,batchno,sph,cyl,axis,addd,mrp,balance) values(?,?,?,?,'','',400,1)", code, p(0), p(1), p(2))
                             Next
                             ' The item list's Refresh reads the items again; the label printer (port 11, set up on SetUps > Printer Setups) and a
-                            ' printer-command label format, as in JobsExportsTests.M5_NewLabelFormat_PrintsLabelsOfTwoItems.
+                            ' printer-command label format, as in JobsExportsTests.NewLabelFormat_PrintsLabelsOfTwoItems.
                             ProgramHost.ClickMenu("itemedit")
                             Click(newItemListForm(ifIndex).LblRefreshCmd)
                             Click(newItemListForm(ifIndex).LblClose)
@@ -688,7 +688,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D4_StockOpening_IsSavedForTheItemEntered()
+    Public Sub StockOpening_IsSavedForTheItemEntered()
         ProgramHost.Run(Sub()
                             AddItemGroup("D4 OILS")
                             AddItem("D4 OIL 1L", "D4 OILS", "150")
@@ -725,7 +725,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D5_BatchStockOpening_IsSavedInItsBatch()
+    Public Sub BatchStockOpening_IsSavedInItsBatch()
         ProgramHost.Run(Sub()
                             AddItemGroup("D5 MEDICINES")
                             AddItem("D5 SYRUP 100ML", "D5 MEDICINES", "90")
@@ -749,7 +749,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D5_BatchList_AStarTypedIsSearchedAsItself()
+    Public Sub BatchList_AStarTypedIsSearchedAsItself()
         ProgramHost.Run(Sub()
                             AddItemGroup("D5 STAR MEDICINES")
                             AddItem("D5 STAR SYRUP", "D5 STAR MEDICINES", "90")
@@ -791,7 +791,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C2_SaleLedgerAdd_IsSavedUnderItsGroup()
+    Public Sub SaleLedgerAdd_IsSavedUnderItsGroup()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuSalesAdd")
                             Dim f = ProgramHost.Forms.SalePurchaseLedgerAddForm
@@ -816,7 +816,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub C3_AccountGroupRename_IsSaved()
+    Public Sub AccountGroupRename_IsSaved()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuaccountgroupedit")
                             Dim f = ProgramHost.Forms.accountgrouplistform
@@ -833,11 +833,11 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
-    ' Account group add (job C3): a group keyed under CURRENT LIABILITIES (D, whose children are D1, D3 and the
+    ' Account group add: a group keyed under CURRENT LIABILITIES (D, whose children are D1, D3 and the
     ' structure check's D4 OTHER CURRENT LIABILITIES) takes the code D5 (before the mend the grandchildren D11-D13
     ' and D31-D32 were counted too, and it took D33, inside SUNDRY CREDITORS' codes).
     <Fact>
-    Public Sub C3_AccountGroupAdd_TakesTheNextCodeOfItsParentsChildren()
+    Public Sub AccountGroupAdd_TakesTheNextCodeOfItsParentsChildren()
         ProgramHost.RunDayFirst(Sub()
                                     Try
                                         ProgramHost.ClickMenu("menuaccountgroupadd")
@@ -856,7 +856,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub D3_HsnSacList_IsShown()
+    Public Sub HsnSacList_IsShown()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuHSNSACcodeList")
                             Dim f = newHSNSACList(hsnIndex)
@@ -866,7 +866,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E2_PartyPriceList_OpensForTheChosenParty()
+    Public Sub PartyPriceList_OpensForTheChosenParty()
         ProgramHost.Run(Sub()
                             AddLedger("E2 PARTY TRADERS", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
                             Grant(12)
@@ -882,7 +882,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E3_QtyWisePriceList_IsShown()
+    Public Sub QtyWisePriceList_IsShown()
         ProgramHost.Run(Sub()
                             Grant(13)
                             ProgramHost.ClickMenu("QtyWisePriceListMenu")
@@ -895,7 +895,7 @@ Public Class JobsMastersTests
     ' A rate edited in the quantity-wise price list with its From date only half typed: the new
     ' rate is saved (the half date is left out, as the insert leaves it out).
     <Fact>
-    Public Sub E3_QtyWisePriceList_RateEditedWithAHalfDate_IsSaved()
+    Public Sub QtyWisePriceList_RateEditedWithAHalfDate_IsSaved()
         ProgramHost.RunDayFirst(Sub()
                             CreateItem("E3 QTY SOAP", "E3 QTY SOAP", 60, 50, 40, "T", 5, "E3 GROUP")
                             Dim code = CDbl(Scalar("select code from items where billname=?", "E3 QTY SOAP"))
@@ -923,7 +923,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E4_FormulaList_IsShown()
+    Public Sub FormulaList_IsShown()
         ProgramHost.Run(Sub()
                             ProgramHost.ClickMenu("menuSetOfItems")
                             Assert.True(ProgramHost.Forms.setofItemsForm.Visible)
@@ -933,7 +933,7 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
-    Public Sub E1_DateWisePriceList_IsShown()
+    Public Sub DateWisePriceList_IsShown()
         ProgramHost.Run(Sub()
                             Grant(11)
                             ProgramHost.ClickMenu("menuRateListDate")

@@ -310,7 +310,7 @@ Public Class JobsPayrollPumpTests
     ' of quantity 0 left out; Enter on the first opens a sale bill with its fuel line, and once the bill is
     ' saved the record shows its number, which Enter on the record then names.
     <Fact>
-    Public Sub S6_AnAutomationRecordIsBilledOnce()
+    Public Sub AnAutomationRecordIsBilledOnce()
         Dim automationFile = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATA_AUTOMATION.TXT")
         Dim catalog = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer", "S6PUMP.db")
         Dim keepStatus = Setting.Status

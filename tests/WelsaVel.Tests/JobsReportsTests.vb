@@ -158,7 +158,7 @@ Public Class JobsReportsTests
     End Function
 
     <Fact>
-    Public Sub J1_GstSalesRegister_ShowsAndExportsTheSale()
+    Public Sub GstSalesRegister_ShowsAndExportsTheSale()
         Job(Sub()
             GstFormFor("GST-SALES REGISTER")
             Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
@@ -177,7 +177,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub J1_SalesRegister_DoubleClickOpensTheLedgerThroughItsPeriod()
+    Public Sub SalesRegister_DoubleClickOpensTheLedgerThroughItsPeriod()
         Job(Sub()
             ProgramHost.ClickMenu("menuSaleRegister")
             Dim f = ProgramHost.Forms.SalePurchaseRegisterForm
@@ -214,7 +214,7 @@ Public Class JobsReportsTests
     ' A credit note of two lines at one IGST rate (against two invoices) is one row of the credit/debit
     ' note register, its IGST 1,800 + 1,800 = 3,600.00 (the first line's "1,800.00" read whole, not as 1).
     <Fact>
-    Public Sub J1_GstCreditNoteRegister_TwoLinesAtOneRate_AddTheirIgst()
+    Public Sub GstCreditNoteRegister_TwoLinesAtOneRate_AddTheirIgst()
         Job(Sub()
             For Each line In {1, 2}
                 Exec("insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
@@ -238,7 +238,7 @@ Public Class JobsReportsTests
     ' the voucher's value once (not 3 + 3,54,000, the first line's "3,54,000.00" read as 3) and its taxable
     ' 1,50,000 + 1,50,000.
     <Fact>
-    Public Sub J2_Gstr1B2CL_TwoLinesAtOneRate_ShowTheInvoiceAmountOnce()
+    Public Sub Gstr1B2CL_TwoLinesAtOneRate_ShowTheInvoiceAmountOnce()
         Job(Sub()
             Dim party = Table("select id from ledgername where lname=?", "J SHYAM SUPPLIERS").Rows(0)(0).ToString
             Exec("insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, 'Dr', 354000, 0, 1, 1, 'O', 'K', 'JCL1')", 990060, party, Today)
@@ -267,7 +267,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr1_ExportsExcelAndJson()
+    Public Sub Gstr1_ExportsExcelAndJson()
         Job(Sub()
             GstFormFor("GST-R1")
             ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
@@ -295,7 +295,7 @@ Public Class JobsReportsTests
     ' An OUTPUT GST voucher, intra-state (LOCAL), to a party with no GSTIN, its value 1,77,000 (above 1,00,000 and
     ' below 2,50,000), is a B2C Small supply: GST-R1's JSON (Ctrl+J) carries its taxable 1,50,000 and CGST 13,500 in b2cs.
     <Fact>
-    Public Sub J2_Gstr1_Json_LocalAccountSaleAboveOneLakh_IsB2CSmall()
+    Public Sub Gstr1_Json_LocalAccountSaleAboveOneLakh_IsB2CSmall()
         Job(Sub()
             Dim party = Table("select id from ledgername where lname=?", "J SHYAM SUPPLIERS").Rows(0)(0).ToString
             Exec("insert into vouchers (voucher, pcode, e_date, cd, debit, credit, e_no, eno, book, [type], remark) values (?, ?, ?, 'Dr', 177000, 0, 1, 1, 'O', 'K', 'JCS1')", 990062, party, Today)
@@ -323,7 +323,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr1_ShowsTheSaleAsB2B()
+    Public Sub Gstr1_ShowsTheSaleAsB2B()
         Job(Sub()
             GstFormFor("GST-R1")
             ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible, "GSTR-1's data", 30)
@@ -335,7 +335,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub K1_StockStatus_ShowsPurchaseLessSale()
+    Public Sub StockStatus_ShowsPurchaseLessSale()
         Job(Sub()
             Dim before = ProgramHost.Dialogs.Count
             ProgramHost.ClickMenu("WholeTotalStockMenu")
@@ -345,7 +345,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub K2_ItemLedger_ListsBothBills()
+    Public Sub ItemLedger_ListsBothBills()
         Job(Sub()
             ItemLedgerPeriod().btnAccept.PerformClick()
             Dim g = newSingleItemLedgerForm(silIndex).DGV
@@ -361,7 +361,7 @@ Public Class JobsReportsTests
     ' purchase of 10) and batch B (opening 7, a purchase of 3). Each batch's block holds its own opening and purchase
     ' (before the mend the job threw on the grid's missing "batch" column, and no block was filtered by its batch).
     <Fact>
-    Public Sub K3_BatchStockRegister_EachBatchShowsItsOwnOpeningAndEntries()
+    Public Sub BatchStockRegister_EachBatchShowsItsOwnOpeningAndEntries()
         Job(Sub()
             If Table("select code from supportall where sgcode='GROUP' and sname=?", "J BATCH GROUP").Rows.Count = 0 Then JobsMastersTests.AddItemGroup("J BATCH GROUP")
             CreateItem("J BATCH OIL", "J BATCH OIL", 200, 150, 100, "T", 5, "J BATCH GROUP")
@@ -406,7 +406,7 @@ Public Class JobsReportsTests
     ' of 10 is listed, the one at 5 with no minimum is not, and the total quantity is the listed item's 3 (before the mend
     ' it counted both, 8).
     <Fact>
-    Public Sub K4_MinimumStock_F10TotalsOnlyTheListedItems()
+    Public Sub MinimumStock_F10TotalsOnlyTheListedItems()
         Job(Sub()
             Dim groupWise = Setting.GroupWiseStockStatus
             Setting.GroupWiseStockStatus = "N"
@@ -528,7 +528,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L1_PartySummary_ShowsTheCreditSale()
+    Public Sub PartySummary_ShowsTheCreditSale()
         Job(Sub()
             ProgramHost.ClickMenu("menuPartySalesSummary")
             Dim f = ProgramHost.Forms.DailyPartyReportForm
@@ -543,7 +543,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L1_PartySummary_EmptyPeriod_SaysNoRecord()
+    Public Sub PartySummary_EmptyPeriod_SaysNoRecord()
         Job(Sub()
             ProgramHost.ClickMenu("menuPartySalesSummary")
             Dim f = ProgramHost.Forms.DailyPartyReportForm
@@ -557,7 +557,7 @@ Public Class JobsReportsTests
 
     ' Daily Analysis > Party / Product Sales Summary on a day without sales, Enter on the picker's first party: "No record found" and the form usable again.
     <Fact>
-    Public Sub L1_PartyProductSummary_EmptyPeriod_SaysNoRecord()
+    Public Sub PartyProductSummary_EmptyPeriod_SaysNoRecord()
         Job(Sub()
             ProgramHost.ClickMenu("menuPartyProductSalesSummary")
             Dim f = ProgramHost.Forms.DailyPartyReportForm
@@ -575,7 +575,7 @@ Public Class JobsReportsTests
 
     ' Daily Analysis > Party / Product Sales Summary, BATCH WISE, a party's two sales of J SOAP in batches B1 (5) and B2 (3), on a copy of the company: a line for each batch with its own quantity.
     <Fact>
-    Public Sub L1_PartyProductSummary_BatchWise_ListsEachBatch()
+    Public Sub PartyProductSummary_BatchWise_ListsEachBatch()
         Job(Sub()
             JobsUtilitiesTests.OnCopy("L1-batch", Sub()
                 ' Added from the ledger form, which marks it shown (misc 'NO'), as the party picker lists.
@@ -603,7 +603,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L1_DaySummary_ShowsTheCreditSale()
+    Public Sub DaySummary_ShowsTheCreditSale()
         Job(Sub()
             ProgramHost.ClickMenu("menuDaySalesSummary")
             Dim f = ProgramHost.Forms.DailyDayMonthBillWiseReportForm
@@ -619,7 +619,7 @@ Public Class JobsReportsTests
 
     ' Daily Analysis > Bill Wise Sales Statement, Dispatch Summary: the day's sale lists its item with the quantity sold.
     <Fact>
-    Public Sub L1_BillWiseDispatchSummary_ListsTheSaleItem()
+    Public Sub BillWiseDispatchSummary_ListsTheSaleItem()
         Job(Sub()
             ProgramHost.ClickMenu("menuBillWiseSalesStatement")
             Dim f = ProgramHost.Forms.DailyDayMonthBillWiseReportForm
@@ -635,7 +635,7 @@ Public Class JobsReportsTests
 
     ' Daily Analysis > Group Sales Summary: the day's sale is under its group for SALE, and not for SALE RETURN.
     <Fact>
-    Public Sub L1_GroupSummary_SaleReturnLeavesOutTheSale()
+    Public Sub GroupSummary_SaleReturnLeavesOutTheSale()
         Job(Sub()
             ProgramHost.ClickMenu("menuGroupSalesSummary")
             Dim f = ProgramHost.Forms.DailyGroupReportForm
@@ -654,7 +654,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L1_ProductSummary_ShowsQuantityAndAmount()
+    Public Sub ProductSummary_ShowsQuantityAndAmount()
         Job(Sub()
             ProgramHost.ClickMenu("menuProductSalesSummary")
             Dim f = ProgramHost.Forms.DailyGroupReportForm
@@ -666,7 +666,7 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
     <Fact>
-    Public Sub L1_ProductSummary_ReportForFiltersTheRows()
+    Public Sub ProductSummary_ReportForFiltersTheRows()
         Job(Sub()
             ProgramHost.ClickMenu("menuProductSalesSummary")
             Dim f = ProgramHost.Forms.DailyGroupReportForm
@@ -688,7 +688,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L4_SecondarySales_PreviewsTheSale()
+    Public Sub SecondarySales_PreviewsTheSale()
         Job(Sub()
             ProgramHost.ClickMenu("menuSeconderySales")
             Dim f = ProgramHost.Forms.SecondarySalesReportForm
@@ -704,7 +704,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub J2_Gstr3B_ShowsOutwardTaxAndInputCredit()
+    Public Sub Gstr3B_ShowsOutwardTaxAndInputCredit()
         Job(Sub()
             ProgramHost.ClickMenu("menuGSTform")
             Dim l = ProgramHost.Forms.VatAndSTListForm
@@ -724,7 +724,7 @@ Public Class JobsReportsTests
     ' GST-R3-B: a purchase debit note of the day at SGST and CGST 2.5% (IGST rate 0) takes its 25 and 25 off the
     ' day's input credit of 25 and 25, and is no exempt purchase.
     <Fact>
-    Public Sub J2_Gstr3B_APurchaseDebitNoteLowersTheInputCredit()
+    Public Sub Gstr3B_APurchaseDebitNoteLowersTheInputCredit()
         Job(Sub()
             Exec("insert into gstdetail(voucher,unid,vchno,vcn,pcode,pdate,etype,hsnid,gsttype,igstp,sgstp,cgstp,qty,unit,amount,taxable,igsta,sgsta,cgsta,srno,mybook,mytype,pname,hsncode,pamount,invno,invdate) values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)",
                  990059, "", "JDN1", "JDN1", PartyCode, Today, "LOCAL", 0, "Taxable", 0, 2.5, 2.5, 10, "Pcs", 1050, 1000, 0, 25, 25, 1, "DP", " P", "J SOAP", "3401", 1050, "JP1", Format(Today, "dd-MM-yyyy"))
@@ -744,7 +744,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L2_SupplierSummary_ShowsThePurchase()
+    Public Sub SupplierSummary_ShowsThePurchase()
         Job(Sub()
             ProgramHost.ClickMenu("menuSupplierSummary")
             Dim f = ProgramHost.Forms.DailySupplierReportForm
@@ -786,7 +786,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L1_GroupPartySummary_RouteListsOnlyItsParty()
+    Public Sub GroupPartySummary_RouteListsOnlyItsParty()
         Job(Sub()
             Dim day = Format(RouteSales(), "dd-MM-yyyy")
             ProgramHost.ClickMenu("menuGroupPartySalesSummary")
@@ -808,7 +808,7 @@ Public Class JobsReportsTests
 
     ' Reports > Other > Rout List, route A picked, SIMPLE LIST: the preview lists route A alone (the picked routes' ledger ids matched as ledger ids).
     <Fact>
-    Public Sub L5_RoutList_SimpleListOfAPickedRouteListsOnlyIt()
+    Public Sub RoutList_SimpleListOfAPickedRouteListsOnlyIt()
         Job(Sub()
             RouteSales()
             ProgramHost.ClickMenu("menuOtherRoutListReport")
@@ -828,7 +828,7 @@ Public Class JobsReportsTests
     End Sub
 
     <Fact>
-    Public Sub L2_MrSummary_RouteTotalsOnlyItsParty()
+    Public Sub MrSummary_RouteTotalsOnlyItsParty()
         Job(Sub()
             Dim day = Format(RouteSales(), "dd-MM-yyyy")
             ProgramHost.ClickMenu("menuMrSalesSummary")
@@ -849,7 +849,7 @@ Public Class JobsReportsTests
 
     ' Daily Analysis > SAL.MAN / GROUP wise Summary, bills without salesman: the day's sale is under its group for SALE, and not for SALE RETURN.
     <Fact>
-    Public Sub L2_MrGroupSummary_SaleReturnLeavesOutTheSale()
+    Public Sub MrGroupSummary_SaleReturnLeavesOutTheSale()
         Job(Sub()
             ProgramHost.ClickMenu("menuMrSalesGroupSummary")
             Dim f = ProgramHost.Forms.DailyMrReportForm
@@ -871,7 +871,7 @@ Public Class JobsReportsTests
 
     ' Daily Analysis > M.R. Product Summary with sale series, series JS picked, bills without salesman: the day's sale JS1 lists J SOAP.
     <Fact>
-    Public Sub L2_MrProductSummary_PickedSeriesListsItsSale()
+    Public Sub MrProductSummary_PickedSeriesListsItsSale()
         Job(Sub()
             If Table("select code from supportall where sgcode='SERIES' and parnam=?", "JS").Rows.Count = 0 Then
                 Exec("insert into supportall(code,sname,parnam,sgcode,tname) values(?,?,?,?,?)", "903", "J SALE SERIES", "JS", "SERIES", "")
@@ -906,7 +906,7 @@ Public Class JobsReportsTests
     ' (before supportall held "amount" each group failed on it and the list stayed empty; before the mend of
     ' updateGroupList the item without stock reset the group to 0 : 0).
     <Fact>
-    Public Sub K5_GroupStock_ListsTheGroupsPacksAndUnits()
+    Public Sub GroupStock_ListsTheGroupsPacksAndUnits()
         Job(Sub()
             Dim groupWise = Setting.GroupWiseStockStatus, inUnit = Setting.StockInUnit, ratesFrom = Setting.RatesFrom
             Setting.GroupWiseStockStatus = "Y" : Setting.StockInUnit = "P" : Setting.RatesFrom = "B"
@@ -937,7 +937,7 @@ Public Class JobsReportsTests
     ' Inventories > Valuation > Group Stock, group-wise, stock in units ("S"), Enter on a group with no items, OK: it is
     ' listed with no stock. Ctrl+P to PREVIEW draws its page (before the mend the blank stock aborted the page).
     <Fact>
-    Public Sub K6_GroupValueStock_PreviewsAGroupWithoutStock()
+    Public Sub GroupValueStock_PreviewsAGroupWithoutStock()
         Job(Sub()
             Dim groupWise = Setting.GroupWiseStockStatus, inUnit = Setting.StockInUnit
             Setting.GroupWiseStockStatus = "Y" : Setting.StockInUnit = "S"

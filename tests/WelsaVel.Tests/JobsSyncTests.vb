@@ -102,7 +102,7 @@ Public Class JobsSyncTests
     End Function
 
     <Fact>
-    Public Sub T1_SyncStoresTheDataAndTheDownloadReturnsIt()
+    Public Sub SyncStoresTheDataAndTheDownloadReturnsIt()
         Sync(Sub(f) Assert.Equal("YES", f.txtInventory.Text),
              Sub()
                  ' What the server database holds now.
@@ -121,7 +121,7 @@ Public Class JobsSyncTests
     End Sub
 
     <Fact>
-    Public Sub T1_AMasterAnsweredNo_IsNotSentAndTheSyncStillCompletes()
+    Public Sub AMasterAnsweredNo_IsNotSentAndTheSyncStillCompletes()
         ' N in the Accounts Master box (its KeyPress: YES,NO): a new ledger is not sent; the company details are.
         Sync(Sub(f)
                  CreateLedger("W30 NOT SENT", "4 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000031")
@@ -141,7 +141,7 @@ Public Class JobsSyncTests
     End Sub
 
     <Fact>
-    Public Sub T1_TheDownloadInAnotherCompany_AsksForThatCompanysOwnServerTables()
+    Public Sub TheDownloadInAnotherCompany_AsksForThatCompanysOwnServerTables()
         ' Download Data From Server names the server tables and the file after the open company (l<licence>_<compid>_*):
         ' in a second company it asks for that company's tables, which hold nothing A01 sent, and stops at the first.
         Sync(Sub(f) f.txtInventory.Focus(),
@@ -210,7 +210,7 @@ Public Class JobsSyncTests
     ' bank's second) whose cheque is reconciled, and a contra from one bank to another whose two lines are reconciled on
     ' two days. Each bank line reaches the server with its own clearing date, the other lines with none, each line once.
     <Fact>
-    Public Sub T1_ReconciledBankLines_ReachTheServerWithTheirOwnClearingDates()
+    Public Sub ReconciledBankLines_ReachTheServerWithTheirOwnClearingDates()
         Dim payment, contra As Object
         Dim today = Format(Date.Today, "dd-MM-yyyy"), tomorrow = Format(Date.Today.AddDays(1), "dd-MM-yyyy")
         ProgramHost.RunDayFirst(
@@ -236,7 +236,7 @@ Public Class JobsSyncTests
     ' Modify, Enter through it and saved (its lines written again, after B's). The sync sends both in one batch and
     ' marks both vouchers' lines sent (syncs Y), A's too.
     <Fact>
-    Public Sub T1_AVoucherModifiedAfterOneWhoseNumberHoldsIts_IsMarkedSent()
+    Public Sub AVoucherModifiedAfterOneWhoseNumberHoldsIts_IsMarkedSent()
         Dim a, b As Object
         ProgramHost.RunDayFirst(
             Sub()
@@ -358,7 +358,7 @@ Public Class JobsSyncTests
     End Sub
 
     <Fact>
-    Public Sub T3_BranchSyncSendsTheBranchBillToTheHeadOffice()
+    Public Sub BranchSyncSendsTheBranchBillToTheHeadOffice()
         Dim root = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "w52-sync")
         If Directory.Exists(root) Then Directory.Delete(root, True)
         Directory.CreateDirectory(Path.Combine(root, "T2SYNC"))
@@ -414,7 +414,7 @@ Public Class JobsSyncTests
     ' the list opened as the pass branch opens it: Enter on a customer, Activate makes the app login on the service,
     ' which the list shows Live when opened again, and Utilities > Customer Log Book lists.
     <Fact>
-    Public Sub T2_ACustomersAppLoginIsMadeAndListed()
+    Public Sub ACustomersAppLoginIsMadeAndListed()
         ProgramHost.RunDayFirst(
             Sub()
                 CreateLedger("T2 APP SHOP", "4 MG ROAD", "", "", "C6", "AcName", "PUNE", "9800000072")
@@ -458,7 +458,7 @@ Public Class JobsSyncTests
     ' nothing in the programs fills; its supplier is the depot, named as the import maps it) is listed for its day, marked and downloaded: the supplier and the brand mapped
     ' (ledger and item lists, Enter; the salesman left unmapped), and the purchase bill is written. The shop code is typed into the menu's input box.
     <Fact>
-    Public Sub S4_AnIemsPurchaseIsImportedWithItsItemMapped()
+    Public Sub AnIemsPurchaseIsImportedWithItsItemMapped()
         Dim dataDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "s4-appLoginSer")
         Dim service As Process = Nothing
         Dim oldUrl = WelsaVel.My.MySettings.Default("Waves_appLoginSer_appLoginSer1")
@@ -534,7 +534,7 @@ Public Class JobsSyncTests
     ' service stand-in holds no "evsano_mrp" list, so it answers "[]"); the shop code is typed into the menu's input
     ' box. The screen opens with an empty grid under its own headings, and Esc goes back to the main window.
     <Fact>
-    Public Sub S4_UpdateMrpWithNoNewMrp_OpensAnEmptyList()
+    Public Sub UpdateMrpWithNoNewMrp_OpensAnEmptyList()
         Try
             ProgramHost.RunDayFirst(
                 Sub()
@@ -577,7 +577,7 @@ Public Class JobsSyncTests
     ' catalog of the OleDb stand-in, where the app keeps its customers' payments): the payment's line, F2, its amount
     ' and Enter, the customer mapped (ledger list, Enter), and the receipt voucher the screen opens is saved with its cash line.
     <Fact>
-    Public Sub G5_AnAppPaymentIsSavedAsAReceiptVoucher()
+    Public Sub AnAppPaymentIsSavedAsAReceiptVoucher()
         Dim setting = Path.Combine(My.Application.Info.DirectoryPath, "COMPDATAORDER.TXT")
         Try
             ProgramHost.RunDayFirst(
@@ -642,7 +642,7 @@ Public Class JobsSyncTests
     ' (its ordervouchers, which the sync made) is listed, marked with +, and Import saves it as a receipt voucher.
     ' The app's entries are dated off today (the branch sync sends today's bills) and off the year's first day.
     <Fact>
-    Public Sub G5_AnAppReceiptIsImportedAsAReceiptVoucher()
+    Public Sub AnAppReceiptIsImportedAsAReceiptVoucher()
         Sync(Sub(f) f.txtInventory.Focus(),
              Sub()
                  LorbeVik.LedgerModule.DataTable_Ledgers()
@@ -672,7 +672,7 @@ Public Class JobsSyncTests
     ' Import Challan or Bills, Purchase > Import Purchase: APP, Import Sales Return: APP, Wine > Import and Upload, Jobs > Job
     ' Import (a job card, whose lens line has misc1 1).
     <Fact>
-    Public Sub S2_TheAppsChallansAndBillsAreImportedOneOfEachKind()
+    Public Sub TheAppsChallansAndBillsAreImportedOneOfEachKind()
         Sync(Sub(f) f.txtInventory.Focus(),
              Sub()
                  LorbeVik.LedgerModule.DataTable_Ledgers()
@@ -731,7 +731,7 @@ Public Class JobsSyncTests
     ' Wine > Import and Upload lists the app's receipts beside its bills (mytype AR); Delete on one, answered Yes,
     ' takes the receipt off the licence's server database.
     <Fact>
-    Public Sub S3_AnAppReceiptIsDeletedFromTheServerByTheImportList()
+    Public Sub AnAppReceiptIsDeletedFromTheServerByTheImportList()
         Sync(Sub(f) f.txtInventory.Focus(),
              Sub()
                  LorbeVik.LedgerModule.DataTable_Ledgers()

@@ -282,7 +282,7 @@ Public Class JobsTransactionTests
     ' A credit sale of 2 F1 SOAP at 150 and 2 F1 OIL at 90, 5% GST, keyed from the menu, with sale bills rounded up
     ' to the next whole amount: the net, 504.00, is whole already, so nothing is added.
     <Fact>
-    Public Sub F1_SaleBill_TwoItems_WritesBillStockVouchersAndPending()
+    Public Sub SaleBill_TwoItems_WritesBillStockVouchersAndPending()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     ' SetUps > Transaction: round-off of sale bills "U" (up).
@@ -313,7 +313,7 @@ Public Class JobsTransactionTests
     ' Modify Sales lists the bill; Enter reopens it, Modify, Space on its line, quantity 3,
     ' Ctrl+S and Save write it again under the same voucher.
     <Fact>
-    Public Sub F3_SaleBill_ReopenedAndModified()
+    Public Sub SaleBill_ReopenedAndModified()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     QuitEntry(KeyBill("newsalesmenu", "S", "F3 HARI STORES", "", "2", "F1 SOAP"))
@@ -374,7 +374,7 @@ Public Class JobsTransactionTests
     ' SetUps' log book of modifications (LogBook "M"): a new sale bill, keyed and saved, writes no "Modify" row; reopened
     ' from Modify Sale Bills and saved again, it writes its two (the bill as saved, "Last", and as it was, "Prev").
     <Fact>
-    Public Sub F3_LogBookOfModifications_NoneForANewBill_TwoForAModifiedOne()
+    Public Sub LogBookOfModifications_NoneForANewBill_TwoForAModifiedOne()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("F3 LOG STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -408,7 +408,7 @@ Public Class JobsTransactionTests
     ' Modify Sale Bills' command bar: each label clicked opens what its key opens, and that screen's
     ' Esc (or Cancel, Exit) gives the list back.
     <Fact>
-    Public Sub F3_SaleBillsList_CommandLabelsRunTheirKeys()
+    Public Sub SaleBillsList_CommandLabelsRunTheirKeys()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     If Bill("S", "F6 DEV STORES").Rows.Count = 0 Then QuitEntry(KeyBill("newsalesmenu", "S", "F6 DEV STORES", "", "1", "F1 SOAP"))
@@ -451,7 +451,7 @@ Public Class JobsTransactionTests
     ' Bills, the modify bar changes one field each: status (space, Enter), number, date, party (the
     ' ledger list), each confirmed and saved.
     <Fact>
-    Public Sub F3_SaleBill_ModifyBarChangesOneFieldEach()
+    Public Sub SaleBill_ModifyBarChangesOneFieldEach()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     Dim f = KeyParty("newsalesmenu", "S", "F7 NAVIN STORES", "")
@@ -503,7 +503,7 @@ Public Class JobsTransactionTests
     ' (Export, the file's name), then a new bill of the party takes it (Import, the file, Enter on the
     ' match-by and show boxes, its item mapped): saved, its lines are the exported bill's.
     <Fact>
-    Public Sub F3_SaleBill_ExportedAndImportedIntoANewBill()
+    Public Sub SaleBill_ExportedAndImportedIntoANewBill()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     QuitEntry(KeyBill("newsalesmenu", "S", "F8 ASHOK STORES", "", "3", "F1 SOAP"))
@@ -564,7 +564,7 @@ Public Class JobsTransactionTests
     ' the last one saves it with the line, and the bill's save writes both. Reopened from Modify Sale
     ' Bills, Ctrl+E on a line shows its report again.
     <Fact>
-    Public Sub F1_SaleBill_ItemWiseTestReportPerLine()
+    Public Sub SaleBill_ItemWiseTestReportPerLine()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     ' SetUps: the rate is asked after the quantity, no item or volume discount (the rate's
@@ -638,7 +638,7 @@ Public Class JobsTransactionTests
     ' time keyed), past the last one Modify saves them with the bill. Reopened they show again; Exit
     ' leaves without saving.
     <Fact>
-    Public Sub F3_SaleBill_OtherDetailsSavedAndShownAgain()
+    Public Sub SaleBill_OtherDetailsSavedAndShownAgain()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     QuitEntry(KeyBill("newsalesmenu", "S", "F6 DEV STORES", "", "1", "F1 SOAP"))
@@ -714,7 +714,7 @@ Public Class JobsTransactionTests
     ' The saved bill printed to preview from its own print panel (View), in a D.M.P. format
     ' made for it: the preview's text lines carry the items.
     <Fact>
-    Public Sub F2_SaleBill_PrintedToPreview()
+    Public Sub SaleBill_PrintedToPreview()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     Dim old = DmpSaleFormat("F DMP BILL")
@@ -743,7 +743,7 @@ Public Class JobsTransactionTests
 
     ' A purchase bill: the supplier's own number, 10 F1 SOAP at the purchase rate 100.
     <Fact>
-    Public Sub F4_PurchaseBill_IsSavedUnderTheSuppliersNumber()
+    Public Sub PurchaseBill_IsSavedUnderTheSuppliersNumber()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     Dim f = KeyBill("newPurchaseMenu", "P", "F4 SHYAM SUPPLIERS", "F4P1", "10", "F1 SOAP")
@@ -760,7 +760,7 @@ Public Class JobsTransactionTests
     ' Stock kept store-wise (SetUps: 6 stores) and the user's store F (Users > Powers): a purchase of 10 F4 TALC keyed and
     ' saved; the stock worker's rebuild puts the 10 in store F (none in store A).
     <Fact>
-    Public Sub F4_PurchaseBill_InTheUsersStore_StockLandsInThatStore()
+    Public Sub PurchaseBill_InTheUsersStore_StockLandsInThatStore()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("F4 STORE SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -784,7 +784,7 @@ Public Class JobsTransactionTests
     ' party's bills; the bill picked loads its lines (2 F1 SOAP, 2 F1 OIL), Delete drops the soap
     ' and the oil is returned; saved, the return is adjusted against the bill on the outstanding list.
     <Fact>
-    Public Sub F5_SalesReturn_IsSavedAsACreditNote()
+    Public Sub SalesReturn_IsSavedAsACreditNote()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     QuitEntry(KeyBill("newsalesmenu", "S", "F5 GOPAL STORES", "", "2", "F1 SOAP", "F1 OIL"))
@@ -829,7 +829,7 @@ Public Class JobsTransactionTests
     ' row, the proposed 189 taken): nothing is left pending, the list closes and the return is pending once, -189 (before the
     ' mend the new reference was neither listed nor counted, so the list stayed open with 189 still pending).
     <Fact>
-    Public Sub F5_SalesReturn_NewReferenceForTheAmount_LeavesNothingPending()
+    Public Sub SalesReturn_NewReferenceForTheAmount_LeavesNothingPending()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("F5 NEWREF STORES", "SUNDRY DEBTORS", Sub(l) l.txtCity.Text = "PUNE")
@@ -869,7 +869,7 @@ Public Class JobsTransactionTests
     ' purchase reopened from Modify Purchase Bills, its supplier changed on the modify bar and changed back: its open
     ' balance is 336 less 126 (before the mend the re-save took the note's 126 off the purchase's -336 the wrong way: -462).
     <Fact>
-    Public Sub F4_PurchaseBill_SupplierChangedAndBack_OpenBalanceIsLessTheDebitNote()
+    Public Sub PurchaseBill_SupplierChangedAndBack_OpenBalanceIsLessTheDebitNote()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("F4 ADJ SUPPLIERS", "SUNDRY CREDITORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -927,7 +927,7 @@ Public Class JobsTransactionTests
     ' Re-Adjust O/S of : Sundry Debtors), Enter and UPDATE OUTSTANDING: the debtors' bill-wise rows (pend) are made
     ' again, the bill's among them, unadjusted (N) with its number, date and amount, and no error is shown.
     <Fact>
-    Public Sub H5_EditOsDebtors_UpdateOutstanding_WritesTheBillsPendRow()
+    Public Sub EditOsDebtors_UpdateOutstanding_WritesTheBillsPendRow()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("H5 SURESH STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -957,7 +957,7 @@ Public Class JobsTransactionTests
     ' A sale challan of 2 F1 SOAP, then Challan To Bill: F2 on the party makes a bill, which
     ' loads the party's pending challan (SetUps > Transaction: Load Challan "A", automatic).
     <Fact>
-    Public Sub F9_ChallanTurnedIntoABill()
+    Public Sub ChallanTurnedIntoABill()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     QuitEntry(KeyBill("newSaleChallanMenu", "S", "F9 MOHAN STORES", "", "2", "F1 SOAP"))
@@ -1056,7 +1056,7 @@ Public Class JobsTransactionTests
     ' Masters > Party Wise Price List: the party picked, Enter on F1 OIL, its rate 80 keyed
     ' (no discounts), Ctrl+S and Save; the party's next sale bill takes 80 for the oil.
     <Fact>
-    Public Sub E2_PartyPriceList_RateTakenByThePartysNextBill()
+    Public Sub PartyPriceList_RateTakenByThePartysNextBill()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("E2 LAXMI STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -1094,7 +1094,7 @@ Public Class JobsTransactionTests
 
     ' Other Issue: a challan of 3 F6 BALM to a party, saved; the item's stock goes down by 3.
     <Fact>
-    Public Sub F6_OtherIssue_ChallanSavedAndStockDown()
+    Public Sub OtherIssue_ChallanSavedAndStockDown()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     CreateItem("F6 BALM", "F6 BALM", 60, 50, 40, "T", 5, "F1 GROUP", "3004")
@@ -1158,7 +1158,7 @@ Public Class JobsTransactionTests
     ' item's last purchase rate), gross profit 200; G.P. Company (the whole year's Accept): the same
     ' under the tonic's group; Doctor GP: the same under the doctor.
     <Fact>
-    Public Sub L3_GrossProfit_MonthCompanyAndDoctor_SaleLessItsPurchaseCost()
+    Public Sub GrossProfit_MonthCompanyAndDoctor_SaleLessItsPurchaseCost()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     CreateItem("L3 TONIC", "L3 TONIC", 200, 150, 100, "T", 5, "L3 GROUP", "3004")
@@ -1229,7 +1229,7 @@ Public Class JobsTransactionTests
     ' A sale bill of 2 F1 SOAP with a doctor made on it; Reports > Doctor Sales Summary, the
     ' doctor ticked (Space, Enter): the bill's 315 is listed under him.
     <Fact>
-    Public Sub W16_DoctorSalesSummary_ListsTheBillUnderItsDoctor()
+    Public Sub DoctorSalesSummary_ListsTheBillUnderItsDoctor()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("W16 ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -1257,7 +1257,7 @@ Public Class JobsTransactionTests
     ' The same kind of credit bill (2 F1 SOAP, 315); Doctor Sales Statement, items NO, Excel, the
     ' doctor ticked: the grand totals, cash 0 and credit 315, sit under the CASH and CREDIT headings.
     <Fact>
-    Public Sub W16_DoctorSalesStatement_ExportsTheGrandTotalsUnderCashAndCredit()
+    Public Sub DoctorSalesStatement_ExportsTheGrandTotalsUnderCashAndCredit()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("W16S ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
@@ -1290,7 +1290,7 @@ Public Class JobsTransactionTests
     ' 1500 of fuel for 12.5 litres), Save: the row keeps 250 km at 20.00 a litre; the vehicle's card
     ' and the list show it.
     <Fact>
-    Public Sub F9_VehicleDetails_TripSavedAndListed()
+    Public Sub VehicleDetails_TripSavedAndListed()
         ProgramHost.RunDayFirst(Sub()
                                     ProgramHost.ClickMenu("MenuVehicleDetails")
                                     Dim f = ProgramHost.Forms.VehicleManagementForm
@@ -1321,7 +1321,7 @@ Public Class JobsTransactionTests
     ' F10 on a GST sale bill's grid, its three lines of the same 5% tax with HSN 3306, 1806, 3306 in that order: the
     ' summary's tax tab has one row per HSN (the 3306 lines together); on its item tab "M", "&", "M" find M&M.
     <Fact>
-    Public Sub F10_SaleBillSummary_TaxRowPerHsn_ItemFoundWithItsAmpersand()
+    Public Sub SaleBillSummary_TaxRowPerHsn_ItemFoundWithItsAmpersand()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     ' The HSN master's rows (id and nid alike, as JobsExportsTests makes them) and the items' HSN.
@@ -1370,7 +1370,7 @@ Public Class JobsTransactionTests
     ' Items asked by their code (setup Itmcode "A"): "10%OFF" keyed in a sale's code box is no item's code, so the
     ' item list opens searching the text, and lists the item whose name begins with it.
     <Fact>
-    Public Sub F1_SaleBill_CodeBoxTextWithPercent_ListsTheItemNamedSo()
+    Public Sub SaleBill_CodeBoxTextWithPercent_ListsTheItemNamedSo()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     CreateItem("10%OFF F1 SOAP", "10%OFF F1 SOAP", 200, 150, 100, "T", 5, "F1 GROUP", "3401")
@@ -1398,7 +1398,7 @@ Public Class JobsTransactionTests
     ' reads). Today's bill, taken from Modify Sale Bills with Insert (straight to change), opens for change: no "You can't
     ' Modify" screen and its grid enabled (before the mend every limit below 999 refused).
     <Fact>
-    Public Sub F3_SaleBill_InsertWithinAPlainDayLimit_OpensForChange()
+    Public Sub SaleBill_InsertWithinAPlainDayLimit_OpensForChange()
         ProgramHost.RunDayFirst(Sub()
                                     MakeData()
                                     JobsMastersTests.AddLedger("F3 DAYS STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")

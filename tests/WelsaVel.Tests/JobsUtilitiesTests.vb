@@ -529,7 +529,7 @@ Public Class JobsUtilitiesTests
     ' Merge Account Master > Ledger: two parties with a bill each; the first merged into the
     ' second and deleted: both bills are now the second's.
     <Fact>
-    Public Sub C6_MergeLedger_MovesTheBillsAndDropsTheOther()
+    Public Sub MergeLedger_MovesTheBillsAndDropsTheOther()
         ProgramHost.RunDayFirst(Sub()
                                     JobsReportsTests.MakeData()
                                     OnCopy("C6-merge", Sub()
@@ -550,7 +550,7 @@ Public Class JobsUtilitiesTests
     ' Merge Inventory Master > Item: two items sold (2 and 3); the first merged into the second
     ' and deleted: the sale lines and the stock follow (-5).
     <Fact>
-    Public Sub D7_MergeItem_MovesTheLinesAndTheStock()
+    Public Sub MergeItem_MovesTheLinesAndTheStock()
         ProgramHost.RunDayFirst(Sub()
                                     JobsReportsTests.MakeData()
                                     OnCopy("D7-merge", Sub()
@@ -576,7 +576,7 @@ Public Class JobsUtilitiesTests
     ' Multi Editing > Item Wise Company: two items ticked (Space), Insert, a company picked:
     ' both items are saved under it.
     <Fact>
-    Public Sub D8_ItemWiseCompany_TwoTickedItemsTakeThePickedCompany()
+    Public Sub ItemWiseCompany_TwoTickedItemsTakeThePickedCompany()
         ProgramHost.Run(Sub()
                             CreateItem("D8 ONE", "D8 ONE", 200, 150, 100, "T", 5, "D8 OLD CO", "3401")
                             CreateItem("D8 TWO", "D8 TWO", 200, 150, 100, "T", 5, "D8 OLD CO", "3401")
@@ -601,7 +601,7 @@ Public Class JobsUtilitiesTests
     ' The ledger master's area and route pickers (Space): F2 makes a new area and a new route
     ' there, Enter picks each, and the ledger is saved with both.
     <Fact>
-    Public Sub C5_AreaAndRouteMadeInThePickers_AreSavedWithTheLedger()
+    Public Sub AreaAndRouteMadeInThePickers_AreSavedWithTheLedger()
         ProgramHost.Run(Sub()
                             JobsMastersTests.AddLedger("C5 AREA PARTY", "SUNDRY DEBTORS",
                                 Sub(l)

@@ -229,7 +229,7 @@ Public Class JobsYearTests
     ''' them; Space on the work type (LOG-BOOK) lists the sign-ins and report views.
     ''' </summary>
     <Fact>
-    Public Sub L6_OperatorLogBook_ListsTheDaysEntries()
+    Public Sub OperatorLogBook_ListsTheDaysEntries()
         Job(Sub()
                 ProgramHost.ClickMenu("menuOperatorLogBook")
                 Dim f = ProgramHost.Forms.OperatorLogBookForm
