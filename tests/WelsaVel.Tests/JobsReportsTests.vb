@@ -718,6 +718,7 @@ Public Class JobsReportsTests
             Assert.Equal("15.00", outward.Cells("cgst").Value)
             Dim itc = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("descp").Value).StartsWith("( 5) All other ITC"))
             Assert.Equal("25.00", itc.Cells("sgst").Value)
+            ProgramHost.PressKey(g, Keys.Escape)
         End Sub)
     End Sub
 

@@ -290,6 +290,8 @@ Public Class JobsTransactionTests
                                     Setting.RoundOffSalesIssue = "U"
                                     Dim f As transactionform = Nothing
                                     Try
+                                        Dim oil = Function() Val(Rows("select balance from items where billname='F1 OIL'").Rows(0)(0).ToString())
+                                        Dim oilBefore = oil()
                                         f = KeyBill("newsalesmenu", "S", "F1 RAM STORES", "", "2", "F1 SOAP", "F1 OIL")
                                         Dim m = Bill("S", "F1 RAM STORES")
                                         Assert.Equal({"CREDIT 504 480"}, Lines(m.DefaultView.ToTable(False, "status", "final", "amountt")))
@@ -297,7 +299,7 @@ Public Class JobsTransactionTests
                                         Dim v = m.Rows(0)("voucher")
                                         ' Item lines (dis) and each item's stock down by 2.
                                         Assert.Equal({"F1 OIL 2 189", "F1 SOAP 2 315"}, Lines(Rows("select i.billname, d.qty, d.amount from dis d, items i where i.code=d.code and d.voucher=? order by i.billname", v)))
-                                        ProgramHost.WaitFor(Function() Rows("select balance from items where billname='F1 OIL'").Rows(0)(0).ToString() = "-2", "the stock worker")
+                                        ProgramHost.WaitFor(Function() oil() = oilBefore - 2, "the stock worker")
                                         ' Ledger postings: party Dr 504, sales Cr 480, output tax Cr 24.
                                         Assert.Equal({"Dr 504", "Cr 480", "Cr 24"}, Lines(Rows("select cd, debit + credit from vouchers where voucher=? order by 2 desc", v)))
                                         ' The party's open bill.
