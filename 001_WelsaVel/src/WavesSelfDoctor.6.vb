@@ -18,7 +18,7 @@ Partial Module WavesSelfDoctor
         ' Online companies send the connection details, licence number and company id to the web
         ' service as JSON and do no local work.
         If ServerDType = "ONLINE" Then
-            Dim txtlog As New k(Of kz(Of String, String, String, String, Double, String))(New kz(Of String, String, String, String, Double, String)(ServerPath, ServerDataBase, ServerUserId, ServerUserPass, CuInfo.licNo, compid))
+            Dim txtlog As New EKycRequest(Of EKycValues(Of String, String, String, String, Double, String))(New EKycValues(Of String, String, String, String, Double, String)(ServerPath, ServerDataBase, ServerUserId, ServerUserPass, CuInfo.licNo, compid))
             Dim se As New JavaScriptSerializer
             Dim q1 = se.Serialize(txtlog)
             Dim acctrl As New appLoginSer.appLoginSer1

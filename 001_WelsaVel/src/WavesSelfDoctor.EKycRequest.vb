@@ -4,7 +4,7 @@ Partial Module WavesSelfDoctor
     ''' The request the web service takes, {"eKyc":{...}}: the same JSON as the anonymous
     ''' New With {.eKyc = New With {.A .. .F}} of the other online calls.
     ''' </summary>
-    Public Class k(Of T)
+    Public Class EKycRequest(Of T)
         Public Property eKyc As T
         Public Sub New(ByVal eKyc As T)
             Me.eKyc = eKyc
@@ -12,7 +12,7 @@ Partial Module WavesSelfDoctor
     End Class
 
     ''' <summary>Server path, database, user id, password, licence number and company id as A to F.</summary>
-    Public Class kz(Of TA, TB, TC, TD, TE, TF)
+    Public Class EKycValues(Of TA, TB, TC, TD, TE, TF)
         Public Property A As TA
         Public Property B As TB
         Public Property C As TC
