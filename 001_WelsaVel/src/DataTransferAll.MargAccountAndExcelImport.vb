@@ -342,7 +342,7 @@ Partial Module DataTransferAll
 
     ''' <summary>
     ''' Takes the leading Chr(1) mark off the party codes that the party remaps (Marg_Account here,
-    ''' and DataTransferAll.38) write, once their loop has ended or failed.
+    ''' and DataTransferAll.MargAccountImportCsv) write, once their loop has ended or failed.
     ''' </summary>
     Private Sub ClearMarks(ByVal con As OleDbConnection)
         For Each tc As String In {"vouchers.pcode", "vouchers.pcode1", "mdis.codep", "mdis.othcode1", "mdis.othcode2", "mdis.othcode3", "mdis.salun", "mdis.taxun", "dis.codep"}
