@@ -1,7 +1,7 @@
 Partial Public Class Selectperiodform
 
     ''' <summary>
-    ''' Cancel leaves without the date boxes' own checks (selectperiodform.2.vb).
+    ''' Cancel leaves without the date boxes' own checks (Selectperiodform.CallEntryBookAndLedger.vb).
     ''' </summary>
     Private Sub Selectperiodform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         btnCancel.CausesValidation = False

@@ -1,5 +1,5 @@
 #!/usr/bin/env python3
-"""Stands in for the branch-sync file server of 001's Connect & Sync (mainform.34-37): the FTP server that a branch's
+"""Stands in for the branch-sync file server of 001's Connect & Sync (MainForm.*ConnectSync*.vb): the FTP server that a branch's
 Connect_Sync_Export uploads its day file to (FtpWebRequest, UploadFile) and the web site over the same folder that the
 head office's Connect_Sync_Import_Mapping_Ledger downloads it from (My.Computer.Network.DownloadFile).
 

@@ -1362,7 +1362,7 @@ insert into slipno (srno) values (2);
 -- F, K on the assets side (BalanceSheetForm), I the profit and loss carried to it, J the trading and profit and
 -- loss accounts (ProfitLossForm: C5 stock, J5 purchase, J6 sales, J11/J12 direct/indirect expenses under J1,
 -- J3/J4 direct/indirect income). The names are the code's own: the ledger imports' pairs (C1, C6, D3, D31, D32),
--- the group codes of the old-data import (DataTransferAll.16: CAPAC B, CASHB C2, DEPAS C3, LOANA C4, TAXLB D1,
+-- the group codes of the old-data import (DataTransferAll.TeamPartyImport: CAPAC B, CASHB C2, DEPAS C3, LOANA C4, TAXLB D1,
 -- FIXAS E, INVST F, SECLN G2, USECL G3, BANKO bank, anything else K), CheckPermanentLedger's ledgers (CASH in C2,
 -- STOCK-IN-HAND in C5, EXCISE P.L.A. in D13, PROFIT AND LOSS A/C in I, SUSPENCE AC in K), the P&L's headings, and
 -- LOCAL/CENTRAL for J62/J61, J52/J51 and D12/D11 (SalePurchaseRegister, the GST sale/purchase types). G1 is the
