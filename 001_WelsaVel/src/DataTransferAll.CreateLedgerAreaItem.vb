@@ -67,7 +67,7 @@ Partial Module DataTransferAll
                         ' nothing inserted.
                         X = CShort(Val(X) + 1)
                     Else
-                        X = CStr("3001")
+                        X = "3001"
                     End If
                     Lid = X.ToString()
                     '**************creating new Ledger*******
@@ -199,7 +199,7 @@ Partial Module DataTransferAll
                     X = CShort(Val(X) + 1)
                 Else
                     ' First code given to a type that has no code yet.
-                    X = CStr("2")
+                    X = "2"
                 End If
                 routId = X.ToString
                 Dim cmd As New OleDbCommand

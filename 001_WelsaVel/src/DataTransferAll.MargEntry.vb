@@ -620,7 +620,7 @@ WastageTransfer:
                             cmd1.Parameters.AddWithValue("@cash", Val(dr.Item("cash") & String.Empty))
                             cmd1.Parameters.AddWithValue("@final", Val(dr.Item("final") & String.Empty))
                         ElseIf Mid(dr.Item("MISC3").ToString, 35, 1) = "C" Then
-                            cmd1.Parameters.AddWithValue("@cash", (CDbl(Val(dr.Item("final") & String.Empty)) + CDbl(Val(dr.Item("cash") & String.Empty))))
+                            cmd1.Parameters.AddWithValue("@cash", (Val(dr.Item("final") & String.Empty) + Val(dr.Item("cash") & String.Empty)))
                             cmd1.Parameters.AddWithValue("@final", 0)
                         Else
                             cmd1.Parameters.AddWithValue("@cash", Val(dr.Item("cash") & String.Empty))

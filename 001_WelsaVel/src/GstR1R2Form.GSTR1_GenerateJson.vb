@@ -437,7 +437,7 @@ Partial Public Class GstR1R2Form
                                     myInoice.NtNum = dr1("vcn") & String.Empty
                                     myInoice.NtDt = Format(dr1("date"), "dd-MM-yyyy")
 
-                                    myInoice.val = CDec(Format(CDbl(Val(dr1("cash") & String.Empty) + Val(dr1("final") & String.Empty) + Val(dr1("amtCard1") & String.Empty) + Val(dr1("amtCard2") & String.Empty) + Val(dr1("amtCheque") & String.Empty)), "0.00"))
+                                    myInoice.val = CDec(Format(Val(dr1("cash") & String.Empty) + Val(dr1("final") & String.Empty) + Val(dr1("amtCard1") & String.Empty) + Val(dr1("amtCard2") & String.Empty) + Val(dr1("amtCheque") & String.Empty), "0.00"))
                                     myInoice.pos = Mid(dr1("paradd"), 1, 2)
                                     myInoice.rchrg = "N"
                                     ' Notes from both dtB2B and dtCDNRs carry the type text

@@ -81,16 +81,16 @@ Partial Module LaserFormatModule
                 rateQty = .Item("rate_qty")
                 tamt = .Item("sstaamo")
                 ' Val on the text form turns blank or null into 0, not an exception.
-                sgstp = CDbl(Val(.Item("sgstt") & String.Empty))
-                cgstp = CDbl(Val(.Item("cgstt") & String.Empty))
-                igstp = CDbl(Val(.Item("igstt") & String.Empty))
+                sgstp = Val(.Item("sgstt") & String.Empty)
+                cgstp = Val(.Item("cgstt") & String.Empty)
+                igstp = Val(.Item("igstt") & String.Empty)
 
                 discAmo1 = .Item("discamo1")
                 discAmo2 = .Item("discamo2")
                 addisAmo = .Item("addisamo")
                 bddisAmo = .Item("bddisamo")
             Else
-                pcsQty = CDbl(Val(.Item("pcsQty") & String.Empty))
+                pcsQty = Val(.Item("pcsQty") & String.Empty)
                 qty = .Item("qty")
                 If Setting.StockInUnit = "M" Then
                     rqty = .Item("qty") - (Int(.Item("qty") / .Item("pack")) * .Item("pack"))
@@ -102,9 +102,9 @@ Partial Module LaserFormatModule
                 boxfree = .Item("free")
                 rateQty = .Item("rate_qty")
                 tamt = .Item("sstaamo")
-                sgstp = CDbl(Val(.Item("sgstt") & String.Empty))
-                cgstp = CDbl(Val(.Item("cgstt") & String.Empty))
-                igstp = CDbl(Val(.Item("igstt") & String.Empty))
+                sgstp = Val(.Item("sgstt") & String.Empty)
+                cgstp = Val(.Item("cgstt") & String.Empty)
+                igstp = Val(.Item("igstt") & String.Empty)
 
 
                 discAmo1 = .Item("discamo1")
@@ -667,7 +667,7 @@ Partial Module LaserFormatModule
                     Print_Text = Format(Math.Abs(rateQty) - discAmo1 - discAmo2 - vdis - vdis1 - addisAmo - bddisAmo + tamt + sgstP + cgstp + igstp, "0." & New String("0"c, Vari_Deci))
 
                 Case "BI_NETAMOBC"
-                    Print_Text = Format(Math.Abs(rateQty) - discAmo1 - discAmo2 - vdis - vdis1 - addisAmo - bddisAmo + tamt + sgstP + cgstp + igstp + CDbl(Val(.Item("beda") & String.Empty)) + CDbl(Val(.Item("ssex") & String.Empty)), "0." & New String("0"c, Vari_Deci))
+                    Print_Text = Format(Math.Abs(rateQty) - discAmo1 - discAmo2 - vdis - vdis1 - addisAmo - bddisAmo + tamt + sgstP + cgstp + igstp + Val(.Item("beda") & String.Empty) + Val(.Item("ssex") & String.Empty), "0." & New String("0"c, Vari_Deci))
 
 
                 Case "BI_BAMOUNT"

@@ -109,7 +109,7 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("gstin").Value = dr.Item("gstno")
                         .Cells("invno").Value = dr.Item("vcn")
                         .Cells("invdate").Value = Format(dr.Item("date"), "dd-MMM-yyyy")
-                        .Cells("amount").Value = Format(CDbl(Val(dr.Item("cash") & String.Empty) + Val(dr.Item("final") & String.Empty) + Val(dr.Item("amtCard1") & String.Empty) + Val(dr.Item("amtCard2") & String.Empty) + Val(dr.Item("amtCheque") & String.Empty)), currencyFormat)
+                        .Cells("amount").Value = Format(Val(dr.Item("cash") & String.Empty) + Val(dr.Item("final") & String.Empty) + Val(dr.Item("amtCard1") & String.Empty) + Val(dr.Item("amtCard2") & String.Empty) + Val(dr.Item("amtCheque") & String.Empty), currencyFormat)
                         .Cells("states").Value = dr.Item("paradd")
                         .Cells("reverse").Value = "N"
                         .Cells("invtype").Value = "Regular"
@@ -121,9 +121,9 @@ Partial Class SalePurchaseRegisterForm
                         ' namount may already hold a merged rate row's value, so the formatted
                         ' text has its commas stripped and is added to. For example, "1,200.00"
                         ' plus 300 gives 1500.00.
-                        .Cells("namount").Value = Format(CDbl(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("taxable"))), currencyFormat)
+                        .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("taxable")), currencyFormat)
 
-                        .Cells("ntax").Value = IIf(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("cess") + dr.Item("adcess")) <> 0, Format(CDbl(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("cess") + dr.Item("adcess"))), currencyFormat), "- ")
+                        .Cells("ntax").Value = IIf(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("cess") + dr.Item("adcess")) <> 0, Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("cess") + dr.Item("adcess")), currencyFormat), "- ")
 
                         ' incounter rises once per voucher, so odd vouchers are purple and bills
                         ' alternate in colour.
@@ -147,15 +147,15 @@ Partial Class SalePurchaseRegisterForm
                         .Cells("gstin").Value = dr.Item("gstno")
                         .Cells("invno").Value = dr.Item("vcn")
                         .Cells("invdate").Value = Format(dr.Item("date"), "dd-MMM-yyyy")
-                        .Cells("amount").Value = Format(CDbl(Val(dr.Item("cash") & String.Empty) + Val(dr.Item("final") & String.Empty) + Val(dr.Item("amtCard1") & String.Empty) + Val(dr.Item("amtCard2") & String.Empty) + Val(dr.Item("amtCheque") & String.Empty)), currencyFormat)
+                        .Cells("amount").Value = Format(Val(dr.Item("cash") & String.Empty) + Val(dr.Item("final") & String.Empty) + Val(dr.Item("amtCard1") & String.Empty) + Val(dr.Item("amtCard2") & String.Empty) + Val(dr.Item("amtCheque") & String.Empty), currencyFormat)
                         .Cells("states").Value = dr.Item("paradd")
                         .Cells("reverse").Value = "N"
                         .Cells("invtype").Value = "Regular"
                         .Cells("egstin").Value = ""
                         .Cells("rtax").Value = IIf(dr.Item("igstp") > 0, Format(Val(dr.Item("igstp")), "0.00"), Format(Val(dr.Item("cgstp") + dr.Item("sgstp")), "0.00"))
-                        .Cells("namount").Value = Format(CDbl(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) - Val(dr.Item("taxable"))), currencyFormat)
+                        .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) - Val(dr.Item("taxable")), currencyFormat)
                         namt = namt - Val(dr.Item("taxable"))
-                        .Cells("ntax").Value = Format(CDbl(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) - Val(dr.Item("cess") + dr.Item("adcess"))), currencyFormat)
+                        .Cells("ntax").Value = Format(Val(Replace(.Cells("ntax").Value & String.Empty, ",", String.Empty)) - Val(dr.Item("cess") + dr.Item("adcess")), currencyFormat)
                         ntaxamt = ntaxamt - Val(dr.Item("cess") + dr.Item("adcess"))
                         If incounter Mod 2 <> 0 Then
                             .DefaultCellStyle.ForeColor = Color.Purple
@@ -213,13 +213,13 @@ Partial Class SalePurchaseRegisterForm
                 .Cells("gstin").Value = dr.Item("gstno")
                 .Cells("invno").Value = dr.Item("vcn")
                 .Cells("invdate").Value = Format(dr.Item("pdate"), "dd-MMM-yyyy")
-                .Cells("amount").Value = Format(CDbl(Val(dr.Item("pamount") & String.Empty)), currencyFormat)
+                .Cells("amount").Value = Format(Val(dr.Item("pamount") & String.Empty), currencyFormat)
                 .Cells("states").Value = dr.Item("paradd")
                 .Cells("reverse").Value = "N"
                 .Cells("invtype").Value = "Regular"
                 .Cells("egstin").Value = ""
                 .Cells("rtax").Value = IIf(dr.Item("igstp") > 0, Format(Val(dr.Item("igstp")), "0.00"), Format(Val(dr.Item("cgstp") + dr.Item("sgstp")), "0.00"))
-                .Cells("namount").Value = Format(CDbl(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("taxable"))), currencyFormat)
+                .Cells("namount").Value = Format(Val(Replace(.Cells("namount").Value & String.Empty, ",", String.Empty)) + Val(dr.Item("taxable")), currencyFormat)
                 ' Journal rows carry no cess, so ntax shows a dash and ntaxamt does not change.
                 .Cells("ntax").Value = "- "
                 If incounter Mod 2 <> 0 Then

@@ -91,7 +91,7 @@ Public Class bricksReportForm
                 ' reads the account back from the last 10 characters, so the ID must stay last and
                 ' be no longer than 10 characters. A null name, group name, ordno or ID makes CStr
                 ' throw, and the Catch below stops the list at that row.
-                cmbLedger.Items.Add(CStr(CStr(Microsoft.VisualBasic.Left(CStr(dr("Lname")), 40) & Space(40 - Len(Microsoft.VisualBasic.Left(CStr(dr("Lname")), 40))) & Microsoft.VisualBasic.Left(CStr(dr("parnam")), 30) & Space(30 - Len(Microsoft.VisualBasic.Left(CStr(dr("parnam")), 30))) & Space(20 - Len(CStr(dr("ordno")))) & CStr(dr("ordno")) & Space(20 - Len(CStr(dr("ID")))) & CStr(dr("ID")))))
+                cmbLedger.Items.Add(CStr(Microsoft.VisualBasic.Left(CStr(dr("Lname")), 40) & Space(40 - Len(Microsoft.VisualBasic.Left(CStr(dr("Lname")), 40))) & Microsoft.VisualBasic.Left(CStr(dr("parnam")), 30) & Space(30 - Len(Microsoft.VisualBasic.Left(CStr(dr("parnam")), 30))) & Space(20 - Len(CStr(dr("ordno")))) & CStr(dr("ordno")) & Space(20 - Len(CStr(dr("ID")))) & CStr(dr("ID"))))
             Next
 
             cmbLedger.SelectedIndex = 0

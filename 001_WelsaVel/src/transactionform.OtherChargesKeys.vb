@@ -402,7 +402,7 @@ Partial Friend Class transactionform
                     ' The commas are stripped first because Val stops at the first non-numeric
                     ' character. Val("1,234.40") gives 1, but "1234.40" plus a round-off of 0.60
                     ' gives "1235.00" when Deci is 2.
-                    lblNetAmount.Text = Format(CDbl(Val(Replace(lblNetAmount.Text, ",", ""))) + Val(txtRoundOff.Text), "0." & New String("0", Setting.Deci))
+                    lblNetAmount.Text = Format(Val(Replace(lblNetAmount.Text, ",", "")) + Val(txtRoundOff.Text), "0." & New String("0", Setting.Deci))
                     Going_ToSave()
                 ElseIf Setting.RoundOffSalesIssue = "M" Then
                     ' "M" recomputes the net amounts and bill total instead of adding the
@@ -415,7 +415,7 @@ Partial Friend Class transactionform
                 End If
             ElseIf mdistype(TFindex) = "P" Or mdistype(TFindex) = "B" Or mdistype(TFindex) = "Q" Or mdistype(TFindex) = "C" Or mdistype(TFindex) = "D" Or mdistype(TFindex) = "X" Then
                 If Setting.RoundOffPurchRec = "O" Then
-                    lblNetAmount.Text = Format(CDbl(Val(Replace(lblNetAmount.Text, ",", ""))) + Val(txtRoundOff.Text), "0." & New String("0", Setting.Deci))
+                    lblNetAmount.Text = Format(Val(Replace(lblNetAmount.Text, ",", "")) + Val(txtRoundOff.Text), "0." & New String("0", Setting.Deci))
                     Going_ToSave()
                 ElseIf Setting.RoundOffPurchRec = "M" Then
                     Update_Netamounts()
