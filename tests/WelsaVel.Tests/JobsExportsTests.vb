@@ -640,9 +640,9 @@ Public Class JobsExportsTests
             Next
             ' J, VAT Form 08 A NEW (LSKJT.DLL): the sale JS1 to J RAM TRADERS, who has no TIN (PART-II): 600 and the S-GST
             ' 15 (the one tax ledger that the sale ledger's support line names).
-            Assert.Contains("J RAM TRADERS|600|15", RajVatExport(Keys.J, "LSKJT.DLL", "PART-II"))
+            Assert.Equal("J RAM TRADERS|600|15", RajVatExport(Keys.J, "LSKJT.DLL", "PART-II").Single(Function(r) r.StartsWith("J RAM TRADERS|")))
             ' I, VAT Form 07 A NEW (LSHJT.DLL): the purchase JP1 from J SHYAM SUPPLIERS, name, no TIN, 1000 and 25.
-            Assert.Contains("J SHYAM SUPPLIERS||1000|25", RajVatExport(Keys.I, "LSHJT.DLL", "PART-II"))
+            Assert.Equal("J SHYAM SUPPLIERS||1000|25", RajVatExport(Keys.I, "LSHJT.DLL", "PART-II").Single(Function(r) r.StartsWith("J SHYAM SUPPLIERS|")))
             Assert.True(ProgramHost.Forms.mainform.Enabled)
         End Sub)
     End Sub
