@@ -37,7 +37,8 @@ Partial Module DataTransferAll
         Dim query As String = String.Empty
 
         conSql = New OleDbConnection
-        conSql.ConnectionString = "Provider=SQLOLEDB;Data Source=sqlhost.example\SQLEXPRESS;Initial Catalog=telrorex;uid=sa;password=<PASSWORD>"
+        ' The server's account is kept in App.config, not in the program.
+        conSql.ConnectionString = "Provider=SQLOLEDB;Data Source=sqlhost.example\SQLEXPRESS;Initial Catalog=telrorex;uid=" & Configuration.ConfigurationManager.AppSettings("SqlImportPelneTraSaleUser") & ";password=" & Configuration.ConfigurationManager.AppSettings("SqlImportPelneTraSalePassword")
         conSql.Open()
 
         Dim cmd As New OleDbCommand
@@ -90,6 +91,9 @@ Partial Module DataTransferAll
                         Dim vchno As Double = GetVoucherNo()
                         If Trim(dr("gstno") & String.Empty).Length > 0 Then
                             CreateLedger(dr("cname"), dr("cadd"), "", "", "C6", "AcName", "", "", "", dr("gstno"))
+                            ' CreateLedger leaves the ledger's code in the module's Lid, which this
+                            ' sub's local lid hides.
+                            lid = DataTransferAll.Lid
                         Else
                             ' With no GST number the voucher posts to ledger code 2001, and the
                             ' buyer's name and address go into gene1 and gene3 further down.
