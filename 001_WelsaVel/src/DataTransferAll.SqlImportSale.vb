@@ -149,8 +149,8 @@ Partial Module DataTransferAll
         Dim sqlStr As String = String.Empty
         conSql = New OleDb.OleDbConnection()
         ' Here pathFrom is the SQL Server instance and pathFromExt the catalog; ImportDis uses
-        ' pathFromExt as the workbook path instead.
-        conSql.ConnectionString = "Provider=SQLOLEDB;Data Source=" & pathFrom & ";Initial Catalog=" & pathFromExt & ";uid=sa;password=YOUR_PASSWORD"
+        ' pathFromExt as the workbook path instead. The server's account is kept in App.config.
+        conSql.ConnectionString = "Provider=SQLOLEDB;Data Source=" & pathFrom & ";Initial Catalog=" & pathFromExt & ";uid=" & Configuration.ConfigurationManager.AppSettings("SqlImportSaleUser") & ";password=" & Configuration.ConfigurationManager.AppSettings("SqlImportSalePassword")
         conSql.Open()
         Dim command As New OleDb.OleDbCommand
         command.Connection = conSql
