@@ -3,8 +3,8 @@ Imports System.Data.OleDb
 Partial Module DataTransferAll
     ''' <summary>
     ''' Imports cash vouchers (vchType 'CV' in cashBook) and then journal vouchers ('JV' in
-    ''' journal1). Any voucher whose number already exists in vouchers is skipped, so running the
-    ''' import again does not post it twice.
+    ''' journal1). Any voucher whose number already exists in its book of vouchers is skipped, so
+    ''' running the import again does not post it twice.
     ''' </summary>
     Sub PETRO1_Import_Account()
         Dim PartyCode As String = String.Empty
@@ -78,10 +78,13 @@ Partial Module DataTransferAll
                     IndexUpdateForm.Refresh()
                     'Open one form for receipt and bank and then enter same location settings
                     'look either receipt or payment is there
-                    mysql = "select VCHNO from vouchers where vchno=?"
+                    ' Each book numbers its vouchers apart, so the check is made in the book the
+                    ' voucher goes to: RECEIPT is book R and PAYMENT book P.
+                    mysql = "select VCHNO from vouchers where vchno=? and book=?"
                     Dim dsCount As DataSet = New DataSet()
                     Dim adapCount As OleDbDataAdapter = New OleDbDataAdapter(mysql, SqlConn)
                     adapCount.SelectCommand.Parameters.AddWithValue("@vchno", Convert.ToString(dtrow("id")))
+                    adapCount.SelectCommand.Parameters.AddWithValue("@book", If(Val(dtrow("receipt")) > 0, "R", "P"))
                     adapCount.Fill(dsCount, "mdis")
                     If dsCount.Tables("mdis").Rows.Count = 0 Then
                         If Val(dtrow("receipt")) > 0 Then
@@ -232,7 +235,9 @@ Partial Module DataTransferAll
                     IndexUpdateForm.ProgressBar1.Value = IndexUpdateForm.ProgressBar1.Value + 1
                     IndexUpdateForm.lblCentre.Text = CInt(IndexUpdateForm.ProgressBar1.Value * 100 / IndexUpdateForm.ProgressBar1.Maximum) & " %"
                     IndexUpdateForm.Refresh()
-                    mysql = "select VCHNO from vouchers where vchno=?"
+                    ' Only the journal book (J) is searched: a cash voucher of the same number is
+                    ' another voucher.
+                    mysql = "select VCHNO from vouchers where vchno=? and book='J'"
                     Dim dsCount As DataSet = New DataSet()
                     Dim adapCount As OleDbDataAdapter = New OleDbDataAdapter(mysql, SqlConn)
                     adapCount.SelectCommand.Parameters.AddWithValue("@vchno", Convert.ToString(dtrow("vchno")))
