@@ -81,7 +81,8 @@ Partial Module DataTransferAll
                 ' enters all of its rows through the Select below, and the existence check then
                 ' skips that voucher's remaining rows.
                 For Each dr In dtExcel.Rows
-                    Sql1 = "select VCHNO from vouchers where vchno=? "
+                    ' Each book numbers its vouchers apart: these go to the receipt book (R).
+                    Sql1 = "select VCHNO from vouchers where vchno=? and book='R' "
                     Dim ds1 As New DataSet
                     Dim da1 As New OleDbDataAdapter(Sql1, con)
                     ' OleDb binds the ? placeholders by position; the parameter name is not used
@@ -209,7 +210,7 @@ Partial Module DataTransferAll
                 newVchForm(VFindex).Show()
 
                 For Each dr In dtExcel.Rows
-                    Sql1 = "select VCHNO from vouchers where vchno=? "
+                    Sql1 = "select VCHNO from vouchers where vchno=? and book='J' "
                     Dim ds1 As New DataSet
                     Dim da1 As New OleDbDataAdapter(Sql1, con)
                     da1.SelectCommand.Parameters.AddWithValue("@vchno", dr("vchno").ToString())
