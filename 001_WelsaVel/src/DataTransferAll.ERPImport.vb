@@ -124,10 +124,10 @@ Partial Module DataTransferAll
                     mdistype(TFindex) = "P"
                     TranType = "P"
                     newTranForm(TFindex).MyTransTitle = "PURCHASE INVOICE ENTRY"
-                ElseIf tRow1("vchtype") = "Sales" Then
+                ElseIf tRow1("vchtype") = "Delivery Challan" Then
                     mdistype(TFindex) = "S"
                     TranType = "S"
-                    newTranForm(TFindex).MyTransTitle = "SALE RETURN ENTRY"
+                    newTranForm(TFindex).MyTransTitle = "SALE CHALLAN ENTRY"
                 End If
 
                 Dim vcn As String = String.Empty
@@ -206,7 +206,7 @@ Partial Module DataTransferAll
                         ElseIf tRow1("vchtype") = "Purchase" Then
                             disType1(TFindex) = "P"
                             disType2(TFindex) = "5"
-                        ElseIf tRow1("vchtype") = "Sales" Then
+                        ElseIf tRow1("vchtype") = "Delivery Challan" Then
                             disType1(TFindex) = "G"
                             disType2(TFindex) = "9"
                         End If
@@ -337,7 +337,7 @@ Partial Module DataTransferAll
                         ElseIf tRow1("vchtype") = "Purchase" Then
                             disType1(TFindex) = "P"
                             disType2(TFindex) = "5"
-                        ElseIf tRow1("vchtype") = "Sales" Then
+                        ElseIf tRow1("vchtype") = "Delivery Challan" Then
                             disType1(TFindex) = "G"
                             disType2(TFindex) = "9"
                         End If
