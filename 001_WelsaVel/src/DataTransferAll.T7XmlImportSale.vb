@@ -131,8 +131,8 @@ Partial Module DataTransferAll
             End If
 
 
-            ' Sorting by VCHTYPE groups the vouchers by type. "Delivery Challan" rows pass this
-            ' filter but match none of the branches below, so disType stays empty for them.
+            ' Sorting by VCHTYPE groups the vouchers by type. A "Delivery Challan" is saved as a
+            ' sale (type S), as the ERP import does.
             rows = ds.Tables("VOUCHER").Select("(iscancelled='No' OR iscancelled='NO') and (vchtype='Sales' or vchtype='Purchase' or vchtype='Delivery Challan' or vchtype='Credit Note' or vchtype='Debit Note')", "VCHTYPE")
             For Each row As DataRow In rows
                 Dim disType = String.Empty
@@ -155,6 +155,10 @@ Partial Module DataTransferAll
                     mdistype(TFindex) = "B"
                     disType = "B"
                     newTranForm(TFindex).MyTransTitle = "PURCHASE RETURN ENTRY"
+                ElseIf (row("vchtype") = "Delivery Challan") Then
+                    mdistype(TFindex) = "S"
+                    disType = "S"
+                    newTranForm(TFindex).MyTransTitle = "SALE CHALLAN ENTRY"
                 End If
 
                 Dim BillNo = String.Empty
@@ -228,7 +232,7 @@ Partial Module DataTransferAll
                             ElseIf row("vchtype") = "Purchase" Then
                                 disType1(TFindex) = "P"
                                 disType2(TFindex) = "5"
-                            ElseIf row("vchtype") = "Sales" Then
+                            ElseIf row("vchtype") = "Delivery Challan" Then
                                 disType1(TFindex) = "G"
                                 disType2(TFindex) = "9"
                             End If
@@ -364,7 +368,7 @@ Partial Module DataTransferAll
                             ElseIf row("vchtype") = "Purchase" Then
                                 disType1(TFindex) = "P"
                                 disType2(TFindex) = "5"
-                            ElseIf row("vchtype") = "Sales" Then
+                            ElseIf row("vchtype") = "Delivery Challan" Then
                                 disType1(TFindex) = "G"
                                 disType2(TFindex) = "9"
                             End If
