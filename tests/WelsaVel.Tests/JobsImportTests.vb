@@ -166,6 +166,41 @@ Public Class JobsImportTests
                         End Sub)
     End Sub
 
+    ' SetUps > Data Transfer (ImportDataForm), "SQL : Sale (pelneTra)" from the billing server's sales table (the
+    ' catalog telrorex of the OleDb stand-in): an invoice whose buyer has a GST number is posted, header and line,
+    ' to the ledger made for that buyer.
+    <Fact>
+    Public Sub AnInvoiceWithAGstNumberIsPostedToItsBuyersLedger()
+        Dim db = "Provider=SQLOLEDB;Data Source=127.0.0.1;Initial Catalog=telrorex;uid=i14;password=i14"
+        Dim catalog = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SqlServer", "telrorex.db")
+        Try
+            ProgramHost.RunDayFirst(
+                Sub()
+                    JobsReportsTests.MakeData()
+                    File.Delete(catalog)
+                    Directory.CreateDirectory(Path.GetDirectoryName(catalog))
+                    JetTestDb.Run(db.Replace("telrorex", "master"), "create database telrorex")
+                    JetTestDb.Run(db, "create table sales (invno varchar(20), [date] datetime, cname varchar(50), cadd varchar(50), gstno varchar(20), itemname varchar(50), hsn varchar(10), mrp float, rate float, gst float, qty float, batch varchar(10), amount float, netamo float)")
+                    ' Off today and the year's first day, of a tax-free item (the report jobs' tests total those days' sales and the year's tax).
+                    Dim billDay = CDate(financialyearfrom).AddDays(If(Today = CDate(financialyearfrom).AddDays(1), 2, 1))
+                    JetTestDb.Run(db, "insert into sales values ('I14B1', ?, 'I14 GST TRADERS', 'STATION ROAD', '08ABCDE1234F1Z5', 'I14 SALT', '2501', 20, 18, 0, 5, '', 90, 90)", billDay)
+                    ProgramHost.Dialogs.Clear()
+                    ProgramHost.ClickMenu("menuDataTransfer")
+                    Dim f = ProgramHost.Forms.ImportDataForm
+                    f.ComboBox1.SelectedItem = "SQL : Sale (pelneTra)"
+                    f.btnImport.PerformClick()
+                    Assert.Equal({"The import is complete!"}, ProgramHost.Dialogs)
+                    f.btnQuit.PerformClick()
+
+                    Dim party = Rows("select id from ledgername where lname=?", "I14 GST TRADERS").Rows(0)(0).ToString()
+                    Assert.Equal(party, Rows("select codep from mdis where type='S' and vcn=?", "I14B1").Rows(0)(0).ToString())
+                    Assert.Equal({party}, Rows("select codep from dis where vcn=?", "I14B1").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToArray())
+                End Sub)
+        Finally
+            File.Delete(catalog)
+        End Try
+    End Sub
+
     ''' <summary>A workbook written through the Excel stand-in (Workbooks.Add, Cells, SaveAs): the heading row, then the rows.</summary>
     Private Shared Function Workbook(name As String, ParamArray rows()() As Object) As String
         Dim file = Path.Combine(My.Application.Info.DirectoryPath, "Temp", name & ".xlsx")
