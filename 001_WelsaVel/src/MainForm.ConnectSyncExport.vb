@@ -307,7 +307,8 @@ Partial Friend Class mainform
 
             Try
                 Dim request As System.Net.FtpWebRequest = DirectCast(System.Net.FtpWebRequest.Create("ftp://sync.example/" + compfoldersync + "/" + fileName + ".gz"), System.Net.FtpWebRequest)
-                request.Credentials = New Net.NetworkCredential("syncuser@sync.example", "YOUR_FTP_PASSWORD")
+                request.Credentials = New Net.NetworkCredential(Configuration.ConfigurationManager.AppSettings("SyncFtpUser"), Configuration.ConfigurationManager.AppSettings("SyncFtpPassword"))
+                request.EnableSsl = True
                 request.KeepAlive = True
                 request.UseBinary = True
                 request.Method = System.Net.WebRequestMethods.Ftp.UploadFile
