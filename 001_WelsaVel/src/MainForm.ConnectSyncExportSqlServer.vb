@@ -367,7 +367,8 @@ Partial Friend Class mainform
                 ' The remote name is fileZipName plus .gz, inside the company's compfoldersync
                 ' folder.
                 Dim request As FtpWebRequest = WebRequest.Create("ftp://files.example/" & compfoldersync & "/" & fileZipName & ".gz")
-                request.Credentials = New NetworkCredential("sync@files.example", "<FTP_PASSWORD>")
+                request.Credentials = New NetworkCredential(System.Configuration.ConfigurationManager.AppSettings("SyncServerFtpUser"), System.Configuration.ConfigurationManager.AppSettings("SyncServerFtpPassword"))
+                request.EnableSsl = True
                 request.KeepAlive = True
                 request.UseBinary = True
                 request.Method = WebRequestMethods.Ftp.UploadFile
