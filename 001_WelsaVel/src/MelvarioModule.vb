@@ -7,7 +7,7 @@ Module MelvarioModule
                                            )
         Try
             Dim MyAlmeviaJson As transactionmodule.AlmeviaJson = CType(e.Argument, transactionmodule.AlmeviaJson)
-            Const REST_API_URL As String = "http://aaisync.hq.melvario.com/api/v1/updateTransactionalData"
+            Const REST_API_URL As String = "https://aaisync.hq.melvario.com/api/v1/updateTransactionalData"
             Dim MelvarioRequestByte As Byte() = System.Text.Encoding.UTF8.GetBytes(MyAlmeviaJson.MyJson)
 
             Dim MelvarioWebRequest As System.Net.WebRequest = System.Net.WebRequest.Create(REST_API_URL)
