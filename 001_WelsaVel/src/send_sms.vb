@@ -56,7 +56,7 @@ Public Class send_sms
                 url = dt_date.Rows(i).Item(0).ToString
                 msg = text_msg.Replace("#Name#", url)
                 mobile = Convert.ToInt64(dt_date.Rows(i).Item(3))
-                Dim send_sms_URL As String = "http://smscgateway.com/messageapi.asp?username=" & USER_ID & "&password=" & password & "&sender=" & sender_Id & "&mobile=" & mobile & "&message=" & Uri.EscapeDataString(msg)
+                Dim send_sms_URL As String = "https://smscgateway.com/messageapi.asp?username=" & USER_ID & "&password=" & password & "&sender=" & sender_Id & "&mobile=" & mobile & "&message=" & Uri.EscapeDataString(msg)
 
                 client = New WebClient()
                 client.DownloadString(send_sms_URL)
@@ -209,7 +209,7 @@ Public Class send_sms
                 url = dt_date.Rows(i).Item(0).ToString
                 msg = text_msg.Replace("#Name#", url)
                 mobile = Convert.ToInt64(dt_date.Rows(i).Item(3))
-                Dim send_sms_URL As String = "http://smscgateway.com/messageapi.asp?username=" & USER_ID & "&password=" & password & "&sender=" & sender_Id & "&mobile=" & mobile & "&message=" & Uri.EscapeDataString(msg)
+                Dim send_sms_URL As String = "https://smscgateway.com/messageapi.asp?username=" & USER_ID & "&password=" & password & "&sender=" & sender_Id & "&mobile=" & mobile & "&message=" & Uri.EscapeDataString(msg)
 
                 client = New WebClient()
                 client.DownloadString(send_sms_URL)
