@@ -58,9 +58,9 @@ Module SmsModule
         ' SMSAPI01.TXT. Without it all three URLs take defaults and mySmsApiFound keeps its
         ' current value.
         If File.Exists(My.Application.Info.DirectoryPath + "\SMSAPI" + compid + ".TXT") = False Then
-            mySmsApi = "http://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
-            mySmsApiBalanceSms = "http://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
-            mySmsApiChangePassword = "http://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
+            mySmsApi = "https://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
+            mySmsApiBalanceSms = "https://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
+            mySmsApiChangePassword = "https://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
             Exit Sub
         End If
 
@@ -72,7 +72,7 @@ Module SmsModule
             ' mySmsApiFound is True only when the first line was read.
             mySmsApiFound = True
         Catch ex As Exception
-            mySmsApi = "http://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
+            mySmsApi = "https://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
             mySmsApiFound = False
         End Try
 
@@ -82,8 +82,8 @@ Module SmsModule
             mySmsApiChangePassword = LineInput(27)
             mySmsApiBalanceSms = LineInput(27)
         Catch ex As Exception
-            mySmsApiBalanceSms = "http://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
-            mySmsApiChangePassword = "http://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
+            mySmsApiBalanceSms = "https://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
+            mySmsApiChangePassword = "https://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
         End Try
         FileClose(27)
     End Sub
