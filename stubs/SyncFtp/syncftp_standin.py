@@ -1,24 +1,28 @@
 #!/usr/bin/env python3
 """Stands in for the branch-sync file server of 001's Connect & Sync (MainForm.*ConnectSync*.vb): the FTP server that a branch's
-Connect_Sync_Export uploads its day file to (FtpWebRequest, UploadFile) and the web site over the same folder that the
+Connect_Sync_Export uploads its day file to (FtpWebRequest, UploadFile, EnableSsl) and the web site over the same folder that the
 head office's Connect_Sync_Import_Mapping_Ledger downloads it from (My.Computer.Network.DownloadFile).
 
 One folder (--root) holds the files, one subfolder per company's sync folder (compfoldersync), which the hosting
-provider makes: the program makes none. FTP serves only what .NET's FtpWebRequest sends (USER, PASS, OPTS, PWD, CWD,
-TYPE, PASV/EPSV, STOR, RETR, SIZE, QUIT); HTTP serves GET of a file under the folder. Both on 127.0.0.1.
+provider makes: the program makes none. FTP is explicit FTPS and serves only what .NET's FtpWebRequest
+sends (AUTH TLS, PBSZ, PROT, USER, PASS, OPTS, PWD, CWD, TYPE, PASV/EPSV, STOR, RETR, SIZE, QUIT): no login before
+AUTH TLS, and the data connections in TLS too, with the certificate and key (PEM) given. HTTP serves GET of a file
+under the folder. Both on 127.0.0.1.
 
-usage: python3 syncftp_standin.py --root DIR [--user NAME --password WORD] [--log]
+usage: python3 syncftp_standin.py --root DIR --cert CERT.pem --key KEY.pem [--user NAME --password WORD] [--log]
 The first line printed is "listening on ftp://127.0.0.1:<port>/ http://127.0.0.1:<port>/".
 """
 import argparse
 import os
 import socket
 import socketserver
+import ssl
 import sys
 import threading
 from http.server import SimpleHTTPRequestHandler, ThreadingHTTPServer
 
 ARGS = None
+TLS = None
 
 
 def log(*parts):
@@ -46,10 +50,10 @@ class FtpSession(socketserver.StreamRequestHandler):
         conn, _ = self.passive.accept()
         self.passive.close()
         self.passive = None
-        return conn
+        return TLS.wrap_socket(conn, server_side=True) if self.private else conn
 
     def handle(self):
-        self.cwd, self.user, self.logged, self.passive = "/", None, False, None
+        self.cwd, self.user, self.logged, self.passive, self.private = "/", None, False, None, False
         self.reply("220 sync file server")
         while True:
             line = self.rfile.readline()
@@ -59,7 +63,18 @@ class FtpSession(socketserver.StreamRequestHandler):
             cmd, _, arg = line.partition(" ")
             cmd = cmd.upper()
             log(">", "PASS ****" if cmd == "PASS" else line)
-            if cmd == "USER":
+            if cmd == "AUTH" and arg.upper() == "TLS":
+                self.reply("234 Proceed with TLS")
+                self.request = TLS.wrap_socket(self.request, server_side=True)
+                self.rfile, self.wfile = self.request.makefile("rb"), self.request.makefile("wb", buffering=0)
+            elif cmd != "QUIT" and not isinstance(self.request, ssl.SSLSocket):
+                self.reply("530 Use AUTH TLS first")
+            elif cmd == "PBSZ":
+                self.reply("200 PBSZ=0")
+            elif cmd == "PROT":
+                self.private = arg.upper() == "P"
+                self.reply("200 Protection set")
+            elif cmd == "USER":
                 self.user = arg
                 self.reply("331 Password required")
             elif cmd == "PASS":
@@ -140,14 +155,18 @@ class Site(SimpleHTTPRequestHandler):
 
 
 def main():
-    global ARGS
+    global ARGS, TLS
     p = argparse.ArgumentParser()
     p.add_argument("--root", required=True)
+    p.add_argument("--cert", required=True)
+    p.add_argument("--key", required=True)
     p.add_argument("--user")
     p.add_argument("--password")
     p.add_argument("--log", action="store_true")
     ARGS = p.parse_args()
     os.makedirs(ARGS.root, exist_ok=True)
+    TLS = ssl.SSLContext(ssl.PROTOCOL_TLS_SERVER)
+    TLS.load_cert_chain(ARGS.cert, ARGS.key)
     socketserver.ThreadingTCPServer.allow_reuse_address = True
     ftp = socketserver.ThreadingTCPServer(("127.0.0.1", 0), FtpSession)
     ftp.daemon_threads = True

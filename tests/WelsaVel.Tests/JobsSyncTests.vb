@@ -295,8 +295,8 @@ Public Class JobsSyncTests
              End Sub)
     End Sub
 
-    ' ---- Branch Connect & Sync (SetUps > Software Control > Connect && Sync): the branch's day file goes up by FTP to
-    ' ftp://sync.example/<foldersync>/ and the head office fetches it from https://sync.example/<foldersync>/. That host
+    ' ---- Branch Connect & Sync (SetUps > Software Control > Connect && Sync): the branch's day file goes up by explicit
+    ' FTPS to ftp://sync.example/<foldersync>/ and the head office fetches it from https://sync.example/<foldersync>/. That host
     ' is written in the code (a name that reaches nowhere); the tests map it to the local stand-in stubs/SyncFtp through
     ' WebRequest.RegisterPrefix, so the program's own FtpWebRequest and DownloadFile calls run unchanged.
 
@@ -362,12 +362,24 @@ Public Class JobsSyncTests
         Dim root = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "w52-sync")
         If Directory.Exists(root) Then Directory.Delete(root, True)
         Directory.CreateDirectory(Path.Combine(root, "T2SYNC"))
-        Dim ftp = StartStub(Path.Combine("SyncFtp", "syncftp_standin.py"), "--root """ & root & """")
+        ' The stand-in's certificate, made for this run; Mono is told to trust it, no other.
+        Dim certDir = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "w52-cert")
+        Directory.CreateDirectory(certDir)
+        Dim cert = Path.Combine(certDir, "cert.pem"), key = Path.Combine(certDir, "key.pem")
+        Dim psi As New ProcessStartInfo("openssl", "req -x509 -newkey rsa:2048 -nodes -days 2 -subj /CN=sync.example -keyout """ & key & """ -out """ & cert & """")
+        psi.UseShellExecute = False : psi.RedirectStandardError = True
+        Using p = Process.Start(psi)
+            p.StandardError.ReadToEnd() : p.WaitForExit()
+        End Using
+        Dim ftp = StartStub(Path.Combine("SyncFtp", "syncftp_standin.py"), "--root """ & root & """ --cert """ & cert & """ --key """ & key & """")
         Dim ports = ftp.StandardOutput.ReadLine().Split(":"c)
         ftpPort = CInt(ports(2).Split("/"c)(0)) : webPort = CInt(ports(4).TrimEnd("/"c))
         Net.WebRequest.RegisterPrefix("ftp://sync.example/", New ToStandIn())
         Net.WebRequest.RegisterPrefix("https://sync.example/", New ToStandIn())
         Dim dayFile = Path.Combine(root, "T2SYNC", "TEST" & Format(Today, "dd_MM_yyyy") & ".wvs.gz")
+        Dim own As New Security.Cryptography.X509Certificates.X509Certificate2(cert)
+        Dim trust = Net.ServicePointManager.ServerCertificateValidationCallback
+        Net.ServicePointManager.ServerCertificateValidationCallback = Function(sender, c, chain, errors) c IsNot Nothing AndAlso New Security.Cryptography.X509Certificates.X509Certificate2(c).Thumbprint = own.Thumbprint
         Try
             ProgramHost.RunDayFirst(
                 Sub()
@@ -407,6 +419,7 @@ Public Class JobsSyncTests
                                         DropHeadOffice()
                                     End Sub)
             ftp.Kill() : ftp.WaitForExit()
+            Net.ServicePointManager.ServerCertificateValidationCallback = trust
         End Try
     End Sub
 
