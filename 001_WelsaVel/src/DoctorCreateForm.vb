@@ -271,9 +271,9 @@ Public Class DoctorCreateForm
         ' CheckBox1.CheckState.
         myCommand.Parameters.AddWithValue("@did", CheckBox1.CheckState)
         myCommand.Parameters.AddWithValue("@ceby", EncryptDecrypt.EncryptData(currentuserNAME))
-        myCommand.Parameters.AddWithValue("@cedt", EncryptDecrypt.EncryptData(currentuserNAME))
+        myCommand.Parameters.AddWithValue("@cedt", EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
         myCommand.Parameters.AddWithValue("@cmby", EncryptDecrypt.EncryptData(currentuserNAME))
-        myCommand.Parameters.AddWithValue("@cmdt", EncryptDecrypt.EncryptData(currentuserNAME))
+        myCommand.Parameters.AddWithValue("@cmdt", EncryptDecrypt.EncryptData(Format(Now, "dd-MM-yyyy HH:mm:ss")))
         myCommand.Parameters.AddWithValue("@images", MyImagePath)
 
         myCommand.ExecuteNonQuery()
