@@ -177,9 +177,8 @@ Public Class EmailCreateForm
             With Dt.Rows(0)
                 Me.txtEmail.Text = .Item("email")
                 Me.txtPassword.Text = DecryptData(.Item("pass"))
-                ' Re-type is left empty, so saving a loaded account requires typing the password
-                ' again to pass the match check.
-                Me.txtReType.Text = ""
+                ' Re-type takes the loaded password, so a loaded account passes the match check.
+                Me.txtReType.Text = Me.txtPassword.Text
                 Me.txtSign.Text = .Item("sign")
                 Me.txtSmtpName.Text = .Item("smtpname")
                 Me.txtSmtpPort.Text = .Item("smtpport")
