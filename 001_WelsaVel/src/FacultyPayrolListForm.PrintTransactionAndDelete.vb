@@ -184,13 +184,12 @@ Partial Public Class FacultyPayrolListForm
             ConSale.Close()
         End Try
 
-        ' Both delete calls run once per sub-voucher row. If no rows are found, neither runs.
+        ' Each sub-voucher row's postings are deleted, then the salary sheet itself once.
         For Each drSal As DataRow In DTSal.Rows
             Call FacultyPayrolForm.StudentVOUCHERdelete(drSal("subVoucher"))
 
-            Call FacultyPayrolForm.delete_old_Salary(myVoucher)
-
         Next
+        Call FacultyPayrolForm.delete_old_Salary(myVoucher)
 
 
         pleasewaitform.lblMsg1.Text = "Refreshing List"
