@@ -68,7 +68,7 @@ Partial Public Class GstR1R2Form
                 OpenGsr1Details("gstr2B2B")
                 e.Handled = True
             ElseIf e.KeyCode = Keys.Enter AndAlso DGV.Rows(DGV.CurrentRow.Index).Cells("sno").Value = "3" Then
-                OpenGsr1Details("gstr2B2CS")
+                OpenGsr1Details("gstr2cdnur")
                 e.Handled = True
             ElseIf e.KeyCode = Keys.Enter AndAlso DGV.Rows(DGV.CurrentRow.Index).Cells("sno").Value = "2" Then
                 OpenGsr1Details("gstr2cdnr")
