@@ -968,16 +968,16 @@ Public Class ImportOrderForm
         If e.KeyCode = Keys.Enter And Val(txtAmount.Text) > 0 Then
             panelAmount.Visible = False
             panelShadow.Visible = False
-            DGV.Enabled = True
+            If meLoadAs = "accounts" Then DGV_Accounts.Enabled = True Else DGV.Enabled = True
             panelFooter.Enabled = True
             Check_MapParty_Voucher()
 
         ElseIf e.KeyCode = Keys.Escape Or (e.KeyCode = Keys.Enter And Val(txtAmount.Text) = 0) Then
             panelAmount.Visible = False
             panelShadow.Visible = False
-            DGV.Enabled = True
+            If meLoadAs = "accounts" Then DGV_Accounts.Enabled = True Else DGV.Enabled = True
             panelFooter.Enabled = True
-            DGV.Focus()
+            If meLoadAs = "accounts" Then DGV_Accounts.Focus() Else DGV.Focus()
         End If
     End Sub
 
