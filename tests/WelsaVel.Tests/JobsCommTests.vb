@@ -183,6 +183,14 @@ Public Class JobsCommTests
                 ' Typing "q.s" in the list finds the lower-case address (the search text is upper-cased).
                 For Each k As Char In "q.s" : ProgramHost.TypeKey(list, k) : Next
                 Assert.Equal({"Q.S", "q.shop@localhost"}, {ProgramHost.Forms.EmailListForm.lblSearch.Text, CStr(list.CurrentRow.Cells("email").Value)})
+                ' F3 on the account and Save: the account loaded for a change is saved with its password.
+                list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("email").Value) = "q.shop@localhost").Cells("email")
+                ProgramHost.PressKey(list, Keys.F3)
+                a = ProgramHost.Forms.EmailCreateForm
+                Assert.Equal("q.shop@localhost", a.txtEmail.Text)
+                a.btnSaveEmail.PerformClick()
+                Assert.DoesNotContain("Password Not Match", ProgramHost.Dialogs)
+                Assert.False(a.Visible)
                 list.CurrentCell = list.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("email").Value) = "q.shop@localhost").Cells("email")
                 ProgramHost.PressKey(list, Keys.Enter)
                 w.btnSend.PerformClick()

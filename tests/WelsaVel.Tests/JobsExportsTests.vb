@@ -792,6 +792,18 @@ Public Class JobsExportsTests
         End Sub)
     End Sub
 
+    ' GST-R2, Enter on its row of unregistered credit/debit notes (3): that section's register opens.
+    <Fact>
+    Public Sub Gstr2_UnregisteredNotesRowOpensTheCdnurRegister()
+        Job(Sub()
+            Dim f = GstSection("GST-R2", "3")
+            Dim shown = {f.lblTitle.Text, f.btnExpotOnly.Text}
+            ProgramHost.PressKey(f.DGVN, Keys.Escape)
+            ProgramHost.PressKey(ProgramHost.Forms.GstR1R2Form.DGV, Keys.Escape)
+            Assert.Equal({"GST-R2   (C D N U R)", "CDNUR Only"}, shown)
+        End Sub)
+    End Sub
+
     <Fact>
     Public Sub Gstr2CdnrCsv_WritesTheDebitNoteUnderTheShippedHeader()
         Job(Sub()

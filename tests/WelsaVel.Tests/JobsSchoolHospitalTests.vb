@@ -171,6 +171,30 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
+    ' Faculty Salary List for the day, Delete on a salary sheet that has no lines, Yes: the sheet is deleted.
+    <Fact>
+    Public Sub School_FacultySalarySheetWithNoLinesIsDeleted()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    JetTestDb.Run(connectionString, "insert into facSalary(voucher,sno,edate,nos,qty,amount,ceby,cedt,cmby,cmdt) values(?,?,?,?,?,?,?,?,?,?)", -9202.0, 9202.0, Today, 0.0, 0.0, 0.0, "", "", "", "")
+                    Try
+                        ProgramHost.ClickMenu("menuFacultySalaryList")
+                        Dim f = newFacultiSalaryListForm(fslIndex)
+                        f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                        f.btnAccept.PerformClick()
+                        JobsMastersTests.SeekRow(f.DGV, "entryno", "9202")
+                        ProgramHost.PressKey(f.DGV, Keys.Delete)
+                        f.btnDeleteYes.PerformClick()
+                        Assert.Equal(0, CInt(Scalar("select count(*) from facSalary where voucher=?", -9202.0)))
+                        If Not f.IsDisposed Then ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Finally
+                        JetTestDb.Run(connectionString, "delete from facSalary where voucher=?", -9202.0)
+                    End Try
+                End Sub)
+        End Sub)
+    End Sub
+
     ' Class outstanding: a student's account on a course with a pending fee of 1500; E-mail hands the mailer the
     ' report's workbook, which is on disk and lists the student.
     <Fact>

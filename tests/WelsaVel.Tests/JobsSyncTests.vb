@@ -616,6 +616,10 @@ Public Class JobsSyncTests
                     f.DGV_Accounts.CurrentCell = f.DGV_Accounts("lname", 1)
                     ProgramHost.PressKey(f.DGV_Accounts, Keys.F2)
                     Assert.Equal("500.00", f.txtAmount.Text)
+                    ' Escape in the amount box gives the payment lines back; F2 again.
+                    ProgramHost.PressKey(f.txtAmount, Keys.Escape)
+                    Assert.True(f.DGV_Accounts.Enabled)
+                    ProgramHost.PressKey(f.DGV_Accounts, Keys.F2)
                     ProgramHost.PressKey(f.txtAmount, Keys.Enter)
                     ProgramHost.PressKey(ProgramHost.Forms.MapPartyForm.DGV, Keys.Enter)
                     JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "G5 APP CUSTOMER")

@@ -1256,6 +1256,22 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' A doctor made on a sale bill (F2 in the doctor's box, name, city, Save): its made and changed
+    ' dates hold the moment of the save (dd-MM-yyyy HH:mm:ss, encoded as the other masters keep it).
+    <Fact>
+    Public Sub DoctorMadeOnABill_KeepsTheTimeOfItsSave()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    JobsMastersTests.AddLedger("W16D ANAND STORES", "SUNDRY DEBTORS", Sub(a) a.txtCity.Text = "PUNE")
+                                    Dim from = Now
+                                    KeyDoctorBill("W16D ANAND STORES", "W16D DR SHAH", "2", "F1 SOAP")
+                                    Dim moments = Enumerable.Range(0, CInt((Now - from).TotalSeconds) + 2).Select(Function(s) EncryptDecrypt.EncryptData(Format(from.AddSeconds(s), "dd-MM-yyyy HH:mm:ss"))).ToList()
+                                    Dim d = Rows("select cedt, cmdt from dname where dname=?", "W16D DR SHAH").Rows(0)
+                                    Assert.Contains(CStr(d("cedt")), moments)
+                                    Assert.Contains(CStr(d("cmdt")), moments)
+                                End Sub)
+    End Sub
+
     ' The same kind of credit bill (2 F1 SOAP, 315); Doctor Sales Statement, items NO, Excel, the
     ' doctor ticked: the grand totals, cash 0 and credit 315, sit under the CASH and CREDIT headings.
     <Fact>
