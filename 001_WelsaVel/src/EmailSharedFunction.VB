@@ -116,7 +116,7 @@ Public Class EmailSharedFunction
         For i As Integer = 1 To Len(msg)
             Dim s1 As String = Mid(msg, i, 159)
             If schd Then
-                Dim strURL As String = "http://smscgateway.com/messageapi.asp?username=" & Setting.SmsUserId & "&password=" & Setting.SmsPassword & "&sender=" & senderid & "&mobile=" & no & "&message=" & s1 & "&shtime=" & Format(Convert.ToDateTime(shTime), "dd-MM-yyyy-HH-mm")
+                Dim strURL As String = "https://smscgateway.com/messageapi.asp?username=" & Setting.SmsUserId & "&password=" & Setting.SmsPassword & "&sender=" & senderid & "&mobile=" & no & "&message=" & s1 & "&shtime=" & Format(Convert.ToDateTime(shTime), "dd-MM-yyyy-HH-mm")
                 Dim hit As New WebClient
                 s = hit.DownloadString(strURL)
             Else
@@ -195,7 +195,7 @@ Public Class EmailSharedFunction
     End Sub
     Public Shared Sub SmsReport()
         Try
-            Dim strURL1 As String = "http://smscgateway.com/sentreportapi.asp?username=" & Setting.SmsUserId & "&password=" & Setting.SmsPassword & "&date=" & Format(Date.Today, "d/M/yyyy")
+            Dim strURL1 As String = "https://smscgateway.com/sentreportapi.asp?username=" & Setting.SmsUserId & "&password=" & Setting.SmsPassword & "&date=" & Format(Date.Today, "d/M/yyyy")
             Dim hit As New WebClient
             MsgBox(hit.DownloadString(strURL1))
         Catch ex As Exception

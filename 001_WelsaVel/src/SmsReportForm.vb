@@ -30,7 +30,7 @@ Public Class SmsReportForm
             panelDate.Visible = False
             panelShadow.Visible = False
             Try
-                Dim strURL1 As String = "http://smscgateway.com/sentreportapi.asp?username=" & Setting.SmsUserId & "&password=" & Setting.SmsPassword & "&date=" & Format(d, "d/M/yyyy")
+                Dim strURL1 As String = "https://smscgateway.com/sentreportapi.asp?username=" & Setting.SmsUserId & "&password=" & Setting.SmsPassword & "&date=" & Format(d, "d/M/yyyy")
                 Dim hit As New Net.WebClient
                 txtReport.Text = hit.DownloadString(strURL1)
             Catch ex As Exception

@@ -422,7 +422,7 @@ Public Class waves_sms_setups
 
             ' Each value is escaped so spaces, "&" or "#" in the text cannot break the query
             ' string. The mobile number is numeric and needs no escaping.
-            Dim sss As String = "http://smscgateway.com/messageapi.asp?username=" & Uri.EscapeDataString(USER_ID) & "&password=" & Uri.EscapeDataString(password) & "&sender=" & Uri.EscapeDataString(sender_Id) & "&mobile=" & mobilenumber & "&message=" & Uri.EscapeDataString(message)
+            Dim sss As String = "https://smscgateway.com/messageapi.asp?username=" & Uri.EscapeDataString(USER_ID) & "&password=" & Uri.EscapeDataString(password) & "&sender=" & Uri.EscapeDataString(sender_Id) & "&mobile=" & mobilenumber & "&message=" & Uri.EscapeDataString(message)
             Dim wc As New System.Net.WebClient
             ' One blocking request per recipient. A failed request throws out of the loop.
             wc.DownloadString(sss)

@@ -106,23 +106,23 @@ Partial Module TransactionsModule
                 ' The flag is set only when the file exists and its first line is read.
                 mySmsApiFound = True
             Catch ex As Exception
-                mySmsApi = "http://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
+                mySmsApi = "https://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
                 mySmsApiFound = False
             End Try
             Try
                 mySmsApiChangePassword = LineInput(27)
                 mySmsApiBalanceSms = LineInput(27)
             Catch ex As Exception
-                mySmsApiBalanceSms = "http://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
-                mySmsApiChangePassword = "http://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
+                mySmsApiBalanceSms = "https://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
+                mySmsApiChangePassword = "https://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
             End Try
 
 
             FileClose(27)
         Else
-            mySmsApi = "http://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
-            mySmsApiBalanceSms = "http://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
-            mySmsApiChangePassword = "http://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
+            mySmsApi = "https://smscgateway.com/messageapi.asp?username=[USERNAME]&password=[PASSWORD]&sender=[SENDERID]&mobile=[MOBILENO]&message=[MYMESSAGE]"
+            mySmsApiBalanceSms = "https://smscgateway.com/balanceapi.asp?username=[USERNAME]&password=[PASSWORD]"
+            mySmsApiChangePassword = "https://smscgateway.com/changepasswordapi.asp?username=[USERNAME]&oldpassword=[PASSWORD]&newpassword=[NEWPASSWORD]"
         End If
 
     End Sub
