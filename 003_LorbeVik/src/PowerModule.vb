@@ -243,10 +243,11 @@ Module PowerModule
 
 
     ''' <summary>
-    ''' Reads the current user's powers row and spreads it into the module fields. Any exception is
-    ''' swallowed, so a failure part way leaves every later field at the value it held before the
-    ''' call, or Nothing on a first load. It relies on connectionStringLogin and currentuserId being
-    ''' set beforehand.
+    ''' Reads the current user's powers row and spreads it into the module fields. Every field is
+    ''' first put back to Nothing (0 for the numbers), as on a first load, so nothing stays from the
+    ''' user loaded before. Any exception is swallowed, so a failure part way leaves every later
+    ''' field at that default. It relies on connectionStringLogin and currentuserId being set
+    ''' beforehand.
     ''' </summary>
     Public Sub PowerLoad()
         Dim loginConnection As OleDbConnection
@@ -255,6 +256,9 @@ Module PowerModule
 
         Dim commandSQL As String
         Dim uniquePR As DataRow
+        For Each powerField In GetType(PowerModule).GetFields()
+            powerField.SetValue(Nothing, Nothing)
+        Next
         Try
             loginConnection = New OleDbConnection
             loginConnection.ConnectionString = connectionStringLogin
@@ -270,8 +274,8 @@ Module PowerModule
             ' The connection was opened explicitly, so Fill leaves it open and it has to be closed
             ' here.
             loginConnection.Close()
-            ' With no matching row nothing is assigned and earlier values stay. With several rows
-            ' the last one wins.
+            ' With no matching row nothing is assigned and every field keeps the default set above.
+            ' With several rows the last one wins.
             For Each uniquePR In powerds.Tables("power").Rows
 
                 ' Concatenating String.Empty turns a DBNull username into an empty string. The
