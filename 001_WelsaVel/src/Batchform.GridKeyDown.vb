@@ -178,8 +178,9 @@ Partial Class Batchform
             End If
             DGVKeyCode = 0
         End If
-        ' And binds tighter than Or, so this reads as F3 Or (Enter And opening-balance form).
-        If keyCode = 114 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" Then
+        ' And binds tighter than Or, so this reads as (F3 And a row to edit) Or (Enter And
+        ' opening-balance form).
+        If keyCode = 114 And DGV.Rows.Count > 0 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" Then
             If (UserPower.MasterMenu.ItemEdit = "Y") Then
                 ' F3 passes on its own. The non-blank stock test applies only to Enter from the
                 ' opening-balance form, so Enter edits rows that already have stock. Without
@@ -222,7 +223,7 @@ Partial Class Batchform
             ' F2 always adds a new batch, while Enter adds only on a row whose stock is blank.
             ' Because this test and the edit test are exclusive, Enter opens at most one of the
             ' two.
-            If keyCode = 113 Or (keyCode = 13 AndAlso meLoadFrom = "ItemOpeningBalanceForm") And Trim(DGV("avStock", DGV.CurrentRow.Index).Value & String.Empty) = String.Empty Then
+            If keyCode = 113 OrElse (keyCode = 13 AndAlso meLoadFrom = "ItemOpeningBalanceForm") AndAlso Trim(DGV("avStock", DGV.CurrentRow.Index).Value & String.Empty) = String.Empty Then
                 If (UserPower.MasterMenu.ItemAdd = "Y") Then
                     Enabled = False
                     Focus()
