@@ -636,8 +636,8 @@ Public Class CancledBillReportsForm
             End If
         End If
         ' Sorted on the number alone, so consecutive rows are neighbours in numbering whatever
-        ' their dates.
-        SqlQuary = SqlQuary + " ORDER BY m.vcn"
+        ' their dates; shorter numbers first, so "9" comes before "10" as the stepping reaches it.
+        SqlQuary = SqlQuary + " ORDER BY len(m.vcn),m.vcn"
 
         Dim cn As New OleDbConnection
         cn.ConnectionString = connectionString
