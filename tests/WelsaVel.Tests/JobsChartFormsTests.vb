@@ -322,6 +322,30 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Missing Bills with numbers of two lengths: sale bills J7, J8 and J10 saved; the list holds J9 alone, and
+    ' ends (J10 is reached from J8, not walked past from J10 to J7).
+    <Fact>
+    Public Sub MissingBills_NumbersOfTwoLengthsListTheOneBetween()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J5-lengths", Sub()
+                    JetTestDb.Run(connectionString, "delete from mdis where type='S'")
+                    For Each no In {"J7", "J8", "J10"}
+                        JobsReportsTests.SaveBill("S", JobsReportsTests.PartyCode, no, 1, 150, Today)
+                    Next
+                    ProgramHost.ClickMenu("menuMissingBillReport")
+                    Dim f = ProgramHost.Forms.CancledBillReportsForm
+                    f.btnPreviewReport.PerformClick()
+                    Dim pv = ProgramHost.Forms.PrintPriviewForm
+                    Assert.True(pv.Visible)
+                    Dim listed = CType(GetType(CancledBillReportsForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable)
+                    Assert.Equal({"J9"}, listed.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("challan"))).ToArray())
+                    ProgramHost.PressKey(pv, Keys.Escape)
+                    f.btnCancelReort.PerformClick()
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
     ' SetUps > Misc. Reports > Duplicate Bills: sale bills J6001 and J6002 saved on the year's first day and J6001
     ' again on the next; the preview's list holds the two J6001 (on a copy of the company whose only sale bills these are).
     <Fact>

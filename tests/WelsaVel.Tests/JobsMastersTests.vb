@@ -773,6 +773,44 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ' Price list, F4 on an item kept in batches that has none yet, Batch Detail: F3 on the empty list has nothing to
+    ' modify, F2 opens the batch entry, and PageDown saves the item's first batch.
+    <Fact>
+    Public Sub BatchList_F2OnAnItemWithNoBatchesAddsItsFirst()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("D9 BATCH GROUP")
+                            AddItem("D9 BATCH SOAP", "D9 BATCH GROUP", "30")
+                            Grant(1)
+                            Grant(2)
+                            Grant(10)
+                            ProgramHost.ClickMenu("menuPriceListAllItem")
+                            Dim f = ProgramHost.Forms.RateListform
+                            Dim was = setupmodule.Setting.Askbatch
+                            setupmodule.Setting.Askbatch = "Y"
+                            Try
+                                SeekRow(f.DGV, "billname", "D9 BATCH SOAP")
+                                ProgramHost.PressKey(f.DGV, Keys.F4)
+                                f.btnBatchDetail.PerformClick()
+                                Dim b = ProgramHost.Forms.Batchform
+                                Assert.Equal(0, b.DGV.Rows.Count)
+                                ProgramHost.PressKey(b.DGV, Keys.F3)
+                                Assert.True(b.Enabled)
+                                ProgramHost.PressKey(b.DGV, Keys.F2)
+                                Dim a = ProgramHost.Forms.batchaddform
+                                Assert.True(a.Visible)
+                                a.txtBatch.Text = "D9 B001"
+                                ProgramHost.PressKey(a.txtBatch, Keys.PageDown)
+                                Assert.Equal(1, CInt(Scalar("select count(*) from probat where batchno=?", "D9 B001")))
+                                ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                Assert.True(f.Enabled)
+                            Finally
+                                setupmodule.Setting.Askbatch = was
+                            End Try
+                            Click(f.LblClose)
+                            Assert.False(f.Visible)
+                        End Sub)
+    End Sub
+
     ''' <summary>A right the powers screen grants: place n of the user's pow1 set to "Y", and the powers read again.</summary>
     Private Shared Sub Grant(place As Integer)
         Dim pow1 As String = CStr(ScalarIn(connectionStringLogin, "select pow1 from powers where userid=?", currentuserID) & "").PadRight(50)

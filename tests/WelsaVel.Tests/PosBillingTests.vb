@@ -253,6 +253,44 @@ Public Class PosBillingTests
                         End Sub)
     End Sub
 
+    ' A second operator whose id has no row in powers signs in after WAVES: none of WAVES's rights stay with him.
+    <Fact>
+    Public Sub ASecondOperatorWithNoPowersRowKeepsNoneOfTheFirstOnesRights()
+        ProgramHost.Run(Sub()
+                            StartPos()
+                            Dim login = LorbeVik.MainModule.connectionStringLogin
+                            ' WAVES with 001's power "less than 99 as change quantity" (powers.pow1, place 179) on.
+                            Dim pow1 = CStr(JetTestDb.Scalar(login, "select pow1 from powers where userid=2"))
+                            JetTestDb.Run(login, "update powers set pow1=? where userid=2", pow1.PadRight(179).Remove(178, 1).Insert(178, "Y"))
+                            ' Operator POS9 (id 9), with no powers row, among the users the login reads.
+                            JetTestDb.Run(login, "insert into login(id,soft,[name],pass,usertype,desig) values(9,'WAVES','POS9',?,'user','ADMIN')", LorbeVik.MainModule.EncryptData("POS9"))
+                            LorbeVik.MainModule.loginDt = JetTestDb.Table(login, "select * from login")
+                            Try
+                                SignInAgain()
+                                Assert.Equal("Y", LorbeVik.PowerModule.pwd_LessThan99AsChangeQty)
+                                ' Log-off, Escape back to the user name, then POS9's name and password.
+                                Click(Pos.BillingForm.LogOff_PictureBox)
+                                ProgramHost.PressKey(Pos.MyLoginForm.TxtInput, Keys.Escape)
+                                For Each entry In {"POS9", "POS9"}
+                                    ProgramHost.WaitFor(Function() Pos.MyLoginForm.Enabled, "the login box")
+                                    Pos.MyLoginForm.TxtInput.Text = entry
+                                    ProgramHost.PressKey(Pos.MyLoginForm.TxtInput, Keys.Enter)
+                                Next
+                                ProgramHost.WaitFor(Function() Pos.BillingForm.Visible AndAlso Pos.BillingForm.Enabled, "BillingForm")
+                                Assert.Equal("", LorbeVik.PowerModule.pwd_LessThan99AsChangeQty & "")
+                                Assert.Equal("0", LorbeVik.PowerModule.pwd_UserForSingleCompany)
+                            Finally
+                                JetTestDb.Run(login, "update powers set pow1=? where userid=2", pow1)
+                                JetTestDb.Run(login, "delete from login where id=9")
+                                LorbeVik.MainModule.loginDt = JetTestDb.Table(login, "select * from login")
+                                ' WAVES again at the password step, as the user step left him (his lock, taken on the
+                                ' name step's worker at the start, stays held until the POS ends).
+                                LorbeVik.MainModule.currentuserId = "2"
+                                SignInAgain()
+                            End Try
+                        End Sub)
+    End Sub
+
     ' With check marking on invoices (I), a sale is saved unchecked (U).
     <Fact>
     Public Sub ASaleSavedWithMarkCheckOnInvoicesIsStoredUnchecked()
