@@ -10,6 +10,9 @@ Partial Public Class GPreportForm
 
     Public Sub ReportExport_Ledger(ByVal Open As String)
 
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         Dim app As New Excel.Application
         Dim wb As Excel.Workbook = Nothing
         Dim ws As Excel.Worksheet = Nothing
@@ -149,7 +152,7 @@ Partial Public Class GPreportForm
 
             Else
                 For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                    If p.ProcessName = "EXCEL" Then p.Kill()
+                    If p.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = p.Id) Then p.Kill()
                 Next
             End If
 
