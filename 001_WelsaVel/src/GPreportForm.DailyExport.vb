@@ -5,9 +5,12 @@ Partial Public Class GPreportForm
     ''' <summary>
     ''' Writes the grid to a new workbook: rows 1 to 4 hold the heading, row 5 the column titles,
     ''' then one row per grid row, a totals row and a footer. Open "excel" saves the workbook and
-    ''' shows Excel, "pdf" exports the sheet, and any other value ends every process named EXCEL.
+    ''' shows Excel, "pdf" exports the sheet, and any other value ends the EXCEL process it started.
     ''' </summary>
     Sub ReportExport_Daily(ByVal Open As String)
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As Process() = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         Dim objExcel As New Excel.Application
         Dim objBook As Excel.Workbook = Nothing
         Dim objSheet As Excel.Worksheet = Nothing
@@ -159,9 +162,9 @@ Partial Public Class GPreportForm
                 objBook.Close(False)
                 objExcel.Quit()
             Else
-                ' Matches by name, so any Excel the user opened separately is ended too.
+                ' Ends the EXCEL process started here; any Excel the user opened before stays.
                 For Each p As Process In System.Diagnostics.Process.GetProcesses
-                    If p.ProcessName = "EXCEL" Then
+                    If p.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = p.Id) Then
                         p.Kill()
                     End If
                 Next
