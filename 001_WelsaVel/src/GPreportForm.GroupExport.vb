@@ -6,9 +6,12 @@ Partial Public Class GPreportForm
 #Region "Excel Export"
     ''' <summary>
     ''' Builds the group report in a new Excel instance. Open must be exactly "excel" or "pdf"; any
-    ''' other value builds the sheet, saves nothing and ends every EXCEL process.
+    ''' other value builds the sheet, saves nothing and ends the EXCEL process it started.
     ''' </summary>
     Public Sub ReportExport_Group(Open As String)
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As Process() = Process.GetProcessesByName("EXCEL")
         Dim xlsApp As Excel.Application = New Excel.Application()
         Dim xlsWorkBook As Excel.Workbook = Nothing
         Dim xlsWorkSheet As Excel.Worksheet = Nothing
@@ -138,9 +141,9 @@ Partial Public Class GPreportForm
                 xlsWorkBook.Close(False)
                 xlsApp.Quit()
             Else
-                ' This ends every process named EXCEL, not only the instance created above.
+                ' This ends the EXCEL process started here, not the ones running before.
                 For Each p As Process In Process.GetProcesses()
-                    If p.ProcessName = "EXCEL" Then
+                    If p.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = p.Id) Then
                         p.Kill()
                     End If
                 Next
