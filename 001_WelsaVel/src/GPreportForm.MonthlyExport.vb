@@ -16,9 +16,12 @@ Partial Public Class GPreportForm
 
     ''' <summary>
     ''' Open picks the output. "excel" saves the workbook and shows Excel, "pdf" exports the sheet,
-    ''' and anything else closes Excel processes without saving.
+    ''' and anything else ends the Excel process it started without saving.
     ''' </summary>
     Public Sub ReportExport_Monthly(ByVal Open As String)
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As Process() = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         Dim ExcelApp As New Excel.Application
         Dim ExcelBook As Excel.Workbook = Nothing
         Dim ExcelSheet As Excel.Worksheet = Nothing
@@ -184,10 +187,10 @@ Partial Public Class GPreportForm
                 ExcelBook.Close(False)
                 ExcelApp.Quit()
             Else
-                ' Any value other than "excel" or "pdf" ends every running process named EXCEL on
-                ' the machine, not only the instance started here.
+                ' Any value other than "excel" or "pdf" ends the EXCEL process started here; the
+                ' ones running before stay.
                 For Each Process As Process In System.Diagnostics.Process.GetProcesses      'close open excel handle
-                    If Process.ProcessName = "EXCEL" Then
+                    If Process.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = Process.Id) Then
                         Process.Kill()
                     End If
                 Next
