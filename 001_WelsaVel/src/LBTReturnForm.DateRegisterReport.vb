@@ -134,8 +134,8 @@ Partial Public Class LBTReturnForm
                         ' and 12.5 prints as "12.50".
                         .Item("total") = Format(Val(dr.Item("final")) + Val(dr.Item("cash")), "0." & StrDup(Setting.Deci, "0"))
                         .Item("tp") = "line"
-                        ' The grand total adds final plus cash for the bill. It is taken before
-                        ' the rate loop below rewrites this row's total.
+                        ' The grand total adds the bill's total. When the rate loop below sets
+                        ' the row's total anew, it swaps the new total in for this one.
                         dcp("total") = Val(dcp("total")) + .Item("total")
                     End With
                     cmd = New OleDbCommand
@@ -145,6 +145,7 @@ Partial Public Class LBTReturnForm
                     repDa = New OleDbDataAdapter(cmd)
                     Dim dts As New DataTable
                     repDa.Fill(dts)
+                    Dim lineTotal As Double = 0
                     For Each row As DataRow In dts.Rows
                         With repDt.Rows(repDt.Rows.Count - 1)
                             ' A rate with zero tax leaves both of its cells empty and adds nothing
@@ -155,10 +156,12 @@ Partial Public Class LBTReturnForm
                                     dcp(row("lbtp").ToString()) = Val(dcp(row("lbtp").ToString())) + .Item(row("lbtp").ToString())
                                     .Item(row("lbtp") & "On") = Format(Val(row.Item("amount")), "0." & StrDup(Setting.Deci, "0"))
                                     dcp(row("lbtp") & "On") = Val(dcp(row("lbtp") & "On")) + .Item(row("lbtp") & "On")
-                                    ' Each rate with nonzero tax sets the line total to that
-                                    ' rate's amount plus tax. With several such rates, the last
-                                    ' one in lbtp order remains.
-                                    .Item("total") = Format(Val(row.Item("amount")) + Val(row.Item("lbta")), "0." & StrDup(Setting.Deci, "0"))
+                                    ' The line total is the amount plus tax of every rate with
+                                    ' nonzero tax, and the grand total takes it in place of the
+                                    ' line's earlier total.
+                                    lineTotal += Val(row.Item("amount")) + Val(row.Item("lbta"))
+                                    dcp("total") = Val(dcp("total")) - Val(.Item("total")) + Val(Format(lineTotal, "0." & StrDup(Setting.Deci, "0")))
+                                    .Item("total") = Format(lineTotal, "0." & StrDup(Setting.Deci, "0"))
                                 Catch ex As Exception
                                 End Try
                             End If
