@@ -425,7 +425,7 @@ assign_valuE:
         End If
         For Each dr As DataRow In dtMdoc.Select(fltr, "sno")
             _formatFound = True
-            If formatN.Length > 0 Then
+            If (formatN.Length > 0) And (formatN <> "DEFAULT") Then
                 fType = dr("frmtype")
             Else
                 fType = dr("misc2")
