@@ -16,9 +16,9 @@ Partial Public Class MetreReadingModifyForm
         If myMrCodeListReport = Nothing Then myMrCodeListReport = ""
         If myGroupCodeListReport = Nothing Then myGroupCodeListReport = String.Empty
         If meChallan = False Then
-            sql = "select M.* from mdis m where m.date>=? AND m.Date<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' and M.canc='N'"
+            sql = "select M.* from mdis m,ledgername l where l.id=m.codep and m.date>=? AND m.Date<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' and M.canc='N'"
         Else
-            sql = "select M.* from mdis m where m.CHdate>=? AND m.CHDate<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' and M.canc='N'"
+            sql = "select M.* from mdis m,ledgername l where l.id=m.codep and m.CHdate>=? AND m.CHDate<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' and M.canc='N'"
         End If
         If Not mySeries Is Nothing AndAlso mySeries.Length > 0 Then
             If meChallan Then
