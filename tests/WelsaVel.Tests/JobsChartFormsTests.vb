@@ -685,6 +685,37 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Final Books > Vat Forms, H (L.B.T. Detail) previewed on the day (PURCHASE), on a copy of the company whose
+    ' purchase JP1 carries L.B.T. at two rates: its line of 1050 at 2% (21) and a second line of 500 at 4% (20).
+    ' The bill's total is its amounts and L.B.T. at both rates, 1591.00, and the grand total is the sum of the
+    ' bills' totals. Before the mend the bill's total was the last rate's alone (520.00).
+    <Fact>
+    Public Sub LbtDetail_BillAtTwoRates_TotalsBothRates()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("J-lbt", Sub()
+                    Dim voucher = JetTestDb.Scalar(connectionString, "select voucher from mdis where type='P' and vcn='JP1'")
+                    JetTestDb.Run(connectionString, "update dis set lbtp=2, lbta=21 where voucher=?", voucher)
+                    JetTestDb.Run(connectionString, "insert into dis(voucher,vcn,flg,amount,lbtp,lbta) values(?,?,?,?,?,?)", voucher, "JP1", "P", 500, 4, 20)
+                    JetTestDb.Run(connectionString, "update mdis set final=1550 where voucher=?", voucher)
+                    ProgramHost.ClickMenu("menuVATFORMS")
+                    Dim v = ProgramHost.Forms.VatandSTForm
+                    ProgramHost.PressKey(v.cmbState, Keys.Enter)
+                    Dim l = ProgramHost.Forms.VatAndSTListForm
+                    ProgramHost.PressKey(l.DGV, Keys.H)
+                    Dim t = ProgramHost.Forms.LBTReturnForm
+                    Assert.Equal("PURCHASE", t.txtReportFor.Text)
+                    ProgramHost.PressKey(t.txtDateFrom, Keys.PageDown)
+                    Dim rows = CType(GetType(LBTReturnForm).GetField("repDt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(t), DataTable).Rows.Cast(Of DataRow).ToList()
+                    Assert.Equal("1591.00", rows.Single(Function(r) r("vcn") & "" = "JP1")("total"))
+                    Assert.Equal(rows.Where(Function(r) r("tp") & "" = "line").Sum(Function(r) Val(r("total"))), Val(rows.Single(Function(r) r("tp") & "" = "total")("total")), 2)
+                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                    t.btnCancelReort.PerformClick()
+                    ProgramHost.PressKey(l.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Final Books > Form Issuable/Receivable: the purchase JP1 given form C number C77 (as its other details, Ctrl+T,
     ' save them; on a copy of the company), Accept on the year: the list holds the purchase with its form.
     <Fact>

@@ -937,6 +937,27 @@ Public Class JobsTradeModulesTests
         End Sub))
     End Sub
 
+    ' The same report ordered by Party, then by Station: "No record found" each time, as in date order. Before the
+    ' mend the bills' query sorted on the party master (l), which it did not join, and failed.
+    <Fact>
+    Public Sub LoanList_DispatchSummaryByPartyOrStation_RunsItsQuery()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+            ProgramHost.ClickMenu("menuListofLoans")
+            Dim l = ProgramHost.Forms.LoanListForm
+            For Each order In {"Party", "Station"}
+                ProgramHost.Raise(l.pbReport, "OnClick", EventArgs.Empty)
+                l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+                l.txtFormatReport.Text = "Dispatch Summary"
+                l.txtOrderReport.Text = order
+                ProgramHost.Dialogs.Clear()
+                l.btnPreviewReport.PerformClick()
+                Assert.Equal({"No record found"}, ProgramHost.Dialogs)
+            Next
+            l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
+            ProgramHost.PressKey(l.DGV, Keys.Escape)
+        End Sub))
+    End Sub
+
     ' A loan list's label (LABEL FOR LEDGERS, one across and one down) whose header draws a line only when BH_W7 is Y:
     ' the value is not there, so the IIF gives '' and the label is previewed without the line and without a box. Before
     ' the mend the empty text went to Mid with a negative length: "Syntax is wrong in DrawLine command" on each label.
@@ -1070,6 +1091,28 @@ Public Class JobsTradeModulesTests
             f.btnPreviewReport.PerformClick()
             Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
             Assert.True(f.DGV.Enabled)
+            f.AutoValidate = AutoValidate.Disable
+            f.btnCancel.PerformClick()
+        End Sub)
+    End Sub
+
+    ' The same report ordered by Party, then by Station: "No record found" each time, as in date order. Before the
+    ' mend the bills' query sorted on the party master (l), which it did not join, and the report failed.
+    <Fact>
+    Public Sub MetreReadingList_DispatchSummaryByPartyOrStation_RunsItsQuery()
+        ProgramHost.RunDayFirst(Sub()
+            Dim empty = If(Today = financialyearto, financialyearfrom, financialyearto)
+            ProgramHost.ClickMenu("menuModifyMeterReading")
+            Dim f = ProgramHost.Forms.MetreReadingModifyForm
+            f.txtDateFrom.Text = Format(empty, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+            For Each order In {"Party", "Station"}
+                ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
+                f.txtFormatReport.Text = "Dispatch Summary"
+                f.txtOrderReport.Text = order
+                Dim before = ProgramHost.Dialogs.Count
+                f.btnPreviewReport.PerformClick()
+                Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
+            Next
             f.AutoValidate = AutoValidate.Disable
             f.btnCancel.PerformClick()
         End Sub)

@@ -1228,6 +1228,69 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' G.P. Analysis on a copy of the company with a day's sale line (1 at 150, bought at 100), each of its exports
+    ' (monthly, group, daily, ledger) in the mode that neither saves nor makes a PDF, while another spreadsheet
+    ' program (a process named EXCEL, started before) runs: that program runs on. Before the mend each export ended
+    ' every process named EXCEL. (The exports read columns that the G.P. grid does not have, debit, credit and
+    ' balance, so they reach their end on an emptied grid only.)
+    <Fact>
+    Public Sub GrossProfit_ExportsEndNoSpreadsheetTheyDidNotStart()
+        ProgramHost.RunDayFirst(Sub() JobsUtilitiesTests.OnCopy("GP-excel", Sub()
+                                    JetTestDb.Run(connectionString, "insert into dis(vcn,flg,mfritem,qty,free,rate_qty_dis,lprate,sstaamo,pack,tax,[date]) values(?,?,?,?,?,?,?,?,?,?,?)", "GPX1", "G", "A", 1, 0, 150, 100, 0, "1", 0, Today)
+                                    Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "gp-excel-" & Guid.NewGuid().ToString("N"))
+                                    IO.Directory.CreateDirectory(folder)
+                                    Dim exe = IO.Path.Combine(folder, "EXCEL")
+                                    Diagnostics.Process.Start("cp", "/bin/sleep """ & exe & """").WaitForExit()
+                                    Dim other = Diagnostics.Process.Start(exe, "600")
+                                    Try
+                                        ProgramHost.ClickMenu("menuGpAnalysis")
+                                        Dim g = ProgramHost.Forms.GPreportForm
+                                        Try
+                                            g.DGV.Rows.Clear()
+                                            g.ReportExport_Monthly("")
+                                            g.ReportExport_Group("")
+                                            g.ReportExport_Daily("")
+                                            g.ReportExport_Ledger("")
+                                            Threading.Thread.Sleep(200)
+                                            Assert.False(other.HasExited)
+                                        Finally
+                                            ProgramHost.PressKey(g.DGV, Keys.Escape)
+                                        End Try
+                                        Assert.True(g.IsDisposed)
+                                    Finally
+                                        If Not other.HasExited Then other.Kill()
+                                        IO.Directory.Delete(folder, True)
+                                    End Try
+                                End Sub))
+    End Sub
+
+    ' The bill print's format lookup (LaserFormatModule.GetFormatNameAndSetting) for the challan's default (2),
+    ' given the name DEFAULT: the default row's type (its misc2, CHALLAN), as with no name. Before the mend the
+    ' type was the row's frmtype, DEFAULT, so the setups of a format type "DEFAULT" were loaded.
+    <Fact>
+    Public Sub FormatLookup_NamedDefault_TakesTheDefaultRowsType()
+        ProgramHost.Run(Sub()
+                            Dim keep = {modBillFormating.formatTyp, modBillFormating.FormatName, modBillFormating.formatHead}
+                            ' The printer of the formats' port, as Printer Setups saves it (with none the lookup asks for one).
+                            Dim cmp = EncryptDecrypt.EncryptData(My.Computer.Name)
+                            Dim port = If(ftp_PrinterPort, "11")
+                            Dim added = CInt(JetTestDb.Scalar(connectionString, "select count(*) from prnSetup where id=? and cmp=?", port, cmp)) = 0
+                            If added Then JetTestDb.Run(connectionString, "insert into prnSetup(nameprn,typeprn,portprn,pageprn,id,userid,cmp) values(?,?,?,?,?,?,?)", "PDF", "LASER", "PDF", "", port, "", cmp)
+                            Try
+                                DataTable_PrnSetup()
+                                DataTable_MDOC()
+                                WelsaVel.LaserFormatModule.GetFormatNameAndSetting("P", False, "", "", 2)
+                                Assert.Equal("CHALLAN", modBillFormating.formatTyp)
+                                WelsaVel.LaserFormatModule.GetFormatNameAndSetting("P", False, "DEFAULT", "", 2)
+                                Assert.Equal("CHALLAN", modBillFormating.formatTyp)
+                            Finally
+                                modBillFormating.formatTyp = keep(0) : modBillFormating.FormatName = keep(1) : modBillFormating.formatHead = keep(2)
+                                If added Then JetTestDb.Run(connectionString, "delete from prnSetup where id=? and cmp=?", port, cmp)
+                                DataTable_PrnSetup()
+                            End Try
+                        End Sub)
+    End Sub
+
     ' A sale bill of 2 F1 SOAP with a doctor made on it; Reports > Doctor Sales Summary, the
     ' doctor ticked (Space, Enter): the bill's 315 is listed under him.
     <Fact>
