@@ -12,9 +12,9 @@ Partial Public Class FacultyPayrolListForm
         AddHandler doc.PrintPage, AddressOf report_DispatchSummery
         RowPerPage = 47
         If meChallan = False Then
-            cmd = "select M.* from mdis m where m.date>=? AND m.Date<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' and M.canc='N'"
+            cmd = "select M.* from mdis m,ledgername l where l.id=m.codep and m.date>=? AND m.Date<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' and M.canc='N'"
         Else
-            cmd = "select M.* from mdis m where m.CHdate>=? AND m.CHDate<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' and M.canc='N'"
+            cmd = "select M.* from mdis m,ledgername l where l.id=m.codep and m.CHdate>=? AND m.CHDate<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' and M.canc='N'"
         End If
         Dim useSeries As Boolean = mySeries IsNot Nothing AndAlso mySeries.Length > 0
         If useSeries Then

@@ -32,10 +32,10 @@ Partial Friend Class modifyTransactionform
         End If
         If meChallan = False Then
 
-            stBill = "select M.* from mdis m where m.date>=? AND m.Date<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' and M.canc='N'"
+            stBill = "select M.* from mdis m,ledgername l where l.id=m.codep and m.date>=? AND m.Date<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='Y' and M.canc='N'"
 
         Else
-            stBill = "select M.* from mdis m where m.CHdate>=? AND m.CHDate<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' and M.canc='N'"
+            stBill = "select M.* from mdis m,ledgername l where l.id=m.codep and m.CHdate>=? AND m.CHDate<=? and m.type='" & Trim(modMDIStype(mTFind)) & "' and m.account='N' and M.canc='N'"
         End If
         Dim filterValues As New List(Of String)
         If MySeries.Series IsNot Nothing AndAlso MySeries.Series.Length > 0 Then
