@@ -195,6 +195,33 @@ Public Class JobsSchoolHospitalTests
         End Sub)
     End Sub
 
+    ' Faculty Salary List, its Report command: the Dispatch Summary ordered by Party, then by Station, on a day without
+    ' bills says "No record found". Before the mend the query sorted on the party master (l), which it did not join.
+    <Fact>
+    Public Sub School_FacultySalaryListDispatchSummaryByPartyOrStation_RunsItsQuery()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    Dim empty = Format(If(Today = financialyearto, financialyearfrom, financialyearto), "dd-MM-yyyy")
+                    ProgramHost.ClickMenu("menuFacultySalaryList")
+                    Dim f = newFacultiSalaryListForm(fslIndex)
+                    f.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
+                    f.btnAccept.PerformClick()
+                    For Each order In {"Party", "Station"}
+                        ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
+                        f.txtRepDateFrom.Text = empty : f.txtRepDateTo.Text = empty
+                        f.txtFormatReport.Text = "Dispatch Summary"
+                        f.txtOrderReport.Text = order
+                        Dim before = ProgramHost.Dialogs.Count
+                        f.btnPreviewReport.PerformClick()
+                        Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
+                        f.btnCancelReort.PerformClick()
+                    Next
+                    If Not f.IsDisposed Then ProgramHost.PressKey(f.DGV, Keys.Escape)
+                End Sub)
+        End Sub)
+    End Sub
+
     ' Class outstanding: a student's account on a course with a pending fee of 1500; E-mail hands the mailer the
     ' report's workbook, which is on disk and lists the student.
     <Fact>

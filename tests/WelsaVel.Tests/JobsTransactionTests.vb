@@ -373,6 +373,32 @@ Public Class JobsTransactionTests
         ProgramHost.PressKey(l.DGV, Keys.Escape)
     End Sub
 
+    ' Modify Sale Bills, its Report command: the Dispatch Summary ordered by Party, then by Station, on a day without
+    ' bills says "No record found", as in date order. Before the mend the bills' query sorted on the party master (l),
+    ' which it did not join, and failed.
+    <Fact>
+    Public Sub SaleBillsList_DispatchSummaryByPartyOrStation_RunsItsQuery()
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim empty = Format(If(Today = financialyearto, financialyearfrom, financialyearto), "dd-MM-yyyy")
+                                    ProgramHost.ClickMenu("modifysalesmenu")
+                                    Dim l = modTranForm(mTFind)
+                                    l.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : l.txtDateTo.Text = l.txtDateFrom.Text
+                                    l.btnAccept.PerformClick()
+                                    ProgramHost.WaitFor(Function() l.Enabled, "the bill list")
+                                    For Each order In {"Party", "Station"}
+                                        ProgramHost.Raise(l.pbReport, "OnClick", EventArgs.Empty)
+                                        l.txtRepDateFrom.Text = empty : l.txtRepDateTo.Text = empty
+                                        l.txtFormatReport.Text = "Dispatch Summary"
+                                        l.txtOrderReport.Text = order
+                                        Dim before = ProgramHost.Dialogs.Count
+                                        l.btnPreviewReport.PerformClick()
+                                        Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
+                                    Next
+                                    l.AutoValidate = AutoValidate.Disable
+                                    l.btnCancel.PerformClick()
+                                End Sub)
+    End Sub
+
     ' SetUps' log book of modifications (LogBook "M"): a new sale bill, keyed and saved, writes no "Modify" row; reopened
     ' from Modify Sale Bills and saved again, it writes its two (the bill as saved, "Last", and as it was, "Prev").
     <Fact>
