@@ -918,33 +918,16 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
-    ' The list of loans' report in the Dispatch Summary format, for a day with no bill: "No record found", as the
-    ' other formats say. Before the mend it went on with empty bill lists (an "in ()" that Jet refuses) and stopped
-    ' on an overflow (70 / the number length 0).
+    ' The list of loans' report in the Dispatch Summary format, for a day with no bill, in its own order (COMPANY),
+    ' then by Party and by Station: "No record found" each time, as the other formats say. Before the mends it went
+    ' on with empty bill lists (an "in ()" that Jet refuses) and stopped on an overflow (70 / the number length 0);
+    ' and by Party or Station the bills' query sorted on the party master (l), which it did not join, and failed.
     <Fact>
     Public Sub LoanList_DispatchSummaryOfNoBill_SaysNoRecord()
         ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
             ProgramHost.ClickMenu("menuListofLoans")
             Dim l = ProgramHost.Forms.LoanListForm
-            ProgramHost.Raise(l.pbReport, "OnClick", EventArgs.Empty)
-            l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
-            l.txtFormatReport.Text = "Dispatch Summary"
-            ProgramHost.Dialogs.Clear()
-            l.btnPreviewReport.PerformClick()
-            Assert.Equal({"No record found"}, ProgramHost.Dialogs)
-            l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
-            ProgramHost.PressKey(l.DGV, Keys.Escape)
-        End Sub))
-    End Sub
-
-    ' The same report ordered by Party, then by Station: "No record found" each time, as in date order. Before the
-    ' mend the bills' query sorted on the party master (l), which it did not join, and failed.
-    <Fact>
-    Public Sub LoanList_DispatchSummaryByPartyOrStation_RunsItsQuery()
-        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
-            ProgramHost.ClickMenu("menuListofLoans")
-            Dim l = ProgramHost.Forms.LoanListForm
-            For Each order In {"Party", "Station"}
+            For Each order In {"COMPANY", "Party", "Station"}
                 ProgramHost.Raise(l.pbReport, "OnClick", EventArgs.Empty)
                 l.txtRepDateFrom.Text = "01-04-2026" : l.txtRepDateTo.Text = "01-04-2026"
                 l.txtFormatReport.Text = "Dispatch Summary"
@@ -1073,9 +1056,11 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
-    ' The metre-reading list (Modify Meter Reading), its Report command: Dispatch Summary on a day without bills
-    ' says "No record found" and gives the form back. Before the mend the empty bill lists went on into the item
-    ' query ("in ()", which Jet refuses) and the page count (70 / a number length of 0), and the report failed.
+    ' The metre-reading list (Modify Meter Reading), its Report command: Dispatch Summary on a day without bills, in
+    ' its own order (COMPANY), then by Party and by Station, says "No record found" and gives the form back. Before the
+    ' mends the empty bill lists went on into the item query ("in ()", which Jet refuses) and the page count (70 / a
+    ' number length of 0), and by Party or Station the bills' query sorted on the party master (l), which it did not
+    ' join: the report failed.
     ' (The list itself is not loaded: under Mono its column lookups, spelt in lower case, miss the query's
     ' upper-case columns; the report reads the bills on its own.)
     <Fact>
@@ -1085,33 +1070,14 @@ Public Class JobsTradeModulesTests
             ProgramHost.ClickMenu("menuModifyMeterReading")
             Dim f = ProgramHost.Forms.MetreReadingModifyForm
             f.txtDateFrom.Text = Format(empty, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
-            ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
-            f.txtFormatReport.Text = "Dispatch Summary"
-            Dim before = ProgramHost.Dialogs.Count
-            f.btnPreviewReport.PerformClick()
-            Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
-            Assert.True(f.DGV.Enabled)
-            f.AutoValidate = AutoValidate.Disable
-            f.btnCancel.PerformClick()
-        End Sub)
-    End Sub
-
-    ' The same report ordered by Party, then by Station: "No record found" each time, as in date order. Before the
-    ' mend the bills' query sorted on the party master (l), which it did not join, and the report failed.
-    <Fact>
-    Public Sub MetreReadingList_DispatchSummaryByPartyOrStation_RunsItsQuery()
-        ProgramHost.RunDayFirst(Sub()
-            Dim empty = If(Today = financialyearto, financialyearfrom, financialyearto)
-            ProgramHost.ClickMenu("menuModifyMeterReading")
-            Dim f = ProgramHost.Forms.MetreReadingModifyForm
-            f.txtDateFrom.Text = Format(empty, "dd-MM-yyyy") : f.txtDateTo.Text = f.txtDateFrom.Text
-            For Each order In {"Party", "Station"}
+            For Each order In {"COMPANY", "Party", "Station"}
                 ProgramHost.Raise(f.pbReport, "OnClick", EventArgs.Empty)
                 f.txtFormatReport.Text = "Dispatch Summary"
                 f.txtOrderReport.Text = order
                 Dim before = ProgramHost.Dialogs.Count
                 f.btnPreviewReport.PerformClick()
                 Assert.Equal({"No record found"}, ProgramHost.Dialogs.Skip(before))
+                Assert.True(f.DGV.Enabled)
             Next
             f.AutoValidate = AutoValidate.Disable
             f.btnCancel.PerformClick()
