@@ -12,10 +12,10 @@ Public Class formDesigningForm
     Private Function itemFormTable() As DataTable
         Dim dt As New DataTable
         dt.Columns.Add("lblName", GetType(String))
-        dt.Columns.Add("lblName", GetType(String))
-        dt.Columns.Add("lblName", GetType(String))
-        dt.Columns.Add("lblName", GetType(String))
-        dt.Columns.Add("lblName", GetType(String))
+        dt.Columns.Add("lblName2", GetType(String))
+        dt.Columns.Add("lblName3", GetType(String))
+        dt.Columns.Add("lblName4", GetType(String))
+        dt.Columns.Add("lblName5", GetType(String))
         Return dt
     End Function
 End Class
