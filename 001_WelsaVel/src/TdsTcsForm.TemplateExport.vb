@@ -134,10 +134,10 @@ Partial Public Class TdsTcsForm
                         End With
                     Next
                     ' Grouping state is cleared so the first accounts row always opens a new
-                    ' group.
+                    ' group. mc carries on from the loop above, so the accounts rows follow the
+                    ' sales invoices.
                     ss2 = 0 : taxp = 0 : rc = 0
 
-                    mc = -1
                     pleasewaitform.pgBar.Maximum = dtB2BAcc.Select("(gstno<>'') and substring(tax,1,1)='T'", "").Count
                     pleasewaitform.pgBar.Value = 0
 
