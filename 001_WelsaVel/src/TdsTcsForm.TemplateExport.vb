@@ -728,8 +728,9 @@ Partial Public Class TdsTcsForm
                         ' The stored key trims code before appending details.
                         commdtls = Trim(dr("code") & String.Empty) & dr("details")
                     Next
-                    commdtls = String.Empty : mc = -1 : rc = 0
-                    ' Accounts lines are taken in table order with no sort.
+                    commdtls = String.Empty : rc = 0 : pleasewaitform.pgBar.Maximum += dtHsnA.Rows.Count
+                    ' Accounts lines are taken in table order with no sort. mc carries on from the
+                    ' loop above, so they follow the sales HSN rows.
                     For Each dr As DataRow In dtHsnA.Rows
                         If commdtls <> dr("code") & dr("details") Or (rc = 0) Then mc += 1 : rc += 1 : pleasewaitform.lblMsg2.Text = "" : pleasewaitform.pgBar.Value = mc : pleasewaitform.pgBar.Refresh() : pleasewaitform.Refresh()
                         workSht.Cells(5 + mc, 1).Value = Replace(dr("code") & String.Empty, ",", "")
