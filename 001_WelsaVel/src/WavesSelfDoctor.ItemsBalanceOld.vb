@@ -569,10 +569,15 @@ Partial Module WavesSelfDoctor
 
         ' Adds the B_y and B_a of every probat row to its item, on top of the receipts just taken
         ' from dis. It must stay before the balance statement below. With Askbatch "Y", these
-        ' probat values are the ones rebuilt above in this call.
+        ' probat values are the ones rebuilt above in this call, which already hold the dis
+        ' receipts, so the items' B_y and B_a are cleared first and come from probat alone.
         If comptype = "BRICKS" Then
 
             Dim da As OleDbDataAdapter
+            If Trim(Setting.Askbatch) = "Y" Then
+                cmd = New OleDbCommand("UPDATE items SET B_y=0, B_a=0", con)
+                cmd.ExecuteNonQuery()
+            End If
 
             str = "select * from probat"
             da = New OleDbDataAdapter(str, con)
