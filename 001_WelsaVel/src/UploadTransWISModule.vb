@@ -47,7 +47,7 @@ Module UploadTransWISModule
 
         Try
             Dim MyserVice As New appLoginSer.appLoginSer1
-            Dim Msg As String = MyserVice.UploadMyTrans_WelsaVel(MyWISJson)
+            Dim Msg As String = MyserVice.GetMyTrans_WelsaVel(MyWISJson)
 
             Dim json_serializer As New System.Web.Script.Serialization.JavaScriptSerializer()
 
