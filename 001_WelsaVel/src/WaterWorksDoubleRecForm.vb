@@ -727,31 +727,25 @@ Public Class WaterWorksDoubleRecForm
       worksheet.Range(worksheet.Cells(row, col), worksheet.Cells(row, 1)).EntireColumn.AutoFit()
       col = 0
       row = row + 1
-      col = col + 1 : worksheet.Cells(row, col).Value = "CATEGARY" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "WATER CHARGES" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "FIX" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "OUT" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "M RENT" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "TOTAL" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "DEPOSIT" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "REBET FORFITTED" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "OUTSTANDING" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
-      col = col + 1 : worksheet.Cells(row, col).Value = "CONNENTION" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "SNO." : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.SubHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "ENTRY NO" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "DATE" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "CONSUMER NAME" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "CODE" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "DEALER NAME" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "CODE" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
+      col = col + 1 : worksheet.Cells(row, col).Value = "AMOUNT" : FormatRow(row, col, worksheet, StyleExcel.TopHeading, StyleExcel.TopHeading, Color.Blue, Color.Silver, 2)
       For Each dr As DataRow In repDt.Rows
-        If dr.Item("tp") = "row" Then
-          row = row + 1
-          col = 0
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("categary") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("waterchg") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("fix") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("out") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("mrent") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("total") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("deposit") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("rebet") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("outst") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-          col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("cnt") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
-        End If
+        row = row + 1
+        col = 0
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("sno") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.SubHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("remark") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("date") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("lname") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("lcode") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("sname") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("scode") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
+        col = col + 1 : worksheet.Cells(row, col).Value = dr.Item("amount") : FormatRow(row, col, worksheet, StyleExcel.SubHeading, StyleExcel.TopHeading, Color.Black, Color.White)
       Next
       row = row + 1
       col = 0
