@@ -806,6 +806,32 @@ Public Class JobsTradeModulesTests
         End Sub))
     End Sub
 
+    ' The water works' double receipts (Double Rec) to Excel, over a consumer who paid twice: the export ends with no
+    ' message. Before the mend it read columns the list does not have (tp, then the other report's categary to cnt):
+    ' "Column 'tp' does not belong to table" was shown and no row was written.
+    <Fact>
+    Public Sub WaterWorks_DoubleReceiptsToExcel_WritesTheList()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("WATER WORKS", Sub()
+            Try
+                JetTestDb.Run(connectionString, "insert into ledgername(id,lname) values(?,?)", "W4X-DEALER", "W4X DEALER")
+                JetTestDb.Run(connectionString, "insert into ledgername(id,lname,scode) values(?,?,?)", "W4X-1", "W4X CONSUMER", "1")
+                For paid = 1 To 2
+                    JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,eno,credit,remark) values(?,?,?,?,1,155,?)",
+                                  -9480.0 - paid, "W4X-1", "W4X-DEALER", financialyearfrom, "W4X/" & paid)
+                Next
+                ProgramHost.ClickMenu("menuWWDuplicateRecd")
+                Dim f = ProgramHost.Forms.WaterWorksDoubleRecForm
+                Dim seen = ProgramHost.Dialogs.Count
+                f.btnExcel.PerformClick()
+                Assert.Empty(ProgramHost.Dialogs.Skip(seen))
+                f.btnCancelReort.PerformClick()
+            Finally
+                JetTestDb.Run(connectionString, "delete from vouchers where pcode like 'W4X-%'")
+                JetTestDb.Run(connectionString, "delete from ledgername where id like 'W4X-%'")
+            End Try
+        End Sub))
+    End Sub
+
     ' The water works' Submit Receipt with its last date left blank: the date is refused before anything is
     ' written, so a bill's deposit (500) stays and the form is given back. Before the mend every bill's deposit
     ' and receipt was reset first, and the blank date threw on the first voucher: the deposit was 0 and the form
