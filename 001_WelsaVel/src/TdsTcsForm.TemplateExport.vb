@@ -232,7 +232,7 @@ Partial Public Class TdsTcsForm
 
                     ' For accounts vouchers the B2CL threshold is tested on taxable plus the three
                     ' tax amounts, and etype takes the place of salun.
-                    pleasewaitform.pgBar.Maximum = dtB2BAcc.Select("etype='CENTRAL' AND (gstno='' or gstno is null) and (taxable+igstamo+cgstamo+sgstamo)>250000 and substring(tax,1,1)='T'", "").Count
+                    pleasewaitform.pgBar.Maximum = mc + 1 + dtB2BAcc.Select("etype='CENTRAL' AND (gstno='' or gstno is null) and (taxable+igstamo+cgstamo+sgstamo)>250000 and substring(tax,1,1)='T'", "").Count
                     pleasewaitform.pgBar.Value = 0
 
                     For Each dr As DataRow In dtB2BAcc.Select("etype='CENTRAL' AND (gstno='' or gstno is null) and (taxable+igstamo+cgstamo+sgstamo)>250000 and substring(tax,1,1)='T'", "")
@@ -322,7 +322,7 @@ Partial Public Class TdsTcsForm
 
                     ' The accounts filter tests pamount, and the LOCAL branch uses >= 250000, so a
                     ' LOCAL voucher of exactly 250000 matches through either side.
-                    pleasewaitform.pgBar.Maximum = dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=250000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count
+                    pleasewaitform.pgBar.Maximum = mc1 + 1 + dtB2BAcc.Select("(gstno='' or gstno is null) and ((pamount)<=250000 OR ((pamount)>=250000 and etype='LOCAL')) and substring(tax,1,1)='T'", "paradd").Count
                     pleasewaitform.pgBar.Value = 0
 
                     ' Only paradd is in the sort here, so lines of one place with different rates
@@ -412,7 +412,7 @@ Partial Public Class TdsTcsForm
                     ss2 = 0 : taxp = 0 : rc = 0
                     ' Accounts notes with a GST number go to this sheet. mc carries on from the
                     ' loop above, so these rows follow the sales-side notes.
-                    pleasewaitform.pgBar.Maximum = dtCDNRs.Select("(gstno<>'')", "").Count
+                    pleasewaitform.pgBar.Maximum = mc + 1 + dtCDNRs.Select("(gstno<>'')", "").Count
                     pleasewaitform.pgBar.Value = 0
                     For Each dr As DataRow In dtCDNRs.Select("(gstno<>'')", "")
                         If ss2 <> dr("voucher") Or taxp <> Val(dr("igstp") + dr("sgstp")) Or rc = 0 Then mc += 1
@@ -507,7 +507,7 @@ Partial Public Class TdsTcsForm
                     ss2 = 0 : taxp = 0 : rc = 0
                     ' Accounts notes without a GST number follow on from the sales-side rows,
                     ' because mc is not reset.
-                    pleasewaitform.pgBar.Maximum = dtCDNRs.Select("(gstno='' or gstno is null)", "").Count
+                    pleasewaitform.pgBar.Maximum = mc + 1 + dtCDNRs.Select("(gstno='' or gstno is null)", "").Count
                     pleasewaitform.pgBar.Value = 0
                     For Each dr As DataRow In dtCDNRs.Select("(gstno='' or gstno is null)", "")
                         If ss2 <> dr("voucher") Or taxp <> Val(dr("igstp") + dr("sgstp")) Or rc = 0 Then mc += 1
