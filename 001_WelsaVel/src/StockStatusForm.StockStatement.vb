@@ -55,7 +55,9 @@ Partial Public Class StockStatusForm
         ElseIf cmbIndex.Text = "COMPANY NAME" Then
             ' Sorting by company first keeps each maker's items together for its subtotal.
             srt = "sname,Billname"
-            For Each roww As DataRow In LedgerModule.dtSupportAll.Select("code='" & roww("gcode") & "' and sgcode='GROUP'")
+            For Each r As DataRow In dt.Rows
+                For Each roww As DataRow In LedgerModule.dtSupportAll.Select("code='" & r("gcode") & "' and sgcode='GROUP'")
+                Next
             Next
         End If
     End Sub
