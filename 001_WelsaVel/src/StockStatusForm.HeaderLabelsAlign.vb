@@ -348,10 +348,10 @@ Partial Public Class StockStatusForm
         Else
             'POINT 4
             If myLoadList = "value_batch" Then
-                ' Stock and batch together gain extraWidth + dd px. Product name is left unchanged
+                ' Stock and batch together gain extraWidth px. Product name is left unchanged
                 ' for value_batch.
                 lblStock.Width = lblStock.Width + extraWidth - 20
-                lblBatch.Width = lblBatch.Width + 20 + dd
+                lblBatch.Width = lblBatch.Width + 20
             Else
 
                 lblProductName.Width = lblProductName.Width + extraWidth - 20
