@@ -319,9 +319,9 @@ Partial Public Class StockStatusForm
             'POINT 3
             If myLoadList = "value_batch" Then
                 lblStock.Width = lblStock.Width + 50
-                ' In total this branch adds 50 + 120 + dd + (extraWidth - 170) = extraWidth + dd
-                ' px across the three columns.
-                lblBatch.Width = lblBatch.Width + 120 + dd
+                ' In total this branch adds 50 + 120 + (extraWidth - 170) = extraWidth px across
+                ' the three columns.
+                lblBatch.Width = lblBatch.Width + 120
                 lblProductName.Width = lblProductName.Width + extraWidth - 170
             Else
 
