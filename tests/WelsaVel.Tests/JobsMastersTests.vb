@@ -617,6 +617,68 @@ Public Class JobsMastersTests
     End Sub
 
     <Fact>
+    Public Sub TotalStock_StatementByCompanyNameRuns()
+        ProgramHost.RunDayFirst(Sub()
+                            AddItemGroup("K1 STM GROUP")
+                            AddItem("K1 STM RICE", "K1 STM GROUP", "60")
+                            Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store}
+                            setupmodule.Setting.Askbatch = "N" : setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01"
+                            Try
+                                ' Whole Total Stock, Ctrl+P, STOCK STATEMENT sorted on COMPANY NAME to PREVIEW, Accept: back on
+                                ' the list (the company's lookup read the row of its own loop before it was set, and threw).
+                                ProgramHost.ClickMenu("WholeTotalStockMenu")
+                                Dim s = ProgramHost.Forms.StockStatusForm
+                                ProgramHost.PressKey(s.DGV, Keys.ControlKey)
+                                ProgramHost.PressKey(s.DGV, Keys.P)
+                                s.cmbReportType.SelectedItem = "STOCK STATEMENT"
+                                s.cmbIndex.SelectedItem = "COMPANY NAME"
+                                s.txtRepDateFrom.Text = Format(Today, "dd-MM-yyyy") : s.txtRepDateTo.Text = s.txtRepDateFrom.Text
+                                s.cmbReportTo.SelectedItem = "PREVIEW"
+                                s.btnPrintAccept.PerformClick()
+                                Assert.True(s.DGV.Enabled)
+                                ProgramHost.PressKey(s.DGV, Keys.Escape)
+                            Finally
+                                setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
+                                JetTestDb.Run(connectionString, "delete from items where billname=?", "K1 STM RICE")
+                                JetTestDb.Run(connectionString, "delete from supportall where sgcode='GROUP' and sname=?", "K1 STM GROUP")
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BatchValueStock_ColumnsFitTheFormWithExpiryOn()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("K1 EXP GROUP")
+                            AddItem("K1 EXP SYRUP", "K1 EXP GROUP", "90")
+                            Dim code = Scalar("select code from items where billname=?", "K1 EXP SYRUP")
+                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,opening,balance,lprate) values(?,'E1',4,4,50)", code)
+                            Dim was = {setupmodule.Setting.Askbatch, setupmodule.Setting.MaintainStockItems, setupmodule.Setting.Store, setupmodule.Setting.AskExp, setupmodule.Setting.GroupWiseStockStatus}
+                            setupmodule.Setting.MaintainStockItems = "Y" : setupmodule.Setting.Store = "01" : setupmodule.Setting.AskExp = "Y" : setupmodule.Setting.GroupWiseStockStatus = "N"
+                            Try
+                                ' Valuation > Batch Stock of the group, OK, with batches off and on (the spare width is shared out
+                                ' two ways): the Amount column ends inside the form (the batch column took the expiry's 70 px twice).
+                                For Each askBatch In {"N", "Y"}
+                                    setupmodule.Setting.Askbatch = askBatch
+                                    ProgramHost.ClickMenu("ValuationBatchStockMenu")
+                                    SeekRow(ProgramHost.Forms.ItemGroupListForm.DGV, "sname", "K1 EXP GROUP")
+                                    ProgramHost.PressKey(ProgramHost.Forms.ItemGroupListForm.DGV, Keys.Enter)
+                                    Dim s = ProgramHost.Forms.StockStatusForm
+                                    s.btnValueOk.PerformClick()
+                                    Dim right = s.lblAmount.Right, width = s.Width
+                                    ProgramHost.PressKey(s.DGV, Keys.Escape)
+                                    Assert.True(right <= width, "Askbatch " & askBatch & ": Amount ends at " & right & " on a form " & width & " wide")
+                                Next
+                            Finally
+                                setupmodule.Setting.Askbatch = was(0) : setupmodule.Setting.MaintainStockItems = was(1) : setupmodule.Setting.Store = was(2)
+                                setupmodule.Setting.AskExp = was(3) : setupmodule.Setting.GroupWiseStockStatus = was(4)
+                                JetTestDb.Run(connectionString, "delete from probat where code=?", code)
+                                JetTestDb.Run(connectionString, "delete from items where code=?", code)
+                                JetTestDb.Run(connectionString, "delete from supportall where sgcode='GROUP' and sname=?", "K1 EXP GROUP")
+                            End Try
+                        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OrderForm_LabelsOfTheLensesInTheRangesArePrinted()
         ProgramHost.Run(Sub()
                             AddItemGroup("M5 LENSES")
