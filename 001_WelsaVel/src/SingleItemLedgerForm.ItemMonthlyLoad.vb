@@ -6,6 +6,8 @@ Partial Public Class SingleItemLedgerForm
     Public Sub loadVoucherOf_Single_Item_Monthly(ByVal levl As Integer)
         lblSearch.Text = ""
         myLevel = levl
+        ' The months are read over the ledger's period.
+        myFromDateMonthly = myFromDate : myToDateMonthly = myToDate
         mySearchVariable = "lName"
         ' With the default "no", the code takes the non-group, non-dispatch paths below.
         If meLoadForParty Is Nothing Then meLoadForParty = "no"
