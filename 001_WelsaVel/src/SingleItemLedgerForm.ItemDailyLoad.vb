@@ -74,7 +74,7 @@ Partial Public Class SingleItemLedgerForm
 
         If meLoadForParty = "group" AndAlso Trim(myPartyCode & String.Empty).Length > 0 Then
 
-            cm.CommandText = cm.CommandText & " AND i.gcode=? "
+            cm.CommandText = cm.CommandText & " AND D.code in (select i.code from items as i where i.gcode=?) "
             cm.Parameters.AddWithValue("@pc", myPartyCode)
         ElseIf Trim(myPartyCode & String.Empty).Length > 0 Then
 

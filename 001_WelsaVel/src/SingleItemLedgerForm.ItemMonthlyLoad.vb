@@ -62,7 +62,7 @@ Partial Public Class SingleItemLedgerForm
         cmd.Parameters.AddWithValue("@dt", myToDateMonthly)
         If meLoadForParty = "group" Then
             If Trim(myPartyCode & String.Empty).Length > 0 Then
-                cmd.CommandText &= " AND i.gcode=? "
+                cmd.CommandText &= " AND D.code in (select i.code from items as i where i.gcode=?) "
                 cmd.Parameters.AddWithValue("@gc", myPartyCode)
             End If
         Else
