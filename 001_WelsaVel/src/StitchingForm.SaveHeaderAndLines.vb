@@ -27,8 +27,9 @@ Partial Public Class StitchingForm
         End If
         ' Any other load mode leaves the button without effect.
         If meLoadAs = "new" Or meLoadAs = "modify" Then
-            ' Runs before any insert. An exception in Save_Mdis, such as an entry date that does
-            ' not parse, stops the save after this call and before the header is written.
+            ' The entry date is read before Delete_Old, so a date that does not parse stops the save
+            ' with the old bill still in place. Delete_Old runs before any insert.
+            Call Convert.ToDateTime(txtEntryDate.Text)
             Call Delete_Old(1)
             Save_Mdis()
             ' Save_Dis shows its own error message and passes the error on, so the voucher and
@@ -164,8 +165,7 @@ Partial Public Class StitchingForm
         cmd.Parameters.AddWithValue("@duedays", 0)
         cmd.Parameters.AddWithValue("@transport", "")
         cmd.Parameters.AddWithValue("@lrno", "")
-        ' Parses with the current culture. A date that does not parse throws here, before anything
-        ' is inserted.
+        ' Parses with the current culture. btnSave_Click has already read the date the same way.
         cmd.Parameters.AddWithValue("@lrda", Convert.ToDateTime(txtEntryDate.Text))
         cmd.Parameters.AddWithValue("@nocs", 0)
         cmd.Parameters.AddWithValue("@pm", "")
