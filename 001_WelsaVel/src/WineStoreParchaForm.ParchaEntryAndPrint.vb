@@ -118,6 +118,8 @@ Partial Public Class WineStoreParchaForm
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         DGV.EndEdit()
         If meAsNewModify <> "modify" Then myVoucher = GetVoucherNo()
+        ' Read before the day's parcha is deleted, so a date that does not parse leaves it in place.
+        Dim day As Date = Convert.ToDateTime(txtDateFrom.Text)
         Using cn As New OleDbConnection(connectionString)
             cn.Open()
             Dim del As New OleDbCommand("delete from parcha where voucher=?", cn)
@@ -127,7 +129,7 @@ Partial Public Class WineStoreParchaForm
                 If row.Index = 0 Then Continue For
                 Dim cols As New List(Of String) From {"voucher", "vchno", "vcn", "code", "edate", "etype", "sno", "amount"}
                 Dim ins As New OleDbCommand With {.Connection = cn}
-                For Each v In {CObj(myVoucher), Val(lblEntryNo.Text), myInvoice, Val(row.Cells("code").Value & String.Empty), Convert.ToDateTime(txtDateFrom.Text), myDataType, Val(row.Cells("sno").Value & String.Empty), Val(row.Cells("amount").Value & String.Empty)}
+                For Each v In {CObj(myVoucher), Val(lblEntryNo.Text), myInvoice, Val(row.Cells("code").Value & String.Empty), day, myDataType, Val(row.Cells("sno").Value & String.Empty), Val(row.Cells("amount").Value & String.Empty)}
                     ins.Parameters.AddWithValue("@p" & ins.Parameters.Count, v)
                 Next
                 For Each part In {"op", "Rp", "Tp", "Cp", "Sp", "RTp", "Ap"}
