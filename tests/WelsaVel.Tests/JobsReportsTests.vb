@@ -357,6 +357,36 @@ Public Class JobsReportsTests
         End Sub)
     End Sub
 
+    ' The item's ledger from its period picker's Monthly: the month of the bills lists the purchase of 10 and the sale
+    ' of 4 (before the mend the months were read between two unset dates, and the ledger showed only "Not Found").
+    <Fact>
+    Public Sub ItemLedger_Monthly_ListsTheMonthsPurchaseAndSale()
+        Job(Sub()
+            ItemLedgerPeriod().btnMonthly.PerformClick()
+            Dim led = newSingleItemLedgerForm(silIndex)
+            Dim month = RowOf(led.DGV, "colDate", MonthName(Today.Month) & " " & Today.Year)
+            Assert.Equal("10|4", Val(month.Cells("purch").Value & "") & "|" & Val(month.Cells("sale").Value & ""))
+            led.Close()
+        End Sub)
+    End Sub
+
+    ' The same monthly ledger as the group report opens a group's (meLoadForParty "group", the item's group code as the
+    ' party code): the month lists the sale of 4 and no purchase (before the mend the query named the items' group code
+    ' with no items table in it, and the load threw).
+    <Fact>
+    Public Sub ItemLedger_MonthlyOfItsGroup_ListsTheSale()
+        Job(Sub()
+            ItemLedgerPeriod().btnMonthly.PerformClick()
+            Dim led = newSingleItemLedgerForm(silIndex)
+            led.meLoadForParty = "group"
+            led.myPartyCode = CStr(Table("select gcode from items where code=?", ItemCode).Rows(0)(0))
+            led.loadVoucherOf_Single_Item_Monthly(1)
+            Dim month = RowOf(led.DGV, "colDate", MonthName(Today.Month) & " " & Today.Year)
+            Assert.Equal("0|4", Val(month.Cells("purch").Value & "") & "|" & Val(month.Cells("sale").Value & ""))
+            led.Close()
+        End Sub)
+    End Sub
+
     ' Inventories > Batch Stock, Ctrl+P, STOCK REGISTER of the day to PREVIEW: an item with batch A (opening 5, a
     ' purchase of 10) and batch B (opening 7, a purchase of 3). Each batch's block holds its own opening and purchase
     ' (before the mend the job threw on the grid's missing "batch" column, and no block was filtered by its batch).

@@ -256,6 +256,29 @@ Public Class JobsRestaurantWineTests
                                 End Sub)
     End Sub
 
+    ' A day's saved parcha reopened by its date, the date then keyed as 31-02 and saved: the save stops on the date, and
+    ' the day's parcha is still there (before the mend it was deleted first, and its rows' insert then threw).
+    <Fact>
+    Public Sub Wine_ParchaSavedWithADateThatDoesNotParse_KeepsTheDaysParcha()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsTradeModulesTests.AsCompanyType("WINE STORE",
+                                        Sub()
+                                            CreateItem("Z15 GIN", "Z15 GIN", 600, 500, 400, "T", 0, "Z15 GIN", "2208")
+                                            Dim code = CDbl(Scalar("select code from items where billname=?", "Z15 GIN"))
+                                            JetTestDb.Run(connectionString, "insert into probat(code,batchno,prate,mrp,ratea) values(?,?,?,?,?)", code, "Q", 400.0, 600.0, 500.0)
+                                            JetTestDb.Run(connectionString, "insert into parcha(voucher,vchno,code,edate,cpq) values(?,?,?,?,?)", -15.0, 15.0, code, Today.AddDays(-30), 7.0)
+                                            ProgramHost.ClickMenu("menuWineStoreParcha")
+                                            Dim f = ProgramHost.Forms.WineStoreParchaForm
+                                            f.txtDateFrom.Text = Format(Today.AddDays(-30), "dd-MM-yyyy")
+                                            ProgramHost.PressKey(f.txtDateFrom, Keys.Enter)
+                                            f.txtDateFrom.Text = "31-02-2025"
+                                            Assert.ThrowsAny(Of FormatException)(Sub() f.btnSave.PerformClick())
+                                            Assert.Equal(7.0, CDbl(Scalar("select cpq from parcha where voucher=-15 and code=?", code)))
+                                            f.btnOrderQuit.PerformClick()
+                                        End Sub)
+                                End Sub)
+    End Sub
+
     ' The parcha report: two days' parchas of the quart (opening 12, receipts 6, closing 10, sales 3 and 5 at 520), the
     ' parcha screen's View and Print of the day, then the report for the two days from its menu: one line of the
     ' period at the sale rate (4160), at the M.R.P. with its radio button (4800); viewed, printed, exported, e-mailed.

@@ -239,6 +239,41 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
+    ' A stitching booking reopened from the modify list, its entry date made 31/02 and saved: the save stops on the
+    ' date, and the booking is still there (before the mend its old rows were deleted first, and the bill was gone).
+    <Fact>
+    Public Sub Stitching_ModifyWithADateThatDoesNotParse_KeepsTheBooking()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("W6 STITCH PARTY", "SUNDRY DEBTORS")
+                                    ProgramHost.ClickMenu("menuStitchingNew")
+                                    Dim f = ProgramHost.Forms.StitchingForm
+                                    ProgramHost.PressKey(f.txtTask, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtEntryDate, Keys.Enter)
+                                    ProgramHost.PressKey(f.txtPartyName, Keys.F2)
+                                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W6 STITCH PARTY")
+                                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                                    f.txtRemark.Text = "W6 BOOKED"
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                                    f.btnSave.PerformClick()
+                                    Dim no = f.txtEntryNo.Text
+                                    Assert.Equal(1, CInt(Scalar("select count(*) from mdis where type='T' and challan=?", no)))
+                                    f.btnPrintQuit.PerformClick()
+
+                                    ProgramHost.ClickMenu("menuStitchingModify")
+                                    Dim m = ProgramHost.Forms.StitchingModifyForm
+                                    m.txtSearch.Text = no
+                                    ProgramHost.PressKey(m.DGV, Keys.Enter)
+                                    f = ProgramHost.Forms.StitchingForm
+                                    f.btnModifyModify.PerformClick()
+                                    f.txtEntryDate.Text = "31/02/2025 10:00"
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                                    Assert.ThrowsAny(Of FormatException)(Sub() f.btnSave.PerformClick())
+                                    Assert.Equal("W6 BOOKED|1", Scalar("select max(remark2)||'|'||count(*) from mdis where type='T' and challan=?", no) & "")
+                                    f.Close()
+                                    ProgramHost.PressKey(m.DGV, Keys.Escape)
+                                End Sub)
+    End Sub
+
     ' A rent booking keyed from its menu: the party from the ledger list, an item by its barcode with its
     ' measurement, 10% discount and 500 security (net 1400), 600 advance from the payment panel; saved and previewed.
     ' The modify list reopens it with its net and advance and saves a remark; the booking report finds it (a period
