@@ -575,8 +575,8 @@ Partial Friend Class StudentListForm
             Report_LEDGER_BIRTHDAY(mePrint)
         ElseIf myReportType = "subjectlist" Then
             Report_LEDGER_SUBJECTLIST(mePrint)
-        ElseIf myReportType = "addressbook" Then
-            Report_LEDGER_ADDRESSBOOK(mePrint)
+        ElseIf myReportType = "anniversary" Then
+            Report_LEDGER_ANNIVERSARY(mePrint)
         End If
         pleasewaitform.Close()
         WaitShadow.Close()
