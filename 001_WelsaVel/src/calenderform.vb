@@ -643,9 +643,10 @@ Friend Class calenderform
             loginConnection.ConnectionString = connectionStringLogin
             loginConnection.Open()
             Dim sqlStmt1 As String
-            sqlStmt1 = "select * from CALENDER where apdate=? and misc1='todo' order by serial "
+            sqlStmt1 = "select * from CALENDER where apdate=? and misc1='todo' and [user]=? order by serial "
             Dim cmd1 As New OleDbCommand(sqlStmt1, loginConnection)
             cmd1.Parameters.AddWithValue("@dt", curDate)
+            cmd1.Parameters.AddWithValue("@us", Trim$(currentuserID))
             pow = cmd1.ExecuteReader
             txtTodo.Text = ""
             While pow.Read
