@@ -800,7 +800,8 @@ Public Class CompanyWiseTaxEditForm
                 If meLoadAs = "tax" Or meLoadAs = "state" Then
                     newShadowForm(IndexShadow).Close()
                     IndexShadow -= 1
-                ElseIf meLoadAs = "packing" Or meLoadAs = "unit" Then
+                End If
+                If meLoadAs = "packing" Or meLoadAs = "unit" Then
                     newShadowForm(IndexShadow).Close()
                     IndexShadow -= 1
 
