@@ -278,9 +278,11 @@ Public Class holiday_master
             cn.Open()
             For i = 0 To DGV_Holiday.Rows.Count - 1
                 If DGV_Holiday.Rows(i).Cells("chk").Value = True Then
-                    s = "update calender set apdate=>,apointment=? where serial="
+                    s = "update calender set apdate=?,apointment=? where serial=?"
                     Dim cmd As New OleDbCommand(s, cn)
                     cmd.Parameters.AddWithValue("@date", DGV_Holiday.Rows(i).Cells("DATE").Value)
+                    cmd.Parameters.AddWithValue("@name", dt_hld.Rows(i).Item(0))
+                    cmd.Parameters.AddWithValue("@serial", dt_hld.Rows(i).Item("serial"))
                     cmd.ExecuteNonQuery()
                 End If
             Next
