@@ -34,9 +34,9 @@ Partial Class StudentListForm
 
         If dtPrint = True Then
             For Each dRow As DataRow In myDt.Rows
-                ' Rows whose anndate is DBNull or cannot be read as a date are left out of the
+                ' Rows whose fanni is DBNull or cannot be read as a date are left out of the
                 ' report.
-                If IsDate(dRow("anndate")) Then
+                If IsDate(dRow("fanni")) Then
 
                     repDt.ImportRow(dRow)
 
@@ -231,8 +231,8 @@ Partial Class StudentListForm
             printPoint = New Point(120, topMargin)
             e.Graphics.DrawString(stringToPrint, printFont, printBrush, printPoint)
 
-            If IsDate(drow("anndate")) Then
-                stringToPrint = Format(Convert.ToDateTime(drow("anndate")), "dd-MMM-yyyy")
+            If IsDate(drow("fanni")) Then
+                stringToPrint = Format(Convert.ToDateTime(drow("fanni")), "dd-MMM-yyyy")
             Else
                 stringToPrint = ""
 
