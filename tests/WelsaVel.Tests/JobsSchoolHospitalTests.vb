@@ -491,4 +491,34 @@ Public Class JobsSchoolHospitalTests
                 End Sub)
         End Sub)
     End Sub
+
+    ' The student list's anniversaries report, viewed with "Only Print Records Have Anniversary" answered Yes, over a
+    ' student with the father's anniversary (fanni) and one without: the preview shows the one (before the mend no
+    ' branch ran the anniversaries report, and the report read an anndate the students do not have).
+    <Fact>
+    Public Sub School_StudentListAnniversariesReportIsViewed()
+        ProgramHost.RunDayFirst(Sub()
+            JobsTradeModulesTests.AsCompanyType("SCHOOL",
+                Sub()
+                    Try
+                        For Each n In {"A", "B"}
+                            JetTestDb.Run(connectionString, "insert into ledgername(id,lname) values(?,?)", "X96-" & n, "X96 STUDENT " & n)
+                            JetTestDb.Run(connectionString, "insert into students(sid,sname,fanni) values(?,?,?)", "X96-" & n, "X96 STUDENT " & n, If(n = "A", CObj(#5/6/2010#), DBNull.Value))
+                        Next
+                        ProgramHost.ClickMenu("menuStudentAddmissionList")
+                        Dim l = newStudentListForm(stdlIndex)
+                        GetType(StudentListForm).GetMethod("btnRptAnniversary_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {l, EventArgs.Empty})
+                        l.btnRptView.PerformClick()
+                        Dim pv = ProgramHost.Forms.PrintPriviewForm
+                        Assert.True(pv.Visible, String.Join(" | ", ProgramHost.Dialogs))
+                        Assert.Equal(1, CInt(pv.totalPage))
+                        ProgramHost.PressKey(pv, Keys.Escape)
+                        ProgramHost.PressKey(l.DGV, Keys.Escape)
+                    Finally
+                        JetTestDb.Run(connectionString, "delete from students where sid like 'X96-%'")
+                        JetTestDb.Run(connectionString, "delete from ledgername where id like 'X96-%'")
+                    End Try
+                End Sub)
+        End Sub)
+    End Sub
 End Class

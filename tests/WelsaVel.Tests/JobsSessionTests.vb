@@ -102,6 +102,30 @@ Public Class JobsSessionTests
                         End Sub)
     End Sub
 
+    ' Another user's to-do on the same day: the to-do editor shows the current user's alone, and saving it copies none
+    ' of the other's into the current user's (before the mend the editor listed every user's to-dos of the day).
+    <Fact>
+    Public Sub Calendar_ToDoEditorKeepsToTheCurrentUser()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("CalenderMenu")
+                            Dim f = ProgramHost.Forms.calenderform
+                            ProgramHost.Raise(f.LblToDoCmd, "OnClick", EventArgs.Empty)
+                            f.txtTodo.Text = "W96 CALL RAM TRADERS"
+                            ProgramHost.Raise(f.txtTodo, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
+                            Try
+                                Dim day = JetTestDb.Scalar(connectionStringLogin, "select apdate from calender where remark='W96 CALL RAM TRADERS'")
+                                JetTestDb.Run(connectionStringLogin, "insert into calender(apdate,remark,[user],misc1,[serial]) values(?,?,?,?,?)", day, "W96 ANOTHER USER'S CALL", "9601", "todo", "1")
+                                ProgramHost.Raise(f.LblToDoCmd, "OnClick", EventArgs.Empty)
+                                Assert.Equal("W96 CALL RAM TRADERS", f.txtTodo.Text.Trim())
+                                ProgramHost.Raise(f.txtTodo, "OnKeyPress", New KeyPressEventArgs(ChrW(19)))
+                                Assert.Equal(1, CountRows("select count(*) from calender where remark='W96 ANOTHER USER''S CALL'"))
+                                f.btnClose.PerformClick()
+                            Finally
+                                JetTestDb.Run(connectionStringLogin, "delete from calender where remark like 'W96 %'")
+                            End Try
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub ShortcutButton_IsAssignedToAMenuItemAndRunsIt()
         ProgramHost.Run(Sub()

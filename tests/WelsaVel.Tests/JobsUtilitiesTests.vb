@@ -598,6 +598,33 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' The item list's Edit Tax Structure (Ctrl+T, Ctrl+A, Ctrl+X): an item's sales tax W96 at 7.25 changed to 9.5 and
+    ' saved with Yes: the items the list shows are read again with the new tax (before the mend they were not, and the
+    ' list kept the old).
+    <Fact>
+    Public Sub ItemListTaxStructureSaved_TheItemsAreReadAgainWithTheNewTax()
+        ProgramHost.Run(Sub()
+                            JetTestDb.Run(connectionString, "insert into items(code,billname,name,taxl,saltax,salinex) values(?,?,?,?,?,?)", 96001.0, "W96 TAX ITEM", "W96 TAX ITEM", "W96", 7.25, "E")
+                            Try
+                                DataTable_Items(0, "")
+                                ProgramHost.ClickMenu("itemedit")
+                                Dim list = newItemListForm(ifIndex)
+                                For Each c In {20, 1, 24}
+                                    ProgramHost.TypeKey(list.DGV, ChrW(c))
+                                Next
+                                Dim t = ProgramHost.Forms.CompanyWiseTaxEditForm
+                                t.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("typeSP").Value) = "SALES" AndAlso CStr(r.Cells("typeO").Value) = "W96").Cells("taxC").Value = 9.5
+                                ProgramHost.TypeKey(t.DGV, ChrW(19))
+                                Assert.Equal(9.5, CDbl(Scalar(connectionString, "select saltax from items where code=96001")))
+                                Assert.Equal(9.5, CDbl(itemDt.Select("code=96001")(0)("saltax")))
+                                ProgramHost.PressKey(list.DGV, Keys.Escape)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from items where code=?", 96001.0)
+                                DataTable_Items(0, "")
+                            End Try
+                        End Sub)
+    End Sub
+
     ' The ledger master's area and route pickers (Space): F2 makes a new area and a new route
     ' there, Enter picks each, and the ledger is saved with both.
     <Fact>
