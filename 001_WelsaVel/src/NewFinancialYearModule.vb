@@ -187,11 +187,11 @@ Module NewFinancialYearModule
         Dim cn As New OleDbConnection
         Dim co As New OleDbConnection
 
-        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & NewName & ".MDB"
+        cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & NewName & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
         ' The source year is derived from NewName, not taken from oldYearId, so the two must be
         ' consecutive ids.
         Dim oldid As String = Get_PreviousAlfaNumericValue(NewName)
-        co.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & oldid & ".MDB"
+        co.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & My.Application.Info.DirectoryPath & "\data\hms-" & oldid & ".MDB;Jet OLEDB:Database Password=" & dbPass & ";"
 
         Dim SQL As String = String.Empty
         Dim cmd As New OleDbCommand
