@@ -310,12 +310,16 @@ Module NewFinancialYearModule
         Dim tb3 As New DataTable
         da3.Fill(tb3)
         If tb3.Rows.Count > 0 Then
+            ' The trading, profit and loss group's balance goes to the PROFIT AND LOSS A/C ledger
+            ' (id 167) only.
             SQL = "UPDATE ledgername" +
                            " SET BALANCE=?" &
-                                  ", baltype=? "
+                                  ", baltype=? " &
+                           " WHERE TRIM(ID)=?"
             cmd = New OleDbCommand(SQL, cn)
             cmd.Parameters.AddWithValue("?", tb3.Rows(0)("balance"))
             cmd.Parameters.AddWithValue("?", tb3.Rows(0)("baltype"))
+            cmd.Parameters.AddWithValue("?", "167")
             cmd.ExecuteNonQuery()
 
         End If
