@@ -232,10 +232,12 @@ Partial Public Class OutStandingForm
                     drow("balance") = xEmiBalance
 
                     dRow1("xxxTemp") = "YES"
-                    For Each dRowx As DataRow In mloanDt.Select("vcn='" & dRowS("vcn") & "' and code='" & dRowS("id") & "'")
-                        drow("emistotal") = dRowx("actuleEmi")
-                        drow("emistart") = dRowx("emifromdate")
-                    Next
+                    If InStr(comptype, "FINANCE COMPANY") > 0 Then
+                        For Each dRowx As DataRow In mloanDt.Select("vcn='" & dRowS("vcn") & "' and code='" & dRowS("id") & "'")
+                            drow("emistotal") = dRowx("actuleEmi")
+                            drow("emistart") = dRowx("emifromdate")
+                        Next
+                    End If
 
                     Exit For
                 Next
