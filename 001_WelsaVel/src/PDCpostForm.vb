@@ -939,8 +939,8 @@ Public Class PDCpostForm
 
     End Sub
     ''' <summary>
-    ''' Reloads the grid. In pdcpost mode it lists every post-dated row of the book dated on or
-    ''' before the cut-off date. Otherwise it lists the party lines (eno 1) of the bank account
+    ''' Reloads the grid. In pdcpost mode it lists the party line (eno 1) of every post-dated
+    ''' cheque of the book dated on or before the cut-off date. Otherwise it lists the party lines (eno 1) of the bank account
     ''' dated exactly on the given date, optionally for one slip.
     ''' </summary>
     Public Sub VoucherModify_GridUpdate()
@@ -958,7 +958,7 @@ Public Class PDCpostForm
             myCmd.Connection = myConn
 
             If meNewModify = "pdcpost" Then
-                myCmd.CommandText = "Select v.*,l.lname,l.city from vouchers v,ledgername l where v.e_date<=? and l.id=v.pcode and pdc='Y' and book=?  order by v.entryno,v.entrysno"
+                myCmd.CommandText = "Select v.*,l.lname,l.city from vouchers v,ledgername l where v.e_date<=? and l.id=v.pcode and v.eno=1 and pdc='Y' and book=?  order by v.entryno,v.entrysno"
                 myCmd.Parameters.AddWithValue("@a", Convert.ToDateTime(txtDateUpto.Text))
                 ' meVoucherBook is compared with the book column directly, so it has to hold the
                 ' stored book code here.
