@@ -179,10 +179,11 @@ Partial Public Class PersonalDirectoryListForm
         ' A new PrintDocument is created on each call, so handlers never pile up on one document.
         AddHandler PrintDoc.PrintPage, AddressOf report_LEDGER_ADDRESSBOOK_Print
         rowPerPage = 45
-        ' Each row counts four times against 45 lines per page, and CLng rounds to the nearest
-        ' whole number. For example, 100 rows give 400 / 45 ≈ 8.89, which becomes 9 pages.
-        modBillFormating.totalPage = CLng(myDt.Rows.Count * 4 / rowPerPage)
-        If modBillFormating.totalPage * rowPerPage < myDt.Rows.Count Then
+        ' Each row prints three lines against 45 lines per page, and CLng rounds to the nearest
+        ' whole number, so a page is added when it rounded down. For example, 100 rows give
+        ' 300 / 45 ≈ 6.67, which becomes 7 pages.
+        modBillFormating.totalPage = CLng(myDt.Rows.Count * 3 / rowPerPage)
+        If modBillFormating.totalPage * rowPerPage < myDt.Rows.Count * 3 Then
             modBillFormating.totalPage += 1
         End If
         ' These are reset on every call so that page and row positions from an earlier run are not
