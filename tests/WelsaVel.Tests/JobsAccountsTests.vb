@@ -442,6 +442,48 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
+    ''' A post-dated cheque paid through the single entry on a bank (the party's line and the bank's, both post-dated);
+    ''' the Cheque Payment Slip on the bank lists the cheque once, on the party's line.
+    ''' </summary>
+    <Fact>
+    Public Sub PostDatedChequePayment_IsListedOnceOnThePaymentSlip()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim waitDate = Setting.WaitOnDateInSingleEntry, remarks = Setting.RemarkInSingleEntry
+                      Setting.WaitOnDateInSingleEntry = "Y" : Setting.RemarkInSingleEntry = "Y"
+                      Try
+                          ProgramHost.ClickMenu("menuPDCPayment")
+                          PickLedger("G BANK", "C1", "BANK ACCOUNTS")
+                          Dim f = newAcSEForm(SEindex)
+                          ProgramHost.PressKey(f.txtCD, Keys.D)
+                          ProgramHost.PressKey(f.txtCD, Keys.Enter)
+                          PickLedger("G SHYAM SUPPLIERS", "D31", "SUNDRY CREDITORS (SUPPLIERS)")
+                          f.txtDate.Text = Format(Today, "dd-MM-yyyy")
+                          ProgramHost.PressKey(f.txtDate, Keys.Enter)
+                          f.txtCredit.Text = "480"
+                          ProgramHost.TypeKey(f.txtCredit, ChrW(13))
+                          f.txtRemark1.Text = "G3P CHQ 777001"
+                          ProgramHost.PressKey(f.txtRemark1, Keys.Enter)
+                          ProgramHost.PressKey(f.txtRemark2, Keys.Enter)
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          f.btnSaveYes.PerformClick()
+                          Assert.Equal({"G SHYAM SUPPLIERS|1|Y", "G BANK|2|Y"},
+                                       Query("select l.lname, v.eno, v.pdc from vouchers v, ledgername l where l.id=v.pcode and v.remark='G3P CHQ 777001' order by v.eno").Rows.Cast(Of DataRow).Select(Function(x) String.Join("|", x.ItemArray)).ToArray())
+                          ProgramHost.PressKey(f.txtCD, Keys.Escape)
+                          ProgramHost.ClickMenu("menuChequePaymentSlip")
+                          PickLedger("G BANK", "C1", "BANK ACCOUNTS")
+                          Dim slip = newPDCpostForm(pdcIndexPost)
+                          ProgramHost.PressKey(slip.txtDateUpto, Keys.Enter)
+                          Assert.Equal({"G SHYAM SUPPLIERS|480.00"}, slip.DGV.Rows.Cast(Of DataGridViewRow).Where(Function(x) CStr(x.Cells("remark").Value) = "G3P CHQ 777001").Select(Function(x) CStr(x.Cells("pname").Value) & "|" & CStr(x.Cells("debit").Value)).ToArray())
+                          slip.Close()
+                          pdcIndexPost -= 1
+                      Finally
+                          Setting.WaitOnDateInSingleEntry = waitDate : Setting.RemarkInSingleEntry = remarks
+                          ProgramHost.Forms.mainform.Enabled = True
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' A bank payment: the bank's line opens the cheque box with the next cheque number; Enter takes it into the
     ''' narration as the cheque box is left (its Validating), the bank name and branch follow, and the voucher saves the cheque.
     ''' </summary>

@@ -620,6 +620,37 @@ Public Class JobsChartFormsTests
             End Sub)
     End Sub
 
+    ' Debtors > Whole Party as the due-EMI summary, previewed, in a company that is not a finance company (no loan
+    ' table is read): the party's bill is listed with its EMI total and start left blank.
+    <Fact>
+    Public Sub DueEmiSummary_NotAFinanceCompany_ListsTheBillWithoutEmiFields()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("C12-dueemi", Sub()
+                    JobsUtilitiesTests.PartyWithBill("C12 EMI DEBTOR", "C12E", JobsReportsTests.ItemCode, 2)
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Assert.DoesNotContain("FINANCE COMPANY", comptype)
+                    f.myChoice = "dueemisummary"
+                    f._Do("VIEW")
+                    Dim rows = CType(GetType(OutStandingForm).GetField("dt", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataTable).Rows.Cast(Of DataRow).ToList()
+                    Dim bill = rows.Single(Function(r) Convert.ToString(r("vcn")) = "C12E")
+                    Assert.Equal({"", ""}, {Convert.ToString(bill("emistotal")), Convert.ToString(bill("emistart"))})
+                    ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                    f.Enabled = True
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    ProgramHost.Forms.mainform.Enabled = True
+                End Sub)
+            End Sub)
+    End Sub
+
     ' Debtors > Whole Party, Page AGEING with Address YES, previewed: the party's ageing row is followed by its
     ' address row. Before the mend the bills' loop had already marked the party's row, so no address row was added.
     <Fact>

@@ -154,6 +154,33 @@ Public Class JobsPrintCommTests
                         End Sub)
     End Sub
 
+    ' The address book of a hundred members, previewed: three lines a member, 45 lines a page, so seven pages (the
+    ' count took four lines a member, and the pages past the seventh printed the last members again).
+    <Fact>
+    Public Sub DirectoryAddressBook_OfAHundredMembers_PreviewsSevenPages()
+        ProgramHost.Run(Sub()
+                            Dim have = CInt(Scalar("select count(*) from members where cname<>''"))
+                            Try
+                                For n = have + 1 To 100
+                                    JetTestDb.Run(connectionString, "insert into members(cid,code,status,cname,mobile,add1,add2,city) values(?,?,'ACTIVE',?,?,'1 MAIN ROAD','NEAR PARK','DELHI')", 990000 + n, 990000 + n, "M BOOK " & Format(n, "000"), "98111" & Format(n, "00000"))
+                                Next
+                                ProgramHost.ClickMenu("menuMembers")
+                                Dim f = ProgramHost.Forms.PersonalDirectoryListForm
+                                Assert.Equal("100", f.lblCount.Text)
+                                ProgramHost.Raise(f.pbPrint, "OnClick", EventArgs.Empty)
+                                f.btnRptAddressBook.PerformClick()
+                                f.btnRptView.PerformClick()
+                                Dim pv = ProgramHost.Forms.PrintPriviewForm
+                                Assert.True(pv.Visible)
+                                Assert.Equal(7, pv.totalPage)
+                                pv.btnClose.PerformClick()
+                                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from members where cname like 'M BOOK %'")
+                            End Try
+                        End Sub)
+    End Sub
+
     ' A filter that no member meets empties the list and its count (the earlier rows stayed on screen), and the
     ' list stays disabled while the new-member form that it opens is shown; Escape there gives the list back.
     <Fact>

@@ -29,6 +29,27 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ' The closing balances carried by UpdateFYearBal with a profit left in the trading, profit and loss group (J):
+    ' the profit goes to the PROFIT AND LOSS A/C ledger (167) alone, the party's balance stays cleared.
+    <Fact>
+    Public Sub UpdateFYearBal_PutsTheProfitOnTheProfitAndLossLedgerOnly()
+        Job(Sub()
+                MakeData()
+                JetTestDb.Run(A01, "update acgroup set balance=500, baltype='Cr' where ordno='J'")
+                Try
+                    CreateA02()
+                    NewName = "A02"
+                    UpdateFYearBal()
+                    Dim pl = JetTestDb.Table(A02, "select balance, baltype from ledgername where id='167'").Rows(0)
+                    Assert.Equal("500 Cr", CDbl(pl("balance")) & " " & pl("baltype").ToString())
+                    Assert.Equal(0.0, CDbl(JetTestDb.Scalar(A02, "select balance from ledgername where id='7401'")))
+                Finally
+                    JetTestDb.Run(A01, "update acgroup set balance=0, baltype='Dr' where ordno='J'")
+                    RemoveA02()
+                End Try
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub CarryBalances_BringsTheLastYearsLaterBalanceIntoTheNewYear()
         Job(Sub()
