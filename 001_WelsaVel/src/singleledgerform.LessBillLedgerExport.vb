@@ -17,7 +17,7 @@ Partial Class singleledgerform
         Dim StartUpPosition As Integer
         Dim BlankRow As Integer = 0
         Dim iRow As Integer = 0
-        Dim fnam As String = Trim(ReplaceSpecialChar(MyPartyName)) + "_" + Now.Date + "_" + Now.Hour + "_" + Now.Minute + "_" + Now.Second
+        Dim fnam As String = Trim(ReplaceSpecialChar(MyPartyName)) & "_" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
         ExcelFilename = My.Application.Info.DirectoryPath + "\reports\LedgerLessBill_" + fnam + ".xls"
         Dim Fname As String = My.Application.Info.DirectoryPath + "\reports\Ledger_" + fnam
         Dim FDate1 As String = ""
