@@ -44,7 +44,7 @@ Partial Module DataTransferAll
         db.ConnectionString = connectionString
         db.Open()
 
-        ' A failure anywhere in the account pass ends that pass without a message. The party pass
+        ' A failure anywhere in the account pass ends that pass with a message. The party pass
         ' below still runs on the same open connection.
         Try
             ' Rows with an empty code or name are left out. Both values are needed for the
@@ -203,7 +203,7 @@ Partial Module DataTransferAll
                 IndexUpdateForm.Refresh()
             Next
         Catch ex As Exception
-
+            MsgBox("Error found at Account Transfer")
         End Try
         mainform.Refresh()
 
