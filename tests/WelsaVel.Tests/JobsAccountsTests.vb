@@ -1223,6 +1223,54 @@ Public Class JobsAccountsTests
     End Sub
 
     ''' <summary>
+    ''' A debtor's ledger of a journal debit of 100 and a "LESS BILL" credit of 7 (less-bill system on), Ctrl+P, page
+    ''' "Less Bill", Export: its workbook lists the two lines. Before the mend the file name added the hour to text and threw.
+    ''' </summary>
+    <Fact>
+    Public Sub LessBillLedger_Export_WritesItsWorkbook()
+        ProgramHost.RunDayFirst(Sub()
+                      Dim lessBill = Setting.LessBillSystemRequired
+                      Setting.LessBillSystemRequired = "Y"
+                      JobsMastersTests.AddLedger("G5 LESS PARTY", "SUNDRY DEBTORS")
+                      Dim id = CStr(Query("select id from ledgername where lname=?", "G5 LESS PARTY").Rows(0)(0))
+                      Try
+                          For Each line In New Object()() {({-9501.0, 100.0, 0.0, ""}), ({-9502.0, 0.0, 7.0, "LESS BILL"})}
+                              JetTestDb.Run(connectionString, "insert into vouchers(voucher,pcode,pcode1,e_date,vchno,book,[type],debit,credit,remark,remark1,no5) values(?,?,?,?,?,?,?,?,?,?,?,0)",
+                                            line(0), id, id, financialyearfrom, "G5/1", "J", " Z", line(1), line(2), "BILL 1", line(3))
+                          Next
+                          ProgramHost.ClickMenu("menuDebtorsLedgers")
+                          Dim al = newAllLedgerForm(alIndex)
+                          al.DGV.CurrentCell = al.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("lname").Value) = "G5 LESS PARTY").Cells("lname")
+                          ProgramHost.PressKey(al.DGV, Keys.Enter)
+                          newSelectPeriodForm(spIndex).btnAccept.PerformClick()
+                          Dim ledger = newSingleLedgerDisplayForm(slIndex)
+                          ProgramHost.TypeKey(ledger.DGV, ChrW(16))
+                          Do Until ledger.txtPage.Text = "Less Bill" : ProgramHost.TypeKey(ledger.txtPage, " "c) : Loop
+                          Dim before = ProgramHost.Dialogs.Count
+                          ledger.BtnExport.PerformClick()
+                          ProgramHost.WaitFor(Function() ledger.Enabled OrElse ProgramHost.Dialogs.Count > before, "the export", 30)
+                          Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                          Dim book = CStr(GetType(singleledgerform).GetField("ExcelFilename", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ledger))
+                          Using pkg As New ExcelPackage(New FileInfo(book))
+                              Dim ws = pkg.Workbook.Worksheets(1)
+                              Dim rows = Enumerable.Range(1, ws.Dimension.End.Row).Select(Function(r) String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToList()
+                              ' The two lines after their dates (less debit, less credit, debit, credit, balance), then the totals.
+                              Assert.Equal({"|Jrnl |G5/1 BILL 1|-|-|100|-|100.00 Dr", "|Jrnl |G5/1 BILL 1,LESS BILL|-|7|-|-|93.00 Dr"},
+                                           rows.Where(Function(r) r.Contains("G5/1")).Select(Function(r) r.Substring(r.IndexOf("|"c))).ToArray())
+                              Assert.EndsWith("|-|7|100|-|93.00 Dr", rows.Last())
+                          End Using
+                          ProgramHost.PressKey(ledger.DGV, Keys.Escape)
+                          al.Close()
+                          alIndex -= 1
+                          ProgramHost.Forms.mainform.Enabled = True
+                      Finally
+                          JetTestDb.Run(connectionString, "delete from vouchers where pcode=?", id)
+                          Setting.LessBillSystemRequired = lessBill
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>
     ''' A payment of 200 to a supplier the books owe 500 (500 Cr): the line's running balance shows what is still owed,
     ''' 300.00 Cr. Before the mend it showed 300.00 Dr.
     ''' </summary>
