@@ -116,11 +116,12 @@ Partial Public Class rentForm
                     DGV.Rows(DGV.Rows.Count - 1).Cells("code").Value = row("code")
                     DGV.Rows(DGV.Rows.Count - 1).Cells("mes").Value = row("rem1")
                     ' In an Issue task every loaded item is ticked as issued. In a Receive task
-                    ' only items already ticked as issued get the receive tick.
-                    If txtTask.Text = "Issue" Then
+                    ' only items already ticked as issued get the receive tick. An item counted
+                    ' above as issued or received is not counted again.
+                    If txtTask.Text = "Issue" And DGV.Rows(DGV.Rows.Count - 1).Cells("chkIssue").Value = False Then
                         DGV.Rows(DGV.Rows.Count - 1).Cells("chkIssue").Value = True
                         isu += 1
-                    ElseIf txtTask.Text = "Receive" And DGV.Rows(DGV.Rows.Count - 1).Cells("chkIssue").Value = True Then
+                    ElseIf txtTask.Text = "Receive" And DGV.Rows(DGV.Rows.Count - 1).Cells("chkIssue").Value = True And DGV.Rows(DGV.Rows.Count - 1).Cells("chkRec").Value = False Then
                         DGV.Rows(DGV.Rows.Count - 1).Cells("chkRec").Value = True
                         rec += 1
                     End If
