@@ -14,7 +14,7 @@ Partial Public Class waves_payroll
         ' Only "D" or "d" selects day-wise pay, and any other setting uses hourly pay.
         If Setting.PayrolCalc = "D" Or Setting.PayrolCalc = "d" Then
             DGV_SALARY.Columns.Clear()
-            ' Any exception ends generation without a message, and rows already added stay on the
+            ' Any exception ends generation with its message, and rows already added stay on the
             ' grid.
             Try
                 Dim salday, WORKDAY, [OF], LV, AB As Double
@@ -184,6 +184,7 @@ Partial Public Class waves_payroll
                     End If
                 Next
             Catch ex As Exception
+                MsgBox(ex.ToString)
             End Try
         Else
             Try
@@ -318,6 +319,7 @@ Partial Public Class waves_payroll
                     End If
                 Next
             Catch ex As Exception
+                MsgBox(ex.ToString)
             End Try
         End If
         ' Both branches catch their own errors, so the connection is closed even when generation
