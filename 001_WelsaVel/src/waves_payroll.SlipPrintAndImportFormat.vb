@@ -11,8 +11,8 @@ Partial Public Class waves_payroll
     ''' to and continuing until the page holds DomainUpDown1's count of slips or the grid ends.
     ''' </summary>
     Private Sub Print_SalarySlip(sender As Object, e As PrintPageEventArgs)
-        ' Any exception ends this page quietly. HasMorePages keeps its default False, so the job
-        ' stops, and current_page and current_row keep their values into the next print.
+        ' Any exception ends this page with its message. HasMorePages keeps its default False, so
+        ' the job stops, and current_page and current_row go back to the first slip for the next print.
         Try
 
             'Define the font type and size to be used
@@ -410,7 +410,9 @@ Partial Public Class waves_payroll
 
             End If
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
+            current_page = 1
+            current_row = 1
         End Try
     End Sub
 
