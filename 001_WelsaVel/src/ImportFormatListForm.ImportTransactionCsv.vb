@@ -256,12 +256,14 @@ Partial Public Class ImportFormatListForm
                         End If
                     End If
 
+                    ' Under an M.R.P batch heading the line's MRP (column16) is its batch, made here
+                    ' with the line's rate (column14) and tax (column12) when the item has none yet.
                     If setupmodule.Setting.BatchHeading = "M.R.P" Then
-                        Call DataTransferAll.CreateBatch(newTranForm(TFindex).MyItemCode, dr("BI_MRP"), String.Empty, String.Empty, Val(dr("BI_MRP")), Val(dr("BI_RATE")), 0, newTranForm(TFindex).txtItemDetailTaxType.Text, Val(dr("BI_TAX")))
+                        Call DataTransferAll.CreateBatch(newTranForm(TFindex).MyItemCode, dr("column16"), String.Empty, String.Empty, Val(dr("column16")), Val(dr("column14")), 0, newTranForm(TFindex).txtItemDetailTaxType.Text, Val(dr("column12")))
 
-                        newTranForm(TFindex).txtItemDetailMrp.Text = Val(dr("BI_MRP") & String.Empty)
-                        newTranForm(TFindex).txtItemBatch.Text = dr("BI_BATCH")
-                        newTranForm(TFindex).myItemBatch = dr("BI_BATCH")
+                        newTranForm(TFindex).txtItemDetailMrp.Text = Val(dr("column16") & String.Empty)
+                        newTranForm(TFindex).txtItemBatch.Text = dr("column16")
+                        newTranForm(TFindex).myItemBatch = dr("column16")
                     Else
                         newTranForm(TFindex).txtItemDetailMrp.Text = Val(dr("column16") & String.Empty)
                         newTranForm(TFindex).txtItemBatch.Text = dr("column8")
