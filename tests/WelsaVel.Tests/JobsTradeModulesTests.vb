@@ -1168,4 +1168,84 @@ Public Class JobsTradeModulesTests
         End Sub))
     End Sub
 
+    ' A rent booking issued, then its Issue keyed again: the item issued already is counted once ("Issued : 1").
+    ' Before the mend it was counted again as the Issue ticked it ("Issued : 2").
+    <Fact>
+    Public Sub Rent_IssueKeyedAgain_CountsTheIssuedItemOnce()
+        ProgramHost.RunDayFirst(Sub()
+                                    JobsMastersTests.AddLedger("W4I RENT PARTY", "SUNDRY DEBTORS")
+                                    JetTestDb.Run(connectionString, "insert into items(code,name,billname,ratea) values(?,?,?,?)", 9424.0, "W4I GOWN", "W4I GOWN", 700.0)
+                                    JetTestDb.Run(connectionString, "insert into probat(code,batchno,barcode) values(?,?,?)", 9424.0, "38", "W4I01")
+                                    ProgramHost.ClickMenu("menuRentIssueNew")
+                                    Dim f = ProgramHost.Forms.rentForm
+                                    For Each box As Control In {f.txtTask, f.txtEntryDate, f.txtStatus}
+                                        ProgramHost.PressKey(box, Keys.Enter)
+                                    Next
+                                    ProgramHost.PressKey(f.txtPartyName, Keys.F2)
+                                    JobsMastersTests.SeekRow(newLedgerForm(ledIndex).DGV, "lname", "W4I RENT PARTY")
+                                    ProgramHost.PressKey(newLedgerForm(ledIndex).DGV, Keys.Enter)
+                                    f.txtItemBarcode.Text = "W4I01"
+                                    For Each box As Control In {f.txtMR, f.txtPatName, f.txtMobile, f.txtAddPat, f.txtItemBarcode, f.txtDelDate, f.txtRecDate, f.txtItemAmount}
+                                        ProgramHost.PressKey(box, Keys.Enter)
+                                    Next
+                                    ProgramHost.PressKey(f.txtM1, Keys.PageDown)
+                                    ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                                    f.btnSave.PerformClick()
+                                    Dim no = f.txtEntryNo.Text
+                                    f.btnPrintQuit.PerformClick()
+                                    For Each pass In {1, 2}
+                                        ProgramHost.ClickMenu("menuRentIssueNew")
+                                        f = ProgramHost.Forms.rentForm
+                                        ProgramHost.PressKey(f.txtTask, Keys.Space)
+                                        Assert.Equal("Issue", f.txtTask.Text)
+                                        ProgramHost.PressKey(f.txtTask, Keys.Enter)
+                                        f.txtEntryNo.Text = no
+                                        ProgramHost.PressKey(f.txtEntryNo, Keys.Enter)
+                                        Assert.Equal("W4I GOWN", f.DGV.Rows(0).Cells("name").Value)
+                                        If pass = 2 Then
+                                            ProgramHost.Raise(f.Timer1, "OnTick", EventArgs.Empty)
+                                            Assert.Equal("Booked : 0   Issued : 1   Received : 0", f.lblDetail.Text)
+                                        End If
+                                        ProgramHost.PressKey(f.txtRemark, Keys.Enter)
+                                        f.btnSave.PerformClick()
+                                        f.btnPrintQuit.PerformClick()
+                                    Next
+                                End Sub)
+    End Sub
+
+    ' The hour-wise salary sheet generated (Gen) for a new employee with no salary or attendance for the month yet:
+    ' generation stops and shows its error. Before the mend the error was dropped and the part-filled sheet stood
+    ' as complete.
+    <Fact>
+    Public Sub Payroll_GenerationThatStops_ShowsItsError()
+        ProgramHost.Run(Sub()
+                            JobsMastersTests.AddLedger("W8G SITA", "SUNDRY CREDITORS (FIELD STAFF)")
+                            ProgramHost.ClickMenu("menuPayrollEmployee")
+                            Dim list = newLedgerForm(ledIndex)
+                            JobsMastersTests.SeekRow(list.DGV, "lname", "W8G SITA")
+                            ProgramHost.PressKey(list.DGV, Keys.F3)
+                            Dim a = ProgramHost.Forms.addledgerform
+                            ProgramHost.PressKey(a.txtCity, Keys.PageDown)
+                            a.btnSaveYes.PerformClick()
+                            Dim e = ProgramHost.Forms.EmployeeMasterForm
+                            e.txtDesig.Text = "W8G CLERK"
+                            ProgramHost.TypeKey(e.txtFather, ChrW(19))
+                            e.btnSave.PerformClick()
+                            Dim keep = Setting.PayrolCalc
+                            Dim p = ProgramHost.Forms.waves_payroll
+                            Try
+                                Setting.PayrolCalc = ""
+                                ProgramHost.ClickMenu("menuPayrollAttendence")
+                                ProgramHost.WaitFor(Function() p.Enabled AndAlso p.DGV_PAYROLL.Rows.Count > 0, "the hour-wise sheet", 20)
+                                Assert.Contains("W8G SITA", p.DGV_PAYROLL.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("eNAME").Value & "")))
+                                ProgramHost.Dialogs.Clear()
+                                p.btnAttGen.PerformClick()
+                                Assert.Contains(ProgramHost.Dialogs, Function(d) d.StartsWith("System.") AndAlso d.Contains("Exception"))
+                                p.btnAttExit.PerformClick()
+                            Finally
+                                Setting.PayrolCalc = keep
+                            End Try
+                        End Sub)
+    End Sub
+
 End Class

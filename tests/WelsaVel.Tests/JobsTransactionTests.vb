@@ -1536,4 +1536,40 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' A chemist's purchase, Ctrl+A in its lines, the built-in CSV-1 format, with batches headed by M.R.P: the file's
+    ' line (MRP 55.50 in its 17th field) is imported and its MRP made the item's batch. Before the mend the import
+    ' read columns the file's table does not have and stopped at the first line ("Import Failed").
+    <Fact>
+    Public Sub PurchaseCsvImport_UnderMrpBatchHeading_ImportsTheLine()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "w75-purchase.csv")
+        Dim line = Enumerable.Repeat("", 27).ToArray()
+        line(0) = "T" : line(3) = "W75" : line(5) = "W75 SYRUP" : line(7) = "W75 GROUP" : line(8) = "B75" : line(9) = "01/12/2027"
+        line(10) = "1" : line(12) = "12" : line(14) = "40" : line(16) = "55.50" : line(20) = "3" : line(21) = "0" : line(22) = "0"
+        IO.File.WriteAllLines(file, {"HEADER", String.Join(",", line)})
+        ProgramHost.RunDayFirst(Sub() JobsTradeModulesTests.AsCompanyType("CHEMIST SHOP", Sub()
+            Dim heading = Setting.BatchHeading
+            Try
+                Setting.BatchHeading = "M.R.P"
+                JobsMastersTests.AddLedger("W75 SUPPLIERS", "SUNDRY CREDITORS")
+                CreateItem("W75 SYRUP", "W75", 55.5, 55.5, 40, "T", 12, "W75 GROUP", "3004")
+                DataTable_Items(0, "")
+                Dim f = KeyParty("newPurchaseMenu", "P", "W75 SUPPLIERS", "W75P1")
+                EnterToGrid(f, "W75P1")
+                ProgramHost.TypeKey(f.DGV, ChrW(1))
+                Dim l = ProgramHost.Forms.ImportFormatListForm
+                JobsMastersTests.SeekRow(l.DGV, "fname", "CSV-1")
+                ProgramHost.PressKey(l.DGV, Keys.Enter)
+                l.txtPath.Text = file
+                l.txtCheck.Text = "ITEM NAME"
+                ProgramHost.Dialogs.Clear()
+                l.btnImport.PerformClick()
+                Assert.Equal({"The import is complete!"}, ProgramHost.Dialogs)
+                Assert.Equal(55.5, CDbl(JetTestDb.Scalar(connectionString, "select p.mrp from probat p, items i where p.code=i.code and i.billname=? and p.batchno=?", "W75 SYRUP", "55.50")))
+                CloseEntry(f)
+            Finally
+                Setting.BatchHeading = heading
+            End Try
+        End Sub))
+    End Sub
+
 End Class
