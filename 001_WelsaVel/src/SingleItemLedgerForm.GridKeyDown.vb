@@ -273,6 +273,10 @@ Partial Public Class SingleItemLedgerForm
                     silEntryIndex = DGV.CurrentRow.Index
                 Catch ex As Exception
                 End Try
+                ' Entering a day narrowed myFromDate and myToDate, so the financial year is restored
+                ' here too.
+                myFromDate = financialyearfrom
+                myToDate = financialyearto
                 meLoadForParty = "monthly"
                 align()
                 loadVoucherOf_Single_Item_Monthly(2)
