@@ -230,9 +230,9 @@ Partial Friend Class CreateNewFinancialYear
         sender.ForeColor = Color.Blue
     End Sub
     Private Sub btn_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btnNewFinancilaNo.KeyDown, btnNewCreate.KeyDown
-        ' A KeyCode of 0 does nothing. Any other key on either button takes the same cancel path
-        ' as btnNewFinancilaNo_Click, including on btnNewCreate.
-        If e.KeyCode = 0 Then
+        ' Escape on either button takes the same cancel path as btnNewFinancilaNo_Click. Any other
+        ' key is left to the button, so Space on btnNewCreate still creates.
+        If e.KeyCode <> Keys.Escape Then
         ElseIf meLoadAs = "newyear" Then
             Me.Close()
             ShadowForm.Show()
