@@ -22,11 +22,13 @@ Partial Module PrintingModule
             Dim NewItemRow As DataRow
             Dim vRows() As DataRow
             Dim I As Integer
+            Dim LookupPass As Integer = 0
             ' Repeats until a matching item row is found. When none matches, DataTable_Items is
             ' called and the lookup runs again. Exceptions inside a pass are swallowed, and the
-            ' only way out is Exit Do, so the loop keeps going until dr!code is present in itemDt.
+            ' loop ends at a match (Exit Do) or after the second pass.
             Do
                 itemFound = False
+                LookupPass = LookupPass + 1
                 Try
                     ' Set before the search so NewItemRow is assigned even before any match. The
                     ' first match found replaces it.
@@ -44,7 +46,7 @@ Partial Module PrintingModule
                     End If
                 Catch ex As Exception
                 End Try
-            Loop
+            Loop Until LookupPass >= 2
             ' Both branches fill the same quantity, amount, tax and discount values. Only the
             ' non-merged branch computes the volume discounts vdamoun and discamou. Under ITEM
             ' merge they stay 0.
