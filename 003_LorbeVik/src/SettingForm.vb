@@ -53,6 +53,8 @@ Public Class SettingForm
     End Sub
 
     Private Sub BtnCancel_Click(sender As Object, e As EventArgs) Handles BtnCancel.Click
+        ' The port opened to test the selection is released, so the billing screen can open it.
+        serialPort1.Close()
         Me.Close()
         MeCallFrom.Enabled = True
         MeCallFrom.Focus()
