@@ -206,7 +206,7 @@ Module PowerModule
     Public pwd_BalSheetViewStyel As String
     Public pwd_LogOffDef As String
     ''' <summary>
-    ''' Filled from sstime and ssptime by implicit numeric conversion, unlike the string flags.
+    ''' Filled from sstime and ssptime through Val, unlike the string flags.
     ''' </summary>
     Public pwd_LogOff As Double
     Public pwd_LogOffPassword As Double
@@ -245,9 +245,9 @@ Module PowerModule
     ''' <summary>
     ''' Reads the current user's powers row and spreads it into the module fields. Every field is
     ''' first put back to Nothing (0 for the numbers), as on a first load, so nothing stays from the
-    ''' user loaded before. Any exception is swallowed, so a failure part way leaves every later
-    ''' field at that default. It relies on connectionStringLogin and currentuserId being set
-    ''' beforehand.
+    ''' user loaded before. Any exception is shown and not rethrown, so a failure part way leaves
+    ''' every later field at that default. It relies on connectionStringLogin and currentuserId
+    ''' being set beforehand.
     ''' </summary>
     Public Sub PowerLoad()
         Dim loginConnection As OleDbConnection
@@ -391,10 +391,9 @@ Module PowerModule
                 pwd_SaleBillDelete = Mid(uniquePR("pow1"), 62, 1)
                 pwd_SaleChallaDelete = Mid(uniquePR("pow1"), 63, 1)
                 pwd_LogOffDef = Mid(uniquePR("pow1"), 64, 1)
-                ' Converted implicitly to Double. A non-numeric or DBNull value throws and stops
-                ' the rest of the load.
-                pwd_LogOff = uniquePR("sstime")
-                pwd_LogOffPassword = uniquePR("ssptime")
+                ' Read with Val, so an empty (DBNull) value or one with no leading number gives 0.
+                pwd_LogOff = Val(uniquePR("sstime") & String.Empty)
+                pwd_LogOffPassword = Val(uniquePR("ssptime") & String.Empty)
                 pwd_ChangeIDPass = Mid(uniquePR("pow1"), 65, 1)
                 ' Only the first character of the godwon column is kept.
                 pwd_Godwon = Mid(uniquePR("godwon"), 1, 1)
@@ -517,6 +516,7 @@ Module PowerModule
                 pwd_LessThan99AsChangeQty = Mid(uniquePR("pow1"), 179, 1)
             Next
         Catch ex As Exception
+            MsgBox("Error loading user powers: " & ex.Message)
         End Try
         ' Runs even after a failed or empty load. Concatenating String.Empty turns Nothing into
         ' "", so a missing value, including one from a pow1 shorter than 145 characters, falls
