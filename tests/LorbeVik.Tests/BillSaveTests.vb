@@ -42,4 +42,63 @@ Public Class BillSaveTests
             Assert.Equal(220.0, New SqliteCommand("select sum(amount) from dis where unid='U1'", cn).ExecuteScalar())
         End Using
     End Sub
+
+    ' A bill line whose item is not in the item table (empty here) on the laser format: its field is filled and the
+    ' call returns (before the mend the item lookup went round for ever and printing hung).
+    <Fact>
+    Public Sub LaserPrint_ALineWhoseItemIsMissing_Returns()
+        LorbeVik.ItemModule.itemDt = New DataTable
+        LorbeVik.ItemModule.itemDt.Columns.Add("code", GetType(Double))
+        Dim dis As New DataTable
+        For Each c In {"code", "qty", "free", "rate_qty", "sstaamo", "discamo1", "discamo2", "addisamo", "bddisamo", "pack", "flag", "sgstt", "cgstt", "igstt", "name", "billname"}
+            dis.Columns.Add(c, If(c = "flag", GetType(String), GetType(Double)))
+        Next
+        dis.Rows.Add(99, 2, 0, 2, 0, 0, 0, 0, 0, 1, "")
+        LorbeVik.PrintingModule.disDs = dis
+        LorbeVik.DmpPrintingModule.rowno = 0
+        LorbeVik.SetupsModule.ftp_MergeOn = "ITEM"
+        LorbeVik.DmpPrintingModule.Vari_Name = "SPACE"
+        Dim print = Task.Run(Sub() LorbeVik.PrintingModule.get_Variables_value_ITEMS_LASER(0, 0))
+        Assert.True(print.Wait(TimeSpan.FromSeconds(20)))
+        Assert.Equal(" ", LorbeVik.DmpPrintingModule.Print_Text)
+    End Sub
+
+    ' A user's powers row with no screen-saver times (sstime, ssptime), as a row added with its user id alone has
+    ' them: the rights after them load too, the store (godwon) and the bill printing among them (before the mend the
+    ' load stopped at sstime and left them empty).
+    <Fact>
+    Public Sub PowerLoad_NoScreenSaverTime_StillLoadsTheLaterRights()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "pospow-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim db As String = IO.Path.Combine(dir, "gnx.dll")
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "gnx.dll"), db)
+        LorbeVik.MainModule.connectionStringLogin = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
+        Using cn As New SqliteConnection("Data Source=" & db)
+            cn.Open()
+            ' Every text column (pow1, godwon, the day limits) holds 1s.
+            Dim cols As New List(Of String)
+            Using r = New SqliteCommand("select name from pragma_table_info('powers') where type like 'text%'", cn).ExecuteReader()
+                While r.Read()
+                    cols.Add(r.GetString(0))
+                End While
+            End Using
+            Call New SqliteCommand("insert into powers(userid," & String.Join(",", cols) & ") values(7" & String.Concat(cols.Select(Function(c) ",'" & New String("1"c, 200) & "'")) & ")", cn).ExecuteNonQuery()
+        End Using
+        LorbeVik.MainModule.currentuserId = "7"
+        LorbeVik.PowerModule.PowerLoad()
+        Assert.Equal("1|1", LorbeVik.PowerModule.pwd_Godwon & "|" & LorbeVik.PowerModule.pwd_UserPrintBill)
+    End Sub
+
+    ' The POS settings dialog (the billing screen's cog) opens the port picked in it to test it; Cancel gives it back
+    ' (before the mend it stayed open after the dialog closed, held from the billing screen's weighing scale).
+    <Fact>
+    Public Sub Settings_CancelReleasesTheTestedPort()
+        Dim sf As New LorbeVik.SettingForm With {.MeCallFrom = New Form}
+        sf.Show()
+        ' The first port is picked on load; its TextChanged, as the pick raises it.
+        GetType(Control).GetMethod("OnTextChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(sf.CmbComPort, {EventArgs.Empty})
+        Dim port = CType(GetType(LorbeVik.SettingForm).GetProperty("serialPort1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(sf), IO.Ports.SerialPort)
+        sf.BtnCancel.PerformClick()
+        Assert.False(port.IsOpen)
+    End Sub
 End Class

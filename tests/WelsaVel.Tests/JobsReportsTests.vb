@@ -998,4 +998,27 @@ Public Class JobsReportsTests
             End Try
         End Sub)
     End Sub
+
+    ' The item's month summary, D on the month of the bills for its days, Enter on the day, then Escape twice: the
+    ' month summary is back over the financial year, as on the way back from a month's entries (before the mend it came
+    ' back narrowed to that one day).
+    <Fact>
+    Public Sub ItemLedger_MonthlyBackFromADaysEntries_ShowsTheFinancialYearAgain()
+        Job(Sub()
+            ItemLedgerPeriod().btnMonthly.PerformClick()
+            Dim led = newSingleItemLedgerForm(silIndex)
+            ' The month summary as the ledger's own way back from a month's entries shows it.
+            led.meLoadForParty = "monthly"
+            led.loadVoucherOf_Single_Item_Monthly(2)
+            led.DGV.CurrentCell = RowOf(led.DGV, "colDate", MonthName(Today.Month) & " " & Today.Year).Cells("colDate")
+            ProgramHost.PressKey(led.DGV, Keys.D)
+            led.DGV.CurrentCell = RowOf(led.DGV, "colDate", Format(Today, "dd-MMM-yyyy")).Cells("colDate")
+            ProgramHost.PressKey(led.DGV, Keys.Enter)
+            ProgramHost.PressKey(led.DGV, Keys.Escape)
+            ProgramHost.PressKey(led.DGV, Keys.Escape)
+            Assert.Equal("monthly", led.meLoadForParty)
+            Assert.Equal("From  " & Format(financialyearfrom, "dd-MM-yyyy") & " To " & Format(financialyearto, "dd-MM-yyyy"), led.lblPeriod.Text)
+            led.Close()
+        End Sub)
+    End Sub
 End Class

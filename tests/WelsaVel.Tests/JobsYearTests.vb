@@ -395,4 +395,26 @@ Public Class JobsYearTests
         Return list
     End Function
 
+    ' The gateway's new year (E), Enter on the offered end date, then Space on the focused Create button: the form
+    ' stays, and only Escape on it leaves (before the mend any key on Create took the No button's way out).
+    <Fact>
+    Public Sub NewYear_SpaceOnCreate_KeepsTheForm()
+        Job(Sub()
+                Try
+                    ProgramHost.Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                    Dim g = ProgramHost.Forms.GateWayFrom
+                    g.DGV.CurrentCell = g.DGV("MENU", 4)
+                    ProgramHost.PressKey(g.DGV, Keys.Enter)
+                    Dim f = ProgramHost.Forms.CreateNewFinancialYear
+                    ProgramHost.PressKey(f.txtDateTo, Keys.Enter)
+                    ProgramHost.PressKey(f.btnNewCreate, Keys.Space)
+                    Assert.True(f.Visible)
+                    ProgramHost.PressKey(f.btnNewCreate, Keys.Escape)
+                    Assert.False(f.Visible)
+                Finally
+                    ReopenA01()
+                End Try
+            End Sub)
+    End Sub
+
 End Class
