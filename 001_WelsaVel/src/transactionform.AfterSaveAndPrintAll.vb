@@ -121,10 +121,9 @@ Partial Friend Class transactionform
                 gtcc = Math.Round(Val(lblTotalItemDiscount.Text) / Val(lblTotalSub.Text) * 100, 3)
 
                 ' Approval can be requested only when disType2 for this type is "9". Otherwise the
-                ' sorry message is shown.
-                If UserPowerMaximumDiscount > 0 AndAlso gtcc + Val(txtBillDis1Per.Text) > UserPowerMaximumDiscount AndAlso
-                    disType2(TFindex) = "9" Then
-                    If UserPowerModule.UserPower.MaxDiscountNotificationToOwner = "Y" Then
+                ' sorry message is shown and the save is refused.
+                If UserPowerMaximumDiscount > 0 AndAlso gtcc + Val(txtBillDis1Per.Text) > UserPowerMaximumDiscount Then
+                    If disType2(TFindex) = "9" Then
                         If BillDiscountAllowedByNotification AndAlso BillDiscountAllowedPercentage = Val(txtBillDis1Per.Text) Then
                             chkDiscount = True
                             OtpStatus = True
@@ -208,6 +207,8 @@ Partial Friend Class transactionform
                             End If
                         End If
                     Else
+                        PleaseRelaxForm_Close()
+                        DGV.Enabled = True
                         MessageForm.meLoadFrom = Me
                         MessageForm.meFocusTo = DGV
                         MessageForm.msg1 = "Sorry..!"
@@ -215,6 +216,7 @@ Partial Friend Class transactionform
                         MessageForm.msg3 = "Press Any key to continue"
                         MessageForm.Show()
                         chkDiscount = False
+                        Return False
                     End If
                 Else
                     chkDiscount = True
