@@ -22,12 +22,12 @@ Partial Module transactionmodule
 
             If Setting.BatchInOrder = "Y" Then
                 If Setting.MinimumOrderFromMasterOrBatch = "M" Then
-                    oledbcmd.CommandText = "select i.code,i.gcode,i.gcode2,b.batchno,b.sph,b.cyl,b.axis,b.addd,b." & stk & "," & IIf(onBases = "min", "i.[minimum]", "") & " as ordr from probat as b,items as i where b.code in(" & itemCodeList & ") and i.code=b.code " & IIf(onBases = "min", " and i.[minimum]<>0 ", "") & " order by batchno,sph,cyl,axis,addd "
+                    oledbcmd.CommandText = "select i.code,i.gcode,i.gcode2,b.batchno,b.sph,b.cyl,b.axis,b.addd,b." & stk & "," & IIf(onBases = "min", "i.[minimum]", "i.[maximum]") & " as ordr from probat as b,items as i where b.code in(" & itemCodeList & ") and i.code=b.code " & IIf(onBases = "min", " and i.[minimum]<>0 ", "") & " order by batchno,sph,cyl,axis,addd "
                 Else
-                    oledbcmd.CommandText = "select i.code,i.gcode,i.gcode2,b.batchno,b.sph,b.cyl,b.axis,b.addd,b." & stk & "," & IIf(onBases = "min", "b.[mini]", "") & " as ordr from probat as b,items as i where b.code in(" & itemCodeList & ") and i.code=b.code " & IIf(onBases = "min", " and b.[mini]<>0 ", "") & " order by batchno,sph,cyl,axis,addd "
+                    oledbcmd.CommandText = "select i.code,i.gcode,i.gcode2,b.batchno,b.sph,b.cyl,b.axis,b.addd,b." & stk & "," & IIf(onBases = "min", "b.[mini]", "b.[maxi]") & " as ordr from probat as b,items as i where b.code in(" & itemCodeList & ") and i.code=b.code " & IIf(onBases = "min", " and b.[mini]<>0 ", "") & " order by batchno,sph,cyl,axis,addd "
                 End If
             Else
-                oledbcmd.CommandText = "select code,gcode,gcode2," & stk & "," & IIf(onBases = "min", "[minimum]", "") & " as ordr from items where code in(" & itemCodeList & ") " & IIf(onBases = "min", " and [minimum]<>0 ", "")
+                oledbcmd.CommandText = "select code,gcode,gcode2," & stk & "," & IIf(onBases = "min", "[minimum]", "[maximum]") & " as ordr from items where code in(" & itemCodeList & ") " & IIf(onBases = "min", " and [minimum]<>0 ", "")
             End If
             Dim oledbadp As New OleDbDataAdapter(oledbcmd)
             oledbadp.Fill(dt)
