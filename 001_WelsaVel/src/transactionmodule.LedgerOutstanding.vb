@@ -16,7 +16,7 @@ Partial Module transactionmodule
     End Sub
 
     ''' <summary>
-    ''' Any DrCr other than "Dr" selects positive net balances. Errors are swallowed, so the caller
+    ''' Any DrCr other than "Dr" selects positive net balances. An error is shown, and the caller
     ''' gets whatever total was reached, zero if it failed before the loop.
     ''' </summary>
     Public Function getLedger_Outstanding(ByVal id As String, ByVal DrCr As String) As Double
@@ -52,7 +52,7 @@ Partial Module transactionmodule
                 getLedger_Outstanding = getLedger_Outstanding + (dd("balance") - dd("pdless"))
             Next
         Catch ex As Exception
-
+            MsgBox(ex.ToString)
         End Try
     End Function
 
