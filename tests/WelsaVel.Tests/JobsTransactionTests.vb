@@ -1572,4 +1572,47 @@ Public Class JobsTransactionTests
         End Sub))
     End Sub
 
+    ' Users > Powers: a purchase discount limit of 10% with the owner's approval on. A purchase whose item discount is
+    ' 10% of its subtotal with a 5% bill discount on top cannot be approved (approval is for sales), so Save shows the
+    ' limit and refuses: the check fails and the bill's save stays barred.
+    <Fact>
+    Public Sub PurchaseBill_DiscountOverTheLimit_WithOwnerApprovalOn_IsRefused()
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim oldLimit = UserPower.MaximumDiscountPurchReceive, oldOwner = UserPower.MaxDiscountNotificationToOwner
+                                    Dim f = OpenEntry("newPurchaseMenu", "P")
+                                    Try
+                                        UserPower.MaximumDiscountPurchReceive = 10 : UserPower.MaxDiscountNotificationToOwner = "Y"
+                                        f.Load_UserPowers()
+                                        f.txtBillNo.Text = "P98"
+                                        f.lblTotalSub.Text = "1000" : f.lblTotalItemDiscount.Text = "100" : f.txtBillDis1Per.Text = "5"
+                                        Assert.False(f.VerifyOTPs())
+                                        Assert.False(f.OtpStatus)
+                                        Assert.Equal("Sorry..!", ProgramHost.Forms.MessageForm.msg1)
+                                    Finally
+                                        UserPower.MaximumDiscountPurchReceive = oldLimit : UserPower.MaxDiscountNotificationToOwner = oldOwner
+                                        If ProgramHost.Forms.MessageForm.Visible Then ProgramHost.PressKey(ProgramHost.Forms.MessageForm, Keys.Escape)
+                                        CloseEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
+    ' A purchase order filled on the items' maximum level: F1 SOAP with a maximum of its stock plus 7 gets a line of 7.
+    <Fact>
+    Public Sub PurchaseOrder_OnTheMaximumLevel_OrdersUpToIt()
+        ProgramHost.RunDayFirst(Sub()
+                                    MakeData()
+                                    Dim code = Rows("select code, balance from items where billname='F1 SOAP'").Rows(0)
+                                    JetTestDb.Run(connectionString, "update items set maximum=? where code=?", Val(code("balance").ToString()) + 7, code("code"))
+                                    Dim f = KeyParty("newPurOrderMenu", "X", "F4 SHYAM SUPPLIERS", "")
+                                    Try
+                                        EnterToGrid(f, "")
+                                        PurchaseOrder_OnBases("max", code("code").ToString(), "", "No", "No")
+                                        Assert.Equal({code("code").ToString() & " 7"}, f.dtDis.Rows.Cast(Of DataRow).Select(Function(r) r("code").ToString() & " " & Val(r("qty").ToString())).ToArray())
+                                    Finally
+                                        JetTestDb.Run(connectionString, "update items set maximum=0 where code=?", code("code"))
+                                        CloseEntry(f)
+                                    End Try
+                                End Sub)
+    End Sub
+
 End Class
