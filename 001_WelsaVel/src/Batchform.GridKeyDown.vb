@@ -179,8 +179,8 @@ Partial Class Batchform
             DGVKeyCode = 0
         End If
         ' And binds tighter than Or, so this reads as (F3 And a row to edit) Or (Enter And
-        ' opening-balance form).
-        If keyCode = 114 And DGV.Rows.Count > 0 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" Then
+        ' opening-balance form And a row to edit).
+        If keyCode = 114 And DGV.Rows.Count > 0 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" And DGV.Rows.Count > 0 Then
             If (UserPower.MasterMenu.ItemEdit = "Y") Then
                 ' F3 passes on its own. The non-blank stock test applies only to Enter from the
                 ' opening-balance form, so Enter edits rows that already have stock. Without
@@ -219,7 +219,7 @@ Partial Class Batchform
                 End If
             End If
         End If
-        If keyCode = 113 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" Then
+        If keyCode = 113 Or keyCode = 13 And meLoadFrom = "ItemOpeningBalanceForm" And DGV.Rows.Count > 0 Then
             ' F2 always adds a new batch, while Enter adds only on a row whose stock is blank.
             ' Because this test and the edit test are exclusive, Enter opens at most one of the
             ' two.
