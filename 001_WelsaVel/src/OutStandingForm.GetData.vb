@@ -280,14 +280,14 @@ Partial Public Class OutStandingForm
                         .Duedate = Format(mdueDate, "dd-MM-yy")
                         .Over = mOver
                         .Pdc = IIf(Val(mrow("pdless")) <> 0, "Y", "")
-                        .Add1 = mrow("add")
-                        .Add2 = mrow("add1")
-                        .City = mrow("city")
-                        .Contact = mrow("confir")
+                        .Add1 = mrow("add") & String.Empty
+                        .Add2 = mrow("add1") & String.Empty
+                        .City = mrow("city") & String.Empty
+                        .Contact = mrow("confir") & String.Empty
                         .Mobile = Trim(mrow("mobile") & "")
 
 
-                        .Tin = mrow("stno")
+                        .Tin = mrow("stno") & String.Empty
                         If AreaDictionary.ContainsKey(mrow("larea").ToString) Then .Area = AreaDictionary(mrow("larea").ToString)
                         mrow("areaName") = .Area
                         If RoutDictionary.ContainsKey(mrow("lrout").ToString) Then .Rout = RoutDictionary(mrow("lrout").ToString)
@@ -326,9 +326,9 @@ Partial Public Class OutStandingForm
                                     .Duedate = DateDiff(DateInterval.Day, CDate(mrow("Ddate")), CDate(srow("e_date")))
                                     .Over = DateDiff(DateInterval.Day, CDate(srow("e_date")), Today.Date)
                                     .Pdc = Trim(srow("pdc") & String.Empty)
-                                    .Add1 = mrow("add")
-                                    .Add2 = mrow("add1")
-                                    .City = mrow("city")
+                                    .Add1 = mrow("add") & String.Empty
+                                    .Add2 = mrow("add1") & String.Empty
+                                    .City = mrow("city") & String.Empty
                                     .Book = GetTranTypeFrom_VoucherBook(srow("book") & String.Empty, srow("vtype") & String.Empty)
                                     .Type = srow("type") & String.Empty
                                 End With
