@@ -65,17 +65,17 @@ Partial Public Class OutStandingForm
             Dim balamt As Double
             Dim unid As String
             Dim vcn As String
-            cosec = Trim(DGV.Item("book", DGV.CurrentRow.Index).Value)
-            cotyp = DGV.Item("type", DGV.CurrentRow.Index).Value & ""
+            cosec = Trim(DGV.Item("Book", DGV.CurrentRow.Index).Value)
+            cotyp = DGV.Item("Type", DGV.CurrentRow.Index).Value & ""
             balamt = 0
             ' "-" marks an empty Receive cell. A nonzero received amount opens the popup instead
             ' of the transaction and voucher.
-            If DGV.Item("receive", DGV.CurrentRow.Index).Value.ToString <> "-" Then
-                balamt = Convert.ToDecimal(DGV.Item("receive", DGV.CurrentRow.Index).Value)
+            If DGV.Item("Receive", DGV.CurrentRow.Index).Value.ToString <> "-" Then
+                balamt = Convert.ToDecimal(DGV.Item("Receive", DGV.CurrentRow.Index).Value)
             End If
             modifyBillVoucher = Val(DGV.Item("Voucher", DGV.CurrentRow.Index).Value)
-            unid = DGV.Item("unid", DGV.CurrentRow.Index).Value
-            vcn = DGV.Item("vcn", DGV.CurrentRow.Index).Value
+            unid = DGV.Item("Unid", DGV.CurrentRow.Index).Value
+            vcn = DGV.Item("Vcn", DGV.CurrentRow.Index).Value
             If balamt <> 0 Then
                 OpenPupup(modifyBillVoucher, unid)
             Else
@@ -83,7 +83,7 @@ Partial Public Class OutStandingForm
             End If
             e.Handled = True
         ElseIf e.KeyCode = System.Windows.Forms.Keys.Enter AndAlso myWorkAsPenalty = "yes" Then
-            txtPenalty.Text = DGV.Item("pdc", DGV.CurrentRow.Index).Value
+            txtPenalty.Text = DGV.Item("Pdc", DGV.CurrentRow.Index).Value
             ' Positions the editor on the current row, assuming each row is 28 pixels high. For
             ' example, current row 12 with row 10 first on screen puts it 56 pixels below the
             ' grid's top.
@@ -161,15 +161,15 @@ Partial Public Class OutStandingForm
             newVchForm(VFindex).txtDate.Focus()
 
         ElseIf i = 43 Then
-            If DGV.Item("check", DGV.CurrentRow.Index).Value = False Then
-                DGV.Item("check", DGV.CurrentRow.Index).Value = True
+            If DGV.Item("Check", DGV.CurrentRow.Index).Value = False Then
+                DGV.Item("Check", DGV.CurrentRow.Index).Value = True
                 SelectedCount += 1
                 ' A Cr balance counts against the total. Val reads only the leading number, so
                 ' "1500.00 Cr" subtracts 1500.
-                If InStr(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
-                    SelectedTotal -= Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                If InStr(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
+                    SelectedTotal -= Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 Else
-                    SelectedTotal += Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                    SelectedTotal += Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 End If
             End If
 
@@ -178,13 +178,13 @@ Partial Public Class OutStandingForm
                 DGV.Focus()
             End If
         ElseIf i = 45 Then
-            If DGV.Item("check", DGV.CurrentRow.Index).Value = True Then
-                DGV.Item("check", DGV.CurrentRow.Index).Value = False
+            If DGV.Item("Check", DGV.CurrentRow.Index).Value = True Then
+                DGV.Item("Check", DGV.CurrentRow.Index).Value = False
                 SelectedCount -= 1
-                If InStr(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
-                    SelectedTotal += Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                If InStr(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
+                    SelectedTotal += Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 Else
-                    SelectedTotal -= Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                    SelectedTotal -= Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 End If
             End If
 
@@ -193,21 +193,21 @@ Partial Public Class OutStandingForm
                 DGV.Focus()
             End If
         ElseIf i = 32 Then
-            If DGV.Item("check", DGV.CurrentRow.Index).Value = True Then
-                DGV.Item("check", DGV.CurrentRow.Index).Value = False
+            If DGV.Item("Check", DGV.CurrentRow.Index).Value = True Then
+                DGV.Item("Check", DGV.CurrentRow.Index).Value = False
                 SelectedCount -= 1
-                If InStr(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
-                    SelectedTotal += Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                If InStr(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
+                    SelectedTotal += Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 Else
-                    SelectedTotal -= Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                    SelectedTotal -= Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 End If
             Else
-                DGV.Item("check", DGV.CurrentRow.Index).Value = True
+                DGV.Item("Check", DGV.CurrentRow.Index).Value = True
                 SelectedCount += 1
-                If InStr(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
-                    SelectedTotal -= Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                If InStr(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
+                    SelectedTotal -= Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 Else
-                    SelectedTotal += Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                    SelectedTotal += Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                 End If
             End If
 
@@ -221,10 +221,10 @@ Partial Public Class OutStandingForm
             For i = 0 To DGV.Rows.Count - 1
                 DGV.Rows(i).Cells("check").Value = True
                 SelectedCount += 1
-                If InStr(DGV.Item("balance", i).Value & String.Empty, "Cr") > 0 Then
-                    SelectedTotal -= Val(DGV.Item("balance", i).Value & String.Empty)
+                If InStr(DGV.Item("Balance", i).Value & String.Empty, "Cr") > 0 Then
+                    SelectedTotal -= Val(DGV.Item("Balance", i).Value & String.Empty)
                 Else
-                    SelectedTotal += Val(DGV.Item("balance", i).Value & String.Empty)
+                    SelectedTotal += Val(DGV.Item("Balance", i).Value & String.Empty)
                 End If
             Next
         ElseIf i = 47 Then
@@ -244,9 +244,9 @@ Partial Public Class OutStandingForm
                 lblNameBot.Text = DGV.Item("Name", DGV.CurrentRow.Index).Value
                 lblAdd1.Text = DGV.Item("Add1", DGV.CurrentRow.Index).Value
                 lblAdd2.Text = DGV.Item("Add2", DGV.CurrentRow.Index).Value
-                lblCity.Text = DGV.Item("city", DGV.CurrentRow.Index).Value
+                lblCity.Text = DGV.Item("City", DGV.CurrentRow.Index).Value
                 lblCont.Text = DGV.Item("Contact", DGV.CurrentRow.Index).Value
-                lblPhone.Text = DGV.Item("phone", DGV.CurrentRow.Index).Value
+                lblPhone.Text = DGV.Item("Phone", DGV.CurrentRow.Index).Value
             End If
         Catch ex As Exception
         End Try
@@ -257,21 +257,21 @@ Partial Public Class OutStandingForm
     Private Sub DGV_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV.Click
         Try
             If DGV.CurrentRow IsNot Nothing Then
-                If DGV.Item("check", DGV.CurrentRow.Index).Value = True Then
-                    DGV.Item("check", DGV.CurrentRow.Index).Value = False
+                If DGV.Item("Check", DGV.CurrentRow.Index).Value = True Then
+                    DGV.Item("Check", DGV.CurrentRow.Index).Value = False
                     SelectedCount -= 1
-                    If InStr(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
-                        SelectedTotal += Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                    If InStr(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
+                        SelectedTotal += Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                     Else
-                        SelectedTotal -= Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                        SelectedTotal -= Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                     End If
                 Else
-                    DGV.Item("check", DGV.CurrentRow.Index).Value = True
+                    DGV.Item("Check", DGV.CurrentRow.Index).Value = True
                     SelectedCount += 1
-                    If InStr(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
-                        SelectedTotal -= Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                    If InStr(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty, "Cr") > 0 Then
+                        SelectedTotal -= Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                     Else
-                        SelectedTotal += Val(DGV.Item("balance", DGV.CurrentRow.Index).Value & String.Empty)
+                        SelectedTotal += Val(DGV.Item("Balance", DGV.CurrentRow.Index).Value & String.Empty)
                     End If
                 End If
             End If
@@ -297,7 +297,7 @@ Partial Public Class OutStandingForm
         If KeyAscii = 13 Then
             ' The penalty is stored as text with Setting.Deci decimal places. With Deci = 2,
             ' "12.5" becomes "12.50". Text that isn't a number gives Val 0, so it becomes "0.00".
-            DGV.Item("pdc", DGV.CurrentRow.Index).Value = Format(Val(txtPenalty.Text), "0." & New String("0"c, Setting.Deci))
+            DGV.Item("Pdc", DGV.CurrentRow.Index).Value = Format(Val(txtPenalty.Text), "0." & New String("0"c, Setting.Deci))
             DGV.Enabled = True
             DGV.Focus()
             txtPenalty.Visible = False
