@@ -3,9 +3,9 @@ Imports CaldaTro
 Module MultiSeriesModule
 
     ''' <summary>
-    ''' Returns a SeriesClass for one SERIES row of supportall. When no row matches or any step
-    ''' throws, the result keeps its constructor values, mostly empty strings. A null seriesCode
-    ''' throws here and gives that same result.
+    ''' Returns a SeriesClass for one SERIES row of supportall. When no row matches, the result
+    ''' keeps its constructor values, mostly empty strings. When a step throws (a null seriesCode
+    ''' among them), the error is shown and the fields set so far are kept.
     ''' </summary>
     Public Function GetSeriesByCode(ByVal series As String, ByVal seriesCode As String, ByVal seriesUsedFor As String) As SeriesClass
         Dim _SeriesClass As New SeriesClass
@@ -39,8 +39,9 @@ Module MultiSeriesModule
             ' Only the first row is read. With no ORDER BY, which row comes first among duplicates
             ' is not fixed.
             For Each Row As DataRow In ColSup.Rows
-                ' A DBNull in code, sname, parnam, tname, form or gcode fails the conversion to
-                ' String. The outer Catch then returns the object with only the fields set so far.
+                ' A DBNull in code, sname, parnam or tname fails the conversion to String. Every
+                ' series is saved with these, but not always with form and gcode (a series taken
+                ' over from Marg has neither), so those two have String.Empty appended.
                 _SeriesClass.SeriesCode = Row("code")
                 _SeriesClass.SeriesName = Row("sname")
                 _SeriesClass.Series = Row("parnam")
@@ -54,8 +55,8 @@ Module MultiSeriesModule
                     _SeriesClass.Calculation = "P"
                 End If
 
-                _SeriesClass.PrintFormat = Row("form")
-                _SeriesClass.SeriesUsedFor = Row("gcode")
+                _SeriesClass.PrintFormat = Row("form") & String.Empty
+                _SeriesClass.SeriesUsedFor = Row("gcode") & String.Empty
 
                 If (Trim(Row("onbases") & String.Empty)).Length > 0 Then
                     _SeriesClass.SeriesRate = Row("onbases")
@@ -73,6 +74,7 @@ Module MultiSeriesModule
                 Exit For
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             connSup.Close()
         End Try
