@@ -211,10 +211,11 @@ Partial Class ComplainListForm
         AddHandler addbPRDOC.PrintPage, AddressOf Me.report_LEDGER_ADDRESSBOOK_Print
         rowPerPage = 45
 
-        ' The page count assumes four lines per record at 45 lines a page: 100 records give 400 /
-        ' 45, about 8.9.
-        totalPage = (myDt.Rows.Count * 4) / rowPerPage
-        If totalPage * rowPerPage < myDt.Rows.Count Then
+        ' Each record prints three lines at 45 lines a page, and the division is rounded to the
+        ' nearest whole number, so a page is added when it rounded down: 100 records give 300 /
+        ' 45, about 6.7, which becomes 7 pages.
+        totalPage = (myDt.Rows.Count * 3) / rowPerPage
+        If totalPage * rowPerPage < myDt.Rows.Count * 3 Then
             totalPage = totalPage + 1
         End If
         ' Reset on every call so a new run doesn't continue from an earlier run's position.
