@@ -157,6 +157,7 @@ Public Class FormatListForm
             Next
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             con.Close()
         End Try
