@@ -795,4 +795,35 @@ Public Class JobsChartFormsTests
                 Assert.True(ProgramHost.Forms.mainform.Enabled)
             End Sub)
     End Sub
+
+    ' Debtors > Whole Party with a party whose address, contact and tax number are empty in the database (null, as the
+    ' admission form leaves a student's): its bill is listed (the load stopped at that party with an error); selected,
+    ' its name and city are shown below the list, and Space ticks it (the grid's columns are looked up by their own
+    ' names, as Mono matches them case-sensitively).
+    <Fact>
+    Public Sub WholeParty_APartyWithNullAddressFields_IsListed()
+        Job(Sub()
+                JobsUtilitiesTests.OnCopy("H5-nulladd", Sub()
+                    JobsUtilitiesTests.PartyWithBill("H5 NULL ADDRESS", "H5N2", JobsReportsTests.ItemCode, 2)
+                    JetTestDb.Run(connectionString, "update ledgername set [add]=null,add1=null,confir=null,stno=null,city='H5 TOWN' where lname=?", "H5 NULL ADDRESS")
+                    ProgramHost.ClickMenu("menuEOSundryDebtors")
+                    Dim ed = ProgramHost.Forms.OutStandingEditForm
+                    ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
+                    ed.txtAns.Text = "UPDATE OUTSTANDING"
+                    ProgramHost.PressKey(ed.txtAns, Keys.Enter)
+                    ProgramHost.WaitFor(Function() ProgramHost.Forms.mainform.Enabled, "the re-adjustment")
+                    ProgramHost.ClickMenu("menuOutstandingDebWholeParty")
+                    Dim f = newOutStandingForm(OutIndex)
+                    ProgramHost.PressKey(f.txtDateFrom, Keys.PageDown)
+                    ProgramHost.WaitFor(Function() Not ProgramHost.Forms.pleasewaitform.Visible AndAlso f.DGV.Rows.Count > 0, "the outstanding")
+                    Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5N2")
+                    f.DGV.CurrentCell = row.Cells("No")
+                    Assert.Equal({"H5 NULL ADDRESS", "H5 TOWN", "315"}, {f.lblNameBot.Text.Trim(), f.lblCity.Text.Trim(), CStr(Val(row.Cells("Balance").Value))})
+                    ProgramHost.TypeKey(f.DGV, " "c)
+                    Assert.True(CBool(row.Cells("Check").Value))
+                    ProgramHost.PressKey(f.DGV, Keys.Escape)
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                End Sub)
+            End Sub)
+    End Sub
 End Class

@@ -1145,4 +1145,38 @@ Public Class JobsMastersTests
         End Sub)
     End Sub
 
+    ' Stock Opening kept in batches, in an optical company: a power typed in the batch list's Sph box that no batch has
+    ' empties the list, and Enter there (with the rights to add and modify) opens nothing; it read the missing current
+    ' row and threw. The power taken out, the list comes back.
+    <Fact>
+    Public Sub BatchStockOpening_EnterOnAnEmptiedOpticalListOpensNothing()
+        ProgramHost.Run(Sub()
+                            AddItemGroup("H5 LENSES")
+                            AddItem("H5 LENS SV", "H5 LENSES", "500")
+                            Grant(1)
+                            Grant(2)
+                            Dim was = comptype
+                            comptype = comptype & " OPTICAL"
+                            Try
+                                StockOpening("Y", Sub(f)
+                                                      SeekRow(f.DGV, "billname", "H5 LENS SV")
+                                                      ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                                      Dim b = ProgramHost.Forms.Batchform
+                                                      Assert.True(b.Visible)
+                                                      b.txtSph.Text = "9"
+                                                      Assert.Equal(0, b.DGV.Rows.Count)
+                                                      ProgramHost.PressKey(b.txtSph, Keys.Enter)
+                                                      Assert.True(b.Enabled)
+                                                      Assert.False(ProgramHost.Forms.batchaddform.Visible)
+                                                      b.txtSph.Text = ""
+                                                      Assert.Equal(1, b.DGV.Rows.Count)
+                                                      ProgramHost.PressKey(b.DGV, Keys.Escape)
+                                                      ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                                  End Sub)
+                            Finally
+                                comptype = was
+                            End Try
+                        End Sub)
+    End Sub
+
 End Class

@@ -1248,4 +1248,31 @@ Public Class JobsTradeModulesTests
                         End Sub)
     End Sub
 
+    ' The complaint list's address book of a hundred complaints, previewed: three lines an entry, 45 lines a page, so
+    ' seven pages (the count took four lines an entry, nine pages, and the pages past the seventh printed the last again).
+    <Fact>
+    Public Sub ComplaintAddressBook_OfAHundred_PreviewsSevenPages()
+        ProgramHost.Run(Sub()
+                            Dim have = CInt(JetTestDb.Scalar(connectionString, "select count(*) from complains where codep<>''"))
+                            Try
+                                For n = have + 1 To 100
+                                    JetTestDb.Run(connectionString, "insert into complains(codep,complain,status,mobile) values('H5C',?,'ACTIVE',?)", "H5 COMPLAINT " & Format(n, "000"), "98222" & Format(n, "00000"))
+                                Next
+                                ProgramHost.ClickMenu("menuComplainList")
+                                Dim f = ProgramHost.Forms.ComplainListForm
+                                Assert.Equal(100, f.DGV.Rows.Count)
+                                ProgramHost.Raise(f.pbPrint, "OnClick", EventArgs.Empty)
+                                f.btnRptAddressBook.PerformClick()
+                                f.btnRptView.PerformClick()
+                                Dim pv = ProgramHost.Forms.PrintPriviewForm
+                                Assert.True(pv.Visible)
+                                Assert.Equal(7, pv.totalPage)
+                                pv.btnClose.PerformClick()
+                                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from complains where complain like 'H5 COMPLAINT %'")
+                            End Try
+                        End Sub)
+    End Sub
+
 End Class

@@ -1615,4 +1615,19 @@ Public Class JobsTransactionTests
                                 End Sub)
     End Sub
 
+    ' A bill series as the Marg transfer writes it (no print format, no purpose), taken by its code as the series list
+    ' takes it for a bill: its rate basis and date-wise setting are read (they were left blank).
+    <Fact>
+    Public Sub SeriesByCode_WithNoFormatOrPurpose_KeepsItsRateBasis()
+        ProgramHost.Run(Sub()
+                            JetTestDb.Run(connectionString, "insert into supportall(code,parnam,sgcode,sname,tname,onbases) values('H5S','H5 SERIES','SERIES','H5 SERIES','BOTH','Purchase Rate')")
+                            Try
+                                Dim s = GetSeriesByCode("", "H5S", "SB")
+                                Assert.Equal({"H5 SERIES", "P", "", "Purchase Rate", "NO"}, {s.Series, s.Calculation, s.PrintFormat, s.SeriesRate, s.DateWiseRate})
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from supportall where sgcode='SERIES' and code='H5S'")
+                            End Try
+                        End Sub)
+    End Sub
+
 End Class
