@@ -211,13 +211,14 @@ Partial Module transactionmodule
                 cmd.Parameters.AddWithValue("@dt", Today.Date)
                 cmd.Parameters.AddWithValue("@dta", Today.Date)
             End If
+            ' Length sorts first so "10000" outranks "9999", which a plain text sort would place higher.
             If series <> "" Then
                 ' The series is matched on the first characters of vcn, while the same number of
                 ' characters is stripped from entryno below.
-                cmd.CommandText = cmd.CommandText & "and left(vcn," & Len(series) & ")=? order by entryno desc"
+                cmd.CommandText = cmd.CommandText & "and left(vcn," & Len(series) & ")=? order by len(entryno) desc, entryno desc"
                 cmd.Parameters.AddWithValue("@series", series)
             Else
-                cmd.CommandText = cmd.CommandText & " order by entryno desc"
+                cmd.CommandText = cmd.CommandText & " order by len(entryno) desc, entryno desc"
             End If
             Dim sda As New OleDbDataAdapter(cmd)
 
