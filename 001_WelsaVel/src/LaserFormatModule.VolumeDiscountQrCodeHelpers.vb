@@ -356,8 +356,13 @@ assign_valuE:
         Dim Reader As New ZXing.BarcodeReader
         Reader.AutoRotate = True
         Reader.TryInverted = True
-        ' Decode returns Nothing when no code is found, and the ToString call below then throws.
+        ' Decode returns Nothing when no code is found: the user is told so, and the current code is
+        ' returned for the caller to keep.
         Dim Decoded = Reader.Decode(processed)
+        If Decoded Is Nothing Then
+            MsgBox("No QR code found in the picture")
+            Return MyQrCodeString
+        End If
 
         Return Decoded.ToString.Trim
     End Function
