@@ -105,7 +105,7 @@ Partial Public Class TrialBalanceForm
                 ' one not yet shown and pushes it. When none remain, the level is popped. The loop
                 ' ends once the stack is back at the empty slot 0.
                 Do
-                    If DataFrom = "server" Then cmd = "select *,'NO' AS PRN from acgroup where (case when [group]=? then 0 else 1 end)=0 " & If(txtFiltBal.Text = "YES", " AND balance>0 ", "") & " Order by parnam " Else cmd = "select *,'NO' AS PRN from acgroup where strcomp(group,?,0)=0 " & If(txtFiltBal.Text = "YES", " AND balance>0 ", "") & " order by parnam "
+                    If DataFrom = "server" Then cmd = "select *,'NO' AS PRN from acgroup where (case when [group]=? then 0 else 1 end)=0 " & If(txtFiltBal.Text = "YES", " AND balance>0 ", "") & " Order by parnam " Else cmd = "select *,'NO' AS PRN from acgroup where strcomp([group],?,0)=0 " & If(txtFiltBal.Text = "YES", " AND balance>0 ", "") & " order by parnam "
                     cmdnewled = New OleDbDataAdapter(cmd, con)
                     cmdnewled.SelectCommand.Parameters.AddWithValue("?", If(array(arrYes), ""))
                     ' A table name that doesn't exist yet returns Nothing, so the first visit to a
