@@ -63,9 +63,11 @@ Module NewFinancialYearModule
         cmd.ExecuteNonQuery()
         cnNew.Close()
 
-        ' Only the desktop store is copied here.
+        ' The desktop store's file is copied; the server's database is copied through a backup.
         If DataFrom <> "server" Then
             CreateNewDatabase()
+        Else
+            CreateNewDatabase_sqlServer()
         End If
 
     End Sub
@@ -114,8 +116,17 @@ Module NewFinancialYearModule
                 comm.CommandText = sqlCreateDBQuery
                 comm.ExecuteNonQuery()
 
+                ' The backup holds the old year's database, whose files that database still uses:
+                ' the restore replaces the new one just made and moves each file onto the new
+                ' database's own (its data file, type 0, and its log, type 1).
                 comm = New SqlClient.SqlCommand
-                comm.CommandText = "RESTORE DATABASE @dbName FROM DISK = @disk "
+                comm.CommandText = "DECLARE @d sysname, @l sysname, @dp nvarchar(260), @lp nvarchar(260) " &
+                    "SELECT @d = name FROM sys.master_files WHERE database_id = DB_ID(@oldName) AND type = 0 " &
+                    "SELECT @l = name FROM sys.master_files WHERE database_id = DB_ID(@oldName) AND type = 1 " &
+                    "SELECT @dp = physical_name FROM sys.master_files WHERE database_id = DB_ID(@dbName) AND type = 0 " &
+                    "SELECT @lp = physical_name FROM sys.master_files WHERE database_id = DB_ID(@dbName) AND type = 1 " &
+                    "RESTORE DATABASE @dbName FROM DISK = @disk WITH REPLACE, MOVE @d TO @dp, MOVE @l TO @lp"
+                comm.Parameters.AddWithValue("@oldName", databaseName)
                 comm.Parameters.AddWithValue("@dbName", databaseName_new)
                 comm.Parameters.AddWithValue("@disk", filename)
                 comm.Connection = con
