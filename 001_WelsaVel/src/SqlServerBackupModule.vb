@@ -211,8 +211,9 @@ Module SqlServerBackupModule
     ''' Puts a year's backup file (Backup_YearWise's .wvs) back as the year's database: a copy of it,
     ''' its password changed from the backup's to the company's, becomes hms-&lt;compCode&gt;.MDB in the
     ''' folder where Compdata opens the year (the company's data folder, compdataPath, or DATA).
+    ''' Returns False when it failed, after showing the error.
     ''' </summary>
-    Public Sub Restore_YearWise(ByVal filePlace As String, ByVal compCode As String)
+    Public Function Restore_YearWise(ByVal filePlace As String, ByVal compCode As String) As Boolean
         Dim folder As String = My.Application.Info.DirectoryPath & "\data"
         If compdataPath.Length > 0 Then folder = If(InStr(compdataPath, ":\") > 0, compdataPath, My.Application.Info.DirectoryPath & "\" & compdataPath)
         Dim tempFileName As String = My.Application.Info.DirectoryPath & "\Temp\" & New Random().Next & ".mdb"
@@ -227,13 +228,15 @@ Module SqlServerBackupModule
             Directory.CreateDirectory(folder)
             File.Copy(tempFileName, folder & "\hms-" & compCode & ".MDB", True)
             File.Delete(tempFileName)
+            Return True
         Catch ex As Exception
             ErrorInfoForm.lblLineNo.Text = "1"
             ErrorInfoForm.lblOnPage.Text = "Backup Restore"
             ErrorInfoForm.lblDetail.Text = "Restore"
             ErrorInfoForm.ShowDialog()
         End Try
-    End Sub
+        Return False
+    End Function
     Sub RestoreSqlDatabase(ByVal filename As String, ByVal path As String, ByVal comid As String)
         Dim sqlConn As New SqlConnection
         ' Connects to master because a database cannot be restored while a session is using it.
