@@ -755,16 +755,18 @@ Friend Class YearFinanceListForm
         pleasewaitform.Refresh()
         WaitShadow.Refresh()
         Me.Refresh()
+        Dim restored As Boolean = True
         If DataFrom = "server" Then
 
             RestoreSqlDatabase(filenameforbackup, txtPath.Text, DGV.Item("id", DGV.CurrentRow.Index).Value)
         Else
-            Restore_YearWise(txtPath.Text, DGV.Item("id", DGV.CurrentRow.Index).Value)
+            restored = Restore_YearWise(txtPath.Text, DGV.Item("id", DGV.CurrentRow.Index).Value)
         End If
 
         WaitShadow.Close()
         pleasewaitform.Close()
-        MsgBox("Restore Complete")
+        ' A local restore that failed has shown its error instead.
+        If restored Then MsgBox("Restore Complete")
         panelShadow.Visible = False
         panelBackup.Visible = False
         DGV.Enabled = True
