@@ -87,6 +87,22 @@ Public Class JobsTransactionTests
                         End Sub)
     End Sub
 
+    ' A token series past its four-digit width, with tokens TKZ9999 and TKZ10000 stored: the next token is TKZ10001
+    ' (before the mend the tokens were ordered as text, TKZ9999 came first and TKZ10000 was issued again).
+    <Fact>
+    Public Sub NewTokenNo_FollowsTheHighestOf9999And10000()
+        ProgramHost.Run(Sub()
+                            Try
+                                For Each entry In {({972011, "9999"}), ({972012, "10000"})}
+                                    JetTestDb.Run(connectionString, "insert into mdis (voucher, vcn, [type], [date], entryno, account) values (?, ?, 'S', ?, ?, 'Y')", entry(0), "TKZ" & entry(1), Today, "TKZ" & entry(1))
+                                Next
+                                Assert.Equal("TKZ10001", getnewTokenNo("S", False, "no", "TKZ"))
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from mdis where voucher in (972011, 972012)")
+                            End Try
+                        End Sub)
+    End Sub
+
     ' A rent booking's number is the same whatever entry window TFindex points at: the first number of a type followed the
     ' window's type, and with a purchase bill's there (a purchase's first number has no digits) every booking had none.
     <Fact>
@@ -767,6 +783,28 @@ Public Class JobsTransactionTests
                                         DataTable_MDOC()
                                     End Try
                                 End Sub)
+    End Sub
+
+    ' The QR code for the laser bills, read from a picture that holds none (a blank one): the user is told and the
+    ' current code stays (before the mend the decoder threw on the missing result).
+    <Fact>
+    Public Sub QrCodeDecoder_PictureWithoutACode_KeepsTheCurrentCode()
+        ProgramHost.Run(Sub()
+                            Dim png = IO.Path.Combine(My.Application.Info.DirectoryPath, "Temp", "F-noqr.png")
+                            Using bmp As New Drawing.Bitmap(200, 200), g = Drawing.Graphics.FromImage(bmp)
+                                g.Clear(Drawing.Color.White)
+                                bmp.Save(png, Drawing.Imaging.ImageFormat.Png)
+                            End Using
+                            Dim old = MyQrCodeString
+                            MyQrCodeString = "upi://pay?pa=f-shop@bank"
+                            Try
+                                ProgramHost.Dialogs.Clear()
+                                Assert.Equal("upi://pay?pa=f-shop@bank", QrCode_Decoder(png))
+                                Assert.Equal({"No QR code found in the picture"}, ProgramHost.Dialogs.ToArray())
+                            Finally
+                                MyQrCodeString = old
+                            End Try
+                        End Sub)
     End Sub
 
     ' A purchase bill: the supplier's own number, 10 F1 SOAP at the purchase rate 100.

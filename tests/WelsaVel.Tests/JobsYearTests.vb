@@ -130,6 +130,36 @@ Public Class JobsYearTests
             End Sub)
     End Sub
 
+    ' The gateway's C (restore) on the year A01, answered with a file that is no year backup (a text file picked by
+    ' mistake): the error is shown and no "Restore Complete" follows (before the mend the failed restore said so too).
+    <Fact>
+    Public Sub RestoreYear_FromAFileThatIsNoBackup_DoesNotSayComplete()
+        Job(Sub()
+                Dim notes = Path.Combine(My.Application.Info.DirectoryPath, "Temp", "Y-notes.txt")
+                File.WriteAllText(notes, "notes")
+                ' The data folder a restore writes the year into: a fresh one, so A01's own file is not at stake.
+                compdataPath = "Temp\Y-restored"
+                Try
+                    ProgramHost.Raise(ProgramHost.Forms.mainform.Buttons.Button0, "OnKeyPress", New KeyPressEventArgs("R"c))
+                    Dim g = ProgramHost.Forms.GateWayFrom
+                    g.DGV.CurrentCell = g.DGV("MENU", 2)
+                    ProgramHost.PressKey(g.DGV, Keys.Enter)
+                    Dim y = ProgramHost.Forms.YearFinanceListForm
+                    Assert.Equal(" RESTORE", y.lblTitle.Text)
+                    ProgramHost.Dialogs.Clear()
+                    AnswerFileDialog(notes)
+                    ProgramHost.PressKey(y.DGV, Keys.Enter)
+                    ' The one notice is the error form's, with the restore's error.
+                    Assert.Equal({"WEL-COME TO WAVES FAMILY"}, ProgramHost.Dialogs.ToArray())
+                    Assert.Equal("Restore", ProgramHost.Forms.ErrorInfoForm.lblDetail.Text)
+                    ProgramHost.PressKey(y.DGV, Keys.Escape)
+                Finally
+                    compdataPath = ""
+                    ReopenA01()
+                End Try
+            End Sub)
+    End Sub
+
     ' The gateway's F (updation of data), the year A01 and F8 (structure verification) on a company whose structure
     ' was verified once before: ADMIN's refused "Can user Add Item" (pow1 slot 1, N) stays refused, and a party
     ' saved without a GST number and GST type (an import's row) becomes UN-REGISTERED.
