@@ -11,11 +11,14 @@ Partial Class RateListform
 
     ''' <summary>
     ''' Builds the price list on a new sheet. With Open = "excel" it saves and shows the workbook,
-    ''' with "pdf" it exports the sheet, and with any other value it saves, then ends Excel
-    ''' processes.
+    ''' with "pdf" it exports the sheet, and with any other value it saves, then ends the Excel
+    ''' process it started.
     ''' </summary>
     Sub priceList_Format4_export(Open As String)
 
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As System.Diagnostics.Process() = System.Diagnostics.Process.GetProcessesByName("EXCEL")
         ' A new Excel instance starts on every call, before the Try, so a failure to start Excel
         ' is not caught by the handler below.
         Dim oExcel As New Excel.Application
@@ -356,11 +359,11 @@ Partial Class RateListform
                 oSheet.ExportAsFixedFormat(Microsoft.Office.Interop.Excel.XlFixedFormatType.xlTypePDF, ExcelFile, Microsoft.Office.Interop.Excel.XlFixedFormatQuality.xlQualityMinimum, True, True, 1, 10, True)
             Else
                 oBook.SaveAs(ExcelFilename)
-                ' Ends every process named EXCEL, including instances this method did not start.
+                ' Ends the EXCEL process started here; the ones running before stay.
                 For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses()
 
                     ' The comparison is exact and case-sensitive against the process name.
-                    If p.ProcessName = "EXCEL" Then
+                    If p.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = p.Id) Then
                         p.Kill()
                     End If
 
