@@ -15,6 +15,9 @@ Partial Public Class WineStoreParchaForm
         WaitShadow.Close() : WaitShadow.Show() : WaitShadow.Refresh()
         WaitShadow.ShadoAlign(pleasewaitform) : pleasewaitform.lblMsg1.Text = "Exporting Report" : pleasewaitform.lblMsg2.Text = "to Excel file" : pleasewaitform.Refresh()
 
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As Process() = Process.GetProcessesByName("EXCEL")
         Dim ExcelApp As New Excel.Application
         Dim ExcelWrkbk As Excel.Workbook = Nothing
         Dim ExcelWrksht As Excel.Worksheet = Nothing
@@ -277,8 +280,8 @@ Partial Public Class WineStoreParchaForm
 
 
             ' "excel" saves and shows Excel, and "pdf" exports without saving. Any other value
-            ' saves and then ends every process named EXCEL, including Excel windows not opened by
-            ' this export.
+            ' saves and then ends the EXCEL process started here; Excel windows not opened by this
+            ' export stay.
             If Open = "excel" Then
                 ExcelWrkbk.SaveAs(ExcelFilename)
                 ExcelApp.Visible = True
@@ -297,7 +300,7 @@ Partial Public Class WineStoreParchaForm
                 ExcelWrkbk.SaveAs(ExcelFilename)
 
                 For Each runningProcess As Process In Process.GetProcesses()
-                    If runningProcess.ProcessName = "EXCEL" Then
+                    If runningProcess.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = runningProcess.Id) Then
                         runningProcess.Kill()
                     End If
                 Next
