@@ -8,7 +8,7 @@ Partial Public Class bricksModifyForm
     ''' <summary>
     ''' Builds the production register as an Excel sheet. Open set to "excel" saves the workbook and
     ''' shows Excel, "pdf" exports the sheet without saving, and any other value saves the file
-    ''' only.
+    ''' only and ends the Excel process it started.
     ''' </summary>
     Sub ReportExport(ByVal Open As String)
 
@@ -19,6 +19,9 @@ Partial Public Class bricksModifyForm
         Dim strDate As String
 
 
+        ' The EXCEL processes already running, so that the last branch below ends only the one
+        ' started here.
+        Dim excelBefore As Process() = Process.GetProcessesByName("EXCEL")
         oExcel = New Excel.Application
         oBook = Nothing
         oSheet = Nothing
@@ -272,7 +275,7 @@ Partial Public Class bricksModifyForm
 
                 Dim proc As Process
                 For Each proc In Process.GetProcesses
-                    If proc.ProcessName = "EXCEL" Then
+                    If proc.ProcessName = "EXCEL" AndAlso Not excelBefore.Any(Function(b) b.Id = proc.Id) Then
                         proc.Kill()
                     End If
                 Next
