@@ -112,7 +112,9 @@ Partial Public Class ShoeDistributorStockMatrixForm
 
     ''' <summary>
     ''' Draws one page: the header block, grid row 0 as a shaded heading row, then up to rowPerPage
-    ''' data rows. Setting HasMorePages asks for the next call.
+    ''' data rows, each in the defCol leading columns and the colPerPage columns of the page's
+    ''' horizontal band (curHoriPage 1 takes columns 1 to 25, 2 takes 26 to 50, and so on).
+    ''' Setting HasMorePages asks for the next call.
     ''' </summary>
     Public Sub Print_SingleVision(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim y As Double, bt As Integer
@@ -198,7 +200,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
         ' The heading row is built from the values in grid row 0, not from the column headers. It
         ' repeats on every page.
         For Each c As DataGridViewCell In DGV.Rows.Item(0).Cells
-            If c.Visible Then
+            If c.Visible AndAlso (c.ColumnIndex < defCol OrElse (c.ColumnIndex > colPerPage * (curHoriPage - 1) AndAlso c.ColumnIndex <= colPerPage * curHoriPage)) Then
                 rect = New Rectangle(left, tm, c.Size.Width, c.Size.Height)
                 e.Graphics.FillRectangle(Brushes.LightGray, rect)
                 e.Graphics.DrawRectangle(System.Drawing.Pens.Black, rect)
@@ -238,7 +240,7 @@ Partial Public Class ShoeDistributorStockMatrixForm
         For r As Integer = curRow + 1 To totalRow - 1
             left = e.MarginBounds.Left
             For Each c As DataGridViewCell In DGV.Rows.Item(r).Cells
-                If c.Visible Then
+                If c.Visible AndAlso (c.ColumnIndex < defCol OrElse (c.ColumnIndex > colPerPage * (curHoriPage - 1) AndAlso c.ColumnIndex <= colPerPage * curHoriPage)) Then
                     rect = New Rectangle(left, tm, c.Size.Width, c.Size.Height)
                     e.Graphics.DrawRectangle(System.Drawing.Pens.Black, rect)
 
