@@ -440,10 +440,31 @@ Public Class JobsMastersTests
                                         Assert.Equal("E1 BEVERAGES", CStr(sheet.Cells(row - 1, 2).Value))
                                         Assert.Equal(120.0, CDbl(sheet.Cells(row, 4).Value))
                                     End Using
+                                    ' The fourth format's export in its save-only mode, while another spreadsheet program runs: that
+                                    ' one runs on (before the mend every process named EXCEL was ended).
+                                    Assert.True(OtherExcelOutlives(Sub() f.priceList_Format4_export("")))
                                     f.Close()
                                     ProgramHost.Forms.mainform.Enabled = True
                                 End Sub)
     End Sub
+
+    ''' <summary>Runs the export while another spreadsheet program (a process named EXCEL, started before) runs; tells
+    ''' whether that program still runs after it.</summary>
+    Friend Shared Function OtherExcelOutlives(export As Action) As Boolean
+        Dim folder = Path.Combine(Path.GetTempPath(), "other-excel-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim exe = Path.Combine(folder, "EXCEL")
+        Diagnostics.Process.Start("cp", "/bin/sleep """ & exe & """").WaitForExit()
+        Dim other = Diagnostics.Process.Start(exe, "600")
+        Try
+            export()
+            Threading.Thread.Sleep(200)
+            Return Not other.HasExited
+        Finally
+            If Not other.HasExited Then other.Kill()
+            Directory.Delete(folder, True)
+        End Try
+    End Function
 
     <Fact>
     Public Sub PriceList_RatesOfTwoItemsAreSaved()

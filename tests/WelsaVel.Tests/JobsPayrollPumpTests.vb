@@ -202,6 +202,9 @@ Public Class JobsPayrollPumpTests
                                             m.txtDateFrom.Text = Format(Today, "dd-MM-yyyy") : m.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
                                             m.btnAccept.PerformClick()
                                             Assert.Contains(m.DGV.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("entryno").Value) = entry)
+                                            ' The list's export in the save-only mode, while another spreadsheet program runs: that one runs
+                                            ' on (before the mend every process named EXCEL was ended).
+                                            Assert.True(JobsMastersTests.OtherExcelOutlives(Sub() m.ReportExport("")))
                                             ProgramHost.PressKey(m.txtDateFrom, Keys.Escape)
                                         End Sub)
                                 End Sub)

@@ -306,6 +306,9 @@ Public Class JobsRestaurantWineTests
                                             Next
                                             Assert.True(ProgramHost.Forms.PrintPriviewForm.Visible, String.Join(" | ", ProgramHost.Dialogs))
                                             ProgramHost.PressKey(ProgramHost.Forms.PrintPriviewForm, Keys.Escape)
+                                            ' Its summary export in the save-only mode, while another spreadsheet program runs: that one runs
+                                            ' on (before the mend every process named EXCEL was ended).
+                                            Assert.True(JobsMastersTests.OtherExcelOutlives(Sub() p.ReportExport_Summary("")))
                                             p.btnOrderQuit.PerformClick()
 
                                             Dim keep = UserPower.ReportsMenu.ParchaTotalReport

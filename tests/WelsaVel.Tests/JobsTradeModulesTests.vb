@@ -515,6 +515,41 @@ Public Class JobsTradeModulesTests
                                 End Sub)
     End Sub
 
+    ' The shoe stock matrix printed with 22 sizes (27 columns with code, name, M.R.P., colour and totals, 50 wide from
+    ' the margin at 100): two pages, the first to the 25th size, the second with the four leading columns and the
+    ' totals alone, nothing drawn at x 1325. Before the mend both pages drew the whole grid.
+    <Fact>
+    Public Sub ShoeMatrix_WiderThanAPage_PrintsTheRestOnTheNextPage()
+        ProgramHost.Run(Sub()
+                            Dim f = ProgramHost.Forms.ShoeDistributorStockMatrixForm
+                            Try
+                                For c = 0 To 26
+                                    f.DGV.Columns.Add("c" & c, "")
+                                    f.DGV.Columns(c).Width = 50
+                                Next
+                                f.DGV.Rows.Add(2)
+                                For c = 0 To 26
+                                    f.DGV(c, 0).Value = "H" & c
+                                    f.DGV(c, 1).Value = CStr(c)
+                                Next
+                                f.Report("")    ' neither view nor print: the pages are counted only
+                                Dim drawnAt1325 As New List(Of Boolean)
+                                Using bmp As New Drawing.Bitmap(1500, 1000), g = Drawing.Graphics.FromImage(bmp)
+                                    Do
+                                        g.Clear(Drawing.Color.White)
+                                        Dim e As New Drawing.Printing.PrintPageEventArgs(g, New Drawing.Rectangle(100, 100, 900, 650), New Drawing.Rectangle(0, 0, 1100, 850), Nothing)
+                                        f.Print_SingleVision(f, e)
+                                        drawnAt1325.Add(Enumerable.Range(0, 1000).Any(Function(y) bmp.GetPixel(1325, y).R < 128))
+                                        If Not e.HasMorePages Then Exit Do
+                                    Loop
+                                End Using
+                                Assert.Equal({True, False}, drawnAt1325)
+                            Finally
+                                f.Dispose()
+                            End Try
+                        End Sub)
+    End Sub
+
     ' An employee (a field-staff ledger) given its master details, then listed on the month's attendance sheet.
     <Fact>
     Public Sub Payroll_EmployeeIsSavedAndOnTheAttendanceSheet()
