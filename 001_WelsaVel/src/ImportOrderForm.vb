@@ -79,10 +79,10 @@ Public Class ImportOrderForm
         colCheck.Name = "check"
         DGV.Columns.Add(colCheck)
 
-        ' Column lookups by name are case-insensitive, so "Check" finds "check".
-        DGV.Columns("Check").Visible = True
-        DGV.Columns("Check").Width = 30
-        DGV.Columns("Check").DisplayIndex = I_Index
+        ' Looked up by its own name: Mono matches grid column names case-sensitively.
+        DGV.Columns("check").Visible = True
+        DGV.Columns("check").Width = 30
+        DGV.Columns("check").DisplayIndex = I_Index
         I_Index = I_Index + 1
 
         ' Each column width is copied from its header label so the grid lines up under
@@ -142,7 +142,12 @@ Public Class ImportOrderForm
             Dim cmd As New OleDbCommand
             cmd = New OleDbCommand
             cmd.Connection = ImportCon
-            cmd.CommandText = "select * from F_order_master WHERE SUBSTRING(order_status,1,1)='C' AND SUBSTRING(IS_CANCEL,1,1)='N' "
+            ' SUBSTRING for the server and Mid for the Jet database, which knows no SUBSTRING.
+            If ImportDataFrom = "server" Then
+                cmd.CommandText = "select * from F_order_master WHERE SUBSTRING(order_status,1,1)='C' AND SUBSTRING(IS_CANCEL,1,1)='N' "
+            Else
+                cmd.CommandText = "select * from F_order_master WHERE Mid(order_status,1,1)='C' AND Mid(IS_CANCEL,1,1)='N' "
+            End If
             Dim da As OleDbDataAdapter = New OleDbDataAdapter(cmd)
             Dim ds As New DataSet
             da.Fill(ds, "order")
