@@ -12,7 +12,7 @@ Partial Public Class SaleImportForm
     ''' <summary>
     ''' Builds the "order" table that the Evsano and WelsaVel_Import paths read back through ds.
     ''' Column names must match what Load_DGV_OrderItem asks for: Invoice_no, item_name, batch,
-    ''' qty_in_btl and mrp. DataTable name lookups fall back to a case-insensitive match, so
+    ''' qty_in_btl, mrp, voucher and unid. DataTable name lookups fall back to a case-insensitive match, so
     ''' "Invoice_No" and "item_name" still resolve.
     ''' </summary>
     Public Function GetDT_WelsaVel_Import(myjson As String) As DataSet
@@ -34,6 +34,8 @@ Partial Public Class SaleImportForm
         DTImport.Tables("order").Columns.Add("party_code", GetType(String))
         DTImport.Tables("order").Columns.Add("myItemCode", GetType(Double))
         DTImport.Tables("order").Columns.Add("status", GetType(String))
+        DTImport.Tables("order").Columns.Add("voucher", GetType(Double))
+        DTImport.Tables("order").Columns.Add("unid", GetType(String))
         Dim ordermyjs As Object
         Dim js As New JavaScriptSerializer
         ' The result is late-bound. Length only resolves when the top-level JSON value is an
