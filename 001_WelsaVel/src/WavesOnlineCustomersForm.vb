@@ -899,15 +899,16 @@ Public Class WavesOnlineCustomersForm
         Dim cmd As New OleDb.OleDbCommand
         cmd = New OleDb.OleDbCommand
         cmd.Connection = cn
-        ' Every existing order_Customer row of this account type is removed first. The table ends
-        ' up holding only the grid rows marked prn = "YES".
+        ' Every existing order_Customer row of this account type is removed first, when a grid row
+        ' is marked prn = "YES". The table ends up holding only those rows; with none marked it is
+        ' left as it is.
         cmd.CommandText = "delete from order_Customer  "
         If meLoadFor = "customer" Then
             cmd.CommandText = cmd.CommandText & " WHERE accType<>'SALES MAN' "
         ElseIf meLoadFor = "salesman" Then
             cmd.CommandText = cmd.CommandText & " WHERE accType='SALES MAN' "
         End If
-        cmd.ExecuteNonQuery()
+        If DGV.Rows.Cast(Of DataGridViewRow).Any(Function(r) Trim(r.Cells("prn").Value & String.Empty) = "YES") Then cmd.ExecuteNonQuery()
         ' The loop stops once myCustCount rows are inserted. Any exception, including reading past
         ' the last grid row, ends it with the inserts made so far.
         Do Until tot = myCustCount
