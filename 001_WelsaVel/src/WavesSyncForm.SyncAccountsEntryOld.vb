@@ -126,6 +126,7 @@ Partial Public Class WavesSyncForm
                     Dim vQST As String = appL.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_vouchers(" & columnN & ") Values(" & columnV & ")", colDataType, iQ)
                     If Trim(vQST) <> "Submited Succesfuly!" Then
                         MsgBox(vQST)
+                        Exit Try
                     End If
                     sQ = String.Empty : iQ = String.Empty : syncMax = 0 : vUpSuccess = True
                 End If
@@ -142,6 +143,7 @@ Partial Public Class WavesSyncForm
                 Dim vQST As String = appL.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_vouchers(" & columnN & ") Values(" & columnV & ")", colDataType, iQ)
                 If Trim(vQST) <> "Submited Succesfuly!" Then
                     MsgBox(vQST)
+                    Exit Try
                 End If
                 sQ = String.Empty : iQ = String.Empty : syncMax = 0 : vUpSuccess = True
             End If
@@ -289,6 +291,7 @@ Partial Public Class WavesSyncForm
                     Dim vQST As String = appL.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pendings(" & columnN & ") Values(" & columnV & ")", colDataType, umelemnt)
                     If Trim(vQST) <> "Submited Succesfuly!" Then
                         MsgBox(vQST)
+                        Exit Try
                     End If
                     vQ = String.Empty : umelemnt = String.Empty : syncMax = 0 : vUpSuccess = True
                 End If
@@ -305,6 +308,7 @@ Partial Public Class WavesSyncForm
                 Dim vQST As String = appL.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pendings(" & columnN & ") Values(" & columnV & ")", colDataType, umelemnt)
                 If Trim(vQST) <> "Submited Succesfuly!" Then
                     MsgBox(vQST)
+                    Exit Try
                 End If
                 vQ = String.Empty : syncMax = 0 : vUpSuccess = True
             End If
@@ -444,6 +448,7 @@ Partial Public Class WavesSyncForm
                     Dim vQST As String = appL.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pend(" & columnN & ") Values(" & columnV & ")", colDataType, melemnt)
                     If Trim(vQST) <> "Submited Succesfuly!" Then
                         MsgBox(vQST)
+                        Exit Try
                     End If
                     vQt = String.Empty : melemnt = String.Empty : syncMax = 0 : vUpSuccess = True
                 End If
@@ -460,6 +465,7 @@ Partial Public Class WavesSyncForm
                 Dim vQST As String = appL.UploadDataToServer(SP, SDB, SUI, SUP, CuInfo.licNo, compid, "insert into l" & CuInfo.licNo & "_" & compid & "_pend(" & columnN & ") Values(" & columnV & ")", colDataType, melemnt)
                 If Trim(vQST) <> "Submited Succesfuly!" Then
                     MsgBox(vQST)
+                    Exit Try
                 End If
                 vQt = String.Empty : melemnt = String.Empty : syncMax = 0 : vUpSuccess = True
             End If
