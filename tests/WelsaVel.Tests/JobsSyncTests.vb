@@ -467,6 +467,31 @@ Public Class JobsSyncTests
             End Sub)
     End Sub
 
+    ' Utilities > Online Customer Setup (opened as in the test above), F1 and Save Yes with no row marked for the list:
+    ' the app customers kept in order_Customer, which the sync sends, stay.
+    <Fact>
+    Public Sub SavingTheCustomerList_KeepsTheAppCustomers()
+        ProgramHost.RunDayFirst(
+            Sub()
+                JetTestDb.Run(connectionString, "insert into order_Customer (status, id, lname, mobile, accType, syncs) values ('ACTIVE', 'T4', 'T4 APP SHOP', '9800000074', 'RETAILER', 'Y')")
+                Try
+                    Dim f = ProgramHost.Forms.WavesOnlineCustomersForm
+                    ProgramHost.Forms.mainform.Enabled = False
+                    unloadframe()
+                    f.meLoadFrom = ProgramHost.Forms.mainform : f.meLoadFor = "customer" : f.myCustCount = 5
+                    f.getCustomers()
+                    f.Show()
+                    f.DGV.Focus()
+                    ProgramHost.PressKey(f.DGV, Keys.F1)
+                    f.btnSaveYes.PerformClick()
+                    Assert.Equal(1, CInt(JetTestDb.Scalar(connectionString, "select count(*) from order_Customer where id=?", "T4")))
+                    Assert.True(ProgramHost.Forms.mainform.Enabled)
+                Finally
+                    JetTestDb.Run(connectionString, "delete from order_Customer where id=?", "T4")
+                End Try
+            End Sub)
+    End Sub
+
     ' Wine Reports > Import Purchase: IEMS. The excise system's bill for this shop (its "evsano_purchase" list, which
     ' nothing in the programs fills; its supplier is the depot, named as the import maps it) is listed for its day, marked and downloaded: the supplier and the brand mapped
     ' (ledger and item lists, Enter; the salesman left unmapped), and the purchase bill is written. The shop code is typed into the menu's input box.
@@ -645,6 +670,31 @@ Public Class JobsSyncTests
         End Try
     End Sub
 
+
+    ' ImportOrderForm's order list on the local database (no COMPDATAORDER.TXT): the confirmed, uncancelled order is
+    ' listed, the delivered one is not.
+    <Fact>
+    Public Sub TheLocalOrderListShowsTheConfirmedOrder()
+        ProgramHost.RunDayFirst(
+            Sub()
+                JetTestDb.Run(connectionString, "create table F_order_master (ono int, order_no varchar(20), order_date datetime, customer_name varchar(50), address varchar(50), city varchar(50), offer_price float, PAYMENT_REC float, ADV_AMOUNT float, due_days int, employee_name varchar(50), order_status varchar(5), IS_CANCEL varchar(5))")
+                Try
+                    For Each o In {({"1", "G6 SHOP", "C"}), ({"2", "G6 DELIVERED", "D"})}
+                        JetTestDb.Run(connectionString, "insert into F_order_master values (?, ?, ?, ?, '', 'PUNE', 100, 0, 0, 0, '', ?, 'N')", CInt(o(0)), "G6" & o(0), Today, o(1), o(2))
+                    Next
+                    ProgramHost.Dialogs.Clear()
+                    Dim f = ProgramHost.Forms.ImportOrderForm
+                    f.meLoadAs = "order"
+                    f.Show()
+                    f.Load_DGV_Order()
+                    Assert.Empty(ProgramHost.Dialogs)
+                    Assert.Equal({"G6 SHOP"}, f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("lname").Value)).ToArray())
+                    f.Close()
+                Finally
+                    JetTestDb.Run(connectionString, "drop table F_order_master")
+                End Try
+            End Sub)
+    End Sub
 
     ''' <summary>What the app does on the service: runs its statements (joined by ;;del;;) on the licence's server database.</summary>
     Private Shared Function AppDay() As Date
