@@ -34,7 +34,10 @@ Partial Public Class OutStandingForm
             myFromDate = Convert.ToDateTime(txtDateFrom.Text)
             myToDate = Convert.ToDateTime(txtDateTo.Text)
             Dim Sql As String = String.Empty
-            Sql = "select sum(balance) from pendings as P,ledgername as L WHERE P.dDate>=? AND P.dDate<=? and L.id=P.ord "
+            ' One row a month: cash sums the debit (positive) balances and credit the credit
+            ' (negative) ones as a positive amount, mth and yr give the bill month, as the loop
+            ' below reads them.
+            Sql = "select sum((P.balance+abs(P.balance))/2) as cash,sum((abs(P.balance)-P.balance)/2) as credit,month(P.ddate) as mth,year(P.ddate) as yr from pendings as P,ledgername as L WHERE P.dDate>=? AND P.dDate<=? and L.id=P.ord "
             If meLoadAs = "debwhole" Then
                 ' DataFrom "server" uses substring; any other value uses the Access-style mid.
                 If DataFrom = "server" Then
@@ -51,7 +54,7 @@ Partial Public Class OutStandingForm
             ElseIf meLoadAs = "single" Then
                 Sql += " and P.ord=" & myPartyCodeList & " "
             ElseIf meLoadAs = "debparty" Or meLoadAs = "creparty" Then
-                Sql += " and P.ord=" & myPartyCodeList & " "
+                Sql += " and P.ord in(" & myPartyCodeList & ") "
             ElseIf meLoadAs = "area" Then
                 ' An empty or Nothing list adds no restriction, because VB treats "" as equal to
                 ' Nothing.
@@ -67,7 +70,7 @@ Partial Public Class OutStandingForm
                     Sql += " and P.mr in(" & myMrId & ") "
                 End If
             End If
-            Sql += " ORDER BY year(P.ddate),month(P.ddate),day(P.ddate)"
+            Sql += " group by year(P.ddate),month(P.ddate) ORDER BY year(P.ddate),month(P.ddate)"
             Dim cn As New OleDbConnection
             cn.ConnectionString = CompanyModule.connectionString
             cn.Open()
