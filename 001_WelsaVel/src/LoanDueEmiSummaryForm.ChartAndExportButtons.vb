@@ -15,8 +15,10 @@ Partial Public Class LoanDueEmiSummaryForm
             Dim in1 As String = String.Empty
             Dim filterValues As New List(Of Object)
             ' The month loop below reads each row's "mth", "cash" and "credit" columns, and
-            ' expects "mth" to be a calendar month number from 1 to 12.
-            in1 = "select sum(balance) from pendings as P,ledgername as L WHERE P.dDate>=? AND P.dDate<=? and L.id=P.ord "
+            ' expects "mth" to be a calendar month number from 1 to 12. The query gives one row a
+            ' month: cash sums the debit (positive) balances and credit the credit (negative) ones
+            ' as a positive amount.
+            in1 = "select sum((P.balance+abs(P.balance))/2) as cash,sum((abs(P.balance)-P.balance)/2) as credit,month(P.ddate) as mth,year(P.ddate) as yr from pendings as P,ledgername as L WHERE P.dDate>=? AND P.dDate<=? and L.id=P.ord "
 
             If meLoadAs = "debwhole" Then
 
@@ -50,7 +52,7 @@ Partial Public Class LoanDueEmiSummaryForm
                     in1 += " and P.mr in(" & InPlaceholders(myMrId, filterValues) & ") "
                 End If
             End If
-            in1 += " ORDER BY year(P.ddate),month(P.ddate),day(P.ddate)"
+            in1 += " group by year(P.ddate),month(P.ddate) ORDER BY year(P.ddate),month(P.ddate)"
 
             Using cn1 As New OleDbConnection
             cn1.ConnectionString = connectionString
