@@ -252,6 +252,11 @@ Partial Public Class LoanDueEmiSummaryForm
 
                         lastint += ROW("balance")
                     End If
+                    ' The principal and interest totals add each listed loan's amount and total
+                    ' interest. No post-dated cheques are read here, so emiamt, the PDC total,
+                    ' stays 0.
+                    loanamt += Val(ROW("loanamount") & String.Empty)
+                    overdue += Val(ROW("totalInt") & String.Empty)
                     ' This counts listed loans, one per row, whatever label is shown.
                     noofemi += 1
                 End If
