@@ -559,11 +559,14 @@ Public Class JobsChartFormsTests
 
     ' Dues/Outstanding > Debtors > Single Party: PageDown on the filter opens the debtors' list, Enter on the
     ' party lists its unpaid credit bill (its open-bill rows made by the re-adjust screen, as in the whole-party run).
+    ' Its chart over the year to today shows the bill's month with the balance as debit, and so does the chart of
+    ' two parties picked (this one and JS1's); before the mends the chart's query gave one sum with no month and
+    ' stopped on an error, and two parties made it fail on "P.ord='a','b'".
     <Fact>
     Public Sub SingleParty_ListsThePartysUnpaidCreditBill()
         Job(Sub()
                 JobsUtilitiesTests.OnCopy("H5-single", Sub()
-                    JobsUtilitiesTests.PartyWithBill("H5 SINGLE DEBTOR", "H5S2", JobsReportsTests.ItemCode, 2)
+                    Dim party = JobsUtilitiesTests.PartyWithBill("H5 SINGLE DEBTOR", "H5S2", JobsReportsTests.ItemCode, 2)
                     ProgramHost.ClickMenu("menuEOSundryDebtors")
                     Dim ed = ProgramHost.Forms.OutStandingEditForm
                     ProgramHost.PressKey(ed.txtMethod, Keys.Enter)
@@ -580,6 +583,17 @@ Public Class JobsChartFormsTests
                     Dim row = f.DGV.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("No").Value).Trim() = "H5S2")
                     Assert.Equal({"H5 SINGLE DEBTOR", "315"}, {CStr(row.Cells("Name").Value).Trim(), CStr(Val(row.Cells("Balance").Value))})
                     Assert.Equal(1, f.DGV.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value).Trim()).Distinct().Count())
+                    f.txtDateFrom.Text = Format(financialyearfrom, "dd-MM-yyyy") : f.txtDateTo.Text = Format(Today, "dd-MM-yyyy")
+                    Dim before = ProgramHost.Dialogs.Count
+                    Dim monthOf = Function() {f.Chart1.Series("Debit"), f.Chart1.Series("Credit")}.Select(Function(se) se.Points.Single(Function(p) p.Label = MonthName(Today.Month, True)).YValues(0)).ToArray()
+                    f.DesignChart()
+                    Assert.Equal({315.0, 0.0}, monthOf())
+                    f.meLoadAs = "debparty" : f.myPartyCodeList = "'" & party & "','" & JobsReportsTests.PartyCode & "'"
+                    f.DesignChart()
+                    Dim due = CDbl(JetTestDb.Scalar(connectionString, "select sum(balance) from pendings where ord in (?,?) and balance>0 and ddate>=? and ddate<=?", party, JobsReportsTests.PartyCode, New Date(Today.Year, Today.Month, 1), Today))
+                    Assert.True(due > 315.0)
+                    Assert.Equal({due, 0.0}, monthOf())
+                    Assert.Empty(ProgramHost.Dialogs.Skip(before))
                     ProgramHost.PressKey(f.DGV, Keys.Escape)
                     Assert.True(ProgramHost.Forms.mainform.Enabled)
                 End Sub)

@@ -996,6 +996,43 @@ Public Class JobsTradeModulesTests
                                      End Sub))
     End Sub
 
+    ' Due EMI Summary with a loan of 12000 listed: Principal and Interest below the list add the listed loans' amounts
+    ' and total interest (both stayed 0.00); and its chart over the year from April shows May, the month of the loan's
+    ' first EMI, with what is due then as debit (the chart's query gave one sum with no month and stopped on an error).
+    <Fact>
+    Public Sub LoanDueEmiSummary_TotalsAndChart_ShowTheListedLoans()
+        ProgramHost.RunDayFirst(Sub() AsCompanyType("FINANCE COMPANY", Sub()
+                                         JobsMastersTests.AddLedger("W7 TOTALS PARTY", "SUNDRY DEBTORS")
+                                         ProgramHost.ClickMenu("menuCreateALoan")
+                                         Dim list = newLedgerForm(ledIndex)
+                                         JobsMastersTests.SeekRow(list.DGV, "lname", "W7 TOTALS PARTY")
+                                         ProgramHost.PressKey(list.DGV, Keys.Enter)
+                                         Dim f = ProgramHost.Forms.LoanCreateForm
+                                         f.txtLoanAmount.Text = "12000" : f.txtIntRate.Text = "12"
+                                         ProgramHost.PressKey(f.txtPeriodType, Keys.Space)
+                                         f.txtYear.Text = "1" : f.txtEMIperYear.Text = "12" : f.txtFromDate.Text = "01-04-2026"
+                                         f.btnCalculate.PerformClick()
+                                         f.txtLoanNumber.Text = "W7003" : f.txtEntryDate.Text = "01-04-2026"
+                                         ProgramHost.PressKey(f.DGV, Keys.Enter)
+                                         f.btnSaveYes.PerformClick()
+                                         f.Close()
+                                         Assert.True(CDbl(Scalar("select totalInt from mloan where vcn=?", "W7003")) > 0)
+                                         ProgramHost.ClickMenu("MenuLoanDueEmiSummaryList")
+                                         Dim d = ProgramHost.Forms.LoanDueEmiSummaryForm
+                                         d.btnOk.PerformClick()
+                                         ProgramHost.WaitFor(Function() d.DGV.Columns.Contains("vcn") AndAlso d.DGV.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("vcn").Value) = "W7003"), "the due EMIs")
+                                         Dim total = Function(column As String) Format(d.DGV.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Sum(Function(r) CDbl(Scalar("select " & column & " from mloan where code=? and vcn=?", r.Cells("codep").Value, r.Cells("vcn").Value))), "0." & New String("0"c, Setting.Deci))
+                                         Assert.Equal({total("loanamount"), total("totalInt")}, {d.LblTotalPrinc.Text.Trim(), d.LblTotalInt.Text.Trim()})
+                                         d.txtDateFrom.Text = "01-04-2026" : d.txtDateTo.Text = "31-03-2027"
+                                         Dim before = ProgramHost.Dialogs.Count
+                                         d.DesignChart()
+                                         Dim due = CDbl(Scalar("select sum(balance) from pendings where acgroup like 'C%' and balance>0 and ddate>=? and ddate<=?", New Date(2026, 5, 1), New Date(2026, 5, 31)))
+                                         Assert.Equal({"May", due.ToString(), "0"}, {d.Chart1.Series("Debit").Points(1).Label, d.Chart1.Series("Debit").Points(1).YValues(0).ToString(), d.Chart1.Series("Credit").Points(1).YValues(0).ToString()})
+                                         Assert.Empty(ProgramHost.Dialogs.Skip(before))
+                                         ProgramHost.PressKey(d.DGV, Keys.Escape)
+                                     End Sub))
+    End Sub
+
     ' In a finance company, the ceased-loan list with no ceased loan: Enter (open the loan) and F6 (its dues) on the
     ' empty list do nothing and leave the list usable. Before the mend each key disabled the list and then threw on
     ' the grid's missing current row, so the list stayed disabled.
