@@ -853,6 +853,8 @@ Public Class CompanyWiseTaxEditForm
     ''' and hides them until Enter shows them.
     ''' </summary>
     Private Sub DGV_LEFT_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGV.SelectionChanged
+        ' Closing the form clears the selection, leaving no current row to read.
+        If DGV.CurrentRow Is Nothing Then Exit Sub
         ' Places the overlay editors over the current row. Example: row 5, first shown row 3,
         ' DGV.Top 9 gives (5-3)*28+9 = 65. The 28 must equal RowTemplate.Height.
         txtType.Top = ((DGV.CurrentRow.Index - DGV.FirstDisplayedScrollingRowIndex) * 28) + DGV.Top
@@ -1225,8 +1227,10 @@ Public Class CompanyWiseTaxEditForm
                     cmd.ExecuteNonQuery()
                 ElseIf meLoadAs = "gst" Then
                     ' gst mode picks items by the four old GST values from typeO, taxO, inexO and
-                    ' inexOp. It writes the four new ones plus the derived CGST and SGST.
-                    cmd.CommandText = "update items set gsttype=?,igst=?,cgst=?,sgst=?,sgstinex=?,pgstinex=? where gsttype=? AND igst=? AND sgstinex=? AND pgstinex=? "
+                    ' inexOp. It writes the four new ones plus the derived CGST and SGST. An old
+                    ' type of Taxable also picks items whose gsttype is blank or null, which the
+                    ' load shows as Taxable; the rate mode below does the same.
+                    cmd.CommandText = "update items set gsttype=?,igst=?,cgst=?,sgst=?,sgstinex=?,pgstinex=? where " & IIf(DGV("typeO", n).Value = "Taxable", "(gsttype=? or gsttype is null or gsttype='')", "gsttype=?") & " AND igst=? AND sgstinex=? AND pgstinex=? "
                     If myGroupCodeList IsNot Nothing AndAlso myGroupCodeList.Length > 0 Then
                         cmd.CommandText = cmd.CommandText & " and gcode in(" & myGroupCodeList & ") "
                     End If
@@ -1286,10 +1290,10 @@ Public Class CompanyWiseTaxEditForm
                                 ' sources the multi-table UPDATE ... SET form. Both filter on the
                                 ' items' four old GST values with the same ? order.
                                 If DataFrom = "server" Then
-                                    cmd.CommandText = "update p set " & cmdText & " from probat as p, items as i where p.code=i.code and i.gsttype=? AND i.igst=? AND i.sgstinex=? AND i.pgstinex=? "
+                                    cmd.CommandText = "update p set " & cmdText & " from probat as p, items as i where p.code=i.code and " & IIf(DGV("typeO", n).Value = "Taxable", "(i.gsttype=? or i.gsttype is null or i.gsttype='')", "i.gsttype=?") & " AND i.igst=? AND i.sgstinex=? AND i.pgstinex=? "
 
                                 Else
-                                    cmd.CommandText = "update probat as p,items as i set " & cmdText & " where p.code=i.code and i.gsttype=? AND i.igst=? AND i.sgstinex=? AND i.pgstinex=? "
+                                    cmd.CommandText = "update probat as p,items as i set " & cmdText & " where p.code=i.code and " & IIf(DGV("typeO", n).Value = "Taxable", "(i.gsttype=? or i.gsttype is null or i.gsttype='')", "i.gsttype=?") & " AND i.igst=? AND i.sgstinex=? AND i.pgstinex=? "
 
 
                                 End If
@@ -1308,7 +1312,7 @@ Public Class CompanyWiseTaxEditForm
                                 End If
 
                             Else
-                                cmd.CommandText = "update items set " & cmdText & " where gsttype=? AND igst=? AND sgstinex=? AND pgstinex=? "
+                                cmd.CommandText = "update items set " & cmdText & " where " & IIf(DGV("typeO", n).Value = "Taxable", "(gsttype=? or gsttype is null or gsttype='')", "gsttype=?") & " AND igst=? AND sgstinex=? AND pgstinex=? "
                                 If myGroupCodeList IsNot Nothing AndAlso myGroupCodeList.Length > 0 Then
                                     cmd.CommandText = cmd.CommandText & " and gcode in(" & myGroupCodeList & ") "
                                 End If
