@@ -404,6 +404,8 @@ Public Class KitchenMasterListForm
 
             End If
 
+            ' The list reads dtSupportAll, so it is read again to hold the saved kitchen.
+            dataTable_SupportAll()
             panelCreateSeries.Visible = False
             txtStore.Text = ""
             Load_Godwon()
