@@ -448,8 +448,9 @@ Public Class TilesUserControl
     End Sub
 
     Private Sub TileDatePrev_Click(sender As Object, e As EventArgs) Handles TileDatePrev.Click
-        ' The date steps back one day and is then clamped to the financial year.
-        TileDate.Value = DateAdd(DateInterval.Day, -1, TileDate.Value)
+        ' The date steps back one day and is then clamped to the financial year. On the year's
+        ' first day it stays, as the picker refuses a value below its MinDate.
+        If DateAdd(DateInterval.Day, -1, TileDate.Value) >= financialyearfrom Then TileDate.Value = DateAdd(DateInterval.Day, -1, TileDate.Value)
         If TileDate.Value <= financialyearfrom Then
             TileDate.Value = financialyearfrom
         ElseIf TileDate.Value >= financialyearto Then
