@@ -56,7 +56,8 @@ Partial Public Class OpticalToolCalcForm
     End Sub
 
     ''' <summary>
-    ''' Only "R" and "L" are handled, case-sensitive; any other value does nothing.
+    ''' Only "R" and "L" are handled, case-sensitive; any other value does nothing. The band's
+    ''' rate becomes the eye's rate, myItemR_SRate or myItemL_SRate.
     ''' </summary>
     Private Sub GetRatesOnPowerBases(ByVal eye As String)
         If eye = "R" Then
@@ -65,49 +66,49 @@ Partial Public Class OpticalToolCalcForm
             ' 0, which is RateA. Anything above 9 uses Mrp.
             Dim TotalPower As Double = Math.Abs(Val(Me.txtR_sph.Text)) + Math.Abs(Val(Me.txtR_cyl.Text))
             If TotalPower <= 1 Then
-                Dim rate As Double = Me.myItemR_RateA
+                Me.myItemR_SRate = Me.myItemR_RateA
             ElseIf TotalPower <= 2 Then
-                Dim rate As Double = Me.myItemR_RateB
+                Me.myItemR_SRate = Me.myItemR_RateB
             ElseIf TotalPower <= 3 Then
-                Dim rate As Double = Me.myItemR_RateC
+                Me.myItemR_SRate = Me.myItemR_RateC
             ElseIf TotalPower <= 4 Then
-                Dim rate As Double = Me.myItemR_RateD
+                Me.myItemR_SRate = Me.myItemR_RateD
             ElseIf TotalPower <= 5 Then
-                Dim rate As Double = Me.myItemR_RateE
+                Me.myItemR_SRate = Me.myItemR_RateE
             ElseIf TotalPower <= 6 Then
-                Dim rate As Double = Me.myItemR_RateF
+                Me.myItemR_SRate = Me.myItemR_RateF
             ElseIf TotalPower <= 7 Then
-                Dim rate As Double = Me.myItemR_RateG
+                Me.myItemR_SRate = Me.myItemR_RateG
             ElseIf TotalPower <= 8 Then
-                Dim rate As Double = Me.myItemR_RateH
+                Me.myItemR_SRate = Me.myItemR_RateH
             ElseIf TotalPower <= 9 Then
-                Dim rate As Double = Me.myItemR_RateI
+                Me.myItemR_SRate = Me.myItemR_RateI
             Else
-                Dim rate As Double = Me.myItemR_Mrp
+                Me.myItemR_SRate = Me.myItemR_Mrp
             End If
 
         ElseIf eye = "L" Then
             Dim TotalPower As Double = Math.Abs(Val(Me.txtL_sph.Text)) + Math.Abs(Val(Me.txtL_cyl.Text))
             If TotalPower <= 1 Then
-                Dim rate As Double = Me.myItemL_RateA
+                Me.myItemL_SRate = Me.myItemL_RateA
             ElseIf TotalPower <= 2 Then
-                Dim rate As Double = Me.myItemL_RateB
+                Me.myItemL_SRate = Me.myItemL_RateB
             ElseIf TotalPower <= 3 Then
-                Dim rate As Double = Me.myItemL_RateC
+                Me.myItemL_SRate = Me.myItemL_RateC
             ElseIf TotalPower <= 4 Then
-                Dim rate As Double = Me.myItemL_RateD
+                Me.myItemL_SRate = Me.myItemL_RateD
             ElseIf TotalPower <= 5 Then
-                Dim rate As Double = Me.myItemL_RateE
+                Me.myItemL_SRate = Me.myItemL_RateE
             ElseIf TotalPower <= 6 Then
-                Dim rate As Double = Me.myItemL_RateF
+                Me.myItemL_SRate = Me.myItemL_RateF
             ElseIf TotalPower <= 7 Then
-                Dim rate As Double = Me.myItemL_RateG
+                Me.myItemL_SRate = Me.myItemL_RateG
             ElseIf TotalPower <= 8 Then
-                Dim rate As Double = Me.myItemL_RateH
+                Me.myItemL_SRate = Me.myItemL_RateH
             ElseIf TotalPower <= 9 Then
-                Dim rate As Double = Me.myItemL_RateI
+                Me.myItemL_SRate = Me.myItemL_RateI
             Else
-                Dim rate As Double = Me.myItemL_Mrp
+                Me.myItemL_SRate = Me.myItemL_Mrp
             End If
         End If
     End Sub
