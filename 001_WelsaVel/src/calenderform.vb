@@ -466,7 +466,8 @@ Friend Class calenderform
     End Sub
 
     ''' <summary>
-    ''' Replaces the current user's rows of type typ on curDate.
+    ''' Replaces the current user's rows of type typ on curDate; the new row is written when a
+    ''' topic was entered.
     ''' </summary>
     Private Sub Update_Reminders(ByRef typ As String)
         Dim cnnValue As New OleDbConnection
@@ -480,7 +481,7 @@ Friend Class calenderform
         CmdValue.Parameters.AddWithValue("@misc1", typ)
         CmdValue.Parameters.AddWithValue("@us", CStr(currentuserID))
         CmdValue.ExecuteNonQuery()
-        If txtDayRemark.Text.Trim.Length > 0 Then
+        If txtTopic.Text.Trim.Length > 0 Then
             CmdValue = New OleDbCommand
             CmdValue.Connection = cnnValue
             CmdValue.CommandText = "INSERT INTO CALENDER(apdate,remark,dsc,atype,status,duration,starttime,reminder,[user],misc1) VALUES(?,?,?,?,?,?,?,?,?,?)"
