@@ -986,6 +986,29 @@ Public Class JobsMastersTests
                         End Sub)
     End Sub
 
+    ' The kitchen master: F2, a name and Enter lists the new kitchen; F3 on it, a new name and Enter lists it renamed.
+    <Fact>
+    Public Sub KitchenMaster_AnAddedAndARenamedKitchenAreListed()
+        ProgramHost.Run(Sub()
+                            ProgramHost.ClickMenu("MenuKitchenMaster")
+                            Dim f = ProgramHost.Forms.KitchenMasterListForm
+                            Try
+                                ProgramHost.PressKey(f.DGV, Keys.F2)
+                                f.txtStore.Text = "H77 KITCHEN"
+                                ProgramHost.PressKey(f.txtStore, Keys.Enter)
+                                SeekRow(f.DGV, "parnam", "H77 KITCHEN")
+                                ProgramHost.PressKey(f.DGV, Keys.F3)
+                                f.txtStore.Text = "H77 GRILL"
+                                ProgramHost.PressKey(f.txtStore, Keys.Enter)
+                                SeekRow(f.DGV, "parnam", "H77 GRILL")
+                            Finally
+                                ProgramHost.PressKey(f.DGV, Keys.Escape)
+                                JetTestDb.Run(connectionString, "delete from supportall where sgcode='KITCHEN' and parnam like 'H77 %'")
+                                LorbeVik.LedgerModule.DataTable_SupportAll()
+                            End Try
+                        End Sub)
+    End Sub
+
     <Fact>
     Public Sub PartyPriceList_OpensForTheChosenParty()
         ProgramHost.Run(Sub()

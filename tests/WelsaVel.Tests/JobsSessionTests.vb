@@ -312,6 +312,18 @@ Public Class JobsSessionTests
                                 End Sub)
     End Sub
 
+    ' The tiles' previous-day button while the tiles show the year's first day: the day stays.
+    <Fact>
+    Public Sub Tiles_PreviousDayOnTheYearsFirstDay_StaysOnIt()
+        ProgramHost.RunDayFirst(Sub()
+                                    Dim t As New TilesUserControl()
+                                    ProgramHost.Raise(t, "OnLoad", EventArgs.Empty)
+                                    t.TileDate.Value = financialyearfrom
+                                    ProgramHost.Raise(t.TileDatePrev, "OnClick", EventArgs.Empty)
+                                    Assert.Equal(financialyearfrom, t.TileDate.Value)
+                                End Sub)
+    End Sub
+
     <Fact>
     Public Sub Calendar_ReminderIsSavedAndListedForTheDay()
         ProgramHost.RunDayFirst(Sub()

@@ -625,6 +625,36 @@ Public Class JobsUtilitiesTests
                         End Sub)
     End Sub
 
+    ' The item list's GST edit (Ctrl+G, Ctrl+S, Ctrl+T): an item with no GST type, listed as Taxable, its 5% changed to
+    ' 12 and saved with Yes: the item takes the 12, and the edit closes.
+    <Fact>
+    Public Sub ItemListGstEdit_AnItemWithoutGstTypeTakesTheNewGst()
+        ProgramHost.Run(Sub()
+                            JetTestDb.Run(connectionString, "insert into items(code,billname,name,gsttype,igst,sgstinex,pgstinex) values(?,?,?,null,?,?,?)", 100001.0, "H100 GST ITEM", "H100 GST ITEM", 5, "H100", "H100")
+                            Try
+                                ' An edit closed just before (its close is a queued message) is gone first.
+                                ProgramHost.WaitFor(Function() Not Application.OpenForms.OfType(Of CompanyWiseTaxEditForm)().Any(), "the earlier tax edit to close")
+                                DataTable_Items(0, "")
+                                ProgramHost.ClickMenu("itemedit")
+                                Dim list = newItemListForm(ifIndex)
+                                For Each c In {7, 19, 20}
+                                    ProgramHost.TypeKey(list.DGV, ChrW(c))
+                                Next
+                                Dim t = ProgramHost.Forms.CompanyWiseTaxEditForm
+                                Dim row = t.DGV.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("inexO").Value & "") = "H100")
+                                Assert.Equal("Taxable", row.Cells("typeO").Value)
+                                row.Cells("taxI").Value = 12
+                                ProgramHost.TypeKey(t.DGV, ChrW(19))
+                                Assert.Equal(12.0, CDbl(Scalar(connectionString, "select igst from items where code=100001")))
+                                ProgramHost.WaitFor(Function() Not Application.OpenForms.OfType(Of CompanyWiseTaxEditForm)().Any(), "the saved edit to close", 10)
+                                ProgramHost.PressKey(list.DGV, Keys.Escape)
+                            Finally
+                                JetTestDb.Run(connectionString, "delete from items where code=?", 100001.0)
+                                DataTable_Items(0, "")
+                            End Try
+                        End Sub)
+    End Sub
+
     ' The ledger master's area and route pickers (Space): F2 makes a new area and a new route
     ' there, Enter picks each, and the ledger is saved with both.
     <Fact>
