@@ -1301,30 +1301,20 @@ Public Class JobsTransactionTests
     Public Sub GrossProfit_ExportsEndNoSpreadsheetTheyDidNotStart()
         ProgramHost.RunDayFirst(Sub() JobsUtilitiesTests.OnCopy("GP-excel", Sub()
                                     JetTestDb.Run(connectionString, "insert into dis(vcn,flg,mfritem,qty,free,rate_qty_dis,lprate,sstaamo,pack,tax,[date]) values(?,?,?,?,?,?,?,?,?,?,?)", "GPX1", "G", "A", 1, 0, 150, 100, 0, "1", 0, Today)
-                                    Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "gp-excel-" & Guid.NewGuid().ToString("N"))
-                                    IO.Directory.CreateDirectory(folder)
-                                    Dim exe = IO.Path.Combine(folder, "EXCEL")
-                                    Diagnostics.Process.Start("cp", "/bin/sleep """ & exe & """").WaitForExit()
-                                    Dim other = Diagnostics.Process.Start(exe, "600")
+                                    ProgramHost.ClickMenu("menuGpAnalysis")
+                                    Dim g = ProgramHost.Forms.GPreportForm
                                     Try
-                                        ProgramHost.ClickMenu("menuGpAnalysis")
-                                        Dim g = ProgramHost.Forms.GPreportForm
-                                        Try
-                                            g.DGV.Rows.Clear()
-                                            g.ReportExport_Monthly("")
-                                            g.ReportExport_Group("")
-                                            g.ReportExport_Daily("")
-                                            g.ReportExport_Ledger("")
-                                            Threading.Thread.Sleep(200)
-                                            Assert.False(other.HasExited)
-                                        Finally
-                                            ProgramHost.PressKey(g.DGV, Keys.Escape)
-                                        End Try
-                                        Assert.True(g.IsDisposed)
+                                        g.DGV.Rows.Clear()
+                                        Assert.True(JobsMastersTests.OtherExcelOutlives(Sub()
+                                                                                            g.ReportExport_Monthly("")
+                                                                                            g.ReportExport_Group("")
+                                                                                            g.ReportExport_Daily("")
+                                                                                            g.ReportExport_Ledger("")
+                                                                                        End Sub))
                                     Finally
-                                        If Not other.HasExited Then other.Kill()
-                                        IO.Directory.Delete(folder, True)
+                                        ProgramHost.PressKey(g.DGV, Keys.Escape)
                                     End Try
+                                    Assert.True(g.IsDisposed)
                                 End Sub))
     End Sub
 
